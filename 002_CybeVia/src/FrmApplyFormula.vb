@@ -1,0 +1,46 @@
+Imports System.IO.File
+Imports System.Data
+Imports System.Data.OleDb
+Public Class FrmApplyFormula
+    Public Shared P_Method As String
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Load, AddressOf FrmApplyFormula_Load
+        AddHandler cmdSave.Click, AddressOf cmdSave_Click
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Me.Dispose()
+    End Sub
+
+    Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
+        Me.Dispose()
+    End Sub
+
+    Private Sub txtOperator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtOperator.Load
+        ' Cleared first so a repeated Load does not duplicate the four operators; "+" ends up
+        ' selected.
+        txtOperator.ListBox1.Items.Clear()
+        txtOperator.ListBox1.Items.Add("+")
+        txtOperator.ListBox1.Items.Add("-")
+        txtOperator.ListBox1.Items.Add("x")
+        txtOperator.ListBox1.Items.Add("/")
+        txtOperator.ListBox1.SelectedIndex = 0
+    End Sub
+    ''' <summary>
+    ''' Returns True unless evaluating the formula throws; the computed value is not used.
+    ''' </summary>
+    Private Function CheckExpression(ByVal P_Expression) As Boolean
+        Dim objExpression
+        CheckExpression = True
+        Try
+            ' D1 becomes 1 so the formula can be evaluated without a real field value.
+            P_Expression = Microsoft.VisualBasic.Strings.Replace(P_Expression, "D1", "1")
+            objExpression = New DataTable().Compute(P_Expression, Nothing)
+        Catch ex As Exception
+            CheckExpression = False
+        End Try
+    End Function
+End Class

@@ -1,0 +1,53 @@
+Partial Class FrmBOM
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KpBackScreen1 As CybeVia.KPBackScreen
+    Friend WithEvents KpGroup1 As CybeVia.KPGroup
+    Friend WithEvents txtItemName As CybeVia.KPListBox
+    Friend WithEvents lblItem As System.Windows.Forms.Label
+    Friend WithEvents txtDefaultGenMC As CybeVia.KPListBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtName As CybeVia.KPTextBox
+    Friend WithEvents txtAlias As CybeVia.KPTextBox
+    Friend WithEvents txtEnableGenerateMC As CybeVia.KPTextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtEnableConsumeMC As CybeVia.KPTextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtDefaultConsumeMC As CybeVia.KPListBox
+    Friend WithEvents txtQty As CybeVia.KPTextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents KpGridWConsume As CybeVia.KPGridW
+    Friend WithEvents KpGridWByProduct As CybeVia.KPGridW
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents cmdQuit As System.Windows.Forms.Button
+    Friend WithEvents txtGrid1Item As CybeVia.KPListBox
+    Friend WithEvents txtGrid1Qty As CybeVia.KPTextBox
+    Friend WithEvents txtGrid1Unit As CybeVia.KPListBox
+    Friend WithEvents txtGrid2Unit As CybeVia.KPListBox
+    Friend WithEvents txtGrid2Qty As CybeVia.KPTextBox
+    Friend WithEvents txtGrid2Item As CybeVia.KPListBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtEnableParameter As CybeVia.KPTextBox
+    Friend WithEvents txtUnit As CybeVia.KPListDefault
+    Friend WithEvents txtMarkupStructure As CybeVia.KPListBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtCompoundMarkup As CybeVia.KPTextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents ListYesNo As CybeVia.KPListDefault
+    Friend WithEvents txtGrid3Amt As CybeVia.KPTextBox
+    Friend WithEvents txtGrid3BSName As CybeVia.KPListBox
+    Friend WithEvents KpGridW3 As CybeVia.KPGridW
+    Friend WithEvents txtProcessMaster As CybeVia.KPListBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents lblPar5App5 As System.Windows.Forms.Label
+    Friend WithEvents lblPar5App4 As System.Windows.Forms.Label
+    Friend WithEvents lblPar5App3 As System.Windows.Forms.Label
+    Friend WithEvents lblPar5App2 As System.Windows.Forms.Label
+End Class

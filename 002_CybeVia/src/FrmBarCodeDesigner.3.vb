@@ -1,0 +1,320 @@
+Imports ThoughtWorks.QRCode.Codec
+Imports BarcodeLib
+
+
+Partial Public Class FrmBarCodeDesigner
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Builds the QR image for one label element. The element's FontSize is used as the QR module
+    ''' scale, and its Caption is prefixed to the data, so Caption "SKU:" with data "1001" encodes
+    ''' "SKU:1001".
+    ''' </summary>
+    Private Function GetQrCodeImage(ByVal P_Prow As Integer, ByVal inputData As String) As Bitmap
+        Dim qrcodeEncoder As QRCodeEncoder = New QRCodeEncoder()
+        Dim BackColor, ForeColor As System.Drawing.Color
+        ForeColor = P_BarLabels(P_Prow).ForeColor
+        BackColor = P_BarLabels(P_Prow).BackColor
+        qrcodeEncoder.QRCodeScale = P_BarLabels(P_Prow).FontSize
+        qrcodeEncoder.QRCodeBackgroundColor = BackColor
+        qrcodeEncoder.QRCodeForegroundColor = ForeColor
+        Dim image As System.Drawing.Image = qrcodeEncoder.Encode(P_BarLabels(P_Prow).Caption & inputData)
+        ' Copies the encoder's image into a new Bitmap, which is what this function returns.
+        Dim bitmap As Bitmap = New Bitmap(image)
+        Return bitmap
+    End Function
+    ''' <summary>
+    ''' Serialises one element as "SrNo&lt;index&gt;" followed by its settings, separated by
+    ''' "&lt;#Col$&gt;". The order of fields is the record layout, so adding, removing or reordering
+    ''' one shifts the position of every later field.
+    ''' </summary>
+    Private Function ConvertLblIn(ByVal P_Code) As String
+        ConvertLblIn = "SrNo" & P_Code & "<#Col$>" & P_BarLabels(P_Code).LabelNo _
+                       & "<#Col$>" & P_BarLabels(P_Code).Labeltype _
+                       & "<#Col$>" & P_BarLabels(P_Code).ExcelColumn _
+                       & "<#Col$>" & P_BarLabels(P_Code).Value _
+                       & "<#Col$>" & P_BarLabels(P_Code).Caption _
+                       & "<#Col$>" & P_BarLabels(P_Code).ImagePath _
+                       & "<#Col$>" & P_BarLabels(P_Code).BarWidth _
+                       & "<#Col$>" & P_BarLabels(P_Code).BarCaption _
+                       & "<#Col$>" & P_BarLabels(P_Code).ApplyRotation _
+                       & "<#Col$>" & P_BarLabels(P_Code).Angel _
+                       & "<#Col$>" & P_BarLabels(P_Code).Top _
+                       & "<#Col$>" & P_BarLabels(P_Code).Left _
+                       & "<#Col$>" & P_BarLabels(P_Code).Height _
+                       & "<#Col$>" & P_BarLabels(P_Code).Width _
+                       & "<#Col$>" & P_BarLabels(P_Code).PlaceMentofText _
+                       & "<#Col$>" & P_BarLabels(P_Code).AlignMent _
+                       & "<#Col$>" & P_BarLabels(P_Code).BackColor.ToArgb().ToString _
+                       & "<#Col$>" & P_BarLabels(P_Code).ForeColor.ToArgb().ToString _
+                       & "<#Col$>" & P_BarLabels(P_Code).FontName _
+                       & "<#Col$>" & P_BarLabels(P_Code).StrikeOut _
+                       & "<#Col$>" & P_BarLabels(P_Code).UnderLine _
+                       & "<#Col$>" & P_BarLabels(P_Code).FontStyle _
+                       & "<#Col$>" & P_BarLabels(P_Code).FontSize _
+                       & "<#Col$>" & P_BarLabels(P_Code).MaxChar _
+                       & "<#Col$>" & P_BarLabels(P_Code).MaxDeci _
+                       & "<#Col$>" & P_BarLabels(P_Code).BarCaptionOnly _
+                       & "<#Col$>" & P_BarLabels(P_Code).BarCodeFont _
+                       & "<#Col$>" & P_BarLabels(P_Code).BarCodeType _
+                       & "<#Col$>" & MasterName2Code(P_BarLabels(P_Code).BarCodeComposite, 1102) _
+                       & "<#Col$>" & P_BarLabels(P_Code).EnableBarcodeCoding _
+                       & "<#Col$>" & MasterName2Code(P_BarLabels(P_Code).BarcodeCodingStructure, 1103) _
+                       & "<#Col$>" & P_BarLabels(P_Code).ApplyFormula _
+                       & "<#Col$>" & P_BarLabels(P_Code).FormulaMethod
+    End Function
+
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        'Close
+        P_FormSave = False
+        Me.Dispose()
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        txtImg.Visible = True
+    End Sub
+
+    Private Sub KpListBox3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListBox3.Load
+        KpListBox3.ListBox1.Items.Clear()
+        KpListBox3.ListBox1.Items.Add("Simple")
+        KpListBox3.ListBox1.Items.Add("Composite")
+    End Sub
+
+    Private Sub KpListBox5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListBox5.Load
+        KpListBox5.ListBox1.Items.Clear()
+        ' These two entries match the P_Default2 values set by CmdLinear and CmdQR.
+        KpListBox5.ListBox1.Items.Add("Linear")
+        KpListBox5.ListBox1.Items.Add("Qr Code")
+    End Sub
+
+
+    ''' <summary>
+    ''' Shared by the coding and clear buttons. The current text is handed to the modal dialog
+    ''' through P_BarCdeCodingStruct and read back only after ShowDialog returns, so these steps
+    ''' must stay in this order.
+    ''' </summary>
+    Private Sub cmdbarcodecoding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbarcodecoding.Click, CmdClearbarcode.Click
+        P_BarCdeCodingStruct = lblCoding.Text
+        FrmBCodingStruct.ShowDialog(Me)
+        lblCoding.Text = P_BarCdeCodingStruct
+        Call SetBarCodelabel()
+    End Sub
+
+    Private Sub cmdDataField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDataField.Click
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+        ' The counter is advanced first and then passed through GetLastLabel, and the result
+        ' becomes the index for the new element.
+        i = i + 1
+        i = GetLastLabel(i)
+        ' P_Default1 is set before NewButton is called. P_Default2 is not set here, so it keeps
+        ' whatever value the last barcode button left in it.
+        P_Default1 = cmdDataField.Text
+        Call NewButton(i, True)
+        KpListBox2.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Neither P_Default1 nor P_Default2 is set here, so both keep their values from the previous
+    ''' add button.
+    ''' </summary>
+    Private Sub CmdPlainText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPlainText.Click
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+        i = i + 1
+        i = GetLastLabel(i)
+        Call NewButton(i, True)
+        txtValue.Focus()
+    End Sub
+
+    Private Sub CmdImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdImage.Click
+
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+        i = i + 1
+        i = GetLastLabel(i)
+        P_Default1 = CmdImage.Text
+        Call NewButton(i, True)
+        KpListBox2.Focus()
+    End Sub
+
+    Private Sub CmdQR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdQR.Click
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+        i = i + 1
+        i = GetLastLabel(i)
+        ' P_Default1 and P_Default2 are both set before NewButton is called. The same pattern is
+        ' used for Linear, PDF and Data Matrix.
+        P_Default1 = "Bar-Code"
+        P_Default2 = "Qr Code"
+        Call NewButton(i, True)
+
+        KpListBox2.Focus()
+    End Sub
+
+    Private Sub CmdLinear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdLinear.Click
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+
+        i = i + 1
+        i = GetLastLabel(i)
+        P_Default1 = "Bar-Code"
+        P_Default2 = "Linear"
+        Call NewButton(i, True)
+        KpListBox2.Focus()
+    End Sub
+
+    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+
+        i = i + 1
+        i = GetLastLabel(i)
+        P_Default1 = "Bar-Code"
+        P_Default2 = "PDF"
+        Call NewButton(i, True)
+        KpListBox2.Focus()
+    End Sub
+
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        GroupBox1.Enabled = True
+        Button4.Enabled = True
+        Button2.Enabled = True
+
+        i = i + 1
+        i = GetLastLabel(i)
+        P_Default1 = "Bar-Code"
+        P_Default2 = "Data Matrix"
+        Call NewButton(i, True)
+
+        KpListBox2.Focus()
+    End Sub
+
+    Private Sub TabPage3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabPage3.Click
+
+    End Sub
+
+    ''' <summary>
+    ''' The entries depend on which radio button is checked when the list loads. "Item + Parameter
+    ''' Based" appears only when the parameter-details setting is on, and when it is missing every
+    ''' later entry moves up one position.
+    ''' </summary>
+    Private Sub KpListDefault1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListDefault1.Load
+        KpListDefault1.ListBox1.Items.Clear()
+        If RadioButton1.Checked = True Then
+            KpListDefault1.ListBox1.Items.Add("Item Master Based")
+            If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
+                KpListDefault1.ListBox1.Items.Add("Item + Parameter Based")
+            End If
+            KpListDefault1.ListBox1.Items.Add("Account Master Based")
+            KpListDefault1.ListBox1.Items.Add("Inventory Voucher Based")
+
+        Else
+            KpListDefault1.ListBox1.Items.Add("Simple")
+            KpListDefault1.ListBox1.Items.Add("Composite")
+        End If
+
+
+    End Sub
+
+    Private Sub KpListBox6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListBox6.Load
+        KpListBox6.ListBox1.Items.Clear()
+        KpListBox6.ListBox1.Items.Add("Custom")
+        KpListBox6.ListBox1.Items.Add("Predefined")
+
+    End Sub
+
+    Private Sub KpListBox7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListBox7.Load
+        KpListBox7.ListBox1.Items.Add("A4ST 16 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 18 100S")
+        KpListBox7.ListBox1.Items.Add("A4 20-R98282")
+        KpListBox7.ListBox1.Items.Add("A4ST 21 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 24 100S")
+        KpListBox7.ListBox1.Items.Add("A4 30-S70293")
+        KpListBox7.ListBox1.Items.Add("A4 32-S52354")
+        KpListBox7.ListBox1.Items.Add("A4ST 33-R65253")
+        KpListBox7.ListBox1.Items.Add("A4ST 36 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 36-R48314")
+        KpListBox7.ListBox1.Items.Add("A4ST 40 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 56-100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 56 R48204")
+        KpListBox7.ListBox1.Items.Add("A4ST 8 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 12 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 12A 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 14 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 65 100S")
+        KpListBox7.ListBox1.Items.Add("A4ST 84 100S")
+    End Sub
+
+    Private Sub KpListDefault2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListDefault2.Load
+        KpListDefault2.ListBox1.Items.Clear()
+        KpListDefault2.ListBox1.Items.Add("Inches")
+        KpListDefault2.ListBox1.Items.Add("Milimeter")
+    End Sub
+
+    Private Sub KpListDefault3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListDefault3.Load
+        KpListDefault3.ListBox1.Items.Clear()
+        ' Lists the printers installed on this machine. The list stays empty if there are none.
+        For Each Printer As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
+            KpListDefault3.ListBox1.Items.Add(Printer)
+        Next
+    End Sub
+
+    Private Sub KpListDefault4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListDefault4.Load
+        KpListDefault4.ListBox1.Items.Clear()
+        KpListDefault4.ListBox1.Items.Add("Cut Sheet")
+        KpListDefault4.ListBox1.Items.Add("Continuous Roll")
+
+    End Sub
+
+    Private Sub KpTextBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpTextBox1.Load
+
+    End Sub
+
+    Private Sub CmdNext1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdNext1.Click
+        ' SelectTab is zero-based, so index 1 is the second tab.
+        TabControl1.SelectTab(1)
+    End Sub
+
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
+        ' Both radio handlers test RadioButton2. Because CheckedChanged fires on each button
+        ' during a switch, the same result is applied twice.
+        If RadioButton2.Checked = True Then
+            KpListDefault1.Visible = False
+            Label4.Enabled = False
+            KpListBox6.Focus()
+        Else
+            Label4.Enabled = True
+            KpListDefault1.Visible = True
+            KpListDefault1.Focus()
+        End If
+    End Sub
+
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
+        If RadioButton2.Checked = True Then
+            KpListDefault1.Visible = False
+            Label4.Enabled = False
+            KpListBox6.Focus()
+        Else
+            Label4.Enabled = True
+            KpListDefault1.Visible = True
+            KpListDefault1.Focus()
+        End If
+    End Sub
+
+    Private Sub BtnPrev3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrev3.Click
+        ' This goes to index 1, the same tab that CmdNext1 selects.
+        TabControl1.SelectTab(1)
+    End Sub
+
+    Private Sub KpListBox2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListBox2.Load
+
+
+    End Sub
+End Class

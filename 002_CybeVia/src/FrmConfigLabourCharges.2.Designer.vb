@@ -1,0 +1,53 @@
+Partial Class FrmConfigLabourCharges
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KpBackScreen1 As CybeVia.KPBackScreen
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents txtTab1Worker As CybeVia.KPListBox
+    Friend WithEvents txtTab1Process As CybeVia.KPListBox
+    Friend WithEvents txtTab1Item As CybeVia.KPListBox
+    Friend WithEvents lblLastSave1 As System.Windows.Forms.Label
+    Friend WithEvents cmdTab1Down As System.Windows.Forms.Button
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents txtTab1Date As CybeVia.KPTextBox
+    Friend WithEvents txtTab1Price As CybeVia.KPTextBox
+    Friend WithEvents lblMainPrice1 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents txtTab2Worker As CybeVia.KPListBox
+    Friend WithEvents lblLastSave2 As System.Windows.Forms.Label
+    Friend WithEvents cmdTab2Down As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents lblMainPrice2 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2ItemGrp As CybeVia.KPListBox
+    Friend WithEvents txtTab2Date As CybeVia.KPTextBox
+    Friend WithEvents txtTab2Price As CybeVia.KPTextBox
+    Friend WithEvents txtTab1ApplicableOn As CybeVia.KPListDefault
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2ApplicableOn As CybeVia.KPListDefault
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2Process As CybeVia.KPListBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmdQuit As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents txtTab3Date As CybeVia.KPTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtTab4Date As CybeVia.KPTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtTab5Date As CybeVia.KPTextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtTab6Date As CybeVia.KPTextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+End Class

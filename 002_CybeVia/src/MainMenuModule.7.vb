@@ -1,0 +1,131 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Drawing.Printing
+Imports BarcodeLib
+Imports ThoughtWorks.QRCode.Codec
+Imports ThoughtWorks.QRCode.Codec.Data
+Imports ThoughtWorks.QRCode.Codec.Util
+Imports System.Drawing.Imaging
+Imports CybeVia.clsModMenuAutomation
+Imports System.Threading.Thread
+Imports System.Data.SqlClient
+Partial Module MainMenuModule
+    Public Sub MenuEnterClick(ByVal NodeText As String)
+        Dim objFrmRepFilter As frmRepFilter
+
+        Select Case NodeText
+            ' These entries open nothing. Listing them keeps them out of Case Else, which would
+            ' otherwise open a report filter for them.
+            Case "SÆ"
+
+            Case "S1Æ"
+
+            Case "S2Æ"
+
+            Case "S3Æ"
+
+            Case "S4Æ"
+
+            Case "PartyWiseCrLimit"
+                Dim objForm As New frmConfigPartyCreditLimit
+                objForm.ShowDialog()
+                ' A form shown with ShowDialog is not disposed when it closes, so each branch
+                ' disposes it after the modal call returns.
+                objForm.Dispose()
+
+            Case "BillRef"
+
+            Case "OnePartyOneItem"
+
+            Case "BillWiseState"
+
+            Case "Hotel.dll"
+                objFrmRepFilter = New frmRepFilter
+                objFrmRepFilter.ReportID = NodeText
+                objFrmRepFilter.ShowDialog()
+                objFrmRepFilter.Dispose()
+
+            Case "MasterStatistic"
+                Dim objForm As New frmReportLst
+                ' The node text becomes the list type, so one list form serves several menu
+                ' entries.
+                objForm.NewMasterType = NodeText
+                objForm.ShowDialog()
+                objForm.Dispose()
+            Case "VouchersStatistics"
+                Dim objForm As New frmReportLst
+                objForm.NewMasterType = NodeText
+                objForm.ShowDialog()
+                objForm.Dispose()
+            Case "RawMaterialPlanningMRP"
+                Dim objFrmMsgOkCancel As New frmMsgOkCancel
+                objFrmMsgOkCancel.cmdCancel.Text = "Against"
+                objFrmMsgOkCancel.cmdOk.Text = "Direct"
+                objFrmMsgOkCancel.lblTitle.Text = "Raw Material Planning - MRP"
+                objFrmMsgOkCancel.lblMsg.Text = "Select MRP Basis."
+                objFrmMsgOkCancel.ShowDialog()
+                objFrmMsgOkCancel.Dispose()
+
+                Dim objFrmRepFilterRawMaterialPlanningMRP As New frmRepFilter
+
+                ' The dialog sets CompInfo.YesNoClick, so it is read only after ShowDialog
+                ' returns. 1 gives "Direct", 0 gives "Against", and any other value leaves
+                ' RawMaterialPlanningMRP_Response unset.
+                If CompInfo.YesNoClick = 1 Then
+                    objFrmRepFilterRawMaterialPlanningMRP.RawMaterialPlanningMRP_Response = "Direct"
+                End If
+                If CompInfo.YesNoClick = 0 Then
+                    objFrmRepFilterRawMaterialPlanningMRP.RawMaterialPlanningMRP_Response = "Against"
+                End If
+
+                objFrmRepFilterRawMaterialPlanningMRP.ReportID = NodeText
+                objFrmRepFilterRawMaterialPlanningMRP.ShowDialog()
+                objFrmRepFilterRawMaterialPlanningMRP.Dispose()
+
+            Case "OneWorkOrderReport"
+                Dim objfrmReportType As New frmReportType
+                objfrmReportType.tmpreportval = 1
+                objfrmReportType.ShowDialog()
+                objfrmReportType.Dispose()
+
+                'New Menu Added On 06_01_2021 For Listing Common Accounting Mistakes
+            Case "Commonmistakes"
+                Dim objForm As New frmReportLst
+                objForm.NewMasterType = NodeText
+                objForm.ShowDialog()
+                objForm.Dispose()
+
+                'New Menu Added On 08_01_2021 for Listing  Parties with invalid GSTIN
+            Case "PartieswithInvalidGSTIN"
+                Dim objForm As New frmReportLst
+                objForm.NewMasterType = NodeText
+                objForm.ShowDialog()
+                objForm.Dispose()
+
+
+                'New Menu Added On 18_06_2021 for Quality Mat. Issue List
+            Case "MatIssueListQC"
+
+                Dim objFrmRepFilter21 As New frmRepFilter
+                objFrmRepFilter21.ReportID = NodeText
+                ' Only this entry sets QCINOUT_Type before the filter opens.
+                objFrmRepFilter21.QCINOUT_Type = True
+                objFrmRepFilter21.ShowDialog()
+                objFrmRepFilter21.Dispose()
+
+
+            ' Any unlisted node text is passed on as a ReportID, so a new report entry needs no
+            ' case of its own.
+            Case Else
+                objFrmRepFilter = New frmRepFilter
+                objFrmRepFilter.ReportID = NodeText
+                objFrmRepFilter.ShowDialog()
+                objFrmRepFilter.Dispose()
+        End Select
+
+
+    End Sub
+
+
+End Module

@@ -1,0 +1,3 @@
+Partial Class RegenerateItemStock
+
+End Class

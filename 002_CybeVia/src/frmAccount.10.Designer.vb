@@ -1,0 +1,54 @@
+Partial Class frmAccount
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents lblTaxType As System.Windows.Forms.Label
+    Friend WithEvents txtTaxType As CybeVia.KPListDefault
+    Friend WithEvents cmdBrowse As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtDistance As CybeVia.KPTextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtPinCode As CybeVia.KPTextBox
+    Friend WithEvents txtMode As CybeVia.KPListDefault
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtTransport As CybeVia.KPListBox
+    Friend WithEvents lblTransportGST As System.Windows.Forms.Label
+    Friend WithEvents txtBankNameAcc As CybeVia.KPListBox
+    Friend WithEvents txtDateofAnniversary As CybeVia.KPTextBox
+    Friend WithEvents txtDate As CybeVia.KPTextBox
+    Friend WithEvents txtSpcDateOfAnniversery As CybeVia.KPTextBox
+    Friend WithEvents txtSpcDateOfBirth As CybeVia.KPTextBox
+    Friend WithEvents lblDateOfAnniversary As System.Windows.Forms.Label
+    Friend WithEvents lblDateofBirth As System.Windows.Forms.Label
+    Friend WithEvents txtSpcDefSale As CybeVia.KPTextBox
+    Friend WithEvents txtFrSaleType As CybeVia.KPTextBox
+    Friend WithEvents txtDefSaleType As CybeVia.KPListBox
+    Friend WithEvents lblFrzSaleType As System.Windows.Forms.Label
+    Friend WithEvents lblDefSaleType As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents LM1 As CybeVia.KPListBox
+    Friend WithEvents LM10 As CybeVia.KPListBox
+    Friend WithEvents LM9 As CybeVia.KPListBox
+    Friend WithEvents LM8 As CybeVia.KPListBox
+    Friend WithEvents LM7 As CybeVia.KPListBox
+    Friend WithEvents LM6 As CybeVia.KPListBox
+    Friend WithEvents LM5 As CybeVia.KPListBox
+    Friend WithEvents LM4 As CybeVia.KPListBox
+    Friend WithEvents LM3 As CybeVia.KPListBox
+    Friend WithEvents LM2 As CybeVia.KPListBox
+    Friend WithEvents LM11 As CybeVia.KPListBox
+    Friend WithEvents LM12 As CybeVia.KPListBox
+    Friend WithEvents LM13 As CybeVia.KPListBox
+    Friend WithEvents LM14 As CybeVia.KPListBox
+    Friend WithEvents LM15 As CybeVia.KPListBox
+    Friend WithEvents LM16 As CybeVia.KPListBox
+    Friend WithEvents LM17 As CybeVia.KPListBox
+    Friend WithEvents LM18 As CybeVia.KPListBox
+    Friend WithEvents LM19 As CybeVia.KPListBox
+    Friend WithEvents LM20 As CybeVia.KPListBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmAccount
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdConfigSaleman As System.Windows.Forms.Button
+    Friend WithEvents txtReverse As CybeVia.KPListDefault
+    Friend WithEvents TabContact As System.Windows.Forms.TabPage
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents KpGridContact As CybeVia.KPGridW
+    Friend WithEvents txtContact As CybeVia.KPListBox
+    Friend WithEvents lblConnectContact As System.Windows.Forms.Label
+    Friend WithEvents txtSpcContact As CybeVia.KPTextBox
+    Friend WithEvents txtChequePrint As CybeVia.KPListBox
+    Friend WithEvents TabCategory As System.Windows.Forms.TabPage
+    Friend WithEvents KpGridW1 As CybeVia.KPGridW
+    Friend WithEvents txtAccCategory As CybeVia.KPListBox
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtTagPurchasePList As CybeVia.KPListDefault
+    Friend WithEvents txtTagSalesPList As CybeVia.KPListDefault
+    Friend WithEvents txtParameterSalePrice As CybeVia.KPListDefault
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtBatchSalePrice As CybeVia.KPListDefault
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtSerialNoSalePrice As CybeVia.KPListDefault
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtAllocateItemCost As CybeVia.KPTextBox
+    Friend WithEvents txtExpiryDate2 As CybeVia.KPTextBox
+    Friend WithEvents txtExpiryDate1 As CybeVia.KPTextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtMRPSalePrice As CybeVia.KPListDefault
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txtBundleSalePrice As CybeVia.KPListDefault
+    Friend WithEvents cmdBugetConfig As System.Windows.Forms.Button
+    Friend WithEvents cmdTargetConfig As System.Windows.Forms.Button
+    Friend WithEvents txtCostCenterAcc As CybeVia.KPListBox
+    Friend WithEvents txtLifeInYear As CybeVia.KPTextBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents txtPurchaseDate As CybeVia.KPTextBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txtOriginalCost As CybeVia.KPTextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents txtClassification As CybeVia.KPTextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtScrappedvalue As CybeVia.KPTextBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents KpGroup2 As CybeVia.KPGroup
+    Friend WithEvents tempPurchaseSaleprice As CybeVia.KPListDefault
+    Friend WithEvents tempBundleSalePrice As CybeVia.KPListDefault
+    Friend WithEvents tempMrpSalePrice As CybeVia.KPListDefault
+    Friend WithEvents tempParameterSalePrice As CybeVia.KPListDefault
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmAccount
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmBSundry2
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,320 @@
+Partial Class frmColumnConfig
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Dim GrdTag_P_Opn_BCN_Manual As Integer = 0
+    Dim GrdTag_P_Opn_Batch As Integer = 1
+    Dim GrdTag_P_Opn_ManufDate As Integer = 2
+    Dim GrdTag_P_Opn_ExpDate As Integer = 3
+    Dim GrdTag_P_Opn_Param1 As Integer = 4
+    Dim GrdTag_P_Opn_Param2 As Integer = 5
+    Dim GrdTag_P_Opn_Param3 As Integer = 6
+    Dim GrdTag_P_Opn_Param4 As Integer = 7
+    Dim GrdTag_P_Opn_Param5 As Integer = 8
+    Dim GrdTag_P_Opn_MainQty As Integer = 9
+    Dim GrdTag_P_Opn_AltQty As Integer = 10
+    Dim GrdTag_P_Opn_SubQty As Integer = 11
+    Dim GrdTag_P_Opn_MRP As Integer = 12
+    Dim GrdTag_P_Opn_SalePrice1 As Integer = 13
+    Dim GrdTag_P_Opn_SalePrice2 As Integer = 14
+    Dim GrdTag_P_Opn_SalePrice3 As Integer = 15
+    Dim GrdTag_P_Opn_Amount As Integer = 16
+    Dim GrdTag_P_Opn_Supplier As Integer = 17
+    Dim GrdTag_P_Opn_Narration As Integer = 18
+    Dim GrdTag_P_Opn_LOTNo As Integer = 19
+    Dim GrdTag_P_Opn_BCN As Integer = 20
+    Dim GrdTag_P_Opn_TrackingNo As Integer = 21
+    Dim P_Opn_tmpGrdIndex As Integer = 22
+
+    Dim GrdTag_P_In_BCN_Manual As Integer = 0
+    Dim GrdTag_P_In_Batch As Integer = 1
+    Dim GrdTag_P_In_ManufDate As Integer = 2
+    Dim GrdTag_P_In_ExpDate As Integer = 3
+    Dim GrdTag_P_In_Param1 As Integer = 4
+    Dim GrdTag_P_In_Param2 As Integer = 5
+    Dim GrdTag_P_In_Param3 As Integer = 6
+    Dim GrdTag_P_In_Param4 As Integer = 7
+    Dim GrdTag_P_In_Param5 As Integer = 8
+    Dim GrdTag_P_In_Date As Integer = 9
+    Dim GrdTag_P_In_MainQty As Integer = 10
+    Dim GrdTag_P_In_AltQty As Integer = 11
+    Dim GrdTag_P_In_SubQty As Integer = 12
+    Dim GrdTag_P_In_MRP As Integer = 13
+    Dim GrdTag_P_In_SalePrice1 As Integer = 14
+    Dim GrdTag_P_In_SalePrice2 As Integer = 15
+    Dim GrdTag_P_In_SalePrice3 As Integer = 16
+    Dim GrdTag_P_In_ListPrice As Integer = 17
+    Dim GrdTag_P_In_Discount As Integer = 18
+    Dim GrdTag_P_In_Markup As Integer = 19
+    Dim GrdTag_P_In_Price As Integer = 20
+    Dim GrdTag_P_In_Amount As Integer = 21
+    Dim GrdTag_P_In_Supplier As Integer = 22
+    Dim GrdTag_P_In_Narration As Integer = 23
+    Dim GrdTag_P_In_LOTNo As Integer = 24
+    Dim GrdTag_P_In_BCN As Integer = 25
+    Dim GrdTag_P_In_TrackingNo As Integer = 26
+    Dim P_In_tmpGrdIndex As Integer = 27
+
+    Dim GrdTag_P_Out_BCN_Manual As Integer = 0
+    Dim GrdTag_P_Out_Batch As Integer = 1
+    Dim GrdTag_P_Out_ManufDate As Integer = 2
+    Dim GrdTag_P_Out_ExpDate As Integer = 3
+    Dim GrdTag_P_Out_Param1 As Integer = 4
+    Dim GrdTag_P_Out_Param2 As Integer = 5
+    Dim GrdTag_P_Out_Param3 As Integer = 6
+    Dim GrdTag_P_Out_Param4 As Integer = 7
+    Dim GrdTag_P_Out_Param5 As Integer = 8
+    Dim GrdTag_P_Out_Date As Integer = 9
+    Dim GrdTag_P_Out_MainQty As Integer = 10
+    Dim GrdTag_P_Out_AltQty As Integer = 11
+    Dim GrdTag_P_Out_SubQty As Integer = 12
+    Dim GrdTag_P_Out_MRP As Integer = 13
+    Dim GrdTag_P_Out_ListPrice As Integer = 14
+    Dim GrdTag_P_Out_Discount As Integer = 15
+    Dim GrdTag_P_Out_Markup As Integer = 16
+    Dim GrdTag_P_Out_Price As Integer = 17
+    Dim GrdTag_P_Out_Amount As Integer = 18
+    Dim GrdTag_P_Out_Supplier As Integer = 19
+    Dim GrdTag_P_Out_Narration As Integer = 20
+    Dim GrdTag_P_Out_LOTNo As Integer = 21
+    Dim GrdTag_P_Out_BCN As Integer = 22
+    Dim GrdTag_P_Out_TrackingNo As Integer = 23
+    Dim P_Out_tmpGrdIndex As Integer = 24
+
+    Dim GrdTag_B_Opn_Name As Integer = 0
+    Dim GrdTag_B_Opn_ManufDate As Integer = 1
+    Dim GrdTag_B_Opn_ExpDate As Integer = 2
+    Dim GrdTag_B_Opn_MRP As Integer = 3
+    Dim GrdTag_B_Opn_SalePrice1 As Integer = 4
+    Dim GrdTag_B_Opn_SalePrice2 As Integer = 5
+    Dim GrdTag_B_Opn_SalePrice3 As Integer = 6
+    Dim GrdTag_B_Opn_MainQty As Integer = 7
+    Dim GrdTag_B_Opn_AltQty As Integer = 8
+    Dim GrdTag_B_Opn_SubQty As Integer = 9
+    Dim GrdTag_B_Opn_Amount As Integer = 10
+    Dim GrdTag_B_Opn_ManufactureName As Integer = 11
+    Dim GrdTag_B_Opn_SupplierName As Integer = 12
+    Dim GrdTag_B_Opn_Narr As Integer = 13
+    Dim GrdTag_B_Opn_Desc1 As Integer = 14
+    Dim GrdTag_B_Opn_Desc2 As Integer = 15
+    Dim GrdTag_B_Opn_Desc3 As Integer = 16
+    Dim GrdTag_B_Opn_Desc4 As Integer = 17
+    Dim GrdTag_B_Opn_Desc5 As Integer = 18
+    Dim GrdTag_B_Opn_Desc6 As Integer = 19
+    Dim GrdTag_B_Opn_Desc7 As Integer = 20
+    Dim GrdTag_B_Opn_Desc8 As Integer = 21
+    Dim GrdTag_B_Opn_Desc9 As Integer = 22
+    Dim GrdTag_B_Opn_Desc10 As Integer = 23
+    Dim GrdTag_B_Opn_Desc11 As Integer = 24
+    Dim GrdTag_B_Opn_Desc12 As Integer = 25
+    Dim GrdTag_B_Opn_Desc13 As Integer = 26
+    Dim GrdTag_B_Opn_Desc14 As Integer = 27
+    Dim GrdTag_B_Opn_Desc15 As Integer = 28
+    Dim GrdTag_B_Opn_Desc16 As Integer = 29
+    Dim GrdTag_B_Opn_Desc17 As Integer = 30
+    Dim GrdTag_B_Opn_Desc18 As Integer = 31
+    Dim GrdTag_B_Opn_Desc19 As Integer = 32
+    Dim GrdTag_B_Opn_Desc20 As Integer = 33
+    Dim B_Opn_tmpGrdIndex As Integer = 34
+
+    Dim GrdTag_B_In_Reff As Integer = 0
+    Dim GrdTag_B_In_Name As Integer = 1
+    Dim GrdTag_B_In_ManufDate As Integer = 2
+    Dim GrdTag_B_In_ExpDate As Integer = 3
+    Dim GrdTag_B_In_MRP As Integer = 4
+    Dim GrdTag_B_In_SalePrice1 As Integer = 5
+    Dim GrdTag_B_In_SalePrice2 As Integer = 6
+    Dim GrdTag_B_In_SalePrice3 As Integer = 7
+    Dim GrdTag_B_In_MainQty As Integer = 8
+    Dim GrdTag_B_In_AltQty As Integer = 9
+    Dim GrdTag_B_In_SubQty As Integer = 10
+    Dim GrdTag_B_In_ListPrice As Integer = 11
+    Dim GrdTag_B_In_Discount As Integer = 12
+    Dim GrdTag_B_In_Markup As Integer = 13
+    Dim GrdTag_B_In_Price As Integer = 14
+    Dim GrdTag_B_In_Amount As Integer = 15
+    Dim GrdTag_B_In_ManufactureName As Integer = 16
+    Dim GrdTag_B_In_SupplierName As Integer = 17
+    Dim GrdTag_B_In_Narr As Integer = 18
+    Dim GrdTag_B_In_Desc1 As Integer = 19
+    Dim GrdTag_B_In_Desc2 As Integer = 20
+    Dim GrdTag_B_In_Desc3 As Integer = 21
+    Dim GrdTag_B_In_Desc4 As Integer = 22
+    Dim GrdTag_B_In_Desc5 As Integer = 23
+    Dim GrdTag_B_In_Desc6 As Integer = 24
+    Dim GrdTag_B_In_Desc7 As Integer = 25
+    Dim GrdTag_B_In_Desc8 As Integer = 26
+    Dim GrdTag_B_In_Desc9 As Integer = 27
+    Dim GrdTag_B_In_Desc10 As Integer = 28
+    Dim GrdTag_B_In_Desc11 As Integer = 29
+    Dim GrdTag_B_In_Desc12 As Integer = 30
+    Dim GrdTag_B_In_Desc13 As Integer = 31
+    Dim GrdTag_B_In_Desc14 As Integer = 32
+    Dim GrdTag_B_In_Desc15 As Integer = 33
+    Dim GrdTag_B_In_Desc16 As Integer = 34
+    Dim GrdTag_B_In_Desc17 As Integer = 35
+    Dim GrdTag_B_In_Desc18 As Integer = 36
+    Dim GrdTag_B_In_Desc19 As Integer = 37
+    Dim GrdTag_B_In_Desc20 As Integer = 38
+    Dim B_In_tmpGrdIndex As Integer = 39
+
+    Dim GrdTag_B_Out_Reff As Integer = 0
+    Dim GrdTag_B_Out_Name As Integer = 1
+    Dim GrdTag_B_Out_ManufDate As Integer = 2
+    Dim GrdTag_B_Out_ExpDate As Integer = 3
+    Dim GrdTag_B_Out_MRP As Integer = 4
+    Dim GrdTag_B_Out_MainQty As Integer = 5
+    Dim GrdTag_B_Out_AltQty As Integer = 6
+    Dim GrdTag_B_Out_SubQty As Integer = 7
+    Dim GrdTag_B_Out_ListPrice As Integer = 8
+    Dim GrdTag_B_Out_Discount As Integer = 9
+    Dim GrdTag_B_Out_Markup As Integer = 10
+    Dim GrdTag_B_Out_Price As Integer = 11
+    Dim GrdTag_B_Out_Amount As Integer = 12
+    Dim GrdTag_B_Out_ManufactureName As Integer = 13
+    Dim GrdTag_B_Out_SupplierName As Integer = 14
+    Dim GrdTag_B_Out_Narr As Integer = 15
+    Dim GrdTag_B_Out_Desc1 As Integer = 16
+    Dim GrdTag_B_Out_Desc2 As Integer = 17
+    Dim GrdTag_B_Out_Desc3 As Integer = 18
+    Dim GrdTag_B_Out_Desc4 As Integer = 19
+    Dim GrdTag_B_Out_Desc5 As Integer = 20
+    Dim GrdTag_B_Out_Desc6 As Integer = 21
+    Dim GrdTag_B_Out_Desc7 As Integer = 22
+    Dim GrdTag_B_Out_Desc8 As Integer = 23
+    Dim GrdTag_B_Out_Desc9 As Integer = 24
+    Dim GrdTag_B_Out_Desc10 As Integer = 25
+    Dim GrdTag_B_Out_Desc11 As Integer = 26
+    Dim GrdTag_B_Out_Desc12 As Integer = 27
+    Dim GrdTag_B_Out_Desc13 As Integer = 28
+    Dim GrdTag_B_Out_Desc14 As Integer = 29
+    Dim GrdTag_B_Out_Desc15 As Integer = 30
+    Dim GrdTag_B_Out_Desc16 As Integer = 31
+    Dim GrdTag_B_Out_Desc17 As Integer = 32
+    Dim GrdTag_B_Out_Desc18 As Integer = 33
+    Dim GrdTag_B_Out_Desc19 As Integer = 34
+    Dim GrdTag_B_Out_Desc20 As Integer = 35
+    Dim B_Out_tmpGrdIndex As Integer = 36
+
+    Dim GrdTag_S_Opn_SerialNum As Integer = 0
+    Dim GrdTag_S_Opn_SerialDate As Integer = 1
+    Dim GrdTag_S_Opn_MainQty As Integer = 2
+    Dim GrdTag_S_Opn_AltQty As Integer = 3
+    Dim GrdTag_S_Opn_SubQty As Integer = 4
+    Dim GrdTag_S_Opn_MRP As Integer = 5
+    Dim GrdTag_S_Opn_SalePrice1 As Integer = 6
+    Dim GrdTag_S_Opn_SalePrice2 As Integer = 7
+    Dim GrdTag_S_Opn_SalePrice3 As Integer = 8
+    Dim GrdTag_S_Opn_Supplier As Integer = 9
+    Dim GrdTag_S_Opn_Desc1 As Integer = 10
+    Dim GrdTag_S_Opn_Desc2 As Integer = 11
+    Dim GrdTag_S_Opn_Desc3 As Integer = 12
+    Dim GrdTag_S_Opn_Desc4 As Integer = 13
+    Dim GrdTag_S_Opn_Desc5 As Integer = 14
+    Dim GrdTag_S_Opn_Desc6 As Integer = 15
+    Dim GrdTag_S_Opn_Desc7 As Integer = 16
+    Dim GrdTag_S_Opn_Desc8 As Integer = 17
+    Dim GrdTag_S_Opn_Desc9 As Integer = 18
+    Dim GrdTag_S_Opn_Desc10 As Integer = 19
+    Dim GrdTag_S_Opn_Desc11 As Integer = 20
+    Dim GrdTag_S_Opn_Desc12 As Integer = 21
+    Dim GrdTag_S_Opn_Desc13 As Integer = 22
+    Dim GrdTag_S_Opn_Desc14 As Integer = 23
+    Dim GrdTag_S_Opn_Desc15 As Integer = 24
+    Dim GrdTag_S_Opn_Desc16 As Integer = 25
+    Dim GrdTag_S_Opn_Desc17 As Integer = 26
+    Dim GrdTag_S_Opn_Desc18 As Integer = 27
+    Dim GrdTag_S_Opn_Desc19 As Integer = 28
+    Dim GrdTag_S_Opn_Desc20 As Integer = 29
+    Dim S_Opn_tmpGrdIndex As Integer = 30
+
+    Dim GrdTag_S_In_SerialNum As Integer = 0
+    Dim GrdTag_S_In_SerialDate As Integer = 1
+    Dim GrdTag_S_In_MainQty As Integer = 2
+    Dim GrdTag_S_In_AltQty As Integer = 3
+    Dim GrdTag_S_In_SubQty As Integer = 4
+    Dim GrdTag_S_In_MRP As Integer = 5
+    Dim GrdTag_S_In_SalePrice1 As Integer = 6
+    Dim GrdTag_S_In_SalePrice2 As Integer = 7
+    Dim GrdTag_S_In_SalePrice3 As Integer = 8
+    Dim GrdTag_S_In_ListPrice As Integer = 9
+    Dim GrdTag_S_In_Discount As Integer = 10
+    Dim GrdTag_S_In_Markup As Integer = 11
+    Dim GrdTag_S_In_Price As Integer = 12
+    Dim GrdTag_S_In_Amount As Integer = 13
+    Dim GrdTag_S_In_Supplier As Integer = 14
+    Dim GrdTag_S_In_Desc1 As Integer = 15
+    Dim GrdTag_S_In_Desc2 As Integer = 16
+    Dim GrdTag_S_In_Desc3 As Integer = 17
+    Dim GrdTag_S_In_Desc4 As Integer = 18
+    Dim GrdTag_S_In_Desc5 As Integer = 19
+    Dim GrdTag_S_In_Desc6 As Integer = 20
+    Dim GrdTag_S_In_Desc7 As Integer = 21
+    Dim GrdTag_S_In_Desc8 As Integer = 22
+    Dim GrdTag_S_In_Desc9 As Integer = 23
+    Dim GrdTag_S_In_Desc10 As Integer = 24
+    Dim GrdTag_S_In_Desc11 As Integer = 25
+    Dim GrdTag_S_In_Desc12 As Integer = 26
+    Dim GrdTag_S_In_Desc13 As Integer = 27
+    Dim GrdTag_S_In_Desc14 As Integer = 28
+    Dim GrdTag_S_In_Desc15 As Integer = 29
+    Dim GrdTag_S_In_Desc16 As Integer = 30
+    Dim GrdTag_S_In_Desc17 As Integer = 31
+    Dim GrdTag_S_In_Desc18 As Integer = 32
+    Dim GrdTag_S_In_Desc19 As Integer = 33
+    Dim GrdTag_S_In_Desc20 As Integer = 34
+    Dim S_In_tmpGrdIndex As Integer = 35
+
+    Dim GrdTag_S_Out_SerialNum As Integer = 0
+    Dim GrdTag_S_Out_SerialDate As Integer = 1
+    Dim GrdTag_S_Out_MainQty As Integer = 2
+    Dim GrdTag_S_Out_AltQty As Integer = 3
+    Dim GrdTag_S_Out_SubQty As Integer = 4
+    Dim GrdTag_S_Out_MRP As Integer = 5
+    Dim GrdTag_S_Out_ListPrice As Integer = 6
+    Dim GrdTag_S_Out_Discount As Integer = 7
+    Dim GrdTag_S_Out_Markup As Integer = 8
+    Dim GrdTag_S_Out_Price As Integer = 9
+    Dim GrdTag_S_Out_Amount As Integer = 10
+    Dim GrdTag_S_Out_Supplier As Integer = 11
+    Dim GrdTag_S_Out_Desc1 As Integer = 12
+    Dim GrdTag_S_Out_Desc2 As Integer = 13
+    Dim GrdTag_S_Out_Desc3 As Integer = 14
+    Dim GrdTag_S_Out_Desc4 As Integer = 15
+    Dim GrdTag_S_Out_Desc5 As Integer = 16
+    Dim GrdTag_S_Out_Desc6 As Integer = 17
+    Dim GrdTag_S_Out_Desc7 As Integer = 18
+    Dim GrdTag_S_Out_Desc8 As Integer = 19
+    Dim GrdTag_S_Out_Desc9 As Integer = 20
+    Dim GrdTag_S_Out_Desc10 As Integer = 21
+    Dim GrdTag_S_Out_Desc11 As Integer = 22
+    Dim GrdTag_S_Out_Desc12 As Integer = 23
+    Dim GrdTag_S_Out_Desc13 As Integer = 24
+    Dim GrdTag_S_Out_Desc14 As Integer = 25
+    Dim GrdTag_S_Out_Desc15 As Integer = 26
+    Dim GrdTag_S_Out_Desc16 As Integer = 27
+    Dim GrdTag_S_Out_Desc17 As Integer = 28
+    Dim GrdTag_S_Out_Desc18 As Integer = 29
+    Dim GrdTag_S_Out_Desc19 As Integer = 30
+    Dim GrdTag_S_Out_Desc20 As Integer = 31
+    Dim S_Out_tmpGrdIndex As Integer = 32
+
+End Class

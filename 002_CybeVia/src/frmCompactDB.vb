@@ -1,0 +1,190 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports Microsoft.Win32
+
+Partial Public Class FrmCompactDB
+    Private itemcoll(1000) As String
+    ''' <summary>
+    ''' -1 matches no column, so the first click on any column starts ascending.
+    ''' </summary>
+    Private sortColumn As Integer = -1
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Load, AddressOf frmOpenComp_Load
+        AddHandler ListView1.SelectedIndexChanged, AddressOf ListView1_SelectedIndexChanged
+    End Sub
+
+    ''' <summary>
+    ''' KeyPreview is on, so Escape closes the form even while the list has focus.
+    ''' </summary>
+    Private Sub frmOpenComp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            Me.Close()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The first click on a column sorts it ascending, and each further click on the same column
+    ''' flips the order.
+    ''' </summary>
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
+        ' Determine whether the column is the same as the last column clicked.
+        If e.Column <> sortColumn Then
+            ' Set the sort column to the new column.
+            sortColumn = e.Column
+            ' Set the sort order to ascending by default.
+            Me.ListView1.Sorting = Windows.Forms.SortOrder.Ascending
+        Else
+            ' Determine what the last sort order was and change it.
+            If Me.ListView1.Sorting = Windows.Forms.SortOrder.Ascending Then
+                Me.ListView1.Sorting = Windows.Forms.SortOrder.Descending
+            Else
+                Me.ListView1.Sorting = Windows.Forms.SortOrder.Ascending
+            End If
+        End If
+
+        ' Call the sort method to manually sort.
+        Me.ListView1.ListViewItemSorter = New _
+        ListViewItemComparer(e.Column, Me.ListView1.Sorting)
+        Me.ListView1.Sort()
+    End Sub
+    Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
+        Call cmdSave_Click(sender, e)
+    End Sub
+
+    Private Sub ListView1_DrawColumnHeader(ByVal sender As Object, _
+        ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs) Handles ListView1.DrawColumnHeader
+
+        Dim columnStringFormat As StringFormat = New StringFormat
+
+        If e.Header.TextAlign = HorizontalAlignment.Center Then
+            columnStringFormat.Alignment = StringAlignment.Center
+        ElseIf e.Header.TextAlign = HorizontalAlignment.Right Then
+            columnStringFormat.Alignment = StringAlignment.Far
+        End If
+        ' Headers are painted here; the SteelBlue fill covers the default background before the
+        ' white bold text is drawn.
+        e.DrawDefault = False
+        e.DrawBackground()
+        e.Graphics.FillRectangle(Brushes.SteelBlue, e.Bounds)
+        Dim columnFont As Font = New Font("Arial", 10, FontStyle.Bold)
+        e.Graphics.DrawString(e.Header.Text, columnFont, Brushes.White, e.Bounds, columnStringFormat)
+
+    End Sub
+
+    Private Sub ListView1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
+        ' Only the headers are custom-drawn; rows keep the standard look.
+        e.DrawDefault = True
+    End Sub
+
+    Private Sub lblMinimize_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    Private Sub lblClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Me.Hide()
+        Me.Close()
+    End Sub
+
+    Private Sub DollarForm1_Load_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+    ''' <summary>
+    ''' Adds up file lengths in bytes, recursing into every subfolder when includeSubDir is True.
+    ''' </summary>
+    Private Function DirectorySize(dInfo As DirectoryInfo, includeSubDir As Boolean) As Long
+        ' Enumerate all the files
+        Dim totalSize As Long = dInfo.EnumerateFiles().Sum(Function(file) file.Length)
+
+        ' If Including Subdirectories
+        If includeSubDir Then
+            ' Enumerate all sub-directories and add size
+            totalSize += dInfo.EnumerateDirectories().Sum(Function(dir) DirectorySize(dir, True))
+        End If
+
+        ' Return the total size
+        Return totalSize
+    End Function
+    Private Sub cmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
+        Me.Hide()
+        Me.Close()
+    End Sub
+    Private Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+        ' Enter on a row does the same as the Select button.
+        If e.KeyCode = Keys.Enter Then Call cmdSave_Click(sender, e)
+    End Sub
+
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        YesNoClick = 0
+        YesCancel = False
+        frmMsgYesNoCancel.cmdCancel.Text = "Cancel"
+        frmMsgYesNoCancel.cmdYes.Text = "Proceed"
+        frmMsgYesNoCancel.cmdNo.Text = "Not Proceed"
+        frmMsgYesNoCancel.MsgImg.Image = My.Resources.AutoNo
+        frmMsgYesNoCancel.lblTitle.Text = "Please Take Backup !"
+        frmMsgYesNoCancel.lblMsg.Text = "Before Starting This Process. We Advice you to take Backup of Your Data."
+        frmMsgYesNoCancel.ShowDialog(Me)
+        frmMsgYesNoCancel.Dispose()
+        ' YesNoClick is reset to 0 before the dialog, so closing it without a choice, or choosing
+        ' 2 or 27, returns before anything is compacted.
+        If YesNoClick = 0 Or YesNoClick = 2 Or YesNoClick = 27 Then
+            Exit Sub
+        End If
+
+        Dim Str As String
+        ' Both buttons stay disabled while compacting, so the user cannot start a second run or
+        ' quit partway through.
+        Me.cmdSave.Enabled = False
+        Me.cmdQuit.Enabled = False
+
+        Dim CurrentDir As String
+        CurrentDir = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing)
+        Dim csingleDBDir As String = ""
+        Dim csingleDB As String = ""
+        Dim cTempsingleDB As String = ""
+        Dim cmultiDBDir As String = ""
+        Dim cTempmultiDB As String = ""
+        If KP_Model = Nothing Or KP_Model = "Acc_Model" Then
+
+
+            Dim tass As Object
+            ' This needs a selected row. Tag is split on ";": part 1 is the data set's folder, and
+            ' part 2 must be at least 9 characters long.
+            tass = Split(Me.ListView1.SelectedItems(0).Tag, ";")
+
+            csingleDBDir = CurrentDir & "\" & tass(1)
+            csingleDB = csingleDBDir & "\db.dds"
+            cTempsingleDB = csingleDBDir & "\Tempdb.dds"
+
+
+            ' Characters 7-8 of part 2 are the year, minus one. For example, "25" gives 24 and the
+            ' path ...\db2024.dds.
+            cmultiDBDir = csingleDBDir & "\db20" & FormatNumber((tass(2).Substring(7, 2)) - 1, 0) & ".dds"
+            cTempmultiDB = csingleDBDir & "\Tempdb20" & FormatNumber((tass(2).Substring(7, 2)) - 1, 0) & ".dds"
+
+        End If
+
+        GlobalConstant.C_MConfig.CompactDatabase(csingleDB, cTempsingleDB, "YOUR_DB_PASSWORD")
+        ' Only this second result is shown to the user.
+        Str = GlobalConstant.C_MConfig.CompactDatabase(cmultiDBDir, cTempmultiDB, "YOUR_DB_PASSWORD")
+        YesNoClick = 0
+        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+        frmMsgOk.lblTitle.Text = ""
+        frmMsgOk.lblMsg.Text = Str
+        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.Dispose()
+        Me.cmdSave.Enabled = True
+        Me.cmdQuit.Enabled = True
+        Me.Close()
+    End Sub
+
+    Private Sub frmOpenComp_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
+
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs)
+
+    End Sub
+End Class

@@ -1,0 +1,138 @@
+Partial Public Class frmConfigGridSetting4
+    Inherits System.Windows.Forms.Form
+
+    Private Sub frmConfigGridSetting4_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        KpGridV1.Focus()
+        KpGridV2.Focus()
+        grdCal()
+    End Sub
+
+    Private Sub frmConfigGridSetting4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            ' Reset first so closing the dialog without choosing counts as no; only a value of 1
+            ' closes the form.
+            YesNoClick = 0
+            My.Forms.frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
+            My.Forms.frmMsgYesNo.lblTitle.Text = "Quit"
+            My.Forms.frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
+            My.Forms.frmMsgYesNo.ShowDialog(Me)
+            ' Disposing the default instance makes the next My.Forms.frmMsgYesNo access build a
+            ' fresh dialog.
+            My.Forms.frmMsgYesNo.Dispose()
+            If YesNoClick = 1 Then
+                Me.Close()
+            End If
+        ElseIf (e.KeyCode = Keys.S) And (e.Control) Or (e.KeyCode = Keys.S) And (e.Alt) Or e.KeyCode = Keys.F2 Then
+            cmdSave_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub KpGridV2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridV2.Load
+        KpGridV2.BackColor = Color.Transparent
+    End Sub
+
+    ''' <summary>
+    ''' Sums the widths of the visible columns among the first tmpGrdIndex columns of KpGridV1; with
+    ''' tmpGrdIndex at 0 the label shows 0.
+    ''' </summary>
+    Private Sub grdCal()
+        lblGrd.Text = 0
+        For i As Integer = 0 To tmpGrdIndex - 1
+            If KpGridV1.Grid.Columns(i).Visible = True Then
+                If KpGridV1.Grid.Columns(i).Visible = True Then
+                    ' Adding a number to the label's text makes Visual Basic convert the text to a
+                    ' number, so the label must hold only digits; visible widths 100 and 80 with a
+                    ' hidden 50 give 180.
+                    lblGrd.Text = lblGrd.Text + KpGridV1.Grid.Columns(i).Width
+                End If
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves the cursor from column 0 to 1, then to 5, and keeps it on column 5 while that cell is
+    ''' empty.
+    ''' </summary>
+    Private Sub KpGridV2_RowColEnter2(ByVal sender As Object) Handles KpGridV2.RowColEnter2
+        Dim tmpCurrGrdCellIndex As Integer = KpGridV2.Grid.CurrentCell.ColumnIndex
+        Dim tmpNextRowsrchIndex As Integer
+        If KpGridV2.Grid.CurrentCell.ColumnIndex = 0 Then
+            KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(1)
+
+        ElseIf KpGridV2.Grid.CurrentCell.ColumnIndex = 1 Then
+            KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5)
+        ElseIf KpGridV2.Grid.CurrentCell.ColumnIndex = 5 And Len(KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5).Value) = 0 Then
+            KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5)
+        Else
+            ' Looks for the next row below whose first cell is visible.
+            For tmpNextRowsrchIndex = KpGridV2.Grid.CurrentCell.RowIndex + 1 To KpGridV2.Grid.RowCount - 1
+                If KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(0).Visible = True Then
+                    Exit For
+                End If
+            Next
+            If KpGridV2.Grid.CurrentCell.ColumnIndex <> tmpCurrGrdCellIndex And KpGridV2.Grid.CurrentCell.ColumnIndex <> 50 Or tmpCurrGrdCellIndex > 50 Then
+                KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(tmpNextRowsrchIndex)
+            Else
+                KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(0)
+            End If
+        End If
+        ' Copies each row's name and width back onto the matching column, so the width cell must
+        ' hold a number.
+        For tmpNextRowsrchIndex = 0 To tmpGrdIndex - 1
+            KpGridV1.Grid.Columns(tmpNextRowsrchIndex).Name = KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(0).Value
+            KpGridV1.Grid.Columns(tmpNextRowsrchIndex).Width = KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(1).Value
+        Next
+        KpGridV2.Grid.Rows(0).Cells(2).Value = KpGridV2.Grid.Rows(0).Cells(2).Value
+        grdCal()
+    End Sub
+
+    Private Sub KpGridV2_RowColKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridV2.RowColKeyDown
+
+        If KpGridV2.Grid.CurrentCell.ColumnIndex = 5 And e.KeyCode = Keys.Enter And Len(KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5).Value) = 0 Then
+            ' The cell rectangle is relative to the grid, so the grid's offset is added; this
+            ' lines up only while the list shares the grid's container.
+            ListPriceOn.Left = KpGridV2.Grid.GetCellDisplayRectangle(KpGridV2.Grid.CurrentCell.ColumnIndex, KpGridV2.Grid.CurrentCell.RowIndex, False).Left + KpGridV2.Left
+            ListPriceOn.Top = KpGridV2.Grid.GetCellDisplayRectangle(KpGridV2.Grid.CurrentCell.ColumnIndex, KpGridV2.Grid.CurrentCell.RowIndex, False).Top + KpGridV2.Top
+            ListPriceOn.Width = KpGridV2.Grid.GetCellDisplayRectangle(KpGridV2.Grid.CurrentCell.ColumnIndex, KpGridV2.Grid.CurrentCell.RowIndex, False).Width
+            Application.DoEvents()
+            ListPriceOn.Visible = True
+            Application.DoEvents()
+            Application.DoEvents()
+            ListPriceOn.Focus()
+            ListPriceOn.TextBox1.Text = ""
+            ListPriceOn.TextBox1.SelectionStart = 1
+            ' The space goes to the list, which now has focus.
+            SendKeys.Send(" ")
+            EnterKey_NotValid = True
+        End If
+    End Sub
+
+    Private Sub KpGridV2_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridV2.RowColKeyPress
+        ' Keys.Tab and Keys.Enter equal the character codes 9 and 13, so tab and carriage return
+        ' are ignored here.
+        If Asc(e.KeyChar) = Keys.Tab Then
+        ElseIf Asc(e.KeyChar) = Keys.Tab Or Asc(e.KeyChar) = Keys.Enter Then
+            Exit Sub
+        ElseIf KpGridV2.Grid.CurrentCell.ColumnIndex = 5 Then
+            ListPriceOn.TextBox1.Text = ""
+            ListPriceOn.TextBox1.SelectionStart = 1
+
+            ListPriceOn.Left = KpGridV2.Grid.GetCellDisplayRectangle(KpGridV2.Grid.CurrentCell.ColumnIndex, KpGridV2.Grid.CurrentCell.RowIndex, False).Left + KpGridV2.Left
+            ListPriceOn.Top = KpGridV2.Grid.GetCellDisplayRectangle(KpGridV2.Grid.CurrentCell.ColumnIndex, KpGridV2.Grid.CurrentCell.RowIndex, False).Top + KpGridV2.Top
+            ListPriceOn.Width = KpGridV2.Grid.GetCellDisplayRectangle(KpGridV2.Grid.CurrentCell.ColumnIndex, KpGridV2.Grid.CurrentCell.RowIndex, False).Width
+            ListPriceOn.Visible = True
+
+            ListPriceOn.Focus()
+            ' Any other character typed in column 5 opens the list with that character, and the
+            ' caret goes after it so further typing appends.
+            ListPriceOn.TextBox1.Text = e.KeyChar
+            ListPriceOn.TextBox1.SelectionStart = 1
+        Else
+        End If
+    End Sub
+
+    Private Sub KpGridV2_RowColValid(ByVal sender As Object) Handles KpGridV2.RowColValid
+        ' Every edit in KpGridV2 is accepted.
+        GridValueValid = True
+    End Sub
+End Class

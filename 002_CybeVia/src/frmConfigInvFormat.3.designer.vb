@@ -1,0 +1,53 @@
+Partial Public Class frmConfigInvFormat
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdPickColor As System.Windows.Forms.Button
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents cmdSaveQuit As System.Windows.Forms.Button
+    Friend WithEvents cmdSavePrev As System.Windows.Forms.Button
+    Friend WithEvents cmdPrev As System.Windows.Forms.Button
+    Friend WithEvents TreeCategory As System.Windows.Forms.TreeView
+    Friend WithEvents cmdAlphabetic As System.Windows.Forms.Button
+    Friend WithEvents cmdCategorized As System.Windows.Forms.Button
+    Friend WithEvents cmdQuit As System.Windows.Forms.Button
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ListBox2 As System.Windows.Forms.ListBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TabHeader As System.Windows.Forms.TabPage
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents txtHeaderSetting As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmdBack As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button19 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents cmdBack4 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents txtGrandTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtCarryOver As System.Windows.Forms.TextBox
+    Friend WithEvents cmdBack3 As System.Windows.Forms.Button
+    Friend WithEvents txtSubTotal As System.Windows.Forms.TextBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabSubHeader As System.Windows.Forms.TabPage
+    Friend WithEvents cmdBack1 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents txtSubHeader As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TabItemDetail As System.Windows.Forms.TabPage
+    Friend WithEvents cmdBack2 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents txtItemDetails As System.Windows.Forms.TextBox
+    Friend WithEvents TabSubTotal As System.Windows.Forms.TabPage
+    Friend WithEvents TabBillSun As System.Windows.Forms.TabPage
+    Friend WithEvents Button20 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents txtBillSundry As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents TabGrandTotal As System.Windows.Forms.TabPage
+    Friend WithEvents TabCarry As System.Windows.Forms.TabPage
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ListPrintStyle As System.Windows.Forms.ListBox
+    Friend WithEvents txtPageCoding As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmConfigInvRegFormat
+    Inherits System.Windows.Forms.Form
+
+End Class

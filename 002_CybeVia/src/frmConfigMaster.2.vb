@@ -1,0 +1,145 @@
+Imports System.Data.SqlClient
+
+Partial Public Class frmConfigMaster
+    Inherits System.Windows.Forms.Form
+
+    Private Sub frmConfigMaster_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        ' Activated fires each time the form regains focus. The flag limits the hiding below to
+        ' the first activation.
+        If FirstTime_Active = True Then
+            Exit Sub
+        End If
+
+        FirstTime_Active = True
+
+        txtName.Visible = False
+        ListType.Visible = False
+        ListYesNo.Visible = False
+
+        txtNameItem.Visible = False
+        ListTypeItem.Visible = False
+        ListYesNoItem.Visible = False
+
+        txtNameMC.Visible = False
+        ListTypeMC.Visible = False
+        ListYesNoMC.Visible = False
+
+        txtNameContact.Visible = False
+        ListTypeContact.Visible = False
+        ListYesNoContact.Visible = False
+
+    End Sub
+
+    Private Sub frmConfigMaster_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ' The first Escape only hides an open ListDefault. A second Escape closes the form.
+        If e.KeyCode = Keys.Escape Then
+            If ListDefault.Visible = True Then
+                ListDefault.Visible = False
+            Else
+                Me.Close()
+            End If
+        End If
+
+        ' Any error raised from here on runs cmdSave_Click. Escape is handled above this line, so
+        ' it never reaches the save.
+        On Error GoTo Err1
+
+        ' This sits before the save-enabled check, so the default list opens even when saving is
+        ' disabled.
+        If (e.KeyCode = Keys.F And e.Control) Or (e.KeyCode = Keys.F And e.Alt) Then LoadDefault()
+
+        ' With saving disabled, F1 and F2 tab moves are blocked too. Only Escape and Ctrl/Alt+F
+        ' still work.
+        If cmdSave.Enabled = False Then Exit Sub
+
+        ' F2 saves only while Button2 is visible. Otherwise it falls through to the next-tab
+        ' branch.
+        If (e.KeyCode = Keys.S And e.Control) Or (e.KeyCode = Keys.S And e.Alt) Or (e.KeyCode = Keys.F2 And Button2.Visible = True And cmdSave.Enabled = True) Then
+            cmdSave_Click(sender, e)
+        ElseIf e.KeyCode = Keys.F2 Then
+            ' On the last tab this index is out of range, and SelectTab throws. The error handler
+            ' then runs cmdSave_Click, so F2 on the last tab acts as save.
+            TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
+        ElseIf e.KeyCode = Keys.F1 And TabControl1.SelectedIndex > 0 Then
+            TabControl1.SelectTab(TabControl1.SelectedIndex - 1)
+        End If
+        Exit Sub
+Err1:
+        cmdSave_Click(sender, e)
+    End Sub
+
+    Private Sub cmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub txtQtyDecimal_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAccount.Text_Change
+        ' Val gives 0 for empty or non-numeric text. Any count above 20 is clamped, so "35"
+        ' becomes 20.
+        If Val(txtAccount.TextBox1.Text) > 20 Then
+            txtAccount.TextBox1.Text = 20
+        End If
+
+        ' A zero count, including empty or non-numeric text, leaves the account grid disabled.
+        If Val(txtAccount.TextBox1.Text) = 0 Then
+            KpGridW1.Enabled = False
+        Else
+            KpGridW1.Enabled = True
+        End If
+
+    End Sub
+
+    Private Sub KpGridW1_Grid_CellkeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Enter Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Text" Then
+                If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value) = 0 Then
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = "No"
+                End If
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = ""
+                ' This moves the current cell to column 3. The later ColumnIndex = 2 checks then
+                ' fail for this keystroke, so only one type branch runs.
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
+            End If
+            ' A Numeric row defaults an empty value to 0, and column 3 is cleared.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Numeric" Then
+                If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value) = 0 Then
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = 0
+                End If
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = ""
+            End If
+            ' Date and Yes/No rows keep neither column 2 nor column 3.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Date" Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = ""
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = ""
+            End If
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Yes/No" Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = ""
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+        If TabControl1.SelectedIndex = 0 Then
+            txtAccount.Focus()
+            ' The row count is applied only when the tab is selected. Editing the count does not
+            ' resize the grid until the tab is entered again. For example, "5" gives 5 rows, and
+            ' any rows beyond that are dropped.
+            KpGridW1.Grid.RowCount = Val(txtAccount.TextBox1.Text)
+        End If
+        If TabControl1.SelectedIndex = 1 Then
+            txtItem.Focus()
+            KpGridW2.Grid.RowCount = Val(txtItem.TextBox1.Text)
+        End If
+        If TabControl1.SelectedIndex = 2 Then
+            txtMC.Focus()
+            KpGridW3.Grid.RowCount = Val(txtMC.TextBox1.Text)
+        End If
+        If TabControl1.SelectedIndex = 3 Then
+            txtContact.Focus()
+            KpGridW4.Grid.RowCount = Val(txtContact.TextBox1.Text)
+        End If
+
+    End Sub
+
+
+End Class

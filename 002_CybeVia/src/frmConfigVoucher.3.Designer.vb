@@ -1,0 +1,50 @@
+Partial Class frmConfigVoucher
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtEnableSettle As CybeVia.KPTextBox
+    Friend WithEvents txtSendRALBETO As CybeVia.KPTextBox
+    Friend WithEvents txtSendEMail As CybeVia.KPTextBox
+    Friend WithEvents txtPrintItmBarcode As CybeVia.KPTextBox
+    Friend WithEvents txtPrintSalesInv As CybeVia.KPTextBox
+    Friend WithEvents txtPrintInvent As CybeVia.KPTextBox
+    Friend WithEvents txtPrintAccount As CybeVia.KPTextBox
+    Friend WithEvents txtAutoRound As CybeVia.KPTextBox
+    Friend WithEvents txtZeroValidation As CybeVia.KPTextBox
+    Friend WithEvents txtItmSorting As CybeVia.KPTextBox
+    Friend WithEvents txtSkipItem As CybeVia.KPTextBox
+    Friend WithEvents txtInputMRP As CybeVia.KPTextBox
+    Friend WithEvents txtSepBillDetails As CybeVia.KPTextBox
+    Friend WithEvents txtItmMarkup As CybeVia.KPTextBox
+    Friend WithEvents txtItmDiscount As CybeVia.KPTextBox
+    Friend WithEvents txtItmDesc As CybeVia.KPTextBox
+    Friend WithEvents txtNoOptFld As CybeVia.KPTextBox
+    Friend WithEvents lblEnableSelnoviaPOS As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents lblEnableSettle As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents lblPrintBarcode As System.Windows.Forms.Label
+    Friend WithEvents lblPrintAfterSaving As System.Windows.Forms.Label
+    Friend WithEvents lblInvVchPrint As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents lblAutoRound As System.Windows.Forms.Label
+    Friend WithEvents lblTransport As System.Windows.Forms.Label
+    Friend WithEvents lblDefDate As System.Windows.Forms.Label
+    Friend WithEvents txtSpcItmDis As CybeVia.KPListBox
+    Friend WithEvents txtSpcItmMarkup As CybeVia.KPListBox
+    Friend WithEvents cmdConfigDesc As System.Windows.Forms.Button
+    Friend WithEvents cmdNoOfOptFld As System.Windows.Forms.Button
+    Friend WithEvents cmdNext As System.Windows.Forms.Button
+    Friend WithEvents cmdBack As System.Windows.Forms.Button
+    Friend WithEvents txtDefVchDate As CybeVia.KPListDefault
+    Friend WithEvents cmdConfigRndOff As System.Windows.Forms.Button
+    Friend WithEvents cmdConfigSettle As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtCashTendered As CybeVia.KPTextBox
+    Friend WithEvents KpBackScreen1 As CybeVia.KPBackScreen
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtAutoCalculateQty As CybeVia.KPTextBox
+    Friend WithEvents cmdZeroValidation As System.Windows.Forms.Button
+    Friend WithEvents KpListDefault2 As CybeVia.KPListDefault
+End Class

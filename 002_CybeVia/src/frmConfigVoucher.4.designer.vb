@@ -1,0 +1,55 @@
+Partial Class frmConfigVoucher
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtListItemSorting As CybeVia.KPListDefault
+    Friend WithEvents cmdSendEMail As System.Windows.Forms.Button
+    Friend WithEvents cmdSendRALBETO As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintInventory As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintAccounts As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintBarcode As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintInvASave As System.Windows.Forms.Button
+    Friend WithEvents cmdPOS As System.Windows.Forms.Button
+    Friend WithEvents cmdSepBilling As System.Windows.Forms.Button
+    Friend WithEvents cmdAddFld As System.Windows.Forms.Button
+    Friend WithEvents txtAddFld As CybeVia.KPTextBox
+    Friend WithEvents lblShowGrp As System.Windows.Forms.Label
+    Friend WithEvents txtShowItmGrp As CybeVia.KPTextBox
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPrevBill As System.Windows.Forms.TabPage
+    Friend WithEvents KpTextCaption As CybeVia.KPTextBox
+    Friend WithEvents KpListPrevBill As CybeVia.KPListDefault
+    Friend WithEvents TabPartyDetail As System.Windows.Forms.TabPage
+    Friend WithEvents KpTextPartyDetail As CybeVia.KPTextBox
+    Friend WithEvents KpListPartyDetail As CybeVia.KPListDefault
+    Friend WithEvents TabItemDetail As System.Windows.Forms.TabPage
+    Friend WithEvents KpTextItemDetail As CybeVia.KPTextBox
+    Friend WithEvents KpListItemDetail As CybeVia.KPListDefault
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents cmdSideWayNext As System.Windows.Forms.Button
+    Friend WithEvents cmdSetGrid As System.Windows.Forms.Button
+    Friend WithEvents cmdAccCreation As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtEnableAccCreation As CybeVia.KPTextBox
+    Friend WithEvents cmdNotionalField As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtNotionalField As CybeVia.KPTextBox
+    Friend WithEvents cmdRenumbering As System.Windows.Forms.Button
+    Friend WithEvents TabHideShow As System.Windows.Forms.TabPage
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents txtSideWaysTax As CybeVia.KPTextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtSideWaysItem As CybeVia.KPTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtSideWaysParty As CybeVia.KPTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtSideWaysPrvBill As CybeVia.KPTextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtSideWaysSubDetails As CybeVia.KPTextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,217 @@
+Public Class frmCostCenterDetail
+    Public FormID As String
+    Dim drag As Boolean
+    Dim mousex As Integer
+    Dim mousey As Integer
+    Public CCAccName As String
+    Public CCAccCode As Long
+    Public CCCode As Long
+    Public CCVchtype As Long
+    Public CCSeriesCode As Long
+    Public CCAmt As Double
+    Public CCDC As String
+    Public CCVchDate As String
+    Public ModifyVchCode As Long
+    Public CCVchNo As String
+    ''' <summary>
+    ''' Signed remainder still to allocate. Above zero it is filled in as a debit, below zero as a
+    ''' credit of its absolute value, and at zero Enter at the row end moves to the OK button.
+    ''' </summary>
+    Dim UnAdjAmt As Double
+
+    ''' <summary>
+    ''' Key handler for the grid. The create and modify branches do not exit, so after them the code
+    ''' below fills the current row from the list. Enter on an empty cell instead opens the matching
+    ''' editor over that cell.
+    ''' </summary>
+    Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim ColIndex As Integer
+        Dim StrValue As Integer
+        Dim K As Integer
+        Dim L As Integer
+        Dim movecolumn As Integer
+
+        ' And binds tighter than Or, so F3 works on its own while C needs Alt.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And (e.Alt = True And e.KeyCode = Keys.C Or e.KeyCode = Keys.F3) Then
+            If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Add = False Then Exit Sub
+            FrmCostCenter.Master_F3New = True
+            ' Cleared before the dialog, so a non-empty value afterwards can only come from this
+            ' showing.
+            Master_F3 = ""
+            FrmCostCenter.KpBackScreen1.lblTitle.Text = "Account  Master - Add"
+
+            FrmCostCenter.ShowDialog(Me)
+
+            ' Disposing the default instance makes the next use of FrmCostCenter build a new form.
+            ' That is why its title and flags are set again before each showing.
+            FrmCostCenter.Dispose()
+            If Master_F3 = "" Then
+                Exit Sub
+            End If
+
+            GridAcc.ListBox1.Items.Clear()
+            GridAcc.ListBox1.Items.Add(Master_F3)
+            GridAcc.ListBox1.SelectedIndex = 0
+            GridAcc.TextBox1.Text = Master_F3
+            Master_F3 = ""
+            Master_AltM = ""
+            EnterKey_GridList = True
+            Master_F3 = ""
+
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
+
+            If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Modify = False Then Exit Sub
+
+            FrmCostCenter.KpBackScreen1.lblTitle.Text = "Modify Account Master"
+
+            FrmCostCenter.ModMasterCode = C_MS.MasterName2Code(CStr(KpGridW1.Grid.CurrentCell.Value), 4, 0)
+
+            FrmCostCenter.ShowDialog(Me)
+
+            FrmCostCenter.Dispose()
+
+            If Master_AltM = "" Then
+                Exit Sub
+            End If
+
+
+            GridAcc.ListBox1.Items.Clear()
+            GridAcc.ListBox1.Items.Add(Master_AltM)
+            GridAcc.ListBox1.SelectedIndex = 0
+            GridAcc.TextBox1.Text = Master_AltM
+            KpGridW1.Grid.CurrentCell.Value = Master_AltM
+            Master_AltM = ""
+            KpGridW1.Focus()
+
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
+
+
+            GridAcc.TextBox1.Text = ""
+            GridAcc.TextBox1.SelectionStart = 1
+            ' The cell rectangle is relative to the grid, so the grid's offset on the form is
+            ' added to it.
+            GridAcc.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
+            GridAcc.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
+            GridAcc.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
+            GridAcc.Visible = True
+            GridAcc.Focus()
+            GridAcc.TextBox1.Text = ""
+            GridAcc.TextBox1.SelectionStart = 1
+            ' Typing and erasing a space runs the list's text-change handling while leaving its
+            ' text empty.
+            SendKeys.Send(" ")
+            SendKeys.Send("{backspace}")
+            EnterKey_NotValid = True
+            Exit Sub
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 1 And e.KeyCode = Keys.Enter And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
+            lstDC.TextBox1.Text = ""
+            lstDC.TextBox1.SelectionStart = 1
+            lstDC.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
+            lstDC.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
+            lstDC.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
+            lstDC.Visible = True
+            lstDC.Focus()
+            lstDC.TextBox1.Text = ""
+            lstDC.TextBox1.SelectionStart = 1
+            SendKeys.Send(" ")
+            SendKeys.Send("{backspace}")
+            EnterKey_NotValid = True
+            Exit Sub
+
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = "" Then
+
+            EnterKey_NotValid = True
+            ' Keeps this Enter from also reaching the grid.
+            e.SuppressKeyPress = True
+            GridOpnBal.TextBox1.Text = ""
+            GridOpnBal.TextBox1.SelectionStart = 1
+            GridOpnBal.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
+            GridOpnBal.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
+            GridOpnBal.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
+            GridOpnBal.Visible = True
+            GridOpnBal.Focus()
+            GridOpnBal.TextBox1.Text = ""
+            GridOpnBal.TextBox1.SelectionStart = 1
+            SendKeys.Send(" ")
+            Exit Sub
+        ElseIf e.KeyCode = Keys.Enter Then
+
+            K = KpGridW1.Grid.CurrentCell.ColumnIndex
+            StrValue = K
+            ' After Exit For, L equals K, the next visible column in the row. When no later column
+            ' is visible, K stays the current column.
+            For L = (KpGridW1.Grid.CurrentCell.ColumnIndex + 1) To KpGridW1.Grid.ColumnCount - 1
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(L).Visible = True Then
+                    K = L
+                    Exit For
+                End If
+            Next
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> K And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or K > 75 Then
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(L)
+                Exit Sub
+            End If
+            If UnAdjAmt = 0 Then
+                cmdSave.Focus()
+            Else
+                ' This needs a row below the current one.
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                KpGridW1.Focus()
+            End If
+            Exit Sub
+        Else
+            RecalculateGrid()
+            Exit Sub
+        End If
+        ColIndex = KpGridW1.Grid.CurrentCell.ColumnIndex
+        StrValue = ColIndex
+        movecolumn = 0
+
+        For movecolumn = (KpGridW1.Grid.CurrentCell.ColumnIndex + 1) To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(movecolumn).Visible = True Then
+                ColIndex = movecolumn
+                Exit For
+            End If
+        Next
+
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = GridAcc.ListBox1.Text
+        ' Example: an UnAdjAmt of -250.5 gives "C" with 250.5. Zero leaves both cells as they are.
+        If UnAdjAmt > 0 Then
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = "D"
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = KPCurrencyFormat(UnAdjAmt, 2)
+        ElseIf UnAdjAmt < 0 Then
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = "C"
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = KPCurrencyFormat((UnAdjAmt * -1), 2)
+        End If
+
+        RecalculateGrid()
+        ' Column 0 holds whatever text the list had selected, so an empty cell means no cost
+        ' center was picked.
+        If KpGridW1.Grid.CurrentCell.Value = "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Cost Center Found"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+
+        End If
+
+        If KpGridW1.Grid.CurrentCell.Value = "" Then
+            Exit Sub
+        End If
+
+        ' After Exit For, movecolumn equals ColIndex. Otherwise the cursor goes to column 0 of the
+        ' next row.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or ColIndex > 85 Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(movecolumn)
+            KpGridW1.Focus()
+        Else
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+            KpGridW1.Focus()
+        End If
+        Application.DoEvents()
+        GridAcc.Visible = False
+        Application.DoEvents()
+    End Sub
+
+End Class

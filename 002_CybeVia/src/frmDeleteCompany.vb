@@ -1,0 +1,130 @@
+Imports System.Drawing.Drawing2D
+Imports System.IO
+Imports System.Data.OleDb
+Partial Public Class frmDeleteCompany
+    Dim cnnOLEDB As New OleDbConnection
+    Dim cmdOLEDB As New OleDbCommand
+    Dim cmdInsert As New OleDbCommand
+    Dim cmdUpdate As New OleDbCommand
+    Dim cmdDelete As New OleDbCommand
+    Dim itemcoll(1000) As String
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf frmDeleteCompany_Load
+        AddHandler ListView1.SelectedIndexChanged, AddressOf ListView1_SelectedIndexChanged
+    End Sub
+
+    Private Sub frmDeleteCompany_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    End Sub
+
+    Private Sub frmDeleteCompany_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ' KeyPreview is on, so Escape closes the form even while the list has focus.
+        If e.KeyCode = Keys.Escape Then
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub ListView1_DrawColumnHeader(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs) Handles ListView1.DrawColumnHeader
+        Dim sf As New StringFormat
+        ' Store the column text alignment, letting it default
+        ' to Left if it has not been set to Center or Right.
+
+        If e.Header.TextAlign = HorizontalAlignment.Center Then
+            sf.Alignment = StringAlignment.Center
+        ElseIf e.Header.TextAlign = HorizontalAlignment.Right Then
+            sf.Alignment = StringAlignment.Far
+        End If
+
+        ' Draw the standard header background.
+        e.DrawBackground()
+
+        ' Draw the header text.
+        e.Graphics.FillRectangle(Brushes.SteelBlue, e.Bounds)
+        Dim headerFont As New Font("Arial", 10, FontStyle.Bold)
+        e.Graphics.DrawString(e.Header.Text, _
+            headerFont, Brushes.White, e.Bounds, sf)
+    End Sub
+    Private Sub ListView1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
+        e.DrawDefault = True
+    End Sub
+
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        ' With no row selected, Select and Enter do nothing.
+        If ListView1.SelectedItems.Count = 0 Then
+            Exit Sub
+        End If
+        ' Column 0 holds the company name and SubItems(1) holds the code.
+        CompInfo.tmpSelectCompCode = ListView1.SelectedItems(0).SubItems(1).Text
+        If CheckUserWithoutPassword(ListView1.SelectedItems(0).SubItems(1).Text) = True Then
+            CompInfo.SecurityPassword = False
+        Else
+            CompInfo.SecurityPassword = True
+        End If
+
+        CompInfo.CurrentName = ListView1.SelectedItems(0).Text
+        frmDelete.lblTitle.Text = "( Company - " & ListView1.SelectedItems(0).Text & " )"
+        Dim tyear As Integer
+        tyear = 0
+        If CheckMultiFy(ListView1.SelectedItems(0).SubItems(1).Text) = True Then
+            CompInfo.YesNoClick = 0
+            GlobalConstant.YesCancel = False
+            frmMsgYesNoCancel.cmdCancel.Text = "Cancel"
+            frmMsgYesNoCancel.cmdYes.Text = "Complete Company"
+            frmMsgYesNoCancel.cmdNo.Text = "Last F.Y."
+            frmMsgYesNoCancel.MsgImg.Image = My.Resources.AutoNo
+            frmMsgYesNoCancel.lblTitle.Text = "Delete !"
+            frmMsgYesNoCancel.lblMsg.Text = "Delete Company Or F.Y."
+            frmMsgYesNoCancel.ShowDialog(Me)
+            ' Disposing the default instance means the next reference builds a new form, so the
+            ' captions set here do not carry into other prompts.
+            frmMsgYesNoCancel.Dispose()
+
+            ' YesNoClick was reset to 0 before the prompt, so closing it without a choice leaves 0
+            ' and cancels; 1 gives tyear 0 and 2 gives tyear 1.
+            If CompInfo.YesNoClick = 0 Then
+                Exit Sub
+            ElseIf CompInfo.YesNoClick = 1 Then
+                tyear = 0
+            ElseIf CompInfo.YesNoClick = 2 Then
+                tyear = 1
+            End If
+        Else
+            ' With a single financial year there is no prompt and tyear stays 0.
+            tyear = 0
+        End If
+
+
+        frmDelete.FullYear = tyear
+        frmDelete.ComapnyCode = ListView1.SelectedItems(0).Text
+        frmDelete.ShowDialog()
+        frmDelete.Dispose()
+        ' The screen disposes itself once the delete dialog returns, whether or not anything was
+        ' deleted, so the list is never shown again with stale rows.
+        Me.Dispose()
+
+    End Sub
+
+    Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
+        Me.Close()
+    End Sub
+    Private Function DirectorySize(ByVal dInfo As DirectoryInfo, ByVal includeSubDir As Boolean) As Long
+        ' Enumerate all the files
+        Dim totalSize As Long = dInfo.EnumerateFiles().Sum(Function(fi) fi.Length)
+
+        ' If Including Subdirectories
+        If includeSubDir Then
+            ' Enumerate all sub-directories
+
+            totalSize += dInfo.EnumerateDirectories().Sum(Function(subDir) DirectorySize(subDir, True))
+        End If
+        Return totalSize
+    End Function
+
+    Private Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            cmdSave_Click(sender, e)
+        End If
+    End Sub
+
+End Class

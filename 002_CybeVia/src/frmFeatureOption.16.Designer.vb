@@ -1,0 +1,53 @@
+Partial Class frmFeatureOption
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents PurModeDiscDefMaster As System.Windows.Forms.RadioButton
+    Friend WithEvents PurSameDiscPartySameItem As System.Windows.Forms.RadioButton
+    Friend WithEvents PurPartyDiscItemWise As System.Windows.Forms.RadioButton
+    Friend WithEvents PurAnyDiscPartySameItem As System.Windows.Forms.RadioButton
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents Label119 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtPurcMultiPriceList As CybeVia.KPListDefault
+    Friend WithEvents cmdPurMultiple As System.Windows.Forms.Button
+    Friend WithEvents PurPriceMultpleList As System.Windows.Forms.RadioButton
+    Friend WithEvents PurModePriceDefMaster As System.Windows.Forms.RadioButton
+    Friend WithEvents PurSamePricePartySameItem As System.Windows.Forms.RadioButton
+    Friend WithEvents PurAnyPricePartySameItem As System.Windows.Forms.RadioButton
+    Friend WithEvents PurPartyPriceItemWise As System.Windows.Forms.RadioButton
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSaleMultiPriceList As CybeVia.KPListDefault
+    Friend WithEvents cmdSaleMultiple As System.Windows.Forms.Button
+    Friend WithEvents SalePriceMultpleList As System.Windows.Forms.RadioButton
+    Friend WithEvents SaleModePriceDefMaster As System.Windows.Forms.RadioButton
+    Friend WithEvents SaleSamePricePartySameItem As System.Windows.Forms.RadioButton
+    Friend WithEvents SaleAnyPricePartySameItem As System.Windows.Forms.RadioButton
+    Friend WithEvents SalePartyPriceItemWise As System.Windows.Forms.RadioButton
+    Friend WithEvents txtEnablePurPrice As CybeVia.KPTextBox
+    Friend WithEvents txtEnableSaleprice As CybeVia.KPTextBox
+    Friend WithEvents txtEnableMarkup As CybeVia.KPTextBox
+    Friend WithEvents txtEnableDiscount As CybeVia.KPTextBox
+    Friend WithEvents TabAccounts As System.Windows.Forms.TabPage
+    Friend WithEvents txtEnableBillByBill As CybeVia.KPTextBox
+    Friend WithEvents txtEnableCreditLimit As CybeVia.KPTextBox
+    Friend WithEvents txtEnableSalesMan As CybeVia.KPTextBox
+    Friend WithEvents txtEnableAccImg As CybeVia.KPTextBox
+    Friend WithEvents txtAccImageBasis As CybeVia.KPListDefault
+    Friend WithEvents txtEnableMultiCurr As CybeVia.KPTextBox
+    Friend WithEvents txtEnableAccCurrBalance As CybeVia.KPTextBox
+    Friend WithEvents txtEnableTillVchDate As CybeVia.KPTextBox
+    Friend WithEvents txtBSheetStkUpdate As CybeVia.KPListDefault
+    Friend WithEvents txtEnableAccCate As CybeVia.KPTextBox
+    Friend WithEvents txtEnableMultiContacts As CybeVia.KPTextBox
+    Friend WithEvents txtEnableChequePrint As CybeVia.KPTextBox
+    Friend WithEvents txtEnablePostDateChque As CybeVia.KPTextBox
+    Friend WithEvents txtEnableBankRecon As CybeVia.KPTextBox
+    Friend WithEvents txtEnableLedgerRec As CybeVia.KPTextBox
+    Friend WithEvents txtEnableBirthAnniversary As CybeVia.KPTextBox
+    Friend WithEvents txtEnableCompActDepr As CybeVia.KPTextBox
+End Class

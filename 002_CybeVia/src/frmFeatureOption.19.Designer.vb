@@ -1,0 +1,52 @@
+Partial Class frmFeatureOption
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CmdICSystem As System.Windows.Forms.Button
+    Friend WithEvents CmdGatePass As System.Windows.Forms.Button
+    Friend WithEvents Label177 As System.Windows.Forms.Label
+    Friend WithEvents Label176 As System.Windows.Forms.Label
+    Friend WithEvents cmdQC As System.Windows.Forms.Button
+    Friend WithEvents Label175 As System.Windows.Forms.Label
+    Friend WithEvents cmdWorkOrder As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cmdProcessManage As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cmdIndent As System.Windows.Forms.Button
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Button24 As System.Windows.Forms.Button
+    Friend WithEvents Button25 As System.Windows.Forms.Button
+    Friend WithEvents txtJobCardNo As KPTextBox
+    Friend WithEvents txtEnableMasterApproval As KPTextBox
+    Friend WithEvents txtEnableVchApproval As KPTextBox
+    Friend WithEvents txtEnableSeriesGrouping As KPTextBox
+    Friend WithEvents txtEnableMasterGrouping As KPTextBox
+    Friend WithEvents txtEnableInternalChalanSystem As KPTextBox
+    Friend WithEvents txtEnableGatePassSystem As KPTextBox
+    Friend WithEvents txtEnableQtySystem As KPTextBox
+    Friend WithEvents txtEnableWorkOrder As KPTextBox
+    Friend WithEvents txtEnableProcessManagement As KPTextBox
+    Friend WithEvents txtEnableIndent As KPTextBox
+    Friend WithEvents txtEnablePurPlanning As KPTextBox
+    Friend WithEvents txtEnablePartyWiseItemList As KPTextBox
+    Friend WithEvents Label193 As System.Windows.Forms.Label
+    Friend WithEvents txtItemTrackingNo As KPTextBox
+    Friend WithEvents txtBaseOn As KPListDefault
+    Friend WithEvents Label194 As System.Windows.Forms.Label
+    Friend WithEvents Label195 As System.Windows.Forms.Label
+    Friend WithEvents txtTIN As KPTextBox
+    Friend WithEvents Label197 As System.Windows.Forms.Label
+    Friend WithEvents txtIRDNorm As KPListDefault
+    Friend WithEvents CmdMastFilter As System.Windows.Forms.Button
+    Friend WithEvents CmdSeriesFilter As System.Windows.Forms.Button
+    Friend WithEvents Label196 As System.Windows.Forms.Label
+    Friend WithEvents TxtEnableCLP As KPTextBox
+    Friend WithEvents Label174 As System.Windows.Forms.Label
+    Friend WithEvents CmdManuf As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtEnablePackingList As KPTextBox
+    Friend WithEvents txtEnableManufacture As KPTextBox
+    Friend WithEvents Label201 As System.Windows.Forms.Label
+    Friend WithEvents txtEnablePurcMarkStruc As KPTextBox
+    Friend WithEvents Label200 As System.Windows.Forms.Label
+End Class

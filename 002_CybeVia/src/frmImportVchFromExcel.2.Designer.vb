@@ -1,0 +1,54 @@
+Partial Class frmImportVchFromExcel
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KpListFFF As CybeVia.KPListDefault
+    Friend WithEvents KpGridW1 As CybeVia.KPGridW
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents txtMaster As CybeVia.KPListDefault
+    Friend WithEvents txtExcelFld As CybeVia.KPListDefault
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents ListMaster As CybeVia.KPListDefault
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents KpBackScreen1 As CybeVia.KPBackScreen
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents fldnme As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents txtVchType As CybeVia.KPListDefault
+    Friend WithEvents txtSeries As CybeVia.KPListBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lblSeries As System.Windows.Forms.Label
+    Friend WithEvents txtType As CybeVia.KPListDefault
+    Friend WithEvents lblDate As System.Windows.Forms.Label
+    Friend WithEvents txtMatCent As CybeVia.KPListBox
+    Friend WithEvents lblMC As System.Windows.Forms.Label
+    Friend WithEvents txtSaleType As CybeVia.KPListBox
+    Friend WithEvents lblSalePurType As System.Windows.Forms.Label
+    Friend WithEvents lblParty As System.Windows.Forms.Label
+    Friend WithEvents txtParty As CybeVia.KPListBox
+    Friend WithEvents lblVchno As System.Windows.Forms.Label
+    Friend WithEvents txtVchNo As CybeVia.KPTextBox
+    Friend WithEvents txtAccGrp As CybeVia.KPListBox
+    Friend WithEvents lblAccGrp As System.Windows.Forms.Label
+    Friend WithEvents lblType2 As System.Windows.Forms.Label
+    Friend WithEvents txtType2 As CybeVia.KPListDefault
+    Friend WithEvents lblMode As System.Windows.Forms.Label
+    Friend WithEvents txtMode As CybeVia.KPListDefault
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents txtSubConFact As CybeVia.KPTextBox
+    Friend WithEvents txtSubConType As CybeVia.KPListDefault
+    Friend WithEvents txtConFact As CybeVia.KPTextBox
+    Friend WithEvents txtConType As CybeVia.KPListDefault
+    Friend WithEvents lblSubCT As System.Windows.Forms.Label
+    Friend WithEvents lblSubCF As System.Windows.Forms.Label
+    Friend WithEvents lblAltCT As System.Windows.Forms.Label
+    Friend WithEvents lblAltCF As System.Windows.Forms.Label
+    Friend WithEvents lblSubUnit As System.Windows.Forms.Label
+    Friend WithEvents txtSubUnit As CybeVia.KPListBox
+    Friend WithEvents lblAltUnit As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmItem
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSaleAccYesNo As KPTextBox
+    Friend WithEvents lblSpcAccPurc As System.Windows.Forms.Label
+    Friend WithEvents txtPickItemInfo As KPListDefault
+    Friend WithEvents LM11 As KPListBox
+    Friend WithEvents LM12 As KPListBox
+    Friend WithEvents LM13 As KPListBox
+    Friend WithEvents LM14 As KPListBox
+    Friend WithEvents LM15 As KPListBox
+    Friend WithEvents LM16 As KPListBox
+    Friend WithEvents LM17 As KPListBox
+    Friend WithEvents LM18 As KPListBox
+    Friend WithEvents LM19 As KPListBox
+    Friend WithEvents LM20 As KPListBox
+    Friend WithEvents LM1 As KPListBox
+    Friend WithEvents LM10 As KPListBox
+    Friend WithEvents LM9 As KPListBox
+    Friend WithEvents LM8 As KPListBox
+    Friend WithEvents LM7 As KPListBox
+    Friend WithEvents LM6 As KPListBox
+    Friend WithEvents LM5 As KPListBox
+    Friend WithEvents LM4 As KPListBox
+    Friend WithEvents LM3 As KPListBox
+    Friend WithEvents LM2 As KPListBox
+    Friend WithEvents lblSpcSalesMan As System.Windows.Forms.Label
+    Friend WithEvents txtSpcSalesman As KPTextBox
+    Friend WithEvents txtComm1 As KPTextBox
+    Friend WithEvents txtCommMode1 As KPListDefault
+    Friend WithEvents lblMode1 As System.Windows.Forms.Label
+    Friend WithEvents lblComm1 As System.Windows.Forms.Label
+    Friend WithEvents lblPerQty1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNumber As KPTextBox
+    Friend WithEvents txtDescription As KPTextBox
+    Friend WithEvents KpGridMultiAlias As KPGridW
+    Friend WithEvents ListUnit As KPListDefault
+    Friend WithEvents cmdBillByBill As System.Windows.Forms.Button
+    Friend WithEvents txtStkValuation As KPListDefault
+    Friend WithEvents KpTextBox1 As KPTextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents TabCategory As System.Windows.Forms.TabPage
+    Friend WithEvents KpGridW1 As KPGridW
+    Friend WithEvents cmdPriceListPur As System.Windows.Forms.Button
+    Friend WithEvents cmdPriceListSale As System.Windows.Forms.Button
+    Friend WithEvents txtitmCategory As KPListBox
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+End Class

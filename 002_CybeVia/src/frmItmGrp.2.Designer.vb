@@ -1,0 +1,53 @@
+Partial Class frmItmGrp
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KpBackScreen1 As KPBackScreen
+    Friend WithEvents KpGroup1 As KPGroup
+    Friend WithEvents txtPrimary As KPTextBox
+    Friend WithEvents txtUnderGrp As KPListBox
+    Friend WithEvents txtStkAccount As KPListBox
+    Friend WithEvents txtSaleAccount As KPListBox
+    Friend WithEvents txtPurAccount As KPListBox
+    Friend WithEvents lblPurAcc As System.Windows.Forms.Label
+    Friend WithEvents lblSaleAcc As System.Windows.Forms.Label
+    Friend WithEvents lblStkAcc As System.Windows.Forms.Label
+    Friend WithEvents txtName As KPTextBox
+    Friend WithEvents txtAlias As KPTextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblTaxCate As System.Windows.Forms.Label
+    Friend WithEvents lblHsnCode As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtHSNCode As KPTextBox
+    Friend WithEvents txtTaxCategory As KPListBox
+    Friend WithEvents txtSpcHSN As KPTextBox
+    Friend WithEvents txtSpcTaxCat As KPTextBox
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents cmdQuit As System.Windows.Forms.Button
+    Friend WithEvents txtOptFldConfig As KPListDefault
+    Friend WithEvents txtAccount As KPTextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents txtBillRefGrp As KPListBox
+    Friend WithEvents lblCrDPur As System.Windows.Forms.Label
+    Friend WithEvents lblCrDsale As System.Windows.Forms.Label
+    Friend WithEvents txtCrSaleDays As KPTextBox
+    Friend WithEvents txtCrDaysPur As KPTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtSpcBillRefGrp As KPTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents KpGroup2 As KPGroup
+    Friend WithEvents KpGroup3 As KPGroup
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents ListYesNo As KPListDefault
+    Friend WithEvents ListType As KPListDefault
+    Friend WithEvents txtNameGrid As KPTextBox
+End Class

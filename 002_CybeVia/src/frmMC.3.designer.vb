@@ -1,0 +1,4 @@
+Partial Class frmMC
+    Inherits System.Windows.Forms.Form
+
+End Class

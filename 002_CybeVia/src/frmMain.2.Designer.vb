@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblDateTime As System.Windows.Forms.Label
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents lblCompInfo As System.Windows.Forms.Label
+    Friend WithEvents lblFormInfo As System.Windows.Forms.Label
+    Friend WithEvents lblCompCode As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblCalculator As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents BottomGrp As System.Windows.Forms.PictureBox
+    Friend WithEvents lbl_Short28 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short27 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short26 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short21 As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents lbl_Short20 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short19 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short18 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short17 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short16 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short15 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short14 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short13 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short12 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short11 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short10 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short9 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short8 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short7 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short6 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short5 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short4 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short3 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Short1 As System.Windows.Forms.Label
+    Friend WithEvents lblShortCut As System.Windows.Forms.Label
+    Friend WithEvents LeftGrpBox As System.Windows.Forms.PictureBox
+    Friend WithEvents lblMaster As System.Windows.Forms.Label
+    Friend WithEvents lblReports As System.Windows.Forms.Label
+    Friend WithEvents AdminTV As System.Windows.Forms.TreeView
+    Friend WithEvents lblTransactions As System.Windows.Forms.Label
+    Friend WithEvents DispTV As System.Windows.Forms.TreeView
+    Friend WithEvents lblAdminstrator As System.Windows.Forms.Label
+    Friend WithEvents lblCompany As System.Windows.Forms.Label
+    Friend WithEvents TransTV As System.Windows.Forms.TreeView
+    Friend WithEvents MasterTV As System.Windows.Forms.TreeView
+    Friend WithEvents CompTV As System.Windows.Forms.TreeView
+    Friend WithEvents TopGrpBox As System.Windows.Forms.PictureBox
+    Friend WithEvents ScreenBackPic As System.Windows.Forms.PictureBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblModelValidupto As System.Windows.Forms.Label
+End Class

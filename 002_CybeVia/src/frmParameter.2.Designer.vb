@@ -1,0 +1,60 @@
+Partial Class frmParameter
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblBottom As System.Windows.Forms.Label
+    Friend WithEvents PictureBottom As System.Windows.Forms.PictureBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents lblp As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtParameter1 As CybeVia.KPTextBox
+    Friend WithEvents txtParameter2 As CybeVia.KPTextBox
+    Friend WithEvents txtParameter3 As CybeVia.KPTextBox
+    Friend WithEvents txtParameter4 As CybeVia.KPTextBox
+    Friend WithEvents txtParameter5 As CybeVia.KPTextBox
+    Friend WithEvents txtMaxChar1 As CybeVia.KPTextBox
+    Friend WithEvents txtMaxChar2 As CybeVia.KPTextBox
+    Friend WithEvents txtMaxChar3 As CybeVia.KPTextBox
+    Friend WithEvents txtMaxChar4 As CybeVia.KPTextBox
+    Friend WithEvents txtMaxChar5 As CybeVia.KPTextBox
+    Friend WithEvents txtEntryType1 As CybeVia.KPListDefault
+    Friend WithEvents txtEntryType2 As CybeVia.KPListDefault
+    Friend WithEvents txtEntryType3 As CybeVia.KPListDefault
+    Friend WithEvents txtEntryType4 As CybeVia.KPListDefault
+    Friend WithEvents txtEntryType5 As CybeVia.KPListDefault
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtPredefine1 As CybeVia.KPListBox
+    Friend WithEvents txtPredefine2 As CybeVia.KPListBox
+    Friend WithEvents txtPredefine3 As CybeVia.KPListBox
+    Friend WithEvents txtPredefine4 As CybeVia.KPListBox
+    Friend WithEvents txtPredefine5 As CybeVia.KPListBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtEnableHSN As CybeVia.KPTextBox
+    Friend WithEvents RBP1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBP2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBP3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBP4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBP5 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents RBImage5 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBImage4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBImage3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBImage2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RBImage1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtImagePath As CybeVia.KPTextBox
+    Friend WithEvents txtEnableImage As CybeVia.KPTextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmPartyWiseSaleDiscMark
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KpBackScreen1 As CybeVia.KPBackScreen
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents txtTab1Party As CybeVia.KPListBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2Party As CybeVia.KPListBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtTab4PartyGrp As CybeVia.KPListBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtTab1MRP As CybeVia.KPTextBox
+    Friend WithEvents lblMrp1 As System.Windows.Forms.Label
+    Friend WithEvents txtTab1SalePrice As CybeVia.KPTextBox
+    Friend WithEvents lblMainPrice1 As System.Windows.Forms.Label
+    Friend WithEvents txtTab1Discount As CybeVia.KPTextBox
+    Friend WithEvents lblCompDisc1 As System.Windows.Forms.Label
+    Friend WithEvents txtTab1Date As CybeVia.KPTextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtTab1Markup As CybeVia.KPTextBox
+    Friend WithEvents lblMarkup1 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2Markup As CybeVia.KPTextBox
+    Friend WithEvents lblMarkup2 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2MRP As CybeVia.KPTextBox
+    Friend WithEvents lblMrp2 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2SalePrice As CybeVia.KPTextBox
+    Friend WithEvents lblMainPrice2 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2Discount As CybeVia.KPTextBox
+    Friend WithEvents lblCompDisc2 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2Date As CybeVia.KPTextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txtTab2ItemGrp As CybeVia.KPListBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txtTab4Date As CybeVia.KPTextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtTab4ItemGrp As CybeVia.KPListBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtPIWItemGrp As CybeVia.KPListBox
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents cmdQuit As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents KpGridW1 As CybeVia.KPGridW
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmPriceList
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents KpBackScreen1 As KPBackScreen
+    Friend WithEvents GridItemWise As KPGridW
+    Friend WithEvents LstItemRange1 As KPListDefault
+    Friend WithEvents txtTab1Item As KPListBox
+    Friend WithEvents LstItemGrp1 As KPListBox
+    Friend WithEvents LstPriceList1 As KPListDefault
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents CmdQuit As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtDate1 As KPTextBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents ItemWise As System.Windows.Forms.TabPage
+    Friend WithEvents SerialNoWise As System.Windows.Forms.TabPage
+    Friend WithEvents BatchWise As System.Windows.Forms.TabPage
+    Friend WithEvents ParameterWise As System.Windows.Forms.TabPage
+    Friend WithEvents MRPWise As System.Windows.Forms.TabPage
+    Friend WithEvents txtDate2 As KPTextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents LstItemName2 As KPListBox
+    Friend WithEvents txtDate3 As KPTextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents LstItemName3 As KPListBox
+    Friend WithEvents txtDate4 As KPTextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents LstItemName4 As KPListBox
+    Friend WithEvents txtDate5 As KPTextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents LstItemName5 As KPListBox
+    Friend WithEvents GridSerialNo As KPGridW
+    Friend WithEvents GridBatch As KPGridW
+    Friend WithEvents GridParameter As KPGridW
+    Friend WithEvents GridMRP As KPGridW
+    Friend WithEvents LstPriceType1 As KPListDefault
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents cmdNext As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents cmdTab1Up As System.Windows.Forms.Button
+    Friend WithEvents cmdTab1Down As System.Windows.Forms.Button
+    Friend WithEvents txtItemNumber As KPTextBox
+End Class

@@ -1,0 +1,348 @@
+Imports ADODB
+Partial Public Class frmProductionPlanning
+    Inherits System.Windows.Forms.Form
+
+#Region "Code for Current Stock Balance"
+
+#End Region
+
+    ''' <summary>
+    ''' Returns today's stock of itemcode summed over the machines picked by ReportFilters(6), minus
+    ''' the ActualStock already planned for the same item in the grid. Example: machines holding 100
+    ''' and 50, grid rows planning 30 and 20, result 100.
+    ''' </summary>
+    Private Function GetMcValue(ByVal itemcode As Long, ByVal MCCode As Long, ByVal P1 As String, ByVal P2 As String, ByVal P3 As String, ByVal P4 As String, ByVal P5 As String) As Double
+
+        ' To calculate grid stock 
+        Dim Rsmc As ADODB.Recordset
+        Rsmc = New ADODB.Recordset
+        Dim SqlStr As String
+        Dim Rsp As ADODB.Recordset
+        Dim SqlPara As String
+        Dim pCode As Integer
+
+        GetMcValue = 0
+
+        ' A blank P1 means the item is not split by parameters, so the plain machine balance is
+        ' used. Otherwise balances are taken per parameter code and P1 to P5 must all match.
+        If Len(Trim(P1)) = 0 Then
+
+
+            SqlStr = "Select code from master1 where mastertype=11 "
+
+            ' "ONE", "GROUP" and "SELECTED" narrow the machine list. Any other value keeps every
+            ' machine of master type 11.
+            If ReportFilters(6) = "ONE" Then
+                SqlStr = SqlStr & "" & "  and code = " & C_MS.MasterName2Code(ReportFilters(8), 11, 0) & ""
+            End If
+
+            If ReportFilters(6) = "GROUP" Then
+                SqlStr = SqlStr & " and  parentgrp in ( " & getMCGrp(ReportFilters(7)) & "-1)"
+            End If
+
+            If ReportFilters(6) = "SELECTED" Then
+                SqlStr = SqlStr & " and code  in (" & TempSelectedMC & ") "
+            End If
+
+            SqlStr = SqlStr & " order by name"
+
+            GetMcValue = 0
+            Rsmc = C_EQ.RunSqlQueryReturn(SqlStr, 1)
+
+            Do While Rsmc.EOF = False
+
+                ' The balance is taken as of today's date, in dd-MM-yyyy form.
+                getBal = C_MS.GetStk_Balance(itemcode, Rsmc.Fields("code").Value, Format(Now, "dd-MM-yyyy"), 0, 0, 0, False, 0)
+                GetMcValue = GetMcValue + getBal.MainStkBalance
+                Rsmc.MoveNext()
+            Loop
+
+
+            ' The grid is subtracted only after all machine balances are summed. The scan stops at
+            ' the first row with an empty item code, so rows below a blank row are not subtracted.
+            For pCode = 0 To KpGridW1.Grid.RowCount - 1
+                If KpGridW1.Grid.Rows(pCode).Cells(GrdTag_ItemCode).Value = Nothing Then Exit For
+
+                If KpGridW1.Grid.Rows(pCode).Cells(GrdTag_ItemCode).Value = itemcode Then
+
+                    GetMcValue = GetMcValue - CDbl(KpGridW1.Grid.Rows(pCode).Cells(GrdTag_ActualStock).Value)
+
+                End If
+
+            Next pCode
+        Else
+
+            SqlStr = "Select code from master1 where mastertype=11 "
+
+            If ReportFilters(6) = "ONE" Then
+                SqlStr = SqlStr & "" & "  and code = " & C_MS.MasterName2Code(ReportFilters(8), 11, 0) & ""
+            End If
+
+            If ReportFilters(6) = "GROUP" Then
+                SqlStr = SqlStr & " and  parentgrp in ( " & getMCGrp(ReportFilters(7)) & "-1)"
+            End If
+
+            If ReportFilters(6) = "SELECTED" Then
+                SqlStr = SqlStr & " and code  in (" & TempSelectedMC & ") "
+            End If
+
+            SqlStr = SqlStr & " order by name"
+
+            GetMcValue = 0
+            Rsmc = C_EQ.RunSqlQueryReturn(SqlStr, 1)
+
+            If Rsmc.RecordCount > 0 Then
+                Do While Rsmc.EOF = False
+
+
+                    ' The parameter list is queried again for every machine. The balance adds up
+                    ' over every machine and parameter-code pair.
+                    SqlPara = " Select code from master1 where mastertype=130 order by name"
+                    Rsp = New ADODB.Recordset
+                    Rsp = C_EQ.RunSqlQueryReturn(SqlPara, 1)
+
+                    If Rsp.RecordCount > 0 Then
+                        Do While Rsp.EOF = False
+
+
+                            getBalParmeter = C_MS.GetParameterStk_Balance(itemcode, Rsmc.Fields("Code").Value, Rsp.Fields("Code").Value, Format(Now, "dd-MM-yyyy"), P1, P2, P3, P4, P5, "", "", 0, "")
+                            GetMcValue = GetMcValue + getBalParmeter.MainStkBalance
+                            Rsp.MoveNext()
+                        Loop
+                    End If
+                    Rsmc.MoveNext()
+                Loop
+            End If
+
+            For pCode = 0 To KpGridW1.Grid.RowCount - 1
+                If KpGridW1.Grid.Rows(pCode).Cells(GrdTag_ItemCode).Value = Nothing Then Exit For
+
+                ' A row is subtracted only when the item and all five parameters match. Rows of
+                ' the same item under other parameters stay out.
+                If KpGridW1.Grid.Rows(pCode).Cells(GrdTag_ItemCode).Value = itemcode And _
+                   KpGridW1.Grid.Rows(pCode).Cells(GrdTag_P1).Value = P1 And _
+                   KpGridW1.Grid.Rows(pCode).Cells(GrdTag_P2).Value = P2 And _
+                   KpGridW1.Grid.Rows(pCode).Cells(GrdTag_P3).Value = P3 And _
+                   KpGridW1.Grid.Rows(pCode).Cells(GrdTag_P4).Value = P4 And _
+                   KpGridW1.Grid.Rows(pCode).Cells(GrdTag_P5).Value = P5 Then
+
+                    GetMcValue = GetMcValue - CDbl(KpGridW1.Grid.Rows(pCode).Cells(GrdTag_ActualStock).Value)
+
+                End If
+
+            Next pCode
+
+
+        End If
+
+    End Function
+
+
+    Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
+        Dim colindex As Integer
+        Dim i As Integer
+
+        ' Escape is ignored and leaves the editor as it is.
+        If Not (e.KeyCode = Keys.Escape) Then
+
+            ' colindex becomes the next visible column to the right of the current one. If there
+            ' is none, it stays on the current column.
+            colindex = KpGridW1.Grid.CurrentCell.ColumnIndex
+            For i = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(i).Visible = True Then
+                    colindex = i
+                    Exit For
+                End If
+            Next
+
+
+            If e.KeyCode = Keys.Enter Then
+
+                ' A blank or zero entry is stored as 0.00, so the CDbl calls below never see empty
+                ' text.
+                If Val(txtNumber.TextBox1.Text) = 0 Then
+                    txtNumber.TextBox1.Text = "0.00"
+                End If
+
+                If ReportId = "SaleOrderDPlann" Then
+
+                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BookStock Then
+
+                        ' Booked stock may not exceed Order_CrLevel. Deficiency and General both
+                        ' become Order_CrLevel minus booked. Example: 120 and 80 give 40 in each.
+                        If CDbl(txtNumber.TextBox1.Text) <= CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_Order_CrLevel).Value) Then
+                            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_Defficiency).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_Order_CrLevel).Value - CDbl(txtNumber.TextBox1.Text)), 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_General).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_Order_CrLevel).Value - CDbl(txtNumber.TextBox1.Text)), 2)
+                        Else
+                            YesNoClick = 0
+                            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+                            Application.DoEvents()
+                            frmMsgOk.lblTitle.Text = "Invalid Data !"
+                            frmMsgOk.lblMsg.Text = "Booked Stock is Not Greater Then Stock MC."
+                            frmMsgOk.ShowDialog(Me)
+                            frmMsgOk.Dispose()
+                            ' On rejection, booked is reset to the full Order_CrLevel and the
+                            ' other two cells are zeroed.
+                            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_Order_CrLevel).Value), 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_General).Value = KPCurrencyFormat(0, 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(GrdTag_Defficiency).Value = KPCurrencyFormat(0, 2)
+
+                            KpGridW1.Focus()
+                        End If
+
+                    ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_General Then
+                        KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
+                    End If
+
+
+                Else
+                    ' Outside SaleOrderDPlann only the General column takes the typed value.
+                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_General Then
+                        KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
+                    End If
+                End If
+
+                ' Suppressing the key stops Enter from reaching the grid, which would move the row
+                ' a second time.
+                e.SuppressKeyPress = True
+                e.Handled = True
+
+                EnterKey_NotValid = True
+                txtNumber.Visible = False
+
+                ' This moves right to the visible column found above. Otherwise it goes down to
+                ' the next row.
+                If (Not (KpGridW1.Grid.CurrentCell.ColumnIndex = colindex) And Not (KpGridW1.Grid.CurrentCell.ColumnIndex = 75)) Or colindex > 75 Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(i)
+                    KpGridW1.Focus()
+                Else
+                    ' On the last row, focus goes to Save instead of wrapping.
+                    If KpGridW1.Grid.RowCount = KpGridW1.Grid.CurrentRow.Index() + 1 Then
+                        cmdSave.Focus()
+                        Exit Sub
+                    Else
+
+
+                        ' The next row starts at BookStock when that column is shown, else at
+                        ' General.
+                        If KpGridW1.Grid.Columns(GrdTag_BookStock).Visible = True Then
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index() + 1).Cells(GrdTag_BookStock)
+                        Else
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index() + 1).Cells(GrdTag_General)
+                        End If
+
+                        ' An empty target cell counts as the end of the planned rows, so focus
+                        ' goes to Save.
+                        If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing Then
+                            cmdSave.Focus()
+                            Exit Sub
+                        Else
+                            KpGridW1.Focus()
+                        End If
+
+                    End If
+                End If
+            End If
+        Else
+
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' This applies the same Enter navigation as the editor, for when Enter is pressed on the grid
+    ''' with no editor open.
+    ''' </summary>
+    Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
+        Dim colindex As Integer
+        Dim i As Integer
+        colindex = KpGridW1.Grid.CurrentCell.ColumnIndex
+        Dim lowerColIndex As Integer
+        lowerColIndex = colindex
+
+        For i = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(i).Visible = True Then
+                colindex = i
+                Exit For
+            End If
+        Next
+        If e.KeyCode = Keys.Enter Then
+
+            If (Not (KpGridW1.Grid.CurrentCell.ColumnIndex = colindex) And Not (KpGridW1.Grid.CurrentCell.ColumnIndex = 75)) Or colindex > 75 Then
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(i)
+                KpGridW1.Grid.Focus()
+            Else
+                If KpGridW1.Grid.RowCount = KpGridW1.Grid.CurrentRow.Index() + 1 Then
+                    cmdSave.Focus()
+                    Exit Sub
+                Else
+
+                    If KpGridW1.Grid.Columns(GrdTag_BookStock).Visible = True Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index() + 1).Cells(GrdTag_BookStock)
+                    Else
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index() + 1).Cells(GrdTag_General)
+                    End If
+
+                    If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing Then
+                        cmdSave.Focus()
+                        Exit Sub
+                    Else
+                        KpGridW1.Grid.Focus()
+                    End If
+
+                End If
+            End If
+
+        End If
+    End Sub
+
+    Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
+        ' Booked stock is editable only for SaleOrderDPlann, while General is editable for every
+        ' report.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BookStock And ReportId = "SaleOrderDPlann" Then
+            txtNumber.TextBox1.SelectionStart = 1
+            ' The editor is laid over the current cell. The cell rectangle is grid-relative, so
+            ' the grid's own Left and Top are added.
+            txtNumber.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
+            txtNumber.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
+            txtNumber.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
+            txtNumber.Visible = True
+            txtNumber.Focus()
+            ' The editor is seeded with the key that opened it, so the first keystroke is not
+            ' lost. SelectionStart then puts the caret after that character.
+            txtNumber.TextBox1.Text = e.KeyChar
+            txtNumber.TextBox1.SelectionStart = 1
+            EnterKey_NotValid = True
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_General Then
+            txtNumber.TextBox1.SelectionStart = 1
+            txtNumber.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
+            txtNumber.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
+            txtNumber.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
+            txtNumber.Visible = True
+            txtNumber.Focus()
+            txtNumber.TextBox1.Text = e.KeyChar
+            txtNumber.TextBox1.SelectionStart = 1
+            EnterKey_NotValid = True
+        End If
+    End Sub
+
+    Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
+
+        ' YesNoClick is cleared before the dialog, so a value left from an earlier prompt cannot
+        ' close the form. Any non-zero answer closes it.
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Quit ?"
+        frmMsgYesNo.lblMsg.Text = "Do you want to closing the planning sheet ?"
+        frmMsgYesNo.ShowDialog()
+        frmMsgYesNo.Dispose()
+
+        If YesNoClick = 0 Then
+        Else
+            Me.Close()
+
+        End If
+
+    End Sub
+
+End Class

@@ -1,0 +1,11 @@
+''' <summary>
+''' Controls for this screen are built in the designer partial class.
+''' </summary>
+Public Class frmRegenrate
+#Region "Define Variable"
+    Private Regenrate As GALRAZO.InventryVchRegenrate
+    Private FormID As String
+    Private tmpQuitProcess As Boolean
+#End Region
+
+End Class

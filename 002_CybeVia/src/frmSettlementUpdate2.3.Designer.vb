@@ -1,0 +1,49 @@
+Partial Class frmSettlementUpdate2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents KpGroup2 As CybeVia.KPGroup
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents txtAccCard4 As CybeVia.KPListBox
+    Friend WithEvents txtAccCard5 As CybeVia.KPListBox
+    Friend WithEvents txtAccCard6 As CybeVia.KPListBox
+    Friend WithEvents lblAccCard6 As System.Windows.Forms.Label
+    Friend WithEvents lblAccCard5 As System.Windows.Forms.Label
+    Friend WithEvents lblAccCard4 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard6 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard6 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard5 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard5 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard4 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard4 As System.Windows.Forms.Label
+    Friend WithEvents txtCard6Amt As CybeVia.KPTextBox
+    Friend WithEvents txtCard5Amt As CybeVia.KPTextBox
+    Friend WithEvents txtCard4Amt As CybeVia.KPTextBox
+    Friend WithEvents lblCaptionCard6 As System.Windows.Forms.Label
+    Friend WithEvents lblCaptionCard5 As System.Windows.Forms.Label
+    Friend WithEvents lblCaptionCard4 As System.Windows.Forms.Label
+    Friend WithEvents txtAccCard7 As CybeVia.KPListBox
+    Friend WithEvents txtAccCard8 As CybeVia.KPListBox
+    Friend WithEvents txtAccCard9 As CybeVia.KPListBox
+    Friend WithEvents lblAccCard9 As System.Windows.Forms.Label
+    Friend WithEvents lblAccCard8 As System.Windows.Forms.Label
+    Friend WithEvents lblAccCard7 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard9 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard9 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard8 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard8 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard7 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard7 As System.Windows.Forms.Label
+    Friend WithEvents txtCard9Amt As CybeVia.KPTextBox
+    Friend WithEvents txtCard8Amt As CybeVia.KPTextBox
+    Friend WithEvents txtCard7Amt As CybeVia.KPTextBox
+    Friend WithEvents lblCaptionCard9 As System.Windows.Forms.Label
+    Friend WithEvents lblCaptionCard8 As System.Windows.Forms.Label
+    Friend WithEvents lblCaptionCard7 As System.Windows.Forms.Label
+    Friend WithEvents txtAccCard10 As CybeVia.KPListBox
+    Friend WithEvents lblAccCard10 As System.Windows.Forms.Label
+    Friend WithEvents txtNarrCard10 As CybeVia.KPTextBox
+    Friend WithEvents lblNarrCard10 As System.Windows.Forms.Label
+    Friend WithEvents txtCard10Amt As CybeVia.KPTextBox
+    Friend WithEvents lblCaptionCard10 As System.Windows.Forms.Label
+End Class

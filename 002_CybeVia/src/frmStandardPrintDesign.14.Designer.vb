@@ -1,0 +1,4 @@
+Partial Class frmStandardPrintDesign
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,12 @@
+Imports System
+
+Imports System.Drawing.Imaging
+
+''' <summary>
+''' Designer-generated form; this part adds no members of its own.
+''' </summary>
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Public Class frmVchPackingList2
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -8,7 +8,7 @@ namespace GALRAZO
 	// Created Date		: 03-July-2006
 	// Description		: This Module handles all the constant related to applications
 	[Microsoft.VisualBasic.CompilerServices.StandardModule]
-	sealed internal class GlobalConstant
+	sealed internal partial class GlobalConstant
 	{
 		// Document Type
 		public const int SALE_ORDER = 12;

@@ -8,7 +8,7 @@ namespace GALRAZO
 	// Created Date		: 23-Feb-200
 	// Description		: This Module handles all the structures for Master Selection
 	[Microsoft.VisualBasic.CompilerServices.StandardModule]
-	sealed internal class MasterStuctures
+	sealed internal partial class MasterStuctures
 	{
 		
 		public static bool QueryTest;

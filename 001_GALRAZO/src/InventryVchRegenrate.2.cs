@@ -115,28 +115,28 @@ namespace GALRAZO
 
             i = 0;
             QryString = "";
-            // The seven recordsets created from this class id are placeholders only. Each one is
+            // The seven recordsets created here are placeholders only. Each one is
             // replaced by the recordset a later query returns.
             Guid SStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs2 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(SStart));
+            rs2 = new ADODB.Recordset();
 
             BStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs3 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(BStart));
+            rs3 = new ADODB.Recordset();
 
             Guid RStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs4 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(RStart));
+            rs4 = new ADODB.Recordset();
 
             Guid RRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs5 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(RRStart));
+            rs5 = new ADODB.Recordset();
 
             Guid RRRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs6 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(RRRStart));
+            rs6 = new ADODB.Recordset();
 
             Guid RRRRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs7 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(RRRRStart));
+            rs7 = new ADODB.Recordset();
 
             Guid RRRRRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-            rs1 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(RRRRRStart));
+            rs1 = new ADODB.Recordset();
 
             ExecuteQuery MTN = GlobalConstant.C_EQ;
             ModifiedTime = DateAndTime.Now;
@@ -570,7 +570,7 @@ namespace GALRAZO
                         // matches that rate, then rewrites the share of every item line at that
                         // rate.
                         BStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-                        rs = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(BStart));
+                        rs = new ADODB.Recordset();
 
                         ExecuteQuery DS = GlobalConstant.C_EQ;
                         Value3 = "select v12,sum(v11) as totalamt,VchType from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1 group by v12,VchType";
@@ -629,7 +629,7 @@ namespace GALRAZO
                             }
 
                             BStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
-                            rs6 = (ADODB.Recordset)Activator.CreateInstance(Type.GetTypeFromCLSID(BStart));
+                            rs6 = new ADODB.Recordset();
                             ExecuteQuery BRN = GlobalConstant.C_EQ;
                             // Each item line at this rate gets its share: amount / rate total ×
                             // line v11. Example: CGST 45 over a total of 500, line 200, gives 18.

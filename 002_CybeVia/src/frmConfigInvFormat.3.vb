@@ -28,7 +28,7 @@ Partial Public Class frmConfigInvFormat
         curPage.Orientation = PageOrientation.Landscape
         Dim graph As XGraphics = XGraphics.FromPdfPage(curPage)
 
-        Dim myfont2 As New XFont("Courier New", 10, XFontStyle.Bold)
+        Dim myfont2 As New XFont("Courier New", 10, XFontStyleEx.Bold)
         Dim blackPen As New XPen(XColor.FromArgb(0, 0, 0))
         Dim fileink As String = "KPG.pdf"
 
@@ -279,7 +279,7 @@ Partial Public Class frmConfigInvFormat
     ''' FONT_SPACE is 6.
     ''' </summary>
     Public Sub PrLine(ByRef SSTring As String, ByRef gfx As XGraphics, ByRef a As Integer, ByRef b As Integer)
-        Dim myfont2 As New XFont("Courier New", 10, XFontStyle.Bold)
+        Dim myfont2 As New XFont("Courier New", 10, XFontStyleEx.Bold)
         gfx.DrawString(SSTring, myfont2, XBrushes.Black, a, b, XStringFormats.TopLeft)
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class frmConfigInvRegFormat
         Dim pdoc As New PdfDocument
         pdoc.Info.Title = "Created By IXRIRA Global"
         Dim pFontCurierNew As String = "KPG.pdf"
-        fFont = New XFont("Courier New", 10, XFontStyle.Bold)
+        fFont = New XFont("Courier New", 10, XFontStyleEx.Bold)
 
         i = 10
         Dim page As PdfPage = pdoc.AddPage
@@ -233,7 +233,7 @@ Partial Public Class frmConfigInvRegFormat
         ListBox1.Items.Add(b & "-" & a & "-" & c)
     End Sub
     Sub PrLine(ByRef SSTring As String, ByRef gfx As XGraphics, ByRef a As Integer, ByRef b As Integer)
-        Dim font As New XFont("Courier New", 10, XFontStyle.Bold)
+        Dim font As New XFont("Courier New", 10, XFontStyleEx.Bold)
         gfx.DrawString(SSTring, font, XBrushes.Black, a, b, XStringFormats.TopLeft)
     End Sub
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click

@@ -156,7 +156,7 @@ Partial Public Class frmVchPrint
 
         Dim pen As New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(0, 0, 0))
 
-        Dim fnt = New PdfSharp.Drawing.XFont("Courier New", 10, PdfSharp.Drawing.XFontStyle.Bold)
+        Dim fnt = New PdfSharp.Drawing.XFont("Courier New", 10, PdfSharp.Drawing.XFontStyleEx.Bold)
 
         pg = 10
 
@@ -311,7 +311,7 @@ Partial Public Class frmVchPrint
 
         ' Courier New is monospaced. At 10 pt each character is 6 pt wide, which is why FONT_SPACE
         ' is 6 and widths are counted in characters.
-        Dim fnt = New PdfSharp.Drawing.XFont("Courier New", 10, PdfSharp.Drawing.XFontStyle.Bold)
+        Dim fnt = New PdfSharp.Drawing.XFont("Courier New", 10, PdfSharp.Drawing.XFontStyleEx.Bold)
         gfx.DrawString(SSTring, fnt, PdfSharp.Drawing.XBrushes.Black, a, b, PdfSharp.Drawing.XStringFormats.TopLeft)
 
     End Sub

@@ -14,6 +14,7 @@ Namespace My
             Me.EnableVisualStyles = True
             Me.SaveMySettingsOnExit = True
             Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+            Global.PdfSharp.Fonts.GlobalFontSettings.FontResolver = New Global.CybeVia.PdfFontResolver()
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _

@@ -271,4 +271,31 @@ ErrHand:
     Private Sub TransTV_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TransTV.AfterSelect
     End Sub
 
+    ''' <summary>
+    ''' As on the main window: a click on a leaf, or Enter on it, hands the leaf to the dispatcher
+    ''' of its tree, and Enter on a group opens or closes it. The menu stays open afterwards.
+    ''' </summary>
+    Private Sub MenuTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles MasterTV.NodeMouseClick, TransTV.NodeMouseClick, DispTV.NodeMouseClick, AdminTV.NodeMouseClick
+        If e.Button = MouseButtons.Left And e.Node.Nodes.Count = 0 Then MenuNodeEnter(sender, e.Node)
+    End Sub
+
+    Private Sub MenuTV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MasterTV.KeyDown, TransTV.KeyDown, DispTV.KeyDown, AdminTV.KeyDown
+        Dim Node As TreeNode = sender.SelectedNode
+        If e.KeyCode <> Keys.Enter Or Node Is Nothing Then Exit Sub
+        e.Handled = True
+        If Node.Nodes.Count > 0 Then Node.Toggle() Else MenuNodeEnter(sender, Node)
+    End Sub
+
+    Private Sub MenuNodeEnter(ByVal Tree As TreeView, ByVal Node As TreeNode)
+        If Tree Is MasterTV Then
+            MasterEnterClick2(Node.Name)
+        ElseIf Tree Is TransTV Then
+            TransEnterClick(Node)
+        ElseIf Tree Is DispTV Then
+            MenuEnterClick(Node.Name)
+        Else
+            AdminEnterClick(Node.Name)
+        End If
+    End Sub
+
 End Class

@@ -12,7 +12,7 @@ Partial Public Class FrmWorkOrder
         If Len(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Item).Value) = 0 Then Exit Sub
         SQLStr = "" 'only for 1st time row
         tmpClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rsTmp = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(tmpClsId)), ADODB.Recordset)
+        rsTmp = New ADODB.Recordset
         rsTmp = C_EQ.RunTmpSqlQueryReturn("Select * from WorkorderVch where    FormID='" & FormID & "' and  srno = " & GridRowIndex, 1)
 
         If rsTmp.RecordCount = 0 Then

@@ -127,5 +127,65 @@ Partial Module MainMenuModule
 
     End Sub
 
+    ''' <summary>
+    ''' Opens a transaction tree leaf. Its parent's key gives the voucher type. A List key is the
+    ''' report of that list, Modify picks the voucher through frmModifyVch, and Add goes through the
+    ''' series menu with the key, which opens the voucher at once when the type has one series.
+    ''' Leaves with no voucher type, such as separators, open nothing.
+    ''' </summary>
+    Public Sub TransEnterClick(ByVal Node As TreeNode)
+        Dim VchTypeNo As Integer = 0
+        If Node.Parent Is Nothing Then Exit Sub
+        Select Case Node.Parent.Name
+            Case "SaleQuotation" : VchTypeNo = 26
+            Case "SaleOrder" : VchTypeNo = 12
+            Case "MaterialIssue" : VchTypeNo = 11
+            Case "Sales", "SalesTest" : VchTypeNo = 9
+            Case "SaleReturn" : VchTypeNo = 3
+            Case "PurchaseQuotation" : VchTypeNo = 27
+            Case "PurchaseOrder" : VchTypeNo = 13
+            Case "GatePassOut" : VchTypeNo = 29
+            Case "GatePassIn" : VchTypeNo = 28
+            Case "MaterialReceipt" : VchTypeNo = 4
+            Case "JobWorkTransfer" : VchTypeNo = 39
+            Case "Purchase", "PurchaseTest" : VchTypeNo = 2
+            Case "PurchaseReturn" : VchTypeNo = 10
+            Case "Receipt" : VchTypeNo = 14
+            Case "Payment" : VchTypeNo = 19
+            Case "Journal" : VchTypeNo = 16
+            Case "Contra" : VchTypeNo = 15
+            Case "DebitNote" : VchTypeNo = 17
+            Case "CreditNote" : VchTypeNo = 18
+            Case "InternalChallanOut" : VchTypeNo = 40
+            Case "InternalChallanIn" : VchTypeNo = 41
+            Case "StockTransfer" : VchTypeNo = 5
+            Case "StockJournal" : VchTypeNo = 8
+            Case "Production" : VchTypeNo = 6
+            Case "Unassemble" : VchTypeNo = 7
+            Case "Indent" : VchTypeNo = 31
+            Case "JobCardCreation" : VchTypeNo = 42
+            Case "WorkOrder" : VchTypeNo = 30
+            Case "PackingList" : VchTypeNo = 35
+            Case "PStkVerification" : VchTypeNo = 36
+        End Select
+        If VchTypeNo = 0 Then Exit Sub
+        If Node.Name.EndsWith("List") Then
+            MenuEnterClick(Node.Name)
+        ElseIf Node.Name.Contains("Mod") Then
+            Dim frm As New frmModifyVch
+            frm.KpBackScreen1.lblTitle.Text = "Select " & Node.Parent.Text & " to Modify"
+            frm.MasterVchType = VchTypeNo
+            frm.ShowDialog()
+            frm.Dispose()
+        Else
+            YesNoClick = 1
+            Dim frm As New frmSeriesMenu
+            frm.MasterVchType = VchTypeNo
+            frm.SelectedNodeText = Node.Name
+            frm.ShowDialog()
+            frm.Dispose()
+        End If
+    End Sub
+
 
 End Module

@@ -137,7 +137,7 @@ Partial Public Class frmConfigSerialNoDetails
         On Error GoTo Err_
         InsertCheckGridChanges = False
         GlobalVariables.MsgBoxString = 0
-        Dim strAttr As System.Guid = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4") : Dim Rs As ADODB.Recordset = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(strAttr))
+        Dim Rs As ADODB.Recordset = New ADODB.Recordset
         ' Removes this row's earlier staged serial first, so a re-edited row is not counted
         ' against its own old value.
         Rs = GlobalConstant.C_EQ.RunSqlQueryExecute("Delete from  TmpCheckItemSerialNumer where  GridSN = " & rowIndex, 1, 0, "")

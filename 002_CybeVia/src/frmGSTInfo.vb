@@ -148,7 +148,7 @@ Public Class frmGSTInfo
         Dim rsRst As ADODB.Recordset
         Dim clsName As System.Guid
         clsName = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rsRst = System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(clsName))
+        rsRst = New ADODB.Recordset
 
         ' Doubling single quotes keeps any quote in FormID inside the SQL string literal.
         Dim SafeFormID As String = Replace(FormID, "'", "''")
@@ -216,7 +216,7 @@ Public Class frmGSTInfo
         Dim rsRst As ADODB.Recordset
         Dim clsName As System.Guid
         clsName = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rsRst = System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(clsName))
+        rsRst = New ADODB.Recordset
 
         Dim SafeFormID As String = Replace(FormID, "'", "''")
         rsRst = C_EQ.RunTmpSqlQueryExecute("select * from (select LocalInterstate,taxrate,igstper,cgstper,sgstper,sum(taxamt) as TA,sum(igstamt) as IG,sum(cgstamt) as CG,sum(sgstamt) as SG ,(select top 1 srno from gstsummary where  FormID = '" & SafeFormID & "' and  taxrate=v.taxrate order by srno) as ss from gstsummary as v where  FormID = '" & SafeFormID & "' group by  LocalInterstate,taxrate,igstper,cgstper,sgstper order by taxrate,igstper,cgstper,sgstper) as mm order by ss", 1)

@@ -32,21 +32,20 @@ Partial Public Class frmInventryVch
         Dim udtItem_MC As NewMasterService.udtMasterItem
 
         Try
-            ' All four recordsets are created late-bound from the same class id, and each uses a
-            ' client-side cursor. The query calls below replace these objects, so a recordset that
+            ' All four recordsets are created new, and each uses a client-side cursor. The query calls below replace these objects, so a recordset that
             ' is never queried stays as created here.
             Dim TheGUID As New Guid("00000535-0000-0010-8000-00AA006D2EA4") 'Create Object of recordset
-            tmpRecordset_Info = Activator.CreateInstance(Marshal.GetTypeFromCLSID(TheGUID))
+            tmpRecordset_Info = New ADODB.Recordset
             tmpRecordset_Info.CursorLocation = CursorLocationEnum.adUseClient
             TheGUID = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-            tmpRecordset_Info2 = Activator.CreateInstance(Marshal.GetTypeFromCLSID(TheGUID))
+            tmpRecordset_Info2 = New ADODB.Recordset
             tmpRecordset_Info2.CursorLocation = CursorLocationEnum.adUseClient
             TheGUID = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-            tmpRecordset_Info3 = Activator.CreateInstance(Marshal.GetTypeFromCLSID(TheGUID))
+            tmpRecordset_Info3 = New ADODB.Recordset
             tmpRecordset_Info3.CursorLocation = CursorLocationEnum.adUseClient
 
             TheGUID = New Guid("00000535-0000-0010-8000-00AA006D2EA4") 'Create Object of recordset
-            rsBodyHeader = Activator.CreateInstance(Marshal.GetTypeFromCLSID(TheGUID))
+            rsBodyHeader = New ADODB.Recordset
             rsBodyHeader.CursorLocation = CursorLocationEnum.adUseClient
 
 1:

@@ -16,8 +16,7 @@ Partial Public Class frmInventryVch
         ' With batches disabled the array is left exactly as the caller passed it.
         If NewGlobalConstant.ConfInventoryIxdatix.EnableBatch = False Then Exit Sub
         RSBArry_ClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RSBArry_Type = Type.GetTypeFromCLSID(RSBArry_ClsId)
-        RSBArry = Activator.CreateInstance(RSBArry_Type)
+        RSBArry = New ADODB.Recordset
         ' FormID has its single quotes doubled so it stays one SQL literal, e.g. A'B becomes
         ' 'A''B'. The numeric keys are concatenated as is. Ordering by Srno fixes the order of the
         ' array entries.
@@ -91,8 +90,7 @@ Partial Public Class frmInventryVch
         Dim RSBArry_ClsId As Guid
         If NewGlobalConstant.ConfInventoryIxdatix.EnableBundle = False Then Exit Sub
         RSBArry_ClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RSBArry_Type = Type.GetTypeFromCLSID(RSBArry_ClsId)
-        RSBArry = Activator.CreateInstance(RSBArry_Type)
+        RSBArry = New ADODB.Recordset
 
         SQR = "SELECT *  FROM BundleUID  where  FormID = '" & Replace(FormID, "'", "''") & "' and  ItemSrno = " & GridRowIndex + 1 & " and  vchtype = " & InventryVchtype & " and BinCode = " & BinCode & " order by Srno "
         Indx = 0
@@ -146,8 +144,7 @@ Partial Public Class frmInventryVch
         ' Repeats the caller's check, so a direct call with bundles off leaves the lot unchanged.
         If NewGlobalConstant.ConfInventoryIxdatix.EnableBundle = False Then Exit Sub
         RSBArry_ClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RSBArry_Type = Type.GetTypeFromCLSID(RSBArry_ClsId)
-        RSBArry = Activator.CreateInstance(RSBArry_Type)
+        RSBArry = New ADODB.Recordset
 
         SQR = "SELECT *  FROM MasterBundle  where " & " FormID = '" & Replace(FormID, "'", "''") & "' and VchItemSrno = " & GridRowIndex + 1 & " and  " & " GridSN = " & OpnItmInfo.SrNo & " and  vchtype = " & InventryVchtype & " and BinCode = " & BinCode & " order by Srno "
         Indx = 0

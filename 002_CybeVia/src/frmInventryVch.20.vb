@@ -52,7 +52,7 @@ Partial Public Class frmInventryVch
 
         Dim gblnItmBundleVchPlace As Integer
 
-        retRecordSet = Activator.CreateInstance(Marshal.GetTypeFromCLSID(New Guid("00000535-0000-0010-8000-00AA006D2EA4")))
+        retRecordSet = New ADODB.Recordset
 
         ' Apostrophes in FormID are doubled so they stay inside the quoted literal; the other
         ' filters are numeric values.

@@ -49,7 +49,7 @@ Partial Public Class frmItemBundleConfig
 
         Dim didcObject As Guid = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         ' This instance is replaced by the result of each query below.
-        Dim itmRcd As ADODB.Recordset = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(didcObject))
+        Dim itmRcd As ADODB.Recordset = New ADODB.Recordset
         Dim i As Integer
 
         ' Deleting this line's existing rows first means saving again replaces the components

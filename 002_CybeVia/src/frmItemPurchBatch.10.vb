@@ -11,9 +11,7 @@ Partial Public Class frmItemPurchBatch
         If FirstTimeActive = False Then Exit Sub
 
         Dim rsTmp As ADODB.Recordset
-        Dim TypeOfTmp As Type
-        TypeOfTmp = System.Type.GetTypeFromCLSID(System.Guid.Parse("00000535-0000-0010-8000-00AA006D2EA4"))
-        rsTmp = System.Activator.CreateInstance(TypeOfTmp)
+        rsTmp = New ADODB.Recordset
 
         Dim SqlStr As String
         ' Quotes are doubled so the batch number and FormID stay inside their SQL literals. srno
@@ -110,9 +108,7 @@ Partial Public Class frmItemPurchBatch
         If FirstTimeActive = False Then Exit Sub
 
         Dim rsTmp As ADODB.Recordset
-        Dim TypeOfTmp As Type
-        TypeOfTmp = System.Type.GetTypeFromCLSID(System.Guid.Parse("00000535-0000-0010-8000-00AA006D2EA4"))
-        rsTmp = System.Activator.CreateInstance(TypeOfTmp)
+        rsTmp = New ADODB.Recordset
 
         Dim SqlStr As String
         SqlStr = " select top 1 ExpDated,MfgDated,ManufactureName,SupplierName,BatchNo,SalePrice1,SalePrice2,SalePrice3,MRP" & _

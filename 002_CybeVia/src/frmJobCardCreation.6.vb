@@ -43,7 +43,7 @@ Partial Public Class frmJobCardCreation
       vchData.GridInfo(i).Desc20 = tmpUdtVchInfo(i).ItemDesc(19).DesciptionValue
     Next
         clsid = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-    rRsSet = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(clsid))
+    rRsSet = New ADODB.Recordset
     With C_EQ
       ' Each table is cleared for the deleted line and then renumbered. The delete must come
       ' before the UPDATE; otherwise the next line, already moved down to the same number, would

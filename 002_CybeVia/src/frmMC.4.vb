@@ -275,7 +275,7 @@ Partial Public Class frmMC
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim RS As New ADODB.Recordset
-            Dim ss As System.Guid = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4") : RS = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(ss)) : RS.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            RS.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             ' Method 1 rows record who added the master.
             RS = C_EQ.RunSqlQueryReturn("select username,entrydate from checklist where type=1 and method=1 and vchcode=" & ModMasterCode & "", 1)
             If RS.RecordCount > 0 Then

@@ -178,4 +178,97 @@ Partial Public Class frmMain
     Private Sub AddonsTV_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AddonsTV.MouseClick
 
     End Sub
+
+    ''' <summary>
+    ''' Acts on a company tree entry by the caption LoadCompanyNode gave it. After a dialog the
+    ''' window's Activated handler sets the menus up for the company state the dialog left.
+    ''' </summary>
+    Private Sub CompEnterClick(ByVal NodeText As String)
+        Select Case NodeText
+            Case "Open Company"
+                frmOpenComp.ShowDialog(Me)
+                frmOpenComp.Dispose()
+            Case "Create Company"
+                frmCreateCompany.ShowDialog(Me)
+                frmCreateCompany.Dispose()
+            Case "Backup Data"
+                frmBackupCompany.ShowDialog(Me)
+                frmBackupCompany.Dispose()
+            Case "Restore Data"
+                frmRestore.ShowDialog(Me)
+                frmRestore.Dispose()
+            Case "Edit Company"
+                frmEditCompany.ShowDialog(Me)
+                frmEditCompany.Dispose()
+            Case "Close Company"
+                ' Closing shows no dialog, so the menus are set up here.
+                C_CI.DeActiveDatase()
+                CurrentCompOpen = False
+                frmMain_Activated(Me, EventArgs.Empty)
+            Case "Exit"
+                ' The last user's settings ask for a backup of the last company on leaving: an
+                ' enforced one is taken at once, a prompted one only on Yes. CheckAccessBackup
+                ' quits without one when the user will not overwrite the day's earlier backup.
+                If (KP_Model = Nothing Or KP_Model = "Acc_Model") And (CurrentUserEnforceBackup Or CurrentUserPromptBackup) Then
+                    YesNoClick = 1
+                    If Not CurrentUserEnforceBackup Then
+                        YesNoClick = 0
+                        frmMsgYesNo.MsgImg.Image = My.Resources.Question
+                        frmMsgYesNo.lblTitle.Text = "Backup ?"
+                        frmMsgYesNo.lblMsg.Text = "Do you want to back up the data of the company " & CurrentName & " ?"
+                        frmMsgYesNo.ShowDialog(Me)
+                        frmMsgYesNo.Dispose()
+                    End If
+                    If YesNoClick <> 0 And YesNoClick <> 27 AndAlso CheckAccessBackup() Then SaveAccBackup()
+                End If
+                Me.Close()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Runs whenever the window comes back to the front, mostly after a dialog. OneTimeActivate
+    ''' holds the company state the menus were last set up for, so they are rebuilt only after a
+    ''' company was opened or created, or closed. A heading opens only with the user's permission.
+    ''' </summary>
+    Private Sub frmMain_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If OneTimeActivate = CurrentCompOpen Then Exit Sub
+        OneTimeActivate = CurrentCompOpen
+        lblMaster.Enabled = CurrentCompOpen And ConfUserControl.MasterDetails.MasterPermission
+        lblTransactions.Enabled = CurrentCompOpen And ConfUserControl.TransactionDetails.TransactionPermission
+        lblReports.Enabled = CurrentCompOpen And ConfUserControl.ReportDetails.ReportPermission
+        lblAdminstrator.Enabled = CurrentCompOpen And ConfUserControl.AdminDetails.AdminPermission
+        lblAddons.Enabled = CurrentCompOpen
+        lblBulkPrint.Enabled = CurrentCompOpen
+        ' Timer1 shows the user's pending notifications while a company is open.
+        Timer1.Enabled = CurrentCompOpen
+        lblCompCode.Text = "Company : " & CurrentName & " (GSTIN : " & CompanyInfoVij.GSTIN & ") " & CurrentCompCode & " ( F.Y.  From " & Format(CompanyInfoVij.FYBegin, "dd-MM-yyyy") & " ) - User : " & CurrentUser & " ; State - " & CompanyInfoVij.State
+        lblCompCode.Visible = CurrentCompOpen
+        ' Each of the two acts only in its own state.
+        loadCompOpenMenu()
+        loadCompCloseMenu()
+        LoadCompTV()
+        ResizeCompTV()
+        lblCompany_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' KeyPreview is on, so the shortcut keys reach here from any control. A shortcut label
+    ''' answers the key its caption names before " - ", or else the letter after a leading "&amp;".
+    ''' A caption that starts with "&amp;" wants Alt with the key, the others the key alone:
+    ''' "&amp;F8 - Sales" is Alt+F8, "F2 - Change F.Y." is F2 and "&amp;Set Data Path" is Alt+S.
+    ''' F10 opens the calculator.
+    ''' </summary>
+    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F10 Then e.SuppressKeyPress = True : lblCalculator_Click(lblCalculator, e) : Exit Sub
+        For Each lblItem As Label In LBShortcut
+            Dim KeyName As String = ""
+            If InStr(lblItem.Text, " - ") > 0 Then KeyName = Split(Replace(lblItem.Text, "&", ""), " - ")(0)
+            If KeyName = "" And Left(lblItem.Text, 1) = "&" Then KeyName = Mid(lblItem.Text, 2, 1)
+            If lblItem.Visible And KeyName <> "" And e.KeyCode.ToString() = KeyName And e.Alt = (Left(lblItem.Text, 1) = "&") Then
+                e.SuppressKeyPress = True
+                Label_Click(lblItem, e)
+                Exit For
+            End If
+        Next
+    End Sub
 End Class

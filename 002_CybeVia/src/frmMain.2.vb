@@ -200,4 +200,44 @@ Partial Public Class frmMain
         Call ResizeAdminTV()
     End Sub
 
+    ''' <summary>
+    ''' The trees are the program's menu. A click on a leaf, or Enter on it, hands the leaf to the
+    ''' dispatcher of its tree, and Enter on a group opens or closes it. A click on a group does
+    ''' nothing more, since its sign already opens or closes it.
+    ''' </summary>
+    Private Sub MenuTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles CompTV.NodeMouseClick, MasterTV.NodeMouseClick, TransTV.NodeMouseClick, DispTV.NodeMouseClick, AdminTV.NodeMouseClick, AddonsTV.NodeMouseClick, BulkPrintTV.NodeMouseClick
+        If e.Button = MouseButtons.Left And e.Node.Nodes.Count = 0 Then MenuNodeEnter(sender, e.Node)
+    End Sub
+
+    Private Sub MenuTV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CompTV.KeyDown, MasterTV.KeyDown, TransTV.KeyDown, DispTV.KeyDown, AdminTV.KeyDown, AddonsTV.KeyDown, BulkPrintTV.KeyDown
+        Dim Node As TreeNode = sender.SelectedNode
+        If e.KeyCode <> Keys.Enter Or Node Is Nothing Then Exit Sub
+        e.Handled = True
+        If Node.Nodes.Count > 0 Then Node.Toggle() Else MenuNodeEnter(sender, Node)
+    End Sub
+
+    ''' <summary>
+    ''' The trees keep their keys in the node names; the company tree has only captions. The
+    ''' financial-year keys of the admin tree are AdminEnterClick2's, which shares none with
+    ''' AdminEnterClick.
+    ''' </summary>
+    Private Sub MenuNodeEnter(ByVal Tree As TreeView, ByVal Node As TreeNode)
+        If Tree Is CompTV Then
+            CompEnterClick(Node.Text)
+        ElseIf Tree Is MasterTV Then
+            MasterEnterClick(Node.Name)
+        ElseIf Tree Is TransTV Then
+            TransEnterClick(Node)
+        ElseIf Tree Is DispTV Then
+            MenuEnterClick(Node.Name)
+        ElseIf Tree Is AdminTV Then
+            AdminEnterClick(Node.Name)
+            AdminEnterClick2(Node.Name, Node.Text)
+        ElseIf Tree Is AddonsTV Then
+            AddOnEnterClick(Node.Name)
+        Else
+            BulkPrintingEnterClick(Node.Name)
+        End If
+    End Sub
+
 End Class

@@ -386,4 +386,68 @@ eHandle:
         MasterTV.Focus()
     End Sub
 
+    Private Sub lblTransactions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTransactions.Click
+        lblCompany.BackColor = MENUHeaderFooterBackColor
+        lblMaster.BackColor = MENUHeaderFooterBackColor
+        lblAdminstrator.BackColor = MENUHeaderFooterBackColor
+        lblBulkPrint.BackColor = MENUHeaderFooterBackColor
+        lblTransactions.BackColor = Color.WhiteSmoke
+        lblReports.BackColor = MENUHeaderFooterBackColor
+        lblAddons.BackColor = MENUHeaderFooterBackColor
+
+        lblCompany.ForeColor = Color.White
+        lblMaster.ForeColor = Color.White
+        lblAdminstrator.ForeColor = Color.White
+        lblBulkPrint.ForeColor = Color.White
+        lblTransactions.ForeColor = Color.Black
+        lblReports.ForeColor = Color.White
+        lblAddons.ForeColor = Color.White
+
+        CompTV.Visible = False
+        MasterTV.Visible = False
+        AdminTV.Visible = False
+        DispTV.Visible = False
+        AddonsTV.Visible = False
+        BulkPrintTV.Visible = False
+
+        ' LoadTranTV sizes the tree itself after filling it.
+        LoadTranTV()
+        TransTV.Visible = True
+        TransTV.BringToFront()
+        TransTV.SelectedNode = TransTV.Nodes(0)
+        TransTV.Focus()
+    End Sub
+
+    Private Sub lblAddons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAddons.Click
+        lblCompany.BackColor = MENUHeaderFooterBackColor
+        lblMaster.BackColor = MENUHeaderFooterBackColor
+        lblAdminstrator.BackColor = MENUHeaderFooterBackColor
+        lblBulkPrint.BackColor = MENUHeaderFooterBackColor
+        lblTransactions.BackColor = MENUHeaderFooterBackColor
+        lblReports.BackColor = MENUHeaderFooterBackColor
+        lblAddons.BackColor = Color.WhiteSmoke
+
+        lblCompany.ForeColor = Color.White
+        lblMaster.ForeColor = Color.White
+        lblAdminstrator.ForeColor = Color.White
+        lblBulkPrint.ForeColor = Color.White
+        lblTransactions.ForeColor = Color.White
+        lblReports.ForeColor = Color.White
+        lblAddons.ForeColor = Color.Black
+
+        CompTV.Visible = False
+        MasterTV.Visible = False
+        AdminTV.Visible = False
+        TransTV.Visible = False
+        DispTV.Visible = False
+        BulkPrintTV.Visible = False
+
+        ' LoadAddonsTV sizes the tree itself after filling it.
+        LoadAddonsTV()
+        AddonsTV.Visible = True
+        AddonsTV.BringToFront()
+        AddonsTV.SelectedNode = AddonsTV.Nodes(0)
+        AddonsTV.Focus()
+    End Sub
+
 End Class

@@ -308,7 +308,7 @@ Public Class frmOpenComp
 
         Dim Bcompinfo As ADODB.Connection
         Dim guidCpInfo As New Guid("00000514-0000-0010-8000-00AA006D2EA4")
-        Bcompinfo = Activator.CreateInstance(Type.GetTypeFromCLSID(guidCpInfo))
+        Bcompinfo = New ADODB.Connection
         Dim strCompFolders() As String            'creating a string array to store the company folder names
         Dim strAllFiles_Set() As String            'creating a string array to store the data file names
 

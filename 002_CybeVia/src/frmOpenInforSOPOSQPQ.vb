@@ -734,7 +734,7 @@ Public Class frmOpenInforSOPOSQPQ
 
             Dim rs As ADODB.Recordset
             Dim g As New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-            rs = Activator.CreateInstance(System.Type.GetTypeFromCLSID(g))
+            rs = New ADODB.Recordset
 
             rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
@@ -1153,7 +1153,7 @@ Public Class frmOpenInforSOPOSQPQ
 
         Dim rs99 As ADODB.Recordset
         Dim g As New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rs99 = Activator.CreateInstance(System.Type.GetTypeFromCLSID(g))
+        rs99 = New ADODB.Recordset
         rs99 = GlobalConstant.C_EQ.RunSqlQueryReturn(sSql)
         If rs99.RecordCount > 0 Then
 

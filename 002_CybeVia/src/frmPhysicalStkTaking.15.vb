@@ -198,7 +198,7 @@ TestExit:
         ' An empty item cell leaves the work table untouched.
         If Len(Me.KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Item).Value) = 0 Then Exit Sub
         Dim cClsid As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rsBranches = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(cClsid)), ADODB.Recordset)
+        rsBranches = New ADODB.Recordset
         ' Quotes in FormID are doubled so the value stays a single SQL literal.
         rsBranches = C_EQ.RunTmpSqlQueryExecute("delete from  AddFldInfo  where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  GridRowIndex = " & GridRowIndex, 1)
 

@@ -43,9 +43,9 @@ Partial Public Class frmPriceList
         i = 0
         Dim g1 As Guid
         g1 = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rs1 = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(g1))
+        rs1 = New ADODB.Recordset
         g1 = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        rs = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(g1))
+        rs = New ADODB.Recordset
         rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
 

@@ -38,10 +38,10 @@ Partial Public Class frmPriceList
 
         Dim uidGUID As System.Guid
         uidGUID = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RecordSet = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(uidGUID))
+        RecordSet = New ADODB.Recordset
 
         uidGUID = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RecordSetCheck = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(uidGUID))
+        RecordSetCheck = New ADODB.Recordset
 
         RecordSetCheck.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
@@ -118,10 +118,10 @@ Partial Public Class frmPriceList
 
         Dim uidGUID As System.Guid
         uidGUID = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RecordSet = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(uidGUID))
+        RecordSet = New ADODB.Recordset
 
         uidGUID = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RecordSetCheck = Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(uidGUID))
+        RecordSetCheck = New ADODB.Recordset
 
         RecordSetCheck.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 

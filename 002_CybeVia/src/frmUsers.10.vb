@@ -220,6 +220,30 @@ Partial Public Class frmUsers
 
     End Sub
 
+    ''' <summary>
+    ''' A tree's parent box does not tick its children in Windows Forms, so a click on a right's box
+    ''' carries its new state down to every right under it. A ticked right also ticks the rights
+    ''' above it, since an entry is offered only under an allowed parent. A click on the caption
+    ''' changes nothing.
+    ''' </summary>
+    Private Sub RightsTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles AdminTV.NodeMouseClick, DispTV.NodeMouseClick, MasterTV.NodeMouseClick, TransTV.NodeMouseClick
+        Dim Tree As TreeView = sender
+        If Tree.HitTest(e.Location).Location <> TreeViewHitTestLocations.StateImage Then Exit Sub
+        Dim Node As TreeNode = e.Node.Parent
+        While e.Node.Checked And Node IsNot Nothing
+            Node.Checked = True
+            Node = Node.Parent
+        End While
+        SetChildChecks(e.Node)
+    End Sub
+
+    Private Sub SetChildChecks(ByVal Node As TreeNode)
+        For Each Child As TreeNode In Node.Nodes
+            Child.Checked = Node.Checked
+            SetChildChecks(Child)
+        Next
+    End Sub
+
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         MasterTV.Nodes.Item(0).Nodes.Item(1).Checked = True
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class frmVchJobWorkAdjRef
         Dim GUID_ As System.Guid
         FillFlg = False
         GUID_ = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        MyRecordSet = System.Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(GUID_))
+        MyRecordSet = New ADODB.Recordset
         MyRecordSet.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
         ' The two -99999 entries keep the NOT IN list from ever being empty, since "Refcode not in

@@ -52,8 +52,7 @@ Partial Public Class frmVchQC
         ' one runs.
         Me.cmdSave.Enabled = False
         Dim lcls As ADODB.Recordset, strsql As String = ""
-        Dim theType As Type = Type.GetTypeFromCLSID(New Guid("00000535-0000-0010-8000-00AA006D2EA4"))
-        lcls = Activator.CreateInstance(theType)
+        lcls = New ADODB.Recordset
         lcls.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         ' Every linked voucher is checked before any is deleted, so a blocked save leaves all of
         ' them untouched.

@@ -19,8 +19,7 @@ Partial Public Class frmWorkOrderRef
         Dim oType As Type
         Dim RecID As System.Guid
         RecID = New System.Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        oType = System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(RecID)
-        rsTmp = Activator.CreateInstance(oType)
+        rsTmp = New ADODB.Recordset
 
         For i = 0 To KpGridW1.Grid.Rows.Count - 1
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_RefNo).Value = Nothing Then Exit Sub

@@ -27,8 +27,7 @@ Partial Public Class frmAccItemList
         Dim Ws1 As Excel.Worksheet
         Dim StartRow As Integer
 
-        Dim clsid As New Guid("00024500-0000-0000-C000-000000000046")
-        ExcelApp1 = Activator.CreateInstance(Runtime.InteropServices.Marshal.GetTypeFromCLSID(clsid))
+        ExcelApp1 = CreateObject("Excel.Application")
         If ExcelApp1 Is Nothing Then
             MessageBox.Show("Excel is not properly installed!!")
             Exit Sub
@@ -322,8 +321,7 @@ ExportXls_Error:
         Dim wbs As Excel.Workbooks = Nothing
         Dim excelWb As Excel.Workbook = Nothing
         Try
-            Dim clsid As New Guid("00024500-0000-0000-C000-000000000046")
-            excelApp = Activator.CreateInstance(Runtime.InteropServices.Marshal.GetTypeFromCLSID(clsid))
+            excelApp = CreateObject("Excel.Application")
             excelApp.Visible = True
             wbs = excelApp.Workbooks
             excelWb = wbs.Open(DataPath)

@@ -263,8 +263,8 @@ Partial Public Class frmMain
         For Each lblItem As Label In LBShortcut
             Dim KeyName As String = ""
             If InStr(lblItem.Text, " - ") > 0 Then KeyName = Split(Replace(lblItem.Text, "&", ""), " - ")(0)
-            If KeyName = "" And Left(lblItem.Text, 1) = "&" Then KeyName = Mid(lblItem.Text, 2, 1)
-            If lblItem.Visible And KeyName <> "" And e.KeyCode.ToString() = KeyName And e.Alt = (Left(lblItem.Text, 1) = "&") Then
+            If KeyName = "" And Mid(lblItem.Text, 1, 1) = "&" Then KeyName = Mid(lblItem.Text, 2, 1)
+            If lblItem.Visible And KeyName <> "" And e.KeyCode.ToString() = KeyName And e.Alt = (Mid(lblItem.Text, 1, 1) = "&") Then
                 e.SuppressKeyPress = True
                 Label_Click(lblItem, e)
                 Exit For

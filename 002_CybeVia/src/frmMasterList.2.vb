@@ -141,8 +141,7 @@ Partial Public Class frmMasterList
         Dim oWb As Excel.Workbook
         Dim oSheet As Excel.Worksheet
         Dim mIndex, nclm, TIndex, ncc As Integer
-        Dim clsid As Guid = New Guid("00024500-0000-0000-C000-000000000046")
-        oXL = Activator.CreateInstance(Type.GetTypeFromCLSID(clsid))
+        oXL = CreateObject("Excel.Application")
         If (oXL Is Nothing) Then
             MessageBox.Show("Excel is not properly installed!!")
             Return
@@ -332,8 +331,7 @@ ErrDesc:        KpBackScreen1.ProgBar.Visible = False
         Dim oData As Excel.Workbooks = Nothing
         oWb = Nothing
         Try
-            Dim clsid As Guid = New Guid("00024500-0000-0000-C000-000000000046")
-            oXL = Activator.CreateInstance(Type.GetTypeFromCLSID(clsid))
+            oXL = CreateObject("Excel.Application")
 
             oXL.Visible = True
             oData = oXL.Workbooks

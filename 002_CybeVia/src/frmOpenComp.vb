@@ -52,6 +52,198 @@ Public Class frmOpenComp
     End Sub
 
     ''' <summary>
+    ''' The two boxes come back as last saved; turning one on lists the companies through its
+    ''' handler, so the list is loaded here only when neither did. Lock files left by an earlier
+    ''' run are cleared first, and an empty data directory closes the form.
+    ''' </summary>
+    Private Sub frmOpenComp_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112
+        Me.Width = ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+        KpBackScreen1.lblTitle.Text = "Open Company"
+        KpBackScreen1.TopGrpBox.BackColor = Default_Form_TopColour
+        KpBackScreen1.BottomGrp.BackColor = Default_Form_TopColour
+        KpBackScreen1.LeftGrpBox.BackColor = Default_Form_BackScreen
+        KpBackScreen1.BackGroundScreen.BackColor = Default_Form_BackScreen
+        Me.BackColor = Default_Form_BackScreen
+        KP_Model = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", vbNullString)
+        If KP_Model = vbNullString Or KP_Model = "Acc_Model" Then CloseAccessCompany()
+        EnableFinacialYear.Checked = CBool(Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "EnableFinancialYear", False))
+        EnableDataSize.Checked = CBool(Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "EnableDataSize", False))
+        If KP_Model = vbNullString Or KP_Model = "Acc_Model" Then
+            If ListView1.Columns.Count = 0 Then LoadAccessCompany()
+            If ListView1.Items.Count = 0 Then
+                CompInfo.YesNoClick = 0
+                frmMsgOk.MsgImg.Image = My.Resources.cry
+                frmMsgOk.lblTitle.Text = "Invalid !"
+                frmMsgOk.lblMsg.Text = "No Company Found."
+                frmMsgOk.ShowDialog(Me)
+                frmMsgOk.Dispose()
+                Me.Close()
+                Exit Sub
+            End If
+        ElseIf ListView1.Columns.Count = 0 Then
+            LoadSqlCompany()
+        End If
+        If ListView1.Items.Count > 0 Then ListView1.Items(0).Selected = True : ListView1.Items(0).Focused = True
+    End Sub
+
+    ''' <summary>
+    ''' The Access counterpart of LoadSqlCompany: each COMP* folder of the data directory is a
+    ''' company, with a row per name in its db.dds, the same year span and its folder's size. The
+    ''' Tag's finyear is built from its year files db20yy.dds as LoadSqlCompany builds it from the
+    ''' year databases, e.g. "2023-2024 ( 1 Yr)" for a latest file db2023.dds and one file.
+    ''' </summary>
+    Private Sub LoadAccessCompany()
+        Dim DataDir As String = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString)
+        lblDirServer.Text = "( Data Directory : " & DataDir & " )"
+        ListView1.Items.Clear()
+        ListView1.Columns.Clear()
+        ListView1.Columns.Add("Company Name", 375, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Code", 100, HorizontalAlignment.Left)
+        If EnableFinacialYear.Checked Then ListView1.Columns.Add("Fin. Year(s)", 180, HorizontalAlignment.Right)
+        If EnableDataSize.Checked Then ListView1.Columns.Add("Size (MB)", 100, HorizontalAlignment.Right)
+        For Each CompDir As String In Directory.GetDirectories(DataDir & "\", "COMP*")
+            Dim FYFiles() As String = Directory.GetFiles(CompDir, "db2*.dds")
+            If FYFiles.Length = 0 Or Not File.Exists(CompDir & "\db.dds") Then Continue For
+            Array.Sort(FYFiles)
+            Dim LastFY As String = Replace(Path.GetFileNameWithoutExtension(FYFiles(UBound(FYFiles))), "db", "")
+            Dim finyear As String = LastFY & "-" & Val(LastFY) + 1 & " ( " & FYFiles.Length & " Yr)"
+            If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
+            cnnOLEDB.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;data source= " & CompDir & "\db.dds"
+            cnnOLEDB.Open()
+            cmdOLEDB.CommandText = "select min(fybegin) as minDate,max(fybegin) as maxDate ,name from companyinfo group by name"
+            cmdOLEDB.Connection = cnnOLEDB
+            Dim dr As OleDbDataReader = cmdOLEDB.ExecuteReader
+            While dr.Read
+                Dim itemarray(3) As String
+                Dim jk As Integer = 2
+                itemarray(0) = dr(2).ToString
+                itemarray(1) = Path.GetFileName(CompDir)
+                Dim fy1 As String = Format(CDate(dr(0).ToString), "yyyy")
+                Dim fy2 As String = Val(Format(CDate(dr(1).ToString), "yyyy")) + 1
+                If EnableFinacialYear.Checked Then itemarray(jk) = fy1 & "-" & fy2 & " (" & Val(fy2) - Val(fy1) & " Yr)" : jk = jk + 1
+                itemarray(jk) = Format(DirectorySize(New DirectoryInfo(CompDir), True) / 1048576, "0.0")
+                Dim itm As ListViewItem = New ListViewItem(itemarray)
+                itm.Tag = itemarray(0) & ";" & itemarray(1) & ";" & finyear & ";"
+                ListView1.Items.Add(itm)
+            End While
+            dr.Close()
+        Next
+        If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
+    End Sub
+
+    ''' <summary>
+    ''' itemcoll holds the selected row's Tag parts: name, code and finyear.
+    ''' </summary>
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count > 0 Then itemcoll = Split(ListView1.SelectedItems(0).Tag, ";")
+    End Sub
+
+    ''' <summary>
+    ''' Opens the selected company: its company database and latest year database become the open
+    ''' pair, after the year file's lock is matched for Access. A company still without users must
+    ''' save its super user first, as a new one does; one whose super user has login security (B1)
+    ''' asks for a user through frmCopyMasterConfig2; otherwise the super user is taken. Once open,
+    ''' the latest year, the company details and the configuration are loaded as a change of year
+    ''' and a settings save load them, and the form closes; frmMain's Activated then shows the
+    ''' company. Backing out of the login leaves the company closed and the list open.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        C_CI.DeActiveDatase()
+        CurrentCompOpen = False
+        CurrentName = itemcoll(0)
+        CurrentCompCode = itemcoll(1)
+        tmpSelectCompCode = itemcoll(1)
+        Dim HasUser As Boolean
+        If KP_Model = vbNullString Or KP_Model = "Acc_Model" Then
+            CurrentDataPath = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString)
+            DBFY = "db" & Mid(itemcoll(2), 1, 4) & ".dds"
+            DatabaseFullPath = CurrentDataPath & "\" & CurrentCompCode & "\" & DBFY
+            If checklockuser("\" & DBFY) = False Then
+                CompInfo.YesNoClick = 0
+                frmMsgOk.MsgImg.Image = My.Resources.cry
+                frmMsgOk.lblTitle.Text = "Invalid !"
+                frmMsgOk.lblMsg.Text = "The data of this company is not valid."
+                frmMsgOk.ShowDialog(Me)
+                frmMsgOk.Dispose()
+                Exit Sub
+            End If
+            HasUser = CheckSuperPassAccess()
+            C_CI.ActiveDatase("Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data source = " & CurrentDataPath & "\" & CurrentCompCode & "\db.dds", "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data source = " & DatabaseFullPath, "Acc_Model")
+        Else
+            DBFY = "Dollar" & CurrentCompCode & "_db" & Mid(itemcoll(2), 1, 4)
+            DatabaseFullPath = DBFY
+            HasUser = CheckSuperPassSQL()
+            Dim SqlConnString As String = "Provider=SQLOLEDB; Data Source=" & Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetServer", vbNullString) & " ; User ID=" & Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetUser", vbNullString) & "; Password=" & Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetPassword", vbNullString) & "; Trusted_Connection=no; Initial Catalog="
+            C_CI.ActiveDatase(SqlConnString & "Dollar" & CurrentCompCode & "_db", SqlConnString & DBFY, "SQL_Model")
+        End If
+        If HasUser = False Then
+            CurrentCompOpen = True
+            SecurityPassword = True
+            frmSuperUser.lblTitle.Text = "( Company - " & CurrentName & " )"
+            frmSuperUser.ShowDialog(Me)
+            frmSuperUser.Dispose()
+        Else
+            Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("SELECT [Name],UT,B1,PromptBackup,EnforceBackup,MondayBackup,TuesdayBackup,WednesdayBackup,ThrusdayBackup,FridayBackup,SaturdayBackup,SundayBackup FROM UserControl where SuperUser <> 0", 0)
+            SecurityPassword = Rs.EOF OrElse CBool(Rs.Fields("B1").Value)
+            If SecurityPassword Then
+                frmCopyMasterConfig2.ShowDialog(Me)
+                frmCopyMasterConfig2.Dispose()
+            Else
+                CurrentUser = Rs.Fields("Name").Value : UserType = Rs.Fields("UT").Value
+                CurrentUserPromptBackup = Rs.Fields("PromptBackup").Value : CurrentUserEnforceBackup = Rs.Fields("EnforceBackup").Value
+                CurrentUserBackUp_Mon = Rs.Fields("MondayBackup").Value & "" : CurrentUserBackUp_Tue = Rs.Fields("TuesdayBackup").Value & ""
+                CurrentUserBackUp_Wed = Rs.Fields("WednesdayBackup").Value & "" : CurrentUserBackUp_Thu = Rs.Fields("ThrusdayBackup").Value & ""
+                CurrentUserBackUp_Fri = Rs.Fields("FridayBackup").Value & "" : CurrentUserBackUp_Sat = Rs.Fields("SaturdayBackup").Value & ""
+                CurrentUserBackUp_Sun = Rs.Fields("SundayBackup").Value & ""
+                CurrentCompOpen = True
+            End If
+        End If
+        If CurrentCompOpen = False Then C_CI.DeActiveDatase() : Exit Sub
+        Select Case Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "Edition", Nothing)
+            Case "Nano_Edition" : CurrentEdition = NANO_Edition
+            Case "Basic_Edition" : CurrentEdition = Basic_Edition
+            Case "ERP_Edition" : CurrentEdition = ERP_Edition
+            Case "Premium_Edition" : CurrentEdition = PREMIMUM_Edition
+            Case Else : CurrentEdition = STANDARD_Edition
+        End Select
+        LoadDetails = "FY" & C_EQ.RunSqlQueryReturn("SELECT max(SrNo) as maxsrno FROM CompanyInfo", 0).Fields("maxsrno").Value
+        CompanyInfoVij = LoadCompanyInfoVij()
+        LastCheckDate = CompanyInfoVij.BooksFrom
+        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+        If CompanyInfoVij.NepaliCompany Then
+            C_DB.NepaliDatabase("")
+            Dim NepaliRS As ADODB.Recordset = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+            If NepaliRS.RecordCount > 0 Then CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+        End If
+        ConfAcctVij = C_Config.LoadConfigAccount()
+        ConfDefaultInfoVij = C_Config.LoadConfigDefaultInfo()
+        ConfGeneralVij = C_Config.LoadConfigGeneral()
+        ConfGSTVij = C_Config.LoadConfigGSTInfo()
+        ConfTDSTCSVij = C_Config.LoadConfigTDSTCS()
+        ConfInventoryVij = C_Config.LoadConfigInventory()
+        ConfWarningVij = C_Config.LoadConfigWarningAlarm()
+        ConfAccMasterOpnFldVij = C_Config.LoadConfigMasterAccountOpnFld()
+        ConfItmMasterOpnFldVij = C_Config.LoadConfigMasterItemOpnFld()
+        ConfMCMasterOpnFldVij = C_Config.LoadConfigMasterMCOpnFld()
+        ConfContactMasterOpnFldVij = C_Config.LoadConfigMasterContactOpnFld()
+        ConfAccSlabVij = C_Config.LoadConfigAccountSlab()
+        ConfItmSlabVij = C_Config.LoadConfigItemSlab()
+        ConfReportFontSizeVij = C_Config.LoadConfigReportFontSize()
+        ConfLoyalityPointsVij = C_Config.LoadConfigLoyalityPoint()
+        C_MConfig.LoadConfiguration()
+        C_AccVchUdt.LoadConfiguration()
+        loadData2()
+        Me.Close()
+    End Sub
+
+    ''' <summary>
     ''' KeyPreview is set on the form, so Escape closes it from any control.
     ''' </summary>
     Private Sub frmOpenComp_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown

@@ -142,4 +142,41 @@ Public Class frmSeriesMenu
 
     End Sub
 
+    Private Sub frmSeriesMenu_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Label4_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' The series named in txtSeries becomes SelectVchSeriesCode. Without a SelectedNodeText the
+    ''' menu only picks the series; with one it opens the Add form of MasterVchType in that series,
+    ''' as the menus do for a type with a single series, and closes when the voucher form does.
+    ''' </summary>
+    Private Sub LoadSeletedSeries_Vch()
+        SelectVchSeriesCode = C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType)
+        If SelectVchSeriesCode = 0 Then txtSeries.Focus() : Exit Sub
+        If SelectedNodeText = "" Then Me.Close() : Exit Sub
+        Dim FrmVch As Object
+        Select Case MasterVchType
+            Case 14, 15, 16, 17, 18, 19 : FrmVch = New FrmAccountingVch : FrmVch.Vchtype = MasterVchType
+            Case 28, 29 : FrmVch = New frmGatePassInOut
+            Case 30 : FrmVch = New FrmWorkOrder
+            Case 35 : FrmVch = New frmVchPackingList
+            Case 36 : FrmVch = New frmPhysicalStkTaking
+            Case 42 : FrmVch = New frmJobCardCreation
+            Case Else : FrmVch = New frmInventryVch
+        End Select
+        If Not TypeOf FrmVch Is FrmAccountingVch Then FrmVch.InventryVchtype = MasterVchType
+        Dim Caption() As String = {CaptionFullSaleQuotation, CaptionFullSaleOrder, CaptionFullDeliveryNote, CaptionFullSales, CaptionFullSaleReturn, CaptionFullPurchaseQuotation, CaptionFullPurchaseOrder, CaptionFullMaterialReceiptNote, CaptionFullJobWorkTransfer, CaptionFullPurchase, CaptionFullPurchaseReturn, CaptionFullPurchaseRequisition, CaptionFullReceipt, CaptionFullPayment, CaptionFullJournal, CaptionFullContra, CaptionFullDebitNote, CaptionFullCreditNote, CaptionFullStockTransfer, CaptionFullStockJournal, CaptionFullProduction, CaptionFullUnassemble, CaptionFullStockVerification, CaptionFullPackingList, CaptionFullGatePassIn, CaptionFullGatePassOut, CaptionFullQCMaterialIn, CaptionFullQCMaterialOut, CaptionFullIndent, CaptionFullWorkOrder, CaptionFullJobCard, CaptionFullInterChallanIssue, CaptionFullInterChallanReceipt}
+        Dim i As Integer = Array.IndexOf(New Integer() {26, 12, 11, 9, 3, 27, 13, 4, 39, 2, 10, 32, 14, 19, 16, 15, 17, 18, 5, 8, 6, 7, 36, 35, 28, 29, 33, 34, 31, 30, 42, 40, 41}, MasterVchType)
+        ' KpBackScreen1 is Friend, which late binding cannot reach, so it is found by name.
+        Dim BackScreen As KPBackScreen = CType(FrmVch, Form).Controls("KpBackScreen1")
+        If i >= 0 Then BackScreen.lblTitle.Text = "Add " & Caption(i) & IIf(MasterVchType = 11 Or MasterVchType = 4, "", " Voucher")
+        BackScreen.lblTitleSeries.Text = "Series Name : " & txtSeries.TextBox1.Text
+        FrmVch.tmpSeriesName = txtSeries.TextBox1.Text
+        FrmVch.tmpSeriescode = SelectVchSeriesCode
+        FrmVch.ShowDialog(Me)
+        FrmVch.Dispose()
+        Me.Close()
+    End Sub
+
 End Class

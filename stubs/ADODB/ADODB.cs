@@ -190,11 +190,11 @@ namespace ADODB
                         var row = new object[Names.Count];
                         for (int i = 0; i < row.Length; i++) row[i] = JetSql.Value(r, i + first);
                         rows.Add(row);
-                        if (first == 1) ids.Add(r.GetInt64(0));
+                        if (first == 1) ids.Add(r.IsDBNull(0) ? throw new InvalidOperationException() : r.GetInt64(0));
                     }
                 }
             }
-            catch (SqliteException) when (table != null)
+            catch (Exception e) when (table != null && (e is SqliteException || e is InvalidOperationException))   // an aggregate over no rows has no rowid
             {
                 Names.Clear(); Types.Clear(); rows.Clear(); ids.Clear();
                 return Load(conn, sql, args, false);   // a view or a source without rowid: read-only

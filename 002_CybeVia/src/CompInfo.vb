@@ -30,6 +30,7 @@ Partial Module CompInfo
     Public LastCDate As Date
 
     Public CurrentUser As String
+    Public MasterTreeSetting(), TransTreeSetting() As String
     Public DBFY As String
     Public CurrentCompCode As String
     Public CurrentName As String

@@ -39,6 +39,54 @@ Partial Public Class frmCopyMasterConfig
     End Sub
 
     ''' <summary>
+    ''' itemcoll holds the selected row's Tag parts: name and code.
+    ''' </summary>
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count > 0 Then itemcoll = Split(ListView1.SelectedItems(0).Tag, ";")
+    End Sub
+
+    ''' <summary>
+    ''' Takes the selected company as the one frmCreateCompany copies from: its code, its latest year
+    ''' database in DatabaseFullPath (the last dbYYYY.dds of its folder, or Dollar&lt;code&gt;_dbYYYY)
+    ''' and its name in CurrentName, which the caller shows. It must be of this release and, for
+    ''' Access, its year file must match its lock. A company with users asks for one through
+    ''' frmCopyMasterConfig2, whose Quit clears the name, so that nothing is copied.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        tmpSelectCompCode = itemcoll(1)
+        Dim Valid As Boolean = CheckRelease()
+        If KP_Model = Nothing Or KP_Model = "Acc_Model" Then
+            Dim FYFiles() As String = Directory.GetFiles(CurrentDataPath & "\" & tmpSelectCompCode, "db2*.dds")
+            Array.Sort(FYFiles)
+            DatabaseFullPath = FYFiles(UBound(FYFiles))
+            Valid = Valid AndAlso checklockuser("\" & Path.GetFileName(DatabaseFullPath))
+        Else
+            conn2 = New SqlConnection(SqlDBConString)
+            conn2.Open()
+            cmd2 = New SqlCommand("select top 1 name from master.sys.databases where name like @Pattern order by name desc", conn2)
+            cmd2.Parameters.AddWithValue("@Pattern", "Dollar" & tmpSelectCompCode & "_db20%")
+            DatabaseFullPath = cmd2.ExecuteScalar() & ""
+            conn2.Close()
+        End If
+        If Not Valid Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.cry
+            frmMsgOk.lblTitle.Text = "Invalid !"
+            frmMsgOk.lblMsg.Text = "The data of this company is not valid for this release."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        CurrentName = itemcoll(0)
+        If If(KP_Model = Nothing Or KP_Model = "Acc_Model", CheckSuperPassAccess(), CheckSuperPassSQL()) Then
+            frmCopyMasterConfig2.ShowDialog(Me)
+            frmCopyMasterConfig2.Dispose()
+        End If
+        Me.Close()
+    End Sub
+
+    ''' <summary>
     ''' Escape closes the form from any child control because KeyPreview is set on the form.
     ''' </summary>
     Private Sub frmCopyMasterConfig_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -86,6 +134,38 @@ Partial Public Class frmCopyMasterConfig
 
     Private Sub DollarForm1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
+    End Sub
+
+    ''' <summary>
+    ''' Lists the companies to copy from: one COMP* folder of the data directory each, named in its
+    ''' db.dds. The Tag is "name;code;".
+    ''' </summary>
+    Private Sub frmCopyMasterConfig_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        lblDirServer.Text = "( Data Directory : " & CurrentDataPath & " )"
+        ListView1.Columns.Clear()
+        ListView1.Items.Clear()
+        ListView1.View = View.Details
+        ListView1.GridLines = True
+        ListView1.FullRowSelect = True
+        ListView1.Columns.Add("Company Name", 365, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Code", 100, HorizontalAlignment.Left)
+        If Len(CurrentDataPath) = 0 OrElse Not Directory.Exists(CurrentDataPath) Then MsgBox("Data Directory Not Set") : Exit Sub
+        For Each dir As String In Directory.GetDirectories(CurrentDataPath, "COMP*")
+            If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
+            cnnOLEDB.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0;Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;data source= " & dir & "\db.dds"
+            cnnOLEDB.Open()
+            cmdOLEDB.CommandText = "SELECT Name FROM CompanyInfo"
+            cmdOLEDB.Connection = cnnOLEDB
+            Dim CompName As String = ""
+            Dim rd As OleDbDataReader = cmdOLEDB.ExecuteReader()
+            If rd.Read Then CompName = rd(0).ToString
+            rd.Close()
+            Dim item As New ListViewItem(New String() {CompName, Path.GetFileName(dir)})
+            item.Tag = CompName & ";" & Path.GetFileName(dir) & ";"
+            ListView1.Items.Add(item)
+        Next
+        If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
+        If ListView1.Items.Count > 0 Then ListView1.Items(0).Selected = True : ListView1.Items(0).Focused = True
     End Sub
 
     Private Sub lblMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

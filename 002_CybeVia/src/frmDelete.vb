@@ -342,6 +342,39 @@ Public Class frmDelete
     End Sub
 
     ''' <summary>
+    ''' True when the selected company's UserControl (db.dds, or Dollar&lt;code&gt;_db by the
+    ''' StringModel rule) has a user of the typed name.
+    ''' </summary>
+    Private Function CheckUserExists() As Boolean
+        Dim StringModel As String = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", vbNullString)
+        Dim Cn As New ADODB.Connection
+        Cn.Open(If(StringModel = vbNullString Or StringModel = "Acc_Model", "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=<database-password>;Data source =  " & Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString) & "\" & tmpSelectCompCode & "\db.dds", "Provider=SQLOLEDB; Data Source=" & SetServer_CC & " ; Initial Catalog=Dollar" & tmpSelectCompCode & "_db; User ID=sa; Password=" & SetPassword_CC & "; Trusted_Connection=no"))
+        Dim Cmd As New ADODB.Command
+        Cmd.ActiveConnection = Cn
+        Cmd.CommandText = "SELECT Password FROM UserControl where [Name] = ?"
+        Cmd.Parameters.Append(Cmd.CreateParameter("Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, txtUserName.TextBox1.Text))
+        CheckUserExists = Not Cmd.Execute().EOF
+        Cn.Close()
+    End Function
+
+    ''' <summary>
+    ''' True when the typed password is the typed user's, compared in capitals as the delete itself
+    ''' compares it.
+    ''' </summary>
+    Private Function CheckPassAccess_Valid() As Boolean
+        Dim StringModel As String = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", vbNullString)
+        Dim Cn As New ADODB.Connection
+        Cn.Open(If(StringModel = vbNullString Or StringModel = "Acc_Model", "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=<database-password>;Data source =  " & Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString) & "\" & tmpSelectCompCode & "\db.dds", "Provider=SQLOLEDB; Data Source=" & SetServer_CC & " ; Initial Catalog=Dollar" & tmpSelectCompCode & "_db; User ID=sa; Password=" & SetPassword_CC & "; Trusted_Connection=no"))
+        Dim Cmd As New ADODB.Command
+        Cmd.ActiveConnection = Cn
+        Cmd.CommandText = "SELECT Password FROM UserControl where [Name] = ?"
+        Cmd.Parameters.Append(Cmd.CreateParameter("Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, txtUserName.TextBox1.Text))
+        Dim Rs As ADODB.Recordset = Cmd.Execute()
+        CheckPassAccess_Valid = Not Rs.EOF AndAlso UCase(txtPassword.TextBox1.Text) = UCase(DecryptPassword(Rs.Fields("Password").Value))
+        Cn.Close()
+    End Function
+
+    ''' <summary>
     ''' Index 0 of ListBox1 is the "--All Financial Years--" entry, so the loop starts at 1 and
     ''' drops only the year databases, each named Dollar&lt;code&gt;_db&lt;entry&gt;. The main
     ''' database is dropped afterwards, outside the loop.

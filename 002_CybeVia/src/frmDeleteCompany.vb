@@ -15,6 +15,86 @@ Partial Public Class frmDeleteCompany
         AddHandler ListView1.SelectedIndexChanged, AddressOf ListView1_SelectedIndexChanged
     End Sub
 
+    ''' <summary>
+    ''' Lists the companies, name and code as Select reads them: each COMP* folder of the data
+    ''' directory with its db.dds, or each DollarComp..._db database on the server (code Comp...),
+    ''' named in its CompanyInfo. The Tag is "name;code;".
+    ''' </summary>
+    Private Sub frmDeleteCompany_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112
+        Me.Width = ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+        KpBackScreen1.lblTitle.Text = "Delete Company"
+        KpBackScreen1.TopGrpBox.BackColor = Default_Form_TopColour
+        KpBackScreen1.BottomGrp.BackColor = Default_Form_TopColour
+        KpBackScreen1.LeftGrpBox.BackColor = Default_Form_BackScreen
+        KpBackScreen1.BackGroundScreen.BackColor = Default_Form_BackScreen
+        Me.BackColor = Default_Form_BackScreen
+        KP_Model = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", vbNullString)
+        ListView1.Columns.Add("Company Name", 375, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Code", 100, HorizontalAlignment.Left)
+        Dim Codes As New List(Of String)
+        Dim Cn As New ADODB.Connection
+        Cn.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        If KP_Model = vbNullString Or KP_Model = "Acc_Model" Then
+            Dim DataDir As String = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString)
+            lblDirServer.Text = "( Data Directory : " & DataDir & " )"
+            For Each CompDir As String In Directory.GetDirectories(DataDir & "\", "COMP*")
+                If File.Exists(CompDir & "\db.dds") Then Codes.Add(Path.GetFileName(CompDir))
+            Next
+        Else
+            lblDirServer.Text = "( Data at Server : " & SetServer_CC & " )"
+            Cn.Open("Provider=SQLOLEDB; Data Source=" & SetServer_CC & " ; Initial Catalog=master; User ID=sa; Password=" & SetPassword_CC & "; Trusted_Connection=no")
+            Dim Rs As ADODB.Recordset = Cn.Execute("select name from master.sys.databases where name like 'DollarComp%_db'")
+            Do While Not Rs.EOF
+                Codes.Add(Mid(Rs.Fields("name").Value, 7, Len(Rs.Fields("name").Value) - 9))
+                Rs.MoveNext()
+            Loop
+            Cn.Close()
+        End If
+        For Each Code As String In Codes
+            Cn.Open(If(KP_Model = vbNullString Or KP_Model = "Acc_Model", "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data source = " & Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString) & "\" & Code & "\db.dds", "Provider=SQLOLEDB; Data Source=" & SetServer_CC & " ; Initial Catalog=Dollar" & Code & "_db; User ID=sa; Password=" & SetPassword_CC & "; Trusted_Connection=no"))
+            Dim Itm As New ListViewItem(New String() {Cn.Execute("SELECT Name FROM CompanyInfo").Fields("Name").Value & "", Code})
+            Itm.Tag = Itm.Text & ";" & Code & ";"
+            ListView1.Items.Add(Itm)
+            Cn.Close()
+        Next
+        If ListView1.Items.Count > 0 Then ListView1.Items(0).Selected = True : ListView1.Items(0).Focused = True
+    End Sub
+
+    ''' <summary>
+    ''' itemcoll holds the selected row's Tag parts: name and code.
+    ''' </summary>
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count > 0 Then itemcoll = Split(ListView1.SelectedItems(0).Tag, ";")
+    End Sub
+
+    ''' <summary>
+    ''' True when the company's super user has no login security (B1 off), as one made with
+    ''' authentication N has; its delete then asks for no user name and password.
+    ''' </summary>
+    Private Function CheckUserWithoutPassword(ByVal CompCode As String) As Boolean
+        Dim Cn As New ADODB.Connection
+        Cn.Open(If(KP_Model = vbNullString Or KP_Model = "Acc_Model", "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data source = " & Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString) & "\" & CompCode & "\db.dds", "Provider=SQLOLEDB; Data Source=" & SetServer_CC & " ; Initial Catalog=Dollar" & CompCode & "_db; User ID=sa; Password=" & SetPassword_CC & "; Trusted_Connection=no"))
+        Dim Rs As ADODB.Recordset = Cn.Execute("SELECT B1 FROM UserControl where SuperUser <> 0")
+        CheckUserWithoutPassword = Not Rs.EOF AndAlso Not CBool(Rs.Fields("B1").Value)
+        Cn.Close()
+    End Function
+
+    ''' <summary>
+    ''' True when the company has more than one financial year, one CompanyInfo row each.
+    ''' </summary>
+    Private Function CheckMultiFy(ByVal CompCode As String) As Boolean
+        Dim Cn As New ADODB.Connection
+        Cn.Open(If(KP_Model = vbNullString Or KP_Model = "Acc_Model", "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data source = " & Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString) & "\" & CompCode & "\db.dds", "Provider=SQLOLEDB; Data Source=" & SetServer_CC & " ; Initial Catalog=Dollar" & CompCode & "_db; User ID=sa; Password=" & SetPassword_CC & "; Trusted_Connection=no"))
+        CheckMultiFy = Cn.Execute("SELECT count(*) FROM CompanyInfo").Fields(0).Value > 1
+        Cn.Close()
+    End Function
+
     Private Sub frmDeleteCompany_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
     End Sub
 

@@ -7,6 +7,57 @@ Public Class frmSuperUser
         AddHandler cmdSave.Click, AddressOf cmdSave_Click
     End Sub
 
+    ''' <summary>
+    ''' Saves the super user in UserControl of the company database: SuperUser -1, type Admin (UT 2),
+    ''' login security on (B1), the password encrypted in capitals as the logins compare it, and every
+    ''' right granted but the restrictions frmChangePassword also leaves off (C1 as frmUsers writes
+    ''' it). The user then works in the company, and the approvals are put in the user's name.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim Msg As String = ""
+        Dim Cmd As New ADODB.Command
+        If GALRAZO.GlobalConntion.KP_Conn.State = 0 Then GALRAZO.GlobalConntion.KP_Conn.Open()
+        Cmd.ActiveConnection = GALRAZO.GlobalConntion.KP_Conn
+        Cmd.CommandText = "SELECT [Name] FROM UserControl WHERE [Name] = ?"
+        Cmd.Parameters.Append(Cmd.CreateParameter("Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, txtUserName.TextBox1.Text))
+        If Len(Trim(txtUserName.TextBox1.Text)) = 0 Then
+            Msg = "User Name is Blank. "
+        ElseIf Len(Trim(txtPassword.TextBox1.Text)) = 0 Then
+            Msg = "Password Name is Blank. "
+        ElseIf txtPassword.TextBox1.Text <> txtRecheck.TextBox1.Text Then
+            Msg = "Password does not match with Recheck Password."
+        ElseIf Not Cmd.Execute().EOF Then
+            Msg = "User Name Already Exists."
+        End If
+        If Msg <> "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = Msg
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtUserName.Focus()
+            Exit Sub
+        End If
+        Dim C1 As String = "Æ"
+        For i As Integer = 1 To 6000
+            C1 = C1 & "M" & i & IIf(InStr(",2301,2302,2305,2306,2313,2314,2316,2317,", "," & i & ",") > 0, "F", "T") & "Æ"
+        Next
+        Cmd = New ADODB.Command
+        Cmd.ActiveConnection = GALRAZO.GlobalConntion.KP_Conn
+        Cmd.CommandText = "Insert into UserControl ([Name],[SuperUser],[Password],[C1],[UT],[VchSeriesGrp],[MasterGrp],[SrNo],[B1],[PromptBackup],[EnforceBackup],[MondayBackup],[TuesdayBackup],[WednesdayBackup],[ThrusdayBackup],[FridayBackup],[SaturdayBackup],[SundayBackup]) Values (?,-1,?,?,2,0,0,?,-1,0,0,0,0,0,0,0,0,0)"
+        For Each P As Object In New Object() {txtUserName.TextBox1.Text, EncryptPassword(UCase(txtPassword.TextBox1.Text)), C1, Val(C_EQ.RunSqlQueryReturn("SELECT Max([SrNo]) as MaxNo FROM UserControl", 0).Fields("MaxNo").Value & "") + 1}
+            Cmd.Parameters.Append(Cmd.CreateParameter("", Value:=P))
+        Next
+        Cmd.Execute()
+        CurrentUser = txtUserName.TextBox1.Text
+        UserType = 2
+        CurrentUserPromptBackup = False : CurrentUserEnforceBackup = False
+        MasterVoucherApproval(CurrentUser)
+        tmpCloseActive = True
+        Me.Close()
+    End Sub
+
     Private Sub MasterVoucherApproval(ByVal CurrentUser As String)
         Dim strQry As String
         ' This update has no WHERE clause, so every row of MasterVchApproval gets T1 set to this

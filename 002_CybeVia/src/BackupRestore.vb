@@ -11,6 +11,30 @@ Partial Public Class BackupRestore
         End If
     End Sub
 
+    ''' <summary>
+    ''' The restore column's Browse: the backup file picked becomes the path the restore handlers
+    ''' read from lblTitle.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim fileDlg As New OpenFileDialog
+        If fileDlg.ShowDialog(Me) = DialogResult.OK Then lblTitle.Text = fileDlg.FileName
+    End Sub
+
+    ''' <summary>
+    ''' As the Access backup, for the two SQL Server databases named in KpTextBox1 and KpTextBox2,
+    ''' closed into the folder chosen with Browse.
+    ''' </summary>
+    Private Sub cmdSqlBackup_Click(sender As Object, e As EventArgs) Handles cmdSqlBackup.Click
+        Dim pvtConnI As MDConvertDB.C_Connection = New MDConvertDB.C_Connection()
+        Dim ln As String
+        If (pvtConnI.StartBackupRestore(ln, "") = 1) Then
+            MsgBox(pvtConnI.CreateSQLBackup("dbhost.example\SQLSERVER1", "sa", "YOUR_SQL_PASSWORD", KpTextBox1.TextBox1.Text, "YOUR_BACKUP_PASSWORD"), MsgBoxStyle.OkOnly, 1)
+            MsgBox(pvtConnI.CreateSQLBackup("dbhost.example\SQLSERVER1", "sa", "YOUR_SQL_PASSWORD", KpTextBox2.TextBox1.Text, "YOUR_BACKUP_PASSWORD"), MsgBoxStyle.OkOnly, 2)
+            pvtConnI.CloseBackup(lblTitle.Text, ln)
+        End If
+        MsgBox(ln, MsgBoxStyle.OkOnly, Nothing)
+    End Sub
+
     Private Sub BackupRestore_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' This clears the designer's prompt text, so that text is never passed as a path; until
         ' Browse is used, the path is an empty string.

@@ -74,6 +74,71 @@ Partial Public Class FrmBarCodeDesigner
         txtImg.Visible = True
     End Sub
 
+    ''' <summary>
+    ''' Clear All: after a Yes, every label on the design area and its record go, and the label
+    ''' buttons wait for a new label as at the start.
+    ''' </summary>
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.Question
+        frmMsgYesNo.lblTitle.Text = "Clear All !"
+        frmMsgYesNo.lblMsg.Text = "Do you want to remove all labels ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick <> 1 Then Exit Sub
+        PictureBox4.Controls.Clear()
+        InitialClasBrcde()
+        i = 0
+        GroupBox1.Enabled = False
+        Button2.Enabled = False
+        Button4.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' Config. Composite Structure: FrmComposite for this design's data source; spreadsheet
+    ''' designs pick spreadsheet columns (P_R1 = 2).
+    ''' </summary>
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        Dim Frm As New FrmComposite
+        Frm.P_BaCdeType = P_BaCdeType
+        Frm.P_R1 = If(P_PickBrCde = "Excel Sheet", 2, 1)
+        Frm.ShowDialog(Me)
+        Frm.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Enter on the selected label's Y/N options stores them in its record (what ConvertLblIn
+    ''' saves); each option's own setting shows only for "Y".
+    ''' </summary>
+    Private Sub txtRotation_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRotation.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        P_BarLabels(SelectedButn).ApplyRotation = txtRotation.TextBox1.Text
+        lblAngel.Visible = txtRotation.TextBox1.Text = "Y" : txtAngel.Visible = lblAngel.Visible
+    End Sub
+
+    Private Sub txtBarcodeCoding_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBarcodeCoding.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        P_BarLabels(SelectedButn).EnableBarcodeCoding = txtBarcodeCoding.TextBox1.Text
+        cmdbarcodecoding.Visible = txtBarcodeCoding.TextBox1.Text = "Y"
+    End Sub
+
+    Private Sub KpTextBox11_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpTextBox11.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        P_BarLabels(SelectedButn).ApplyFormula = KpTextBox11.TextBox1.Text
+        Button11.Visible = KpTextBox11.TextBox1.Text = "Y"
+    End Sub
+
+    ''' <summary>
+    ''' The data field (or spreadsheet column for Excel designs) picked for the selected label.
+    ''' </summary>
+    Private Sub KpListBox2_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpListBox2.Text_Change
+        If P_PickBrCde = "Excel Sheet" Then
+            P_BarLabels(SelectedButn).ExcelColumn = KpListBox2.TextBox1.Text
+        Else
+            P_BarLabels(SelectedButn).Value = KpListBox2.TextBox1.Text
+        End If
+    End Sub
+
     Private Sub KpListBox3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListBox3.Load
         KpListBox3.ListBox1.Items.Clear()
         KpListBox3.ListBox1.Items.Add("Simple")

@@ -23,6 +23,14 @@ Public Class FrmBarcodeRestore
         Me.Dispose()
     End Sub
 
+    ''' <summary>Browse for the barcode backup file (DollarBarcodeFormat.ini).</summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim fileDlg As New OpenFileDialog
+        fileDlg.Filter = "Barcode Backup (DollarBarcodeFormat.ini)|DollarBarcodeFormat.ini|All files (*.*)|*.*"
+        If fileDlg.ShowDialog(Me) = DialogResult.OK Then TextBox1.Text = fileDlg.FileName
+        TextBox1.Focus()
+    End Sub
+
     Private Sub cmdrestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdrestore.Click
         Dim DirExists As Boolean = My.Computer.FileSystem.DirectoryExists(Microsoft.VisualBasic.Left(TextBox1.Text, Math.Max(TextBox1.Text.Length - 23, 0)))
         ' The path must end with the 23-character file name DOLLARBARCODEFORMAT.INI, in any letter

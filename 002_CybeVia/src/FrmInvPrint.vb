@@ -50,6 +50,17 @@ Partial Public Class FrmInvPrint
     Private Sub FrmInvPrint_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
     End Sub
 
+    ''' <summary>Builds the grid and lists the barcode label formats (masters of type 1101).</summary>
+    Private Sub FrmInvPrint_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Call Setgrid()
+        Dim P_Recordset As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select name From master1 Where MasterType=1101 Order By Name", 1)
+        KpListDefault1.ListBox1.Items.Clear()
+        While P_Recordset.EOF = False
+            KpListDefault1.ListBox1.Items.Add(P_Recordset.Fields("Name").Value)
+            P_Recordset.MoveNext()
+        End While
+    End Sub
+
     ''' <summary>
     ''' KeyPreview is on, so these keys reach the form even while a child control has focus.
     ''' </summary>

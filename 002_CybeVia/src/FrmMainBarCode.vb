@@ -23,6 +23,20 @@ Public Class FrmMainBarCode
         Dispose()
     End Sub
 
+    Private Sub FrmMainBarCode_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Call ShowList()
+    End Sub
+
+    ''' <summary>Lists the barcode label formats (masters of type 1101) by name.</summary>
+    Private Sub ShowList()
+        Dim P_Recordset As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select name From master1 Where MasterType=1101 Order By Name", 1)
+        txtFormatName.ListBox1.Items.Clear()
+        While P_Recordset.EOF = False
+            txtFormatName.ListBox1.Items.Add(P_Recordset.Fields("Name").Value)
+            P_Recordset.MoveNext()
+        End While
+    End Sub
+
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dispose()
     End Sub

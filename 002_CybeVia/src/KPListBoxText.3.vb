@@ -135,6 +135,28 @@ Partial Public Class KPListBoxText
         ' Re-raised with the inner text box as sender, not this control.
         RaiseEvent Text_Change(sender, e)
     End Sub
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
+        RaiseEvent Text_KeyPress(sender, e)
+        If TextListLocked = TextListLocked.LockTrue Then e.Handled = True : Exit Sub
+        If e.KeyChar = ChrW(13) Then
+            ' Enter takes the highlighted list entry, closes the list and validates the box.
+            e.Handled = True
+            If LBI.Visible = True And LBI.ListBox1.SelectedIndex >= 0 Then TextBox1.Text = LBI.ListBox1.Text
+            LBI.Visible = False : LBA.Visible = False
+            ValidTextbox = True
+            RaiseEvent Text_Validate(sender, e)
+            If StopValidListAfterEnter Then StopValidListAfterEnter = False Else SendKeys.Send("{TAB}")
+        ElseIf Not Char.IsControl(e.KeyChar) Then
+            ' Typing moves the list to the first entry starting with the text typed so far.
+            Dim I As Integer = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar)
+            If I >= 0 Then LBI.Visible = True : LBI.ListBox1.SelectedIndex = I
+        End If
+    End Sub
+    Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
+        LBI.Visible = False : LBA.Visible = False
+        ' Leaving without Enter still lets the host check what was typed.
+        If Not ValidTextbox Then RaiseEvent TextLostFocus_Validate(sender, e)
+    End Sub
     Private Function CallConfigSetting(ByVal P_String As String)
         Dim PrintF As New GALRAZO.PrintFuntions()
         P_String = Replace(P_String, "{", "")

@@ -94,6 +94,55 @@ Public Class KPListDefault
         Me.ListBox1.Height = Me.Height - 28
     End Sub
 
+    Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
+        ' Up and Down step through the open list; Enter copies the highlighted entry before the host sees it.
+        If ListBox1.Visible And (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down) Then
+            If e.KeyCode = Keys.Up And ListBox1.SelectedIndex > 0 Then ListBox1.SelectedIndex -= 1
+            If e.KeyCode = Keys.Down And ListBox1.SelectedIndex < ListBox1.Items.Count - 1 Then ListBox1.SelectedIndex += 1
+            e.Handled = True : Exit Sub
+        End If
+        If e.KeyCode = Keys.Enter And ListBox1.Visible And ListBox1.SelectedIndex >= 0 Then TextBox1.Text = ListBox1.Text
+        RaiseEvent Text_KeyDown(sender, e)
+    End Sub
+
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
+        If e.KeyChar = ChrW(13) Then
+            e.Handled = True
+            ListBox1.Visible = False : Me.Height = TextBox1.Height + 2
+            RaiseEvent Text_Validate(sender, e)
+            SendKeys.Send("{TAB}")
+        ElseIf TextListDefLocke = TextListDefLock.LockTrue Then
+            e.Handled = True
+        ElseIf LoadListOnly And Not Char.IsControl(e.KeyChar) Then
+            ' Only list entries can be entered: the typed prefix picks the first matching entry.
+            e.Handled = True
+            Dim P_Typed As String = Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar
+            Dim I As Integer = ListBox1.FindString(P_Typed)
+            If I >= 0 Then
+                ListBox1.SelectedIndex = I : TextBox1.Text = ListBox1.Text
+                TextBox1.SelectionStart = Len(P_Typed) : TextBox1.SelectionLength = Len(TextBox1.Text) - Len(P_Typed)
+            End If
+        End If
+    End Sub
+
+    Private Sub TextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyUp
+        ' Emptying the box opens the list again, as on focus.
+        If Len(TextBox1.Text) = 0 And TextListDefLocke = TextListDefLock.LockFalse And Not ListBox1.Visible Then
+            ListBox1.Visible = True
+            If ListHeight < 82 Then Me.Height = 81 Else Me.Height = ListHeight
+        End If
+    End Sub
+
+    Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
+        ListBox1.Visible = False : Me.Height = TextBox1.Height + 2
+        Me.TextBox1.BackColor = Color.White
+        RaiseEvent Text_LostFocus(sender, e)
+    End Sub
+
+    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+        RaiseEvent Text_Change(sender, e)
+    End Sub
+
     Private Sub ListBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.LostFocus
         ' Leaving the list always clears CompInfo.EnterKey_NotValid.
         CompInfo.EnterKey_NotValid = False

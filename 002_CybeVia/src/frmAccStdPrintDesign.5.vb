@@ -119,6 +119,66 @@ Partial Public Class frmAccStdPrintDesign
     End Sub
 
     ''' <summary>
+    ''' Saves the setting the form shows (SaveConfigPrint) after the usual question, then closes.
+    ''' </summary>
+    Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
+        CompInfo.YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Save this Print Setting ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If CompInfo.YesNoClick = 0 Then Exit Sub
+        SaveConfigPrint()
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The default header is the company's own details, as Create Company first writes them.
+    ''' </summary>
+    Private Sub CmdDefHeader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDefHeader.Click
+        With NewGlobalConstant.CompanyInfoIxdatix
+            txtTopLeftCaption.TextBox1.Text = "GST No : " & .GSTIN
+            txtCompanyName.TextBox1.Text = .Name
+            txtAdd1.TextBox1.Text = .Add1 & " " & .Add2
+            txtAdd2.TextBox1.Text = .Add3 & " " & .Add4
+            txtMobile.TextBox1.Text = "Tel. No. : " & .TelNo & "," & .Fax & " . Email ID : " & .Email
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The Logo Path and footer Path buttons put the image file picked into their row's path box.
+    ''' </summary>
+    Private Sub cmdLogoBrowse1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogoBrowse1.Click, cmdLogoBrowse2.Click, Button13.Click, Button14.Click, Button15.Click, Button16.Click, Button17.Click
+        Dim PathBoxes() As KPTextBox = {txtLogoPath1, txtLogoPath2, txtFooterLogoPath1, txtFooterLogoPath2, txtFooterLogoPath3, txtFooterLogoPath4, txtFooterLogoPath5}
+        Dim Idx As Integer = Array.IndexOf(New Object() {cmdLogoBrowse1, cmdLogoBrowse2, Button13, Button14, Button15, Button16, Button17}, sender)
+        Dim Dlg As New OpenFileDialog
+        Dlg.Filter = "Image files (*.jpg;*.jpeg;*.bmp;*.png;*.gif)|*.jpg;*.jpeg;*.bmp;*.png;*.gif"
+        If Dlg.ShowDialog(Me) = DialogResult.OK Then PathBoxes(Idx).TextBox1.Text = Dlg.FileName
+    End Sub
+
+    Private Sub CmdDefFooter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDefFooter.Click
+        ' The default terms and signature lines, as in frmStandardPrintDesign.
+        txtFooterTerms1.TextBox1.Text = "E.& O.E."
+        txtFooterTerms2.TextBox1.Text = "1. Goods once sold will not be taken back."
+        txtFooterTerms3.TextBox1.Text = "2. Interest 18% p.a. will be charged if the payment"
+        txtFooterTerms4.TextBox1.Text = "is not made with in the stipulated time."
+        txtFooterTerms5.TextBox1.Text = "3. Subject to Chandigarh Jurisdiction only."
+        txtFooterSign1.TextBox1.Text = "For " & NewGlobalConstant.CompanyInfoIxdatix.PrintName
+        txtFooterSign2.TextBox1.Text = "Authorised Signatory"
+    End Sub
+
+    Private Sub KpTextBox13_Text_Change(sender As Object, e As EventArgs) Handles KpTextBox13.Text_Change
+        ' The bill-by-bill level is asked only while bill-by-bill details are printed (B48).
+        txtBillByBillLevel.Visible = KpTextBox13.TextBox1.Text = "Y"
+    End Sub
+
+    Private Sub frmAccStdPrintDesign_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        ' Marks the end of loading, as the other print designers do.
+        FirstTimeActive = True
+    End Sub
+
+    ''' <summary>
     ''' Delegates so that this button saves exactly as CmdSave does.
     ''' </summary>
     Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click

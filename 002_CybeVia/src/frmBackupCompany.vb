@@ -44,6 +44,45 @@ Partial Public Class frmBackupCompany
     End Sub
 
     ''' <summary>
+    ''' Lists the companies of the data directory (one COMP* folder each, named in its db.dds). The
+    ''' Tag is "name;code;finyear;" with finyear "2023-2024" from the latest db20yy.dds, as Enter reads it.
+    ''' </summary>
+    Private Sub frmBackupCompany_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim SetDataDir As String = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing)
+        lblDirServer.Text = "( Data Directory : " & SetDataDir & " )"
+        ListView1.Columns.Clear()
+        ListView1.Items.Clear()
+        ListView1.View = View.Details
+        ListView1.GridLines = True
+        ListView1.FullRowSelect = True
+        ListView1.Columns.Add("Company Name", 365, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Code", 100, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Fin. Year", 120, HorizontalAlignment.Right)
+        If Len(SetDataDir) = 0 OrElse Not Directory.Exists(SetDataDir) Then MsgBox("Data Directory Not Set") : Exit Sub
+        For Each dir As String In Directory.GetDirectories(SetDataDir, "COMP*")
+            If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
+            cnnOLEDB.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0;Jet OLEDB:Database Password=<database-password>;data source=" & dir & "\db.dds"
+            cnnOLEDB.Open()
+            cmdOLEDB.CommandText = "SELECT Name FROM CompanyInfo"
+            cmdOLEDB.Connection = cnnOLEDB
+            Dim CompName As String = ""
+            Dim reader2 As OleDbDataReader = cmdOLEDB.ExecuteReader()
+            If reader2.Read Then CompName = reader2(0).ToString
+            reader2.Close()
+            Dim LastFY As Integer = 0
+            For Each fi As String In Directory.GetFiles(dir, "db2*.dds")
+                If Val(Replace(Path.GetFileNameWithoutExtension(fi), "db", "")) > LastFY Then LastFY = Val(Replace(Path.GetFileNameWithoutExtension(fi), "db", ""))
+            Next
+            Dim FinYear As String = LastFY & "-" & (LastFY + 1)
+            Dim item As New ListViewItem(New String() {CompName, Path.GetFileName(dir), FinYear})
+            item.Tag = CompName & ";" & Path.GetFileName(dir) & ";" & FinYear & ";"
+            ListView1.Items.Add(item)
+        Next
+        If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
+        If ListView1.Items.Count > 0 Then ListView1.Items(0).Selected = True : ListView1.Items(0).Focused = True
+    End Sub
+
+    ''' <summary>
     ''' KeyPreview is on, so Escape closes the form even while the list has focus.
     ''' </summary>
     Private Sub frmBackupCompany_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

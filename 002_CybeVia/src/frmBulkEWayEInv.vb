@@ -13,6 +13,88 @@ Partial Public Class frmBulkEWayEInv
 
     End Sub
 
+    ''' <summary>
+    ''' ReportFilters: 0 and 1 the period (dd-MM-yyyy), 2 the kind. The shortcut captions are the
+    ''' texts KpBackScreen1_ShortCutId acts on.
+    ''' </summary>
+    Private Sub frmBulkEWayEInv_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        KpBackScreen1.frm = Me
+        KpBackScreen1.lblTitle.Text = "Bulk " & ReportFilters(2)
+        Lbl_Header2.Text = NewGlobalConstant.CompanyInfoIxdatix.Name
+        Lbl_Header3.Text = ReportFilters(2)
+        Lbl_Header4.Text = "From " & ReportFilters(0) & " To " & ReportFilters(1)
+        Lbl_Header5.Text = ""
+        Dim P_Kind As String = ReportFilters(2)
+        If P_Kind = "Both" Then P_Kind = "Both Bill"
+        Dim P_Short() As String = {"F4-Transport Details", "Print Invoices", If(ReportFilters(2) = "Both", "Check Both Details", ReportFilters(2) & " Details"), "F2-Auto " & ReportFilters(2), "F2-" & ReportFilters(2) & " JSON", "F2-" & ReportFilters(2) & " Excel", "Print " & P_Kind}
+        Dim P_Lbl() As Label = {KpBackScreen1.lbl_Short1, KpBackScreen1.lbl_Short2, KpBackScreen1.lbl_Short3, KpBackScreen1.lbl_Short4, KpBackScreen1.lbl_Short5, KpBackScreen1.lbl_Short6, KpBackScreen1.lbl_Short7}
+        For I As Integer = 0 To P_Lbl.Length - 1
+            P_Lbl(I).Text = P_Short(I) : P_Lbl(I).Visible = True
+        Next
+        MastList.CheckBoxes = True
+        MastList.Columns.Add("Date", 100)
+        MastList.Columns.Add("Vch No.", 120)
+        MastList.Columns.Add("Voucher Type", 150)
+        MastList.Columns.Add("Party", 330)
+        MastList.Columns.Add("Amount", 130, HorizontalAlignment.Right)
+        MastList.Columns.Add(If(ReportFilters(2) = "E-Invoice", "IRN", "E-Way Bill No."), 230)
+    End Sub
+
+    Private Sub frmBulkEWayEInv_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        ' The list is filled on the first activation only; the shortcut handler reloads it after each action.
+        If firsttimeActivate Then Exit Sub
+        firsttimeActivate = True
+        If ReportFilters(2) = "E-Way Bill" Then
+            LoadEwayBill()
+        ElseIf ReportFilters(2) = "E-Invoice" Then
+            LoadEInvoice()
+        ElseIf ReportFilters(2) = "Both" Then
+            LoadBoth()
+        End If
+    End Sub
+
+    Private Sub LoadEwayBill()
+        LoadVouchers(True, False, "EWayBillNo")
+    End Sub
+
+    Private Sub LoadEInvoice()
+        LoadVouchers(False, True, "EInvIRN")
+    End Sub
+
+    Private Sub LoadBoth()
+        LoadVouchers(True, True, "EWayBillNo")
+    End Sub
+
+    ''' <summary>
+    ''' Lists the period's vouchers whose transport details ask for an e-way bill and/or an e-invoice.
+    ''' Each row's Tag is "vchcode;vchtype;seriescode", as the shortcut handler splits it.
+    ''' </summary>
+    Private Sub LoadVouchers(ByVal P_EWay As Boolean, ByVal P_EInv As Boolean, ByVal P_DocField As String)
+        Dim mCmd As New ADODB.Command
+        mCmd.ActiveConnection = CompInfo.KP_Conn
+        mCmd.CommandText = "select t1.vchcode,t1.vchtype,t1.seriescode,t1.dated,t1.vchno,t1.amount,(select Name from Master1 where Code=t1.v1) as Party,vt.ewayrequire,vt.EwayInvRequire,vt." & P_DocField & " as DocNo from Tran1 as t1 inner join VchTransport as vt on vt.vchcode=t1.vchcode where t1.dated >= ? and t1.dated <= ? order by t1.dated,t1.vchno"
+        mCmd.Parameters.Append(mCmd.CreateParameter("FromDate", Value:=Date.ParseExact(ReportFilters(0), "dd-MM-yyyy", Nothing)))
+        mCmd.Parameters.Append(mCmd.CreateParameter("ToDate", Value:=Date.ParseExact(ReportFilters(1), "dd-MM-yyyy", Nothing)))
+        Dim Rs As ADODB.Recordset = mCmd.Execute()
+        MastList.Items.Clear()
+        CheckBox1.Checked = False
+        Do While Not Rs.EOF
+            Dim P_Way As Boolean = Val(Rs.Fields("ewayrequire").Value & "") <> 0 Or UCase(Rs.Fields("ewayrequire").Value & "") = "TRUE"
+            Dim P_Inv As Boolean = Val(Rs.Fields("EwayInvRequire").Value & "") <> 0 Or UCase(Rs.Fields("EwayInvRequire").Value & "") = "TRUE"
+            If (P_EWay And P_Way) Or (P_EInv And P_Inv) Then
+                Dim Itm As ListViewItem = MastList.Items.Add(Format(Rs.Fields("dated").Value, "dd-MM-yyyy"))
+                Itm.SubItems.Add(Trim(Rs.Fields("vchno").Value & ""))
+                Itm.SubItems.Add(GlobalConstant.C_MS.Vchtype2LongName(Rs.Fields("vchtype").Value))
+                Itm.SubItems.Add(Rs.Fields("Party").Value & "")
+                Itm.SubItems.Add(Format(Val(Rs.Fields("amount").Value & ""), "0.00"))
+                Itm.SubItems.Add(Rs.Fields("DocNo").Value & "")
+                Itm.Tag = Rs.Fields("vchcode").Value & ";" & Rs.Fields("vchtype").Value & ";" & Rs.Fields("seriescode").Value
+            End If
+            Rs.MoveNext()
+        Loop
+        Lbl_Header5.Text = MastList.Items.Count & " Voucher(s)"
+    End Sub
+
 
     Private Sub KpBackScreen1_ShortCutId(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpBackScreen1.ShortCutId
 

@@ -1,6 +1,29 @@
 Partial Public Class frmColumnConfig
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Fills the font lists (type index 0 bold, 1 regular, as Save stores it) and builds the grids
+    ''' of the tracking type the caller set in GrdType.
+    ''' </summary>
+    Private Sub frmColumnConfig_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        KpBackScreen1.frm = Me
+        KpBackScreen1.lblTitle.Text = "Column Configuration (" & GrdType & ")"
+        KpListDefault1.ListBox1.Items.Clear()
+        KpListDefault1.ListBox1.Items.Add("BOLD")
+        KpListDefault1.ListBox1.Items.Add("REGULAR")
+        txtGridSize.ListBox1.Items.Clear()
+        For I As Integer = 8 To 16
+            txtGridSize.ListBox1.Items.Add(CStr(I))
+        Next
+        If GrdType = "Batch" Then
+            BatchGridConfig()
+        ElseIf GrdType = "SerialNo" Then
+            SerailGridConfig()
+        ElseIf GrdType = "Parameter" Then
+            ParameterGridConfig()
+        End If
+    End Sub
+
     Private Sub frmColumnConfig_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F9 Then
             e.Handled = True

@@ -42,6 +42,95 @@ Partial Public Class frmConfigGridSetting3
     Private Sub txtSearch_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyUp
         ListBox1.SelectedIndex = ListBox1.FindString(txtSearch.Text)
     End Sub
+    Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
+        ' Enter shows the field found in the list again, as Button3 does.
+        If e.KeyCode = Keys.Enter And ListBox1.SelectedIndex >= 0 Then Button3_Click_1(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Reads the series' GridSetting rows into the preview grid KpGridV1, copies them to the setup
+    ''' grid through G1, and adds field type (cell 5) and default sequence (cell 6) for cmdSave.
+    ''' </summary>
+    Private Sub frmConfigGridSetting3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ListPriceOn.ListBox1.Items.Clear()
+        ListPriceOn.ListBox1.Items.AddRange(New Object() {"Fixed", "Variable", "Semi-Variable"})
+        txtColHeaderHeight.TextBox1.Text = ConfVoucherSeries.ColHeight
+        ShowGridSetting("SrNo")
+        SetupGrid_Trans()
+    End Sub
+
+    ''' <summary>
+    ''' Reset Default: every column back to its default place (DefSeq) and width.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ShowGridSetting("DefSeq")
+    End Sub
+
+    Private Sub ShowGridSetting(ByVal P_Order As String)
+        Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select * from GridSetting where SeriesCode = " & tmpSeriesCode & " order by " & P_Order, 1)
+        If Rs.RecordCount = 0 Then Exit Sub
+        tmpGrdIndex = Rs.RecordCount
+        KpGridV2.Grid.CurrentCell = Nothing
+        KpGridV1.Grid.ColumnCount = tmpGrdIndex
+        KpGridV2.Grid.ColumnCount = 7
+        KpGridV2.Grid.RowCount = tmpGrdIndex
+        Dim Caps() As String = {"Caption", "Width", "Position", "Visible", "Field", "Field Type", "Def. Seq."}
+        For I As Integer = 0 To 6
+            KpGridV2.Grid.Columns(I).Name = Caps(I)
+            KpGridV2.Grid.Columns(I).Visible = (I = 0 Or I = 1 Or I = 5)
+        Next
+        Dim FldType(tmpGrdIndex - 1) As String, DefSeq(tmpGrdIndex - 1) As Double
+        For I As Integer = 0 To tmpGrdIndex - 1
+            KpGridV1.Grid.Columns(I).Name = Rs.Fields("Caption").Value & ""
+            ' A grid column is at least 5 wide (its MinimumWidth), also for a stored 0.
+            KpGridV1.Grid.Columns(I).Width = Math.Max(5, Val(Rs.Fields(If(P_Order = "DefSeq", "Defwidth", "Width")).Value & ""))
+            KpGridV1.Grid.Columns(I).Tag = Rs.Fields("GridID").Value & ""
+            KpGridV1.Grid.Columns(I).Visible = Val(Rs.Fields("Visible").Value & "") <> 0 Or UCase(Rs.Fields("Visible").Value & "") = "TRUE"
+            FldType(I) = "Semi-Variable"
+            If Val(Rs.Fields("FldType").Value & "") = Grid_FieldType.Fixed Then FldType(I) = "Fixed"
+            If Val(Rs.Fields("FldType").Value & "") = Grid_FieldType.Variable Then FldType(I) = "Variable"
+            DefSeq(I) = Val(Rs.Fields("DefSeq").Value & "")
+            Rs.MoveNext()
+        Next
+        G1()
+        For I As Integer = 0 To tmpGrdIndex - 1
+            KpGridV2.Grid.Rows(I).Cells(5).Value = FldType(I)
+            KpGridV2.Grid.Rows(I).Cells(6).Value = DefSeq(I)
+            KpGridV2.Grid.Rows(I).Tag = KpGridV1.Grid.Columns(I).Tag
+        Next
+        T1()
+        grdCal()
+    End Sub
+
+    ''' <summary>
+    ''' Stores the setup grid the way frmConfigGridSetting4 does: one udtudtGridSets entry per
+    ''' column, then UpdateGridConfig for the series.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        CompInfo.YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Save this Grid Setting ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If CompInfo.YesNoClick = 0 Then Exit Sub
+        ReDim udtudtGridSets(tmpGrdIndex)
+        For i As Integer = 0 To KpGridV1.Grid.ColumnCount - 1
+            udtudtGridSets(i).Srno = i
+            udtudtGridSets(i).Caption = KpGridV2.Grid.Rows(i).Cells(0).Value
+            udtudtGridSets(i).SeriesCode = tmpSeriesCode
+            udtudtGridSets(i).Width = KpGridV2.Grid.Rows(i).Cells(1).Value
+            udtudtGridSets(i).GrdTagNameID = KpGridV2.Grid.Rows(i).Cells(4).Value
+            udtudtGridSets(i).Visible = KpGridV2.Grid.Rows(i).Visible
+            If KpGridV2.Grid.Rows(i).Cells(5).Value = "Fixed" Then udtudtGridSets(i).FieldType = Grid_FieldType.Fixed
+            If KpGridV2.Grid.Rows(i).Cells(5).Value = "Variable" Then udtudtGridSets(i).FieldType = Grid_FieldType.Variable
+            If KpGridV2.Grid.Rows(i).Cells(5).Value = "Semi-Variable" Then udtudtGridSets(i).FieldType = Grid_FieldType.SemiVariable
+        Next
+        ConfVoucherSeries.ColHeight = Val(txtColHeaderHeight.TextBox1.Text)
+        UpdateGridConfig(tmpSeriesCode)
+        Me.Close()
+    End Sub
+
     Private Sub txtSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearch.KeyPress
         ' Enter is ignored here.
         If Asc(e.KeyChar) = 13 Then

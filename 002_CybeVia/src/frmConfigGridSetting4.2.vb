@@ -27,6 +27,68 @@ Partial Public Class frmConfigGridSetting4
         End If
     End Sub
 
+    Private Sub frmConfigGridSetting4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ListPriceOn.ListBox1.Items.Clear()
+        ListPriceOn.ListBox1.Items.AddRange(New Object() {"Fixed", "Variable", "Semi-Variable"})
+        txtShowRowInGrid.TextBox1.Text = ConfVoucherSeries.RowsShowItem
+        txtShowRowBSunGrid.TextBox1.Text = ConfVoucherSeries.RowsShowBSun
+        txtColHeaderHeight.TextBox1.Text = ConfVoucherSeries.ColHeight
+        ShowGridSetting("SrNo")
+        SetupGrid_Trans()
+    End Sub
+
+    ''' <summary>
+    ''' Reset Default: every column back to its default place (DefSeq) and width.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ShowGridSetting("DefSeq")
+    End Sub
+
+    ''' <summary>
+    ''' Fills the preview grid KpGridV1 and the setup grid KpGridV2 from the series' GridSetting
+    ''' rows. A KpGridV2 row is 0 caption, 1 width, 2 position, 3 visible, 4 field tag, 5 field
+    ''' type, 6 default sequence, as cmdSave and the up/down buttons read it.
+    ''' </summary>
+    Private Sub ShowGridSetting(ByVal P_Order As String)
+        Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select * from GridSetting where SeriesCode = " & tmpSeriesCode & " order by " & P_Order, 1)
+        If Rs.RecordCount = 0 Then Exit Sub
+        tmpGrdIndex = Rs.RecordCount
+        KpGridV2.Grid.CurrentCell = Nothing
+        KpGridV1.Grid.ColumnCount = tmpGrdIndex
+        KpGridV2.Grid.ColumnCount = 7
+        KpGridV2.Grid.RowCount = tmpGrdIndex
+        Dim Caps() As String = {"Caption", "Width", "Position", "Visible", "Field", "Field Type", "Def. Seq."}
+        For I As Integer = 0 To 6
+            KpGridV2.Grid.Columns(I).Name = Caps(I)
+            KpGridV2.Grid.Columns(I).Visible = (I = 0 Or I = 1 Or I = 5)
+        Next
+        For I As Integer = 0 To tmpGrdIndex - 1
+            Dim Vis As Boolean = Val(Rs.Fields("Visible").Value & "") <> 0 Or UCase(Rs.Fields("Visible").Value & "") = "TRUE"
+            Dim FldType As String = "Semi-Variable"
+            If Val(Rs.Fields("FldType").Value & "") = Grid_FieldType.Fixed Then FldType = "Fixed"
+            If Val(Rs.Fields("FldType").Value & "") = Grid_FieldType.Variable Then FldType = "Variable"
+            KpGridV1.Grid.Columns(I).Name = Rs.Fields("Caption").Value & ""
+            ' A grid column is at least 5 wide (its MinimumWidth), also for a stored 0.
+            KpGridV1.Grid.Columns(I).Width = Math.Max(5, Val(Rs.Fields(If(P_Order = "DefSeq", "Defwidth", "Width")).Value & ""))
+            KpGridV1.Grid.Columns(I).Tag = Rs.Fields("GridID").Value & ""
+            KpGridV1.Grid.Columns(I).Visible = Vis
+            With KpGridV2.Grid.Rows(I)
+                .Cells(0).Value = KpGridV1.Grid.Columns(I).Name
+                .Cells(1).Value = KpGridV1.Grid.Columns(I).Width
+                .Cells(2).Value = I
+                .Cells(3).Value = Vis
+                .Cells(4).Value = KpGridV1.Grid.Columns(I).Tag
+                .Cells(5).Value = FldType
+                .Cells(6).Value = Val(Rs.Fields("DefSeq").Value & "")
+                .Tag = KpGridV1.Grid.Columns(I).Tag
+                .Visible = Vis
+            End With
+            Rs.MoveNext()
+        Next
+        T1()
+        grdCal()
+    End Sub
+
     Private Sub KpGridV2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridV2.Load
         KpGridV2.BackColor = Color.Transparent
     End Sub

@@ -125,6 +125,10 @@ Partial Public Class frmConfigGridSetting4
         ' selection.
         ListBox1.SelectedIndex = ListBox1.FindString(txtSearch.Text)
     End Sub
+    Private Sub txtSearch_KeyDown(sender As Object, e As KeyEventArgs) Handles txtSearch.KeyDown
+        ' Enter shows the field found in the list again, as Button3 does.
+        If e.KeyCode = Keys.Enter And ListBox1.SelectedIndex >= 0 Then Button3_Click(sender, e)
+    End Sub
     Private Sub txtSearch_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSearch.KeyPress
         ' Enter is never searched as a character; the text and the selection are left as they are.
         If Asc(e.KeyChar) = Keys.Return Then

@@ -133,4 +133,97 @@ Partial Public Class frmConfigInvFormat
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' Shows the stored format, the Master1 row cmdSave writes: line counts, Y/N options and the
+    ''' section layouts P1 to P9. The list choices (nature, grouping) are left as they are.
+    ''' </summary>
+    Private Sub frmConfigInvFormat_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim mCmd As New ADODB.Command
+        mCmd.ActiveConnection = CompInfo.KP_Conn
+        mCmd.CommandText = "select * from Master1 where Code = ?"
+        mCmd.Parameters.Append(mCmd.CreateParameter("Code", Value:=ModMasterCode))
+        Dim Rs As ADODB.Recordset = mCmd.Execute()
+        If Rs.EOF Then Exit Sub
+        Dim IsOn As Func(Of Object, Boolean) = Function(v) Val(v & "") <> 0 Or UCase(v & "") = "TRUE"
+        Dim Nums() As Object = {"V2", txtLineHeader, "V3", txtLineBody, "V4", txtLineFooter, "V6", txtNoOfDoc, "V7", txtMaximumEntries, "V8", txtLineSkipTop, "V14", txtLineSubHeader}
+        For I As Integer = 0 To UBound(Nums) Step 2
+            Nums(I + 1).TextBox1.Text = Val(Rs.Fields(Nums(I)).Value & "")
+        Next
+        Dim Flags() As Object = {"B1", txtFullBodySpc, "B2", txtEjectInvoice, "B4", txtSetPrintConfig, "B5", txtDoubleBody, "B6", txtOuterBox, "B7", txtFooterLastPage, "B8", txtZeroAmtBS, "B9", txtPrintNonBS, "B10", txtItmGrpBody, "B14", txtResetEachGrp, "B16", txtLandScape, "B17", txtZeroAmtLine, "B18", txtSubHMultiPage, "B19", txtEnableSubHeader}
+        For I As Integer = 0 To UBound(Flags) Step 2
+            Flags(I + 1).TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(IsOn(Rs.Fields(Flags(I)).Value))
+        Next
+        txtAutoMatic.Text = GlobalConstant.MasterTrueFalse2YesNo(IsOn(Rs.Fields("B21").Value))
+        Dim Layouts() As Control = {txtHeaderSetting, txtSubHeader, txtItemDetails, txtGrandTotal, txtSubTotal, txtCarryOver, txtBillSundry, txtBroughtDown, txtFooterSetting}
+        For I As Integer = 0 To 8
+            Layouts(I).Text = Rs.Fields("P" & (I + 1)).Value & ""
+        Next
+    End Sub
+
+    ''' <summary>Preview, also Alt+P: the preview drawn by cmdPreview8888_Click.</summary>
+    Private Sub cmdPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrev.Click
+        cmdPreview8888_Click(sender, e)
+    End Sub
+
+    Private Sub cmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The other section boxes show the caret's line and column as the item details box does.
+    ''' </summary>
+    Private Sub SectionBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBillSundry.GotFocus, txtBroughtDown.GotFocus, txtCarryOver.GotFocus, txtHeaderSetting.GotFocus, txtSubHeader.GotFocus, txtSubTotal.GotFocus
+        lblLine.Visible = True : lblCol.Visible = True : lblTotalLine.Visible = True
+    End Sub
+
+    Private Sub SectionBox_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBillSundry.KeyUp, txtBroughtDown.KeyUp, txtCarryOver.KeyUp, txtHeaderSetting.KeyUp, txtSubHeader.KeyUp, txtSubTotal.KeyUp
+        Dim Box As TextBoxBase = CType(sender, TextBoxBase)
+        lblLine.Text = "Line No : " & Box.GetLineFromCharIndex(Box.SelectionStart) + 1
+        lblCol.Text = "Column : " & Box.SelectionStart - Box.GetFirstCharIndexOfCurrentLine()
+        lblTotalLine.Text = "Total Line : " & Box.Lines.Count
+    End Sub
+
+    Private Sub SectionBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBillSundry.TextChanged, txtBroughtDown.TextChanged, txtCarryOver.TextChanged, txtFooterSetting.TextChanged, txtGrandTotal.TextChanged, txtHeaderSetting.TextChanged, txtItemDetails.TextChanged, txtSubHeader.TextChanged, txtSubTotal.TextChanged
+        ' Pasted or loaded text keeps the line count current too.
+        lblTotalLine.Text = "Total Line : " & CType(sender, TextBoxBase).Lines.Count
+    End Sub
+
+    Private Sub txtEnableSubHeader_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEnableSubHeader.Text_Change
+        ' The sub header's line count and multi-page option apply only while it is enabled.
+        txtLineSubHeader.Enabled = txtEnableSubHeader.TextBox1.Text = "Y"
+        txtSubHMultiPage.Enabled = txtLineSubHeader.Enabled
+    End Sub
+
+    Private Sub txtItmGrpBody_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtItmGrpBody.Text_Change
+        ' The grouping options apply only while item grouping in the body is on.
+        For Each Ctl As Control In New Control() {txtBasisGrp, txtActionEachGrp, txtResetItmGrpHead, txtResetItmGrpTotal, txtResetEachGrp, txtNoLineSkip}
+            Ctl.Enabled = txtItmGrpBody.TextBox1.Text = "Y"
+        Next
+    End Sub
+
+    Private Sub TreeCategory_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeCategory.KeyDown
+        ' As in the field list: Enter inserts the field with its default value, Escape nothing.
+        If e.KeyCode = Keys.Escape Then PrintFldAvlable("")
+        If e.KeyCode = Keys.Enter AndAlso TreeCategory.SelectedNode IsNot Nothing AndAlso TreeCategory.SelectedNode.ImageIndex = 1 Then PrintFldAvlable(GlobalConstant.C_MS.MasterPrintFld2DefaultValue(TreeCategory.SelectedNode.Text))
+    End Sub
+
+    Private Sub txtColor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtColor.TextChanged
+        ' A typed "R,G,B" colours the sample label as a picked colour does.
+        Dim RGB() As String = Split(txtColor.Text & ",,", ",")
+        lblColor.BackColor = Color.FromArgb(Val(RGB(0)) Mod 256, Val(RGB(1)) Mod 256, Val(RGB(2)) Mod 256)
+    End Sub
+
+    Private Sub cmdCategorized_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCategorized.Click
+        ' The fields by category, as in frmConfigInvRegFormat.
+        LoadTVCategory()
+        ListDefault.Visible = False
+        TreeCategory.Focus()
+    End Sub
+
+    Private Sub TreeCategory_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeCategory.DoubleClick
+        If TreeCategory.SelectedNode.ImageIndex = 1 Then
+            PrintFldAvlable("{" & TreeCategory.SelectedNode.Text & ",15,L}")
+        End If
+    End Sub
 End Class

@@ -9,6 +9,17 @@ Partial Public Class frmConfigInvoice
 
     End Sub
 
+    ''' <summary>
+    ''' At most 5 formats; only the tabs of the formats counted can be filled in.
+    ''' </summary>
+    Private Sub txtNoofFormat_Text_Change(sender As System.Object, e As System.EventArgs) Handles txtNoofFormat.Text_Change
+        If Val(txtNoofFormat.TextBox1.Text) > 5 Then txtNoofFormat.TextBox1.Text = 5
+        Dim Pages() As TabPage = {TabPage1, TabPage2, TabPage3, TabPage4, TabPage5}
+        For I As Integer = 0 To 4
+            Pages(I).Enabled = I < Val(txtNoofFormat.TextBox1.Text)
+        Next
+    End Sub
+
     Private Sub txtNoofFormat_Text_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtNoofFormat.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
 

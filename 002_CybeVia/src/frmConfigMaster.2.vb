@@ -3,6 +3,83 @@ Imports System.Data.SqlClient
 Partial Public Class frmConfigMaster
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Lays out the four optional-field grids and the pick lists, then shows the setup cmdSave
+    ''' stores (the Conf*MasterOpnFld objects loaded by C_Config, and the ListFormat footers).
+    ''' </summary>
+    Private Sub frmConfigMaster_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        For Each Grd As KPGridW In New KPGridW() {KpGridW1, KpGridW2, KpGridW3, KpGridW4}
+            Grd.Grid.ColumnCount = 4
+            Grd.Grid.Columns(GrdTag_Name).Name = "Field Name"
+            Grd.Grid.Columns(GrdTag_Name).Width = 250
+            Grd.Grid.Columns(GrdTag_Type).Name = "Type"
+            Grd.Grid.Columns(GrdTag_Decimal).Name = "Decimal"
+            Grd.Grid.Columns(GrdTag_MainDatabase).Name = "Maintain Data"
+        Next
+        For Each Lst As KPListDefault In New KPListDefault() {ListType, ListTypeItem, ListTypeMC, ListTypeContact}
+            Lst.ListBox1.Items.Clear() : Lst.ListBox1.Items.AddRange(New Object() {"Text", "Numeric", "Date", "Yes/No"})
+        Next
+        For Each Lst As KPListDefault In New KPListDefault() {ListYesNo, ListYesNoItem, ListYesNoMC, ListYesNoContact}
+            Lst.ListBox1.Items.Clear() : Lst.ListBox1.Items.AddRange(New Object() {"Yes", "No"})
+        Next
+        For Each Lst As KPListDefault In New KPListDefault() {KpListDefault4, KpListDefault5}
+            Lst.ListBox1.Items.Clear() : Lst.ListBox1.Items.AddRange(New Object() {"Name", "Alias", "PrintName"})
+        Next
+        ' The captions ListView_Info_InfoDetails shows in the master lists.
+        For Each Lst As KPListDefault In New KPListDefault() {KpListDefault1, KpListDefault2, KpListDefault3, KpListDefault6, KpListDefault7, KpListDefault8}
+            Lst.ListBox1.Items.Clear()
+            Lst.ListBox1.Items.AddRange(New Object() {"Mobile No.", "Group", "Name or Alias", "Print Name", "Address Line1", "Address Line2", "Address Line3", "Address Line4", "City", "Date Of Birth", "Date Of Anniversary", "GST Number", "PAN Number", "Adhar Number", "Bank Name", "Current Balance"})
+            For I As Integer = 1 To 20
+                Lst.ListBox1.Items.Add("Optional Field" & I)
+            Next
+        Next
+        With ConfAccMasterOpnFldIxdatix
+            If .ConfigMasterAccListShownBy >= 0 And .ConfigMasterAccListShownBy < 3 Then KpListDefault4.ListBox1.SelectedIndex = .ConfigMasterAccListShownBy : KpListDefault4.TextBox1.Text = KpListDefault4.ListBox1.Text
+            KpTextBox1.TextBox1.Text = .ConfigMasterAccNoOfField
+            KpTextBox3.TextBox1.Text = .ConfigMasterAccField1Width
+            KpTextBox4.TextBox1.Text = .ConfigMasterAccField2Width
+            KpTextBox5.TextBox1.Text = .ConfigMasterAccField3Width
+            KpListDefault1.TextBox1.Text = .ConfigMasterAccField1
+            KpListDefault2.TextBox1.Text = .ConfigMasterAccField2
+            KpListDefault3.TextBox1.Text = .ConfigMasterAccField3
+            txtEnable.TextBox1.Text = MasterTrueFalse2YesNo(.ConfigMasterAccEnableAdditionField)
+            KpTextBox2.TextBox1.Text = MasterTrueFalse2YesNo(.ConfigMasterAccEnableBottomDetail)
+            ShowOptFields(KpGridW1, txtAccount, .udtMasterOpFldConfigAccount)
+        End With
+        With ConfItmMasterOpnFldIxdatix
+            If .ConfigMasterItmListShownBy >= 0 And .ConfigMasterItmListShownBy < 3 Then KpListDefault5.ListBox1.SelectedIndex = .ConfigMasterItmListShownBy : KpListDefault5.TextBox1.Text = KpListDefault5.ListBox1.Text
+            KpTextBox10.TextBox1.Text = .ConfigMasterItmNoOfField
+            KpTextBox8.TextBox1.Text = .ConfigMasterItmField1Width
+            KpTextBox7.TextBox1.Text = .ConfigMasterItmField2Width
+            KpTextBox6.TextBox1.Text = .ConfigMasterItmField3Width
+            KpListDefault8.TextBox1.Text = .ConfigMasterItmField1
+            KpListDefault7.TextBox1.Text = .ConfigMasterItmField2
+            KpListDefault6.TextBox1.Text = .ConfigMasterItmField3
+            KpTextBox11.TextBox1.Text = MasterTrueFalse2YesNo(.ConfigMasterItmEnableAdditionField)
+            KpTextBox9.TextBox1.Text = MasterTrueFalse2YesNo(.ConfigMasterItmEnableBottomDetail)
+            ShowOptFields(KpGridW2, txtItem, .udtMasterOpFldConfigItem)
+        End With
+        ShowOptFields(KpGridW3, txtMC, ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC)
+        ShowOptFields(KpGridW4, txtContact, ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact)
+        Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select ListFormat from Configuration2 where MasterCode=8 and MasterType=8", 1)
+        If Not Rs.EOF Then txtBottomAcc.Text = Rs.Fields("ListFormat").Value & ""
+        Rs = C_EQ.RunSqlQueryReturn("select ListFormat from Configuration2 where MasterCode=8 and MasterType=7", 1)
+        If Not Rs.EOF Then TextBox1.Text = Rs.Fields("ListFormat").Value & ""
+    End Sub
+
+    ''' <summary>Fills a grid from saved optional fields; every entry carries the field count.</summary>
+    Private Sub ShowOptFields(ByVal Grd As KPGridW, ByVal txtCount As KPTextBox, ByVal Flds As Object)
+        If Flds Is Nothing OrElse UBound(Flds) < 0 Then Exit Sub
+        txtCount.TextBox1.Text = Val(Flds(0).NoofOptFld)
+        Grd.Grid.RowCount = Math.Min(Val(txtCount.TextBox1.Text), UBound(Flds) + 1)
+        For I As Integer = 0 To Grd.Grid.RowCount - 1
+            Grd.Grid.Rows(I).Cells(GrdTag_Name).Value = Flds(I).Name
+            Grd.Grid.Rows(I).Cells(GrdTag_Type).Value = Flds(I).Type
+            Grd.Grid.Rows(I).Cells(GrdTag_Decimal).Value = Flds(I).Deci
+            Grd.Grid.Rows(I).Cells(GrdTag_MainDatabase).Value = Flds(I).MaitainData
+        Next
+    End Sub
+
     Private Sub frmConfigMaster_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Activated fires each time the form regains focus. The flag limits the hiding below to
         ' the first activation.
@@ -88,7 +165,7 @@ Err1:
 
     End Sub
 
-    Private Sub KpGridW1_Grid_CellkeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub KpGridW1_Grid_CellkeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         If e.KeyCode = Keys.Enter Then
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Text" Then
                 If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value) = 0 Then

@@ -1,7 +1,6 @@
 Partial Public Class frmConfigMaster
     Inherits System.Windows.Forms.Form
 
-    Dim tmpAlreadyItemMasterExist As Boolean
 
     ''' <summary>
     ''' Asks for confirmation only when tmpAlreadyItemMasterExist is set. On Yes, the grid is
@@ -52,7 +51,7 @@ Partial Public Class frmConfigMaster
     ''' Acts on Enter only when the cursor is in column 2. GrdTag_Type is the column whose text
     ''' picks the rule.
     ''' </summary>
-    Private Sub KpGridW2_Grid_CellkeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub KpGridW2_Grid_CellkeyDown(sender As Object, e As KeyEventArgs) Handles KpGridW2.RowColEnter
         If e.KeyCode = Keys.Enter Then
             ' And evaluates both sides, so the type cell is read on every Enter, whatever the
             ' column.
@@ -86,7 +85,7 @@ Partial Public Class frmConfigMaster
     ''' <summary>
     ''' Same Enter rules as KpGridW2, applied to KpGridW3.
     ''' </summary>
-    Private Sub KpGridW3_Grid_CellkeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub KpGridW3_Grid_CellkeyDown(sender As Object, e As KeyEventArgs) Handles KpGridW3.RowColEnter
         If e.KeyCode = Keys.Enter Then
             If KpGridW3.Grid.CurrentCell.ColumnIndex = 2 And KpGridW3.Grid.Rows(KpGridW3.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Text" Then
                 If Len(KpGridW3.Grid.Rows(KpGridW3.Grid.CurrentRow.Index).Cells(3).Value) = 0 Then KpGridW3.Grid.Rows(KpGridW3.Grid.CurrentRow.Index).Cells(3).Value = "No"
@@ -111,7 +110,7 @@ Partial Public Class frmConfigMaster
     ''' <summary>
     ''' Same Enter rules as KpGridW2, applied to KpGridW4.
     ''' </summary>
-    Private Sub KpGridW4_Grid_CellkeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub KpGridW4_Grid_CellkeyDown(sender As Object, e As KeyEventArgs) Handles KpGridW4.RowColEnter
         If e.KeyCode = Keys.Enter Then
             If KpGridW4.Grid.CurrentCell.ColumnIndex = 2 And KpGridW4.Grid.Rows(KpGridW4.Grid.CurrentRow.Index).Cells(GrdTag_Type).Value = "Text" Then
                 If Len(KpGridW4.Grid.Rows(KpGridW4.Grid.CurrentRow.Index).Cells(3).Value) = 0 Then KpGridW4.Grid.Rows(KpGridW4.Grid.CurrentRow.Index).Cells(3).Value = "No"

@@ -15,6 +15,41 @@ Partial Public Class frmConfigVoucher
     End Sub
     Private Sub SeriesTV_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles SeriesTV.NodeMouseDoubleClick
     End Sub
+
+    ''' <summary>
+    ''' A series node (one under a voucher type) lays out its type's options; the type's name is
+    ''' kept in tmpselectedNode for the option dialogs.
+    ''' </summary>
+    Private Sub SeriesTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles SeriesTV.NodeMouseClick
+        If e.Node.Parent Is Nothing Then Exit Sub
+        SeriesTV.SelectedNode = e.Node
+        ModMasterCode = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(e.Node.Tag), 21)
+        tmpselectedNode = e.Node.Parent.Text
+        lblVchSeries.Text = e.Node.Parent.Text & " --> " & e.Node.Text
+        OriginalPosition1(e.Node.Parent.Text)
+    End Sub
+
+    Private Sub SeriesTV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SeriesTV.KeyDown
+        ' Enter on a series does what a click does.
+        If e.KeyCode = Keys.Enter And Not SeriesTV.SelectedNode Is Nothing Then
+            e.Handled = True
+            SeriesTV_NodeMouseClick(sender, New TreeNodeMouseClickEventArgs(SeriesTV.SelectedNode, MouseButtons.Left, 1, 0, 0))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Escape leaves an open series' options for the tree, and closes the form from the tree.
+    ''' </summary>
+    Private Sub frmConfigVoucher_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode <> Keys.Escape Then Exit Sub
+        If KpGroup2.Visible Then
+            KpGroup2.Visible = False : TabControl1.Visible = False
+            lblVchSeries.Text = "Select the Voucher Series to Configure"
+            SeriesTV.Focus()
+        Else
+            Me.Close()
+        End If
+    End Sub
     Private Sub cmdModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdModify.Click
         ' Modify does nothing while KpGroup2 is visible.
         If KpGroup2.Visible = True Then Exit Sub

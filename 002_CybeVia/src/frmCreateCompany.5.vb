@@ -176,6 +176,11 @@ err_Renamed:
 
     End Sub
 
+    Private Sub txtGSTIN_Validated(sender As Object, e As EventArgs) Handles txtGSTIN.Validated
+        ' A typed 15-character GSTIN gives the PAN, as the GSTIN lookups do.
+        If Len(Trim(txtGSTIN.TextBox1.Text)) = 15 Then txtPan.TextBox1.Text = Trim(txtGSTIN.TextBox1.Text).Substring(2, 10)
+    End Sub
+
     Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         ' Any non-blank lookup result counts as a known GSTIN; the same lookup runs again below to
         ' load the JSON.

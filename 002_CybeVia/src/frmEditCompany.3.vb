@@ -211,6 +211,11 @@ Partial Public Class frmEditCompany
     Private Sub lblMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblMinimize.Click
         Me.WindowState = FormWindowState.Minimized
     End Sub
+    Private Sub txtGSTIN_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGSTIN.Validated
+        ' A 15-character GSTIN gives the PAN, as in Create Company.
+        If Len(Trim(txtGSTIN.TextBox1.Text)) = 15 Then txtPan.TextBox1.Text = Trim(txtGSTIN.TextBox1.Text).Substring(2, 10)
+    End Sub
+
     Private Sub txtName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.Leave
         If txtShortName.TextBox1.Text = "" Then
             ' The short name is filled from the trimmed company name only when it is empty, so a

@@ -1,6 +1,15 @@
 Partial Public Class frmLicManagement
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The form stays transparent until Shown; the IP lookup tells the web-service handlers
+    ''' whether the internet is reachable.
+    ''' </summary>
+    Private Sub frmLicManagement_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.Opacity = 0
+        tempinternetcon = sm.GetIPAddressCountry()
+    End Sub
+
     Private Sub frmLicManagement_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If firsttimeactivate = True Then Exit Sub
         firsttimeactivate = True

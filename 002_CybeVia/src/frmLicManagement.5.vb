@@ -256,6 +256,33 @@ Partial Public Class frmLicManagement
     ''' password. The call is made only when tempinternetcon differs from tempStrinternetcon;
     ''' otherwise the user is only asked to check the connection.
     ''' </summary>
+    Private Sub cmdSurrender_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSurrender.Click
+        ' The licence server decides; only its "Done" reply counts as a surrendered key.
+        If tempinternetcon = tempStrinternetcon Then
+            frmMsgOk.MsgImg.Image = My.Resources.cry
+            frmMsgOk.lblTitle.Text = "Alert!"
+            frmMsgOk.lblMsg.Text = "Please Check Internet Connection ."
+            frmMsgOk.ShowDialog(Me)
+            Exit Sub
+        End If
+        Cursor.Current = Cursors.WaitCursor
+        Dim ReqData As String = LicModuleWebSer.SurrenderSerialNo(txtsrno.TextBox1.Text, txtregemail.TextBox1.Text, txtregpassw.TextBox1.Text)
+        Cursor.Current = Cursors.Arrow
+        If ReqData = "Done" Then
+            frmMsgOk.MsgImg.Image = My.Resources.smile
+            frmMsgOk.lblTitle.Text = ""
+            frmMsgOk.lblMsg.Text = "Your Serial No. is Surrendered Succesfully ."
+            frmMsgOk.ShowDialog(Me)
+            Me.Close()
+        Else
+            frmMsgOk.MsgImg.Image = My.Resources.cry
+            frmMsgOk.lblTitle.Text = "Alert!"
+            frmMsgOk.lblMsg.Text = "Invalid Serial No , EmailId or Password ."
+            frmMsgOk.ShowDialog(Me)
+            txtsrno.Focus()
+        End If
+    End Sub
+
     Private Sub Submit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Submit.Click
         Dim sno As String
         Dim emailid As String

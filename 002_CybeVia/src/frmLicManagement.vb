@@ -51,6 +51,8 @@ Partial Public Class frmLicManagement
     ''' This holds three commas, so Split(","c) on it yields four empty strings rather than one.
     ''' </summary>
     Dim tempStrinternetcon As String = ",,,"
+    ''' <summary>The IP lookup made on Load; equal to tempStrinternetcon when there is no internet.</summary>
+    Dim tempinternetcon As String
 
     ''' <summary>
     ''' InitializeComponent must run before any code touches the controls, because every WithEvents

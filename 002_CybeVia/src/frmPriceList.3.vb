@@ -31,4 +31,16 @@ Partial Public Class frmPriceList
         End If
     End Sub
 
+    ''' <summary>
+    ''' The "Next =>>" buttons of the tabs; past the last tab focus goes to Quit, as Button8 does.
+    ''' </summary>
+    Private Sub cmdNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNext.Click, Button3.Click, Button2.Click, Button5.Click
+        If TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then TabControl1.SelectTab(TabControl1.SelectedIndex + 1) Else CmdQuit.Focus()
+    End Sub
+
+    ''' <summary>The "&lt;&lt;= Back" buttons of the tabs.</summary>
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click, Button1.Click, Button4.Click, Button7.Click
+        If TabControl1.SelectedIndex > 0 Then TabControl1.SelectTab(TabControl1.SelectedIndex - 1)
+    End Sub
+
 End Class

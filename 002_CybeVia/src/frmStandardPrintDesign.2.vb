@@ -9,6 +9,36 @@ Partial Public Class frmStandardPrintDesign
     ''' FirstTimeActive is only ever set to True here, never reset, so it stays False until the form
     ''' has first been activated. Values loaded before then are told apart from later user edits.
     ''' </summary>
+    ''' <summary>
+    ''' Lays out the form and its lists as frmStandardPrintDesign2 does, then shows the stored
+    ''' setting (LoadConfigPrint); a first invoice open takes the default header, footer and fonts.
+    ''' </summary>
+    Private Sub frmStandardPrintDesign_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+        KpBackScreen1.frm = Me
+        Me.Height = CompInfo.ScreenHeight - 112 : Me.Width = CompInfo.ScreenWidth
+        Me.Left = 0 : Me.Top = 22
+        KpBackScreen1.Left = 0 : KpBackScreen1.Top = 0
+        KpBackScreen1.TopGrpBox.BackColor = System.Drawing.Color.FromArgb(64, 128, 200)
+        KpBackScreen1.BottomGrp.BackColor = System.Drawing.Color.FromArgb(64, 128, 200)
+        KpBackScreen1.LeftGrpBox.BackColor = System.Drawing.Color.FromArgb(235, 235, 250)
+        KpBackScreen1.BackGroundScreen.BackColor = System.Drawing.Color.FromArgb(235, 235, 250)
+        Me.BackColor = System.Drawing.Color.FromArgb(235, 235, 250)
+        txtDailyMessageCaption.ListBox1.Items.AddRange(New Object() {"Line 1", "Line 2", "Both"})
+        txtDailyMessageCaption.TextBox1.Text = "Line 1"
+        txtPrintSummary.ListBox1.Items.AddRange(New Object() {"Not Required", "With HSN", "Without HSN", "With HSN Main Qty", "With HSN Alt Qty", "Single Line"})
+        txtPrintSummary.TextBox1.Text = "Not Required"
+        txtTopCenterHeading.ListBox1.Items.AddRange(New Object() {"Auto", "Invoice Heading", "None", "Fixed Text"})
+        txtTopCenterHeading.TextBox1.Text = "Auto"
+        txtTopCenterHeading.ListBox1.Text = "Auto"
+        lblTotalWidth.Text = "136"
+        LoadConfigPrint()
+        If FirstTimeInvoiceOpen = True Then
+            Call CmdDefHeader_Click(sender, e)
+            Call CmdDefFooter_Click(sender, e)
+            Call Button5_Click_1(sender, e)
+        End If
+    End Sub
+
     Private Sub frmStandardPrintDesign_Activated(sender As System.Object, e As System.EventArgs) Handles Me.Activated
         ' Later activations, such as returning from a modal dialog, leave the flag as it is.
         If FirstTimeActive = True Then

@@ -23,6 +23,56 @@ Partial Public Class frmStandardPrintDesign
         C_EQ.RunSqlQueryExecute(" update  StandardPrintSetting set [v1] = " & txtFooterLogoTop1.TextBox1.Text & " ,[v2] = " & txtFooterLogoTop2.TextBox1.Text & " ,[v3] = " & txtFooterLogoTop3.TextBox1.Text & " , [v4] = " & txtFooterLogoTop4.TextBox1.Text & "  , [v5] = " & txtFooterLogoTop5.TextBox1.Text & " , [v6] = " & txtFooterLogoLeft1.TextBox1.Text & " , [v7] = " & txtFooterLogoLeft2.TextBox1.Text & ", [v8] = " & txtFooterLogoLeft3.TextBox1.Text & ", [v9] = " & txtFooterLogoLeft4.TextBox1.Text & ", [v10] = " & txtFooterLogoLeft5.TextBox1.Text & "     where   [Type] = 2 and  [code] = " & ModMasterCode & " ", 1, 0, "")
     End Sub
 
+    ''' <summary>
+    ''' Shows the stored setting: the StandardPrintSetting rows of this format (Type 1 and Type 2),
+    ''' column for column as SaveConfigPrint writes them. B columns are Y/N boxes, T columns text
+    ''' and V columns numbers.
+    ''' </summary>
+    Private Sub LoadConfigPrint()
+        Dim R1 As ADODB.Recordset = ReadPrintSetting(1)
+        Dim R2 As ADODB.Recordset = ReadPrintSetting(2)
+        If R1.EOF Or R2.EOF Then Exit Sub
+        ShowPrintFields(R1, New Object() {"B1", EnableTopLeft, "B2", EnableTopCenter, "B3", EnableTopRight, "B8", txtInvcopytype,
+            "B31", txtTopLogoLeft, "B32", txtTopRightLogo, "B33", txtPrePrinted, "B34", txtSeparateBilling, "B35", txtTransport, "B36", txtOptionalFields, "B37", txtInvCreationTime, "B38", txtPrintNarration, "B39", txtPrintChallan, "B40", txtInvDueDate, "B41", txtOrderNumber, "B42", txtPrintQuation, "B43", txtPageNumber, "B44", txtCurrPartyBalance, "B45", txtOuterBox,
+            "B46", txtItmAddFld, "B47", txtItmBatchWise, "B48", txtSerialNoWise, "B49", txtParameterWise, "B50", txtZeroAmtBSundry, "B51", txtTaxSummary, "B52", txtWaterMark, "B53", txtBillSunSubTotal, "B54", txtItmDescription, "B55", txtZeroAmtItems, "B56", CheckBoxGSTColumns, "B57", CheckBoxDeclartion, "B58", CheckBoxBank, "B59", CheckBoxTermsCondition, "B60", CheckBoxSignatory, "B61", txtPrintReceiver, "B62", txtDailyMessage, "B63", txtLogoBottom, "B64", txtEnableAdd1, "B65", txtEnableAdd2, "B66", txtEnableMobile, "B67", txtEnableStaturary, "B68", txtEnableDesc1, "B69", txtEnableDesc2,
+            "B70", KpTextBox1, "B71", KpTextBox2, "B72", KpTextBox3, "B73", KpTextBox4, "B74", KpTextBox5, "B75", KpTextBox6, "B76", KpTextBox7, "B77", KpTextBox8, "B78", txtWrap, "B79", txtBodyHdrColor,
+            "T6", txtTopLeftCaption, "T7", txtFixedTax, "T52", txtLogoPath1, "T53", txtLogoPath2, "T54", txtCompanyName, "T55", txtAdd1, "T56", txtAdd2, "T57", txtMobile, "T58", txtStaturaryDetails, "T59", txtCompanyDes1, "T60", txtCompanyDes2, "T61", txtListDueDate, "T62", txtSrnoCaption, "T63", txtItmPrintName, "T64", txtItemName, "T65", txtItemAlias, "T66", txtItemHSNCode, "T67", txtSubCommCode, "T68", txtItemTaxRate, "T69", txtItemAddField, "T70", txtOptionalFld1, "T71", txtOptionalFld2, "T72", txtItemQty, "T73", txtItemUnit, "T74", txtItemAltQty, "T75", txtItemAltUnit, "T76", txtItemAltQtyPrice, "T77", txtItemSubQty, "T78", txtItemSubUnit, "T79", txtItemConFactor1, "T80", txtItemConFactor2,
+            "V23", txtHeightLogo1, "V24", txtWidthLogo1, "V25", txtHeightLogo2, "V26", txtWidthLogo2, "V27", txtNoLineSkip, "V28", txtSrno, "V29", txtPrintName, "V30", txtItmNameChr, "V31", txtItmAliasChr, "V32", txtItmHSNChr, "V33", txtSubCommChr, "V34", txtItmTaxRateChr, "V35", txtItmAddfldchr, "V36", txtItmOpt1Chr, "V37", txtItmOpt2Chr, "V38", txtItmQtyChr, "V39", txtItmUnitChr, "V40", txtAltQtyChr, "V41", txtAltUnitChr, "V42", txtAltQtyPriceChr, "V43", txtItmSubChr, "V44", txtItmSubUnitChr, "V45", txtItmConFac1Chr, "V46", txtItmConFac2Chr, "V47", txtItmMRPChr, "V48", txtItmListPricechr, "V49", txtItmDisPerChr, "V50", txtItmDisAmtChr, "V51", txtTotalDisAmtChr, "V52", txtMarkupChr, "V53", txtMarkupAmtChr, "V54", txtTotalMarkupChr, "V55", txtNetPriceChr, "V56", txtAmtBefTaxChr, "V57", txtAmtChr, "V58", txtCGSTPerChr, "V59", txtCGSTAmtChr, "V60", txtSGSTPerChr, "V61", txtSGSTAmtChr, "V62", txtIGSTPerChr, "V63", txtIGSTAmtChr, "V64", txtCessPerChr, "V65", txtCessAmtChr,
+            "V66", txtFooterLogoHeight1, "V67", txtFooterLogoHeight2, "V68", txtFooterLogoHeight3, "V69", txtFooterLogoHeight4, "V70", txtFooterLogoHeight5, "V71", txtFooterLogoWidth1, "V72", txtFooterLogoWidth2, "V73", txtFooterLogoWidth3, "V74", txtFooterLogoWidth4, "V75", txtFooterLogoWidth5, "V76", txtFooterNoOfLogo})
+        If Val(R1.Fields("V77").Value & "") >= 0 And Val(R1.Fields("V77").Value & "") < txtTopCenterHeading.ListBox1.Items.Count Then
+            txtTopCenterHeading.ListBox1.SelectedIndex = Val(R1.Fields("V77").Value & "")
+            txtTopCenterHeading.TextBox1.Text = txtTopCenterHeading.ListBox1.Text
+        End If
+        ShowPrintFields(R2, New Object() {"T1", txtItmMrp, "T2", txtListPrice, "T3", txtDiscPer, "T4", txtDisAmt, "T5", txtTotalDisaamt, "T6", txtMarkupPer, "T7", txtMarkupAmt, "T8", txtTotalMarkupAmt, "T9", txtNetPrice, "T10", txtAmtBefTax, "T11", txtAmount, "T12", txtCGSTPer, "T13", txtCGSTAmt, "T14", txtSGSTPer, "T15", txtSGSTAmt, "T16", txtIGSTPer, "T17", txtIGSTAmt, "T18", txtCessPer, "T19", txtCessAmt,
+            "T20", txtPrintSummary, "T21", txtPrintWaterMarkup, "T22", txtFooterDec1, "T23", txtFooterDec2, "T24", txtFooterDec3, "T25", txtFooterBank1, "T26", txtFooterBank2, "T27", txtFooterTerms1, "T28", txtFooterTerms2, "T29", txtFooterTerms3, "T30", txtFooterTerms4, "T31", txtFooterTerms5, "T32", txtFooterTerms6, "T33", txtFooterSign1, "T34", txtFooterSign2, "T35", txtDailyMessageCaption,
+            "T36", txtFooterLogoPath1, "T37", txtFooterLogoPath2, "T38", txtFooterLogoPath3, "T39", txtFooterLogoPath4, "T40", txtFooterLogoPath5, "T41", txtWaterMarkupStyle, "T51", txtListBalance,
+            "B51", txtLandScape, "B53", KpTextBox9, "B56", txtPlaceSupply, "B57", txtReverse, "B58", txtEway, "B59", txtEInvoice, "B60", txtPrepair, "B61", txtRemovalDate, "B62", txtSettlement, "B63", txtPrintEinvQR,
+            "V1", txtFooterLogoTop1, "V2", txtFooterLogoTop2, "V3", txtFooterLogoTop3, "V4", txtFooterLogoTop4, "V5", txtFooterLogoTop5, "V6", txtFooterLogoLeft1, "V7", txtFooterLogoLeft2, "V8", txtFooterLogoLeft3, "V9", txtFooterLogoLeft4, "V10", txtFooterLogoLeft5})
+        RadioButton1.Checked = Val(R2.Fields("B52").Value & "") <> 0 Or UCase(R2.Fields("B52").Value & "") = "TRUE"
+        If Len(R2.Fields("T42").Value & "") > 0 Then PickChooseColor.BackColor = Color.FromArgb(Val(R2.Fields("T42").Value & ""))
+    End Sub
+
+    Private Function ReadPrintSetting(ByVal P_Type As Integer) As ADODB.Recordset
+        Dim mCmd As New ADODB.Command
+        mCmd.ActiveConnection = CompInfo.KP_Conn
+        mCmd.CommandText = "select * from StandardPrintSetting where [Type] = ? and [code] = ?"
+        mCmd.Parameters.Append(mCmd.CreateParameter("Type", Value:=P_Type))
+        mCmd.Parameters.Append(mCmd.CreateParameter("code", Value:=ModMasterCode))
+        Return mCmd.Execute()
+    End Function
+
+    ''' <summary>Pairs of column and box: B shown as Y/N, T as text, V as a number.</summary>
+    Private Sub ShowPrintFields(ByVal Rs As ADODB.Recordset, ByVal Pairs() As Object)
+        For I As Integer = 0 To UBound(Pairs) Step 2
+            Dim V As Object = Rs.Fields(Pairs(I)).Value
+            Select Case UCase(Mid(Pairs(I), 1, 1))
+                Case "B" : Pairs(I + 1).TextBox1.Text = MasterTrueFalse2YesNo(Val(V & "") <> 0 Or UCase(V & "") = "TRUE")
+                Case "T" : Pairs(I + 1).TextBox1.Text = V & ""
+                Case "V" : Pairs(I + 1).TextBox1.Text = Val(V & "")
+            End Select
+        Next
+    End Sub
+
     Private Shared Function QuoteSqlText(ByVal value As String) As String
         If value Is Nothing Then Return value
         Return value.Replace("'", "''")

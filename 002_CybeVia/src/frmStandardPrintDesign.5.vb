@@ -332,6 +332,149 @@ Partial Public Class frmStandardPrintDesign
         txtFooterSign2.TextBox1.Text = "Authorised Signatory"
     End Sub
 
+    ''' <summary>
+    ''' Saves the setting the form shows (SaveConfigPrint) after the usual question, then closes.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        CompInfo.YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Save this Print Setting ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If CompInfo.YesNoClick = 0 Then Exit Sub
+        SaveConfigPrint()
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The default header is the company's own details, as Create Company first writes them.
+    ''' </summary>
+    Private Sub CmdDefHeader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDefHeader.Click
+        With NewGlobalConstant.CompanyInfoIxdatix
+            txtTopLeftCaption.TextBox1.Text = "GST No : " & .GSTIN
+            txtCompanyName.TextBox1.Text = .Name
+            txtAdd1.TextBox1.Text = .Add1 & " " & .Add2
+            txtAdd2.TextBox1.Text = .Add3 & " " & .Add4
+            txtMobile.TextBox1.Text = "Tel. No. : " & .TelNo & "," & .Fax & " . Email ID : " & .Email
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The Logo Path and footer Path buttons put the image file picked into their row's path box.
+    ''' </summary>
+    Private Sub cmdLogoBrowse1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogoBrowse1.Click, cmdLogoBrowse2.Click, Button13.Click, Button14.Click, Button15.Click, Button16.Click, Button17.Click
+        Dim PathBoxes() As KPTextBox = {txtLogoPath1, txtLogoPath2, txtFooterLogoPath1, txtFooterLogoPath2, txtFooterLogoPath3, txtFooterLogoPath4, txtFooterLogoPath5}
+        Dim Idx As Integer = Array.IndexOf(New Object() {cmdLogoBrowse1, cmdLogoBrowse2, Button13, Button14, Button15, Button16, Button17}, sender)
+        Dim Dlg As New OpenFileDialog
+        Dlg.Filter = "Image files (*.jpg;*.jpeg;*.bmp;*.png;*.gif)|*.jpg;*.jpeg;*.bmp;*.png;*.gif"
+        If Dlg.ShowDialog(Me) = DialogResult.OK Then PathBoxes(Idx).TextBox1.Text = Dlg.FileName
+    End Sub
+
+    Private Sub cmdFontStyle1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFontStyle1.Click
+        frmFontStyle.FontTypeID = 1
+        frmFontStyle.ModMasterCode = ModMasterCode
+        frmFontStyle.ShowDialog(Me)
+        frmFontStyle.Dispose()
+        getTexMaxLength()
+        txtTopLogoLeft.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' A footer section's lines can be filled in only while that section is printed ("Y").
+    ''' </summary>
+    Private Sub CheckBoxDeclartion_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxDeclartion.Text_Change, CheckBoxBank.Text_Change, CheckBoxTermsCondition.Text_Change, CheckBoxSignatory.Text_Change
+        For Each Box As KPTextBox In New KPTextBox() {txtFooterDec1, txtFooterDec2, txtFooterDec3}
+            Box.Enabled = CheckBoxDeclartion.TextBox1.Text = "Y"
+        Next
+        For Each Box As KPTextBox In New KPTextBox() {txtFooterBank1, txtFooterBank2}
+            Box.Enabled = CheckBoxBank.TextBox1.Text = "Y"
+        Next
+        For Each Box As KPTextBox In New KPTextBox() {txtFooterTerms1, txtFooterTerms2, txtFooterTerms3, txtFooterTerms4, txtFooterTerms5, txtFooterTerms6}
+            Box.Enabled = CheckBoxTermsCondition.TextBox1.Text = "Y"
+        Next
+        For Each Box As KPTextBox In New KPTextBox() {txtFooterSign1, txtFooterSign2}
+            Box.Enabled = CheckBoxSignatory.TextBox1.Text = "Y"
+        Next
+    End Sub
+
+    Private Sub BtnChangeColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnChangeColor.Click
+        ' The colour shown is the one SaveConfigPrint stores (T42).
+        Dim Dlg As New ColorDialog
+        Dlg.Color = PickChooseColor.BackColor
+        If Dlg.ShowDialog(Me) = DialogResult.OK Then PickChooseColor.BackColor = Dlg.Color
+    End Sub
+
+    ''' <summary>
+    ''' Reset Configuration: the default item columns and widths, as in frmStandardPrintDesign2.
+    ''' </summary>
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        txtSrno.TextBox1.Text = 4
+        txtSrnoCaption.TextBox1.Text = "S.N."
+        txtSrnoCaption.Visible = True
+        txtPrintName.TextBox1.Text = 40
+        txtItmPrintName.Visible = True
+        txtItmPrintName.TextBox1.Text = "Description of Item"
+        txtItmNameChr.TextBox1.Text = 0
+        txtItemAddField.Visible = False
+        txtItmAliasChr.TextBox1.Text = 0
+        txtItemName.Visible = False
+        txtItmHSNChr.TextBox1.Text = 9
+        txtItemHSNCode.Visible = True
+        txtItemHSNCode.TextBox1.Text = "HSN"
+        txtSubCommChr.TextBox1.Text = 0
+        txtItemAddField.Visible = False
+        txtItmTaxRateChr.TextBox1.Text = 0
+        txtItemAddField.Visible = False
+        txtItmAddfldchr.TextBox1.Text = 0
+        txtItemAddField.Visible = False
+        txtItmOpt1Chr.TextBox1.Text = 0
+        txtOptionalFld1.Visible = False
+        txtItmOpt2Chr.TextBox1.Text = 0
+        txtOptionalFld2.Visible = False
+        txtItmQtyChr.TextBox1.Text = 12
+        txtItemQty.Visible = True
+        txtItmUnitChr.TextBox1.Text = 8
+        txtItemUnit.Visible = True
+        txtAltQtyChr.TextBox1.Text = 0
+        txtItemAltQty.Visible = False
+        txtAltUnitChr.TextBox1.Text = 0
+        txtItemAltUnit.Visible = False
+        txtAltQtyPriceChr.TextBox1.Text = 0
+        txtItemAltQtyPrice.Visible = False
+        txtItmSubChr.TextBox1.Text = 0
+        txtItemSubQty.Visible = False
+        txtItmSubUnitChr.TextBox1.Text = 0
+        txtItemSubUnit.Visible = False
+        txtItmConFac1Chr.TextBox1.Text = 0
+        txtItemConFactor1.Visible = False
+        txtItmConFac2Chr.TextBox1.Text = 0
+        txtItemConFactor2.Visible = False
+        txtItmMRPChr.TextBox1.Text = 0
+        txtItmMrp.Visible = False
+        txtItmListPricechr.TextBox1.Text = 0
+        txtListPrice.Visible = False
+        txtItmDisPerChr.TextBox1.Text = 0
+        txtDiscPer.Visible = False
+        txtItmDisAmtChr.TextBox1.Text = 0
+        txtDisAmt.Visible = False
+        txtTotalDisAmtChr.TextBox1.Text = 0
+        txtTotalDisaamt.Visible = False
+        txtMarkupChr.TextBox1.Text = 0
+        txtMarkupPer.Visible = False
+        txtMarkupAmtChr.TextBox1.Text = 0
+        txtMarkupAmt.Visible = False
+        txtTotalMarkupChr.TextBox1.Text = 0
+        txtTotalMarkupAmt.Visible = False
+        txtNetPriceChr.TextBox1.Text = 9
+        txtNetPrice.Visible = True
+        txtNetPrice.TextBox1.Text = "Rate"
+        txtAmtChr.TextBox1.Text = 14
+        txtAmount.Visible = True
+        txtAmount.TextBox1.Text = "Amount"
+        CalculateWidth()
+    End Sub
+
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         CheckBoxChanged()
     End Sub

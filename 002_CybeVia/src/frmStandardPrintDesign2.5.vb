@@ -287,6 +287,54 @@ Partial Public Class frmStandardPrintDesign2
     End Sub
 
     ''' <summary>
+    ''' Saves the setting the form shows (SaveConfigPrint) after the usual question, then closes.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        CompInfo.YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Save this Print Setting ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If CompInfo.YesNoClick = 0 Then Exit Sub
+        SaveConfigPrint()
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The default header is the company's own details, as Create Company first writes them.
+    ''' </summary>
+    Private Sub CmdDefHeader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDefHeader.Click
+        With NewGlobalConstant.CompanyInfoIxdatix
+            txtTopLeftCaption.TextBox1.Text = "GST No : " & .GSTIN
+            txtCompanyName.TextBox1.Text = .Name
+            txtAdd1.TextBox1.Text = .Add1 & " " & .Add2
+            txtAdd2.TextBox1.Text = .Add3 & " " & .Add4
+            txtMobile.TextBox1.Text = "Tel. No. : " & .TelNo & "," & .Fax & " . Email ID : " & .Email
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The Logo Path and footer Path buttons put the image file picked into their row's path box.
+    ''' </summary>
+    Private Sub cmdLogoBrowse1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogoBrowse1.Click, cmdLogoBrowse2.Click, Button13.Click, Button14.Click, Button15.Click, Button16.Click, Button17.Click
+        Dim PathBoxes() As KPTextBox = {txtLogoPath1, txtLogoPath2, txtFooterLogoPath1, txtFooterLogoPath2, txtFooterLogoPath3, txtFooterLogoPath4, txtFooterLogoPath5}
+        Dim Idx As Integer = Array.IndexOf(New Object() {cmdLogoBrowse1, cmdLogoBrowse2, Button13, Button14, Button15, Button16, Button17}, sender)
+        Dim Dlg As New OpenFileDialog
+        Dlg.Filter = "Image files (*.jpg;*.jpeg;*.bmp;*.png;*.gif)|*.jpg;*.jpeg;*.bmp;*.png;*.gif"
+        If Dlg.ShowDialog(Me) = DialogResult.OK Then PathBoxes(Idx).TextBox1.Text = Dlg.FileName
+    End Sub
+
+    Private Sub cmdFontStyle1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFontStyle1.Click
+        frmFontStyle.FontTypeID = 1
+        frmFontStyle.ModMasterCode = ModMasterCode
+        frmFontStyle.ShowDialog(Me)
+        frmFontStyle.Dispose()
+        getTexMaxLength()
+        txtTopLogoLeft.Focus()
+    End Sub
+
+    ''' <summary>
     ''' Restores the default layout: serial number 4, description 40, HSN 9, quantity 12, unit 8,
     ''' rate 9 and amount 14. These add up to 96 characters. Every other width is set to 0 and its
     ''' column hidden.

@@ -59,7 +59,7 @@ Module AutoCreateAdjVchModule
         BDataParameter = False
         ' Parameter-level rows are used only when both the global ParameterDetails setting and the
         ' item's own ParameterDet flag are on.
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails And udtMasterItem.ParameterDet = True Then BDataParameter = True
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And udtMasterItem.ParameterDet = True Then BDataParameter = True
 
         If BDataParameter = False Then
             ' PenPrice and v4 are NetAmt / MainQty, e.g. 500 / 4 gives 125. The iif gives 0 when
@@ -178,17 +178,17 @@ Module AutoCreateAdjVchModule
 
                 ' The setting picks which tran2 markup amount, 1 to 5, becomes MarkupPrice; 0
                 ' writes zero. Any other value adds no MarkupPrice, so the stored value stays.
-                If NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 0 Then
                     Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(0, 0)))
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 1 Then
                     Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark1").Value), 0)))
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 2 Then
                     Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark2").Value), 0)))
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 3 Then
                     Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark3").Value), 0)))
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 4 Then
                     Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark4").Value), 0)))
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 5 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 5 Then
                     Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark5").Value), 0)))
                 End If
 
@@ -203,12 +203,12 @@ Module AutoCreateAdjVchModule
 
                 ' Only the first NumberofParameter parameters are checked; later ones keep the
                 ' plain name. With a count of 0, none are converted.
-                For tmpSrNo = 0 To NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
-                    If tmpSrNo = 0 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then Para1 = "@#@#@#" & C_MS.MasterParaName2Code(Para1, 1, Nothing, ItemGrpCode)
-                    If tmpSrNo = 1 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then Para2 = "@#@#@#" & C_MS.MasterParaName2Code(Para2, 2, Nothing, ItemGrpCode)
-                    If tmpSrNo = 2 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then Para3 = "@#@#@#" & C_MS.MasterParaName2Code(Para3, 3, Nothing, ItemGrpCode)
-                    If tmpSrNo = 3 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then Para4 = "@#@#@#" & C_MS.MasterParaName2Code(Para4, 4, Nothing, ItemGrpCode)
-                    If tmpSrNo = 4 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then Para5 = "@#@#@#" & C_MS.MasterParaName2Code(Para5, 5, Nothing, ItemGrpCode)
+                For tmpSrNo = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
+                    If tmpSrNo = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then Para1 = "@#@#@#" & C_MS.MasterParaName2Code(Para1, 1, Nothing, ItemGrpCode)
+                    If tmpSrNo = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then Para2 = "@#@#@#" & C_MS.MasterParaName2Code(Para2, 2, Nothing, ItemGrpCode)
+                    If tmpSrNo = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then Para3 = "@#@#@#" & C_MS.MasterParaName2Code(Para3, 3, Nothing, ItemGrpCode)
+                    If tmpSrNo = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then Para4 = "@#@#@#" & C_MS.MasterParaName2Code(Para4, 4, Nothing, ItemGrpCode)
+                    If tmpSrNo = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then Para5 = "@#@#@#" & C_MS.MasterParaName2Code(Para5, 5, Nothing, ItemGrpCode)
                 Next
                 Row.Add(New NewGlobalConstant.Galaxy("Para1", KP_StringValue(Para1)))
                 Row.Add(New NewGlobalConstant.Galaxy("Para2", KP_StringValue(Para2)))
@@ -298,7 +298,7 @@ Module AutoCreateAdjVchModule
 
         udtMasterItem = C_NMS.LoadItemMaster(Master_Code, "", False, 0, 9, Date.MinValue, 0)
         BDataParameter = False
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails And udtMasterItem.ParameterDet = True Then BDataParameter = True
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And udtMasterItem.ParameterDet = True Then BDataParameter = True
         If BDataParameter = False Then
             Sqtmp = " select ItemCode,tmpSrNo,Srno2,sum(mq) as tmq,sum(aq) as taq,sum(sq) as tsq ,Para1,Para2,Para3,Para4,Para5, sum(ParaAmt) as PAmt " & _
                 " , " & _
@@ -415,17 +415,17 @@ Module AutoCreateAdjVchModule
 
             Row.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(CStr(rsB.Fields("PAmt").Value), 0)))
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 0 Then
                 Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(0, 0)))
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 1 Then
                 Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark1").Value), 0)))
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 2 Then
                 Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark2").Value), 0)))
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 3 Then
                 Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark3").Value), 0)))
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 4 Then
                 Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark4").Value), 0)))
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_PickChargesFrom = 5 Then
                 Row.Add(New NewGlobalConstant.Galaxy("MarkupPrice", KP_DoubleValue(CStr(rsB.Fields("Mark5").Value), 0)))
             End If
 
@@ -435,12 +435,12 @@ Module AutoCreateAdjVchModule
             Para4 = C_MS.MasterParameterCode2Name(rsB.Fields("Para4").Value)
             Para5 = C_MS.MasterParameterCode2Name(rsB.Fields("Para5").Value)
 
-            For tmpSrNo = 0 To NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
-                If tmpSrNo = 0 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then Para1 = "@#@#@#" & C_MS.MasterParaName2Code(Para1, 1, Nothing, ItemGrpCode)
-                If tmpSrNo = 1 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then Para2 = "@#@#@#" & C_MS.MasterParaName2Code(Para2, 2, Nothing, ItemGrpCode)
-                If tmpSrNo = 2 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then Para3 = "@#@#@#" & C_MS.MasterParaName2Code(Para3, 3, Nothing, ItemGrpCode)
-                If tmpSrNo = 3 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then Para4 = "@#@#@#" & C_MS.MasterParaName2Code(Para4, 4, Nothing, ItemGrpCode)
-                If tmpSrNo = 4 And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then Para5 = "@#@#@#" & C_MS.MasterParaName2Code(Para5, 5, Nothing, ItemGrpCode)
+            For tmpSrNo = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
+                If tmpSrNo = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then Para1 = "@#@#@#" & C_MS.MasterParaName2Code(Para1, 1, Nothing, ItemGrpCode)
+                If tmpSrNo = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then Para2 = "@#@#@#" & C_MS.MasterParaName2Code(Para2, 2, Nothing, ItemGrpCode)
+                If tmpSrNo = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then Para3 = "@#@#@#" & C_MS.MasterParaName2Code(Para3, 3, Nothing, ItemGrpCode)
+                If tmpSrNo = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then Para4 = "@#@#@#" & C_MS.MasterParaName2Code(Para4, 4, Nothing, ItemGrpCode)
+                If tmpSrNo = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then Para5 = "@#@#@#" & C_MS.MasterParaName2Code(Para5, 5, Nothing, ItemGrpCode)
             Next
             Row.Add(New NewGlobalConstant.Galaxy("Para1", KP_StringValue(Para1)))
             Row.Add(New NewGlobalConstant.Galaxy("Para2", KP_StringValue(Para2)))
@@ -563,7 +563,7 @@ Module AutoCreateAdjVchModule
 
         udtMasterItem = C_NMS.LoadItemMaster(Master_Code, "", False, 0, 9, Date.MinValue, 0)
         BDataParameter = False
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails And udtMasterItem.ParameterDet = True Then BDataParameter = True
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And udtMasterItem.ParameterDet = True Then BDataParameter = True
         If BDataParameter = False Then
             Sqtmp = " select ItemCode,tmpSrNo,Srno2,sum(mq) as tmq,sum(aq) as taq,sum(sq) as tsq ,Para1,Para2,Para3,Para4,Para5, sum(ParaAmt) as PAmt " & _
                 " , " & _

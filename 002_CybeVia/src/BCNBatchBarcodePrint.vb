@@ -192,18 +192,18 @@ Public Class BCNBatchBarcodePrint
 
         ' Shows the first N parameter columns and labels for N from 1 to 5. Any other value keeps
         ' all five hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
             GridParameter.Grid.Columns(GrdTag_Param1).Visible = True
             lblP1.Visible = True
             Label7.Visible = True
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
             GridParameter.Grid.Columns(GrdTag_Param1).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param2).Visible = True
             lblP1.Visible = True
             lblP2.Visible = True
             Label7.Visible = True
             Label10.Visible = True
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
             GridParameter.Grid.Columns(GrdTag_Param1).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param2).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param3).Visible = True
@@ -213,7 +213,7 @@ Public Class BCNBatchBarcodePrint
             Label7.Visible = True
             Label10.Visible = True
             Label15.Visible = True
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
             GridParameter.Grid.Columns(GrdTag_Param1).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param2).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param3).Visible = True
@@ -226,7 +226,7 @@ Public Class BCNBatchBarcodePrint
             Label10.Visible = True
             Label15.Visible = True
             Label18.Visible = True
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
             GridParameter.Grid.Columns(GrdTag_Param1).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param2).Visible = True
             GridParameter.Grid.Columns(GrdTag_Param3).Visible = True
@@ -244,26 +244,26 @@ Public Class BCNBatchBarcodePrint
             Label19.Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then
             GridParameter.Grid.Columns(GrdTag_MRP).Visible = True
             lblMRP.Visible = True
             Label6.Visible = True
         End If
         ' Sale price columns appear only when sales prices are maintained, and then only the first
         ' 1 to 3 given by NumberofPriceFld.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 GridParameter.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 lblSP1.Visible = True
                 Label9.Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 GridParameter.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 GridParameter.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 lblSP1.Visible = True
                 lblSp2.Visible = True
                 Label9.Visible = True
                 Label14.Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 GridParameter.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 GridParameter.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 GridParameter.Grid.Columns(GrdTag_SalePrice3).Visible = True

@@ -61,13 +61,13 @@ Partial Module CompInfo
             AllparD = FindYear.Split("."c, "/", "-", " ")
             Chkpard2 = LastCheckDate.Split("."c, "/", "-", " ")
             Sep = "-"
-            If DateSeparator_Minus = NewGlobalConstant.ConfDefaultInfoVij.DateSeparator Then
+            If DateSeparator_Minus = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                 Sep = "-"
             End If
-            If DateSeparator_Point = NewGlobalConstant.ConfDefaultInfoVij.DateSeparator Then
+            If DateSeparator_Point = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                 Sep = "."
             End If
-            If DateSeparator_Slash = NewGlobalConstant.ConfDefaultInfoVij.DateSeparator Then
+            If DateSeparator_Slash = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                 Sep = "/"
             End If
             If AllparD(0) = Nothing Then
@@ -89,7 +89,7 @@ Partial Module CompInfo
             If Len(Trim(AllparD(0))) > 2 Or Len(Trim(AllparD(1))) > 2 Or Len(Trim(AllparD(2))) > 4 Then
                 RetVal = False
             Else
-                If NewGlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
+                If GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
                     If Trim(AllparD(0)) <> "" Or Trim(AllparD(1)) <> "" Or Trim(AllparD(2)) <> "" Then
                         If IsNumeric(AllparD(0)) = True Or IsNumeric(AllparD(1)) = True Or IsNumeric(AllparD(2)) = True Then
                         Else
@@ -131,17 +131,17 @@ Partial Module CompInfo
                         End If
                     End If
                     sDate1 = New Date(AllparD(2), AllparD(1), AllparD(0))
-                    If (NewGlobalConstant.ConfDefaultInfoVij.DateSeparator = 0) Then
+                    If (GlobalConstant.ConfDefaultInfoVij.DateSeparator = 0) Then
                         LastCheckDate = sDate1.ToString("dd'-'MM'-'yyyy")
                     End If
-                    If (NewGlobalConstant.ConfDefaultInfoVij.DateSeparator = 1) Then
+                    If (GlobalConstant.ConfDefaultInfoVij.DateSeparator = 1) Then
                         LastCheckDate = sDate1.ToString("dd'/'MM'/'yyyy")
                     End If
-                    If (NewGlobalConstant.ConfDefaultInfoVij.DateSeparator = 2) Then
+                    If (GlobalConstant.ConfDefaultInfoVij.DateSeparator = 2) Then
                         LastCheckDate = sDate1.ToString("dd'.'MM'.'yyyy")
                     End If
                     RetVal = True
-                ElseIf NewGlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
+                ElseIf GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
 
                     If Trim(AllparD(0)) <> "" Or Trim(AllparD(1)) <> "" Or Trim(AllparD(2)) <> "" Then
                         If IsNumeric(AllparD(0)) = True Or IsNumeric(AllparD(1)) = True Or IsNumeric(AllparD(2)) = True Then
@@ -187,13 +187,13 @@ Partial Module CompInfo
                         End If
                     End If
                     sDate2 = New Date(AllparD(2), AllparD(0), AllparD(1))
-                    If (NewGlobalConstant.ConfDefaultInfoVij.DateSeparator = 0) Then
+                    If (GlobalConstant.ConfDefaultInfoVij.DateSeparator = 0) Then
                         LastCheckDate = sDate2.ToString("MM'-'dd'-'yyyy")
                     End If
-                    If (NewGlobalConstant.ConfDefaultInfoVij.DateSeparator = 1) Then
+                    If (GlobalConstant.ConfDefaultInfoVij.DateSeparator = 1) Then
                         LastCheckDate = sDate2.ToString("MM'/'dd'/'yyyy")
                     End If
-                    If (NewGlobalConstant.ConfDefaultInfoVij.DateSeparator = 2) Then
+                    If (GlobalConstant.ConfDefaultInfoVij.DateSeparator = 2) Then
                         LastCheckDate = sDate2.ToString("MM'.'dd'.'yyyy")
                     End If
                     RetVal = True
@@ -207,9 +207,9 @@ Out1:
         YesNoClick = 0
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = "Invalid Date !"
-        If NewGlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
+        If GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
             frmMsgOk.lblMsg.Text = sRetMsg & "Date should be in DD-MM-YYYY"
-        ElseIf NewGlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
+        ElseIf GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
             frmMsgOk.lblMsg.Text = sRetMsg & "Date should be in MM-DD-YYYY"
         End If
         frmMsgOk.ShowDialog()

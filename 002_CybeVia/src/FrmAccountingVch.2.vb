@@ -465,8 +465,8 @@ Partial Public Class FrmAccountingVch
                                             Allocated_AccAmount = 0
                                             tmpCurrencyConRate = txtConRate.TextBox1.Text
                                             frmBillByBillRefAct.MultiCurrSymbol = txtCurrency.TextBox1.Text
-                                            frmBillByBillRefAct.MultiCurrency = ConfAcctIxdatix.MultiCurrency
-                                            frmBillByBillRefAct.CurrecyDecimal = ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
+                                            frmBillByBillRefAct.MultiCurrency = GlobalConstant.ConfAcctVij.MultiCurrency
+                                            frmBillByBillRefAct.CurrecyDecimal = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
                                             frmBillByBillRefAct.AccountRow = KpGridW1.Grid.CurrentRow.Index
                                             frmBillByBillRefAct.LimitSaleDays = udtBbB.CreditDaySale
                                             frmBillByBillRefAct.LimitPurDays = udtBbB.CreditDayPur
@@ -512,7 +512,7 @@ Partial Public Class FrmAccountingVch
                                         ' receipt allocation is enabled, and for type 19 when
                                         ' payment allocation is enabled. It applies only to
                                         ' accounts whose primary group code is 116 or 117.
-                                        If ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt = True And Vchtype = 14 Then
+                                        If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt = True And Vchtype = 14 Then
                                             Dim AccType As Long
                                             AccType = 0
                                             AccType = MasterCode2PrimaryGroupCode(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0))
@@ -555,7 +555,7 @@ Partial Public Class FrmAccountingVch
                                             End If
                                         End If
 
-                                        If ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPayment = True And Vchtype = 19 Then
+                                        If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPayment = True And Vchtype = 19 Then
                                             Dim AccType As Long
                                             AccType = 0
                                             AccType = MasterCode2PrimaryGroupCode(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0))

@@ -116,7 +116,7 @@ Partial Public Class FrmAccountingVch
         For i = 0 To KpGridW1.Grid.RowCount - 1
             If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_Account).Value) > 0 Then
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Account).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value Then
-                    If txtCurrency.TextBox1.Text = CompanyInfoVij.CurrSymbol Then
+                    If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
                         ' In base currency the foreign total is reset to zero on each matching
                         ' row.
                         TempMultiCurrency1 = 0
@@ -148,7 +148,7 @@ Partial Public Class FrmAccountingVch
 
         lblCurBalance.Visible = True
 
-        If txtCurrency.TextBox1.Text = CompanyInfoVij.CurrSymbol Then
+        If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
             ' Column 1 shows the balance without this voucher's rows; columns past 1 include them.
             ' Column 0 leaves the label text as it was.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 Then

@@ -317,7 +317,7 @@ Partial Public Class FrmAccountingVch
         GlobalConstant.VchRemark = udtVoucher.T15
 
         ' The label is enlarged to fit the remark text.
-        If NewGlobalConstant.ConfGeneralVij.AskRemarkModCancel = True Then
+        If GlobalConstant.ConfGeneralVij.AskRemarkModCancel = True Then
             lblCancel.Size = New Point(650, 120)
             lblCancel.Text = "Cancelled Voucher. Remarks : " + GlobalConstant.VchRemark + "."
         Else
@@ -345,7 +345,7 @@ Partial Public Class FrmAccountingVch
             Dim udtVchSetting As MasterService.udtVchSetting
             ' The number shown now, which is still the form's value, is passed in together with
             ' the books-from date. The returned VchNo replaces it.
-            udtVchSetting = GlobalConstant.C_MS.GetVchNumber(GlobalConstant.C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, NewGlobalConstant.CompanyInfoVij.BooksFrom_Roman)
+            udtVchSetting = GlobalConstant.C_MS.GetVchNumber(GlobalConstant.C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
             txtVchNo.TextBox1.Text = udtVchSetting.VchNo
 
         ElseIf GlobalConstant.C_MS.GetVchNo_Type(GlobalConstant.C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype)) = 1 Then
@@ -361,11 +361,11 @@ Partial Public Class FrmAccountingVch
         txtCurrency.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(GlobalConstant.tmpCurrencyCode)
         GlobalConstant.tmpCurrencyConRate = udtVoucher.CurrencyRate
 
-        txtConRate.TextDecimalLen = NewGlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
-        txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, NewGlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
+        txtConRate.TextDecimalLen = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
+        txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
         ' The rate is locked when the currency name equals the company's own currency symbol. Any
         ' other currency allows the rate to be edited.
-        If (txtCurrency.TextBox1.Text = NewGlobalConstant.CompanyInfoVij.CurrSymbol) Then
+        If (txtCurrency.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.CurrSymbol) Then
             txtConRate.TextLocked = TextLocked.LockTrue
             lblConRate.Enabled = False
         Else
@@ -441,7 +441,7 @@ Partial Public Class FrmAccountingVch
 
         Next
 
-        If NewGlobalConstant.ConfGSTVij.EnableGST = True Then
+        If GlobalConstant.ConfGSTVij.EnableGST = True Then
             Label5.Enabled = True
             txtGSTNature.Visible = True
         Else
@@ -452,7 +452,7 @@ Partial Public Class FrmAccountingVch
 
         ' For VAT companies the GST nature is hidden even when GST is enabled above, because this
         ' check runs last.
-        If NewGlobalConstant.CompanyInfoVij.GSTType = "VAT" Then
+        If NewGlobalConstant.CompanyInfoIxdatix.GSTType = "VAT" Then
             Label5.Visible = False
             txtGSTNature.Visible = False
         End If

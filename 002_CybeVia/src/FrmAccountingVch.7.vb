@@ -54,7 +54,7 @@ Partial Public Class FrmAccountingVch
             Dim VSet As MasterService.udtVchSetting
             ' The series code is looked up again from the name and Vchtype, so Vchtype must be set
             ' before this runs.
-            VSet = C_MS.GetVchNumber(C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+            VSet = C_MS.GetVchNumber(C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
             txtVchNo.TextBox1.Text = VSet.VchNo
 
         Else
@@ -78,7 +78,7 @@ Partial Public Class FrmAccountingVch
         txtConRate.TextDecimalLen = ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
         txtConRate.TextBox1.Text = FormatNumber(tmpCurrencyConRate, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
         ' The rate is locked when the currency name equals the company's CurrSymbol.
-        If txtCurrency.TextBox1.Text = CompanyInfoVij.CurrSymbol Then
+        If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
             txtConRate.TextLocked = TextLocked.LockTrue
             lblConRate.Enabled = False
         Else
@@ -167,7 +167,7 @@ Partial Public Class FrmAccountingVch
             lblVchno.Visible = True
 
             Dim VSet As MasterService.udtVchSetting
-            VSet = C_MS.GetVchNumber(C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+            VSet = C_MS.GetVchNumber(C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
             txtVchNo.TextBox1.Text = VSet.VchNo
 
         Else
@@ -229,7 +229,7 @@ Partial Public Class FrmAccountingVch
 
         End If
         ' VAT companies hide the label and the box even when GST is enabled.
-        If CompanyInfoVij.GSTType = "VAT" Then
+        If CompanyInfoIxdatix.GSTType = "VAT" Then
             Label5.Visible = False ' for GST Nature
             txtGSTNature.Visible = False
         End If
@@ -239,7 +239,7 @@ Partial Public Class FrmAccountingVch
         tmpCurrencyConRate = AdDetails.CurrencyRate
         txtConRate.TextDecimalLen = ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
         txtConRate.TextBox1.Text = FormatNumber(tmpCurrencyConRate, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
-        If txtCurrency.TextBox1.Text = CompanyInfoVij.CurrSymbol Then
+        If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
             txtConRate.TextLocked = TextLocked.LockTrue
             lblConRate.Enabled = False
         Else
@@ -288,7 +288,7 @@ Partial Public Class FrmAccountingVch
             lblVchno.Visible = True
 
             Dim VSet As MasterService.udtVchSetting
-            VSet = C_MS.GetVchNumber(C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+            VSet = C_MS.GetVchNumber(C_MS.MasterSeriesName2Code(tmpSeriesName, Vchtype), txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
             txtVchNo.TextBox1.Text = VSet.VchNo
 
         Else
@@ -346,7 +346,7 @@ Partial Public Class FrmAccountingVch
 
 
         End If
-        If CompanyInfoVij.GSTType = "VAT" Then
+        If CompanyInfoIxdatix.GSTType = "VAT" Then
             Label5.Visible = False ' for GST Nature
             txtGSTNature.Visible = False
         End If
@@ -356,7 +356,7 @@ Partial Public Class FrmAccountingVch
         tmpCurrencyConRate = AdDetails.CurrencyRate
         txtConRate.TextDecimalLen = ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
         txtConRate.TextBox1.Text = FormatNumber(tmpCurrencyConRate, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
-        If txtCurrency.TextBox1.Text = CompanyInfoVij.CurrSymbol Then
+        If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
             txtConRate.TextLocked = TextLocked.LockTrue
             lblConRate.Enabled = False
         Else

@@ -40,7 +40,7 @@ Partial Public Class FrmAccountingVch
         GlobalConstant.VchRemark = udtTran.T15
 
         ' The label is made larger when it also has to show the cancel remark.
-        If NewGlobalConstant.ConfGeneralIxdatix.AskRemarkModCancel = True Then
+        If GlobalConstant.ConfGeneralVij.AskRemarkModCancel = True Then
             Me.lblCancel.Size = New Point(650, 120)
             Me.lblCancel.Text = "Cancelled Voucher. Remarks : " & GlobalConstant.VchRemark & "."
         Else
@@ -66,7 +66,7 @@ Partial Public Class FrmAccountingVch
         ' This runs after the PDC block and overrides it. With post-dated entry turned off, the
         ' type is forced to Regular and the PDC fields are hidden, even for a PDC voucher. The
         ' date text set above still stays in place.
-        If NewGlobalConstant.ConfAcctIxdatix.PostDated = False Then
+        If GlobalConstant.ConfAcctVij.PostDated = False Then
             txtTranType.TextBox1.Text = "Regular"
             txtPDCDate.Visible = False
             lblPdcDate.Enabled = False
@@ -84,10 +84,10 @@ Partial Public Class FrmAccountingVch
         GlobalConstant.tmpCurrencyConRate = udtTran.CurrencyRate
 
         ' Round the Conv. Rate
-        Me.txtConRate.TextDecimalLen = NewGlobalConstant.ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
+        Me.txtConRate.TextDecimalLen = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
         ' The rate is shown with the configured currency decimals. With 3 decimals, 1.23456
         ' displays as "1.235".
-        Me.txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, NewGlobalConstant.ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal)
+        Me.txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
 
         ' The rate is locked only when the currency name equals the company's own currency symbol.
         If Me.txtCurrency.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.CurrSymbol Then
@@ -98,7 +98,7 @@ Partial Public Class FrmAccountingVch
             Me.lblConRate.Enabled = True
         End If
 
-        If NewGlobalConstant.ConfGSTIxdatix.EnableGST = True Then
+        If GlobalConstant.ConfGSTVij.EnableGST = True Then
             Label5.Enabled = True
             txtGSTNature.Visible = True
         Else
@@ -245,7 +245,7 @@ Partial Public Class FrmAccountingVch
 
         GlobalConstant.VchRemark = udtTran.T15
 
-        If NewGlobalConstant.ConfGeneralIxdatix.AskRemarkModCancel = True Then
+        If GlobalConstant.ConfGeneralVij.AskRemarkModCancel = True Then
             Me.lblCancel.Size = New Point(650, 120)
             Me.lblCancel.Text = "Cancelled Voucher. Remarks : " & GlobalConstant.VchRemark & "."
         Else
@@ -285,7 +285,7 @@ Partial Public Class FrmAccountingVch
 
             ' For Regular vouchers this block is skipped, so the type and PDC fields keep their
             ' current visibility.
-            If NewGlobalConstant.ConfAcctIxdatix.PostDated = False Then
+            If GlobalConstant.ConfAcctVij.PostDated = False Then
                 lblType.Visible = False
                 txtTranType.Visible = False
                 lblPdcDate.Visible = False
@@ -300,7 +300,7 @@ Partial Public Class FrmAccountingVch
 
         'GST Implimentation
 
-        If NewGlobalConstant.ConfGSTIxdatix.EnableGST = True Then
+        If GlobalConstant.ConfGSTVij.EnableGST = True Then
             Label5.Enabled = True
             txtGSTNature.Visible = True
         Else
@@ -321,8 +321,8 @@ Partial Public Class FrmAccountingVch
         GlobalConstant.tmpCurrencyConRate = udtTran.CurrencyRate
 
         ' Round the Conv. Rate
-        Me.txtConRate.TextDecimalLen = NewGlobalConstant.ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
-        Me.txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, NewGlobalConstant.ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal)
+        Me.txtConRate.TextDecimalLen = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
+        Me.txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
 
         If Me.txtCurrency.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.CurrSymbol Then
             Me.txtConRate.TextLocked = TextLocked.LockTrue

@@ -33,7 +33,7 @@ Partial Public Class FrmBOM
             Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(0).Value = Master_F3
 
             Dim udtItem As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_F3, 6))
-            Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(1).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(1).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(2).Value = udtItem.MainUnitName
             ' The shared values are emptied so the next dialog does not see this item.
             Master_F3 = "" : Master_AltM = "" : EnterKey_GridList = True
@@ -82,7 +82,7 @@ Partial Public Class FrmBOM
             Me.txtGrid2Item.ListBox1.SelectedIndex = 0
             Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(0).Value = Master_AltM
             Dim udtItem As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_AltM, 6))
-            Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(1).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(1).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(2).Value = udtItem.MainUnitName
             Master_AltM = ""
         End If
@@ -190,7 +190,7 @@ Partial Public Class FrmBOM
             ' The wastage dialog opens only when standard wastage is enabled, and only on Enter in
             ' the unit column. It exchanges values through Bom_WastageQty and Bom_WastageUnit in
             ' the same load-then-read-back order.
-            If NewGlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
                 If Me.KpGridWByProduct.Grid.CurrentCell.ColumnIndex = GrdTagByProduct_Unit And e.KeyCode = Keys.Enter Then
                     Bom_WastageQty = Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageQty).Value
                     Bom_WastageUnit = Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageUnit).Value

@@ -27,7 +27,7 @@ Partial Public Class FrmBOM
             ' overwrite it.
             KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageUnit).Value = C_MS.MasterCode2Name(C_MS.MasterName2Code(txtGrid2Unit.TextBox1.Text, 8, 0))
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
                 ' The wastage dialog opens only when Enter is pressed on the unit column itself.
                 If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = GrdTagByProduct_Unit And e.KeyCode = Keys.Enter Then
                     ' Bom_WastageQty and Bom_WastageUnit carry values into and out of the wastage
@@ -135,7 +135,7 @@ Partial Public Class FrmBOM
             ' Parameter entry shows only when both the global setting and the item flag are on.
             ' Otherwise it is forced to "N", so no value from an earlier item is left in the
             ' hidden field.
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMasterItem.ParameterDet = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMasterItem.ParameterDet = True Then
                 txtEnableParameter.Visible = True
                 Label8.Enabled = True
             Else

@@ -296,7 +296,7 @@ Partial Public Class FrmBOM
 
         ' The And of the global parameter setting with the item's ParameterDet must be non-zero;
         ' only then is the Y/N choice written to the row and the parameter dialog offered.
-        If (NewGlobalConstant.ConfInventoryVij.ParameterDetails And rsItem.ParameterDet) Then
+        If (GlobalConstant.ConfInventoryVij.ParameterDetails And rsItem.ParameterDet) Then
             CompInfo.EnterKey_GridList = True
             CompInfo.EnterKey_NotValid = True
             ListYesNo.TextBox1.Text = ListYesNo.ListBox1.Text

@@ -169,7 +169,7 @@ Partial Public Class FrmBOM
                     ' Quantity is rounded to the configured quantity decimals, while wastage
                     ' quantity below uses the currency format, so the two cells can show different
                     ' precision.
-                    KpGridWConsume.Grid.Rows(f).Cells(GrdTagConsumed_Qty).Value = FormatNumber(udtMasterBOMInfo.udtMasterBOMRawConsumedDetails(f).Qty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridWConsume.Grid.Rows(f).Cells(GrdTagConsumed_Qty).Value = FormatNumber(udtMasterBOMInfo.udtMasterBOMRawConsumedDetails(f).Qty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridWConsume.Grid.Rows(f).Cells(GrdTagConsumed_Unit).Value = GlobalConstant.C_MS.MasterCode2Name(udtMasterBOMInfo.udtMasterBOMRawConsumedDetails(f).Unit)
                     KpGridWConsume.Grid.Rows(f).Cells(GrdTagConsumed_YN).Value = GlobalConstant.MasterTrueFalse2YesNo(udtMasterBOMInfo.udtMasterBOMRawConsumedDetails(f).ParamYesNo)
                     KpGridWConsume.Grid.Rows(f).Cells(GrdTagConsumed_AltYN).Value = GlobalConstant.MasterTrueFalse2YesNo(udtMasterBOMInfo.udtMasterBOMRawConsumedDetails(f).YesNo)
@@ -227,7 +227,7 @@ Partial Public Class FrmBOM
             For f = 0 To UBound(udtMasterBOMInfo.udtMasterBOMByProductDetails) - 1
                 If udtMasterBOMInfo.udtMasterBOMByProductDetails(f).MasterCode <> 0 Then
                     KpGridWByProduct.Grid.Rows(f).Cells(GrdTagByProduct_ItmName).Value = GlobalConstant.C_MS.MasterCode2Name(udtMasterBOMInfo.udtMasterBOMByProductDetails(f).MasterCode)
-                    KpGridWByProduct.Grid.Rows(f).Cells(GrdTagByProduct_Qty).Value = FormatNumber(udtMasterBOMInfo.udtMasterBOMByProductDetails(f).Qty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridWByProduct.Grid.Rows(f).Cells(GrdTagByProduct_Qty).Value = FormatNumber(udtMasterBOMInfo.udtMasterBOMByProductDetails(f).Qty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridWByProduct.Grid.Rows(f).Cells(GrdTagByProduct_Unit).Value = GlobalConstant.C_MS.MasterCode2Name(udtMasterBOMInfo.udtMasterBOMByProductDetails(f).Unit)
                     KpGridWByProduct.Grid.Rows(f).Cells(GrdTagByProduct_YN).Value = GlobalConstant.MasterTrueFalse2YesNo(udtMasterBOMInfo.udtMasterBOMByProductDetails(f).ParamYesNo)
                     KpGridWByProduct.Grid.Rows(f).Cells(GrdTagByProduct_AltYN).Value = GlobalConstant.MasterTrueFalse2YesNo(udtMasterBOMInfo.udtMasterBOMByProductDetails(f).YesNo)
@@ -286,7 +286,7 @@ Partial Public Class FrmBOM
         ' This runs after the parameter block. Setting "N" here leaves any parameter fields made
         ' visible above as they are. The toggle is offered only when both the inventory setting
         ' and the produced item allow parameter details.
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails And DetailsItemWithCostCenter.ParameterDet = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And DetailsItemWithCostCenter.ParameterDet = True Then
             Me.txtEnableParameter.Visible = True
             Me.Label8.Enabled = True
         Else

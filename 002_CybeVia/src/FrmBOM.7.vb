@@ -37,9 +37,9 @@ Partial Public Class FrmBOM
                 udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_F3, CompInfo.MasterType.Items))
                 ' A new row starts at quantity 1 and wastage 0, both in the item's main unit, with
                 ' both flags "N" and no alternate item.
-                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Unit).Value = udtMItem.MainUnitName
-                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageUnit).Value = udtMItem.MainUnitName
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_YN).Value = "N"
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltYN).Value = "N"
@@ -68,9 +68,9 @@ Partial Public Class FrmBOM
                 udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_AltM, CompInfo.MasterType.Items))
                 ' A modify resets quantity, wastage, units and flags to the add defaults,
                 ' replacing what the row held.
-                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Unit).Value = udtMItem.MainUnitName
-                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageUnit).Value = udtMItem.MainUnitName
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_YN).Value = "N"
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltYN).Value = "N"
@@ -245,7 +245,7 @@ Partial Public Class FrmBOM
 
         ' The wastage dialog runs only when standard wastage is enabled and Enter is pressed in
         ' the unit column. It runs before the Enter navigation below.
-        If NewGlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
             If (KpGridWConsume.Grid.CurrentCell.ColumnIndex = GrdTagConsumed_Unit And e.KeyCode = Keys.Enter) Then
                 Bom_WastageQty = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value
                 Bom_WastageUnit = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageUnit).Value
@@ -293,7 +293,7 @@ Partial Public Class FrmBOM
             Next
 
             udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_ItmName).Value, CompInfo.MasterType.Items))
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMItem.ParameterDet = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMItem.ParameterDet = True Then
 
                 ' BOM for different Parameter
             Else

@@ -89,9 +89,9 @@ Partial Public Class FrmBOM
         ' main unit, wastage 0, parameter flag "N", alternative "N" with no alternative item. Any
         ' earlier quantity or alternative on the row is discarded.
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_ItmName).Value = udtMasterItem.Name
-        KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = GlobalConstant.KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = GlobalConstant.KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Unit).Value = udtMasterItem.MainUnitName
-        KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = GlobalConstant.KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = GlobalConstant.KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageUnit).Value = udtMasterItem.MainUnitName
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_YN).Value = "N"
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_SelectedParameter).Value = ""
@@ -153,7 +153,7 @@ Partial Public Class FrmBOM
             ' then formatted. With QtyDecimal = 3, "2.5" is stored as "2.500".
             If Not IsNumeric(txtGrid1Qty.TextBox1.Text) OrElse CDbl(txtGrid1Qty.TextBox1.Text) = 0 Then txtGrid1Qty.TextBox1.Text = "1.00"
             ' The value is written only while the current cell is column 1.
-            If KpGridWConsume.Grid.CurrentCell.ColumnIndex = 1 Then KpGridWConsume.Grid.CurrentCell.Value = FormatNumber(txtGrid1Qty.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            If KpGridWConsume.Grid.CurrentCell.ColumnIndex = 1 Then KpGridWConsume.Grid.CurrentCell.Value = FormatNumber(txtGrid1Qty.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ' Stops the Enter key from also reaching the grid, so the cell move below is the only
             ' move.
             e.Handled = True
@@ -271,7 +271,7 @@ Partial Public Class FrmBOM
         ' The parameter flag editor opens only when parameters are enabled both in the inventory
         ' settings and on the row's item. Otherwise a keypress on that column does nothing.
         If KpGridWConsume.Grid.CurrentCell.ColumnIndex = GrdTagConsumed_YN And
-            NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMasterItem.ParameterDet = True Then
+            GlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMasterItem.ParameterDet = True Then
             ListYesNo.TextBox1.Text = ""
             ListYesNo.TextBox1.SelectionStart = 1
             ' GetCellDisplayRectangle is relative to Grid. Adding KpGridWConsume's position lines

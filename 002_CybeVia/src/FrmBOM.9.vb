@@ -58,7 +58,7 @@ Partial Public Class FrmBOM
             KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(2).Value = GlobalConstant.C_MS.MasterCode2Name(GlobalConstant.C_MS.MasterName2Code(txtGrid1Unit.TextBox1.Text, 8, 0L))
             KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageUnit).Value = GlobalConstant.C_MS.MasterCode2Name(GlobalConstant.C_MS.MasterName2Code(txtGrid1Unit.TextBox1.Text, 8, 0L))
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableStandardWastage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
                 If KpGridWConsume.Grid.CurrentCell.ColumnIndex = GrdTagConsumed_Unit And e.KeyCode = Keys.Enter Then
                     ' Bom_WastageQty and Bom_WastageUnit carry the row's values into the wastage
                     ' dialog and its result back, so they must be set before ShowDialog and read

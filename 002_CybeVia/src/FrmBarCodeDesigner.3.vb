@@ -274,7 +274,7 @@ Partial Public Class FrmBarCodeDesigner
         KpListDefault1.ListBox1.Items.Clear()
         If RadioButton1.Checked = True Then
             KpListDefault1.ListBox1.Items.Add("Item Master Based")
-            If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                 KpListDefault1.ListBox1.Items.Add("Item + Parameter Based")
             End If
             KpListDefault1.ListBox1.Items.Add("Account Master Based")

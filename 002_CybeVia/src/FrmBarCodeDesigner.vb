@@ -130,7 +130,7 @@ Partial Public Class FrmBarCodeDesigner
     ''' </summary>
     Public P_BaCdeType
     Public P_PickBrCde
-    Private rc As ResizeableControl
+    Private rc As ResizeableControlNew
     Private P_Margin
     Dim m_X As Single
     Dim m_Y As Single

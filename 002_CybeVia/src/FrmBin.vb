@@ -232,7 +232,7 @@ Public Class FrmBin
         Me.txtMaxQty.TextBox1.Text = udtMst.MaxQty
         ' The audit line is shown only when both configuration flags are on. Method 1 rows give
         ' the creator, and the latest method 2 row by entrydate1 gives the last modifier.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim recDT As New ADODB.Recordset

@@ -713,7 +713,7 @@ errhand:
         TmpStr(4) = CStr(txtDate.NepaliDay.ToString.PadLeft(2, "0"))
         Vch_Stock_info.NepaliDate = Join(TmpStr, "")
         ' The financial year label comes from the FYBegin year: 2023 gives "2023-2024".
-        Vch_Stock_info.NepaliFY = CStr(Year(CompanyInfoVij.FYBegin)) & "-" & CStr(Year(CompanyInfoVij.FYBegin) + 1)
+        Vch_Stock_info.NepaliFY = CStr(Year(CompanyInfoIxdatix.FYBegin)) & "-" & CStr(Year(CompanyInfoIxdatix.FYBegin) + 1)
 
         ' ReDim empties all 21 slots before TmpStr is reused. Slots 0 to 17 carry the header
         ' fields in a fixed order, so moving a line changes which stored field receives the value.

@@ -74,7 +74,7 @@ Partial Public Class FrmBOM
             "", False, 0, Module_Types.Inv, DateTime.MinValue, 0)
             ' This uses the bitwise And of the company setting and the item flag. Any nonzero
             ' result counts as true, so both must be set before the parameter choice opens.
-            If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = GrdTagByProduct_YN And (NewGlobalConstant.ConfInventoryVij.ParameterDetails And gs.ParameterDet) Then
+            If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = GrdTagByProduct_YN And (GlobalConstant.ConfInventoryVij.ParameterDetails And gs.ParameterDet) Then
                 ListYesNo1.TextBox1.Text = ""
                 ListYesNo1.TextBox1.SelectionStart = 1
                 ListYesNo1.Left = KpGridWByProduct.Grid.GetCellDisplayRectangle(KpGridWByProduct.Grid.CurrentCell.ColumnIndex, KpGridWByProduct.Grid.CurrentCell.RowIndex, False).Left + KpGridWByProduct.Left
@@ -279,9 +279,9 @@ ExitHere:
         ' A newly chosen item starts with quantity 1 and wastage 0, both in the item's main unit.
         ' It also starts with no parameters and no alternate item, so any earlier values for the
         ' row are dropped.
-        KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_Qty).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_Unit).Value = gs.MainUnitName
-        KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageUnit).Value = gs.MainUnitName
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_YN).Value = "N"
 
@@ -341,7 +341,7 @@ ExitHere:
                 If txtGrid2Qty.TextBox1.Text = 0 Then txtGrid2Qty.TextBox1.Text = "1.00"
                 ' Only column 1 is written, rounded to QtyDecimal places. For example, "2.5" with
                 ' QtyDecimal 3 becomes "2.500".
-                If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = 1 Then KpGridWByProduct.Grid.CurrentCell.Value = FormatNumber(txtGrid2Qty.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = 1 Then KpGridWByProduct.Grid.CurrentCell.Value = FormatNumber(txtGrid2Qty.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 e.Handled = True
                 ' Setting SuppressKeyPress stops the Enter from producing a KeyPress as well, so
                 ' it is not handled a second time.

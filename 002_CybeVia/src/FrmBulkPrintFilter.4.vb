@@ -55,7 +55,7 @@ Partial Public Class FrmBulkPrintFilter
             LD(CtrlIndex).TextBox1.Text = LD(CtrlIndex).ListBox1.Text
             ' A configured printer name that is not blank replaces the text, even when it is not
             ' among the installed printers.
-            If Len(Trim(ConfHardwareIxdatix.PrinterDriver)) > 0 Then LD(CtrlIndex).TextBox1.Text = ConfHardwareIxdatix.PrinterDriver
+            If Len(Trim(GlobalConstant.ConfHardwareVij.PrinterDriver)) > 0 Then LD(CtrlIndex).TextBox1.Text = GlobalConstant.ConfHardwareVij.PrinterDriver
 
         Next
         LD(CtrlIndex).Name = "LD(" & CtrlIndex & ")"

@@ -26,9 +26,9 @@ Partial Public Class FrmConfigBatch
         KpGridW1.Grid.Columns(GrdTag_MRP).Name = "MRP"
 
 
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvBatchDet.BatchSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvBatchDet.BatchSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvBatchDet.BatchSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3
 
         KpGridW1.Grid.Columns(GrdTag_MainQty).Name = "Main Qty."
         KpGridW1.Grid.Columns(GrdTag_AltQty).Name = "Alt Qty."
@@ -128,7 +128,7 @@ Partial Public Class FrmConfigBatch
             da.HeaderCell.Value = String.Format("{0}", (da.Index + 1))
         Next
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = False
@@ -142,13 +142,13 @@ Partial Public Class FrmConfigBatch
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainSalePrice = True Then
-            If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -157,18 +157,18 @@ Partial Public Class FrmConfigBatch
 
         ' When this flag is true, the column keeps whatever visibility it already had rather than
         ' being forced visible.
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainManuFacturingDate = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainManuFacturingDate = False Then
             KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = False
         End If
 
         ' The AutoNumber column is always kept hidden.
         KpGridW1.Grid.Columns(GrdTag_AutoNumber).Visible = False
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainExpDate = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainExpDate = False Then
             KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainNarration = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainNarration = False Then
             KpGridW1.Grid.Columns(GrdTag_Narr).Visible = False
         End If
 
@@ -176,11 +176,11 @@ Partial Public Class FrmConfigBatch
         KpGridW1.Grid.Columns(GrdTag_DrugLic1).Visible = False
         KpGridW1.Grid.Columns(GrdTag_DrugLic2).Visible = False
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainManufactureName = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainManufactureName = False Then
             KpGridW1.Grid.Columns(GrdTag_ManufactureName).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainSupplier = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSupplier = False Then
             KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = False
         End If
 
@@ -227,21 +227,21 @@ Partial Public Class FrmConfigBatch
         KpGridW1.Grid.Columns(GrdTag_Desc19).Visible = False
         KpGridW1.Grid.Columns(GrdTag_Desc20).Visible = False
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainDescription = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainDescription = True Then
             Dim Loopvar As Integer
 
             ' This relies on Desc1 to Desc20 having consecutive tag values, since column Desc1 + n
             ' is taken as the (n+1)th description. NoOfDescription above 20 reaches past Desc20,
             ' and tmpDesSetting and udtInvBatchDescriptionDet must each hold at least
             ' NoOfDescription entries.
-            For Loopvar = 0 To ConfInventoryIxdatix.udtInvBatchDet.NoOfDescription - 1
+            For Loopvar = 0 To GlobalConstant.ConfInventoryVij.udtInvBatchDet.NoOfDescription - 1
                 KpGridW1.Grid.Columns(GrdTag_Desc1 + Loopvar).Visible = True
 
-                KpGridW1.Grid.Columns(GrdTag_Desc1 + Loopvar).Name = ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).Caption
+                KpGridW1.Grid.Columns(GrdTag_Desc1 + Loopvar).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).Caption
 
                 ' Each entry packs three settings joined by a five-@ separator. For example,
                 ' DesType 1, MaintainDatabase 0 and DecimalPlaces 2 give "1@@@@@0@@@@@2".
-                tmpDesSetting(Loopvar) = ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).DesType & "@@@@@" & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).MaintainDatabase & "@@@@@" & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).DecimalPlaces
+                tmpDesSetting(Loopvar) = GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).DesType & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).MaintainDatabase & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(Loopvar).DecimalPlaces
 
             Next
         End If
@@ -323,9 +323,9 @@ Partial Public Class FrmConfigBatch
         udtConfigMisc3 = LoadConfigMiscInfo3(7)
         ' The sale price column names are set again after the grid calls above, and this last
         ' write is the name that remains.
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvBatchDet.BatchSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvBatchDet.BatchSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvBatchDet.BatchSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3
 
 
         Dim MyRs1 As ADODB.Recordset

@@ -147,15 +147,15 @@ Partial Public Class FrmConfigBatch
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Name).Value = RecSet.Fields("BatchNo").Value
             ' Date type 0 shows day, month and year, and 1 shows the abbreviated month and year.
             ' Any other value leaves the date cell as it was.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ManufDate).Value = Format(RecSet.Fields("MfgDated").Value, "dd-MM-yyyy")
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ManufDate).Value = Format(RecSet.Fields("MfgDated").Value, "MMM-yyyy")
             End If
             ' Expiry uses its own setting with the same meanings for 0 and 1.
-            If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ExpDate).Value = Format(RecSet.Fields("ExpDated").Value, "dd-MM-yyyy")
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ExpDate).Value = Format(RecSet.Fields("ExpDated").Value, "MMM-yyyy")
             End If
             ' Prices and the amount are shown to 2 decimals, while each quantity below uses the
@@ -164,9 +164,9 @@ Partial Public Class FrmConfigBatch
             KpGridW1.Grid.Rows(I).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(RecSet.Fields("SalePrice1").Value, 2)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat(RecSet.Fields("SalePrice2").Value, 2)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat(RecSet.Fields("SalePrice3").Value, 2)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(RecSet.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(RecSet.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(RecSet.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(RecSet.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(RecSet.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(RecSet.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Narr).Value = RecSet.Fields("Narration").Value
             ' The amount is read from the v3 column, not from a column named Amount.
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(RecSet.Fields("v3").Value, 2)

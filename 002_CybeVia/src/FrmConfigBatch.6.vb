@@ -193,9 +193,9 @@ Partial Public Class FrmConfigBatch
                 ' txtDateB also serves the DateWise and expiry columns and keeps its last
                 ' settings. Type 1 switches to month-year entry and type 0 to plain date text. Any
                 ' other value leaves whatever the previous date column set.
-                If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                     Me.txtDateB.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
                     Me.txtDateB.TextELoadType = TextELoadType.DateText
                 End If
                 Me.txtDateB.TextBox1.SelectionStart = 1
@@ -220,9 +220,9 @@ Partial Public Class FrmConfigBatch
                 Me.txtDateB.TextBox1.SelectionStart = 1
                 EnterKey_NotValid = True
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ExpDate Then
-                If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                     Me.txtDateB.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                     Me.txtDateB.TextELoadType = TextELoadType.DateText
                 End If
                 Me.txtDateB.TextBox1.SelectionStart = 1

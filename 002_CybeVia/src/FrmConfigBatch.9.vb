@@ -235,13 +235,13 @@ Partial Public Class FrmConfigBatch
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate Then
                 ' Date type 1 stores the date as month and year text. Other types store the typed
                 ' text as it stands.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = CompInfo.ChkDateMMMYYYY(Format(CDate(txtDateB.TextBox1.Text), "MMM-yyyy"))
                 Else
                     KpGridW1.Grid.CurrentCell.Value = txtDateB.TextBox1.Text
                 End If
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ExpDate Then
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = CompInfo.ChkDateMMMYYYY(Format(CDate(txtDateB.TextBox1.Text), "MMM-yyyy"))
                 Else
                     KpGridW1.Grid.CurrentCell.Value = txtDateB.TextBox1.Text
@@ -254,9 +254,9 @@ Partial Public Class FrmConfigBatch
             ' type 0 gives dd-MM-yyyy, type 1 gives month-year text, and any other type leaves
             ' expiry untouched.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate Then
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(DateAdd("d", Val(ManufacDays), CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value)), "dd-MM-yyyy")
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = CompInfo.ChkDateMMMYYYY(Format(DateAdd("d", Val(ManufacDays), CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value)), "MMM-yyyy"))
                 End If
             End If

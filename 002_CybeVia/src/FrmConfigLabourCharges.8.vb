@@ -517,4 +517,21 @@ Partial Public Class FrmConfigLabourCharges
         End If
     End Sub
 
+    ''' <summary>
+    ''' Delete on a tab's list removes the selected rate after a prompt. The item Tag holds
+    ''' "Srno;" and TabNList lists Type N.
+    ''' </summary>
+    Private Sub TabList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Tab1List.KeyDown, Tab2List.KeyDown, Tab3List.KeyDown, Tab4List.KeyDown, Tab5List.KeyDown, Tab6List.KeyDown
+        Dim Lst As ListView = CType(sender, ListView)
+        If e.KeyCode <> Keys.Delete OrElse Lst.SelectedItems.Count = 0 Then Exit Sub
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
+        frmMsgYesNo.lblTitle.Text = "Delete"
+        frmMsgYesNo.lblMsg.Text = "Do you want to delete selected entry ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick <> 1 Then Exit Sub
+        DeleteData(Val(Split(Lst.SelectedItems(0).Tag, ";")(0)), Val(Mid(Lst.Name, 4, 1)))
+    End Sub
+
 End Class

@@ -334,43 +334,43 @@ Partial Public Class FrmConfigLabourCharges
         End If
 
         'Load Tabs From Here... Make YES /NO from inventory setings
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.NotApplied Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.NotApplied Then
             TabControl1.TabPages.Remove(TabPage2)
             TabControl1.TabPages.Remove(TabPage3)
             TabControl1.TabPages.Remove(TabPage4)
             TabControl1.TabPages.Remove(TabPage5)
             TabControl1.TabPages.Remove(TabPage6)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.Item Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.Item Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage3)
             TabControl1.TabPages.Remove(TabPage4)
             TabControl1.TabPages.Remove(TabPage5)
             TabControl1.TabPages.Remove(TabPage6)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.ItemProcess Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.ItemProcess Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
             TabControl1.TabPages.Remove(TabPage4)
             TabControl1.TabPages.Remove(TabPage5)
             TabControl1.TabPages.Remove(TabPage6)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.ItemGroupProcess Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.ItemGroupProcess Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
             TabControl1.TabPages.Remove(TabPage3)
             TabControl1.TabPages.Remove(TabPage5)
             TabControl1.TabPages.Remove(TabPage6)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.Worker Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.Worker Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
             TabControl1.TabPages.Remove(TabPage3)
             TabControl1.TabPages.Remove(TabPage4)
             TabControl1.TabPages.Remove(TabPage6)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.WorkerProcess Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.WorkerProcess Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
             TabControl1.TabPages.Remove(TabPage3)
             TabControl1.TabPages.Remove(TabPage4)
             TabControl1.TabPages.Remove(TabPage6)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.WorkerWorkerGroupProcess Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = EnumLabourChargesApplied.WorkerWorkerGroupProcess Then
             TabControl1.TabPages.Remove(TabPage1)
             TabControl1.TabPages.Remove(TabPage2)
             TabControl1.TabPages.Remove(TabPage3)

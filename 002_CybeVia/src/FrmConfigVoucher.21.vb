@@ -122,7 +122,7 @@ Partial Public Class frmConfigVoucher
         label20.Enabled = True
         ' In a single-line If, both statements after Then belong to the condition. So when e-way
         ' bills are off, the label is greyed and the box hidden. This row has no button.
-        If NewGlobalConstant.ConfGSTIxdatix.EnableEwayBill = False Then Label20.Enabled = False : txtEnableEWayBill.Visible = False
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then Label20.Enabled = False : txtEnableEWayBill.Visible = False
         Label20.Location = New System.Drawing.Point(x, Y)
         txtEnableEWayBill.Location = New System.Drawing.Point(Label20.Left + Label20.Width + 11, Y)
         Y = Y + 26
@@ -132,7 +132,7 @@ Partial Public Class frmConfigVoucher
         ' Quality check for stock transfers needs both the quantity system and the stock-transfer
         ' QC switch on. If either is off, the label stays visible but greyed, and the box and
         ' button are hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableQtySystem = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvQCModuleDet.EnableStockTransferQC = True Then
+        If GlobalConstant.ConfInventoryVij.EnableQtySystem = True And GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableStockTransferQC = True Then
             Label21.Visible = True
             label21.Enabled = True
             txtEnableQC.Visible = True
@@ -155,7 +155,7 @@ Partial Public Class frmConfigVoucher
         Y1 = Y1 + 26
 
         '''''''''''''''For Enable Voucher Notes''''''''''''''''''''''''
-        If NewGlobalConstant.ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -177,7 +177,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise discount is off, the label is greyed, and both the box and the special
         ' discount list beside it are hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -195,7 +195,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise markup is off, the label stays visible but greyed. The markup box and its
         ' special list are hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -231,7 +231,7 @@ Partial Public Class frmConfigVoucher
         Y1 = Y1 + 26
 
         '''''''''''''''For Enable Voucher Image''''''''''''''''''''''''
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -284,7 +284,7 @@ Partial Public Class frmConfigVoucher
 
         ' The job card option shows its box only when job card numbers are enabled. Otherwise the
         ' label is greyed and the box hidden, and the row still takes the last slot at 396.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -370,7 +370,7 @@ Public Class FrmCostCenter
         ' With per-account opening balances on, the grid has a fixed 100 rows. With them off it
         ' has none and is disabled, so cmdSave_Click skips the duplicate-account check and saves
         ' no detail rows.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal=true then
+        If GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal=true then
             KpGridW1.Grid.RowCount = 100
             KpGridW1.Enabled=true
             KpGroup2.Enabled = true
@@ -381,7 +381,7 @@ Public Class FrmCostCenter
         End If
         ' This account list source must match the same switch in KpGridW1_RowColEnter: all
         ' accounts with MaintainCostCenterNonExp, otherwise RevenueGrpAcc.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = true then
+        If GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = true then
             GridAcc.ListBox1.Items.Clear()
             GridAcc.ListLoadType = ListLoadType.Account
         else
@@ -467,7 +467,7 @@ Public Class FrmCostCenter
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value=GlobalConstant.Master_AltM
             GlobalConstant.Master_AltM = ""
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = true then
+            If GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = true then
                 GridAcc.ListBox1.Items.Clear()
                 GridAcc.ListLoadType = ListLoadType.Account
             else
@@ -746,7 +746,7 @@ erring:
         txtGrpName.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(myCostCenterDetail.UnderGrp)
         txtOpnBal.TextBox1.Text = GlobalConstant.KPCurrencyFormat(myCostCenterDetail.OpnBal, 2)
         txtOpDrCr.TextBox1.Text = GlobalConstant.MasterCode2DrCr(myCostCenterDetail.DrCr)
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal=true then
+        If GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal=true then
 
             ' Reads up to UBound - 1 and stops at the first entry with MasterCode2 = 0, the blank
             ' entry cmdSave_Click leaves after the last filled row. Entry i is written to grid row
@@ -758,7 +758,7 @@ erring:
                 KpGridW1.Grid.Rows(i).Cells(2).Value = GlobalConstant.KPCurrencyFormat(myCostCenterDetail.udtMasterCostCenterDetail(i).OpnBal, 2)
             Next
         end if
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster And NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And GlobalConstant.ConfGeneralVij.EnableDataCheckList Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim rs1 As New ADODB.Recordset()

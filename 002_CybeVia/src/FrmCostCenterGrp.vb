@@ -382,7 +382,7 @@ Public Class FrmCostCenterGrp
         ' The added/modified line is shown only when both settings are on. Method 1 rows record
         ' who added the group. The text looks like "(Added By - name  date  ;   Modify By - name
         ' date)".
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim RsTemp As ADODB.Recordset

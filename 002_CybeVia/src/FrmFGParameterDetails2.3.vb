@@ -172,9 +172,9 @@ ErrGrid:
             KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(Rst.Fields("SalePrice2").Value, 2)
             KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(Rst.Fields("SalePrice3").Value, 2)
 
-            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_MainQty).Value = KPQuantityFormat(Rst.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Rst.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Rst.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_MainQty).Value = KPQuantityFormat(Rst.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Rst.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Rst.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_LotNumber).Value = Rst.Fields("LotNo").Value
 
             Indexi = Indexi + 1

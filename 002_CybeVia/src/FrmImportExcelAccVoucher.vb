@@ -1349,6 +1349,10 @@ Partial Public Class FrmImportExcelAccVoucher
     Private Sub CmdQuit_Click(sender As System.Object, e As System.EventArgs) Handles CmdQuit.Click
         Me.Close()
     End Sub
+    Private Sub FrmImportExcelAccVoucher_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        ' KeyPreview is on, so Esc leaves the screen from any field, as Quit does.
+        If e.KeyCode = Keys.Escape Then CmdQuit_Click(sender, e)
+    End Sub
 
     ''' <summary>
     ''' Renumbering the row headers is the only effect of changing the action.

@@ -82,14 +82,14 @@ Partial Public Class FrmItemPriceDiscount
 
             'END
             tempDec(A).Text = Mid(Rst1.Fields("discaption").Value, 1, 15)
-            tempValue(A).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+            tempValue(A).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
 
             'Code for create default discount structure.
-            Disc1Value.TextBox1.Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc2Value.TextBox1.Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc3Value.TextBox1.Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc4Value.TextBox1.Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc5Value.TextBox1.Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc1Value.TextBox1.Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc2Value.TextBox1.Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc3Value.TextBox1.Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc4Value.TextBox1.Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc5Value.TextBox1.Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             'end
 
             If Rst1.Fields("naturedisc").Value = 0 Then
@@ -132,69 +132,69 @@ Partial Public Class FrmItemPriceDiscount
                 tempBasis(A).Text = "/" & tmpMainUnit
                 CalNature(A) = "Main Qty"
 
-                tempValue(A).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+                tempValue(A).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
 
                 'Code for create default discount structure.
                 If A = 0 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc1Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 1 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc2Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 2 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc3Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 3 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc4Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 4 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc5Value.TextBox1.Text = tempValue(A).Text
                 End If
             ElseIf Rst1.Fields("naturedisc").Value = 3 Then
                 tempBasis(A).Text = "/" & tmpAltUnit
                 CalNature(A) = "Alt Qty"
 
-                tempValue(A).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+                tempValue(A).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
                 'Code for create default discount structure.
                 If A = 0 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc1Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 1 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc2Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 2 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc3Value.TextBox1.Text = tempValue(A).Text
 
                 ElseIf A = 3 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc4Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 4 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc5Value.TextBox1.Text = tempValue(A).Text
                 End If
             ElseIf Rst1.Fields("naturedisc").Value = 4 Then
                 tempBasis(A).Text = "/" & tmpSubUnit
                 CalNature(A) = "Sub Qty"
 
-                tempValue(A).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+                tempValue(A).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
                 'Code for create default discount structure.
                 If A = 0 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc1Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 1 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc2Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 2 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc3Value.TextBox1.Text = tempValue(A).Text
 
                 ElseIf A = 3 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc4Value.TextBox1.Text = tempValue(A).Text
                 ElseIf A = 4 Then
-                    tempValue(A).Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(A).Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc5Value.TextBox1.Text = tempValue(A).Text
                 End If
             End If
@@ -240,18 +240,18 @@ Partial Public Class FrmItemPriceDiscount
         ' The form ends at the lower edge of the bottom picture, so its height follows the number
         ' of steps.
         Me.Height = PictureBottom.Top + PictureBottom.Height
-        txtListPrice.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtListPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
 
         If tmpItemDiscount = True Then
             ' A discount structure shows tmpListPrice; a markup structure shows
             ' tmpMarkUpListPrice, whether or not the list price is locked.
-            txtListPrice.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpListPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            txtListPrice.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             Label4.Text = "Discount Amt."
         Else
             If LockedListText = True Then
-                txtListPrice.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpMarkUpListPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                txtListPrice.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpMarkUpListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             Else
-                txtListPrice.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpMarkUpListPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                txtListPrice.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpMarkUpListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
 
             Label4.Text = "Markup Amt."

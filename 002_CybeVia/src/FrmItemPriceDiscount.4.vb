@@ -50,12 +50,12 @@ Partial Public Class FrmItemPriceDiscount
             txtStructureName.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(rs1.Fields("mastercode").Value)
             ' Captions are cut to 15 characters to fit the label.
             tempDec(I).Text = Mid(rs1.Fields("discaption").Value, 1, 15)
-            tempValue(I).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
-            Disc1Value.TextBox1.Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc2Value.TextBox1.Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc3Value.TextBox1.Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc4Value.TextBox1.Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Disc5Value.TextBox1.Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            tempValue(I).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+            Disc1Value.TextBox1.Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc2Value.TextBox1.Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc3Value.TextBox1.Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc4Value.TextBox1.Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Disc5Value.TextBox1.Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
 
             ' naturedisc 0 is a percent and 5 is an inclusive percent, both on the base chosen by
@@ -100,67 +100,67 @@ Partial Public Class FrmItemPriceDiscount
             ElseIf rs1.Fields("naturedisc").Value = 2 Then
                 tempBasis(I).Text = "/" & tmpMainUnit
                 CalNature(I) = "Main Qty"
-                tempValue(I).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+                tempValue(I).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
 
                 ' Per-unit rows also set the row's own Text from the matching tmpDisPer value and
                 ' copy it into the inner text box.
                 If I = 0 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc1Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 1 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc2Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 2 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc3Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 3 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc4Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 4 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc5Value.TextBox1.Text = tempValue(I).Text
                 End If
 
             ElseIf rs1.Fields("naturedisc").Value = 3 Then
                 tempBasis(I).Text = "/" & tmpAltUnit
                 CalNature(I) = "Alt Qty"
-                tempValue(I).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+                tempValue(I).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
 
                 If I = 0 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc1Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 1 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc2Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 2 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc3Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 3 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc4Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 4 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc5Value.TextBox1.Text = tempValue(I).Text
                 End If
             ElseIf rs1.Fields("naturedisc").Value = 4 Then
                 tempBasis(I).Text = "/" & tmpSubUnit
                 CalNature(I) = "Sub Qty"
-                tempValue(I).TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+                tempValue(I).TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
 
                 If I = 0 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc1Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 1 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc2Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 2 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc3Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 3 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc4Value.TextBox1.Text = tempValue(I).Text
                 ElseIf I = 4 Then
-                    tempValue(I).Text = FormatNumber(tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    tempValue(I).Text = FormatNumber(tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                     Disc5Value.TextBox1.Text = tempValue(I).Text
                 End If
             End If

@@ -26,11 +26,11 @@ Partial Public Class FrmItemPriceDiscount
         ' showing zero. The Amt boxes are not reset here, so a stage that matches no branch below
         ' keeps whatever amount it last showed, and that amount is still added into DiscTotalAmt
         ' at the end.
-        Disc1Price.Text = KPCurrencyFormat("0.00", ConfInventoryIxdatix.ItemPriceDecimal)
-        Disc2Price.Text = KPCurrencyFormat("0.00", ConfInventoryIxdatix.ItemPriceDecimal)
-        Disc3Price.Text = KPCurrencyFormat("0.00", ConfInventoryIxdatix.ItemPriceDecimal)
-        Disc4Price.Text = KPCurrencyFormat("0.00", ConfInventoryIxdatix.ItemPriceDecimal)
-        Disc5Price.Text = KPCurrencyFormat("0.00", ConfInventoryIxdatix.ItemPriceDecimal)
+        Disc1Price.Text = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        Disc2Price.Text = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        Disc3Price.Text = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        Disc4Price.Text = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        Disc5Price.Text = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' Only Percent and Percent Inc are capped at 100; Amount and the qty rates have no upper
         ' limit here. The ElseIf chain reports just the first stage over 100, skips every
         ' calculation, and puts focus on that stage's box.
@@ -90,19 +90,19 @@ Partial Public Class FrmItemPriceDiscount
             End If
             ' The chain starts from the list price. Every stage below reads tmpPrice back from the
             ' text it has just formatted, so each later stage works on the price already rounded
-            ' to ConfInventoryIxdatix.ItemPriceDecimal places, not on the exact value. With 200
+            ' to GlobalConstant.ConfInventoryVij.ItemPriceDecimal places, not on the exact value. With 200
             ' and two stages of 10 percent at two decimals this makes no difference, but with
             ' uneven figures the rounding carries forward stage by stage.
             tmpPrice = txtListPrice.TextBox1.Text
 
             If CalNature(0) = "Percent" And ValueCalOn(0) = "Item Price" Then
-                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(((tmpQty * txtListPrice.TextBox1.Text * Disc1PerVal) / 100), 2)
                 tmpPrice = Disc1Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text  '****** This fields assigned with Price Difference Of current price and Prev.Price
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100)
             ElseIf CalNature(0) = "Percent" And ValueCalOn(0) = "Item ListPrice" Then
-                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(((txtListPrice.TextBox1.Text - Disc1Price.Text) * tmpQty) - tmpDisc3ListPrice, 2)
                 tmpPrice = Disc1Price.Text
                 ' tmpDisc3ListPrice keeps list price minus the price after the latest "Item
@@ -112,7 +112,7 @@ Partial Public Class FrmItemPriceDiscount
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100)
             ElseIf CalNature(0) = "Percent" And ValueCalOn(0) = "Item MRP" Then
-                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((tmpMRPPrice * Disc1PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((tmpMRPPrice * Disc1PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat((tmpMRPPrice * Disc1PerVal), 2)
                 tmpPrice = Disc1Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text
@@ -123,19 +123,19 @@ Partial Public Class FrmItemPriceDiscount
                 ' d / (100 + d), rather than d percent of it. With a price of 110 and a value of
                 ' 10 the cut is 110 * 10 / 110 = 10 and the price becomes 100; a plain 10 percent
                 ' would give 99.
-                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(((tmpQty * txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal)), 2)
                 tmpPrice = Disc1Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text  '****** This fields assigned with Price Difference Of current price and Prev.Price
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal))
             ElseIf CalNature(0) = "Percent Inc" And ValueCalOn(0) = "Item ListPrice" Then
-                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(((txtListPrice.TextBox1.Text - Disc1Price.Text) * tmpQty) - tmpDisc3ListPrice, 2)
                 tmpPrice = Disc1Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc1PerVal) / (100 + Disc1PerVal))
             ElseIf CalNature(0) = "Percent Inc" And ValueCalOn(0) = "Item MRP" Then
-                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((tmpMRPPrice * Disc1PerVal) / (100 + Disc1PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((tmpMRPPrice * Disc1PerVal) / (100 + Disc1PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(((txtListPrice.TextBox1.Text - Disc1Price.Text) * tmpQty) - tmpDisc3ListPrice, 2)
                 tmpPrice = Disc1Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text
@@ -145,7 +145,7 @@ Partial Public Class FrmItemPriceDiscount
                 ' rest is spread back per unit. With a price of 50, tmpQty 4 and 20 off, the price
                 ' becomes (200 - 20) / 4 = 45 and the amount shown is 20. tmpQty must be non-zero
                 ' here and in every qty stage, since each divides by it.
-                Disc1Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc1PerVal) / tmpQty, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc1PerVal) / tmpQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(Disc1PerVal, 2)
                 tmpPrice = Disc1Price.Text
             ElseIf CalNature(0) = "Main Qty" Then
@@ -154,23 +154,23 @@ Partial Public Class FrmItemPriceDiscount
                 ' the amount is 10 and the price drops by 1. Alt Qty and Sub Qty follow the same
                 ' pattern with their own quantities.
                 Disc1Amt.Text = KPCurrencyFormat(tmpMainQty * Disc1PerVal, 2)
-                Disc1Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc1PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc1PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 tmpPrice = Disc1Price.Text
             ElseIf CalNature(0) = "Alt Qty" Then
                 Disc1Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc1PerVal) / tmpQty), 2)
                 Disc1Amt.Text = KPCurrencyFormat(tmpAltQty * Disc1PerVal, 2)
                 tmpPrice = Disc1Price.Text
             ElseIf CalNature(0) = "Sub Qty" Then
-                Disc1Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc1PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc1Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc1PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc1Amt.Text = KPCurrencyFormat(tmpSubQty * Disc1PerVal, 2)
                 tmpPrice = Disc1Price.Text
             ElseIf Disc1Basis.Text = "%" And CalNature(0) = "Percent" And Disc1PerVal = 0 Then
-                Disc2Price.Text = KPCurrencyFormat(tmpDisc2ListPrice, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpDisc2ListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If CalNature(1) = "Percent" And ValueCalOn(1) = "Item Price" Then
                 ' On "Item Price" the percentage is taken from the running price, so stages
                 ' compound: 200 with 10 at stage 1 and 5 here gives 180 and then 171, not 170.
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc2PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc2PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ' The amount is the drop to the price rounded to two places, times tmpQty, so it
                 ' matches the two-decimal price rather than the unrounded cut. With 33.33 and 10
                 ' percent the new price rounds to 30.00, so the amount per unit is 3.33.
@@ -182,7 +182,7 @@ Partial Public Class FrmItemPriceDiscount
                 ' On "Item ListPrice" the percentage is taken from the original list price but
                 ' subtracted from the running price, so stages add up instead of compounding: 200
                 ' with 10 then 5 gives 180 and then 170.
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc2PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc2PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat(((txtListPrice.TextBox1.Text * Disc2PerVal) / 100) * tmpQty, 2)
                 tmpPrice = Disc2Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc2Price.Text
@@ -190,44 +190,44 @@ Partial Public Class FrmItemPriceDiscount
             ElseIf CalNature(1) = "Percent" And ValueCalOn(1) = "Item MRP" Then
                 ' On "Item MRP" the cut is taken from tmpMRPPrice and subtracted from the running
                 ' price, so the list price only matters through the earlier stages.
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc2PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc2PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 Disc2Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc2PerVal)), 2)
                 tmpPrice = Disc2Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc2Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc2PerVal) / 100)
             ElseIf CalNature(1) = "Percent Inc" And ValueCalOn(1) = "Item Price" Then
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc2PerVal) / (100 + Disc2PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc2PerVal) / (100 + Disc2PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc2PerVal) / (100 + Disc2PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc2Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc2Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc2PerVal) / (100 + Disc2PerVal))
             ElseIf CalNature(1) = "Percent Inc" And ValueCalOn(1) = "Item ListPrice" Then
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc2PerVal) / (100 + Disc2PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc2PerVal) / (100 + Disc2PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat((((txtListPrice.TextBox1.Text * Disc2PerVal) / (100 + Disc2PerVal))) * tmpQty, 2)
                 tmpPrice = Disc2Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc2Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc2PerVal) / (100 + Disc2PerVal))
             ElseIf CalNature(1) = "Percent Inc" And ValueCalOn(1) = "Item MRP" Then
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc2PerVal) / (100 + Disc2PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc2PerVal) / (100 + Disc2PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat((((tmpMRPPrice * Disc2PerVal) / (100 + Disc2PerVal))) * tmpQty, 2)
                 tmpPrice = Disc2Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc2Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc2PerVal) / (100 + Disc2PerVal))
             ElseIf CalNature(1) = "Amount" Then
-                Disc2Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc2PerVal) / tmpQty, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc2PerVal) / tmpQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat(Disc2PerVal, 2)
                 tmpPrice = Disc2Price.Text
             ElseIf CalNature(1) = "Main Qty" Then
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc2PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc2PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat(tmpMainQty * Disc2PerVal, 2)
                 tmpPrice = Disc2Price.Text
             ElseIf CalNature(1) = "Alt Qty" Then
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc2PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc2PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat(tmpAltQty * Disc2PerVal, 2)
                 tmpPrice = Disc2Price.Text
             ElseIf CalNature(1) = "Sub Qty" Then
-                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc2PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc2PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = KPCurrencyFormat(tmpSubQty * Disc2PerVal, 2)
                 tmpPrice = Disc2Price.Text
             ElseIf Disc2Basis.Text = "%" And CalNature(1) = "Percent" And Disc2PerVal = 0 Then
@@ -235,185 +235,185 @@ Partial Public Class FrmItemPriceDiscount
                 ' of the three bases above. The price box then shows list price minus
                 ' tmpDisc2ListPrice, the price left by the last stage that set it, and the amount
                 ' is zero.
-                Disc2Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc2Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc2Amt.Text = "0.00"
             End If
             'Disc3 Calculation
             If CalNature(2) = "Percent" And ValueCalOn(2) = "Item Price" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc3PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc3PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc3PerVal) / 100), 2)) * tmpQty), 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc3PerVal) / 100)
             ElseIf CalNature(2) = "Percent" And ValueCalOn(2) = "Item ListPrice" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100), 2)) * tmpQty), 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100)
             ElseIf CalNature(2) = "Percent" And ValueCalOn(2) = "Item MRP" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc3PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc3PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc3PerVal)), 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100)
             ElseIf CalNature(2) = "Percent Inc" And ValueCalOn(2) = "Item Price" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc3PerVal) / (100 + Disc3PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc3PerVal) / (100 + Disc3PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc3PerVal) / (100 + Disc3PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc3PerVal) / (100 + Disc3PerVal))
             ElseIf CalNature(2) = "Percent Inc" And ValueCalOn(2) = "Item ListPrice" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc3PerVal) / (100 + Disc3PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc3PerVal) / (100 + Disc3PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc3PerVal) / (100 + Disc3PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc3PerVal) / (100 + Disc3PerVal))
             ElseIf CalNature(2) = "Percent Inc" And ValueCalOn(2) = "Item MRP" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc3PerVal) / (100 + Disc3PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc3PerVal) / (100 + Disc3PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc3PerVal) / (100 + Disc3PerVal) * tmpQty), 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc3PerVal) / (100 + Disc3PerVal))
             ElseIf CalNature(2) = "Amount" Then
-                Disc3Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc3PerVal) / tmpQty, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc3PerVal) / tmpQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(Disc3PerVal, 2)
                 tmpPrice = Disc3Price.Text
             ElseIf CalNature(2) = "Main Qty" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc3PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc3PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(tmpMainQty * Disc3PerVal, 2)
                 tmpPrice = Disc3Price.Text
             ElseIf CalNature(2) = "Alt Qty" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc3PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc3PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(tmpAltQty * Disc3PerVal, 2)
                 tmpPrice = Disc3Price.Text
             ElseIf CalNature(2) = "Sub Qty" Then
-                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc3PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc3PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = KPCurrencyFormat(tmpSubQty * Disc3PerVal, 2)
                 tmpPrice = Disc3Price.Text
             ElseIf Disc3Basis.Text = "%" And CalNature(2) = "Percent" And Disc3PerVal = 0 Then
-                Disc3Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc3Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc3Amt.Text = "0.00"
             End If
 
             'Disc4 Calculation
             If CalNature(3) = "Percent" And ValueCalOn(3) = "Item Price" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc4PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc4PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc4PerVal) / 100), 2)) * tmpQty), 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc4PerVal) / 100)
             ElseIf CalNature(3) = "Percent" And ValueCalOn(3) = "Item ListPrice" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100), 2)) * tmpQty), 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100)
             ElseIf CalNature(3) = "Percent" And ValueCalOn(3) = "Item MRP" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc4PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc4PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc4PerVal)), 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100)
             ElseIf CalNature(3) = "Percent Inc" And ValueCalOn(3) = "Item Price" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc4PerVal) / (100 + Disc4PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc4PerVal) / (100 + Disc4PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc4PerVal) / (100 + Disc4PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc4PerVal) / (100 + Disc4PerVal))
             ElseIf CalNature(3) = "Percent Inc" And ValueCalOn(3) = "Item ListPrice" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc4PerVal) / (100 + Disc4PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc4PerVal) / (100 + Disc4PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc4PerVal) / (100 + Disc4PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc4PerVal) / (100 + Disc4PerVal))
             ElseIf CalNature(3) = "Percent Inc" And ValueCalOn(3) = "Item MRP" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc4PerVal) / (100 + Disc4PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc4PerVal) / (100 + Disc4PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc4PerVal) / (100 + Disc4PerVal) * tmpQty), 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc4PerVal) / (100 + Disc4PerVal))
             ElseIf CalNature(3) = "Amount" Then
-                Disc4Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc4PerVal) / tmpQty, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc4PerVal) / tmpQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(Disc4PerVal, 2)
                 tmpPrice = Disc4Price.Text
             ElseIf CalNature(3) = "Main Qty" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc4PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc4PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(tmpMainQty * Disc4PerVal, 2)
                 tmpPrice = Disc4Price.Text
             ElseIf CalNature(3) = "Alt Qty" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc4PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc4PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(tmpAltQty * Disc4PerVal, 2)
                 tmpPrice = Disc4Price.Text
             ElseIf CalNature(3) = "Sub Qty" Then
-                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc4PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc4PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = KPCurrencyFormat(tmpSubQty * Disc4PerVal, 2)
                 tmpPrice = Disc4Price.Text
             ElseIf Disc4Basis.Text = "%" And CalNature(3) = "Percent" And Disc4PerVal = 0 Then
-                Disc4Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc4Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc4Amt.Text = "0.00"
             End If
 
             'Disc5 Calculation
             If CalNature(4) = "Percent" And ValueCalOn(4) = "Item Price" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc5PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc5PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc5PerVal) / 100), 2)) * tmpQty), 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc5PerVal) / 100)
             ElseIf CalNature(4) = "Percent" And ValueCalOn(4) = "Item ListPrice" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100), 2)) * tmpQty), 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100)
             ElseIf CalNature(4) = "Percent" And ValueCalOn(4) = "Item MRP" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc5PerVal) / 100), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc5PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc5PerVal)), 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100)
             ElseIf CalNature(4) = "Percent Inc" And ValueCalOn(4) = "Item Price" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc5PerVal) / (100 + Disc5PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc5PerVal) / (100 + Disc5PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((tmpPrice * Disc5PerVal) / (100 + Disc5PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + (((txtListPrice.TextBox1.Text - tmpDisc2ListPrice) * Disc5PerVal) / (100 + Disc5PerVal))
             ElseIf CalNature(4) = "Percent Inc" And ValueCalOn(4) = "Item ListPrice" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc5PerVal) / (100 + Disc5PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc5PerVal) / (100 + Disc5PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(((tmpPrice - KPCurrencyFormat(tmpPrice - ((txtListPrice.TextBox1.Text * Disc5PerVal) / (100 + Disc5PerVal)), 2)) * tmpQty), 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc5PerVal) / (100 + Disc5PerVal))
             ElseIf CalNature(4) = "Percent Inc" And ValueCalOn(4) = "Item MRP" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc5PerVal) / (100 + Disc5PerVal)), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc5PerVal) / (100 + Disc5PerVal)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc5PerVal) / (100 + Disc5PerVal)) * tmpQty, 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc5PerVal) / (100 + Disc5PerVal))
             ElseIf CalNature(4) = "Amount" Then
-                Disc5Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc5PerVal) / tmpQty, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(((tmpPrice * tmpQty) - Disc5PerVal) / tmpQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(Disc5PerVal, 2)
                 tmpPrice = Disc5Price.Text
             ElseIf CalNature(4) = "Main Qty" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc5PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMainQty * Disc5PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(tmpMainQty * Disc5PerVal, 2)
                 tmpPrice = Disc5Price.Text
             ElseIf CalNature(4) = "Alt Qty" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc5PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpAltQty * Disc5PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(tmpAltQty * Disc5PerVal, 2)
                 tmpPrice = Disc5Price.Text
             ElseIf CalNature(4) = "Sub Qty" Then
-                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc5PerVal) / tmpQty), ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpSubQty * Disc5PerVal) / tmpQty), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = KPCurrencyFormat(tmpSubQty * Disc5PerVal, 2)
                 tmpPrice = Disc5Price.Text
             ElseIf Disc5Basis.Text = "%" And CalNature(4) = "Percent" And Disc5PerVal = 0 Then
-                Disc5Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, ConfInventoryIxdatix.ItemPriceDecimal)
+                Disc5Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - tmpDisc2ListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Disc5Amt.Text = "0.00"
             End If
             ' The last box is always overwritten with the running price, so it shows the final
             ' price after all stages even when stage 5 itself matched no branch.
-            Disc5Price.Text = KPCurrencyFormat(tmpPrice, ConfInventoryIxdatix.ItemPriceDecimal)
+            Disc5Price.Text = KPCurrencyFormat(tmpPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' Each CDbl reads a box filled above, so every price box must hold numeric text by
             ' this point; the reset at the top guarantees that for prices.
             DiscTotalEffPrice.Text = KPCurrencyFormat(CDbl(Disc1Price.Text) + CDbl(Disc2Price.Text) + CDbl(Disc3Price.Text) + CDbl(Disc4Price.Text) + CDbl(Disc5Price.Text), 2)

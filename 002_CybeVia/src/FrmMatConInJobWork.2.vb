@@ -101,21 +101,21 @@ Partial Public Class frmMatConInJobWork
         ' Voucher type 11 takes wastage visibility from the job-work-in setting. Types 4 and 39
         ' take it from the job-work-out setting. Any other type leaves the wastage columns
         ' visible.
-        If NewGlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_MaintainWastage = False And Vchtype = 11 Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_MaintainWastage = False And Vchtype = 11 Then
             KpGridW1.Grid.Columns(GrdTag_WastagePer).Visible = False
             KpGridW1.Grid.Columns(GrdTag_WastageQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_WastageAmt).Visible = False
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_MaintainWastage = True And Vchtype = 11 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_MaintainWastage = True And Vchtype = 11 Then
             KpGridW1.Grid.Columns(GrdTag_WastagePer).Visible = True
             KpGridW1.Grid.Columns(GrdTag_WastageQty).Visible = True
             KpGridW1.Grid.Columns(GrdTag_WastageAmt).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_MaintainWastage = False And (Vchtype = 4 Or Vchtype = 39) Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_MaintainWastage = False And (Vchtype = 4 Or Vchtype = 39) Then
             KpGridW1.Grid.Columns(GrdTag_WastagePer).Visible = False
             KpGridW1.Grid.Columns(GrdTag_WastageQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_WastageAmt).Visible = False
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_MaintainWastage = True And (Vchtype = 4 Or Vchtype = 39) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_MaintainWastage = True And (Vchtype = 4 Or Vchtype = 39) Then
             KpGridW1.Grid.Columns(GrdTag_WastagePer).Visible = True
             KpGridW1.Grid.Columns(GrdTag_WastageQty).Visible = True
             KpGridW1.Grid.Columns(GrdTag_WastageAmt).Visible = True

@@ -30,8 +30,8 @@ Partial Class FrmMaterialRequisation
         Me.lblCaption = New System.Windows.Forms.Label()
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.txtNumber = New CybeVia.KPTextBox()
-        Me.KpGridW1 = New Grid.KPGridW()
-        Me.KpBackScreen1 = New FrmBackGround.KPBackScreen()
+        Me.KpGridW1 = New CybeVia.KPGridW()
+        Me.KpBackScreen1 = New CybeVia.KPBackScreen()
         Me.btnShow = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -161,8 +161,8 @@ Partial Class FrmMaterialRequisation
     Friend WithEvents txtNumber As CybeVia.KPTextBox
     Friend WithEvents cmdQuit As System.Windows.Forms.Button
     Friend WithEvents cmdSave As System.Windows.Forms.Button
-    Friend WithEvents KpGridW1 As Grid.KPGridW
-    Friend WithEvents KpBackScreen1 As FrmBackGround.KPBackScreen
+    Friend WithEvents KpGridW1 As CybeVia.KPGridW
+    Friend WithEvents KpBackScreen1 As CybeVia.KPBackScreen
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents lblCaption As System.Windows.Forms.Label
     Friend WithEvents Timer2 As System.Windows.Forms.Timer

@@ -269,7 +269,7 @@ Public Class FrmMultiEntry
         ' RowColEnter2.
         KpGridV1.Grid.Columns(GrdTag_Narration1).Visible = False
         KpGridV1.Grid.Columns(GrdTag_Narration2).Visible = False
-        If Not ConfAcctIxdatix.PostDated Then
+        If Not GlobalConstant.ConfAcctVij.PostDated Then
             KpGridV1.Grid.Columns(GrdTag_PDCType).Visible = False
             KpGridV1.Grid.Columns(GrdTag_PDCDate).Visible = False
             ' Column 8 is the short narration. At 300 it keeps the visible total at 1035, the same
@@ -1141,7 +1141,7 @@ EnterLoop:
     ''' </summary>
     Private Sub KpListBox3_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpListBox3.Text_Change
         If C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(KpListBox3.TextBox1.Text, 2)) = 111 Then
-            If Not ConfAcctIxdatix.PostDated Then
+            If Not GlobalConstant.ConfAcctVij.PostDated Then
                 KpGridV1.Grid.Columns(GrdTag_PDCType).Visible = False
                 KpGridV1.Grid.Columns(GrdTag_PDCDate).Visible = False
                 KpGridV1.Grid.Columns(8).Width = 300
@@ -1155,7 +1155,7 @@ EnterLoop:
                 KpGridV1.Grid.Columns(8).Width = 300
             End If
         Else
-            If ConfAcctIxdatix.PostDated Then
+            If GlobalConstant.ConfAcctVij.PostDated Then
                 KpGridV1.Grid.Columns(GrdTag_PDCType).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_PDCDate).Visible = True
                 ' Back to 130 with all columns shown: 550 + 80 + 90 + 75 + 110 + 130 = 1035.

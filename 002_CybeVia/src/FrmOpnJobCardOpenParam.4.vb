@@ -193,9 +193,9 @@ err1:
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(AdoRs.Fields("SP1").Value, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(AdoRs.Fields("SP2").Value, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(AdoRs.Fields("SP3").Value, 2)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(AdoRs.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(AdoRs.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(AdoRs.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(AdoRs.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(AdoRs.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(AdoRs.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' The stored Amount fills both the Amount and the grid amount columns. This is because
             ' the save writes only the grid amount.
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = KPCurrencyFormat(AdoRs.Fields("Amount").Value, 2)

@@ -37,9 +37,9 @@ Partial Public Class FrmOpnJobCardOpenParam
 
             ' Each quantity column uses its own configured decimal count. Price, MRP and amount
             ' columns always use 2 places.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MRP Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SalePrice1 Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SalePrice2 Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
@@ -133,28 +133,28 @@ AAA:
             ' The label order gives the direction of the factor. With Altqty 12 and MainQtyValue
             ' 1, "Alt/Main" gives 12 and any other label gives 1/12.
             If tmpAltContype = AltUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(Altqty / MainQtyValue), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(Altqty / MainQtyValue), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(MainQtyValue / Altqty), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(MainQtyValue / Altqty), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
 
             ' Both "Sub/Main" and an unmatched label use Subqty / MainQtyValue.
             If tmpSubContype = SubUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(Subqty / MainQtyValue), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(Subqty / MainQtyValue), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
                 If tmpSubContype = AltUnit & "/" & SubUnit Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(Altqty / Subqty), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(Altqty / Subqty), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 Else
                     If tmpSubContype = MainUnit & "/" & SubUnit Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(MainQtyValue / Subqty), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(MainQtyValue / Subqty), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(Subqty / MainQtyValue), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(Subqty / MainQtyValue), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                 End If
             End If
             ' This always writes MainQtyValue / MainQtyValue, which is 1 for any nonzero value.
             ' Double division by zero gives NaN here instead of throwing.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(MainQtyValue / MainQtyValue), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(MainQtyValue / MainQtyValue), GlobalConstant.ConfInventoryVij.QtyDecimal)
         End If
 
         If ColNumber = GrdTag_MainQty Then

@@ -72,19 +72,19 @@ Partial Public Class FrmOpnJobCardOpenRef
 
         ' Both date fields start at the books-from date, in the configured date format.
         txtDate1.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
-        txtDate1.TextBox1.Text = CompanyInfoVij.BooksFrom
-        txtDate1.TextDateBefore = CompanyInfoVij.BooksFrom
+        txtDate1.TextBox1.Text = CompanyInfoIxdatix.BooksFrom
+        txtDate1.TextDateBefore = CompanyInfoIxdatix.BooksFrom
 
         txtDate.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
-        txtDate.TextBox1.Text = CompanyInfoVij.BooksFrom
-        txtDate.TextDateBefore = CompanyInfoVij.BooksFrom
+        txtDate.TextBox1.Text = CompanyInfoIxdatix.BooksFrom
+        txtDate.TextDateBefore = CompanyInfoIxdatix.BooksFrom
 
 
         Dim RsTmpC1 As New ADODB.Recordset
         Dim strsql As String
         ' Only vouchers dated strictly before the books-from date are listed, so vouchers on the
         ' start date itself are left out.
-        strsql = "select vchno from tran1 where vchtype=42 and dated<" & KP_DateQry(CompanyInfoVij.BooksFrom, 0) & ""
+        strsql = "select vchno from tran1 where vchtype=42 and dated<" & KP_DateQry(CompanyInfoIxdatix.BooksFrom, 0) & ""
         RsTmpC1 = C_EQ.RunSqlQueryReturn(strsql, 1)
         Dim irow As Integer
         txtType2.ListBox1.Items.Clear()

@@ -118,21 +118,21 @@ Public Class FrmOpnJobCardOpenRefParm
 
         ' The barcode field needs both the item group's EnableBCN and the inventory-wide
         ' MaintainBarcode setting. Lot and tracking fields depend only on the global settings.
-        If ItmGrp.EnableBCN = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
+        If ItmGrp.EnableBCN = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
             Label2.Enabled = True
             txtBCN.Visible = True
         Else
             Label2.Enabled = False
             txtBCN.Visible = False
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
             Label3.Enabled = True
             txtLotNo.Visible = True
         Else
             Label3.Enabled = False
             txtLotNo.Visible = False
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
             Label5.Enabled = True
             txtTrackId.Visible = True
         Else

@@ -133,7 +133,7 @@ Public Class FrmOpnJobCardOpening
 
         ' The tracking ID field is shown only when work-order item tracking is turned on.
         ' txtVchNo_Text_Change still copies into it while hidden.
-        If NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = False Then
             lblTrackID.Visible = False
             txtTrackID.Visible = False
         Else
@@ -173,14 +173,14 @@ Public Class FrmOpnJobCardOpening
             KpBackScreen1.lbl_Short25.Visible = True
         End If
         KpBackScreen1.lblTitle.Text = "Open Job Card Opening"
-        If NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagParty = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagParty = False Then
             Me.txtParty.Visible = False
             Me.Label2.Enabled = False
         Else
             Me.txtParty.Visible = True
             Me.Label2.Enabled = True
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagBom = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagBom = False Then
             Me.txtBom.Visible = False
             Me.Label4.Enabled = False
         Else
@@ -190,7 +190,7 @@ Public Class FrmOpnJobCardOpening
 
         ' Picking processes from the last card needs both manufacturing and process management
         ' turned on.
-        If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+        If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
             Me.cmdPickProcess.Visible = True
         Else
             Me.cmdPickProcess.Visible = False
@@ -198,7 +198,7 @@ Public Class FrmOpnJobCardOpening
 
         ' The process BOM field and "Get All Process" need both the job card TagProcessBom setting
         ' and process management.
-        If NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagProcessBom And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagProcessBom And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
             txtProcessbom.Visible = True
             Label5.Enabled = True
             cmdGetAllProcess.Visible = True
@@ -208,13 +208,13 @@ Public Class FrmOpnJobCardOpening
             cmdGetAllProcess.Visible = False
         End If
 
-        txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoVij.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         ' Opening cards start at the books-from date. txtDate_Text_KeyDown rejects any later date,
         ' so the default is always valid.
-        txtDate.TextBox1.Text = NewGlobalConstant.CompanyInfoVij.BooksFrom
+        txtDate.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
         ' TextDateBefore holds the date value other code reads (the parameter form, the closing
         ' year check). It is set alongside the visible text.
-        txtDate.TextDateBefore = NewGlobalConstant.CompanyInfoVij.BooksFrom
+        txtDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
 
         txtVchNo.TextBox1.Text = ""
 
@@ -259,7 +259,7 @@ Public Class FrmOpnJobCardOpening
 
         ' The process grid only makes sense with both process management and manufacturing
         ' features, so it is hidden otherwise.
-        If (NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = False) Or (NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = False) Then
+        If (GlobalConstant.ConfInventoryVij.EnableProcessManagement = False) Or (GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = False) Then
             Me.KpGridW1.Visible = False
         End If
 
@@ -525,7 +525,7 @@ Public Class FrmOpnJobCardOpening
         ' New cards check the card's own date against the closing financial year. Edits check the
         ' configured VchDateBefore instead, and first fetch a description of the existing voucher.
         If VchCode = 0 Then
-            ClosingFYearV = GlobalConstant.Find_FYear(txtDate.TextDateBefore, NewGlobalConstant.CompanyInfoVij.BooksFYearCd)
+            ClosingFYearV = GlobalConstant.Find_FYear(txtDate.TextDateBefore, NewGlobalConstant.CompanyInfoIxdatix.BooksFYearCd)
             If NewGlobalConstant.ConfUserControl.TransactionControl.VoucherCreation = False Then
                 If NewGlobalConstant.ConfUserControl.TransactionControl.ClosingFYearVchCreation = False Then
                     If ClosingFYearV = False Then
@@ -546,7 +546,7 @@ Public Class FrmOpnJobCardOpening
             End If
         Else
             Cancel_VouDesc = GlobalConstant.VoucherId_Description(VchCode, 42, Now, False)
-            ClosingFYearV = GlobalConstant.Find_FYear(NewGlobalConstant.ConfDefaultInfoVij.VchDateBefore, NewGlobalConstant.CompanyInfoVij.BooksFYearCd)
+            ClosingFYearV = GlobalConstant.Find_FYear(GlobalConstant.ConfDefaultInfoVij.VchDateBefore, NewGlobalConstant.CompanyInfoIxdatix.BooksFYearCd)
             If NewGlobalConstant.ConfUserControl.TransactionControl.VoucherEdit = False Then
                 If NewGlobalConstant.ConfUserControl.TransactionControl.ClosingFYearVchEdit = False Then
                     If ClosingFYearV = False Then
@@ -831,7 +831,7 @@ Public Class FrmOpnJobCardOpening
 
         ' Parameter entry needs the global setting and the item's own flag. Otherwise the field is
         ' hidden and forced to "N", so ShowParameter cannot be reached.
-        If (NewGlobalConstant.ConfInventoryVij.ParameterDetails And OpnItemInfo.ParameterDet) Then
+        If (GlobalConstant.ConfInventoryVij.ParameterDetails And OpnItemInfo.ParameterDet) Then
             txtEnableParameter.Visible = True
             Label11.Enabled = True
         Else
@@ -1167,7 +1167,7 @@ Public Class FrmOpnJobCardOpening
             End If
 
 
-            If (NewGlobalConstant.ConfInventoryVij.ParameterDetails And OpnItemInfo.ParameterDet) Then
+            If (GlobalConstant.ConfInventoryVij.ParameterDetails And OpnItemInfo.ParameterDet) Then
                 txtEnableParameter.Visible = True
                 Label11.Enabled = True
             Else
@@ -1370,7 +1370,7 @@ Public Class FrmOpnJobCardOpening
         End If
 
 
-        If (NewGlobalConstant.ConfInventoryVij.ParameterDetails And OpnItemInfo.ParameterDet) Then
+        If (GlobalConstant.ConfInventoryVij.ParameterDetails And OpnItemInfo.ParameterDet) Then
             txtEnableParameter.Visible = True
             Label11.Enabled = True
         Else
@@ -1396,22 +1396,22 @@ Public Class FrmOpnJobCardOpening
         ' "<main>/<alt>". For example, main 24 with factor 12 and type "<main>/<alt>" gives alt 2.
         ' A zero factor in a dividing branch gives an infinite Double before formatting.
         If Item_ConFTypeAU = lblAltQty.Text & "/" & lblMainQty.Text Then
-            txtAltQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text * Item_ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            txtAltQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text * Item_ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ElseIf Item_ConFTypeAU = lblMainQty.Text & "/" & lblAltQty.Text Then
-            txtAltQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text / Item_ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            txtAltQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text / Item_ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         End If
 
         ' The sub quantity is derived from the alternate quantity for the first two type forms and
         ' from the main quantity for the last two. The alternate value used is the one just
         ' recalculated above.
         If Item_ConFTypeSU = lblSubQty.Text & "/" & lblAltQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text * Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text * Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Item_ConFTypeSU = lblAltQty.Text & "/" & lblSubQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text / Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text / Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Item_ConFTypeSU = lblSubQty.Text & "/" & lblMainQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text * Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text * Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Item_ConFTypeSU = lblMainQty.Text & "/" & lblSubQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text / Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text / Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
 
         ' The working parameter row is updated only when the item has exactly one parameter row.
@@ -1438,13 +1438,13 @@ Public Class FrmOpnJobCardOpening
         End If
 
         If Item_ConFTypeSU = lblSubQty.Text & "/" & lblAltQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text * Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text * Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Item_ConFTypeSU = lblAltQty.Text & "/" & lblSubQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text / Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtAltQty.TextBox1.Text / Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Item_ConFTypeSU = lblSubQty.Text & "/" & lblMainQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text * Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text * Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Item_ConFTypeSU = lblMainQty.Text & "/" & lblSubQty.Text Then
-            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text / Item_ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = GlobalConstant.KPQuantityFormat(txtMainQty.TextBox1.Text / Item_ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
 
     End Sub
@@ -1670,14 +1670,14 @@ Public Class FrmOpnJobCardOpening
     ''' </summary>
     Private Sub txtDate_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDate.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
-            If CDate(txtDate.TextBox1.Text) > NewGlobalConstant.CompanyInfoVij.BooksFrom Then
+            If CDate(txtDate.TextBox1.Text) > NewGlobalConstant.CompanyInfoIxdatix.BooksFrom Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Date !"
                 frmMsgOk.lblMsg.Text = " Date should be less than or equal to company books date"
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
-                txtDate.TextBox1.Text = Format(NewGlobalConstant.CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+                txtDate.TextBox1.Text = Format(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             End If
         End If
     End Sub

@@ -2,7 +2,7 @@ Public Class FrmOpnJobCardVch
 
     Private Sub FrmOpnJobCardVch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lstAllocationFirstStageRawMaterial.ListBox1.Items.Add("Stock Transfer")
-        If ConfInventoryIxdatix.EnableInternalChalanSystem Then lstAllocationFirstStageRawMaterial.ListBox1.Items.Add("Internal Challan Issue")
+        If GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem Then lstAllocationFirstStageRawMaterial.ListBox1.Items.Add("Internal Challan Issue")
         lstAllocationFirstStageRawMaterial.ListBox1.SelectedIndex = 0
         lstAllocationFirstStageRawMaterial.TextBox1.Text = "Stock Transfer"
 

@@ -50,13 +50,13 @@ Partial Class FrmOpnMRNDNRef
         ' unchanged and only RGP in the list.
         If VchType = 1302 Then
             KpBackScreen1.lblTitle.Text = "Opening Refrence For Delivery Note"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                 txtType2.ListBox1.Items.Add("Issued for Job Work")
             End If
         Else
             If VchType = 1301 Then
                 KpBackScreen1.lblTitle.Text = "Opening Refrence For Material Receipt Note"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtType2.ListBox1.Items.Add("Received for Job Work")
                 End If
             End If
@@ -81,10 +81,10 @@ Partial Class FrmOpnMRNDNRef
 
         ' Both date fields get the same format, start value and TextDateBefore, all taken from
         ' BooksFrom, so they behave alike.
-        txtDate1.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtDate1.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtDate1.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
         txtDate1.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtDate.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
         txtDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
 
@@ -165,7 +165,7 @@ Partial Class FrmOpnMRNDNRef
         KpGridW1.Grid.Columns(GrdTag_DueDate).Width = 100
         KpGridW1.Grid.Columns(GrdTag_Process).Width = 240
 
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableBin = False Then KpGridW1.Grid.Columns(GrdTag_Bin).Visible = False
+        If GlobalConstant.ConfInventoryVij.EnableBin = False Then KpGridW1.Grid.Columns(GrdTag_Bin).Visible = False
         KpGridW1.Grid.Columns(GrdTag_Bin).Visible = True
         KpGridW1.Grid.Columns(GrdTag_JobCardNo).Visible = True
         KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True

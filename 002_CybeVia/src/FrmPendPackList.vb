@@ -292,9 +292,9 @@ Partial Public Class FrmPendPackList
             KpGridW1.Grid.Columns(Colno).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        Label1.Text = "Main Qty : " & GlobalConstant.KPCurrencyFormat(MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True Then Label1.Text = Label1.Text & " Alt Qty : " & GlobalConstant.KPCurrencyFormat(AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then Label1.Text = Label1.Text & " Sub Qty : " & GlobalConstant.KPCurrencyFormat(SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+        Label1.Text = "Main Qty : " & GlobalConstant.KPCurrencyFormat(MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then Label1.Text = Label1.Text & " Alt Qty : " & GlobalConstant.KPCurrencyFormat(AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then Label1.Text = Label1.Text & " Sub Qty : " & GlobalConstant.KPCurrencyFormat(SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
         KpGridW1.Focus()
 
@@ -489,7 +489,7 @@ Partial Public Class FrmPendPackList
                 Dim NewItemQty As Double = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value
                 Dim NewStkBalacne As Double = G_Stock.MainStkBalance
 
-                If NewGlobalConstant.ConfWarningIxdatix.NegativeStk = 1 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemMQty And (G_Stock.StkBalance < 0 Or NewItemQty > NewStkBalacne) And C_MS.ItemMasterMaintainStk(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemCode).Value) Then
+                If GlobalConstant.ConfWarningVij.NegativeStk = 1 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemMQty And (G_Stock.StkBalance < 0 Or NewItemQty > NewStkBalacne) And C_MS.ItemMasterMaintainStk(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemCode).Value) Then
                 End If
             End If
 
@@ -588,9 +588,9 @@ Partial Public Class FrmPendPackList
             KpGridW1.Grid.Rows(cnt).Cells(GrdTag_Param4Code).Value = tmpRecSet.Fields("Para4").Value
             KpGridW1.Grid.Rows(cnt).Cells(GrdTag_Param5Code).Value = tmpRecSet.Fields("Para5").Value
             KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemName).Value = C_MS.MasterCode2Name(tmpRecSet.Fields("ItemCode").Value)
-            KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemMQty).Value = GlobalConstant.KPQuantityFormat(tmpRecSet.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(tmpRecSet.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(tmpRecSet.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemMQty).Value = GlobalConstant.KPQuantityFormat(tmpRecSet.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(tmpRecSet.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(tmpRecSet.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' Unit names must be in place before the conversion-type strings below, because those
             ' strings are built from these cells.
             KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemMUnit).Value = C_MS.MasterCode2Name(tmpRecSet.Fields("MainUnit").Value)
@@ -686,22 +686,22 @@ Partial Public Class FrmPendPackList
         ' Alt is worked out first because two of the sub cases below read it. When the type
         ' matches neither "Alt/Main" nor "Main/Alt", the alt quantity is left unchanged.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMUnit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAUnit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         End If
         ' Sub follows the same rule. "Sub/Alt" multiplies the alt quantity and "Alt/Sub" divides
         ' it. "Sub/Main" multiplies the main quantity and "Main/Sub" divides it. Any other type
         ' leaves sub unchanged.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAUnit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSUnit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         Else
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         End If
         ' Amount is the price per main unit times the main quantity, at 2 decimals. For example,
@@ -759,7 +759,7 @@ Partial Public Class FrmPendPackList
             ' stock, and the balance is negative or below the entered quantity. In that case the
             ' editor is reopened over the cell with the cell's old main quantity. This applies
             ' only while YesNoClick is 0 or Escape. The balance used here is StkBalance.
-            If NewGlobalConstant.ConfWarningIxdatix.NegativeStk = 1 And (G_Stock.StkBalance < 0 Or NewItemQty > NewStkBalacne) And C_MS.ItemMasterMaintainStk(tmpItemcode) Then
+            If GlobalConstant.ConfWarningVij.NegativeStk = 1 And (G_Stock.StkBalance < 0 Or NewItemQty > NewStkBalacne) And C_MS.ItemMasterMaintainStk(tmpItemcode) Then
                 If YesNoClick = 0 Or YesNoClick = Windows.Forms.Keys.Escape Then
                     YesNoClick = 0
                     txtNumber.TextBox1.Text = ""
@@ -775,9 +775,9 @@ Partial Public Class FrmPendPackList
             End If
             ' The value is formatted with the decimals of whichever quantity column is being
             ' edited.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemMQty Then KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemAQty Then KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemSQty Then KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemMQty Then KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemAQty Then KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemSQty Then KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             ' Derived quantities are computed first, then grid totals, then row settings, so each
             ' step sees the previous results.
@@ -834,7 +834,7 @@ Partial Public Class FrmPendPackList
         Dim vPartyState As Integer = 1
         Itm = NewMasterService.LoadItemInfo_Vch(tmpItemcode, vNewItemName, vNewItemFetched, vItemcode, vRateCode, vVchDate, vLID, vTxn, vAppCode, vIsGrpITm, vGrpCode, vModuleCode, vPartName, vPartyGST, vMcGST, vPartyState) 'vNewItemFetched = fals by default 
 
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True And Itm.ParameterDet = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And Itm.ParameterDet = True Then
             Dim tmpRecSet As ADODB.Recordset
             tmpRecSet = New ADODB.Recordset
             frmPackingParameter.lblItem.Text = "Item : " & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value & " "
@@ -928,12 +928,12 @@ Partial Public Class FrmPendPackList
             End If
 
             frmQtyOtherUnit.MainQtyValue = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value
-            frmQtyOtherUnit.AltConFact = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            frmQtyOtherUnit.AltConFact = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             frmQtyOtherUnit.txtAltQty.TextBox1.Text = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value
             frmQtyOtherUnit.AltQtyValue = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value
             frmQtyOtherUnit.SubQtyValue = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value
 
-            frmQtyOtherUnit.SubConFact = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            frmQtyOtherUnit.SubConFact = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             frmQtyOtherUnit.txtSubQty.TextBox1.Text = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value
             frmQtyOtherUnit.SubQtyValue = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value
             frmQtyOtherUnit.GrdTag_Unit = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMUnit).Value
@@ -945,8 +945,8 @@ Partial Public Class FrmPendPackList
             frmQtyOtherUnit.GrdTag_Qty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value
             ' Places the dialog 50 pixels below the current cell's top, in form coordinates.
             frmQtyOtherUnit.TopGridPosition = 50 + KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
-            frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal
-            frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal
+            frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+            frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
 
             ' A negative main quantity is passed on as a flag.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value < 0 Then
@@ -971,10 +971,10 @@ Partial Public Class FrmPendPackList
             ' Factors and quantities are written back only when YesNoClick is 1. Any other answer
             ' leaves the row as it was.
             If YesNoClick = 1 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPCurrencyFormat(tmpAltConFact, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(tmpAltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPCurrencyFormat(tmpSubConvFact, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(tmpSubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPCurrencyFormat(tmpAltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAQty).Value = GlobalConstant.KPQuantityFormat(tmpAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPCurrencyFormat(tmpSubConvFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSQty).Value = GlobalConstant.KPQuantityFormat(tmpSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         End If
     End Sub

@@ -252,7 +252,7 @@ Partial Public Class FrmPendingOrderWO
         ' Columns are added in the same order that each row fills ttlrow below, under the same
         ' settings. Adding, removing or moving a column here needs the matching change in the row
         ' loop, or cells will land under the wrong headers.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             MastList.Columns.Add("Tracking ID", 120, HorizontalAlignment.Left)
         End If
         If (tmpGetProcessRange = "ALL") Then
@@ -260,20 +260,20 @@ Partial Public Class FrmPendingOrderWO
         End If
         MastList.Columns.Add("Ref No", 80, HorizontalAlignment.Left)
         MastList.Columns.Add("Item Name", 150, HorizontalAlignment.Left)
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             ' Any NumberofParameter other than 1 to 4, including 0, falls to the Else branch and
             ' shows all five parameter columns. The row loop does the same, so both sides must
             ' keep this rule.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
@@ -290,11 +290,11 @@ Partial Public Class FrmPendingOrderWO
 
         MastList.Columns.Add("Pen. Qty.", 100, HorizontalAlignment.Right)
         MastList.Columns.Add("Due Date", 110, HorizontalAlignment.Left)
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderParty = True Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
 
             ' Only the header text differs between the two branches. In both cases the row cell is
             ' filled from partyname.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
                 MastList.Columns.Add("Party Name", 150, HorizontalAlignment.Left)
             Else
                 MastList.Columns.Add("Saleman", 150, HorizontalAlignment.Left)
@@ -343,7 +343,7 @@ Partial Public Class FrmPendingOrderWO
             ' added above, which keeps cells in step with headers. With tracking, process, three
             ' parameters and party all on, cells 0 to 9 are Tracking ID, Process, Ref No, Item
             ' Name, Para1 to Para3, Pen. Qty., Due Date and Party.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
                 ttlrow(j) = rs.Fields("t1").Value
                 j = j + 1
             End If
@@ -359,9 +359,9 @@ Partial Public Class FrmPendingOrderWO
             ttlrow(j) = rs.Fields("itemname").Value
             j = j + 1
 
-            If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
 
                     ' A null parameter still gets an empty cell and still advances j, so the
                     ' quantity and later cells stay under their own headers.
@@ -373,7 +373,7 @@ Partial Public Class FrmPendingOrderWO
                         j = j + 1
                     End If
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
 
                     If Not IsDBNull(rs.Fields("para1").Value) Then
                         ttlrow(j) = C_MS.MasterParameterCode2Name(rs.Fields("para1").Value)
@@ -392,7 +392,7 @@ Partial Public Class FrmPendingOrderWO
                     End If
 
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
 
                     If Not IsDBNull(rs.Fields("para1").Value) Then
                         ttlrow(j) = C_MS.MasterParameterCode2Name(rs.Fields("para1").Value)
@@ -419,7 +419,7 @@ Partial Public Class FrmPendingOrderWO
                     End If
 
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
 
                     If Not IsDBNull(rs.Fields("para1").Value) Then
                         ttlrow(j) = C_MS.MasterParameterCode2Name(rs.Fields("para1").Value)
@@ -538,7 +538,7 @@ Partial Public Class FrmPendingOrderWO
 
             ' This uses the same condition as the party header, so the cell exists only when that
             ' column does.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderParty = True Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
                 ttlrow(j) = rs.Fields("partyname").Value
                 j = j + 1
             End If

@@ -281,7 +281,7 @@ Partial Public Class FrmPendingOrderWO
         ' values written into lvItms in the row loop. Each row is positional, so adding, dropping
         ' or reordering a header without doing the same in the loop shifts every later cell under
         ' the wrong heading.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             MastList.Columns.Add("Tracking ID", 120, HorizontalAlignment.Left)
         End If
 
@@ -294,18 +294,18 @@ Partial Public Class FrmPendingOrderWO
         MastList.Columns.Add("Item Name", 150, HorizontalAlignment.Left)
         ' A NumberofParameter of 1 to 4 adds that many parameter columns. Any other value adds all
         ' five.
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
@@ -322,8 +322,8 @@ Partial Public Class FrmPendingOrderWO
         MastList.Columns.Add("Due Date", 110, HorizontalAlignment.Left)
         ' When either party option is on, exactly one extra column is added. It is titled Party
         ' Name when any of the list settings is 0 or 1, and Saleman otherwise.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderParty = True Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
 
                 MastList.Columns.Add("Party Name", 150, HorizontalAlignment.Left)
             Else
@@ -378,7 +378,7 @@ Partial Public Class FrmPendingOrderWO
             ' below advances it by exactly one per column, including the blank-value branches, so
             ' that cells stay aligned with the headers.
             icols = 0
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
                 lvItms(icols) = rs.Fields("t1").Value
                 icols = icols + 1
             End If
@@ -391,10 +391,10 @@ Partial Public Class FrmPendingOrderWO
             lvItms(icols) = rs.Fields("itemname").Value
             icols = icols + 1
 
-            If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                 ' This branch must pick the same parameter count as the header block, so each Para
                 ' column gets exactly one cell.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
 
                     ' A null parameter shows as a blank cell. A non-null code is shown by the name
                     ' that MasterParameterCode2Name returns.
@@ -405,7 +405,7 @@ Partial Public Class FrmPendingOrderWO
                         lvItms(icols) = ""
                         icols = icols + 1
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                     If IsDBNull(rs.Fields("para1").Value) = False Then
                         lvItms(icols) = C_MS.MasterParameterCode2Name(rs.Fields("para1").Value)
                         icols = icols + 1
@@ -421,7 +421,7 @@ Partial Public Class FrmPendingOrderWO
                         icols = icols + 1
                     End If
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                     If IsDBNull(rs.Fields("para1").Value) = False Then
                         lvItms(icols) = C_MS.MasterParameterCode2Name(rs.Fields("para1").Value)
                         icols = icols + 1
@@ -443,7 +443,7 @@ Partial Public Class FrmPendingOrderWO
                         lvItms(icols) = ""
                         icols = icols + 1
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                     If IsDBNull(rs.Fields("para1").Value) = False Then
                         lvItms(icols) = C_MS.MasterParameterCode2Name(rs.Fields("para1").Value)
                         icols = icols + 1
@@ -547,7 +547,7 @@ Partial Public Class FrmPendingOrderWO
 
             ' This is the same condition that adds the party column header. The value always comes
             ' from partyname, even when the header reads Saleman.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderParty = True Or NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
 
                 lvItms(icols) = rs.Fields("partyname").Value
                 icols = icols + 1

@@ -362,7 +362,7 @@ Partial Public Class FrmPendingOrderWO
 
         ' Columns are added in a fixed order under the same conditions the row loop uses to fill
         ' tempgrd.
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             MastList.Columns.Add("Tracking ID", 120, HorizontalAlignment.Left)
         End If
         If tmpGetProcessRange = ("ALL") Then
@@ -373,17 +373,17 @@ Partial Public Class FrmPendingOrderWO
 
         ' Only counts 1 to 4 are matched explicitly. Any other NumberofParameter, including 0,
         ' adds all five parameter columns.
-        If ConfInventoryIxdatix.ParameterDetails = True Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
@@ -402,8 +402,8 @@ Partial Public Class FrmPendingOrderWO
 
         ' The header reads "Party Name" when either party-list setting is 0 or 1, and "Saleman"
         ' otherwise. The cell is filled from partyname in both cases.
-        If ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderParty = True Or ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
-            If ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
                 MastList.Columns.Add("Party Name", 150, HorizontalAlignment.Left)
             Else
                 MastList.Columns.Add("Saleman", 150, HorizontalAlignment.Left)
@@ -439,7 +439,7 @@ Partial Public Class FrmPendingOrderWO
             ' i is the next free slot. It advances once per column added above, so it ends equal
             ' to the column count.
             i = 0
-            If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
                 ' t1, v4, refno, itemname and partyname are assigned to String without a null
                 ' check. Only the parameter fields and srno are tested with IsDBNull.
                 tempgrd(i) = tempRS.Fields("t1").Value
@@ -454,8 +454,8 @@ Partial Public Class FrmPendingOrderWO
             tempgrd(i) = tempRS.Fields("itemname").Value
             i = i + 1
 
-            If ConfInventoryIxdatix.ParameterDetails = True Then
-                If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                     ' On a null parameter, i still advances and the cell stays empty. This keeps
                     ' the following columns aligned with their headers.
                     If Not IsDBNull(tempRS.Fields("para1").Value) Then
@@ -467,7 +467,7 @@ Partial Public Class FrmPendingOrderWO
                         tempgrd(i) = ""
                         i = i + 1
                     End If
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                     If Not IsDBNull(tempRS.Fields("para1").Value) Then
                         tempgrd(i) = C_MS.MasterParameterCode2Name(tempRS.Fields("para1").Value)
                         i = i + 1
@@ -484,7 +484,7 @@ Partial Public Class FrmPendingOrderWO
                         tempgrd(i) = ""
                         i = i + 1
                     End If
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                     If Not IsDBNull(tempRS.Fields("para1").Value) Then
                         tempgrd(i) = C_MS.MasterParameterCode2Name(tempRS.Fields("para1").Value)
                         i = i + 1
@@ -506,7 +506,7 @@ Partial Public Class FrmPendingOrderWO
                         tempgrd(i) = ""
                         i = i + 1
                     End If
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                     If Not IsDBNull(tempRS.Fields("para1").Value) Then
                         tempgrd(i) = C_MS.MasterParameterCode2Name(tempRS.Fields("para1").Value)
                         i = i + 1
@@ -616,7 +616,7 @@ Partial Public Class FrmPendingOrderWO
 
             ' This condition must stay identical to the outer condition on the party column
             ' header. Otherwise a row gets one cell more or fewer than there are columns.
-            If ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderParty = True Or ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
                 tempgrd(i) = tempRS.Fields("partyname").Value
                 i = i + 1
             End If

@@ -27,7 +27,7 @@ Partial Public Class FrmProcessBOM
 
         ' The parameter step runs only when the global ParameterDetails setting and the item's own
         ' ParameterDet flag are both set.
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails And L_udt.ParameterDet Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And L_udt.ParameterDet Then
             EnterKey_GridList = True
             EnterKey_NotValid = True
 
@@ -64,7 +64,7 @@ Partial Public Class FrmProcessBOM
 
                     ' A grid setting of 2 selects frmProcessBomParam2, and any other value selects
                     ' frmProcessBomParam.
-                    If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = 2 Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = 2 Then
 
                         frmProcessBomParam2.MainQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
                         frmProcessBomParam2.ItemMasterCode = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, MasterType.Item, False)

@@ -205,17 +205,17 @@ Partial Public Class FrmProcessBOM
         ' Otherwise it defaults to today. Both branches store dd-MM-yyyy text whatever DateFormat
         ' says.
         If ConfInventoryVij.udtInvProcessManageDet.EnableDateOfCreation = False Then
-            txtDate.TextDateBefore = CompanyInfoVij.BooksFrom
+            txtDate.TextDateBefore = CompanyInfoIxdatix.BooksFrom
 
             txtDate.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
 
 
-            txtDate.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+            txtDate.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             Label5.Enabled = False
             txtDate.Visible = False
 
         Else
-            txtDate.TextDateBefore = CompanyInfoVij.BooksFrom
+            txtDate.TextDateBefore = CompanyInfoIxdatix.BooksFrom
 
             txtDate.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
 

@@ -49,7 +49,7 @@ Partial Public Class FrmProcessBOM
 
         ' The parameter field appears only when both the inventory setting and the produced item
         ' allow parameters. Otherwise it is forced to "N", which then hides Button1 below.
-        If ConfInventoryIxdatix.ParameterDetails And ItemMaster.ParameterDet Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And ItemMaster.ParameterDet Then
             txtEnableParameter.Visible = True
             Label8.Enabled = True
         Else
@@ -92,10 +92,10 @@ Partial Public Class FrmProcessBOM
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_Unit).Value = C_MS.MasterCode2Name(ProcessBom.udtGridDetails(RowCount).Unit)
                 ' Qty and MainQty follow the configured quantity decimals, while AltQty and SubQty
                 ' are fixed at 2 decimals.
-                KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_Qty).Value = FormatNumber(ProcessBom.udtGridDetails(RowCount).Qty, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_Qty).Value = FormatNumber(ProcessBom.udtGridDetails(RowCount).Qty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_Price).Value = KPCurrencyFormat(ProcessBom.udtGridDetails(RowCount).Price, 2)
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_Amount).Value = KPCurrencyFormat(ProcessBom.udtGridDetails(RowCount).Amount, 2)
-                KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_MainQty).Value = FormatNumber(ProcessBom.udtGridDetails(RowCount).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_MainQty).Value = FormatNumber(ProcessBom.udtGridDetails(RowCount).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(ProcessBom.udtGridDetails(RowCount).AltQty, 2)
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(ProcessBom.udtGridDetails(RowCount).SubQty, 2)
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_ParamYesNo).Value = MasterTrueFalse2YesNo(ProcessBom.udtGridDetails(RowCount).ParamYesNo)
@@ -181,7 +181,7 @@ Partial Public Class FrmProcessBOM
                 End If
 
                 ' Cost factor Qty is shown with 2 decimals. Material Qty uses
-                ' ConfInventoryIxdatix.QtyDecimal.
+                ' GlobalConstant.ConfInventoryVij.QtyDecimal.
                 KpGridW1.Grid.Rows(RowCount).Cells(GrdTag_Qty).Value = KPCurrencyFormat(ProcessBom.udtGridDetails(RowCount).Qty, 2)
 
                 Process = LoadProcessMaster(ProcessBom.udtGridDetails(RowCount).ProcessCode)

@@ -59,7 +59,7 @@ Partial Public Class FrmProcessBOM
         MI = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, MasterType.Item, 0), "", False, 0, 9, Date.MinValue, 0)
         ' The yes/no list opens only when both the configuration flag and the item's ParameterDet
         ' are set. Otherwise no editor opens for this column and e.Handled stays false.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ParamYesNo And NewGlobalConstant.ConfInventoryVij.ParameterDetails And MI.ParameterDet Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ParamYesNo And GlobalConstant.ConfInventoryVij.ParameterDetails And MI.ParameterDet Then
             ListYesNo.TextBox1.Text = ""
             ListYesNo.TextBox1.SelectionStart = 1
 

@@ -82,11 +82,11 @@ exitfor:
 
         ' Defaults fill only blank cells, so quantity, price, amount, wastage and labour already
         ' entered survive re-selecting a process. Quantity starts from the header quantity.
-        If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPQuantityFormat(txtQty.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal) 'Qty
+        If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPQuantityFormat(txtQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal) 'Qty
         If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Price).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Price).Value = KPCurrencyFormat(00, 2) 'Price
         If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat(00, 2) 'Amount
 
-        If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Wastage).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Wastage).Value = KPQuantityFormat(CStr(0), ConfInventoryIxdatix.QtyDecimal) 'Wastage
+        If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Wastage).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Wastage).Value = KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.QtyDecimal) 'Wastage
         If Len(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value)) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value = 0 'LabourCharges
         ' Sequence, both machine cells, bin and base-item flag are overwritten from the master
         ' every time, unlike the fill-if-blank cells above. The bin is the default bin of the
@@ -211,7 +211,7 @@ exitfor:
                 End If
             Else
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Then
-                    KpGridW1.Grid.CurrentCell.Value = FormatNumber(txtGridQty.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.CurrentCell.Value = FormatNumber(txtGridQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ' Amount is quantity times price at 2 decimals, e.g. 2.5 × 40.00 = 100.00.
                     ' CDbl throws on a blank price cell; rows filled from the process list start
                     ' at 0.00.

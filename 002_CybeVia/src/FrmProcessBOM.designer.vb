@@ -137,7 +137,7 @@ Partial Class FrmProcessBOM
         'txtGridUnit
         '
         Me.txtGridUnit.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtGridUnit.ListLoadType = Global.ListLoadType.AccCategory
+        Me.txtGridUnit.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtGridUnit.Location = New System.Drawing.Point(212, 283)
         Me.txtGridUnit.Name = "txtGridUnit"
         Me.txtGridUnit.Size = New System.Drawing.Size(209, 24)
@@ -151,10 +151,10 @@ Partial Class FrmProcessBOM
         '
         Me.txtItemName.BlockMasterType_CodeAllocate = CType(0, Long)
         Me.txtItemName.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtItemName.ListLoadType = Global.ListLoadType.Item
+        Me.txtItemName.ListLoadType = CybeVia.ListLoadType.Item
         Me.txtItemName.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtItemName.ListTextCategoryType = Global.TextCategoryType.Category1
-        Me.txtItemName.ListTextSeriesType = Global.TextSeriesType.AllSeries
+        Me.txtItemName.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtItemName.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtItemName.Location = New System.Drawing.Point(145, 42)
         Me.txtItemName.Margin = New System.Windows.Forms.Padding(4)
         Me.txtItemName.Name = "txtItemName"
@@ -164,35 +164,35 @@ Partial Class FrmProcessBOM
         Me.txtItemName.TextGridListName = ""
         Me.txtItemName.TextListBefore = ""
         Me.txtItemName.TextListHeight = 114
-        Me.txtItemName.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtItemName.TextListValid = Global.TextListValid.ValidTrue
+        Me.txtItemName.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtItemName.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtUnit
         '
-        Me.txtUnit.DateGreaterFYear = Global.DateGreaterFYear.DateAllow
+        Me.txtUnit.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtUnit.Enabled = False
         Me.txtUnit.Location = New System.Drawing.Point(672, 42)
         Me.txtUnit.Margin = New System.Windows.Forms.Padding(4)
         Me.txtUnit.Name = "txtUnit"
         Me.txtUnit.Size = New System.Drawing.Size(161, 22)
         Me.txtUnit.TabIndex = 2
-        Me.txtUnit.TextAlign = Global.TextAlign.TextAlignLeft
+        Me.txtUnit.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtUnit.TextControl = ""
         Me.txtUnit.TextDecimalLen = 2
-        Me.txtUnit.TextFromGrid = Global.TextFromGrid.NormalText
-        Me.txtUnit.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtUnit.TextLoadDateFinYear = Global.TextLoadDateFinYear.DateFinYear
-        Me.txtUnit.TextLoadDateFormatIndian = Global.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtUnit.TextLoadNumericType = Global.TextLoadNumericType.NumericQty
-        Me.txtUnit.TextLoadType = Global.TextLoadType.ProperCase
-        Me.txtUnit.TextLocked = Global.TextLocked.LockFalse
+        Me.txtUnit.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtUnit.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtUnit.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtUnit.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtUnit.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtUnit.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtUnit.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtUnit.TextMaxLength = 50
         Me.txtUnit.TextPasswordChar = Nothing
         '
         'ListYesNo
         '
         Me.ListYesNo.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ListYesNo.ListLoadType = Global.ListLoadType.AccCategory
+        Me.ListYesNo.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.ListYesNo.Location = New System.Drawing.Point(212, 250)
         Me.ListYesNo.Name = "ListYesNo"
         Me.ListYesNo.Size = New System.Drawing.Size(161, 26)
@@ -206,10 +206,10 @@ Partial Class FrmProcessBOM
         '
         Me.txtGridItem.BlockMasterType_CodeAllocate = CType(0, Long)
         Me.txtGridItem.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGridItem.ListLoadType = Global.ListLoadType.Item
+        Me.txtGridItem.ListLoadType = CybeVia.ListLoadType.Item
         Me.txtGridItem.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtGridItem.ListTextCategoryType = Global.TextCategoryType.Category1
-        Me.txtGridItem.ListTextSeriesType = Global.TextSeriesType.AllSeries
+        Me.txtGridItem.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGridItem.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGridItem.Location = New System.Drawing.Point(212, 222)
         Me.txtGridItem.Margin = New System.Windows.Forms.Padding(4)
         Me.txtGridItem.Name = "txtGridItem"
@@ -219,91 +219,91 @@ Partial Class FrmProcessBOM
         Me.txtGridItem.TextGridListName = ""
         Me.txtGridItem.TextListBefore = ""
         Me.txtGridItem.TextListHeight = 114
-        Me.txtGridItem.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtGridItem.TextListValid = Global.TextListValid.ValidTrue
+        Me.txtGridItem.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridItem.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtGridItem.Visible = False
         '
         'txtQty
         '
-        Me.txtQty.DateGreaterFYear = Global.DateGreaterFYear.DateAllow
+        Me.txtQty.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtQty.Location = New System.Drawing.Point(560, 42)
         Me.txtQty.Margin = New System.Windows.Forms.Padding(4)
         Me.txtQty.Name = "txtQty"
         Me.txtQty.Size = New System.Drawing.Size(65, 22)
         Me.txtQty.TabIndex = 1
-        Me.txtQty.TextAlign = Global.TextAlign.TextAlignLeft
+        Me.txtQty.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtQty.TextControl = "0.00"
         Me.txtQty.TextDecimalLen = 2
-        Me.txtQty.TextFromGrid = Global.TextFromGrid.NormalText
-        Me.txtQty.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtQty.TextLoadDateFinYear = Global.TextLoadDateFinYear.DateFinYear
-        Me.txtQty.TextLoadDateFormatIndian = Global.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtQty.TextLoadNumericType = Global.TextLoadNumericType.NumericQty
-        Me.txtQty.TextLoadType = Global.TextLoadType.NumbericDeci
-        Me.txtQty.TextLocked = Global.TextLocked.LockFalse
+        Me.txtQty.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtQty.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtQty.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtQty.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtQty.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtQty.TextLoadType = CybeVia.TextLoadType.NumbericDeci
+        Me.txtQty.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtQty.TextMaxLength = 0
         Me.txtQty.TextPasswordChar = Nothing
         '
         'txtEnableParameter
         '
-        Me.txtEnableParameter.DateGreaterFYear = Global.DateGreaterFYear.DateAllow
+        Me.txtEnableParameter.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtEnableParameter.Location = New System.Drawing.Point(145, 73)
         Me.txtEnableParameter.Margin = New System.Windows.Forms.Padding(4)
         Me.txtEnableParameter.Name = "txtEnableParameter"
         Me.txtEnableParameter.Size = New System.Drawing.Size(22, 22)
         Me.txtEnableParameter.TabIndex = 3
-        Me.txtEnableParameter.TextAlign = Global.TextAlign.TextAlignLeft
+        Me.txtEnableParameter.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtEnableParameter.TextControl = "N"
         Me.txtEnableParameter.TextDecimalLen = 2
-        Me.txtEnableParameter.TextFromGrid = Global.TextFromGrid.NormalText
-        Me.txtEnableParameter.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtEnableParameter.TextLoadDateFinYear = Global.TextLoadDateFinYear.DateFinYear
-        Me.txtEnableParameter.TextLoadDateFormatIndian = Global.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtEnableParameter.TextLoadNumericType = Global.TextLoadNumericType.NumericQty
-        Me.txtEnableParameter.TextLoadType = Global.TextLoadType.YesNo
-        Me.txtEnableParameter.TextLocked = Global.TextLocked.LockFalse
+        Me.txtEnableParameter.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtEnableParameter.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtEnableParameter.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtEnableParameter.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtEnableParameter.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtEnableParameter.TextLoadType = CybeVia.TextLoadType.YesNo
+        Me.txtEnableParameter.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtEnableParameter.TextMaxLength = 0
         Me.txtEnableParameter.TextPasswordChar = Nothing
         '
         'txtName
         '
-        Me.txtName.DateGreaterFYear = Global.DateGreaterFYear.DateAllow
+        Me.txtName.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtName.Location = New System.Drawing.Point(145, 101)
         Me.txtName.Margin = New System.Windows.Forms.Padding(4)
         Me.txtName.Name = "txtName"
         Me.txtName.Size = New System.Drawing.Size(335, 22)
         Me.txtName.TabIndex = 10
-        Me.txtName.TextAlign = Global.TextAlign.TextAlignLeft
+        Me.txtName.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtName.TextControl = ""
         Me.txtName.TextDecimalLen = 2
-        Me.txtName.TextFromGrid = Global.TextFromGrid.NormalText
-        Me.txtName.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtName.TextLoadDateFinYear = Global.TextLoadDateFinYear.DateFinYear
-        Me.txtName.TextLoadDateFormatIndian = Global.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtName.TextLoadNumericType = Global.TextLoadNumericType.NumericQty
-        Me.txtName.TextLoadType = Global.TextLoadType.ProperCase
-        Me.txtName.TextLocked = Global.TextLocked.LockFalse
+        Me.txtName.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtName.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtName.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtName.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtName.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtName.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtName.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtName.TextMaxLength = 50
         Me.txtName.TextPasswordChar = Nothing
         '
         'txtAlias
         '
-        Me.txtAlias.DateGreaterFYear = Global.DateGreaterFYear.DateAllow
+        Me.txtAlias.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtAlias.Location = New System.Drawing.Point(560, 102)
         Me.txtAlias.Margin = New System.Windows.Forms.Padding(4)
         Me.txtAlias.Name = "txtAlias"
         Me.txtAlias.Size = New System.Drawing.Size(335, 22)
         Me.txtAlias.TabIndex = 11
-        Me.txtAlias.TextAlign = Global.TextAlign.TextAlignLeft
+        Me.txtAlias.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtAlias.TextControl = ""
         Me.txtAlias.TextDecimalLen = 2
-        Me.txtAlias.TextFromGrid = Global.TextFromGrid.NormalText
-        Me.txtAlias.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtAlias.TextLoadDateFinYear = Global.TextLoadDateFinYear.DateFinYear
-        Me.txtAlias.TextLoadDateFormatIndian = Global.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtAlias.TextLoadNumericType = Global.TextLoadNumericType.NumericQty
-        Me.txtAlias.TextLoadType = Global.TextLoadType.ProperCase
-        Me.txtAlias.TextLocked = Global.TextLocked.LockFalse
+        Me.txtAlias.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtAlias.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtAlias.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtAlias.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtAlias.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtAlias.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtAlias.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtAlias.TextMaxLength = 50
         Me.txtAlias.TextPasswordChar = Nothing
         '
@@ -311,10 +311,10 @@ Partial Class FrmProcessBOM
         '
         Me.txtGridProcess.BlockMasterType_CodeAllocate = CType(0, Long)
         Me.txtGridProcess.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGridProcess.ListLoadType = Global.ListLoadType.ProcessMaster
+        Me.txtGridProcess.ListLoadType = CybeVia.ListLoadType.ProcessMaster
         Me.txtGridProcess.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtGridProcess.ListTextCategoryType = Global.TextCategoryType.Category1
-        Me.txtGridProcess.ListTextSeriesType = Global.TextSeriesType.AllSeries
+        Me.txtGridProcess.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGridProcess.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGridProcess.Location = New System.Drawing.Point(212, 166)
         Me.txtGridProcess.Margin = New System.Windows.Forms.Padding(4)
         Me.txtGridProcess.Name = "txtGridProcess"
@@ -324,28 +324,28 @@ Partial Class FrmProcessBOM
         Me.txtGridProcess.TextGridListName = ""
         Me.txtGridProcess.TextListBefore = ""
         Me.txtGridProcess.TextListHeight = 114
-        Me.txtGridProcess.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtGridProcess.TextListValid = Global.TextListValid.ValidTrue
+        Me.txtGridProcess.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridProcess.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtGridProcess.Visible = False
         '
         'txtGridQty
         '
-        Me.txtGridQty.DateGreaterFYear = Global.DateGreaterFYear.DateAllow
+        Me.txtGridQty.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtGridQty.Location = New System.Drawing.Point(379, 250)
         Me.txtGridQty.Margin = New System.Windows.Forms.Padding(4)
         Me.txtGridQty.Name = "txtGridQty"
         Me.txtGridQty.Size = New System.Drawing.Size(65, 22)
         Me.txtGridQty.TabIndex = 12
-        Me.txtGridQty.TextAlign = Global.TextAlign.TextAlignLeft
+        Me.txtGridQty.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtGridQty.TextControl = "0"
         Me.txtGridQty.TextDecimalLen = 2
-        Me.txtGridQty.TextFromGrid = Global.TextFromGrid.GridText
-        Me.txtGridQty.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtGridQty.TextLoadDateFinYear = Global.TextLoadDateFinYear.DateFinYear
-        Me.txtGridQty.TextLoadDateFormatIndian = Global.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtGridQty.TextLoadNumericType = Global.TextLoadNumericType.NumericQty
-        Me.txtGridQty.TextLoadType = Global.TextLoadType.NumbericDeci
-        Me.txtGridQty.TextLocked = Global.TextLocked.LockFalse
+        Me.txtGridQty.TextFromGrid = CybeVia.TextFromGrid.GridText
+        Me.txtGridQty.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridQty.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtGridQty.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtGridQty.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtGridQty.TextLoadType = CybeVia.TextLoadType.NumbericDeci
+        Me.txtGridQty.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtGridQty.TextMaxLength = 0
         Me.txtGridQty.TextPasswordChar = Nothing
         Me.txtGridQty.Visible = False
@@ -353,7 +353,7 @@ Partial Class FrmProcessBOM
         'txtGridMode
         '
         Me.txtGridMode.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtGridMode.ListLoadType = Global.ListLoadType.AccCategory
+        Me.txtGridMode.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtGridMode.Location = New System.Drawing.Point(212, 194)
         Me.txtGridMode.Name = "txtGridMode"
         Me.txtGridMode.Size = New System.Drawing.Size(161, 22)
@@ -428,10 +428,10 @@ Partial Class FrmProcessBOM
         '
         Me.txtGridBS.BlockMasterType_CodeAllocate = CType(0, Long)
         Me.txtGridBS.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGridBS.ListLoadType = Global.ListLoadType.BSundry
+        Me.txtGridBS.ListLoadType = CybeVia.ListLoadType.BSundry
         Me.txtGridBS.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtGridBS.ListTextCategoryType = Global.TextCategoryType.Category1
-        Me.txtGridBS.ListTextSeriesType = Global.TextSeriesType.AllSeries
+        Me.txtGridBS.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGridBS.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGridBS.Location = New System.Drawing.Point(212, 314)
         Me.txtGridBS.Margin = New System.Windows.Forms.Padding(4)
         Me.txtGridBS.Name = "txtGridBS"
@@ -441,8 +441,8 @@ Partial Class FrmProcessBOM
         Me.txtGridBS.TextGridListName = ""
         Me.txtGridBS.TextListBefore = ""
         Me.txtGridBS.TextListHeight = 114
-        Me.txtGridBS.TextListLocked = Global.TextListLocked.LockFalse
-        Me.txtGridBS.TextListValid = Global.TextListValid.ValidTrue
+        Me.txtGridBS.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridBS.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtGridBS.Visible = False
         '
         'FrmProcessBOM

@@ -3,7 +3,6 @@ Imports GALRAZO
 Partial Public Class FrmReceiptVch
     Inherits System.Windows.Forms.Form
 
-    Public AutoVchNo As Long
     ''' <summary>
     ''' Reopens the saved receipt ModVchCode for editing, so ModVchCode must be set before this
     ''' runs. It fills the header, the grid lines, the TCS work table, the bill references and the
@@ -100,7 +99,7 @@ Partial Public Class FrmReceiptVch
 
         ' The rate is locked only when the currency name text equals the company currency symbol.
         ' A different spelling of the home currency unlocks it.
-        If Me.txtCurrency.TextBox1.Text = CompanyInfoVij.CurrSymbol Then
+        If Me.txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
 
             Me.txtConRate.TextLocked = TextLocked.LockTrue
             Me.lblConRate.Enabled = False

@@ -139,7 +139,7 @@ Partial Public Class FrmReceiptVch
         txtDate.Focus()
         txtVchNo.TextBox1.Text = ""
         txtTranType.TextBox1.Text = "Regular"
-        If ConfAcctIxdatix.PostDated = False Then
+        If GlobalConstant.ConfAcctVij.PostDated = False Then
             lblType.Visible = False
             txtTranType.Visible = False
             lblPdcDate.Visible = False

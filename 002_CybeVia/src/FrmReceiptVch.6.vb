@@ -87,7 +87,7 @@ jmp:
         ' the typed text.
         KpGridV1.Grid.CurrentCell.Value = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListMaster.TextBox1.Text, 2, 0))
         KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account)
-        If ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt = True Then
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt = True Then
             SetDefaultSalesman(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value)
         End If
         KpGridV1.Focus()
@@ -150,7 +150,7 @@ jmp:
     ''' flag decides.
     ''' </summary>
     Private Function IsCurrencyEnabledAct(ByRef Master_Name As String) As Boolean
-        If ConfAcctIxdatix.MultiCurrency = False Then Return True
+        If GlobalConstant.ConfAcctVij.MultiCurrency = False Then Return True
         If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
             Return True
         End If
@@ -203,7 +203,7 @@ jmp:
             Else
                 ' When post-dated entry is off, choosing PDC hides the type selector itself along
                 ' with the PDC date.
-                If ConfAcctIxdatix.PostDated = False Then
+                If GlobalConstant.ConfAcctVij.PostDated = False Then
                     lblType.Visible = False
                     txtTranType.Visible = False
                     lblPdcDate.Visible = False

@@ -143,7 +143,7 @@ Partial Public Class FrmReceiptVch
             If YesNoClick = 0 Then Exit Sub
             ' The remark is asked for only when the setting is on and the voucher already has a
             ' code above zero.
-            If ConfGeneralIxdatix.AskRemarkModCancel = True And ModVchCode > 0 Then
+            If GlobalConstant.ConfGeneralVij.AskRemarkModCancel = True And ModVchCode > 0 Then
                 frmRemarkModifyCancel.ShowDialog()
                 frmRemarkModifyCancel.Dispose()
             End If

@@ -46,8 +46,8 @@ Partial Public Class FrmReceiptVch
                     tmpCurrencyConRate = CDbl(txtConRate.TextBox1.Text)
 
                     frmBillByBillRefAct.MultiCurrSymbol = txtCurrency.TextBox1.Text
-                    frmBillByBillRefAct.MultiCurrency = ConfAcctIxdatix.MultiCurrency
-                    frmBillByBillRefAct.CurrecyDecimal = ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
+                    frmBillByBillRefAct.MultiCurrency = GlobalConstant.ConfAcctVij.MultiCurrency
+                    frmBillByBillRefAct.CurrecyDecimal = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
 
                     frmBillByBillRefAct.AccountRow = KpGridV1.Grid.CurrentRow.Index
                     frmBillByBillRefAct.LimitSaleDays = Rs_AccountRef.CreditDaySale
@@ -90,7 +90,7 @@ Partial Public Class FrmReceiptVch
                 '=============== End : Bill By Bill Ref ================================================
 
 
-                If ConfAcctIxdatix.SalesManBroker And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt Then
+                If GlobalConstant.ConfAcctVij.SalesManBroker And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt Then
 
                     Dim UserSelectedGroupCode As Long = 0
                     UserSelectedGroupCode = MasterCode2PrimaryGroupCode(C_MS.MasterName2Code(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0))

@@ -91,18 +91,18 @@ Partial Public Class FrmWorkOrder
                         ' The value is multiplied by 1 to force a number before formatting.
                         ' Quantities use the configured unit decimals, and money values use 2
                         ' decimals.
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).MainQty = KPCurrencyFormat(Rs3.Fields("v1").Value * 1, ConfInventoryIxdatix.QtyDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).AltQty = KPCurrencyFormat(Rs3.Fields("v2").Value * 1, ConfInventoryIxdatix.AltQtyDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).SubQty = KPCurrencyFormat(Rs3.Fields("v3").Value * 1, ConfInventoryIxdatix.SubUnitDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).MainQty = KPCurrencyFormat(Rs3.Fields("v1").Value * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).AltQty = KPCurrencyFormat(Rs3.Fields("v2").Value * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).SubQty = KPCurrencyFormat(Rs3.Fields("v3").Value * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Amount = KPCurrencyFormat(Rs3.Fields("v4").Value * 1, 2)
                         vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Discount = KPCurrencyFormat(Rs3.Fields("v5").Value * 1, 2)
                         vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).NetAmt = KPCurrencyFormat(Rs3.Fields("v6").Value * 1, 2)
                         ' This runs after Bin is assigned, because the bin is passed in.
                         GetParameterDetails(cntIndex, vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel), vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Bin)
 
-                        If ConfInventoryIxdatix.EnableBundle And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID Then
                         End If
-                        If ConfInventoryIxdatix.EnableBundle And Not ConfInventoryIxdatix.udtInvBundleDet.MaintainUID Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle And Not GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID Then
                         End If
                     ElseIf InventryVchtype = 30 Then
                         vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).SrNo = Rs3.Fields("SrNo").Value
@@ -116,17 +116,17 @@ Partial Public Class FrmWorkOrder
                         End If
                         ' For type 30 the amount, discount and net amount are formatted with the
                         ' quantity decimals instead of 2.
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).MainQty = KPCurrencyFormat(Rs3.Fields("v1").Value, ConfInventoryIxdatix.QtyDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).AltQty = KPCurrencyFormat(Rs3.Fields("v2").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).SubQty = KPCurrencyFormat(Rs3.Fields("v3").Value, ConfInventoryIxdatix.SubUnitDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Amount = KPCurrencyFormat(Rs3.Fields("v4").Value, ConfInventoryIxdatix.QtyDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Discount = KPCurrencyFormat(Rs3.Fields("v5").Value, ConfInventoryIxdatix.QtyDecimal)
-                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).NetAmt = KPCurrencyFormat(Rs3.Fields("v6").Value, ConfInventoryIxdatix.QtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).MainQty = KPCurrencyFormat(Rs3.Fields("v1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).AltQty = KPCurrencyFormat(Rs3.Fields("v2").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).SubQty = KPCurrencyFormat(Rs3.Fields("v3").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Amount = KPCurrencyFormat(Rs3.Fields("v4").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Discount = KPCurrencyFormat(Rs3.Fields("v5").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).NetAmt = KPCurrencyFormat(Rs3.Fields("v6").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         GetParameterDetails(cntIndex, vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel), vchData.GridInfoWorkOrder(cntIndex).udtVchItemMCBinRef(cntLevel).Bin)
 
-                        If ConfInventoryIxdatix.EnableBundle And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID Then
                         End If
-                        If ConfInventoryIxdatix.EnableBundle And Not ConfInventoryIxdatix.udtInvBundleDet.MaintainUID Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle And Not GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID Then
                         End If
                     End If
                     cntLevel = cntLevel + 1

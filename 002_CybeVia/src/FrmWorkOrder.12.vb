@@ -35,7 +35,7 @@ Partial Public Class FrmWorkOrder
         ' Company-level setup reads the grid setting from inventory configuration; item-group
         ' setup reads it from the group master instead.
         If l_ItemgrpMstr.ParameterConfigType = ParamConfigType.Company Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainParaGridSetting = 2 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = 2 Then
                 ParamWindowType = 2
             Else
                 ParamWindowType = 1

@@ -217,19 +217,19 @@ Partial Public Class FrmWorkOrder
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_StkMC).Value = UdtItem.MatCentreName
         End If
 
-        If UdtItem.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then lblStk.Visible = True
+        If UdtItem.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then lblStk.Visible = True
         KpGridW1.Focus()
         ' Quantities and wastage are reset to zero each time an item is loaded, so picking an item
         ' again drops quantities already entered.
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Wastage).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Wastage).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = UdtItem.MainUnitName
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageUnit).Value = UdtItem.MainUnitName
         ' Conversion factors use their own decimal settings, AltQtyDecimal and SubUnitDecimal,
         ' while the quantity cells use QtyDecimal.
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(UdtItem.AltConFact, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(UdtItem.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = UdtItem.AltUnitName
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ProcessSquence).Value = 0
 
@@ -241,11 +241,11 @@ Partial Public Class FrmWorkOrder
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value
         End If
 
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(UdtItem.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(UdtItem.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = UdtItem.SubUnitName
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageAltQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageSubQty).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageAltQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageSubQty).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         ' Only types 0 to 3 set the label. Any other value leaves the label from the row's
         ' previous item in place.

@@ -23,7 +23,7 @@ Partial Public Class FrmWorkOrder
         RsPendingVchData.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
         Dim Sql_Cmd As String
-        If vchData.RectypeAdjustID = RecType.cPurchaseQuotation And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False Then
+        If vchData.RectypeAdjustID = RecType.cPurchaseQuotation And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False Then
             ' Sums the main, alternate and sub quantities per refcode across all VchItemRef rows
             ' that share a refcode with the given vouchers. Only refcodes whose main total is not
             ' zero are kept as pending. Price, voucher, item and parameter serials come from the
@@ -49,13 +49,13 @@ Partial Public Class FrmWorkOrder
             End While
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
-        ElseIf vchData.RectypeAdjustID = RecType.cPurchaseQuotation And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = RecType.cPurchaseQuotation And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             ' With the pending flag on, no query runs here and the caller's PendingRefCode is
             ' passed through unchanged.
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 
-        If vchData.RectypeAdjustID = RecType.cPurchaseChallanOrderRequestSlip And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False Then
+        If vchData.RectypeAdjustID = RecType.cPurchaseChallanOrderRequestSlip And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False Then
             ' Same pending-quantity query as for purchase quotations, used for purchase challans,
             ' orders and request slips.
             Sql_Cmd = "select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
@@ -76,7 +76,7 @@ Partial Public Class FrmWorkOrder
 
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
-        ElseIf vchData.RectypeAdjustID = RecType.cPurchaseQuotation And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = RecType.cPurchaseQuotation And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
 
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
@@ -84,7 +84,7 @@ Partial Public Class FrmWorkOrder
         If vchData.RectypeAdjustID = RecType.cTrackFinishGoods Then
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_TrackFinishGoods(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno)
         End If
-        If vchData.RectypeAdjustID = RecType.cSaleChallanOrderRequestSlip And NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = False Then
+        If vchData.RectypeAdjustID = RecType.cSaleChallanOrderRequestSlip And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = False Then
 
 
             ' Same pending-quantity query, used for sale challans, orders and request slips.
@@ -106,12 +106,12 @@ Partial Public Class FrmWorkOrder
                 RsPendingVchData.MoveNext()
             End While
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
-        ElseIf vchData.RectypeAdjustID = RecType.cSaleChallanOrderRequestSlip And NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
+        ElseIf vchData.RectypeAdjustID = RecType.cSaleChallanOrderRequestSlip And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 
 
-        If vchData.RectypeAdjustID = RecType.cSaleQuotation And Not NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation Then
+        If vchData.RectypeAdjustID = RecType.cSaleQuotation And Not GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation Then
 
             ' Same pending-quantity query, used for sale quotations.
             Sql_Cmd = "select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
@@ -133,11 +133,11 @@ Partial Public Class FrmWorkOrder
 
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
-        ElseIf vchData.RectypeAdjustID = RecType.cSaleQuotation And NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = RecType.cSaleQuotation And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 
-        If Not NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder And vchData.RectypeAdjustID = RecType.cPurchaseOrder Then
+        If Not GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder And vchData.RectypeAdjustID = RecType.cPurchaseOrder Then
 
             ' Same pending-quantity query, used for purchase orders.
             Sql_Cmd = "select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
@@ -157,11 +157,11 @@ Partial Public Class FrmWorkOrder
             End While
 
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder And vchData.RectypeAdjustID = RecType.cPurchaseOrder Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder And vchData.RectypeAdjustID = RecType.cPurchaseOrder Then
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 
-        If Not NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder And vchData.RectypeAdjustID = RecType.cSaleOrder Then
+        If Not GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder And vchData.RectypeAdjustID = RecType.cSaleOrder Then
             ' Same pending-quantity query, used for sale orders.
             Sql_Cmd = "select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
               "select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 ," & _
@@ -183,7 +183,7 @@ Partial Public Class FrmWorkOrder
             ' others pass an empty string.
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder And vchData.RectypeAdjustID = RecType.cSaleOrder Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder And vchData.RectypeAdjustID = RecType.cSaleOrder Then
 
             PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = RecType.cSaleReplacement Then

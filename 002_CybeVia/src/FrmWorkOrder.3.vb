@@ -19,7 +19,7 @@ Partial Public Class FrmWorkOrder
         ' All three must hold: the global parameter setting, the item's own parameter flag and the
         ' row's ParamYesNo cell. VB's And does not short-circuit, so every operand is evaluated
         ' even when the first is False.
-        If (NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails And Ud.ParameterDet) And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ParamYesNo).Value = True Then
+        If (GlobalConstant.ConfInventoryVij.ParameterDetails And Ud.ParameterDet) And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ParamYesNo).Value = True Then
             RsMaster = New ADODB.Recordset
             ' VchBinItem keys a grid line by GridSrNo, which is the zero-based row index plus one,
             ' so row 0 is GridSrNo 1. Ordering by SrNo opens the bin dialogs in the order the bin
@@ -132,8 +132,8 @@ Partial Public Class FrmWorkOrder
 
                     ' In this branch only the grid cells and the line data are written. MainQty,
                     ' WorkOrderVch and VchBinItem are left as they were.
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(frmItemPurchaseParameter.lblAltQty.Text, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(frmItemPurchaseParameter.lblSubQty.Text, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(frmItemPurchaseParameter.lblAltQty.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(frmItemPurchaseParameter.lblSubQty.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     ' Reading back from the formatted cell keeps the line data equal to what the
                     ' grid shows. CDbl throws if the cell holds text that is not a number.
                     vchData.GridInfoWorkOrder(KpGridW1.Grid.CurrentRow.Index).AltQty = CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value)
@@ -211,10 +211,10 @@ Partial Public Class FrmWorkOrder
 
                     ' The conversion factors passed in through tmpConFAU and tmpConFSU are read
                     ' back after the dialog and replace the row's factors.
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPCurrencyFormat(frmItemPurchaseParameter2.tmpConFAU, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPCurrencyFormat(frmItemPurchaseParameter2.tmpConFSU, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(frmItemPurchaseParameter2.lblSubQty.Text, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(frmItemPurchaseParameter2.lblAltQty.Text, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPCurrencyFormat(frmItemPurchaseParameter2.tmpConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPCurrencyFormat(frmItemPurchaseParameter2.tmpConFSU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(frmItemPurchaseParameter2.lblSubQty.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(frmItemPurchaseParameter2.lblAltQty.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
                     vchData.GridInfoWorkOrder(KpGridW1.Grid.CurrentRow.Index).AltQty = CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value)
                     vchData.GridInfoWorkOrder(KpGridW1.Grid.CurrentRow.Index).SubQty = CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value)
@@ -274,8 +274,8 @@ Partial Public Class FrmWorkOrder
                 frmQtyOtherUnit.GrdTag_ListPriceMU = 0
                 frmQtyOtherUnit.QtyPriceFromFormulla = VchSer.udtMasterConfigAddFld.EnableMultiline
                 frmQtyOtherUnit.TopGridPosition = 50 + KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
-                frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal
-                frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal
+                frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+                frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value < 0 Then
                     frmQtyOtherUnit.tmpNegativeQty = True
                 Else
@@ -286,8 +286,8 @@ Partial Public Class FrmWorkOrder
                 frmQtyOtherUnit.Dispose()
 
                 If YesNoClick = 1 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpAltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpSubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     C_EQ.RunTmpSqlQueryExecute(" Update  WorkOrderVch  Set AltQty=" & tmpAltQty & ",SubQty=" & tmpSubQty & "   where FormID='" & FormID & "' and    SrNo = " & KpGridW1.Grid.CurrentRow.Index & "")
                     C_EQ.RunTmpSqlQueryExecute(" Update  VchBinItem  Set V2=" & tmpAltQty & ",V3=" & tmpSubQty & "   where FormID='" & FormID & "' and    GridSrNo = " & KpGridW1.Grid.CurrentRow.Index + 1 & "")
                 End If

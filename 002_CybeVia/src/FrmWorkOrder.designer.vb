@@ -31,29 +31,29 @@ Partial Class FrmWorkOrder
         Me.BtnRepairData = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.Button3 = New System.Windows.Forms.Button
-        Me.txtDateNepali = New AtitDate.KPDate
-        Me.txtMode = New AtitList.KPListDefault
-        Me.txtWType = New AtitList.KPListDefault
-        Me.txtParty = New AtitList.KPListBox
+        Me.txtDateNepali = New CybeVia.KPDate
+        Me.txtMode = New CybeVia.KPListDefault
+        Me.txtWType = New CybeVia.KPListDefault
+        Me.txtParty = New CybeVia.KPListBox
         Me.txtNarration2 = New KPTextBox
         Me.txtBomUnit = New KPTextBox
         Me.txtBomQty = New KPTextBox
         Me.txtVchNo = New KPTextBox
-        Me.txtType = New AtitList.KPListDefault
-        Me.txtProcessBom = New AtitList.KPListBox
-        Me.txtGridProcess = New AtitList.KPListBox
-        Me.txtGridArea = New AtitList.KPListDefault
-        Me.txtGridMode = New AtitList.KPListDefault
-        Me.ListMaster = New AtitList.KPListBox
-        Me.txtGridMC = New AtitList.KPListBox
-        Me.txtGridUnit = New AtitList.KPListDefault
+        Me.txtType = New CybeVia.KPListDefault
+        Me.txtProcessBom = New CybeVia.KPListBox
+        Me.txtGridProcess = New CybeVia.KPListBox
+        Me.txtGridArea = New CybeVia.KPListDefault
+        Me.txtGridMode = New CybeVia.KPListDefault
+        Me.ListMaster = New CybeVia.KPListBox
+        Me.txtGridMC = New CybeVia.KPListBox
+        Me.txtGridUnit = New CybeVia.KPListDefault
         Me.txtGridQty = New KPTextBox
-        Me.txtGridBin = New AtitList.KPListBox
-        Me.ListYesNo = New AtitList.KPListDefault
+        Me.txtGridBin = New CybeVia.KPListBox
+        Me.ListYesNo = New CybeVia.KPListDefault
         Me.txtNarration1 = New KPTextBox
         Me.KpGridW1 = New CybeVia.KPGridW
         Me.KpBackScreen1 = New CybeVia.KPBackScreen
-        Me.txtLotNo = New AtitList.KPText
+        Me.txtLotNo = New CybeVia.KPText
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -328,7 +328,7 @@ Partial Class FrmWorkOrder
         '
         'txtDateNepali
         '
-        Me.txtDateNepali.KPDateLoadType = AtitDate.KPDateLoadType.DateText
+        Me.txtDateNepali.KPDateLoadType = CybeVia.KPDateLoadType.DateText
         Me.txtDateNepali.Location = New System.Drawing.Point(114, 34)
         Me.txtDateNepali.Name = "txtDateNepali"
         Me.txtDateNepali.NepaliDateFY_Start = New Date(2076, 12, 1, 0, 0, 0, 0)
@@ -342,50 +342,50 @@ Partial Class FrmWorkOrder
         Me.txtDateNepali.RomanYear = 2020
         Me.txtDateNepali.Size = New System.Drawing.Size(101, 23)
         Me.txtDateNepali.TabIndex = 0
-        Me.txtDateNepali.TextAlign = AtitDate.KPDateAlign.TextAlignLeft
+        Me.txtDateNepali.TextAlign = CybeVia.KPDateAlign.TextAlignLeft
         Me.txtDateNepali.TextControl = "01-04-2020"
         Me.txtDateNepali.TextDateBefore = New Date(2020, 4, 1, 0, 0, 0, 0)
         Me.txtDateNepali.TextDateDemo = New Date(2023, 2, 17, 13, 43, 52, 128)
         Me.txtDateNepali.TextDateEnd = New Date(2099, 4, 1, 0, 0, 0, 0)
         Me.txtDateNepali.TextDateStart = New Date(1947, 8, 15, 0, 0, 0, 0)
-        Me.txtDateNepali.TextDateStyle = AtitDate.KPDateStyle.Roman
-        Me.txtDateNepali.TextLoadDateFormat = AtitDate.KPDateFormat.DateDDMMYYYY
-        Me.txtDateNepali.TextLoadDateType = AtitDate.KPDateType.DateFinYear
-        Me.txtDateNepali.TextLocked = AtitDate.KPDateLocked.LockFalse
+        Me.txtDateNepali.TextDateStyle = CybeVia.KPDateStyle.Roman
+        Me.txtDateNepali.TextLoadDateFormat = CybeVia.KPDateFormat.DateDDMMYYYY
+        Me.txtDateNepali.TextLoadDateType = CybeVia.KPDateType.DateFinYear
+        Me.txtDateNepali.TextLocked = CybeVia.KPDateLocked.LockFalse
         '
         'txtMode
         '
         Me.txtMode.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtMode.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.txtMode.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtMode.Location = New System.Drawing.Point(1077, 27)
         Me.txtMode.Name = "txtMode"
         Me.txtMode.Size = New System.Drawing.Size(177, 24)
         Me.txtMode.TabIndex = 2
         Me.txtMode.TextControl = ""
-        Me.txtMode.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.txtMode.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtMode.TextListHeight = 114
         Me.txtMode.Visible = False
         '
         'txtWType
         '
         Me.txtWType.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtWType.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.txtWType.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtWType.Location = New System.Drawing.Point(834, 32)
         Me.txtWType.Name = "txtWType"
         Me.txtWType.Size = New System.Drawing.Size(209, 24)
         Me.txtWType.TabIndex = 3
         Me.txtWType.TextControl = ""
-        Me.txtWType.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.txtWType.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtWType.TextListHeight = 114
         '
         'txtParty
         '
         Me.txtParty.BlockMasterType_CodeAllocate = 0
         Me.txtParty.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtParty.ListLoadType = AtitList.ListLoadType.AccountSalePurchase
+        Me.txtParty.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase
         Me.txtParty.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtParty.ListTextCategoryType = AtitList.TextCategoryType.Category1
-        Me.txtParty.ListTextSeriesType = AtitList.TextSeriesType.AllSeries
+        Me.txtParty.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtParty.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtParty.Location = New System.Drawing.Point(549, 92)
         Me.txtParty.Name = "txtParty"
         Me.txtParty.Size = New System.Drawing.Size(560, 23)
@@ -394,8 +394,8 @@ Partial Class FrmWorkOrder
         Me.txtParty.TextGridListName = ""
         Me.txtParty.TextListBefore = ""
         Me.txtParty.TextListHeight = 114
-        Me.txtParty.TextListLocked = AtitList.TextListLocked.LockFalse
-        Me.txtParty.TextListValid = AtitList.TextListValid.ValidTrue
+        Me.txtParty.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtParty.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtParty.Visible = False
         '
         'txtNarration2
@@ -482,23 +482,23 @@ Partial Class FrmWorkOrder
         'txtType
         '
         Me.txtType.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtType.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.txtType.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtType.Location = New System.Drawing.Point(549, 34)
         Me.txtType.Name = "txtType"
         Me.txtType.Size = New System.Drawing.Size(177, 24)
         Me.txtType.TabIndex = 2
         Me.txtType.TextControl = ""
-        Me.txtType.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.txtType.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtType.TextListHeight = 114
         '
         'txtProcessBom
         '
         Me.txtProcessBom.BlockMasterType_CodeAllocate = 0
         Me.txtProcessBom.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtProcessBom.ListLoadType = AtitList.ListLoadType.ProcessBOM
+        Me.txtProcessBom.ListLoadType = CybeVia.ListLoadType.ProcessBOM
         Me.txtProcessBom.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtProcessBom.ListTextCategoryType = AtitList.TextCategoryType.Category1
-        Me.txtProcessBom.ListTextSeriesType = AtitList.TextSeriesType.AllSeries
+        Me.txtProcessBom.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtProcessBom.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtProcessBom.Location = New System.Drawing.Point(114, 62)
         Me.txtProcessBom.Name = "txtProcessBom"
         Me.txtProcessBom.Size = New System.Drawing.Size(262, 25)
@@ -507,17 +507,17 @@ Partial Class FrmWorkOrder
         Me.txtProcessBom.TextGridListName = ""
         Me.txtProcessBom.TextListBefore = ""
         Me.txtProcessBom.TextListHeight = 114
-        Me.txtProcessBom.TextListLocked = AtitList.TextListLocked.LockFalse
-        Me.txtProcessBom.TextListValid = AtitList.TextListValid.ValidTrue
+        Me.txtProcessBom.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtProcessBom.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtGridProcess
         '
         Me.txtGridProcess.BlockMasterType_CodeAllocate = 0
         Me.txtGridProcess.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGridProcess.ListLoadType = AtitList.ListLoadType.ProcessMaster
+        Me.txtGridProcess.ListLoadType = CybeVia.ListLoadType.ProcessMaster
         Me.txtGridProcess.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtGridProcess.ListTextCategoryType = AtitList.TextCategoryType.Category1
-        Me.txtGridProcess.ListTextSeriesType = AtitList.TextSeriesType.AllSeries
+        Me.txtGridProcess.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGridProcess.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGridProcess.Location = New System.Drawing.Point(200, 178)
         Me.txtGridProcess.Name = "txtGridProcess"
         Me.txtGridProcess.Size = New System.Drawing.Size(357, 22)
@@ -526,33 +526,33 @@ Partial Class FrmWorkOrder
         Me.txtGridProcess.TextGridListName = ""
         Me.txtGridProcess.TextListBefore = ""
         Me.txtGridProcess.TextListHeight = 114
-        Me.txtGridProcess.TextListLocked = AtitList.TextListLocked.LockFalse
-        Me.txtGridProcess.TextListValid = AtitList.TextListValid.ValidTrue
+        Me.txtGridProcess.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridProcess.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtGridProcess.Visible = False
         '
         'txtGridArea
         '
         Me.txtGridArea.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtGridArea.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.txtGridArea.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtGridArea.Location = New System.Drawing.Point(200, 206)
         Me.txtGridArea.Name = "txtGridArea"
         Me.txtGridArea.Size = New System.Drawing.Size(161, 22)
         Me.txtGridArea.TabIndex = 8
         Me.txtGridArea.TextControl = ""
-        Me.txtGridArea.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.txtGridArea.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtGridArea.TextListHeight = 114
         Me.txtGridArea.Visible = False
         '
         'txtGridMode
         '
         Me.txtGridMode.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtGridMode.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.txtGridMode.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtGridMode.Location = New System.Drawing.Point(374, 206)
         Me.txtGridMode.Name = "txtGridMode"
         Me.txtGridMode.Size = New System.Drawing.Size(161, 22)
         Me.txtGridMode.TabIndex = 6
         Me.txtGridMode.TextControl = ""
-        Me.txtGridMode.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.txtGridMode.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtGridMode.TextListHeight = 114
         Me.txtGridMode.Visible = False
         '
@@ -560,10 +560,10 @@ Partial Class FrmWorkOrder
         '
         Me.ListMaster.BlockMasterType_CodeAllocate = 0
         Me.ListMaster.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.ListMaster.ListLoadType = AtitList.ListLoadType.Item
+        Me.ListMaster.ListLoadType = CybeVia.ListLoadType.Item
         Me.ListMaster.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.ListMaster.ListTextCategoryType = AtitList.TextCategoryType.Category1
-        Me.ListMaster.ListTextSeriesType = AtitList.TextSeriesType.AllSeries
+        Me.ListMaster.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.ListMaster.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.ListMaster.Location = New System.Drawing.Point(200, 234)
         Me.ListMaster.Name = "ListMaster"
         Me.ListMaster.Size = New System.Drawing.Size(161, 22)
@@ -572,18 +572,18 @@ Partial Class FrmWorkOrder
         Me.ListMaster.TextGridListName = ""
         Me.ListMaster.TextListBefore = ""
         Me.ListMaster.TextListHeight = 114
-        Me.ListMaster.TextListLocked = AtitList.TextListLocked.LockFalse
-        Me.ListMaster.TextListValid = AtitList.TextListValid.ValidTrue
+        Me.ListMaster.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.ListMaster.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.ListMaster.Visible = False
         '
         'txtGridMC
         '
         Me.txtGridMC.BlockMasterType_CodeAllocate = 0
         Me.txtGridMC.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGridMC.ListLoadType = AtitList.ListLoadType.MC
+        Me.txtGridMC.ListLoadType = CybeVia.ListLoadType.MC
         Me.txtGridMC.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtGridMC.ListTextCategoryType = AtitList.TextCategoryType.Category1
-        Me.txtGridMC.ListTextSeriesType = AtitList.TextSeriesType.AllSeries
+        Me.txtGridMC.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGridMC.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGridMC.Location = New System.Drawing.Point(200, 264)
         Me.txtGridMC.Name = "txtGridMC"
         Me.txtGridMC.Size = New System.Drawing.Size(137, 22)
@@ -592,20 +592,20 @@ Partial Class FrmWorkOrder
         Me.txtGridMC.TextGridListName = ""
         Me.txtGridMC.TextListBefore = ""
         Me.txtGridMC.TextListHeight = 114
-        Me.txtGridMC.TextListLocked = AtitList.TextListLocked.LockFalse
-        Me.txtGridMC.TextListValid = AtitList.TextListValid.ValidTrue
+        Me.txtGridMC.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridMC.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtGridMC.Visible = False
         '
         'txtGridUnit
         '
         Me.txtGridUnit.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtGridUnit.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.txtGridUnit.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.txtGridUnit.Location = New System.Drawing.Point(581, 264)
         Me.txtGridUnit.Name = "txtGridUnit"
         Me.txtGridUnit.Size = New System.Drawing.Size(161, 22)
         Me.txtGridUnit.TabIndex = 8
         Me.txtGridUnit.TextControl = ""
-        Me.txtGridUnit.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.txtGridUnit.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtGridUnit.TextListHeight = 114
         Me.txtGridUnit.Visible = False
         '
@@ -634,10 +634,10 @@ Partial Class FrmWorkOrder
         '
         Me.txtGridBin.BlockMasterType_CodeAllocate = 0
         Me.txtGridBin.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGridBin.ListLoadType = AtitList.ListLoadType.BinAllocateMC
+        Me.txtGridBin.ListLoadType = CybeVia.ListLoadType.BinAllocateMC
         Me.txtGridBin.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        Me.txtGridBin.ListTextCategoryType = AtitList.TextCategoryType.Category1
-        Me.txtGridBin.ListTextSeriesType = AtitList.TextSeriesType.AllSeries
+        Me.txtGridBin.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGridBin.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGridBin.Location = New System.Drawing.Point(348, 262)
         Me.txtGridBin.Name = "txtGridBin"
         Me.txtGridBin.Size = New System.Drawing.Size(209, 24)
@@ -646,20 +646,20 @@ Partial Class FrmWorkOrder
         Me.txtGridBin.TextGridListName = ""
         Me.txtGridBin.TextListBefore = ""
         Me.txtGridBin.TextListHeight = 114
-        Me.txtGridBin.TextListLocked = AtitList.TextListLocked.LockFalse
-        Me.txtGridBin.TextListValid = AtitList.TextListValid.ValidTrue
+        Me.txtGridBin.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGridBin.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtGridBin.Visible = False
         '
         'ListYesNo
         '
         Me.ListYesNo.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ListYesNo.ListLoadType = AtitList.ListLoadType.AccCategory
+        Me.ListYesNo.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.ListYesNo.Location = New System.Drawing.Point(215, 303)
         Me.ListYesNo.Name = "ListYesNo"
         Me.ListYesNo.Size = New System.Drawing.Size(161, 26)
         Me.ListYesNo.TabIndex = 8
         Me.ListYesNo.TextControl = ""
-        Me.ListYesNo.TextListDefLocke = AtitList.KPListDefault.TextListDefLock.LockFalse
+        Me.ListYesNo.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.ListYesNo.TextListHeight = 114
         Me.ListYesNo.Visible = False
         '
@@ -706,7 +706,7 @@ Partial Class FrmWorkOrder
         Me.txtLotNo.Name = "txtLotNo"
         Me.txtLotNo.Size = New System.Drawing.Size(192, 25)
         Me.txtLotNo.TabIndex = 15567
-        Me.txtLotNo.TextAlign = AtitList.TextEAlign.TextAlignLeft
+        Me.txtLotNo.TextAlign = CybeVia.TextEAlign.TextAlignLeft
         Me.txtLotNo.TextControl = ""
         Me.txtLotNo.TextDateBefore = New Date(2020, 4, 1, 0, 0, 0, 0)
         Me.txtLotNo.TextDateDemo = New Date(2023, 8, 11, 17, 16, 33, 381)
@@ -714,11 +714,11 @@ Partial Class FrmWorkOrder
         Me.txtLotNo.TextDateStart = New Date(1947, 8, 15, 0, 0, 0, 0)
         Me.txtLotNo.TextDrCrBefore = "D"
         Me.txtLotNo.TextEDecimalLen = 2
-        Me.txtLotNo.TextELoadNumericType = AtitList.TextELoadNumericType.NumericQty
-        Me.txtLotNo.TextELoadType = AtitList.TextELoadType.ProperCase
-        Me.txtLotNo.TextLoadDateFormat = AtitList.TextELoadDateFormat.DateDDMMYYYY
-        Me.txtLotNo.TextLoadDateType = AtitList.TextELoadDateType.DateFinYear
-        Me.txtLotNo.TextLocked = AtitList.TextELocked.LockFalse
+        Me.txtLotNo.TextELoadNumericType = CybeVia.TextELoadNumericType.NumericQty
+        Me.txtLotNo.TextELoadType = CybeVia.TextELoadType.ProperCase
+        Me.txtLotNo.TextLoadDateFormat = CybeVia.TextELoadDateFormat.DateDDMMYYYY
+        Me.txtLotNo.TextLoadDateType = CybeVia.TextELoadDateType.DateFinYear
+        Me.txtLotNo.TextLocked = CybeVia.TextELocked.LockFalse
         Me.txtLotNo.TextYesNoBefore = "Y"
         Me.txtLotNo.Visible = False
         '

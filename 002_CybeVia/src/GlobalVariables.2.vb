@@ -185,6 +185,13 @@ Module NewGlobalConstant
     Public ConfLoyalityPointsIxdatix As New ConfigurationInfo.udtLoyalityPoints
 
     Public LoadDetails As String
+
+    ''' <summary>
+    ''' The CompanyInfo row of the financial year that LoadDetails names ("FY1", "FY2", ...).
+    ''' </summary>
+    Public Function LoadCompanyInfoIxdatix() As CompanyInfo.udtCompanyInfo
+        Return C_CI.LoadCompanyInfo(LoadDetails)
+    End Function
     Public CurrentActiveVchSeriesCode As Long = 0
     Public CurrentActiveVchSeriesCodeEnableOpt As Long = 0
     Public AdNewFyVisible As Boolean

@@ -18,8 +18,8 @@ Partial Public Class frmInventryVch
         ' Only the first row sets the preview image, and only when the picture box is enabled. The
         ' path is the image folder, a backslash, the item name and ".jpg". For example, folder
         ' "D:\Img" and item "Bolt" give "D:\Img\Bolt.jpg".
-        If i = 0 And ItemImage.Enabled Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
-        If i = 0 And PictureBox1.Enabled Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+        If i = 0 And ItemImage.Enabled Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+        If i = 0 And PictureBox1.Enabled Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMasterAlias).Value = vchData.GridInfoConsumed(i).ItemAliasName
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Alias).Value = vchData.GridInfoConsumed(i).ItemAlias
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = vchData.GridInfoConsumed(i).AccPostName_name
@@ -48,9 +48,9 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = vchData.GridInfoConsumed(i).FreeMU
             KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = vchData.GridInfoConsumed(i).FreeMU
         End If
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ' ConFSU is written again with the same formatted value after FreeAU.
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(i).ListPriceAllUnit
         ' This raw rate is what the cell holds only when PerUnitSelection matches none of the
         ' three unit names further down.
@@ -66,35 +66,35 @@ Partial Public Class frmInventryVch
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then '18.03.2021
             ' Free alternate quantity uses the main quantity decimal setting, not AltQtyDecimal.
             ' It is rewritten the same way further down.
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then '18.03.2021
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
         End If
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ' The raw conversion type code stays in the cell only for codes other than 0 to 3. Codes 0
         ' to 3 are replaced by the unit-pair text below.
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(i).ConFTypeSU
 
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then '18.03.2021
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then '18.03.2021
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
         End If
 
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then '18.03.2021
             ' Each quantity is formatted with the decimal setting of its own unit: main with
             ' QtyDecimal, alternate with AltQtyDecimal, sub with SubUnitDecimal.
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then '18.03.2021
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
 
         ' The four unit name cells must be filled before the Qty choice and the conversion labels
@@ -108,24 +108,24 @@ Partial Public Class frmInventryVch
             ' unit's quantity and decimals. Main is tested first, so if main and alternate share a
             ' name, the main quantity wins. If Unit matches none of them, Qty is left as it was.
             If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ' Free quantity always uses QtyDecimal, whichever unit the free unit name is.
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i).FreeUnitName
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then '18.03.2021
             If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i).FreeUnitName
         End If
         ' The conversion label is built from unit names read out of the grid. For ConFTypeAU, 0
@@ -155,13 +155,13 @@ Partial Public Class frmInventryVch
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then '18.03.2021
             ' This is the final value of FreeMU, FreeAU and FreeSU for the listed voucher types,
             ' and it replaces the unformatted FreeMU set at the top.
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then '18.03.2021
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
         End If
 
         '------------------------------------------------------------------------
@@ -199,7 +199,7 @@ Partial Public Class frmInventryVch
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(i).Para5
         ' Net amount uses the company currency decimal places, while the GST percentages and
         ' amounts below are fixed at 2 decimals.
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).IGSTPer, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).CGSTPer, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).SGSTPer, 2)
@@ -211,31 +211,31 @@ Partial Public Class frmInventryVch
         ' prices.
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceAU, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceSU, 2)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
         discountDecimalsetting(i)
 
         ' Markup1 to Markup5 are written again with the same values after the discount amounts.
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
         '-------150717
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt1, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt2, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt3, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt4, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt5, 2)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt1, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt2, 2)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt3, 2)
@@ -253,7 +253,7 @@ Partial Public Class frmInventryVch
 
         '=================================================================
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMRP).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ItemMRP, 2) '29-11-2019
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(i).PerUnitSelectionName
         ' The rate shown is the list price of whichever unit PerUnitSelection names, re-rounded to
         ' 2 decimals. For example, PerUnitSelection "Box" equal to the alternate unit gives the
@@ -262,9 +262,9 @@ Partial Public Class frmInventryVch
         If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
         If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, 2)
         If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then KpGridConsumed.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, 2)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' This replaces the 2-decimal totals written earlier with the stored values as they are.
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(i).TotalDiscount
         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(i).AfterDiscount

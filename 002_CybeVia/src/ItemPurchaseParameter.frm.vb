@@ -38,7 +38,7 @@ Partial Public Class frmItemPurchaseParameter
         lRow -= 1
         'Check Duplicate BCN Manual
 
-        If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
+        If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
             ' Compares each manual BCN with every later one, but only while duplicates are
             ' disallowed by configuration. Both loops stop at the first empty cell, so values
             ' after a gap are not compared.
@@ -268,8 +268,8 @@ Partial Public Class frmItemPurchaseParameter
         Next rowLoop
 
         If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Or KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
-                If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Or NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode <> 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
+                If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Or GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode <> 0 Then
                     For tmprowLoop = 0 To KpGridW1.Grid.RowCount - 1
                         If KpGridW1.Grid.Rows(tmprowLoop).Cells(GrdTag_BCN_Manual).Value = Nothing Then Exit For
                         If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
@@ -303,7 +303,7 @@ Partial Public Class frmItemPurchaseParameter
 
             ' In BarcodeMode 0 the BCN column is checked for existing values even when duplicates
             ' are allowed.
-            If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 0 Then
+            If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 0 Then
                 For tmptgrowLoop = 0 To KpGridW1.Grid.RowCount - 1
                     If KpGridW1.Grid.Rows(tmptgrowLoop).Cells(GrdTag_BCN).Value = Nothing Then Exit For
                     flgValid = CheckBCNBatchDuplicate(KpGridW1.Grid.Rows(tmptgrowLoop).Cells(GrdTag_BCN).Value, 2, tmpVchCode, False, ItemCode, ItemGridSrno, FormID)
@@ -325,7 +325,7 @@ Partial Public Class frmItemPurchaseParameter
 
         ' Runs after Batch was copied into Batch_Manual above, so generated batches are checked
         ' too.
-        If KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
+        If KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
             For tmptg1rowLoop = 0 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(tmptg1rowLoop).Cells(GrdTag_Batch_Manual).Value = Nothing Then Exit For
                 flgValid = CheckBCNBatchDuplicate(KpGridW1.Grid.Rows(tmptg1rowLoop).Cells(GrdTag_Batch_Manual).Value, 1, tmpVchCode, False, ItemCode, ItemGridSrno, FormID)
@@ -362,7 +362,7 @@ Partial Public Class frmItemPurchaseParameter
             End If
         End If
 
-        If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = True Then
+        If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = True Then
             ' Each unit becomes its own row when barcodes are unique, so the total quantity is
             ' capped at 9999 before any row is split.
             If CDbl(lblMainQty.Text) > 9999 Then

@@ -242,14 +242,14 @@ Public Class KPDate
 
         ' "-" is the fallback when the configured separator matches none of the three.
         dateSeparate = "-"
-        If ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Minus Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Minus Then
             dateSeparate = "-"
         End If
-        If ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Slash Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Slash Then
             dateSeparate = "/"
         End If
 
-        If ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Point Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Point Then
             dateSeparate = "."
         End If
 
@@ -437,7 +437,7 @@ Public Class KPDate
 
             ' For a financial-year field under an open company, the configured format replaces any
             ' format set on the control.
-            TextLoadDateFormat = CType(ConfDefaultInfoIxdatix.DateFormat, KPDateFormat)
+            TextLoadDateFormat = CType(GlobalConstant.ConfDefaultInfoVij.DateFormat, KPDateFormat)
 
             If CompanyInfoIxdatix.CompanyDateType = CompanyDateType_NepaliDate Then
                 TextDateStyle = KPDateStyle.Nepali
@@ -503,14 +503,14 @@ Public Class KPDate
         ' received keys.
         tmpFirstTimeKeyPress = True
 
-        If ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Minus Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Minus Then
             dateSeparate = "-"
         End If
-        If ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Slash Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Slash Then
             dateSeparate = "/"
         End If
 
-        If ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Point Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Point Then
             dateSeparate = "."
         End If
 
@@ -596,13 +596,13 @@ Public Class KPDate
                 tmpStr = myText.Split(".", "/", "-", " ")
 
                 tmpString1 = "-"
-                If GlobalConstant.DateSeparator_Minus = ConfDefaultInfoIxdatix.DateSeparator Then
+                If GlobalConstant.DateSeparator_Minus = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                     tmpString1 = "-"
                 End If
-                If GlobalConstant.DateSeparator_Point = ConfDefaultInfoIxdatix.DateSeparator Then
+                If GlobalConstant.DateSeparator_Point = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                     tmpString1 = "."
                 End If
-                If GlobalConstant.DateSeparator_Slash = ConfDefaultInfoIxdatix.DateSeparator Then
+                If GlobalConstant.DateSeparator_Slash = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                     tmpString1 = "/"
                 End If
                 If TextDateStyle = KPDateStyle.Roman Then
@@ -705,13 +705,13 @@ Public Class KPDate
                 myText = TextBox1.Text & "//"
                 tmpStr = myText.Split(".", "/", "-", " ")
                 tmpString1 = "-"
-                If GlobalConstant.DateSeparator_Minus = ConfDefaultInfoIxdatix.DateSeparator Then
+                If GlobalConstant.DateSeparator_Minus = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                     tmpString1 = "-"
                 End If
-                If GlobalConstant.DateSeparator_Point = ConfDefaultInfoIxdatix.DateSeparator Then
+                If GlobalConstant.DateSeparator_Point = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                     tmpString1 = "."
                 End If
-                If GlobalConstant.DateSeparator_Slash = ConfDefaultInfoIxdatix.DateSeparator Then
+                If GlobalConstant.DateSeparator_Slash = GlobalConstant.ConfDefaultInfoVij.DateSeparator Then
                     tmpString1 = "/"
                 End If
                 If TextDateStyle = KPDateStyle.Roman Then

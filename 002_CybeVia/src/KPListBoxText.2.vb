@@ -310,7 +310,7 @@ Partial Public Class KPListBoxText
 
                         fetchListFY(LBI.ListBox1, TextBox1.Text, "Item")
                     Else
-                        CybeVia.GlobalConstant.LoadNextListGrid_Item(LBI.ListBox1, TextGridListName, "Item")
+                        GlobalConstant.LoadNextListGrid_Item(LBI.ListBox1, TextGridListName, "Item")
                     End If
 
                 Case ListLoadType.ItemDiscount

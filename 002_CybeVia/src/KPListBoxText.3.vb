@@ -14,9 +14,9 @@ Partial Public Class KPListBoxText
         Dim TT As Integer = 0
         Dim TT3 As Integer = 0
         If Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
-            TT1 = NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccBottomList
+            TT1 = GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccBottomList
         ElseIf Me.ListLoadType = CybeVia.ListLoadType.Item Then
-            TT1 = NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmBottomList
+            TT1 = GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmBottomList
         End If
 
         Dim TT33() As String = Nothing
@@ -58,12 +58,12 @@ Partial Public Class KPListBoxText
     End Sub
     Private Sub bbbb()
         Dim TT As Integer
-        If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableBottomDetail = True And Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
+        If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableBottomDetail = True And Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
             lblWidth()
 
         End If
 
-        If NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableBottomDetail = True And Me.ListLoadType = CybeVia.ListLoadType.Item Then
+        If GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableBottomDetail = True And Me.ListLoadType = CybeVia.ListLoadType.Item Then
 
             lblWidth()
         End If
@@ -71,17 +71,17 @@ Partial Public Class KPListBoxText
         ' Base of 50 plus the configured field widths, scaled by 8.2. For example, two fields of
         ' 20 and 15 give 8.2 * 85 = 697. A field count other than 1 to 3 leaves 50, which gives
         ' 410.
-        If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableAdditionField = True And Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
+        If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableAdditionField = True And Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
             TT = 50
-            If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 1 Then TT = TT + NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width
-            If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 2 Then TT = TT + NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width + NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width
-            If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 3 Then TT = TT + NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width + NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width + NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3Width
+            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 1 Then TT = TT + GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width
+            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 2 Then TT = TT + GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width + GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width
+            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 3 Then TT = TT + GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width + GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width + GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3Width
             LBI.Width = 8.2 * TT
-        ElseIf NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField = True And Me.ListLoadType = CybeVia.ListLoadType.Item Then
+        ElseIf GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField = True And Me.ListLoadType = CybeVia.ListLoadType.Item Then
             TT = 50
-            If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 1 Then TT = TT + NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width
-            If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 2 Then TT = TT + NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width
-            If NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 3 Then TT = TT + NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width + NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width
+            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 1 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width
+            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 2 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width
+            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 3 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width
             LBI.Width = 8.2 * TT
         Else
             ' With no additional fields enabled, LBI takes this control's width.
@@ -94,9 +94,9 @@ Partial Public Class KPListBoxText
         LBA.lblMasterInfo.Text = ""
         Dim TT As String
         If Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
-            TT = NewGlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccBottomList
+            TT = GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccBottomList
         ElseIf Me.ListLoadType = CybeVia.ListLoadType.Item Then
-            TT = NewGlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmBottomList
+            TT = GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmBottomList
         End If
         Dim TT33() As String = Nothing
         TT33 = Split(TT, vbCrLf)

@@ -132,13 +132,13 @@ Partial Public Class KPText
     Private Sub LoadDate()
         Dim num As String
         ' If the configured separator matches none of the three constants, num is never assigned.
-        If NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Minus Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Minus Then
             num = "-"
         End If
-        If NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Slash Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Slash Then
             num = "/"
         End If
-        If NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator = GlobalConstant.DateSeparator_Point Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = GlobalConstant.DateSeparator_Point Then
             num = "."
         End If
         Dim dateFormat As String

@@ -167,9 +167,9 @@ Public Class KPTextBox
         ElseIf Me.TextLoadType = CybeVia.TextLoadType.DateText And TextBox1.Text = "" And Me.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_MMDDYYYY Then
             TextBox1.Text = Format(LoadCompanyInfoIxdatix.FYBegin, "MM-dd-yyyy")
 
-        ElseIf Me.TextLoadType = CybeVia.TextLoadType.DateDDMMText And TextBox1.Text = "" And ConfDefaultInfoIxdatix.DateFormat = DateFormat_DDMMYYYY Then
+        ElseIf Me.TextLoadType = CybeVia.TextLoadType.DateDDMMText And TextBox1.Text = "" And GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
             TextBox1.Text = Format(LoadCompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")
-        ElseIf Me.TextLoadType = CybeVia.TextLoadType.DateDDMMText And TextBox1.Text = "" And ConfDefaultInfoIxdatix.DateFormat = DateFormat_MMDDYYYY Then
+        ElseIf Me.TextLoadType = CybeVia.TextLoadType.DateDDMMText And TextBox1.Text = "" And GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
             TextBox1.Text = Format(LoadCompanyInfoIxdatix.FYBegin, "MM-dd-yyyy")
 
         ElseIf Me.TextLoadType = CybeVia.TextLoadType.LowerCase Or Me.TextLoadType = CybeVia.TextLoadType.Email Then
@@ -398,17 +398,17 @@ Public Class KPTextBox
                             YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo : frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "You are using Demo copy and can feed data for 30 days only." : frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose() : TextBox1.Focus()
                             ' The FYBegin reset follows the global date setting. When that setting
                             ' is neither DDMMYYYY nor MMDDYYYY, the text is left as typed.
-                            If ConfDefaultInfoIxdatix.DateFormat = DateFormat_DDMMYYYY Then
+                            If GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
                                 TextBox1.Text = SetDateString_2_TextBoxDDMM(DDMMDate.ToString("dd.MM.yyyy"))
-                            ElseIf ConfDefaultInfoIxdatix.DateFormat = DateFormat_MMDDYYYY Then
+                            ElseIf GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
                                 TextBox1.Text = SetDateString_2_TextBoxDDMM(DDMMDate.ToString("MM.dd.yyyy"))
                             End If
                             LastCheckDate = TextBox1.Text : Exit Sub
                         ElseIf FromBook > LastCDate Then
                             YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo : frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "You are not allow voucher date older than to books commencing date." : frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose() : TextBox1.Focus()
-                            If ConfDefaultInfoIxdatix.DateFormat = DateFormat_DDMMYYYY Then
+                            If GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
                                 TextBox1.Text = SetDateString_2_TextBoxDDMM(DDMMDate.ToString("dd.MM.yyyy"))
-                            ElseIf ConfDefaultInfoIxdatix.DateFormat = DateFormat_MMDDYYYY Then
+                            ElseIf GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_MMDDYYYY Then
                                 TextBox1.Text = SetDateString_2_TextBoxDDMM(DDMMDate.ToString("MM.dd.yyyy"))
                             End If
                             LastCheckDate = TextBox1.Text : Exit Sub

@@ -114,7 +114,7 @@ Partial Module MainMenuModule
             End If
 
             ' Bin stock needs both the bin module and the report permission.
-            If NewGlobalConstant.ConfInventoryVij.EnableBin = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBin = True Then
 
                 If NewGlobalConstant.ConfUserControl.ReportDetails.BinStock = True Then
                     DispTV.Nodes(StkAcctRNodeKey(0).Index).Nodes.Add(Key:="BinStock", Text:="Bin Stock", ImageIndex:=0)
@@ -142,13 +142,13 @@ Partial Module MainMenuModule
 
                     ' Each register below also needs its own job work module: out-site for the out
                     ' register, and in-house job work for the in register.
-                    If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                         If NewGlobalConstant.ConfUserControl.ReportDetails.Jobworkoutreg = True Then
                             StkQtyRNodeKey(0).Nodes.Add(Key:="Jobworkoutreg", Text:="Job Work Out Register", ImageIndex:=1, SelectedImageIndex:=1)
                         End If
                     End If
 
-                    If NewGlobalConstant.ConfInventoryVij.EnableJobWork = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                         If NewGlobalConstant.ConfUserControl.ReportDetails.Jobworkinreg = True Then
                             StkQtyRNodeKey(0).Nodes.Add(Key:="Jobworkinreg", Text:="Job Work In Register", ImageIndex:=1, SelectedImageIndex:=1)
 
@@ -161,7 +161,7 @@ Partial Module MainMenuModule
 
         ' Cost centre reports need the report permission and cost centres enabled in the accounts
         ' settings. Without both, the children below are never checked.
-        If (NewGlobalConstant.ConfUserControl.ReportDetails.Costcentrereports = True And NewGlobalConstant.ConfAcctVij.CostCentres = True) Then
+        If (NewGlobalConstant.ConfUserControl.ReportDetails.Costcentrereports = True And GlobalConstant.ConfAcctVij.CostCentres = True) Then
             DispTV.Nodes.Add(Key:="Costcentrereports", Text:="Cost Centre Reports", ImageIndex:=0)
             AcctRNodeKey = DispTV.Nodes.Find("Costcentrereports", True)
 
@@ -179,7 +179,7 @@ Partial Module MainMenuModule
 
         ' Parameter reports need the parameter module and STANDARD_Edition or above before the
         ' permission is even checked.
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And CurrentEdition >= STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And CurrentEdition >= STANDARD_Edition Then
 
             If NewGlobalConstant.ConfUserControl.ReportDetails.ParameterWiseReports = True Then
                 DispTV.Nodes.Add(Key:="ParameterWiseReports", Text:="Parameter Wise Reports", ImageIndex:=0)
@@ -242,12 +242,12 @@ Partial Module MainMenuModule
 
         ' The group is created when either quotation module is on, but it only ever gets the
         ' purchase quotations child. With only sale/purchase quotation enabled, it stays empty.
-        If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Or NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation Then
+        If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Or GlobalConstant.ConfInventoryVij.EnablePurcQuotation Then
             If NewGlobalConstant.ConfUserControl.ReportDetails.QuotationProcessing = True Then
                 DispTV.Nodes.Add(Key:="QuotationProcessing", Text:="Quotation Reports", ImageIndex:=0)
                 QuotationRNodeKey = DispTV.Nodes.Find("QuotationProcessing", True)
 
-                If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
 
                     If NewGlobalConstant.ConfUserControl.ReportDetails.PurcQuotations = True Then
                         DispTV.Nodes(QuotationRNodeKey(0).Index).Nodes.Add(Key:="PurcQuotations", Text:="Purchase Quotations", ImageIndex:=0)
@@ -264,13 +264,13 @@ Partial Module MainMenuModule
         If CurrentEdition > NANO_Edition Then
             ' Order Processing is created when either order module is on. Each child below
             ' rechecks its own module, so only matching entries appear.
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Or NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Or GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 If NewGlobalConstant.ConfUserControl.ReportDetails.OrderProcessing = True Then
                     DispTV.Nodes.Add(Key:="OrderProcessing", Text:="Order Processing", ImageIndex:=0)
                     OrderRNodeKey = DispTV.Nodes.Find("OrderProcessing", True)
 
 
-                    If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                         If NewGlobalConstant.ConfUserControl.ReportDetails.SaleOrderReports = True Then
                             DispTV.Nodes(OrderRNodeKey(0).Index).Nodes.Add(Key:="SaleOrderReports", Text:="Sale Order Reports", ImageIndex:=0)
@@ -279,14 +279,14 @@ Partial Module MainMenuModule
 
                     End If
 
-                    If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+                    If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                         If NewGlobalConstant.ConfUserControl.ReportDetails.PurcOrderReports = True Then
                             DispTV.Nodes(OrderRNodeKey(0).Index).Nodes.Add(Key:="PurcOrderReports", Text:="Purchase Order Reports", ImageIndex:=0)
                             InvSummRNodeKey = DispTV.Nodes.Find("PurcOrderReports", True)
                         End If
                     End If
 
-                    If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                         If NewGlobalConstant.ConfUserControl.ReportDetails.SalesOrderWO = True Then
                             ' The "w/o Order" leaves go directly under Order Processing, next to
                             ' the sale and purchase order groups, not inside them.
@@ -294,7 +294,7 @@ Partial Module MainMenuModule
                         End If
                     End If
 
-                    If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+                    If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                         If NewGlobalConstant.ConfUserControl.ReportDetails.PurcOrderWO = True Then
                             OrderRNodeKey(0).Nodes.Add(Key:="PurcOrderWO", Text:="Purchase w/o Order", ImageIndex:=1, SelectedImageIndex:=1)
                         End If
@@ -318,7 +318,7 @@ Partial Module MainMenuModule
         If CurrentEdition >= STANDARD_Edition Then
             ' The job work group appears when either job work module is enabled, not only when
             ' both are.
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWork = True Or NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork = True Or GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                 If NewGlobalConstant.ConfUserControl.ReportDetails.Jobworkreports = True Then
                     DispTV.Nodes.Add(Key:="Jobworkreports", Text:="Job Work Reports", ImageIndex:=0)
                     JobWorkRNodeKey = DispTV.Nodes.Find("Jobworkreports", True)
@@ -328,7 +328,7 @@ Partial Module MainMenuModule
 
         ' Job card reports use strictly greater than STANDARD_Edition. Job work and challan
         ' reports use greater than or equal.
-        If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True And CurrentEdition > STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And CurrentEdition > STANDARD_Edition Then
             If NewGlobalConstant.ConfUserControl.ReportDetails.WorkOrderReports = True Then
                 DispTV.Nodes.Add(Key:="WorkOrderReports", Text:="Job Card Reports", ImageIndex:=0)
                 ConsumpRNodeKey = DispTV.Nodes.Find("WorkOrderReports", True)
@@ -336,7 +336,7 @@ Partial Module MainMenuModule
         End If
 
         ' Indent reports likewise need an edition above STANDARD_Edition, plus the indent module.
-        If NewGlobalConstant.ConfInventoryVij.EnableIndent = True And CurrentEdition > STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.EnableIndent = True And CurrentEdition > STANDARD_Edition Then
             If NewGlobalConstant.ConfUserControl.ReportDetails.IndentReports = True Then
 
                 DispTV.Nodes.Add(Key:="IndentReports", Text:="Indent Reports", ImageIndex:=0)
@@ -353,7 +353,7 @@ Partial Module MainMenuModule
 
                 ' Purchase requisitions are gated by the indent sub-settings in udtInvIndentDet,
                 ' not by the general inventory flags.
-                If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     If NewGlobalConstant.ConfUserControl.ReportDetails.PurchaseRequisitions = True Then
 
                         DispTV.Nodes(IndentRNodeKey(0).Index).Nodes.Add(Key:="PurchaseRequisitions", Text:="Purchase Requisitions", ImageIndex:=0)
@@ -368,7 +368,7 @@ Partial Module MainMenuModule
                 End If
 
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
                     If NewGlobalConstant.ConfUserControl.ReportDetails.ProductionOrder = True Then
 
                         DispTV.Nodes(IndentRNodeKey(0).Index).Nodes.Add(Key:="ProductionOrder", Text:="Production Order", ImageIndex:=0)
@@ -425,7 +425,7 @@ Partial Module MainMenuModule
                 AuditreportRNodeKey = DispTV.Nodes.Find("AuditReports", True)
                 ' The audit trail also needs the data check list enabled in the general settings,
                 ' not just the report permission.
-                If NewGlobalConstant.ConfUserControl.ReportDetails.AuditTrailRep = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+                If NewGlobalConstant.ConfUserControl.ReportDetails.AuditTrailRep = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
                     AuditreportRNodeKey(0).Nodes.Add(Key:="AuditTrailRep", Text:="Audit Trail", ImageIndex:=1, SelectedImageIndex:=1)
                 End If
                 ' This leaf has no flag of its own. It appears whenever the Audit Reports group is

@@ -103,7 +103,7 @@ Partial Module MainMenuModule
 
         ' Location and Location Category appear only when EnableMultiGodown is on, whatever the
         ' user's permissions are.
-        If ConfInventoryIxdatix.EnableMultiGodown = True Then
+        If GlobalConstant.ConfInventoryVij.EnableMultiGodown = True Then
             If ConfUserControl.MasterDetails.MaterialCenter = True Then
                 ' The key and the label differ here. The Find below uses the key, so the label can
                 ' be renamed on its own, but a new key must be changed in both places.
@@ -138,7 +138,7 @@ Partial Module MainMenuModule
 
         ' Cost Center and Cost Center Group need both the company feature and the user's
         ' permission.
-        If ConfAcctIxdatix.CostCentres = True Then
+        If GlobalConstant.ConfAcctVij.CostCentres = True Then
             If ConfUserControl.MasterDetails.CostCenter = True Then
                 MasterTV.Nodes.Add("CostCenter", "Cost Center", 0)
                 FndNodes = MasterTV.Nodes.Find("CostCenter", True)
@@ -242,7 +242,7 @@ Partial Module MainMenuModule
             End If
         End If
         ' Account Category needs the account category feature as well as the permission.
-        If ConfAcctIxdatix.AccountAddCategory = True Then
+        If GlobalConstant.ConfAcctVij.AccountAddCategory = True Then
             If ConfUserControl.MasterDetails.AccountCategory = True Then
                 MasterTV.Nodes.Add("AccountCategory", "Account Category", 0)
                 FndNodes = MasterTV.Nodes.Find("AccountCategory", True)
@@ -258,7 +258,7 @@ Partial Module MainMenuModule
             End If
         End If
         ' Item Category needs the item category feature as well as the permission.
-        If ConfInventoryIxdatix.ItemAddCategory = True Then
+        If GlobalConstant.ConfInventoryVij.ItemAddCategory = True Then
             If ConfUserControl.MasterDetails.ItemCategory = True Then
                 MasterTV.Nodes.Add("ItemCategory", "Item Category", 0)
                 FndNodes = MasterTV.Nodes.Find("ItemCategory", True)
@@ -274,7 +274,7 @@ Partial Module MainMenuModule
             End If
         End If
         ' The Salesman node depends on the SalesManBroker switch.
-        If ConfAcctIxdatix.SalesManBroker = True Then
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True Then
             If ConfUserControl.MasterDetails.Salesman = True Then
                 MasterTV.Nodes.Add("Salesman", "Salesman", 0)
                 FndNodes = MasterTV.Nodes.Find("Salesman", True)
@@ -290,7 +290,7 @@ Partial Module MainMenuModule
             End If
         End If
         ' TDS Category appears only when TDS is enabled.
-        If ConfTDSTCSIxdatix.EnableTDS = True Then
+        If GlobalConstant.ConfTDSTCSVij.EnableTDS = True Then
             If ConfUserControl.MasterDetails.TDSCategory = True Then
                 MasterTV.Nodes.Add("TDSCategory", "TDS Category", 0)
                 FndNodes = MasterTV.Nodes.Find("TDSCategory", True)
@@ -306,7 +306,7 @@ Partial Module MainMenuModule
             End If
         End If
         ' Contact and Contact Group appear only when multiple contacts are enabled.
-        If ConfAcctIxdatix.EnableMultiContacts = True Then
+        If GlobalConstant.ConfAcctVij.EnableMultiContacts = True Then
             If ConfUserControl.MasterDetails.Contact = True Then
                 MasterTV.Nodes.Add("Contact", "Contact", 0)
                 FndNodes = MasterTV.Nodes.Find("Contact", True)
@@ -335,7 +335,7 @@ Partial Module MainMenuModule
             End If
         End If
         ' Currency and Currency Coversion appear only when multi-currency is enabled.
-        If ConfAcctIxdatix.MultiCurrency = True Then
+        If GlobalConstant.ConfAcctVij.MultiCurrency = True Then
             If ConfUserControl.MasterDetails.Currency = True Then
                 MasterTV.Nodes.Add("Currency", "Currency", 0)
                 FndNodes = MasterTV.Nodes.Find("Currency", True)
@@ -369,10 +369,10 @@ Partial Module MainMenuModule
             ' Both flags are evaluated, since VB's And does not short-circuit. The node is added
             ' only when manufacturing is enabled and the user may see manufacturing masters. Every
             ' manufacturing sub-node below is added under it.
-            If ConfInventoryIxdatix.EnableManufactureFeatures And ConfUserControl.MasterDetails.ManufacturingMasters = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And ConfUserControl.MasterDetails.ManufacturingMasters = True Then
                 MasterTV.Nodes.Add("ManufMaster", "Manufacturing Masters", 0)
                 FndNodes = MasterTV.Nodes.Find("ManufMaster", True)
-                If ConfInventoryIxdatix.EnableManufactureFeatures = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                     If ConfUserControl.MasterDetails.BOM = True Then
                         ' Indexing MasterTV.Nodes by Index gives back the same node only because
                         ' ManufMaster is a root node. Index is the position within the node's own
@@ -394,7 +394,7 @@ Partial Module MainMenuModule
                         End If
                     End If
                 End If
-                If ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     If ConfUserControl.MasterDetails.ProcessMaster = True Then
                         ' Process nodes sit one level deeper than the masters above. The resulting
                         ' tree is Manufacturing Masters > Process Master > Add, Modify, List.
@@ -426,7 +426,7 @@ Partial Module MainMenuModule
                         End If
                     End If
                 End If
-                If ConfInventoryIxdatix.EnableProcessManagement And ConfInventoryIxdatix.EnableManufactureFeatures = True Then
+                If GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                     If ConfUserControl.MasterDetails.ProcessBOM = True Then
                         MasterTV.Nodes(FndNodes(0).Index).Nodes.Add("ProcessBOM", "Process BOM", 0)
                         Dim FndSubNodes() As TreeNode
@@ -444,7 +444,7 @@ Partial Module MainMenuModule
                 End If
                 ' Worker and Worker Group need process management and the worker option.
                 ' Manufacturing is already required by the enclosing check.
-                If ConfInventoryIxdatix.EnableProcessManagement And ConfInventoryIxdatix.udtInvProcessManageDet.EnableWorker = True Then
+                If GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker = True Then
                     If ConfUserControl.MasterDetails.Worker = True Then
                         MasterTV.Nodes(FndNodes(0).Index).Nodes.Add("WorkerMast", "Worker", 0)
                         Dim FndSubNodes() As TreeNode
@@ -476,7 +476,7 @@ Partial Module MainMenuModule
                 End If
                 ' Machine needs process management and the machine option. Manufacturing is
                 ' already required by the enclosing check.
-                If ConfInventoryIxdatix.EnableProcessManagement And ConfInventoryIxdatix.udtInvProcessManageDet.EnableMachine = True Then
+                If GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine = True Then
                     If ConfUserControl.MasterDetails.Machine = True Then
                         MasterTV.Nodes(FndNodes(0).Index).Nodes.Add("MachineMast", "Machine", 0)
                         Dim FndSubNodes() As TreeNode
@@ -501,7 +501,7 @@ Partial Module MainMenuModule
             ' empty when its Add, Modify and List flags are all false.
             MasterTV.Nodes.Add("AdditionalMaster", "Additional Masters", 0)
             ' Discount Structure also needs item-wise discounts to be enabled.
-            If ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+            If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
                 If ConfUserControl.MasterDetails.DiscountStructure = True Then
                     ' FndNodes is overwritten by the child lookup a few lines below. The parent
                     ' node is therefore looked up again before each sub-master is added.
@@ -520,7 +520,7 @@ Partial Module MainMenuModule
                 End If
             End If
             ' Markup Structure also needs item-wise markup to be enabled.
-            If ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+            If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
                 If ConfUserControl.MasterDetails.MarkupStructure = True Then
                     FndNodes = MasterTV.Nodes.Find("AdditionalMaster", True)
                     MasterTV.Nodes(FndNodes(0).Index).Nodes.Add("MarkupStructure", "Markup Structure", 0)
@@ -601,7 +601,7 @@ Partial Module MainMenuModule
                 End If
             End If
             ' Bin also needs the bin feature to be enabled in inventory settings.
-            If ConfInventoryIxdatix.EnableBin = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBin = True Then
                 If ConfUserControl.MasterDetails.Bin = True Then
                     FndNodes = MasterTV.Nodes.Find("AdditionalMaster", True)
                     MasterTV.Nodes(FndNodes(0).Index).Nodes.Add("Bin", "Bin", 0)

@@ -16,7 +16,7 @@ Partial Module MainMenuModule
                 frms.Dispose()
                 ' Runs only after the modal dialog has closed, on every pick of this entry,
                 ' whatever the user did in the dialog.
-                CompInfo.LastCheckDate = NewGlobalConstant.CompanyInfoVij.BooksFrom
+                CompInfo.LastCheckDate = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
             Case "VoucherConfig"
                 Dim frms As New frmConfigVoucher
                 frms.KpBackScreen1.lblTitle.Text = "Voucher Configuration"

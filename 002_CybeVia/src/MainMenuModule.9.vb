@@ -70,7 +70,7 @@ Partial Module MainMenuModule
 
                 ' Both the company's post-dated cheque setting and the user's right must be
                 ' on.
-                If ConfAcctIxdatix.PostDated = True Then
+                If GlobalConstant.ConfAcctVij.PostDated = True Then
                     If ConfUserControl.ReportDetails.PDCReport = True Then
                         objNode1(0).Nodes.Add("PDCReport", "Pending PDC", 1, 1)
                     End If
@@ -78,7 +78,7 @@ Partial Module MainMenuModule
 
                 ' This is a strict comparison: NANO_Edition itself is excluded, unlike the >=
                 ' tests used elsewhere. The multi-currency setting must also be enabled.
-                If CurrentEdition > NANO_Edition And ConfAcctIxdatix.MultiCurrency = True Then
+                If CurrentEdition > NANO_Edition And GlobalConstant.ConfAcctVij.MultiCurrency = True Then
                     If ConfUserControl.ReportDetails.MutliCurrencyLedger = True Then
                         objNode1(0).Nodes.Add("MutliCurrencyLedger", "Mutli Currency Ledger", 1, 1)
                     End If
@@ -185,7 +185,7 @@ Partial Module MainMenuModule
             ' The group needs both the user's right and the company's bank reconciliation
             ' setting. If either is off, neither the group nor its leaves exist.
             If ConfUserControl.ReportDetails.BankReconicilations = True Then
-                If ConfAcctIxdatix.BankReconcilation = True Then
+                If GlobalConstant.ConfAcctVij.BankReconcilation = True Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("BankReconicilations", "Bank Reconicilations", 0)
                     objNode1 = DispTV.Nodes.Find("BankReconicilations", True)
                     If ConfUserControl.ReportDetails.BankAllEntries = True Then
@@ -202,7 +202,7 @@ Partial Module MainMenuModule
             ' Commission reports exist only when the salesman/broker setting is on, whatever
             ' the user's rights are.
             If ConfUserControl.ReportDetails.CommissionReports = True Then
-                If ConfAcctIxdatix.SalesManBroker = True Then
+                If GlobalConstant.ConfAcctVij.SalesManBroker = True Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("CommissionReports", "Commission Reports", 0)
                     objNode1 = DispTV.Nodes.Find("CommissionReports", True)
                     If ConfUserControl.ReportDetails.SalemanBillWise = True Then
@@ -220,7 +220,7 @@ Partial Module MainMenuModule
             ' Cost centre reports need the cost centre setting in addition to the group right.
             ' Each leaf then has its own right.
             If ConfUserControl.ReportDetails.CostCenterReports = True Then
-                If ConfAcctIxdatix.CostCentres = True Then
+                If GlobalConstant.ConfAcctVij.CostCentres = True Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("CostCenterReports", "Cost Center Reports", 0)
                     objNode1 = DispTV.Nodes.Find("CostCenterReports", True)
 
@@ -274,7 +274,7 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.OutstandingReports = True Then
                 ' The group needs bill-by-bill tracking and Basic_Edition. Without
                 ' bill-by-bill, no outstanding, ageing or bill reference report is offered.
-                If ConfAcctIxdatix.BillByBill = True And CurrentEdition >= Basic_Edition Then
+                If GlobalConstant.ConfAcctVij.BillByBill = True And CurrentEdition >= Basic_Edition Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("OutstandingReports", "Outstanding Reports", 0)
                     objNode1 = DispTV.Nodes.Find("OutstandingReports", True)
                     If ConfUserControl.ReportDetails.OutstandingBillsReceivable = True Then
@@ -344,7 +344,7 @@ Partial Module MainMenuModule
                     End If
 
                     ' The credit limit report also needs the company's credit limit setting.
-                    If ConfAcctIxdatix.CreditLimit = True Then
+                    If GlobalConstant.ConfAcctVij.CreditLimit = True Then
                         If ConfUserControl.ReportDetails.PartyWiseCreditLimit = True Then
                             objNode1(0).Nodes.Add("PartyWiseCreditLimit", "Party Wise Credit Limit Reporting", 1, 1)
                         End If
@@ -414,7 +414,7 @@ Partial Module MainMenuModule
                 ' The Company Act chart needs the Company Act depreciation setting in addition
                 ' to Basic_Edition and its right.
                 If CurrentEdition >= Basic_Edition And _
-                  ConfAcctIxdatix.CompanyActDeprecition = True Then
+                  GlobalConstant.ConfAcctVij.CompanyActDeprecition = True Then
                     If ConfUserControl.ReportDetails.DepreciationReportCompAct = True Then
 
                         objNode1(0).Nodes.Add("DepreciationReportCompAct", "Depreciation Chart as per Company Act", 1, 1)
@@ -432,7 +432,7 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.GSTReports = True Then
                 ' Either the GST configuration flag or the company's own flag is enough to
                 ' show the GST group.
-                If ConfGSTIxdatix.EnableGST = True Or CompanyInfoIxdatix.EnableGST = True Then
+                If GlobalConstant.ConfGSTVij.EnableGST = True Or CompanyInfoIxdatix.EnableGST = True Then
                     DispTV.Nodes.Add("GSTReports", "GST Reports", 0)
                     objNode = DispTV.Nodes.Find("GSTReports", True)
 
@@ -569,8 +569,8 @@ Partial Module MainMenuModule
 
                         ' ITC-04 is offered only when job work in, job work out, or both are
                         ' enabled, and it also needs its right.
-                        If ConfInventoryIxdatix.EnableJobWork = True Or _
-                         ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableJobWork = True Or _
+                         GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                             If ConfUserControl.ReportDetails.GSTRITC04 = True Then
                                 objNode1(0).Nodes.Add("GSTRITC04", "GSTR-ITC-04", 1, 1)
                             End If
@@ -616,7 +616,7 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.TDSReports = True Then
                 ' TDS leaves go directly under the TDS Reports root node with no sub-group.
                 ' They appear only when the TDS setting is enabled.
-                If ConfTDSTCSIxdatix.EnableTDS = True Then
+                If GlobalConstant.ConfTDSTCSVij.EnableTDS = True Then
                     DispTV.Nodes.Add("TDSReports", "TDS Reports", 0)
                     objNode = DispTV.Nodes.Find("TDSReports", True)
 
@@ -648,7 +648,7 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.TCSReports = True Then
                 ' objNode is reassigned here, so the TCS leaves below go under TCS Reports and
                 ' not under TDS Reports.
-                If ConfTDSTCSIxdatix.EnableTCS = True Then
+                If GlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
                     DispTV.Nodes.Add("TCSReports", "TCS Reports", 0)
                     objNode = DispTV.Nodes.Find("TCSReports", True)
 
@@ -795,7 +795,7 @@ Partial Module MainMenuModule
 
                 ' Bin-wise stock status needs bin tracking and STANDARD_Edition in addition to
                 ' its right.
-                If ConfInventoryIxdatix.EnableBin = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBin = True Then
 
                     If ConfUserControl.ReportDetails.ItemWiseBinWise = True And CurrentEdition >= STANDARD_Edition Then
                         objNode1(0).Nodes.Add("ItemWiseBinWise", "Stock Staus (Item BIN Wise)", 1, 1)
@@ -835,14 +835,14 @@ Partial Module MainMenuModule
 
                 ' Location-wise columnar status is offered only when multiple godowns are
                 ' enabled.
-                If ConfInventoryIxdatix.EnableMultiGodown = True Then
+                If GlobalConstant.ConfInventoryVij.EnableMultiGodown = True Then
                     If ConfUserControl.ReportDetails.ClosingStockMCWise = True Then
                         objNode1(0).Nodes.Add("ClosingStockAlphabeticalColumnar", "Stock Status (Location Wise Columner)", 1, 1)
                     End If
                 End If
 
                 ' The bundle setting gates this leaf, although its label speaks of locations.
-                If ConfInventoryIxdatix.EnableBundle = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle = True Then
                     If ConfUserControl.ReportDetails.BundlingItems = True Then
                         objNode1(0).Nodes.Add("BundlingItems", "Stock Status (Location Wise Combined)", 1, 1)
                     End If
@@ -852,7 +852,7 @@ Partial Module MainMenuModule
                     objNode1(0).Nodes.Add("ClosingStockSupplierwise", "Stock Status (Supplier Wise)", 1, 1)
                 End If
 
-                If ConfInventoryIxdatix.EnableItmImage = True Then
+                If GlobalConstant.ConfInventoryVij.EnableItmImage = True Then
                     If ConfUserControl.ReportDetails.ClosingStockAlphabeticalwithImage = True Then
                         objNode1(0).Nodes.Add("ClosingStockAlphabeticalwithImage", "Closing Stock with Image", 1, 1)
                     End If
@@ -876,14 +876,14 @@ Partial Module MainMenuModule
                 End If
                 ' The two bin-based ledgers each have their own right under the same bin
                 ' setting, so either can appear without the other.
-                If ConfInventoryIxdatix.EnableBin = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBin = True Then
 
                     If ConfUserControl.ReportDetails.StockLedgerItemWiseBin = True Then
                         objNode1(0).Nodes.Add("StockLedgerItemWiseBin", "Item Ledger (Bin Wise)", 1, 1)
                     End If
 
                 End If
-                If ConfInventoryIxdatix.EnableBin = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBin = True Then
 
                     If ConfUserControl.ReportDetails.StockLedgerBinWiseItem = True Then
                         objNode1(0).Nodes.Add("StockLedgerBinWiseItem", "Bin Wise Item Movement Report", 1, 1)
@@ -924,7 +924,7 @@ Partial Module MainMenuModule
 
 
                 '--Purchase/Sale Quotations,Orders list
-                If ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                     If CurrentEdition >= STANDARD_Edition Then
                         ' This leaf has an empty key, so no lookup by key can reach it; only
                         ' its text tells it apart from the other keyless leaves. No right is
@@ -933,7 +933,7 @@ Partial Module MainMenuModule
                     End If
                 End If
 
-                If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     If CurrentEdition >= STANDARD_Edition Then
                         ' This is keyless like the quotation register above. It depends only
                         ' on the sales/purchase order setting and STANDARD_Edition.
@@ -965,7 +965,7 @@ Partial Module MainMenuModule
                     End If
                 End If
 
-                If ConfInventoryIxdatix.EnableGatePassSystem = True Then
+                If GlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
                     If ConfUserControl.ReportDetails.GatePassOutRegister = True Then
                         objNode1(0).Nodes.Add("GatePassOutRegister", "Gate Pass Out Register", 1, 1)
                     End If
@@ -973,20 +973,20 @@ Partial Module MainMenuModule
 
                 ' Purchase quotation and purchase order registers are keyless and have no
                 ' right check.
-                If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                     If CurrentEdition >= STANDARD_Edition Then
                         objNode1(0).Nodes.Add("", "Purchase Quotation Register", 1, 1)
                     End If
                 End If
 
-                If ConfInventoryIxdatix.EnablePurcOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                     If CurrentEdition >= STANDARD_Edition Then
                         objNode1(0).Nodes.Add("", "Purchase Order Register", 1, 1)
                     End If
                 End If
                 '-------------
 
-                If ConfInventoryIxdatix.EnableGatePassSystem = True Then
+                If GlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
                     If ConfUserControl.ReportDetails.GatePassRegister = True Then
                         objNode1(0).Nodes.Add("GatePassRegister", "Gate Pass In Register", 1, 1)
                     End If
@@ -1011,7 +1011,7 @@ Partial Module MainMenuModule
 
                 ' Indent Register needs an edition strictly above STANDARD_Edition; STANDARD
                 ' itself does not get it.
-                If ConfInventoryIxdatix.EnableIndent = True And CurrentEdition > STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And CurrentEdition > STANDARD_Edition Then
                     If ConfUserControl.ReportDetails.IndentRegister = True Then
                         objNode1(0).Nodes.Add("IndentRegister", "Indent Register", 1, 1)
                     End If
@@ -1030,14 +1030,14 @@ Partial Module MainMenuModule
                 End If
 
                 '---------------
-                If ConfInventoryIxdatix.EnableWorkOrder = True And CurrentEdition > STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And CurrentEdition > STANDARD_Edition Then
                     If ConfUserControl.ReportDetails.WorkOrderRegister = True Then
                         objNode1(0).Nodes.Add("WorkOrderRegister", "Work Order Register", 1, 1)
                     End If
                 End If
                 ' This needs direct transfer for job work out, Basic_Edition, STANDARD_Edition
                 ' and the right, all together.
-                If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOutDirectTransfer = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOutDirectTransfer = True Then
                     If CurrentEdition >= Basic_Edition Then
                         If ConfUserControl.ReportDetails.InvRegStdJobWorkTransferRegister = True And CurrentEdition >= STANDARD_Edition Then
                             objNode1(0).Nodes.Add("InvRegStdJobWorkTransferRegister", "Job Work Transfer Register", 1, 1)
@@ -1045,7 +1045,7 @@ Partial Module MainMenuModule
                     End If
                 End If
 
-                If ConfInventoryIxdatix.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
 
 
                     If CurrentEdition >= STANDARD_Edition Then
@@ -1060,7 +1060,7 @@ Partial Module MainMenuModule
 
                 ' Production Register needs the manufacturing setting as well as its right and
                 ' the edition tests.
-                If ConfInventoryIxdatix.EnableManufactureFeatures = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                     If CurrentEdition >= Basic_Edition Then
                         If ConfUserControl.ReportDetails.InvRegStdProductionRegister = True And CurrentEdition >= STANDARD_Edition Then
                             objNode1(0).Nodes.Add("InvRegStdProductionRegister", "Production Register", 1, 1)
@@ -1070,7 +1070,7 @@ Partial Module MainMenuModule
 
                 ' Internal challan issue and receipt registers share one setting but have
                 ' separate rights.
-                If ConfInventoryIxdatix.EnableInternalChalanSystem = True Then
+                If GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
                     If ConfUserControl.ReportDetails.InternalChallanIssueProcessRegister = True Then
                         objNode1(0).Nodes.Add("InternalChallanIssueProcessRegister", "Internal Challan Issue Register", 1, 1)
                     End If
@@ -1107,7 +1107,7 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.BatchWiseReport = True Then
                 ' Batch reports need batch tracking and STANDARD_Edition together with the
                 ' group right.
-                If ConfInventoryIxdatix.EnableBatch = True And CurrentEdition >= STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.EnableBatch = True And CurrentEdition >= STANDARD_Edition Then
 
 
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("BatchWiseReport", "Batch Wise Report", 0)
@@ -1136,7 +1136,7 @@ Partial Module MainMenuModule
 
                     ' The supplier batch stock report appears only when batches record their
                     ' supplier.
-                    If ConfInventoryIxdatix.udtInvBatchDet.MaintainSupplier = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSupplier = True Then
                         If ConfUserControl.ReportDetails.SupplierBatchNoStk = True Then
                             objNode1(0).Nodes.Add("SupplierBatchNoStk", "Supplier Batch No Stock", 1, 1)
                         End If
@@ -1149,7 +1149,7 @@ Partial Module MainMenuModule
             '--------------Parameter Wise stock----------------------
             If ConfUserControl.ReportDetails.ParameterWiseReports = True Then
                 ' Parameter reports need parameter details and STANDARD_Edition.
-                If ConfInventoryIxdatix.ParameterDetails = True And CurrentEdition >= STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.ParameterDetails = True And CurrentEdition >= STANDARD_Edition Then
 
 
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("ParameterWiseReports", "Parameter Wise Reports", 0)
@@ -1177,7 +1177,7 @@ Partial Module MainMenuModule
                     End If
                     ' The minimum, reorder and maximum leaves appear only when critical levels
                     ' are maintained for parameters. Each leaf also keeps its own right.
-                    If ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevel = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel = True Then
 
                         If ConfUserControl.ReportDetails.Minimum = True Then
                             objNode1(0).Nodes.Add("Minimum", "Parameterized Minimum Levels", 1, 1)
@@ -1200,7 +1200,7 @@ Partial Module MainMenuModule
                         objNode1(0).Nodes.Add("OnAccParameterEntry", "On Account Parameters", 1, 1)
                     End If
 
-                    If ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then
                         If ConfUserControl.ReportDetails.Supplierwiseparameterstock = True Then
                             objNode1(0).Nodes.Add("Supplierwiseparameterstock", "Supplier Wise Parameter Stock", 1, 1)
                         End If
@@ -1208,7 +1208,7 @@ Partial Module MainMenuModule
 
                     ' The LotNoWiseReport right governs both lot reports below, so they always
                     ' show or hide together.
-                    If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
                         If ConfUserControl.ReportDetails.LotNoWiseReport = True Then
                             objNode1(0).Nodes.Add("LotNoWiseReport", "Lot No. Wise Stock", 1, 1)
                         End If
@@ -1227,12 +1227,12 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.BCNWiseClosingStock = True Then
                 ' And does not short-circuit in Visual Basic, so MaintainBarcode is read even
                 ' when ParameterDetails is False. Both values must be True to go on.
-                If ConfInventoryIxdatix.ParameterDetails = True And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True Then
+                If GlobalConstant.ConfInventoryVij.ParameterDetails = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
                     ' This barcode group is built when ParaTypeBatch is 0 or 2, and the
                     ' Parameter Batch group below is built when it is 1 or 2. For example, 0
                     ' gives only this group, 1 gives only the batch group, and 2 gives both.
-                    If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 Or _
-                                 ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 Or _
+                                 GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then
 
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("BCNWiseClosingStock", "Barcode Reports (UBC)", 0)
                         objNode1 = DispTV.Nodes.Find("BCNWiseClosingStock", True)
@@ -1271,12 +1271,12 @@ Partial Module MainMenuModule
             '----------------Parameter Batch Wise Reports----------------
             If ConfUserControl.ReportDetails.ParameterBatchWiseReports = True Then
 
-                If ConfInventoryIxdatix.ParameterDetails = True And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True Then
+                If GlobalConstant.ConfInventoryVij.ParameterDetails = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
 
                     ' This is the counterpart of the 0-or-2 test above. A value of 2 builds
                     ' both groups, and any other value builds neither.
-                    If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Or _
-                      ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Or _
+                      GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("ParameterBatchWiseReports", "Parameter Batch Wise Reports", 0)
                         objNode1 = DispTV.Nodes.Find("ParameterBatchWiseReports", True)
 
@@ -1307,7 +1307,7 @@ Partial Module MainMenuModule
             '--------Serial Number Wise Report-----------------------------
             If ConfUserControl.ReportDetails.SerialNumberWiseReports = True Then
                 ' Serial number reports need serial number tracking and STANDARD_Edition.
-                If ConfInventoryIxdatix.SerialNoWiseDetails = True And CurrentEdition >= STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And CurrentEdition >= STANDARD_Edition Then
 
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("SerialNumberWiseReports", "Serial Number Wise Reports", 0)
                     objNode1 = DispTV.Nodes.Find("SerialNumberWiseReports", True)
@@ -1334,7 +1334,7 @@ Partial Module MainMenuModule
 
                     ' The supplier serial report appears only when the supplier name is kept
                     ' with serial numbers.
-                    If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainNameofSupplier = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainNameofSupplier = True Then
                         If ConfUserControl.ReportDetails.SupplierSerialNoStk = True Then
                             objNode1(0).Nodes.Add("SupplierSerialNoStk", "Supplier Serial No Reporting", 1, 1)
                         End If
@@ -1347,7 +1347,7 @@ Partial Module MainMenuModule
             '----------MRP WISE BREAKUPS----------------
             If ConfUserControl.ReportDetails.MRPWiseReports = True Then
                 ' MRP reports have no edition test; only the MRP setting and rights decide.
-                If ConfInventoryIxdatix.MRPWiseDetails = True Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("MRPWiseReports", "MRP Wise Reports", 0)
                     objNode1 = DispTV.Nodes.Find("MRPWiseReports", True)
 
@@ -1372,7 +1372,7 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.FreeQtyDetails1 = True Then
                 ' The free quantity group appears only when free quantity is enabled in
                 ' vouchers.
-                If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("FreeQtyDetails1", "Free Qty. Details", 0)
                     objNode1 = DispTV.Nodes.Find("FreeQtyDetails1", True)
 
@@ -1446,11 +1446,11 @@ Partial Module MainMenuModule
                     ' The group appears if either kind of quotation is enabled. Each leaf then
                     ' rechecks its own setting, so the group may hold only sales leaves or
                     ' only purchase leaves.
-                    If ConfInventoryIxdatix.EnableSalePurcQuotation = True Or ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Or GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("QuotationReports", "Quotation Reports", 0)
                         objNode1 = DispTV.Nodes.Find("QuotationReports", True)
 
-                        If ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.SalesQuotation = True Then
                                 objNode1(0).Nodes.Add("SalesQuotation", "Sales Quotation Statement", 1, 1)
@@ -1458,48 +1458,48 @@ Partial Module MainMenuModule
 
                         End If
 
-                        If ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.SaleQuotationsPartyWise = True Then
                                 objNode1(0).Nodes.Add("SaleQuotationsPartyWise", "Pending Sales Quotations (Party Wise)", 1, 1)
                             End If
 
                         End If
-                        If ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.SaleQuotationsItemWise = True Then
                                 objNode1(0).Nodes.Add("SaleQuotationsItemWise", "Pending Sales Quotations (Item Wise)", 1, 1)
                             End If
 
                         End If
-                        If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.PurcQuotation = True Then
                                 objNode1(0).Nodes.Add("PurcQuotation", "Purchase Quotation Statement", 1, 1)
                             End If
 
                         End If
-                        If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.PurcQuotationsPartyWise = True Then
                                 objNode1(0).Nodes.Add("PurcQuotationsPartyWise", "Pending Purchase Quotations (Party Wise)", 1, 1)
                             End If
                         End If
-                        If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.PurcQuotationsItemWise = True Then
                                 objNode1(0).Nodes.Add("PurcQuotationsItemWise", "Pending Purchase Quotations (Item Wise)", 1, 1)
                             End If
                         End If
 
-                        If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.PartyWise = True Then
                                 objNode1(0).Nodes.Add("PartyWise", "Compare Purchase Quotations (Party Wise)", 1, 1)
                             End If
                         End If
 
-                        If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
 
                             If ConfUserControl.ReportDetails.ItemWise = True Then
                                 objNode1(0).Nodes.Add("ItemWise", "Compare Purchase Quotations (Item Wise)", 1, 1)
@@ -1510,25 +1510,25 @@ Partial Module MainMenuModule
                 If ConfUserControl.ReportDetails.OrderReports = True Then
                     ' This works like the quotation group: the group needs either order
                     ' setting, and each leaf checks its own.
-                    If ConfInventoryIxdatix.EnableSalePurOrder = True Or ConfInventoryIxdatix.EnablePurcOrder = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Or GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("OrderReports", "Order Reports", 0)
                         objNode1 = DispTV.Nodes.Find("OrderReports", True)
 
-                        If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                             If ConfUserControl.ReportDetails.SalesOrder = True Then
                                 objNode1(0).Nodes.Add("SalesOrder", "Sales Order Statement", 1, 1)
                             End If
                         End If
 
-                        If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                             If ConfUserControl.ReportDetails.SaleOrdersPartyWise = True Then
                                 objNode1(0).Nodes.Add("SaleOrdersPartyWise", "Pending Sales Orders (Party Wise)", 1, 1)
                             End If
 
                         End If
-                        If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                             If ConfUserControl.ReportDetails.SaleOrdersItemWise = True Then
                                 objNode1(0).Nodes.Add("SaleOrdersItemWise", "Pending Sales Orders (Item Wise)", 1, 1)
@@ -1536,20 +1536,20 @@ Partial Module MainMenuModule
 
                         End If
 
-                        If ConfInventoryIxdatix.EnablePurcOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
 
                             If ConfUserControl.ReportDetails.PurcOrder = True Then
                                 objNode1(0).Nodes.Add("PurcOrder", "Purchase Order Statement", 1, 1)
                             End If
 
                         End If
-                        If ConfInventoryIxdatix.EnablePurcOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
 
                             If ConfUserControl.ReportDetails.PurcOrdersPartyWise = True Then
                                 objNode1(0).Nodes.Add("PurcOrdersPartyWise", "Pending Purchase Orders (Party Wise)", 1, 1)
                             End If
                         End If
-                        If ConfInventoryIxdatix.EnablePurcOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
 
                             If ConfUserControl.ReportDetails.PurcOrdersItemWise = True Then
                                 objNode1(0).Nodes.Add("PurcOrdersItemWise", "Pending Purchase Orders (Item Wise)", 1, 1)
@@ -1569,7 +1569,7 @@ Partial Module MainMenuModule
 
                         ' Only the challan statement leaves need the sales/purchase challan
                         ' setting. The RGP leaves that follow are added regardless of it.
-                        If ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
 
                             If ConfUserControl.ReportDetails.SaleChallan = True Then
                                 objNode1(0).Nodes.Add("SaleChallan", "Sales Challan Statement", 1, 1)
@@ -1616,7 +1616,7 @@ Partial Module MainMenuModule
                     If CurrentEdition >= STANDARD_Edition Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("PurchaseChallanReports", "Material Receipt Note Reports", 0)
                         objNode1 = DispTV.Nodes.Find("PurchaseChallanReports", True)
-                        If ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
 
 
                             If ConfUserControl.ReportDetails.PurcChallan = True Then
@@ -1653,7 +1653,7 @@ Partial Module MainMenuModule
                 End If
 
                 'Internal Challan System
-                If ConfInventoryIxdatix.EnableInternalChalanSystem = True Then
+                If GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
                     ' Internal challan reports need the setting, the right and
                     ' STANDARD_Edition, checked in that order.
                     If ConfUserControl.ReportDetails.InternalChallanReports = True Then
@@ -1695,7 +1695,7 @@ Partial Module MainMenuModule
                 If ConfUserControl.ReportDetails.IndentReports = True Then
                     ' Indent reports need an edition strictly above STANDARD_Edition, the same
                     ' rule as Indent Register.
-                    If ConfInventoryIxdatix.EnableIndent = True And CurrentEdition > STANDARD_Edition Then
+                    If GlobalConstant.ConfInventoryVij.EnableIndent = True And CurrentEdition > STANDARD_Edition Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("IndentReports", "Indent Reports", 0)
                         objNode1 = DispTV.Nodes.Find("IndentReports", True)
 
@@ -1709,14 +1709,14 @@ Partial Module MainMenuModule
 
                         ' Purchase requisition and production order pendency each depend on
                         ' their own indent sub-setting.
-                        If ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                             If ConfUserControl.ReportDetails.IndentwiseStatementReportPurReq = True Then
                                 objNode1(0).Nodes.Add("IndentwiseStatementReportPurReq", "Pending Indents (Purchase Requisitions)", 1, 1)
                             End If
                         End If
 
 
-                        If ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
                             If ConfUserControl.ReportDetails.IndentwiseStatementReportPrdOrd = True Then
                                 objNode1(0).Nodes.Add("IndentwiseStatementReportPrdOrd", "Pending Indents (Production Order)", 1, 1)
                             End If
@@ -1726,7 +1726,7 @@ Partial Module MainMenuModule
 
                 If ConfUserControl.ReportDetails.JobWorkInReports = True Then
                     ' Job work in reports need the job work (in-house) setting.
-                    If ConfInventoryIxdatix.EnableJobWork = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("JobWorkInReports", "Job Work In Reports", 0)
                         objNode1 = DispTV.Nodes.Find("JobWorkInReports", True)
 
@@ -1749,7 +1749,7 @@ Partial Module MainMenuModule
 
                         ' Pending job work sales appear only when bill references are enabled
                         ' for material receipt in job work in.
-                        If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
                             If ConfUserControl.ReportDetails.PendingJobChargesChallansSale = True Then
                                 objNode1(0).Nodes.Add("PendingJobChargesChallansSale", "Pending Job Work Sales", 1, 1)
                             End If
@@ -1766,19 +1766,19 @@ Partial Module MainMenuModule
 
                         ' The three job order leaves below each recheck EnableJobOrderIn
                         ' separately, so all three need it.
-                        If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True Then
 
                             If ConfUserControl.ReportDetails.JobWorkInStatementOrder = True Then
                                 objNode1(0).Nodes.Add("JobWorkInStatementOrder", "Job Work Order IH Statement", 1, 1)
                             End If
                         End If
 
-                        If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True Then
                             If ConfUserControl.ReportDetails.PendingJobWorkInItemwiseOrder = True Then
                                 objNode1(0).Nodes.Add("PendingJobWorkInItemwiseOrder", "Pending JW Order IH (Item Wise)", 1, 1)
                             End If
                         End If
-                        If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True Then
                             If ConfUserControl.ReportDetails.PendingJobWorkInPartywiseOrder = True Then
                                 objNode1(0).Nodes.Add("PendingJobWorkInPartywiseOrder", "Pending JW Order IH (Party Wise)", 1, 1)
                             End If
@@ -1789,7 +1789,7 @@ Partial Module MainMenuModule
                 If ConfUserControl.ReportDetails.JobWorkOutReports = True Then
                     ' Job work out reports depend on the outside job work setting, not on
                     ' EnableJobWork.
-                    If ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("JobWorkOutReports", "Job Work Out Reports", 0)
                         objNode1 = DispTV.Nodes.Find("JobWorkOutReports", True)
 
@@ -1809,14 +1809,14 @@ Partial Module MainMenuModule
                         ' Either the purchase reference setting for job work out or the bill
                         ' reference setting for job work in is enough for this leaf. It has no
                         ' right check.
-                        If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Or ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Or GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
                             objNode1(0).Nodes.Add("Pending_job_charges_statement", "Pending Job Charges Statement (OUT)", 1, 1)
                         End If
 
                         ' No right is checked, so this leaf is present whenever Job Work Out
                         ' Reports is.
                         objNode1(0).Nodes.Add("job_work_statementfg", "Job Work Statement (FG)", 1, 1)
-                        If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Then
                         End If
 
                         If ConfUserControl.ReportDetails.PendingfinishgoodsoutItemwise = True Then
@@ -1829,19 +1829,19 @@ Partial Module MainMenuModule
 
                         ' Job order out leaves need EnableJobOrderOut, each checked
                         ' separately.
-                        If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
 
                             If ConfUserControl.ReportDetails.JobWorkOutStatementOrder = True Then
                                 objNode1(0).Nodes.Add("JobWorkOutStatementOrder", "JW Order Out Statement", 1, 1)
                             End If
 
                         End If
-                        If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                             If ConfUserControl.ReportDetails.PendingJobWorkOutItemwiseOrder = True Then
                                 objNode1(0).Nodes.Add("PendingJobWorkOutItemwiseOrder", "Pending JW Order Out (Item Wise)", 1, 1)
                             End If
                         End If
-                        If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                             If ConfUserControl.ReportDetails.PendingJobWorkOutPartywiseOrder = True Then
                                 objNode1(0).Nodes.Add("PendingJobWorkOutPartywiseOrder", "Pending JW Order Out (Party Wise)", 1, 1)
                             End If
@@ -1850,7 +1850,7 @@ Partial Module MainMenuModule
                 End If
 
                 'if Packing list is maintain then packing status & Statement reports are showed 
-                If ConfInventoryIxdatix.EnablePackingList = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePackingList = True Then
                     ' The packing list setting is checked before the right, so without packing
                     ' lists the right has no effect.
                     If ConfUserControl.ReportDetails.PackingReports = True Then
@@ -1872,7 +1872,7 @@ Partial Module MainMenuModule
                 '********************
                 'GATE PASS REPORTS
                 If ConfUserControl.ReportDetails.GatePassReports = True Then
-                    If ConfInventoryIxdatix.EnableGatePassSystem = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("GatePassReports", "Gate Pass Reports", 0)
                         objNode1 = DispTV.Nodes.Find("GatePassReports", True)
 
@@ -1890,7 +1890,7 @@ Partial Module MainMenuModule
             End If
         End If
 
-        If ConfInventoryIxdatix.EnableQtySystem = True Then
+        If GlobalConstant.ConfInventoryVij.EnableQtySystem = True Then
             DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("qualityreport", "Quality Check Reports", 0)
             objNode1 = DispTV.Nodes.Find("qualityreport", True)
 
@@ -1904,14 +1904,14 @@ Partial Module MainMenuModule
         If ConfUserControl.ReportDetails.ProductionReports = True And CurrentEdition > STANDARD_Edition Then
 
 
-            If ConfInventoryIxdatix.EnableManufactureFeatures = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                 DispTV.Nodes.Add("ProductionReports", "Production Reports", 0)
                 objNode = DispTV.Nodes.Find("ProductionReports", True)
 
                 If ConfUserControl.ReportDetails.JobCardReports = True Then
                     ' The edition test repeats what the enclosing block already requires, so
                     ' here only EnableWorkOrder and the right decide.
-                    If ConfInventoryIxdatix.EnableWorkOrder = True And CurrentEdition > STANDARD_Edition Then
+                    If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And CurrentEdition > STANDARD_Edition Then
 
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("JobCardReports", "Work Order Reports", 0)
                         objNode1 = DispTV.Nodes.Find("JobCardReports", True)
@@ -1924,18 +1924,18 @@ Partial Module MainMenuModule
                         End If
                         ' The tracking number statements have no rights. They depend on
                         ' tracking numbers and parameter details respectively.
-                        If ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
 
                             objNode1(0).Nodes.Add("TrackingnowiseStatement", "Tracking No. Wise Statement", 1, 1)
                         End If
 
-                        If ConfInventoryIxdatix.ParameterDetails = True Then
+                        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
 
                             objNode1(0).Nodes.Add("TrackingnoParameterwiseStatement", "Tracking No. Parameter wise Statement", 1, 1)
                         End If
 
                         '---------------------WorkManagement-------
-                        If ConfInventoryIxdatix.EnableProcessManagement = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                             ' All three process pendency leaves are added without rights when
                             ' process management is enabled.
                             objNode1(0).Nodes.Add("ProcessWisePendency", "Process Wise Pendency", 1, 1)
@@ -1943,7 +1943,7 @@ Partial Module MainMenuModule
                             objNode1(0).Nodes.Add("WorkOrderReport", "Process Wise Pendency (Columner)", 1, 1)
                         End If
 
-                        If ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
 
                             objNode1(0).Nodes.Add("PendingStockTransferStatement", "Pending Items for Stock Transfer", 1, 1)
 
@@ -1951,7 +1951,7 @@ Partial Module MainMenuModule
 
                         ' The labour reports need worker labour charges enabled under process
                         ' management, and each has its own right.
-                        If ConfInventoryIxdatix.udtInvProcessManageDet.EnableWorkerLabourCharges = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = True Then
                             If ConfUserControl.ReportDetails.LabourChargesReport = True Then
                                 objNode1(0).Nodes.Add("LabourChargesReport", "Worker Wise Process Wise Report", 1, 1)
                             End If
@@ -1963,7 +1963,7 @@ Partial Module MainMenuModule
                     End If
                 End If
                 If ConfUserControl.ReportDetails.OpenJobCardReports = True Then
-                    If ConfInventoryIxdatix.EnableJobCardNo = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("OpenJobCardReports", "Job Card Reports", 0)
                         objNode1 = DispTV.Nodes.Find("OpenJobCardReports", True)
 
@@ -2052,7 +2052,7 @@ Partial Module MainMenuModule
 
             ' Audit Trail also needs the data check list setting. Its three leaves are added
             ' without rights.
-            If ConfGeneralIxdatix.EnableDataCheckList = True Then
+            If GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
                 If ConfUserControl.ReportDetails.AuditTrail = True And CurrentEdition >= STANDARD_Edition Then
                     If CurrentEdition >= Basic_Edition Then
                         DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("AuditTrail", "Audit Trail", 0)
@@ -2159,7 +2159,7 @@ Partial Module MainMenuModule
                     End If
 
                     ' Both budget variance and target variance depend on the budgets setting.
-                    If ConfAcctIxdatix.Budgets = True Then
+                    If GlobalConstant.ConfAcctVij.Budgets = True Then
                         If ConfUserControl.ReportDetails.Budgetvariance = True Then
                             objNode1(0).Nodes.Add("Budgetvariance", "Budget Variance", 1, 1)
                         End If
@@ -2179,7 +2179,7 @@ Partial Module MainMenuModule
 
                     ' The birthday/anniversary report needs that party detail to be
                     ' maintained.
-                    If ConfAcctIxdatix.MaintainBirthAnniversary = True Then
+                    If GlobalConstant.ConfAcctVij.MaintainBirthAnniversary = True Then
 
                         If ConfUserControl.ReportDetails.partydetails = True Then
                             objNode1(0).Nodes.Add("partydetails", "Birthday/Anniversary Dates Report", 1, 1)
@@ -2225,20 +2225,20 @@ Partial Module MainMenuModule
                         objNode1(0).Nodes.Add("ProfitabilityItemWise", "Item Wise Profitbility", 1, 1)
                     End If
 
-                    If ConfInventoryIxdatix.ParameterDetails = True Then
+                    If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                         If ConfUserControl.ReportDetails.ProfitabilityParameterWise = True Then
                             objNode1(0).Nodes.Add("ProfitabilityParameterWise", "Parameter Wise Profitbility", 1, 1)
                         End If
                     End If
 
-                    If ConfInventoryIxdatix.EnableBatch = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableBatch = True Then
                         If ConfUserControl.ReportDetails.ProfitabilityBatchWise = True Then
                             objNode1(0).Nodes.Add("ProfitabilityBatchWise", "Batch Wise Profitbility", 1, 1)
                         End If
                     End If
 
 
-                    If ConfInventoryIxdatix.SerialNoWiseDetails = True Then
+                    If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
                         If ConfUserControl.ReportDetails.ProfitabilitySerialWise = True Then
                             objNode1(0).Nodes.Add("ProfitabilitySerialWise", "Serial No. Wise Profitbility", 1, 1)
                         End If
@@ -2246,9 +2246,9 @@ Partial Module MainMenuModule
 
                     ' BCN-wise profitability needs both parameter details and barcodes
                     ' maintained.
-                    If ConfInventoryIxdatix.ParameterDetails = True Then
+                    If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
 
-                        If ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
                             If ConfUserControl.ReportDetails.ProfitabilityBCNWise = True Then
                                 objNode1(0).Nodes.Add("ProfitabilityBCNWise", "BCN - Wise", 1, 1)
                             End If
@@ -2260,7 +2260,7 @@ Partial Module MainMenuModule
 
             If ConfUserControl.ReportDetails.PurchasePlanning = True Then
                 ' Purchase planning needs the planning setting and STANDARD_Edition.
-                If ConfInventoryIxdatix.EnablePurchasePlanning = True And CurrentEdition >= STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.EnablePurchasePlanning = True And CurrentEdition >= STANDARD_Edition Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("PurchasePlanning", "Purchase Planning", 0)
                     objNode1 = DispTV.Nodes.Find("PurchasePlanning", True)
 
@@ -2270,7 +2270,7 @@ Partial Module MainMenuModule
 
                     ' This leaf has no right check; it needs parameter critical levels and
                     ' parameter details.
-                    If ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevel = True And ConfInventoryIxdatix.ParameterDetails = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel = True And GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                         objNode1(0).Nodes.Add("CriticalLevelBasedParamWise", "Parameter Wise Critical Level Based", 1, 1)
                     End If
 
@@ -2287,13 +2287,13 @@ Partial Module MainMenuModule
             If ConfUserControl.ReportDetails.ProductionPlanning = True Then
                 ' Production planning is gated by EnablePurchasePlanning, the same setting as
                 ' purchase planning, not by a production setting.
-                If ConfInventoryIxdatix.EnablePurchasePlanning = True And CurrentEdition >= STANDARD_Edition Then
+                If GlobalConstant.ConfInventoryVij.EnablePurchasePlanning = True And CurrentEdition >= STANDARD_Edition Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("ProductionPlanning", "Production Planning", 0)
                     objNode1 = DispTV.Nodes.Find("ProductionPlanning", True)
 
                     ' EnablePurchasePlanning is already guaranteed by the enclosing test, so
                     ' only EnableSalePurOrder decides here. No right is checked.
-                    If ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.EnablePurchasePlanning = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.EnablePurchasePlanning = True Then
                         objNode1(0).Nodes.Add("SaleOrderDPlann", "Make to Order", 1, 1)
                     End If
 
@@ -2307,7 +2307,7 @@ Partial Module MainMenuModule
 
                     ' BOM-based material planning needs indents with production orders
                     ' enabled, plus its right.
-                    If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
                         If ConfUserControl.ReportDetails.RawMaterialPlanningMRP = True Then
                             objNode1(0).Nodes.Add("RawMaterialPlanningMRP", "Material Requisition Planning (BOM Based)", 1, 1)
                         End If
@@ -2317,7 +2317,7 @@ Partial Module MainMenuModule
 
             ' Dispatch planning needs both the sales/purchase order and purchase planning
             ' settings, then the right and STANDARD_Edition. Its only leaf is keyless.
-            If ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.EnablePurchasePlanning = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.EnablePurchasePlanning = True Then
                 If ConfUserControl.ReportDetails.DispatchPlanning = True And CurrentEdition >= STANDARD_Edition Then
                     DispTV.Nodes.Item(objNode(0).Index).Nodes.Add("DispatchPlanning", "Dispatch Planning", 0)
                     objNode1 = DispTV.Nodes.Find("DispatchPlanning", True)
@@ -2637,7 +2637,7 @@ Partial Module MainMenuModule
             End If
 
             ' Item Generated (Work Order) also needs work orders enabled.
-            If ConfInventoryIxdatix.EnableWorkOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                 If ConfUserControl.ReportDetails.StockJobCardParm = True Then
                     objNode(0).Nodes.Add("StockJobCardParm", "Item Generated(Work Order)", 1, 1)
                 End If
@@ -2655,7 +2655,7 @@ Partial Module MainMenuModule
             If CurrentEdition >= STANDARD_Edition Then
                 ' CRM reports need STANDARD_Edition and customer loyalty points, in addition
                 ' to the right.
-                If ConfInventoryIxdatix.EnableCustLoyalityPoint = True Then
+                If GlobalConstant.ConfInventoryVij.EnableCustLoyalityPoint = True Then
                     DispTV.Nodes.Add("CustomerRelationManagement", "Customer Relation Management", 0)
                     objNode = DispTV.Nodes.Find("CustomerRelationManagement", True)
 

@@ -3,22 +3,6 @@ Imports System.Data.SqlClient
 Partial Public Class MasterVchApproval
     Inherits System.Windows.Forms.Form
 
-    Dim Grd_Tag_VoucherSeries As Integer
-    Dim Grd_Tag_Config As Integer
-    Dim Grd_Tag_Config1 As Integer
-    Dim Grd_Tag_VerUser As Integer
-    Dim Grd_Tag_VerUserCode As Integer
-    Dim Grd_Tag_ApprUser As Integer
-    Dim Grd_Tag_ApprUserCode As Integer
-    Dim Grd_Tag_AllowPrinting As Integer
-    Dim Grd_Tag_PostUnAppVch As Integer
-    Dim Grd_Tag_Condition1 As Integer
-    Dim Grd_Tag_Condition1Having1 As Integer
-    Dim Grd_Tag_Condition1Having2 As Integer
-    Dim Grd_Tag_ORAnd As Integer
-    Dim Grd_Tag_Condition2 As Integer
-    Dim Grd_Tag_Condition2Having1 As Integer
-    Dim Grd_Tag_Condition2Having2 As Integer
 
     ''' <summary>
     ''' Lays out the form, fills the pick lists and the grid columns for the current type, and then
@@ -60,19 +44,19 @@ Partial Public Class MasterVchApproval
         ' Voucher types that are optional features are only offered when their inventory setting
         ' is on. Work Order needs both the work order setting and the manufacturing setting.
         If MasterVchApprovalType = 2 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation Then
                 ListType.ListBox1.Items.Add("Sale Quotation")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                 ListType.ListBox1.Items.Add("Sale Order")
             End If
             ListType.ListBox1.Items.Add("Delivery Note")
             ListType.ListBox1.Items.Add("Sales")
             ListType.ListBox1.Items.Add("Sale Return")
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation Then
                 ListType.ListBox1.Items.Add("Purchase Quotation")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                 ListType.ListBox1.Items.Add("Purchase Order")
             End If
             ListType.ListBox1.Items.Add("Material Receipt Note")
@@ -86,10 +70,10 @@ Partial Public Class MasterVchApproval
             ListType.ListBox1.Items.Add("Credit Note")
             ListType.ListBox1.Items.Add("Stock Transfer")
             ListType.ListBox1.Items.Add("Stock Journal")
-            If NewGlobalConstant.ConfInventoryVij.EnableIndent Then
+            If GlobalConstant.ConfInventoryVij.EnableIndent Then
                 ListType.ListBox1.Items.Add("Indent")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder And NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures Then
                 ListType.ListBox1.Items.Add("Work Order")
             End If
         End If

@@ -1,7 +1,6 @@
 Module Module_Variables
     Public mOutlineDrawn As Boolean = False
 
-    Dim mastertype As Integer
 
     ''' <summary>
     ''' One barcode label's layout and print settings, held in P_BarLabels.

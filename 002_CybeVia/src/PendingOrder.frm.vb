@@ -32,17 +32,17 @@ Partial Public Class FrmPendingOrderWO
         ' Parameter counts 1 to 4 add that many columns, and any other value adds all five. The
         ' row-building code repeats these branches so that cells stay under their headers, so the
         ' two must change together.
-        If ConfInventoryIxdatix.ParameterDetails = True Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 MastList.Columns.Add("Para1", hsize1, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para2", hsize2, HorizontalAlignment.Right)
                 MastList.Columns.Add("Para3", hsize3, HorizontalAlignment.Right)
@@ -64,7 +64,7 @@ Partial Public Class FrmPendingOrderWO
         ' and strsql (aliased v) keeps later movements out of the pending sums. With only the
         ' outer filter, an old order would still be reduced by movements posted after the voucher
         ' date.
-        If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_ShowPendingOrderTillVchDate = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_ShowPendingOrderTillVchDate = True Then
             strsql1 = " and dated<=" & C_MS.getLongDate(Format(tmpDate, "dd-MMM-yyyy")) & ""
             strsql = " and v.dated<=" & C_MS.getLongDate(Format(tmpDate, "dd-MMM-yyyy")) & ""
         Else
@@ -86,18 +86,18 @@ Partial Public Class FrmPendingOrderWO
         ' The first matching condition wins, so the order of these checks decides which query runs
         ' when several settings are on. temprectype 29 with vchtype 4 reaches the later
         ' temprectype 29 branch only when neither tracking option applies.
-        If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 29 And tempvchtype = 4) Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 29 And tempvchtype = 4) Then
             ' pendingqty sums v1 over every rectype 11 row with the same item and job, while the
             ' outer rows are grouped by srno and parameters too. So two rows for one item and job
             ' with v1 of 5 and 3 both show 8.
             rsTemp = C_EQ.RunSqlQueryReturn("select * from(select refcode,dated,duedated,jobid,itemcode,partycode,rectype,0 as itemsrno,srno,(select name from master1 as m where m.code=TrackFinishGoods.itemcode and mastertype=6) as subIname,vchcode,seriescode,(Select sum(v1) from TrackFinishGoods as v where v.itemcode=TrackFinishGoods.itemcode " & strsql & " and v.jobid=TrackFinishGoods.jobid and v.rectype = " & 11 & ") as pendingqty,par1 as para1,par2 as para2,par3 as para3,par4 as para4,par5 as para5 from TrackFinishGoods where rectype = " & 11 & " and partycode= " & temppartycode & " " & strsql1 & " group by refcode,dated,jobid,itemcode,srno,rectype,vchcode,partycode,seriescode,duedated,par1,par2,par3,par4,par5) as v order by dated,jobid,subIname", 1)
 
-        ElseIf ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True And ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_EnablePendingOrderItemWise = True And (temprectype = 29 And tempvchtype = 4) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePendingOrderItemWise = True And (temprectype = 29 And tempvchtype = 4) Then
             ' Both the listed rows and the pending sum cover rectypes 11 and 7 together, so
             ' movements of both types net into one figure per item and job.
             rsTemp = C_EQ.RunSqlQueryReturn("select * from(select refcode,dated,duedated,jobid,itemcode,partycode,rectype,0 as itemsrno,srno,(select name from master1 as m where m.code=TrackFinishGoods.itemcode and mastertype=6) as subIname,vchcode,seriescode,(Select sum(v1) from TrackFinishGoods as v where v.itemcode=TrackFinishGoods.itemcode " & strsql & " and v.jobid=TrackFinishGoods.jobid and v.rectype in(" & 11 & "," & 7 & ")) as pendingqty,par1 as para1,par2 as para2,par3 as para3,par4 as para4,par5 as para5 from TrackFinishGoods where rectype in(" & 11 & "," & 7 & ") and partycode= " & temppartycode & " " & strsql1 & " group by refcode,dated,jobid,itemcode,srno,rectype,vchcode,partycode,seriescode,duedated,par1,par2,par3,par4,par5) as v order by dated,jobid,subIname", 1)
 
-        ElseIf ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 12 And tempvchtype = 11) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 12 And tempvchtype = 11) Then
             ' Rows of rectype 29 are listed, but their pending quantity is summed from rectype 28
             ' rows for the same item and job.
             rsTemp = C_EQ.RunSqlQueryReturn("select * from(select refcode,dated,duedated,jobid,itemcode,partycode,rectype,0 as itemsrno,srno,(select name from master1 as m where m.code=TrackFinishGoods.itemcode and mastertype=6) as subIname,vchcode,seriescode,(Select sum(v1) from TrackFinishGoods as v where v.itemcode=TrackFinishGoods.itemcode " & strsql & " and v.jobid=TrackFinishGoods.jobid and v.rectype = " & 28 & ") as pendingqty,par1 as para1,par2 as para2,par3 as para3,par4 as para4,par5 as para5 from TrackFinishGoods where rectype = " & 29 & " and partycode= " & temppartycode & " " & strsql1 & " group by refcode,dated,jobid,itemcode,srno,rectype,vchcode,partycode,seriescode,duedated,par1,par2,par3,par4,par5) as v order by dated,jobid,subIname", 1)
@@ -142,14 +142,14 @@ Partial Public Class FrmPendingOrderWO
                     a(j) = rsTemp.Fields("jobid").Value : j = j + 1
                     a(j) = rsTemp.Fields("subiname").Value : j = j + 1
 
-                    If ConfInventoryIxdatix.ParameterDetails = True Then
-                        If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+                    If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+                        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                             If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                                 a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
                             Else
                                 a(j) = "" : j = j + 1
                             End If
-                        ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                             If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                                 a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
                             Else
@@ -161,7 +161,7 @@ Partial Public Class FrmPendingOrderWO
                             Else
                                 a(j) = "" : j = j + 1
                             End If
-                        ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
 
                             If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                                 a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
@@ -180,7 +180,7 @@ Partial Public Class FrmPendingOrderWO
                             Else
                                 a(j) = "" : j = j + 1
                             End If
-                        ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
 
                             If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                                 a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
@@ -301,7 +301,7 @@ Partial Public Class FrmPendingOrderWO
                     fltrv4 = 0
 
 
-                    If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
                         fltrt1 = ""
                     Else
                         fltrt1 = ""
@@ -341,14 +341,14 @@ Partial Public Class FrmPendingOrderWO
                 a(j) = rsTemp.Fields("jobid").Value : j = j + 1
                 a(j) = rsTemp.Fields("subiname").Value : j = j + 1
 
-                If ConfInventoryIxdatix.ParameterDetails = True Then
-                    If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+                If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                         If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                             a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
                         Else
                             a(j) = "" : j = j + 1
                         End If
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                         If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                             a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
                         Else
@@ -360,7 +360,7 @@ Partial Public Class FrmPendingOrderWO
                         Else
                             a(j) = "" : j = j + 1
                         End If
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
 
                         If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                             a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
@@ -379,7 +379,7 @@ Partial Public Class FrmPendingOrderWO
                         Else
                             a(j) = "" : j = j + 1
                         End If
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
 
                         If IsDBNull(rsTemp.Fields("para1").Value) = False Then
                             a(j) = C_MS.MasterParameterCode2Name(rsTemp.Fields("para1").Value) : j = j + 1
@@ -496,7 +496,7 @@ Partial Public Class FrmPendingOrderWO
 
                 fltrv4 = 0
 
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
                     fltrt1 = ""
                 Else
                     fltrt1 = ""

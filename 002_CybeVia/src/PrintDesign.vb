@@ -14,7 +14,7 @@ Partial Module PrintDesign
     ''' These are set only by CreatePdfSinglePage_ForChecking. Until it has run both are 0, and
     ''' DEFAULT_RIGHT and the frame sizes come out negative.
     ''' </summary>
-    Dim pWidth, pHeight As Integer
+    Friend pWidth, pHeight As Integer
     'pdf end
     'variables for Print style
     Public PageStartPostion As Int32 = 0
@@ -35,7 +35,7 @@ Partial Module PrintDesign
     Dim DEFAULT_LEFT As Int32 = 10
     Dim DEFAULT_RIGHT As Int32 = 782
     Dim DEFAULT_BOTTOM As Int32 = 512
-    Dim CENTER_ENDPOSTION As Int32 = 11
+    Friend CENTER_ENDPOSTION As Int32 = 11
     Dim CENTER_ALIGNMENT As Boolean
     Dim PrintStyle_BOLD_ON As Boolean = False
     Dim PrintStyle_FONT_SIZE As Double = 10
@@ -81,7 +81,7 @@ Partial Module PrintDesign
     Dim PageFooter_Lines As Integer
     'End For variables for fetching Data from master
     'VARIBALES FOR PRINTING
-    Dim TotalLines(), TotalBodyLines(), TotalCarryForwardLines(), TotalLns(), tmpDesLins() As String
+    Friend TotalLines(), TotalBodyLines(), TotalCarryForwardLines(), TotalLns(), tmpDesLins() As String
     Dim txtPageCoding As String
     Dim NoofDucumentInPage As Integer
     'End VARIBALES FOR PRINTING

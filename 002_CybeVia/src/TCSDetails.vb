@@ -179,7 +179,7 @@ Public Class TCSDetails
         ' 1234.50 becomes 1234.51 and then 1235, while Math.Round(1234.5) alone gives 1234. A
         ' value ending in .49 becomes a midpoint instead, so 1235.49 gives 1236 but 1234.49 gives
         ' 1234. Dividing and multiplying by 1 change nothing. The cell text must parse with CDbl.
-        If NewGlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt = True Then
+        If GlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt = True Then
             KpGridW1.Grid.Rows(0).Cells(GrdTag_Amt).Value = GlobalConstant.KPCurrencyFormat((System.Math.Round((CDbl(KpGridW1.Grid.Rows(0).Cells(GrdTag_Amt).Value) + 0.01) / 1) * 1), 2)
         End If
 
@@ -507,7 +507,7 @@ Public Class TCSDetails
                 KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
 
                 ' This rounds the amount in row 0, whichever row is being edited.
-                If NewGlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt = True Then
+                If GlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt = True Then
                     KpGridW1.Grid.Rows(0).Cells(GrdTag_Amt).Value = GlobalConstant.KPCurrencyFormat((System.Math.Round((CDbl(KpGridW1.Grid.Rows(0).Cells(GrdTag_Amt).Value) + 0.01) / 1) * 1), 2)
                 End If
 
@@ -534,7 +534,7 @@ Public Class TCSDetails
                 perb = (amt * pera) / 100
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TCSAmt).Value = GlobalConstant.KPCurrencyFormat(perb, 2)
 
-                If NewGlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt = True Then
+                If GlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt = True Then
                     ' Same whole-unit rounding as at load: 150.00 becomes 150.01 and rounds to
                     ' 150.
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TCSAmt).Value = GlobalConstant.KPCurrencyFormat((System.Math.Round((CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TCSAmt).Value) + 0.01) / 1) * 1), 2)

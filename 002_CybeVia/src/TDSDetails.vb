@@ -166,7 +166,7 @@ Public Class TDSDetails
         Else
             KpGridW1.Grid.Rows(0).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat(Exp_Amt * ss.TDSWithoutPANPer / 100, 2)
         End If
-        If (ConfTDSTCSIxdatix.RoundOffDutyAmt = True) Then
+        If (GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt = True) Then
 
             ' Math.Round rounds halves to even, so 0.01 is added first to push an exact half past
             ' the midpoint: 2.50 becomes 2.51 and rounds to 3, where plain Math.Round gives 2. The
@@ -212,7 +212,7 @@ Public Class TDSDetails
             Else
                 KpGridW1.Grid.Rows(1).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat(tmpExp_Amt * ss.TDSWithoutPANPer / 100, 2)
             End If
-            If (ConfTDSTCSIxdatix.RoundOffDutyAmt = True) Then
+            If (GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt = True) Then
 
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat((Math.Round((CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value) + 0.01) / 1) * 1), 2)
 
@@ -265,7 +265,7 @@ Public Class TDSDetails
 
         ' This rounding runs after ReCalculate, so whatever ReCalculate derives from the expense
         ' cell sees the value before rounding.
-        If (ConfTDSTCSIxdatix.RoundOffDutyAmt = True) Then
+        If (GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt = True) Then
             KpGridW1.Grid.Rows(0).Cells(GrdTag_ExpAmt).Value = KPCurrencyFormat((Math.Round((CDbl(KpGridW1.Grid.Rows(0).Cells(GrdTag_ExpAmt).Value) + 0.01) / 1) * 1), 2)
 
         End If
@@ -545,7 +545,7 @@ Public Class TDSDetails
     ''' This commits the shared numeric overlay into whichever column is current. It then recomputes
     ''' the dependent amounts in that row, moves on as Enter does in the grid, and recalculates.
     ''' </summary>
-    Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.TextBoxKeyDown
+    Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             txtNumber.Visible = False
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ExpAmt Then
@@ -553,7 +553,7 @@ Public Class TDSDetails
                 KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
                 ' The typed expense is rounded before the TDS amount is derived from it further
                 ' down.
-                If (ConfTDSTCSIxdatix.RoundOffDutyAmt = True) Then
+                If (GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt = True) Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpAmt).Value = KPCurrencyFormat((Math.Round((CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpAmt).Value) + 0.01) / 1) * 1), 2)
 
                 End If
@@ -576,7 +576,7 @@ Public Class TDSDetails
                 ' above, so the tax uses the rounded expense.
                 Dim CalulatedTds As Double = CurrExpAmt * CurrTdsPer / 100
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat(CalulatedTds, 2)
-                If (ConfTDSTCSIxdatix.RoundOffDutyAmt = True) Then
+                If (GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt = True) Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat((Math.Round((CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value) + 0.01) / 1) * 1), 2)
 
                 End If
@@ -585,7 +585,7 @@ Public Class TDSDetails
                 Dim CurrTdsPer As Double = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_TdsPer).Value
                 Dim CalulatedTds As Double = CurrExpAmt * CurrTdsPer / 100
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat(CalulatedTds, 2)
-                If (ConfTDSTCSIxdatix.RoundOffDutyAmt = True) Then
+                If (GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt = True) Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat((Math.Round((CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TDSAmt).Value) + 0.01) / 1) * 1), 2)
 
                 End If
@@ -629,7 +629,7 @@ Public Class TDSDetails
     ''' This commits the reference-number overlay. A non-empty value fills the rest of the row with
     ''' defaults before moving to the next visible cell.
     ''' </summary>
-    Private Sub txtRefNo_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRefNo.TextBoxKeyDown
+    Private Sub txtRefNo_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRefNo.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             txtRefNo.Visible = False
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Refno)

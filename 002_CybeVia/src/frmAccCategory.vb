@@ -64,7 +64,7 @@ Public Class frmAccCategory
 
         ' The added/modified audit line is built only when both configuration flags are on;
         ' otherwise the label stays hidden.
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And GlobalConstant.ConfGeneralVij.EnableDataCheckList Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             rsTmp = New ADODB.Recordset()

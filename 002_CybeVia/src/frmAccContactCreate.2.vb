@@ -204,7 +204,7 @@ Partial Public Class frmAccContactCreate
         ' These are defaults. City uses the same lookup type as Station, and Station mirrors City,
         ' so the two stay equal unless a Station field changes both.
         tmpAcc.City = GlobalConstant.C_MS.MasterName2Code("Default City", 114)
-        tmpAcc.StateName = GlobalConstant.C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoVij.State, 56)
+        tmpAcc.StateName = GlobalConstant.C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoIxdatix.State, 56)
         tmpAcc.Station = tmpAcc.City
         Dim j As Integer
 
@@ -322,7 +322,7 @@ Partial Public Class frmAccContactCreate
         MD.T11 = tmpAcc.IECode
         MD.T12 = tmpAcc.ITPan
 
-        tmpAcc.CountryName = C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoVij.Country, 55)
+        tmpAcc.CountryName = C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoIxdatix.Country, 55)
         MD.V6 = tmpAcc.OpnBalDRCR
         MD.V7 = tmpAcc.PrvBal
         MD.V8 = tmpAcc.PrvBalDRCR

@@ -59,7 +59,7 @@ Public Class frmAccCreationConfig
             udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 1)
             ConfVoucherSeries.udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 1)
         Else
-            If ConfAcctIxdatix.EnableMultiContacts = False And txtMasterCreated.TextBox1.Text = "Account" Then
+            If GlobalConstant.ConfAcctVij.EnableMultiContacts = False And txtMasterCreated.TextBox1.Text = "Account" Then
                 udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 1)
                 ConfVoucherSeries.udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 1)
             Else

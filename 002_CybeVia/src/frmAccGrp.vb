@@ -334,8 +334,8 @@ Public Class frmAccGrp
 
         ' The auto alias switch is only offered when auto alias is enabled and SeperateItemGrp is
         ' set. Otherwise the whole Auto Alias group stays hidden.
-        If NewGlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
-            If NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+        If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                 Label12.Enabled = True
                 txtEnableAutoAlias.Visible = True
             Else
@@ -445,7 +445,7 @@ Public Class frmAccGrp
 
         ' With group credit limits off, the fields are forced to "N" and "0.00" so that save
         ' stores false and 0. cmdSave_Click converts txtMaxCr with CDbl, which needs numeric text.
-        If NewGlobalConstant.ConfAcctVij.udtAccountCreditLmtConfigDet.EnableCreditLmtGrp = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountCreditLmtConfigDet.EnableCreditLmtGrp = False Then
             lblMaintCrLmt.Enabled = False
             lblMaxCrLmt.Enabled = False
             txtMaintainCr.TextBox1.Text = "N"
@@ -469,11 +469,11 @@ Public Class frmAccGrp
         ElseIf txtOptFldConfig.TextBox1.Text = "Default" Then
             ' Slots 0 to 20 give 21 entries, which covers the cap of 20 fields applied in
             ' txtAccount_Text_Change.
-            ReDim NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0 To 20)
+            ReDim GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0 To 20)
             MasterStuctures.LoadConfigMastOptFld(101)
             ' Slot 0's NoofOptFld holds the field count for the whole configuration. A count of 0
             ' hides the grid.
-            If Val(NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld) = 0 Then
+            If Val(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld) = 0 Then
                 KpGridW1.Visible = False
             End If
         Else
@@ -485,10 +485,10 @@ Public Class frmAccGrp
 
         Dim ADORs As New ADODB.Recordset
         Dim intCnt As Integer = 0
-        NewGlobalConstant.ConfAccMasterOpnFldVij = C_Config.LoadConfigMasterAccountOpnFld()
+        GlobalConstant.ConfAccMasterOpnFldVij = C_Config.LoadConfigMasterAccountOpnFld()
         ' With no account optional fields configured at all, the configuration selector and its
         ' label are hidden.
-        intCnt = Val(NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld)
+        intCnt = Val(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld)
         If intCnt = 0 Then
             Label8.Enabled = False
             txtOptFldConfig.Visible = False
@@ -687,8 +687,8 @@ ErrGridPress:
         AccGrp.FixLength = False
         AccGrp.TotalLength = 0
         AccGrp.PaddingChr = ""
-        If NewGlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
-            If NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+        If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                 AccGrp.Prefix = txtPrefix.TextBox1.Text
                 AccGrp.Suffix = txtSuffix.TextBox1.Text
                 ' CLng needs numeric text. The field accepts digits without commas and starts at
@@ -998,19 +998,19 @@ ErrGridPress:
         ' ReDim without Preserve discards the previous contents and leaves 21 empty slots (0 to
         ' 20) in both arrays.
         ReDim udtConfigOptFld_MasterConfig(0 To 20)
-        ReDim NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0 To 20)
+        ReDim GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0 To 20)
 
         ' Codes below 105 take their field list from the account configuration, and all others
         ' from udtConfigOptFld_MasterConfig. For each i below NoofOptFld, grid row i must already
         ' exist.
         If ModMasterCode < 105 Then
-            txtAccount.TextBox1.Text = Val(NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld)
+            txtAccount.TextBox1.Text = Val(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld)
             Dim i As Integer
-            For i = 0 To (NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld - 1)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value = NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Deci
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value = NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).MaitainData
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value = NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Name
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value = NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type
+            For i = 0 To (GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld - 1)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Deci
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).MaitainData
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Name
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type
                 ' Cells that do not apply to the type are blanked: Text has no decimals, Numeric
                 ' has no maintain flag, and Date and Yes/No have neither. The editors in
                 ' KpGridW1_RowColKeyPress follow the same rule.
@@ -1075,7 +1075,7 @@ ErrGridPress:
         End If
         ApplicableAllSubGrp.TextBox1.Text = MasterTrueFalse2YesNo(AccGrp.EnableAppAllSubGrp)
         ' Audit text appears only when both user detail and data check list are enabled.
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim lrsCheckList As New ADODB.Recordset

@@ -740,20 +740,20 @@ LastLevel:
             ' SaleManSelecte is True when any of the configured salesmen, counting only the first
             ' NumberOfSaleman, has commission applied at "Voucher Level". Counts other than 1, 2
             ' or 3 leave it False.
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                 SaleManSelecte = True
             End If
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Or NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level") Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level") Then
                 SaleManSelecte = True
             End If
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Or NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Or NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level") Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level") Then
                 SaleManSelecte = True
             End If
 
 
             ' The popup needs three things: salesman/broker support switched on, an account that
             ' carries salesmen, and either AllCommissionMasterShow or a voucher-level salesman.
-            If NewGlobalConstant.ConfAcctIxdatix.SalesManBroker = True And MasterAccountSaleman = True And (NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.AllCommissionMasterShow = True Or SaleManSelecte = True) Then
+            If GlobalConstant.ConfAcctVij.SalesManBroker = True And MasterAccountSaleman = True And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.AllCommissionMasterShow = True Or SaleManSelecte = True) Then
                 ' The row's salesmen travel to frmAccountRefSaleman through the shared
                 ' udtAccountRefSalemanDetail and are copied back after the dialog closes. Whatever
                 ' the dialog leaves in that structure replaces the row's values.

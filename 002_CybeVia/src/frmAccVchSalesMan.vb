@@ -36,7 +36,7 @@ Public Class frmAccVchSalesMan
 
         ' Enabling depends only on the separate-commission setting, never on the salesman or the
         ' mode chosen. The calculation below still runs when the fields are disabled.
-        If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Then
             lblMode1.Enabled = False
             lblComm1.Enabled = False
             lblComAmt1.Enabled = False
@@ -184,7 +184,7 @@ Public Class frmAccVchSalesMan
         End If
         ' Here enabling comes after the calculation, unlike in calComm1. Enabled does not touch
         ' the text, so either order gives the same values.
-        If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Then
             lblMode2.Enabled = False
             lblComm2.Enabled = False
             lblComAmt2.Enabled = False
@@ -290,7 +290,7 @@ Public Class frmAccVchSalesMan
         End If
         ' Only the separate-commission setting decides whether salesman 3's commission fields can
         ' be edited.
-        If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Then
             lblMode3.Enabled = False
             lblComm3.Enabled = False
             lblComAmt3.Enabled = False

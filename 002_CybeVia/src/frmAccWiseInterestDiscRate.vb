@@ -52,29 +52,29 @@ Public Class frmAccWiseInterestDiscRate
         If type = 1 Then
             ' The stored value must be a valid index for this list (0 to 2 here), or ListBox
             ' throws when SelectedIndex is set.
-            txtSetting.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateSetting
+            txtSetting.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateSetting
             ' Copy the text only after the index is set so the box shows the stored choice and not
             ' the default.
             txtSetting.TextBox1.Text = txtSetting.ListBox1.Text
 
-            txttype.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateType
+            txttype.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateType
             txttype.TextBox1.Text = txttype.ListBox1.Text
 
-            txtBasis.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateBasis
+            txtBasis.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateBasis
             txtBasis.TextBox1.Text = txtBasis.ListBox1.Text
 
-            txtNoSlab.TextBox1.Text = CStr(ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateNoSlab)
+            txtNoSlab.TextBox1.Text = CStr(GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateNoSlab)
         ElseIf type = 0 Then
-            txtSetting.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateSetting
+            txtSetting.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateSetting
             txtSetting.TextBox1.Text = txtSetting.ListBox1.Text
 
-            txttype.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateType
+            txttype.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateType
             txttype.TextBox1.Text = txttype.ListBox1.Text
 
-            txtBasis.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateBasis
+            txtBasis.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateBasis
             txtBasis.TextBox1.Text = txtBasis.ListBox1.Text
 
-            txtNoSlab.TextBox1.Text = CStr(ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateNoSlab)
+            txtNoSlab.TextBox1.Text = CStr(GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateNoSlab)
         End If
         ' This string must match the list item exactly, or the slab count stays hidden.
         If txttype.TextBox1.Text = "Day Slabs wise Percentage" Then
@@ -88,17 +88,17 @@ Public Class frmAccWiseInterestDiscRate
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         If type = 1 Then
-            ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateSetting = txtSetting.ListBox1.SelectedIndex
-            ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateType = txttype.ListBox1.SelectedIndex
-            ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateBasis = txtBasis.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateSetting = txtSetting.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateType = txttype.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateBasis = txtBasis.ListBox1.SelectedIndex
             ' CInt throws on empty or non-numeric text. The count is saved even when the slab
             ' field is hidden.
-            ConfAcctIxdatix.udtAccountInterestRateConfigDet.InterestRateNoSlab = CInt(txtNoSlab.TextBox1.Text)
+            GlobalConstant.ConfAcctVij.udtAccountInterestRateConfigDet.InterestRateNoSlab = CInt(txtNoSlab.TextBox1.Text)
         ElseIf type = 0 Then
-            ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateSetting = txtSetting.ListBox1.SelectedIndex
-            ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateType = txttype.ListBox1.SelectedIndex
-            ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateBasis = txtBasis.ListBox1.SelectedIndex
-            ConfAcctIxdatix.udtAccountDiscountRateConfigDet.DiscountRateNoSlab = CInt(txtNoSlab.TextBox1.Text)
+            GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateSetting = txtSetting.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateType = txttype.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateBasis = txtBasis.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountDiscountRateConfigDet.DiscountRateNoSlab = CInt(txtNoSlab.TextBox1.Text)
         End If
 
         Me.Close()

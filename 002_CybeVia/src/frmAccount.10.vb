@@ -7,7 +7,7 @@ Partial Public Class frmAccount
         ' Both sides of And are always evaluated in this language, so the group lookup runs even
         ' when budgets are off. Each lookup gets the group name with every single quote doubled.
         ' New checks should pass the name the same way.
-        If NewGlobalConstant.ConfAcctIxdatix.Budgets And C_MS.getSaleIncomeAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
+        If GlobalConstant.ConfAcctVij.Budgets And C_MS.getSaleIncomeAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
             Label74.Enabled = True
             txtDefTarget.Visible = True
         Else
@@ -18,7 +18,7 @@ Partial Public Class frmAccount
             cmdTargetConfig.Visible = False
         End If
 
-        If NewGlobalConstant.ConfAcctIxdatix.Budgets And C_MS.getPurExpAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
+        If GlobalConstant.ConfAcctVij.Budgets And C_MS.getPurExpAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
             Label62.Enabled = True
             txtDefineBudget.Visible = True
 
@@ -32,7 +32,7 @@ Partial Public Class frmAccount
             ' The TDS/TCS field appears if either the company info or the TDS/TCS configuration
             ' enables TDS or TCS. With none enabled for a matching group, the field keeps its
             ' previous state.
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableTDS Or NewGlobalConstant.CompanyInfoIxdatix.EnableTCS Or NewGlobalConstant.ConfTDSTCSIxdatix.EnableTDS Or NewGlobalConstant.ConfTDSTCSIxdatix.EnableTCS Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableTDS Or NewGlobalConstant.CompanyInfoIxdatix.EnableTCS Or GlobalConstant.ConfTDSTCSVij.EnableTDS Or GlobalConstant.ConfTDSTCSVij.EnableTCS Then
                 lblTDS.Enabled = True
                 txtTDSTCSApplicable.Visible = True
             End If
@@ -150,8 +150,8 @@ Partial Public Class frmAccount
         ' Cost-centre allocation is only touched when cost centres are on. If costs are kept only
         ' for sales and purchase side groups, just those groups show the allocation field.
         ' Otherwise every group does. With cost centres off, the field keeps its previous state.
-        If NewGlobalConstant.ConfAcctIxdatix.CostCentres Then
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = False Then
+        If GlobalConstant.ConfAcctVij.CostCentres Then
+            If GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = False Then
                 If C_MS.getSaleIncomeAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Or C_MS.getPurExpAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
                     Label61.Enabled = True
                     txtAllocateAmt.Visible = True
@@ -195,7 +195,7 @@ Partial Public Class frmAccount
 
             ' The price list fields are left to LoadTagPriceList when either sale or purchase
             ' multi price lists are on. Otherwise both are hidden.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True Or NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True Or GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True Then
                 Call LoadTagPriceList()
             Else
                 Label13.Enabled = False
@@ -239,7 +239,7 @@ Partial Public Class frmAccount
         ' For bill-by-bill groups the value is set from the company setting, "Y" or "N", replacing
         ' whatever was there. The credit-day fields are shown only when it ends up "Y".
         If C_MS.getBillByBillAccountGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
-            If NewGlobalConstant.ConfAcctIxdatix.BillByBill = False Then
+            If GlobalConstant.ConfAcctVij.BillByBill = False Then
                 lblBillByBill.Enabled = False
                 txtBillByBill.TextBox1.Text = "N"
                 txtBillByBill.Visible = False
@@ -254,7 +254,7 @@ Partial Public Class frmAccount
                 lblCrDPur.Visible = True
                 txtCrDaysPur.Visible = True
             End If
-            If NewGlobalConstant.ConfAcctIxdatix.EnableFSSAILicNo = True Then
+            If GlobalConstant.ConfAcctVij.EnableFSSAILicNo = True Then
                 Label56.Enabled = True
                 txtFSSAINo.Visible = True
             Else
@@ -288,7 +288,7 @@ Partial Public Class frmAccount
         End If
         ' Companies Act depreciation details need both the "Fixed Assets" group and the company
         ' setting. The two rate fields above need only the group.
-        If txtGrpName.TextBox1.Text = "Fixed Assets" And NewGlobalConstant.ConfAcctIxdatix.CompanyActDeprecition = True Then
+        If txtGrpName.TextBox1.Text = "Fixed Assets" And GlobalConstant.ConfAcctVij.CompanyActDeprecition = True Then
             lblComAct.Enabled = True
             txtCompAct.Visible = True
             Label38.Enabled = True
@@ -362,7 +362,7 @@ Partial Public Class frmAccount
         If C_MS.getCheckUnderBankGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) Then
             ' With cheque printing on, only the enable option is shown here and the default cheque
             ' print field stays hidden. With it off, the cheque name field is hidden as well.
-            If NewGlobalConstant.ConfAcctIxdatix.ChequePrinting = True Then
+            If GlobalConstant.ConfAcctVij.ChequePrinting = True Then
                 lblEnaCheque.Enabled = True
                 txtEnableCheque.Visible = True
                 lblDefCheque.Enabled = False
@@ -434,7 +434,7 @@ Partial Public Class frmAccount
         If iRec = 1 Then
             ' A zero count here means the later optional field code finds no fields for this
             ' group.
-            NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
         ElseIf iRec = 0 Then
 
             ' This case uses the fixed code 101 rather than the group's own code, so every group
@@ -450,40 +450,40 @@ Partial Public Class frmAccount
                 LM(ii).Text = ""
             Next ii
 
-            If NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld > 0 Then
+            If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld > 0 Then
                 ' The field count is read from element 0 only, while each field's name, type and
                 ' settings come from element i. The clearing loops and the list type mapping cover
                 ' slots 0 to 19 only, so the count must be 20 or less.
-                For i = 0 To NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld - 1
+                For i = 0 To GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld - 1
 
 
-                    LB(i).Text = NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Name
+                    LB(i).Text = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Name
                     LB(i).Visible = True
                     TB(i).Visible = True
                     ' When data is maintained for a field, a list control LM(i) takes the place of
                     ' text box TB(i). It gets the same top, left and tab index, and TB(i) is
                     ' hidden. Slot i maps to list type Acc_OF(i+1), so slot 0 uses Acc_OF1.
-                    If NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).MaitainData = "Yes" Then
-                        If i = 0 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF1
-                        If i = 1 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF2
-                        If i = 2 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF3
-                        If i = 3 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF4
-                        If i = 4 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF5
-                        If i = 5 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF6
-                        If i = 6 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF7
-                        If i = 7 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF8
-                        If i = 8 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF9
-                        If i = 9 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF10
-                        If i = 10 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF11
-                        If i = 11 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF12
-                        If i = 12 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF13
-                        If i = 13 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF14
-                        If i = 14 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF15
-                        If i = 15 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF16
-                        If i = 16 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF17
-                        If i = 17 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF18
-                        If i = 18 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF19
-                        If i = 19 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF20
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).MaitainData = "Yes" Then
+                        If i = 0 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF1
+                        If i = 1 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF2
+                        If i = 2 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF3
+                        If i = 3 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF4
+                        If i = 4 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF5
+                        If i = 5 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF6
+                        If i = 6 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF7
+                        If i = 7 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF8
+                        If i = 8 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF9
+                        If i = 9 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF10
+                        If i = 10 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF11
+                        If i = 11 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF12
+                        If i = 12 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF13
+                        If i = 13 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF14
+                        If i = 14 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF15
+                        If i = 15 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF16
+                        If i = 16 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF17
+                        If i = 17 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF18
+                        If i = 18 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF19
+                        If i = 19 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF20
 
                         ' Each list control is named after its slot, for example "LM(3)" for slot
                         ' 3.
@@ -503,19 +503,19 @@ Partial Public Class frmAccount
 
                         ' Text fields use proper case and the full 305 width. Numeric and date
                         ' fields use 125, and yes/no fields use 22.
-                        If NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Type = "Text" Then
+                        If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type = "Text" Then
                             TB(i).TextBox1.Text = ""
-                            TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.ProperCase
+                            TB(i).TextLoadType = CybeVia.TextLoadType.ProperCase
                             TB(i).Width = 305
                         End If
                     End If
                     ' These type checks sit outside the list branch above. They also run for slots
                     ' shown as a list and set up the hidden text box behind it. Only the "Text"
                     ' setup is skipped for list slots.
-                    If NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Type = "Numeric" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type = "Numeric" Then
                         TB(i).TextBox1.Text = ""
-                        TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.NumbericDeci
-                        TB(i).TextDecimalLen = NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Deci
+                        TB(i).TextLoadType = CybeVia.TextLoadType.NumbericDeci
+                        TB(i).TextDecimalLen = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Deci
                         TB(i).Width = 125
 
                         ' The text was cleared just above, so this test always passes and the
@@ -526,17 +526,17 @@ Partial Public Class frmAccount
                         End If
                     End If
 
-                    If NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Type = "Yes/No" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type = "Yes/No" Then
                         TB(i).TextBox1.Text = ""
-                        TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.YesNo
+                        TB(i).TextLoadType = CybeVia.TextLoadType.YesNo
                         TB(i).Width = 22
                         If TB(i).TextBox1.Text = "" Then
                             TB(i).TextBox1.Text = "N"
                         End If
                     End If
-                    If NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Type = "Date" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type = "Date" Then
                         TB(i).TextBox1.Text = ""
-                        TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.DateText
+                        TB(i).TextLoadType = CybeVia.TextLoadType.DateText
                         TB(i).Width = 125
 
                         ' A date field starts at the date returned for the books-from date. Like
@@ -549,14 +549,14 @@ Partial Public Class frmAccount
                 Next i
                 ' List controls are brought to the front from the highest slot down. The last call
                 ' is for slot 0, so slot 0 ends up frontmost where controls overlap.
-                For lVal = NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
+                For lVal = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
                     LM(lVal - 1).BringToFront()
                 Next lVal
             End If
         ElseIf iRec = 2 Then
             ' The shared count is zeroed before loading the group's own layout. The fields below
             ' are then read from udtConfigOptFld_MasterConfig.
-            NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
 
             Call LoadConfigMastOptFld(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0))
 
@@ -568,26 +568,26 @@ Partial Public Class frmAccount
                     LB(i).Visible = True
                     TB(i).Visible = True
                     If udtConfigOptFld_MasterConfig(i).MaitainData = "Yes" Then
-                        If i = 0 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF1
-                        If i = 1 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF2
-                        If i = 2 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF3
-                        If i = 3 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF4
-                        If i = 4 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF5
-                        If i = 5 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF6
-                        If i = 6 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF7
-                        If i = 7 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF8
-                        If i = 8 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF9
-                        If i = 9 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF10
-                        If i = 10 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF11
-                        If i = 11 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF12
-                        If i = 12 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF13
-                        If i = 13 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF14
-                        If i = 14 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF15
-                        If i = 15 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF16
-                        If i = 16 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF17
-                        If i = 17 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF18
-                        If i = 18 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF19
-                        If i = 19 Then LM(i).ListLoadType = CmnconstantsmodIxdatix.ListLoadType.Acc_OF20
+                        If i = 0 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF1
+                        If i = 1 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF2
+                        If i = 2 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF3
+                        If i = 3 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF4
+                        If i = 4 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF5
+                        If i = 5 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF6
+                        If i = 6 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF7
+                        If i = 7 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF8
+                        If i = 8 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF9
+                        If i = 9 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF10
+                        If i = 10 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF11
+                        If i = 11 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF12
+                        If i = 12 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF13
+                        If i = 13 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF14
+                        If i = 14 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF15
+                        If i = 15 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF16
+                        If i = 16 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF17
+                        If i = 17 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF18
+                        If i = 18 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF19
+                        If i = 19 Then LM(i).ListLoadType = CybeVia.ListLoadType.Acc_OF20
 
                         LM(i).Name = "LM(" & i & ")"
                         LM(i).Visible = True
@@ -603,14 +603,14 @@ Partial Public Class frmAccount
                         Application.DoEvents()
                     Else
                         If udtConfigOptFld_MasterConfig(i).Type = "Text" Then
-                            TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.ProperCase
+                            TB(i).TextLoadType = CybeVia.TextLoadType.ProperCase
                             TB(i).TextBox1.Text = ""
                             TB(i).Width = 305
                         End If
                     End If
                     If udtConfigOptFld_MasterConfig(i).Type = "Numeric" Then
                         TB(i).TextBox1.Text = ""
-                        TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.NumbericDeci
+                        TB(i).TextLoadType = CybeVia.TextLoadType.NumbericDeci
                         TB(i).TextDecimalLen = udtConfigOptFld_MasterConfig(i).Deci
                         TB(i).Width = 125
                         If TB(i).TextBox1.Text = "" Then
@@ -620,7 +620,7 @@ Partial Public Class frmAccount
 
                     If udtConfigOptFld_MasterConfig(i).Type = "Yes/No" Then
                         TB(i).TextBox1.Text = ""
-                        TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.YesNo
+                        TB(i).TextLoadType = CybeVia.TextLoadType.YesNo
                         TB(i).Width = 22
                         If TB(i).TextBox1.Text = "" Then
                             TB(i).TextBox1.Text = "N"
@@ -628,7 +628,7 @@ Partial Public Class frmAccount
                     End If
                     If udtConfigOptFld_MasterConfig(i).Type = "Date" Then
                         TB(i).TextBox1.Text = ""
-                        TB(i).TextLoadType = CmnconstantsmodIxdatix.TextLoadType.DateText
+                        TB(i).TextLoadType = CybeVia.TextLoadType.DateText
                         TB(i).Width = 125
 
                         If TB(i).TextBox1.Text = "" Then
@@ -637,7 +637,7 @@ Partial Public Class frmAccount
                     End If
 
                 Next i
-                For lVal = NewGlobalConstant.ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
+                For lVal = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
                     LM(lVal - 1).BringToFront()
                 Next lVal
             End If

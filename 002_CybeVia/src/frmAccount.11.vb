@@ -469,6 +469,19 @@ Partial Public Class frmAccount
             Exit Sub
         End If
     End Sub
+    Private Sub txtRateDep1_Text_Change(sender As Object, e As EventArgs) Handles txtRateDep1.Text_Change
+        ' The annual rate has the same 0 to 100 limit as the half-year rate above.
+        If Val(txtRateDep1.TextBox1.Text) > 100 Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = " Not Greater than 100 ."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtRateDep1.TextBox1.Text = 0
+            txtRateDep1.Focus()
+        End If
+    End Sub
     ''' <summary>
     ''' Browsing is keyed on the name shown, not the code. A result of 0 means no earlier account,
     ''' and the current code is restored.

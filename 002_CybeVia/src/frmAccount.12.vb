@@ -191,21 +191,21 @@ Partial Public Class frmAccount
                 Next
             End If
             '***** Filling Sale Price In Textbox
-            If udtAccount.Parameter_SalePrice = 0 Then txtParameterSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
-            If udtAccount.Parameter_SalePrice = 1 Then txtParameterSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
-            If udtAccount.Parameter_SalePrice = 2 Then txtParameterSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
-            If udtAccount.Batch_SalePrice = 0 Then txtBatchSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1
-            If udtAccount.Batch_SalePrice = 1 Then txtBatchSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2
-            If udtAccount.Batch_SalePrice = 2 Then txtBatchSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3
-            If udtAccount.ItemSRNo_SalePrice = 0 Then txtSerialNoSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1
-            If udtAccount.ItemSRNo_SalePrice = 1 Then txtSerialNoSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2
-            If udtAccount.ItemSRNo_SalePrice = 2 Then txtSerialNoSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3
-            If udtAccount.MRP_SalePrice = 0 Then txtMRPSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1
-            If udtAccount.MRP_SalePrice = 1 Then txtMRPSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2
-            If udtAccount.MRP_SalePrice = 2 Then txtMRPSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3
-            If udtAccount.Bundle_SalePrice = 0 Then txtBundleSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
-            If udtAccount.Bundle_SalePrice = 1 Then txtBundleSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
-            If udtAccount.Bundle_SalePrice = 2 Then txtBundleSalePrice.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
+            If udtAccount.Parameter_SalePrice = 0 Then txtParameterSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+            If udtAccount.Parameter_SalePrice = 1 Then txtParameterSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+            If udtAccount.Parameter_SalePrice = 2 Then txtParameterSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
+            If udtAccount.Batch_SalePrice = 0 Then txtBatchSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1
+            If udtAccount.Batch_SalePrice = 1 Then txtBatchSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2
+            If udtAccount.Batch_SalePrice = 2 Then txtBatchSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3
+            If udtAccount.ItemSRNo_SalePrice = 0 Then txtSerialNoSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1
+            If udtAccount.ItemSRNo_SalePrice = 1 Then txtSerialNoSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2
+            If udtAccount.ItemSRNo_SalePrice = 2 Then txtSerialNoSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3
+            If udtAccount.MRP_SalePrice = 0 Then txtMRPSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1
+            If udtAccount.MRP_SalePrice = 1 Then txtMRPSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2
+            If udtAccount.MRP_SalePrice = 2 Then txtMRPSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3
+            If udtAccount.Bundle_SalePrice = 0 Then txtBundleSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            If udtAccount.Bundle_SalePrice = 1 Then txtBundleSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            If udtAccount.Bundle_SalePrice = 2 Then txtBundleSalePrice.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             'Filling Contact In Grid
 
             If IsArray(udtAccount.udtMasterMultiContactDetails) Then
@@ -225,7 +225,7 @@ Partial Public Class frmAccount
             txtName.TextBox1.Text = udtAccount.Name
             ' With auto alias on, a duplicated master gets a blank alias instead of the source
             ' account's alias.
-            If NewGlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+            If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
                 If Master_Duplicate = True Then
                     txtAlias.TextBox1.Text = ""
                 Else
@@ -243,17 +243,17 @@ Partial Public Class frmAccount
             ' alias for basis 1 and the print name for basis 2. This block must stay after those
             ' three textboxes are filled. The emptiness test trims the text, but the path uses the
             ' text untrimmed. For example, alias "A12" gives ImgAcFolder\A12.jpg.
-            If NewGlobalConstant.ConfAcctVij.EnableAccImage = True Then
+            If GlobalConstant.ConfAcctVij.EnableAccImage = True Then
                 Try
-                    If (NewGlobalConstant.ConfAcctVij.AccImageBasis = 0) And (Len(Trim(txtName.TextBox1.Text)) > 0) Then
+                    If (GlobalConstant.ConfAcctVij.AccImageBasis = 0) And (Len(Trim(txtName.TextBox1.Text)) > 0) Then
                         AccImage.Image = Bitmap.FromFile(ImgAcFolder + "\" + txtName.TextBox1.Text + ".jpg")
                     End If
 
-                    If (NewGlobalConstant.ConfAcctVij.AccImageBasis = 1) And (Len(Trim(txtAlias.TextBox1.Text)) > 0) Then
+                    If (GlobalConstant.ConfAcctVij.AccImageBasis = 1) And (Len(Trim(txtAlias.TextBox1.Text)) > 0) Then
                         AccImage.Image = Bitmap.FromFile(ImgAcFolder + "\" + txtAlias.TextBox1.Text + ".jpg")
                     End If
 
-                    If (NewGlobalConstant.ConfAcctVij.AccImageBasis = 2) And (Len(Trim(txtPrintName.TextBox1.Text)) > 0) Then
+                    If (GlobalConstant.ConfAcctVij.AccImageBasis = 2) And (Len(Trim(txtPrintName.TextBox1.Text)) > 0) Then
                         AccImage.Image = Bitmap.FromFile(ImgAcFolder + "\" + txtPrintName.TextBox1.Text + ".jpg")
                     End If
 
@@ -419,7 +419,7 @@ Partial Public Class frmAccount
             txtReverse.ListBox1.Text = udtAccount.ReverseCharge
             txtReverse.TextBox1.Text = txtReverse.ListBox1.Text
             '*********************************************************************
-            txtPurchaseDate.TextBox1.Text = Format(NewGlobalConstant.CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+            txtPurchaseDate.TextBox1.Text = Format(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             If Len(Trim(udtAccount.PurchaseDate)) > 0 Then txtPurchaseDate.TextBox1.Text = Format(CDate(udtAccount.PurchaseDate), "dd-MM-yyyy")
 
             'Bank Information
@@ -546,7 +546,7 @@ Partial Public Class frmAccount
             ' the loop moves on to the next slot.
             For k = 0 To 19
                 Try
-                    If NewGlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(k).MaitainData = "Yes" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(k).MaitainData = "Yes" Then
                         LM(k).TextBox1.Text = C_MS.MasterCode2Name(TB(k).TextBox1.Text)
                     End If
                 Catch ex As Exception
@@ -582,7 +582,7 @@ Partial Public Class frmAccount
             txtSpCalConfig.TextBox1.Text = MasterTrueFalse2YesNo(udtAccount.EnableSPCalConfig)
             ' When sale price from purchase price is off, the flag is forced to "N" before the
             ' check below. That check then always hides the config button.
-            If NewGlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = False Then
+            If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = False Then
                 Label59.Enabled = False
                 txtSpCalConfig.Visible = False
                 CmdSpCalConfig.Visible = False
@@ -613,7 +613,7 @@ Partial Public Class frmAccount
             Label58.Text = ""
 
             '*****************Master Approval*************************************
-            If NewGlobalConstant.ConfGeneralVij.EnableMasterApproval = True Then
+            If GlobalConstant.ConfGeneralVij.EnableMasterApproval = True Then
                 If udtAccount.UserStatus = 0 Or udtAccount.UserStatus = 1 Then
                     If udtAccount.ApprovalStatus = 1 Then
                         UserApproval = False
@@ -645,7 +645,7 @@ Partial Public Class frmAccount
         Label25.Text = "State " & C_MS.MasterState2StateCode(txtState.TextBox1.Text, 56)
 
         ' With bill-by-bill off, the account's flag is forced to "N" whatever was stored.
-        If NewGlobalConstant.ConfAcctVij.BillByBill = False Then
+        If GlobalConstant.ConfAcctVij.BillByBill = False Then
             lblBillByBill.Enabled = False
             txtBillByBill.TextBox1.Text = "N"
             txtBillByBill.Enabled = False
@@ -654,7 +654,7 @@ Partial Public Class frmAccount
             txtBillByBill.Enabled = True
         End If
         '*****************Multi Currency Configuration*************************************************
-        If NewGlobalConstant.ConfAcctVij.MultiCurrency = False Then
+        If GlobalConstant.ConfAcctVij.MultiCurrency = False Then
             lblMultiCurr.Enabled = False
             txtMultiCurrency.TextBox1.Text = "N"
             txtMultiCurrency.Visible = False
@@ -663,7 +663,7 @@ Partial Public Class frmAccount
             txtMultiCurrency.Visible = True
         End If
         '*****************Credit Limit Configuration***********************************************
-        If NewGlobalConstant.ConfAcctVij.CreditLimit = False Then
+        If GlobalConstant.ConfAcctVij.CreditLimit = False Then
             lblMaintCrLmt.Enabled = False
             lblMaxCrLmt.Enabled = False
             txtMaintainCr.TextBox1.Text = "N"
@@ -676,7 +676,7 @@ Partial Public Class frmAccount
         End If
         '******************Sales Man Broker Configuration***************************************
 
-        If NewGlobalConstant.ConfAcctVij.SalesManBroker = False Then
+        If GlobalConstant.ConfAcctVij.SalesManBroker = False Then
             lblSpcSalesMan.Enabled = False
             txtSpcSalesman.Visible = False
             lblDefComm.Enabled = False
@@ -728,7 +728,7 @@ Partial Public Class frmAccount
         ' TDS/TCS controls keep their earlier state. The controls are shown when any of the four
         ' TDS/TCS flags is on.
         If C_MS.getExpenseAccountGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Then
-            If NewGlobalConstant.CompanyInfoVij.EnableTDS = True Or NewGlobalConstant.CompanyInfoVij.EnableTCS = True Or NewGlobalConstant.ConfTDSTCSVij.EnableTDS = True Or NewGlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableTDS = True Or NewGlobalConstant.CompanyInfoIxdatix.EnableTCS = True Or GlobalConstant.ConfTDSTCSVij.EnableTDS = True Or GlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
                 lblTDS.Enabled = True
                 txtTDSTCSApplicable.Visible = True
                 If txtTDSTCSApplicable.TextBox1.Text = "Y" Then
@@ -742,7 +742,7 @@ Partial Public Class frmAccount
                 Button19.Visible = False
             End If
         ElseIf C_MS.getBillByBillAccountGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Then
-            If NewGlobalConstant.CompanyInfoVij.EnableTDS = True Or NewGlobalConstant.CompanyInfoVij.EnableTCS = True Or NewGlobalConstant.ConfTDSTCSVij.EnableTDS = True Or NewGlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableTDS = True Or NewGlobalConstant.CompanyInfoIxdatix.EnableTCS = True Or GlobalConstant.ConfTDSTCSVij.EnableTDS = True Or GlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
                 lblTDS.Enabled = True
                 txtTDSTCSApplicable.Visible = True
                 If txtTDSTCSApplicable.TextBox1.Text = "Y" Then
@@ -760,7 +760,7 @@ Partial Public Class frmAccount
 
         ' Targets apply only to sale/income groups when budgets are on. When the flag is not "Y",
         ' the config button is not hidden here and keeps its earlier visibility.
-        If NewGlobalConstant.ConfAcctVij.Budgets = True And C_MS.getSaleIncomeAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Then
+        If GlobalConstant.ConfAcctVij.Budgets = True And C_MS.getSaleIncomeAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Then
             Label74.Enabled = True
             txtDefTarget.Visible = True
             If txtDefTarget.TextBox1.Text = "Y" Then
@@ -774,7 +774,7 @@ Partial Public Class frmAccount
 
         ' Budgets apply only to purchase/expense groups, with the same rule: a flag other than "Y"
         ' leaves the button's visibility as it was.
-        If NewGlobalConstant.ConfAcctVij.Budgets = True And C_MS.getPurExpAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Then
+        If GlobalConstant.ConfAcctVij.Budgets = True And C_MS.getPurExpAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Then
             Label62.Enabled = True
             txtDefineBudget.Visible = True
             If txtDefineBudget.TextBox1.Text = "Y" Then
@@ -791,7 +791,7 @@ Partial Public Class frmAccount
         ' purchase/expense group. The default cost centre account is shown only when its own flag
         ' is "Y".
         If txtAllocateAmt.TextBox1.Text = "Y" Then
-            If NewGlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = False Then
+            If GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = False Then
                 If (C_MS.getSaleIncomeAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True Or C_MS.getPurExpAccGrp(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0)) = True) Then
                     Label72.Enabled = True
                     txtCostCentre.Visible = True
@@ -838,7 +838,7 @@ Partial Public Class frmAccount
 
         ' The companies-act depreciation fields need both the exact "Fixed Assets" group and the
         ' company setting.
-        If txtGrpName.TextBox1.Text = "Fixed Assets" And NewGlobalConstant.ConfAcctVij.CompanyActDeprecition = True Then
+        If txtGrpName.TextBox1.Text = "Fixed Assets" And GlobalConstant.ConfAcctVij.CompanyActDeprecition = True Then
             lblComAct.Enabled = True
             txtCompAct.Visible = True
             Label38.Enabled = True
@@ -869,7 +869,7 @@ Partial Public Class frmAccount
         ' The label reads "(Added By - user date ; Modify By - user date)". Added By is the
         ' earliest method-1 checklist row for this master, and Modify By is the latest method-2
         ' row.
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             RSCheckListDetail = New ADODB.Recordset
@@ -996,7 +996,7 @@ Partial Public Class frmAccount
         End If
 
         '**********************Item Select According To Category
-        If NewGlobalConstant.ConfInventoryVij.ItemAddCategory = False Then
+        If GlobalConstant.ConfInventoryVij.ItemAddCategory = False Then
             Label60.Enabled = False
             txtEnableItemCategory.Visible = False
             txtItemCategory.Visible = False

@@ -13,7 +13,7 @@ Partial Public Class frmAccount
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         ' The picture picker opens only when account images are enabled in configuration.
         ' Otherwise a warning is shown and focus moves on.
-        If NewGlobalConstant.ConfAcctIxdatix.EnableAccImage = True Then
+        If GlobalConstant.ConfAcctVij.EnableAccImage = True Then
 
             Dim fd As OpenFileDialog = New OpenFileDialog
             Dim strFileName As String
@@ -27,13 +27,13 @@ Partial Public Class frmAccount
             ' This sets the name-based default first, so a basis value other than 0, 1 or 2 still
             ' gets a file name.
             strFileName = ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg"
-            If NewGlobalConstant.ConfAcctIxdatix.AccImageBasis = 0 Then
+            If GlobalConstant.ConfAcctVij.AccImageBasis = 0 Then
                 strFileName = ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg"
             End If
-            If NewGlobalConstant.ConfAcctIxdatix.AccImageBasis = 1 Then
+            If GlobalConstant.ConfAcctVij.AccImageBasis = 1 Then
                 strFileName = ImgAcFolder & "\" & txtAlias.TextBox1.Text & ".jpg"
             End If
-            If NewGlobalConstant.ConfAcctIxdatix.AccImageBasis = 2 Then
+            If GlobalConstant.ConfAcctVij.AccImageBasis = 2 Then
                 strFileName = ImgAcFolder & "\" & txtPrintName.TextBox1.Text & ".jpg"
             End If
 
@@ -397,7 +397,7 @@ Partial Public Class frmAccount
                 frmMultiCurrency.LimitSaleDays = CInt(txtCrSaleDays.TextBox1.Text)
                 frmMultiCurrency.LimitPurDays = CInt(txtCrDaysPur.TextBox1.Text)
                 frmMultiCurrency.tmpItmGrpNatureDC = txtOpDrCr.TextBox1.Text
-                frmMultiCurrency.MasterAccountSaleman = NewGlobalConstant.ConfAcctIxdatix.SalesManBroker
+                frmMultiCurrency.MasterAccountSaleman = GlobalConstant.ConfAcctVij.SalesManBroker
                 frmMultiCurrency.tmpAccount = txtName.TextBox1.Text
                 ' The multi-currency dialog receives this account's code, so it edits the settings
                 ' of the account being edited.

@@ -448,10 +448,10 @@ Partial Class frmAccount
         '
         txtGrpName.BlockMasterType_CodeAllocate = CType(0, Long)
         txtGrpName.ListBinMC_CodeAllocate = CType(201, Long)
-        txtGrpName.ListLoadType = VB9_TO_VB.ListLoadType.AccountGrp
+        txtGrpName.ListLoadType = CybeVia.ListLoadType.AccountGrp
         txtGrpName.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtGrpName.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtGrpName.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtGrpName.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtGrpName.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtGrpName.Location = New System.Drawing.Point(107, 120)
         txtGrpName.Margin = New System.Windows.Forms.Padding(4)
         txtGrpName.Name = "txtGrpName"
@@ -461,121 +461,121 @@ Partial Class frmAccount
         txtGrpName.TextGridListName = ""
         txtGrpName.TextListBefore = ""
         txtGrpName.TextListHeight = 114
-        txtGrpName.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtGrpName.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtGrpName.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtGrpName.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtTaxType
         '
         txtTaxType.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        txtTaxType.ListLoadType = VB9_TO_VB.ListLoadType.AccDealerType
+        txtTaxType.ListLoadType = CybeVia.ListLoadType.AccDealerType
         txtTaxType.Location = New System.Drawing.Point(107, 147)
         txtTaxType.Name = "txtTaxType"
         txtTaxType.Size = New System.Drawing.Size(208, 27)
         txtTaxType.TabIndex = 4
         txtTaxType.TextControl = ""
-        txtTaxType.TextListDefLocke = VB9_TO_VB.KPListDefault.TextListDefLock.LockFalse
+        txtTaxType.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         txtTaxType.TextListHeight = 114
         txtTaxType.Visible = False
         '
         'txtPrvDrCr
         '
-        txtPrvDrCr.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtPrvDrCr.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtPrvDrCr.Enabled = False
         txtPrvDrCr.Location = New System.Drawing.Point(855, 147)
         txtPrvDrCr.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         txtPrvDrCr.Name = "txtPrvDrCr"
         txtPrvDrCr.Size = New System.Drawing.Size(52, 26)
         txtPrvDrCr.TabIndex = 14
-        txtPrvDrCr.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtPrvDrCr.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtPrvDrCr.TextControl = "D"
         txtPrvDrCr.TextDecimalLen = 2
-        txtPrvDrCr.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtPrvDrCr.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtPrvDrCr.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtPrvDrCr.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtPrvDrCr.TextLoadType = VB9_TO_VB.TextLoadType.DrCr
-        txtPrvDrCr.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtPrvDrCr.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtPrvDrCr.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtPrvDrCr.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtPrvDrCr.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtPrvDrCr.TextLoadType = CybeVia.TextLoadType.DrCr
+        txtPrvDrCr.TextLocked = CybeVia.TextLocked.LockFalse
         txtPrvDrCr.TextMaxLength = 0
         txtPrvDrCr.TextPasswordChar = Nothing
         '
         'txtOpDrCr
         '
-        txtOpDrCr.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtOpDrCr.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtOpDrCr.Location = New System.Drawing.Point(855, 120)
         txtOpDrCr.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         txtOpDrCr.Name = "txtOpDrCr"
         txtOpDrCr.Size = New System.Drawing.Size(52, 29)
         txtOpDrCr.TabIndex = 12
-        txtOpDrCr.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtOpDrCr.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtOpDrCr.TextControl = "D"
         txtOpDrCr.TextDecimalLen = 2
-        txtOpDrCr.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtOpDrCr.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtOpDrCr.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtOpDrCr.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtOpDrCr.TextLoadType = VB9_TO_VB.TextLoadType.DrCr
-        txtOpDrCr.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtOpDrCr.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtOpDrCr.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtOpDrCr.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtOpDrCr.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtOpDrCr.TextLoadType = CybeVia.TextLoadType.DrCr
+        txtOpDrCr.TextLocked = CybeVia.TextLocked.LockFalse
         txtOpDrCr.TextMaxLength = 0
         txtOpDrCr.TextPasswordChar = Nothing
         '
         'txtPrvYrBal
         '
-        txtPrvYrBal.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtPrvYrBal.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtPrvYrBal.Enabled = False
         txtPrvYrBal.Location = New System.Drawing.Point(631, 147)
         txtPrvYrBal.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         txtPrvYrBal.Name = "txtPrvYrBal"
         txtPrvYrBal.Size = New System.Drawing.Size(123, 23)
         txtPrvYrBal.TabIndex = 13
-        txtPrvYrBal.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtPrvYrBal.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtPrvYrBal.TextControl = "0.00"
         txtPrvYrBal.TextDecimalLen = 2
-        txtPrvYrBal.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtPrvYrBal.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtPrvYrBal.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtPrvYrBal.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericCurrency
-        txtPrvYrBal.TextLoadType = VB9_TO_VB.TextLoadType.NumbericDeci
-        txtPrvYrBal.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtPrvYrBal.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtPrvYrBal.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtPrvYrBal.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtPrvYrBal.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericCurrency
+        txtPrvYrBal.TextLoadType = CybeVia.TextLoadType.NumbericDeci
+        txtPrvYrBal.TextLocked = CybeVia.TextLocked.LockFalse
         txtPrvYrBal.TextMaxLength = 0
         txtPrvYrBal.TextPasswordChar = Nothing
         '
         'txtOpnBal
         '
-        txtOpnBal.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtOpnBal.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtOpnBal.Location = New System.Drawing.Point(631, 120)
         txtOpnBal.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         txtOpnBal.Name = "txtOpnBal"
         txtOpnBal.Size = New System.Drawing.Size(123, 22)
         txtOpnBal.TabIndex = 11
-        txtOpnBal.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtOpnBal.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtOpnBal.TextControl = "0.00"
         txtOpnBal.TextDecimalLen = 2
-        txtOpnBal.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtOpnBal.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtOpnBal.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtOpnBal.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericCurrency
-        txtOpnBal.TextLoadType = VB9_TO_VB.TextLoadType.NumbericDeci
-        txtOpnBal.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtOpnBal.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtOpnBal.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtOpnBal.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtOpnBal.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericCurrency
+        txtOpnBal.TextLoadType = CybeVia.TextLoadType.NumbericDeci
+        txtOpnBal.TextLocked = CybeVia.TextLocked.LockFalse
         txtOpnBal.TextMaxLength = 0
         txtOpnBal.TextPasswordChar = Nothing
         '
         'txtDateofAnniversary
         '
-        txtDateofAnniversary.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtDateofAnniversary.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtDateofAnniversary.Location = New System.Drawing.Point(290, 320)
         txtDateofAnniversary.Margin = New System.Windows.Forms.Padding(4)
         txtDateofAnniversary.Name = "txtDateofAnniversary"
         txtDateofAnniversary.Size = New System.Drawing.Size(138, 33)
         txtDateofAnniversary.TabIndex = 48
-        txtDateofAnniversary.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtDateofAnniversary.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtDateofAnniversary.TextControl = "04-01-2018"
         txtDateofAnniversary.TextDecimalLen = 2
-        txtDateofAnniversary.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtDateofAnniversary.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateAnyYear
-        txtDateofAnniversary.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtDateofAnniversary.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtDateofAnniversary.TextLoadType = VB9_TO_VB.TextLoadType.DateText
-        txtDateofAnniversary.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtDateofAnniversary.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtDateofAnniversary.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateAnyYear
+        txtDateofAnniversary.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtDateofAnniversary.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtDateofAnniversary.TextLoadType = CybeVia.TextLoadType.DateText
+        txtDateofAnniversary.TextLocked = CybeVia.TextLocked.LockFalse
         txtDateofAnniversary.TextMaxLength = 0
         txtDateofAnniversary.TextPasswordChar = Nothing
         txtDateofAnniversary.Visible = False
@@ -584,10 +584,10 @@ Partial Class frmAccount
         '
         txtTransport.BlockMasterType_CodeAllocate = CType(0, Long)
         txtTransport.ListBinMC_CodeAllocate = CType(201, Long)
-        txtTransport.ListLoadType = VB9_TO_VB.ListLoadType.Transport
+        txtTransport.ListLoadType = CybeVia.ListLoadType.Transport
         txtTransport.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtTransport.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtTransport.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtTransport.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtTransport.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtTransport.Location = New System.Drawing.Point(101, 250)
         txtTransport.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtTransport.Name = "txtTransport"
@@ -597,26 +597,26 @@ Partial Class frmAccount
         txtTransport.TextGridListName = ""
         txtTransport.TextListBefore = ""
         txtTransport.TextListHeight = 114
-        txtTransport.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtTransport.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtTransport.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtTransport.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtDate
         '
-        txtDate.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtDate.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtDate.Location = New System.Drawing.Point(290, 295)
         txtDate.Margin = New System.Windows.Forms.Padding(4)
         txtDate.Name = "txtDate"
         txtDate.Size = New System.Drawing.Size(138, 25)
         txtDate.TabIndex = 46
-        txtDate.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtDate.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtDate.TextControl = "04-01-2018"
         txtDate.TextDecimalLen = 2
-        txtDate.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtDate.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateAnyYear
-        txtDate.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtDate.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtDate.TextLoadType = VB9_TO_VB.TextLoadType.DateText
-        txtDate.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtDate.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtDate.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateAnyYear
+        txtDate.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtDate.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtDate.TextLoadType = CybeVia.TextLoadType.DateText
+        txtDate.TextLocked = CybeVia.TextLocked.LockFalse
         txtDate.TextMaxLength = 0
         txtDate.TextPasswordChar = Nothing
         txtDate.Visible = False
@@ -624,92 +624,92 @@ Partial Class frmAccount
         'txtMode
         '
         txtMode.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        txtMode.ListLoadType = VB9_TO_VB.ListLoadType.AccDealerType
+        txtMode.ListLoadType = CybeVia.ListLoadType.AccDealerType
         txtMode.Location = New System.Drawing.Point(858, 250)
         txtMode.Name = "txtMode"
         txtMode.Size = New System.Drawing.Size(124, 27)
         txtMode.TabIndex = 44
         txtMode.TextControl = "Road"
-        txtMode.TextListDefLocke = VB9_TO_VB.KPListDefault.TextListDefLock.LockFalse
+        txtMode.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         txtMode.TextListHeight = 114
         '
         'txtSpcDateOfAnniversery
         '
-        txtSpcDateOfAnniversery.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtSpcDateOfAnniversery.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtSpcDateOfAnniversery.Location = New System.Drawing.Point(226, 320)
         txtSpcDateOfAnniversery.Margin = New System.Windows.Forms.Padding(4)
         txtSpcDateOfAnniversery.Name = "txtSpcDateOfAnniversery"
         txtSpcDateOfAnniversery.Size = New System.Drawing.Size(26, 29)
         txtSpcDateOfAnniversery.TabIndex = 47
-        txtSpcDateOfAnniversery.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtSpcDateOfAnniversery.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtSpcDateOfAnniversery.TextControl = "N"
         txtSpcDateOfAnniversery.TextDecimalLen = 1
-        txtSpcDateOfAnniversery.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtSpcDateOfAnniversery.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtSpcDateOfAnniversery.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtSpcDateOfAnniversery.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtSpcDateOfAnniversery.TextLoadType = VB9_TO_VB.TextLoadType.YesNo
-        txtSpcDateOfAnniversery.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtSpcDateOfAnniversery.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtSpcDateOfAnniversery.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtSpcDateOfAnniversery.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtSpcDateOfAnniversery.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtSpcDateOfAnniversery.TextLoadType = CybeVia.TextLoadType.YesNo
+        txtSpcDateOfAnniversery.TextLocked = CybeVia.TextLocked.LockFalse
         txtSpcDateOfAnniversery.TextMaxLength = 50
         txtSpcDateOfAnniversery.TextPasswordChar = Nothing
         '
         'txtDistance
         '
-        txtDistance.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtDistance.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtDistance.Location = New System.Drawing.Point(780, 250)
         txtDistance.Margin = New System.Windows.Forms.Padding(2)
         txtDistance.Name = "txtDistance"
         txtDistance.Size = New System.Drawing.Size(36, 29)
         txtDistance.TabIndex = 43
-        txtDistance.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtDistance.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtDistance.TextControl = ""
         txtDistance.TextDecimalLen = 2
-        txtDistance.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtDistance.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtDistance.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtDistance.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtDistance.TextLoadType = VB9_TO_VB.TextLoadType.NormalCase
-        txtDistance.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtDistance.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtDistance.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtDistance.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtDistance.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtDistance.TextLoadType = CybeVia.TextLoadType.NormalCase
+        txtDistance.TextLocked = CybeVia.TextLocked.LockFalse
         txtDistance.TextMaxLength = 0
         txtDistance.TextPasswordChar = Nothing
         '
         'txtSpcDateOfBirth
         '
-        txtSpcDateOfBirth.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtSpcDateOfBirth.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtSpcDateOfBirth.Location = New System.Drawing.Point(226, 295)
         txtSpcDateOfBirth.Margin = New System.Windows.Forms.Padding(4)
         txtSpcDateOfBirth.Name = "txtSpcDateOfBirth"
         txtSpcDateOfBirth.Size = New System.Drawing.Size(26, 29)
         txtSpcDateOfBirth.TabIndex = 45
-        txtSpcDateOfBirth.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtSpcDateOfBirth.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtSpcDateOfBirth.TextControl = "N"
         txtSpcDateOfBirth.TextDecimalLen = 1
-        txtSpcDateOfBirth.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtSpcDateOfBirth.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtSpcDateOfBirth.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtSpcDateOfBirth.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtSpcDateOfBirth.TextLoadType = VB9_TO_VB.TextLoadType.YesNo
-        txtSpcDateOfBirth.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtSpcDateOfBirth.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtSpcDateOfBirth.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtSpcDateOfBirth.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtSpcDateOfBirth.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtSpcDateOfBirth.TextLoadType = CybeVia.TextLoadType.YesNo
+        txtSpcDateOfBirth.TextLocked = CybeVia.TextLocked.LockFalse
         txtSpcDateOfBirth.TextMaxLength = 50
         txtSpcDateOfBirth.TextPasswordChar = Nothing
         '
         'txtPinCode
         '
-        txtPinCode.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtPinCode.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtPinCode.Location = New System.Drawing.Point(620, 250)
         txtPinCode.Margin = New System.Windows.Forms.Padding(2)
         txtPinCode.Name = "txtPinCode"
         txtPinCode.Size = New System.Drawing.Size(100, 25)
         txtPinCode.TabIndex = 42
-        txtPinCode.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtPinCode.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtPinCode.TextControl = ""
         txtPinCode.TextDecimalLen = 2
-        txtPinCode.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtPinCode.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtPinCode.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtPinCode.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtPinCode.TextLoadType = VB9_TO_VB.TextLoadType.NormalCase
-        txtPinCode.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtPinCode.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtPinCode.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtPinCode.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtPinCode.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtPinCode.TextLoadType = CybeVia.TextLoadType.NormalCase
+        txtPinCode.TextLocked = CybeVia.TextLocked.LockFalse
         txtPinCode.TextMaxLength = 0
         txtPinCode.TextPasswordChar = Nothing
         '
@@ -717,10 +717,10 @@ Partial Class frmAccount
         '
         txtAltAddCity.BlockMasterType_CodeAllocate = CType(0, Long)
         txtAltAddCity.ListBinMC_CodeAllocate = CType(201, Long)
-        txtAltAddCity.ListLoadType = VB9_TO_VB.ListLoadType.City
+        txtAltAddCity.ListLoadType = CybeVia.ListLoadType.City
         txtAltAddCity.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtAltAddCity.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtAltAddCity.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtAltAddCity.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtAltAddCity.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtAltAddCity.Location = New System.Drawing.Point(549, 110)
         txtAltAddCity.Margin = New System.Windows.Forms.Padding(2, 6, 2, 6)
         txtAltAddCity.Name = "txtAltAddCity"
@@ -730,17 +730,17 @@ Partial Class frmAccount
         txtAltAddCity.TextGridListName = ""
         txtAltAddCity.TextListBefore = ""
         txtAltAddCity.TextListHeight = 114
-        txtAltAddCity.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAltAddCity.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtAltAddCity.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAltAddCity.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtAddCity
         '
         txtAddCity.BlockMasterType_CodeAllocate = CType(0, Long)
         txtAddCity.ListBinMC_CodeAllocate = CType(201, Long)
-        txtAddCity.ListLoadType = VB9_TO_VB.ListLoadType.City
+        txtAddCity.ListLoadType = CybeVia.ListLoadType.City
         txtAddCity.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtAddCity.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtAddCity.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtAddCity.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtAddCity.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtAddCity.Location = New System.Drawing.Point(117, 110)
         txtAddCity.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtAddCity.Name = "txtAddCity"
@@ -750,17 +750,17 @@ Partial Class frmAccount
         txtAddCity.TextGridListName = ""
         txtAddCity.TextListBefore = ""
         txtAddCity.TextListHeight = 114
-        txtAddCity.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAddCity.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtAddCity.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAddCity.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtState
         '
         txtState.BlockMasterType_CodeAllocate = CType(0, Long)
         txtState.ListBinMC_CodeAllocate = CType(201, Long)
-        txtState.ListLoadType = VB9_TO_VB.ListLoadType.State
+        txtState.ListLoadType = CybeVia.ListLoadType.State
         txtState.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtState.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtState.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtState.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtState.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtState.Location = New System.Drawing.Point(317, 110)
         txtState.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
         txtState.Name = "txtState"
@@ -770,17 +770,17 @@ Partial Class frmAccount
         txtState.TextGridListName = ""
         txtState.TextListBefore = ""
         txtState.TextListHeight = 114
-        txtState.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtState.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtState.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtState.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtAltCountry
         '
         txtAltCountry.BlockMasterType_CodeAllocate = CType(0, Long)
         txtAltCountry.ListBinMC_CodeAllocate = CType(201, Long)
-        txtAltCountry.ListLoadType = VB9_TO_VB.ListLoadType.Country
+        txtAltCountry.ListLoadType = CybeVia.ListLoadType.Country
         txtAltCountry.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtAltCountry.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtAltCountry.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtAltCountry.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtAltCountry.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtAltCountry.Location = New System.Drawing.Point(549, 135)
         txtAltCountry.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtAltCountry.Name = "txtAltCountry"
@@ -790,17 +790,17 @@ Partial Class frmAccount
         txtAltCountry.TextGridListName = ""
         txtAltCountry.TextListBefore = ""
         txtAltCountry.TextListHeight = 114
-        txtAltCountry.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAltCountry.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtAltCountry.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAltCountry.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtAltState
         '
         txtAltState.BlockMasterType_CodeAllocate = CType(0, Long)
         txtAltState.ListBinMC_CodeAllocate = CType(201, Long)
-        txtAltState.ListLoadType = VB9_TO_VB.ListLoadType.State
+        txtAltState.ListLoadType = CybeVia.ListLoadType.State
         txtAltState.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtAltState.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtAltState.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtAltState.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtAltState.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtAltState.Location = New System.Drawing.Point(752, 110)
         txtAltState.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtAltState.Name = "txtAltState"
@@ -810,66 +810,66 @@ Partial Class frmAccount
         txtAltState.TextGridListName = ""
         txtAltState.TextListBefore = ""
         txtAltState.TextListHeight = 114
-        txtAltState.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAltState.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtAltState.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAltState.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtAltEmail
         '
-        txtAltEmail.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtAltEmail.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtAltEmail.Location = New System.Drawing.Point(549, 185)
         txtAltEmail.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtAltEmail.Name = "txtAltEmail"
         txtAltEmail.Size = New System.Drawing.Size(335, 25)
         txtAltEmail.TabIndex = 37
-        txtAltEmail.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtAltEmail.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtAltEmail.TextControl = ""
         txtAltEmail.TextDecimalLen = 2
-        txtAltEmail.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAltEmail.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtAltEmail.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtAltEmail.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtAltEmail.TextLoadType = VB9_TO_VB.TextLoadType.LowerCase
-        txtAltEmail.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtAltEmail.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAltEmail.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtAltEmail.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtAltEmail.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtAltEmail.TextLoadType = CybeVia.TextLoadType.LowerCase
+        txtAltEmail.TextLocked = CybeVia.TextLocked.LockFalse
         txtAltEmail.TextMaxLength = 80
         txtAltEmail.TextPasswordChar = Nothing
         '
         'txtAltWebSite
         '
-        txtAltWebSite.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtAltWebSite.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtAltWebSite.Location = New System.Drawing.Point(754, 210)
         txtAltWebSite.Margin = New System.Windows.Forms.Padding(5)
         txtAltWebSite.Name = "txtAltWebSite"
         txtAltWebSite.Size = New System.Drawing.Size(132, 25)
         txtAltWebSite.TabIndex = 39
-        txtAltWebSite.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtAltWebSite.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtAltWebSite.TextControl = ""
         txtAltWebSite.TextDecimalLen = 2
-        txtAltWebSite.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAltWebSite.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtAltWebSite.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtAltWebSite.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtAltWebSite.TextLoadType = VB9_TO_VB.TextLoadType.LowerCase
-        txtAltWebSite.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtAltWebSite.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAltWebSite.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtAltWebSite.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtAltWebSite.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtAltWebSite.TextLoadType = CybeVia.TextLoadType.LowerCase
+        txtAltWebSite.TextLocked = CybeVia.TextLocked.LockFalse
         txtAltWebSite.TextMaxLength = 40
         txtAltWebSite.TextPasswordChar = Nothing
         '
         'txtStation
         '
-        txtStation.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtStation.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtStation.Location = New System.Drawing.Point(400, 250)
         txtStation.Margin = New System.Windows.Forms.Padding(4)
         txtStation.Name = "txtStation"
         txtStation.Size = New System.Drawing.Size(151, 25)
         txtStation.TabIndex = 41
-        txtStation.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtStation.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtStation.TextControl = ""
         txtStation.TextDecimalLen = 2
-        txtStation.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtStation.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtStation.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtStation.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtStation.TextLoadType = VB9_TO_VB.TextLoadType.ProperCase
-        txtStation.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtStation.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtStation.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtStation.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtStation.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtStation.TextLoadType = CybeVia.TextLoadType.ProperCase
+        txtStation.TextLocked = CybeVia.TextLocked.LockFalse
         txtStation.TextMaxLength = 25
         txtStation.TextPasswordChar = Nothing
         '
@@ -877,10 +877,10 @@ Partial Class frmAccount
         '
         txtCountry.BlockMasterType_CodeAllocate = CType(0, Long)
         txtCountry.ListBinMC_CodeAllocate = CType(201, Long)
-        txtCountry.ListLoadType = VB9_TO_VB.ListLoadType.Country
+        txtCountry.ListLoadType = CybeVia.ListLoadType.Country
         txtCountry.ListParameterGrpCode_CodeAllocate = CType(-1, Long)
-        txtCountry.ListTextCategoryType = VB9_TO_VB.TextCategoryType.Category1
-        txtCountry.ListTextSeriesType = VB9_TO_VB.TextSeriesType.AllSeries
+        txtCountry.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        txtCountry.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         txtCountry.Location = New System.Drawing.Point(117, 135)
         txtCountry.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
         txtCountry.Name = "txtCountry"
@@ -890,178 +890,178 @@ Partial Class frmAccount
         txtCountry.TextGridListName = ""
         txtCountry.TextListBefore = ""
         txtCountry.TextListHeight = 114
-        txtCountry.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtCountry.TextListValid = VB9_TO_VB.TextListValid.ValidTrue
+        txtCountry.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtCountry.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtTeleNo
         '
-        txtTeleNo.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtTeleNo.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtTeleNo.Location = New System.Drawing.Point(317, 135)
         txtTeleNo.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
         txtTeleNo.Name = "txtTeleNo"
         txtTeleNo.Size = New System.Drawing.Size(134, 22)
         txtTeleNo.TabIndex = 21
-        txtTeleNo.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtTeleNo.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtTeleNo.TextControl = ""
         txtTeleNo.TextDecimalLen = 2
-        txtTeleNo.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtTeleNo.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtTeleNo.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtTeleNo.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtTeleNo.TextLoadType = VB9_TO_VB.TextLoadType.ProperCase
-        txtTeleNo.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtTeleNo.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtTeleNo.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtTeleNo.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtTeleNo.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtTeleNo.TextLoadType = CybeVia.TextLoadType.ProperCase
+        txtTeleNo.TextLocked = CybeVia.TextLocked.LockFalse
         txtTeleNo.TextMaxLength = 50
         txtTeleNo.TextPasswordChar = Nothing
         '
         'txtContactPerson
         '
-        txtContactPerson.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtContactPerson.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtContactPerson.Location = New System.Drawing.Point(117, 160)
         txtContactPerson.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
         txtContactPerson.Name = "txtContactPerson"
         txtContactPerson.Size = New System.Drawing.Size(146, 22)
         txtContactPerson.TabIndex = 22
-        txtContactPerson.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtContactPerson.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtContactPerson.TextControl = ""
         txtContactPerson.TextDecimalLen = 2
-        txtContactPerson.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtContactPerson.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtContactPerson.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtContactPerson.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtContactPerson.TextLoadType = VB9_TO_VB.TextLoadType.ProperCase
-        txtContactPerson.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtContactPerson.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtContactPerson.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtContactPerson.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtContactPerson.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtContactPerson.TextLoadType = CybeVia.TextLoadType.ProperCase
+        txtContactPerson.TextLocked = CybeVia.TextLocked.LockFalse
         txtContactPerson.TextMaxLength = 50
         txtContactPerson.TextPasswordChar = Nothing
         '
         'txtMob1
         '
-        txtMob1.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtMob1.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtMob1.Location = New System.Drawing.Point(317, 160)
         txtMob1.Margin = New System.Windows.Forms.Padding(4)
         txtMob1.Name = "txtMob1"
         txtMob1.Size = New System.Drawing.Size(134, 22)
         txtMob1.TabIndex = 23
-        txtMob1.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtMob1.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtMob1.TextControl = ""
         txtMob1.TextDecimalLen = 2
-        txtMob1.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtMob1.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtMob1.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtMob1.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtMob1.TextLoadType = VB9_TO_VB.TextLoadType.NormalCase
-        txtMob1.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtMob1.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtMob1.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtMob1.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtMob1.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtMob1.TextLoadType = CybeVia.TextLoadType.NormalCase
+        txtMob1.TextLocked = CybeVia.TextLocked.LockFalse
         txtMob1.TextMaxLength = 50
         txtMob1.TextPasswordChar = Nothing
         '
         'txtEmail
         '
-        txtEmail.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtEmail.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtEmail.Location = New System.Drawing.Point(117, 185)
         txtEmail.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
         txtEmail.Name = "txtEmail"
         txtEmail.Size = New System.Drawing.Size(333, 22)
         txtEmail.TabIndex = 24
-        txtEmail.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtEmail.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtEmail.TextControl = ""
         txtEmail.TextDecimalLen = 2
-        txtEmail.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtEmail.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtEmail.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtEmail.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtEmail.TextLoadType = VB9_TO_VB.TextLoadType.LowerCase
-        txtEmail.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtEmail.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtEmail.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtEmail.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtEmail.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtEmail.TextLoadType = CybeVia.TextLoadType.LowerCase
+        txtEmail.TextLocked = CybeVia.TextLocked.LockFalse
         txtEmail.TextMaxLength = 80
         txtEmail.TextPasswordChar = Nothing
         '
         'txtWhatsappNo
         '
-        txtWhatsappNo.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtWhatsappNo.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtWhatsappNo.Location = New System.Drawing.Point(117, 210)
         txtWhatsappNo.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
         txtWhatsappNo.Name = "txtWhatsappNo"
         txtWhatsappNo.Size = New System.Drawing.Size(146, 22)
         txtWhatsappNo.TabIndex = 25
-        txtWhatsappNo.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtWhatsappNo.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtWhatsappNo.TextControl = ""
         txtWhatsappNo.TextDecimalLen = 2
-        txtWhatsappNo.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtWhatsappNo.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtWhatsappNo.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtWhatsappNo.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtWhatsappNo.TextLoadType = VB9_TO_VB.TextLoadType.NormalCase
-        txtWhatsappNo.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtWhatsappNo.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtWhatsappNo.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtWhatsappNo.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtWhatsappNo.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtWhatsappNo.TextLoadType = CybeVia.TextLoadType.NormalCase
+        txtWhatsappNo.TextLocked = CybeVia.TextLocked.LockFalse
         txtWhatsappNo.TextMaxLength = 40
         txtWhatsappNo.TextPasswordChar = Nothing
         '
         'txtWebSite
         '
-        txtWebSite.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtWebSite.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtWebSite.Location = New System.Drawing.Point(317, 210)
         txtWebSite.Margin = New System.Windows.Forms.Padding(4)
         txtWebSite.Name = "txtWebSite"
         txtWebSite.Size = New System.Drawing.Size(134, 22)
         txtWebSite.TabIndex = 26
-        txtWebSite.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtWebSite.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtWebSite.TextControl = ""
         txtWebSite.TextDecimalLen = 2
-        txtWebSite.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtWebSite.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtWebSite.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtWebSite.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtWebSite.TextLoadType = VB9_TO_VB.TextLoadType.LowerCase
-        txtWebSite.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtWebSite.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtWebSite.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtWebSite.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtWebSite.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtWebSite.TextLoadType = CybeVia.TextLoadType.LowerCase
+        txtWebSite.TextLocked = CybeVia.TextLocked.LockFalse
         txtWebSite.TextMaxLength = 40
         txtWebSite.TextPasswordChar = Nothing
         '
         'txtAltWhatsappNo
         '
-        txtAltWhatsappNo.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtAltWhatsappNo.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtAltWhatsappNo.Location = New System.Drawing.Point(549, 210)
         txtAltWhatsappNo.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtAltWhatsappNo.Name = "txtAltWhatsappNo"
         txtAltWhatsappNo.Size = New System.Drawing.Size(145, 25)
         txtAltWhatsappNo.TabIndex = 38
-        txtAltWhatsappNo.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtAltWhatsappNo.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtAltWhatsappNo.TextControl = ""
         txtAltWhatsappNo.TextDecimalLen = 2
-        txtAltWhatsappNo.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtAltWhatsappNo.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtAltWhatsappNo.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtAltWhatsappNo.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtAltWhatsappNo.TextLoadType = VB9_TO_VB.TextLoadType.NormalCase
-        txtAltWhatsappNo.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtAltWhatsappNo.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtAltWhatsappNo.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtAltWhatsappNo.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtAltWhatsappNo.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtAltWhatsappNo.TextLoadType = CybeVia.TextLoadType.NormalCase
+        txtAltWhatsappNo.TextLocked = CybeVia.TextLocked.LockFalse
         txtAltWhatsappNo.TextMaxLength = 40
         txtAltWhatsappNo.TextPasswordChar = Nothing
         '
         'txtMob2
         '
-        txtMob2.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtMob2.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtMob2.Location = New System.Drawing.Point(752, 160)
         txtMob2.Margin = New System.Windows.Forms.Padding(5)
         txtMob2.Name = "txtMob2"
         txtMob2.Size = New System.Drawing.Size(133, 25)
         txtMob2.TabIndex = 36
-        txtMob2.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtMob2.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtMob2.TextControl = ""
         txtMob2.TextDecimalLen = 2
-        txtMob2.TextListLocked = VB9_TO_VB.TextListLocked.LockFalse
-        txtMob2.TextLoadDateFinYear = VB9_TO_VB.TextLoadDateFinYear.DateFinYear
-        txtMob2.TextLoadDateFormatIndian = VB9_TO_VB.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        txtMob2.TextLoadNumericType = VB9_TO_VB.TextLoadNumericType.NumericQty
-        txtMob2.TextLoadType = VB9_TO_VB.TextLoadType.NormalCase
-        txtMob2.TextLocked = VB9_TO_VB.TextLocked.LockFalse
+        txtMob2.TextListLocked = CybeVia.TextListLocked.LockFalse
+        txtMob2.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        txtMob2.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        txtMob2.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        txtMob2.TextLoadType = CybeVia.TextLoadType.NormalCase
+        txtMob2.TextLocked = CybeVia.TextLocked.LockFalse
         txtMob2.TextMaxLength = 50
         txtMob2.TextPasswordChar = Nothing
         '
         'txtAltContactPerson
         '
-        txtAltContactPerson.DateGreaterFYear = VB9_TO_VB.DateGreaterFYear.DateAllow
+        txtAltContactPerson.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         txtAltContactPerson.Location = New System.Drawing.Point(549, 160)
         txtAltContactPerson.Margin = New System.Windows.Forms.Padding(2, 5, 2, 5)
         txtAltContactPerson.Name = "txtAltContactPerson"
         txtAltContactPerson.Size = New System.Drawing.Size(145, 25)
         txtAltContactPerson.TabIndex = 35
-        txtAltContactPerson.TextAlign = VB9_TO_VB.TextAlign.TextAlignLeft
+        txtAltContactPerson.TextAlign = CybeVia.TextAlign.TextAlignLeft
         txtAltContactPerson.TextControl = ""
         txtAltContactPerson.TextDecimalLen = 2
     End Sub

@@ -19,8 +19,8 @@ Partial Public Class frmAccount
         DisableOptWOGST()
         ' The alias lock only changes when auto alias is enabled; otherwise txtAlias keeps its
         ' designer setting.
-        If NewGlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
-            If NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.AutoGenratedAlias_Account = False Then
+        If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.AutoGenratedAlias_Account = False Then
                 txtAlias.TextLocked = TextLocked.LockTrue
             Else
                 txtAlias.TextLocked = TextLocked.LockFalse

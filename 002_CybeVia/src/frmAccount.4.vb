@@ -187,7 +187,7 @@ Partial Public Class frmAccount
     ''' </summary>
     Private Sub DisableGSTOnVAT()
 
-        If NewGlobalConstant.CompanyInfoVij.GSTType = "VAT" Then
+        If NewGlobalConstant.CompanyInfoIxdatix.GSTType = "VAT" Then
             lblTransportGST.Visible = False
             lblTypeDealer.Visible = False
             txtTypeDealer.Visible = False

@@ -91,7 +91,7 @@ Partial Public Class frmAccount
         End If
 
         ' for making Open Balance fields as lock for FY-2 onwards
-        If LoadCompanyInfoVij().FYSrNo > 1 Then
+        If LoadCompanyInfoIxdatix().FYSrNo > 1 Then
             txtOpnBal.TextLocked = TextLocked.LockTrue
             txtOpDrCr.TextLocked = TextLocked.LockTrue
             txtPrvYrBal.TextLocked = TextLocked.LockTrue
@@ -99,8 +99,8 @@ Partial Public Class frmAccount
 
             Label6.Font = New Drawing.Font(Label6.Font, System.Drawing.FontStyle.Bold)
 
-            Label6.Text = "Op. Bal. (" & Format(LoadCompanyInfoVij().FirstFYDate, "dd-MM-yyyy") & ")"
-            lblPrvBal.Text = "Prev. Yr Bal. (" & Format(DateAdd("d", -1, LoadCompanyInfoVij().FirstFYDate), "dd-MM-yyyy") & ")"
+            Label6.Text = "Op. Bal. (" & Format(LoadCompanyInfoIxdatix().FirstFYDate, "dd-MM-yyyy") & ")"
+            lblPrvBal.Text = "Prev. Yr Bal. (" & Format(DateAdd("d", -1, LoadCompanyInfoIxdatix().FirstFYDate), "dd-MM-yyyy") & ")"
 
         End If
         '-------- BATCH SALE PRICE SHOW ACCORDING TO CONFIGURATION ----------''
@@ -316,7 +316,7 @@ Partial Public Class frmAccount
 
         ' With item categories turned off, the field is hidden and forced to N, so no category
         ' applies.
-        If NewGlobalConstant.ConfInventoryVij.ItemAddCategory = False Then
+        If GlobalConstant.ConfInventoryVij.ItemAddCategory = False Then
             Label60.Enabled = False
             txtEnableItemCategory.Visible = False
             txtItemCategory.Visible = False
@@ -328,7 +328,7 @@ Partial Public Class frmAccount
 
         ' With sale-price calculation from purchase price turned off, the setting is hidden and
         ' forced to N.
-        If NewGlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = False Then
+        If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = False Then
             Label59.Enabled = False
             txtSpCalConfig.Visible = False
             CmdSpCalConfig.Visible = False
@@ -345,9 +345,9 @@ Partial Public Class frmAccount
 
         ' The birth, anniversary and purchase dates start at the books-from date, in dd-MM-yyyy
         ' format.
-        txtDate.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
-        txtDateofAnniversary.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
-        txtPurchaseDate.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+        txtDate.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
+        txtDateofAnniversary.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
+        txtPurchaseDate.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
 
         If ConfDefaultInfoVij.Country = 1007 Then
             lblGSTTINUIN.Text = "CNIC / UIN"
@@ -426,26 +426,26 @@ Partial Public Class frmAccount
         ' GST entries are offered only when GST is enabled and the tax type is not VAT. The TDS
         ' and TCS entries are always offered outside VAT. "Others" is always added last and is the
         ' starting choice.
-        If CompanyInfoVij.GSTType <> "VAT" Then
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("IGST")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("CGST")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("SGST")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("IGST(RCM)")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("SGST(RCM)")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("CGST(RCM)")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("Cess on GST")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("A.Cess on GST")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("Cess on GST(RCM)")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("A.Cess on GST (RCM)")
+        If CompanyInfoIxdatix.GSTType <> "VAT" Then
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("IGST")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("CGST")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("SGST")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("IGST(RCM)")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("SGST(RCM)")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("CGST(RCM)")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("Cess on GST")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("A.Cess on GST")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("Cess on GST(RCM)")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("A.Cess on GST (RCM)")
             txtTaxType.ListBox1.Items.Add("TDS Non Salary")
             txtTaxType.ListBox1.Items.Add("Education Cess on TDS")
             txtTaxType.ListBox1.Items.Add("SHE Cess on TDS")
             txtTaxType.ListBox1.Items.Add("TDS")
             txtTaxType.ListBox1.Items.Add("TCS")
         Else
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("VAT")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("Cess on VAT")
-            If CompanyInfoVij.EnableGST = True Then txtTaxType.ListBox1.Items.Add("ACess on VAT")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("VAT")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("Cess on VAT")
+            If CompanyInfoIxdatix.EnableGST = True Then txtTaxType.ListBox1.Items.Add("ACess on VAT")
             txtTaxType.ListBox1.Items.Add("Surcharge on VAT")
             txtTaxType.ListBox1.Items.Add("Service Tax")
             txtTaxType.ListBox1.Items.Add("Edu Cess on Service Tax")
@@ -456,12 +456,12 @@ Partial Public Class frmAccount
         txtTaxType.ListBox1.Text = "Others"
 
         ' The address and alternate address both start from the company's country and state.
-        txtCountry.TextBox1.Text = CompanyInfoVij.Country
-        txtState.TextBox1.Text = CompanyInfoVij.State
-        Label27.Text = "State " + C_MS.MasterState2StateCode(CompanyInfoVij.State, 56)
-        txtAltCountry.TextBox1.Text = CompanyInfoVij.Country
-        txtAltState.TextBox1.Text = CompanyInfoVij.State
-        Label25.Text = "State " + C_MS.MasterState2StateCode(CompanyInfoVij.State, 56)
+        txtCountry.TextBox1.Text = CompanyInfoIxdatix.Country
+        txtState.TextBox1.Text = CompanyInfoIxdatix.State
+        Label27.Text = "State " + C_MS.MasterState2StateCode(CompanyInfoIxdatix.State, 56)
+        txtAltCountry.TextBox1.Text = CompanyInfoIxdatix.Country
+        txtAltState.TextBox1.Text = CompanyInfoIxdatix.State
+        Label25.Text = "State " + C_MS.MasterState2StateCode(CompanyInfoIxdatix.State, 56)
 
         If ConfAcctVij.CostCentres = True Then
             Label61.Enabled = True
@@ -472,7 +472,7 @@ Partial Public Class frmAccount
         End If
         ' The TDS/TCS field shows if either the company or the TDS/TCS configuration enables
         ' either tax.
-        If (CompanyInfoVij.EnableTDS = True Or CompanyInfoVij.EnableTCS = True) Or (ConfTDSTCSVij.EnableTDS = True Or ConfTDSTCSVij.EnableTCS = True) Then
+        If (CompanyInfoIxdatix.EnableTDS = True Or CompanyInfoIxdatix.EnableTCS = True) Or (ConfTDSTCSVij.EnableTDS = True Or ConfTDSTCSVij.EnableTCS = True) Then
             txtTDSTCSApplicable.Visible = True
             lblTDS.Enabled = True
         Else
@@ -609,8 +609,8 @@ Partial Public Class frmAccount
             KpGridW1.Visible = False
         End If
 
-        txtExpiryDate1.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
-        txtExpiryDate2.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+        txtExpiryDate1.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
+        txtExpiryDate2.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
 
         ' The two drug-licence numbers and their expiry dates are shown or hidden together. The
         ' expiry dates start at the books-from date.
@@ -734,7 +734,7 @@ Partial Public Class frmAccount
 
         End If
         ' Without GST, the default sale and purchase type choices are hidden and forced to N.
-        If CompanyInfoVij.EnableGST = False Then
+        If CompanyInfoIxdatix.EnableGST = False Then
             Label16.Visible = False
             Label51.Visible = False
             txtSpcDefSale.Visible = False

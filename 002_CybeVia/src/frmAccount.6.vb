@@ -116,7 +116,7 @@ Partial Public Class frmAccount
     Private Sub txtName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.Leave
         ' Runs only when the single global numbering applies; when SeperateItemGrp is on,
         ' numbering comes from the account group in txtGrpName_Leave.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = False Then
             Dim RecSet As ADODB.Recordset
             Dim Prefix As String
             Dim Suffix As String
@@ -135,21 +135,21 @@ Partial Public Class frmAccount
                 Else
                     TempMaxAccAlias = 0
                 End If
-                If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True Then
-                    Prefix = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Prefix
+                If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+                    Prefix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix
                     ' The new number is StartNumber plus the largest V59 among accounts. For
                     ' example, StartNumber 1 and a maximum of 41 give 42.
-                    Dim longValue As Long = (NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.StartNumber + TempMaxAccAlias)
+                    Dim longValue As Long = (GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber + TempMaxAccAlias)
                     Dim stringValue As String = longValue.ToString()
-                    Suffix = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Suffix
+                    Suffix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix
                     Padding = ""
                     TotalChar = 0
                     ' With FixLength off, TotalChar stays 0 and PadLeft returns the number
                     ' unchanged. PadLeft never shortens, so a number longer than TotalLength comes
                     ' out whole.
-                    If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.FixLength = True Then
-                        Padding = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.PaddingChr
-                        TotalChar = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.TotalLength
+                    If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength = True Then
+                        Padding = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr
+                        TotalChar = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength
                     End If
                     ' For example, prefix "AC", 42, TotalLength 5 and pad "0" give "AC00042". Trim
                     ' also drops spaces at the ends of the prefix and suffix.
@@ -174,16 +174,16 @@ Partial Public Class frmAccount
                 Else
                     TempMaxAccAlias = 0
                 End If
-                If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True Then
-                    Prefix = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Prefix
-                    Dim longValue As Long = (NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.StartNumber + TempMaxAccAlias)
+                If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+                    Prefix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix
+                    Dim longValue As Long = (GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber + TempMaxAccAlias)
                     Dim stringValue As String = longValue.ToString()
-                    Suffix = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Suffix
+                    Suffix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix
                     Padding = ""
                     TotalChar = 0
-                    If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.FixLength = True Then
-                        Padding = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.PaddingChr
-                        TotalChar = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.TotalLength
+                    If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength = True Then
+                        Padding = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr
+                        TotalChar = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength
                     End If
                     txtAlias.TextBox1.Text = VB.Trim(Prefix & stringValue.PadLeft(TotalChar, Padding) & Suffix)
                     If TempMaxAccAlias = 0 Then
@@ -308,7 +308,7 @@ Partial Public Class frmAccount
         Dim AliasNo2 As String
         Dim TotalChar2 As Integer
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
             RecSet = New ADODB.Recordset
             RecSet = C_EQ.RunSqlQueryReturn("Select code,b4  from master1 where mastertype=1 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 1, 0) & "", 1)
             If RecSet.RecordCount > 0 Then
@@ -348,7 +348,7 @@ Partial Public Class frmAccount
             End If
             ' The alias is locked against typing only when group numbering applies, auto alias is
             ' enabled and the edition is Standard or higher. Otherwise the lock is left as it was.
-            If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True And CurrentEdition >= STANDARD_Edition Then
+            If GlobalConstant.ConfAcctVij.EnableAutoAlias = True And CurrentEdition >= STANDARD_Edition Then
 
                 If AutoAliasCheck = True Then
                     txtAlias.TextLocked = TextLocked.LockTrue
@@ -370,7 +370,7 @@ Partial Public Class frmAccount
                     Else
                         TempMaxAccAlias = 0
                     End If
-                    If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True Then
+                    If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
                         Prefix = ""
                         Suffix = ""
                         Padding = ""
@@ -424,7 +424,7 @@ Partial Public Class frmAccount
                     Else
                         TempMaxAccAlias = 0
                     End If
-                    If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True Then
+                    If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
                         Prefix2 = ""
                         Suffix2 = ""
                         Padding2 = ""

@@ -304,7 +304,7 @@ Partial Public Class frmAccount
         End If
         ' The default commission field stays visible only when SMDefCommPick is 1 and the answer
         ' is "Y". In every other case it is hidden.
-        If ConfAcctIxdatix.udtAccountSalesManConfigDet.SMDefCommPick = 1 And txtSpcSalesman.TextBox1.Text = "Y" Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMDefCommPick = 1 And txtSpcSalesman.TextBox1.Text = "Y" Then
         Else
             txtDefComm.Visible = False : lblDefComm.Enabled = False
         End If

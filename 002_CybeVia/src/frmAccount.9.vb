@@ -24,7 +24,7 @@ Partial Public Class frmAccount
         If no_Of_OptionalField = 1 Then
             ' Element 0 carries the field count for the whole array, so zeroing it leaves the form
             ' with no custom fields.
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
         ElseIf no_Of_OptionalField = 0 Then
             LoadConfigMastOptFld(101)
             For I As Integer = 0 To 19
@@ -35,14 +35,14 @@ Partial Public Class frmAccount
                 TB(I).Text = ""
                 LM(I).Text = ""
             Next
-            If ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld > 0 Then
+            If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld > 0 Then
                 ' Per-field settings come from element I, while the count always comes from
                 ' element 0.
-                For I As Integer = 0 To ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld - 1
-                    LB(I).Text = ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).Name
+                For I As Integer = 0 To GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld - 1
+                    LB(I).Text = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).Name
                     LB(I).Visible = True
                     TB(I).Visible = True
-                    If ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).MaitainData = "Yes" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).MaitainData = "Yes" Then
                         If I = 0 Then LM(I).ListLoadType = ListLoadType.Acc_OF1
                         If I = 1 Then LM(I).ListLoadType = ListLoadType.Acc_OF2
                         If I = 2 Then LM(I).ListLoadType = ListLoadType.Acc_OF3
@@ -78,7 +78,7 @@ Partial Public Class frmAccount
                         ' Pending window messages run here, before the next slot is built.
                         Application.DoEvents()
                     Else
-                        If ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).Type = "Text" Then
+                        If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).Type = "Text" Then
                             TB(I).TextBox1.Text = ""
                             TB(I).TextLoadType = TextLoadType.ProperCase
                             TB(I).Width = 305
@@ -86,23 +86,23 @@ Partial Public Class frmAccount
                     End If
                     ' Unlike the Text case, the Numeric, Yes/No and Date setups are not inside the
                     ' list check. A list slot of these types also configures its hidden text box.
-                    If ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).Type = "Numeric" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).Type = "Numeric" Then
                         TB(I).TextBox1.Text = ""
                         TB(I).TextLoadType = TextLoadType.NumbericDeci
-                        TB(I).TextDecimalLen = ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).Deci
+                        TB(I).TextDecimalLen = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).Deci
                         TB(I).Width = 125
                         ' The text was cleared just above, so the "0.00" default is always
                         ' applied.
                         If TB(I).TextBox1.Text = "" Then TB(I).TextBox1.Text = "0.00"
                     End If
-                    If ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).Type = "Yes/No" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).Type = "Yes/No" Then
                         TB(I).TextBox1.Text = ""
                         TB(I).TextLoadType = TextLoadType.YesNo
                         TB(I).Width = 22
                         ' A Yes/No field always starts at "N" after a save.
                         If TB(I).TextBox1.Text = "" Then TB(I).TextBox1.Text = "N"
                     End If
-                    If ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(I).Type = "Date" Then
+                    If GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(I).Type = "Date" Then
                         TB(I).TextBox1.Text = ""
                         TB(I).TextLoadType = TextLoadType.DateText
                         TB(I).Width = 125
@@ -114,15 +114,15 @@ Partial Public Class frmAccount
                 ' Each BringToFront puts that control on top, so walking from the last slot down
                 ' to 1 leaves LM(0) frontmost. For example, a count of 3 raises LM(2), then LM(1),
                 ' then LM(0).
-                For I = ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
+                For I = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
                     LM(I - 1).BringToFront()
                 Next
             End If
         Else
             If no_Of_OptionalField = 2 Then
-                ' This zeroes the count in ConfAccMasterOpnFldIxdatix, but the loop below reads
+                ' This zeroes the count in GlobalConstant.ConfAccMasterOpnFldVij, but the loop below reads
                 ' udtConfigOptFld_MasterConfig.
-                ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
+                GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld = 0
                 ' Single quotes are doubled before the name is passed on, so "Bank's A/c" becomes
                 ' "Bank''s A/c".
                 LoadConfigMastOptFld(C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 1, 0))

@@ -85,8 +85,8 @@ Partial Public Class FrmAccountingVch
                         frmBillByBillRefAct.MultiCurrRate = txtConRate.TextBox1.Text
                     End If
                     frmBillByBillRefAct.MultiCurrSymbol = txtCurrency.TextBox1.Text
-                    frmBillByBillRefAct.MultiCurrency = ConfAcctIxdatix.MultiCurrency
-                    frmBillByBillRefAct.CurrecyDecimal = ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
+                    frmBillByBillRefAct.MultiCurrency = GlobalConstant.ConfAcctVij.MultiCurrency
+                    frmBillByBillRefAct.CurrecyDecimal = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
                     frmBillByBillRefAct.AccountRow = KpGridW1.Grid.CurrentRow.Index
                     frmBillByBillRefAct.LimitSaleDays = tmpAccRef.CreditDaySale
                     frmBillByBillRefAct.LimitPurDays = tmpAccRef.CreditDayPur
@@ -125,7 +125,7 @@ Partial Public Class FrmAccountingVch
 
             ' Runs only for voucher type 19 with SMPayment on, and only for accounts whose primary
             ' group is 116 or 117.
-            If ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPayment = True And Vchtype = 19 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ShortNarr Then
+            If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPayment = True And Vchtype = 19 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ShortNarr Then
                 Dim tmpPrimaryGroupCode As Int64 = 0
                 tmpPrimaryGroupCode = MasterCode2PrimaryGroupCode(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2))
 
@@ -165,7 +165,7 @@ Partial Public Class FrmAccountingVch
             End If
 
             ' Same flow as the block above, for voucher type 14 with SMReceipt on.
-            If ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt = True And Vchtype = 14 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ShortNarr Then
+            If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt = True And Vchtype = 14 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ShortNarr Then
                 Dim tmpPrimaryGroupCode As Int64 = 0
                 tmpPrimaryGroupCode = MasterCode2PrimaryGroupCode(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2))
 

@@ -499,14 +499,14 @@ Line_Err:
         ' The quantity choices depend on whether alternate and sub units are switched on. The
         ' price choices depend on ItemDiscountOn and ItemMArkupON, which must be set before the
         ' form loads.
-        If NewGlobalConstant.ConfInventoryVij.AltUnit = True Then Me.txtValueThrough.ListBox1.Items.Add("Alt Qty")
-        If NewGlobalConstant.ConfInventoryVij.SubUnit = True Then Me.txtValueThrough.ListBox1.Items.Add("Sub Qty")
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then Me.txtValueThrough.ListBox1.Items.Add("Alt Qty")
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then Me.txtValueThrough.ListBox1.Items.Add("Sub Qty")
 
         Me.txtSetCounting.ListBox1.Items.Clear()
         Me.txtSetCounting.ListBox1.Items.Add("No Where")
         Me.txtSetCounting.ListBox1.Items.Add("Main Qty")
-        If NewGlobalConstant.ConfInventoryVij.AltUnit = True Then Me.txtSetCounting.ListBox1.Items.Add("Alt Qty")
-        If NewGlobalConstant.ConfInventoryVij.SubUnit = True Then Me.txtSetCounting.ListBox1.Items.Add("Sub Qty")
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then Me.txtSetCounting.ListBox1.Items.Add("Alt Qty")
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then Me.txtSetCounting.ListBox1.Items.Add("Sub Qty")
         Me.txtSetCounting.TextBox1.Text = "No Where"
         If ItemDiscountOn = True Or ItemMArkupON = True Then Me.txtValueThrough.ListBox1.Items.Add("Item List Price")
         Me.txtValueThrough.ListBox1.Items.Add("List Price")
@@ -519,8 +519,8 @@ Line_Err:
 
         Me.txtFormulaThrough.ListBox1.Items.Clear()
         Me.txtFormulaThrough.ListBox1.Items.Add("Main Qty")
-        If NewGlobalConstant.ConfInventoryVij.AltUnit = True Then Me.txtFormulaThrough.ListBox1.Items.Add("Alt Qty")
-        If NewGlobalConstant.ConfInventoryVij.SubUnit = True Then Me.txtFormulaThrough.ListBox1.Items.Add("Sub Qty")
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then Me.txtFormulaThrough.ListBox1.Items.Add("Alt Qty")
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then Me.txtFormulaThrough.ListBox1.Items.Add("Sub Qty")
         If ItemDiscountOn = True Or ItemMArkupON = True Then Me.txtFormulaThrough.ListBox1.Items.Add("Item List Price")
         Me.txtFormulaThrough.ListBox1.Items.Add("List Price")
         Me.txtFormulaThrough.ListBox1.Items.Add("Amount")

@@ -490,11 +490,11 @@ Public Class frmAddFldMultiple
         ' The result is rounded with the decimal setting of the quantity it is copied to. Any
         ' other target is formatted as currency with 2 decimals.
         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then
-            Me.lblCopyTo.Text = KPQuantityFormat(Me.lblCopyTo.Text, ConfInventoryIxdatix.QtyDecimal)
+            Me.lblCopyTo.Text = KPQuantityFormat(Me.lblCopyTo.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
         ElseIf VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Qty" Then
-            Me.lblCopyTo.Text = KPQuantityFormat(Me.lblCopyTo.Text, ConfInventoryIxdatix.AltQtyDecimal)
+            Me.lblCopyTo.Text = KPQuantityFormat(Me.lblCopyTo.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ElseIf VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Qty" Then
-            Me.lblCopyTo.Text = KPQuantityFormat(Me.lblCopyTo.Text, ConfInventoryIxdatix.SubUnitDecimal)
+            Me.lblCopyTo.Text = KPQuantityFormat(Me.lblCopyTo.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         Else
             Me.lblCopyTo.Text = KPCurrencyFormat(Me.lblCopyTo.Text, 2)
         End If

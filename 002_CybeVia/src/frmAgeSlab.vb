@@ -48,32 +48,32 @@ Public Class frmAgeSlab
             KpBackScreen1.lblTitle.Text = "Ageing Analysis Time Slab (Account)"
             ' Setting the count text here fires the Text_Change handler, which sets up row
             ' visibility for the loaded count.
-            txtNoSlabs.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.NoOfSlab
-            txtSlabStart1.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab1
-            txtSlabStart2.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab2
-            txtSlabStart3.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab3
-            txtSlabStart4.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab4
-            txtSlabStart5.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab5
+            txtNoSlabs.TextBox1.Text = GlobalConstant.ConfAccSlabVij.NoOfSlab
+            txtSlabStart1.TextBox1.Text = GlobalConstant.ConfAccSlabVij.StartSlab1
+            txtSlabStart2.TextBox1.Text = GlobalConstant.ConfAccSlabVij.StartSlab2
+            txtSlabStart3.TextBox1.Text = GlobalConstant.ConfAccSlabVij.StartSlab3
+            txtSlabStart4.TextBox1.Text = GlobalConstant.ConfAccSlabVij.StartSlab4
+            txtSlabStart5.TextBox1.Text = GlobalConstant.ConfAccSlabVij.StartSlab5
 
-            txtSlabEnd1.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab1
-            txtSlabEnd2.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab2
-            txtSlabEnd3.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab3
-            txtSlabEnd4.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab4
-            txtSlabEnd5.TextBox1.Text = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab5
+            txtSlabEnd1.TextBox1.Text = GlobalConstant.ConfAccSlabVij.EndSlab1
+            txtSlabEnd2.TextBox1.Text = GlobalConstant.ConfAccSlabVij.EndSlab2
+            txtSlabEnd3.TextBox1.Text = GlobalConstant.ConfAccSlabVij.EndSlab3
+            txtSlabEnd4.TextBox1.Text = GlobalConstant.ConfAccSlabVij.EndSlab4
+            txtSlabEnd5.TextBox1.Text = GlobalConstant.ConfAccSlabVij.EndSlab5
         Else
             KpBackScreen1.lblTitle.Text = "Ageing Analysis Time Slab (Inventory)"
-            txtNoSlabs.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.NoOfSlab
-            txtSlabStart1.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab1
-            txtSlabStart2.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab2
-            txtSlabStart3.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab3
-            txtSlabStart4.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab4
-            txtSlabStart5.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab5
+            txtNoSlabs.TextBox1.Text = GlobalConstant.ConfItmSlabVij.NoOfSlab
+            txtSlabStart1.TextBox1.Text = GlobalConstant.ConfItmSlabVij.StartSlab1
+            txtSlabStart2.TextBox1.Text = GlobalConstant.ConfItmSlabVij.StartSlab2
+            txtSlabStart3.TextBox1.Text = GlobalConstant.ConfItmSlabVij.StartSlab3
+            txtSlabStart4.TextBox1.Text = GlobalConstant.ConfItmSlabVij.StartSlab4
+            txtSlabStart5.TextBox1.Text = GlobalConstant.ConfItmSlabVij.StartSlab5
 
-            txtSlabEnd1.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab1
-            txtSlabEnd2.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab2
-            txtSlabEnd3.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab3
-            txtSlabEnd4.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab4
-            txtSlabEnd5.TextBox1.Text = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab5
+            txtSlabEnd1.TextBox1.Text = GlobalConstant.ConfItmSlabVij.EndSlab1
+            txtSlabEnd2.TextBox1.Text = GlobalConstant.ConfItmSlabVij.EndSlab2
+            txtSlabEnd3.TextBox1.Text = GlobalConstant.ConfItmSlabVij.EndSlab3
+            txtSlabEnd4.TextBox1.Text = GlobalConstant.ConfItmSlabVij.EndSlab4
+            txtSlabEnd5.TextBox1.Text = GlobalConstant.ConfItmSlabVij.EndSlab5
 
         End If
 
@@ -304,89 +304,89 @@ Public Class frmAgeSlab
         If ModMasterCode = 3 Then
             ' Val returns a Double and reads only the leading numeric part of the text. Empty or
             ' non-numeric text is saved as 0.
-            NewGlobalConstant.ConfAccSlabIxdatix.NoOfSlab = Val(txtNoSlabs.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.NoOfSlab = Val(txtNoSlabs.TextBox1.Text)
 
             ' The account set is written under code and type 10, and the inventory set below uses
             ' 11.
-            NewGlobalConstant.ConfAccSlabIxdatix.MasterCode = 10
-            NewGlobalConstant.ConfAccSlabIxdatix.MasterType = 10
+            GlobalConstant.ConfAccSlabVij.MasterCode = 10
+            GlobalConstant.ConfAccSlabVij.MasterType = 10
 
             ' These ranges are saved as typed. The only range checks are the per-field validators
             ' further down, and they run only when a field is validated.
-            NewGlobalConstant.ConfAccSlabIxdatix.StartSlab1 = Val(txtSlabStart1.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.StartSlab2 = Val(txtSlabStart2.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.StartSlab3 = Val(txtSlabStart3.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.StartSlab4 = Val(txtSlabStart4.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.StartSlab5 = Val(txtSlabStart5.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.StartSlab1 = Val(txtSlabStart1.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.StartSlab2 = Val(txtSlabStart2.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.StartSlab3 = Val(txtSlabStart3.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.StartSlab4 = Val(txtSlabStart4.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.StartSlab5 = Val(txtSlabStart5.TextBox1.Text)
 
-            NewGlobalConstant.ConfAccSlabIxdatix.EndSlab1 = Val(txtSlabEnd1.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.EndSlab2 = Val(txtSlabEnd2.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.EndSlab3 = Val(txtSlabEnd3.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.EndSlab4 = Val(txtSlabEnd4.TextBox1.Text)
-            NewGlobalConstant.ConfAccSlabIxdatix.EndSlab5 = Val(txtSlabEnd5.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.EndSlab1 = Val(txtSlabEnd1.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.EndSlab2 = Val(txtSlabEnd2.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.EndSlab3 = Val(txtSlabEnd3.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.EndSlab4 = Val(txtSlabEnd4.TextBox1.Text)
+            GlobalConstant.ConfAccSlabVij.EndSlab5 = Val(txtSlabEnd5.TextBox1.Text)
 
 
             ' V1 holds the slab count, and each slab n stores its start in V(2n) and its end in
             ' V(2n+1). For example, slab 3 goes to V6 and V7. All five pairs are written even when
             ' fewer slabs are shown, so hidden rows keep whatever values they last held.
             Dim objSlab As New GALRAZO.ConfigurationInfo.ConfigDetails
-            objSlab.MasterCode = NewGlobalConstant.ConfAccSlabIxdatix.MasterCode
-            objSlab.MasterType = NewGlobalConstant.ConfAccSlabIxdatix.MasterType
-            objSlab.V1 = NewGlobalConstant.ConfAccSlabIxdatix.NoOfSlab
+            objSlab.MasterCode = GlobalConstant.ConfAccSlabVij.MasterCode
+            objSlab.MasterType = GlobalConstant.ConfAccSlabVij.MasterType
+            objSlab.V1 = GlobalConstant.ConfAccSlabVij.NoOfSlab
 
-            objSlab.V2 = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab1
-            objSlab.V3 = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab1
+            objSlab.V2 = GlobalConstant.ConfAccSlabVij.StartSlab1
+            objSlab.V3 = GlobalConstant.ConfAccSlabVij.EndSlab1
 
-            objSlab.V4 = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab2
-            objSlab.V5 = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab2
+            objSlab.V4 = GlobalConstant.ConfAccSlabVij.StartSlab2
+            objSlab.V5 = GlobalConstant.ConfAccSlabVij.EndSlab2
 
-            objSlab.V6 = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab3
-            objSlab.V7 = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab3
+            objSlab.V6 = GlobalConstant.ConfAccSlabVij.StartSlab3
+            objSlab.V7 = GlobalConstant.ConfAccSlabVij.EndSlab3
 
-            objSlab.V8 = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab4
-            objSlab.V9 = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab4
+            objSlab.V8 = GlobalConstant.ConfAccSlabVij.StartSlab4
+            objSlab.V9 = GlobalConstant.ConfAccSlabVij.EndSlab4
 
-            objSlab.V10 = NewGlobalConstant.ConfAccSlabIxdatix.StartSlab5
-            objSlab.V11 = NewGlobalConstant.ConfAccSlabIxdatix.EndSlab5
+            objSlab.V10 = GlobalConstant.ConfAccSlabVij.StartSlab5
+            objSlab.V11 = GlobalConstant.ConfAccSlabVij.EndSlab5
 
             GlobalConstant.C_Config.SaveConfiguration(objSlab)
         Else
-            NewGlobalConstant.ConfItmSlabIxdatix.NoOfSlab = Val(txtNoSlabs.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.NoOfSlab = Val(txtNoSlabs.TextBox1.Text)
 
-            NewGlobalConstant.ConfItmSlabIxdatix.MasterCode = 11
-            NewGlobalConstant.ConfItmSlabIxdatix.MasterType = 11
+            GlobalConstant.ConfItmSlabVij.MasterCode = 11
+            GlobalConstant.ConfItmSlabVij.MasterType = 11
 
-            NewGlobalConstant.ConfItmSlabIxdatix.StartSlab1 = Val(txtSlabStart1.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.StartSlab2 = Val(txtSlabStart2.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.StartSlab3 = Val(txtSlabStart3.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.StartSlab4 = Val(txtSlabStart4.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.StartSlab5 = Val(txtSlabStart5.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.StartSlab1 = Val(txtSlabStart1.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.StartSlab2 = Val(txtSlabStart2.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.StartSlab3 = Val(txtSlabStart3.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.StartSlab4 = Val(txtSlabStart4.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.StartSlab5 = Val(txtSlabStart5.TextBox1.Text)
 
-            NewGlobalConstant.ConfItmSlabIxdatix.EndSlab1 = Val(txtSlabEnd1.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.EndSlab2 = Val(txtSlabEnd2.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.EndSlab3 = Val(txtSlabEnd3.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.EndSlab4 = Val(txtSlabEnd4.TextBox1.Text)
-            NewGlobalConstant.ConfItmSlabIxdatix.EndSlab5 = Val(txtSlabEnd5.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.EndSlab1 = Val(txtSlabEnd1.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.EndSlab2 = Val(txtSlabEnd2.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.EndSlab3 = Val(txtSlabEnd3.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.EndSlab4 = Val(txtSlabEnd4.TextBox1.Text)
+            GlobalConstant.ConfItmSlabVij.EndSlab5 = Val(txtSlabEnd5.TextBox1.Text)
 
             Dim objSlab As New GALRAZO.ConfigurationInfo.ConfigDetails
-            objSlab.MasterCode = NewGlobalConstant.ConfItmSlabIxdatix.MasterCode
-            objSlab.MasterType = NewGlobalConstant.ConfItmSlabIxdatix.MasterType
-            objSlab.V1 = NewGlobalConstant.ConfItmSlabIxdatix.NoOfSlab
+            objSlab.MasterCode = GlobalConstant.ConfItmSlabVij.MasterCode
+            objSlab.MasterType = GlobalConstant.ConfItmSlabVij.MasterType
+            objSlab.V1 = GlobalConstant.ConfItmSlabVij.NoOfSlab
 
-            objSlab.V2 = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab1
-            objSlab.V3 = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab1
+            objSlab.V2 = GlobalConstant.ConfItmSlabVij.StartSlab1
+            objSlab.V3 = GlobalConstant.ConfItmSlabVij.EndSlab1
 
-            objSlab.V4 = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab2
-            objSlab.V5 = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab2
+            objSlab.V4 = GlobalConstant.ConfItmSlabVij.StartSlab2
+            objSlab.V5 = GlobalConstant.ConfItmSlabVij.EndSlab2
 
-            objSlab.V6 = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab3
-            objSlab.V7 = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab3
+            objSlab.V6 = GlobalConstant.ConfItmSlabVij.StartSlab3
+            objSlab.V7 = GlobalConstant.ConfItmSlabVij.EndSlab3
 
-            objSlab.V8 = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab4
-            objSlab.V9 = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab4
+            objSlab.V8 = GlobalConstant.ConfItmSlabVij.StartSlab4
+            objSlab.V9 = GlobalConstant.ConfItmSlabVij.EndSlab4
 
-            objSlab.V10 = NewGlobalConstant.ConfItmSlabIxdatix.StartSlab5
-            objSlab.V11 = NewGlobalConstant.ConfItmSlabIxdatix.EndSlab5
+            objSlab.V10 = GlobalConstant.ConfItmSlabVij.StartSlab5
+            objSlab.V11 = GlobalConstant.ConfItmSlabVij.EndSlab5
 
 
             GlobalConstant.C_Config.SaveConfiguration(objSlab)
@@ -396,8 +396,8 @@ Public Class frmAgeSlab
 
         ' Both slab sets are reloaded from storage, not just the one saved here, so the global
         ' copies match what was persisted.
-        NewGlobalConstant.ConfAccSlabIxdatix = GlobalConstant.C_Config.LoadConfigAccountSlab
-        NewGlobalConstant.ConfItmSlabIxdatix = GlobalConstant.C_Config.LoadConfigItemSlab
+        GlobalConstant.ConfAccSlabVij = GlobalConstant.C_Config.LoadConfigAccountSlab
+        GlobalConstant.ConfItmSlabVij = GlobalConstant.C_Config.LoadConfigItemSlab
         ' The buttons are re-enabled after Close only on this success path.
         Me.Close()
         cmdSave.Enabled = True

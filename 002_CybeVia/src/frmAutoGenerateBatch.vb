@@ -55,7 +55,7 @@ Public Class frmAutoGenerateBatch
         ' Yearly is the fallback. A stored frequency other than 0, 1 or 2 leaves it in place.
         txtFrequency.TextBox1.Text = "Yearly"
         txtFrequency.ListBox1.Text = "Yearly"
-        txtStartNo.TextBox1.Text = ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateStartingNumber
+        txtStartNo.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateStartingNumber
         ' A start number of 0 becomes 1, the same rule the validate handler applies.
         If txtStartNo.TextBox1.Text = 0 Then
             txtStartNo.TextBox1.Text = 1
@@ -63,13 +63,13 @@ Public Class frmAutoGenerateBatch
 
         ' The frequency codes 0, 1 and 2 mean Daily, Monthly and Yearly. The save click writes the
         ' reverse mapping, so the two must stay in step.
-        If ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateFrequency = 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = 0 Then
             txtFrequency.TextBox1.Text = "Daily"
         End If
-        If ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateFrequency = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = 1 Then
             txtFrequency.TextBox1.Text = "Monthly"
         End If
-        If ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateFrequency = 2 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = 2 Then
             txtFrequency.TextBox1.Text = "Yearly"
         End If
         ' Row headers show 1-based numbers, matching the serial numbers the save writes.
@@ -345,17 +345,17 @@ Public Class frmAutoGenerateBatch
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         ' The text is assigned straight into the start number. The validate handler is what keeps
         ' it from being 0 or blank.
-        ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateStartingNumber = txtStartNo.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateStartingNumber = txtStartNo.TextBox1.Text
 
         ' A frequency text other than the three listed leaves the stored code unchanged.
         If txtFrequency.TextBox1.Text = "Daily" Then
-            ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateFrequency = 0
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = 0
         End If
         If txtFrequency.TextBox1.Text = "Monthly" Then
-            ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateFrequency = 1
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = 1
         End If
         If txtFrequency.TextBox1.Text = "Yearly" Then
-            ConfInventoryIxdatix.udtInvBatchDet.AutoGenerateFrequency = 2
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = 2
         End If
 
 

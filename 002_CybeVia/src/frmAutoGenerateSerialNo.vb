@@ -63,19 +63,19 @@ Public Class frmAutoGenerateSerialNo
         ' or 2.
         txtFrequency.TextBox1.Text = "Yearly"
         txtFrequency.ListBox1.Text = "Yearly"
-        txtStartNo.TextBox1.Text = ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateStartingNumber
+        txtStartNo.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateStartingNumber
         ' The text is compared as a number, so a stored starting number of 0 shows as 1.
         If (txtStartNo.TextBox1.Text = 0) Then
             txtStartNo.TextBox1.Text = 1
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency = 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency = 0 Then
             txtFrequency.TextBox1.Text = "Daily"
         End If
-        If ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency = 1 Then
             txtFrequency.TextBox1.Text = "Monthly"
         End If
-        If ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency = 2 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency = 2 Then
             txtFrequency.TextBox1.Text = "Yearly"
         End If
         Dim mnum As Integer
@@ -393,10 +393,10 @@ Public Class frmAutoGenerateSerialNo
     ''' the grid. The form closes after the last statement, with no confirmation.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateStartingNumber = txtStartNo.TextBox1.Text
-        If txtFrequency.TextBox1.Text = "Daily" Then ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency = 0
-        If txtFrequency.TextBox1.Text = "Monthly" Then ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency = 1
-        If txtFrequency.TextBox1.Text = "Yearly" Then ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency = 2
+        GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateStartingNumber = txtStartNo.TextBox1.Text
+        If txtFrequency.TextBox1.Text = "Daily" Then GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency = 0
+        If txtFrequency.TextBox1.Text = "Monthly" Then GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency = 1
+        If txtFrequency.TextBox1.Text = "Yearly" Then GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency = 2
         Dim udtConfData As MasterStuctures.udtConfigMisc
         udtConfData.MasterCode = 5
         udtConfData.MasterType = 5
@@ -407,7 +407,7 @@ Public Class frmAutoGenerateSerialNo
         ' Both values are concatenated unquoted into the statement, so the starting number must be
         ' numeric text. A frequency text outside Daily, Monthly or Yearly keeps the previously
         ' loaded value.
-        sSQL = "UPDATE Config SET  MasterCode = 5 , MasterType = 5 ,[v13]=" & ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateStartingNumber & ",[v14]=" & ConfInventoryIxdatix.udtInvSerialNoDet.AutoGenerateFrequency & "  where mastercode =  5 "
+        sSQL = "UPDATE Config SET  MasterCode = 5 , MasterType = 5 ,[v13]=" & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateStartingNumber & ",[v14]=" & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.AutoGenerateFrequency & "  where mastercode =  5 "
         M_RsRecordset = GlobalConstant.C_EQ.RunSqlQueryExecute(sSQL, 1, 0, "")
         ' Every row is deleted, with no filter, before the grid is reinserted. The table therefore
         ' holds only what the grid shows after each save.

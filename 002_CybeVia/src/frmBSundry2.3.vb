@@ -146,10 +146,10 @@ Partial Public Class frmBSundry2
             .ListBox1.Items.Add("Absolute Amount")
             .ListBox1.Items.Add("Percentage")
             .ListBox1.Items.Add("Per Main Qty.")
-            If ConfInventoryIxdatix.AltUnit Then
+            If GlobalConstant.ConfInventoryVij.AltUnit Then
                 .ListBox1.Items.Add("Per Alt. Qty.")
             End If
-            If ConfInventoryIxdatix.SubUnit Then
+            If GlobalConstant.ConfInventoryVij.SubUnit Then
                 .ListBox1.Items.Add("Per Sub Qty.")
             End If
             .ListBox1.Items.Add("Amount Equal To.")
@@ -239,7 +239,7 @@ Partial Public Class frmBSundry2
 
         ' When the feature is off the field is hidden, but its label is only greyed out and stays
         ' on screen.
-        If ConfInventoryIxdatix.EnableManufactureFeatures = True Then
+        If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
             Me.txtCGinSProd.Visible = True
             Me.Label13.Enabled = True
         Else
@@ -247,7 +247,7 @@ Partial Public Class frmBSundry2
             Me.Label13.Enabled = False
         End If
 
-        If ConfInventoryIxdatix.EnableInternalChalanSystem = True Then
+        If GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
             Me.txtCGinInternChallan.Visible = True
             Me.Label16.Enabled = True
         Else
@@ -259,7 +259,7 @@ Partial Public Class frmBSundry2
 
         ' Enabling the feature shows only the account-affect field and leaves the dependent fields
         ' below in their current state. Disabling it hides the whole material issue group.
-        If ConfInventoryIxdatix.udtInvPureInventoryDet.EnablePureInvMatIssue = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvMatIssue = True Then
             Me.lblAccAffectMI.Enabled = True
             Me.txtAccAffectMI.Visible = True
         Else
@@ -278,7 +278,7 @@ Partial Public Class frmBSundry2
         End If
 
         ' Same rule as the material issue group, here for material receipt.
-        If ConfInventoryIxdatix.udtInvPureInventoryDet.EnablePureInvMatRece = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvMatRece = True Then
             Me.lblAccAffectRec.Enabled = True
             Me.txtAccAffectRec.Visible = True
         Else
@@ -297,7 +297,7 @@ Partial Public Class frmBSundry2
         End If
 
         ' Same rule again, for stock transfer.
-        If ConfInventoryIxdatix.udtInvPureInventoryDet.EnablePureInvStkTrans = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvStkTrans = True Then
             Me.lblAccAffectStk.Enabled = True
             Me.txtAccAffectStk.Visible = True
         Else

@@ -110,7 +110,7 @@ Partial Public Class frmBSundry2
             Label24.Enabled = True
             ' The five discount fields are shown or hidden together under one setting. The markup
             ' fields below follow the same rule.
-            If ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+            If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
                 TxtSelDiscAmt1.Visible = True
                 Label31.Enabled = True
                 TxtSelDiscAmt2.Visible = True
@@ -131,7 +131,7 @@ Partial Public Class frmBSundry2
                 Label20.Enabled = False
                 TxtSelDiscAmt5.Visible = False
             End If
-            If ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+            If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
                 Label25.Enabled = True
                 TxtSelMarkAmt1.Visible = True
                 Label33.Enabled = True
@@ -154,7 +154,7 @@ Partial Public Class frmBSundry2
                 Label27.Enabled = False
                 TxtSelMarkAmt5.Visible = False
             End If
-            If ConfInventoryIxdatix.EnableNotional = True Then
+            If GlobalConstant.ConfInventoryVij.EnableNotional = True Then
                 Label28.Enabled = True
                 TxtSelNotionalAmt.Visible = True
             Else
@@ -162,14 +162,14 @@ Partial Public Class frmBSundry2
                 TxtSelNotionalAmt.Visible = False
             End If
 
-            If ConfGSTIxdatix.EnableCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True Then
                 Label30.Enabled = True
                 TxtSelSurAmt.Visible = True
             Else
                 Label30.Enabled = False
                 TxtSelSurAmt.Visible = False
             End If
-            If ConfGSTIxdatix.EnableAddCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True Then
                 Label35.Enabled = True
                 TxtSelAcessAmt.Visible = True
             Else

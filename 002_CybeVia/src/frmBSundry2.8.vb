@@ -289,7 +289,7 @@ Partial Public Class frmBSundry2
             AllChangeSetting()
         End If
 
-        If ConfGeneralIxdatix.EnableUserDetailVchMaster And ConfGeneralIxdatix.EnableDataCheckList Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And GlobalConstant.ConfGeneralVij.EnableDataCheckList Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim RsCheck As ADODB.Recordset

@@ -151,13 +151,13 @@ Public Class frmBillByBillRef
                 GlobalConstant.udtAccountRef(i).MultiCur = GlobalConstant.C_MS.MasterName2Code(KpGridV1.Grid.Rows(i).Cells(GrdTag_MultiCurr).Value, 7, 0)
                 GlobalConstant.udtAccountRef(i).MiltiCurrAmt = KpGridV1.Grid.Rows(i).Cells(GrdTag_MultiCurrAmt).Value
             End If
-            If NewGlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
                 GlobalConstant.udtAccountRef(i).Narration = KpGridV1.Grid.Rows(i).Cells(GrdTag_Narration).Value
             End If
-            If NewGlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
                 GlobalConstant.udtAccountRef(i).RefGrp = GlobalConstant.C_MS.MasterName2Code(KpGridV1.Grid.Rows(i).Cells(GrdTag_Group).Value, 115, 0)
             End If
-            If NewGlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableSaleMan = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableSaleMan = True Then
                 GlobalConstant.udtAccountRef(i).SaleMan1 = KpGridV1.Grid.Rows(i).Cells(GrdTag_SaleMan1).Value
                 GlobalConstant.udtAccountRef(i).SaleMan2 = KpGridV1.Grid.Rows(i).Cells(GrdTag_SaleMan2).Value
                 GlobalConstant.udtAccountRef(i).SaleMan3 = KpGridV1.Grid.Rows(i).Cells(GrdTag_SaleMan3).Value

@@ -160,15 +160,15 @@ Public Class frmBillByBillRef2
 
             ' Narration, group and salesmen are copied only when the matching bill-by-bill option
             ' is on.
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
                 udtAccountRef(i).Narration = KpGridW1.Grid.Rows(i).Cells(GrdTag_Narration).Value
             End If
 
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
                 udtAccountRef(i).RefGrp = C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_Group).Value, 115, 0)
             End If
 
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableSaleMan = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableSaleMan = True Then
                 udtAccountRef(i).SaleMan1 = KpGridW1.Grid.Rows(i).Cells(GrdTag_SaleMan1).Value
                 udtAccountRef(i).SaleMan2 = KpGridW1.Grid.Rows(i).Cells(GrdTag_SaleMan2).Value
                 udtAccountRef(i).SaleMan3 = KpGridW1.Grid.Rows(i).Cells(GrdTag_SaleMan3).Value

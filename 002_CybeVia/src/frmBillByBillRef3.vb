@@ -207,15 +207,15 @@ Public Class frmBillByBillRef3
 
 
                 ' When a configuration switch is off, the matching field is left at its default.
-                If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
+                If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
                     GlobalConstant.udtAccountRef_New(i).Narration = KpGridW1.Grid.Rows(i).Cells(GrdTag_Narration).Value
                 End If
 
-                If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
+                If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
                     GlobalConstant.udtAccountRef_New(i).RefGrp = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_Group).Value, 115, 0)
                 End If
 
-                If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableSaleMan = True Then
+                If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableSaleMan = True Then
                     GlobalConstant.udtAccountRef_New(i).SaleMan1 = CLng(KpGridW1.Grid.Rows(i).Cells(GrdTag_SaleMan1).Value)
                     GlobalConstant.udtAccountRef_New(i).SaleMan2 = CLng(KpGridW1.Grid.Rows(i).Cells(GrdTag_SaleMan2).Value)
                     GlobalConstant.udtAccountRef_New(i).SaleMan3 = CLng(KpGridW1.Grid.Rows(i).Cells(GrdTag_SaleMan3).Value)

@@ -195,10 +195,10 @@ Partial Public Class frmBillByBillRef4
                     udtAccountRef_New_DLL(I).MultiCur = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(I).Cells(GrdTag_MultiCurr).Value, 7)
                     udtAccountRef_New_DLL(I).MiltiCurrAmt = KpGridW1.Grid.Rows(I).Cells(GrdTag_MultiCurrAmt).Value
                 End If
-                If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
+                If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then
                     udtAccountRef_New_DLL(I).Narration = KpGridW1.Grid.Rows(I).Cells(GrdTag_Narration).Value
                 End If
-                If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
+                If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = True Then
                     udtAccountRef_New_DLL(I).RefGrp = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(I).Cells(GrdTag_Group).Value, 115)
                 End If
                 udtAccountRef_New_DLL(I).SaleMan1 = KpGridW1.Grid.Rows(I).Cells(GrdTag_SaleMan1).Value
@@ -296,21 +296,21 @@ Partial Public Class frmBillByBillRef4
                         ' 1000 with tmpBalance 1200 gives 200 on the credit side. AccountAmount
                         ' 1000 with tmpBalance 300 gives 700 on the account's own side.
                         If (AccountAmount - tmpBalance) < 0 Then
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((tmpBalance - AccountAmount), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((tmpBalance - AccountAmount), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DefCurrencyAmt).Value = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value * GlobalConstant.tmpCurrencyConRate
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "C"
                             tmpBalance += (tmpBalance - AccountAmount)
                         ElseIf (AccountAmount - tmpBalance) > 0 Then
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((AccountAmount - tmpBalance), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((AccountAmount - tmpBalance), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DefCurrencyAmt).Value = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value * GlobalConstant.tmpCurrencyConRate
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
                             tmpBalance += (AccountAmount - tmpBalance)
                         Else
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((AccountAmount + tmpBalance), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((AccountAmount + tmpBalance), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DefCurrencyAmt).Value = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value * GlobalConstant.tmpCurrencyConRate
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
                             tmpBalance += (AccountAmount + tmpBalance)
                         End If

@@ -142,7 +142,7 @@ Public Class frmBillByBillRefAct
             ' Both Nepali date cells are filled only while blank, so a value already in the row is
             ' never overwritten.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value <> Nothing Then
-                If NewGlobalConstant.CompanyInfoVij.NepaliCompany = True Then
+                If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany = True Then
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = SetDateString_2_RomanDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
                 End If
@@ -294,7 +294,7 @@ Public Class frmBillByBillRefAct
             txtNumber.Focus()
             CompInfo.EnterKey_NotValid = True
         ElseIf e.KeyCode = Keys.Return Then
-            If NewGlobalConstant.CompanyInfoVij.NepaliCompany = True And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_DueDate Then
+            If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany = True And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_DueDate Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = SetDateString_2_RomanDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
             End If
@@ -544,7 +544,7 @@ Public Class frmBillByBillRefAct
                     ' are derived from it.
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value = Format(CrOpDate, "dd-MM-yyyy")
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value <> Nothing Then
-                        If NewGlobalConstant.CompanyInfoVij.NepaliCompany = True Then
+                        If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany = True Then
                             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = SetDateString_2_RomanDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
                             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
                         End If

@@ -50,39 +50,39 @@ Public Class frmBilledQty
                 Me.txtAltConFact.TextBox1.Text = "0.00"
             End If
             ' These first results are replaced below once the factor types are checked.
-            Me.txtAltQty.TextBox1.Text = KPQuantityFormat(MainQtyValue * CDbl(Me.txtAltConFact.TextBox1.Text), ConfInventoryIxdatix.AltQtyDecimal)
-            Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltQty.TextBox1.Text) * CDbl(Me.txtSubConvFact.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
+            Me.txtAltQty.TextBox1.Text = KPQuantityFormat(MainQtyValue * CDbl(Me.txtAltConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltQty.TextBox1.Text) * CDbl(Me.txtSubConvFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
-            Me.txtFreeAltQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue * CDbl(Me.txtAltConFact.TextBox1.Text), ConfInventoryIxdatix.AltQtyDecimal)
-            Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtFreeAltQty.TextBox1.Text) * CDbl(Me.txtSubConvFact.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
+            Me.txtFreeAltQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue * CDbl(Me.txtAltConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtFreeAltQty.TextBox1.Text) * CDbl(Me.txtSubConvFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             ' A factor typed "alt/main" means alt units per main unit, so quantities are
             ' multiplied; any other type divides. With factor 12 and quantity 5 this gives 60,
             ' otherwise 0.42 at two decimals.
             If GrdTag_ConFTypeAU = GrdTag_AltUnit & "/" & GrdTag_Unit Then
-                Me.txtAltQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltConFact.TextBox1.Text) * GrdTag_Qty, ConfInventoryIxdatix.AltQtyDecimal)
-                Me.txtFreeAltQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltConFact.TextBox1.Text) * MainFreeQtyValue, ConfInventoryIxdatix.AltQtyDecimal)
+                Me.txtAltQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltConFact.TextBox1.Text) * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                Me.txtFreeAltQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltConFact.TextBox1.Text) * MainFreeQtyValue, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                Me.txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(Me.txtAltConFact.TextBox1.Text), ConfInventoryIxdatix.AltQtyDecimal)
-                Me.txtFreeAltQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue / CDbl(Me.txtAltConFact.TextBox1.Text), ConfInventoryIxdatix.AltQtyDecimal)
+                Me.txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(Me.txtAltConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                Me.txtFreeAltQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue / CDbl(Me.txtAltConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
 
             ' The sub factor may be defined against the main unit or against the alt unit, and
             ' each direction picks multiply or divide.
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
-                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * GrdTag_Qty, ConfInventoryIxdatix.SubUnitDecimal)
-                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * MainFreeQtyValue, ConfInventoryIxdatix.SubUnitDecimal)
+                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * GrdTag_Qty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * MainFreeQtyValue, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
                 ' These branches read the alt quantity back from its text box, so they need the
                 ' alt block above to run first and use its rounded value.
-                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltQty.TextBox1.Text) / CDbl(Me.txtSubConvFact.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
-                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtFreeAltQty.TextBox1.Text) / CDbl(Me.txtSubConvFact.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
+                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtAltQty.TextBox1.Text) / CDbl(Me.txtSubConvFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtFreeAltQty.TextBox1.Text) / CDbl(Me.txtSubConvFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
-                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(Me.txtSubConvFact.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
-                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue / CDbl(Me.txtSubConvFact.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
+                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(Me.txtSubConvFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue / CDbl(Me.txtSubConvFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * CDbl(Me.txtAltQty.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
-                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * CDbl(Me.txtFreeAltQty.TextBox1.Text), ConfInventoryIxdatix.SubUnitDecimal)
+                Me.txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * CDbl(Me.txtAltQty.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                Me.txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(Me.txtSubConvFact.TextBox1.Text) * CDbl(Me.txtFreeAltQty.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         Else
         End If

@@ -9,6 +9,11 @@ Partial Public Class frmBulkItemFeature
         Me.Dispose()
     End Sub
 
+    ' Label4 is the title bar's "X": it ends the screen as Button2 does.
+    Private Sub Label4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label4.Click
+        Me.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Escape ends the screen the same way Button2 does, by disposing the form rather than hiding
     ''' it. Any values entered on the screen are gone afterwards.
@@ -82,16 +87,16 @@ Partial Public Class frmBulkItemFeature
         ' The entries added under a flag appear only when that inventory setting is on. Every
         ' later entry's position therefore shifts with configuration, so identify a chosen setting
         ' by its text, not its index.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableBatch = True Then KpListDefault1.ListBox1.Items.Add("Enable Batch Wise Details")
-        If NewGlobalConstant.ConfInventoryIxdatix.MRPWiseDetails = True Then KpListDefault1.ListBox1.Items.Add("Enable MRP Wise Details")
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then KpListDefault1.ListBox1.Items.Add("Enable Parameter Wise Details")
-        If NewGlobalConstant.ConfInventoryIxdatix.SerialNoWiseDetails = True Then KpListDefault1.ListBox1.Items.Add("Enable Serial No. Wise Details")
+        If GlobalConstant.ConfInventoryVij.EnableBatch = True Then KpListDefault1.ListBox1.Items.Add("Enable Batch Wise Details")
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then KpListDefault1.ListBox1.Items.Add("Enable MRP Wise Details")
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then KpListDefault1.ListBox1.Items.Add("Enable Parameter Wise Details")
+        If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then KpListDefault1.ListBox1.Items.Add("Enable Serial No. Wise Details")
         KpListDefault1.ListBox1.Items.Add("HSN Code")
         KpListDefault1.ListBox1.Items.Add("Item Price Info")
         KpListDefault1.ListBox1.Items.Add("Maintain Stock Balance")
         ' Only the value -1 adds this entry. 0, 1 or any other value leaves it out, unlike the
         ' flags above and below, which are compared with True.
-        If NewGlobalConstant.ConfInventoryIxdatix.PickItemSizeInformation = -1 Then KpListDefault1.ListBox1.Items.Add("Pick Item Sizing Information")
+        If GlobalConstant.ConfInventoryVij.PickItemSizeInformation = -1 Then KpListDefault1.ListBox1.Items.Add("Pick Item Sizing Information")
         KpListDefault1.ListBox1.Items.Add("Purchase Price Applied On")
         KpListDefault1.ListBox1.Items.Add("Sales Discount Compound")
         KpListDefault1.ListBox1.Items.Add("Purchase Discount Compound")
@@ -104,10 +109,10 @@ Partial Public Class frmBulkItemFeature
         ' Purchase and sale discount entries share EnableItemWiseDiscount, and both markup entries
         ' share EnableItemWiseMarkup. Each pair therefore appears or disappears together, and a
         ' pair's position depends on which of these flags are on.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then KpListDefault1.ListBox1.Items.Add("Specify Purchase Discount Structure")
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then KpListDefault1.ListBox1.Items.Add("Specify Purchase Markup Structure")
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then KpListDefault1.ListBox1.Items.Add("Specify Sale Discount Structure")
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then KpListDefault1.ListBox1.Items.Add("Specify Sale Markup Structure")
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then KpListDefault1.ListBox1.Items.Add("Specify Purchase Discount Structure")
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then KpListDefault1.ListBox1.Items.Add("Specify Purchase Markup Structure")
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then KpListDefault1.ListBox1.Items.Add("Specify Sale Discount Structure")
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then KpListDefault1.ListBox1.Items.Add("Specify Sale Markup Structure")
         KpListDefault1.ListBox1.Items.Add("Specify Sales Account")
         KpListDefault1.ListBox1.Items.Add("Specify Vender Account")
         KpListDefault1.ListBox1.Items.Add("Stock Valution Method")

@@ -1,5 +1,5 @@
 Imports CybeVia.NewGlobalConstant
-Imports CybeVia.NewGlobalConstant.ConfInventoryIxdatix
+Imports CybeVia.GlobalConstant.ConfInventoryVij
 Imports BarcodeLib.Barcode.Linear
 Partial Public Class frmBundlePurcParameter
     Inherits System.Windows.Forms.Form
@@ -232,40 +232,40 @@ Partial Public Class frmBundlePurcParameter
             End If
         Next
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then
             KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         End If
 
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainDateWise = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDateWise = True Then
             KpGridW1.Grid.Columns(GrdTag_Date).Visible = True
         End If
         ' List price is shown when either discount or markup is kept.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount = True Then
             KpGridW1.Grid.Columns(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup = True Then
             KpGridW1.Grid.Columns(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True Then
             KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
         End If
 
 
         ' Row-wise price and amount also show the amount label above the grid.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
             KpGridW1.Grid.Columns(GrdTag_GrdPrice).Visible = True
             KpGridW1.Grid.Columns(GrdTag_GrdAmount).Visible = True
             lblGrdAmt.Visible = True
@@ -276,35 +276,35 @@ Partial Public Class frmBundlePurcParameter
         ' voucher type is not 13, 27, 31 or 32, and the item group has EnableBCN. Manual mode
         ' shows the manual column. Automatic and semi-automatic modes show the generated column
         ' and load length, prefix and format.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And (Vchtype <> 13 And Vchtype <> 27 And Vchtype <> 32 And Vchtype <> 31) Then
-            If GlobalConstant.ModeBarcode_Manual = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And tmpItemGrpData.EnableBCN = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And (Vchtype <> 13 And Vchtype <> 27 And Vchtype <> 32 And Vchtype <> 31) Then
+            If GlobalConstant.ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And tmpItemGrpData.EnableBCN = True Then
                 KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
-            ElseIf GlobalConstant.ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And tmpItemGrpData.EnableBCN = True Then
+            ElseIf GlobalConstant.ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And tmpItemGrpData.EnableBCN = True Then
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
-                tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
                 ' If the format is neither alphanumeric nor numeric, tmpAlphanumeric_Type keeps
                 ' whatever value it already had.
-                If GlobalConstant.BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                If GlobalConstant.BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                     tmpAlphanumeric_Type = True
                 End If
-                If GlobalConstant.BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                If GlobalConstant.BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                     tmpAlphanumeric_Type = False
                 End If
-            ElseIf GlobalConstant.ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And tmpItemGrpData.EnableBCN = True Then
+            ElseIf GlobalConstant.ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And tmpItemGrpData.EnableBCN = True Then
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
-                tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                If GlobalConstant.BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                If GlobalConstant.BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                     tmpAlphanumeric_Type = True
                 End If
-                If GlobalConstant.BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                If GlobalConstant.BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                     tmpAlphanumeric_Type = False
                 End If
                 tmpModeBarcodeSemi = True
             End If
         End If
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And tmpItemGrpData.EnableBCN = False And tmpItemGrpData.ParameterConfigType > 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And tmpItemGrpData.EnableBCN = False And tmpItemGrpData.ParameterConfigType > 0 Then
             KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
             KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
         End If
@@ -316,13 +316,13 @@ Partial Public Class frmBundlePurcParameter
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -344,12 +344,12 @@ Partial Public Class frmBundlePurcParameter
             lblSubQty.Visible = False
         End If
         ' Manufacture and expiry dates can show only in batch mode, when ParaTypeBatch is 1.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then
             KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then
                 KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
             End If
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then
                 KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
             End If
         End If
@@ -414,7 +414,7 @@ Partial Public Class frmBundlePurcParameter
             ' and a barcode of 1001 give D:\Pics\1001.jpg. Any failure, such as a missing file or
             ' an empty value, falls back to the built-in item image. Image.FromFile keeps the file
             ' open while the image is in use.
-            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
         Catch ex As Exception
             ItemImage.Image = My.Resources.Itm_Image
         End Try

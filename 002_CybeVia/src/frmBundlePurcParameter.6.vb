@@ -21,7 +21,7 @@ Partial Public Class frmBundlePurcParameter
 
         If e.KeyCode = Keys.F9 Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
 
 
                 ' Column visibility decides which barcode names the image file: the generated BCN
@@ -43,7 +43,7 @@ Partial Public Class frmBundlePurcParameter
                             ' The file name is path, backslash, barcode and ".jpg": path C:\Img
                             ' with barcode 1001 gives C:\Img\1001.jpg. Image.FromFile keeps the
                             ' file locked while the image is in use.
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                         Catch ex As Exception
 
                             ItemImage.Image = My.Resources.Itm_Image
@@ -61,7 +61,7 @@ Partial Public Class frmBundlePurcParameter
 
                         Try
 
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                         Catch ex As Exception
 
                             ItemImage.Image = My.Resources.Itm_Image
@@ -84,11 +84,11 @@ Partial Public Class frmBundlePurcParameter
             ' Enter on an empty date cell fills it with the books-from date in dd-MM-yyyy form
             ' rather than leaving it blank.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = Nothing Then
-                KpGridW1.Grid.CurrentCell.Value = Format(NewGlobalConstant.CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+                KpGridW1.Grid.CurrentCell.Value = Format(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ExpDate And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Nothing Then
-                KpGridW1.Grid.CurrentCell.Value = Format(NewGlobalConstant.CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+                KpGridW1.Grid.CurrentCell.Value = Format(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SupplierName Then

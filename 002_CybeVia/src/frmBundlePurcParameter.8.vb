@@ -24,9 +24,9 @@ Partial Public Class frmBundlePurcParameter
             ' Only 0 and 1 set a format. Any other BatchManufactureFormat leaves txtDate with the
             ' format from its last use, since the same txtDate serves the manufacture, expiry and
             ' plain date columns.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1
@@ -71,9 +71,9 @@ Partial Public Class frmBundlePurcParameter
             txtDate.TextLoadDateType = TextELoadDateType.DateAnyYear
             ' As with manufacture, only 0 and 1 set a format, and any other BatchExpiryDateFormat
             ' keeps the format from txtDate's last use.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1

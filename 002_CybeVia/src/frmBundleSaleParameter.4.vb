@@ -260,30 +260,30 @@ Partial Public Class frmBundleSaleParameter
 
                 End If
             Next
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then .Grid.Columns(GrdTag_SupplierName).Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then .Grid.Columns(GrdTag_LotNumber).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then .Grid.Columns(GrdTag_SupplierName).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then .Grid.Columns(GrdTag_LotNumber).Visible = True
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then .Grid.Columns(GrdTag_MRP).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then .Grid.Columns(GrdTag_MRP).Visible = True
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainDateWise = True Then .Grid.Columns(GrdTag_Date).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDateWise = True Then .Grid.Columns(GrdTag_Date).Visible = True
 
             ' Both discount and markup need the list price as their base, so either setting also
             ' shows the List Price column.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount = True Then
 
                 .Grid.Columns(GrdTag_Discount).Visible = True
                 .Grid.Columns(GrdTag_ListPrice).Visible = True
             End If
 
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup = True Then
                 .Grid.Columns(GrdTag_Markup).Visible = True
                 .Grid.Columns(GrdTag_ListPrice).Visible = True
             End If
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = True Then .Grid.Columns(GrdTag_Narration).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True Then .Grid.Columns(GrdTag_Narration).Visible = True
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
                 .Grid.Columns(GrdTag_GrdPrice).Visible = True
                 .Grid.Columns(GrdTag_GrdAmount).Visible = True
                 lblGrdAmt.Visible = True
@@ -292,43 +292,43 @@ Partial Public Class frmBundleSaleParameter
             ' Barcode columns appear only when batches are off (ParaTypeBatch = 0), barcodes are
             ' maintained and the voucher type is not one of those listed. VB's And evaluates every
             ' operand here.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode And Vchtype <> 26 And Vchtype <> 12 _
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode And Vchtype <> 26 And Vchtype <> 12 _
                                                         And Vchtype <> 27 And Vchtype <> 13 And Vchtype <> 31 And Vchtype <> 32 Then
 
 
                 ' All three barcode modes show the same BCN_Manual column, and only when the item
                 ' group enables barcodes. The automatic and semi-automatic modes also capture
                 ' length, prefix and format for generating numbers.
-                If ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And IG.EnableBCN = True Then
+                If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And IG.EnableBCN = True Then
                     .Grid.Columns(GrdTag_BCN_Manual).Visible = True
 
-                ElseIf ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And IG.EnableBCN = True Then
+                ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And IG.EnableBCN = True Then
                     .Grid.Columns(GrdTag_BCN_Manual).Visible = True
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
                     ' If the format matches neither constant, tmpAlphanumeric_Type keeps its
                     ' earlier value.
-                    If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = True
                     End If
-                    If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = False
                     End If
-                ElseIf ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And IG.EnableBCN = True Then
+                ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And IG.EnableBCN = True Then
                     .Grid.Columns(GrdTag_BCN_Manual).Visible = True
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = True
                     End If
-                    If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = False
                     End If
                     tmpModeBarcodeSemi = True
                 End If
 
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And IG.EnableBCN = False And IG.ParameterConfigType > 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And IG.EnableBCN = False And IG.ParameterConfigType > 0 Then
                 .Grid.Columns(GrdTag_BCN_Manual).Visible = False
                 .Grid.Columns(GrdTag_BCN).Visible = False
             End If
@@ -340,15 +340,15 @@ Partial Public Class frmBundleSaleParameter
             .Grid.Columns(GrdTag_SalePrice3).Visible = False
 
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     .Grid.Columns(GrdTag_SalePrice1).Visible = True
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     .Grid.Columns(GrdTag_SalePrice1).Visible = True
                     .Grid.Columns(GrdTag_SalePrice2).Visible = True
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     .Grid.Columns(GrdTag_SalePrice1).Visible = True
                     .Grid.Columns(GrdTag_SalePrice2).Visible = True
                     .Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -372,10 +372,10 @@ Partial Public Class frmBundleSaleParameter
 
             ' Manufacturing and expiry date columns can appear only when batch tracking
             ' (ParaTypeBatch = 1) is on.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then
                 .Grid.Columns(GrdTag_Batch).Visible = True
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture Then .Grid.Columns(GrdTag_ManufDate).Visible = True
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then .Grid.Columns(GrdTag_ExpDate).Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture Then .Grid.Columns(GrdTag_ManufDate).Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then .Grid.Columns(GrdTag_ExpDate).Visible = True
             End If
 
             'Load Grid with Parameter Details if Modify
@@ -438,7 +438,7 @@ Partial Public Class frmBundleSaleParameter
                 ' image folder. Any failure, such as a missing value, a missing file or a bad
                 ' path, falls back to the built-in item image. Image.FromFile keeps the file
                 ' locked while the image is in use.
-                ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & .Grid.Rows(.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & .Grid.Rows(.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
             Catch ex As Exception
                 ItemImage.Image = My.Resources.Itm_Image
             End Try

@@ -214,7 +214,7 @@ Partial Public Class frmBundleSaleParameter
         ' with barcode 1001 gives Img\1001.jpg. Whichever barcode column is visible supplies the
         ' value, and any load failure falls back to the built-in picture.
         If e.KeyCode = Keys.F9 Then
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
@@ -222,7 +222,7 @@ Partial Public Class frmBundleSaleParameter
                     Else
                         Try
                             ' Image.FromFile keeps the file open while the image is in use.
-                            Me.ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                            Me.ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -233,7 +233,7 @@ Partial Public Class frmBundleSaleParameter
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            Me.ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                            Me.ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try

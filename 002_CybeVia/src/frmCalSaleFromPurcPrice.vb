@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 ''' <summary>
-''' Settings dialog for ConfInventoryIxdatix.udtInvCalSaleFromPurchDet. Values are written back
+''' Settings dialog for GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet. Values are written back
 ''' only through cmdSave_Click (Ok, F2 or Alt+S); Esc and the X label close without writing
 ''' anything.
 ''' </summary>
@@ -14,32 +14,32 @@ Public Class frmCalSaleFromPurcPrice
     Public EnableBatch As Boolean
     Public EnableMRP As Boolean
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave = MasterYesNo2TrueFalse(txtWindowSalePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.EnableSalePriceCalMaturVach = MasterYesNo2TrueFalse(txtManufSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave = MasterYesNo2TrueFalse(txtWindowSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.EnableSalePriceCalMaturVach = MasterYesNo2TrueFalse(txtManufSalePrice.TextBox1.Text)
         ' The list position is stored as is, so the order of items added in Load is part of the
         ' stored format: 0 Item Group Master, 1 Item Master, 2 Account Master. Reordering the
         ' items changes the meaning of saved values.
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PickProfitValueFrom = txtPickProfitValueForm.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = txtPickProfitValueForm.ListBox1.SelectedIndex
         ' The index is stored here too: 0 Percentage, 1 Absolute.
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.ProfitBasis = txtProfitBasis.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis = txtProfitBasis.ListBox1.SelectedIndex
         ' PriceUpdate is mapped from the displayed text, not the index, because the list holds
         ' only the enabled levels and adds Parameter before Serial No. For example, with only
         ' Serial No enabled, Serial No sits at index 1 but is stored as code 1, while with
         ' Parameter also enabled it would sit at index 2. The codes are 0 Item Master, 1 Serial
         ' No, 2 Parameter, 3 MRP Feature, 4 Batch No. Text that matches none of them leaves
         ' PriceUpdate unchanged.
-        If txtPricetoUpdate.TextBox1.Text = "Item Master" Then ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 0
-        If txtPricetoUpdate.TextBox1.Text = "Serial No" Then ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 1
-        If txtPricetoUpdate.TextBox1.Text = "Parameter" Then ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 2
-        If txtPricetoUpdate.TextBox1.Text = "MRP Feature" Then ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 3
-        If txtPricetoUpdate.TextBox1.Text = "Batch No" Then ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 4
+        If txtPricetoUpdate.TextBox1.Text = "Item Master" Then GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 0
+        If txtPricetoUpdate.TextBox1.Text = "Serial No" Then GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 1
+        If txtPricetoUpdate.TextBox1.Text = "Parameter" Then GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 2
+        If txtPricetoUpdate.TextBox1.Text = "MRP Feature" Then GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 3
+        If txtPricetoUpdate.TextBox1.Text = "Batch No" Then GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 4
         ' The margin text is assigned as typed; Load shows it again through KPCurrencyFormat with
         ' 2 decimals.
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP1 = txtSP1.TextBox1.Text
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP2 = txtSP2.TextBox1.Text
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP3 = txtSP3.TextBox1.Text
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.EnableMRPCalc = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueMRP = txtMRP.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1 = txtSP1.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2 = txtSP2.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3 = txtSP3.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.EnableMRPCalc = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueMRP = txtMRP.TextBox1.Text
         Me.Close()
 
     End Sub
@@ -75,60 +75,60 @@ Public Class frmCalSaleFromPurcPrice
         txtProfitBasis.TextBox1.Text = "Percentage"
         'Price to be updated
         txtPricetoUpdate.ListBox1.Items.Add("Item Master") 'maintain price at item master    
-        If EnableParameter = True And ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
+        If EnableParameter = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
             txtPricetoUpdate.ListBox1.Items.Add("Parameter") 'maintain price at parameter level    
         End If
-        If EnableSerialno = True And ConfInventoryIxdatix.udtInvSerialNoDet.MaintainSalePrice = True Then
+        If EnableSerialno = True And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
             txtPricetoUpdate.ListBox1.Items.Add("Serial No") 'maintain price at serial no  
         End If
-        If EnableBatch = True And ConfInventoryIxdatix.udtInvBatchDet.MaintainSalePrice = True Then
+        If EnableBatch = True And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
             txtPricetoUpdate.ListBox1.Items.Add("Batch No") 'maintain price at batch no 
         End If
-        If EnableMRP = True And ConfInventoryIxdatix.udtInvMRPDet.MaintainSalePrice = True Then
+        If EnableMRP = True And GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
             txtPricetoUpdate.ListBox1.Items.Add("MRP Feature") 'maintain price at MRP level 
         End If
 
         txtPricetoUpdate.ListBox1.Text = "Item Master"
         txtPricetoUpdate.TextBox1.Text = "Item Master"
-        txtWindowSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave)
-        txtManufSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.EnableSalePriceCalMaturVach)
+        txtWindowSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave)
+        txtManufSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.EnableSalePriceCalMaturVach)
 
         ' The saved value is used directly as a list position, so it must be 0 to 2 for the three
         ' items above.
-        txtPickProfitValueForm.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PickProfitValueFrom
+        txtPickProfitValueForm.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom
         txtPickProfitValueForm.TextBox1.Text = txtPickProfitValueForm.ListBox1.Text
 
         ' A saved level is restored only if it is still offered; otherwise the box shows Item
         ' Master, and the next save will store 0.
-        If ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 0 Then
             txtPricetoUpdate.ListBox1.Text = "Item Master"
             txtPricetoUpdate.TextBox1.Text = "Item Master"
-        ElseIf ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 2 Then
-            If EnableParameter = True And ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 2 Then
+            If EnableParameter = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 txtPricetoUpdate.ListBox1.Text = "Parameter"
                 txtPricetoUpdate.TextBox1.Text = "Parameter"
             Else
                 txtPricetoUpdate.ListBox1.Text = "Item Master"
                 txtPricetoUpdate.TextBox1.Text = "Item Master"
             End If
-        ElseIf ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 1 Then
-            If EnableSerialno = True And ConfInventoryIxdatix.udtInvSerialNoDet.MaintainSalePrice = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 1 Then
+            If EnableSerialno = True And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
                 txtPricetoUpdate.ListBox1.Text = "Serial No"
                 txtPricetoUpdate.TextBox1.Text = "Serial No"
             Else
                 txtPricetoUpdate.ListBox1.Text = "Item Master"
                 txtPricetoUpdate.TextBox1.Text = "Item Master"
             End If
-        ElseIf ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 4 Then
-            If EnableBatch = True And ConfInventoryIxdatix.udtInvBatchDet.MaintainSalePrice = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 4 Then
+            If EnableBatch = True And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
                 txtPricetoUpdate.ListBox1.Text = "Batch No"
                 txtPricetoUpdate.TextBox1.Text = "Batch No"
             Else
                 txtPricetoUpdate.ListBox1.Text = "Item Master"
                 txtPricetoUpdate.TextBox1.Text = "Item Master"
             End If
-        ElseIf ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate = 3 Then
-            If EnableMRP = True And ConfInventoryIxdatix.udtInvMRPDet.MaintainSalePrice = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate = 3 Then
+            If EnableMRP = True And GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
                 txtPricetoUpdate.ListBox1.Text = "MRP Feature"
                 txtPricetoUpdate.TextBox1.Text = "MRP Feature"
             Else
@@ -137,15 +137,15 @@ Public Class frmCalSaleFromPurcPrice
             End If
         End If
         ' Shown with 2 decimals to match TextDecimalLen on these boxes.
-        txtSP1.TextBox1.Text = KPCurrencyFormat(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
-        txtSP2.TextBox1.Text = KPCurrencyFormat(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
-        txtSP3.TextBox1.Text = KPCurrencyFormat(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
+        txtSP1.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
+        txtSP2.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
+        txtSP3.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
         ' ProfitBasis must be 0 or 1, the two items added above.
-        txtProfitBasis.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.ProfitBasis
+        txtProfitBasis.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
         txtProfitBasis.TextBox1.Text = txtProfitBasis.ListBox1.Text
 
-        KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.EnableMRPCalc)
-        txtMRP.TextBox1.Text = KPCurrencyFormat(ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueMRP, 2)
+        KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.EnableMRPCalc)
+        txtMRP.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueMRP, 2)
         ' Same rule as KpTextBox1_Text_Change, applied here to the loaded value: the MRP margin
         ' box appears only when MRP calculation is "Y".
         If KpTextBox1.TextBox1.Text = "Y" Then
@@ -169,21 +169,21 @@ Public Class frmCalSaleFromPurcPrice
         ElseIf txtPricetoUpdate.ListBox1.Text = "Serial No" Then
             ' Serial No and Parameter read NumberofPriceFld, Batch No reads PriceFld, and MRP
             ' Feature reads NoofSalePriceFld.
-            If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -192,21 +192,21 @@ Public Class frmCalSaleFromPurcPrice
                 txtSP3.Visible = True
             End If
         ElseIf txtPricetoUpdate.ListBox1.Text = "Parameter" Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -215,21 +215,21 @@ Public Class frmCalSaleFromPurcPrice
                 txtSP3.Visible = True
             End If
         ElseIf txtPricetoUpdate.ListBox1.Text = "Batch No" Then
-            If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -238,21 +238,21 @@ Public Class frmCalSaleFromPurcPrice
                 txtSP3.Visible = True
             End If
         ElseIf txtPricetoUpdate.ListBox1.Text = "MRP Feature" Then
-            If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -283,21 +283,21 @@ Public Class frmCalSaleFromPurcPrice
             txtSP2.Visible = False
             txtSP3.Visible = False
         ElseIf txtPricetoUpdate.ListBox1.Text = "Serial No" Then
-            If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -306,21 +306,21 @@ Public Class frmCalSaleFromPurcPrice
                 txtSP3.Visible = True
             End If
         ElseIf txtPricetoUpdate.ListBox1.Text = "Parameter" Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -329,21 +329,21 @@ Public Class frmCalSaleFromPurcPrice
                 txtSP3.Visible = True
             End If
         ElseIf txtPricetoUpdate.ListBox1.Text = "Batch No" Then
-            If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True
@@ -352,21 +352,21 @@ Public Class frmCalSaleFromPurcPrice
                 txtSP3.Visible = True
             End If
         ElseIf txtPricetoUpdate.ListBox1.Text = "MRP Feature" Then
-            If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label5.Enabled = True
                 Label6.Enabled = False
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = False
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = False
                 txtSP1.Visible = True
                 txtSP2.Visible = True
                 txtSP3.Visible = False
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label5.Enabled = True
                 Label6.Enabled = True
                 Label7.Enabled = True

@@ -12,21 +12,21 @@ Public Class frmChangeFY
         LoadDetails = "FY" & indx + 1
 
 
-        CompanyInfoVij = LoadCompanyInfoVij()
-        CompInfo.LastCheckDate = CompanyInfoVij.BooksFrom
-        If CompanyInfoVij.NepaliCompany = True Then
+        CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+        CompInfo.LastCheckDate = CompanyInfoIxdatix.BooksFrom
+        If CompanyInfoIxdatix.NepaliCompany = True Then
             C_DB.NepaliDatabase("")
             Dim NepaliDate As New ADODB.Recordset
-            NepaliDate = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+            NepaliDate = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
             ' When no calendar row matches, BooksFrom_Roman keeps whatever value it already had.
             If NepaliDate.RecordCount > 0 Then
-                CompanyInfoVij.BooksFrom_Roman = NepaliDate.Fields("RomanDate").Value
+                CompanyInfoIxdatix.BooksFrom_Roman = NepaliDate.Fields("RomanDate").Value
             End If
 
-        ElseIf CompanyInfoVij.NepaliCompany = False Then
+        ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
             ' Non-Nepali companies already keep BooksFrom as a Roman date, so it is copied
             ' unchanged.
-            CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+            CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
         End If
 
 
@@ -61,7 +61,7 @@ Public Class frmChangeFY
             KpListDefault1.ListBox1.Items.Add(Format(rsCompInfo.Fields("fybegin").Value, "yyyy"))
             rsCompInfo.MoveNext()
         End While
-        KpListDefault1.ListBox1.Text = Format(CompanyInfoVij.FYBegin, "yyyy")
-        KpListDefault1.TextBox1.Text = Format(CompanyInfoVij.FYBegin, "yyyy")
+        KpListDefault1.ListBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "yyyy")
+        KpListDefault1.TextBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "yyyy")
     End Sub
 End Class

@@ -22,71 +22,71 @@ Public Partial Class frmChangeVch
         ' is noted at its first line.
         If MasterVchType = 26 Then
             ' Quotation, order and indent entries need both the user's transaction right and the
-            ' matching ConfInventoryIxdatix switch. The other entries need only the user's right.
+            ' matching GlobalConstant.ConfInventoryVij switch. The other entries need only the user's right.
             ' Sales Orders is gated by EnableSalePurOrder, not EnablePurcOrder. This branch leaves
             ' out Sales Quotations.
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
         ElseIf MasterVchType = 12 Then
             ' This branch leaves out Sales Orders.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
         ElseIf MasterVchType = 11 Then
             ' This branch leaves out Material Issue to Party.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
         ElseIf MasterVchType = 9 Then
             ' This branch leaves out Sales.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
 
         ElseIf MasterVchType = 3 Then
             ' This branch leaves out Sales Return.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
         ElseIf MasterVchType = 11 Then
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
@@ -94,59 +94,59 @@ Public Partial Class frmChangeVch
         ElseIf MasterVchType = 27 Then
             ' This branch leaves out Purchase Quotations. Purchase Orders still needs
             ' EnablePurcOrder as well as the user right.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
         ElseIf MasterVchType = 13 Then
             ' This branch leaves out Purchase Orders.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
 
         ElseIf MasterVchType = 4 Then
             ' This branch leaves out Material Received from Party.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
 
         ElseIf MasterVchType = 2 Then
             ' This branch leaves out Purchase.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase_Return = True Then txtVchType.ListBox1.Items.Add("Purchase Return")
         ElseIf MasterVchType = 10 Then
             ' This branch leaves out Purchase Return.
-            If ConfUserControl.TransactionDetails.Sale_Quotation = True And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
-            If ConfUserControl.TransactionDetails.Sale_Order = True And ConfInventoryIxdatix.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
+            If ConfUserControl.TransactionDetails.Sale_Quotation = True And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Sales Quotations")
+            If ConfUserControl.TransactionDetails.Sale_Order = True And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then txtVchType.ListBox1.Items.Add("Sales Orders")
             If ConfUserControl.TransactionDetails.Material_Issue = True Then txtVchType.ListBox1.Items.Add("Material Issue to Party")
             If ConfUserControl.TransactionDetails.Sales = True Then txtVchType.ListBox1.Items.Add("Sales")
             If ConfUserControl.TransactionDetails.Sale_Return = True Then txtVchType.ListBox1.Items.Add("Sales Return")
-            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And ConfInventoryIxdatix.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
-            If ConfUserControl.TransactionDetails.Purchase_Order = True And ConfInventoryIxdatix.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
+            If ConfUserControl.TransactionDetails.Purchase_Quotation = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then txtVchType.ListBox1.Items.Add("Purchase Quotations")
+            If ConfUserControl.TransactionDetails.Purchase_Order = True And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtVchType.ListBox1.Items.Add("Purchase Orders")
             If ConfUserControl.TransactionDetails.Material_Receipt = True Then txtVchType.ListBox1.Items.Add("Material Received from Party")
             If ConfUserControl.TransactionDetails.Purchase = True Then txtVchType.ListBox1.Items.Add("Purchase")
         ElseIf MasterVchType = 31 Then
@@ -156,7 +156,7 @@ Public Partial Class frmChangeVch
         ElseIf MasterVchType = 5 Then
             ' This branch offers only Indent, and it needs both the user right and EnableIndent.
             ' With either one off, the list stays empty.
-            If ConfUserControl.TransactionDetails.Indent = True And ConfInventoryIxdatix.EnableIndent = True Then txtVchType.ListBox1.Items.Add("Indent")
+            If ConfUserControl.TransactionDetails.Indent = True And GlobalConstant.ConfInventoryVij.EnableIndent = True Then txtVchType.ListBox1.Items.Add("Indent")
         End If
         ' Sorting is switched on only after all adds, so the order of the Add calls has no effect
         ' on what the user sees. Entries show alphabetically; for example, Indent would sort

@@ -257,7 +257,7 @@ Public Class frmChequeDepositedIssued
         Else
             ' Enter on an empty Date cell fills in the books start date as the default.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = Nothing Then
-                KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+                KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             End If
             ' Enter moves one column right. From column 6 it moves to column 0 of the next row.
             If e.KeyCode = Keys.Enter Then
@@ -304,7 +304,7 @@ Public Class frmChequeDepositedIssued
 
             ' The books start date is set first, then the typed character replaces it a few lines
             ' below.
-            txtDate.TextBox1.Text = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+            txtDate.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             txtDate.TextBox1.SelectionStart = 1
 
             txtDate.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left

@@ -48,15 +48,15 @@ Public Class frmClearJobWorkInRef
         Label7.Enabled = False
         txtItmGrp.Visible = False
         txtStartDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtStartDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtStartDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtStartDate.TextBox1.Text = Format(Now, "dd-MM-yyyy")
 
         txtEndDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtEndDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtEndDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtEndDate.TextBox1.Text = Format(Now, "dd-MM-yyyy")
 
         txtClearedDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtClearedDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtClearedDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtClearedDate.TextBox1.Text = Format(Now, "dd-MM-yyyy")
 
         Dim rsTemp As ADODB.Recordset

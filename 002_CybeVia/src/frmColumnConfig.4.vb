@@ -486,33 +486,33 @@ Partial Public Class frmColumnConfig
         KpGridV5.Grid.Columns(GrdTag_B_Out_Desc20).Visible = False
 
         ' Each switch sets the same column on all three grids, where that grid has one.
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainManuFacturingDate = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainManuFacturingDate = True Then
             KpGridV1.Grid.Columns(GrdTag_B_Opn_ManufDate).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_ManufDate).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_ManufDate).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainExpDate = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainExpDate = True Then
             KpGridV1.Grid.Columns(GrdTag_B_Opn_ExpDate).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_ExpDate).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_ExpDate).Visible = True
         End If
 
-        If ConfInventoryIxdatix.AltUnit = True Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then
 
             KpGridV1.Grid.Columns(GrdTag_B_Opn_AltQty).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_AltQty).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_AltQty).Visible = True
         End If
 
-        If ConfInventoryIxdatix.SubUnit = True Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then
 
             KpGridV1.Grid.Columns(GrdTag_B_Opn_SubQty).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_SubQty).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_SubQty).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainMRP = True Then
 
             KpGridV1.Grid.Columns(GrdTag_B_Opn_MRP).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_MRP).Visible = True
@@ -522,17 +522,17 @@ Partial Public Class frmColumnConfig
         ' PriceFld picks how many sale price columns show, in order. For example, 2 shows Sale
         ' Price 1 and 2. Any value other than 1, 2 or 3 shows none, even with sale price switched
         ' on.
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainSalePrice = True Then
-            If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 ' Only the opening and inward grids have sale price columns.
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_SalePrice1).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_B_In_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_SalePrice1).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_SalePrice2).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_B_In_SalePrice1).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_B_In_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_SalePrice1).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_SalePrice2).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_SalePrice3).Visible = True
@@ -545,7 +545,7 @@ Partial Public Class frmColumnConfig
 
         ' List Price is shown when either markup or discount is on. The two switches each show it
         ' on their own, so turning one off does not hide it.
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainMarkup = True Then
 
             ' Markup columns exist only on the inward and outward grids.
             KpGridV3.Grid.Columns(GrdTag_B_In_ListPrice).Visible = True
@@ -554,7 +554,7 @@ Partial Public Class frmColumnConfig
             KpGridV5.Grid.Columns(GrdTag_B_Out_ListPrice).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_Markup).Visible = True
         End If
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainDiscount = True Then
 
             KpGridV3.Grid.Columns(GrdTag_B_In_ListPrice).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_Discount).Visible = True
@@ -565,7 +565,7 @@ Partial Public Class frmColumnConfig
 
         ' On the opening grid only Amount shows. The inward and outward grids show Price and
         ' Amount together.
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainRowWiseAmt = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainRowWiseAmt = True Then
 
             KpGridV1.Grid.Columns(GrdTag_B_Opn_Amount).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_Price).Visible = True
@@ -575,28 +575,28 @@ Partial Public Class frmColumnConfig
             KpGridV5.Grid.Columns(GrdTag_B_Out_Amount).Visible = True
 
         End If
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainManufactureName = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainManufactureName = True Then
             KpGridV1.Grid.Columns(GrdTag_B_Opn_ManufactureName).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_ManufactureName).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_ManufactureName).Visible = True
         End If
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainSupplier = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSupplier = True Then
             KpGridV1.Grid.Columns(GrdTag_B_Opn_SupplierName).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_SupplierName).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_SupplierName).Visible = True
         End If
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainNarration = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainNarration = True Then
             KpGridV1.Grid.Columns(GrdTag_B_Opn_Narr).Visible = True
             KpGridV3.Grid.Columns(GrdTag_B_In_Narr).Visible = True
             KpGridV5.Grid.Columns(GrdTag_B_Out_Narr).Visible = True
         End If
         ' The description columns must have consecutive indexes starting at Desc1, because they
         ' are reached as an offset from it.
-        If ConfInventoryIxdatix.udtInvBatchDet.MaintainDescription = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainDescription = True Then
             ' Shows the first NoOfDescription description columns. For example, 3 shows Desc1 to
             ' Desc3, and 0 runs no pass. Values above 20 reach past Desc20 into whatever index
             ' comes next, or out of range.
-            For i = 0 To ConfInventoryIxdatix.udtInvBatchDet.NoOfDescription - 1
+            For i = 0 To GlobalConstant.ConfInventoryVij.udtInvBatchDet.NoOfDescription - 1
                 KpGridV1.Grid.Columns(GrdTag_B_Opn_Desc1 + i).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_B_In_Desc1 + i).Visible = True
                 KpGridV5.Grid.Columns(GrdTag_B_Out_Desc1 + i).Visible = True

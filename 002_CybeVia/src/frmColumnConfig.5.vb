@@ -460,7 +460,7 @@ Partial Public Class frmColumnConfig
         KpGridV5.Grid.Columns(GrdTag_S_Out_Desc20).Visible = False
 
         ' Visible True To Select Column
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DateSrnoReceive Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DateSrnoReceive Then
             ' The receive-date setting is shared, so the date column appears in all three grids or
             ' in none.
             KpGridV1.Grid.Columns(GrdTag_S_Opn_SerialDate).Visible = True
@@ -468,40 +468,40 @@ Partial Public Class frmColumnConfig
             KpGridV5.Grid.Columns(GrdTag_S_Out_SerialDate).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainAltSubQty Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainAltSubQty Then
             ' With the alternate unit on, only the Alt Qty columns show. With it off, only the Sub
             ' Qty columns show, so the two are never visible together.
-            If NewGlobalConstant.ConfInventoryVij.AltUnit Then
+            If GlobalConstant.ConfInventoryVij.AltUnit Then
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_AltQty).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_S_In_AltQty).Visible = True
                 KpGridV5.Grid.Columns(GrdTag_S_Out_AltQty).Visible = True
             End If
-            If Not NewGlobalConstant.ConfInventoryVij.AltUnit Then
+            If Not GlobalConstant.ConfInventoryVij.AltUnit Then
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SubQty).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_S_In_SubQty).Visible = True
                 KpGridV5.Grid.Columns(GrdTag_S_Out_SubQty).Visible = True
             End If
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainMRP Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainMRP Then
             KpGridV1.Grid.Columns(GrdTag_S_Opn_MRP).Visible = True
             KpGridV3.Grid.Columns(GrdTag_S_In_MRP).Visible = True
             KpGridV5.Grid.Columns(GrdTag_S_Out_MRP).Visible = True
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice Then
             ' NumberofPriceFld shows that many sale price columns in the opening and inward grids.
             ' For example, 2 shows Sale Price 1 and 2. Any value other than 1, 2 or 3 shows none.
             ' The outward grid shows its single list price column for every accepted count.
-            If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SalePrice1).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_S_In_SalePrice1).Visible = True
                 KpGridV5.Grid.Columns(GrdTag_S_Out_ListPrice).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SalePrice1).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SalePrice2).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_S_In_SalePrice1).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_S_In_SalePrice2).Visible = True
                 KpGridV5.Grid.Columns(GrdTag_S_Out_ListPrice).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SalePrice1).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SalePrice2).Visible = True
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_SalePrice3).Visible = True
@@ -512,7 +512,7 @@ Partial Public Class frmColumnConfig
             End If
         End If
         ' Grid item wise discount
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount Then
             ' Discount and markup each switch on list price, price and amount in the inward and
             ' outward grids, so either setting alone is enough. The opening grid has none of these
             ' columns.
@@ -526,7 +526,7 @@ Partial Public Class frmColumnConfig
             KpGridV5.Grid.Columns(GrdTag_S_Out_Amount).Visible = True
         End If
         ' Grid Item wise markup
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup Then
             ' Markup reuses the list price, price and amount columns that discount also shows.
             ' Turning on both settings adds only the markup column.
             KpGridV3.Grid.Columns(GrdTag_S_In_ListPrice).Visible = True
@@ -538,18 +538,18 @@ Partial Public Class frmColumnConfig
             KpGridV5.Grid.Columns(GrdTag_S_Out_Price).Visible = True
             KpGridV5.Grid.Columns(GrdTag_S_Out_Amount).Visible = True
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainNameofSupplier Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainNameofSupplier Then
             ' The supplier setting is shared, so the supplier column appears in all three grids or
             ' in none.
             KpGridV1.Grid.Columns(GrdTag_S_Opn_Supplier).Visible = True
             KpGridV3.Grid.Columns(GrdTag_S_In_Supplier).Visible = True
             KpGridV5.Grid.Columns(GrdTag_S_Out_Supplier).Visible = True
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainDescription Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainDescription Then
             ' DescriptionNumber shows the first N description columns. For example, 3 shows
             ' Description 1 to 3, and 0 or less shows none. This depends on Desc1 to Desc20 being
             ' consecutive indices in each grid, and N must not exceed 20.
-            For IndexNo As Integer = 0 To (NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber - 1)
+            For IndexNo As Integer = 0 To (GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber - 1)
                 KpGridV1.Grid.Columns(GrdTag_S_Opn_Desc1 + IndexNo).Visible = True
                 KpGridV3.Grid.Columns(GrdTag_S_In_Desc1 + IndexNo).Visible = True
                 KpGridV5.Grid.Columns(GrdTag_S_Out_Desc1 + IndexNo).Visible = True

@@ -50,7 +50,7 @@ Partial Public Class frmConfigAdvancePOS
         TxtQtyFldType.ListBox1.Items.Add("Fixed")
         TxtQtyFldType.ListBox1.SelectedIndex = 0
         TxtQtyFldType.TextBox1.Text = TxtQtyFldType.ListBox1.Text
-        If NewGlobalConstant.ConfInventoryVij.EnableBatch = True Then
+        If GlobalConstant.ConfInventoryVij.EnableBatch = True Then
             lblBatchNo.Enabled = True
             txtPickBatch.Visible = True
         Else
@@ -58,7 +58,7 @@ Partial Public Class frmConfigAdvancePOS
             txtPickBatch.Visible = False
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
+        If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
             lblSerialNo.Enabled = True
             txtPickSerialNo.Visible = True
         Else
@@ -66,7 +66,7 @@ Partial Public Class frmConfigAdvancePOS
             txtPickSerialNo.Visible = False
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             lblParameter.Enabled = True
             txtPickParameter.Visible = True
         Else
@@ -74,7 +74,7 @@ Partial Public Class frmConfigAdvancePOS
             txtPickParameter.Visible = False
         End If
 
-        If NewGlobalConstant.ConfAcctVij.SalesManBroker = True Then
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True Then
             lblSalesman.Enabled = True
             txtPickSalesMan.Visible = True
         Else
@@ -157,17 +157,17 @@ Partial Public Class frmConfigAdvancePOS
         If TempParentText = "Delivery Note" Then
             txtVchModeDefVal.ListBox1.Items.Add("RGP - Returnable Goods")
             txtVchModeDefVal.ListBox1.Items.Add("NRGP - Non Returnable Goods")
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                 txtVchModeDefVal.ListBox1.Items.Add("Sales Challan")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                 txtVchModeDefVal.ListBox1.Items.Add("Challan Reversal")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                 txtVchModeDefVal.ListBox1.Items.Add("Purchase Return Challan")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then txtVchModeDefVal.ListBox1.Items.Add("Issued for Job Work")
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWork = True Then txtVchModeDefVal.ListBox1.Items.Add("Issued after Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then txtVchModeDefVal.ListBox1.Items.Add("Issued for Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then txtVchModeDefVal.ListBox1.Items.Add("Issued after Job Work")
 
             ' Setting the list's Text selects the entry with that exact text. The textbox is set
             ' separately because it is what the screen shows.
@@ -176,22 +176,22 @@ Partial Public Class frmConfigAdvancePOS
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
             txtTranTypeDefVal.ListBox1.Items.Add("Against RGP In")
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Or NewGlobalConstant.ConfInventoryVij.EnableJobWork = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Or GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
             txtSaleTypeDef.ListLoadType = ListLoadType.Sale_Type
@@ -215,8 +215,8 @@ Partial Public Class frmConfigAdvancePOS
             Label4.Enabled = False
 
             txtTranTypeDefVal.ListBox1.Items.Add("In-House Requisitions")
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then txtTranTypeDefVal.ListBox1.Items.Add("Purchase Requisitions")
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then txtTranTypeDefVal.ListBox1.Items.Add("Production Order")
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then txtTranTypeDefVal.ListBox1.Items.Add("Purchase Requisitions")
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then txtTranTypeDefVal.ListBox1.Items.Add("Production Order")
 
             txtTranTypeDefVal.ListBox1.Text = "In-House Requisitions"
             txtTranTypeDefVal.TextBox1.Text = "In-House Requisitions"
@@ -245,44 +245,44 @@ Partial Public Class frmConfigAdvancePOS
         ElseIf TempParentText = "Material Receipt Note" Then
             txtVchModeDefVal.ListBox1.Items.Add("RGP - Returnable Goods")
             txtVchModeDefVal.ListBox1.Items.Add("NRGP - Non Returnable Goods")
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                 txtVchModeDefVal.ListBox1.Items.Add("Purchase Challan")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                 txtVchModeDefVal.ListBox1.Items.Add("Sales Return Challan")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                 txtVchModeDefVal.ListBox1.Items.Add("Challan Reversal")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWork = True Then txtVchModeDefVal.ListBox1.Items.Add("Received for Job Work")
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then txtVchModeDefVal.ListBox1.Items.Add("Received after Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then txtVchModeDefVal.ListBox1.Items.Add("Received for Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then txtVchModeDefVal.ListBox1.Items.Add("Received after Job Work")
 
             txtVchModeDefVal.ListBox1.Text = "RGP - Returnable Goods"
             txtVchModeDefVal.TextBox1.Text = "RGP - Returnable Goods"
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
             txtTranTypeDefVal.ListBox1.Items.Add("Against RGP Out")
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Order")
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Requisition")
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Or NewGlobalConstant.ConfInventoryVij.EnableJobWork = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Or GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
 
@@ -307,7 +307,7 @@ Partial Public Class frmConfigAdvancePOS
             Label4.Enabled = False
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Production Order")
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Production Order")
 
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
@@ -324,13 +324,13 @@ Partial Public Class frmConfigAdvancePOS
             txtVchModeDefVal.TextBox1.Text = "Fixed Mode"
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Requisition")
             End If
             txtTranTypeDefVal.ListBox1.Text = "Direct"
@@ -380,7 +380,7 @@ Partial Public Class frmConfigAdvancePOS
             Label4.Enabled = False
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
+            If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
 
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
@@ -401,23 +401,23 @@ Partial Public Class frmConfigAdvancePOS
             Label4.Enabled = False
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
+            If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
             ' Against Job Work is offered on Purchase only when job work is enabled and the
             ' job-work-out setting allows a purchase reference.
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWork And NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR Then txtTranTypeDefVal.ListBox1.Items.Add("Against Job Work")
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR Then txtTranTypeDefVal.ListBox1.Items.Add("Against Job Work")
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                 IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Requisition")
             End If
             txtTranTypeDefVal.ListBox1.Text = "Direct"
@@ -438,10 +438,10 @@ Partial Public Class frmConfigAdvancePOS
             txtVchModeDefVal.TextBox1.Text = "Fixed Mode"
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Quote")
             End If
             txtTranTypeDefVal.ListBox1.Text = "Direct"
@@ -488,7 +488,7 @@ Partial Public Class frmConfigAdvancePOS
             Label4.Enabled = False
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
+            If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
 
@@ -507,22 +507,22 @@ Partial Public Class frmConfigAdvancePOS
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
 
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Quote")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 txtTranTypeDefVal.ListBox1.Items.Add("Against Open Order")
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
+            If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Challan")
             ' On Sales, Against Job Work is offered only when outside job work is enabled and the
             ' job-work-in setting allows a bill reference.
-            If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite And NewGlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR Then txtTranTypeDefVal.ListBox1.Items.Add("Against Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR Then txtTranTypeDefVal.ListBox1.Items.Add("Against Job Work")
 
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
@@ -541,15 +541,15 @@ Partial Public Class frmConfigAdvancePOS
             Label4.Enabled = False
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Production Order")
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
-            If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Job Card")
+            If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then txtTranTypeDefVal.ListBox1.Items.Add("Against Production Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Job Card")
 
 
             txtTranTypeDefVal.ListBox1.Text = "Direct"
             txtTranTypeDefVal.TextBox1.Text = "Direct"
 
-            If NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 txtProcessDef.Visible = True
                 txtProcessFld.Visible = True
                 Label19.Visible = True
@@ -563,7 +563,7 @@ Partial Public Class frmConfigAdvancePOS
             txtMC2Def.Visible = True
         ElseIf TempParentText = "Stock Transfer" Then
             txtVchModeDefVal.ListBox1.Items.Add("Fixed Mode")
-            If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
                 IUD_SIS.LstCntrl.ListAdd(txtVchModeDefVal.ListBox1, "Job Issue")
             End If
             txtVchModeDefVal.ListBox1.Text = "Fixed Mode"
@@ -574,12 +574,12 @@ Partial Public Class frmConfigAdvancePOS
 
 
             txtTranTypeDefVal.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryVij.EnableIndent = True Then
+            If GlobalConstant.ConfInventoryVij.EnableIndent = True Then
                 IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Indent")
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
-            If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Work Order")
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
                 IUD_SIS.LstCntrl.ListAdd(txtTranTypeDefVal.ListBox1, "Against Job Card")
             End If
             txtTranTypeDefVal.ListBox1.Text = "Direct"
@@ -593,7 +593,7 @@ Partial Public Class frmConfigAdvancePOS
             ' For Stock Transfer, the transaction type field is shown only when indents are on, or
             ' when work orders are on and stock transfers may refer to work-order input goods.
             ' Otherwise only Direct applies and the field is hidden.
-            If NewGlobalConstant.ConfInventoryVij.EnableIndent = True Or (NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True And NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True) Then
+            If GlobalConstant.ConfInventoryVij.EnableIndent = True Or (GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True) Then
                 txtTranFldType.Visible = True
                 txtTranTypeDefVal.Visible = True
                 Label18.Enabled = True
@@ -604,7 +604,7 @@ Partial Public Class frmConfigAdvancePOS
                 Label18.Enabled = False
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 txtProcessDef.Visible = True
                 txtProcessFld.Visible = True
                 Label19.Visible = True
@@ -977,7 +977,7 @@ Partial Public Class frmConfigAdvancePOS
         ' three salesmen is shown only if its commission applies at "Voucher Level", and only up
         ' to NumberOfSaleman. Any count other than 1, 2 or 3 leaves all three hidden, because
         ' every field is hidden first.
-        If NewGlobalConstant.ConfAcctVij.SalesManBroker = False Then   'for salesman----------------------------
+        If GlobalConstant.ConfAcctVij.SalesManBroker = False Then   'for salesman----------------------------
             lblSaleman1.Enabled = False
             lblSaleman2.Enabled = False
             lblSaleman3.Enabled = False
@@ -1000,8 +1000,8 @@ Partial Public Class frmConfigAdvancePOS
             lblSaleman3.Enabled = False
             ' With one salesman, only the first row can appear; the second and third stay hidden
             ' even if their commission setting says Voucher Level.
-            If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 Then
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                     lblSaleman1.Enabled = True
                     txtSaleManFld1.Visible = True
                     txtSaleManDef1.Visible = True
@@ -1014,15 +1014,15 @@ Partial Public Class frmConfigAdvancePOS
                 txtSaleManFld3.Visible = False
                 txtSaleManDef3.Visible = False
                 lblSaleman3.Enabled = False
-            ElseIf NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 Then
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            ElseIf GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                     lblSaleman1.Enabled = True
                     txtSaleManFld1.Visible = True
                     txtSaleManDef1.Visible = True
                     lblSaleman1.Enabled = True
                 End If
 
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
                     lblSaleman2.Enabled = True
                     txtSaleManFld2.Visible = True
                     txtSaleManDef2.Visible = True
@@ -1032,22 +1032,22 @@ Partial Public Class frmConfigAdvancePOS
                 txtSaleManFld3.Visible = False
                 txtSaleManDef3.Visible = False
                 lblSaleman3.Enabled = False
-            ElseIf NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 Then
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            ElseIf GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                     lblSaleman1.Enabled = True
                     txtSaleManFld1.Visible = True
                     txtSaleManDef1.Visible = True
                     lblSaleman1.Enabled = True
                 End If
 
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
                     lblSaleman2.Enabled = True
                     txtSaleManFld2.Visible = True
                     txtSaleManDef2.Visible = True
                     lblSaleman2.Enabled = True
                 End If
 
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level" Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level" Then
                     lblSaleman3.Enabled = True
                     txtSaleManFld3.Visible = True
                     txtSaleManDef3.Visible = True
@@ -1091,7 +1091,7 @@ Partial Public Class frmConfigAdvancePOS
 
         ' These additions run after the saved priorities were matched. They only add choices for
         ' the user and do not change the text already shown.
-        If NewGlobalConstant.ConfInventoryVij.EnableBatch = True Then
+        If GlobalConstant.ConfInventoryVij.EnableBatch = True Then
             txtPriority1.ListBox1.Items.Add("Batch")
             txtPriority2.ListBox1.Items.Add("Batch")
             txtPriority3.ListBox1.Items.Add("Batch")
@@ -1144,7 +1144,7 @@ Partial Public Class frmConfigAdvancePOS
             End If
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
+        If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
             txtPriority1.ListBox1.Items.Add("Serial")
             txtPriority2.ListBox1.Items.Add("Serial")
             txtPriority3.ListBox1.Items.Add("Serial")
@@ -1196,8 +1196,8 @@ Partial Public Class frmConfigAdvancePOS
         ' ParaTypeBatch picks which parameter scan entries are offered: 0 adds Parameter/BCN, 1
         ' adds Parameter/Batch, and 2 adds both. Any of them needs both MaintainBarcode and
         ' ParameterDetails switched on.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And
-                                                                          NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And
+                                                                          GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             txtPriority1.ListBox1.Items.Add("Parameter/BCN")
             txtPriority2.ListBox1.Items.Add("Parameter/BCN")
             txtPriority3.ListBox1.Items.Add("Parameter/BCN")
@@ -1205,16 +1205,16 @@ Partial Public Class frmConfigAdvancePOS
             txtPriority5.ListBox1.Items.Add("Parameter/BCN")
 
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And
-                                                        NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And
+                                                        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             txtPriority1.ListBox1.Items.Add("Parameter/Batch")
             txtPriority2.ListBox1.Items.Add("Parameter/Batch")
             txtPriority3.ListBox1.Items.Add("Parameter/Batch")
             txtPriority4.ListBox1.Items.Add("Parameter/Batch")
             txtPriority5.ListBox1.Items.Add("Parameter/Batch")
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And
-                                                       NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And
+                                                       GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
 
             txtPriority1.ListBox1.Items.Add("Parameter/BCN")
             txtPriority2.ListBox1.Items.Add("Parameter/BCN")
@@ -1273,7 +1273,7 @@ Partial Public Class frmConfigAdvancePOS
         End If
 
         'if lotnumber is to be maintained
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True And NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True And GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             ' Lot-number scanning is offered only when both MaintainLotNumber and ParameterDetails
             ' are on. Otherwise a saved Parameter/LotNo priority falls back to Item.
             txtPriority1.ListBox1.Items.Add("Parameter/LotNo")
@@ -1323,7 +1323,7 @@ Partial Public Class frmConfigAdvancePOS
                 txtPriority5.TextBox1.Text = "Item"
             End If
         End If
-        If NewGlobalConstant.ConfAcctVij.SalesManBroker = True Then
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True Then
             ' Salesman becomes a scan priority only when salesman/broker tracking is on. Otherwise
             ' a saved Salesman priority falls back to Item.
             txtPriority1.ListBox1.Items.Add("Salesman")

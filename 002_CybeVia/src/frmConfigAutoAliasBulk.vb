@@ -60,7 +60,7 @@ Public Class frmConfigAutoAliasBulk
         ' This pre-check only warns. Answering No or Escape (0 or 27) leaves the check loop, but
         ' generation below still runs over all groups. Unconfigured groups are then skipped record
         ' by record.
-        If ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = True And KpListDefault1.TextBox1.Text = "All Groups" Then
+        If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = True And KpListDefault1.TextBox1.Text = "All Groups" Then
             rsmaster = C_EQ.RunSqlQueryReturn("select code,B6,name from master1 where mastertype=5 order by name", 1)
             If rsmaster.RecordCount > 0 Then
                 Do While rsmaster.EOF = False
@@ -112,7 +112,7 @@ Public Class frmConfigAutoAliasBulk
 
         If rsmaster.RecordCount > 0 Then
             Do While rsmaster.EOF = False
-                If ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = True Then
                     ' The group box is used as a name-to-code carrier. After the run it shows the
                     ' last record's parent group, not the user's choice.
                     txtGrpName.TextBox1.Text = C_MS.MasterCode2Name(rsmaster.Fields("ParentGrp").Value)
@@ -169,7 +169,7 @@ Public Class frmConfigAutoAliasBulk
                             AllocateGrp = 0
                         End If
 
-                        If ConfAcctIxdatix.EnableAutoAlias = True Then
+                        If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
                             Prefix = ""
                             Suffix = ""
                             NumberLength = "1"
@@ -223,7 +223,7 @@ Public Class frmConfigAutoAliasBulk
                         End If
                     End If
 
-                ElseIf ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = False Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = False Then
                     AllocateGrp = 0
                     rsCodeRange = New Recordset
                     rsCodeRange = C_EQ.RunSqlQueryReturn("Select Max(V59) as v  from master1 where mastertype=6", 1)
@@ -236,17 +236,17 @@ Public Class frmConfigAutoAliasBulk
                     End If
                     ' Global numbering: the start number plus the highest V59 over all items.
                     ' Padding applies only when FixLength is set.
-                    If ConfInventoryIxdatix.EnableAutoAlias = True Then
-                        Prefix = ConfInventoryIxdatix.udtInvAutoAliasDet.Prefix
+                    If GlobalConstant.ConfInventoryVij.EnableAutoAlias = True Then
+                        Prefix = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Prefix
 
-                        NumberLength = (ConfInventoryIxdatix.udtInvAutoAliasDet.StartNumber + AllocateGrp).ToString()
+                        NumberLength = (GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.StartNumber + AllocateGrp).ToString()
 
-                        Suffix = ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Suffix
+                        Suffix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix
                         Aliastemp = ""
                         Len = 0
-                        If ConfInventoryIxdatix.udtInvAutoAliasDet.FixLength = True Then
-                            Aliastemp = ConfInventoryIxdatix.udtInvAutoAliasDet.PaddingChr
-                            Len = ConfInventoryIxdatix.udtInvAutoAliasDet.TotalLength
+                        If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.FixLength = True Then
+                            Aliastemp = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.PaddingChr
+                            Len = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.TotalLength
                         End If
 
 
@@ -362,7 +362,7 @@ skipProcess:
         Dim rssettings As ADODB.Recordset
         ' Account pre-check. A group with b4=0 is looked up through its ancestors. Any other group
         ' counts as configured without a query.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = True And KpListDefault1.TextBox1.Text = "All Groups" Then
+        If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True And KpListDefault1.TextBox1.Text = "All Groups" Then
             rsmaster = C_EQ.RunSqlQueryReturn("select code,b4,name from master1 where mastertype=1 order by name", 1)
             If rsmaster.RecordCount > 0 Then
                 Do While rsmaster.EOF = False
@@ -414,7 +414,7 @@ skipProcess:
             Do While rsmaster.EOF = False
                 ' Same per-record resolution as for items, using account groups (mastertype 1) and
                 ' requiring b4 and b5 both -1 on an ancestor.
-                If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+                If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                     txtGrpName.TextBox1.Text = C_MS.MasterCode2Name(rsmaster.Fields("ParentGrp").Value)
                     rsTemp = New Recordset
                     rsTemp = C_EQ.RunSqlQueryReturn("Select code,b4  from master1 where mastertype=1 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 1, 0) & "", 1)
@@ -464,7 +464,7 @@ skipProcess:
                             AllocateGrp = 0
                         End If
 
-                        If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True Then
+                        If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
                             Prefix = ""
                             Suffix = ""
                             NumberLength = "1"
@@ -508,7 +508,7 @@ skipProcess:
                         End If
                     End If
 
-                ElseIf NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = False Then
+                ElseIf GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = False Then
                     AllocateGrp = 0
                     Dim rssettingstemp As ADODB.Recordset
                     rsCodeRange = New Recordset
@@ -523,15 +523,15 @@ skipProcess:
 
                     ' Global account numbering: the start number plus the highest V59 over all
                     ' accounts (mastertype 2).
-                    If NewGlobalConstant.ConfAcctIxdatix.EnableAutoAlias = True Then
-                        Prefix = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Prefix
-                        NumberLength = (NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.StartNumber + AllocateGrp).ToString()
-                        Suffix = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.Suffix
+                    If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+                        Prefix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix
+                        NumberLength = (GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber + AllocateGrp).ToString()
+                        Suffix = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix
                         Aliastemp = ""
                         Len = 0
-                        If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.FixLength = True Then
-                            Aliastemp = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.PaddingChr
-                            Len = NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.TotalLength
+                        If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength = True Then
+                            Aliastemp = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr
+                            Len = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength
                         End If
 
                         AliasName = ""
@@ -644,7 +644,7 @@ skipProcess:
         If AliasType = "Account" Then
             ' Here only the selected group's own flag (b4) counts. A setting inherited from an
             ' ancestor, which txtGrpName_Validated accepts, is refused with this message.
-            If KpListDefault1.TextBox1.Text = "Selected Group" And NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+            If KpListDefault1.TextBox1.Text = "Selected Group" And GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                 rsettings = C_EQ.RunSqlQueryReturn("select b4 from master1 where mastertype=1 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 1, 0) & " ", 1)
                 If rsettings.RecordCount > 0 Then
                     EnableAlias = rsettings.Fields("b4").Value
@@ -661,7 +661,7 @@ skipProcess:
             AccountAliasGenerate()
         Else
             ' Item counterpart: only the selected group's own b6 counts.
-            If KpListDefault1.TextBox1.Text = "Selected Group" And NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = True Then
+            If KpListDefault1.TextBox1.Text = "Selected Group" And GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = True Then
                 rsettings = C_EQ.RunSqlQueryReturn("select b6 from master1 where mastertype=5 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 5, 0) & " ", 1)
                 If rsettings.RecordCount > 0 Then
                     EnableAlias = rsettings.Fields("b6").Value
@@ -718,7 +718,7 @@ skipProcess:
             txtGrpName.ListLoadType = ListLoadType.AccountGrp
             ' With per-group numbering the user picks the range. Otherwise both lists are
             ' disabled, which sends generation down the all-records branch with global numbering.
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                 txtGrpName.Enabled = True
                 KpListDefault1.Enabled = True
                 txtGrpName.Focus()
@@ -732,7 +732,7 @@ skipProcess:
             lblUdrGrp.Text = "Select Item Group"
             KpBackScreen1.lblTitle.Text = "Generate Item Bulk Alias"
             txtGrpName.ListLoadType = ListLoadType.ItemGrp
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = True Then
                 txtGrpName.Enabled = True
                 KpListDefault1.Enabled = True
                 txtGrpName.Focus()
@@ -895,7 +895,7 @@ skipProcess:
         Dim rsType As New ADODB.Recordset
         Dim strinrange As String = ""
         If AliasType = "Account" Then
-            If NewGlobalConstant.ConfAcctIxdatix.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                 rsType = C_EQ.RunSqlQueryReturn("select b4 from master1 where mastertype=1 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 1, 0) & " ", 1)
                 If rsType.RecordCount > 0 Then
                     mastertypeofSelectedGrp = rsType.Fields("b4").Value
@@ -932,7 +932,7 @@ skipProcess:
             End If
         Else
             ' Item groups use b6 for their own setting, and b6 and B8 together on an ancestor.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = True Then
                 rsType = C_EQ.RunSqlQueryReturn("select b6 from master1 where mastertype=5 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 5, 0) & " ", 1)
                 If rsType.RecordCount > 0 Then
                     mastertypeofSelectedGrp = rsType.Fields("b6").Value

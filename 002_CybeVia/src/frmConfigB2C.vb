@@ -1,10 +1,10 @@
 Public Class frmConfigB2C
 
     Private Sub frmConfigB2C_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.txtName.TextBox1.Text = NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.Name
-        Me.txtUPIID.TextBox1.Text = NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.UPIID
-        Me.txtBankAccNo.TextBox1.Text = NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.BankAccountNo
-        Me.txtIFSCCode.TextBox1.Text = NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.IFSCCode
+        Me.txtName.TextBox1.Text = GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.Name
+        Me.txtUPIID.TextBox1.Text = GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.UPIID
+        Me.txtBankAccNo.TextBox1.Text = GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.BankAccountNo
+        Me.txtIFSCCode.TextBox1.Text = GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.IFSCCode
     End Sub
 
     ''' <summary>
@@ -16,10 +16,10 @@ Public Class frmConfigB2C
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         ' Each box's text is stored as typed; an empty box stores an empty string.
-        NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.Name = (Me.txtName.TextBox1.Text)
-        NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.UPIID = (Me.txtUPIID.TextBox1.Text)
-        NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.BankAccountNo = (Me.txtBankAccNo.TextBox1.Text)
-        NewGlobalConstant.ConfGSTVij.udtGSTB2CQRDet.IFSCCode = (Me.txtIFSCCode.TextBox1.Text)
+        GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.Name = (Me.txtName.TextBox1.Text)
+        GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.UPIID = (Me.txtUPIID.TextBox1.Text)
+        GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.BankAccountNo = (Me.txtBankAccNo.TextBox1.Text)
+        GlobalConstant.ConfGSTVij.udtGSTB2CQRDet.IFSCCode = (Me.txtIFSCCode.TextBox1.Text)
 
         Me.Close()
     End Sub

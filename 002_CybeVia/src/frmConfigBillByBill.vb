@@ -1,27 +1,27 @@
 Public Class frmConfigBillByBill
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableGrpRef = GlobalConstant.MasterYesNo2TrueFalse(txtBillByBill.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = GlobalConstant.MasterYesNo2TrueFalse(txtBillByBill.TextBox1.Text)
         If txtBillByBill.TextBox1.Text = "N" Then
             ' Index 0 is "None" in the list filled on load, so turning grouping off also clears
             ' the tag. Only the exact text "N" takes this branch; any other text keeps the list
             ' index.
-            NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef = 0
+            GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef = 0
         Else
             ' The stored value is the list position, not its text: 0 None, 1 Item Group, 2
             ' Material Centre.
-            NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef = txtBillRefGrp.ListBox1.SelectedIndex
+            GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef = txtBillRefGrp.ListBox1.SelectedIndex
         End If
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnforceFullAmt = GlobalConstant.MasterYesNo2TrueFalse(txtEnforceFullAmt.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.ShowPendingRef = GlobalConstant.MasterYesNo2TrueFalse(txtShowPendingRef.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableBillRefNarration = GlobalConstant.MasterYesNo2TrueFalse(txtEnableBillRefNarr.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.AutoCreatePartyRefSale = GlobalConstant.MasterYesNo2TrueFalse(txtAutoPartySale.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.AutoCreatePartyRefPur = GlobalConstant.MasterYesNo2TrueFalse(txtAutoPartyPur.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnforceFullAmt = GlobalConstant.MasterYesNo2TrueFalse(txtEnforceFullAmt.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.ShowPendingRef = GlobalConstant.MasterYesNo2TrueFalse(txtShowPendingRef.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = GlobalConstant.MasterYesNo2TrueFalse(txtEnableBillRefNarr.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.AutoCreatePartyRefSale = GlobalConstant.MasterYesNo2TrueFalse(txtAutoPartySale.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.AutoCreatePartyRefPur = GlobalConstant.MasterYesNo2TrueFalse(txtAutoPartyPur.TextBox1.Text)
         ' This and the other flags are written even while hidden because grouping is "N".
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.PickDueDateFromGrp = GlobalConstant.MasterYesNo2TrueFalse(txtPickDueDateFromGrp.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.MaintainClearAppendReference = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox3.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.MaintainBillbyBillDueDate = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.MaintainNonPartyAccBillByBill = GlobalConstant.MasterYesNo2TrueFalse(txtBillByBillNonParty.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.ShowOriginalBillAmtWithPenRef = GlobalConstant.MasterYesNo2TrueFalse(txtOrginialBillAmtWithPenRef.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.PickDueDateFromGrp = GlobalConstant.MasterYesNo2TrueFalse(txtPickDueDateFromGrp.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.MaintainClearAppendReference = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox3.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.MaintainBillbyBillDueDate = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.MaintainNonPartyAccBillByBill = GlobalConstant.MasterYesNo2TrueFalse(txtBillByBillNonParty.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.ShowOriginalBillAmtWithPenRef = GlobalConstant.MasterYesNo2TrueFalse(txtOrginialBillAmtWithPenRef.TextBox1.Text)
         ' The values are only placed in the shared configuration object here; closing any other
         ' way leaves it unchanged.
         Me.Close()
@@ -50,20 +50,20 @@ Public Class frmConfigBillByBill
         Me.Top = 300
         Me.Left = 460
 
-        txtBillByBill.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableGrpRef)
+        txtBillByBill.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef)
         ' TagBillRef must be 0 to 2, since the ListBox rejects an index outside its items.
-        txtBillRefGrp.ListBox1.SelectedIndex = NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef
+        txtBillRefGrp.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef
         txtBillRefGrp.TextBox1.Text = txtBillRefGrp.ListBox1.Text
-        txtEnforceFullAmt.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnforceFullAmt)
-        txtShowPendingRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.ShowPendingRef)
-        txtEnableBillRefNarr.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.EnableBillRefNarration)
-        txtAutoPartySale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.AutoCreatePartyRefSale)
-        txtAutoPartyPur.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.AutoCreatePartyRefPur)
-        txtPickDueDateFromGrp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.PickDueDateFromGrp)
-        KpTextBox3.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.MaintainClearAppendReference)
-        KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.MaintainBillbyBillDueDate)
-        txtBillByBillNonParty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.MaintainNonPartyAccBillByBill)
-        txtOrginialBillAmtWithPenRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.ShowOriginalBillAmtWithPenRef)
+        txtEnforceFullAmt.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnforceFullAmt)
+        txtShowPendingRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.ShowPendingRef)
+        txtEnableBillRefNarr.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration)
+        txtAutoPartySale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.AutoCreatePartyRefSale)
+        txtAutoPartyPur.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.AutoCreatePartyRefPur)
+        txtPickDueDateFromGrp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.PickDueDateFromGrp)
+        KpTextBox3.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.MaintainClearAppendReference)
+        KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.MaintainBillbyBillDueDate)
+        txtBillByBillNonParty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.MaintainNonPartyAccBillByBill)
+        txtOrginialBillAmtWithPenRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.ShowOriginalBillAmtWithPenRef)
 
     End Sub
 

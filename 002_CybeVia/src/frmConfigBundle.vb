@@ -236,35 +236,35 @@ Public Class frmConfigBundle
         ' Hidden first because either the discount block or the markup block may show it. It shows
         ' only when MaintainUID is on together with at least one of the two.
         KpGridW1.Grid.Columns.Item(GrdTag_ListPriceMU).Visible = False
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainDiscount = True Then
             KpGridW1.Grid.Columns.Item(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns.Item(GrdTag_ListPriceMU).Visible = True
         Else
             KpGridW1.Grid.Columns.Item(GrdTag_Discount).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMark = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMark = True Then
             KpGridW1.Grid.Columns.Item(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns.Item(GrdTag_ListPriceMU).Visible = True
         Else
             KpGridW1.Grid.Columns.Item(GrdTag_Markup).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMRP = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMRP = False Then
             txtMRP.Visible = False
             lblMrp.Visible = False
         End If
 
         ' Price field counts 1 and 2 hide the higher-numbered fields; later blocks decide the
         ' final visibility.
-        If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
             lblSalePrice3.Visible = False
             txtSalePrice3.Visible = False
             lblSalePrice2.Visible = False
             txtSalePrice2.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 2 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
             lblSalePrice3.Visible = False
             txtSalePrice3.Visible = False
         End If
@@ -294,7 +294,7 @@ Public Class frmConfigBundle
         RecalculateGrid()
 
         ' With MaintainUID off, remarks and MRP are hidden whatever BundleMaintainMRP says.
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
             txtRemarks.Visible = False
             lblRemarks.Visible = False
             lblMrp.Visible = False
@@ -304,7 +304,7 @@ Public Class frmConfigBundle
         ' The blocks from here on depend on their order. The BundlePriceFld blocks re-show fields
         ' whenever MaintainUID is on. The net rule is that sale price fields appear only with
         ' MaintainUID and BundleMaintainSP both on, showing BundlePriceFld of them, from 1 to 3.
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Or ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Or GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = False Then
             lblSalePrice1.Visible = False
             lblSalePrice2.Visible = False
             lblSalePrice3.Visible = False
@@ -313,10 +313,10 @@ Public Class frmConfigBundle
             txtSalePrice3.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 1 Then
-            lblSalePrice1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-            lblSalePrice2.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-            lblSalePrice3.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+            lblSalePrice1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            lblSalePrice2.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            lblSalePrice3.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             lblSalePrice1.Visible = True
             lblSalePrice2.Visible = False
             lblSalePrice3.Visible = False
@@ -325,10 +325,10 @@ Public Class frmConfigBundle
             txtSalePrice3.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 2 Then
-            lblSalePrice1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-            lblSalePrice2.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-            lblSalePrice3.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+            lblSalePrice1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            lblSalePrice2.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            lblSalePrice3.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             lblSalePrice1.Visible = True
             lblSalePrice2.Visible = True
             lblSalePrice3.Visible = False
@@ -337,10 +337,10 @@ Public Class frmConfigBundle
             txtSalePrice3.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 3 Then
-            lblSalePrice1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-            lblSalePrice2.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-            lblSalePrice3.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+            lblSalePrice1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            lblSalePrice2.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            lblSalePrice3.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             lblSalePrice1.Visible = True
             lblSalePrice2.Visible = True
             lblSalePrice3.Visible = True
@@ -351,7 +351,7 @@ Public Class frmConfigBundle
 
         ' Must stay after the BundlePriceFld blocks, which would otherwise show sale prices with
         ' BundleMaintainSP off.
-        If ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = False Then
             lblSalePrice1.Visible = False
             lblSalePrice2.Visible = False
             lblSalePrice3.Visible = False
@@ -405,7 +405,7 @@ Public Class frmConfigBundle
             getBal = C_MS.GetStk_BalanceBudle(udtItemMaster.MasterCode, MCCode, Dated, tmpVchCode, 0, 0)
 
             lblStk.Text = getBal.StkBalanceString
-            If udtItemMaster.MaintainStk = True And ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry = True Then
+            If udtItemMaster.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
                 lblStk.Visible = True
             End If
             ListMaster.Visible = False
@@ -420,8 +420,8 @@ Public Class frmConfigBundle
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = C_MS.MasterCode2Name(udtItemMaster.MainUnit)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = C_MS.MasterCode2Name(udtItemMaster.AltUnit)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = C_MS.MasterCode2Name(udtItemMaster.SubUnit)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(udtItemMaster.AltConFact, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(udtItemMaster.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalPer).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalAmt).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
@@ -454,7 +454,7 @@ Public Class frmConfigBundle
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MRP).Value = KPCurrencyFormat(udtItemMaster.SubMRPPrice, 2)
                 End If
 
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 'Sub Qty Conversion Type
                 If udtItemMaster.subConType = 0 Then
@@ -725,7 +725,7 @@ Public Class frmConfigBundle
         lblStk.Text = getBal.StkBalanceString
         ' The stock label is shown only for stock-keeping items when
         ' ShowItemsCurrentBalanceVchEntry is on. Nothing in this method hides it again.
-        If udtItemMaster.MaintainStk = True And ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry = True Then
+        If udtItemMaster.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
             lblStk.Visible = True
         End If
         ListMaster.Visible = False
@@ -738,8 +738,8 @@ Public Class frmConfigBundle
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = C_MS.MasterCode2Name(udtItemMaster.MainUnit)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = C_MS.MasterCode2Name(udtItemMaster.AltUnit)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = C_MS.MasterCode2Name(udtItemMaster.SubUnit)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(udtItemMaster.AltConFact, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(udtItemMaster.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalPer).Value = KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalAmt).Value = KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
@@ -766,7 +766,7 @@ Public Class frmConfigBundle
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MRP).Value = KPCurrencyFormat(udtItemMaster.SubMRPPrice, 2)
             End If
 
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(udtItemMaster.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             'Sub Qty Conversion Type
             If udtItemMaster.subConType = 0 Then
@@ -1151,15 +1151,15 @@ Public Class frmConfigBundle
             ' Quantities round to their own configured decimals. Every other column goes through
             ' KPCurrencyFormat with 2 places.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             End If
 
@@ -1256,22 +1256,22 @@ Public Class frmConfigBundle
             ' Example: factor 12 and MainQty 2 give 24 under "Alt/Main", and 2 / 12 otherwise,
             ' rounded to AltQtyDecimal places.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpConFAU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpConFAU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFAU, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
 
             ' "Sub/Main" multiplies MainQty and "Alt/Sub" divides AltQty. "Main/Sub" divides
             ' MainQty, and "Sub/Alt" or no match multiplies AltQty. Example with sub factor 10 and
             ' MainQty 3: "Sub/Main" gives 30 and "Main/Sub" gives 0.3.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
 
@@ -1282,13 +1282,13 @@ Public Class frmConfigBundle
         If ColNumber = GrdTag_AltQty Then
 
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
         End If

@@ -70,40 +70,40 @@ Public Class frmConfigBundleID
 
         ' The Y/N boxes are compared against the text "Y" throughout this form. Stored flags are
         ' converted with MasterTrueFalse2YesNo here and back with MasterYesNo2TrueFalse on save.
-        txtMaintainID.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.MaintainUID)
-        txtFixLength.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.FixLength)
-        txtModeBundle.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvBundleDet.ModeOfBundle
+        txtMaintainID.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID)
+        txtFixLength.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.FixLength)
+        txtModeBundle.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvBundleDet.ModeOfBundle
         txtModeBundle.TextBox1.Text = txtModeBundle.TextBox1.Text
 
-        txtStartingNumber.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.StartNo
-        txtTotalLength.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.TotalLength
+        txtStartingNumber.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.StartNo
+        txtTotalLength.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.TotalLength
         ' Val gives 0 for zero, blank or non-numeric text, so any of those shows as 1. For
         ' example, a stored StartNo of "" or "abc" appears as 1.
         If Val(txtStartingNumber.TextBox1.Text) = 0 Then txtStartingNumber.TextBox1.Text = 1
-        txtPrefix.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.Prefix
-        txtSuffix.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.Suffix
-        txtPadChr.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.PaddingChr
-        txtSP1Name.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-        txtSP2Name.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-        txtSP3Name.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
-        txtPriceFld.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld
-        txtMaintSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP)
-        txtMaintMRP.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMRP)
-        txtBundleDiscount.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainDiscount)
-        txtBundleMarkup.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMark)
-        txtBundleImage.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvBundleDet.BundleImage)
-        txtItmImgFloder.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleImagePath
+        txtPrefix.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.Prefix
+        txtSuffix.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.Suffix
+        txtPadChr.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.PaddingChr
+        txtSP1Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+        txtSP2Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+        txtSP3Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
+        txtPriceFld.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld
+        txtMaintSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP)
+        txtMaintMRP.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMRP)
+        txtBundleDiscount.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainDiscount)
+        txtBundleMarkup.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMark)
+        txtBundleImage.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleImage)
+        txtItmImgFloder.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleImagePath
 
 
         ' A blank or whitespace-only display name falls back to "Bundle", the same text as the
         ' designer default.
-        If Len(Trim(ConfInventoryIxdatix.udtInvBundleDet.BundleDisplayName)) = 0 Then
+        If Len(Trim(GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleDisplayName)) = 0 Then
 
             KpTextBox1.TextBox1.Text = "Bundle"
 
         Else
 
-            KpTextBox1.TextBox1.Text = ConfInventoryIxdatix.udtInvBundleDet.BundleDisplayName
+            KpTextBox1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleDisplayName
 
         End If
         ' The image folder row and its Browse button are shown only while bundle images are set to
@@ -143,36 +143,36 @@ Public Class frmConfigBundleID
     End Sub
 
     ''' <summary>
-    ''' Copies every box into ConfInventoryIxdatix.udtInvBundleDet and closes; nothing else is
+    ''' Copies every box into GlobalConstant.ConfInventoryVij.udtInvBundleDet and closes; nothing else is
     ''' written here. Hidden boxes are saved with whatever they hold. For example, prefix and suffix
     ''' are still stored when the mode is Manual or unique IDs are off.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 
-        ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = MasterYesNo2TrueFalse(txtMaintainID.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvBundleDet.FixLength = MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = MasterYesNo2TrueFalse(txtMaintainID.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.FixLength = MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
 
 
-        ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = MasterYesNo2TrueFalse(txtMaintSalePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMRP = MasterYesNo2TrueFalse(txtMaintMRP.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainDiscount = MasterYesNo2TrueFalse(txtBundleDiscount.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMark = MasterYesNo2TrueFalse(txtBundleMarkup.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvBundleDet.BundleImage = MasterYesNo2TrueFalse(txtBundleImage.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = MasterYesNo2TrueFalse(txtMaintSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMRP = MasterYesNo2TrueFalse(txtMaintMRP.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainDiscount = MasterYesNo2TrueFalse(txtBundleDiscount.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMark = MasterYesNo2TrueFalse(txtBundleMarkup.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleImage = MasterYesNo2TrueFalse(txtBundleImage.TextBox1.Text)
         ' Stores the list index, so it depends on the item order set in Load.
-        ConfInventoryIxdatix.udtInvBundleDet.ModeOfBundle = txtModeBundle.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvBundleDet.StartNo = txtStartingNumber.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.TotalLength = txtTotalLength.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.Prefix = txtPrefix.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.Suffix = txtSuffix.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.PaddingChr = txtPadChr.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.ModeOfBundle = txtModeBundle.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.StartNo = txtStartingNumber.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.TotalLength = txtTotalLength.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.Prefix = txtPrefix.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.Suffix = txtSuffix.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.PaddingChr = txtPadChr.TextBox1.Text
 
-        ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1 = txtSP1Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2 = txtSP2Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3 = txtSP3Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = txtPriceFld.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1 = txtSP1Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2 = txtSP2Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3 = txtSP3Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = txtPriceFld.TextBox1.Text
 
-        ConfInventoryIxdatix.udtInvBundleDet.BundleImagePath = txtItmImgFloder.TextBox1.Text
-        ConfInventoryIxdatix.udtInvBundleDet.BundleDisplayName = KpTextBox1.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleImagePath = txtItmImgFloder.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleDisplayName = KpTextBox1.TextBox1.Text
 
 
         Me.Close()

@@ -77,13 +77,13 @@ Partial Public Class frmConfigBundleSale
             dr.HeaderCell.Value = String.Format("{0}", dr.Index + 1)
         Next
 
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
@@ -118,7 +118,7 @@ Partial Public Class frmConfigBundleSale
         ' shows when either one is enabled.
         KpGridW1.Grid.Columns(GrdTag_ListPriceMU).Visible = False
         ' Discount is shown only when MaintainUID and BundleMaintainDiscount are both on.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainDiscount = True Then
             KpGridW1.Grid.Columns(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPriceMU).Visible = True
         Else
@@ -127,7 +127,7 @@ Partial Public Class frmConfigBundleSale
 
         ' Markup follows the same rule using BundleMaintainMark. This check does not hide
         ' ListPrice again if the discount check already showed it.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMark = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMark = True Then
             KpGridW1.Grid.Columns(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPriceMU).Visible = True
         Else
@@ -157,19 +157,19 @@ Partial Public Class frmConfigBundleSale
 
         ' MRP is hidden if either MaintainUID or BundleMaintainMRP is off. Remarks depend only on
         ' MaintainUID.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
             txtRemarks.Visible = False
             lblRemarks.Visible = False
             lblMrp.Visible = False
             txtMRP.Visible = False
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMRP = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMRP = False Then
             lblMrp.Visible = False
             txtMRP.Visible = False
         End If
         ' All sale price fields start hidden unless MaintainUID and BundleMaintainSP are both on.
         ' The checks below then reveal one, two or three of them according to BundlePriceFld.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Or NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Or GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = False Then
             lblSalePrice1.Visible = False
             lblSalePrice2.Visible = False
             lblSalePrice3.Visible = False
@@ -181,10 +181,10 @@ Partial Public Class frmConfigBundleSale
 
         ' All three captions are assigned even when fewer fields are visible. If BundlePriceFld is
         ' not 1, 2 or 3, none of these branches runs and the fields keep their earlier visibility.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = (1) And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = True Then
-            lblSalePrice1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-            lblSalePrice2.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-            lblSalePrice3.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = (1) And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+            lblSalePrice1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            lblSalePrice2.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            lblSalePrice3.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             lblSalePrice1.Visible = True
             lblSalePrice2.Visible = False
             lblSalePrice3.Visible = False
@@ -193,10 +193,10 @@ Partial Public Class frmConfigBundleSale
             txtSalePrice3.Visible = False
 
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = (2) And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = True Then
-            lblSalePrice1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-            lblSalePrice2.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-            lblSalePrice3.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = (2) And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+            lblSalePrice1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            lblSalePrice2.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            lblSalePrice3.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             lblSalePrice1.Visible = True
             lblSalePrice2.Visible = True
             lblSalePrice3.Visible = False
@@ -205,10 +205,10 @@ Partial Public Class frmConfigBundleSale
             txtSalePrice3.Visible = False
 
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = (3) And NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainSP = True Then
-            lblSalePrice1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-            lblSalePrice2.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-            lblSalePrice3.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = (3) And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+            lblSalePrice1.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+            lblSalePrice2.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+            lblSalePrice3.Text = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
             lblSalePrice1.Visible = True
             lblSalePrice2.Visible = True
             lblSalePrice3.Visible = True

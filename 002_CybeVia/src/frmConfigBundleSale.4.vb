@@ -189,7 +189,7 @@ Partial Public Class frmConfigBundleSale
         ' when the balance display setting is on.
         getBal = GlobalConstant.C_MS.GetStk_BalanceBudle(MasterDetails.MasterCode, MCCode, Dated, tmpVchCode, 0, 0)
         lblStk.Text = getBal.StkBalanceString
-        If MasterDetails.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then lblStk.Visible = True
+        If MasterDetails.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then lblStk.Visible = True
 
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = "0.00"
@@ -276,8 +276,8 @@ Partial Public Class frmConfigBundleSale
                 ' The dialog is placed 50 pixels below the cell's top in form coordinates.
                 ' Example: cell top 120 and grid top 80 give 250.
                 frmQtyOtherUnit.TopGridPosition = 50 + KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
-                frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.AltQtyDecimal
-                frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.SubUnitDecimal
+                frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+                frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
                 ' The dialog is told when the main quantity is negative.
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value < 0 Then
                     frmQtyOtherUnit.tmpNegativeQty = True
@@ -302,10 +302,10 @@ Partial Public Class frmConfigBundleSale
                 ' and factors and prices to 2 places.
                 If CompInfo.YesNoClick = GlobalConstant.Numericvalue.one Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPCurrencyFormat(tmpAltConFact, 2)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(tmpAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(tmpAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(tmpAltPrice, 2)
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPCurrencyFormat(tmpSubConvFact, 2)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(tmpSubPrice, 2)
                     ' When the alt conversion type is written either way round between the alt and
                     ' main units, and an alt list price exists, main price = alt list price × alt

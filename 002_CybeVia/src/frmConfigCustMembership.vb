@@ -2,7 +2,7 @@ Imports GALRAZO
 
 ''' <summary>
 ''' Settings screen for the loyalty points programme. Load fills the pick lists, then shows the
-''' values held in ConfLoyalityPointsIxdatix. Save writes them back as one configuration record and
+''' values held in GlobalConstant.ConfLoyalityPointsVij. Save writes them back as one configuration record and
 ''' reloads them.
 ''' </summary>
 Public Class frmConfigCustMembership
@@ -44,7 +44,7 @@ Public Class frmConfigCustMembership
         ' And is a bitwise flag test here, and any nonzero result counts as True. "Parameter Wise"
         ' is index 3 and exists only when this flag is set. A stored PointsAppOn of 3 needs the
         ' flag to still be on when the form loads.
-        If ConfInventoryIxdatix.ParameterDetails And ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt Then
             txtPointsAppOn.ListBox1.Items.Add("Parameter Wise")
         End If
         ' These defaults only hold until the stored values are applied further down. TextBox1 is
@@ -146,45 +146,45 @@ Public Class frmConfigCustMembership
 
         ' Flags are shown as Y/N and turned back into True/False on save, so the two converters
         ' must stay paired.
-        txtConsiderDiscountedItems.TextBox1.Text = MasterTrueFalse2YesNo(ConfLoyalityPointsIxdatix.EnableDiscountedItems)
-        txtEnableLastPointsTran.TextBox1.Text = MasterTrueFalse2YesNo(ConfLoyalityPointsIxdatix.EnableLastPointsTransaction)
-        txtRecalInModification.TextBox1.Text = MasterTrueFalse2YesNo(ConfLoyalityPointsIxdatix.EnableRecalInModification)
-        txtCalPointForRedeem.TextBox1.Text = MasterTrueFalse2YesNo(ConfLoyalityPointsIxdatix.EnableCalPointForRedeem)
-        txtSentOTPRedeem.TextBox1.Text = MasterTrueFalse2YesNo(ConfLoyalityPointsIxdatix.EnaleSentOTPRedeem)
+        txtConsiderDiscountedItems.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfLoyalityPointsVij.EnableDiscountedItems)
+        txtEnableLastPointsTran.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfLoyalityPointsVij.EnableLastPointsTransaction)
+        txtRecalInModification.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfLoyalityPointsVij.EnableRecalInModification)
+        txtCalPointForRedeem.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfLoyalityPointsVij.EnableCalPointForRedeem)
+        txtSentOTPRedeem.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfLoyalityPointsVij.EnaleSentOTPRedeem)
 
         ' PointsAppOn, ConsiderAmount, MaintCustMast, PointsCalOn, UserType and RedeemPointAt are
         ' stored as list positions, not text. Reordering or inserting items above changes the
         ' meaning of values already saved.
-        txtPointsAppOn.ListBox1.SelectedIndex = ConfLoyalityPointsIxdatix.PointsAppOn
+        txtPointsAppOn.ListBox1.SelectedIndex = GlobalConstant.ConfLoyalityPointsVij.PointsAppOn
         txtPointsAppOn.TextBox1.Text = txtPointsAppOn.ListBox1.Text
-        txtConsiderAmount.ListBox1.SelectedIndex = ConfLoyalityPointsIxdatix.ConsiderAmount
+        txtConsiderAmount.ListBox1.SelectedIndex = GlobalConstant.ConfLoyalityPointsVij.ConsiderAmount
         txtConsiderAmount.TextBox1.Text = txtConsiderAmount.ListBox1.Text
-        txtMaintCustMast.ListBox1.SelectedIndex = ConfLoyalityPointsIxdatix.MaintCustMast
+        txtMaintCustMast.ListBox1.SelectedIndex = GlobalConstant.ConfLoyalityPointsVij.MaintCustMast
         txtMaintCustMast.TextBox1.Text = txtMaintCustMast.ListBox1.Text
-        txtPointsCalOn.ListBox1.SelectedIndex = ConfLoyalityPointsIxdatix.PointsCalOn
+        txtPointsCalOn.ListBox1.SelectedIndex = GlobalConstant.ConfLoyalityPointsVij.PointsCalOn
         txtPointsCalOn.TextBox1.Text = txtPointsCalOn.ListBox1.Text
-        txtUserType.ListBox1.SelectedIndex = ConfLoyalityPointsIxdatix.UserType
+        txtUserType.ListBox1.SelectedIndex = GlobalConstant.ConfLoyalityPointsVij.UserType
         txtUserType.TextBox1.Text = txtUserType.ListBox1.Text
-        txtRedeemPointAt.ListBox1.SelectedIndex = ConfLoyalityPointsIxdatix.RedeemPointAt
+        txtRedeemPointAt.ListBox1.SelectedIndex = GlobalConstant.ConfLoyalityPointsVij.RedeemPointAt
         txtRedeemPointAt.TextBox1.Text = txtRedeemPointAt.ListBox1.Text
-        txtEnableLastPointsTranNo.ListBox1.Text = ConfLoyalityPointsIxdatix.LastPointsTranNo
+        txtEnableLastPointsTranNo.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.LastPointsTranNo
         txtEnableLastPointsTranNo.TextBox1.Text = txtEnableLastPointsTranNo.ListBox1.Text
-        txtOpeningPoints.ListBox1.Text = ConfLoyalityPointsIxdatix.OpeningPoints
+        txtOpeningPoints.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.OpeningPoints
         txtOpeningPoints.TextBox1.Text = txtOpeningPoints.ListBox1.Text
-        txtCurrentInvPointEarn.ListBox1.Text = ConfLoyalityPointsIxdatix.CurrentInvPointEarn
+        txtCurrentInvPointEarn.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.CurrentInvPointEarn
         txtCurrentInvPointEarn.TextBox1.Text = txtCurrentInvPointEarn.ListBox1.Text
-        txtRedeemPoint.ListBox1.Text = ConfLoyalityPointsIxdatix.RedeemPoint
+        txtRedeemPoint.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.RedeemPoint
         txtRedeemPoint.TextBox1.Text = txtRedeemPoint.ListBox1.Text
-        txtTotalPoints.ListBox1.Text = ConfLoyalityPointsIxdatix.TotalPoints
+        txtTotalPoints.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.TotalPoints
         txtTotalPoints.TextBox1.Text = txtTotalPoints.ListBox1.Text
 
         ' The amounts are shown with 2 decimals. Save reads this same text back.
-        txtMinInvAmt.TextBox1.Text = KPCurrencyFormat(ConfLoyalityPointsIxdatix.MinInvAmt, 2)
-        txtMinPointRedeem.TextBox1.Text = KPCurrencyFormat(ConfLoyalityPointsIxdatix.MinPointRedeem, 2)
+        txtMinInvAmt.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfLoyalityPointsVij.MinInvAmt, 2)
+        txtMinPointRedeem.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfLoyalityPointsVij.MinPointRedeem, 2)
         ' The bill sundry is stored as a master code and shown by name. Save converts the name
         ' back with MasterName2Code.
-        txtRedeemPointBS.TextBox1.Text = C_MS.MasterCode2Name(ConfLoyalityPointsIxdatix.RedeemPointBS)
-        txtUserName.TextBox1.Text = ConfLoyalityPointsIxdatix.UserName
+        txtRedeemPointBS.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfLoyalityPointsVij.RedeemPointBS)
+        txtUserName.TextBox1.Text = GlobalConstant.ConfLoyalityPointsVij.UserName
 
         ' These visibility rules repeat the Text_Change handlers further down, so the first layout
         ' matches the loaded values. A change to one copy needs the same change in the other.
@@ -214,7 +214,7 @@ Public Class frmConfigCustMembership
         ' it never hides them.
         If txtRedeemPointAt.TextBox1.Text = "Item Level" Then
             Label18.Text = "Discount"
-            If ConfInventoryIxdatix.EnableItemWiseDiscount Then
+            If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount Then
                 Label18.Visible = True
                 txtRedeemPointSrno.Visible = True
             End If
@@ -227,11 +227,11 @@ Public Class frmConfigCustMembership
             txtRedeemPointSrno.ListBox1.Items.Add("5")
             ' A value saved under Bill Sundry Level may be above 5. Example: a stored 8 shows as 5
             ' here.
-            If ConfLoyalityPointsIxdatix.RedeemPointSrno > 5 Then
+            If GlobalConstant.ConfLoyalityPointsVij.RedeemPointSrno > 5 Then
                 txtRedeemPointSrno.TextBox1.Text = "5"
                 txtRedeemPointSrno.ListBox1.Text = "5"
             Else
-                txtRedeemPointSrno.ListBox1.Text = ConfLoyalityPointsIxdatix.RedeemPointSrno
+                txtRedeemPointSrno.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.RedeemPointSrno
                 txtRedeemPointSrno.TextBox1.Text = txtRedeemPointSrno.ListBox1.Text
             End If
         Else
@@ -250,7 +250,7 @@ Public Class frmConfigCustMembership
             txtRedeemPointSrno.ListBox1.Items.Add("8")
             txtRedeemPointSrno.ListBox1.Items.Add("9")
             txtRedeemPointSrno.ListBox1.Items.Add("10")
-            txtRedeemPointSrno.ListBox1.Text = ConfLoyalityPointsIxdatix.RedeemPointSrno
+            txtRedeemPointSrno.ListBox1.Text = GlobalConstant.ConfLoyalityPointsVij.RedeemPointSrno
             txtRedeemPointSrno.TextBox1.Text = txtRedeemPointSrno.ListBox1.Text
         End If
     End Sub
@@ -262,74 +262,74 @@ Public Class frmConfigCustMembership
         cmdSave.Enabled = False
         cmdQuit.Enabled = False
         ' 13 is used for both MasterCode and MasterType of this record.
-        ConfLoyalityPointsIxdatix.MasterCode = 13
-        ConfLoyalityPointsIxdatix.MasterType = 13
+        GlobalConstant.ConfLoyalityPointsVij.MasterCode = 13
+        GlobalConstant.ConfLoyalityPointsVij.MasterType = 13
 
-        ConfLoyalityPointsIxdatix.EnableDiscountedItems = MasterYesNo2TrueFalse(txtConsiderDiscountedItems.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.EnableLastPointsTransaction = MasterYesNo2TrueFalse(txtEnableLastPointsTran.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.EnableRecalInModification = MasterYesNo2TrueFalse(txtRecalInModification.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.EnableCalPointForRedeem = MasterYesNo2TrueFalse(txtCalPointForRedeem.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.EnaleSentOTPRedeem = MasterYesNo2TrueFalse(txtSentOTPRedeem.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.EnableDiscountedItems = MasterYesNo2TrueFalse(txtConsiderDiscountedItems.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.EnableLastPointsTransaction = MasterYesNo2TrueFalse(txtEnableLastPointsTran.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.EnableRecalInModification = MasterYesNo2TrueFalse(txtRecalInModification.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.EnableCalPointForRedeem = MasterYesNo2TrueFalse(txtCalPointForRedeem.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.EnaleSentOTPRedeem = MasterYesNo2TrueFalse(txtSentOTPRedeem.TextBox1.Text)
 
         ' These are list positions. With nothing selected, a ListBox reports -1, and -1 is what
         ' gets stored.
-        ConfLoyalityPointsIxdatix.PointsAppOn = txtPointsAppOn.ListBox1.SelectedIndex
-        ConfLoyalityPointsIxdatix.ConsiderAmount = txtConsiderAmount.ListBox1.SelectedIndex
-        ConfLoyalityPointsIxdatix.MaintCustMast = txtMaintCustMast.ListBox1.SelectedIndex
-        ConfLoyalityPointsIxdatix.PointsCalOn = txtPointsCalOn.ListBox1.SelectedIndex
-        ConfLoyalityPointsIxdatix.UserType = txtUserType.ListBox1.SelectedIndex
-        ConfLoyalityPointsIxdatix.RedeemPointAt = txtRedeemPointAt.ListBox1.SelectedIndex
+        GlobalConstant.ConfLoyalityPointsVij.PointsAppOn = txtPointsAppOn.ListBox1.SelectedIndex
+        GlobalConstant.ConfLoyalityPointsVij.ConsiderAmount = txtConsiderAmount.ListBox1.SelectedIndex
+        GlobalConstant.ConfLoyalityPointsVij.MaintCustMast = txtMaintCustMast.ListBox1.SelectedIndex
+        GlobalConstant.ConfLoyalityPointsVij.PointsCalOn = txtPointsCalOn.ListBox1.SelectedIndex
+        GlobalConstant.ConfLoyalityPointsVij.UserType = txtUserType.ListBox1.SelectedIndex
+        GlobalConstant.ConfLoyalityPointsVij.RedeemPointAt = txtRedeemPointAt.ListBox1.SelectedIndex
         ' Val reads leading digits only. Empty text gives 0.
-        ConfLoyalityPointsIxdatix.LastPointsTranNo = Val(txtEnableLastPointsTranNo.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.LastPointsTranNo = Val(txtEnableLastPointsTranNo.TextBox1.Text)
         ' This reads the shown text, not the list. After a switch of Redeem Point At, the text
         ' still holds the previous number.
-        ConfLoyalityPointsIxdatix.RedeemPointSrno = Val(txtRedeemPointSrno.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.RedeemPointSrno = Val(txtRedeemPointSrno.TextBox1.Text)
 
-        ConfLoyalityPointsIxdatix.OpeningPoints = Val(txtOpeningPoints.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.CurrentInvPointEarn = Val(txtCurrentInvPointEarn.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.RedeemPoint = Val(txtRedeemPoint.TextBox1.Text)
-        ConfLoyalityPointsIxdatix.TotalPoints = Val(txtTotalPoints.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.OpeningPoints = Val(txtOpeningPoints.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.CurrentInvPointEarn = Val(txtCurrentInvPointEarn.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.RedeemPoint = Val(txtRedeemPoint.TextBox1.Text)
+        GlobalConstant.ConfLoyalityPointsVij.TotalPoints = Val(txtTotalPoints.TextBox1.Text)
 
-        ConfLoyalityPointsIxdatix.MinInvAmt = txtMinInvAmt.TextBox1.Text
-        ConfLoyalityPointsIxdatix.MinPointRedeem = txtMinPointRedeem.TextBox1.Text
+        GlobalConstant.ConfLoyalityPointsVij.MinInvAmt = txtMinInvAmt.TextBox1.Text
+        GlobalConstant.ConfLoyalityPointsVij.MinPointRedeem = txtMinPointRedeem.TextBox1.Text
 
-        ConfLoyalityPointsIxdatix.RedeemPointBS = C_MS.MasterName2Code(txtRedeemPointBS.TextBox1.Text, 9, 0)
+        GlobalConstant.ConfLoyalityPointsVij.RedeemPointBS = C_MS.MasterName2Code(txtRedeemPointBS.TextBox1.Text, 9, 0)
 
-        ConfLoyalityPointsIxdatix.UserName = txtUserName.TextBox1.Text
+        GlobalConstant.ConfLoyalityPointsVij.UserName = txtUserName.TextBox1.Text
 
         ' Each setting's slot (B for flags, V for values, T for text) is its place in the saved
         ' record. The slot assignments must stay the same from one save to the next.
         Dim udtSettings As ConfigurationInfo.ConfigDetails = Nothing
         With udtSettings
-            .MasterCode = ConfLoyalityPointsIxdatix.MasterCode
-            .MasterType = ConfLoyalityPointsIxdatix.MasterType
-            .B1 = ConfLoyalityPointsIxdatix.EnableDiscountedItems
-            .B2 = ConfLoyalityPointsIxdatix.EnableLastPointsTransaction
-            .B3 = ConfLoyalityPointsIxdatix.EnableRecalInModification
-            .B4 = ConfLoyalityPointsIxdatix.EnableCalPointForRedeem
-            .B5 = ConfLoyalityPointsIxdatix.EnaleSentOTPRedeem
-            .V1 = ConfLoyalityPointsIxdatix.PointsAppOn
-            .V2 = ConfLoyalityPointsIxdatix.ConsiderAmount
-            .V3 = ConfLoyalityPointsIxdatix.MaintCustMast
-            .V4 = ConfLoyalityPointsIxdatix.PointsCalOn
-            .V5 = ConfLoyalityPointsIxdatix.LastPointsTranNo
-            .V6 = ConfLoyalityPointsIxdatix.UserType
-            .V7 = ConfLoyalityPointsIxdatix.RedeemPointAt
-            .V8 = ConfLoyalityPointsIxdatix.RedeemPointSrno
-            .V9 = ConfLoyalityPointsIxdatix.OpeningPoints
-            .V10 = ConfLoyalityPointsIxdatix.CurrentInvPointEarn
-            .V11 = ConfLoyalityPointsIxdatix.RedeemPoint
-            .V12 = ConfLoyalityPointsIxdatix.TotalPoints
-            .V13 = ConfLoyalityPointsIxdatix.MinInvAmt
-            .V14 = ConfLoyalityPointsIxdatix.MinPointRedeem
-            .V15 = ConfLoyalityPointsIxdatix.RedeemPointBS
-            .T1 = ConfLoyalityPointsIxdatix.UserName
+            .MasterCode = GlobalConstant.ConfLoyalityPointsVij.MasterCode
+            .MasterType = GlobalConstant.ConfLoyalityPointsVij.MasterType
+            .B1 = GlobalConstant.ConfLoyalityPointsVij.EnableDiscountedItems
+            .B2 = GlobalConstant.ConfLoyalityPointsVij.EnableLastPointsTransaction
+            .B3 = GlobalConstant.ConfLoyalityPointsVij.EnableRecalInModification
+            .B4 = GlobalConstant.ConfLoyalityPointsVij.EnableCalPointForRedeem
+            .B5 = GlobalConstant.ConfLoyalityPointsVij.EnaleSentOTPRedeem
+            .V1 = GlobalConstant.ConfLoyalityPointsVij.PointsAppOn
+            .V2 = GlobalConstant.ConfLoyalityPointsVij.ConsiderAmount
+            .V3 = GlobalConstant.ConfLoyalityPointsVij.MaintCustMast
+            .V4 = GlobalConstant.ConfLoyalityPointsVij.PointsCalOn
+            .V5 = GlobalConstant.ConfLoyalityPointsVij.LastPointsTranNo
+            .V6 = GlobalConstant.ConfLoyalityPointsVij.UserType
+            .V7 = GlobalConstant.ConfLoyalityPointsVij.RedeemPointAt
+            .V8 = GlobalConstant.ConfLoyalityPointsVij.RedeemPointSrno
+            .V9 = GlobalConstant.ConfLoyalityPointsVij.OpeningPoints
+            .V10 = GlobalConstant.ConfLoyalityPointsVij.CurrentInvPointEarn
+            .V11 = GlobalConstant.ConfLoyalityPointsVij.RedeemPoint
+            .V12 = GlobalConstant.ConfLoyalityPointsVij.TotalPoints
+            .V13 = GlobalConstant.ConfLoyalityPointsVij.MinInvAmt
+            .V14 = GlobalConstant.ConfLoyalityPointsVij.MinPointRedeem
+            .V15 = GlobalConstant.ConfLoyalityPointsVij.RedeemPointBS
+            .T1 = GlobalConstant.ConfLoyalityPointsVij.UserName
         End With
         C_Config.SaveConfiguration(udtSettings)
 
         ' The global is replaced with what the store returns, not the values just edited in
         ' memory.
-        ConfLoyalityPointsIxdatix = C_Config.LoadConfigLoyalityPoint()
+        GlobalConstant.ConfLoyalityPointsVij = C_Config.LoadConfigLoyalityPoint()
 
         Me.Close()
         cmdSave.Enabled = True
@@ -370,7 +370,7 @@ Public Class frmConfigCustMembership
         ' TextBox1 keeps its text.
         If txtRedeemPointAt.TextBox1.Text = "Item Level" Then
             Label18.Text = "Discount"
-            If ConfInventoryIxdatix.EnableItemWiseDiscount Then
+            If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount Then
                 Label18.Visible = True
                 txtRedeemPointSrno.Visible = True
             End If

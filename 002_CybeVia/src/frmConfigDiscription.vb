@@ -28,9 +28,9 @@ Public Class frmConfigDiscription
         ' A tmpConfigDescrType of 1 selects batch descriptions, and any other value reads the
         ' serial number settings here. Saving acts only on 1 or 2.
         If tmpConfigDescrType = 1 Then
-            txtNoofDescription.TextBox1.Text = ConfInventoryIxdatix.udtInvBatchDet.NoOfDescription
+            txtNoofDescription.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvBatchDet.NoOfDescription
         Else
-            txtNoofDescription.TextBox1.Text = ConfInventoryIxdatix.udtInvSerialNoDet.DescriptionNumber
+            txtNoofDescription.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber
         End If
         ' Val turns the stored count text into a number and stops at the first non-digit. So "5"
         ' gives five rows and an empty string gives none.
@@ -152,7 +152,7 @@ Public Class frmConfigDiscription
         Dim cntRow As Integer
         Dim UBO As Integer
 
-        ConfInventoryIxdatix.udtInvBatchDet.NoOfDescription = Me.txtNoofDescription.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvBatchDet.NoOfDescription = Me.txtNoofDescription.TextBox1.Text
         ' The existing batch definitions are removed and the grid is written back in full, so rows
         ' dropped from the grid do not remain in the table. The delete and each insert run as
         ' separate statements.
@@ -160,38 +160,38 @@ Public Class frmConfigDiscription
         RsTemp = GlobalConstant.C_EQ.RunSqlQueryExecute(SqlStr, , , "")
         ' This relies on cmdSave_Click having resized the array to the grid's row count first.
         ' That bound gives exactly one pass per grid row.
-        For cntRow = 0 To UBound(ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet) - 1
-            ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).Caption = Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Name)).Value
-            ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).ConfigDesType = 1
-            ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DecimalPlaces = Val(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Decimal)).Value)
+        For cntRow = 0 To UBound(GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet) - 1
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).Caption = Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Name)).Value
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).ConfigDesType = 1
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DecimalPlaces = Val(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Decimal)).Value)
             ' These type strings must match the list items added in the Load handler exactly. An
             ' unmatched string leaves DesType as it is in the freshly sized array.
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Text" Then
-                ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 0
+                GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 0
             End If
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Numeric" Then
-                ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 1
+                GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 1
             End If
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Date" Then
-                ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 2
+                GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 2
             End If
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Yes/No" Then
-                ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 3
+                GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType = 3
             End If
-            ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).MaintainDatabase = GlobalConstant.MasterYesNo2TrueFalse(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_MainDatabase)).Value)
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).MaintainDatabase = GlobalConstant.MasterYesNo2TrueFalse(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_MainDatabase)).Value)
             ' SrNo is the 1-based row order. LoadConfigDescModify sorts by it, so rows reload in
             ' the order they were saved.
-            ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).SrNo = cntRow + 1
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).SrNo = cntRow + 1
             ' Values are given by position with no column list. Their order must match the
             ' ConfigDescription columns: ConfigDesType, SrNo, Caption, DesType, DecimalPlaces,
             ' MaintainDatabase. Single quotes in the caption are doubled to keep the SQL literal
             ' intact, so Men's Size is sent as Men''s Size.
-            SqlStr = "Insert into ConfigDescription values (" & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).ConfigDesType & "," _
-                                                              & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).SrNo & ", '" _
-                                                              & Replace(ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).Caption, "'", "''") & "', " _
-                                                              & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType & ", " _
-                                                              & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DecimalPlaces & ", " _
-                                                              & ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).MaintainDatabase & ") "
+            SqlStr = "Insert into ConfigDescription values (" & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).ConfigDesType & "," _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).SrNo & ", '" _
+                                                              & Replace(GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).Caption, "'", "''") & "', " _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DesType & ", " _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).DecimalPlaces & ", " _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(cntRow).MaintainDatabase & ") "
             RsTemp = GlobalConstant.C_EQ.RunSqlQueryExecute(SqlStr, 1, 0, "")
 
         Next
@@ -203,36 +203,36 @@ Public Class frmConfigDiscription
         Dim cntRow As Integer
         Dim UBO As Integer
 
-        ConfInventoryIxdatix.udtInvSerialNoDet.DescriptionNumber = Me.txtNoofDescription.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber = Me.txtNoofDescription.TextBox1.Text
         ' This is the same delete-and-rewrite as for batches, limited to ConfigDesType 2.
         SqlStr = "Delete from ConfigDescription where ConfigDesType = " & 2
         RsTemp = GlobalConstant.C_EQ.RunSqlQueryExecute(SqlStr, , , "")
         ' This relies on cmdSave_Click having resized the serial array to the grid's row count
         ' first. That gives one pass per grid row.
-        For cntRow = 0 To UBound(ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet) - 1
-            ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).Caption = Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Name)).Value
-            ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).ConfigDesType = 2
-            ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DecimalPlaces = Val(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Decimal)).Value)
+        For cntRow = 0 To UBound(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet) - 1
+            GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).Caption = Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Name)).Value
+            GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).ConfigDesType = 2
+            GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DecimalPlaces = Val(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Decimal)).Value)
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Text" Then
-                ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 0
+                GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 0
             End If
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Numeric" Then
-                ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 1
+                GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 1
             End If
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Date" Then
-                ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 2
+                GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 2
             End If
             If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Type)).Value = "Yes/No" Then
-                ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 3
+                GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType = 3
             End If
-            ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).MaintainDatabase = GlobalConstant.MasterYesNo2TrueFalse(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_MainDatabase)).Value)
-            ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).SrNo = cntRow + 1
-            SqlStr = "Insert into ConfigDescription values (" & ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).ConfigDesType & "," _
-                                                              & ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).SrNo & ", '" _
-                                                              & Replace(ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).Caption, "'", "''") & "', " _
-                                                              & ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType & ", " _
-                                                              & ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DecimalPlaces & ", " _
-                                                              & ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).MaintainDatabase & ") "
+            GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).MaintainDatabase = GlobalConstant.MasterYesNo2TrueFalse(Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_MainDatabase)).Value)
+            GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).SrNo = cntRow + 1
+            SqlStr = "Insert into ConfigDescription values (" & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).ConfigDesType & "," _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).SrNo & ", '" _
+                                                              & Replace(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).Caption, "'", "''") & "', " _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DesType & ", " _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).DecimalPlaces & ", " _
+                                                              & GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(cntRow).MaintainDatabase & ") "
             RsTemp = GlobalConstant.C_EQ.RunSqlQueryExecute(SqlStr, 1, 0, "")
         Next
     End Sub
@@ -244,9 +244,9 @@ Public Class frmConfigDiscription
         Dim UBO As Integer
 
         If tmpConfigDescrType = 1 Then
-            ConfInventoryIxdatix.udtInvBatchDet.NoOfDescription = Me.txtNoofDescription.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvBatchDet.NoOfDescription = Me.txtNoofDescription.TextBox1.Text
         ElseIf tmpConfigDescrType = 2 Then
-            ConfInventoryIxdatix.udtInvSerialNoDet.DescriptionNumber = Me.txtNoofDescription.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber = Me.txtNoofDescription.TextBox1.Text
         End If
         ' The button is disabled so a click or F2 cannot start another save while this one runs.
         ' Every early exit must enable it again; a successful save closes the form instead.
@@ -257,9 +257,9 @@ Public Class frmConfigDiscription
             ' loops run from 0 to RowCount - 1, one element per grid row. The last slot is never
             ' filled. With 3 rows, ReDim(3) gives slots 0 to 3, and rows 0 to 2 are saved. With 0
             ' rows the loop runs from 0 to -1 and does nothing.
-            ReDim ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet(Me.KpGridW1.Grid.RowCount)
+            ReDim GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet(Me.KpGridW1.Grid.RowCount)
 
-            For cntRow = 0 To UBound(ConfInventoryIxdatix.udtInvBatchDet.udtInvBatchDescriptionDet) - 1
+            For cntRow = 0 To UBound(GlobalConstant.ConfInventoryVij.udtInvBatchDet.udtInvBatchDescriptionDet) - 1
                 ' Every row is checked before anything is deleted, so a blank name leaves the
                 ' stored definitions untouched. An unfilled cell holds Nothing, which compares
                 ' equal to "" here, so it counts as blank too.
@@ -278,9 +278,9 @@ Public Class frmConfigDiscription
             Call SaveBatchDescription()
 
         ElseIf tmpConfigDescrType = 2 Then
-            ReDim ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(Me.KpGridW1.Grid.RowCount)
+            ReDim GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(Me.KpGridW1.Grid.RowCount)
 
-            For cntRow = 0 To UBound(ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet) - 1
+            For cntRow = 0 To UBound(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet) - 1
                 If Me.KpGridW1.Grid.Rows.Item(cntRow).Cells((GrdTag_Name)).Value = "" Then
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo

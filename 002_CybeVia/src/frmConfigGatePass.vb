@@ -1,16 +1,16 @@
 Public Class frmConfigGatePass
 
     ''' <summary>
-    ''' Converts each yes/no field and writes it into ConfInventoryIxdatix.udtInvGatePassDet, then
+    ''' Converts each yes/no field and writes it into GlobalConstant.ConfInventoryVij.udtInvGatePassDet, then
     ''' closes the form.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInPurchase = MasterYesNo2TrueFalse(txtApplicableInPurchase.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInMRN = MasterYesNo2TrueFalse(txtApplicableInMRN.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInSaleReturn = MasterYesNo2TrueFalse(txtApplicableInSaleReturn.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInSales = MasterYesNo2TrueFalse(txtApplicableInSales.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInDeliveryNote = MasterYesNo2TrueFalse(txtApplicableInDeliveryNote.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInPurcReturn = MasterYesNo2TrueFalse(txtApplicableInPurcReturn.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInPurchase = MasterYesNo2TrueFalse(txtApplicableInPurchase.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInMRN = MasterYesNo2TrueFalse(txtApplicableInMRN.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInSaleReturn = MasterYesNo2TrueFalse(txtApplicableInSaleReturn.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInSales = MasterYesNo2TrueFalse(txtApplicableInSales.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInDeliveryNote = MasterYesNo2TrueFalse(txtApplicableInDeliveryNote.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInPurcReturn = MasterYesNo2TrueFalse(txtApplicableInPurcReturn.TextBox1.Text)
 
         Me.Close()
     End Sub
@@ -28,12 +28,12 @@ Public Class frmConfigGatePass
     ''' Loads the current settings into the fields, replacing the designer default of "N".
     ''' </summary>
     Private Sub frmConfigGatePass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtApplicableInPurchase.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInPurchase)
-        txtApplicableInMRN.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInMRN)
-        txtApplicableInSaleReturn.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInSaleReturn)
-        txtApplicableInSales.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInSales)
-        txtApplicableInDeliveryNote.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInDeliveryNote)
-        txtApplicableInPurcReturn.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvGatePassDet.ApplicableInPurcReturn)
+        txtApplicableInPurchase.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInPurchase)
+        txtApplicableInMRN.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInMRN)
+        txtApplicableInSaleReturn.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInSaleReturn)
+        txtApplicableInSales.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInSales)
+        txtApplicableInDeliveryNote.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInDeliveryNote)
+        txtApplicableInPurcReturn.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvGatePassDet.ApplicableInPurcReturn)
     End Sub
 
     ''' <summary>

@@ -37,10 +37,10 @@ Partial Public Class frmConfigGridSetting3
             ' branches here drop a GridID before any later branch can list it. For example, with
             ' discounts and markups both off, GrdTag_ListPriceAU is dropped here even when
             ' alternate units are on. Moving a branch changes which columns appear.
-            If ConfInventoryIxdatix.udtInvMultiGodownDet.EnableItemLevelMC = False And rsSupp.Fields("GridID").Value = "GrdTag_MC" Then
+            If GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False And rsSupp.Fields("GridID").Value = "GrdTag_MC" Then
             ElseIf rsSupp.Fields("GridID").Value = "GrdTag_AccountPost" Then
             ElseIf rsSupp.Fields("GridID").Value = "GrdTag_PriceCategory" Then
-            ElseIf ConfInventoryIxdatix.EnableFreeQtyinVch = False And rsSupp.Fields("GridID").Value = "GrdTag_FreeMU" Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rsSupp.Fields("GridID").Value = "GrdTag_FreeMU" Then
             ElseIf rsSupp.Fields("GridID").Value = "GrdTag_FreeAU" Then
             ElseIf rsSupp.Fields("GridID").Value = "GrdTag_FreeSU" Then
             ElseIf tmpItemNotionalField = False And (rsSupp.Fields("GridID").Value = "GrdTag_NotionalPer" Or rsSupp.Fields("GridID").Value = "GrdTag_NotionalAmt") Then
@@ -57,13 +57,13 @@ Partial Public Class frmConfigGridSetting3
             ElseIf tmpItemDisc = False And (rsSupp.Fields("GridID").Value = "GrdTag_BCN" Or rsSupp.Fields("GridID").Value = "GrdTag_Para1" Or rsSupp.Fields("GridID").Value = "GrdTag_Para2" Or rsSupp.Fields("GridID").Value = "GrdTag_Para3" Or rsSupp.Fields("GridID").Value = "GrdTag_Para4" Or rsSupp.Fields("GridID").Value = "GrdTag_Para5") Then
                 'I DID THIS BECAUSE INSTEAD OF ADDITIONAL FIELDS WE ARE USING THIS THING
             ElseIf tmpItemMRP = False And rsSupp.Fields("GridID").Value = "GrdTag_ItemMRP" Then
-            ElseIf ConfInventoryIxdatix.AltUnit = False And (rsSupp.Fields("GridID").Value = "GrdTag_AltQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFAU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rsSupp.Fields("GridID").Value = "GrdTag_AltUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceAU" Or rsSupp.Fields("GridID").Value = "GrdTag_NetPriceAU") Then
-            ElseIf ConfInventoryIxdatix.SubUnit = False And (rsSupp.Fields("GridID").Value = "GrdTag_SubQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFSU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rsSupp.Fields("GridID").Value = "GrdTag_SubUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceSU" Or rsSupp.Fields("GridID").Value = "GrdTag_NetPriceSU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.AltUnit = False And (rsSupp.Fields("GridID").Value = "GrdTag_AltQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFAU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rsSupp.Fields("GridID").Value = "GrdTag_AltUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceAU" Or rsSupp.Fields("GridID").Value = "GrdTag_NetPriceAU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.SubUnit = False And (rsSupp.Fields("GridID").Value = "GrdTag_SubQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFSU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rsSupp.Fields("GridID").Value = "GrdTag_SubUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceSU" Or rsSupp.Fields("GridID").Value = "GrdTag_NetPriceSU") Then
             ElseIf tmpItemGroup = False And rsSupp.Fields("GridID").Value = "GrdTag_ItemGRP" Then
             ElseIf rsSupp.Fields("GridID").Value = "GrdTag_MC" Then
                 ' This branch is only reached when item-level MC is on, since the first branch
                 ' takes the off case. GrdTag_MC is then listed regardless of Visible.
-                If ConfInventoryIxdatix.udtInvMultiGodownDet.EnableItemLevelMC = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True Then
                     ListBox1.Items.Add(rsSupp.Fields("Caption").Value)
                     ListBox2.Items.Add(rsSupp.Fields("GridID").Value)
                 End If
@@ -172,12 +172,12 @@ Partial Public Class frmConfigGridSetting3
             ElseIf tmpItemMRP = True And rsSupp.Fields("GridID").Value = "GrdTag_ItemMRP" Then
                 ListBox1.Items.Add(rsSupp.Fields("Caption").Value)
                 ListBox2.Items.Add(rsSupp.Fields("GridID").Value)
-            ElseIf ConfInventoryIxdatix.AltUnit = True And (rsSupp.Fields("GridID").Value = "GrdTag_AltQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFAU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rsSupp.Fields("GridID").Value = "GrdTag_AltUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceAU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.AltUnit = True And (rsSupp.Fields("GridID").Value = "GrdTag_AltQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFAU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rsSupp.Fields("GridID").Value = "GrdTag_AltUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceAU") Then
                 ' GrdTag_NetPriceAU is not in this list, so with alternate units on it falls
                 ' through to the Visible check at the end.
                 ListBox1.Items.Add(rsSupp.Fields("Caption").Value)
                 ListBox2.Items.Add(rsSupp.Fields("GridID").Value)
-            ElseIf ConfInventoryIxdatix.SubUnit = True And (rsSupp.Fields("GridID").Value = "GrdTag_SubQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFSU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rsSupp.Fields("GridID").Value = "GrdTag_SubUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceSU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.SubUnit = True And (rsSupp.Fields("GridID").Value = "GrdTag_SubQty" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFSU" Or rsSupp.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rsSupp.Fields("GridID").Value = "GrdTag_SubUnit" Or rsSupp.Fields("GridID").Value = "GrdTag_ListPriceSU") Then
                 ' Likewise, GrdTag_NetPriceSU falls through to the Visible check when sub units
                 ' are on.
                 ListBox1.Items.Add(rsSupp.Fields("Caption").Value)

@@ -50,18 +50,18 @@ Partial Public Class frmConfigGridSetting4
             ' EnableItemLevelMC is true. AccountPost, the Bill quantity columns, PriceCategory,
             ' the Cess columns, the structure columns, MainUnit, MainQty and ItemMultiPriceLst are
             ' left out whatever the settings.
-            If NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False And rs.Fields("GridID").Value = "GrdTag_MC" Then
+            If GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False And rs.Fields("GridID").Value = "GrdTag_MC" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_AccountPost" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_BillMainQty" Or rs.Fields("GridID").Value = "GrdTag_BillFreeMU" Or rs.Fields("GridID").Value = "GrdTag_BillAltQty" Or rs.Fields("GridID").Value = "GrdTag_BillFreeAU" Or rs.Fields("GridID").Value = "GrdTag_BillSubQty" Or rs.Fields("GridID").Value = "GrdTag_BillFreeSU" Or rs.Fields("GridID").Value = "GrdTag_BillMainPlusFree" _
                 Or rs.Fields("GridID").Value = "GrdTag_BillAltPlusFree" Or rs.Fields("GridID").Value = "GrdTag_BillSubPlusFree" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_PriceCategory" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_CessIGSTPer" Or rs.Fields("GridID").Value = "GrdTag_CessIGSTAmt" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_ACessIGSTPer" Or rs.Fields("GridID").Value = "GrdTag_ACessIGSTAmt" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeUnit" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeQty" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeMU" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeAU" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeSU" Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeUnit" Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeQty" Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeMU" Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeAU" Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = False And rs.Fields("GridID").Value = "GrdTag_FreeSU" Then
             ElseIf tmpItemNotionalField = False And (rs.Fields("GridID").Value = "GrdTag_NotionalPer" Or rs.Fields("GridID").Value = "GrdTag_NotionalAmt") Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_DisStructure" Or rs.Fields("GridID").Value = "GrdTag_DisStructure" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_MarkStructure" Or rs.Fields("GridID").Value = "GrdTag_MarkStructure" Then
@@ -74,16 +74,16 @@ Partial Public Class frmConfigGridSetting4
             ElseIf tmpItemDisc = False And (rs.Fields("GridID").Value = "GrdTag_DisAmt1" Or rs.Fields("GridID").Value = "GrdTag_DisAmt2" Or rs.Fields("GridID").Value = "GrdTag_DisAmt3" Or rs.Fields("GridID").Value = "GrdTag_DisAmt4" Or rs.Fields("GridID").Value = "GrdTag_DisAmt5" Or rs.Fields("GridID").Value = "GrdTag_TotalDis") Then
             ElseIf tmpItemMarkup = False And (rs.Fields("GridID").Value = "GrdTag_Markup1" Or rs.Fields("GridID").Value = "GrdTag_Markup2" Or rs.Fields("GridID").Value = "GrdTag_Markup3" Or rs.Fields("GridID").Value = "GrdTag_Markup4" Or rs.Fields("GridID").Value = "GrdTag_Markup5" Or rs.Fields("GridID").Value = "GrdTag_TotalMrk") Then
             ElseIf tmpItemMarkup = False And (rs.Fields("GridID").Value = "GrdTag_MarkAmt1" Or rs.Fields("GridID").Value = "GrdTag_MarkAmt2" Or rs.Fields("GridID").Value = "GrdTag_MarkAmt3" Or rs.Fields("GridID").Value = "GrdTag_MarkAmt4" Or rs.Fields("GridID").Value = "GrdTag_MarkAmt5") Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.ParameterDetails = False And (rs.Fields("GridID").Value = "GrdTag_BCN" Or rs.Fields("GridID").Value = "GrdTag_Para1" Or rs.Fields("GridID").Value = "GrdTag_Para2" Or rs.Fields("GridID").Value = "GrdTag_Para3" Or rs.Fields("GridID").Value = "GrdTag_Para4" Or rs.Fields("GridID").Value = "GrdTag_Para5") Then
+            ElseIf GlobalConstant.ConfInventoryVij.ParameterDetails = False And (rs.Fields("GridID").Value = "GrdTag_BCN" Or rs.Fields("GridID").Value = "GrdTag_Para1" Or rs.Fields("GridID").Value = "GrdTag_Para2" Or rs.Fields("GridID").Value = "GrdTag_Para3" Or rs.Fields("GridID").Value = "GrdTag_Para4" Or rs.Fields("GridID").Value = "GrdTag_Para5") Then
             ElseIf tmpItemMRP = False And rs.Fields("GridID").Value = "GrdTag_ItemMRP" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False And rs.Fields("GridID").Value = "GrdTag_ItemSrno" Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.AltUnit = False And (rs.Fields("GridID").Value = "GrdTag_AltQty" Or rs.Fields("GridID").Value = "GrdTag_ConFAU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rs.Fields("GridID").Value = "GrdTag_AltUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceAU" Or rs.Fields("GridID").Value = "GrdTag_NetPriceAU") Then
-            ElseIf NewGlobalConstant.ConfInventoryVij.SubUnit = False And (rs.Fields("GridID").Value = "GrdTag_SubQty" Or rs.Fields("GridID").Value = "GrdTag_ConFSU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rs.Fields("GridID").Value = "GrdTag_SubUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceSU" Or rs.Fields("GridID").Value = "GrdTag_NetPriceSU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False And rs.Fields("GridID").Value = "GrdTag_ItemSrno" Then
+            ElseIf GlobalConstant.ConfInventoryVij.AltUnit = False And (rs.Fields("GridID").Value = "GrdTag_AltQty" Or rs.Fields("GridID").Value = "GrdTag_ConFAU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rs.Fields("GridID").Value = "GrdTag_AltUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceAU" Or rs.Fields("GridID").Value = "GrdTag_NetPriceAU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.SubUnit = False And (rs.Fields("GridID").Value = "GrdTag_SubQty" Or rs.Fields("GridID").Value = "GrdTag_ConFSU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rs.Fields("GridID").Value = "GrdTag_SubUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceSU" Or rs.Fields("GridID").Value = "GrdTag_NetPriceSU") Then
             ElseIf tmpItemGroup = False And rs.Fields("GridID").Value = "GrdTag_ItemGRP" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_ItemMultiPriceLst" Then
-            ElseIf (NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList <> True Or (NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption <> 1)) And rs.Fields("GridID").Value = "GrdTag_ItemMultiPriceName" Then
+            ElseIf (GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList <> True Or (GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption <> 1)) And rs.Fields("GridID").Value = "GrdTag_ItemMultiPriceName" Then
             ElseIf rs.Fields("GridID").Value = "GrdTag_MC" Then
-                If NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 Else
@@ -92,7 +92,7 @@ Partial Public Class frmConfigGridSetting4
                 ' This column is listed under the fixed label "Multi Price" instead of its stored
                 ' caption. The skip test above lets it through only for MultiPriceList with option
                 ' 1.
-                If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And (NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1) Then
+                If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And (GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1) Then
                     ListBox1.Items.Add("Multi Price")
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 Else
@@ -147,31 +147,31 @@ Partial Public Class frmConfigGridSetting4
                 Else
 
                 End If
-            ElseIf NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And (rs.Fields("GridID").Value = "GrdTag_BCN" Or rs.Fields("GridID").Value = "GrdTag_Para1" Or rs.Fields("GridID").Value = "GrdTag_Para2" Or rs.Fields("GridID").Value = "GrdTag_Para3" Or rs.Fields("GridID").Value = "GrdTag_Para4" Or rs.Fields("GridID").Value = "GrdTag_Para5") Then
+            ElseIf GlobalConstant.ConfInventoryVij.ParameterDetails = True And (rs.Fields("GridID").Value = "GrdTag_BCN" Or rs.Fields("GridID").Value = "GrdTag_Para1" Or rs.Fields("GridID").Value = "GrdTag_Para2" Or rs.Fields("GridID").Value = "GrdTag_Para3" Or rs.Fields("GridID").Value = "GrdTag_Para4" Or rs.Fields("GridID").Value = "GrdTag_Para5") Then
                 ' The barcode column needs at least one parameter and MaintainBarcode. Parameter
                 ' column n needs NumberofParameter >= n. For example, with NumberofParameter = 3,
                 ' Para1 to Para3 are listed and Para4 and Para5 are dropped.
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 1 And rs.Fields("GridID").Value = "GrdTag_BCN" And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 1 And rs.Fields("GridID").Value = "GrdTag_BCN" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 1 And rs.Fields("GridID").Value = "GrdTag_Para1" Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 1 And rs.Fields("GridID").Value = "GrdTag_Para1" Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 2 And rs.Fields("GridID").Value = "GrdTag_Para2" Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 2 And rs.Fields("GridID").Value = "GrdTag_Para2" Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 3 And rs.Fields("GridID").Value = "GrdTag_Para3" Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 3 And rs.Fields("GridID").Value = "GrdTag_Para3" Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 4 And rs.Fields("GridID").Value = "GrdTag_Para4" Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 4 And rs.Fields("GridID").Value = "GrdTag_Para4" Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 5 And rs.Fields("GridID").Value = "GrdTag_Para5" Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter >= 5 And rs.Fields("GridID").Value = "GrdTag_Para5" Then
                     ListBox1.Items.Add(rs.Fields("Caption").Value)
                     ListBox2.Items.Add(rs.Fields("GridID").Value)
                 End If
@@ -249,10 +249,10 @@ Partial Public Class frmConfigGridSetting4
             ElseIf tmpItemMRP = True And (rs.Fields("GridID").Value = "GrdTag_ItemMRP") Then
                 ListBox1.Items.Add(rs.Fields("Caption").Value)
                 ListBox2.Items.Add(rs.Fields("GridID").Value)
-            ElseIf NewGlobalConstant.ConfInventoryVij.AltUnit = True And (rs.Fields("GridID").Value = "GrdTag_AltQty" Or rs.Fields("GridID").Value = "GrdTag_ConFAU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rs.Fields("GridID").Value = "GrdTag_AltUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceAU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.AltUnit = True And (rs.Fields("GridID").Value = "GrdTag_AltQty" Or rs.Fields("GridID").Value = "GrdTag_ConFAU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeAU" Or rs.Fields("GridID").Value = "GrdTag_AltUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceAU") Then
                 ListBox1.Items.Add(rs.Fields("Caption").Value)
                 ListBox2.Items.Add(rs.Fields("GridID").Value)
-            ElseIf NewGlobalConstant.ConfInventoryVij.SubUnit = True And (rs.Fields("GridID").Value = "GrdTag_SubQty" Or rs.Fields("GridID").Value = "GrdTag_ConFSU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rs.Fields("GridID").Value = "GrdTag_SubUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceSU") Then
+            ElseIf GlobalConstant.ConfInventoryVij.SubUnit = True And (rs.Fields("GridID").Value = "GrdTag_SubQty" Or rs.Fields("GridID").Value = "GrdTag_ConFSU" Or rs.Fields("GridID").Value = "GrdTag_ConFTypeSU" Or rs.Fields("GridID").Value = "GrdTag_SubUnit" Or rs.Fields("GridID").Value = "GrdTag_ListPriceSU") Then
                 ListBox1.Items.Add(rs.Fields("Caption").Value)
                 ListBox2.Items.Add(rs.Fields("GridID").Value)
             ElseIf tmpItemGroup = True And rs.Fields("GridID").Value = "GrdTag_ItemGRP" Then

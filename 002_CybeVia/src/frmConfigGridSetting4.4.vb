@@ -72,7 +72,7 @@ Partial Public Class frmConfigGridSetting4
             ' A tag counts only when its row is visible and cell 4 holds that exact tag text. The
             ' first NumberofParameter tags must then be all shown or all hidden. For example, with
             ' 3 parameters, Para1 and Para2 shown but Para3 hidden is rejected.
-            If ConfInventoryIxdatix.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                 GrdTag_Para1 = 0 : GrdTag_Para2 = 0
                 For i = 0 To KpGridV1.Grid.ColumnCount - 1
                     If (KpGridV2.Grid.Rows(i).Visible = True) And (KpGridV2.Grid.Rows(i).Cells(4).Value = "GrdTag_Para1") Then
@@ -94,7 +94,7 @@ Partial Public Class frmConfigGridSetting4
                 ' Tags beyond NumberofParameter are not checked; with 2 parameters, Para3 to Para5
                 ' may be in any state. Any count other than 2 to 5 skips the check entirely. The
                 ' save goes on whenever no branch exits.
-                If (ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2) Then
                     If Chk_Grd_Para1 = True And Chk_Grd_Para2 = True Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = False And Chk_Grd_Para2 = False Then
@@ -107,7 +107,7 @@ Partial Public Class frmConfigGridSetting4
                         frmMsgOk.Dispose()
                         Exit Sub
                     End If
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                     If Chk_Grd_Para1 = False And Chk_Grd_Para2 = False And Chk_Grd_Para3 = False Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = True And Chk_Grd_Para2 = True And Chk_Grd_Para3 = True Then
@@ -120,7 +120,7 @@ Partial Public Class frmConfigGridSetting4
                         frmMsgOk.Dispose()
                         Exit Sub
                     End If
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                     If Chk_Grd_Para1 = False And Chk_Grd_Para2 = False And Chk_Grd_Para3 = False And Chk_Grd_Para4 = False Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = True And Chk_Grd_Para2 = True And Chk_Grd_Para3 = True And Chk_Grd_Para4 = True Then
@@ -133,7 +133,7 @@ Partial Public Class frmConfigGridSetting4
                         frmMsgOk.Dispose()
                         Exit Sub
                     End If
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                     If Chk_Grd_Para1 = False And Chk_Grd_Para2 = False And Chk_Grd_Para3 = False And Chk_Grd_Para4 = False And Chk_Grd_Para5 = False Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = True And Chk_Grd_Para2 = True And Chk_Grd_Para3 = True And Chk_Grd_Para4 = True And Chk_Grd_Para5 = True Then
@@ -202,7 +202,7 @@ Partial Public Class frmConfigGridSetting4
                 Exit Sub
             End If
 
-            If ConfInventoryIxdatix.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                 GrdTag_Para1 = 0 : GrdTag_Para2 = 0
                 For i = 0 To KpGridV1.Grid.ColumnCount - 1
                     If (KpGridV2.Grid.Rows(i).Visible = True) And (KpGridV2.Grid.Rows(i).Cells(4).Value = "GrdTag_Para1") Then
@@ -221,7 +221,7 @@ Partial Public Class frmConfigGridSetting4
                         Chk_Grd_Para5 = True
                     End If
                 Next
-                If (ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2) Then
                     If Chk_Grd_Para1 = True And Chk_Grd_Para2 = True Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = False And Chk_Grd_Para2 = False Then
@@ -234,7 +234,7 @@ Partial Public Class frmConfigGridSetting4
                         frmMsgOk.Dispose()
                         Exit Sub
                     End If
-                ElseIf (ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3) Then
+                ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3) Then
                     If Chk_Grd_Para1 = False And Chk_Grd_Para2 = False And Chk_Grd_Para3 = False Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = True And Chk_Grd_Para2 = True And Chk_Grd_Para3 = True Then
@@ -247,7 +247,7 @@ Partial Public Class frmConfigGridSetting4
                         frmMsgOk.Dispose()
                         Exit Sub
                     End If
-                ElseIf (ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4) Then
+                ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4) Then
                     If Chk_Grd_Para1 = False And Chk_Grd_Para2 = False And Chk_Grd_Para3 = False And Chk_Grd_Para4 = False Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = True And Chk_Grd_Para2 = True And Chk_Grd_Para3 = True And Chk_Grd_Para4 = True Then
@@ -260,7 +260,7 @@ Partial Public Class frmConfigGridSetting4
                         frmMsgOk.Dispose()
                         Exit Sub
                     End If
-                ElseIf (ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5) Then
+                ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5) Then
                     If Chk_Grd_Para1 = False And Chk_Grd_Para2 = False And Chk_Grd_Para3 = False And Chk_Grd_Para4 = False And Chk_Grd_Para5 = False Then
                         blnChkOK = True
                     ElseIf Chk_Grd_Para1 = True And Chk_Grd_Para2 = True And Chk_Grd_Para3 = True And Chk_Grd_Para4 = True And Chk_Grd_Para5 = True Then

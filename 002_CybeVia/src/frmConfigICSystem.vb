@@ -5,10 +5,10 @@ Public Class frmConfigICSystem
     End Sub
 
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.EnableOutputTrackingWindowMaterialIssue = MasterYesNo2TrueFalse(Me.txtOutputTrackingWind.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.ShowItemWisePendRef = MasterYesNo2TrueFalse(Me.KpTextBox1.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvICSystemDet.EnableOutputTrackingWindowMaterialIssue = MasterYesNo2TrueFalse(Me.txtOutputTrackingWind.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = MasterYesNo2TrueFalse(Me.KpTextBox1.TextBox1.Text)
         ' Saves the position: 0 As it is, 1 Consolidate, 2 References Based.
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.InternalChalanConsolidated = Me.KpListDefault1.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = Me.KpListDefault1.ListBox1.SelectedIndex
         Me.Close()
     End Sub
 
@@ -28,11 +28,11 @@ Public Class frmConfigICSystem
         Me.KpListDefault1.ListBox1.Items.Add("References Based")
         KpListDefault1.ListBox1.SelectedIndex = 0
         KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
-        Me.txtOutputTrackingWind.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.EnableOutputTrackingWindowMaterialIssue)
-        Me.KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.ShowItemWisePendRef)
+        Me.txtOutputTrackingWind.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvICSystemDet.EnableOutputTrackingWindowMaterialIssue)
+        Me.KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef)
         ' The stored value is a list position, so the three items above must keep this order; a
         ' value outside -1 to 2 makes the setter throw.
-        KpListDefault1.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.InternalChalanConsolidated
+        KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated
         ' The text box shows the selection only when copied after each index change.
         KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
         ' Without process management the option is forced off in the shared configuration during
@@ -41,7 +41,7 @@ Public Class frmConfigICSystem
             Me.Label6.Enabled = False
             txtOutputTrackingWind.Visible = False
             txtOutputTrackingWind.TextBox1.Text = "N"
-            NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.EnableOutputTrackingWindowMaterialIssue = False
+            GlobalConstant.ConfInventoryVij.udtInvICSystemDet.EnableOutputTrackingWindowMaterialIssue = False
         End If
     End Sub
 End Class

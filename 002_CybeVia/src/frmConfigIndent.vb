@@ -6,20 +6,20 @@ Public Class frmConfigIndent
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
 
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = MasterYesNo2TrueFalse(txtPurcRequisition.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = MasterYesNo2TrueFalse(txtPurcRequisition.TextBox1.Text)
 
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.RistrictStkTransferWithoutIndent = MasterYesNo2TrueFalse(txtRistrictStkTransferWithoutIndent.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.AutoCreateAdjIndentRef = MasterYesNo2TrueFalse(txtAutoCreateAdjIndentRef.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.RistrictStkTransferWithoutIndent = MasterYesNo2TrueFalse(txtRistrictStkTransferWithoutIndent.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.AutoCreateAdjIndentRef = MasterYesNo2TrueFalse(txtAutoCreateAdjIndentRef.TextBox1.Text)
 
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.PendingIndentTillDate = MasterYesNo2TrueFalse(txtPendingIndentTillDate.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.PendingChallanItemWise = MasterYesNo2TrueFalse(txtPendingChallanItemWise.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.RistrictModifyIndentAdjWithStkTransfer = MasterYesNo2TrueFalse(txtRistrictModifyIndentAdjWithStkTransfer.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = MasterYesNo2TrueFalse(txtProductionOrder.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableHideValue = MasterYesNo2TrueFalse(txtHideValue.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingIndentTillDate = MasterYesNo2TrueFalse(txtPendingIndentTillDate.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = MasterYesNo2TrueFalse(txtPendingChallanItemWise.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.RistrictModifyIndentAdjWithStkTransfer = MasterYesNo2TrueFalse(txtRistrictModifyIndentAdjWithStkTransfer.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = MasterYesNo2TrueFalse(txtProductionOrder.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue = MasterYesNo2TrueFalse(txtHideValue.TextBox1.Text)
 
         ' Saves the list position, not the text, so reordering the items at load changes what
         ' stored values mean.
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.IndentConsolidatedItemWise = KpListDefault2.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = KpListDefault2.ListBox1.SelectedIndex
         Me.Close()
     End Sub
 
@@ -46,20 +46,20 @@ Public Class frmConfigIndent
         ' The text box mirrors the list text and must be refreshed after each index change.
         KpListDefault2.TextBox1.Text = KpListDefault2.ListBox1.Text
 
-        txtPurcRequisition.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition)
+        txtPurcRequisition.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition)
 
-        txtRistrictStkTransferWithoutIndent.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.RistrictStkTransferWithoutIndent)
-        txtAutoCreateAdjIndentRef.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.AutoCreateAdjIndentRef)
+        txtRistrictStkTransferWithoutIndent.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.RistrictStkTransferWithoutIndent)
+        txtAutoCreateAdjIndentRef.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.AutoCreateAdjIndentRef)
 
-        txtPendingIndentTillDate.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.PendingIndentTillDate)
-        txtPendingChallanItemWise.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.PendingChallanItemWise)
-        txtRistrictModifyIndentAdjWithStkTransfer.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.RistrictModifyIndentAdjWithStkTransfer)
-        txtProductionOrder.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder)
+        txtPendingIndentTillDate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingIndentTillDate)
+        txtPendingChallanItemWise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise)
+        txtRistrictModifyIndentAdjWithStkTransfer.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.RistrictModifyIndentAdjWithStkTransfer)
+        txtProductionOrder.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder)
 
 
         ' The stored value is used as an index into the three items added above, so their order is
         ' the saved encoding: 0 As it is, 1 Consolidate, 2 References Based.
-        KpListDefault2.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.IndentConsolidatedItemWise
+        KpListDefault2.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise
         KpListDefault2.TextBox1.Text = KpListDefault2.ListBox1.Text
 
         If enableManufacture = True Then
@@ -73,7 +73,7 @@ Public Class frmConfigIndent
             txtProductionOrder.TextBox1.Text = "N"
         End If
 
-        txtHideValue.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableHideValue)
+        txtHideValue.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue)
     End Sub
 
     Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click

@@ -87,11 +87,11 @@ Partial Public Class frmConfigInvFormat
             ' both the node add and the increment of i, so i stays equal to the index of the last
             ' added node. For example, with titles A, BATCH and C and batches disabled, A is node
             ' 0 and C is node 1.
-            If (NewGlobalConstant.ConfInventoryIxdatix.EnableBatch = False) And Rs.Fields("Title").Value = "BATCH" Then GoTo NextTitle
-            If (NewGlobalConstant.ConfInventoryIxdatix.EnableBatch = False) And Rs.Fields("Title").Value = "Batch Number" Then GoTo NextTitle
-            If (NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = False) And Rs.Fields("Title").Value = "Parameter" Then GoTo NextTitle
-            If (NewGlobalConstant.ConfInventoryIxdatix.SerialNoWiseDetails = False) And Rs.Fields("Title").Value = "Serial Number" Then GoTo NextTitle
-            If (NewGlobalConstant.ConfInventoryIxdatix.MRPWiseDetails = False) And Rs.Fields("Title").Value = "MRP" Then GoTo NextTitle
+            If (GlobalConstant.ConfInventoryVij.EnableBatch = False) And Rs.Fields("Title").Value = "BATCH" Then GoTo NextTitle
+            If (GlobalConstant.ConfInventoryVij.EnableBatch = False) And Rs.Fields("Title").Value = "Batch Number" Then GoTo NextTitle
+            If (GlobalConstant.ConfInventoryVij.ParameterDetails = False) And Rs.Fields("Title").Value = "Parameter" Then GoTo NextTitle
+            If (GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False) And Rs.Fields("Title").Value = "Serial Number" Then GoTo NextTitle
+            If (GlobalConstant.ConfInventoryVij.MRPWiseDetails = False) And Rs.Fields("Title").Value = "MRP" Then GoTo NextTitle
             ' The node added here must be the one at index i, because the field loop below finds
             ' it through Nodes.Item(i).
             Me.TreeCategory.Nodes.Add(Rs.Fields("Title").Value)

@@ -18,23 +18,23 @@ Public Class frmConfigItmAutoAlias
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         If tmpItemAutoAlias = True Then
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = GlobalConstant.MasterYesNo2TrueFalse(txtSeperateItemGrp.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Prefix = txtPrefix.TextBox1.Text
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Suffix = txtSuffix.TextBox1.Text
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.StartNumber = txtStartingNumber.TextBox1.Text
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.FixLength = GlobalConstant.MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.TotalLength = txtTotalLength.TextBox1.Text
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.PaddingChr = txtPadChr.TextBox1.Text
-            NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.AutoGenratedAlias_Item = GlobalConstant.MasterYesNo2TrueFalse(txtAllowAliasModify.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = GlobalConstant.MasterYesNo2TrueFalse(txtSeperateItemGrp.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Prefix = txtPrefix.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Suffix = txtSuffix.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.StartNumber = txtStartingNumber.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.FixLength = GlobalConstant.MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.TotalLength = txtTotalLength.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.PaddingChr = txtPadChr.TextBox1.Text
+            GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.AutoGenratedAlias_Item = GlobalConstant.MasterYesNo2TrueFalse(txtAllowAliasModify.TextBox1.Text)
         ElseIf tmpItemAutoAlias = False Then
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = GlobalConstant.MasterYesNo2TrueFalse(txtSeperateItemGrp.TextBox1.Text)
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix = txtPrefix.TextBox1.Text
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix = txtSuffix.TextBox1.Text
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber = txtStartingNumber.TextBox1.Text
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength = GlobalConstant.MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength = txtTotalLength.TextBox1.Text
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr = txtPadChr.TextBox1.Text
-            NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.AutoGenratedAlias_Account = GlobalConstant.MasterYesNo2TrueFalse(txtAllowAliasModify.TextBox1.Text)
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = GlobalConstant.MasterYesNo2TrueFalse(txtSeperateItemGrp.TextBox1.Text)
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix = txtPrefix.TextBox1.Text
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix = txtSuffix.TextBox1.Text
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber = txtStartingNumber.TextBox1.Text
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength = GlobalConstant.MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength = txtTotalLength.TextBox1.Text
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr = txtPadChr.TextBox1.Text
+            GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.AutoGenratedAlias_Account = GlobalConstant.MasterYesNo2TrueFalse(txtAllowAliasModify.TextBox1.Text)
         End If
 
 
@@ -126,25 +126,25 @@ Public Class frmConfigItmAutoAlias
         If tmpItemAutoAlias = True Then
             lblTitle.Text = "Item Auto Alias"
             Label8.Text = "Seperate Coding for Each Item Group"
-            txtSeperateItemGrp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp)
-            txtPrefix.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Prefix
-            txtSuffix.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Suffix
-            txtStartingNumber.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.StartNumber
-            txtFixLength.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.FixLength)
-            txtTotalLength.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.TotalLength
-            txtPadChr.TextBox1.Text = NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.PaddingChr
-            txtAllowAliasModify.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.AutoGenratedAlias_Item)
+            txtSeperateItemGrp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp)
+            txtPrefix.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Prefix
+            txtSuffix.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Suffix
+            txtStartingNumber.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.StartNumber
+            txtFixLength.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.FixLength)
+            txtTotalLength.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.TotalLength
+            txtPadChr.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.PaddingChr
+            txtAllowAliasModify.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.AutoGenratedAlias_Item)
         Else
             lblTitle.Text = "Account Auto Alias"
             Label8.Text = "Seperate Coding for Each Account Group"
-            txtSeperateItemGrp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp)
-            txtPrefix.TextBox1.Text = NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix
-            txtSuffix.TextBox1.Text = NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix
-            txtStartingNumber.TextBox1.Text = NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber
-            txtFixLength.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength)
-            txtTotalLength.TextBox1.Text = NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength
-            txtPadChr.TextBox1.Text = NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr
-            txtAllowAliasModify.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.AutoGenratedAlias_Account)
+            txtSeperateItemGrp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp)
+            txtPrefix.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Prefix
+            txtSuffix.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.Suffix
+            txtStartingNumber.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.StartNumber
+            txtFixLength.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.FixLength)
+            txtTotalLength.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.TotalLength
+            txtPadChr.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.PaddingChr
+            txtAllowAliasModify.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.AutoGenratedAlias_Account)
         End If
         ' An empty padding char becomes "0" so that fixed-length codes always have a pad
         ' character.

@@ -17,11 +17,11 @@ Public Class frmConfigJobCard
             txtTagProcessBOM.Focus()
             Exit Sub
         End If
-        NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagParty = GlobalConstant.MasterYesNo2TrueFalse(txtTagParty.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagBom = GlobalConstant.MasterYesNo2TrueFalse(txtTagBOM.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagProcessBom = GlobalConstant.MasterYesNo2TrueFalse(txtTagProcessBOM.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagItem = GlobalConstant.MasterYesNo2TrueFalse(txtTagItem.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.ItemWisePenRef = GlobalConstant.MasterYesNo2TrueFalse(txtItmWiseRef.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagParty = GlobalConstant.MasterYesNo2TrueFalse(txtTagParty.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagBom = GlobalConstant.MasterYesNo2TrueFalse(txtTagBOM.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagProcessBom = GlobalConstant.MasterYesNo2TrueFalse(txtTagProcessBOM.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagItem = GlobalConstant.MasterYesNo2TrueFalse(txtTagItem.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvJobCardDet.ItemWisePenRef = GlobalConstant.MasterYesNo2TrueFalse(txtItmWiseRef.TextBox1.Text)
         Me.Close()
     End Sub
 
@@ -41,11 +41,11 @@ Public Class frmConfigJobCard
     ''' stored Y survive on a hidden box.
     ''' </summary>
     Private Sub frmConfigJobCard_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        txtTagParty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagParty)
-        txtTagBOM.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagBom)
-        txtTagProcessBOM.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagProcessBom)
-        txtTagItem.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagItem)
-        txtItmWiseRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvJobCardDet.ItemWisePenRef)
+        txtTagParty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagParty)
+        txtTagBOM.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagBom)
+        txtTagProcessBOM.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagProcessBom)
+        txtTagItem.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvJobCardDet.TagItem)
+        txtItmWiseRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvJobCardDet.ItemWisePenRef)
 
         If EnableManuFeature Then
             Label2.Enabled = True

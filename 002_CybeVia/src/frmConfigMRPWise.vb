@@ -16,14 +16,14 @@ Public Class frmConfigMRPWise
     ''' converts them back.
     ''' </summary>
     Private Sub frmConfigMRPWise_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        txtMainSaleMRP.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MaintainSalePrice)
-        txtShowMRPZeroQty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MaintainZeroQty)
-        txtGroupMRPSale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MaintainGrpMRP)
-        txtPriceFld.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld
-        txtSP1Name.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName1
-        txtSP2Name.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName2
-        txtSP3Name.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName3
-        txtPromptSalePrice.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.EnableMRPPromptSalePrice)
+        txtMainSaleMRP.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice)
+        txtShowMRPZeroQty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainZeroQty)
+        txtGroupMRPSale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainGrpMRP)
+        txtPriceFld.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld
+        txtSP1Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1
+        txtSP2Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2
+        txtSP3Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3
+        txtPromptSalePrice.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvMRPDet.EnableMRPPromptSalePrice)
     End Sub
 
     ''' <summary>
@@ -38,16 +38,16 @@ Public Class frmConfigMRPWise
     ''' count is lowered or sale prices are switched off.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MaintainSalePrice = GlobalConstant.MasterYesNo2TrueFalse(txtMainSaleMRP.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MaintainZeroQty = GlobalConstant.MasterYesNo2TrueFalse(txtShowMRPZeroQty.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MaintainGrpMRP = GlobalConstant.MasterYesNo2TrueFalse(txtGroupMRPSale.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = GlobalConstant.MasterYesNo2TrueFalse(txtMainSaleMRP.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainZeroQty = GlobalConstant.MasterYesNo2TrueFalse(txtShowMRPZeroQty.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainGrpMRP = GlobalConstant.MasterYesNo2TrueFalse(txtGroupMRPSale.TextBox1.Text)
         ' Val returns 0 for blank or non-numeric text, so a cleared count box is stored as 0, not
         ' 1.
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = Val(txtPriceFld.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName1 = txtSP1Name.TextBox1.Text
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName2 = txtSP2Name.TextBox1.Text
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName3 = txtSP3Name.TextBox1.Text
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvMRPDet.EnableMRPPromptSalePrice = GlobalConstant.MasterYesNo2TrueFalse(txtPromptSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = Val(txtPriceFld.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1 = txtSP1Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2 = txtSP2Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3 = txtSP3Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvMRPDet.EnableMRPPromptSalePrice = GlobalConstant.MasterYesNo2TrueFalse(txtPromptSalePrice.TextBox1.Text)
         Me.Close()
     End Sub
 

@@ -9,10 +9,10 @@ Public Class frmConfigManufeature
     ''' Closing with Esc or X skips this, leaving the configuration unchanged.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableBOMMarkup = GlobalConstant.MasterYesNo2TrueFalse(txtBOMMarkup.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnablePAltItemTagBom = GlobalConstant.MasterYesNo2TrueFalse(txtTagInBom.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableProductionPlanning = GlobalConstant.MasterYesNo2TrueFalse(txtProduction.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableStandardWastage = GlobalConstant.MasterYesNo2TrueFalse(txtStandardWastage.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableBOMMarkup = GlobalConstant.MasterYesNo2TrueFalse(txtBOMMarkup.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnablePAltItemTagBom = GlobalConstant.MasterYesNo2TrueFalse(txtTagInBom.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableProductionPlanning = GlobalConstant.MasterYesNo2TrueFalse(txtProduction.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = GlobalConstant.MasterYesNo2TrueFalse(txtStandardWastage.TextBox1.Text)
         Me.Close()
     End Sub
 
@@ -44,10 +44,10 @@ Public Class frmConfigManufeature
         End If
         ' Fields are filled even when hidden, so a save reads back the loaded text for them, not
         ' an empty box.
-        Me.txtBOMMarkup.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableBOMMarkup)
-        Me.txtTagInBom.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnablePAltItemTagBom)
-        Me.txtProduction.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableProductionPlanning)
-        Me.txtStandardWastage.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryIxdatix.udtInvManufFeatureDet.EnableStandardWastage)
+        Me.txtBOMMarkup.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableBOMMarkup)
+        Me.txtTagInBom.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnablePAltItemTagBom)
+        Me.txtProduction.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableProductionPlanning)
+        Me.txtStandardWastage.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage)
     End Sub
 
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click

@@ -33,7 +33,7 @@ Partial Public Class frmConfigMaster
                 Lst.ListBox1.Items.Add("Optional Field" & I)
             Next
         Next
-        With ConfAccMasterOpnFldIxdatix
+        With GlobalConstant.ConfAccMasterOpnFldVij
             If .ConfigMasterAccListShownBy >= 0 And .ConfigMasterAccListShownBy < 3 Then KpListDefault4.ListBox1.SelectedIndex = .ConfigMasterAccListShownBy : KpListDefault4.TextBox1.Text = KpListDefault4.ListBox1.Text
             KpTextBox1.TextBox1.Text = .ConfigMasterAccNoOfField
             KpTextBox3.TextBox1.Text = .ConfigMasterAccField1Width
@@ -46,7 +46,7 @@ Partial Public Class frmConfigMaster
             KpTextBox2.TextBox1.Text = MasterTrueFalse2YesNo(.ConfigMasterAccEnableBottomDetail)
             ShowOptFields(KpGridW1, txtAccount, .udtMasterOpFldConfigAccount)
         End With
-        With ConfItmMasterOpnFldIxdatix
+        With GlobalConstant.ConfItmMasterOpnFldVij
             If .ConfigMasterItmListShownBy >= 0 And .ConfigMasterItmListShownBy < 3 Then KpListDefault5.ListBox1.SelectedIndex = .ConfigMasterItmListShownBy : KpListDefault5.TextBox1.Text = KpListDefault5.ListBox1.Text
             KpTextBox10.TextBox1.Text = .ConfigMasterItmNoOfField
             KpTextBox8.TextBox1.Text = .ConfigMasterItmField1Width
@@ -59,8 +59,8 @@ Partial Public Class frmConfigMaster
             KpTextBox9.TextBox1.Text = MasterTrueFalse2YesNo(.ConfigMasterItmEnableBottomDetail)
             ShowOptFields(KpGridW2, txtItem, .udtMasterOpFldConfigItem)
         End With
-        ShowOptFields(KpGridW3, txtMC, ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC)
-        ShowOptFields(KpGridW4, txtContact, ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact)
+        ShowOptFields(KpGridW3, txtMC, GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC)
+        ShowOptFields(KpGridW4, txtContact, GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact)
         Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select ListFormat from Configuration2 where MasterCode=8 and MasterType=8", 1)
         If Not Rs.EOF Then txtBottomAcc.Text = Rs.Fields("ListFormat").Value & ""
         Rs = C_EQ.RunSqlQueryReturn("select ListFormat from Configuration2 where MasterCode=8 and MasterType=7", 1)

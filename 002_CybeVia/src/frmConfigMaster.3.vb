@@ -18,53 +18,53 @@ Partial Public Class frmConfigMaster
 
         'UDT PROCESSING
 
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccListShownBy = KpListDefault4.ListBox1.SelectedIndex
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccListShownBy = KpListDefault4.ListBox1.SelectedIndex
         ' The ListShownBy value above is the raw SelectedIndex, which is -1 when no entry is
         ' selected.
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccNoOfField = KpTextBox1.TextBox1.Text
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccField1Width = KpTextBox3.TextBox1.Text
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccField2Width = KpTextBox4.TextBox1.Text
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccField3Width = KpTextBox5.TextBox1.Text
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccEnableAdditionField = MasterYesNo2TrueFalse(txtEnable.TextBox1.Text)
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccEnableBottomDetail = MasterYesNo2TrueFalse(KpTextBox2.TextBox1.Text)
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccField1 = KpListDefault1.TextBox1.Text
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccField2 = KpListDefault2.TextBox1.Text
-        ConfAccMasterOpnFldIxdatix.ConfigMasterAccField3 = KpListDefault3.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = KpTextBox1.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width = KpTextBox3.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width = KpTextBox4.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3Width = KpTextBox5.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableAdditionField = MasterYesNo2TrueFalse(txtEnable.TextBox1.Text)
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableBottomDetail = MasterYesNo2TrueFalse(KpTextBox2.TextBox1.Text)
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1 = KpListDefault1.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2 = KpListDefault2.TextBox1.Text
+        GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3 = KpListDefault3.TextBox1.Text
 
         'UDT PROCESSING
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmListShownBy = KpListDefault5.ListBox1.SelectedIndex
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmNoOfField = KpTextBox10.TextBox1.Text
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmField1Width = KpTextBox8.TextBox1.Text
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmField2Width = KpTextBox7.TextBox1.Text
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmField3Width = KpTextBox6.TextBox1.Text
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmEnableAdditionField = MasterYesNo2TrueFalse(KpTextBox11.TextBox1.Text)
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmEnableBottomDetail = MasterYesNo2TrueFalse(KpTextBox9.TextBox1.Text)
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmField1 = KpListDefault8.TextBox1.Text
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmField2 = KpListDefault7.TextBox1.Text
-        ConfItmMasterOpnFldIxdatix.ConfigMasterItmField3 = KpListDefault6.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmListShownBy = KpListDefault5.ListBox1.SelectedIndex
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = KpTextBox10.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width = KpTextBox8.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width = KpTextBox7.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width = KpTextBox6.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField = MasterYesNo2TrueFalse(KpTextBox11.TextBox1.Text)
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableBottomDetail = MasterYesNo2TrueFalse(KpTextBox9.TextBox1.Text)
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1 = KpListDefault8.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2 = KpListDefault7.TextBox1.Text
+        GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3 = KpListDefault6.TextBox1.Text
         '----------------- Configuration Grid Saving
-        ReDim ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(KpGridW1.Grid.RowCount)
+        ReDim GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(KpGridW1.Grid.RowCount)
         ' ReDim(n) gives n+1 slots, and the loops below stop at UBound - 1. A grid with 3 rows
         ' therefore fills slots 0 to 2 and leaves the last slot unused. The same holds for the
         ' account array above.
-        ReDim ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(KpGridW2.Grid.RowCount)
-        ReDim ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(KpGridW3.Grid.RowCount)
-        ReDim ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(KpGridW4.Grid.RowCount)
+        ReDim GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(KpGridW2.Grid.RowCount)
+        ReDim GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(KpGridW3.Grid.RowCount)
+        ReDim GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(KpGridW4.Grid.RowCount)
 
         ' Each record kind is keyed by MasterCode 8 plus its own MasterType: account 8, item 7,
         ' cost 6, contact 5. These pairs must match the Delete and ListFormat Update statements
         ' further down.
-        ConfAccMasterOpnFldIxdatix.MasterCode = 8
-        ConfAccMasterOpnFldIxdatix.MasterType = 8
-        ConfItmMasterOpnFldIxdatix.MasterCode = 8
-        ConfItmMasterOpnFldIxdatix.MasterType = 7
-        ConfMCMasterOpnFldIxdatix.MasterCode = 8
-        ConfMCMasterOpnFldIxdatix.MasterType = 6
-        ConfContactMasterOpnFldIxdatix.MasterCode = 8
-        ConfContactMasterOpnFldIxdatix.MasterType = 5
+        GlobalConstant.ConfAccMasterOpnFldVij.MasterCode = 8
+        GlobalConstant.ConfAccMasterOpnFldVij.MasterType = 8
+        GlobalConstant.ConfItmMasterOpnFldVij.MasterCode = 8
+        GlobalConstant.ConfItmMasterOpnFldVij.MasterType = 7
+        GlobalConstant.ConfMCMasterOpnFldVij.MasterCode = 8
+        GlobalConstant.ConfMCMasterOpnFldVij.MasterType = 6
+        GlobalConstant.ConfContactMasterOpnFldVij.MasterCode = 8
+        GlobalConstant.ConfContactMasterOpnFldVij.MasterType = 5
 
         '==================================
-        For i = 0 To UBound(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount) - 1
+        For i = 0 To UBound(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount) - 1
 
             ' All four grids are checked before anything is deleted, so a blank name leaves the
             ' stored settings untouched. An empty cell holding Nothing also equals "" under VB
@@ -85,20 +85,20 @@ Partial Public Class frmConfigMaster
             End If
 
             ' Val turns a blank or non-numeric decimals cell into 0 rather than failing.
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Deci = Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value)
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).MaitainData = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Name = KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Deci = Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value)
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).MaitainData = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Name = KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value
             ' Every row gets the same field count from the count box, not a per-row value.
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).NoofOptFld = Val(txtAccount.TextBox1.Text)
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).NoofOptFld = Val(txtAccount.TextBox1.Text)
             ' SrNo is 1-based and follows grid order, so reordering rows renumbers the fields.
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).SrNo = i + 1
-            ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(i).Type = KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).SrNo = i + 1
+            GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Type = KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value
 
         Next
 
         ' The item grid is checked the same way. If it fails, the account array is already
         ' refilled in memory but nothing is saved yet.
-        For i = 0 To UBound(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem) - 1
+        For i = 0 To UBound(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem) - 1
 
             If KpGridW2.Grid.Rows(i).Cells(GrdTag_Name).Value = "" Then
                 CompInfo.YesNoClick = 0
@@ -113,16 +113,16 @@ Partial Public Class frmConfigMaster
                 Exit Sub
             End If
 
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(i).Deci = Val(KpGridW2.Grid.Rows(i).Cells(GrdTag_Decimal).Value)
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(i).MaitainData = KpGridW2.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(i).Name = KpGridW2.Grid.Rows(i).Cells(GrdTag_Name).Value
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(i).NoofOptFld = Val(txtItem.TextBox1.Text)
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(i).SrNo = i + 1
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(i).Type = KpGridW2.Grid.Rows(i).Cells(GrdTag_Type).Value
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(i).Deci = Val(KpGridW2.Grid.Rows(i).Cells(GrdTag_Decimal).Value)
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(i).MaitainData = KpGridW2.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(i).Name = KpGridW2.Grid.Rows(i).Cells(GrdTag_Name).Value
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(i).NoofOptFld = Val(txtItem.TextBox1.Text)
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(i).SrNo = i + 1
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(i).Type = KpGridW2.Grid.Rows(i).Cells(GrdTag_Type).Value
 
         Next
 
-        For j = 0 To UBound(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC) - 1
+        For j = 0 To UBound(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC) - 1
 
             If KpGridW3.Grid.Rows(j).Cells(GrdTag_Name).Value = "" Then
                 CompInfo.YesNoClick = 0
@@ -137,17 +137,17 @@ Partial Public Class frmConfigMaster
                 Exit Sub
             End If
 
-            ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(j).Deci = Val(KpGridW3.Grid.Rows(j).Cells(GrdTag_Decimal).Value)
-            ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(j).MaitainData = KpGridW3.Grid.Rows(j).Cells(GrdTag_MainDatabase).Value
-            ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(j).Name = KpGridW3.Grid.Rows(j).Cells(GrdTag_Name).Value
-            ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(j).NoofOptFld = Val(txtMC.TextBox1.Text)
-            ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(j).SrNo = j + 1
-            ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(j).Type = KpGridW3.Grid.Rows(j).Cells(GrdTag_Type).Value
+            GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(j).Deci = Val(KpGridW3.Grid.Rows(j).Cells(GrdTag_Decimal).Value)
+            GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(j).MaitainData = KpGridW3.Grid.Rows(j).Cells(GrdTag_MainDatabase).Value
+            GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(j).Name = KpGridW3.Grid.Rows(j).Cells(GrdTag_Name).Value
+            GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(j).NoofOptFld = Val(txtMC.TextBox1.Text)
+            GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(j).SrNo = j + 1
+            GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(j).Type = KpGridW3.Grid.Rows(j).Cells(GrdTag_Type).Value
 
         Next
 
 
-        For j = 0 To UBound(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact) - 1
+        For j = 0 To UBound(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact) - 1
 
             If KpGridW4.Grid.Rows(j).Cells(GrdTag_Name).Value = "" Then
                 CompInfo.YesNoClick = 0
@@ -163,12 +163,12 @@ Partial Public Class frmConfigMaster
                 Exit Sub
             End If
 
-            ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(j).Deci = Val(KpGridW4.Grid.Rows(j).Cells(GrdTag_Decimal).Value)
-            ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(j).MaitainData = KpGridW4.Grid.Rows(j).Cells(GrdTag_MainDatabase).Value
-            ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(j).Name = KpGridW4.Grid.Rows(j).Cells(GrdTag_Name).Value
-            ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(j).NoofOptFld = Val(txtContact.TextBox1.Text)
-            ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(j).SrNo = j + 1
-            ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(j).Type = KpGridW4.Grid.Rows(j).Cells(GrdTag_Type).Value
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(j).Deci = Val(KpGridW4.Grid.Rows(j).Cells(GrdTag_Decimal).Value)
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(j).MaitainData = KpGridW4.Grid.Rows(j).Cells(GrdTag_MainDatabase).Value
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(j).Name = KpGridW4.Grid.Rows(j).Cells(GrdTag_Name).Value
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(j).NoofOptFld = Val(txtContact.TextBox1.Text)
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(j).SrNo = j + 1
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(j).Type = KpGridW4.Grid.Rows(j).Cells(GrdTag_Type).Value
 
         Next
 
@@ -194,50 +194,50 @@ Partial Public Class frmConfigMaster
         ' fields") = 3. A count of 0 saves one header-only row, with no per-field values, so the
         ' layout settings are still kept.
         If Val(txtAccount.TextBox1.Text) = 0 Then
-            ConfAcc.MasterCode = ConfAccMasterOpnFldIxdatix.MasterCode
-            ConfAcc.MasterType = ConfAccMasterOpnFldIxdatix.MasterType
-            ConfAcc.B1 = CBool(ConfAccMasterOpnFldIxdatix.ConfigMasterAccEnableAdditionField)
-            ConfAcc.B2 = CBool(ConfAccMasterOpnFldIxdatix.ConfigMasterAccEnableBottomDetail)
+            ConfAcc.MasterCode = GlobalConstant.ConfAccMasterOpnFldVij.MasterCode
+            ConfAcc.MasterType = GlobalConstant.ConfAccMasterOpnFldVij.MasterType
+            ConfAcc.B1 = CBool(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableAdditionField)
+            ConfAcc.B2 = CBool(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableBottomDetail)
 
-            ConfAcc.V4 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccListShownBy)
-            ConfAcc.V5 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccNoOfField)
-            ConfAcc.V6 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField1Width)
-            ConfAcc.V7 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField2Width)
-            ConfAcc.V8 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField3Width)
+            ConfAcc.V4 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccListShownBy)
+            ConfAcc.V5 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField)
+            ConfAcc.V6 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
+            ConfAcc.V7 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width)
+            ConfAcc.V8 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3Width)
 
-            ConfAcc.T4 = CStr(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField1)
-            ConfAcc.T5 = CStr(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField2)
-            ConfAcc.T6 = CStr(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField3)
+            ConfAcc.T4 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1)
+            ConfAcc.T5 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2)
+            ConfAcc.T6 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3)
 
             C_Config.SaveConfiguration2(ConfAcc)
         Else
             ' Each grid row becomes its own stored row that repeats the header values. A count of
             ' 3 with 2 grid rows stores 2 rows, since the loop follows the grid, not the count.
-            For AccCnt = 0 To UBound(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount) - 1
+            For AccCnt = 0 To UBound(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount) - 1
 
-                ConfAcc.MasterCode = ConfAccMasterOpnFldIxdatix.MasterCode
-                ConfAcc.MasterType = ConfAccMasterOpnFldIxdatix.MasterType
-                ConfAcc.B1 = CBool(ConfAccMasterOpnFldIxdatix.ConfigMasterAccEnableAdditionField)
-                ConfAcc.B2 = CBool(ConfAccMasterOpnFldIxdatix.ConfigMasterAccEnableBottomDetail)
+                ConfAcc.MasterCode = GlobalConstant.ConfAccMasterOpnFldVij.MasterCode
+                ConfAcc.MasterType = GlobalConstant.ConfAccMasterOpnFldVij.MasterType
+                ConfAcc.B1 = CBool(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableAdditionField)
+                ConfAcc.B2 = CBool(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableBottomDetail)
 
-                ConfAcc.V4 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccListShownBy)
-                ConfAcc.V5 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccNoOfField)
-                ConfAcc.V6 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField1Width)
-                ConfAcc.V7 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField2Width)
-                ConfAcc.V8 = CInt(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField3Width)
+                ConfAcc.V4 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccListShownBy)
+                ConfAcc.V5 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField)
+                ConfAcc.V6 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
+                ConfAcc.V7 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2Width)
+                ConfAcc.V8 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3Width)
 
-                ConfAcc.T4 = CStr(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField1)
-                ConfAcc.T5 = CStr(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField2)
-                ConfAcc.T6 = CStr(ConfAccMasterOpnFldIxdatix.ConfigMasterAccField3)
+                ConfAcc.T4 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField1)
+                ConfAcc.T5 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField2)
+                ConfAcc.T6 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccField3)
 
-                ConfAcc.V1 = CInt(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(AccCnt).SrNo)
-                ConfAcc.V2 = CInt(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(AccCnt).Deci)
-                ConfAcc.V3 = CInt(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(AccCnt).NoofOptFld)
+                ConfAcc.V1 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(AccCnt).SrNo)
+                ConfAcc.V2 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(AccCnt).Deci)
+                ConfAcc.V3 = CInt(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(AccCnt).NoofOptFld)
 
-                ConfAcc.T1 = CStr(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(AccCnt).MaitainData)
-                ConfAcc.T2 = CStr(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(AccCnt).Name)
+                ConfAcc.T1 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(AccCnt).MaitainData)
+                ConfAcc.T2 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(AccCnt).Name)
 
-                ConfAcc.T3 = CStr(ConfAccMasterOpnFldIxdatix.udtMasterOpFldConfigAccount(AccCnt).Type)
+                ConfAcc.T3 = CStr(GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(AccCnt).Type)
                 C_Config.SaveConfiguration2(ConfAcc)
 
             Next
@@ -250,50 +250,50 @@ Partial Public Class frmConfigMaster
 
         '*******************************************************************************************************************************************
         If Val(txtItem.TextBox1.Text) = 0 Then
-            ConfItem.MasterCode = ConfItmMasterOpnFldIxdatix.MasterCode
-            ConfItem.MasterType = ConfItmMasterOpnFldIxdatix.MasterType
-            ConfItem.B1 = CBool(ConfItmMasterOpnFldIxdatix.ConfigMasterItmEnableAdditionField)
-            ConfItem.B2 = CBool(ConfItmMasterOpnFldIxdatix.ConfigMasterItmEnableBottomDetail)
+            ConfItem.MasterCode = GlobalConstant.ConfItmMasterOpnFldVij.MasterCode
+            ConfItem.MasterType = GlobalConstant.ConfItmMasterOpnFldVij.MasterType
+            ConfItem.B1 = CBool(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField)
+            ConfItem.B2 = CBool(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableBottomDetail)
 
-            ConfItem.V4 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmListShownBy)
-            ConfItem.V5 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmNoOfField)
-            ConfItem.V6 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField1Width)
-            ConfItem.V7 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField2Width)
-            ConfItem.V8 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField3Width)
+            ConfItem.V4 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmListShownBy)
+            ConfItem.V5 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField)
+            ConfItem.V6 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
+            ConfItem.V7 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width)
+            ConfItem.V8 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width)
 
-            ConfItem.T4 = CStr(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField1)
-            ConfItem.T5 = CStr(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField2)
-            ConfItem.T6 = CStr(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField3)
+            ConfItem.T4 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1)
+            ConfItem.T5 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2)
+            ConfItem.T6 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3)
 
             C_Config.SaveConfiguration2(ConfItem)
         Else
 
             ' The same per-row save as for accounts, driven by the item grid.
-            For ItmCnt = 0 To UBound(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem) - 1
+            For ItmCnt = 0 To UBound(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem) - 1
 
-                ConfItem.MasterCode = ConfItmMasterOpnFldIxdatix.MasterCode
-                ConfItem.MasterType = ConfItmMasterOpnFldIxdatix.MasterType
-                ConfItem.B1 = CBool(ConfItmMasterOpnFldIxdatix.ConfigMasterItmEnableAdditionField)
-                ConfItem.B2 = CBool(ConfItmMasterOpnFldIxdatix.ConfigMasterItmEnableBottomDetail)
+                ConfItem.MasterCode = GlobalConstant.ConfItmMasterOpnFldVij.MasterCode
+                ConfItem.MasterType = GlobalConstant.ConfItmMasterOpnFldVij.MasterType
+                ConfItem.B1 = CBool(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField)
+                ConfItem.B2 = CBool(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableBottomDetail)
 
-                ConfItem.V4 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmListShownBy)
-                ConfItem.V5 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmNoOfField)
-                ConfItem.V6 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField1Width)
-                ConfItem.V7 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField2Width)
-                ConfItem.V8 = CInt(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField3Width)
+                ConfItem.V4 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmListShownBy)
+                ConfItem.V5 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField)
+                ConfItem.V6 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
+                ConfItem.V7 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width)
+                ConfItem.V8 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width)
 
-                ConfItem.T4 = CStr(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField1)
-                ConfItem.T5 = CStr(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField2)
-                ConfItem.T6 = CStr(ConfItmMasterOpnFldIxdatix.ConfigMasterItmField3)
+                ConfItem.T4 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1)
+                ConfItem.T5 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2)
+                ConfItem.T6 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3)
 
-                ConfItem.V1 = CInt(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(ItmCnt).SrNo)
-                ConfItem.V2 = CInt(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(ItmCnt).Deci)
-                ConfItem.V3 = CInt(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(ItmCnt).NoofOptFld)
+                ConfItem.V1 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(ItmCnt).SrNo)
+                ConfItem.V2 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(ItmCnt).Deci)
+                ConfItem.V3 = CInt(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(ItmCnt).NoofOptFld)
 
-                ConfItem.T1 = CStr(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(ItmCnt).MaitainData)
-                ConfItem.T2 = CStr(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(ItmCnt).Name)
+                ConfItem.T1 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(ItmCnt).MaitainData)
+                ConfItem.T2 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(ItmCnt).Name)
 
-                ConfItem.T3 = CStr(ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(ItmCnt).Type)
+                ConfItem.T3 = CStr(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(ItmCnt).Type)
                 C_Config.SaveConfiguration2(ConfItem)
             Next
 
@@ -306,19 +306,19 @@ Partial Public Class frmConfigMaster
         '==========================================================================================================================
 
         '==========================================================================================================================
-        For McCnt = 0 To UBound(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC) - 1
+        For McCnt = 0 To UBound(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC) - 1
             ' Cost fields have no zero-count branch, so with an empty grid no cost row is stored.
             ' Only the key and per-field values are set here. The header fields keep whatever
             ' ConfigDetails starts with.
-            ConfMc.MasterCode = ConfMCMasterOpnFldIxdatix.MasterCode
-            ConfMc.MasterType = ConfMCMasterOpnFldIxdatix.MasterType
+            ConfMc.MasterCode = GlobalConstant.ConfMCMasterOpnFldVij.MasterCode
+            ConfMc.MasterType = GlobalConstant.ConfMCMasterOpnFldVij.MasterType
 
-            ConfMc.V1 = CInt(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(McCnt).SrNo)
-            ConfMc.V2 = CInt(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(McCnt).Deci)
-            ConfMc.V3 = CInt(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(McCnt).NoofOptFld)
-            ConfMc.T1 = CStr(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(McCnt).MaitainData)
-            ConfMc.T2 = CStr(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(McCnt).Name)
-            ConfMc.T3 = CStr(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(McCnt).Type)
+            ConfMc.V1 = CInt(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(McCnt).SrNo)
+            ConfMc.V2 = CInt(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(McCnt).Deci)
+            ConfMc.V3 = CInt(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(McCnt).NoofOptFld)
+            ConfMc.T1 = CStr(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(McCnt).MaitainData)
+            ConfMc.T2 = CStr(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(McCnt).Name)
+            ConfMc.T3 = CStr(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(McCnt).Type)
             C_Config.SaveConfiguration2(ConfMc)
         Next
 
@@ -326,19 +326,19 @@ Partial Public Class frmConfigMaster
 
         '==========================================================================================================================
 
-        For ContactCnt = 0 To UBound(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact) - 1
+        For ContactCnt = 0 To UBound(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact) - 1
 
             ' Contacts follow the same rule as cost fields: one row per grid row and nothing
             ' stored for an empty grid.
-            ConfContact.MasterCode = ConfContactMasterOpnFldIxdatix.MasterCode
-            ConfContact.MasterType = ConfContactMasterOpnFldIxdatix.MasterType
+            ConfContact.MasterCode = GlobalConstant.ConfContactMasterOpnFldVij.MasterCode
+            ConfContact.MasterType = GlobalConstant.ConfContactMasterOpnFldVij.MasterType
 
-            ConfContact.V1 = CInt(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(ContactCnt).SrNo)
-            ConfContact.V2 = CInt(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(ContactCnt).Deci)
-            ConfContact.V3 = CInt(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(ContactCnt).NoofOptFld)
-            ConfContact.T1 = CStr(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(ContactCnt).MaitainData)
-            ConfContact.T2 = CStr(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(ContactCnt).Name)
-            ConfContact.T3 = CStr(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(ContactCnt).Type)
+            ConfContact.V1 = CInt(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(ContactCnt).SrNo)
+            ConfContact.V2 = CInt(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(ContactCnt).Deci)
+            ConfContact.V3 = CInt(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(ContactCnt).NoofOptFld)
+            ConfContact.T1 = CStr(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(ContactCnt).MaitainData)
+            ConfContact.T2 = CStr(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(ContactCnt).Name)
+            ConfContact.T3 = CStr(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(ContactCnt).Type)
             C_Config.SaveConfiguration2(ConfContact)
         Next
         '==========================================================================================================================
@@ -348,10 +348,10 @@ Partial Public Class frmConfigMaster
 
         ' Reloading replaces the in-memory objects built above, including their arrays, with what
         ' was actually stored. The rest of the program then reads the saved state.
-        ConfAccMasterOpnFldIxdatix = C_Config.LoadConfigMasterAccountOpnFld()
-        ConfItmMasterOpnFldIxdatix = C_Config.LoadConfigMasterItemOpnFld()
-        ConfMCMasterOpnFldIxdatix = C_Config.LoadConfigMasterMCOpnFld()
-        ConfContactMasterOpnFldIxdatix = C_Config.LoadConfigMasterContactOpnFld()
+        GlobalConstant.ConfAccMasterOpnFldVij = C_Config.LoadConfigMasterAccountOpnFld()
+        GlobalConstant.ConfItmMasterOpnFldVij = C_Config.LoadConfigMasterItemOpnFld()
+        GlobalConstant.ConfMCMasterOpnFldVij = C_Config.LoadConfigMasterMCOpnFld()
+        GlobalConstant.ConfContactMasterOpnFldVij = C_Config.LoadConfigMasterContactOpnFld()
 
 
         Me.Close()

@@ -44,46 +44,46 @@ Public Class frmConfigParamBCN
 
         ' ParaTypeBatch is 0 = UBC, 1 = Batch, 2 = Both, the same mapping cmdSave_Click writes
         ' back. Any other value leaves the "UBC" default.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 Then txtParaBatchType.ListBox1.Text = "UBC"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then txtParaBatchType.ListBox1.Text = "Batch"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then txtParaBatchType.ListBox1.Text = "Both"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 Then txtParaBatchType.ListBox1.Text = "UBC"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then txtParaBatchType.ListBox1.Text = "Batch"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then txtParaBatchType.ListBox1.Text = "Both"
 
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 Then txtParaBatchType.TextBox1.Text = "UBC"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then txtParaBatchType.TextBox1.Text = "Batch"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then txtParaBatchType.TextBox1.Text = "Both"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 Then txtParaBatchType.TextBox1.Text = "UBC"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then txtParaBatchType.TextBox1.Text = "Batch"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 Then txtParaBatchType.TextBox1.Text = "Both"
 
         ' The stored format is the list index: Full Date Format = 0, Month-Year Format = 1, Not
         ' Required = 2. The item order above must match cmdSave_Click, or saved values change
         ' meaning. A stored value outside 0 to 2 makes the ListBox throw here.
-        txtManuFormat.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat
+        txtManuFormat.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat
         ' Copy the list text into the visible box so it shows the item for the loaded index.
         txtManuFormat.TextBox1.Text = txtManuFormat.ListBox1.Text
 
-        txtExpiryFormat.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat
+        txtExpiryFormat.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat
         txtExpiryFormat.TextBox1.Text = txtExpiryFormat.ListBox1.Text
 
-        txtMaintainManufacture.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture)
-        txtMaintainExpiryDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate)
+        txtMaintainManufacture.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture)
+        txtMaintainExpiryDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate)
 
         ' If BarcodeMode matches none of the three constants, the "Automatic" default stays.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Automatic Then txtModeBarcode.TextBox1.Text = "Automatic"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Manual Then txtModeBarcode.TextBox1.Text = "Manual"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Semi_Automatic Then txtModeBarcode.TextBox1.Text = "Semi Automatic"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Automatic Then txtModeBarcode.TextBox1.Text = "Automatic"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Manual Then txtModeBarcode.TextBox1.Text = "Manual"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Semi_Automatic Then txtModeBarcode.TextBox1.Text = "Semi Automatic"
 
-        txtPrefix.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-        txtLength.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric Then txtBarcodeFormat.TextBox1.Text = "Alpha Numeric"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric Then txtBarcodeFormat.TextBox1.Text = "Numeric"
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Continuous_Mode Then txtBarcodeFormat.TextBox1.Text = "Continuous Mode"
+        txtPrefix.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+        txtLength.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric Then txtBarcodeFormat.TextBox1.Text = "Alpha Numeric"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric Then txtBarcodeFormat.TextBox1.Text = "Numeric"
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Continuous_Mode Then txtBarcodeFormat.TextBox1.Text = "Continuous Mode"
 
-        txtUniqueBCN.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique)
-        txtDuplicate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow)
-        txtImageBarcode.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage)
-        txtImagePath.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath
+        txtUniqueBCN.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique)
+        txtDuplicate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow)
+        txtImageBarcode.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage)
+        txtImagePath.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath
 
         ' When EnableParamterImage is True, the image option is hidden and forced to "N". Saving
         ' then stores BarcodeMaintainImage as False.
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             Label9.Enabled = False
             txtImageBarcode.Visible = False
             txtImageBarcode.TextBox1.Text = "N"
@@ -135,33 +135,33 @@ Public Class frmConfigParamBCN
     ''' value unchanged.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        If txtModeBarcode.TextBox1.Text = "Automatic" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Automatic
-        If txtModeBarcode.TextBox1.Text = "Manual" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Manual
-        If txtModeBarcode.TextBox1.Text = "Semi Automatic" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Semi_Automatic
+        If txtModeBarcode.TextBox1.Text = "Automatic" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Automatic
+        If txtModeBarcode.TextBox1.Text = "Manual" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Manual
+        If txtModeBarcode.TextBox1.Text = "Semi Automatic" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Semi_Automatic
 
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix = txtPrefix.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix = txtPrefix.TextBox1.Text
         ' Val reads leading digits only: "12ab" gives 12, and empty or non-numeric text gives 0.
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength = Val(txtLength.TextBox1.Text)
-        If txtBarcodeFormat.TextBox1.Text = "Alpha Numeric" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric
-        If txtBarcodeFormat.TextBox1.Text = "Numeric" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric
-        If txtBarcodeFormat.TextBox1.Text = "Continuous Mode" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Continuous_Mode
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength = Val(txtLength.TextBox1.Text)
+        If txtBarcodeFormat.TextBox1.Text = "Alpha Numeric" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric
+        If txtBarcodeFormat.TextBox1.Text = "Numeric" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric
+        If txtBarcodeFormat.TextBox1.Text = "Continuous Mode" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Continuous_Mode
 
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = GlobalConstant.MasterYesNo2TrueFalse(txtUniqueBCN.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = GlobalConstant.MasterYesNo2TrueFalse(txtDuplicate.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = GlobalConstant.MasterYesNo2TrueFalse(txtImageBarcode.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath = txtImagePath.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = GlobalConstant.MasterYesNo2TrueFalse(txtUniqueBCN.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = GlobalConstant.MasterYesNo2TrueFalse(txtDuplicate.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = GlobalConstant.MasterYesNo2TrueFalse(txtImageBarcode.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath = txtImagePath.TextBox1.Text
 
-        If txtParaBatchType.TextBox1.Text = "UBC" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0
-        If txtParaBatchType.TextBox1.Text = "Batch" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1
-        If txtParaBatchType.TextBox1.Text = "Both" Then ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2
+        If txtParaBatchType.TextBox1.Text = "UBC" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0
+        If txtParaBatchType.TextBox1.Text = "Batch" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1
+        If txtParaBatchType.TextBox1.Text = "Both" Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2
 
         ' Saved even when the matching maintain flag is "N". It is -1 if nothing is selected.
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = txtManuFormat.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = txtExpiryFormat.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = txtManuFormat.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = txtExpiryFormat.ListBox1.SelectedIndex
 
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = GlobalConstant.MasterYesNo2TrueFalse(txtMaintainManufacture.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = GlobalConstant.MasterYesNo2TrueFalse(txtMaintainExpiryDate.TextBox1.Text)
-        ' Changes live only in ConfInventoryIxdatix; nothing here writes them elsewhere.
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = GlobalConstant.MasterYesNo2TrueFalse(txtMaintainManufacture.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = GlobalConstant.MasterYesNo2TrueFalse(txtMaintainExpiryDate.TextBox1.Text)
+        ' Changes live only in GlobalConstant.ConfInventoryVij; nothing here writes them elsewhere.
         Me.Close()
     End Sub
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' Edits ConfInventoryIxdatix.udtInvParameterDet. Load copies it into the controls, and OK copies
+''' Edits GlobalConstant.ConfInventoryVij.udtInvParameterDet. Load copies it into the controls, and OK copies
 ''' it back. Y/N boxes map through MasterTrueFalse2YesNo and MasterYesNo2TrueFalse. The three list
 ''' boxes store SelectedIndex, so the order of their items is the stored value.
 ''' </summary>
@@ -115,10 +115,10 @@ Public Class frmConfigParameter
         ' is not 1, and barcode mode is not automatic. The batch and mode values come from the
         ' shared config set by the barcode dialog.
         If txtTrackingNo.TextBox1.Text = "Y" And txtBarcode.TextBox1.Text = "Y" Then
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then txtUBCPuchOrderEntry.TextBox1.Text = "N"
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then txtUBCPuchOrderEntry.TextBox1.Text = "N"
 
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch <> 1 Then ' UBC is automatic then do not allow UBC Purchase Order Entry
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = ModeBarcode_Automatic Then txtUBCPuchOrderEntry.TextBox1.Text = "N"
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch <> 1 Then ' UBC is automatic then do not allow UBC Purchase Order Entry
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = ModeBarcode_Automatic Then txtUBCPuchOrderEntry.TextBox1.Text = "N"
             End If
         Else
             txtUBCPuchOrderEntry.TextBox1.Text = "N"
@@ -127,40 +127,40 @@ Public Class frmConfigParameter
 
         ' From here the method writes only to the shared config. Nothing in this method saves to
         ' the database.
-        ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = Val(txtNoOfParameter.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = Val(txtPriceFld.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = MasterYesNo2TrueFalse(txtRowWisePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = MasterYesNo2TrueFalse(txtMaintSalePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = MasterYesNo2TrueFalse(txtMaintMRP.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount = MasterYesNo2TrueFalse(txtParaDiscount.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup = MasterYesNo2TrueFalse(txtMarkup.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = MasterYesNo2TrueFalse(txtNarration.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.EnforceFullQty = MasterYesNo2TrueFalse(txtEnforceQty.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = MasterYesNo2TrueFalse(txtSupplier.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = MasterYesNo2TrueFalse(txtBarcode.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainDateWise = MasterYesNo2TrueFalse(txtDatewise.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainIncomingDateWise = MasterYesNo2TrueFalse(txtIncomingDate.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = MasterYesNo2TrueFalse(txtEnableLotNumber.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevel = MasterYesNo2TrueFalse(txtCriticalLevel.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = Val(txtNoOfParameter.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = Val(txtPriceFld.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = MasterYesNo2TrueFalse(txtRowWisePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = MasterYesNo2TrueFalse(txtMaintSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = MasterYesNo2TrueFalse(txtMaintMRP.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount = MasterYesNo2TrueFalse(txtParaDiscount.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup = MasterYesNo2TrueFalse(txtMarkup.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = MasterYesNo2TrueFalse(txtNarration.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty = MasterYesNo2TrueFalse(txtEnforceQty.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = MasterYesNo2TrueFalse(txtSupplier.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = MasterYesNo2TrueFalse(txtBarcode.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDateWise = MasterYesNo2TrueFalse(txtDatewise.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainIncomingDateWise = MasterYesNo2TrueFalse(txtIncomingDate.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = MasterYesNo2TrueFalse(txtEnableLotNumber.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel = MasterYesNo2TrueFalse(txtCriticalLevel.TextBox1.Text)
         ' 0 = Not Required, 1 = Normal, 2 = Columner, in the order the list is filled. Columner is
         ' offered only while barcode is N.
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainParaGridSetting = TxtParamterConfig.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.DisableDropDownList = MasterYesNo2TrueFalse(txtDisableDropDownList.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1 = txtSP1Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2 = txtSP2Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3 = txtSP3Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.EnableParameterPromptSalePrice = MasterYesNo2TrueFalse(txtPromptSalePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.LotNoImagePath = txtImagePath.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumberImage = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = MasterYesNo2TrueFalse(txtTrackingNo.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = TxtParamterConfig.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = MasterYesNo2TrueFalse(txtDisableDropDownList.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1 = txtSP1Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2 = txtSP2Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3 = txtSP3Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParameterPromptSalePrice = MasterYesNo2TrueFalse(txtPromptSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoImagePath = txtImagePath.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumberImage = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = MasterYesNo2TrueFalse(txtTrackingNo.TextBox1.Text)
         ' 0 = Warning Only, 1 = No Action, 2 = Don't Allow, in the order Load adds them.
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterNegativeWarning = txtParamNegWarnig.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterNegativeWarning = txtParamNegWarnig.ListBox1.SelectedIndex
         ' 0 = Vch No, 1 = + Item Alias, 2 = + Item + Party Alias, in the order Load adds them.
-        ConfInventoryIxdatix.udtInvParameterDet.LotNoConfig = txtLotNoConfig.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterNarration = txtNarrationName.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = MasterYesNo2TrueFalse(txtUBCPuchOrderEntry.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoConfig = txtLotNoConfig.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterNarration = txtNarrationName.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = MasterYesNo2TrueFalse(txtUBCPuchOrderEntry.TextBox1.Text)
         Me.Close()
     End Sub
 
@@ -346,7 +346,7 @@ Public Class frmConfigParameter
         TxtParamterConfig.ListBox1.Items.Clear()
         TxtParamterConfig.ListBox1.Items.Add("Not Required")
         TxtParamterConfig.ListBox1.Items.Add("Normal")
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = False Then
             TxtParamterConfig.ListBox1.Items.Add("Columner")
         End If
         TxtParamterConfig.ListBox1.Text = "Not Required"
@@ -369,41 +369,41 @@ Public Class frmConfigParameter
         ' If change handlers fire during these assignments, the barcode and grid-setting ones
         ' return early because firstTimeActive is still False. The visibility blocks further down
         ' set the final state.
-        txtNoOfParameter.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter
-        txtPriceFld.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld
+        txtNoOfParameter.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter
+        txtPriceFld.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld
         ' A stored price-field count of 0 is shown as 1, the least the validator allows.
         If Val(txtPriceFld.TextBox1.Text) = 0 Then
             txtPriceFld.TextBox1.Text = 1
         End If
-        txtRowWisePrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt)
-        txtMaintSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice)
-        txtMaintMRP.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP)
-        txtParaDiscount.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount)
-        txtMarkup.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup)
-        txtNarration.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration)
-        txtEnforceQty.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.EnforceFullQty)
-        txtSupplier.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails)
-        txtBarcode.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode)
-        txtDatewise.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainDateWise)
-        txtIncomingDate.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainIncomingDateWise)
-        txtEnableLotNumber.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber)
-        KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumberImage)
-        txtTrackingNo.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo)
-        txtCriticalLevel.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevel)
-        TxtParamterConfig.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvParameterDet.MaintainParaGridSetting
+        txtRowWisePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt)
+        txtMaintSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice)
+        txtMaintMRP.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP)
+        txtParaDiscount.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount)
+        txtMarkup.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup)
+        txtNarration.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration)
+        txtEnforceQty.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty)
+        txtSupplier.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails)
+        txtBarcode.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode)
+        txtDatewise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDateWise)
+        txtIncomingDate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainIncomingDateWise)
+        txtEnableLotNumber.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber)
+        KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumberImage)
+        txtTrackingNo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo)
+        txtCriticalLevel.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel)
+        TxtParamterConfig.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting
         TxtParamterConfig.TextBox1.Text = TxtParamterConfig.ListBox1.Text
-        txtSP1Name.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        txtSP2Name.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        txtSP3Name.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
-        txtEnableMCWiseCriticalLevel.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevelMC)
-        txtDisableDropDownList.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.DisableDropDownList)
-        txtPromptSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.EnableParameterPromptSalePrice)
-        txtUBCPuchOrderEntry.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry)
-        txtParamNegWarnig.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvParameterDet.ParameterNegativeWarning
+        txtSP1Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        txtSP2Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        txtSP3Name.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
+        txtEnableMCWiseCriticalLevel.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevelMC)
+        txtDisableDropDownList.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList)
+        txtPromptSalePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParameterPromptSalePrice)
+        txtUBCPuchOrderEntry.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry)
+        txtParamNegWarnig.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterNegativeWarning
         txtParamNegWarnig.TextBox1.Text = txtParamNegWarnig.ListBox1.Text
-        txtLotNoConfig.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvParameterDet.LotNoConfig
+        txtLotNoConfig.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoConfig
         txtLotNoConfig.TextBox1.Text = txtLotNoConfig.ListBox1.Text
-        txtNarrationName.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.ParameterNarration
+        txtNarrationName.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterNarration
 
 
         ' Once any row exists in itemparameterdetails, the barcode box is locked so barcodes
@@ -491,7 +491,7 @@ Public Class frmConfigParameter
         End If
         ' All lot-number extras are hidden first. The lot options are then shown only when lot
         ' numbers are Y, and the image path only when the image option is also Y.
-        txtImagePath.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.LotNoImagePath
+        txtImagePath.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoImagePath
         txtImagePath.Visible = False
         Button2.Visible = False
         KpTextBox1.Visible = False
@@ -641,36 +641,36 @@ Public Class frmConfigParameter
     ''' even if the form is then closed with Esc.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdParaConfig.Click
-        ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = Val(txtNoOfParameter.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = Val(txtPriceFld.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = MasterYesNo2TrueFalse(txtRowWisePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = MasterYesNo2TrueFalse(txtMaintSalePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = MasterYesNo2TrueFalse(txtMaintMRP.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount = MasterYesNo2TrueFalse(txtParaDiscount.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup = MasterYesNo2TrueFalse(txtMarkup.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = MasterYesNo2TrueFalse(txtNarration.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.EnforceFullQty = MasterYesNo2TrueFalse(txtEnforceQty.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = MasterYesNo2TrueFalse(txtSupplier.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = MasterYesNo2TrueFalse(txtBarcode.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainDateWise = MasterYesNo2TrueFalse(txtDatewise.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainIncomingDateWise = MasterYesNo2TrueFalse(txtIncomingDate.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = MasterYesNo2TrueFalse(txtEnableLotNumber.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevel = MasterYesNo2TrueFalse(txtCriticalLevel.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainParaGridSetting = TxtParamterConfig.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.DisableDropDownList = MasterYesNo2TrueFalse(txtDisableDropDownList.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1 = txtSP1Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2 = txtSP2Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3 = txtSP3Name.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.EnableParameterPromptSalePrice = MasterYesNo2TrueFalse(txtPromptSalePrice.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = MasterYesNo2TrueFalse(txtUBCPuchOrderEntry.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.LotNoImagePath = txtImagePath.TextBox1.Text
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumberImage = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = MasterYesNo2TrueFalse(txtTrackingNo.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterNegativeWarning = txtParamNegWarnig.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvParameterDet.LotNoConfig = txtLotNoConfig.ListBox1.SelectedIndex
-        ConfInventoryIxdatix.udtInvParameterDet.ParameterNarration = txtNarrationName.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = Val(txtNoOfParameter.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = Val(txtPriceFld.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = MasterYesNo2TrueFalse(txtRowWisePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = MasterYesNo2TrueFalse(txtMaintSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = MasterYesNo2TrueFalse(txtMaintMRP.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount = MasterYesNo2TrueFalse(txtParaDiscount.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup = MasterYesNo2TrueFalse(txtMarkup.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = MasterYesNo2TrueFalse(txtNarration.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty = MasterYesNo2TrueFalse(txtEnforceQty.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = MasterYesNo2TrueFalse(txtSupplier.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = MasterYesNo2TrueFalse(txtBarcode.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDateWise = MasterYesNo2TrueFalse(txtDatewise.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainIncomingDateWise = MasterYesNo2TrueFalse(txtIncomingDate.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = MasterYesNo2TrueFalse(txtEnableLotNumber.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel = MasterYesNo2TrueFalse(txtCriticalLevel.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = TxtParamterConfig.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = MasterYesNo2TrueFalse(txtDisableDropDownList.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1 = txtSP1Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2 = txtSP2Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3 = txtSP3Name.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevelMC = MasterYesNo2TrueFalse(txtEnableMCWiseCriticalLevel.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParameterPromptSalePrice = MasterYesNo2TrueFalse(txtPromptSalePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = MasterYesNo2TrueFalse(txtUBCPuchOrderEntry.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoImagePath = txtImagePath.TextBox1.Text
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumberImage = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = MasterYesNo2TrueFalse(txtTrackingNo.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterNegativeWarning = txtParamNegWarnig.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoConfig = txtLotNoConfig.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterNarration = txtNarrationName.TextBox1.Text
         If TxtParamterConfig.TextBox1.Text = "Normal" Then
 
             frmColumnConfig.GrdType = "Parameter"

@@ -127,7 +127,7 @@ Public Class frmConfigParameterCriticalLevel
 
         ' The MC column is shown only when the inventory configuration maintains critical levels
         ' per MC.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainCriticalLevelMC = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevelMC = True Then
             KpGridW1.Grid.Columns(GrdTag_MC).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_MC).Visible = False

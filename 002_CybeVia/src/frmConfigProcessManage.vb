@@ -13,25 +13,25 @@ Public Class frmConfigProcessManage
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 
 
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableProcessWisePrice = MasterYesNo2TrueFalse(txtProcessWisePrice.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableProcessBOM = MasterYesNo2TrueFalse(txtProcessBOM.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker = MasterYesNo2TrueFalse(txtEnableWorker.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine = MasterYesNo2TrueFalse(txtEnableMachine.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = MasterYesNo2TrueFalse(txtEnableLabourCharges.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour = MasterYesNo2TrueFalse(txtEnableAccLabour.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableProcessWisePrice = MasterYesNo2TrueFalse(txtProcessWisePrice.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableProcessBOM = MasterYesNo2TrueFalse(txtProcessBOM.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker = MasterYesNo2TrueFalse(txtEnableWorker.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine = MasterYesNo2TrueFalse(txtEnableMachine.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = MasterYesNo2TrueFalse(txtEnableLabourCharges.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour = MasterYesNo2TrueFalse(txtEnableAccLabour.TextBox1.Text)
         ' The account is saved as the code looked up from the name shown in the box.
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.DefaultAccount = C_MS.MasterName2Code(txtDefaultAcc.TextBox1.Text, 2, 0)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.DefaultAccount = C_MS.MasterName2Code(txtDefaultAcc.TextBox1.Text, 2, 0)
         ' The position in the list is what gets stored, so the order of the items added in Load is
         ' the stored code. Inserting or reordering items there changes the meaning of values
         ' already saved. If nothing is selected, -1 is stored.
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = txtLabourcharges.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableLabourChargesMarkup = MasterYesNo2TrueFalse(txtEnableLabourChargesMarkup.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn = txtLabourcharges.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableLabourChargesMarkup = MasterYesNo2TrueFalse(txtEnableLabourChargesMarkup.TextBox1.Text)
         ' The stored value is an index from 0 to 4 into the Markup1..Markup5 list, so the item
         ' order in Load must stay fixed.
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesMarkup = txtLabourChargesMarkup.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.AllowPendingReffromMultipleProcesses = MasterYesNo2TrueFalse(txtEnableMultiProcess.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableTrackMachineCapacity = MasterYesNo2TrueFalse(txtTrackMachineCapacity.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableDateOfCreation = MasterYesNo2TrueFalse(txtDateOfCreation.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesMarkup = txtLabourChargesMarkup.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.AllowPendingReffromMultipleProcesses = MasterYesNo2TrueFalse(txtEnableMultiProcess.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableTrackMachineCapacity = MasterYesNo2TrueFalse(txtTrackMachineCapacity.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableDateOfCreation = MasterYesNo2TrueFalse(txtDateOfCreation.TextBox1.Text)
 
         Me.Close()
 
@@ -82,23 +82,23 @@ Public Class frmConfigProcessManage
         txtLabourChargesMarkup.ListBox1.Text = "Markup1"
         txtLabourChargesMarkup.TextBox1.Text = "Markup1"
 
-        txtProcessWisePrice.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableProcessWisePrice)
-        txtDateOfCreation.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableDateOfCreation)
-        txtEnableWorker.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker)
+        txtProcessWisePrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableProcessWisePrice)
+        txtDateOfCreation.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableDateOfCreation)
+        txtEnableWorker.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker)
 
-        txtEnableMachine.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine)
-        txtEnableLabourCharges.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges)
-        txtEnableAccLabour.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour)
-        txtDefaultAcc.TextBox1.Text = C_MS.MasterCode2Name(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.DefaultAccount)
+        txtEnableMachine.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine)
+        txtEnableLabourCharges.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges)
+        txtEnableAccLabour.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour)
+        txtDefaultAcc.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.DefaultAccount)
         ' This must follow the item list built above. ListBox rejects an index outside -1 to 7, so
         ' a stored value beyond the list throws here.
-        txtLabourcharges.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn
+        txtLabourcharges.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesAppiedOn
         txtLabourcharges.TextBox1.Text = txtLabourcharges.ListBox1.Text
-        txtEnableLabourChargesMarkup.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableLabourChargesMarkup)
-        txtEnableMultiProcess.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.AllowPendingReffromMultipleProcesses)
-        txtLabourChargesMarkup.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesMarkup
+        txtEnableLabourChargesMarkup.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableLabourChargesMarkup)
+        txtEnableMultiProcess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.AllowPendingReffromMultipleProcesses)
+        txtLabourChargesMarkup.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.LabourChargesMarkup
         txtLabourChargesMarkup.TextBox1.Text = txtLabourChargesMarkup.ListBox1.Text
-        txtTrackMachineCapacity.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableTrackMachineCapacity)
+        txtTrackMachineCapacity.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableTrackMachineCapacity)
 
         ' Runs after every stored value is shown, so the "N" forced onto hidden child options
         ' overrides what was loaded. Because Save reads those boxes, a hidden option is saved as

@@ -24,21 +24,21 @@ Public Class frmConfigQuotation
             txtEnableQuote.TextBox1.Text = "Y"
         End If
         If tempQuotation = True Then
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableQuotaionRef = GlobalConstant.MasterYesNo2TrueFalse(txtQuotRefer.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate = GlobalConstant.MasterYesNo2TrueFalse(txtPendQuotTillDate.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableQuotaionRef = GlobalConstant.MasterYesNo2TrueFalse(txtQuotRefer.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate = GlobalConstant.MasterYesNo2TrueFalse(txtPendQuotTillDate.TextBox1.Text)
             ' Saves the list position rather than the text, so renaming items keeps saved settings
             ' but reordering them does not.
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.PriceQutationPick = txtPickingQuotPrice.ListBox1.SelectedIndex
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = GlobalConstant.MasterYesNo2TrueFalse(txtEnableQuote.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableItemPickingFromSaleQuotation = KpListDefault1.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.PriceQutationPick = txtPickingQuotPrice.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = GlobalConstant.MasterYesNo2TrueFalse(txtEnableQuote.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableItemPickingFromSaleQuotation = KpListDefault1.ListBox1.SelectedIndex
         Else
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQEnableQuotaionRef = GlobalConstant.MasterYesNo2TrueFalse(txtQuotRefer.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQShowPendingTillDate = GlobalConstant.MasterYesNo2TrueFalse(txtPendQuotTillDate.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQPriceQutationPick = txtPickingQuotPrice.ListBox1.SelectedIndex
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = GlobalConstant.MasterYesNo2TrueFalse(txtEnableQuote.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnableItemPickingFromPurchaseQuotation = KpListDefault1.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQEnableQuotaionRef = GlobalConstant.MasterYesNo2TrueFalse(txtQuotRefer.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQShowPendingTillDate = GlobalConstant.MasterYesNo2TrueFalse(txtPendQuotTillDate.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQPriceQutationPick = txtPickingQuotPrice.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = GlobalConstant.MasterYesNo2TrueFalse(txtEnableQuote.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnableItemPickingFromPurchaseQuotation = KpListDefault1.ListBox1.SelectedIndex
         End If
         ' This only updates the ConfInventoryVij fields in memory. Nothing is stored to the
         ' database here.
@@ -93,28 +93,28 @@ Public Class frmConfigQuotation
             txtEnableQuote.TextLocked = TextLocked.LockFalse
         End If
         If tempQuotation = True Then
-            txtQuotRefer.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableQuotaionRef)
-            txtPendQuotTillDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate)
+            txtQuotRefer.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableQuotaionRef)
+            txtPendQuotTillDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate)
             ' The stored index must lie between 0 and 2, otherwise the ListBox throws when it is
             ' assigned.
-            txtPickingQuotPrice.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.PriceQutationPick
+            txtPickingQuotPrice.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.PriceQutationPick
             ' Copies the selected item's text into the visible box so it matches the restored
             ' index.
             txtPickingQuotPrice.TextBox1.Text = txtPickingQuotPrice.ListBox1.Text
-            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation)
+            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation)
             ' This replaces the "Y" set above, so visibility and locking are decided afterwards
             ' from this value.
-            txtEnableQuote.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote)
-            KpListDefault1.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableItemPickingFromSaleQuotation
+            txtEnableQuote.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote)
+            KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableItemPickingFromSaleQuotation
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
         Else
-            txtQuotRefer.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQEnableQuotaionRef)
-            txtPendQuotTillDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQShowPendingTillDate)
-            txtPickingQuotPrice.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQPriceQutationPick
+            txtQuotRefer.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQEnableQuotaionRef)
+            txtPendQuotTillDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQShowPendingTillDate)
+            txtPickingQuotPrice.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQPriceQutationPick
             txtPickingQuotPrice.TextBox1.Text = txtPickingQuotPrice.ListBox1.Text
-            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation)
-            txtEnableQuote.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote)
-            KpListDefault1.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnableItemPickingFromPurchaseQuotation
+            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation)
+            txtEnableQuote.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote)
+            KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnableItemPickingFromPurchaseQuotation
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
         End If
         ' This overrides the Visible set in the voucher check, because the final text may differ

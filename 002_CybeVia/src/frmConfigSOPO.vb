@@ -27,32 +27,32 @@ Public Class frmConfigSOPO
             ' The list position is stored, not the text: 0 = "As it is", 1 = "Consolidate", 2 =
             ' "References Based". Reordering the items in Load changes the meaning of saved
             ' settings.
-            ConfInventoryIxdatix.udtInvSaleOrderDet.ConsolidatePickingOrders = KpListDefault1.ListBox1.SelectedIndex
-            ConfInventoryIxdatix.udtInvSaleOrderDet.AutoCreateAdjOrdReference = MasterYesNo2TrueFalse(txtAutoCreateRef.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvSaleOrderDet.ShowPendingOrderTillVchDate = MasterYesNo2TrueFalse(txtShowPending.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ConsolidatePickingOrders = KpListDefault1.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.AutoCreateAdjOrdReference = MasterYesNo2TrueFalse(txtAutoCreateRef.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ShowPendingOrderTillVchDate = MasterYesNo2TrueFalse(txtShowPending.TextBox1.Text)
             ' Stored as position: 0 = Automatic, 1 = Always from Order, 2 = Always from Pricing
             ' Mode.
-            ConfInventoryIxdatix.udtInvSaleOrderDet.PickingOrderPrice = txtPickOrderPrice.ListBox1.SelectedIndex
-            ConfInventoryIxdatix.udtInvSaleOrderDet.EnablePendingSaleOrder = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = MasterYesNo2TrueFalse(txtEnableOpenOrder.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvSaleOrderDet.EnablePaymentTerm = MasterYesNo2TrueFalse(txtEnablePaymentTerm.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.PickingOrderPrice = txtPickOrderPrice.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = MasterYesNo2TrueFalse(txtEnableOpenOrder.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePaymentTerm = MasterYesNo2TrueFalse(txtEnablePaymentTerm.TextBox1.Text)
         Else
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.POConsolidatePickingOrders = KpListDefault1.ListBox1.SelectedIndex
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.POAutoCreateAdjOrdReference = MasterYesNo2TrueFalse(txtAutoCreateRef.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate = MasterYesNo2TrueFalse(txtShowPending.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.POPickingOrderPrice = txtPickOrderPrice.ListBox1.SelectedIndex
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePendingPurchOrder = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = MasterYesNo2TrueFalse(txtEnableOpenOrder.TextBox1.Text)
-            ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePaymentTerm = MasterYesNo2TrueFalse(txtEnablePaymentTerm.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POConsolidatePickingOrders = KpListDefault1.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POAutoCreateAdjOrdReference = MasterYesNo2TrueFalse(txtAutoCreateRef.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate = MasterYesNo2TrueFalse(txtShowPending.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POPickingOrderPrice = txtPickOrderPrice.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = MasterYesNo2TrueFalse(txtEnableOpenOrder.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePaymentTerm = MasterYesNo2TrueFalse(txtEnablePaymentTerm.TextBox1.Text)
         End If
 
         ' The restriction flags are written to both the sale and purchase settings in either mode.
         ' Controls hidden for the current mode still hold the values loaded in Load, so those
         ' settings are written back unchanged.
-        ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = MasterYesNo2TrueFalse(txtRestrictSalesWOOrd.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = MasterYesNo2TrueFalse(txtResPurChallanWOOrd.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSOModificationAfterSale = MasterYesNo2TrueFalse(txtResSOAfterSale.TextBox1.Text)
-        ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPOModificationAfterPurc = MasterYesNo2TrueFalse(txtResPurOrdModifcation.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = MasterYesNo2TrueFalse(txtRestrictSalesWOOrd.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = MasterYesNo2TrueFalse(txtResPurChallanWOOrd.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSOModificationAfterSale = MasterYesNo2TrueFalse(txtResSOAfterSale.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPOModificationAfterPurc = MasterYesNo2TrueFalse(txtResPurOrdModifcation.TextBox1.Text)
 
         Close()
     End Sub
@@ -118,22 +118,22 @@ Public Class frmConfigSOPO
 
             ' The items must already be added above. A stored index outside 0 to 2 makes the
             ' SelectedIndex setter throw.
-            KpListDefault1.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvSaleOrderDet.ConsolidatePickingOrders
+            KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ConsolidatePickingOrders
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
-            txtAutoCreateRef.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.AutoCreateAdjOrdReference)
-            txtShowPending.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.ShowPendingOrderTillVchDate)
-            txtPickOrderPrice.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvSaleOrderDet.PickingOrderPrice
+            txtAutoCreateRef.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.AutoCreateAdjOrdReference)
+            txtShowPending.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ShowPendingOrderTillVchDate)
+            txtPickOrderPrice.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.PickingOrderPrice
             txtPickOrderPrice.TextBox1.Text = txtPickOrderPrice.ListBox1.Text
 
-            txtEnablePaymentTerm.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.EnablePaymentTerm)
+            txtEnablePaymentTerm.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePaymentTerm)
 
             Label6.Visible = False
             txtResPurChallanWOOrd.Visible = False
             Label8.Visible = False
             txtResPurOrdModifcation.Visible = False
 
-            KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.EnablePendingSaleOrder)
-            txtEnableOpenOrder.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder)
+            KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder)
+            txtEnableOpenOrder.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder)
         Else
 
             Label5.Visible = False
@@ -146,21 +146,21 @@ Public Class frmConfigSOPO
             Label6.Location = New System.Drawing.Point(10, 53)
             txtResPurChallanWOOrd.Location = New System.Drawing.Point(295, 50)
 
-            KpListDefault1.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvPurchaseOrderDet.POConsolidatePickingOrders
+            KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POConsolidatePickingOrders
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
-            txtAutoCreateRef.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.POAutoCreateAdjOrdReference)
-            txtShowPending.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate)
-            txtPickOrderPrice.ListBox1.SelectedIndex = ConfInventoryIxdatix.udtInvPurchaseOrderDet.POPickingOrderPrice
+            txtAutoCreateRef.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POAutoCreateAdjOrdReference)
+            txtShowPending.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate)
+            txtPickOrderPrice.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POPickingOrderPrice
             txtPickOrderPrice.TextBox1.Text = txtPickOrderPrice.ListBox1.Text
-            KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePendingPurchOrder)
-            txtEnableOpenOrder.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder)
-            txtEnablePaymentTerm.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePaymentTerm)
+            KpTextBox1.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder)
+            txtEnableOpenOrder.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder)
+            txtEnablePaymentTerm.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePaymentTerm)
         End If
 
-        txtRestrictSalesWOOrd.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder)
-        txtResPurChallanWOOrd.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder)
-        txtResSOAfterSale.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSOModificationAfterSale)
-        txtResPurOrdModifcation.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPOModificationAfterPurc)
+        txtRestrictSalesWOOrd.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder)
+        txtResPurChallanWOOrd.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder)
+        txtResSOAfterSale.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSOModificationAfterSale)
+        txtResPurOrdModifcation.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPOModificationAfterPurc)
 
         ' The stored setting has overwritten the "Y" set when orders exist. If it is not "Y" here,
         ' the box is unlocked again, and cmdSave restores "Y" on save while orders exist.

@@ -18,35 +18,35 @@ Public Class frmConfigSalePurChallan
 
         If tempSalePurChallan = True Then
             'Sale
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ConsolidatePickingChallan = KpListDefault1.ListBox1.SelectedIndex
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.AutoCreateAdjChallanRef = GlobalConstant.MasterYesNo2TrueFalse(txtAutoCreateReference.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ShowPendingChallanPick = GlobalConstant.MasterYesNo2TrueFalse(txtShowPendingChallan.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.PickingChallanPrice = txtPickChallanPrice.ListBox1.SelectedIndex
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictChallanAfterSales = GlobalConstant.MasterYesNo2TrueFalse(txtRistrictChalaAfterSalePurchase.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ConsolidatePickingChallan = KpListDefault1.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.AutoCreateAdjChallanRef = GlobalConstant.MasterYesNo2TrueFalse(txtAutoCreateReference.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ShowPendingChallanPick = GlobalConstant.MasterYesNo2TrueFalse(txtShowPendingChallan.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.PickingChallanPrice = txtPickChallanPrice.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictChallanAfterSales = GlobalConstant.MasterYesNo2TrueFalse(txtRistrictChalaAfterSalePurchase.TextBox1.Text)
 
         Else
             ' purchase
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCConsolidatePickingChallan = KpListDefault1.ListBox1.SelectedIndex
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCAutoCreateAdjChallanRef = GlobalConstant.MasterYesNo2TrueFalse(txtAutoCreateReference.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCShowPendingChallanPick = GlobalConstant.MasterYesNo2TrueFalse(txtShowPendingChallan.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCPickingChallanPrice = txtPickChallanPrice.ListBox1.SelectedIndex
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
-            NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictChallanAfterPurchase = GlobalConstant.MasterYesNo2TrueFalse(txtRistrictChalaAfterSalePurchase.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCConsolidatePickingChallan = KpListDefault1.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCAutoCreateAdjChallanRef = GlobalConstant.MasterYesNo2TrueFalse(txtAutoCreateReference.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCShowPendingChallanPick = GlobalConstant.MasterYesNo2TrueFalse(txtShowPendingChallan.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCPickingChallanPrice = txtPickChallanPrice.ListBox1.SelectedIndex
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = GlobalConstant.MasterYesNo2TrueFalse(KpTextBox1.TextBox1.Text)
+            GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictChallanAfterPurchase = GlobalConstant.MasterYesNo2TrueFalse(txtRistrictChalaAfterSalePurchase.TextBox1.Text)
 
         End If
 
         ' These eight fields are written on both sides, including those from hidden controls.
         ' Hidden controls still hold the values Load read, so those values are written back
         ' unchanged.
-        NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteBeforeSale = GlobalConstant.MasterYesNo2TrueFalse(txtDNBeforeSale.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteAfterSale = GlobalConstant.MasterYesNo2TrueFalse(txtDNAfterSale.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSalesWOChallan.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtPurchaseWOChallan.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSaleRetWOChallan.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtPurRetWOChallan.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.SkipDefPriceSaleChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSkipPriceSaleChallan.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.SkipDefPricePurcChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSkipDefPricePurChallan.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteBeforeSale = GlobalConstant.MasterYesNo2TrueFalse(txtDNBeforeSale.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteAfterSale = GlobalConstant.MasterYesNo2TrueFalse(txtDNAfterSale.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSalesWOChallan.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtPurchaseWOChallan.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSaleRetWOChallan.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan = GlobalConstant.MasterYesNo2TrueFalse(txtPurRetWOChallan.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.SkipDefPriceSaleChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSkipPriceSaleChallan.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.SkipDefPricePurcChallan = GlobalConstant.MasterYesNo2TrueFalse(txtSkipDefPricePurChallan.TextBox1.Text)
 
         Me.Close()
 
@@ -103,17 +103,17 @@ Public Class frmConfigSalePurChallan
             txtSkipDefPricePurChallan.Visible = False
 
             ' The stored index must be 0 to 2 to match an item added above.
-            KpListDefault1.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ConsolidatePickingChallan
+            KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ConsolidatePickingChallan
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
 
-            txtAutoCreateReference.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.AutoCreateAdjChallanRef)
-            txtShowPendingChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ShowPendingChallanPick)
-            txtPickChallanPrice.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.PickingChallanPrice
+            txtAutoCreateReference.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.AutoCreateAdjChallanRef)
+            txtShowPendingChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.ShowPendingChallanPick)
+            txtPickChallanPrice.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.PickingChallanPrice
             txtPickChallanPrice.TextBox1.Text = txtPickChallanPrice.ListBox1.Text
-            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan)
+            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan)
             ' Label3 and its box are shared by both sides, so the caption is set on each load.
             Label3.Text = "Restirct Challan Modification After Sales"
-            txtRistrictChalaAfterSalePurchase.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictChallanAfterSales)
+            txtRistrictChalaAfterSalePurchase.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictChallanAfterSales)
         Else
 
             Label1.Visible = False
@@ -143,27 +143,27 @@ Public Class frmConfigSalePurChallan
             txtSkipDefPricePurChallan.Location = New Point(388, 108)
 
 
-            KpListDefault1.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCConsolidatePickingChallan
+            KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCConsolidatePickingChallan
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
-            txtAutoCreateReference.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCAutoCreateAdjChallanRef)
-            txtShowPendingChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCShowPendingChallanPick)
-            txtPickChallanPrice.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCPickingChallanPrice
+            txtAutoCreateReference.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCAutoCreateAdjChallanRef)
+            txtShowPendingChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCShowPendingChallanPick)
+            txtPickChallanPrice.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.PCPickingChallanPrice
             txtPickChallanPrice.TextBox1.Text = txtPickChallanPrice.ListBox1.Text
-            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan)
+            KpTextBox1.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan)
             Label3.Text = "Restirct Challan Modification After Purchase"
-            txtRistrictChalaAfterSalePurchase.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictChallanAfterPurchase)
+            txtRistrictChalaAfterSalePurchase.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictChallanAfterPurchase)
         End If
 
         ' These fill every side-specific box, visible or not. cmdSave writes all of them back, so
         ' removing a line here would save a default over the stored value.
-        txtDNBeforeSale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteBeforeSale)
-        txtDNAfterSale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteAfterSale)
-        txtSalesWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan)
-        txtPurchaseWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan)
-        txtSaleRetWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan)
-        txtPurRetWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan)
-        txtSkipPriceSaleChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.SkipDefPriceSaleChallan)
-        txtSkipDefPricePurChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.SkipDefPricePurcChallan)
+        txtDNBeforeSale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteBeforeSale)
+        txtDNAfterSale.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnableDelevryNoteAfterSale)
+        txtSalesWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan)
+        txtPurchaseWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan)
+        txtSaleRetWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan)
+        txtPurRetWOChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan)
+        txtSkipPriceSaleChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.SkipDefPriceSaleChallan)
+        txtSkipDefPricePurChallan.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.SkipDefPricePurcChallan)
 
     End Sub
 

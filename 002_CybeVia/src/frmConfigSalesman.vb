@@ -16,7 +16,7 @@ Public Class frmConfigSalesman
         Dim sStr As String
    
         ''check commission should be as per item level In case of only Item Wise Por / Invoicing Saleamn
-        If txtDefCommision.TextBox1.Text = "Item Master" And ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" And ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" And ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level" Then
+        If txtDefCommision.TextBox1.Text = "Item Master" And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level" Then
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Warning !"
             sStr = "Item Wise Commission is Allowed only if Saleman is Configured Item Wise."
@@ -43,22 +43,22 @@ Public Class frmConfigSalesman
 
         ' Val gives 0 for empty or non-numeric text. The other handlers keep the box between 1 and
         ' 3.
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = Val(txtNoofSaleman.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSale = GlobalConstant.MasterYesNo2TrueFalse(txtEnableSales.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPurchase = GlobalConstant.MasterYesNo2TrueFalse(txtEnablePurchase.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPayment = GlobalConstant.MasterYesNo2TrueFalse(txtEnablePayment.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt = GlobalConstant.MasterYesNo2TrueFalse(txtEnableReceipt.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = Val(txtNoofSaleman.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = GlobalConstant.MasterYesNo2TrueFalse(txtEnableSales.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase = GlobalConstant.MasterYesNo2TrueFalse(txtEnablePurchase.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPayment = GlobalConstant.MasterYesNo2TrueFalse(txtEnablePayment.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt = GlobalConstant.MasterYesNo2TrueFalse(txtEnableReceipt.TextBox1.Text)
         ' The saved value is the list position, not the text. Load adds the items in a fixed
         ' order: 0 Salesman Master, 1 Party Master, 2 Item Master, 3 As specified below.
         ' Reordering those items changes the meaning of values already stored.
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMDefCommPick = txtDefCommision.ListBox1.SelectedIndex
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMDefCommPick = txtDefCommision.ListBox1.SelectedIndex
         ' Mode is also stored by position: 0 Percentage, 1 Lumpsum Amount, 2 Per Main Qty., 3 Per
         ' Alt. Qty.
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMComMode = txtCommMode.ListBox1.SelectedIndex
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMRate = Val(txtCommRate.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm = GlobalConstant.MasterYesNo2TrueFalse(txtSepCommVch.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = GlobalConstant.MasterYesNo2TrueFalse(txtPostComm.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountSalesManConfigDet.SMItemBBBRefSaleman = GlobalConstant.MasterYesNo2TrueFalse(txtItemBRefSaleman.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMComMode = txtCommMode.ListBox1.SelectedIndex
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMRate = Val(txtCommRate.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = GlobalConstant.MasterYesNo2TrueFalse(txtSepCommVch.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = GlobalConstant.MasterYesNo2TrueFalse(txtPostComm.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemBBBRefSaleman = GlobalConstant.MasterYesNo2TrueFalse(txtItemBRefSaleman.TextBox1.Text)
         Me.Close()
     End Sub
 
@@ -98,23 +98,23 @@ Public Class frmConfigSalesman
         Me.Top = 100
         Me.Left = 440
 
-        txtNoofSaleman.TextBox1.Text = ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman
-        txtEnableSales.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSale)
-        txtEnablePurchase.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPurchase)
-        txtEnablePayment.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPayment)
-        txtEnableReceipt.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt)
-        txtDefCommision.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountSalesManConfigDet.SMDefCommPick
+        txtNoofSaleman.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman
+        txtEnableSales.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale)
+        txtEnablePurchase.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase)
+        txtEnablePayment.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPayment)
+        txtEnableReceipt.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt)
+        txtDefCommision.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMDefCommPick
         ' Text_Change compares TextBox1 text, not the index, so the text is copied from the
         ' restored index to refresh which rows are visible. The literals in Text_Change must match
         ' the list items exactly.
         txtDefCommision.TextBox1.Text = txtDefCommision.ListBox1.Text
-        txtCommMode.ListBox1.SelectedIndex = ConfAcctIxdatix.udtAccountSalesManConfigDet.SMComMode
+        txtCommMode.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMComMode
         txtCommMode.TextBox1.Text = txtCommMode.ListBox1.Text
         ' Shown with two decimals to match the box's TextDecimalLen, e.g. 5 becomes "5.00".
-        txtCommRate.TextBox1.Text = FormatNumber(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMRate, 2)
-        txtSepCommVch.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm)
-        txtPostComm.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc)
-        txtItemBRefSaleman.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountSalesManConfigDet.SMItemBBBRefSaleman)
+        txtCommRate.TextBox1.Text = FormatNumber(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMRate, 2)
+        txtSepCommVch.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm)
+        txtPostComm.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc)
+        txtItemBRefSaleman.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemBBBRefSaleman)
     End Sub
 
     Private Sub txtSepCommVch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSepCommVch.Load

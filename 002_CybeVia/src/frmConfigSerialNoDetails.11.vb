@@ -18,7 +18,7 @@ Partial Public Class frmConfigSerialNoDetails
         ' Runs when a picture set through ImageLocation finishes loading. The copy is named after
         ' the current row's first cell plus ".jpg", so choosing again for the same row overwrites
         ' that file.
-        ItemImage.Image.Save(NewGlobalConstant.ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
+        ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
     End Sub
 
     Private Sub ItemImage_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ItemImage.MouseClick

@@ -66,7 +66,7 @@ Partial Public Class frmConfigSerialNoDetails
 
         ' With FullQtyAllocation a short count blocks saving; otherwise the user may choose to
         ' save a partial list.
-        If KpGridW1.Grid.RowCount - 1 <> TmptoRowIndex And ConfInventoryIxdatix.udtInvSerialNoDet.FullQtyAllocation Then
+        If KpGridW1.Grid.RowCount - 1 <> TmptoRowIndex And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation Then
             YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             System.Windows.Forms.Application.DoEvents()
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -74,7 +74,7 @@ Partial Public Class frmConfigSerialNoDetails
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             KpGridW1.Focus() : Exit Sub
-        ElseIf KpGridW1.Grid.RowCount - 1 <> TmptoRowIndex And Not ConfInventoryIxdatix.udtInvSerialNoDet.FullQtyAllocation Then
+        ElseIf KpGridW1.Grid.RowCount - 1 <> TmptoRowIndex And Not GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation Then
             YesNoClick = 0 : frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
             System.Windows.Forms.Application.DoEvents()
             frmMsgYesNo.lblTitle.Text = "Invalid Data !"

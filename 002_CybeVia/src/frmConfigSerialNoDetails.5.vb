@@ -131,13 +131,13 @@ Partial Public Class frmConfigSerialNoDetails
         KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainSalePrice = True Then
-            If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -148,7 +148,7 @@ Partial Public Class frmConfigSerialNoDetails
             KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainAltSubQty = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainAltSubQty = True Then
             ' The alternate quantity is shown only when its unit differs from the main unit, and
             ' the sub quantity only when its unit differs from the alternate unit.
             If MainUnit <> AltUnit Then
@@ -168,25 +168,25 @@ Partial Public Class frmConfigSerialNoDetails
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainNameofSupplier = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainNameofSupplier = True Then
             KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage = True Then
             Label17.Visible = True
         Else
             Label17.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.DateSrnoReceive = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DateSrnoReceive = True Then
             KpGridW1.Grid.Columns(GrdTag_SerialDate).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_SerialDate).Visible = False
@@ -212,19 +212,19 @@ Partial Public Class frmConfigSerialNoDetails
         KpGridW1.Grid.Columns(GrdTag_Desc19).Visible = False
         KpGridW1.Grid.Columns(GrdTag_Desc20).Visible = False
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainDescription = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainDescription = True Then
             ' Description columns are reached by offset from GrdTag_Desc1, so Desc1 to Desc20 must
             ' be consecutive indices. Only twenty follow, so DescriptionNumber must be 20 or less;
             ' zero leaves all of them hidden.
-            For p1 As Integer = 0 To (ConfInventoryIxdatix.udtInvSerialNoDet.DescriptionNumber - 1)
+            For p1 As Integer = 0 To (GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber - 1)
                 KpGridW1.Grid.Columns(GrdTag_Desc1 + p1).Visible = True
                 ' The column takes the configured caption as its name, replacing "Description n".
-                KpGridW1.Grid.Columns(GrdTag_Desc1 + p1).Name = ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).Caption
+                KpGridW1.Grid.Columns(GrdTag_Desc1 + p1).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).Caption
                 ' Three settings joined by "@@@@@", in the order DesType, MaintainDatabase,
                 ' DecimalPlaces.
-                tmpDesSetting(p1) = ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).DesType & "@@@@@" & _
-                                    ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).MaintainDatabase & "@@@@@" & _
-                                    ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).DecimalPlaces
+                tmpDesSetting(p1) = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).DesType & "@@@@@" & _
+                                    GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).MaintainDatabase & "@@@@@" & _
+                                    GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(p1).DecimalPlaces
             Next
         End If
 
@@ -287,9 +287,9 @@ Partial Public Class frmConfigSerialNoDetails
 
         ' Price column names are replaced by the configured names last, after the width has been
         ' computed.
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click

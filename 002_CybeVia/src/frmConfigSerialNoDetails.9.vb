@@ -33,7 +33,7 @@ Partial Public Class frmConfigSerialNoDetails
             System.Windows.Forms.SendKeys.Send(" ")
             System.Windows.Forms.SendKeys.Send("{backspace}")
 
-        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SerialNum And (ConfInventoryIxdatix.udtInvSerialNoDet.PickSerialNoMC Or AutomaticSerial = False) Then
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SerialNum And (GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.PickSerialNoMC Or AutomaticSerial = False) Then
             txtSrNo.TextBox1.Text = ""
             txtSrNo.TextBox1.SelectionStart = 1
 

@@ -80,11 +80,11 @@ Public Class frmConfigStandardPrint
         ' Unlike the entries above, the two internal challan entries are gated by the inventory
         ' setting and not by a user right. Both depend on the same flag, so they always appear or
         ' disappear together.
-        If (ERP_Edition) <= CurrentEdition And NewGlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
+        If (ERP_Edition) <= CurrentEdition And GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
             TransTV.Nodes.Add("InternalChallanOutAcc", "Internal Challan Issue", 0)
         End If
 
-        If (ERP_Edition) <= CurrentEdition And NewGlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
+        If (ERP_Edition) <= CurrentEdition And GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
             TransTV.Nodes.Add("InternalChallanInAcc", "Internal Challan Receipt", 0)
         End If
 
@@ -110,10 +110,10 @@ Public Class frmConfigStandardPrint
         ' Quotation and order entries also depend on their inventory flags. Delivery Note is added
         ' for every Standard or higher edition, whatever the flags.
         If (STANDARD_Edition) <= CurrentEdition Then
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                 TransTV.Nodes.Add("SaleQuotation", "Sale Quotation", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 TransTV.Nodes.Add("SaleOrder", "Sale Order", 0)
             End If
             TransTV.Nodes.Add("MaterialIssue", "Delivery Note", 0)
@@ -129,10 +129,10 @@ Public Class frmConfigStandardPrint
         End If
 
         If (STANDARD_Edition) <= CurrentEdition Then
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                 TransTV.Nodes.Add("PurchaseQuotation", "Purchase Quotation", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 TransTV.Nodes.Add("PurchaseOrder", "Purchase Order", 0)
             End If
             TransTV.Nodes.Add("MaterialReceipt", "Material Receipt Note", 0)
@@ -156,49 +156,49 @@ Public Class frmConfigStandardPrint
         ' Production and Unassemble both depend on the same manufacturing flag, so they appear or
         ' disappear together.
         If (STANDARD_Edition) <= CurrentEdition Then
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                 TransTV.Nodes.Add("Production", "Production", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                 TransTV.Nodes.Add("Unassemble", "Unassemble", 0)
             End If
             TransTV.Nodes.Add("PStkVerification", "Stock Verification", 0)
 
-            If NewGlobalConstant.ConfInventoryVij.EnablePackingList = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePackingList = True Then
                 TransTV.Nodes.Add("PackingList", "Packing List", 0)
             End If
         End If
 
         ' Entries here need the ERP edition as well as their own inventory flag.
         If (ERP_Edition) <= CurrentEdition Then
-            If NewGlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
+            If GlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
                 TransTV.Nodes.Add("GatePassIn", "Gate Pass In", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
+            If GlobalConstant.ConfInventoryVij.EnableGatePassSystem = True Then
                 TransTV.Nodes.Add("GatePassOut", "Gate Pass Out", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableQtySystem = True Then
+            If GlobalConstant.ConfInventoryVij.EnableQtySystem = True Then
                 TransTV.Nodes.Add("QCMaterialIn", "QC Material In", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableQtySystem = True Then
+            If GlobalConstant.ConfInventoryVij.EnableQtySystem = True Then
                 TransTV.Nodes.Add("QCMaterialOut", "QC Material Out", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableIndent = True Then
+            If GlobalConstant.ConfInventoryVij.EnableIndent = True Then
                 TransTV.Nodes.Add("Indent", "Indent", 0)
             End If
             ' Work Order needs both the work order flag and the manufacturing flag. Turning off
             ' manufacturing hides it even when work orders are enabled.
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True And NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True Then
                 TransTV.Nodes.Add("WorkOrder", "Work Order", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
                 TransTV.Nodes.Add("JobCardNo", "Job Card", 0)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
+            If GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
                 TransTV.Nodes.Add("InternalChallanOut", "Internal Challan Issue", 0)
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
+            If GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = True Then
                 TransTV.Nodes.Add("InternalChallanIn", "Internal Challan Receipt", 0)
             End If
 

@@ -708,8 +708,8 @@ Public Class frmConfigVchDesc2
         'Throu 1
         txtFormulaThrough1.ListBox1.Items.Clear()
         txtFormulaThrough1.ListBox1.Items.Add("Main Qty")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit Then txtFormulaThrough1.ListBox1.Items.Add("Alt Qty")
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then txtFormulaThrough1.ListBox1.Items.Add("Sub Qty")
+        If GlobalConstant.ConfInventoryVij.AltUnit Then txtFormulaThrough1.ListBox1.Items.Add("Alt Qty")
+        If GlobalConstant.ConfInventoryVij.SubUnit Then txtFormulaThrough1.ListBox1.Items.Add("Sub Qty")
         If ItemDiscountOn Or ItemMArkupON Then txtFormulaThrough1.ListBox1.Items.Add("Item List Price")
         txtFormulaThrough1.ListBox1.Items.Add("List Price")
         txtFormulaThrough1.ListBox1.Items.Add("Amount")
@@ -720,8 +720,8 @@ Public Class frmConfigVchDesc2
         txtFormulaThrough1.TextBox1.Text = "No Where"
         'Throu 2
         txtFormulaThrough2.ListBox1.Items.Add("Main Qty")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit Then txtFormulaThrough2.ListBox1.Items.Add("Alt Qty")
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then txtFormulaThrough2.ListBox1.Items.Add("Sub Qty")
+        If GlobalConstant.ConfInventoryVij.AltUnit Then txtFormulaThrough2.ListBox1.Items.Add("Alt Qty")
+        If GlobalConstant.ConfInventoryVij.SubUnit Then txtFormulaThrough2.ListBox1.Items.Add("Sub Qty")
         If ItemDiscountOn Or ItemMArkupON Then txtFormulaThrough2.ListBox1.Items.Add("Item List Price")
         txtFormulaThrough2.ListBox1.Items.Add("List Price")
         txtFormulaThrough2.ListBox1.Items.Add("Amount")
@@ -733,8 +733,8 @@ Public Class frmConfigVchDesc2
 
         'Throu 3
         txtFormulaThrough3.ListBox1.Items.Add("Main Qty")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit Then txtFormulaThrough3.ListBox1.Items.Add("Alt Qty")
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then txtFormulaThrough3.ListBox1.Items.Add("Sub Qty")
+        If GlobalConstant.ConfInventoryVij.AltUnit Then txtFormulaThrough3.ListBox1.Items.Add("Alt Qty")
+        If GlobalConstant.ConfInventoryVij.SubUnit Then txtFormulaThrough3.ListBox1.Items.Add("Sub Qty")
         If ItemDiscountOn Or ItemMArkupON Then txtFormulaThrough3.ListBox1.Items.Add("Item List Price")
         txtFormulaThrough3.ListBox1.Items.Add("List Price")
         txtFormulaThrough3.ListBox1.Items.Add("Amount")

@@ -179,7 +179,7 @@ Partial Public Class frmConfigVoucher
         ' Enabled is set to True before the check, so the label reflects the current GST setting
         ' and does not stay greyed out from an earlier state.
         Label18.Enabled = True
-        If ConfGSTIxdatix.EnableEInvoice = False Then
+        If GlobalConstant.ConfGSTVij.EnableEInvoice = False Then
             Label18.Enabled = False
             txtEnableEInvoice.Visible = False
         End If
@@ -191,7 +191,7 @@ Partial Public Class frmConfigVoucher
         Label20.Visible = True
         txtEnableEWayBill.Visible = True
         Label20.Enabled = True
-        If ConfGSTIxdatix.EnableEwayBill = False Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -200,7 +200,7 @@ Partial Public Class frmConfigVoucher
         CurrRow = CurrRow + 26
 
         'Payment Amount Validator *************************************************
-        If ConfDefaultInfoIxdatix.IRD_Normal = 1 Then
+        If GlobalConstant.ConfDefaultInfoVij.IRD_Normal = 1 Then
             Label28.Visible = True
             txtPaymentMode.Visible = True
             Label28.Location = New System.Drawing.Point(X1Val, CurrRow)
@@ -218,7 +218,7 @@ Partial Public Class frmConfigVoucher
         CurrRow1 = CurrRow1 + 26
 
         '-- Notes if voucher  =====================================================================================================================
-        If ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -239,7 +239,7 @@ Partial Public Class frmConfigVoucher
         CurrRow1 = CurrRow1 + 26
 
         ' discount======================================================================================
-        If ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -256,7 +256,7 @@ Partial Public Class frmConfigVoucher
         CurrRow1 = CurrRow1 + 26
 
         ' Markup=========================================================================================================
-        If ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -296,7 +296,7 @@ Partial Public Class frmConfigVoucher
         KpListDefault2.Location = New System.Drawing.Point(txtPromptCopy.Left + txtPromptCopy.Width + 11, CurrRow1)
         CurrRow1 = CurrRow1 + 26
         'Voucher Image================================================================================================
-        If ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -361,7 +361,7 @@ Partial Public Class frmConfigVoucher
         CurrRow1 = CurrRow1 + 26
 
         'Job card *******************************************
-        If ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -136,7 +136,7 @@ Partial Public Class frmConfigVoucher
         ' In a single-line If, every statement joined by a colon belongs to the condition, so both
         ' the greying and the hiding happen only when e-invoicing is off. This row has no settings
         ' button.
-        If NewGlobalConstant.ConfGSTVij.EnableEInvoice = False Then Label18.Enabled = False : txtEnableEInvoice.Visible = False
+        If GlobalConstant.ConfGSTVij.EnableEInvoice = False Then Label18.Enabled = False : txtEnableEInvoice.Visible = False
         Label18.Location = New Point(lft, top)
         txtEnableEInvoice.Location = New Point(Label18.Left + Label18.Width + 11, top)
         top += 26
@@ -145,7 +145,7 @@ Partial Public Class frmConfigVoucher
         Label20.Visible = True : txtEnableEWayBill.Visible = True : Label20.Enabled = True
         ' This follows the same single-line If rule as the e-invoice row. With e-way bills off,
         ' the label stays visible but greyed.
-        If NewGlobalConstant.ConfGSTVij.EnableEwayBill = False Then Label20.Enabled = False : txtEnableEWayBill.Visible = False
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then Label20.Enabled = False : txtEnableEWayBill.Visible = False
         Label20.Location = New Point(lft, top)
         txtEnableEWayBill.Location = New Point(Label20.Left + Label20.Width + 11, top)
         top += 26
@@ -154,7 +154,7 @@ Partial Public Class frmConfigVoucher
         ' Otherwise the row is skipped, the left column is one row shorter, and the visibility of
         ' Label28 and txtPaymentMode is not changed here. With the row shown, the left column's
         ' last row is at 6 + 17 * 26 = 448.
-        If NewGlobalConstant.ConfDefaultInfoVij.IRD_Normal = 1 Then
+        If GlobalConstant.ConfDefaultInfoVij.IRD_Normal = 1 Then
             Label28.Visible = True : txtPaymentMode.Visible = True
             Label28.Location = New Point(lft, top)
             txtPaymentMode.Location = New Point(Label28.Left + Label28.Width + 11, top)
@@ -171,8 +171,8 @@ Partial Public Class frmConfigVoucher
 
         ' MaintainNotes is Boolean, so exactly one of these two lines runs. The notes caption is
         ' always visible and is only greyed when notes are off.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then Label15.Enabled = True : Label15.Visible = True : EnableVchNotes.Visible = True
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = False Then Label15.Enabled = False : Label15.Visible = True : EnableVchNotes.Visible = False
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then Label15.Enabled = True : Label15.Visible = True : EnableVchNotes.Visible = True
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = False Then Label15.Enabled = False : Label15.Visible = True : EnableVchNotes.Visible = False
         Label15.Location = New Point(lfd, tpd)
         EnableVchNotes.Location = New Point(Label15.Left + Label15.Width + 11, tpd)
         tpd += 26
@@ -185,8 +185,8 @@ Partial Public Class frmConfigVoucher
         ' With item-wise discount off, the label is greyed and both the input and the
         ' special-discount list are hidden. The row still takes its 26 pixels so the rows below
         ' keep their place.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then lblItmDiscount.Enabled = True : lblItmDiscount.Visible = True : txtItmDiscount.Visible = True
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = False Then lblItmDiscount.Enabled = False : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then lblItmDiscount.Enabled = True : lblItmDiscount.Visible = True : txtItmDiscount.Visible = True
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = False Then lblItmDiscount.Enabled = False : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
         lblItmDiscount.Location = New Point(lfd, tpd)
         txtItmDiscount.Location = New Point(lblItmDiscount.Left + lblItmDiscount.Width + 11, tpd)
         ' txtSpcItmDis is placed right of the discount input and shares its row.
@@ -195,8 +195,8 @@ Partial Public Class frmConfigVoucher
 
         ' This follows the same pattern as item discount. With markup off, the label stays visible
         ' but greyed, and the input and the special-markup list are hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then lblItmMark.Enabled = True : lblItmMark.Visible = True : txtItmMarkup.Visible = True
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = False Then lblItmMark.Enabled = False : lblItmMark.Visible = True : txtItmMarkup.Visible = False : txtSpcItmMarkup.Visible = False
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then lblItmMark.Enabled = True : lblItmMark.Visible = True : txtItmMarkup.Visible = True
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = False Then lblItmMark.Enabled = False : lblItmMark.Visible = True : txtItmMarkup.Visible = False : txtSpcItmMarkup.Visible = False
         lblItmMark.Location = New Point(lfd, tpd)
         txtItmMarkup.Location = New Point(lblItmMark.Left + lblItmMark.Width + 11, tpd)
         txtSpcItmMarkup.Location = New Point(txtItmMarkup.Left + txtItmMarkup.Width + 11, tpd)
@@ -223,8 +223,8 @@ Partial Public Class frmConfigVoucher
 
         ' EnableVchImages is Boolean, so exactly one of these lines runs. The image caption stays
         ' visible either way.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then Label16.Enabled = True : Label16.Visible = True : txtEnableImage.Visible = True
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = False Then Label16.Enabled = False : Label16.Visible = True : txtEnableImage.Visible = False
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then Label16.Enabled = True : Label16.Visible = True : txtEnableImage.Visible = True
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = False Then Label16.Enabled = False : Label16.Visible = True : txtEnableImage.Visible = False
         Label16.Location = New Point(lfd, tpd)
         txtEnableImage.Location = New Point(Label16.Left + Label16.Width + 11, tpd)
         ' The image settings button is positioned whether or not images are enabled, but its
@@ -274,8 +274,8 @@ Partial Public Class frmConfigVoucher
 
         ' With job cards off, the label stays visible but greyed and the input is hidden. This is
         ' the last right-column row: with 17 rows it sits at 6 + 16 * 26 = 422.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then Label25.Visible = True : Label25.Enabled = True : txtEnableJobcard.Visible = True
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = False Then Label25.Visible = True : Label25.Enabled = False : txtEnableJobcard.Visible = False
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then Label25.Visible = True : Label25.Enabled = True : txtEnableJobcard.Visible = True
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = False Then Label25.Visible = True : Label25.Enabled = False : txtEnableJobcard.Visible = False
         Label25.Location = New Point(lfd, tpd)
         txtEnableJobcard.Location = New Point(Label25.Left + Label25.Width + 11, tpd)
         tpd += 26

@@ -62,7 +62,7 @@ Partial Public Class frmConfigVoucher
         ' and forced to "N". That keeps it from showing a "Y" the user can no longer change. The
         ' configure button is hidden in that case only, and the enabled branch does not touch its
         ' Visible.
-        If NewGlobalConstant.ConfAcctIxdatix.EnableSettlementNonAccVch = True Then
+        If GlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
             lblEnableSettle.Enabled = True
             txtEnableSettle.Enabled = True
         Else
@@ -180,7 +180,7 @@ Partial Public Class frmConfigVoucher
 
         ' With notes not maintained, the caption is kept visible but disabled and only the input
         ' is hidden. The row still shows, greyed out.
-        If NewGlobalConstant.ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Me.Label15.Enabled = True
             Me.Label15.Visible = True
             Me.EnableVchNotes.Visible = True
@@ -202,7 +202,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise discount is off, the input and the special-discount list are hidden and
         ' the caption is disabled. The list is still positioned from txtItmDiscount's bounds.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -220,7 +220,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise markup is off, the caption stays visible but disabled. Both the markup
         ' input and its special-markup list are hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -260,7 +260,7 @@ Partial Public Class frmConfigVoucher
 
         ' With voucher images off in the general configuration, the caption is shown disabled and
         ' the input is hidden. The button's Visible is not changed here.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Me.Label16.Enabled = True
             Me.Label16.Visible = True
             Me.txtEnableImage.Visible = True
@@ -319,7 +319,7 @@ Partial Public Class frmConfigVoucher
         ' The job-card row follows the same rule as the inventory configuration switch. The
         ' caption is always visible and is enabled only when job-card numbers are on, and the
         ' input is shown only then.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Me.Label25.Visible = True
             Me.Label25.Enabled = True
             Me.txtEnableJobcard.Visible = True

@@ -66,7 +66,7 @@ Partial Public Class frmConfigVoucher
         M = M + 26
         lblEnableSettle.Visible = True
         txtEnableSettle.Visible = True
-        If NewGlobalConstant.ConfAcctIxdatix.EnableSettlementNonAccVch = True Then
+        If GlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
             lblEnableSettle.Enabled = True
             txtEnableSettle.Enabled = True
         Else
@@ -190,7 +190,7 @@ Partial Public Class frmConfigVoucher
         Label20.Enabled = True
         ' The e-way bill row has no settings button, so only the label and input are placed. It
         ' depends on the GST setting alone, not on the edition.
-        If NewGlobalConstant.ConfGSTIxdatix.EnableEwayBill = False Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -202,7 +202,7 @@ Partial Public Class frmConfigVoucher
         txtEnableQC.Visible = True
         ' Quality check needs both the inventory quantity system and receipt-note QC switched on.
         ' If either is off, the label stays disabled and the input and button are hidden.
-        If (NewGlobalConstant.ConfInventoryIxdatix.EnableQtySystem = True) And (NewGlobalConstant.ConfInventoryIxdatix.udtInvQCModuleDet.EnableMRNQC = True) Then
+        If (GlobalConstant.ConfInventoryVij.EnableQtySystem = True) And (GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableMRNQC = True) Then
             Label21.Visible = True
             Label21.Enabled = True
             txtEnableQC.Visible = True
@@ -230,7 +230,7 @@ Partial Public Class frmConfigVoucher
         L = L + 26
         ' Voucher notes are usable only when the general settings keep notes. This row has no
         ' settings button.
-        If NewGlobalConstant.ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -253,7 +253,7 @@ Partial Public Class frmConfigVoucher
         L = L + 26
         ' With item-wise discount off, both the Yes/No input and the list beside it are hidden.
         ' The list takes the third slot that a button fills in other rows.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -269,7 +269,7 @@ Partial Public Class frmConfigVoucher
         L = L + 26
         ' Same pattern as discount: with item-wise markup off, the markup input and its list are
         ' hidden and the label stays visible but disabled.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -312,7 +312,7 @@ Partial Public Class frmConfigVoucher
         L = L + 26
         ' Voucher images are usable only when the general settings enable them. Otherwise the
         ' input and the placed button sit at the row position while the input stays hidden.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -378,7 +378,7 @@ Partial Public Class frmConfigVoucher
         L = L + 26
         ' The job card row depends on the inventory job-card number setting. With it off, only the
         ' disabled label remains.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

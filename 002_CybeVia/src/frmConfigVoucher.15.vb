@@ -49,7 +49,7 @@ Partial Public Class frmConfigVoucher
         Ytext = Ytext + 26
         lblEnableSettle.Visible = True
         txtEnableSettle.Visible = True
-        If NewGlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
+        If GlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
             lblEnableSettle.Enabled = True
             txtEnableSettle.Enabled = True
         Else
@@ -183,7 +183,7 @@ Partial Public Class frmConfigVoucher
         Ybutton = Ybutton + 26
         ' When notes are not maintained, the label stays visible but disabled and only the input
         ' is hidden, so the row keeps its place.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -204,7 +204,7 @@ Partial Public Class frmConfigVoucher
         Ybutton = Ybutton + 26
         ' With item-wise discount off, the special discount list is hidden along with the input.
         ' The label's visibility is not set in that branch.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -222,7 +222,7 @@ Partial Public Class frmConfigVoucher
         Ybutton = Ybutton + 26
         ' Same pattern as discount: with markup off, the label stays as a greyed marker and both
         ' the input and the special markup list are hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -262,7 +262,7 @@ Partial Public Class frmConfigVoucher
         Ybutton = Ybutton + 26
         ' With voucher images off, the label stays visible but disabled, and the input is hidden.
         ' The button's visibility is not changed here.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -332,7 +332,7 @@ Partial Public Class frmConfigVoucher
         Ybutton = Ybutton + 26
         ' With job card numbers off, the label is still shown disabled, so the row stays at 422,
         ' the last right-column slot.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

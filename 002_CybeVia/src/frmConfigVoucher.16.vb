@@ -181,7 +181,7 @@ Partial Public Class frmConfigVoucher
 
         ' E-Way Bill depends on the GST setting, not on the edition. This row has no button, so
         ' only the label and setting are placed.
-        If NewGlobalConstant.ConfGSTIxdatix.EnableEwayBill = False Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -203,7 +203,7 @@ Partial Public Class frmConfigVoucher
         AW_Y = AW_Y + 26
 
         'MAINTAIN NOTES
-        If NewGlobalConstant.ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -224,7 +224,7 @@ Partial Public Class frmConfigVoucher
         AW_Y = AW_Y + 26
 
         ' Item Discount Allowed
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -241,7 +241,7 @@ Partial Public Class frmConfigVoucher
         AW_Y = AW_Y + 26
 
         ' Item Wise Markup Allowed
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -281,7 +281,7 @@ Partial Public Class frmConfigVoucher
         AW_Y = AW_Y + 26
 
         'Enable Image Attachment
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -350,7 +350,7 @@ Partial Public Class frmConfigVoucher
         ' The job card row follows the inventory job card setting. It is the last right row, at y
         ' 422. The label is visible either way; only its enabled state and the setting's
         ' visibility change.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -172,7 +172,7 @@ Partial Public Class frmConfigVoucher
         ' Setting Enabled to True first means the label ends up enabled whenever e-way bills are
         ' on, whatever state it held before. This row has no button.
         Label20.Enabled = True
-        If Not NewGlobalConstant.ConfGSTVij.EnableEwayBill Then
+        If Not GlobalConstant.ConfGSTVij.EnableEwayBill Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -181,7 +181,7 @@ Partial Public Class frmConfigVoucher
         TaxDownFstCol = TaxDownFstCol + 26
 
         'Enable QC (Purchase)
-        If NewGlobalConstant.ConfInventoryVij.EnableQtySystem And NewGlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnablePurchaseQC = True Then
+        If GlobalConstant.ConfInventoryVij.EnableQtySystem And GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnablePurchaseQC = True Then
             Label21.Visible = True
             Label21.Enabled = True
             txtEnableQC.Visible = True
@@ -212,7 +212,7 @@ Partial Public Class frmConfigVoucher
 
         ' When notes are off, the label stays visible but disabled and the field is hidden, so the
         ' spacing of column two does not change.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -235,7 +235,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise discount is off, both the discount field and the control placed after it
         ' are hidden. Their row is still reserved.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -253,7 +253,7 @@ Partial Public Class frmConfigVoucher
 
         ' Markup follows the same rule as discount. Both fields are hidden when the feature is
         ' off, while the disabled label keeps the row.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -297,7 +297,7 @@ Partial Public Class frmConfigVoucher
 
 
         'Enable Voucher Images
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -365,7 +365,7 @@ Partial Public Class frmConfigVoucher
         TaxDownScndCol = TaxDownScndCol + 26
 
         'Enable Job Card
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True
@@ -455,7 +455,7 @@ Partial Public Class frmConfigVoucher
 
         ' Notes keep the same visible but disabled label as in the purchase layout when the
         ' feature is off.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -481,7 +481,7 @@ Partial Public Class frmConfigVoucher
         TaxDownFstCol = TaxDownFstCol + 26
 
         ' Image options follow the purchase rule. The label stays for spacing when images are off.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True

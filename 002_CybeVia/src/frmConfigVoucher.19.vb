@@ -71,7 +71,7 @@ Partial Public Class frmConfigVoucher
         ' Reset to enabled before the check, so the final state depends only on the current
         ' e-invoice setting.
         Label18.Enabled = True
-        If NewGlobalConstant.ConfGSTVij.EnableEInvoice = False Then
+        If GlobalConstant.ConfGSTVij.EnableEInvoice = False Then
             Label18.Enabled = False
             ' With e-invoicing off, the label stays visible but greyed and only the input is
             ' hidden. The row is still placed and counted below.
@@ -87,7 +87,7 @@ Partial Public Class frmConfigVoucher
         EnableBankInstument.Location = New Point(Label14.Left + Label14.Width + 11, lblMaxRowPosStatic)
         lblMaxRowPosStatic += 26
 
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -110,7 +110,7 @@ Partial Public Class frmConfigVoucher
         txtDefVchDate.Location = New Point(lblDefDate.Left + lblDefDate.Width + 11, lblMaxRowPosStatic)
         lblMaxRowPosStatic += 26
 
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -256,7 +256,7 @@ Partial Public Class frmConfigVoucher
         Label20.Visible = True
         txtEnableEWayBill.Visible = True
         Label20.Enabled = True
-        If NewGlobalConstant.ConfGSTVij.EnableEwayBill = False Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -280,7 +280,7 @@ Partial Public Class frmConfigVoucher
         cmdNotionalField.Location = New Point(txtNotionalField.Left + txtNotionalField.Width + 11, lblMaxRowPosStatic)
         lblMaxRowPosStatic += 26
 
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -302,7 +302,7 @@ Partial Public Class frmConfigVoucher
         txtDefVchDate.Location = New Point(lblDefDate.Left + lblDefDate.Width + 11, lblMaxRowPosStatic)
         lblMaxRowPosStatic += 26
 
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -318,7 +318,7 @@ Partial Public Class frmConfigVoucher
         txtSpcItmDis.Location = New Point(txtItmDiscount.Left + txtItmDiscount.Width + 11, lblMaxRowPosStatic)
         lblMaxRowPosStatic += 26
 
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -356,7 +356,7 @@ Partial Public Class frmConfigVoucher
         KpListDefault2.Location = New Point(txtPromptCopy.Left + txtPromptCopy.Width + 11, lblMaxRowPosStatic)
         lblMaxRowPosStatic += 26
 
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -412,7 +412,7 @@ Partial Public Class frmConfigVoucher
         ' The job card row is always shown. It is enabled with its input only when job card
         ' numbers are switched on for inventory. Otherwise the label is greyed and the input
         ' hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -10,7 +10,7 @@ Partial Public Class frmConfigVoucher
         If FirstTimeActive = False Then
             ' With notional inventory switched off, the field is hidden and its value is forced to
             ' "N", so a hidden field cannot keep a "Y".
-            If NewGlobalConstant.ConfInventoryVij.EnableNotional = False Then
+            If GlobalConstant.ConfInventoryVij.EnableNotional = False Then
                 Label7.Enabled = False
                 Me.txtNotionalField.Visible = False
                 Me.txtNotionalField.TextBox1.Text = "N"

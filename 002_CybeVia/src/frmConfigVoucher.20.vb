@@ -152,7 +152,7 @@ Partial Public Class frmConfigVoucher
         ' Enabled is set to True first, so the label ends enabled whenever the e-way bill module
         ' is on. This row has no button; only the label and box are placed.
         Label20.Enabled = True
-        If NewGlobalConstant.ConfGSTVij.EnableEwayBill = False Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -165,7 +165,7 @@ Partial Public Class frmConfigVoucher
         ' Quality check on this voucher needs both the quantity system and the internal challan
         ' receipt QC flag. If either is off, the label shows disabled and the box and button are
         ' hidden, but the row still takes its 26 pixels.
-        If NewGlobalConstant.ConfInventoryVij.EnableQtySystem = True And NewGlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableInternalChallanRecQC = True Then
+        If GlobalConstant.ConfInventoryVij.EnableQtySystem = True And GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableInternalChallanRecQC = True Then
             Label21.Visible = True
             Label21.Enabled = True
             txtEnableQC.Visible = True
@@ -190,7 +190,7 @@ Partial Public Class frmConfigVoucher
 
         ' When notes are not maintained, the label stays visible but disabled and the box is
         ' hidden, leaving an empty slot rather than closing the row up.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -212,7 +212,7 @@ Partial Public Class frmConfigVoucher
 
         ' Without item-wise discount, the label is disabled and both the box and the list beside
         ' it are hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -228,7 +228,7 @@ Partial Public Class frmConfigVoucher
 
         ' Without item-wise markup, the label is kept visible but disabled, and the box and the
         ' list beside it are hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -269,7 +269,7 @@ Partial Public Class frmConfigVoucher
 
         ' With voucher images off, the label is visible but disabled and the box is hidden. The
         ' button is still placed after the box position.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -322,7 +322,7 @@ Partial Public Class frmConfigVoucher
 
         ' With job card numbers off, the label is visible but disabled and the box is hidden. This
         ' is the last row of the right column.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

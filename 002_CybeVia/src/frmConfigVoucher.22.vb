@@ -141,7 +141,7 @@ Partial Public Class frmConfigVoucher
         ' QC needs both the quantity system and stock journal QC turned on in the inventory
         ' settings. If either is off, the label is disabled and the input and cmdQC are hidden.
         ' VB's And evaluates both sides.
-        If NewGlobalConstant.ConfInventoryVij.EnableQtySystem = True And NewGlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableStockJournalQC = True Then
+        If GlobalConstant.ConfInventoryVij.EnableQtySystem = True And GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableStockJournalQC = True Then
             Label21.Visible = True
             Label21.Enabled = True
             txtEnableQC.Visible = True
@@ -169,7 +169,7 @@ Partial Public Class frmConfigVoucher
 
         ' Voucher notes follow the company's general setting. When it is off, the label shows
         ' disabled and the input is hidden.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -191,7 +191,7 @@ Partial Public Class frmConfigVoucher
 
         ' The discount input and its special-discount list follow the item-wise discount setting.
         ' When it is off, both are hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -207,7 +207,7 @@ Partial Public Class frmConfigVoucher
 
         ' The markup input and its special-markup list follow the item-wise markup setting. When
         ' it is off, the label stays visible but disabled.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -247,7 +247,7 @@ Partial Public Class frmConfigVoucher
 
         ' Voucher images follow the general setting. The label stays visible but disabled when it
         ' is off, and cmdEnableImage is positioned but its visibility is not changed.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -306,7 +306,7 @@ Partial Public Class frmConfigVoucher
         ' This is the one row that hides its label as well. The counter still advances, so when
         ' labour accounting entries are off this row is left as a blank gap and the job card row
         ' does not move up.
-        If NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour = True Then
             Label17.Visible = True
             txtEnableAccLabourCharge.Visible = True
         Else
@@ -319,7 +319,7 @@ Partial Public Class frmConfigVoucher
 
         ' Job card input follows the inventory job card setting. The label stays visible but
         ' disabled when it is off.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -146,7 +146,7 @@ Partial Public Class frmConfigVoucher
         txtEnableQC.Visible = True
         ' The QC row is active only when the quantity system and production QC are both on.
         ' Otherwise the label shows disabled and the input and button are hidden.
-        If NewGlobalConstant.ConfInventoryVij.EnableQtySystem = True And NewGlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableProductionQC = True Then
+        If GlobalConstant.ConfInventoryVij.EnableQtySystem = True And GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.EnableProductionQC = True Then
             Me.Label21.Visible = True
             Me.Label21.Enabled = True
             txtEnableQC.Visible = True
@@ -174,7 +174,7 @@ Partial Public Class frmConfigVoucher
 
         ' The notes row has no button. When notes are not maintained, the label stays visible but
         ' disabled and the input is hidden.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -195,7 +195,7 @@ Partial Public Class frmConfigVoucher
 
         ' Item-wise discount uses the list txtSpcItmDis in the button slot. Without the setting,
         ' the input and list are hidden and the label is disabled.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -210,7 +210,7 @@ Partial Public Class frmConfigVoucher
         linePA += RowHeight
 
         ' Same pattern as discount, using txtSpcItmMarkup as the trailing list.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -249,7 +249,7 @@ Partial Public Class frmConfigVoucher
 
         ' Voucher images follow the company setting. When the setting is off, the label remains
         ' visible but disabled so the row still reads in place.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -307,7 +307,7 @@ Partial Public Class frmConfigVoucher
 
         ' Unlike the other conditional rows, the labour charge row hides its label too. linePA
         ' still advances, so when the setting is off an empty gap is left above the job card row.
-        If NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableAccountingEntryForLabour = True Then
             Label17.Visible = True
             txtEnableAccLabourCharge.Visible = True
         Else
@@ -319,7 +319,7 @@ Partial Public Class frmConfigVoucher
         linePA += RowHeight
 
         ' The job card row is last in the right column and is placed after any labour-row gap.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Me.Label25.Visible = True
             Me.Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -95,7 +95,7 @@ Partial Public Class frmConfigVoucher
         ' When notes are turned off company-wide, the label stays visible but greyed out and its
         ' input is hidden. Ypos is advanced either way, so later rows keep the same positions
         ' whatever the setting.
-        If ConfGeneralIxdatix.MaintainNotes Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -315,7 +315,7 @@ Partial Public Class frmConfigVoucher
 
         YPos2 = YPos2 + 26
 
-        If ConfGeneralIxdatix.MaintainNotes Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -338,7 +338,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise discount is off in inventory settings, the discount input and its
         ' special-discount companion are hidden. The row is still advanced.
-        If ConfInventoryIxdatix.EnableItemWiseDiscount Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -356,7 +356,7 @@ Partial Public Class frmConfigVoucher
 
         ' This follows the same rule as the discount row above, using the item-wise markup setting
         ' instead.
-        If ConfInventoryIxdatix.EnableItemWiseMarkup Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -396,7 +396,7 @@ Partial Public Class frmConfigVoucher
         YPos2 = YPos2 + 26
 
         'Enable Image
-        If ConfGeneralIxdatix.EnableVchImages Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -471,7 +471,7 @@ Partial Public Class frmConfigVoucher
 
         ' When job card numbers are off in inventory settings, the label stays visible but greyed
         ' out and the input is hidden. This is the last right-hand row, at y = 422.
-        If ConfInventoryIxdatix.EnableJobCardNo Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

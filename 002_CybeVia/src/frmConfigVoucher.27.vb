@@ -176,7 +176,7 @@ Partial Public Class frmConfigVoucher
 
         ' Whether notes are maintained decides only whether the notes input shows and the caption
         ' is enabled. The caption is visible either way, so the row always takes a slot.
-        If NewGlobalConstant.ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -203,7 +203,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise discount is off, the input and its list are hidden, but cTemp still
         ' advances. The rows below keep the same positions whether or not the feature is on.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -221,7 +221,7 @@ Partial Public Class frmConfigVoucher
 
         ' With markup off, the caption stays visible but disabled and the input and list are
         ' hidden. The row keeps its slot.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -260,7 +260,7 @@ Partial Public Class frmConfigVoucher
 
         ' The images caption stays visible in both branches, disabled when voucher images are off.
         ' The setup button is not changed here.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -325,7 +325,7 @@ Partial Public Class frmConfigVoucher
 
         ' Whether job card numbers are enabled decides only whether the input shows. The job-card
         ' row is the last right-column row, at y = 344, so cTemp ends at 370.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

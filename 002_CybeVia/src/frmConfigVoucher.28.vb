@@ -168,7 +168,7 @@ Partial Public Class frmConfigVoucher
 
         ' When notes are off, the label stays visible but disabled and the checkbox is hidden. The
         ' row still takes its 26 pixels, so the rows below do not shift with the company setting.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -193,7 +193,7 @@ Partial Public Class frmConfigVoucher
         ' When item-wise discount is off, both the discount box and the special-discount control
         ' next to it are hidden. They are still positioned below so that they line up if shown
         ' later.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -209,7 +209,7 @@ Partial Public Class frmConfigVoucher
 
         ' This follows the same rule as discount. Markup off leaves a disabled label and hides
         ' both value controls, but the row still advances x2.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -250,7 +250,7 @@ Partial Public Class frmConfigVoucher
 
         ' The voucher images setting leaves the label visible either way. Only the box is shown or
         ' hidden, so the row positions below stay fixed.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -312,7 +312,7 @@ Partial Public Class frmConfigVoucher
         txtEnableAccLabourCharge.Visible = False
 
         ' When job card numbers are off, the row shows a disabled label with no value box.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True
@@ -370,7 +370,7 @@ Partial Public Class frmConfigVoucher
         cmdSendEMail.Location = New Point((txtSendEMail.Left + txtSendEMail.Width + 11), x1)
         x1 = x1 + 26
 
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -396,7 +396,7 @@ Partial Public Class frmConfigVoucher
         txtDefVchDate.Location = New Point((lblDefDate.Left + lblDefDate.Width + 11), x1)
         x1 = x1 + 26
 
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -469,7 +469,7 @@ Partial Public Class frmConfigVoucher
         x1 = x1 + 26
 
 
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -491,7 +491,7 @@ Partial Public Class frmConfigVoucher
         txtDefVchDate.Location = New Point((lblDefDate.Left + lblDefDate.Width + 11), x1)
         x1 = x1 + 26
 
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True

@@ -327,7 +327,7 @@ Partial Public Class frmConfigVoucher
             txtNoOptFld.Focus()
             ' While EnableNotional is off, the field is forced to "N" each time this tab opens, so
             ' a stored "Y" cannot stay in place.
-            If ConfInventoryIxdatix.EnableNotional = False Then
+            If GlobalConstant.ConfInventoryVij.EnableNotional = False Then
                 Label7.Enabled = False : txtNotionalField.Visible = False : txtNotionalField.TextBox1.Text = "N"
             Else
                 Label7.Enabled = True : txtNotionalField.Visible = True

@@ -160,7 +160,7 @@ Partial Public Class frmConfigVoucher
         ' The label is visible in both branches and only its enabled state follows MaintainNotes,
         ' so this row never drops out of the column. The input is shown only when notes are
         ' maintained.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -184,7 +184,7 @@ Partial Public Class frmConfigVoucher
 
         ' When item-wise discount is off, the label is disabled and both the input and the list
         ' beside it are hidden. The row position is still reserved below.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -237,7 +237,7 @@ Partial Public Class frmConfigVoucher
         IntTop2 = IntTop2 + 26
         ' This follows the same pattern as notes. The label stays visible, it is disabled when
         ' EnableVchImages is off, and the input is hidden in that case.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -296,7 +296,7 @@ Partial Public Class frmConfigVoucher
 
         ' The job card row follows the inventory setting EnableJobCardNo. The label is shown
         ' either way, so every company sees the same set of rows.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

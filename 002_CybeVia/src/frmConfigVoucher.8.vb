@@ -45,7 +45,7 @@ Partial Public Class frmConfigVoucher
         ' When settlement for non-accounting vouchers is off, the option is greyed and forced to
         ' "N", and its button is hidden. This is the only row here that overwrites the stored
         ' value. The other switched-off rows keep whatever value they hold.
-        If NewGlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
+        If GlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
             lblEnableSettle.Enabled = True
             txtEnableSettle.Enabled = True
         Else
@@ -150,7 +150,7 @@ Partial Public Class frmConfigVoucher
         dYear = dYear + 26
         ' When notes are not maintained, the caption is kept visible but greyed and the switch is
         ' hidden. This keeps the right column's row spacing unchanged.
-        If NewGlobalConstant.ConfGeneralVij.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -170,7 +170,7 @@ Partial Public Class frmConfigVoucher
         dYear = dYear + 26
         ' With item-wise discount off, both the switch and its list are hidden. The location lines
         ' below still run, so re-enabling the feature needs no layout change.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True : lblItmDiscount.Visible = True : txtItmDiscount.Visible = True
         Else
             lblItmDiscount.Enabled = False : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
@@ -185,7 +185,7 @@ Partial Public Class frmConfigVoucher
         dYear = dYear + 26
         ' Same rule as discount: with item-wise markup off, the switch and the markup list are
         ' hidden and the caption is shown greyed.
-        If NewGlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True : lblItmMark.Visible = True : txtItmMarkup.Visible = True
         Else
             lblItmMark.Enabled = False : lblItmMark.Visible = True : txtItmMarkup.Visible = False : txtSpcItmMarkup.Visible = False
@@ -215,7 +215,7 @@ Partial Public Class frmConfigVoucher
         dYear = dYear + 26
         ' Voucher images follow the company setting. When it is off, the switch is hidden but the
         ' image button is still positioned, and its visibility is not changed here.
-        If NewGlobalConstant.ConfGeneralVij.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True : Label16.Visible = True : txtEnableImage.Visible = True
         Else
             Label16.Enabled = False : Label16.Visible = True : txtEnableImage.Visible = False
@@ -265,7 +265,7 @@ Partial Public Class frmConfigVoucher
         dYear = dYear + 26
         ' Job card numbers follow the inventory setting. The caption always shows, and it is
         ' greyed with the switch hidden when the setting is off.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True : Label25.Enabled = True : txtEnableJobcard.Visible = True
         Else
             Label25.Visible = True : Label25.Enabled = False : txtEnableJobcard.Visible = False

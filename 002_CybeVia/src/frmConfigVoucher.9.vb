@@ -60,7 +60,7 @@ Partial Public Class frmConfigVoucher
 
         ' Settlement can only be turned on here when non-account vouchers allow settlement in the
         ' account settings.
-        If NewGlobalConstant.ConfAcctIxdatix.EnableSettlementNonAccVch = True Then
+        If GlobalConstant.ConfAcctVij.EnableSettlementNonAccVch = True Then
             lblEnableSettle.Enabled = True
             txtEnableSettle.Enabled = True
         Else
@@ -199,7 +199,7 @@ Partial Public Class frmConfigVoucher
 
         ' When e-way bills are off in the GST settings, the input is hidden and the label is
         ' dimmed. This row has no configure button.
-        If NewGlobalConstant.ConfGSTIxdatix.EnableEwayBill = False Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill = False Then
             Label20.Enabled = False
             txtEnableEWayBill.Visible = False
         End If
@@ -221,7 +221,7 @@ Partial Public Class frmConfigVoucher
 
         ' The notes label stays visible in both branches and is only dimmed. The option then still
         ' shows in its slot even when notes are not maintained.
-        If NewGlobalConstant.ConfGeneralIxdatix.MaintainNotes = True Then
+        If GlobalConstant.ConfGeneralVij.MaintainNotes = True Then
             Label15.Enabled = True
             Label15.Visible = True
             EnableVchNotes.Visible = True
@@ -244,7 +244,7 @@ Partial Public Class frmConfigVoucher
 
         ' With item-wise discount off, both the input and its list are hidden. Only the label is
         ' left in the slot.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True
             lblItmDiscount.Visible = True
             txtItmDiscount.Visible = True
@@ -261,7 +261,7 @@ Partial Public Class frmConfigVoucher
 
         ' Markup follows the same rule as discount. With item-wise markup off, the label stays
         ' visible but dimmed, and the input and its list are hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True
             lblItmMark.Visible = True
             txtItmMarkup.Visible = True
@@ -305,7 +305,7 @@ Partial Public Class frmConfigVoucher
 
         ' Voucher images follow the general setting. When images are off, the input is hidden but
         ' the label stays, dimmed.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableVchImages = True Then
+        If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
             txtEnableImage.Visible = True
@@ -372,7 +372,7 @@ Partial Public Class frmConfigVoucher
 
         ' Job card numbers follow the inventory setting. When they are off, the label stays
         ' visible but dimmed and the input is hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True Then
             Label25.Visible = True
             Label25.Enabled = True
             txtEnableJobcard.Visible = True

@@ -2,17 +2,17 @@ Public Class frmConfigWorkOrder
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableAdjustWORefProdVch = GlobalConstant.MasterYesNo2TrueFalse(txtEnableAdjustWORefProdVch.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemWiseWorkOrderList = GlobalConstant.MasterYesNo2TrueFalse(txtItemWorkOrderList.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableAdjustWORefProdVch = GlobalConstant.MasterYesNo2TrueFalse(txtEnableAdjustWORefProdVch.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemWiseWorkOrderList = GlobalConstant.MasterYesNo2TrueFalse(txtItemWorkOrderList.TextBox1.Text)
         ' Saves the group's code looked up from the shown name, not the name itself.
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.AdjustWORefProdVchGrp = GlobalConstant.C_MS.MasterName2Code(txtAdjustWORefProdVchGrp.TextBox1.Text, 5, 0)
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = GlobalConstant.MasterYesNo2TrueFalse(txtCreateStkTranferRef.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.SkipStkTransferRefSameStkProcessMC = GlobalConstant.MasterYesNo2TrueFalse(txtSkipStkTransferRef.TextBox1.Text)
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableParty = GlobalConstant.MasterYesNo2TrueFalse(txtEnableParty.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.AdjustWORefProdVchGrp = GlobalConstant.C_MS.MasterName2Code(txtAdjustWORefProdVchGrp.TextBox1.Text, 5, 0)
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = GlobalConstant.MasterYesNo2TrueFalse(txtCreateStkTranferRef.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.SkipStkTransferRefSameStkProcessMC = GlobalConstant.MasterYesNo2TrueFalse(txtSkipStkTransferRef.TextBox1.Text)
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableParty = GlobalConstant.MasterYesNo2TrueFalse(txtEnableParty.TextBox1.Text)
         ' Stores the list position, not the text, so the item order added in Load (0 As it is, 1
         ' Consolidate, 2 References Based) is the saved meaning; reordering those items changes
         ' how saved values read.
-        NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = Me.KpListDefault2.ListBox1.SelectedIndex
+        GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = Me.KpListDefault2.ListBox1.SelectedIndex
 
         Me.Close()
 
@@ -40,14 +40,14 @@ Public Class frmConfigWorkOrder
         ' applied.
         Me.KpListDefault2.ListBox1.SelectedIndex = 0
         Me.KpListDefault2.TextBox1.Text = Me.KpListDefault2.ListBox1.Text
-        txtEnableAdjustWORefProdVch.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableAdjustWORefProdVch)
-        txtItemWorkOrderList.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemWiseWorkOrderList)
-        txtAdjustWORefProdVchGrp.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.AdjustWORefProdVchGrp)
-        txtCreateStkTranferRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood)
-        txtSkipStkTransferRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.SkipStkTransferRefSameStkProcessMC)
-        txtEnableParty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableParty)
+        txtEnableAdjustWORefProdVch.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableAdjustWORefProdVch)
+        txtItemWorkOrderList.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemWiseWorkOrderList)
+        txtAdjustWORefProdVchGrp.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.AdjustWORefProdVchGrp)
+        txtCreateStkTranferRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood)
+        txtSkipStkTransferRef.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.SkipStkTransferRefSameStkProcessMC)
+        txtEnableParty.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.EnableParty)
         ' Stored value must be 0 to 2; a ListBox throws on an index past its item count.
-        Me.KpListDefault2.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise
+        Me.KpListDefault2.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise
         Me.KpListDefault2.TextBox1.Text = Me.KpListDefault2.ListBox1.Text
 
         ' Repeats the Text_Change rules so visibility matches the loaded values when the form

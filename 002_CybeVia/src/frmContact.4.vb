@@ -148,7 +148,7 @@ Partial Public Class frmContact
 
         ' The image file is named after the contact. It must be saved before txtName is cleared
         ' below, or the file would get an empty name.
-        If NewGlobalConstant.ConfAcctIxdatix.EnableAccImage = True Then
+        If GlobalConstant.ConfAcctVij.EnableAccImage = True Then
             AccImage.Image.Save(ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg")
             AccImage.Image = My.Resources.NoImage
         End If

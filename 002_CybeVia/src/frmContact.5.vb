@@ -317,7 +317,7 @@ Partial Public Class frmContact
         End If
 
         '=========================================================
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             ' The label is built as "(Added By - user  date  ;   Modify By - user  date)". With no
             ' checklist rows it reads "()".

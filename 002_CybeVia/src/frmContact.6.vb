@@ -25,16 +25,16 @@ Partial Public Class frmContact
         Dim k As Integer = MasterAccGrpOptional(CompInfo.DatabaseFullPath, txtGrpName.TextBox1.Text, 110)
         If k = 0 Then
             Call LoadConfigMastOptFld(104)
-            If NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld > 0 Then
+            If GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld > 0 Then
                 ' The field count is read from element 0 only. It must not exceed 20, because
                 ' every array here holds slots 0 to 19.
-                For i = 0 To NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld - 1
-                    LB(i).Text = NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Name
+                For i = 0 To GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld - 1
+                    LB(i).Text = GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Name
                     LB(i).Visible = True
                     TB(i).Visible = True
                     ' A field whose MaitainData is exactly "Yes" gets a pick list at the text
                     ' box's position and tab index, and the text box is hidden.
-                    If NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).MaitainData = "Yes" Then
+                    If GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).MaitainData = "Yes" Then
                         ' Slot i maps to list type Contact_OF(i + 1). For example, i = 0 gives
                         ' Contact_OF1 and i = 19 gives Contact_OF20.
                         If i = 0 Then LM(i).ListLoadType = ListLoadType.Contact_OF1
@@ -74,7 +74,7 @@ Partial Public Class frmContact
                     Else
                         ' A type that matches none of the checks below keeps the load type and
                         ' width from the previous setup.
-                        If NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Text" Then
+                        If GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Text" Then
                             TB(i).TextLoadType = TextLoadType.ProperCase
                             TB(i).Width = 305
                         End If
@@ -82,19 +82,19 @@ Partial Public Class frmContact
                     ' These type checks run even for pick-list slots, so the hidden text box is
                     ' still configured. Defaults fill only empty boxes, so reloading keeps entered
                     ' values. "0.00" is used whatever Deci holds.
-                    If NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Numeric" Then
+                    If GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Numeric" Then
                         TB(i).TextLoadType = TextLoadType.NumbericDeci
-                        TB(i).TextDecimalLen = NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Deci
+                        TB(i).TextDecimalLen = GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Deci
                         TB(i).Width = 125
                         If TB(i).TextBox1.Text = "" Then TB(i).TextBox1.Text = "0.00"
                     End If
-                    If NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Yes/No" Then
+                    If GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Yes/No" Then
                         TB(i).TextLoadType = TextLoadType.YesNo
                         ' A width of 22 fits the single Y or N character.
                         TB(i).Width = 22
                         If TB(i).TextBox1.Text = "" Then TB(i).TextBox1.Text = "N"
                     End If
-                    If NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Date" Then
+                    If GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(i).Type = "Date" Then
                         TB(i).TextLoadType = TextLoadType.DateText
                         TB(i).Width = 125
                         If TB(i).TextBox1.Text = "" Then TB(i).TextBox1.Text = "01-04-2018"
@@ -106,7 +106,7 @@ Partial Public Class frmContact
         ElseIf k = 1 Then
             ' Setting the count to 0 lets later readers of this configuration see no fields for
             ' this group.
-            NewGlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld = 0
+            GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld = 0
             For i = 0 To 19
                 LB(i).Visible = False
                 TB(i).Visible = False

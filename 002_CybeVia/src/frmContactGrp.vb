@@ -443,7 +443,7 @@ Public Class frmContactGrp
 
         LoadConfigMastOptFld(102)
 
-        If Val(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(0).NoofOptFld) = 0 Then
+        If Val(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld) = 0 Then
             Label8.Enabled = False
             txtOptFldConfig.Visible = False
             Label4.Visible = False
@@ -833,7 +833,7 @@ Public Class frmContactGrp
 
 
         Call LoadConfigMastOptFld(ModMasterCode)
-        ' Codes below 105 read their optional fields from ConfContactMasterOpnFldIxdatix and all
+        ' Codes below 105 read their optional fields from GlobalConstant.ConfContactMasterOpnFldVij and all
         ' others from udtConfigOptFld_MasterConfig. Both sources are filled by the
         ' LoadConfigMastOptFld call just above.
         If ModMasterCode < 105 Then
@@ -841,12 +841,12 @@ Public Class frmContactGrp
             ' The loop bound comes from element 0's NoofOptFld. In each pass the count is written
             ' to txtAccount before any Rows(f) cell is touched, and txtAccount_Text_Change sizes
             ' the grid from that count, so keep that assignment ahead of the cell writes.
-            For f As Integer = 0 To ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(0).NoofOptFld - 1
-                txtAccount.TextBox1.Text = Val(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(0).NoofOptFld)
-                KpGridW1.Grid.Rows(f).Cells(GrdTag_Decimal).Value = ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(f).Deci
-                KpGridW1.Grid.Rows(f).Cells(GrdTag_MainDatabase).Value = ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(f).MaitainData
-                KpGridW1.Grid.Rows(f).Cells(GrdTag_Name).Value = ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(f).Name
-                KpGridW1.Grid.Rows(f).Cells(GrdTag_Type).Value = ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(f).Type
+            For f As Integer = 0 To GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld - 1
+                txtAccount.TextBox1.Text = Val(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld)
+                KpGridW1.Grid.Rows(f).Cells(GrdTag_Decimal).Value = GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(f).Deci
+                KpGridW1.Grid.Rows(f).Cells(GrdTag_MainDatabase).Value = GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(f).MaitainData
+                KpGridW1.Grid.Rows(f).Cells(GrdTag_Name).Value = GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(f).Name
+                KpGridW1.Grid.Rows(f).Cells(GrdTag_Type).Value = GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(f).Type
 
                 ' Cells that do not apply to the type are blanked. Column 2 is decimals and column
                 ' 3 is maintain-database. Text keeps only maintain, Numeric keeps only decimals,
@@ -893,7 +893,7 @@ Public Class frmContactGrp
 
         ' The audit line appears only when both settings are on. Method 1 rows give the adding
         ' user, and the newest method 2 row gives the latest change.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster And NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And GlobalConstant.ConfGeneralVij.EnableDataCheckList Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim RsRecSet As New ADODB.Recordset
@@ -948,7 +948,7 @@ Public Class frmContactGrp
             Label4.Visible = True
             txtAccount.Visible = True
         ElseIf txtOptFldConfig.TextBox1.Text = "Default" Then
-            If Val(ConfContactMasterOpnFldIxdatix.udtMasterOpFldConfigContact(0).NoofOptFld) = 0 Then
+            If Val(GlobalConstant.ConfContactMasterOpnFldVij.udtMasterOpFldConfigContact(0).NoofOptFld) = 0 Then
                 Label4.Visible = False
                 txtAccount.Visible = False
                 KpGridW1.Visible = False

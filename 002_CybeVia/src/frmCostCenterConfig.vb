@@ -5,11 +5,11 @@ Public Class frmCostCenterConfig
     ''' then closes. Esc and the X label close without writing, so edits are dropped.
     ''' </summary>
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterNonExp.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterOpnBal.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterClosingBal = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterClosingBal.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonAcc = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterNonAcc.TextBox1.Text)
-        NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterAmtAdjust = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterAmtAdjust.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterNonExp.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterOpnBal.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterClosingBal = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterClosingBal.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonAcc = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterNonAcc.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterAmtAdjust = GlobalConstant.MasterYesNo2TrueFalse(Me.txtCostCenterAmtAdjust.TextBox1.Text)
         Me.Close()
     End Sub
     ''' <summary>
@@ -32,11 +32,11 @@ Public Class frmCostCenterConfig
     ''' Fills each field from the shared settings, so reopening shows the last saved values.
     ''' </summary>
     Private Sub frmCostCenterConfig_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.txtCostCenterNonExp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp)
-        Me.txtCostCenterOpnBal.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal)
-        Me.txtCostCenterClosingBal.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterClosingBal)
-        Me.txtCostCenterNonAcc.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterNonAcc)
-        Me.txtCostCenterAmtAdjust.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(NewGlobalConstant.ConfAcctIxdatix.udtAccountCostCenterConfigDet.MaintainCostCenterAmtAdjust)
+        Me.txtCostCenterNonExp.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonExp)
+        Me.txtCostCenterOpnBal.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterOpnBal)
+        Me.txtCostCenterClosingBal.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterClosingBal)
+        Me.txtCostCenterNonAcc.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterNonAcc)
+        Me.txtCostCenterAmtAdjust.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountCostCenterConfigDet.MaintainCostCenterAmtAdjust)
     End Sub
 
 End Class

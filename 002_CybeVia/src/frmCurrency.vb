@@ -352,7 +352,7 @@ Public Class frmCurrency
         txtCurrMode.ListBox1.SelectedIndex = udtMasterCurrency.CurrencyMode
         txtCurrMode.TextBox1.Text = txtCurrMode.ListBox1.Text
 
-        If ConfGeneralIxdatix.EnableUserDetailVchMaster = True And ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             ' Builds text such as "(Added By - user date  ;  Modify By - user date)". Either part
             ' is left out when its checklist row is missing.

@@ -139,7 +139,7 @@ Public Class frmDisMarkupStructure
 
         ' The audit label appears only when both settings are on. Method 1 rows give "Added By",
         ' and only the newest method 2 row by entrydate1 gives "Modify By".
-        If ConfGeneralIxdatix.EnableUserDetailVchMaster = True And ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim mrs As New ADODB.Recordset

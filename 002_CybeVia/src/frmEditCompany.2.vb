@@ -23,7 +23,7 @@ Partial Public Class frmEditCompany
         ' The union-territory check runs only when the state text differs from the loaded company
         ' state. It compares the stored UTState flag with the new state, because moving between a
         ' state and a UT renames the SGST ledgers further down.
-        If CompanyInfoVij.State <> txtState.TextBox1.Text Then
+        If CompanyInfoIxdatix.State <> txtState.TextBox1.Text Then
             l_SQLStmt = "Select UTState from CompanyInfo "
             l_Rs = C_EQ.RunSqlQueryReturn(l_SQLStmt, 0)
             bm = False : bmPresnt = False
@@ -136,11 +136,11 @@ Partial Public Class frmEditCompany
 
         End If
         ''''''country state code changes
-        NewGlobalConstant.ConfDefaultInfoVij.Country = Module_Variables.MasterName2Code(txtCountry.TextBox1.Text, 55)
+        GlobalConstant.ConfDefaultInfoVij.Country = Module_Variables.MasterName2Code(txtCountry.TextBox1.Text, 55)
         ' Country and state are stored as master codes, type 55 and type 56, in V5 and V6 of the
         ' default configuration row.
-        NewGlobalConstant.ConfDefaultInfoVij.State = Module_Variables.MasterName2Code(txtState.TextBox1.Text, 56)
-        l_UpSQLStmt = "Update Configuration2 set V5=" + CStr(NewGlobalConstant.ConfDefaultInfoVij.Country) + " , V6=" + CStr(NewGlobalConstant.ConfDefaultInfoVij.State) + " where MasterCode = 2 and MasterType = 2"
+        GlobalConstant.ConfDefaultInfoVij.State = Module_Variables.MasterName2Code(txtState.TextBox1.Text, 56)
+        l_UpSQLStmt = "Update Configuration2 set V5=" + CStr(GlobalConstant.ConfDefaultInfoVij.Country) + " , V6=" + CStr(GlobalConstant.ConfDefaultInfoVij.State) + " where MasterCode = 2 and MasterType = 2"
         C_EQ.RunSqlQueryExecute(l_UpSQLStmt, 1, 0, "")
         ' These seven tax ledgers are renamed on every save, not only when the state changes.
         ' Rerunning a branch gives the same result. Name, printname and t35 are always set to the
@@ -206,8 +206,8 @@ Partial Public Class frmEditCompany
         Thread.Sleep(100)
         ' Company info is reloaded from the database so that the globals, including LastCheckDate,
         ' match what was just saved.
-        CompanyInfoVij = NewGlobalConstant.LoadCompanyInfoVij
-        CompInfo.LastCheckDate = CompanyInfoVij.BooksFrom
+        CompanyInfoIxdatix = NewGlobalConstant.LoadCompanyInfoIxdatix
+        CompInfo.LastCheckDate = CompanyInfoIxdatix.BooksFrom
         Me.Close()
         Exit Sub
 l_ErrHand:

@@ -127,10 +127,10 @@ Partial Public Class frmEditCompany
         txtIRDNormal.Visible = False
         If txtCountry.TextBox1.Text = "Nepal" Then
             txtIRDNormal.Visible = True
-            If ConfDefaultInfoIxdatix.IRD_Normal = 1 Then
+            If GlobalConstant.ConfDefaultInfoVij.IRD_Normal = 1 Then
                 txtIRDNormal.TextBox1.Text = "IRD"
             End If
-            If ConfDefaultInfoIxdatix.IRD_Normal = 0 Then
+            If GlobalConstant.ConfDefaultInfoVij.IRD_Normal = 0 Then
                 txtIRDNormal.TextBox1.Text = "Normal"
             End If
         End If

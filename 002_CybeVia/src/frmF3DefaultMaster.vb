@@ -170,7 +170,7 @@ Public Class frmF3DefaultMaster
             End If
 
             ' The history line needs both settings on; clicking it opens the full history report.
-            If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList Then
+            If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And GlobalConstant.ConfGeneralVij.EnableDataCheckList Then
                 Me.LblCheckListDetail.Visible = True
                 Me.LblCheckListDetail.Text = "("
                 Dim rstDescAdd As New ADODB.Recordset

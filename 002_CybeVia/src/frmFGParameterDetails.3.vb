@@ -272,9 +272,9 @@ Partial Public Class frmFGParameterDetails
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(RsTmp.Fields("SalePrice2").Value, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(RsTmp.Fields("SalePrice3").Value, 2)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RsTmp.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RsTmp.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RsTmp.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RsTmp.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RsTmp.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RsTmp.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_LotNumber).Value = RsTmp.Fields("lotno").Value
             KpGridW1.Grid.Rows(i).Cells(GrdTag_TrackID).Value = RsTmp.Fields("trackingid").Value

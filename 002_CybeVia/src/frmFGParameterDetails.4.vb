@@ -135,9 +135,9 @@ Partial Public Class frmFGParameterDetails
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(rst.Fields("SalePrice3").Value, 2)
 
             ' Each quantity uses its own decimal setting from the inventory configuration.
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rst.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rst.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rst.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rst.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rst.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rst.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_LotNumber).Value = rst.Fields("LotNo").Value
             KpGridW1.Grid.Rows(i).Cells(GrdTag_TrackID).Value = rst.Fields("TrackingID").Value

@@ -37,13 +37,13 @@ Partial Public Class frmFGParameterDetails
         KpGridW1.Grid.Columns(GrdTag_Narration).Name = "Narration"
         KpGridW1.Grid.Columns(GrdTag_Supplier).Name = "Supplier"
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then
             KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = False
@@ -145,19 +145,19 @@ Partial Public Class frmFGParameterDetails
             If i = 4 Then KpGridW1.Grid.Columns(GrdTag_Param1 + i).Name = ConfigParam.ParaCaption5
         Next
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True Then
             KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
         ' The sale price columns are hidden again first, so a NumberofPriceFld outside 1 to 3
@@ -166,14 +166,14 @@ Partial Public Class frmFGParameterDetails
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
 
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -247,7 +247,7 @@ Partial Public Class frmFGParameterDetails
         lblSubQty.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, KpGridW1.Grid.CurrentRow.Index, False).Width
 
         ' The label shows the expected main quantity that the rows are meant to account for.
-        lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPCurrencyFormat(MainQty, ConfInventoryIxdatix.QtyDecimal)
+        lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPCurrencyFormat(MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         RecalculateGrid()
 
@@ -286,15 +286,15 @@ Partial Public Class frmFGParameterDetails
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
                 ' Quantities are rounded to the decimals of their own unit, while MRP and sale
                 ' prices always use 2 decimals.
-                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MRP Then
@@ -371,9 +371,9 @@ Partial Public Class frmFGParameterDetails
             ' tmpConFAU = 12 and Main Qty = 5, type 0 gives Alt Qty 60 and other types give 5 / 12
             ' = 0.4167 before rounding to AltQtyDecimal.
             If tmpAltContype = 0 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(tmpConFAU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(tmpConFAU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFAU, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
 
             ' Sub unit codes: 0 is tmpConFSU × Alt, 1 is Alt / tmpConFSU, 2 is tmpConFSU × Main,
@@ -382,13 +382,13 @@ Partial Public Class frmFGParameterDetails
             If tmpSubContype = 0 Then
                 ' Sub types 0 and 1 read Alt Qty, which this branch has just set above, so the alt
                 ' step must stay before the sub step.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpSubContype = 1 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpSubContype = 2 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         End If
 
@@ -398,13 +398,13 @@ Partial Public Class frmFGParameterDetails
             ' example, with SubUnit "Pcs" and MainUnit "Box", "Pcs/Box" gives Sub = tmpConFSU ×
             ' Main. Any unmatched text falls to tmpConFSU × Alt.
             If tmpSubContype = SubUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpSubContype = AltUnit & "/" & SubUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpSubContype = MainUnit & "/" & SubUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
         End If

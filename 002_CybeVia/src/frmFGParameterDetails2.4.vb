@@ -121,10 +121,10 @@ Partial Public Class FrmFGParameterDetails2
             End If
         Next
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         End If
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
 
@@ -132,13 +132,13 @@ Partial Public Class FrmFGParameterDetails2
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
         ' NumberofPriceFld values other than 1, 2 or 3 leave all sale price columns hidden.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -215,7 +215,7 @@ Partial Public Class FrmFGParameterDetails2
 
 
         ' The opening line shows MainQty with the main quantity decimals.
-        lblOpnStk.Text = "Main Qty : " & KPCurrencyFormat(MainQty, ConfInventoryIxdatix.QtyDecimal)
+        lblOpnStk.Text = "Main Qty : " & KPCurrencyFormat(MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         RecalculateGrid()
         KpGridW1.Focus()
@@ -335,11 +335,11 @@ Partial Public Class FrmFGParameterDetails2
             ' Quantity columns use their own unit's decimals and prices use 2 decimals. Any other
             ' column, parameters or lot included, is formatted with the main quantity decimals.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MRP Then
                 KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SalePrice1 Then
@@ -349,7 +349,7 @@ Partial Public Class FrmFGParameterDetails2
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SalePrice3 Then
                 KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
             Else
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             CalRowWise(KpGridW1.Grid.CurrentRow.Index)
             GridCellEditCalculate(KpGridW1.Grid.CurrentCell.ColumnIndex)

@@ -1639,9 +1639,9 @@ Partial Public Class frmFeatureOption
             ' RecordCount has to be a real count here. ADO reports -1 for a cursor that cannot
             ' count, and this test treats -1 the same as no rows.
             If mRs.RecordCount > 0 Then
-                txtEnableAltUnit.TextLocked = GALRAZO.TextLocked.LockTrue
+                txtEnableAltUnit.TextLocked = CybeVia.TextLocked.LockTrue
             Else
-                txtEnableAltUnit.TextLocked = GALRAZO.TextLocked.LockFalse
+                txtEnableAltUnit.TextLocked = CybeVia.TextLocked.LockFalse
             End If
 
         End If
@@ -1653,9 +1653,9 @@ Partial Public Class frmFeatureOption
             mRs1 = New ADODB.Recordset
             mRs1 = GlobalConstant.C_EQ.RunSqlQueryReturn(mSql1, 1)
             If mRs1.RecordCount > 0 Then
-                txtEnableSubUnit.TextLocked = GALRAZO.TextLocked.LockTrue
+                txtEnableSubUnit.TextLocked = CybeVia.TextLocked.LockTrue
             Else
-                txtEnableSubUnit.TextLocked = GALRAZO.TextLocked.LockFalse
+                txtEnableSubUnit.TextLocked = CybeVia.TextLocked.LockFalse
             End If
         End If
 

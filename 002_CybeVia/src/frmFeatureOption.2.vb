@@ -26,12 +26,12 @@ Partial Public Class frmFeatureOption
         If e.KeyCode = Keys.Escape Then
             ' Escape discards unsaved edits by reloading all six settings sections from storage
             ' before the form closes.
-            NewGlobalConstant.ConfAcctVij = GlobalConstant.C_Config.LoadConfigAccount
-            NewGlobalConstant.ConfDefaultInfoVij = GlobalConstant.C_Config.LoadConfigDefaultInfo
-            NewGlobalConstant.ConfGeneralVij = GlobalConstant.C_Config.LoadConfigGeneral
-            NewGlobalConstant.ConfGSTVij = GlobalConstant.C_Config.LoadConfigGSTInfo
-            NewGlobalConstant.ConfTDSTCSVij = GlobalConstant.C_Config.LoadConfigTDSTCS
-            NewGlobalConstant.ConfInventoryVij = GlobalConstant.C_Config.LoadConfigInventory
+            GlobalConstant.ConfAcctVij = GlobalConstant.C_Config.LoadConfigAccount
+            GlobalConstant.ConfDefaultInfoVij = GlobalConstant.C_Config.LoadConfigDefaultInfo
+            GlobalConstant.ConfGeneralVij = GlobalConstant.C_Config.LoadConfigGeneral
+            GlobalConstant.ConfGSTVij = GlobalConstant.C_Config.LoadConfigGSTInfo
+            GlobalConstant.ConfTDSTCSVij = GlobalConstant.C_Config.LoadConfigTDSTCS
+            GlobalConstant.ConfInventoryVij = GlobalConstant.C_Config.LoadConfigInventory
             Me.Close()
         End If
 

@@ -238,131 +238,131 @@ Partial Public Class frmFeatureOption
 
         ' Flags are shown as text through MasterTrueFalse2YesNo. The parameter check and the lock
         ' checks below compare this text with "Y" and "N", so they rely on that output.
-        txtEnableGST.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableGST)
-        txtEnableCess.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableCess)
-        txtEnableAddCess.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableAddCess)
-        txtGSTIN.TextBox1.Text = ConfGSTIxdatix.GSTIN
-        txtCessCaption.TextBox1.Text = ConfGSTIxdatix.CessCaption
-        txtACessCaption.TextBox1.Text = ConfGSTIxdatix.AddCessCaption
+        txtEnableGST.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableGST)
+        txtEnableCess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableCess)
+        txtEnableAddCess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableAddCess)
+        txtGSTIN.TextBox1.Text = GlobalConstant.ConfGSTVij.GSTIN
+        txtCessCaption.TextBox1.Text = GlobalConstant.ConfGSTVij.CessCaption
+        txtACessCaption.TextBox1.Text = GlobalConstant.ConfGSTVij.AddCessCaption
 
-        txtEnableGST.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableGST)
-        txtEnableCess.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableCess)
-        txtEnableAddCess.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableAddCess)
-        txtGSTIN.TextBox1.Text = ConfGSTIxdatix.GSTIN
-        txtTIN.TextBox1.Text = ConfGSTIxdatix.TIN
+        txtEnableGST.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableGST)
+        txtEnableCess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableCess)
+        txtEnableAddCess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableAddCess)
+        txtGSTIN.TextBox1.Text = GlobalConstant.ConfGSTVij.GSTIN
+        txtTIN.TextBox1.Text = GlobalConstant.ConfGSTVij.TIN
 
         ' A blank or whitespace-only GSTIN or TIN in the GST configuration falls back to the value
         ' stored with the company details.
         If Len(Trim(txtGSTIN.TextBox1.Text)) = 0 Then txtGSTIN.TextBox1.Text = CompanyInfoIxdatix.GSTIN
         If Len(Trim(txtTIN.TextBox1.Text)) = 0 Then txtTIN.TextBox1.Text = CompanyInfoIxdatix.TIN
-        txtCessCaption.TextBox1.Text = ConfGSTIxdatix.CessCaption
-        txtACessCaption.TextBox1.Text = ConfGSTIxdatix.AddCessCaption
+        txtCessCaption.TextBox1.Text = GlobalConstant.ConfGSTVij.CessCaption
+        txtACessCaption.TextBox1.Text = GlobalConstant.ConfGSTVij.AddCessCaption
 
 
         ' Here 0 shows GST and 1 shows VAT. Any other value keeps the text taken from the company
         ' record above.
-        If ConfGSTIxdatix.GSTType = 0 Then
+        If GlobalConstant.ConfGSTVij.GSTType = 0 Then
             txtGSType.ListBox1.Text = "GST"
             txtGSType.TextBox1.Text = "GST"
-        ElseIf ConfGSTIxdatix.GSTType = 1 Then
+        ElseIf GlobalConstant.ConfGSTVij.GSTType = 1 Then
             txtGSType.ListBox1.Text = "VAT"
             txtGSType.TextBox1.Text = "VAT"
         End If
         ' Any TypeofDealer other than 0 is shown as Composition.
-        If ConfGSTIxdatix.TypeofDealer = 0 Then
+        If GlobalConstant.ConfGSTVij.TypeofDealer = 0 Then
             txtDealer.TextBox1.Text = "Regular"
         Else
             txtDealer.TextBox1.Text = "Composition"
         End If
 
-        txtEnableInvRemovalDate.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableInvRemovalDate)
-        txtEnableEwaybill.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableEwayBill)
-        txtEnableEInvoice.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableEInvoice)
-        txtEnableB2CQRCode.TextBox1.Text = MasterTrueFalse2YesNo(ConfGSTIxdatix.EnableB2CQRCode)
+        txtEnableInvRemovalDate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableInvRemovalDate)
+        txtEnableEwaybill.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableEwayBill)
+        txtEnableEInvoice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableEInvoice)
+        txtEnableB2CQRCode.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGSTVij.EnableB2CQRCode)
 
         txtReturnFillFeq.ListBox1.Items.Add("Monthly")
         txtReturnFillFeq.ListBox1.Items.Add("Quarterly")
         ' ReturnFillingFeq is used as a list index, where 0 is Monthly and 1 is Quarterly. A value
         ' outside 0 to 1 throws ArgumentOutOfRangeException here and stops the load.
-        txtReturnFillFeq.ListBox1.SelectedIndex = ConfGSTIxdatix.ReturnFillingFeq
+        txtReturnFillFeq.ListBox1.SelectedIndex = GlobalConstant.ConfGSTVij.ReturnFillingFeq
         txtReturnFillFeq.TextBox1.Text = txtReturnFillFeq.ListBox1.Text
 
 
         ' Val reads the leading number and CStr prints it back. A blank or non-numeric value shows
         ' as 0, and "06" shows as 6.
-        txtMinDigitHsnNo.TextBox1.Text = CStr(Val(ConfGSTIxdatix.MinDigitHSNNo))
+        txtMinDigitHsnNo.TextBox1.Text = CStr(Val(GlobalConstant.ConfGSTVij.MinDigitHSNNo))
 
-        txtCompState.TextBox1.Text = ConfTDSTCSIxdatix.State
-        txtResPerState.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_State
-        txtEnableTDS.TextBox1.Text = MasterTrueFalse2YesNo(ConfTDSTCSIxdatix.EnableTDS)
-        txtEnableTCS.TextBox1.Text = MasterTrueFalse2YesNo(ConfTDSTCSIxdatix.EnableTCS)
-        txtEnableTDSDutyAmt.TextBox1.Text = MasterTrueFalse2YesNo(ConfTDSTCSIxdatix.RoundOffDutyAmt)
-        txtEnableTDSTCSAmt.TextBox1.Text = MasterTrueFalse2YesNo(ConfTDSTCSIxdatix.EnableTDS_TCS_Amt)
+        txtCompState.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.State
+        txtResPerState.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_State
+        txtEnableTDS.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfTDSTCSVij.EnableTDS)
+        txtEnableTCS.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfTDSTCSVij.EnableTCS)
+        txtEnableTDSDutyAmt.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfTDSTCSVij.RoundOffDutyAmt)
+        txtEnableTDSTCSAmt.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfTDSTCSVij.EnableTDS_TCS_Amt)
 
         ' These two lines replace the raw codes shown a few lines above with master names. If they
         ' were moved above those assignments, the codes would show instead of the names.
-        txtResPerState.TextBox1.Text = C_MS.MasterCode2Name(ConfTDSTCSIxdatix.ResponsiblePerson_State)
-        txtCompState.TextBox1.Text = C_MS.MasterCode2Name(ConfTDSTCSIxdatix.State)
+        txtResPerState.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_State)
+        txtCompState.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfTDSTCSVij.State)
 
         ' Setting ListBox1.Text selects the item with exactly that text. When the saved category
         ' matches no item, the selection stays at Domestic Company from the defaults, and the text
         ' box copies that.
-        txtCompPayeeCategory.ListBox1.Text = ConfTDSTCSIxdatix.PayeeCatagory
+        txtCompPayeeCategory.ListBox1.Text = GlobalConstant.ConfTDSTCSVij.PayeeCatagory
         txtCompPayeeCategory.TextBox1.Text = txtCompPayeeCategory.ListBox1.Text
 
 
-        txtTDSCaption.TextBox1.Text = ConfTDSTCSIxdatix.TDSCaption
+        txtTDSCaption.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption
         ' A blank caption is shown as "TDS".
         If Len(Trim(txtTDSCaption.TextBox1.Text)) = 0 Then txtTDSCaption.TextBox1.Text = "TDS"
 
-        txtCompTANNo.TextBox1.Text = ConfTDSTCSIxdatix.TDSTANNo
-        txtCompTDSCircle.TextBox1.Text = ConfTDSTCSIxdatix.TDSCircle
+        txtCompTANNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.TDSTANNo
+        txtCompTDSCircle.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.TDSCircle
 
-        txtCompFlatNo.TextBox1.Text = ConfTDSTCSIxdatix.FlatNo
-        txtCompBuilding.TextBox1.Text = ConfTDSTCSIxdatix.PremisesBuilding
-        txtCompLane.TextBox1.Text = ConfTDSTCSIxdatix.Road
-        txtCompLocation.TextBox1.Text = ConfTDSTCSIxdatix.AreaLocation
-        txtCompDistrict.TextBox1.Text = ConfTDSTCSIxdatix.TownCityDistrict
-        txtCompPincode.TextBox1.Text = ConfTDSTCSIxdatix.Pincode
+        txtCompFlatNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.FlatNo
+        txtCompBuilding.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.PremisesBuilding
+        txtCompLane.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.Road
+        txtCompLocation.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.AreaLocation
+        txtCompDistrict.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.TownCityDistrict
+        txtCompPincode.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.Pincode
 
-        txtCompSTDCode.TextBox1.Text = ConfTDSTCSIxdatix.STDCode
-        txtCompAltSTDCode.TextBox1.Text = ConfTDSTCSIxdatix.AltSTDCode
-        txtCompTelNo.TextBox1.Text = ConfTDSTCSIxdatix.TelNo
-        txtCompAltTelNo.TextBox1.Text = ConfTDSTCSIxdatix.AltTelNo
+        txtCompSTDCode.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.STDCode
+        txtCompAltSTDCode.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.AltSTDCode
+        txtCompTelNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.TelNo
+        txtCompAltTelNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.AltTelNo
 
-        txtCompEmail.TextBox1.Text = ConfTDSTCSIxdatix.Email
-        txtCompAltEmail.TextBox1.Text = ConfTDSTCSIxdatix.AltEmail
-        txtCompMobNo.TextBox1.Text = ConfTDSTCSIxdatix.MobNo
-        txtCompAltMobNo.TextBox1.Text = ConfTDSTCSIxdatix.AltMobNo
-
-
-        txtResPerName.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_Name
-        txtResPerSOWODO.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_SoWoDo
-        txtResPerDesignation.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_Designation
-        txtResPerPANNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_PANNo
-
-        txtResPerFlatNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_FlatNo
-        txtResPerBuilding.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_PremisesBuilding
-        txtResPerLane.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_Road
-        txtResPerLocation.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AreaLocation
-        txtResPerDistrict.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_TownCityDistrict
-        txtResPerPincode.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_Pincode
+        txtCompEmail.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.Email
+        txtCompAltEmail.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.AltEmail
+        txtCompMobNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.MobNo
+        txtCompAltMobNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.AltMobNo
 
 
-        txtResPerSTDCode.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_STDCode
-        txtResPerAltSTDCode.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AltSTDCode
-        txtResPerTelNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_TelNo
-        txtResPerAltTelNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AltTelNo
+        txtResPerName.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_Name
+        txtResPerSOWODO.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_SoWoDo
+        txtResPerDesignation.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_Designation
+        txtResPerPANNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_PANNo
 
-        txtResPerEmail.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_Email
-        txtResPerAltEmail.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AltEmail
-        txtResPerMobNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_MobNo
-        txtResPerAltMobNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AltMobNo
+        txtResPerFlatNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_FlatNo
+        txtResPerBuilding.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_PremisesBuilding
+        txtResPerLane.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_Road
+        txtResPerLocation.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AreaLocation
+        txtResPerDistrict.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_TownCityDistrict
+        txtResPerPincode.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_Pincode
 
-        txtResPerEmail.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_Email
-        txtResPerAltEmail.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AltEmail
-        txtResPerMobNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_MobNo
-        txtResPerAltMobNo.TextBox1.Text = ConfTDSTCSIxdatix.ResponsiblePerson_AltMobNo
+
+        txtResPerSTDCode.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_STDCode
+        txtResPerAltSTDCode.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AltSTDCode
+        txtResPerTelNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_TelNo
+        txtResPerAltTelNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AltTelNo
+
+        txtResPerEmail.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_Email
+        txtResPerAltEmail.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AltEmail
+        txtResPerMobNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_MobNo
+        txtResPerAltMobNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AltMobNo
+
+        txtResPerEmail.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_Email
+        txtResPerAltEmail.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AltEmail
+        txtResPerMobNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_MobNo
+        txtResPerAltMobNo.TextBox1.Text = GlobalConstant.ConfTDSTCSVij.ResponsiblePerson_AltMobNo
 
         'size  1
         txtItemSizeSelect.ListBox1.Items.Add("Not Required")
@@ -372,180 +372,180 @@ Partial Public Class frmFeatureOption
         txtItemSizeSelect.TextBox1.Text = "Not Required"
 
 
-        txtEnableBillByBill.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.BillByBill)
-        txtEnableCreditLimit.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.CreditLimit)
-        txtEnableAccIntrestRate.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.AccWiseIntrestRate)
-        txtEnableCostCentre.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.CostCentres)
-        txtEnableBankRecon.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.BankReconcilation)
-        txtEnablePostDateChque.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.PostDated)
-        txtEnableAccCurrBalance.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.AccountCurrentBalance)
-        txtEnableTillVchDate.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.AccountCurrentBalanceTillDate)
+        txtEnableBillByBill.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.BillByBill)
+        txtEnableCreditLimit.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.CreditLimit)
+        txtEnableAccIntrestRate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.AccWiseIntrestRate)
+        txtEnableCostCentre.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.CostCentres)
+        txtEnableBankRecon.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.BankReconcilation)
+        txtEnablePostDateChque.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.PostDated)
+        txtEnableAccCurrBalance.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.AccountCurrentBalance)
+        txtEnableTillVchDate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.AccountCurrentBalanceTillDate)
         'Balance Sheet Updation
 
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 0 Then txtBSheetStkUpdate.TextBox1.Text = "Ask Me"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 1 Then txtBSheetStkUpdate.TextBox1.Text = "GP Ratio"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 2 Then txtBSheetStkUpdate.TextBox1.Text = "Manually"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 3 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Item Wise"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 4 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Parameter wise"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 5 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Batch Wise"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 6 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Serial No Wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 0 Then txtBSheetStkUpdate.TextBox1.Text = "Ask Me"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 1 Then txtBSheetStkUpdate.TextBox1.Text = "GP Ratio"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 2 Then txtBSheetStkUpdate.TextBox1.Text = "Manually"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 3 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Item Wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 4 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Parameter wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 5 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Batch Wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 6 Then txtBSheetStkUpdate.TextBox1.Text = "Stock Status-Serial No Wise"
 
         ' Only values 0 to 3 have matching items among the four added at the top. For 4 to 6 the
         ' list keeps its default selection while the text box shows the name.
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 0 Then txtBSheetStkUpdate.ListBox1.Text = "Ask Me"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 1 Then txtBSheetStkUpdate.ListBox1.Text = "GP Ratio"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 2 Then txtBSheetStkUpdate.ListBox1.Text = "Manually"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 3 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Item Wise"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 4 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Parameter wise"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 5 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Batch Wise"
-        If ConfAcctIxdatix.BalanceSheetStkUpdation = 6 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Serial No Wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 0 Then txtBSheetStkUpdate.ListBox1.Text = "Ask Me"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 1 Then txtBSheetStkUpdate.ListBox1.Text = "GP Ratio"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 2 Then txtBSheetStkUpdate.ListBox1.Text = "Manually"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 3 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Item Wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 4 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Parameter wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 5 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Batch Wise"
+        If GlobalConstant.ConfAcctVij.BalanceSheetStkUpdation = 6 Then txtBSheetStkUpdate.ListBox1.Text = "Stock Status-Serial No Wise"
 
 
 
-        txtEnableLedgerRec.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.LedgerReconciliation)
-        txtEnableChequePrint.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.ChequePrinting)
-        txtEnableSalesMan.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.SalesManBroker)
-        txtEnableBudgets.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.Budgets)
-        txtEnableCompActDepr.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.CompanyActDeprecition)
-        txtEnableMultiCurr.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.MultiCurrency)
+        txtEnableLedgerRec.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.LedgerReconciliation)
+        txtEnableChequePrint.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.ChequePrinting)
+        txtEnableSalesMan.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.SalesManBroker)
+        txtEnableBudgets.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.Budgets)
+        txtEnableCompActDepr.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.CompanyActDeprecition)
+        txtEnableMultiCurr.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.MultiCurrency)
 
         ' The multi-currency decimal, conversion factor and import-export code are kept in form
         ' fields rather than shown in a control here.
-        tmpCurrDecimal = ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
-        tmpCurrConversionFactor = ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyConversionFactor
+        tmpCurrDecimal = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
+        tmpCurrConversionFactor = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor
 
-        txtEnableAccDiscRate.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.AccWiseDiscRate)
+        txtEnableAccDiscRate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.AccWiseDiscRate)
 
-        tmpImpExpCode = ConfAcctIxdatix.udtAccountMultiCurConfigDet.ImpExportCode
+        tmpImpExpCode = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ImpExportCode
 
-        txtEnableAccCate.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.AccountAddCategory)
-        txtEnableAccImg.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.EnableAccImage)
-        txtAccImgFloder.TextBox1.Text = ConfAcctIxdatix.ImgAccFolder
-        txtEnableMultiContacts.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.EnableMultiContacts)
-        txtEnableTillVchDate.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.AccountCurrentBalanceTillDate)
-        txtEnableCrBalUnderCrGrp.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.CreditBalUnderCrGrp)
-        txtEnableDrBalUnderDrGrp.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.DebitBalUnderDrGrp)
+        txtEnableAccCate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.AccountAddCategory)
+        txtEnableAccImg.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.EnableAccImage)
+        txtAccImgFloder.TextBox1.Text = GlobalConstant.ConfAcctVij.ImgAccFolder
+        txtEnableMultiContacts.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.EnableMultiContacts)
+        txtEnableTillVchDate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.AccountCurrentBalanceTillDate)
+        txtEnableCrBalUnderCrGrp.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.CreditBalUnderCrGrp)
+        txtEnableDrBalUnderDrGrp.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.DebitBalUnderDrGrp)
         ' AccImageBasis indexes Name (0) and Alias (1). Any other value throws when assigned.
-        txtAccImageBasis.ListBox1.SelectedIndex = ConfAcctIxdatix.AccImageBasis
+        txtAccImageBasis.ListBox1.SelectedIndex = GlobalConstant.ConfAcctVij.AccImageBasis
         txtAccImageBasis.TextBox1.Text = txtAccImageBasis.ListBox1.Text
-        txtEnableSelnoviaSettNonAccVch.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.EnableSettlementNonAccVch)
-        txtEnableBirthAnniversary.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.MaintainBirthAnniversary)
+        txtEnableSelnoviaSettNonAccVch.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.EnableSettlementNonAccVch)
+        txtEnableBirthAnniversary.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.MaintainBirthAnniversary)
 
-        EnableAccAlias.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.EnableAutoAlias)
-        txtEnableFSSAINo.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.EnableFSSAILicNo)
-        txtCompanyFSSAINo.TextBox1.Text = ConfAcctIxdatix.CompanyFSSAILicNo
-        txtGPPercent.TextBox1.Text = KPCurrencyFormat(ConfAcctIxdatix.GPPercent, 2)
+        EnableAccAlias.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.EnableAutoAlias)
+        txtEnableFSSAINo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.EnableFSSAILicNo)
+        txtCompanyFSSAINo.TextBox1.Text = GlobalConstant.ConfAcctVij.CompanyFSSAILicNo
+        txtGPPercent.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfAcctVij.GPPercent, 2)
         ' These lines resize both price-list name arrays to 26 slots (0 to 25) and keep the
         ' existing names. A Nothing array becomes 26 empty slots, and any entries past index 25
         ' are dropped.
-        ReDim Preserve ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceLineName(0 To 25)
-        ReDim Preserve ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceLineName(0 To 25)
-        txtEnableAccPureInv.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AccountingPureInventoryVch)
-        txtEnableAddExpVchWise.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AllocateAdditionalExpensesVchWise)
-        txtEnableAllowPurRet.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AllowPurcRetInPurVch)
-        txtEnableAllowSRet.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AllowSaleRetInSalesVch)
-        txtEnablePendingMIRec.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.CarryPendingMI_RecToNextFY)
-        txtEnableSeparateBillQty.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.MaintainSeparateBillQty)
-        txtEnableDateWiseItmPricing.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableDateWiseItemPricing)
+        ReDim Preserve GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceLineName(0 To 25)
+        ReDim Preserve GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceLineName(0 To 25)
+        txtEnableAccPureInv.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch)
+        txtEnableAddExpVchWise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AllocateAdditionalExpensesVchWise)
+        txtEnableAllowPurRet.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch)
+        txtEnableAllowSRet.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch)
+        txtEnablePendingMIRec.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.CarryPendingMI_RecToNextFY)
+        txtEnableSeparateBillQty.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.MaintainSeparateBillQty)
+        txtEnableDateWiseItmPricing.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableDateWiseItemPricing)
 
-        txtEnableFreeQty.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableFreeQtyinVch)
-        txtEnableIndent.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableIndent)
-        txtEnableJobWork.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableJobWork)
-        txtEnableManufacture.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableManufactureFeatures)
-        txtEnableMultiGodown.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableMultiGodown)
-        txtEnableDiscount.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableItemWiseDiscount)
-        txtEnableMarkup.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableItemWiseMarkup)
-        txtShowNumberSale.TextBox1.Text = CType(ConfInventoryIxdatix.ShowLastSaleNumberLastVch, String)
-        txtShowNumberPurchase.TextBox1.Text = CType(ConfInventoryIxdatix.ShowLastPurchNumberLastVch, String)
-        txtEnablePartyWise.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePartywiseItems)
-        txtEnablePurPlanning.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePurchasePlanning)
-        txtEnableSalePurChallan.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableSalePurChallan)
-        txtEnableQuotation.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableSalePurcQuotation)
-        txtEnableSOProcess.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableSalePurOrder)
-        txtEnableShowLastTransSale.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.ShowLastTransactionDuringSale)
-        txtEnableMaintainDrugLic.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.MaintainDrugLicence)
-        txtEnableMRPWise.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.MRPWiseDetails)
-        txtEnableParameter.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.ParameterDetails)
-        txtEnableStkUpdDual.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.SeparateStkUpdationInDualVch)
-        txtEnableSepStkValuation.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.SeparateStkValuationMethodForItems)
-        txtEnableSerialNoWise.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.SerialNoWiseDetails)
-        txtEnableItmCurrBalVch.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry)
-        txtEnableShowLastTransPurchase.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.ShowLastTransactionDuringPurchase)
-        txtEnableSkipItmPriceMod.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.SkipItemDefaultPriceVchModification)
-        txtEnableMaintanMCWiseStock.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.MaintainMCWiseStockValuation)
+        txtEnableFreeQty.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch)
+        txtEnableIndent.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableIndent)
+        txtEnableJobWork.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableJobWork)
+        txtEnableManufacture.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableManufactureFeatures)
+        txtEnableMultiGodown.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableMultiGodown)
+        txtEnableDiscount.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount)
+        txtEnableMarkup.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup)
+        txtShowNumberSale.TextBox1.Text = CType(GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch, String)
+        txtShowNumberPurchase.TextBox1.Text = CType(GlobalConstant.ConfInventoryVij.ShowLastPurchNumberLastVch, String)
+        txtEnablePartyWise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePartywiseItems)
+        txtEnablePurPlanning.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePurchasePlanning)
+        txtEnableSalePurChallan.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableSalePurChallan)
+        txtEnableQuotation.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation)
+        txtEnableSOProcess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableSalePurOrder)
+        txtEnableShowLastTransSale.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale)
+        txtEnableMaintainDrugLic.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.MaintainDrugLicence)
+        txtEnableMRPWise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.MRPWiseDetails)
+        txtEnableParameter.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.ParameterDetails)
+        txtEnableStkUpdDual.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.SeparateStkUpdationInDualVch)
+        txtEnableSepStkValuation.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems)
+        txtEnableSerialNoWise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.SerialNoWiseDetails)
+        txtEnableItmCurrBalVch.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry)
+        txtEnableShowLastTransPurchase.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase)
+        txtEnableSkipItmPriceMod.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.SkipItemDefaultPriceVchModification)
+        txtEnableMaintanMCWiseStock.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.MaintainMCWiseStockValuation)
 
         ' StkValueMethod is used as an index into the six items added at the top, so their order
         ' is the stored meaning: 0 FIFO, 1 Last Purchase, 2 Last Sale, 3 Weighted Average, 4 Last
         ' Qty. In, 5 Self Evaluation. A value outside 0 to 5 throws ArgumentOutOfRangeException.
-        txtStkValue.ListBox1.SelectedIndex = ConfInventoryIxdatix.StkValueMethod
+        txtStkValue.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.StkValueMethod
         txtStkValue.TextBox1.Text = txtStkValue.ListBox1.Text
 
         ' TagSalePurAcc indexes the four items in order: 0 Sale/Purc Type, 1 Item, 2 Item Group, 3
         ' Material Centre.
-        txtSalePurTag.ListBox1.SelectedIndex = ConfInventoryIxdatix.TagSalePurAcc
+        txtSalePurTag.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.TagSalePurAcc
         txtSalePurTag.TextBox1.Text = txtSalePurTag.ListBox1.Text
 
 
         ' Unlike the index-driven lists, TagStkAccWith counts from 1: 1 is Item Group, 2 is
         ' Material Centre and 3 is Tax Category. Any other value keeps the default set at the top.
-        If 1 = ConfInventoryIxdatix.TagStkAccWith Then
+        If 1 = GlobalConstant.ConfInventoryVij.TagStkAccWith Then
             txtStkAccTag.TextBox1.Text = "Item Group"
             txtStkAccTag.ListBox1.Text = "Item Group"
 
-        ElseIf 2 = ConfInventoryIxdatix.TagStkAccWith Then
+        ElseIf 2 = GlobalConstant.ConfInventoryVij.TagStkAccWith Then
             txtStkAccTag.TextBox1.Text = "Material Centre"
             txtStkAccTag.ListBox1.Text = "Material Centre"
 
-        ElseIf 3 = ConfInventoryIxdatix.TagStkAccWith Then
+        ElseIf 3 = GlobalConstant.ConfInventoryVij.TagStkAccWith Then
             txtStkAccTag.TextBox1.Text = "Tax Category"
             txtStkAccTag.ListBox1.Text = "Tax Category"
         End If
 
-        txtEnableItemCat.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.ItemAddCategory)
-        txtEnableHideConFactor.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.HideConFactor)
-        txtEnableItmImg.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableItmImage)
-        txtEnableItmVchImg.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableItmVchImage)
-        txtItmImgFloder.TextBox1.Text = ConfInventoryIxdatix.ImgItmFolder
-        txtQtyDecimal.TextBox1.Text = CStr(ConfInventoryIxdatix.QtyDecimal)
-        txtItmWiseDiscDecimalPlace.TextBox1.Text = CStr(ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-        txtEnableAltUnit.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AltUnit)
-        txtAltQtyCon.TextBox1.Text = CStr(ConfInventoryIxdatix.AltQtyDecimal)
-        txtEnableSubUnit.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.SubUnit)
-        txtSubQtyDecimal.TextBox1.Text = CStr(ConfInventoryIxdatix.SubUnitDecimal)
+        txtEnableItemCat.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.ItemAddCategory)
+        txtEnableHideConFactor.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.HideConFactor)
+        txtEnableItmImg.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableItmImage)
+        txtEnableItmVchImg.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableItmVchImage)
+        txtItmImgFloder.TextBox1.Text = GlobalConstant.ConfInventoryVij.ImgItmFolder
+        txtQtyDecimal.TextBox1.Text = CStr(GlobalConstant.ConfInventoryVij.QtyDecimal)
+        txtItmWiseDiscDecimalPlace.TextBox1.Text = CStr(GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        txtEnableAltUnit.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AltUnit)
+        txtAltQtyCon.TextBox1.Text = CStr(GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        txtEnableSubUnit.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.SubUnit)
+        txtSubQtyDecimal.TextBox1.Text = CStr(GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ' ItemImageBasis indexes Name (0) and Alias (1), the same as the account image basis.
-        txtImageBasis.ListBox1.SelectedIndex = ConfInventoryIxdatix.ItemImageBasis
+        txtImageBasis.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.ItemImageBasis
         txtImageBasis.TextBox1.Text = txtImageBasis.ListBox1.Text
 
 
-        txtEnablePurchaseQuotation.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePurcQuotation)
-        txtEnablePOProcess.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePurcOrder)
-        txtEnablePurChallan.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePurcChallan)
-        txtEnableJobWorkOutSide.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableJobWorkOutSite)
-        txtEnableCalSaleFromPurchPrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.CalSaleFromPurcPrice)
+        txtEnablePurchaseQuotation.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePurcQuotation)
+        txtEnablePOProcess.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePurcOrder)
+        txtEnablePurChallan.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePurcChallan)
+        txtEnableJobWorkOutSide.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite)
+        txtEnableCalSaleFromPurchPrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice)
 
 
-        txtEnableStockJournalEntry.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableStockJournalEntryInSaleVch)
-        txtEnableItemWisePenDel.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableItemWisePendingRefReturnMaterial)
-        txtEnableItemWisePenMRN.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableItemWisePendingRefReceiptNote)
-        txtEnablePackingList.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePackingList)
-        txtEnableQtySystem.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableQtySystem)
-        txtEnableGatePassSystem.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableGatePassSystem)
-        txtEnableInternalChalanSystem.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableInternalChalanSystem)
-        txtEnableShowBalTillVchDate.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.ShowInvBalTillVchDate)
-        txtPriceDecimalPlace.TextBox1.Text = CStr(ConfInventoryIxdatix.ItemPriceDecimal)
-        txtItmWiseDiscDecimalPlace.TextBox1.Text = CStr(ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-        txtEnableBatchWise.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableBatch)
-        EnableItmAlias.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableAutoAlias)
-        txtEnableNotional.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableNotional)
-        txtEnableBundle.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableBundle)
-        txtEnableBin.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableBin)
-        txtEnableAllocateAddExpense.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AllocateAddExpenseCost)
-        txtEnableAddCostFactor.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AllocateCostFactors)
-        txtEnableSaleprice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.SalePriceMode_UpdatePrice)
-        txtEnablePurPrice.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.PurPriceMode_UpdatePrice)
+        txtEnableStockJournalEntry.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableStockJournalEntryInSaleVch)
+        txtEnableItemWisePenDel.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableItemWisePendingRefReturnMaterial)
+        txtEnableItemWisePenMRN.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableItemWisePendingRefReceiptNote)
+        txtEnablePackingList.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePackingList)
+        txtEnableQtySystem.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableQtySystem)
+        txtEnableGatePassSystem.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableGatePassSystem)
+        txtEnableInternalChalanSystem.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem)
+        txtEnableShowBalTillVchDate.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.ShowInvBalTillVchDate)
+        txtPriceDecimalPlace.TextBox1.Text = CStr(GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        txtItmWiseDiscDecimalPlace.TextBox1.Text = CStr(GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        txtEnableBatchWise.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableBatch)
+        EnableItmAlias.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableAutoAlias)
+        txtEnableNotional.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableNotional)
+        txtEnableBundle.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableBundle)
+        txtEnableBin.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableBin)
+        txtEnableAllocateAddExpense.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AllocateAddExpenseCost)
+        txtEnableAddCostFactor.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AllocateCostFactors)
+        txtEnableSaleprice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.SalePriceMode_UpdatePrice)
+        txtEnablePurPrice.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.PurPriceMode_UpdatePrice)
         ' The series is stored as a master code and shown by name.
-        txtStkJournalSeries.TextBox1.Text = C_MS.MasterCode2Name(ConfInventoryIxdatix.AutoStkJournalSeries)
-        TxtEnableCLP.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableCustLoyalityPoint)
+        txtStkJournalSeries.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfInventoryVij.AutoStkJournalSeries)
+        TxtEnableCLP.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableCustLoyalityPoint)
 
         ' The base-on list is rebuilt on every load because its items depend on the parameter
         ' settings. Clearing it first keeps entries from doubling.
@@ -560,22 +560,22 @@ Partial Public Class frmFeatureOption
             ' Each parameter count adds one "Item Alias + Param n" entry for every parameter, and
             ' one "Param 1 + Param n" entry for each n from 2 upward. A count outside 1 to 5 adds
             ' neither kind.
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
 
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 2")
 
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 3")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 2")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 3")
 
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 3")
@@ -584,7 +584,7 @@ Partial Public Class frmFeatureOption
                 txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 3")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 4")
 
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                 txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 3")
@@ -597,7 +597,7 @@ Partial Public Class frmFeatureOption
             End If
             ' Lot numbers are offered only when parameters are enabled, because this check sits
             ' inside that branch.
-            If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
                 txtBaseOn.ListBox1.Items.Add("LotNo")
             End If
         End If
@@ -607,272 +607,272 @@ Partial Public Class frmFeatureOption
         ' BasedOn 7 ("Vch No + Param 1 + Param 2") is item 4.
         txtBaseOn.ListBox1.Items.Add("Auto Random")
         txtBaseOn.ListBox1.Items.Add("Auto Continues")
-        txtItemTrackingNo.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo)
+        txtItemTrackingNo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo)
 
         ' When BasedOn names an entry that was not added above, for example 11 with no lot
         ' numbers, the list selection stays as it was while the text box below still shows the
         ' name.
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 0 Then txtBaseOn.ListBox1.Text = "Vch No"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 0 Then txtBaseOn.ListBox1.Text = "Vch No"
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 1 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 1 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias"
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 2 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 1"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 3 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 2"
-
-
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 4 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 3"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 5 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 4"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 6 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 5"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 2 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 1"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 3 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 2"
 
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 7 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 2"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 8 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 3"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 9 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 4"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 10 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 5"
-
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 11 Then txtBaseOn.ListBox1.Text = "LotNo"
-
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 12 Then txtBaseOn.ListBox1.Text = "Auto Random"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 13 Then txtBaseOn.ListBox1.Text = "Auto Continues"
-
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 0 Then txtBaseOn.TextBox1.Text = "Vch No"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 1 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 4 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 3"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 5 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 4"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 6 Then txtBaseOn.ListBox1.Text = "Vch No + Item Alias + Param 5"
 
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 2 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 1"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 3 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 2"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 7 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 2"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 8 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 3"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 9 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 4"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 10 Then txtBaseOn.ListBox1.Text = "Vch No + Param 1 + Param 5"
+
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 11 Then txtBaseOn.ListBox1.Text = "LotNo"
+
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 12 Then txtBaseOn.ListBox1.Text = "Auto Random"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 13 Then txtBaseOn.ListBox1.Text = "Auto Continues"
+
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 0 Then txtBaseOn.TextBox1.Text = "Vch No"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 1 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias"
 
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 4 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 3"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 5 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 4"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 6 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 5"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 2 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 1"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 3 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 2"
 
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 7 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 2"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 8 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 3"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 9 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 4"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 10 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 5"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 4 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 3"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 5 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 4"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 6 Then txtBaseOn.TextBox1.Text = "Vch No + Item Alias + Param 5"
 
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 11 Then txtBaseOn.TextBox1.Text = "LotNo"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 12 Then txtBaseOn.TextBox1.Text = "Auto Random"
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 13 Then txtBaseOn.TextBox1.Text = "Auto Continues"
-
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 0 Then txtSaleMultiPriceList.TextBox1.Text = "All"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 1 Then txtSaleMultiPriceList.TextBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 2 Then txtSaleMultiPriceList.TextBox1.Text = "Party-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 3 Then txtSaleMultiPriceList.TextBox1.Text = "Party Group-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 4 Then txtSaleMultiPriceList.TextBox1.Text = "Party Group-Item Group Wise"
-
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 5 Then txtSaleMultiPriceList.TextBox1.Text = "Party-Item Parameter Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 6 Then txtSaleMultiPriceList.TextBox1.Text = "Party Group-Item Parameter  Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 7 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 2"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 8 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 3"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 9 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 4"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 10 Then txtBaseOn.TextBox1.Text = "Vch No + Param 1 + Param 5"
 
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 0 Then txtSaleMultiPriceList.ListBox1.Text = "All"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 1 Then txtSaleMultiPriceList.ListBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 2 Then txtSaleMultiPriceList.ListBox1.Text = "Party-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 3 Then txtSaleMultiPriceList.ListBox1.Text = "Party Group-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 4 Then txtSaleMultiPriceList.ListBox1.Text = "Party Group-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 5 Then txtSaleMultiPriceList.ListBox1.Text = "Party-Item Parameter Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartySaleStructureID = 6 Then txtSaleMultiPriceList.ListBox1.Text = "Party Group-Item Parameter  Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 11 Then txtBaseOn.TextBox1.Text = "LotNo"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 12 Then txtBaseOn.TextBox1.Text = "Auto Random"
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 13 Then txtBaseOn.TextBox1.Text = "Auto Continues"
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 0 Then txtPurcMultiPriceList.TextBox1.Text = "All"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 1 Then txtPurcMultiPriceList.TextBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 2 Then txtPurcMultiPriceList.TextBox1.Text = "Party-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 3 Then txtPurcMultiPriceList.TextBox1.Text = "Party Group-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 4 Then txtPurcMultiPriceList.TextBox1.Text = "Party Group-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 5 Then txtPurcMultiPriceList.TextBox1.Text = "Party-Item Parameter Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 6 Then txtPurcMultiPriceList.TextBox1.Text = "Party Group-Item Parameter  Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 0 Then txtSaleMultiPriceList.TextBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 1 Then txtSaleMultiPriceList.TextBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 2 Then txtSaleMultiPriceList.TextBox1.Text = "Party-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 3 Then txtSaleMultiPriceList.TextBox1.Text = "Party Group-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 4 Then txtSaleMultiPriceList.TextBox1.Text = "Party Group-Item Group Wise"
+
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 5 Then txtSaleMultiPriceList.TextBox1.Text = "Party-Item Parameter Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 6 Then txtSaleMultiPriceList.TextBox1.Text = "Party Group-Item Parameter  Wise"
+
+
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 0 Then txtSaleMultiPriceList.ListBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 1 Then txtSaleMultiPriceList.ListBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 2 Then txtSaleMultiPriceList.ListBox1.Text = "Party-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 3 Then txtSaleMultiPriceList.ListBox1.Text = "Party Group-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 4 Then txtSaleMultiPriceList.ListBox1.Text = "Party Group-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 5 Then txtSaleMultiPriceList.ListBox1.Text = "Party-Item Parameter Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartySaleStructureID = 6 Then txtSaleMultiPriceList.ListBox1.Text = "Party Group-Item Parameter  Wise"
+
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 0 Then txtPurcMultiPriceList.TextBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 1 Then txtPurcMultiPriceList.TextBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 2 Then txtPurcMultiPriceList.TextBox1.Text = "Party-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 3 Then txtPurcMultiPriceList.TextBox1.Text = "Party Group-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 4 Then txtPurcMultiPriceList.TextBox1.Text = "Party Group-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 5 Then txtPurcMultiPriceList.TextBox1.Text = "Party-Item Parameter Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 6 Then txtPurcMultiPriceList.TextBox1.Text = "Party Group-Item Parameter  Wise"
 
         ' IDs 0 to 4 follow the order of the five purchase price list items added at the top. IDs
         ' 5 and 6 have no item, so only the text box shows them.
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 0 Then txtPurcMultiPriceList.ListBox1.Text = "All"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 1 Then txtPurcMultiPriceList.ListBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 2 Then txtPurcMultiPriceList.ListBox1.Text = "Party-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 3 Then txtPurcMultiPriceList.ListBox1.Text = "Party Group-Item Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 4 Then txtPurcMultiPriceList.ListBox1.Text = "Party Group-Item Group Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 5 Then txtPurcMultiPriceList.ListBox1.Text = "Party-Item Parameter Wise"
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PartyPurStructureID = 6 Then txtPurcMultiPriceList.ListBox1.Text = "Party Group-Item Parameter  Wise"
-        txtEnableSaleDiscStruc.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableSaleDiscountStructure)
-        txtEnablePurcDiscStruc.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePurchaseDiscountStructure)
-        txtEnableSaleMarkStruc.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableSaleMarkupStructure)
-        txtEnablePurcMarkStruc.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnablePurchaseMarkupStructure)
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 0 Then txtPurcMultiPriceList.ListBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 1 Then txtPurcMultiPriceList.ListBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 2 Then txtPurcMultiPriceList.ListBox1.Text = "Party-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 3 Then txtPurcMultiPriceList.ListBox1.Text = "Party Group-Item Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 4 Then txtPurcMultiPriceList.ListBox1.Text = "Party Group-Item Group Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 5 Then txtPurcMultiPriceList.ListBox1.Text = "Party-Item Parameter Wise"
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PartyPurStructureID = 6 Then txtPurcMultiPriceList.ListBox1.Text = "Party Group-Item Parameter  Wise"
+        txtEnableSaleDiscStruc.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableSaleDiscountStructure)
+        txtEnablePurcDiscStruc.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePurchaseDiscountStructure)
+        txtEnableSaleMarkStruc.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableSaleMarkupStructure)
+        txtEnablePurcMarkStruc.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnablePurchaseMarkupStructure)
         ' Discount and markup structure codes 0 to 4 follow the order of the five items added at
         ' the top. Any other value keeps "All".
-        If ConfInventoryIxdatix.SaleDiscountStructure = 0 Then txtSaleDiscStruc.TextBox1.Text = "All"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 1 Then txtSaleDiscStruc.TextBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 2 Then txtSaleDiscStruc.TextBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 3 Then txtSaleDiscStruc.TextBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 4 Then txtSaleDiscStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 0 Then txtSaleDiscStruc.ListBox1.Text = "All"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 1 Then txtSaleDiscStruc.ListBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 2 Then txtSaleDiscStruc.ListBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 3 Then txtSaleDiscStruc.ListBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.SaleDiscountStructure = 4 Then txtSaleDiscStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 0 Then txtSaleDiscStruc.TextBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 1 Then txtSaleDiscStruc.TextBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 2 Then txtSaleDiscStruc.TextBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 3 Then txtSaleDiscStruc.TextBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 4 Then txtSaleDiscStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 0 Then txtSaleDiscStruc.ListBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 1 Then txtSaleDiscStruc.ListBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 2 Then txtSaleDiscStruc.ListBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 3 Then txtSaleDiscStruc.ListBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleDiscountStructure = 4 Then txtSaleDiscStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
 
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 0 Then txtPurcDiscStruc.TextBox1.Text = "All"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 1 Then txtPurcDiscStruc.TextBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 2 Then txtPurcDiscStruc.TextBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 3 Then txtPurcDiscStruc.TextBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 4 Then txtPurcDiscStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 0 Then txtPurcDiscStruc.ListBox1.Text = "All"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 1 Then txtPurcDiscStruc.ListBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 2 Then txtPurcDiscStruc.ListBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 3 Then txtPurcDiscStruc.ListBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.PurchaseDiscountStructure = 4 Then txtPurcDiscStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 0 Then txtPurcDiscStruc.TextBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 1 Then txtPurcDiscStruc.TextBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 2 Then txtPurcDiscStruc.TextBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 3 Then txtPurcDiscStruc.TextBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 4 Then txtPurcDiscStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 0 Then txtPurcDiscStruc.ListBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 1 Then txtPurcDiscStruc.ListBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 2 Then txtPurcDiscStruc.ListBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 3 Then txtPurcDiscStruc.ListBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseDiscountStructure = 4 Then txtPurcDiscStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
 
-        If ConfInventoryIxdatix.SaleMarkupStructure = 0 Then txtSaleMarkStruc.TextBox1.Text = "All"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 1 Then txtSaleMarkStruc.TextBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 2 Then txtSaleMarkStruc.TextBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 3 Then txtSaleMarkStruc.TextBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 4 Then txtSaleMarkStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 0 Then txtSaleMarkStruc.TextBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 1 Then txtSaleMarkStruc.TextBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 2 Then txtSaleMarkStruc.TextBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 3 Then txtSaleMarkStruc.TextBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 4 Then txtSaleMarkStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
 
-        If ConfInventoryIxdatix.SaleMarkupStructure = 0 Then txtSaleMarkStruc.ListBox1.Text = "All"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 1 Then txtSaleMarkStruc.ListBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 2 Then txtSaleMarkStruc.ListBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 3 Then txtSaleMarkStruc.ListBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.SaleMarkupStructure = 4 Then txtSaleMarkStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 0 Then txtSaleMarkStruc.ListBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 1 Then txtSaleMarkStruc.ListBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 2 Then txtSaleMarkStruc.ListBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 3 Then txtSaleMarkStruc.ListBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.SaleMarkupStructure = 4 Then txtSaleMarkStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
 
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 0 Then txtPurcMarkStruc.TextBox1.Text = "All"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 1 Then txtPurcMarkStruc.TextBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 2 Then txtPurcMarkStruc.TextBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 3 Then txtPurcMarkStruc.TextBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 4 Then txtPurcMarkStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 0 Then txtPurcMarkStruc.TextBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 1 Then txtPurcMarkStruc.TextBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 2 Then txtPurcMarkStruc.TextBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 3 Then txtPurcMarkStruc.TextBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 4 Then txtPurcMarkStruc.TextBox1.Text = "Party Grp-Item Grp Wise"
 
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 0 Then txtPurcMarkStruc.ListBox1.Text = "All"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 1 Then txtPurcMarkStruc.ListBox1.Text = "Party-Item Wise"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 2 Then txtPurcMarkStruc.ListBox1.Text = "Party-Item Grp Wise"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 3 Then txtPurcMarkStruc.ListBox1.Text = "Party Grp-Item Wise"
-        If ConfInventoryIxdatix.PurchaseMarkupStructure = 4 Then txtPurcMarkStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 0 Then txtPurcMarkStruc.ListBox1.Text = "All"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 1 Then txtPurcMarkStruc.ListBox1.Text = "Party-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 2 Then txtPurcMarkStruc.ListBox1.Text = "Party-Item Grp Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 3 Then txtPurcMarkStruc.ListBox1.Text = "Party Grp-Item Wise"
+        If GlobalConstant.ConfInventoryVij.PurchaseMarkupStructure = 4 Then txtPurcMarkStruc.ListBox1.Text = "Party Grp-Item Grp Wise"
 
-        SaleModePriceDefMaster.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_DefItemMaster
-        SaleSamePricePartySameItem.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_SamePartySameItem
-        SaleAnyPricePartySameItem.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_AnyPartySameItem
-        SalePartyPriceItemWise.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise
-        SalePriceMultpleList.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList
+        SaleModePriceDefMaster.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_DefItemMaster
+        SaleSamePricePartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_SamePartySameItem
+        SaleAnyPricePartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_AnyPartySameItem
+        SalePartyPriceItemWise.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise
+        SalePriceMultpleList.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList
 
-        PurModePriceDefMaster.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_DefItemMaster
-        PurSamePricePartySameItem.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_SamePartySameItem
-        PurAnyPricePartySameItem.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_AnyPartySameItem
-        PurPartyPriceItemWise.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise
-        PurPriceMultpleList.Checked = ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList
+        PurModePriceDefMaster.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_DefItemMaster
+        PurSamePricePartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_SamePartySameItem
+        PurAnyPricePartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_AnyPartySameItem
+        PurPartyPriceItemWise.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise
+        PurPriceMultpleList.Checked = GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList
 
 
-        SaleModeMarkDefMaster.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_DefItemMaster
-        SaleSameMarkPartySameItem.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_SamePartySameItem
-        SaleAnyMarkPartySameItem.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_AnyPartySameItem
-        SalePartyMarkItemWise.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise
-        PurModeMarkDefMaster.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_DefItemMaster
-        PurSameMarkPartySameItem.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_SamePartySameItem
-        PurAnyMarkPartySameItem.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_AnyPartySameItem
-        PurPartyMarkItemWise.Checked = ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise
+        SaleModeMarkDefMaster.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_DefItemMaster
+        SaleSameMarkPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_SamePartySameItem
+        SaleAnyMarkPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_AnyPartySameItem
+        SalePartyMarkItemWise.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise
+        PurModeMarkDefMaster.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_DefItemMaster
+        PurSameMarkPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_SamePartySameItem
+        PurAnyMarkPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_AnyPartySameItem
+        PurPartyMarkItemWise.Checked = GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise
 
-        SaleModeDiscDefMaster.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_DefItemMaster
-        SaleSameDiscPartySameItem.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_SamePartySameItem
-        SaleAnyDiscPartySameItem.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_AnyPartySameItem
-        SalePartyDiscItemWise.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise
-        PurModeDiscDefMaster.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.PurDiscMode_DefItemMaster
-        PurSameDiscPartySameItem.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.PurDiscMode_SamePartySameItem
-        PurAnyDiscPartySameItem.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.PurDiscMode_AnyPartySameItem
-        PurPartyDiscItemWise.Checked = ConfInventoryIxdatix.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise
+        SaleModeDiscDefMaster.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_DefItemMaster
+        SaleSameDiscPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_SamePartySameItem
+        SaleAnyDiscPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_AnyPartySameItem
+        SalePartyDiscItemWise.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise
+        PurModeDiscDefMaster.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_DefItemMaster
+        PurSameDiscPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_SamePartySameItem
+        PurAnyDiscPartySameItem.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_AnyPartySameItem
+        PurPartyDiscItemWise.Checked = GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise
 
-        txtEnableProcessManagement.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableProcessManagement)
-        txtEnableWorkOrder.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableWorkOrder)
-        txtJobCardNo.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableJobCardNo)
-        txtEnableSchemes.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.EnableSchemes)
+        txtEnableProcessManagement.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableProcessManagement)
+        txtEnableWorkOrder.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableWorkOrder)
+        txtJobCardNo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableJobCardNo)
+        txtEnableSchemes.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.EnableSchemes)
         ' SchemesType 0 to 2 follows the item order. Any other value keeps "Single Voucher
         ' Schemes".
-        If ConfInventoryIxdatix.SchemesType = 0 Then txtSchemesType.TextBox1.Text = "Single Voucher Schemes"
-        If ConfInventoryIxdatix.SchemesType = 1 Then txtSchemesType.TextBox1.Text = "Target Based Schemes"
-        If ConfInventoryIxdatix.SchemesType = 2 Then txtSchemesType.TextBox1.Text = "Both Type of Schemes"
-        If ConfInventoryIxdatix.SchemesType = 0 Then txtSchemesType.ListBox1.Text = "Single Voucher Schemes"
-        If ConfInventoryIxdatix.SchemesType = 1 Then txtSchemesType.ListBox1.Text = "Target Based Schemes"
-        If ConfInventoryIxdatix.SchemesType = 2 Then txtSchemesType.ListBox1.Text = "Both Type of Schemes"
+        If GlobalConstant.ConfInventoryVij.SchemesType = 0 Then txtSchemesType.TextBox1.Text = "Single Voucher Schemes"
+        If GlobalConstant.ConfInventoryVij.SchemesType = 1 Then txtSchemesType.TextBox1.Text = "Target Based Schemes"
+        If GlobalConstant.ConfInventoryVij.SchemesType = 2 Then txtSchemesType.TextBox1.Text = "Both Type of Schemes"
+        If GlobalConstant.ConfInventoryVij.SchemesType = 0 Then txtSchemesType.ListBox1.Text = "Single Voucher Schemes"
+        If GlobalConstant.ConfInventoryVij.SchemesType = 1 Then txtSchemesType.ListBox1.Text = "Target Based Schemes"
+        If GlobalConstant.ConfInventoryVij.SchemesType = 2 Then txtSchemesType.ListBox1.Text = "Both Type of Schemes"
 
-        txtEnableRemarkModCancel.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.AskRemarkModCancel)
-        txtEnableMasterGrouping.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableMasterControlGrouping)
-        txtEnableSeriesGrouping.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableSeriesControlGrouping)
-        txtEnableMasterApproval.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableMasterApproval)
+        txtEnableRemarkModCancel.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.AskRemarkModCancel)
+        txtEnableMasterGrouping.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableMasterControlGrouping)
+        txtEnableSeriesGrouping.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableSeriesControlGrouping)
+        txtEnableMasterApproval.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableMasterApproval)
 
-        txtEnableVchApproval.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableVoucherApproval)
-        txtEnableAccVchImg.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableVchImages)
+        txtEnableVchApproval.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableVoucherApproval)
+        txtEnableAccVchImg.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableVchImages)
         ' Both general lists are set by index, so the saved values must be 0 to 2 or the
         ' assignment throws.
-        KpListIntelligentSearch.ListBox1.SelectedIndex = ConfGeneralIxdatix.MaintainIntelligentSearchMasterList
+        KpListIntelligentSearch.ListBox1.SelectedIndex = GlobalConstant.ConfGeneralVij.MaintainIntelligentSearchMasterList
         KpListIntelligentSearch.TextBox1.Text = KpListIntelligentSearch.ListBox1.Text
 
-        KpListExportedFile.ListBox1.SelectedIndex = ConfGeneralIxdatix.MaintainDeleteExportFileOnCloseCompany
+        KpListExportedFile.ListBox1.SelectedIndex = GlobalConstant.ConfGeneralVij.MaintainDeleteExportFileOnCloseCompany
         KpListExportedFile.TextBox1.Text = KpListExportedFile.ListBox1.Text
 
-        txtEnableDataAuditTrial.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableDataCheckList)
-        txtUserDetailVchMast.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableUserDetailVchMaster)
-        txtEnableBindDataHDD.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableBindDataWithHDD)
-        txtEnableVchAudit.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableVchAudit)
-        txtEnableShowVchAudit.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableAuditDetail)
-        txtEnableThoughtDay.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableThoughtOfDay)
-        txtEnableUserImageSign.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableImageAndSignWithUser)
-        txtEnableTrackingNo.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableTrackingInVch)
-        txtEnableMastEndofList.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableEndListMasterList)
-        txtEnableChangeVchCaption.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnableChangeVchtypeCaption)
-        txtEnablePrintSaleDupCopy.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.EnablePrintDuplicateCopyReprint)
-        txtEnableNotesVchMast.TextBox1.Text = MasterTrueFalse2YesNo(ConfGeneralIxdatix.MaintainNotes)
+        txtEnableDataAuditTrial.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableDataCheckList)
+        txtUserDetailVchMast.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster)
+        txtEnableBindDataHDD.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableBindDataWithHDD)
+        txtEnableVchAudit.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableVchAudit)
+        txtEnableShowVchAudit.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableAuditDetail)
+        txtEnableThoughtDay.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableThoughtOfDay)
+        txtEnableUserImageSign.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableImageAndSignWithUser)
+        txtEnableTrackingNo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableTrackingInVch)
+        txtEnableMastEndofList.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableEndListMasterList)
+        txtEnableChangeVchCaption.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnableChangeVchtypeCaption)
+        txtEnablePrintSaleDupCopy.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.EnablePrintDuplicateCopyReprint)
+        txtEnableNotesVchMast.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfGeneralVij.MaintainNotes)
 
         ' Any format other than DateFormat_DDMMYYYY is shown as MM/DD/YYYY.
-        If ConfDefaultInfoIxdatix.DateFormat = DateFormat_DDMMYYYY Then
+        If GlobalConstant.ConfDefaultInfoVij.DateFormat = DateFormat_DDMMYYYY Then
             txtDateFormat.TextBox1.Text = "DD/MM/YYYY"
         Else
             txtDateFormat.TextBox1.Text = "MM/DD/YYYY"
         End If
 
         ' A separator other than the three constants keeps the "-" default.
-        If ConfDefaultInfoIxdatix.DateSeparator = DateSeparator_Minus Then
+        If GlobalConstant.ConfDefaultInfoVij.DateSeparator = DateSeparator_Minus Then
             txtDateSeparator.TextBox1.Text = "-"
-        ElseIf ConfDefaultInfoIxdatix.DateSeparator = DateSeparator_Slash Then
+        ElseIf GlobalConstant.ConfDefaultInfoVij.DateSeparator = DateSeparator_Slash Then
             txtDateSeparator.TextBox1.Text = "/"
-        ElseIf ConfDefaultInfoIxdatix.DateSeparator = DateSeparator_Point Then
+        ElseIf GlobalConstant.ConfDefaultInfoVij.DateSeparator = DateSeparator_Point Then
             txtDateSeparator.TextBox1.Text = "."
         End If
 
-        txtSymbol.TextBox1.Text = ConfDefaultInfoIxdatix.CurrencySymbol
-        txtCurrency.TextBox1.Text = ConfDefaultInfoIxdatix.CurrencyString
-        txtSubCurrency.TextBox1.Text = ConfDefaultInfoIxdatix.CurrencySubString
-        txtFontcur.TextBox1.Text = ConfDefaultInfoIxdatix.CurrencyFont
-        txtCurChar.TextBox1.Text = ConfDefaultInfoIxdatix.CurrencyChar
+        txtSymbol.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CurrencySymbol
+        txtCurrency.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CurrencyString
+        txtSubCurrency.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CurrencySubString
+        txtFontcur.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CurrencyFont
+        txtCurChar.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CurrencyChar
 
 
         ' Any other format value keeps the first format set at the top.
-        If ConfDefaultInfoIxdatix.FormatCurrency = CurrencyFormat_99_99 Then
+        If GlobalConstant.ConfDefaultInfoVij.FormatCurrency = CurrencyFormat_99_99 Then
             txtCurrFormat.TextBox1.Text = "99,99,99,99,99,99,999.99"
             txtCurrFormat.ListBox1.Text = "99,99,99,99,99,99,999.99"
-        ElseIf ConfDefaultInfoIxdatix.FormatCurrency = CurrencyFormat_999_999 Then
+        ElseIf GlobalConstant.ConfDefaultInfoVij.FormatCurrency = CurrencyFormat_999_999 Then
             txtCurrFormat.TextBox1.Text = "999,999,999,999,999.99"
             txtCurrFormat.ListBox1.Text = "999,999,999,999,999.99"
         End If
-        txtSkipCurrencySeprator.TextBox1.Text = MasterTrueFalse2YesNo(ConfDefaultInfoIxdatix.SkipCurrency)
-        txtCurrDecPlace.TextBox1.Text = CStr(ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        txtSkipCurrencySeprator.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfDefaultInfoVij.SkipCurrency)
+        txtCurrDecPlace.TextBox1.Text = CStr(GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ' Anything other than TimeFormat_12Hours is shown as 24 Hours.
-        If ConfDefaultInfoIxdatix.TimeFormat = TimeFormat_12Hours Then
+        If GlobalConstant.ConfDefaultInfoVij.TimeFormat = TimeFormat_12Hours Then
             txtTimeFormat.TextBox1.Text = "12 Hours"
         Else
             txtTimeFormat.TextBox1.Text = "24 Hours"
         End If
         ' Country and state are stored as master codes and shown by name. The country check at the
         ' end of this method compares that name.
-        txtCountry.TextBox1.Text = C_MS.MasterCode2Name(ConfDefaultInfoIxdatix.Country)
-        txtState.TextBox1.Text = C_MS.MasterCode2Name(ConfDefaultInfoIxdatix.State)
-        txtCompanyLogo.TextBox1.Text = ConfDefaultInfoIxdatix.CompanyLogo
-        txtCompanyBGLogo.TextBox1.Text = ConfDefaultInfoIxdatix.CompanyBGLogo
-        txtEnableCompLogo.TextBox1.Text = MasterTrueFalse2YesNo(ConfDefaultInfoIxdatix.EnableCompLogo)
-        txtEnableBGLogo.TextBox1.Text = MasterTrueFalse2YesNo(ConfDefaultInfoIxdatix.EnableCompBGLogo)
+        txtCountry.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfDefaultInfoVij.Country)
+        txtState.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfDefaultInfoVij.State)
+        txtCompanyLogo.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CompanyLogo
+        txtCompanyBGLogo.TextBox1.Text = GlobalConstant.ConfDefaultInfoVij.CompanyBGLogo
+        txtEnableCompLogo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfDefaultInfoVij.EnableCompLogo)
+        txtEnableBGLogo.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfDefaultInfoVij.EnableCompBGLogo)
 
         ' IRD_Normal indexes Normal (0) and IRD (1).
-        txtIRDNorm.ListBox1.SelectedIndex = ConfDefaultInfoIxdatix.IRD_Normal
+        txtIRDNorm.ListBox1.SelectedIndex = GlobalConstant.ConfDefaultInfoVij.IRD_Normal
         txtIRDNorm.TextBox1.Text = txtIRDNorm.ListBox1.Text
 
         ' In IRD mode the audit trail, user detail and remark-on-modify/cancel options are locked.
         ' In any other mode the selector and its label are hidden, so this screen offers no way to
         ' switch to IRD.
-        If ConfDefaultInfoIxdatix.IRD_Normal = 1 Then
+        If GlobalConstant.ConfDefaultInfoVij.IRD_Normal = 1 Then
             txtEnableDataAuditTrial.TextLocked = TextLocked.LockTrue
             txtUserDetailVchMast.TextLocked = TextLocked.LockTrue
             txtEnableRemarkModCancel.TextLocked = TextLocked.LockTrue
@@ -881,8 +881,8 @@ Partial Public Class frmFeatureOption
             Label197.Visible = False
         End If
 
-        txtEnableAllPurToItem.TextBox1.Text = MasterTrueFalse2YesNo(ConfInventoryIxdatix.AllocateExpensesPurToItem)
-        txtItemSizeSelect.ListBox1.SelectedIndex = ConfInventoryIxdatix.PickItemSizeInformation
+        txtEnableAllPurToItem.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.AllocateExpensesPurToItem)
+        txtItemSizeSelect.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.PickItemSizeInformation
         txtItemSizeSelect.TextBox1.Text = txtItemSizeSelect.ListBox1.Text
         ' An empty path shows the placeholder. Any load failure, such as a missing file or a file
         ' that is not an image, also shows the placeholder, so a bad saved path never stops the

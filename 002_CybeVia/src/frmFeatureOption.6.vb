@@ -194,22 +194,22 @@ Partial Public Class frmFeatureOption
                 ' Param k" entries. For example, 3 parameters give 2 + 3 + 2 = 7 entries, plus
                 ' LotNo when lot numbers are kept. A count outside 1 to 5 adds no parameter
                 ' entries.
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 2")
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 3")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 2")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 3")
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 3")
@@ -217,7 +217,7 @@ Partial Public Class frmFeatureOption
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 2")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 3")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 4")
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 1")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 2")
                     txtBaseOn.ListBox1.Items.Add("Vch No + Item Alias + Param 3")
@@ -229,7 +229,7 @@ Partial Public Class frmFeatureOption
                     txtBaseOn.ListBox1.Items.Add("Vch No + Param 1 + Param 5")
                 End If
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
                     txtBaseOn.ListBox1.Items.Add("LotNo")
                 End If
             End If
@@ -439,7 +439,7 @@ TakeAction:
             udtConfInventory = MasterStuctures.LoadConfigInventry(1)
             ' PickItemSizeInformation is used directly as a list index, so the list order must
             ' match the stored value. An index past the end of the list throws.
-            txtItemSizeSelect.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.PickItemSizeInformation
+            txtItemSizeSelect.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.PickItemSizeInformation
             txtItemSizeSelect.TextBox1.Text = txtItemSizeSelect.ListBox1.Text
             ' Focus goes back to the field so the user must choose again before moving on.
             txtItemSizeSelect.Focus()

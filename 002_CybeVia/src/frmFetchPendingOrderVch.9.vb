@@ -90,10 +90,10 @@ Partial Public Class frmFetchPendingOrderVch
         ' Branches are tried in order and the first match wins. Every branch except Else calls
         ' LoadJobWorkOutVch(0), so the tests only decide between job-work and purchase-order
         ' loading.
-        If NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And (temprectype = 20 And tempvchtype = 11) Then
+        If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And (temprectype = 20 And tempvchtype = 11) Then
             LoadJobWorkOutVch(0)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.EnableJobWork = True And (temprectype = 4 And tempvchtype = 4) Then
+        ElseIf GlobalConstant.ConfInventoryVij.EnableJobWork = True And (temprectype = 4 And tempvchtype = 4) Then
 
             LoadJobWorkOutVch(0)
 
@@ -103,15 +103,15 @@ Partial Public Class frmFetchPendingOrderVch
         ElseIf (temprectype = 29 And tempvchtype = 39) Then
             LoadJobWorkOutVch(0)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 29 And tempvchtype = 4) Or (temprectype = 12 And tempvchtype = 11) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 29 And tempvchtype = 4) Or (temprectype = 12 And tempvchtype = 11) Then
 
             LoadJobWorkOutVch(0)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 28 And tempvchtype = 11) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True And (temprectype = 28 And tempvchtype = 11) Then
 
             LoadJobWorkOutVch(0)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True And NewGlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePendingOrderItemWise = True And (temprectype = 29 And tempvchtype = 4) Or (temprectype = 12 And tempvchtype = 11) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePendingOrderItemWise = True And (temprectype = 29 And tempvchtype = 4) Or (temprectype = 12 And tempvchtype = 11) Then
 
             LoadJobWorkOutVch(0)
 
@@ -337,10 +337,10 @@ Partial Public Class frmFetchPendingOrderVch
             ' from MastList.Columns follow this order.
             MastList.Columns.Clear()
             MastList.Refresh()
-            If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo And Not tempvchtype = 42 Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And Not tempvchtype = 42 Then
                 txtPreFilter1.ListBox1.Items.Add("Open Job Card No")
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
                 MastList.Columns.Add("Tracking ID", 120, System.Windows.Forms.HorizontalAlignment.Left)
             End If
             ' The match is case-sensitive, so only the exact text "ALL" adds the Process column.
@@ -349,17 +349,17 @@ Partial Public Class frmFetchPendingOrderVch
             End If
             MastList.Columns.Add("Ref No", 80, System.Windows.Forms.HorizontalAlignment.Left)
             MastList.Columns.Add("Item Name", 150, System.Windows.Forms.HorizontalAlignment.Left)
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                     MastList.Columns.Add("Para1", hsize1, System.Windows.Forms.HorizontalAlignment.Right)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                     MastList.Columns.Add("Para1", hsize1, System.Windows.Forms.HorizontalAlignment.Right)
                     MastList.Columns.Add("Para2", hsize2, System.Windows.Forms.HorizontalAlignment.Right)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                     MastList.Columns.Add("Para1", hsize1, System.Windows.Forms.HorizontalAlignment.Right)
                     MastList.Columns.Add("Para2", hsize2, System.Windows.Forms.HorizontalAlignment.Right)
                     MastList.Columns.Add("Para3", hsize3, System.Windows.Forms.HorizontalAlignment.Right)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                     MastList.Columns.Add("Para1", hsize1, System.Windows.Forms.HorizontalAlignment.Right)
                     MastList.Columns.Add("Para2", hsize2, System.Windows.Forms.HorizontalAlignment.Right)
                     MastList.Columns.Add("Para3", hsize3, System.Windows.Forms.HorizontalAlignment.Right)
@@ -374,10 +374,10 @@ Partial Public Class frmFetchPendingOrderVch
             End If
             MastList.Columns.Add("Pen. Qty.", 100, System.Windows.Forms.HorizontalAlignment.Right)
             MastList.Columns.Add("Due Date", 110, System.Windows.Forms.HorizontalAlignment.Left)
-            If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = True Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationParty = True Then
                 ' Party Name is shown when either list setting is 0 or 1. Otherwise the column is
                 ' Saleman.
-                If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Or GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
                     MastList.Columns.Add("Party Name", 150, System.Windows.Forms.HorizontalAlignment.Left)
                 Else
                     MastList.Columns.Add("Saleman", 150, System.Windows.Forms.HorizontalAlignment.Left)

@@ -176,14 +176,14 @@ Public Class frmGSTInfo
             Else
                 ListItems(0) = rsRst.Fields("cgstper").Value & " + " & rsRst.Fields("sgstper").Value & "%"
             End If
-            ListItems(1) = KPCurrencyFormat(rsRst.Fields("TA").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(1) = KPCurrencyFormat(rsRst.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ' Totals use the raw field values, not the formatted text.
             Throw_Total_Footer(1) = Val(Throw_Total_Footer(1)) + rsRst.Fields("TA").Value
-            ListItems(2) = KPCurrencyFormat(rsRst.Fields("IG").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(2) = KPCurrencyFormat(rsRst.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(2) = Val(Throw_Total_Footer(2)) + rsRst.Fields("IG").Value
-            ListItems(3) = KPCurrencyFormat(rsRst.Fields("CG").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(3) = KPCurrencyFormat(rsRst.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(3) = Val(Throw_Total_Footer(3)) + rsRst.Fields("CG").Value
-            ListItems(4) = KPCurrencyFormat(rsRst.Fields("SG").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(4) = KPCurrencyFormat(rsRst.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(4) = Val(Throw_Total_Footer(4)) + rsRst.Fields("SG").Value
 
             ItmGrp = New ListViewItem(ListItems)
@@ -237,13 +237,13 @@ Public Class frmGSTInfo
                 ' Non-interstate rows show only cgstper as the VAT rate.
                 ListItems(0) = rsRst.Fields("cgstper").Value & "%"
             End If
-            ListItems(1) = KPCurrencyFormat(rsRst.Fields("TA").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(1) = KPCurrencyFormat(rsRst.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(1) = Val(Throw_Total_Footer(1)) + rsRst.Fields("TA").Value
-            ListItems(2) = KPCurrencyFormat(rsRst.Fields("IG").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(2) = KPCurrencyFormat(rsRst.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(2) = Val(Throw_Total_Footer(2)) + rsRst.Fields("IG").Value
-            ListItems(3) = KPCurrencyFormat(rsRst.Fields("CG").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(3) = KPCurrencyFormat(rsRst.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(3) = Val(Throw_Total_Footer(3)) + rsRst.Fields("CG").Value
-            ListItems(4) = KPCurrencyFormat(rsRst.Fields("SG").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            ListItems(4) = KPCurrencyFormat(rsRst.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Throw_Total_Footer(4) = Val(Throw_Total_Footer(4)) + rsRst.Fields("SG").Value
 
             ItmGrp = New ListViewItem(ListItems)

@@ -110,7 +110,7 @@ Partial Public Class frmGatePassInOut
                 ' The number is built from the date currently in txtDate and the just-emptied
                 ' number field, before this routine resets the dates.
                 VchSeriesDetails = GlobalConstant.C_MS.GetVchNumber(SelectVchSeriesCode, txtDate.TextDateBefore.ToString("dd.MM.yyyy"), _
-                                                                   txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+                                                                   txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
 
 
                 txtVchNo.TextBox1.Text = VchSeriesDetails.VchNo
@@ -132,14 +132,14 @@ Partial Public Class frmGatePassInOut
         ' Setting 0 puts the series' last voucher date in both date fields. Any other value puts
         ' today in the voucher date, while the document date still takes the last voucher date.
         If VchSer.VchDateSetting = 0 Then
-            txtDate.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
-            txtDocDate.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+            txtDate.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
+            txtDocDate.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
 
         Else
             ' Rebuilding from year, month and day drops the time of day, so 14:30 on any day
             ' becomes midnight of that day.
             txtDate.TextDateBefore = New Date(CInt(Now.ToString("yyyy")), CInt(Now.ToString("MM")), CInt(Now.ToString("dd")))
-            txtDocDate.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+            txtDocDate.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
         End If
     End Sub
 

@@ -36,10 +36,10 @@ Partial Public Class frmGatePassInOut
         ' The image folders used for attachments further down come from this series configuration.
         VchSer = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Me.tmpSeriescode, "")
         txtDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtDate.TextLoadDateFormat = CType(NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, TextELoadDateFormat)
+        txtDate.TextLoadDateFormat = CType(GlobalConstant.ConfDefaultInfoVij.DateFormat, TextELoadDateFormat)
         KpBackScreen1.lblTitleSeries.Visible = True
         txtDocDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtDocDate.TextLoadDateFormat = CType(NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, TextELoadDateFormat)
+        txtDocDate.TextLoadDateFormat = CType(GlobalConstant.ConfDefaultInfoVij.DateFormat, TextELoadDateFormat)
 
         txtMode.ListBox1.Items.Clear()
         ' Type 28 is Gate Pass IN and 29 is Gate Pass Out, matching the titles set below.
@@ -47,7 +47,7 @@ Partial Public Class frmGatePassInOut
             txtMode.ListBox1.Items.Add("Direct")
             ' "Against Order" is offered only when purchase orders are enabled in the inventory
             ' configuration.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then txtMode.ListBox1.Items.Add("Against Order")
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then txtMode.ListBox1.Items.Add("Against Order")
             txtMode.TextBox1.Text = "Direct"
         ElseIf Me.InventryVchtype = 29 Then
             txtMode.ListBox1.Items.Add("Direct")

@@ -81,8 +81,8 @@ Partial Public Class frmGatePassInOut
                         ' The picture file is "<party name>.jpg" in the account image folder. Any
                         ' load failure falls back to NoImage. Image.FromFile keeps the file open
                         ' while the image is in use.
-                        AccImage.Image = Image.FromFile(ConfAcctIxdatix.ImgAccFolder & "\" & txtParty.TextBox1.Text & ".jpg")
-                        AccImage.ImageLocation = ConfAcctIxdatix.ImgAccFolder & "\" & txtParty.TextBox1.Text & ".jpg"
+                        AccImage.Image = Image.FromFile(GlobalConstant.ConfAcctVij.ImgAccFolder & "\" & txtParty.TextBox1.Text & ".jpg")
+                        AccImage.ImageLocation = GlobalConstant.ConfAcctVij.ImgAccFolder & "\" & txtParty.TextBox1.Text & ".jpg"
                     Catch ex As Exception
                         AccImage.Image = My.Resources.NoImage
                     End Try
@@ -406,6 +406,49 @@ Partial Public Class frmGatePassInOut
 
     Private Sub KpGridW1_Load(sender As Object, e As EventArgs) Handles KpGridW1.Load
 
+    End Sub
+
+    ''' <summary>
+    ''' Saves what Load and ModGatePass read back: the tran1 header through SaveInvVoucher plus its
+    ''' StkUpdateDated, one tran2 line (t1 text, v1 qty, v4 unit, v11 amount) per filled grid row,
+    ''' and the VchGatePassRef row with the party document and narrations. The F2 path disables
+    ''' Save before calling here, so every exit enables it again.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        If Len(Trim(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value)) = 0 Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Invalid Item Description S.No 1"
+            frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose()
+            cmdSave.Enabled = True
+            Exit Sub
+        End If
+        vchData.VchCode = ModVchCode
+        vchData.SeriesCode = tmpSeriescode
+        vchData.VchDate = txtDate.TextDateBefore
+        vchData.VchDualDate = txtDocDate.TextDateBefore
+        vchData.Vchno = txtVchNo.TextBox1.Text.PadLeft(20, " ")
+        vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
+        vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
+        vchData.MatIssRecType = Array.IndexOf(New String() {"Direct", "Against Order", "Sales", "Delivery Note", "Purchase Return"}, txtMode.TextBox1.Text)
+        vchData.Narr1 = txtNarration1.TextBox1.Text
+        vchData.Narr2 = txtNarration2.TextBox1.Text
+        vchData.T1 = txtDocNo.TextBox1.Text
+        Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
+        GlobalConstant.KP_Query("Update Tran1 set StkUpdateDated = ? where vchcode = ?", 1, vchData.VchDualDate, VchCode)
+        GlobalConstant.KP_Query("Delete from Tran2 where vchcode = ?", 1, VchCode)
+        For i As Integer = 0 To KpGridW1.Grid.RowCount - 1
+            If Len(Trim(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)) = 0 Then Exit For
+            GlobalConstant.KP_Query("Insert into Tran2 (vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,t1,v1,v4,v11) values (?,?,?,?,?,?,?,?,?,?,?)", 1, VchCode, 1, i + 1, InventryVchtype, tmpSeriescode, vchData.VchDate, vchData.Vchno,
+                                    KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value, Val(Replace(KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value & "", ",", "")),
+                                    C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value & "", 8, 0), Val(Replace(KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value & "", ",", "")))
+        Next
+        GlobalConstant.KP_Query("Delete from VchGatePassRef where vchcode = ?", 1, VchCode)
+        GlobalConstant.KP_Query("Insert into VchGatePassRef (vchcode,ItemSrno,refcode,adjrectype,Dated,ItemDesc,Narration1,Narration2,PartyCode,PartyDocDate,PartyDocNo,vchno) values (?,?,?,?,?,?,?,?,?,?,?,?)", 1,
+                                VchCode, 1, tmpAdjRefcode, vchData.RectypeAdjustID, vchData.VchDate, txtDec.TextBox1.Text, vchData.Narr1, vchData.Narr2, vchData.Party, vchData.VchDualDate, vchData.T1, vchData.Vchno)
+        cmdSave.Enabled = True
+        If ModVchCode > 0 Then Me.Close() Else NewBlankVchSetting()
     End Sub
 
 End Class

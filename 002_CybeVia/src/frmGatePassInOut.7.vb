@@ -161,7 +161,7 @@ Partial Public Class frmGatePassInOut
         ' YesNoClick is 1 only when the user answered Yes. The file is named after the party text,
         ' so a later save for the same party overwrites it.
         If (YesNoClick) = 1 Then
-          AccImage.Image.Save(ConfAcctIxdatix.ImgAccFolder & "\" & txtParty.TextBox1.Text & ".jpg")
+          AccImage.Image.Save(GlobalConstant.ConfAcctVij.ImgAccFolder & "\" & txtParty.TextBox1.Text & ".jpg")
         Else
 
         End If
@@ -207,6 +207,16 @@ Partial Public Class frmGatePassInOut
     frmImageView.tmpImagePath = VchImage3.ImageLocation
     frmImageView.ShowDialog(Me)
     frmImageView.Dispose()
+  End Sub
+
+  ''' <summary>
+  ''' A picture picked by right-click is kept in the series' image folder as "vch no.jpg", where
+  ''' ModGatePass looks for it. A picture already loaded from there is not written again.
+  ''' </summary>
+  Private Sub VchImage1_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles VchImage1.LoadCompleted, VchImage2.LoadCompleted, VchImage3.LoadCompleted
+    Dim Pic As PictureBox = CType(sender, PictureBox)
+    Dim Target As String = IIf(Pic Is VchImage1, VchSer.udtConfigImageInfo.Image1, IIf(Pic Is VchImage2, VchSer.udtConfigImageInfo.Image2, VchSer.udtConfigImageInfo.Image3)) & "\" & txtVchNo.TextBox1.Text & ".jpg"
+    If e.Error Is Nothing And Pic.ImageLocation <> Target Then Pic.Image.Save(Target)
   End Sub
 
   Private Sub VchImage1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles VchImage1.MouseClick

@@ -148,6 +148,10 @@ Partial Public Class frmImportExcelAccount
     Private Sub CmdQuit_Click(sender As Object, e As EventArgs) Handles CmdQuit.Click
         Me.Close()
     End Sub
+    Private Sub frmImportExcelAccount_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        ' KeyPreview is on, so Esc leaves the screen from any field, as Quit does.
+        If e.KeyCode = Keys.Escape Then CmdQuit_Click(sender, e)
+    End Sub
     Private Sub KpListFFF_Text_Change(sender As Object, e As EventArgs) Handles KpListFFF.Text_Change
         Dim row As DataGridViewRow
         For Each row In KpGridW1.Grid.Rows

@@ -15,14 +15,14 @@ Partial Public Class frmImportExcelAccount
             theMasterDetails.ParentGrp = C_MS.MasterName2Code(AccountGrp, 1, GrpCode)
         End If
         Dim CNTCode As Long = 0
-        theMasterDetails.V2 = C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoVij.Country, 55, CNTCode)
+        theMasterDetails.V2 = C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoIxdatix.Country, 55, CNTCode)
         ' The company country code is repeated into V15, V20 and V23, so all these fields start
         ' equal.
         theMasterDetails.V15 = theMasterDetails.V2
         theMasterDetails.V20 = theMasterDetails.V2
         theMasterDetails.V23 = theMasterDetails.V2
         Dim StCode As Long = 0
-        theMasterDetails.V10 = C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoVij.State, 56, StCode)
+        theMasterDetails.V10 = C_MS.MasterName2Code(NewGlobalConstant.CompanyInfoIxdatix.State, 56, StCode)
         ' The company state code is repeated the same way.
         theMasterDetails.V14 = theMasterDetails.V10
         theMasterDetails.V19 = theMasterDetails.V10
@@ -49,7 +49,7 @@ Partial Public Class frmImportExcelAccount
         theMasterDetails.V63 = 3
         theMasterDetails.V65 = 3
         ' Text date in dd-MM-yyyy form. T91 and T93 reuse it, while T92 stays blank.
-        theMasterDetails.T90 = Format(NewGlobalConstant.CompanyInfoVij.FYBegin, "dd-MM-yyyy").ToString
+        theMasterDetails.T90 = Format(NewGlobalConstant.CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy").ToString
         theMasterDetails.T91 = theMasterDetails.T90
         theMasterDetails.T92 = ""
         theMasterDetails.T93 = theMasterDetails.T90

@@ -71,7 +71,7 @@ Partial Public Class frmImportVchFromExcel
 
         If txtMode.TextBox1.Text = "Received for Job Work" And txtType2.TextBox1.Text = "Direct" And InventryVchtype = 4 Then
 
-            If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
                 Dim i As Integer = 0, j As Integer
                 Dim SqlStr As String
                 Dim Rs As ADODB.Recordset
@@ -113,7 +113,7 @@ Partial Public Class frmImportVchFromExcel
     Private Sub txtDateNepali_Load(sender As Object, e As System.EventArgs) Handles txtDateNepali.Load
     End Sub
     Private Sub txtDateNepali_Text_GotFocus(sender As Object, e As System.EventArgs) Handles txtDateNepali.Text_GotFocus
-        txtDateNepali.TextLoadDateFormat = ConfDefaultInfoIxdatix.DateFormat
+        txtDateNepali.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles TabControl1.SelectedIndexChanged

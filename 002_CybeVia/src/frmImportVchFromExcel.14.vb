@@ -130,9 +130,9 @@ Partial Public Class frmImportVchFromExcel
 
                 ' Each quantity is rounded to its own configured decimal count. A stored v1 of 2.5
                 ' becomes -2.5, shown to QtyDecimal places.
-                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).MainQty = KPCurrencyFormat(RS1.Fields("v1").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).AltQty = KPCurrencyFormat(RS1.Fields("v2").Value * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).SubQty = KPCurrencyFormat(RS1.Fields("v3").Value * -1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).MainQty = KPCurrencyFormat(RS1.Fields("v1").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).AltQty = KPCurrencyFormat(RS1.Fields("v2").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).SubQty = KPCurrencyFormat(RS1.Fields("v3").Value * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Amount = KPCurrencyFormat(RS1.Fields("v4").Value * -1, 2)
                 vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Discount = KPCurrencyFormat(RS1.Fields("v5").Value * -1, 2)
                 vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).NetAmt = KPCurrencyFormat(RS1.Fields("v6").Value * -1, 2)
@@ -140,9 +140,9 @@ Partial Public Class frmImportVchFromExcel
                 ' list is filled in place.
                 GetParameterDetails(GridRowIndex, vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I), vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Bin)
                 GetJobIdDetails(GridRowIndex, vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I))
-                If NewGlobalConstant.ConfInventoryVij.EnableBundle And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                 End If
-                If NewGlobalConstant.ConfInventoryVij.EnableBundle And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                 End If
             ElseIf InventryVchtype = VchType.OpeningStock Or InventryVchtype = VchType.PurchaseOrder Or _
                 InventryVchtype = VchType.OrderCancellationOut Or InventryVchtype = VchType.SaleReturn Or _
@@ -159,17 +159,17 @@ Partial Public Class frmImportVchFromExcel
                     vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).TargetBin = vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Bin
                 End If
                 ' Inward voucher types keep the stored sign.
-                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).MainQty = KPCurrencyFormat(RS1.Fields("v1").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).AltQty = KPCurrencyFormat(RS1.Fields("v2").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).SubQty = KPCurrencyFormat(RS1.Fields("v3").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).MainQty = KPCurrencyFormat(RS1.Fields("v1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).AltQty = KPCurrencyFormat(RS1.Fields("v2").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).SubQty = KPCurrencyFormat(RS1.Fields("v3").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Amount = KPCurrencyFormat(RS1.Fields("v4").Value, 2)
                 vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Discount = KPCurrencyFormat(RS1.Fields("v5").Value, 2)
                 vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).NetAmt = KPCurrencyFormat(RS1.Fields("v6").Value, 2)
                 GetParameterDetails(GridRowIndex, vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I), vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I).Bin)
                 GetJobIdDetails(GridRowIndex, vchData.GridInfo(GridRowIndex).udtVchItemMCBinRef(I))
-                If NewGlobalConstant.ConfInventoryVij.EnableBundle And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                 End If
-                If NewGlobalConstant.ConfInventoryVij.EnableBundle And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                 End If
             End If
             I = I + 1

@@ -276,7 +276,7 @@ Partial Public Class frmImportVchFromExcel
 
             ' When alternate units are off, their labels stay visible but disabled, and only the
             ' inputs are hidden.
-            If NewGlobalConstant.ConfInventoryIxdatix.AltUnit Then
+            If GlobalConstant.ConfInventoryVij.AltUnit Then
                 lblAltUnit.Enabled = True
                 lblAltCF.Enabled = True
                 lblAltCT.Enabled = True
@@ -296,7 +296,7 @@ Partial Public Class frmImportVchFromExcel
 
             ' Unlike the alternate unit block, the sub unit label is hidden here rather than
             ' disabled.
-            If NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then
+            If GlobalConstant.ConfInventoryVij.SubUnit Then
 
                 lblSubUnit.Visible = True
                 lblSubCF.Enabled = True
@@ -431,6 +431,11 @@ Partial Public Class frmImportVchFromExcel
         Else
             Exit Sub
         End If
+    End Sub
+
+    Private Sub frmImportVchFromExcel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ' KeyPreview is on, so Esc goes through Quit (and its prompt) from any field.
+        If e.KeyCode = Keys.Escape Then CmdQuit_Click(sender, e)
     End Sub
 
     ''' <summary>

@@ -129,7 +129,7 @@ Partial Public Class frmImportVchFromExcel
             NewList.Add(New Galaxy("MfgDate", "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#"))
             NewList.Add(New Galaxy("NepaliDate", KP_StringValue(GlobalConstant.SetDateString_2_NepaliDateString(Format(vchData.VchDate, "dd-MMM-yyyy")))))
             ' A fiscal year beginning in year Y is stored as "Y-Y+1".
-            NewList.Add(New Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoVij.FYBegin) & "-" & (Year(CompanyInfoVij.FYBegin) + 1))))
+            NewList.Add(New Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & (Year(CompanyInfoIxdatix.FYBegin) + 1))))
 
             tmpSql = ""
             tmpSql = tmpSql & "UPDATE VchItemRef set "

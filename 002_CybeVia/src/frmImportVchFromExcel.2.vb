@@ -918,7 +918,7 @@ Partial Public Class frmImportVchFromExcel
 
         ' This block only turns the alternate-unit controls on. When AltUnit is false nothing here
         ' hides or disables them, so they keep whatever state the designer gave them.
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then
             lblAltUnit.Enabled = True
             lblAltCF.Enabled = True
             lblAltCT.Enabled = True
@@ -929,7 +929,7 @@ Partial Public Class frmImportVchFromExcel
 
         ' Like the alternate-unit block, this only switches controls on. When SubUnit is false
         ' they stay in their designer state.
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then
             lblSubUnit.Visible = True
             lblSubCF.Enabled = True
             lblSubCT.Enabled = True

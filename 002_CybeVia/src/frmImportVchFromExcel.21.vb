@@ -20,7 +20,7 @@ Partial Public Class frmImportVchFromExcel
         ' Month and day are padded to two digits, so month 4 becomes "04". The financial year
         ' reads as the begin year, a dash, then that year plus 1, because + is evaluated before &.
         vchData.NepaliDate = txtDateNepali.NepaliYear & "-" & txtDateNepali.NepaliMonth.ToString.PadLeft(2, "0") & "-" & txtDateNepali.NepaliDay.ToString.PadLeft(2, "0")
-        vchData.NepaliFY = Year(CompanyInfoVij.FYBegin) & "-" & Year(CompanyInfoVij.FYBegin) + 1
+        vchData.NepaliFY = Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1
         If Len(Trim(txtVchNo.TextBox1.Text)) = 0 Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo

@@ -231,7 +231,7 @@ Partial Public Class frmImportVchFromExcel
                 ' The list then reads RGP, NRGP, Sales Challan, Purchase Return Challan, Challan
                 ' Reversal. The default text is Purchase Return Challan and the label reads
                 ' Purchase Type.
-                If NewGlobalConstant.ConfInventoryVij.EnableSalePurChallan Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan Then
                     txtMode.Visible = True
                     txtSaleType.Visible = True
                     lblSalePurType.Visible = True
@@ -241,12 +241,12 @@ Partial Public Class frmImportVchFromExcel
                     lblSalePurType.Text = "Sale Type"
                     txtSaleType.ListLoadType = ListLoadType.Sale_Type
                 End If
-                If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan Then
                     txtMode.Visible = True
                     txtSaleType.Visible = True
                     lblSalePurType.Visible = True
                     lblType2.Visible = True
-                    If NewGlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
+                    If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                         txtMode.ListBox1.Items.Add("Purchase Return Challan")
                     End If
                     txtMode.ListBox1.Items.Add("Challan Reversal")
@@ -255,14 +255,14 @@ Partial Public Class frmImportVchFromExcel
                     lblSalePurType.Text = "Purchase Type"
                     txtSaleType.ListLoadType = ListLoadType.Purc_Type
                 End If
-                If VchType.MaterialReceiveFromParty = InventryVchtype And NewGlobalConstant.ConfInventoryVij.EnableJobWorkOutSite Then
+                If VchType.MaterialReceiveFromParty = InventryVchtype And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite Then
                     txtMode.ListBox1.Items.Add("Issued for Job Work")
                 End If
-                If VchType.MaterialReceiveFromParty = InventryVchtype And NewGlobalConstant.ConfInventoryVij.EnableJobWork Then
+                If VchType.MaterialReceiveFromParty = InventryVchtype And GlobalConstant.ConfInventoryVij.EnableJobWork Then
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
 
-                If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 

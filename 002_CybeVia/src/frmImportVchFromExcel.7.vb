@@ -303,9 +303,9 @@ Partial Public Class frmImportVchFromExcel
             ' on the region.
             vchData.GridInfo(rInd).AccPostName = C_MS.MasterName2Code(Itm.SalesAccountName, 2)
         ElseIf STypes.Region = 1 Then
-            vchData.GridInfo(rInd).AccPostName = C_MS.MasterName2Code(C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, vchData.GridInfo(rInd).IGSTPer, 0, 0, InventryVchtype), 2)
+            vchData.GridInfo(rInd).AccPostName = C_MS.MasterName2Code(C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, vchData.GridInfo(rInd).IGSTPer, 0, 0, InventryVchtype), 2)
         Else
-            vchData.GridInfo(rInd).AccPostName = C_MS.MasterName2Code(C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, vchData.GridInfo(rInd).CGSTPer, vchData.GridInfo(rInd).SGSTPer, InventryVchtype), 2)
+            vchData.GridInfo(rInd).AccPostName = C_MS.MasterName2Code(C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, vchData.GridInfo(rInd).CGSTPer, vchData.GridInfo(rInd).SGSTPer, InventryVchtype), 2)
         End If
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''
         If ListPriceMU_Field <> "" Then vchData.GridInfo(rInd).ListPriceAllUnit = CType(wshTest.Range(ListPriceMU_Field & srcRInd).Value, Double)

@@ -39,7 +39,7 @@ Partial Public Class frmInventryVch
         ' Indent vouchers (type 31) can hide their value columns. The widths of the hidden columns
         ' are added to the neighbouring columns so the visible grid keeps its total width. For
         ' example, Qty 100 plus NetAmt 120 gives a Qty width of 220.
-        If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue = True And InventryVchtype = 31 Then
+        If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue = True And InventryVchtype = 31 Then
             KpGridW1.Grid.Columns(GrdTag_ItmName).Width = KpGridW1.Grid.Columns(GrdTag_ItmName).Width
             KpGridW1.Grid.Columns(GrdTag_Qty).Width = KpGridW1.Grid.Columns(GrdTag_Qty).Width + KpGridW1.Grid.Columns(GrdTag_NetAmt).Width
             KpGridW1.Grid.Columns(GrdTag_Unit).Width = KpGridW1.Grid.Columns(GrdTag_Unit).Width + KpGridW1.Grid.Columns(GrdTag_NetPriceAllUnit).Width

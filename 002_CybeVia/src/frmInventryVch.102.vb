@@ -54,11 +54,11 @@ Partial Public Class frmInventryVch
                 Dim newThread As Task = New Task(AddressOf iw) : newThread.RunSynchronously()
                 Application.DoEvents()
 
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(Rs3.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(Rs3.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(Rs3.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Rs3.Fields("aqty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Rs3.Fields("sqty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(Rs3.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Rs3.Fields("aqty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Rs3.Fields("sqty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 If Not IsDBNull(Rs.Fields("P1").Value) Then KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Para1).Value = C_MS.MasterParameterCode2Name(Rs.Fields("P1").Value)
                 If Not IsDBNull(Rs.Fields("P2").Value) Then KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Para2).Value = C_MS.MasterParameterCode2Name(Rs.Fields("P2").Value)
@@ -184,7 +184,7 @@ Partial Public Class frmInventryVch
 
                     rowdata.Add(New Galaxy("Amount", 0))
                     rowdata.Add(New Galaxy("AutoBCN", 0))
-                    If Not IsDBNull(rs1.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
+                    If Not IsDBNull(rs1.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
                         If Len(rs1.Fields("TrackingID").Value) > 0 Then
                             rowdata.Add(New Galaxy("LotNo", KP_StringValue(rs1.Fields("TrackingID").Value)))
                         End If
@@ -238,7 +238,7 @@ Partial Public Class frmInventryVch
                     rowdata.Add(New Galaxy("Para5", KP_StringValue((rs1.Fields("Para5").Value))))
                     rowdata.Add(New Galaxy("NepaliDate", KP_StringValue(SetDateString_2_NepaliDateString(vchData.VchDate))))
                     rowdata.Add(New Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1)))
-                    If Not IsDBNull(rs1.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
+                    If Not IsDBNull(rs1.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
                         If Len(rs1.Fields("TrackingID").Value) > 0 Then
                             rowdata.Add(New Galaxy("BCN", KP_StringValue(rs1.Fields("TrackingID").Value)))
                         End If
@@ -286,9 +286,5 @@ Partial Public Class frmInventryVch
 
     End Sub
 
-    Private Shared Function SqlLiteralText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("'", "''")
-    End Function
 
 End Class

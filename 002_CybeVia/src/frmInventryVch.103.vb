@@ -295,7 +295,7 @@ Partial Public Class frmInventryVch
                 emailPayloadData.Add(New NewGlobalConstant.Galaxy("Para5", NewGlobalConstant.KP_StringValue(CStr(TmpRsP.Fields("Para5").Value))))
 
                 emailPayloadData.Add(New NewGlobalConstant.Galaxy("NepaliDate", NewGlobalConstant.KP_StringValue(SetDateString_2_NepaliDateString(vchData.VchDate))))
-                emailPayloadData.Add(New NewGlobalConstant.Galaxy("NepaliFY", NewGlobalConstant.KP_StringValue(CStr(Year(CompanyInfoVij.FYBegin)) & "-" & CStr(Year(CompanyInfoVij.FYBegin) + 1))))
+                emailPayloadData.Add(New NewGlobalConstant.Galaxy("NepaliFY", NewGlobalConstant.KP_StringValue(CStr(Year(CompanyInfoIxdatix.FYBegin)) & "-" & CStr(Year(CompanyInfoIxdatix.FYBegin) + 1))))
 
 
                 Qry1 = ""
@@ -341,7 +341,4 @@ Partial Public Class frmInventryVch
 
     End Sub
 
-    Private Shared Function SqlLiteralText(ByVal value As Object) As String
-        Return Replace(Convert.ToString(value), "'", "''")
-    End Function
 End Class

@@ -21,7 +21,7 @@ Partial Public Class frmInventryVch
         Dim tmpQry As String
 
         Dim tmpSrno As Integer, ColCount As Integer
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             AdjDetailRs = C_EQ.RunSqlQueryReturn("select trackid,ItemCode,ProcessCode,JobId from TrackFinishGoods where   refcode in ( " + PendingRefCode + ") and method = 1  group by trackid,ItemCode,ProcessCode,JobId")
         Else
             AdjDetailRs = C_EQ.RunSqlQueryReturn("select '' as trackid,ItemCode,ProcessCode,JobId from TrackFinishGoods where   refcode in ( " + PendingRefCode + ") and method = 1  group by ItemCode,ProcessCode,JobId")
@@ -51,10 +51,10 @@ Partial Public Class frmInventryVch
                 Dim t1 As New Task(AddressOf ListItemDoubleClick)
                 t1.RunSynchronously()
                 Application.DoEvents()
-                .Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("mqty").Value), ConfInventoryIxdatix.QtyDecimal)
-                .Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("mqty").Value), ConfInventoryIxdatix.QtyDecimal)
-                .Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("aqty").Value), ConfInventoryIxdatix.AltQtyDecimal)
-                .Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("sqty").Value), ConfInventoryIxdatix.SubUnitDecimal)
+                .Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("mqty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                .Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("mqty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                .Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("aqty").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                .Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("sqty").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 GridCellEditCalculate(GrdTag_SubQty)
             End With
             While AdjTrackRs.EOF = False
@@ -168,7 +168,7 @@ Partial Public Class frmInventryVch
                     RsVchParam.Add(New Galaxy("Discount", 0))
                     RsVchParam.Add(New Galaxy("Markup", 0))
                     RsVchParam.Add(New Galaxy("Amount", 0))
-                    If Not IsDBNull(RsVchAdjParam.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
+                    If Not IsDBNull(RsVchAdjParam.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
                         If Len(RsVchAdjParam.Fields("TrackingID").Value) > 0 Then
                             RsVchParam.Add(New Galaxy("BCN", KP_StringValue(CStr(RsVchAdjParam.Fields("TrackingID").Value))))
                         End If
@@ -176,7 +176,7 @@ Partial Public Class frmInventryVch
                         RsVchParam.Add(New Galaxy("BCN", KP_StringValue("")))
                     End If
                     RsVchParam.Add(New Galaxy("AutoBCN", 0))
-                    If Not IsDBNull(RsVchAdjParam.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
+                    If Not IsDBNull(RsVchAdjParam.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
                         If Len(RsVchAdjParam.Fields("TrackingID").Value) > 0 Then
                             RsVchParam.Add(New Galaxy("LotNo", KP_StringValue(CStr(RsVchAdjParam.Fields("TrackingID").Value))))
                         End If

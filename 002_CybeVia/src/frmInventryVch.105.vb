@@ -33,10 +33,10 @@ Partial Public Class frmInventryVch
             Application.DoEvents()
 
 
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpMRs2.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpMRs2.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpMRs2.Fields("aqty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpMRs2.Fields("sqty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpMRs2.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpMRs2.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpMRs2.Fields("aqty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpMRs2.Fields("sqty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Para1).Value = C_MS.MasterParameterCode2Name(tmpmRs.Fields("Par1").Value)
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Para2).Value = C_MS.MasterParameterCode2Name(tmpmRs.Fields("Par2").Value)

@@ -139,9 +139,9 @@ Partial Public Class frmInventryVch
 
             ' The new sale price goes only into the list-price column whose unit matches the row's
             ' chosen unit, rounded to ItemPriceDecimal places.
-            If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' Quantities and amounts are recalculated before discount and markup, and the
             ' account-post setting is refreshed last, after all of them.
             GridCellEditCalculate(0, rw, True)
@@ -186,9 +186,9 @@ Partial Public Class frmInventryVch
         ItemCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, Item, 0)
         masterInfo = NewMasterService.LoadItemInfo_Vch(ItemCode, KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
-        If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-        If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-        If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         GridCellEditCalculate(0, rw, True)
         GridEditCalculate(0, rw, True)
         UpdateRowSetting(rw, 0, 0)

@@ -117,11 +117,11 @@ Partial Public Class frmInventryVch
             ' In vouchers of type 9 and type 2, a leading '-' is accepted only when the matching
             ' Allow...RetIn... flag is on. Every other voucher type never accepts '-' in these
             ' columns. Unlike the first two numeric blocks, 'm' (code 109) is not rejected here.
-            If InventryVchtype = 9 And NewGlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
+            If InventryVchtype = 9 And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
                 If Asc(e.KeyChar) = 45 Then Exit Sub
             End If
 
-            If InventryVchtype = 2 And NewGlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
+            If InventryVchtype = 2 And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
                 If Asc(e.KeyChar) = 45 Then Exit Sub
             End If
 
@@ -215,7 +215,7 @@ Partial Public Class frmInventryVch
             Exit Sub
         End If
 
-        If (NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = True Or Itm_Srno.ParameterDet = True) And (InventryVchtype = 26 Or InventryVchtype = 12 Or InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 _
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = True Or Itm_Srno.ParameterDet = True) And (InventryVchtype = 26 Or InventryVchtype = 12 Or InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 _
             ) And (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para5) Then
             ' Grid row indexes and vchData.GridInfo indexes refer to the same voucher line.
             Dim MNCGrpCode As Long = C_MS.MasterCode2ParGrpCode(vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode)
@@ -290,7 +290,7 @@ Partial Public Class frmInventryVch
         ' (p1,'') or Para2 not in (p2,'') ... )". Example: a row with Para1 Red and Para2 XL, the
         ' rest empty, excludes a Red/XL record. A Red/L record still passes. An empty value in a
         ' record matches the '' entry, so it counts as equal.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = False And Itm_Srno.ParameterDet = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 10) And (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BCN Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para5) Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = False And Itm_Srno.ParameterDet = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 10) And (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BCN Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para5) Then
 
             ' When BCN is hidden, the parameter-only picker is used. Otherwise the BCN-aware
             ' picker below is used.
@@ -394,7 +394,7 @@ Partial Public Class frmInventryVch
 
                 ' The row number is passed 1-based, and only the first bin reference of the line
                 ' is used.
-                Call LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, tmpFndCmd, tmpPara2All, tmpPara3All, tmpPara4All, tmpPara5All, vchData.VchDate, False, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
+                Call LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, tmpFndCmd, tmpPara2All, tmpPara3All, tmpPara4All, tmpPara5All, vchData.VchDate, False, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                 txtParaAdjust.Text = ""
                 txtParaAdjust.SelectionStart = 1
@@ -506,7 +506,7 @@ Partial Public Class frmInventryVch
                     Next
                     tmpFndCmd = "(" & " " & tmpFndCmd & " " & ")"
 
-                    Call LoadAdjustParameter_BCN(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, tmpFndCmd, tmpPara2All, tmpPara3All, tmpPara4All, tmpPara5All, vchData.VchDate, False, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1, 9, 0, ParaTag_Search, ParaTag_BCN, ParaTag_Par1, ParaTag_Par2, ParaTag_Par3, ParaTag_Par4, ParaTag_Par5, ParaTag_MRP)
+                    Call LoadAdjustParameter_BCN(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, tmpFndCmd, tmpPara2All, tmpPara3All, tmpPara4All, tmpPara5All, vchData.VchDate, False, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1, 9, 0, ParaTag_Search, ParaTag_BCN, ParaTag_Par1, ParaTag_Par2, ParaTag_Par3, ParaTag_Par4, ParaTag_Par5, ParaTag_MRP)
 
                     txtParaAdjust.Text = ""
                     txtParaAdjust.SelectionStart = 1

@@ -19,15 +19,15 @@ Partial Public Class frmInventryVch
 
         ' Columns not listed keep whatever decimal length was last set.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAllUnit Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemMRP Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAU Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceSU Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         End If
 
 
@@ -45,18 +45,18 @@ Partial Public Class frmInventryVch
         ' main-unit list price is set. If the unit matches none, no list price changes but the row
         ' is still recalculated.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
 
         Update_GridValues(KpGridW1.Grid.CurrentRow.Index, GrdTag_Qty, False, True, True, False)
 
         ' This runs after Update_GridValues, so the typed text replaces whatever the recalculation
         ' left in this cell.
-        KpGridW1.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridW1.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ' Lets pending messages, such as repaints of the updated cells, run before returning. Grid
         ' events can re-enter here.

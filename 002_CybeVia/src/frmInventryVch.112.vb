@@ -137,7 +137,7 @@ Partial Public Class frmInventryVch
 
             recbillsun(J, 0)
 
-        ElseIf CompanyInfoVij.NepaliCompany And STypes.Region = 0 And STypes.TaxType = 0 Then
+        ElseIf CompanyInfoIxdatix.NepaliCompany And STypes.Region = 0 And STypes.TaxType = 0 Then
             'multireg- staete
             GSTTaxRS = C_EQ.RunTmpSqlQueryReturn("SELECT Max(Srno) as M, (select top 1  Srno from BsunInfo as B where  B.FormID = '" & FormID & "' and ( B.Nature = " & BSNature_IGST & " or B.Nature = " & BSNature_CGST & " or B.Nature = " & BSNature_SGST & " or B.Nature = " & BSNature_VAT & " ) order by Srno ) as TSrno FROM BSunInfo where  FormID = '" & FormID & "' ")
             ' Unlike the region 1 branch, TSrno here is the first row with a tax nature whatever

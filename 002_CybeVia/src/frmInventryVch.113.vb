@@ -81,13 +81,13 @@ Partial Public Class frmInventryVch
             ' stored rows both start here.
             CurrSrno = MaxSr
 
-            If ConfGSTIxdatix.EnableCess = True And STypes.Cess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1165)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
                 MaxSr = MaxSr + 1
             End If
-            If ConfGSTIxdatix.EnableAddCess = True And STypes.AdCess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
@@ -181,13 +181,13 @@ Partial Public Class frmInventryVch
 
             CurrSrno = MaxSr
 
-            If ConfGSTIxdatix.EnableCess = True And STypes.Cess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1165)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
                 MaxSr = MaxSr + 1
             End If
-            If ConfGSTIxdatix.EnableAddCess = True And STypes.AdCess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
@@ -280,13 +280,13 @@ Partial Public Class frmInventryVch
             'cursrno stores the srno of the first entry of grid for sundry if one srno less then deleted only
             CurrSrno = MaxSr
 
-            If ConfGSTIxdatix.EnableCess = True And STypes.Cess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1165)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
                 MaxSr = MaxSr + 1
             End If
-            If ConfGSTIxdatix.EnableAddCess = True And STypes.AdCess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
@@ -392,7 +392,7 @@ Partial Public Class frmInventryVch
                 End If
                 tmpBSrs.MoveNext()
             End While
-            If ConfGSTIxdatix.EnableCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True Then
                 ' One cess line is written per distinct Surcharge above 0. No ORDER BY is given,
                 ' so their order follows the database.
                 tmpgstTR = C_EQ.RunTmpSqlQueryReturn("select Surcharge from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & ModVchCode & "  group by Surcharge ")
@@ -406,7 +406,7 @@ Partial Public Class frmInventryVch
                     tmpgstTR.MoveNext()
                 End While
             End If
-            If ConfGSTIxdatix.EnableAddCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True Then
                 ' One line is written per distinct ACessRate above 0, with no set order.
                 RsBsunInfo = C_EQ.RunTmpSqlQueryReturn("select ACessRate from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & ModVchCode & "  group by ACessRate ")
                 While Not RsBsunInfo.EOF
@@ -526,7 +526,7 @@ Partial Public Class frmInventryVch
                 End If
                 tmpBSrs.MoveNext()
             End While
-            If ConfGSTIxdatix.EnableCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True Then
                 tmpgstTR = C_EQ.RunTmpSqlQueryReturn("select Surcharge from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & ModVchCode & "  group by Surcharge ")
                 While Not tmpgstTR.EOF
                     If tmpgstTR.Fields("Surcharge").Value > 0 Then
@@ -538,7 +538,7 @@ Partial Public Class frmInventryVch
                     tmpgstTR.MoveNext()
                 End While
             End If
-            If ConfGSTIxdatix.EnableAddCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True Then
                 RsBsunInfo = C_EQ.RunTmpSqlQueryReturn("select ACessRate from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & ModVchCode & "  group by ACessRate ")
                 While Not RsBsunInfo.EOF
                     If RsBsunInfo.Fields("ACessRate").Value > 0 Then
@@ -637,7 +637,7 @@ Partial Public Class frmInventryVch
             ' For example, with a limit of 5,000,000, a voucher of 200,000 and a NetSaleBalance of
             ' -4,900,000, the total is 5,100,000. Here reaching the limit is enough (<=), while
             ' type 2 must exceed it (<).
-            If (ConfWarningIxdatix.txtTCSWarninglimit <= CDbl(lblAmt.Text) + AC.NetSaleBalance * (-1)) And ConfTDSTCSIxdatix.EnableTCS Then
+            If (GlobalConstant.ConfWarningVij.txtTCSWarninglimit <= CDbl(lblAmt.Text) + AC.NetSaleBalance * (-1)) And GlobalConstant.ConfTDSTCSVij.EnableTCS Then
 
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
@@ -645,7 +645,7 @@ Partial Public Class frmInventryVch
         ElseIf InventryVchtype = 2 Then
             ' For type 2 the balance is added with its own sign, and the total must exceed the
             ' limit.
-            If (ConfWarningIxdatix.txtTCSWarninglimit < CDbl(lblAmt.Text) + AC.NetSaleBalance) And ConfTDSTCSIxdatix.EnableTCS Then
+            If (GlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AC.NetSaleBalance) And GlobalConstant.ConfTDSTCSVij.EnableTCS Then
 
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
@@ -654,14 +654,14 @@ Partial Public Class frmInventryVch
         ' Types 40, 41, 5 and 31 appear in both lists, but the first list wins. They therefore use
         ' the negated balance and never reach the second test.
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Then
-            If (ConfWarningIxdatix.txtTCSWarninglimit < CDbl(lblAmt.Text) + AC.NetSaleBalance * (-1)) And ConfTDSTCSIxdatix.EnableTDS Then
+            If (GlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AC.NetSaleBalance * (-1)) And GlobalConstant.ConfTDSTCSVij.EnableTDS Then
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
             End If
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10 Then
             ' This uses the same limit field as the TCS tests but is gated by EnableTDS. It writes
             ' into the same row i.
-            If (ConfWarningIxdatix.txtTCSWarninglimit < CDbl(lblAmt.Text) + AC.NetSaleBalance) And ConfTDSTCSIxdatix.EnableTDS Then
+            If (GlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AC.NetSaleBalance) And GlobalConstant.ConfTDSTCSVij.EnableTDS Then
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
             End If

@@ -165,7 +165,7 @@ Partial Public Class frmInventryVch
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1162)
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(rsGST.Fields("CGSTPer").Value, 2)
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSPerRs).Value = "%"
-                    KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_ItmName).Value, EnumMasterType.Billsundry, 0))
                     ' When the sundry adjusts the item amount, the row posts to the sale type's
                     ' goods account instead of the sundry's own head.
@@ -176,7 +176,7 @@ Partial Public Class frmInventryVch
                     End If
                     If udtBS.BSFedAs = 3 Then
                         If KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = Nothing Then
-                            KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                     End If
 SGSTRow:
@@ -184,7 +184,7 @@ SGSTRow:
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1163)
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(rsGST.Fields("SGSTPer").Value, 2)
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSPerRs).Value = "%"
-                    KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_ItmName).Value, EnumMasterType.Billsundry, 0))
                     If Not udtBS.SaleAdjustInAmt Then
                         KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAccountPost).Value = udtBS.SaleAccHeadPost
@@ -193,7 +193,7 @@ SGSTRow:
                     End If
                     If udtBS.BSFedAs = 3 Then
                         If KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = Nothing Then
-                            KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                     End If
                 Else
@@ -202,7 +202,7 @@ SGSTRow:
                         KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1164)
                         KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(rsGST.Fields("IGSTPer").Value, 2)
                         KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSPerRs).Value = "%"
-                        KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If Not udtIGST.SaleAdjustInAmt Then
                             KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAccountPost).Value = udtIGST.SaleAccHeadPost
                         Else
@@ -210,7 +210,7 @@ SGSTRow:
                         End If
                         If udtIGST.BSFedAs = 3 Then
                             If KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = Nothing Then
-                                KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                         End If
                     End If

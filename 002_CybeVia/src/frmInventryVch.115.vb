@@ -84,9 +84,9 @@ Partial Public Class frmInventryVch
                         strTax(3) = ""
                         strTax(4) = ""
                         strTax(0) = RsTaxDetail.Fields("igstper").Value & "%"
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalIG = TotalIG + RsTaxDetail.Fields("IG").Value
                         ' Grouping commas are stripped from the row cells only. The total labels
                         ' keep the formatted text, and the cess layouts keep commas in their cells
@@ -100,10 +100,10 @@ Partial Public Class frmInventryVch
                     ' Totals are summed as Double from the raw field values, not from the
                     ' formatted cells. So the rounding in KPCurrencyFormat applies once, to the
                     ' total, and not to each row.
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
-                If STypes.Region = stcStates.SGST And NewGlobalConstant.ConfGSTIxdatix.EnableCess = False Then
+                If STypes.Region = stcStates.SGST And GlobalConstant.ConfGSTVij.EnableCess = False Then
                     Dim strTax() As String
                     Dim Taxitem As ListViewItem
                     TaxList.Items.Clear()
@@ -159,11 +159,11 @@ Partial Public Class frmInventryVch
                         Else
                             strTax(0) = RsTaxDetail.Fields("cgstper").Value & " + " & RsTaxDetail.Fields("sgstper").Value & "%"
                         End If
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCG = TotalCG + RsTaxDetail.Fields("CG").Value
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalSG = TotalSG + RsTaxDetail.Fields("SG").Value
                         strTax(1) = Replace(strTax(1), ",", "")
                         strTax(2) = Replace(strTax(2), ",", "")
@@ -172,13 +172,13 @@ Partial Public Class frmInventryVch
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     ' In the intra-state layouts, lblTotalsIGST carries the CGST total and
                     ' lblTotalsSGST carries the SGST or UTGST total.
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsSGST.Text = GlobalConstant.KPCurrencyFormat(TotalSG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsSGST.Text = GlobalConstant.KPCurrencyFormat(TotalSG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
-                If STypes.Region = stcStates.SIGST And NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+                If STypes.Region = stcStates.SIGST And GlobalConstant.ConfGSTVij.EnableCess = True Then
                     Dim strTax() As String
                     Dim Taxitem As ListViewItem
                     TaxList.Items.Clear()
@@ -215,20 +215,20 @@ Partial Public Class frmInventryVch
                         ' The inter-state layouts label each row with igstper alone, since IGST is
                         ' a single rate.
                         strTax(0) = RsTaxDetail.Fields("igstper").Value & "%"
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalIG = TotalIG + RsTaxDetail.Fields("IG").Value
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCE = TotalCE + RsTaxDetail.Fields("CessAmt").Value
                         Taxitem = New ListViewItem(strTax)
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
-                If STypes.Region = stcStates.SGST And NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+                If STypes.Region = stcStates.SGST And GlobalConstant.ConfGSTVij.EnableCess = True Then
                     Dim strTax() As String
                     Dim Taxitem As ListViewItem
                     TaxList.Items.Clear()
@@ -271,21 +271,21 @@ Partial Public Class frmInventryVch
                             strTax(0) = RsTaxDetail.Fields("cgstper").Value & "+" & RsTaxDetail.Fields("sgstper").Value & "+" & RsTaxDetail.Fields("Surcharge").Value & "%"
                         End If
 
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCG = TotalCG + RsTaxDetail.Fields("CG").Value
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalSG = TotalSG + RsTaxDetail.Fields("SG").Value
-                        strTax(4) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(4) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCE = TotalCE + RsTaxDetail.Fields("CessAmt").Value
                         Taxitem = New ListViewItem(strTax)
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsSGST.Text = GlobalConstant.KPCurrencyFormat(TotalSG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsSGST.Text = GlobalConstant.KPCurrencyFormat(TotalSG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     ' This layout shows both split totals, so the SGST label is made visible again
                     ' in case an earlier layout hid it.
                     lblTotalsSGST.Visible = True
@@ -329,9 +329,9 @@ Partial Public Class frmInventryVch
                         strTax(3) = ""
                         strTax(4) = ""
                         strTax(0) = RsTaxDetail.Fields("igstper").Value & "%"
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalIG = TotalIG + RsTaxDetail.Fields("IG").Value
                         strTax(1) = Replace(strTax(1), ",", "")
                         strTax(2) = Replace(strTax(2), ",", "")
@@ -339,10 +339,10 @@ Partial Public Class frmInventryVch
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
-                If STypes.Region = stcStates.SGST And NewGlobalConstant.ConfGSTIxdatix.EnableCess = False Then
+                If STypes.Region = stcStates.SGST And GlobalConstant.ConfGSTVij.EnableCess = False Then
                     Dim strTax() As String
                     Dim Taxitem As ListViewItem
                     TaxList.Items.Clear()
@@ -390,13 +390,13 @@ Partial Public Class frmInventryVch
                         Else
                             strTax(0) = RsTaxDetail.Fields("cgstper").Value & " %"
                         End If
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCG = TotalCG + RsTaxDetail.Fields("CG").Value
                         ' With only three columns in this layout, the value in slot 3 is not
                         ' displayed, but it is still summed into TotalSG.
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalSG = TotalSG + RsTaxDetail.Fields("SG").Value
                         strTax(1) = Replace(strTax(1), ",", "")
                         strTax(2) = Replace(strTax(2), ",", "")
@@ -405,12 +405,12 @@ Partial Public Class frmInventryVch
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 ' The VAT cess layouts keep the IGST and CGST headers and the same queries as the
                 ' GST cess layouts.
-                If STypes.Region = stcStates.SIGST And NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+                If STypes.Region = stcStates.SIGST And GlobalConstant.ConfGSTVij.EnableCess = True Then
                     Dim strTax() As String
                     Dim Taxitem As ListViewItem
                     TaxList.Items.Clear()
@@ -442,20 +442,20 @@ Partial Public Class frmInventryVch
                         strTax(4) = ""
 
                         strTax(0) = RsTaxDetail.Fields("igstper").Value & "%"
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalIG = TotalIG + RsTaxDetail.Fields("IG").Value
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCE = TotalCE + RsTaxDetail.Fields("CessAmt").Value
                         Taxitem = New ListViewItem(strTax)
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalIG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
-                If STypes.Region = stcStates.SGST And NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+                If STypes.Region = stcStates.SGST And GlobalConstant.ConfGSTVij.EnableCess = True Then
                     Dim strTax() As String
                     Dim Taxitem As ListViewItem
                     TaxList.Items.Clear()
@@ -494,22 +494,22 @@ Partial Public Class frmInventryVch
                             strTax(0) = RsTaxDetail.Fields("cgstper").Value & "+" & RsTaxDetail.Fields("sgstper").Value & "+" & RsTaxDetail.Fields("Surcharge").Value & "%"
                         End If
 
-                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(1) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
-                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCG = TotalCG + RsTaxDetail.Fields("CG").Value
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalSG = TotalSG + RsTaxDetail.Fields("SG").Value
-                        strTax(4) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        strTax(4) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCE = TotalCE + RsTaxDetail.Fields("CessAmt").Value
                         Taxitem = New ListViewItem(strTax)
                         TaxList.Items.Add(Taxitem)
                         RsTaxDetail.MoveNext()
                     End While
-                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalTaxSummary.Text = GlobalConstant.KPCurrencyFormat(TotalTA, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     ' In this layout lblTotalsIGST carries the CGST total. lblTotalsSGST is not
                     ' changed here, so it keeps whatever text and visibility it had before.
-                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    lblTotalsIGST.Text = GlobalConstant.KPCurrencyFormat(TotalCG, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     lblTotalTaxSummary.Left = 90
                     lblTotalsIGST.Left = 195
                 End If

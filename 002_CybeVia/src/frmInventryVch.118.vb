@@ -30,60 +30,60 @@ Partial Public Class frmInventryVch
         Rs = C_EQ.RunTmpSqlQueryReturn("SELECT sum(MainQty) as lblMain, sum(FreeMU) as lblFreeQty,   sum(AltQty) as lblAlt ,  sum(SubQty) as lblSub , sum(NetAmt) as lblNetAmt   , sum(NotionalAmt) as lblNotionalAmt  from tran2 where  FormID = '" & FormID & "' and  srno < 1000", 1)
         If IsDBNull(Rs.Fields("lblMain").Value) = False Then
             If InventryVchtype = InventryVchtype Then
-                lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value), ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value + Rs.Fields("lblFreeQty").Value), ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value + Rs.Fields("lblFreeQty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(Rs.Fields("lblSub").Value, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(Rs.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
             ElseIf InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value * (-1)), ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(CStr((Rs.Fields("lblMain").Value + Rs.Fields("lblFreeQty").Value) * (-1)), ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(CStr((Rs.Fields("lblMain").Value + Rs.Fields("lblFreeQty").Value) * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value * (-1), ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value * (-1), ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(Rs.Fields("lblSub").Value * (-1), ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(Rs.Fields("lblSub").Value * (-1), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                lblQty.Text = KPQuantityFormat(Rs.Fields("lblMain").Value, ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value + Rs.Fields("lblFreeQty").Value), ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(Rs.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(CStr(Rs.Fields("lblMain").Value + Rs.Fields("lblFreeQty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(Rs.Fields("lblSub").Value, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(Rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(Rs.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
             End If
 
-            lblAmt.Text = KPCurrencyFormat(CDbl(Rs.Fields("lblNetAmt").Value), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(CDbl(Rs.Fields("lblNetAmt").Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             lblNotionalAmt.Text = Rs.Fields("lblNotionalAmt").Value
         Else
-            lblQty.Text = KPQuantityFormat(0, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             lblAmt.Text = KPCurrencyFormat(0, 2)
             lblNotionalAmt.Text = 0
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(0, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
         End If
@@ -302,7 +302,7 @@ Partial Public Class frmInventryVch
                             ' pushes exact halves up: 12.50 becomes 12.51 and rounds to 13, 12.49
                             ' becomes 12.50 and rounds to 12, and -12.50 becomes -12.49 and rounds
                             ' to -12. The formatted result is converted back to Double.
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     ElseIf rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage Then
@@ -314,7 +314,7 @@ Partial Public Class frmInventryVch
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(0)))
                         End If
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     End If
@@ -359,7 +359,7 @@ Partial Public Class frmInventryVch
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(0)))
                         End If
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     ElseIf rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage Then
@@ -371,7 +371,7 @@ Partial Public Class frmInventryVch
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(0)))
                         End If
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     End If
@@ -388,7 +388,7 @@ Partial Public Class frmInventryVch
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(0)))
                         End If
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     ElseIf rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage Then
@@ -400,7 +400,7 @@ Partial Public Class frmInventryVch
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(0)))
                         End If
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     End If
@@ -411,13 +411,13 @@ Partial Public Class frmInventryVch
                         tmpAmount = ((rsBSun.Fields("Percentage").Value * rsBSun.Fields("Calculateon").Value) / 100) * -1
                         '139. Enhancement: Provison of Price
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     ElseIf ColNo <> 3 And rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage Then
                         tmpAmount = (rsBSun.Fields("Percentage").Value * rsBSun.Fields("Calculateon").Value) / 100
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     End If
@@ -438,14 +438,14 @@ Partial Public Class frmInventryVch
                         tmpAmount = ((rsBSun.Fields("Percentage").Value * mTaxOprAmt) / 100) * -1
                         '139. Enhancement: Provison of Price
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                         recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(mTaxOprAmt)))
                     ElseIf ColNo <> 3 And rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage Then
                         tmpAmount = (rsBSun.Fields("Percentage").Value * mTaxOprAmt) / 100
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                         recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", KP_DoubleValue(mTaxOprAmt)))
@@ -490,14 +490,14 @@ Partial Public Class frmInventryVch
                         tmpAmount = RsTaxCredit.Fields("tmpTaxAmount").Value
                         tmpAmount = ((rsBSun.Fields("Percentage").Value * tmpAmount) / 100) * -1
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     ElseIf ColNo <> 3 And rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage And rsBSun.Fields("BSType").Value = BSType_Additive Then
                         tmpAmount = RsTaxCredit.Fields("tmpTaxAmount").Value
                         tmpAmount = ((rsBSun.Fields("Percentage").Value * tmpAmount) / 100)
                         If MData.RoundOffBS = True Then
-                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            tmpAmount = KPCurrencyFormat(Math.Round((tmpAmount + 0.01) / MData.RoundOffNearTo) * MData.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         recSet.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(tmpAmount)))
                     End If
@@ -554,9 +554,9 @@ Partial Public Class frmInventryVch
                 ' Amount keeps its sign in BSunInfo, but the grid shows the absolute value, so -50
                 ' appears as 50.
                 If rsBSun.Fields("Amount").Value < 0 Then
-                    KpGridW2.Grid.Rows.Item(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(rsBSun.Fields("Amount").Value * -1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows.Item(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(rsBSun.Fields("Amount").Value * -1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 Else
-                    KpGridW2.Grid.Rows.Item(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(rsBSun.Fields("Amount").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows.Item(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(rsBSun.Fields("Amount").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 Dim MSData As GALRAZO.MasterConfig.udtMasterBillSundry = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(CStr(KpGridW2.Grid.Rows.Item(rowSrno).Cells(GrdTag_ItmName).Value), 9))
                 recbillSunSetting(rowSrno, MSData)
@@ -572,7 +572,7 @@ Partial Public Class frmInventryVch
         Rs = C_EQ.RunTmpSqlQueryReturn("SELECT sum(BSNetAmount) as lblBSAmt from BSunInfo where  FormID = '" & FormID & "' ", 1)
         While Not Rs.EOF
             If IsDBNull(Rs.Fields("lblBSAmt").Value) = False Then
-                lblNetTotal.Text = KPCurrencyFormat(Rs.Fields("lblBSAmt").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                lblNetTotal.Text = KPCurrencyFormat(Rs.Fields("lblBSAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
 
             Rs.MoveNext()

@@ -18,23 +18,23 @@ Partial Public Class frmInventryVch
         ' alternate and sub unit columns in that order. RatePerUnit is read as a price in that
         ' chosen unit.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.CurrentCell.Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = "0.00"
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = "0.00"
             ' Net amount and amount before tax are both rate times main quantity, e.g. rate 12.5
             ' and main qty 4 give 50.00, rounded to the currency decimal places.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             ' The per-unit net price divides by the quantity of whichever unit the line's Unit
             ' column holds. With 50.00 and the line in main unit, qty 4 gives 12.5.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
 
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.CurrentCell.Value Then
 
@@ -44,14 +44,14 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value
             ' Main-unit price is the alternate rate times the conversion factor ConFAU, e.g. rate
             ' 2 with ConFAU 12 gives 24 per main unit.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.CurrentCell.Value Then
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value
             ' For a sub-unit selection only the sub list price and net amount change; main and
             ' alternate prices keep their previous values.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
 
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.CurrentCell.Value And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value) > 0 Then
@@ -76,16 +76,16 @@ Partial Public Class frmInventryVch
     Private Sub discountDecimalsetting(ByRef tmpR1 As Integer)
         ' Discounts use the quantity formatter with the discount decimal setting, not the currency
         ' formatter used for amounts below.
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
         ' Len of an empty or Nothing cell is 0, so amount cells with no value stay blank instead
         ' of being formatted into a number.
         If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value) > 0 Then
-            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
         If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value) > 0 Then
             ' Tax and multi-currency amounts always round to 2 places, whatever
@@ -142,7 +142,7 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Then
                 Dim stkbal As GALRAZO.MasterService.udtStkBalance
                 stkbal = C_MS.GetStk_Balance(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-                If ConfInventoryIxdatix.MRPWiseDetails = True Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                     ' GetGridMRP is given the grid row index plus one.
                     lblStk.Text = stkbal.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
@@ -152,7 +152,7 @@ Partial Public Class frmInventryVch
             ElseIf Not InventryVchtype = 8 Then
                 Dim stkbal As GALRAZO.MasterService.udtStkBalance
                 stkbal = C_MS.GetStk_Balance(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-                If ConfInventoryIxdatix.MRPWiseDetails = True Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                     lblStk.Text = stkbal.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = stkbal.StkBalanceString & "  "
@@ -161,7 +161,7 @@ Partial Public Class frmInventryVch
             Else
                 Dim stkbal As GALRAZO.MasterService.udtStkBalance
                 stkbal = C_MS.GetStk_Balance(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-                If ConfInventoryIxdatix.MRPWiseDetails = True Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                     lblStk.Text = stkbal.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = stkbal.StkBalanceString & "  "

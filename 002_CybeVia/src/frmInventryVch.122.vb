@@ -10,13 +10,6 @@ Imports System.Drawing
 Imports GALRAZO
 Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
-#Region "Grid Tag Declaration"
-    ''' <summary>
-    ''' Column indexes into KpGridW1.Grid rows.
-    ''' </summary>
-    Private GrdTag_Qty, GrdTag_MainQty, GrdTag_MainUnit, GrdTag_ListPriceMU, GrdTag_ConFTypeAU, GrdTag_AltQty, GrdTag_AltUnit, GrdTag_ListPriceAU, GrdTag_SubQty, GrdTag_ListPriceSU, GrdTag_ListPriceAllUnit _
-            , GrdTag_BCN, GrdTag_AfterDiscount, GrdTag_NetPriceAllUnit, GrdTag_NetAmt As Integer
-#End Region
 
     ''' <summary>
     ''' Doubles every single quote so the value fits inside a '...' literal in the queries below,
@@ -98,61 +91,61 @@ Partial Public Class frmInventryVch
             ' A zero quantity means take all matching stock, so every quantity cell is filled from
             ' the sums.
             If CDbl(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Qty).Value) = 0 Then
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpAltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpSubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpAltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpSubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
                 ' A quantity above stock is capped to the total, so 12 entered against 10 in stock
                 ' becomes 10. The alt and sub quantities are then replaced by their full sums, not
                 ' scaled.
                 If CDbl(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Qty).Value) > rsParaTmp.Fields("TmpMainQty").Value Then
-                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpAltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpSubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpMainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpAltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rsParaTmp.Fields("TmpSubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
             End If
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("MainPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("AltPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SubPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("MainPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("AltPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SubPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             If vchData.ParameterPriceLst = 0 Then
                 ' All three unit prices take the same sale-price column: SalePrice1 here, and
                 ' SalePrice2 or SalePrice3 for lists 1 and 2. Any other ParameterPriceLst value
                 ' keeps the MainPrice, AltPrice and SubPrice set above.
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ' The recalculation runs while NetPriceAllUnit still holds ListPrice. Only after
                 ' it returns is the sale price written into that cell, so moving the last
                 ' assignment above these calls changes the result.
                 GridCellEditCalculate(GrdTag_ListPriceMU, KpGridW1.Grid.CurrentRow.Index, False)
                 GridEditCalculate(GrdTag_ListPriceMU, 0, False)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If vchData.ParameterPriceLst = 1 Then
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 GridCellEditCalculate(GrdTag_ListPriceMU, KpGridW1.Grid.CurrentRow.Index, False)
                 GridEditCalculate(GrdTag_ListPriceMU, 0, False)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If vchData.ParameterPriceLst = 2 Then
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("ListPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 GridCellEditCalculate(GrdTag_ListPriceMU, KpGridW1.Grid.CurrentRow.Index, False)
                 GridEditCalculate(GrdTag_ListPriceMU, 0, False)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsPara.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             ' From here the row is addressed through CurrentRow, not rowIndex, so the caller must
             ' pass the current row's index. When the conversion text reads "AltUnit/MainUnit" or
@@ -160,13 +153,13 @@ Partial Public Class frmInventryVch
             ' from the alt price. For example, alt price 5 × alt qty 24 / qty 2 = 60. Both
             ' branches use the same formula.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value) > 0 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value) > 0 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             ' Net amount is the per-unit net price times the quantity, rounded to currency places,
             ' e.g. 60 × 2 = 120.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAllUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value
             ' AfterDiscount takes the main-unit list price before the sub-quantity recalculation
@@ -225,6 +218,24 @@ Partial Public Class frmInventryVch
         frmImageView.tmpImagePath = VchImage3.ImageLocation
         frmImageView.ShowDialog(Me)
         frmImageView.Dispose()
+    End Sub
+
+    Private Sub VchImage1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles VchImage1.DoubleClick
+        frmImageView.ImageView.Image = VchImage1.Image
+        frmImageView.tmpImagePath = VchImage1.ImageLocation
+        frmImageView.ShowDialog(Me)
+        frmImageView.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A picture picked by right-click is kept in the series' image folder as "vch no.jpg", next to
+    ''' the ".pdf" copies the click handlers make. A picture already loaded from there is not
+    ''' written again.
+    ''' </summary>
+    Private Sub VchImage1_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles VchImage1.LoadCompleted, VchImage2.LoadCompleted, VchImage3.LoadCompleted
+        Dim Pic As PictureBox = CType(sender, PictureBox)
+        Dim Target As String = IIf(Pic Is VchImage1, VchSer.udtConfigImageInfo.Image1, IIf(Pic Is VchImage2, VchSer.udtConfigImageInfo.Image2, VchSer.udtConfigImageInfo.Image3)) & "\" & txtVchNo.TextBox1.Text & ".jpg"
+        If e.Error Is Nothing And Pic.ImageLocation <> Target Then Pic.Image.Save(Target)
     End Sub
 
     Private Sub VchImage1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles VchImage1.MouseClick

@@ -143,7 +143,7 @@ Partial Public Class frmInventryVch
         End If
 
 
-        If CompanyInfoVij.EnableGST = True And (InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 11) And Not (InventryVchtype = VchType.ChallanOut) Then
+        If CompanyInfoIxdatix.EnableGST = True And (InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 11) And Not (InventryVchtype = VchType.ChallanOut) Then
             If (txtMode.TextBox1.Text = "Sales Challan" Or txtMode.TextBox1.Text = "Purchase Challan") Then
 
                 ' txtSaleType is only made visible further down in this method, so this test sees
@@ -176,7 +176,7 @@ Partial Public Class frmInventryVch
 
         ' For GST challan modes, the sale/purchase type field is shown and its list source is
         ' chosen: Sale_Type for sales modes, Purc_Type for purchase modes.
-        If CompanyInfoVij.EnableGST = True And (txtMode.TextBox1.Text = "Sales Challan" Or txtMode.TextBox1.Text = "Purchase Return Challan" Or txtMode.TextBox1.Text = "Purchase Challan" Or txtMode.TextBox1.Text = "Sales Return Challan") Then
+        If CompanyInfoIxdatix.EnableGST = True And (txtMode.TextBox1.Text = "Sales Challan" Or txtMode.TextBox1.Text = "Purchase Return Challan" Or txtMode.TextBox1.Text = "Purchase Challan" Or txtMode.TextBox1.Text = "Sales Return Challan") Then
             lblSalePurType.Visible = True
             txtSaleType.Visible = True
 
@@ -374,7 +374,7 @@ Partial Public Class frmInventryVch
         Else
             ' Outside those modes, a GST challan reversal still shows the type field, while types
             ' 11, 4 and 39 hide it.
-            If CompanyInfoVij.EnableGST = True And txtMode.TextBox1.Text = "Challan Reversal" Then
+            If CompanyInfoIxdatix.EnableGST = True And txtMode.TextBox1.Text = "Challan Reversal" Then
                 txtSaleType.Visible = True
                 lblSalePurType.Visible = True
 

@@ -54,7 +54,7 @@ Partial Public Class frmInventryVch
             txtJobDueDate2.TextLoadDateFormat = txtDateNepali.TextLoadDateFormat
             ' The process field needs both manufacture features and process management. Without
             ' them it is hidden again, even though it was made visible just above.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 txtJobProcess.Width = 180
@@ -78,7 +78,7 @@ Partial Public Class frmInventryVch
             txtJobProcess.Visible = True
             txtJobDueDate2.Visible = True
             lblJobDueDate.Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -141,7 +141,7 @@ Partial Public Class frmInventryVch
 
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
 
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
 
@@ -176,13 +176,13 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
                 ' When sales without a challan are restricted, the list is cut down to "Against
                 ' Challan" and that choice is selected.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSalesWOChallan Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -210,7 +210,7 @@ Partial Public Class frmInventryVch
 
                 ' When purchases without a challan are restricted, only "Against Challan" is left
                 ' and it is selected.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurcWOChallan Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -254,21 +254,21 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
                 ' Open quotes and open orders are offered only when the voucher kind is itself a
                 ' sales challan, not just when the mode text matches.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote And InventryVchtype = InvVchType.Sales_Challan Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote And InventryVchtype = InvVchType.Sales_Challan Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder And InventryVchtype = InvVchType.Sales_Challan Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder And InventryVchtype = InvVchType.Sales_Challan Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 ' With only "Direct" in the list there is nothing to pick, so the selector is
@@ -289,26 +289,26 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
                 ' Open quote, requisition and open order choices appear only for purchase challan
                 ' and purchase return kinds.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote And (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote And (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition And (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition And (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder And (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder And (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 ' Purchase bill and material centre issue kinds get a requisition choice under the
                 ' Purchase Challan mode when indents and purchase requisitions are on.
-                If (InventryVchtype = InvVchType.Purchase_Bill Or InventryVchtype = InvVchType.Material_Center_Issue) And (NewGlobalConstant.ConfInventoryIxdatix.EnableIndent And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition) Then
+                If (InventryVchtype = InvVchType.Purchase_Bill Or InventryVchtype = InvVchType.Material_Center_Issue) And (GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
 
@@ -322,9 +322,9 @@ Partial Public Class frmInventryVch
             End If
             ' When purchase challans must follow an order, the list is cleared and "Against Order"
             ' is forced as the selection. This runs after the lists above so the restriction wins.
-            If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+            If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
                 txtType2.ListBox1.Items.Clear()
-                If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then
+                If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
 
                     lblType2.Visible = True
                     txtType2.Visible = True
@@ -335,7 +335,7 @@ Partial Public Class frmInventryVch
 
                 ' An open order can still be chosen alongside a regular order while the
                 ' restriction is on.
-                If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
+                If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -343,9 +343,9 @@ Partial Public Class frmInventryVch
             End If
             ' This is the sales-side counterpart of the purchase order restriction. It forces
             ' "Against Order" when sales challans must follow an order.
-            If InventryVchtype = InvVchType.Sales_Challan And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+            If InventryVchtype = InvVchType.Sales_Challan And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
                 txtType2.ListBox1.Items.Clear()
-                If InventryVchtype = InvVchType.Sales_Challan And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If InventryVchtype = InvVchType.Sales_Challan And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                     lblType2.Visible = True
                     txtType2.Visible = True
@@ -354,7 +354,7 @@ Partial Public Class frmInventryVch
                     txtType2.TextBox1.Text = "Against Order"
                 End If
 
-                If InventryVchtype = InvVchType.Sales_Challan And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
+                If InventryVchtype = InvVchType.Sales_Challan And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -391,9 +391,9 @@ Partial Public Class frmInventryVch
 
         ' The order restrictions are applied again after the count check. If only "Against Order"
         ' is left, the check further down hides the selector once more.
-        If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+        If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
             txtType2.ListBox1.Items.Clear()
-            If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then
+            If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
 
                 lblType2.Visible = True
                 txtType2.Visible = True
@@ -402,15 +402,15 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Against Order"
             End If
 
-            If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
+            If (InventryVchtype = InvVchType.Purchase_Challan Or InventryVchtype = InvVchType.Purchase_Return) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
 
 
         End If
-        If InventryVchtype = InvVchType.Sales_Challan And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+        If InventryVchtype = InvVchType.Sales_Challan And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
             txtType2.ListBox1.Items.Clear()
-            If InventryVchtype = InvVchType.Sales_Challan And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+            If InventryVchtype = InvVchType.Sales_Challan And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                 lblType2.Visible = True
                 txtType2.Visible = True
@@ -419,7 +419,7 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Against Order"
             End If
 
-            If InventryVchtype = InvVchType.Sales_Challan And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
+            If InventryVchtype = InvVchType.Sales_Challan And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
 
@@ -435,17 +435,17 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Add("Direct")
             ' Issuing for job work offers the outgoing job order. The incoming case below uses the
             ' inbound job order setting instead.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
 
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
 
@@ -458,18 +458,18 @@ Partial Public Class frmInventryVch
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
             ' After job work, "Against Job Work" also needs finished-goods tracking on inbound job
             ' work to be enabled.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
 
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
 
@@ -485,14 +485,14 @@ Partial Public Class frmInventryVch
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -501,18 +501,18 @@ Partial Public Class frmInventryVch
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
             ' Receiving after outsourced job work offers "Against Job Work" only when outside job
             ' work and finished-goods tracking are both on.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -523,16 +523,16 @@ Partial Public Class frmInventryVch
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
             ' Work order and open work order choices come as a pair. They need work orders enabled
             ' and stock transfers referring to work order input goods.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -548,7 +548,7 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Add("Against RGP In")
             txtType2.TextBox1.Text = "Direct"
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
 
@@ -560,7 +560,7 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP Out")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -572,7 +572,7 @@ Partial Public Class frmInventryVch
             txtType2.Visible = False
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
 
@@ -587,7 +587,7 @@ Partial Public Class frmInventryVch
         ' For expense vouchers the process field follows the manufacture and process settings. The
         ' check just below still hides it for every kind other than an issue slip.
         If InventryVchtype = InvVchType.Expenses Then
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -601,10 +601,10 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Clear()
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                 txtType2.ListBox1.Items.Add("Against Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
             If txtType2.ListBox1.Items.Count > 1 Then
@@ -624,7 +624,7 @@ Partial Public Class frmInventryVch
                 txtType2.Visible = False
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
@@ -644,7 +644,7 @@ Partial Public Class frmInventryVch
         ' This runs for every voucher kind and hides the process field unless the voucher is an
         ' issue slip with all three settings on. Only the job-work-in and process-out blocks below
         ' can show it again.
-        If InventryVchtype = InvVchType.Issue_Slip And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+        If InventryVchtype = InvVchType.Issue_Slip And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
         Else
@@ -656,7 +656,7 @@ Partial Public Class frmInventryVch
             ' A job issue shows the process field on the reference row, 5 pixels right of
             ' txtType2. For example, a txtType2 Left of 100 and Width of 200 puts the label at
             ' 305. A label 80 wide then puts the box at 390.
-            If txtMode.ListBox1.Text = "Job Issue" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If txtMode.ListBox1.Text = "Job Issue" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top
@@ -671,7 +671,7 @@ Partial Public Class frmInventryVch
         If InventryVchtype = InvVchType.Process_Out Then
             ' For process-out vouchers the trigger is the reference choice "Process Transfer", not
             ' the mode.
-            If txtType2.ListBox1.Text = "Process Transfer" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top
@@ -685,7 +685,7 @@ Partial Public Class frmInventryVch
         End If
         ' This runs after all visibility checks. The selector keeps the visibility and selected
         ' text that earlier steps set, and only its list is replaced.
-        If InventryVchtype = InvVchType.Purchase_Bill And txtMode.TextBox1.Text = "Received after Job Work" And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_Purchase Then
+        If InventryVchtype = InvVchType.Purchase_Bill And txtMode.TextBox1.Text = "Received after Job Work" And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_Purchase Then
             txtType2.ListBox1.Items.Clear()
 
             txtType2.ListBox1.Items.Add("Direct")

@@ -43,7 +43,7 @@ Partial Public Class frmInventryVch
             txtJobDueDate2.TextLoadDateFormat = txtDateNepali.TextLoadDateFormat
             ' The job process pair is shown only when both manufacture features and process
             ' management are on.
-            If ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True : txtJobProcess.Visible = True
                 txtJobProcess.Width = 180
             Else
@@ -60,7 +60,7 @@ Partial Public Class frmInventryVch
             txtJobID.Visible = True : txtJobProcess.Visible = True
             txtJobDueDate2.Visible = True
             lblJobDueDate.Visible = True
-            If ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True : txtJobProcess.Visible = True
             Else
                 lblJobProcess.Visible = False : txtJobProcess.Visible = False
@@ -144,7 +144,7 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Text = "Direct"
                 ' When sales without a challan are restricted, "Direct" is removed and "Against
                 ' Challan" becomes the only and selected option.
-                If ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -165,7 +165,7 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Items.Add("Against Challan")
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -207,16 +207,16 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.EnableSalePurcQuotation Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote And InventryVchtype = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote And InventryVchtype = 11 Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder And InventryVchtype = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder And InventryVchtype = 11 Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -237,24 +237,24 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.EnablePurcQuotation Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote And (InventryVchtype = 4 Or InventryVchtype = 39) Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote And (InventryVchtype = 4 Or InventryVchtype = 39) Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If ConfInventoryIxdatix.EnableIndent And ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition And (InventryVchtype = 4 Or InventryVchtype = 39) Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition And (InventryVchtype = 4 Or InventryVchtype = 39) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
-                If ConfInventoryIxdatix.EnablePurcOrder Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder And (InventryVchtype = 4 Or InventryVchtype = 39) Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder And (InventryVchtype = 4 Or InventryVchtype = 39) Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 ' The requisition option for types 2 and 13 is kept separate from the 4/39 check
                 ' above, so no type adds it twice.
-                If (InventryVchtype = 2 Or InventryVchtype = 13) And (ConfInventoryIxdatix.EnableIndent And ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition) Then
+                If (InventryVchtype = 2 Or InventryVchtype = 13) And (GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -267,34 +267,34 @@ Partial Public Class frmInventryVch
             End If
             ' Inside the GST challan branch, a purchase-order restriction overrides the list just
             ' built for types 4 and 39.
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And ConfInventoryIxdatix.EnablePurcOrder And ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
                 txtType2.ListBox1.Items.Clear()
-                If (InventryVchtype = 4 Or InventryVchtype = 39) And ConfInventoryIxdatix.EnablePurcOrder Then
+                If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                     lblType2.Visible = True
                     txtType2.Visible = True
                     txtType2.ListBox1.Items.Add("Against Order")
                     txtType2.ListBox1.Text = "Against Order"
                     txtType2.TextBox1.Text = "Against Order"
                 End If
-                If (InventryVchtype = 4 Or InventryVchtype = 39) And ConfInventoryIxdatix.EnablePurcOrder And _
-                        ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
+                If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And _
+                        GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
             End If
             ' Inside the GST challan branch, a sales-order restriction overrides the list for type
             ' 11.
-            If InventryVchtype = 11 And ConfInventoryIxdatix.EnableSalePurOrder And _
-                ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And _
+                GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
                 txtType2.ListBox1.Items.Clear()
-                If (InventryVchtype = 11) And ConfInventoryIxdatix.EnableSalePurOrder Then
+                If (InventryVchtype = 11) And GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                     lblType2.Visible = True
                     txtType2.Visible = True
                     txtType2.ListBox1.Items.Add("Against Order")
                     txtType2.ListBox1.Text = "Against Order"
                     txtType2.TextBox1.Text = "Against Order"
                 End If
-                If (InventryVchtype = 11) And ConfInventoryIxdatix.EnableSalePurOrder And _
-                        ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
+                If (InventryVchtype = 11) And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And _
+                        GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
             End If
@@ -320,34 +320,34 @@ Partial Public Class frmInventryVch
         ' list was built above with "Against Order", plus "Against Open Order" when open orders
         ' are on. The job-work and RGP blocks further down clear the list again, so for those
         ' modes this restriction does not survive.
-        If (InventryVchtype = 4 Or InventryVchtype = 39) And ConfInventoryIxdatix.EnablePurcOrder And ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+        If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
             txtType2.ListBox1.Items.Clear()
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And ConfInventoryIxdatix.EnablePurcOrder Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                 lblType2.Visible = True
                 txtType2.Visible = True
                 txtType2.ListBox1.Items.Add("Against Order")
                 txtType2.ListBox1.Text = "Against Order"
                 txtType2.TextBox1.Text = "Against Order"
             End If
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And ConfInventoryIxdatix.EnablePurcOrder And _
-                        ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And _
+                        GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
         End If
         ' This is the sale-side counterpart for type 11. It runs in every mode and reduces the
         ' list to "Against Order", plus "Against Open Order" when open sale orders are on.
-        If InventryVchtype = 11 And ConfInventoryIxdatix.EnableSalePurOrder And _
-            ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+        If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And _
+            GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
             txtType2.ListBox1.Items.Clear()
-            If (InventryVchtype = 11) And ConfInventoryIxdatix.EnableSalePurOrder Then
+            If (InventryVchtype = 11) And GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                 lblType2.Visible = True
                 txtType2.Visible = True
                 txtType2.ListBox1.Items.Add("Against Order")
                 txtType2.ListBox1.Text = "Against Order"
                 txtType2.TextBox1.Text = "Against Order"
             End If
-            If (InventryVchtype = 11) And ConfInventoryIxdatix.EnableSalePurOrder And _
-                        ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
+            If (InventryVchtype = 11) And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And _
+                        GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
         End If
@@ -362,19 +362,19 @@ Partial Public Class frmInventryVch
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
 
-            If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
 
-            If ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
-            If ConfInventoryIxdatix.EnableJobWork Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
             ' "Against Open Work Order" needs both the company job card setting and the voucher
             ' series flag.
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -386,18 +386,18 @@ Partial Public Class frmInventryVch
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
 
-            If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
             ' Issue after job work offers "Against Job Work" only when finished goods tracking is
             ' also on.
-            If ConfInventoryIxdatix.EnableJobWork And ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -409,15 +409,15 @@ Partial Public Class frmInventryVch
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
 
-            If ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
 
             txtType2.TextBox1.Text = "Direct"
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -427,18 +427,18 @@ Partial Public Class frmInventryVch
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
 
-            If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
             ' Receipt after job work needs job-work-out site and finished goods tracking for
             ' "Against Job Work".
-            If ConfInventoryIxdatix.EnableJobWorkOutSite And ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
-            If ConfInventoryIxdatix.EnableWorkOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -449,16 +449,16 @@ Partial Public Class frmInventryVch
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
 
-            If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
             ' The work order and open work order options come together, both gated by the stock
             ' transfer setting.
-            If ConfInventoryIxdatix.EnableWorkOrder And ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
-            If ConfInventoryIxdatix.EnableJobWork Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -472,7 +472,7 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP In")
             txtType2.TextBox1.Text = "Direct"
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -483,7 +483,7 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP Out")
             txtType2.TextBox1.Text = "Direct"
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -495,7 +495,7 @@ Partial Public Class frmInventryVch
             txtType2.Visible = False
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -509,7 +509,7 @@ Partial Public Class frmInventryVch
             lblType2.Visible = False
         End If
         If InventryVchtype = 8 Then
-            If ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True : txtJobProcess.Visible = True
             Else
                 lblJobProcess.Visible = False : txtJobProcess.Visible = False
@@ -522,10 +522,10 @@ Partial Public Class frmInventryVch
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
 
-            If ConfInventoryIxdatix.EnableSalePurOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                 txtType2.ListBox1.Items.Add("Against Order")
             End If
-            If ConfInventoryIxdatix.EnableSalePurOrder And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
 
@@ -542,7 +542,7 @@ Partial Public Class frmInventryVch
             txtType2.Visible = False
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             If txtType2.ListBox1.Items.Count > 1 Then
@@ -557,7 +557,7 @@ Partial Public Class frmInventryVch
         ' whatever the job-work, type 8 and type 5 blocks above decided, only type 5 with all
         ' three flags on keeps the pair visible past this point. The type 40 and 41 blocks below
         ' are the only other places that can show it again.
-        If InventryVchtype = 5 And ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement And ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+        If InventryVchtype = 5 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True : txtJobProcess.Visible = True
         Else
             lblJobProcess.Visible = False : txtJobProcess.Visible = False
@@ -566,7 +566,7 @@ Partial Public Class frmInventryVch
             ' For type 40, Job Issue places the process pair just right of the reference selector
             ' with 5 px gaps. For example, txtType2 Left 100 and Width 150 put the label at 255,
             ' and a label 80 wide puts the box at 340.
-            If txtMode.ListBox1.Text = "Job Issue" And ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement Then
+            If txtMode.ListBox1.Text = "Job Issue" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True : txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top : txtJobProcess.Top = txtType2.Top
                 lblJobProcess.Left = txtType2.Left + txtType2.Width + 5
@@ -578,7 +578,7 @@ Partial Public Class frmInventryVch
         End If
         If InventryVchtype = 41 Then
             ' Type 41 decides on the reference selector's text, not on the mode.
-            If txtType2.ListBox1.Text = "Process Transfer" And ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement Then
+            If txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True : txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top : txtJobProcess.Top = txtType2.Top
                 lblJobProcess.Left = txtType2.Left + txtType2.Width + 5

@@ -317,7 +317,7 @@ Partial Public Class frmInventryVch
             txtMatCent.TextBox1.Text = KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value
             ' The location code is looked up again from the name just copied into txtMatCent.
             StkBalanceFromDB = C_MS.GetStk_Balance(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                 ' GetGridMRP is given the zero-based grid row index plus one.
                 lblStk2.Text = StkBalanceFromDB.StkBalanceString & "  " & GetGridMRP(KpGridConsumed.Grid.CurrentRow.Index + 1)
             Else

@@ -18,7 +18,7 @@ Partial Public Class frmInventryVch
 
         ' With the MRP-wise setting off, no query runs and OpnItmInfo is left exactly as passed
         ' in.
-        If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = False Then Exit Sub
 
         Dim ItmMRPWiseDetailsRset As New ADODB.Recordset
         Dim strSqlQuery As String

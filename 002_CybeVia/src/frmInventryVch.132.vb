@@ -30,9 +30,9 @@ Partial Public Class frmInventryVch
         KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TotalMrk).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt1).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt2).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt3).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt4).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt5).Value), 2)
         ' Blank or zero list prices are written as zero to the configured item price decimals, so
         ' later reads find numeric text.
-        If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value) = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-        If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value) = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-        If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value) = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value) = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' Cess rate and additional cess default to 0.00 so the tax arithmetic below does not read
         ' an empty cell.
         If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = Nothing Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = "0.00"
@@ -113,15 +113,15 @@ Partial Public Class frmInventryVch
         ' PerUnitSelection. For example, AltQty 4 at 25.50 gives 102.00. If no unit matches, the
         ' tax-plus-base figure set on the next line stays.
         If STypes.TaxType <> GALRAZO.MasterConfig.udtMasterSalePurchaseType.enmTaxType.enmTaxTypeGST And CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value) <> 0 Then
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ' Units are matched by cell value in Main, Alt, Sub order. If two unit cells hold the
             ' same value, the first match decides which quantity is used.
             If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
         Else
             'Don't Copy Any Value In Net Amt Because Value Copy in GridItemDetail

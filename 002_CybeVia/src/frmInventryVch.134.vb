@@ -166,9 +166,9 @@ Partial Public Class frmInventryVch
 
                         ' Quantities use the decimal setting for their own unit. Amount, Discount
                         ' and NetAmt use 2 places.
-                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).MainQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v1").Value * -1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).AltQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v2").Value * -1), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).SubQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v3").Value * -1), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).MainQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v1").Value * -1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).AltQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v2").Value * -1), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).SubQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v3").Value * -1), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Amount = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v4").Value * -1), 2)
                         vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Discount = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v5").Value * -1), 2)
                         vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).NetAmt = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v6").Value * -1), 2)
@@ -181,10 +181,10 @@ Partial Public Class frmInventryVch
                         Call GetBatchDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         ' When bundles are enabled, exactly one bundle loader runs, chosen by
                         ' MaintainUID. When bundles are disabled, neither runs.
-                        If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                             Call GetBundleUIDDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         End If
-                        If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                             Call GetBundleDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         End If
 
@@ -208,9 +208,9 @@ Partial Public Class frmInventryVch
                         Else
                             vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).TargetBin = vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin
                         End If
-                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).MainQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v1").Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).AltQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v2").Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).SubQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v3").Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).MainQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v1").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).AltQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v2").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).SubQty = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v3").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Amount = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v4").Value), 2)
                         vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Discount = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v5").Value), 2)
                         vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).NetAmt = GlobalConstant.KPCurrencyFormat(CDbl(tmpRecordset_Info3.Fields("v6").Value), 2)
@@ -220,10 +220,10 @@ Partial Public Class frmInventryVch
                         Call GetParameterDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         Call GetBatchDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         ' As above, only one bundle loader runs, depending on MaintainUID.
-                        If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                             Call GetBundleUIDDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         End If
-                        If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                             Call GetBundleDetails_Consumed(MRow, vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt), vchData.GridInfoConsumed(MRow).udtVchItemMCBinRef(HCnt).Bin)
                         End If
 

@@ -41,11 +41,11 @@ Partial Public Class frmInventryVch
 
         If InventryVchtype = _Sales Or InventryVchtype = _ProFormaSales Or InventryVchtype = _EcommerceSales Or InventryVchtype = _DeliveryNote Or InventryVchtype = _RejectionIn Or InventryVchtype = _MSale Or InventryVchtype = _SaleRet Then
             itmInfo = NewMasterService.LoadItemInfo_Vch(CLng(vchData.GridInfoConsumed(ItemGridSrno).ItemCode), ListMastersConsumed.TextBox1.Text, True, vchData.Party, vchData.VchType, vchData.VchDate, CType(KpGridConsumed.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMultiPriceLst), DataGridViewCell).Value, _
-              NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList, udtPurchaseVch_Det.PurVchCode, udtPurchaseVch_Det.PickLastPurPrice)
+              GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList, udtPurchaseVch_Det.PurVchCode, udtPurchaseVch_Det.PickLastPurPrice)
         ElseIf InventryVchtype = _Purchase Or InventryVchtype = _ProFormaPurchase Or InventryVchtype = _Order Or InventryVchtype = _POrder Or InventryVchtype = _SaleOrder Or InventryVchtype = _PSaleOrder Or InventryVchtype = _PurchaseQuote Or InventryVchtype = _SaleQuote Or InventryVchtype = _PurchaseRequest _
         Or InventryVchtype = _SaleRequest Or InventryVchtype = _PurchaseChallan Or InventryVchtype = _PurchaseRet Then
             itmInfo = NewMasterService.LoadItemInfo_Vch(CLng(vchData.GridInfoConsumed(ItemGridSrno).ItemCode), ListMastersConsumed.TextBox1.Text, True, vchData.Party, vchData.VchType, vchData.VchDate, CType(KpGridConsumed.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMultiPriceLst), DataGridViewCell).Value, _
-              NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList, udtPurchaseVch_Det.PurVchCode, udtPurchaseVch_Det.PickLastPurPrice)
+              GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList, udtPurchaseVch_Det.PurVchCode, udtPurchaseVch_Det.PickLastPurPrice)
         End If
 
 

@@ -7,7 +7,7 @@ Partial Public Class frmInventryVch
     Private Sub GetParameterDetails_Consumed(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
 
         ' When parameter details are switched off, OpnItmInfo is returned unchanged.
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = False Then Exit Sub
         Dim RsTmp As ADODB.Recordset
 
         RsTmp = New ADODB.Recordset
@@ -115,8 +115,8 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItemSrno).Value = BarcodeSrno
 
             ' A serial entry always sets both quantity cells to one.
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             Dim ItmCode As Long
             ItmCode = C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value, 6, 0)
 
@@ -128,14 +128,14 @@ Partial Public Class frmInventryVch
             If udtItemInfo.SalePriceAppON = 0 Then
                 ' These price cells are written to row tmpR1, not the current row, so tmpR1 must
                 ' already point at the consumed row being edited.
-                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf udtItemInfo.SalePriceAppON = 1 Then
                 KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, 2)
-                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf udtItemInfo.SalePriceAppON = 2 Then
                 KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, 2)
-                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsTmp1("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
 
 

@@ -14,7 +14,7 @@ Partial Public Class frmInventryVch
         Dim RSBArry_Type As Type
         Dim RSBArry_ClsId As Guid
         ' With batches disabled the array is left exactly as the caller passed it.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableBatch = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.EnableBatch = False Then Exit Sub
         RSBArry_ClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         RSBArry = New ADODB.Recordset
         ' FormID has its single quotes doubled so it stays one SQL literal, e.g. A'B becomes
@@ -88,7 +88,7 @@ Partial Public Class frmInventryVch
         Dim SQR As String
         Dim RSBArry_Type As Type
         Dim RSBArry_ClsId As Guid
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableBundle = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Sub
         RSBArry_ClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         RSBArry = New ADODB.Recordset
 
@@ -142,7 +142,7 @@ Partial Public Class frmInventryVch
         Dim RSBArry_Type As Type
         Dim RSBArry_ClsId As Guid
         ' Repeats the caller's check, so a direct call with bundles off leaves the lot unchanged.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableBundle = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Sub
         RSBArry_ClsId = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         RSBArry = New ADODB.Recordset
 

@@ -45,7 +45,7 @@ Partial Public Class frmInventryVch
             ' selected unit, so an earlier net price is kept as the base. Only the main-unit copy
             ' is formatted to ItemPriceDecimal.
             If prate = 0 And KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 prate = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value
                 Prate_befordis = prate
             ElseIf prate = 0 And KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
@@ -226,20 +226,20 @@ Partial Public Class frmInventryVch
         ' ListPriceAllUnit receives the discounted price, not the list price. In the no-structure
         ' branch the two are the same.
         KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, 2)
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
         Prate_befordis = prate
         If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(prate, 2)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * prate, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * prate, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ' The Qty-based NetPriceMU is replaced on the next line whenever MainQty is positive.
             ' Each guard skips the division when that quantity is zero or blank.
-            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) > 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' A zero price leaves the tran2 row untouched, so the prices stored there keep their
             ' earlier values.
             If prate = 0 Then
@@ -252,12 +252,12 @@ Partial Public Class frmInventryVch
             End If
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(prate, 2)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             If prate = 0 Then
             Else
                 ' Unlike the main-unit update, NetAmt and NetPriceAU are written as the grid
@@ -267,13 +267,13 @@ Partial Public Class frmInventryVch
             End If
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(prate, 2)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' As in the alternate-unit branch, NetAmt uses the NetPriceSU already in the cell.
             ' NetPriceSU itself is not recomputed here, and the SQL writes that same cell value.
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             If prate = 0 Then
             Else
                 tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & prate & ",NetPriceAllUnit = " & prate & "  ,NetAmt =   " & CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value) & ", NetPriceMU = (SubQty * " & prate & ")/MainQty , NetPriceAU = (SubQty * " & prate & ")/AltQty , NetPriceSU =  " & CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value) & "  where SrNo = " & RowNumber + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"

@@ -238,7 +238,7 @@ Partial Public Class frmInventryVch
 
         ' Each step rounds to 2 places, but the stored net price uses the configured item price
         ' decimals.
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' The follow-up recalculation uses the grid's current cell and row, not RowNumber.
         GridCellEditCalculate_Consumed(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentRow.Index, False)
         GridEditCalculate_Consumed(KpGridConsumed.Grid.CurrentCell.ColumnIndex, 0, False)
@@ -328,13 +328,13 @@ Partial Public Class frmInventryVch
         ' MainSalePrice is used whichever unit that is. If the row's unit matches none of the
         ' three, no price is written.
         If KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_MainUnit).Value Then
-            KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(retUDT.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(retUDT.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_AltUnit).Value Then
-            KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(retUDT.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(retUDT.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_SubUnit).Value Then
-            KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(retUDT.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(retUDT.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         GridCellEditCalculate_Consumed(0, RowNum, True)
         GridEditCalculate_Consumed(0, RowNum, True)

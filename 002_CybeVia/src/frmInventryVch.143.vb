@@ -22,16 +22,16 @@ Partial Public Class frmInventryVch
         If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridConsumed.Grid.CurrentCell.Value Then
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = "0.00"
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = "0.00"
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' Net amount is the net price times the quantity of the chosen unit, e.g. 12.50 × 4
             ' gives 50 before formatting to CurrencyDecimalPlace.
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridConsumed.Grid.CurrentCell.Value Then
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridConsumed.Grid.CurrentCell.Value Then
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
 
         If (KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridConsumed.Grid.CurrentCell.Value) And (KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value) And (Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value) > 0) Then
@@ -56,7 +56,7 @@ Partial Public Class frmInventryVch
     ''' </summary>
     Private Sub GetBundleDetails_Consumed(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
 
-        If ConfInventoryIxdatix.EnableBundle = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Sub
         Dim rsSelectdata As New ADODB.Recordset
         Dim SqlQuery As String
         Dim k As Integer
@@ -145,20 +145,20 @@ Partial Public Class frmInventryVch
         With KpGridConsumed
             ' Discounts are formatted even when blank, using ItemDiscountPriceDecimal.
             .Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value =
-                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value), ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             .Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value =
-                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value), ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             .Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value =
-                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value), ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             .Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value =
-                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value), ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             .Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value =
-                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value), ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                    KPQuantityFormat(CStr(.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             ' Amount cells are only formatted when non-empty, so a blank stays blank instead of
             ' becoming a formatted zero. Net amount uses CurrencyDecimalPlace, while tax and
             ' multi-currency amounts always use 2 places.
             If Len(.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value) > 0 Then .Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value =
-                        KPCurrencyFormat(.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KPCurrencyFormat(.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             If Len(.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value) > 0 Then .Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value =
                         KPCurrencyFormat(.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value, 2)
             If Len(.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt_MultiCurr).Value) > 0 Then .Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt_MultiCurr).Value =

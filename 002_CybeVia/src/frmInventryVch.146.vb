@@ -18,7 +18,7 @@ Partial Public Class frmInventryVch
         Try
             ' Formatting comes first so every later step (notional base, tax values, unit prices,
             ' percentage commissions) reads the rounded amount rather than the typed one.
-            KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
             ' The notional dialog opens only when notional is enabled for the series and the row's
@@ -173,7 +173,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_TaxAmt).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value
                 ' NetAmt is formatted again to the currency decimal places because it comes back
                 ' through ItmV.
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_HSNCode).Value = ItmV.HSNCode
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_TaxType).Value = ItmV.TaxTypeName
             Else
@@ -267,14 +267,14 @@ Partial Public Class frmInventryVch
                 ' units gives 62.5. The per-unit cell and NetPriceAllUnit get the same figure. If
                 ' the selection matches none of the three unit names, no price cell changes.
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 ' With no tax (TaxType 0, not inclusive), the amount before tax and the figure
                 ' kept in TaxAmt both equal the net amount.
@@ -286,17 +286,17 @@ Partial Public Class frmInventryVch
             ' option are on and the voucher type is one of those listed. It is skipped for the
             ' four modes named, matched by their exact text read from txtMode.ListBox1. At most
             ' one of this branch and the purchase branch below runs.
-            If (NewGlobalConstant.ConfAcctVij.SalesManBroker = True And NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) And txtMode.ListBox1.Text <> "NRGP - Non Returnable Goods" And txtMode.ListBox1.Text <> "RGP - Returnable Goods" And txtMode.ListBox1.Text <> "Against RGP Out" And txtMode.ListBox1.Text <> "Issue against Material Receipt") Then
+            If (GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) And txtMode.ListBox1.Text <> "NRGP - Non Returnable Goods" And txtMode.ListBox1.Text <> "RGP - Returnable Goods" And txtMode.ListBox1.Text <> "Against RGP Out" And txtMode.ListBox1.Text <> "Issue against Material Receipt") Then
                 Dim PartyCode As Long
                 PartyCode = Module_Variables.MasterName2Code(txtParty.TextBox1.Text, 2)
                 ' The Else branch copies from the row at CurrentRow.Index - 1, so row 0 must
                 ' always take this branch. With SMItemContinue on, only the first row opens the
                 ' salesman dialog and every later row inherits from the row above.
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
                     ' Each dialog test needs a different NumberOfSaleman, so at most one of the
                     ' three holds. If every CommissionApp that applies is exactly "Voucher Level",
                     ' no dialog opens.
-                    If (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level") Then
+                    If (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level") Then
                         YesNoClick = 0
                         frmVchItemSalesMan.tmpPartyCode = PartyCode
                         ' With one or two salesmen the quantities come from tmpItmMainQty,
@@ -352,7 +352,7 @@ Partial Public Class frmInventryVch
                         frmVchItemSalesMan.Dispose()
                     End If
 
-                    If (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level")) Then
+                    If (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level")) Then
                         YesNoClick = 0
                         frmVchItemSalesMan.tmpPartyCode = PartyCode
                         frmVchItemSalesMan.tmpVchMainQty = tmpItmMainQty
@@ -396,7 +396,7 @@ Partial Public Class frmInventryVch
                         frmVchItemSalesMan.Dispose()
                     End If
 
-                    If (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level")) Then
+                    If (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level")) Then
 
                         YesNoClick = 0
                         frmVchItemSalesMan.tmpPartyCode = PartyCode
@@ -518,11 +518,11 @@ Partial Public Class frmInventryVch
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SalemanAmt3).Value = KPCurrencyFormat((udtVchItemSalemanDetail.Commission3 * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value), 2)
                     End If
                 End If
-            ElseIf (NewGlobalConstant.ConfAcctVij.SalesManBroker = True And NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase = True And (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10) And txtMode.TextBox1.Text <> "Against RGP Out" And txtMode.TextBox1.Text <> "RGP - Returnable Goods" And txtMode.TextBox1.Text <> "NRGP - Non Returnable Goods") Then
+            ElseIf (GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase = True And (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10) And txtMode.TextBox1.Text <> "Against RGP Out" And txtMode.TextBox1.Text <> "RGP - Returnable Goods" And txtMode.TextBox1.Text <> "NRGP - Non Returnable Goods") Then
                 Dim PartyCode As Long
                 PartyCode = Module_Variables.MasterName2Code(txtParty.TextBox1.Text, 2)
-                If NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
-                    If (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level") Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
+                    If (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level") Then
                         YesNoClick = 0
                         frmVchItemSalesMan.tmpPartyCode = PartyCode
                         ' The purchase branch always reads quantities from the row cells.
@@ -568,7 +568,7 @@ Partial Public Class frmInventryVch
                         frmVchItemSalesMan.Dispose()
                     End If
 
-                    If (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level")) Then
+                    If (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level")) Then
 
                         YesNoClick = 0
                         frmVchItemSalesMan.tmpPartyCode = PartyCode
@@ -612,7 +612,7 @@ Partial Public Class frmInventryVch
                         frmVchItemSalesMan.Dispose()
                     End If
 
-                    If (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or NewGlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level")) Then
+                    If (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level")) Then
                         YesNoClick = 0
                         frmVchItemSalesMan.tmpPartyCode = PartyCode
                         frmVchItemSalesMan.tmpVchMainQty = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value

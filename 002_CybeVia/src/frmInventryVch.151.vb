@@ -85,7 +85,7 @@ Partial Public Class frmInventryVch
         grdAmt = 0
 
         ' With bundles disabled, the function exits and returns 0.
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Function
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Function
 
         Dim tmpSQL As String
         Dim rsTmp As New ADODB.Recordset
@@ -177,7 +177,7 @@ Err:
         lblNotionalAmt2.Text = "0.00"
         lblAmt2.Text = KPCurrencyFormat(0, 2)
         lblAllQty2.Visible = False
-        lblQty2.Text = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        lblQty2.Text = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         Dim rsTmp3 As New ADODB.Recordset
         rsTmp3.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         ' Only rows with srno above 999 are counted in these totals.
@@ -194,20 +194,20 @@ Err:
                 InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
 
-                lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ' The free quantity is shown as separate text here. Main -12 and free -2 show as
                 ' "12+2".
-                If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(rsTmp3.Fields("lblFreeQty").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(rsTmp3.Fields("lblFreeQty").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 lblAllQty2.Left = lblAllQty.Left
                 lblAllQty2.Visible = False
                 ' The alternate-unit label is shown only when AltUnit is on. Sub units are added
                 ' only when SubUnit is also on.
-                If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                    lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty2.Visible = True
                 End If
-                If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                    lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsTmp3.Fields("lblSub").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsTmp3.Fields("lblSub").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
                     lblAllQty2.Visible = True
                 End If
 
@@ -221,18 +221,18 @@ Err:
                     InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or _
                     InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                    lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ' Here the free quantity is added to the main quantity. Main 12 and free 2
                     ' show as 14.
-                    If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value + rsTmp3.Fields("lblFreeQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty2.Text = KPQuantityFormat(rsTmp3.Fields("lblMain").Value + rsTmp3.Fields("lblFreeQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     lblAllQty2.Visible = False
                     lblAllQty2.Left = lblAllQty.Left
-                    If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                        lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+                    If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                        lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                         lblAllQty2.Visible = True
                     End If
-                    If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                        lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsTmp3.Fields("lblSub").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
+                    If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                        lblAllQty2.Text = "(AU: " & KPQuantityFormat(rsTmp3.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsTmp3.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
                         lblAllQty2.Visible = True
                     End If
                 End If
@@ -369,7 +369,7 @@ Err:
 
             ' Job process is shown only when both manufacture features and process management are
             ' enabled.
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -392,7 +392,7 @@ Err:
             txtJobDueDate2.Visible = True
             lblJobDueDate.Visible = True
 
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -412,7 +412,7 @@ Err:
 
         ' The voucher-type blocks below run after the mode block, so their process visibility
         ' overrides what it set.
-        If InventryVchtype = 6 And NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+        If InventryVchtype = 6 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
             txtJobProcess.Width = 180
@@ -420,7 +420,7 @@ Err:
 
         'Production Voucher
         If InventryVchtype = 8 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -433,7 +433,7 @@ Err:
         If InventryVchtype = 5 Then
             ' For type 5, job process is shown only when stock-transfer references from work order
             ' input goods are also enabled. It is then placed just right of txtType2.
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement And NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top
@@ -450,7 +450,7 @@ Err:
         If InventryVchtype = 41 Then
             ' This test reads the list box text, not the text box text used elsewhere in this
             ' handler.
-            If txtType2.ListBox1.Text = "Process Transfer" And NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement Then
+            If txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top

@@ -351,20 +351,5 @@ Partial Public Class frmInventryVch
         End If
     End Sub
 
-    ''' <summary>
-    ''' Turns a comma-separated code string into an IN list of whole numbers. Null counts as empty,
-    ''' and parts that do not parse are dropped. " 12, x ,007" gives "12,7"; an input with no
-    ''' numeric part gives "".
-    ''' </summary>
-    Private Function RefCodeList(ByVal refCodes As String) As String
-        Dim codes As New List(Of String)
-        For Each part As String In If(refCodes, "").Split(","c)
-            Dim code As Long
-            ' Written with the invariant culture, so no group separators or culture digits reach
-            ' the SQL text. A leading minus sign survives: "-5" stays "-5".
-            If Long.TryParse(part.Trim(), code) Then codes.Add(code.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        Next
-        Return String.Join(",", codes)
-    End Function
 
 End Class

@@ -727,12 +727,12 @@ Partial Public Class frmInventryVch
             Me.Enabled = False
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = 1
-            If NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 0 Then
                 Call LoadPendingVchData_Workorder(tmppVchcode, tmppRefcode, tmppItemSrno, tmpparaSrno)
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 1 Then
                 Call LoadPendingVchData_2feb_Consolidate_Workorder_Consumed(tmppRefcode)
                 Call LoadPendingVchData_2feb_Consolidate_Workorder(tmppRefcode)
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 2 Then
                 LoadPendingVchData(tmppVchcode, tmppRefcode, tmppItemSrno, tmpparaSrno)
             End If
             KpGridW1.Grid.Columns(GrdTag_NetAmt).Name = "Net Amt (" & MasterCode2Name(GlobalConstant.tmpCurrencyCode) & ")"

@@ -76,23 +76,23 @@ Partial Public Class frmInventryVch
             ' Share of the total in proportion to quantity, total / total quantity * this row's
             ' MainQty, rounded to currency decimals. Both labels must hold numbers or CDbl throws,
             ' and lblQty must not be zero.
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((CDbl(lblAmt2.Text) / CDbl(lblQty.Text) * KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((CDbl(lblAmt2.Text) / CDbl(lblQty.Text) * KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             CumAns = CumAns + CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value)
             ' Only the price columns of the unit the row is entered in are set. If that unit
             ' matches none of the three, no price is set here. NetPriceAllUnit is always divided
             ' by MainQty, whatever the unit.
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value Then 'Main unit
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then 'Alternate unit
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then 'Sub unit
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(I).Cells(GrdTag_AmtBeforTax).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value
             UpdateRowSetting(I, GrdTag_NetPriceAllUnit, 0)
@@ -109,13 +109,13 @@ Partial Public Class frmInventryVch
             End If
             ' The list price follows the net price for whichever unit the row is priced per.
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             CalculateDis(0, False)
             CalculateMark(0, False)
@@ -137,7 +137,7 @@ Partial Public Class frmInventryVch
         ' Row 0 takes the total minus the rounded amounts of every other row, so the rows always
         ' add up to lblAmt2 exactly. With 100 over three rows of quantity 1 at 2 decimals, rows 1
         ' and 2 hold 33.33 each and row 0 gets 33.34.
-        KpGridW1.Grid.Rows(0).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(lblAmt2.Text) - Ans, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        KpGridW1.Grid.Rows(0).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(lblAmt2.Text) - Ans, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         GridCellEditCalculate(GrdTag_NetAmt, 0, False)
         GridEditCalculate(GrdTag_MainQty, 0, False)
         GridEditCalculate(GrdTag_ListPriceMU, 0, False)
@@ -148,13 +148,13 @@ Partial Public Class frmInventryVch
         End If
         ' Unlike the loop, row 0's list price is filled only when it is still zero.
         If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value) = 0 Then
-            KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_AltUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value) = 0 Then
-            KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_SubUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value) = 0 Then
-            KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
     End Sub
 

@@ -98,24 +98,24 @@ Partial Public Class frmInventryVch
 
         ' In manual mode, or when the item's group has barcodes disabled, BC_Len stays 0. No
         ' characters are generated, but the update below still runs.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Manual And udtMasterItemGrp.EnableBCN Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Manual And udtMasterItemGrp.EnableBCN Then
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Automatic And udtMasterItemGrp.EnableBCN Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Automatic And udtMasterItemGrp.EnableBCN Then
 
-            BC_Len = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-            BC_Prefix = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+            BC_Len = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+            BC_Prefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
 
             ' A format that is neither alphanumeric nor numeric leaves tmpAlphaNumBarCode False,
             ' so digits are used.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric Then tmpAlphaNumBarCode = True
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric Then tmpAlphaNumBarCode = False
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric Then tmpAlphaNumBarCode = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric Then tmpAlphaNumBarCode = False
             'automatic Bcn
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Semi_Automatic And udtMasterItemGrp.EnableBCN Then
-            BC_Len = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-            BC_Prefix = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric Then tmpAlphaNumBarCode = True
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric Then tmpAlphaNumBarCode = False
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = GlobalConstant.ModeBarcode_Semi_Automatic And udtMasterItemGrp.EnableBCN Then
+            BC_Len = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+            BC_Prefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_AlphaNumeric Then tmpAlphaNumBarCode = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = GlobalConstant.BarcodeFormat_Numeric Then tmpAlphaNumBarCode = False
 
         End If
 
@@ -169,7 +169,7 @@ Partial Public Class frmInventryVch
         ' The check uses the party, the voucher being edited, the voucher type, the job ID and the
         ' type text.
         If CheckVchItem_JobIDDuplicate(DupError, vchData.Party, ModVchCode, InventryVchtype, txtJobID.TextBox1.Text, , txtType2.TextBox1.Text) Then
-            If NewGlobalConstant.ConfWarningVij.DuplicateJobId = 1 Then
+            If GlobalConstant.ConfWarningVij.DuplicateJobId = 1 Then
                 YesNoClick = 0
                 frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
                 Application.DoEvents()
@@ -195,7 +195,7 @@ Partial Public Class frmInventryVch
 
             ' Setting 2 only informs, and the entry is always rejected. Setting 1 lets the user
             ' keep the duplicate.
-            If NewGlobalConstant.ConfWarningVij.DuplicateJobId = 2 Then
+            If GlobalConstant.ConfWarningVij.DuplicateJobId = 2 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 Application.DoEvents()

@@ -16,7 +16,7 @@ Partial Public Class frmInventryVch
         Dim pudtStkBal2 As GALRAZO.MasterService.udtParameterStkBalance
         Dim uDetails As MasterStuctures.udtMasterItemGrp
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnforceFullQty Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty Then
             ' Quotes in FormID are doubled so they cannot end the SQL string literal. The other
             ' values are numbers and go in as they are.
             StrTmp = "Select * from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " "
@@ -74,9 +74,9 @@ Partial Public Class frmInventryVch
                 If rsTmp2.RecordCount > 0 Then
                     ' Each pair is formatted with the same decimal setting before comparing. Main,
                     ' alternate and sub quantities each use their own setting.
-                    If GlobalConstant.KPCurrencyFormat(hq, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal) <> GlobalConstant.KPCurrencyFormat(rsTmp2.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal) Or _
-                        GlobalConstant.KPCurrencyFormat(ha, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal) <> GlobalConstant.KPCurrencyFormat(rsTmp2.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal) Or _
-                        GlobalConstant.KPCurrencyFormat(hs, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal) <> GlobalConstant.KPCurrencyFormat(rsTmp2.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal) Then
+                    If GlobalConstant.KPCurrencyFormat(hq, GlobalConstant.ConfInventoryVij.QtyDecimal) <> GlobalConstant.KPCurrencyFormat(rsTmp2.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal) Or _
+                        GlobalConstant.KPCurrencyFormat(ha, GlobalConstant.ConfInventoryVij.AltQtyDecimal) <> GlobalConstant.KPCurrencyFormat(rsTmp2.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) Or _
+                        GlobalConstant.KPCurrencyFormat(hs, GlobalConstant.ConfInventoryVij.SubUnitDecimal) <> GlobalConstant.KPCurrencyFormat(rsTmp2.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) Then
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Warning !"
                         frmMsgOk.lblMsg.Text = "Parameter Quantity not match with Item Quantity at Item Srno : " & srno + 1
@@ -94,7 +94,7 @@ Partial Public Class frmInventryVch
             uDetails = MasterStuctures.LoadItemGrpMaster(GlobalConstant.C_MS.MasterCode2ParGrpCode(ItemMasterCode))
             ' Setting 2 makes negative parameter stock a hard stop. Setting 1 lets the user
             ' override it. Both apply only to voucher type 9.
-            If InventryVchtype = 9 And NewGlobalConstant.ConfWarningIxdatix.ParamVchLevelNegStk = 2 Then
+            If InventryVchtype = 9 And GlobalConstant.ConfWarningVij.ParamVchLevelNegStk = 2 Then
                 ' Only lines with main quantity above 1 are considered, and only the first by bcn
                 ' is balanced.
                 StrTmp = "Select top 1 bcn,*  from VchItemParameterDetails as ip where mainqty > 1 and  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " order by bcn"
@@ -112,7 +112,7 @@ Partial Public Class frmInventryVch
                     End If
                 End If
             End If
-            If InventryVchtype = 9 And NewGlobalConstant.ConfWarningIxdatix.ParamVchLevelNegStk = 1 Then
+            If InventryVchtype = 9 And GlobalConstant.ConfWarningVij.ParamVchLevelNegStk = 1 Then
                 StrTmp = "Select top 1 bcn,*  from VchItemParameterDetails as ip where mainqty > 1 and  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " order by bcn"
                 rsTmp1 = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrTmp)
                 If rsTmp1.RecordCount > 0 Then
@@ -136,7 +136,7 @@ Partial Public Class frmInventryVch
         End If
         If InventryVchtype = 9 Or InventryVchtype = 2 Or InventryVchtype = 3 Or InventryVchtype = 10 Or InventryVchtype = 11 Or InventryVchtype = 4 Then
             uDetails = MasterStuctures.LoadItemGrpMaster(GlobalConstant.C_MS.MasterCode2ParGrpCode(ItemMasterCode))
-            If uDetails.EnableBCN And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode Then
+            If uDetails.EnableBCN And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode Then
                 StrTmp = "Select top 1 bcn  from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " order by bcn"
                 rsTmp1 = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrTmp)
                 ' This check does not exit. The later negative-barcode check still runs, and
@@ -150,7 +150,7 @@ Partial Public Class frmInventryVch
                     frmMsgOk.Dispose()
                 End If
             End If
-            If InventryVchtype = 9 And uDetails.EnableBCN And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode And NewGlobalConstant.ConfWarningIxdatix.ParamVchLevelNegStk > 0 Then
+            If InventryVchtype = 9 And uDetails.EnableBCN And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode And GlobalConstant.ConfWarningVij.ParamVchLevelNegStk > 0 Then
                 StrTmp = "Select top 1 bcn,*  from VchItemParameterDetails as ip where mainqty > 1 and  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " order by bcn"
                 rsTmp1 = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrTmp)
                 If rsTmp1.RecordCount > 0 Then

@@ -323,6 +323,9 @@ Partial Public Class frmInventryVch
     Private Sub txtDateNepali_Text_Validate(sender As Object) Handles txtDateNepali.Text_Validate
 
     End Sub
+    Private Sub txtDateNepali_Text_Valid(ByVal sender As System.Object, ByVal errString As String, ByVal InValidEntry As Boolean) Handles txtDateNepali.Text_Valid
+        loadChanges(HeaderDate_ChangeIndex)
+    End Sub
 
     ''' <summary>
     ''' An entry counts as back-dated when the series already has a tran1 row dated on or before the

@@ -19,7 +19,7 @@ Partial Public Class frmInventryVch
             ' enabled). A TCS206C value below 2 always goes on to the prompt. Otherwise the bill
             ' plus the negated prior net sales must reach the warning limit. For example, bill
             ' 200000 and NetSaleBalance -4900000 give 5100000, which passes a limit of 5000000.
-            If Not (PartyDetails_Rcd.TCS206C < 2 Or NewGlobalConstant.ConfWarningVij.txtTCSWarninglimit <= CDbl(lblAmt.Text) + (tmpMAB.NetSaleBalance * -1) And NewGlobalConstant.ConfTDSTCSVij.EnableTCS) Then
+            If Not (PartyDetails_Rcd.TCS206C < 2 Or GlobalConstant.ConfWarningVij.txtTCSWarninglimit <= CDbl(lblAmt.Text) + (tmpMAB.NetSaleBalance * -1) And GlobalConstant.ConfTDSTCSVij.EnableTCS) Then
                 Exit Sub
             End If
 

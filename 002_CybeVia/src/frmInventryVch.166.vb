@@ -65,7 +65,7 @@ Partial Public Class frmInventryVch
                             .Dated = vchData.VchDate
 
                             .txtDate.TextDateBefore = vchData.VchDate
-                            .txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoVij.DateFormat
+                            .txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
 
                             .Vchcode = ModVchCode
                             ' If the current grid row has no material centre, it is filled from

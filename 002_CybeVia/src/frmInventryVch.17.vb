@@ -11,7 +11,7 @@ Partial Public Class frmInventryVch
     '========================================================================
     Private Sub GetSerialNumberDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
         ' With serial numbers disabled, udtItemSRNoRef is left untouched.
-        If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False Then Exit Sub
         Dim RstItemsRef As New ADODB.Recordset 'Inventeri Detailerin SerialNumer Checkingo ne..
         Dim SqlStr As String
         ' The grid row index is zero-based, but stored rows are one-based, so grid row 0 is looked
@@ -101,7 +101,7 @@ Partial Public Class frmInventryVch
     '========================================================================
     Private Sub GetBatchDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
         ' With batches disabled, udtItemBatchRef is left untouched.
-        If NewGlobalConstant.ConfInventoryVij.EnableBatch = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.EnableBatch = False Then Exit Sub
         Dim RstItmBatchRef As New ADODB.Recordset
         Dim SqlStr As String
         ' ItemSrno is the one-based row number, matching GridRowIndex + 1.
@@ -168,7 +168,7 @@ Partial Public Class frmInventryVch
     '=======================================================================
     Private Sub GetLabourDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
         ' With worker labour charges disabled, udtItmLabourRef is left untouched.
-        If NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = False Then Exit Sub
 
         Dim RstLbrCharges As New ADODB.Recordset  'LabourCharges 
         Dim SqlStr As String

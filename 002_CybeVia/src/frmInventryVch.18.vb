@@ -136,7 +136,7 @@ Partial Public Class frmInventryVch
     ''' does nothing when bundles are disabled in ConfInventoryVij.
     ''' </summary>
     Private Sub GetBundleDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then
             Exit Sub
         End If
         Dim i As Integer
@@ -222,7 +222,7 @@ Partial Public Class frmInventryVch
     Private Sub GetBundleUIDDetails(ByVal GridRowIndex As Integer, _
                                     ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtVchItemMCBin, _
                                     ByRef BinCode As Long)
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then
             Exit Sub
         End If
         Dim i As Integer

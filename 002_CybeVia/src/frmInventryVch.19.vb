@@ -9,7 +9,7 @@ Partial Public Class frmInventryVch
                                          ByRef BinCode As Long)
         ' When bundles are disabled, OpnItmInfo comes back untouched, including any bundle lines
         ' it already held.
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then
             Exit Sub
         End If
         Dim RsParameterDetails As ADODB.Recordset
@@ -105,7 +105,7 @@ Partial Public Class frmInventryVch
                                     ByRef BinCode As Long)
         ' When parameter details are disabled, the existing udtItmParameterRef array is left as it
         ' was.
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = False Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = False Then
             Exit Sub
         End If
         Dim RsParameterDetails As ADODB.Recordset

@@ -154,13 +154,13 @@ Partial Public Class frmInventryVch
                     ' MainQty to QtyDecimal places. Example: 1180 / 59 = 20.
                     If VchSer.AutoCalculateQty Then
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, 2)
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     Else
                         ' Both assignments write the same cell, so the price divided by MainQty
                         ' replaces the one divided by Qty.
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     ' No Val here: the rate cells are added as stored.
@@ -251,7 +251,7 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = ItmV.SGSTAmt
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value
                         ' NetAmt is rounded to the configured currency decimal places, not to 2.
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_HSNCode).Value = ItmV.HSNCode
 
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxType).Value = ItmV.TaxTypeName
@@ -344,35 +344,35 @@ Partial Public Class frmInventryVch
                     ' Main-unit price: the MainQty product replaces the Qty product as NetAmt.
                     ' Example: 10 × 12 = 120. With AltQty 2 this gives NetPriceAU 60; with SubQty
                     ' 240 it gives NetPriceSU 0.5. These are rounded to ItemPriceDecimal places.
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     'Listrate from Unit X MainQty
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
                     ' The alt-unit price is rounded to 2 places here, not to ItemPriceDecimal.
                     ' Example: 60 × AltQty 2 = 120, and 120 / Qty 12 gives NetPriceMU 10.
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, 2)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
                     'Listrate from Unit X altqty
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, 2)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                     'Listrate from Unit X Subqty
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ' This replaces the Qty-based NetPriceMU just written, so the main-unit price
                     ' comes from MainQty.
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 End If
                 ' This must come after the unit branches, because they set NetPriceMU. It replaces
@@ -407,10 +407,10 @@ Partial Public Class frmInventryVch
                         ' the second. If the text matches neither form, AltQty and FreeAU are left
                         ' unchanged.
                         If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                         End If
                     End If
@@ -420,18 +420,18 @@ Partial Public Class frmInventryVch
                     ' 10 give SubQty 600 in the SubUnit/AltUnit form.
                     If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = 0 Or (Not QtyCols = "Sub Qty" And Not PriceCol = "Sub Qty" And Not NetPriceCol = "Sub Qty")) Then
                         If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             ' In the forms that relate the sub unit to the main unit, free sub
                             ' quantity is taken from FreeMU, not FreeQty.
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         End If
                     End If
@@ -442,26 +442,26 @@ Partial Public Class frmInventryVch
                     ' form divides. Example: 60 / 12 = 5 main units.
                     If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (Not QtyCols = "Main Qty" And Not PriceCol = "Main Qty" And Not NetPriceCol = "Main Qty")) Then
                         If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                         End If
                     End If
 
                     If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = 0 Or (Not QtyCols = "Sub Qty" And Not PriceCol = "Sub Qty" And Not NetPriceCol = "Sub Qty")) Then
                         If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         End If
                     End If
@@ -474,64 +474,64 @@ Partial Public Class frmInventryVch
                     ' main quantity comes first and the alt quantity from it.
                     If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (Not QtyCols = "Alt Qty" And Not PriceCol = "Alt Qty" And Not NetPriceCol = "Alt Qty")) Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         End If
 
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (Not QtyCols = "Main Qty" And Not PriceCol = "Main Qty" And Not NetPriceCol = "Main Qty")) Then
                             If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             End If
                         End If
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (Not QtyCols = "Alt Qty" And Not PriceCol = "Alt Qty" And Not NetPriceCol = "Alt Qty")) Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         End If
 
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (Not QtyCols = "Main Qty" And Not PriceCol = "Main Qty" And Not NetPriceCol = "Main Qty")) Then
                             If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             End If
                         End If
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (Not QtyCols = "Main Qty" And Not PriceCol = "Main Qty" And Not NetPriceCol = "Main Qty")) Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         End If
 
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (Not QtyCols = "Alt Qty" And Not PriceCol = "Alt Qty" And Not NetPriceCol = "Alt Qty")) Then
                             If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             End If
                         End If
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (Not QtyCols = "Main Qty" And Not PriceCol = "Main Qty" And Not NetPriceCol = "Main Qty")) Then
-                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         End If
 
                         If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (Not QtyCols = "Alt Qty" And Not PriceCol = "Alt Qty" And Not NetPriceCol = "Alt Qty")) Then
                             If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value, 2)
                             End If
                         End If
@@ -547,28 +547,28 @@ Partial Public Class frmInventryVch
             If ColNumber = GrdTag_AltQty Or ColNumber = GrdTag_ConFSU Or ColNumber = GrdTag_ListPriceAU Then
                 If (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = 0 Or (Not QtyCols = "Sub Qty" And Not PriceCol = "Sub Qty" And Not NetPriceCol = "Sub Qty")) Then
                     If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Unit).Value Then
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         ' Of the three writes, only the last stands, so SubQty is ConFSU ×
                         ' MainQty.
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         ' A SubUnit/Unit factor counts sub units per main unit, so the sub price
                         ' divides. Example: 120 / 12 = 10.
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                     Else
                         ' When ConFTypeSU matches none of the three forms, it is treated as sub
                         ' units per alt unit.
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                     End If
@@ -663,9 +663,9 @@ Partial Public Class frmInventryVch
             ' For inclusive pricing, AmtBeforTax already holds the gross value. Otherwise NetAmt
             ' adds the tax on top. Example: 1000 + 180 = 1180.
             If TaxType = 2 And TaxInclu = True And CalMRP = False And TypeTrans = 1 Then
-                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Else
-                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value, Double) + CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, Double), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value, Double) + CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, Double), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
 
             ' This must follow the NetAmt step, because it copies the result. For TaxType 0 the

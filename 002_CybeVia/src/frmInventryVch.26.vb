@@ -474,28 +474,6 @@ skiiiii:
 
     End Sub
 
-    ''' <summary>
-    ''' Rebuilds a comma list of reference codes as plain integers for an SQL IN list. For
-    ''' example " '12', 007,+5" becomes "12,7,5". Duplicates are kept. Any part that is not an
-    ''' integer throws ArgumentException. That includes an empty string, because Split returns
-    ''' one empty part, so calling with the default PendingRefCode of "" throws.
-    ''' </summary>
-    Private Function RefCodeList(ByVal Codes As String) As String
-        Dim Parts As New List(Of String)
-        For Each Part As String In Split(Codes, ",")
-            Dim Value As Long
-            ' Spaces are trimmed before quotes, so "' 12'" leaves " 12", which
-            ' NumberStyles.Integer still accepts because it allows leading and trailing white
-            ' space.
-            If Not Long.TryParse(Part.Trim().Trim("'"c), System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture, Value) Then
-                Throw New ArgumentException("Invalid reference code list.", "Codes")
-            End If
-            ' Each part is re-formatted from the parsed value, so only digits and an optional
-            ' minus sign are returned.
-            Parts.Add(Value.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        Next
-        Return String.Join(",", Parts)
-    End Function
 
 
 

@@ -224,8 +224,8 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(I).Cells(GrdTag_ItmName).Value = vchData.GridInfo(I).ItemName
             ' Only the first row sets the item picture. The file is the configured image folder
             ' plus the item name and ".jpg".
-            If I = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(I).Cells(GrdTag_ItmName).Value & ".jpg"
-            If I = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(I).Cells(GrdTag_ItmName).Value & ".jpg"
+            If I = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(I).Cells(GrdTag_ItmName).Value & ".jpg"
+            If I = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(I).Cells(GrdTag_ItmName).Value & ".jpg"
             KpBackScreen1.ProgBar.Visible = True
             ' The bar shows the share of lines already filled. With 4 lines, row 2 shows CInt(200
             ' / 4) = 50.
@@ -249,8 +249,8 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeQty).Value = vchData.GridInfo(I).FreeMU
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeMU).Value = vchData.GridInfo(I).FreeMU
             End If
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(I).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(I).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(I).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(I).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(I).ListPriceAllUnit
             KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(I).RatePerUnit
             KpGridW1.Grid.Rows(I).Cells(GrdTag_BCN).Value = vchData.GridInfo(I).BCN
@@ -260,27 +260,27 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Para4).Value = vchData.GridInfo(I).Para4
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Para5).Value = vchData.GridInfo(I).Para5
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(I).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(I).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' The raw sub-unit conversion code is stored first. The lines below replace it with a
             ' unit label for codes 0 to 3, so any other code stays in the cell as a number.
             KpGridW1.Grid.Rows(I).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(I).ConFTypeSU
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(I).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(I).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(I).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(I).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(I).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(I).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(I).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(I).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = vchData.GridInfo(I).GrdTag_UnitName
             KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(I).MainUnitName
@@ -297,26 +297,26 @@ Partial Public Class frmInventryVch
                 ' quantity is used. If the unit matches none of the three names, Qty keeps its
                 ' previous value.
                 If KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 ' For the first set of voucher types FreeQty is replaced here with the negated,
                 ' formatted FreeQty field. This overwrites the FreeMU-based value written earlier
                 ' in the row.
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(I).FreeQty * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(I).FreeQty * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(I).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(I).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(I).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(I).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(I).FreeUnitName
             End If
 
@@ -348,14 +348,14 @@ Partial Public Class frmInventryVch
             ' These formatted free values are the last ones written to FreeMU, FreeAU and FreeSU
             ' in this row, so they are what the bin insert and later calculations read.
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeMU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeMU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(I).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
 
@@ -390,7 +390,7 @@ Partial Public Class frmInventryVch
 
             ' The net amount uses the currency decimal setting, while the GST percentages and
             ' amounts use a fixed 2 decimals.
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(I).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(I).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridW1.Grid.Rows(I).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(I).IGSTPer, 2)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(I).CGSTPer, 2)
@@ -409,23 +409,23 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(I).Discount5, 2)
             DiscountDecimalsetting(I)
 
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(I).DisAmt5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(I).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(I).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(I).Markamt1, 2)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(I).Markamt2, 2)
@@ -441,7 +441,7 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(I).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(I).SGSTAmt, 2)
 
             KpGridW1.Grid.Rows(I).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(I).ItemMRP, 2)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(I).PerUnitSelectionName
 
@@ -449,16 +449,16 @@ Partial Public Class frmInventryVch
             ' (main, alt or sub). It overrides the RatePerUnit copied from the loaded line. If the
             ' selection matches none of the three units, the loaded rate stays.
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             ' These unformatted values replace the formatted discount and markup totals written
             ' earlier in the row.
@@ -577,8 +577,8 @@ Partial Public Class frmInventryVch
             ' costing at the row's material centre on the voucher date. The net price is set equal
             ' to it and the row is recalculated.
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(I).ItemCode, vchData.GridInfo(I).MatCentCode, vchData.VchDate, 0, 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(I).ItemCode, vchData.GridInfo(I).MatCentCode, vchData.VchDate, 0, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
 
@@ -586,7 +586,7 @@ Partial Public Class frmInventryVch
             ' and DateValidation_Date. The row's material centre cell is then set to the form's
             ' material centre.
             If InventryVchtype = 11 And txtType2.TextBox1.Text = "Against Work Order" Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(I).ItemCode, vchData.MatCent, DateValidation_Date, 0, 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(I).ItemCode, vchData.MatCent, DateValidation_Date, 0, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value), 2)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_MC).Value = txtMatCent.TextBox1.Text
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
@@ -678,7 +678,7 @@ Partial Public Class frmInventryVch
 
             KpGridW2.Grid.Rows(m2).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(m2).Calculate
             KpGridW2.Grid.Rows(m2).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(m2).BSType
-            KpGridW2.Grid.Rows(m2).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(m2).Amount, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(m2).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(m2).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(m2).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(m2).AccountPost, 2)
             KpGridW2.Grid.Rows(m2).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(m2).AccountPartyPost, 2)
             ' The fed-as code becomes a suffix: "%" for percentage, and "/MU", "/AU" or "/SU" for
@@ -734,8 +734,8 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(Ctr).ItemName
             ' This overwrites the picture set by the item loop, so when consumed lines exist the
             ' picture shows the first consumed item.
-            If Ctr = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItmName).Value & ".jpg"
-            If Ctr = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItmName).Value & ".jpg"
+            If Ctr = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItmName).Value & ".jpg"
+            If Ctr = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItmName).Value & ".jpg"
 
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItemMasterAlias).Value = vchData.GridInfoConsumed(Ctr).ItemAliasName
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Alias).Value = vchData.GridInfoConsumed(Ctr).ItemAlias
@@ -749,8 +749,8 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeQty).Value = vchData.GridInfoConsumed(Ctr).FreeMU
                 KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeMU).Value = vchData.GridInfoConsumed(Ctr).FreeMU
             End If
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(Ctr).ListPriceAllUnit
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(Ctr).RatePerUnit
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_BCN).Value = vchData.GridInfoConsumed(Ctr).BCN
@@ -760,23 +760,23 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(Ctr).Para4
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(Ctr).Para5
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(Ctr).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(Ctr).GrdTag_UnitName
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(Ctr).MainUnitName
@@ -787,23 +787,23 @@ Partial Public Class frmInventryVch
             End If
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MainUnit).Value Then
-                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AltUnit).Value Then
-                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_SubUnit).Value Then
-                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeQty * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeQty * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(Ctr).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MainUnit).Value Then
-                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AltUnit).Value Then
-                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_SubUnit).Value Then
-                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(Ctr).FreeUnitName
             End If
 
@@ -828,13 +828,13 @@ Partial Public Class frmInventryVch
 
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeMU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU * -1.0#, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeMU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU * -1.0#, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Ctr).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
 
@@ -867,7 +867,7 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(Ctr).Para4
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(Ctr).Para5
 
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).IGSTPer, 2)
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).CGSTPer, 2)
@@ -881,30 +881,30 @@ Partial Public Class frmInventryVch
 
             ' Consumed discounts use the configured discount decimals, while item-grid discounts
             ' use 2.
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             DiscountDecimalsetting(Ctr)
 
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).DisAmt5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markamt1, 2)
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).Markamt2, 2)
@@ -920,7 +920,7 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).SGSTAmt, 2)
 
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).ItemMRP, 2)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(Ctr).PerUnitSelectionName
 
             ' The consumed rate per unit is formatted to 2 decimals. Each unit test is separate,
@@ -935,9 +935,9 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceSU).Value), 2)
             End If
 
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Ctr).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(Ctr).TotalDiscount
             KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(Ctr).AfterDiscount
@@ -1037,7 +1037,7 @@ Partial Public Class frmInventryVch
 
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                 ' Consumed costing passes the row's Qty, while the item grid passes 0.
-                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(Ctr).ItemCode, vchData.GridInfoConsumed(Ctr).MatCentCode, vchData.VchDate, CDbl(KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value), 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(Ctr).ItemCode, vchData.GridInfoConsumed(Ctr).MatCentCode, vchData.VchDate, CDbl(KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_Qty).Value), 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ListPriceMU).Value), 2)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
@@ -1110,37 +1110,37 @@ Last1:
         ' quantity enabled, the label shows main and free as two numbers, for example "10+2". In
         ' the second set free quantity is added in, so the same values show "12".
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1.0#), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1.0#), NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1.0#), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1.0#), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1.0#), GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1.0#), GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAllQty.Visible = False
             ' The AU total shows only when the alt unit is enabled. The SU total is added only
             ' when both alt and sub units are enabled. A sub unit without an alt unit shows no
             ' extra quantities.
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1.0#), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1.0#), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1.0#), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1.0#), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1.0#), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1.0#), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
         ' The net total is shown without sign change for every voucher type.
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         ' The sale type master is loaded again here, after the grids are filled, using the sale
         ' type copied from the pending voucher.

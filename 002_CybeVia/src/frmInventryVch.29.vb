@@ -25,7 +25,7 @@ Partial Public Class frmInventryVch
         ' as whole numbers reach the IN lists below, so a value such as "12, 7x, -3" contributes
         ' "12,-3". If no part parses, VchCodeList is an empty string.
         Dim VchCodeList As String = ToVchCodeList(PendingVchCode)
-        If vchData.RectypeAdjustID = 16 And Not NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        If vchData.RectypeAdjustID = 16 And Not GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             ' Outstanding-quantity query for RectypeAdjustID 16. The inner level sums MainQty,
             ' AltQty and SubQty for each refcode, v6 and itemsrno, across every VchItemRef row
             ' that shares a refcode with the selected vouchers. The outer level sums again for
@@ -58,17 +58,17 @@ Partial Public Class frmInventryVch
             ' Passes the freshly built PendingRefCode. This replaces whatever the caller supplied
             ' for RectypeAdjustID 16 when the pending-purchase-quotation option is off.
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf vchData.RectypeAdjustID = 16 And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = 16 And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             ' With the option on, no query runs here. The caller's own PendingRefCode and
             ' PendingItemSrno go to the loader unchanged.
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf vchData.RectypeAdjustID = 17 And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = 17 And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' This If chain is separate from the one above, so RectypeAdjustID 16 with the option on
         ' can also match its ElseIf further down. Only the last assignment to VchGridInfo is used.
-        If vchData.RectypeAdjustID = 21 And Not NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        If vchData.RectypeAdjustID = 21 And Not GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             ' The RectypeAdjustID 21 version adds "rectype = 21 and method = 1" to the outer
             ' VchItemRef rows. Only the method = 1 quantities of rectype 21 are summed, unlike the
             ' unfiltered sums for 16.
@@ -89,7 +89,7 @@ Partial Public Class frmInventryVch
                 rst.MoveNext()
             End While
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf vchData.RectypeAdjustID = 16 And NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = 16 And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
         ' RectypeAdjustID 29 uses the TrackFinishGoods loader, which takes no FormID. It
@@ -100,7 +100,7 @@ Partial Public Class frmInventryVch
         ' Sale challan case (RectypeAdjustID 8) with the pending-challan option off. The shape
         ' matches the quotation query, but the ORDER BY sits inside the derived table and the
         ' mqty<>0 filter is outside it.
-        If vchData.RectypeAdjustID = 8 And Not NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
+        If vchData.RectypeAdjustID = 8 And Not GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
 
             rqy = "select * from " & _
                 "(select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
@@ -118,13 +118,13 @@ Partial Public Class frmInventryVch
                 rst.MoveNext()
             End While
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf vchData.RectypeAdjustID = 8 And NewGlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
+        ElseIf vchData.RectypeAdjustID = 8 And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' RectypeAdjustID 1 with the pending-sale-quotation option off. The query sums every
         ' VchItemRef row of the matched refcodes without a rectype or method filter.
-        If vchData.RectypeAdjustID = 1 And Not NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
+        If vchData.RectypeAdjustID = 1 And Not GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
             rqy = "select * from " & _
                "(select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
                "select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    " & _
@@ -141,12 +141,12 @@ Partial Public Class frmInventryVch
                 rst.MoveNext()
             End While
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf vchData.RectypeAdjustID = 1 And NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
+        ElseIf vchData.RectypeAdjustID = 1 And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
         ' The condition order is reversed here compared with the blocks above, but the logic is
         ' the same. The option is off and RectypeAdjustID is 18.
-        If Not NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And vchData.RectypeAdjustID = 18 Then
+        If Not GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And vchData.RectypeAdjustID = 18 Then
 
             ' For RectypeAdjustID 18, the filter is on the inner refcode lookup: only refcodes
             ' from rectype 18 rows with a method other than 3 in the selected vouchers qualify.
@@ -167,13 +167,13 @@ Partial Public Class frmInventryVch
                 rst.MoveNext()
             End While
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And vchData.RectypeAdjustID = 18 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And vchData.RectypeAdjustID = 18 Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
         ' The Rectype = 34 test must come before the general RectypeAdjustID 3 branch at the next
         ' ElseIf. Otherwise a Rectype 34 voucher would take the filtered query instead of this
         ' unfiltered one.
-        If Not NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 And vchData.Rectype = 34 Then
+        If Not GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 And vchData.Rectype = 34 Then
 
             rqy = "select * from " & _
                            "(select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
@@ -191,7 +191,7 @@ Partial Public Class frmInventryVch
                 rst.MoveNext()
             End While
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf Not NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 Then
+        ElseIf Not GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 Then
             ' For RectypeAdjustID 3 on any other Rectype, only rectype 3 rows with a method other
             ' than 3 are summed. The refcode lookup itself is not filtered.
             rqy = "select * from " & _
@@ -215,13 +215,13 @@ Partial Public Class frmInventryVch
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 39 Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' RectypeAdjustID 25 with the pending-purchase-challan option off. The outer VchItemRef
         ' rows are limited to rectype 25, but method is not filtered.
-        If Not NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And vchData.RectypeAdjustID = 25 Then
+        If Not GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And vchData.RectypeAdjustID = 25 Then
 
             rqy = "select * from " & _
             "(select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( " & _
@@ -239,7 +239,7 @@ Partial Public Class frmInventryVch
                 rst.MoveNext()
             End While
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And vchData.RectypeAdjustID = 25 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And vchData.RectypeAdjustID = 25 Then
             VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
@@ -332,10 +332,10 @@ Partial Public Class frmInventryVch
             ' the grid's item name and ".jpg"; for example, item "Bolt M6" looks for "Bolt M6.jpg"
             ' in that folder.
             If K = 0 And ItemImage.Enabled = True Then
-                ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(K).Cells(GrdTag_ItmName).Value & ".jpg"
+                ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(K).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             If K = 0 And PictureBox1.Enabled = True Then
-                PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(K).Cells(GrdTag_ItmName).Value & ".jpg"
+                PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(K).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             KpBackScreen1.ProgBar.Visible = True
             ' Progress runs from 0 toward 100 but never reaches it inside the loop. With J = 3, K
@@ -363,8 +363,8 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeQty).Value = vchData.GridInfo(K).FreeMU
                 KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeMU).Value = vchData.GridInfo(K).FreeMU
             End If
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(K).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(K).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(K).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(K).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(K).ListPriceAllUnit
             KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(K).RatePerUnit
             KpGridW1.Grid.Rows(K).Cells(GrdTag_BCN).Value = vchData.GridInfo(K).BCN
@@ -378,26 +378,26 @@ Partial Public Class frmInventryVch
             ' It is formatted with QtyDecimal rather than AltQtyDecimal.
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or _
                 InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(K).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(K).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(K).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
                 InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(K).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(K).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(K).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(K).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(K).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(K).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(K).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(K).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = vchData.GridInfo(K).GrdTag_UnitName
             KpGridW1.Grid.Rows(K).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(K).MainUnitName
             KpGridW1.Grid.Rows(K).Cells(GrdTag_AltUnit).Value = vchData.GridInfo(K).AltUnitName
@@ -408,25 +408,25 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
                 InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(K).FreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(K).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(K).FreeUnitName
 
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
                 If KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(K).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(K).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(K).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(K).FreeUnitName
 
             End If
@@ -472,13 +472,13 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
                 InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeMU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(K).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
 
@@ -510,7 +510,7 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             KpGridW1.Grid.Rows(K).Cells(GrdTag_Para3).Value = vchData.GridInfo(K).Para3
             KpGridW1.Grid.Rows(K).Cells(GrdTag_Para4).Value = vchData.GridInfo(K).Para4
             KpGridW1.Grid.Rows(K).Cells(GrdTag_Para5).Value = vchData.GridInfo(K).Para5
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(K).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(K).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(K).IGSTPer)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(K).CGSTPer)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(K).SGSTPer)
@@ -519,29 +519,29 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             KpGridW1.Grid.Rows(K).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(K).SGSTAmt)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(K).ListPriceAU)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(K).ListPriceSU)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(K).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             ' Called with the row index after the five discount cells are filled and before the
             ' markup cells.
             discountDecimalsetting(K)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(K).DisAmt1)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(K).DisAmt2)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(K).DisAmt3)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(K).DisAmt4)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(K).DisAmt5)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(K).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(K).Markamt1)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(K).Markamt2)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfo(K).Markamt3)
@@ -553,7 +553,7 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             KpGridW1.Grid.Rows(K).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(K).CGSTAmt)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(K).SGSTAmt)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(K).ItemMRP)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(K).PerUnitSelectionName
             If KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_MainUnit).Value Then
@@ -561,15 +561,15 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                 ' unit, but it is formatted with that unit's quantity decimals. If the chosen unit
                 ' matches none of the three, the RatePerUnit value set earlier from the loaded
                 ' data stays.
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' These three cells are reassigned without formatting, replacing the formatted
             ' discount and markup totals set above.
             KpGridW1.Grid.Rows(K).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(K).TotalDiscount
@@ -673,8 +673,8 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             ' C_MS.ItemCosting for the item, material centre, voucher date and the Qty cell. The
             ' net price is then made equal to that cost before recalculation.
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(K).ItemCode, vchData.GridInfo(K).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(K).ItemCode, vchData.GridInfo(K).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
 
@@ -773,7 +773,7 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             KpGridW2.Grid.Rows(I).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(vchData.GridBSInfo(I).Percentage)
             KpGridW2.Grid.Rows(I).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(I).Calculate
             KpGridW2.Grid.Rows(I).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(I).BSType
-            KpGridW2.Grid.Rows(I).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(I).Amount, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(I).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(I).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(I).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(I).AccountPost)
             KpGridW2.Grid.Rows(I).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(I).AccountPartyPost)
             ' The per-unit marker is "%" for a percentage or "/MU", "/AU", "/SU" for a rate per
@@ -827,10 +827,10 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                 ' The consumed grid's first item also sets the item pictures, which replaces the
                 ' picture set from the main grid's first row.
                 If X1 = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 If X1 = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
 
                 KpBackScreen1.ProgBar.Visible = True
@@ -851,8 +851,8 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeQty).Value = vchData.GridInfoConsumed(X1).FreeMU
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeMU).Value = vchData.GridInfoConsumed(X1).FreeMU
                 End If
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(X1).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(X1).RatePerUnit
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_BCN).Value = vchData.GridInfoConsumed(X1).BCN
@@ -863,25 +863,25 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(X1).Para5
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or _
                     InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(X1).ConFTypeSU
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
                    InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 End If
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(X1).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(X1).MainUnitName
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_AltUnit).Value = vchData.GridInfoConsumed(X1).AltUnitName
@@ -895,23 +895,23 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
                    InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(X1).FreeUnitName
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     If KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(X1).FreeUnitName
                 End If
                 If vchData.GridInfoConsumed(X1).ConFTypeAU = 0 Then
@@ -945,15 +945,15 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
                    InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeMU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(X1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 
                 End If
@@ -985,7 +985,7 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Para3).Value = vchData.GridInfoConsumed(X1).Para3
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(X1).Para4
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(X1).Para5
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).IGSTPer)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).CGSTPer)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).SGSTPer)
@@ -1003,21 +1003,21 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Discount4)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Discount5)
                 discountDecimalsetting(X1)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).DisAmt1)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).DisAmt2)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).DisAmt3)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).DisAmt4)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).DisAmt5)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markamt1)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markamt2)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).Markamt3)
@@ -1029,7 +1029,7 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).CGSTAmt)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).SGSTAmt)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).ItemMRP)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(X1).PerUnitSelectionName
                 ' The consumed rate per unit uses currency formatting with default decimals, while
                 ' the main grid applies the unit's quantity decimals.
@@ -1042,9 +1042,9 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 If KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_SubUnit).Value Then
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceSU).Value)
                 End If
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(X1).TotalDiscount
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(X1).AfterDiscount
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_TotalMrk).Value = vchData.GridInfoConsumed(X1).TotalMarkup
@@ -1135,7 +1135,7 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 ' The consumed row gets the same indent costing as main rows. Its net price is
                 ' formatted with default decimals.
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(X1).ItemCode, vchData.GridInfoConsumed(X1).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(X1).ItemCode, vchData.GridInfoConsumed(X1).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceMU).Value)
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
                 End If
@@ -1217,49 +1217,49 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
         ' quantity totals are negated for display, while the amount is shown as stored.
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or _
               InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
                 ' With free quantity enabled, the label shows "quantity+free"; for example, totals
                 ' of 10 and 2 show "10+2".
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
 
             ' The alt-unit total is shown only when alt units are on. The sub-unit total is added
             ' only when both alt and sub units are on. Otherwise the label stays hidden.
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
 
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
 
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
 
             End If
 
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
 
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
 
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ' Totals and GST are computed, then bill sundries are recalculated, then GST and totals
         ' are computed again. The last UpdateGSTTax and UpdateFormTotalLabel must stay after
         ' recbillsun, so the shown totals include the recalculated sundries.

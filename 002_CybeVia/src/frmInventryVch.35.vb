@@ -1,6 +1,6 @@
 Imports GALRAZO.InventryVoucherUDT
 Imports GALRAZO.ExecuteQuery
-Imports CybeVia.NewGlobalConstant.ConfInventoryIxdatix
+Imports CybeVia.GlobalConstant.ConfInventoryVij
 
 Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
@@ -147,10 +147,10 @@ Partial Public Class frmInventryVch
 
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItmName).Value = vchData.GridInfo(gridRow).ItemName
                 If gridRow = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 If gridRow = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
 
                 KpBackScreen1.ProgBar.Visible = True
@@ -311,7 +311,7 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_Para3).Value = vchData.GridInfo(gridRow).Para3
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_Para4).Value = vchData.GridInfo(gridRow).Para4
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_Para5).Value = vchData.GridInfo(gridRow).Para5
-                KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).IGSTPer, 2)
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).CGSTPer, 2)
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).SGSTPer, 2)
@@ -517,7 +517,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(vchData.GridBSInfo(bsRow).Percentage, 2)
                 KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(bsRow).Calculate
                 KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(bsRow).BSType
-                KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(bsRow).Amount, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(bsRow).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(bsRow).AccountPost, 2)
                 KpGridW2.Grid.Rows(bsRow).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(bsRow).AccountPartyPost, 2)
 
@@ -551,10 +551,10 @@ Partial Public Class frmInventryVch
                 If vchData.GridInfoConsumed(consumedRow).ItemCode = 0 Then Exit For
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(consumedRow).ItemName
                 If consumedRow = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 If consumedRow = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 KpBackScreen1.ProgBar.Visible = True
                 KpBackScreen1.ProgBar.Value = (consumedRow * 100) / rowConsumed
@@ -717,7 +717,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_Para3).Value = vchData.GridInfoConsumed(consumedRow).Para3
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(consumedRow).Para4
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(consumedRow).Para5
-                KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(consumedRow).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(consumedRow).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(consumedRow).IGSTPer, 2)
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(consumedRow).CGSTPer, 2)
                 KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(consumedRow).SGSTPer, 2)
@@ -917,35 +917,35 @@ Partial Public Class frmInventryVch
             lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, QtyDecimal)
             If EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, QtyDecimal)
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
                 lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
                 lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         Else
             If InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 _
                 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, QtyDecimal)
                 If EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, QtyDecimal)
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
                     lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
                     lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
         End If
 
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
         OnEnterSTPT_Type()
         InsertModifyGST_Info()

@@ -62,7 +62,7 @@ Partial Public Class frmInventryVch
         ' such as this one wins over a later "Against Challan" branch even when both could apply.
         ' When no branch matches, TranSaleVchHeaderDetails1 stays the instance created above, and
         ' everything copied from it below comes from that unfilled object.
-        If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = False And vchData.RectypeAdjustID = 3 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = False And vchData.RectypeAdjustID = 3 Then
             ' The inner query groups VchItemRef rows by refcode, v6 and itemsrno. It sums main,
             ' alt and sub quantities over every method except 3, but only for refcodes that appear
             ' on the selected vouchers. The outer query regroups by refcode and keeps only
@@ -82,7 +82,7 @@ Partial Public Class frmInventryVch
             ' the adjusted record type and the refcode list. Everything this method copies into
             ' vchData below comes from that returned object.
             TranSaleVchHeaderDetails1 = LoadPendingSaleInvVch_ref_2feb_DLL(Me.InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
             OrderRecSet = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where    refcode =v.refcode  and method = 1 ) as tmpItemsrono  , (Select ParaItemSrno from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpSrno from VchItemRef as v  where  rectype = " & vchData.RectypeAdjustID & " and   method <> 3 and  refcode in ( select refcode from vchitemref where    vchcode in (" & SafeVchCode & ")) group by refcode,v6,itemsrno) as t     group by refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno      ) as mm where mqty > 0 order by tmpVchode,tmpItemsrono,tmpSrno", 1)
 
             PendingRefCode = "-11"
@@ -112,7 +112,7 @@ Partial Public Class frmInventryVch
             Loop
             TranSaleVchHeaderDetails1 = LoadPendingSaleInvVch_ref_2feb_DLL(Me.InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
 
-        ElseIf vchData.RectypeAdjustID = GlobalConstant.mdlpr.SaleQuotation And NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False Then
+        ElseIf vchData.RectypeAdjustID = GlobalConstant.mdlpr.SaleQuotation And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False Then
             OrderRecSet = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where    refcode =v.refcode  and method = 1 ) as tmpItemsrono  , (Select ParaItemSrno from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpSrno from VchItemRef as v  where  rectype = " & vchData.RectypeAdjustID & " and   method <> 3 and  refcode in ( select refcode from vchitemref where    vchcode in (" & SafeVchCode & ")) group by refcode,v6,itemsrno) as t     group by refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno      ) as mm where mqty > 0 order by tmpVchode,tmpItemsrono,tmpSrno", 1)
             PendingRefCode = "-11"
             Do While OrderRecSet.EOF = False
@@ -130,7 +130,7 @@ Partial Public Class frmInventryVch
             Loop
             TranSaleVchHeaderDetails1 = LoadPendingSaleInvVch_ref_2feb_DLL(Me.InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = GlobalConstant.mdlpr.PurchaseOrder Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = GlobalConstant.mdlpr.PurchaseOrder Then
             OrderRecSet = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where    refcode =v.refcode  and method = 1 ) as tmpItemsrono  , (Select ParaItemSrno from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpSrno from VchItemRef as v  where  rectype = " & vchData.RectypeAdjustID & " and   method <> 3 and  refcode in ( select refcode from vchitemref where    vchcode in (" & SafeVchCode & ")) group by refcode,v6,itemsrno) as t     group by refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno      ) as mm where mqty > 0 order by tmpVchode,tmpItemsrono,tmpSrno", 1)
             PendingRefCode = "-11"
             Do While OrderRecSet.EOF = False
@@ -139,7 +139,7 @@ Partial Public Class frmInventryVch
             Loop
             TranSaleVchHeaderDetails1 = LoadPendingSaleInvVch_ref_2feb_DLL(Me.InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And vchData.RectypeAdjustID = GlobalConstant.mdlpr.Indent Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And vchData.RectypeAdjustID = GlobalConstant.mdlpr.Indent Then
             OrderRecSet = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where    refcode =v.refcode  and method = 1 ) as tmpItemsrono  , (Select ParaItemSrno from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpSrno from VchItemRef as v  where  rectype = " & vchData.RectypeAdjustID & " and   method <> 3 and  refcode in ( select refcode from vchitemref where    vchcode in (" & SafeVchCode & ")) group by refcode,v6,itemsrno) as t     group by refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno      ) as mm where mqty > 0 order by tmpVchode,tmpItemsrono,tmpSrno", 1)
 
             PendingRefCode = "-11"
@@ -149,7 +149,7 @@ Partial Public Class frmInventryVch
             Loop
             TranSaleVchHeaderDetails1 = LoadPendingSaleInvVch_ref_2feb_DLL(Me.InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = GlobalConstant.mdlpr.Indent Or vchData.RectypeAdjustID = GlobalConstant.mdlpr.Requisition) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = GlobalConstant.mdlpr.Indent Or vchData.RectypeAdjustID = GlobalConstant.mdlpr.Requisition) Then
             OrderRecSet = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where    refcode =v.refcode  and method = 1 ) as tmpItemsrono  , (Select ParaItemSrno from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpSrno from VchItemRef as v  where  rectype = " & vchData.RectypeAdjustID & " and   method <> 3 and  refcode in ( select refcode from vchitemref where    vchcode in (" & SafeVchCode & ")) group by refcode,v6,itemsrno) as t     group by refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno      ) as mm where mqty > 0 order by tmpVchode,tmpItemsrono,tmpSrno", 1)
             PendingRefCode = "-11"
             Do While OrderRecSet.EOF = False
@@ -158,7 +158,7 @@ Partial Public Class frmInventryVch
             Loop
             TranSaleVchHeaderDetails1 = LoadPendingSaleInvVch_ref_2feb_DLL(Me.InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = GlobalConstant.mdlpr.IC_SystemRef Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = GlobalConstant.mdlpr.IC_SystemRef Then
             OrderRecSet = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where    refcode =v.refcode  and method = 1 ) as tmpItemsrono  , (Select ParaItemSrno from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpSrno from VchItemRef as v  where  rectype = " & vchData.RectypeAdjustID & " and   method <> 3 and  refcode in ( select refcode from vchitemref where    vchcode in (" & SafeVchCode & ")) group by refcode,v6,itemsrno) as t     group by refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno      ) as mm where mqty > 0 order by tmpVchode,tmpItemsrono,tmpSrno", 1)
             PendingRefCode = "-11"
             Do While OrderRecSet.EOF = False
@@ -247,8 +247,8 @@ Partial Public Class frmInventryVch
             ' The item picture is looked up only for the first row. The path is ImgItmFolder plus
             ' "\" plus the item name plus ".jpg", so an item named Bolt loads "Bolt.jpg" from that
             ' folder.
-            If Cnt_Grid = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
-            If Cnt_Grid = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
+            If Cnt_Grid = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
+            If Cnt_Grid = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
             KpBackScreen1.ProgBar.Visible = True
             ' Progress is the share of rows already done, out of 100. With Cnt_Grid1 = 5, row 2
             ' shows (2 * 100) / 5 = 40, and the last row shows 80.
@@ -277,8 +277,8 @@ Partial Public Class frmInventryVch
             End If
             ' Conversion factors are formatted with the alt-unit and sub-unit decimal settings, so
             ' they display with the same precision as the quantities in those units.
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(Cnt_Grid).ListPriceAllUnit
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(Cnt_Grid).RatePerUnit
 
@@ -289,31 +289,31 @@ Partial Public Class frmInventryVch
             ' FreeAU follows the same outward/inward sign rule as FreeMU above, and is formatted
             ' with the main quantity decimal setting.
             If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
 
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' The raw conversion type number written here is replaced by a unit-pair text further
             ' down whenever ConFTypeSU is 0 to 3.
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(Cnt_Grid).ConFTypeSU
             ' FreeSU follows the same outward/inward sign rule, and is also formatted with the
             ' main quantity decimal setting.
             If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' Main, alt and sub quantities each use their own decimal setting, so one row can show
             ' different precision per unit.
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = vchData.GridInfo(Cnt_Grid).GrdTag_UnitName
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(Cnt_Grid).MainUnitName
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value = vchData.GridInfo(Cnt_Grid).AltUnitName
@@ -325,25 +325,25 @@ Partial Public Class frmInventryVch
                 ' Once a unit matches, GoTo skips the remaining checks. If two unit names are
                 ' equal, the first match (main, then alt, then sub) decides which quantity fills
                 ' Qty.
-                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySet
-                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySet
+                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySet
+                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySet
                 ' If the unit matches none of the three names, Qty keeps whatever value it already
                 ' held. The free quantity below is still set, because the label sits inside this
                 ' branch.
-                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 ' For outward types, the free quantity is shown with its sign flipped, the same rule used for
 ' FreeMU, FreeAU and FreeSU.
-QtySet:         KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+QtySet:         KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(Cnt_Grid).FreeUnitName
 
 
             ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
                 ' This is the inward counterpart of the block above. The match order is the same,
                 ' but quantities are shown with their stored sign.
-                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySet1
-                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySet1
-                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySet1
+                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySet1
+                If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(Cnt_Grid).FreeUnitName
 
             End If
@@ -377,15 +377,15 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             ' with the same outward/inward sign rule. This replaces the unformatted FreeMU set at
             ' the top of the row.
             If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeMU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
 
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(Cnt_Grid).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             ' The additional fields and the twenty description values are kept in tmpUdtVchInfo
@@ -439,7 +439,7 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para5).Value = vchData.GridInfo(Cnt_Grid).Para5
             ' The net amount uses the company currency decimal setting. The tax, discount and
             ' markup amounts below use a fixed 2 places.
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).IGSTPer, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).CGSTPer, 2)
@@ -457,22 +457,22 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             discountDecimalsetting(Cnt_Grid)
             ' Markup percentages use the item discount/price decimal setting, not the fixed 2
             ' places used for discount percentages.
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).DisAmt1, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).DisAmt2, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).DisAmt3, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).DisAmt4, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).DisAmt5, 2)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markamt1, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markamt2, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).Markamt3, 2)
@@ -487,8 +487,8 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).SGSTAmt, 2)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).ItemMRP, 2)
 
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(Cnt_Grid).PerUnitSelectionName
 
             ' The rate cell shows the list price of whichever unit the price is quoted in. The
@@ -497,16 +497,16 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then
                 ' The rate is run through the quantity formatter, with the decimal setting of the
                 ' matching unit.
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' These three cells take the raw values from the loaded row, replacing the 2-decimal
             ' formatted values written above.
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(Cnt_Grid).TotalDiscount
@@ -607,7 +607,7 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             If InventryVchtype = GlobalConstant.mdlpr.IC_System And txtType2.TextBox1.Text = "Against Indent" Then
                 ' This must run after Qty has been set above, because the costing is requested for
                 ' that quantity.
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(Cnt_Grid).ItemCode, vchData.GridInfo(Cnt_Grid).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value, 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(Cnt_Grid).ItemCode, vchData.GridInfo(Cnt_Grid).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ' The net price for all units is set equal to the costed list price, at 2 decimal
                 ' places, before the row is recalculated.
                 KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, 2)
@@ -675,7 +675,7 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             KpGridW2.Grid.Rows(Cnt_GridBsundry).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(Cnt_GridBsundry).Calculate
             KpGridW2.Grid.Rows(Cnt_GridBsundry).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(Cnt_GridBsundry).BSType
             ' The sundry amount uses the company currency decimal setting.
-            KpGridW2.Grid.Rows(Cnt_GridBsundry).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(Cnt_GridBsundry).Amount, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(Cnt_GridBsundry).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(Cnt_GridBsundry).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             ' Both account columns are run through the currency formatter to 2 places.
             KpGridW2.Grid.Rows(Cnt_GridBsundry).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(Cnt_GridBsundry).AccountPost, 2)
@@ -737,8 +737,8 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(Cnt_Grid).ItemName
                 ' The picture is set again from the first consumed row, replacing the one loaded
                 ' from the first item row.
-                If Cnt_Grid = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
-                If Cnt_Grid = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
+                If Cnt_Grid = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
+                If Cnt_Grid = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItmName).Value & ".jpg"
                 KpBackScreen1.ProgBar.Visible = True
                 ' The progress bar restarts for the consumed grid, using the consumed-row count as
                 ' the total.
@@ -761,8 +761,8 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
 
                 End If
 
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(Cnt_Grid).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(Cnt_Grid).RatePerUnit
 
@@ -771,28 +771,28 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para3).Value = vchData.GridInfoConsumed(Cnt_Grid).Para3 : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(Cnt_Grid).Para4
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(Cnt_Grid).Para5
                 If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
 
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 End If
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(Cnt_Grid).ConFTypeSU
                 If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(Cnt_Grid).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(Cnt_Grid).MainUnitName
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value = vchData.GridInfoConsumed(Cnt_Grid).AltUnitName
@@ -804,20 +804,20 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
                 If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
                     ' As in the item grid, the first matching unit wins and GoTo skips the
                     ' remaining checks.
-                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySetConsumed
-                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySetConsumed
-                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySetConsumed
+                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySetConsumed
+                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 ' The label sits inside the outward branch, so the flipped free quantity is set whether or not a
 ' unit matched.
-QtySetConsumed:     KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+QtySetConsumed:     KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(Cnt_Grid).FreeUnitName
 
                 ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
-                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySet1Consumed
-                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySet1Consumed
-                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal) : GoTo QtySet1Consumed
+                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) : GoTo QtySet1Consumed
+                    If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 ' This is the inward counterpart: the free quantity is shown with its stored sign.
-QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(Cnt_Grid).FreeUnitName
 
                 End If
@@ -843,15 +843,15 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 End If
 
                 If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeMU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
 
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(Cnt_Grid).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 ' Additional fields and descriptions of consumed rows are written into
@@ -882,7 +882,7 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para1).Value = vchData.GridInfoConsumed(Cnt_Grid).Para1 : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para2).Value = vchData.GridInfoConsumed(Cnt_Grid).Para2
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para3).Value = vchData.GridInfoConsumed(Cnt_Grid).Para3 : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(Cnt_Grid).Para4
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(Cnt_Grid).Para5
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).IGSTPer, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).CGSTPer, 2)
@@ -899,22 +899,22 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Discount4, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Discount5, 2)
                 discountDecimalsetting(Cnt_Grid)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).DisAmt1, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).DisAmt2, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).DisAmt3, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).DisAmt4, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).DisAmt5, 2)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markamt1, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markamt2, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).Markamt3, 2)
@@ -926,7 +926,7 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).CGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).SGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).ItemMRP, 2)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(Cnt_Grid).PerUnitSelectionName
 
                 ' For consumed rows the rate is formatted as currency to 2 places, while item rows
@@ -935,9 +935,9 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, 2)
                 If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAU).Value, 2)
                 If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceSU).Value, 2)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(Cnt_Grid).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(Cnt_Grid).TotalDiscount
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(Cnt_Grid).AfterDiscount
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_TotalMrk).Value = vchData.GridInfoConsumed(Cnt_Grid).TotalMarkup
@@ -1022,7 +1022,7 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 ' item costing for the quantity already in their Qty cell.
                 If InventryVchtype = GlobalConstant.mdlpr.IC_System And txtType2.TextBox1.Text = "Against Indent" Then
 
-                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(Cnt_Grid).ItemCode, vchData.GridInfoConsumed(Cnt_Grid).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value, 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(Cnt_Grid).ItemCode, vchData.GridInfoConsumed(Cnt_Grid).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, 2)
 
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
@@ -1111,49 +1111,49 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
         ' The total labels use the same sign rule as the grids: outward types show totals negated,
         ' and inward types show them as stored. The amount total is never negated.
         If InventryVchtype = GlobalConstant.mdlpr.SalesInvoice Or InventryVchtype = GlobalConstant.mdlpr.PickList Or InventryVchtype = GlobalConstant.mdlpr.MaterialIssue Or InventryVchtype = GlobalConstant.mdlpr.Delivery Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturn Or InventryVchtype = GlobalConstant.mdlpr.IC_System Or InventryVchtype = GlobalConstant.mdlpr.Challan Or InventryVchtype = GlobalConstant.mdlpr.JobWorkIssue Or InventryVchtype = GlobalConstant.mdlpr.DebitNote Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ' When free quantity is enabled, the quantity total is shown as quantity plus free
             ' quantity. For example, totals of -12 and -2 on an outward voucher show as 12+2, each
             ' part formatted with QtyDecimal.
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ' The alt/sub total label is hidden unless alt units are enabled. It shows the alt
             ' total alone, or the alt and sub totals together when sub units are also enabled.
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         ElseIf InventryVchtype = GlobalConstant.mdlpr.PurchaseInvoice Or InventryVchtype = GlobalConstant.mdlpr.ExciseInvoice Or InventryVchtype = GlobalConstant.mdlpr.Receipt Or InventryVchtype = GlobalConstant.mdlpr.DeliveryNote Or InventryVchtype = GlobalConstant.mdlpr.DeliveryReturnNote Or InventryVchtype = GlobalConstant.mdlpr.PurchaseChallan Or InventryVchtype = GlobalConstant.mdlpr.MaterialReceipt Or InventryVchtype = GlobalConstant.mdlpr.JobWorkReceipt Or InventryVchtype = GlobalConstant.mdlpr.CreditNote Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
 
 
         ' The net total is shown for every voucher type, including types that neither branch above
         ' covers.
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
     End Sub
 End Class

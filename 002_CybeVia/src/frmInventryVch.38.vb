@@ -187,10 +187,10 @@ Partial Public Class frmInventryVch
             End If
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value = vchData.GridInfo(i).ItemName
             If i = 0 And ItemImage.Enabled = True Then
-                ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             If i = 0 And PictureBox1.Enabled = True Then
-                PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = i * 100 / cnt
@@ -214,8 +214,8 @@ Partial Public Class frmInventryVch
 
             End If
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(i).ListPriceAllUnit
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(i).RatePerUnit
             KpGridW1.Grid.Rows(i).Cells(GrdTag_BCN).Value = vchData.GridInfo(i).BCN
@@ -229,28 +229,28 @@ Partial Public Class frmInventryVch
             InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or InventryVchtype = GlobalVariables.InventryVchtype.JobReceived Or _
             InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
            InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(i).ConFTypeSU
             If (InventryVchtype = GlobalVariables.InventryVchtype.PurchaseChallan Or InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan Or InventryVchtype = GlobalVariables.InventryVchtype.JobReceived Or _
             InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
             InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
             InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = vchData.GridInfo(i).GrdTag_UnitName
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(i).MainUnitName
             KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value = vchData.GridInfo(i).AltUnitName
@@ -263,25 +263,25 @@ Partial Public Class frmInventryVch
             InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
             InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
             ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
             End If
             If vchData.GridInfo(i).ConFTypeAU = 0 Then
@@ -313,14 +313,14 @@ Partial Public Class frmInventryVch
             If (InventryVchtype = GlobalVariables.InventryVchtype.PurchaseChallan Or InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan Or InventryVchtype = GlobalVariables.InventryVchtype.JobReceived Or _
             InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
             InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
                InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             tmpUdtVchInfo(i).AddFld = vchData.GridInfo(i).AddFld
             tmpUdtVchInfo(i).ItemDesc(0).DesciptionValue = vchData.GridInfo(i).Desc1
@@ -348,7 +348,7 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para3).Value = vchData.GridInfo(i).Para3
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para4).Value = vchData.GridInfo(i).Para4
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfo(i).Para5
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).IGSTPer)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).CGSTPer)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).SGSTPer)
@@ -367,22 +367,22 @@ Partial Public Class frmInventryVch
             'Cell Structure Decimal
             discountDecimalsetting(i)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt1)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt3)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt4)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt5)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt1)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt2)
@@ -396,19 +396,19 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).CGSTAmt)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).SGSTAmt)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(i).ItemMRP)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i).PerUnitSelectionName
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(i).TotalDiscount
             KpGridW1.Grid.Rows(i).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfo(i).AfterDiscount
             KpGridW1.Grid.Rows(i).Cells(GrdTag_TotalMrk).Value = vchData.GridInfo(i).TotalMarkup
@@ -520,7 +520,7 @@ Partial Public Class frmInventryVch
             End If
 
             If InventryVchtype = GlobalVariables.InventryVchtype.Production And txtType2.TextBox1.Text = "Against Indent" Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value), CDbl(0), CDbl(0)), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value), CDbl(0), CDbl(0)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value))
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
@@ -591,7 +591,7 @@ Partial Public Class frmInventryVch
             KpGridW2.Grid.Rows(k).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(vchData.GridBSInfo(k).Percentage)
             KpGridW2.Grid.Rows(k).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(k).Calculate
             KpGridW2.Grid.Rows(k).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(k).BSType
-            KpGridW2.Grid.Rows(k).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(k).Amount, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(k).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(k).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(k).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(k).AccountPost)
             KpGridW2.Grid.Rows(k).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(k).AccountPartyPost)
             If vchData.GridBSInfo(k).BSPerRs = GlobalConstant.BSFedAs_Percentage Then
@@ -636,12 +636,12 @@ Partial Public Class frmInventryVch
                 End If
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(i1).ItemName
                 If i1 = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItmName).Value & ".jpg"
 
 
                 End If
                 If i1 = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
 
                 KpBackScreen1.ProgBar.Visible = True
@@ -667,8 +667,8 @@ Partial Public Class frmInventryVch
                     KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeMU).Value = (vchData.GridInfoConsumed(i1).FreeMU)
 
                 End If
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(i1).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(i1).RatePerUnit
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_BCN).Value = vchData.GridInfoConsumed(i1).BCN
@@ -682,27 +682,27 @@ Partial Public Class frmInventryVch
                  InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or InventryVchtype = GlobalVariables.InventryVchtype.JobReceived Or _
                  InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt Then
 
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
                    InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(i1).ConFTypeSU
                 If (InventryVchtype = GlobalVariables.InventryVchtype.PurchaseChallan Or InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan Or InventryVchtype = GlobalVariables.InventryVchtype.JobReceived Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(i1).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(i1).MainUnitName
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_AltUnit).Value = vchData.GridInfoConsumed(i1).AltUnitName
@@ -714,24 +714,24 @@ Partial Public Class frmInventryVch
                 InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
                     If KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeQty * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i1).FreeUnitName
                 ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
                InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
                     If KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i1).FreeUnitName
                 End If
                 If vchData.GridInfoConsumed(i1).ConFTypeAU = 0 Then
@@ -764,14 +764,14 @@ Partial Public Class frmInventryVch
                 If (InventryVchtype = GlobalVariables.InventryVchtype.PurchaseChallan Or InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan Or InventryVchtype = GlobalVariables.InventryVchtype.JobReceived Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
                 InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeMU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeMU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
                     InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 tmpUdtVchInfo(i1).AddFld = vchData.GridInfoConsumed(i1).AddFld
                 tmpUdtVchInfo(i1).ItemDesc(0).DesciptionValue = vchData.GridInfoConsumed(i1).Desc1
@@ -799,7 +799,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Para3).Value = vchData.GridInfoConsumed(i1).Para3
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(i1).Para4
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(i1).Para5
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).IGSTPer)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).CGSTPer)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).SGSTPer)
@@ -817,22 +817,22 @@ Partial Public Class frmInventryVch
                 'Cell Structure Decimal
                 discountDecimalsetting(i1)
 
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).DisAmt1)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).DisAmt2)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).DisAmt3)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).DisAmt4)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).DisAmt5)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
 
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).Markamt1)
@@ -847,7 +847,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).CGSTAmt)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).SGSTAmt)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).ItemMRP)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(i1).PerUnitSelectionName
                 If KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_MainUnit).Value Then
                     KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceMU).Value)
@@ -858,9 +858,9 @@ Partial Public Class frmInventryVch
                 If KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_SubUnit).Value Then
                     KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceSU).Value)
                 End If
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i1).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(i1).TotalDiscount
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(i1).AfterDiscount
                 KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_TotalMrk).Value = vchData.GridInfoConsumed(i1).TotalMarkup
@@ -965,7 +965,7 @@ Partial Public Class frmInventryVch
 
 
                 If InventryVchtype = GlobalVariables.InventryVchtype.Production And txtType2.TextBox1.Text = "Against Indent" Then
-                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(i1).ItemCode, vchData.GridInfoConsumed(i1).MatCentCode, vchData.VchDate, CDbl(KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value), CDbl(0), CDbl(0)), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(i1).ItemCode, vchData.GridInfoConsumed(i1).MatCentCode, vchData.VchDate, CDbl(KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_Qty).Value), CDbl(0), CDbl(0)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ListPriceMU).Value))
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
                 End If
@@ -1029,45 +1029,45 @@ Partial Public Class frmInventryVch
             InventryVchtype = GlobalVariables.InventryVchtype.WorkOrder Or InventryVchtype = GlobalVariables.InventryVchtype.MaterialConsumed Or InventryVchtype = GlobalVariables.InventryVchtype.Production Or InventryVchtype = GlobalVariables.InventryVchtype.JobIssue Or _
             InventryVchtype = GlobalVariables.InventryVchtype.Order Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt Then
 
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
 
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & "SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & "SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseReturn Or InventryVchtype = GlobalVariables.InventryVchtype.JobWorkReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Purchase Or _
            InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note Or InventryVchtype = GlobalVariables.InventryVchtype.PurchaseOrder Or InventryVchtype = GlobalVariables.InventryVchtype.CreditNote Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
 
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & "SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & "SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
 
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
         Call OnEnterSTPT_Type()
 

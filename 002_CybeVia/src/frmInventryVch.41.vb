@@ -133,9 +133,9 @@ Partial Public Class frmInventryVch
                         ' the same bin it draws from.
                         vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).TargetBin = vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin
                     End If
-                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).MainQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v1").Value * -1, ConfInventoryIxdatix.QtyDecimal)
-                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).AltQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v2").Value * -1, ConfInventoryIxdatix.AltQtyDecimal)
-                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).SubQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v3").Value * -1, ConfInventoryIxdatix.SubUnitDecimal)
+                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).MainQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v1").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).AltQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v2").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).SubQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v3").Value * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Amount = KPCurrencyFormat(TmpBinItemMCRs.Fields("v4").Value * -1, 2)
                     vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Discount = KPCurrencyFormat(TmpBinItemMCRs.Fields("v5").Value * -1, 2)
                     vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).NetAmt = KPCurrencyFormat(TmpBinItemMCRs.Fields("v6").Value * -1, 2)
@@ -150,10 +150,10 @@ Partial Public Class frmInventryVch
                     GetJobIdDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart))
                     ' With bundles enabled, exactly one of the two bundle loaders runs, chosen by
                     ' MaintainUID. With bundles disabled, neither runs.
-                    If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                         GetBundleUIDDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart), vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin)
                     End If
-                    If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                         GetBundleDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart), vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin)
                     End If
                 ElseIf InventryVchtype = EntryType.Receipt_of_Goods Or InventryVchtype = EntryType.Inward_Gate _
@@ -169,9 +169,9 @@ Partial Public Class frmInventryVch
                     Else
                         vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).TargetBin = vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin
                     End If
-                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).MainQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v1").Value, ConfInventoryIxdatix.QtyDecimal)
-                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).AltQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v2").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).SubQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v3").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).MainQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).AltQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v2").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).SubQty = KPCurrencyFormat(TmpBinItemMCRs.Fields("v3").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Amount = KPCurrencyFormat(TmpBinItemMCRs.Fields("v4").Value, 2)
                     vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Discount = KPCurrencyFormat(TmpBinItemMCRs.Fields("v5").Value, 2)
                     vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).NetAmt = KPCurrencyFormat(TmpBinItemMCRs.Fields("v6").Value, 2)
@@ -182,10 +182,10 @@ Partial Public Class frmInventryVch
                     GetBatchDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart), vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin)
                     GetLabourDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart), vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin)
                     GetJobIdDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart))
-                    If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                         GetBundleUIDDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart), vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin)
                     End If
-                    If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                         GetBundleDetails(rowStart, vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart), vchData.GridInfo(rowStart).udtVchItemMCBinRef(BinItemStart).Bin)
                     End If
                 End If

@@ -148,10 +148,10 @@ Partial Public Class frmInventryVch
                     Call GetJobIdDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K))
                     ' When bundles are enabled, exactly one of the two bundle loaders runs, chosen
                     ' by MaintainUID. When bundles are disabled, neither runs.
-                    If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                         Call GetBundleUIDDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     End If
-                    If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                         Call GetBundleDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     End If
 
@@ -178,10 +178,10 @@ Partial Public Class frmInventryVch
                     Call GetParameterDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     Call GetBatchDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     Call GetJobIdDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K))
-                    If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
                         Call GetBundleUIDDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     End If
-                    If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
+                    If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then
                         Call GetBundleDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     End If
                 End If

@@ -18,8 +18,8 @@ Partial Public Class frmInventryVch
             ' The picture is loaded only for the first line, from ImgItmFolder plus the item name
             ' plus ".jpg". For example, folder C:\Img and item Pen give C:\Img\Pen.jpg. The image
             ' is only set when the control is enabled.
-            If i = 0 And ItemImage.Enabled Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
-            If i = 0 And PictureBox1.Enabled Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+            If i = 0 And ItemImage.Enabled Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+            If i = 0 And PictureBox1.Enabled Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMasterAlias).Value = vchData.GridInfo(i).ItemAliasName
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Alias).Value = vchData.GridInfo(i).ItemAlias
             KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = vchData.GridInfo(i).AccPostName_name
@@ -45,8 +45,8 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = vchData.GridInfo(i).FreeMU
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = vchData.GridInfo(i).FreeMU
             End If
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(i).ListPriceAllUnit
@@ -55,11 +55,11 @@ Partial Public Class frmInventryVch
             ' result depends on what the row already holds. If none of the three unit cells
             ' matches, RatePerUnit is left unchanged.
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             KpGridW1.Grid.Rows(i).Cells(GrdTag_BCN).Value = vchData.GridInfo(i).BCN
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para1).Value = vchData.GridInfo(i).Para1
@@ -69,41 +69,41 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfo(i).Para5
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(i).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
                 ' Main, alternate and sub quantities each use their own decimal setting:
                 ' QtyDecimal, AltQtyDecimal and SubUnitDecimal.
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty * 1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty * 1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ' The unit names must be in place before the quantity pick and the conversion labels
             ' further down, because both compare against or join these cells. Moving these four
@@ -118,24 +118,24 @@ Partial Public Class frmInventryVch
                 ' unit's decimal setting. If Unit matches none of the three unit names, Qty keeps
                 ' its earlier value.
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty * 1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty * 1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
             End If
@@ -172,14 +172,14 @@ Partial Public Class frmInventryVch
                 ' Free quantities in all three units are formatted with QtyDecimal, even the
                 ' alternate and sub ones. This block runs after the earlier free-quantity writes,
                 ' so its values are the ones left in FreeMU, FreeAU and FreeSU.
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeMU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeMU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             ' ItemDesc must hold at least 20 entries, indices 0 to 19. Desc1 to Desc20 are kept
             ' here rather than in grid cells.
@@ -211,7 +211,7 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para4).Value = vchData.GridInfo(i).Para4
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfo(i).Para5
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ' GST percentages and amounts use a fixed 2 decimals, not a configured setting. Line
             ' net amounts use CurrencyDecimalPlace instead.
             KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).IGSTPer, 2)
@@ -225,20 +225,20 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).ListPriceAU, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).ListPriceSU, 2)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             ' This runs after Discount1 to Discount5 have been written for row i.
             discountDecimalsetting(i)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt1, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt2, 2)
@@ -246,11 +246,11 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt4, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt5, 2)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markamt1, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markamt2, 2)
@@ -268,21 +268,21 @@ Partial Public Class frmInventryVch
             ' This net price is a fallback. When Unit matches the main, alternate or sub unit
             ' name, the block below replaces it with NetPriceMU, NetPriceAU or NetPriceSU. With no
             ' match it stays as NetPriceAllUnit.
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i).PerUnitSelectionName
 
 
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
             ' These lines overwrite the TotalDis and TotalMrk cells that were written with two

@@ -57,15 +57,15 @@ Partial Public Class frmInventryVch
                             ' ActualAmt times ZAmt/Amount times the conversion rate, rounded to
                             ' the currency decimals. For example, ActualAmt 200, ZAmt 1180, Amount
                             ' 1000, rate 1 and 2 decimals give TaxAmt 236.
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'")
                         Else
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = 0 , TaxAmt = round(ActualAmt * " & 1 & " * " & tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = 0 , TaxAmt = round(ActualAmt * " & 1 & " * " & tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'")
 
                         End If
                     End If
                 ElseIf STypes.TaxType = 0 And STypes.Region = 0 Then
                     If RsWork.Fields("Amount").Value <> 0 Then
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'")
                         ' This must run after the TaxAmt update above, because CGSTAmt is derived
                         ' from the stored TaxAmt. For example, TaxAmt 500, tmpCGST_BS 45 and XAmt
                         ' 1000 give CGSTAmt 22.5.
@@ -80,9 +80,9 @@ Partial Public Class frmInventryVch
                             ' This rewrites TaxAmt for all rows of the voucher, replacing the
                             ' value written by the CGST step. CGSTAmt was already computed from
                             ' the earlier value.
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
                         Else
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = 0 , TaxAmt = round(ActualAmt * " & 1 & " * " & tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = 0 , TaxAmt = round(ActualAmt * " & 1 & " * " & tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
                         End If
                     End If
                 ElseIf NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany = False Then
@@ -90,7 +90,7 @@ Partial Public Class frmInventryVch
                         If RsWork.Fields("Amount").Value <> 0 Then
                             ' TaxAmt is rewritten with the same XAmt/Amount share the CGST step
                             ' used. SGSTAmt below is then taken from this value.
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  SGSTAmt = TaxAmt * " & RsWork.Fields("tmpSGST_BS").Value / RsWork.Fields("XAmt").Value & "  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
                         End If
                     End If
@@ -100,10 +100,10 @@ Partial Public Class frmInventryVch
                     ' Only a positive Amount resets IGSTAmt and TaxAmt here. With zero or negative
                     ' Amount the rows keep their earlier values.
                     If STypes.TaxType = 0 And RsWork.Fields("Amount").Value > 0 Then
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
                     End If
                 ElseIf STypes.TaxType = 0 And STypes.Region = 1 Then
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
                     ' IGSTAmt is the stored TaxAmt scaled by the IGST sundry's share of XAmt. It
                     ' therefore depends on the update just above.
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  IGSTAmt = TaxAmt * " & RsWork.Fields("tmpIGST_BS").Value / RsWork.Fields("XAmt").Value & "  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'")
@@ -206,7 +206,7 @@ Partial Public Class frmInventryVch
                         ' taken from the ZAmt share. The per-rate loops below then overwrite only
                         ' the rows whose item rate matches a sundry percentage. Rows with no
                         ' matching sundry keep these zero-rate values.
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0 where  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & (RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0 where  FormID = '" & FormID & "'")
                     End If
 
                 End If
@@ -216,7 +216,7 @@ Partial Public Class frmInventryVch
                     ' value must equal the stored item rate for any row to be selected.
                     RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and   Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                     While Not RsWork2.EOF
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                         ' The sum is read after the TaxAmt update above, so it totals the freshly
                         ' written values for this rate. The shares written next therefore add up
                         ' to the sundry amount. For example, BSNetAmount 90 over rows with TaxAmt
@@ -235,7 +235,7 @@ Partial Public Class frmInventryVch
                     ' one.
                     RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and   Nature = " & BSNature_VAT & " and BSNetAmount > 0 ")
                     While Not RsWork2.EOF
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & (RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                         RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                         If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & RsWork2.Fields("BSNetAmount").Value & "/" & RsWork3.Fields("tmpSum").Value & "  * TaxAmt   where ItemIGSTPer = " & RsWork2.Fields("Percentage").Value & " and  FormID = '" & FormID & "'")
@@ -250,7 +250,7 @@ Partial Public Class frmInventryVch
                     While Not RsWork2.EOF
                         ' CGST sundries select rows by ItemCGSTPer. TaxAmt is rebuilt before the
                         ' sum so the shares below use the current base.
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                         RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                         If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
@@ -262,7 +262,7 @@ Partial Public Class frmInventryVch
                     While Not RsWork2.EOF
                         ' This update leaves CGSTPer as written by the CGST loop above. A row
                         ' matched by both keeps its CGST rate.
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                         RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                         If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
@@ -279,12 +279,12 @@ Partial Public Class frmInventryVch
             If STypes.TaxType = 5 Then
                 ' All rows start at zero rates with TaxAmt from the ZAmt share. The loops below
                 ' restore item rates only on rows that match a sundry percentage.
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and   Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     ' The IGST sundry amount is spread over the matched rows in proportion to
                     ' their TaxAmt. For example, 90 over TaxAmt 300 and 150 gives 60 and 30.
@@ -297,7 +297,7 @@ Partial Public Class frmInventryVch
                 ' ItemIGSTPer.
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and   Nature = " & BSNature_VAT & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     ' A later CGST loop selecting the same rows by ItemCGSTPer will overwrite this
                     ' CGSTAmt.
@@ -309,7 +309,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_CGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -317,7 +317,7 @@ Partial Public Class frmInventryVch
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_SGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -329,12 +329,12 @@ Partial Public Class frmInventryVch
             ' not allocated for this type.
             RsWork = C_EQ.RunTmpSqlQueryReturn("Select Amount,(Select sum(TaxAmount) from Bsuninfo where  FormID = '" & FormID & "'  ) as XAmt,(Select sum(ZeroTax) from Bsuninfo where  FormID = '" & FormID & "' ) as ZAmt  from Bsuninfo where  FormID = '" & FormID & "' and  Srno = -1")
             If STypes.TaxType = 6 Then
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -343,7 +343,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and   Nature = " & BSNature_CGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -353,7 +353,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_SGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -365,12 +365,12 @@ Partial Public Class frmInventryVch
             ' skips rate values that no summary row carries.
             RsWork = C_EQ.RunTmpSqlQueryReturn("Select Amount,(Select sum(TaxAmount) from Bsuninfo where  FormID = '" & FormID & "' ) as XAmt,(Select sum(ZeroTax) from Bsuninfo where  FormID = '" & FormID & "' ) as ZAmt  from Bsuninfo where  FormID = '" & FormID & "' and  Srno = -1")
             If STypes.TaxType = 7 Then
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -379,7 +379,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_VAT & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -389,7 +389,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_CGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     ' A null sum means no summary row has this CGST rate, and the allocation is
                     ' skipped for that sundry.
@@ -402,7 +402,7 @@ Partial Public Class frmInventryVch
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_SGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -416,12 +416,12 @@ Partial Public Class frmInventryVch
             ' This resets all rows to zero rates before the per-rate loops, the same as the other
             ' branches.
             If STypes.TaxType = 4 Then
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -430,7 +430,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_VAT & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -440,7 +440,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_CGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -448,7 +448,7 @@ Partial Public Class frmInventryVch
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_SGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -460,12 +460,12 @@ Partial Public Class frmInventryVch
             ' and rates on rows matched by cess percentage.
             RsWork = C_EQ.RunTmpSqlQueryReturn("Select Amount,(Select sum(TaxAmount) from Bsuninfo where  FormID = '" & FormID & "' ) as XAmt,(Select sum(ZeroTax) from Bsuninfo where  FormID = '" & FormID & "' ) as ZAmt  from Bsuninfo where  FormID = '" & FormID & "' and  Srno = -1")
             If STypes.TaxType = Tax_GST Then
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     ' The IGST share is written only when at least one row carries this rate.
                     If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
@@ -478,7 +478,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_VAT & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -488,7 +488,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_CGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -496,7 +496,7 @@ Partial Public Class frmInventryVch
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_SGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -506,7 +506,7 @@ Partial Public Class frmInventryVch
                 While Not RsWork2.EOF
                     ' Rows are selected by their stored cess percentage. Only TaxAmt and the rate
                     ' columns are refreshed here. SurchargeAmt keeps whatever value it had.
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where Surcharge = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where Surcharge = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
                 End While
 
@@ -514,7 +514,7 @@ Partial Public Class frmInventryVch
                 While Not RsWork2.EOF
                     ' Rows are selected by their additional-cess rate. ACessAmt is not
                     ' recalculated in this loop.
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ACessRate = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ACessRate = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
                 End While
             End If
@@ -524,12 +524,12 @@ Partial Public Class frmInventryVch
             ' null sum.
             RsWork = C_EQ.RunTmpSqlQueryReturn("Select Amount,(Select sum(TaxAmount) from Bsuninfo where  FormID = '" & FormID & "' ) as XAmt,(Select sum(ZeroTax) from Bsuninfo where  FormID = '" & FormID & "' ) as ZAmt  from Bsuninfo where  FormID = '" & FormID & "' and  Srno = -1")
             If STypes.TaxType = Tax_IGST Then
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_IGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -538,7 +538,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_VAT & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -548,7 +548,7 @@ Partial Public Class frmInventryVch
             If STypes.Region = 0 Then
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_CGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -556,7 +556,7 @@ Partial Public Class frmInventryVch
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_SGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(RsWork2.Fields("BSNetAmount").Value / RsWork3.Fields("tmpSum").Value) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
@@ -564,13 +564,13 @@ Partial Public Class frmInventryVch
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_CessonGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where Surcharge = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where Surcharge = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
                 End While
 
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_AddCessonGST & " and BSNetAmount > 0 ")
                 While Not RsWork2.EOF
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ACessRate = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ACessRate = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & " and  FormID = '" & FormID & "'")
                     RsWork2.MoveNext()
                 End While
             End If
@@ -592,17 +592,17 @@ Partial Public Class frmInventryVch
             ' share. Only the source for CM2 differs: XAmt if present, else XAmt2, else ZAmt.
             If Not IsDBNull(RsWork.Fields("XAmt").Value) Then
                 ' Pehle XAmt Check Karo jo ki Chotte case me hai, Only Zeroed-Tax
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 , TaxRate = 0 , TaxAmt = round(ActualAmt * " & RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0   where FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 , TaxRate = 0 , TaxAmt = round(ActualAmt * " & RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0   where FormID = '" & FormID & "'")
             ElseIf Not IsDBNull(RsWork.Fields("XAmt2").Value) Then
                 ' Tran IGST-Type Got executed
                 If RsWork.Fields("Amount").Value <> 0 Then
                     ' This runs only when Amount is nonzero. Otherwise the rows keep their
                     ' previous values on this path.
-                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 ,TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & RsWork.Fields("XAmt2").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'")
+                    C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 ,TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & RsWork.Fields("XAmt2").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'")
                 End If
             Else
                 ' Bs-Non-Zeroed
-                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 ,TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'")
+                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 ,TaxRate = 0 , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("ZAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'")
             End If
             If STypes.Region = 1 Then
                 ' This branch filters sundries on Amount, where the other branches filter on
@@ -611,7 +611,7 @@ Partial Public Class frmInventryVch
                 While Not RsWork2.EOF
                     ' TaxAmt is rebuilt only when Amount is positive. The allocation below still
                     ' runs and uses whatever TaxAmt the rows hold.
-                    If RsWork.Fields("Amount").Value > 0 Then C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
+                    If RsWork.Fields("Amount").Value > 0 Then C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
 
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
@@ -647,7 +647,7 @@ Partial Public Class frmInventryVch
                 ' In this branch VAT sundries select rows by ItemCGSTPer and write CGSTAmt.
                 RsWork2 = C_EQ.RunTmpSqlQueryReturn("Select Amount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and    Nature = " & BSNature_VAT & " and Amount > 0 ")
                 While Not RsWork2.EOF
-                    If RsWork.Fields("Amount").Value > 0 Then C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
+                    If RsWork.Fields("Amount").Value > 0 Then C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , TaxAmt = round(ActualAmt * " & KPCurrencyFormat(RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value) * tmpCurrencyConRate & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
 
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
@@ -679,7 +679,7 @@ Partial Public Class frmInventryVch
                     ' TaxAmt is rebuilt only when Amount is positive and XAmt exists. It is not
                     ' multiplied by the currency conversion rate here.
                     If RsWork.Fields("Amount").Value > 0 And Not IsDBNull(RsWork.Fields("XAmt").Value) Then
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemCGSTPer , TaxAmt = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemCGSTPer , TaxAmt = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
                     End If
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then
@@ -699,7 +699,7 @@ Partial Public Class frmInventryVch
                     If RsWork.Fields("Amount").Value > 0 And Not IsDBNull(RsWork.Fields("XAmt").Value) Then
                         ' TaxRate becomes the SGST rate and CGSTPer is left as the CGST loop wrote
                         ' it.
-                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemSGSTPer , TaxAmt = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value & "," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
+                        C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemSGSTPer , TaxAmt = round(ActualAmt * " & RsWork.Fields("XAmt").Value / RsWork.Fields("Amount").Value & "," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "  and FormID = '" & FormID & "'")
                     End If
                     RsWork3 = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(RsWork2.Fields("Percentage").Value) & "")
                     If Not IsDBNull(RsWork3.Fields("tmpSum").Value) Then

@@ -21,17 +21,17 @@ Partial Public Class frmInventryVch
         ' lines and every label is reset to zero.
         If Not IsDBNull(rsf.Fields("lblMain").Value) Then
             If InventryVchtype = InventryVchtype Then
-                lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value, ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch Then
-                    lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value + rsf.Fields("lblFreeQty").Value, ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                    lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value + rsf.Fields("lblFreeQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsf.Fields("lblSub").Value, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsf.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
 
@@ -41,17 +41,17 @@ Partial Public Class frmInventryVch
             Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
 
-                lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value * -1, ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch Then
-                    lblQty.Text = KPQuantityFormat((rsf.Fields("lblMain").Value + rsf.Fields("lblFreeQty").Value) * -1, ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                    lblQty.Text = KPQuantityFormat((rsf.Fields("lblMain").Value + rsf.Fields("lblFreeQty").Value) * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value * -1, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value * -1, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsf.Fields("lblSub").Value * -1, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsf.Fields("lblSub").Value * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 _
@@ -60,19 +60,19 @@ Partial Public Class frmInventryVch
             Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 _
              Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value, ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch Then
-                    lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value + rsf.Fields("lblFreeQty").Value, ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                    lblQty.Text = KPQuantityFormat(rsf.Fields("lblMain").Value + rsf.Fields("lblFreeQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 lblAllQty.Visible = False
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
 
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsf.Fields("lblSub").Value, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rsf.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rsf.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                     lblAllQty.Visible = True
                 End If
 
@@ -80,23 +80,23 @@ Partial Public Class frmInventryVch
             ' The amount sums are checked separately from the main quantity, so the labels keep
             ' their previous text when these sums are NULL.
             If Not IsDBNull(rsf.Fields("lblNetAmt").Value) Then
-                lblAmt.Text = KPCurrencyFormat(rsf.Fields("lblNetAmt").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                lblAmt.Text = KPCurrencyFormat(rsf.Fields("lblNetAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If Not IsDBNull(rsf.Fields("lblNotionalAmt").Value) Then
                 lblNotionalAmt.Text = rsf.Fields("lblNotionalAmt").Value
             End If
         Else
-            lblQty.Text = KPQuantityFormat(CStr(0), ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAmt.Text = KPCurrencyFormat(CDbl(0), 2)
             lblNotionalAmt.Text = CStr(0)
 
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(CStr(0), ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(CStr(0), ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(CStr(0), ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
@@ -127,7 +127,7 @@ Partial Public Class frmInventryVch
         ' An aggregate query without GROUP BY returns one row, so this loop runs once.
         While rsf.EOF = False
             If Not IsDBNull(rsf.Fields("lblBSAmt").Value) Then
-                lblNetTotal.Text = KPCurrencyFormat(rsf.Fields("lblBSAmt").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                lblNetTotal.Text = KPCurrencyFormat(rsf.Fields("lblBSAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             rsf.MoveNext()
         End While

@@ -255,7 +255,7 @@ err:
             End If
         End If
 
-        If ConfInventoryIxdatix.MRPWiseDetails = True Then
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
             lblStk.Text = StkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
         Else
             lblStk.Text = StkBalance.StkBalanceString & "  "

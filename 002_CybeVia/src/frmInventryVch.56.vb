@@ -81,7 +81,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1162)
                 KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(udtMultirateDetails(r).CGSTPer, 2)
                 KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSPerRs).Value = "%"
-                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 Dim mBSun As udtMasterBillSundry
                 mBSun = LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(r1).Cells(GrdTag_ItmName).Value, 9, 0))
                 ' Unless the sundry adjusts into the item amount, it posts to its own sale
@@ -103,20 +103,20 @@ Partial Public Class frmInventryVch
 
                 If mBSun.BSFedAs = 3 Then
                     If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = Nothing Then
-                        KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
                     If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value > 0 Then
                         ' The amount is computed as rate times calculate-on amount / 100 only when
                         ' it is empty or zero. For example, 9 on 1000 gives 90.00.
                         If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = Nothing Or Val(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) = 0 Then
-                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSCalculateOn).Value / 100), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSCalculateOn).Value / 100), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         If mBSun.RoundOffBS = True Then
                             ' Adding 0.01 before rounding to the nearest RoundOffNearTo pushes
                             ' values just under a step upward. For example, 12.30 with a step of
                             ' 0.5 gives 12.31 / 0.5 = 24.62, which rounds to 25 and becomes 12.50.
                             ' RoundOffNearTo must be nonzero.
-                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) + 0.01) / (mBSun.RoundOffNearTo)) * (mBSun.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) + 0.01) / (mBSun.RoundOffNearTo)) * (mBSun.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                     End If
                 End If
@@ -127,7 +127,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1163)
                 KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(udtMultirateDetails(r).CGSTPer, 2)
                 KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSPerRs).Value = "%"
-                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 mBSun = LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(r1).Cells(GrdTag_ItmName).Value, 9, 0))
                 If mBSun.SaleAdjustInAmt = False Then
                     KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAccountPost).Value = mBSun.SaleAccHeadPost
@@ -142,14 +142,14 @@ Partial Public Class frmInventryVch
 
                 If mBSun.BSFedAs = 3 Then
                     If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = Nothing Then
-                        KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
                     If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value > 0 Then
                         If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = Nothing Or Val(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) = 0 Then
-                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSCalculateOn).Value / 100), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSCalculateOn).Value / 100), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         If mBSun.RoundOffBS = True Then
-                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) + 0.01) / (mBSun.RoundOffNearTo)) * (mBSun.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) + 0.01) / (mBSun.RoundOffNearTo)) * (mBSun.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                     End If
                 End If
@@ -186,7 +186,7 @@ Partial Public Class frmInventryVch
                     KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1164)
                     KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(udtMultirateDetails(r).IGSTPer, 2)
                     KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSPerRs).Value = "%"
-                    KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                     If mBSun.SaleAdjustInAmt = False Then
                         KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAccountPost).Value = mBSun.SaleAccHeadPost
@@ -205,14 +205,14 @@ Partial Public Class frmInventryVch
                     End If
                     If mBSun.BSFedAs = 3 Then
                         If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = Nothing Then
-                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(("0.00"), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value > 0 Then
                             If KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = Nothing Or Val(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) = 0 Then
-                                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSCalculateOn).Value / 100), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSCalculateOn).Value / 100), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             If mBSun.RoundOffBS = True Then
-                                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) + 0.01) / (mBSun.RoundOffNearTo)) * (mBSun.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(r1).Cells(GrdTag_BSAmount).Value) + 0.01) / (mBSun.RoundOffNearTo)) * (mBSun.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                         End If
                     End If

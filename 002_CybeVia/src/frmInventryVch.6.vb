@@ -69,27 +69,27 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
 
@@ -107,23 +107,23 @@ Partial Public Class frmInventryVch
                 ' Order, plus Against Open Order if open orders are on. Direct is dropped and
                 ' Against Order becomes the value. The job-work references added after this block
                 ' are not affected, so they still appear alongside the order entries.
-                If InventryVchtype = VchType.PURCHESE_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+                If InventryVchtype = VchType.PURCHESE_INVOICE And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
                     txtType2.ListBox1.Items.Clear()
-                    If InventryVchtype = VchType.PURCHESE_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then
+                    If InventryVchtype = VchType.PURCHESE_INVOICE And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Order")
                         txtType2.ListBox1.Text = "Against Order"
                         txtType2.TextBox1.Text = "Against Order"
                     End If
-                    If InventryVchtype = VchType.PURCHESE_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                    If InventryVchtype = VchType.PURCHESE_INVOICE And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Open Order")
                     End If
                 End If
 
-                If InventryVchtype = VchType.PURCHESE_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Then
+                If InventryVchtype = VchType.PURCHESE_INVOICE And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Then
                     txtType2.ListBox1.Items.Add("Against Job Charges")
                 End If
 
-                If InventryVchtype = VchType.PURCHESE_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_Purchase = True Then
+                If InventryVchtype = VchType.PURCHESE_INVOICE And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_Purchase = True Then
                     ' Job work adds both a reference and a mode. A second mode entry is enough to
                     ' make the mode selector visible.
                     txtType2.ListBox1.Items.Add("Against Job Work")
@@ -136,7 +136,7 @@ Partial Public Class frmInventryVch
                 ' Against Challan remains, and it becomes the value. The recount below then finds
                 ' a single item and hides the selector, so the voucher is fixed to challan
                 ' reference.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -179,19 +179,19 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
-                If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -205,28 +205,28 @@ Partial Public Class frmInventryVch
                 ' The sale-order restriction keeps Against Order as the value. It also offers
                 ' Against Challan if sales challans are on, and Against Open Order if open orders
                 ' are on. Direct is removed.
-                If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+                If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
                     txtType2.ListBox1.Items.Clear()
-                    If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                    If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Order")
                         txtType2.ListBox1.Text = "Against Order"
                         txtType2.TextBox1.Text = "Against Order"
-                        If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                        If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                             txtType2.ListBox1.Items.Add("Against Challan")
                         End If
                     End If
-                    If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                    If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Open Order")
                     End If
                 End If
 
 
-                If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
+                If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
                     txtType2.ListBox1.Items.Add("Against Job Charges")
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
 
-                If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_Sale = True Then
+                If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_Sale = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
@@ -234,14 +234,14 @@ Partial Public Class frmInventryVch
                 ' This runs after the order restriction and the job-work additions, so when sales
                 ' must come from a challan it discards all of them. Against Challan is left as the
                 ' only and selected reference.
-                If InventryVchtype = VchType.SALES_INVOICE And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
+                If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
                     txtType2.ListBox1.Text = "Against Challan"
                 End If
 
-                If InventryVchtype = VchType.SALES_RETURN And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
+                If InventryVchtype = VchType.SALES_RETURN And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -267,7 +267,7 @@ Partial Public Class frmInventryVch
 
                 ' Against Packing is appended after the visibility checks, so it does not affect
                 ' whether the selector is shown.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePackingList Then
+                If GlobalConstant.ConfInventoryVij.EnablePackingList Then
                     txtType2.ListBox1.Items.Add("Against Packing")
                 End If
 
@@ -288,7 +288,7 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If InventryVchtype = VchType.PURCHESE_RETURN And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If InventryVchtype = VchType.PURCHESE_RETURN And GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
                 If txtMode.ListBox1.Items.Count > 1 Then
@@ -309,7 +309,7 @@ Partial Public Class frmInventryVch
 
                 ' When purchase returns must come from a challan, the list collapses to Against
                 ' Challan, and the recount below hides the selector.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -341,7 +341,7 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurChallan Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
                 If txtMode.ListBox1.Items.Count > 1 Then
@@ -362,7 +362,7 @@ Partial Public Class frmInventryVch
 
                 ' When sales returns must come from a challan, the list collapses to Against
                 ' Challan, and the recount below hides the selector.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -395,7 +395,7 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Text = "Direct"
 
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True And InventryVchtype = VchType.SALES_QUOTATION Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True And InventryVchtype = VchType.SALES_QUOTATION Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
 
@@ -431,7 +431,7 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Text = "Direct"
 
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And InventryVchtype = VchType.PURCHESE_QUOTATION Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And InventryVchtype = VchType.PURCHESE_QUOTATION Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
 
@@ -466,11 +466,11 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Text = "Direct"
 
 
-                If InventryVchtype = VchType.SALES_ORDER And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If InventryVchtype = VchType.SALES_ORDER And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True And InventryVchtype = VchType.SALES_ORDER Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True And InventryVchtype = VchType.SALES_ORDER Then
                     txtMode.ListBox1.Items.Add("Job Order")
                 End If
 
@@ -484,10 +484,10 @@ Partial Public Class frmInventryVch
                 lblType2.Visible = True
 
 
-                If InventryVchtype = VchType.SALES_ORDER And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                If InventryVchtype = VchType.SALES_ORDER And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If InventryVchtype = VchType.SALES_ORDER And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
+                If InventryVchtype = VchType.SALES_ORDER And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
 
@@ -525,19 +525,19 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
 
-                If InventryVchtype = VchType.PURCHESE_ORDER And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                If InventryVchtype = VchType.PURCHESE_ORDER And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                     If InventryVchtype = VchType.PURCHESE_ORDER Then
                         txtMode.ListBox1.Items.Add("Job Order")
                     End If
@@ -552,11 +552,11 @@ Partial Public Class frmInventryVch
                 lblType2.Visible = True
 
 
-                If InventryVchtype = VchType.PURCHESE_ORDER And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                If InventryVchtype = VchType.PURCHESE_ORDER And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation = True And InventryVchtype = VchType.PURCHESE_ORDER Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True And InventryVchtype = VchType.PURCHESE_ORDER Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
 
@@ -629,7 +629,7 @@ Partial Public Class frmInventryVch
                 VchSer = GlobalConstant.C_Config.LoadVoucherSeriesConfig(tmpSeriescode, "")
 
                 txtMode.ListBox1.Items.Add("Fixed Mode")
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtMode.ListBox1.Items.Add("Job Issue")
                 End If
                 txtMode.TextBox1.Text = "Fixed Mode"
@@ -639,25 +639,25 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True Then
                     txtType2.ListBox1.Items.Add("Against Indent")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
 
                 ' Open work orders need job cards enabled both globally and on this voucher
                 ' series.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -694,13 +694,13 @@ Partial Public Class frmInventryVch
                     lblType2.Visible = False
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
 
                 End If
 
                 ' The process field appears only when manufacturing, process management and
                 ' work-order-based transfers are all enabled. It shares the reference row.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                     lblJobProcess.Top = txtType2.Top
@@ -725,7 +725,7 @@ Partial Public Class frmInventryVch
                 ' This clear runs after the selector's visibility and position were settled. The
                 ' selector keeps that visibility while its only item and value become Against
                 ' Indent.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.RistrictStkTransferWithoutIndent Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.RistrictStkTransferWithoutIndent Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Indent")
                     txtType2.ListBox1.Text = "Against Indent"
@@ -776,7 +776,7 @@ Partial Public Class frmInventryVch
                 ' Consumption is always added, so the mode list has at least two entries in this
                 ' case and the mode selector is always shown.
                 txtMode.ListBox1.Items.Add("Consumption")
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtMode.ListBox1.Items.Add("Job Issue")
                 End If
                 txtMode.TextBox1.Text = "Fixed Mode"
@@ -787,11 +787,11 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True Then
                     txtType2.ListBox1.Items.Add("Against Indent")
                     ' With indents on, Against Indent replaces Direct as the starting value, while
                     ' Direct stays in the list.
@@ -799,7 +799,7 @@ Partial Public Class frmInventryVch
                     txtType2.TextBox1.Text = "Against Indent"
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
@@ -823,11 +823,11 @@ Partial Public Class frmInventryVch
                     lblType2.Visible = False
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
 
                 End If
 
-                If txtType2.TextBox1.Text = "Job Issue" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If txtType2.TextBox1.Text = "Job Issue" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                     lblJobProcess.Top = txtType2.Top
@@ -923,7 +923,7 @@ Partial Public Class frmInventryVch
                     lblType2.Visible = False
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
 
                 End If
 
@@ -931,7 +931,7 @@ Partial Public Class frmInventryVch
                 ' show only when the selection already reads Against Process Transfer. Both
                 ' branches align the tops with the type row, so the fields sit on that row whether
                 ' shown or not.
-                If txtType2.ListBox1.Text = "Against Process Transfer" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If txtType2.ListBox1.Text = "Against Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                     lblJobProcess.Top = txtType2.Top
@@ -963,7 +963,7 @@ Partial Public Class frmInventryVch
                 txtMatCent2.TextBox1.Text = txtMatCent.TextBox1.Text
                 cmdItemGenFirstRowAmt.Visible = True
                 cmdItemGenFirstRowAmt.Visible = True
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -1041,11 +1041,11 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = VchType.PRODUCTION Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = VchType.PRODUCTION Then
                     txtType2.ListBox1.Items.Add("Against Production Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True And InventryVchtype = VchType.PRODUCTION Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And InventryVchtype = VchType.PRODUCTION Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
 
@@ -1077,7 +1077,7 @@ Partial Public Class frmInventryVch
 
                 ' Bundle is added before the count, so on its own it is enough to show the
                 ' reference selector.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableBundle = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle = True Then
                     txtType2.ListBox1.Items.Add("Bundle Stk.Jrnl")
                 End If
 
@@ -1161,11 +1161,11 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = VchType.JOB_WORK_RECEIPT Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = VchType.JOB_WORK_RECEIPT Then
                     txtType2.ListBox1.Items.Add("Against Production Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True And InventryVchtype = VchType.JOB_WORK_RECEIPT Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And InventryVchtype = VchType.JOB_WORK_RECEIPT Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
 
@@ -1173,11 +1173,11 @@ Partial Public Class frmInventryVch
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -1246,7 +1246,7 @@ Partial Public Class frmInventryVch
                 ' Text and AutoSize are set before lblJobProcess.Width is read below. The
                 ' placement of txtJobProcess therefore uses the label's size for the text Process.
                 lblJobProcess.AutoSize = True
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -1323,11 +1323,11 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                     txtType2.ListBox1.Items.Add("Against Job Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                 End If
 
@@ -1399,22 +1399,22 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     txtMode.ListBox1.Items.Add("Purchase Requisitions")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
                     txtMode.ListBox1.Items.Add("Production Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -1443,7 +1443,7 @@ Partial Public Class frmInventryVch
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -1477,7 +1477,7 @@ Partial Public Class frmInventryVch
 
                 ' When sales challans are on, Sales Challan becomes the default mode in place of
                 ' RGP, and the sale-type list loads sale types.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtMode.Visible = True
                     If NewGlobalConstant.CompanyInfoIxdatix.EnableGST = True Then
                         txtSaleType.Visible = True
@@ -1488,14 +1488,14 @@ Partial Public Class frmInventryVch
                     txtMode.TextBox1.Text = "Sales Challan"
                     txtMode.ListBox1.Text = "Sales Challan"
                     lblSalePurType.Text = "Sale Type"
-                    txtSaleType.ListLoadType = Config.ListLoadType.Sale_Type
+                    txtSaleType.ListLoadType = CybeVia.ListLoadType.Sale_Type
                 End If
 
                 ' When purchase challans are also enabled, this block runs after the sales-challan
                 ' block. It overwrites the default mode with Purchase Return Challan, the label
                 ' with Purchase Type and the list source with Purc_Type. With both flags on, the
                 ' purchase settings are what the screen starts with.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtMode.Visible = True
                     If NewGlobalConstant.CompanyInfoIxdatix.EnableGST = True Then
                         txtSaleType.Visible = True
@@ -1504,27 +1504,27 @@ Partial Public Class frmInventryVch
                     lblType.Visible = True
                     lblType2.Visible = True
 
-                    If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcChallan = True Then
+                    If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                         txtMode.ListBox1.Items.Add("Purchase Return Challan")
                     End If
                     txtMode.ListBox1.Items.Add("Challan Reversal")
                     txtMode.TextBox1.Text = "Purchase Return Challan"
                     txtMode.ListBox1.Text = "Purchase Return Challan"
                     lblSalePurType.Text = "Purchase Type"
-                    txtSaleType.ListLoadType = Config.ListLoadType.Purc_Type
+                    txtSaleType.ListLoadType = CybeVia.ListLoadType.Purc_Type
                 End If
 
-                If InventryVchtype = VchType.SALES_CHALLAN And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                If InventryVchtype = VchType.SALES_CHALLAN And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                     txtMode.ListBox1.Items.Add("Issued for Job Work")
                 End If
 
-                If InventryVchtype = VchType.SALES_CHALLAN And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Then
+                If InventryVchtype = VchType.SALES_CHALLAN And GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
 
                 ' Open work orders need job cards enabled both globally and on this voucher
                 ' series.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -1558,7 +1558,7 @@ Partial Public Class frmInventryVch
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtMode.Visible = True
                     If NewGlobalConstant.CompanyInfoIxdatix.EnableGST = True Then
                         txtSaleType.Visible = True
@@ -1571,40 +1571,40 @@ Partial Public Class frmInventryVch
                     txtMode.TextBox1.Text = "Purchase Challan"
                     txtMode.ListBox1.Text = "Purchase Challan"
                     lblSalePurType.Text = "Purchase Type"
-                    txtSaleType.ListLoadType = Config.ListLoadType.Purc_Type
+                    txtSaleType.ListLoadType = CybeVia.ListLoadType.Purc_Type
                 End If
 
                 ' These modes are only appended. The default set above stays in place.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtMode.ListBox1.Items.Add("Sales Return Challan")
                     txtMode.ListBox1.Items.Add("Challan Reversal")
                 End If
 
-                If InventryVchtype = VchType.PURCHESE_CHALLAN And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                If InventryVchtype = VchType.PURCHESE_CHALLAN And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                     txtMode.ListBox1.Items.Add("Received after Job Work")
                 End If
 
-                If InventryVchtype = VchType.PURCHESE_CHALLAN And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
+                If InventryVchtype = VchType.PURCHESE_CHALLAN And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                 End If
 
-                If InventryVchtype = VchType.PURCHESE_CHALLAN And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Then
+                If InventryVchtype = VchType.PURCHESE_CHALLAN And GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtMode.ListBox1.Items.Add("Received for Job Work")
 
                 End If
 
-                If InventryVchtype = VchType.STOCK_TRANSFER_OUT_SITE And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                If InventryVchtype = VchType.STOCK_TRANSFER_OUT_SITE And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                     txtMode.ListBox1.Items.Add("Jobwork Transfer")
 
                 End If
 
-                If InventryVchtype = VchType.STOCK_TRANSFER_OUT_SITE And NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Then
+                If InventryVchtype = VchType.STOCK_TRANSFER_OUT_SITE And GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtMode.ListBox1.Items.Add("Jobwork Transfer")
 
                 End If
                 ' Open work orders need job cards enabled both globally and on this voucher
                 ' series.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then

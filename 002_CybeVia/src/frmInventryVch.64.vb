@@ -71,14 +71,14 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
     End If
     ' GetGridMRP takes a 1-based row number, hence Index + 1. The MRP is appended only when both
     ' the company setting and the item's MRPWise flag are on.
-    If NewGlobalConstant.ConfInventoryIxdatix.MRPWiseDetails = True And ItemInfo.MRPWise = True Then
+    If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And ItemInfo.MRPWise = True Then
         lblStk.Text = ItmStk.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
     Else
         lblStk.Text = ItmStk.StkBalanceString & "  "
     End If
     ' The label is only ever shown here, never hidden. If it became visible for an earlier row it
     ' stays visible for an item that does not maintain stock.
-    If ItemInfo.MaintainStk = True And NewGlobalConstant.ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry = True Then
+    If ItemInfo.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
         lblStk.Visible = True
     End If
     Application.DoEvents()
@@ -89,10 +89,10 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
         Else
             Try
 
-                ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & ItemInfo.Name & ".jpg")
-                ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & ItemInfo.Name & ".jpg"
-                PictureBox1.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & ItemInfo.Name & ".jpg")
-                PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & ItemInfo.Name & ".jpg"
+                ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemInfo.Name & ".jpg")
+                ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemInfo.Name & ".jpg"
+                PictureBox1.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemInfo.Name & ".jpg")
+                PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemInfo.Name & ".jpg"
 
             Catch ex As Exception
                 ItemImage.Image = My.Resources.NoImage
@@ -110,7 +110,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
 
         ' The price list dialog opens only for a new entry, option 1 and a hidden multi-price name
         ' column. When the column is visible the user picks the list in the grid instead.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False Then
             ' The row's current selection is passed in, so reopening the dialog starts from the
             ' list already chosen for this row.
             frmVchMultiPriceLst.ItemMultiPriceLst = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value()
@@ -137,7 +137,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
 
         ' Unlike the sale branch, the purchase branch does not check whether the multi-price name
         ' column is visible, except through the type-10 condition on the ElseIf.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
             ' The enter processing is marked incomplete before the purchase price dialog opens.
             tmptestEnter_ProcessComplete = False
             frmVchMultiPriceLst.ItemMultiPriceLst = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value()
@@ -156,10 +156,10 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
     End If
     ' Only type 9 shows past sales here. The number of entries comes from
     ' ShowLastSaleNumberLastVch, and the list is filtered by this item and the voucher party.
-    If NewGlobalConstant.ConfInventoryIxdatix.ShowLastTransactionDuringSale = True And InventryVchtype = 9 Then
+    If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale = True And InventryVchtype = 9 Then
 
         frmTranList.tmpVchtype = InventryVchtype
-        frmTranList.NoofEntryShow = NewGlobalConstant.ConfInventoryIxdatix.ShowLastSaleNumberLastVch
+        frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
         frmTranList.tempItemCode = ItemInfo.MasterCode
         frmTranList.tempPartyCode = vchData.Party
         frmTranList.ShowDialog(Me)
@@ -169,10 +169,10 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
 
     ' Types 2 and 13 both open the list as type 2, so they show the same purchase history. The
     ' entry count reuses the sale setting ShowLastSaleNumberLastVch.
-    If NewGlobalConstant.ConfInventoryIxdatix.ShowLastTransactionDuringPurchase = True And (InventryVchtype = 2 Or InventryVchtype = 13) Then
+    If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase = True And (InventryVchtype = 2 Or InventryVchtype = 13) Then
 
         frmTranList.tmpVchtype = 2
-        frmTranList.NoofEntryShow = NewGlobalConstant.ConfInventoryIxdatix.ShowLastSaleNumberLastVch
+        frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
         frmTranList.tempItemCode = ItemInfo.MasterCode
         frmTranList.tempPartyCode = vchData.Party
         frmTranList.ShowDialog(Me)
@@ -190,7 +190,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
 
     ' Item-level location picking is skipped for type 5 and whenever the location column is
     ' visible. With the column visible the user edits the location in the grid.
-    If InventryVchtype <> 5 And NewGlobalConstant.ConfInventoryIxdatix.EnableMultiGodown = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
+    If InventryVchtype <> 5 And GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
         CompInfo.EnterKey_NotValid = False
 
         ' The row's current location is sent to the dialog as a code through tmpItemMCCode. The
@@ -270,13 +270,13 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, GlobalConstant.C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
         End If
         ' Rebuilt because the balance above now refers to the newly chosen location.
-        If NewGlobalConstant.ConfInventoryIxdatix.MRPWiseDetails = True And ItemInfo.MRPWise = True Then
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And ItemInfo.MRPWise = True Then
             lblStk.Text = ItmStk.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
         Else
             lblStk.Text = ItmStk.StkBalanceString & "  "
         End If
         Call ItemLst(ItemInfo.MasterCode)
-        If ItemInfo.MaintainStk = True And NewGlobalConstant.ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry = True Then
+        If ItemInfo.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
             lblStk.Visible = True
         End If
     End If
@@ -403,25 +403,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Item List Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
@@ -430,16 +430,16 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Main Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Alt Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Sub Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(i).ValueThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 ' All values are written first and the dependent columns recalculated afterwards,
                 ' so the recalculation starts from the new total.
@@ -468,25 +468,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
@@ -495,16 +495,16 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, KpGridW1.Grid.CurrentRow.Index, False)
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, KpGridW1.Grid.CurrentRow.Index, False)
@@ -527,25 +527,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Item List Price" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
@@ -563,7 +563,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, KpGridW1.Grid.CurrentRow.Index, False)
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, KpGridW1.Grid.CurrentRow.Index, False)
@@ -603,25 +603,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
@@ -639,7 +639,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, tmpR1, False)
                 If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, tmpR1, False)
@@ -659,25 +659,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Item List Price" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
@@ -695,7 +695,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, 0, False)
                 If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, 0, False)
@@ -715,25 +715,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Item List Price" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, 2)
@@ -751,7 +751,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, 0, False)
                 If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, 0, False)
@@ -773,28 +773,28 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             ' overrides them for its target column.
             If VchSer.udtMasterConfigAddFld.SpcFormula = True Then
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Qty" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Item List Price" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Disc. 1" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, 2)
@@ -812,7 +812,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, 2)
                 End If
                 If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Amount" Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 ' ConFTypeSU is compared with unit names joined by "/", so the names in the Unit,
                 ' SubUnit and AltUnit cells must match the stored conversion text exactly. Example
@@ -838,10 +838,10 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                     End If
                 End If
 
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, Double), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, Double), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 ' NetAmt ends as NetPriceAllUnit × Qty, rounded to the currency places. Example:
                 ' 10.50 × 4 = 42.00.
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, Double), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, Double), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 ' AfterDiscount is reset to the main list price, so any earlier discount figure on
                 ' the row is replaced.
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
@@ -878,16 +878,16 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             End If
             'Multiple Lastrow
             If (ItemInfo.PickItemInfo = 2 Or ItemInfo.PickItemInfo = 0) And MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If (ItemInfo.PickItemInfo = 2 Or ItemInfo.PickItemInfo = 0) And MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If (ItemInfo.PickItemInfo = 2 Or ItemInfo.PickItemInfo = 0) And MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Alt Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             If (ItemInfo.PickItemInfo = 2 Or ItemInfo.PickItemInfo = 0) And MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Sub Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             If (ItemInfo.PickItemInfo = 2 Or ItemInfo.PickItemInfo = 0) And MasterStuctures.udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
                 GridCellEditCalculate(GrdTag_Qty, 0, False)
@@ -1008,36 +1008,36 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             ' The three description formulas apply in order: TotalCopy, TotalCopy2, then
             ' TotalCopy3. A later one overwrites an earlier one aimed at the same column.
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Item List Price" Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, 2)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             ' "List Price" is handled only for description formulas. It sets both ListPriceAllUnit
             ' and RatePerUnit.
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Amount" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Disc. 1" Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, 2)
@@ -1055,7 +1055,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, 2)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, 0, False)
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, 0, False)
@@ -1085,28 +1085,28 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then GridEditCalculate(GrdTag_NetAmt, 0, False)
 
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Item List Price" Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, 2)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Amount" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Disc. 1" Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, 2)
@@ -1124,7 +1124,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, 2)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, 0, False)
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, 0, False)
@@ -1154,28 +1154,28 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then GridEditCalculate(GrdTag_NetAmt, 0, False)
 
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Sub Qty" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Item List Price" Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, 2)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Amount" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Disc. 1" Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, 2)
@@ -1193,7 +1193,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, 2)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Amount" Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, 0, False)
             If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, 0, False)
@@ -1241,8 +1241,8 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
             End If
             ' As in the add-field step, the second assignment decides NetAmt: NetPriceAllUnit ×
             ' Qty.
-            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, Double), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, Double), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, Double), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, Double), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
         End If
 
@@ -1267,11 +1267,11 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
         ' The typed Qty is copied only into the quantity column of the chosen unit; the other two
         ' are left as they are.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
     ElseIf (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27) And tmpEnterFromListMasters = True Then
 
@@ -1287,14 +1287,14 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
         ' The purchase side matches on PerUnitSelection rather than Unit. It also copies that
         ' unit's list price into NetPriceAllUnit before the per-unit handler runs.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, 2)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, 2)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
 
         ' Runs after the price and quantity for the selected unit are set, so the handler starts
@@ -1306,51 +1306,51 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
     ' selected Unit.
     If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = Nothing Then
         If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
             ' Example with ConFTypeAU = AltUnit/MainUnit: main price 100 / ConFAU 4 = 25 per alt
             ' unit. For any other direction: 100 × ConFAU 12 = 1200. ConFAU must be non-zero for
             ' the division.
             If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             Else
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
         ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
             ' Sub-unit price from the main price. With SubUnit/MainUnit it divides by ConFSU; with
             ' MainUnit/SubUnit (the later branch) it multiplies. Example: 100 / 10 = 10, or 100 ×
             ' 10 = 1000.
             If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
                 ' The sub unit is defined against the alt unit, so the price goes main → alt →
                 ' sub, and the direction of each step depends on ConFTypeAU.
                 If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
                     ' Two conversion steps, each rounded to ItemPriceDecimal. Example: list price
                     ' 50 × ConFAU 10 = 500, then 500 × ConFSU 2 = 1000. With fractional factors
                     ' the rounding happens twice, so the result can differ from a single combined
                     ' multiplication.
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Else
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
             ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
                 If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                     ' Two divisions, each rounded. Example: 1200 / ConFAU 12 = 100, then 100 /
                     ' ConFSU 4 = 25. Both factors must be non-zero.
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Else
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
             ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
             End If

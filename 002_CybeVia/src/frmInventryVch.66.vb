@@ -68,7 +68,7 @@ Partial Public Class frmInventryVch
             End If
             ' The MRP is added to the stock text only when both the configuration and the item are
             ' MRP-wise. GetGridMRP takes a 1-based row number, so grid row 0 is passed as 1.
-            If ConfInventoryIxdatix.MRPWiseDetails = True And itm.MRPWise = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And itm.MRPWise = True Then
                 lblStk.Text = tmpstkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
             Else
                 lblStk.Text = tmpstkBalance.StkBalanceString & "  "
@@ -88,10 +88,10 @@ Partial Public Class frmInventryVch
                     PictureBox1.Image = My.Resources.NoImage
                 Else
                     Try
-                        ItemImage.Image = Drawing.Image.FromFile(ConfInventoryIxdatix.ImgItmFolder & "\" & itm.Name & ".jpg")
-                        ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & itm.Name & ".jpg"
-                        PictureBox1.Image = Drawing.Image.FromFile(ConfInventoryIxdatix.ImgItmFolder & "\" & itm.Name & ".jpg")
-                        PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & itm.Name & ".jpg"
+                        ItemImage.Image = Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & itm.Name & ".jpg")
+                        ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & itm.Name & ".jpg"
+                        PictureBox1.Image = Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & itm.Name & ".jpg")
+                        PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & itm.Name & ".jpg"
 
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.NoImage
@@ -111,8 +111,8 @@ Partial Public Class frmInventryVch
                 ' The dialog opens only when multi price lists are on, option 1 is chosen and the
                 ' price-list name column is hidden. When that column is visible the user picks in
                 ' the grid instead.
-                If ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList And _
-                    ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And _
+                If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList And _
+                    GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And _
                         KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False Then
                     ' Settings go into the form's default instance before ShowDialog, and its
                     ' results are read before Dispose. After Dispose, the next use of
@@ -143,8 +143,8 @@ Partial Public Class frmInventryVch
 
                 ' Purchase-side price list, same sequence as the sale branch but driven by the
                 ' purchase price-mode settings.
-                If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList And _
-                    ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList And _
+                    GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
                     ' Only this purchase path resets tmptestEnter_ProcessComplete before the
                     ' dialog; the sale path leaves it as it was.
                     tmptestEnter_ProcessComplete = False
@@ -163,20 +163,20 @@ Partial Public Class frmInventryVch
 
             ' Last-sale history opens only for type 9, and the purchase history below only for
             ' type 2. Both take their row count from ShowLastSaleNumberLastVch.
-            If ConfInventoryIxdatix.ShowLastTransactionDuringSale = True And InventryVchtype = 9 Then
+            If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale = True And InventryVchtype = 9 Then
 
                 frmTranList.tmpVchtype = 9
-                frmTranList.NoofEntryShow = ConfInventoryIxdatix.ShowLastSaleNumberLastVch
+                frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = itm.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
                 frmTranList.ShowDialog(Me)
                 frmTranList.Dispose()
             End If
             ' Purchase history uses the same count setting as the sale history above.
-            If ConfInventoryIxdatix.ShowLastTransactionDuringPurchase = True And InventryVchtype = 2 Then
+            If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase = True And InventryVchtype = 2 Then
 
                 frmTranList.tmpVchtype = 2
-                frmTranList.NoofEntryShow = ConfInventoryIxdatix.ShowLastSaleNumberLastVch
+                frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = itm.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
                 frmTranList.ShowDialog(Me)
@@ -325,29 +325,29 @@ Partial Public Class frmInventryVch
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Disc. 1" Then
@@ -366,7 +366,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(tmpI).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         ' Recalculation runs only after all the values are written, so each
                         ' recalculation sees the value just copied in.
@@ -433,29 +433,29 @@ Partial Public Class frmInventryVch
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Disc. 1" Then
@@ -474,7 +474,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
@@ -530,29 +530,29 @@ Partial Public Class frmInventryVch
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Disc. 1" Then
@@ -571,7 +571,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
                             GridCellEditCalculate(GrdTag_Qty, KpGridW1.Grid.CurrentRow.Index, False)
@@ -683,29 +683,29 @@ Partial Public Class frmInventryVch
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Disc. 1" Then
@@ -725,7 +725,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
@@ -780,29 +780,29 @@ Partial Public Class frmInventryVch
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Disc. 1" Then
@@ -821,7 +821,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
                             GridCellEditCalculate(GrdTag_Qty, 0, False)
@@ -876,29 +876,29 @@ Partial Public Class frmInventryVch
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Disc. 1" Then
@@ -917,7 +917,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then
                             GridCellEditCalculate(GrdTag_Qty, 0, False)
@@ -970,33 +970,33 @@ Partial Public Class frmInventryVch
                     ' "Main Qty" formats Qty with QtyDecimal rather than two places.
                     If VchSer.udtMasterConfigAddFld.SpcFormula = True Then
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfInventoryIxdatix.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Item List Price" Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Disc. 1" Then
@@ -1015,7 +1015,7 @@ Partial Public Class frmInventryVch
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, 2)
                         End If
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         ' Sub-unit list price is derived from the alt-unit price, based on how
                         ' ConFTypeSU is written. For "Sub/Unit" it is ListPriceAU * AltQty /
@@ -1036,8 +1036,8 @@ Partial Public Class frmInventryVch
                         End If
 
 
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' AfterDiscount starts out equal to the main list price.
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
 
@@ -1141,16 +1141,16 @@ Partial Public Class frmInventryVch
                     ' to PickItemInfo 0 or 2 and a count above 0. It runs after the formula copy,
                     ' so it wins for the same target.
                     If (itm.PickItemInfo = 2 Or itm.PickItemInfo = 0) And (udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0) And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     If (itm.PickItemInfo = 2 Or itm.PickItemInfo = 0) And (udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0) And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     If (itm.PickItemInfo = 2 Or itm.PickItemInfo = 0) And (udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0) And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
                     If (itm.PickItemInfo = 2 Or itm.PickItemInfo = 0) And (udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0) And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     ' Cell-level recalculation for the count target, followed by the
@@ -1286,44 +1286,44 @@ Partial Public Class frmInventryVch
                 If itm.PickItemInfo = 1 Then
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Item List Price" Then
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, 2)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     ' "List Price" is a target only for the first formula. It fills
                     ' ListPriceAllUnit and RatePerUnit; the second and third formulas have no such
                     ' target.
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Disc. 1" Then
@@ -1342,7 +1342,7 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, 2)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
@@ -1437,33 +1437,33 @@ Partial Public Class frmInventryVch
 
                     ' Second formula, the same mapping fed from TotalCopy2.
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Item List Price" Then
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, 2)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Disc. 1" Then
@@ -1482,7 +1482,7 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, 2)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
@@ -1579,33 +1579,33 @@ Partial Public Class frmInventryVch
                     ' Third formula, fed from TotalCopy3. It is the last one written before the
                     ' sub-unit price is derived below.
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Item List Price" Then
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, 2)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Disc. 1" Then
@@ -1624,7 +1624,7 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, 2)
                     End If
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
@@ -1728,8 +1728,8 @@ Partial Public Class frmInventryVch
                     Else
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value) / CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), 2)
                     End If
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     ' AfterDiscount again starts equal to the main list price.
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
 
@@ -1739,7 +1739,7 @@ Partial Public Class frmInventryVch
             End If
 
             'Item Multi godown
-            If InventryVchtype <> 5 And ConfInventoryIxdatix.EnableMultiGodown = True And ConfInventoryIxdatix.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
+            If InventryVchtype <> 5 And GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
                 ' Row-level material-centre dialog. It opens for every type except 5, only when
                 ' multi-godown and item-level centres are on and the row's centre column is
                 ' hidden. The current stock text is passed along for display.
@@ -1805,7 +1805,7 @@ Partial Public Class frmInventryVch
                 End If
                 ' The stock label is rebuilt the same way as at the start, now for the chosen
                 ' centre.
-                If ConfInventoryIxdatix.MRPWiseDetails = True And itm.MRPWise = True Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And itm.MRPWise = True Then
                     lblStk.Text = tmpstkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = tmpstkBalance.StkBalanceString & "  "
@@ -1816,7 +1816,7 @@ Partial Public Class frmInventryVch
                 ItemLst(itm.MasterCode)
                 ' The label is made visible here only for stock-keeping items with the balance
                 ' display on; this method never hides it.
-                If itm.MaintainStk = True And ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry = True Then
+                If itm.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
                     lblStk.Visible = True
                 End If
 
@@ -1842,7 +1842,7 @@ Partial Public Class frmInventryVch
                     ' cells are filled.
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ' Main unit: MainQty takes Qty, rounded to two places.
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = _
                         KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value), 2)
@@ -1850,15 +1850,15 @@ Partial Public Class frmInventryVch
                         ' Alt unit: NetPriceAllUnit takes ListPriceAU and AltQty takes Qty. A
                         ' ListPriceAU of 15 gives a net price of 15 per alt unit.
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = _
                         KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value), 2)
                     ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ' Sub unit: SubQty takes Qty, rounded to SubUnitDecimal.
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = _
-                        KPQuantityFormat(CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value), ConfInventoryIxdatix.SubUnitDecimal)
+                        KPQuantityFormat(CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                     ' Discount is worked out before the per-unit step, and both run before this
                     ' path falls through to the price fallback and Update_GridValues.
@@ -1899,7 +1899,7 @@ Partial Public Class frmInventryVch
                 ' ItemPriceDecimal.
                 If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                    KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                    KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
 
                     ' Alt unit selected. When ConFTypeAU reads "Alt/Main", the main price is
@@ -1907,17 +1907,17 @@ Partial Public Class frmInventryVch
                     ' ConFAU 12 gives 10 in the first case and 1440 in the second.
                     If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     Else
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
                     ' Sub unit selected with ConFTypeSU "Sub/Main": the main price is divided by
                     ' ConFSU, so 120 / 4 = 30.
                     If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
 
                         ' Sub unit selected with ConFTypeSU "Alt/Sub". The result also depends on
@@ -1925,50 +1925,50 @@ Partial Public Class frmInventryVch
                         ' the alt unit.
                         If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
 
                             ' ConFTypeAU "Main/Alt": the price is multiplied by ConFAU and then by
                             ' ConFSU, with rounding after each step. 100 * 2 = 200, then 200 * 3 =
                             ' 600.
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         Else
                             ' Any other ConFTypeAU: divide by ConFAU, round, then multiply by
                             ' ConFSU. 120 / 12 = 10, then 10 * 3 = 30.
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                                KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                                KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                     ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
                         ' ConFTypeSU "Main/Sub": a single multiplication by ConFSU, so 120 * 4 =
                         ' 480.
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                        KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
 
                         ' ConFTypeSU "Sub/Alt" with ConFTypeAU "Alt/Main": divide by ConFAU, then
                         ' by ConFSU. 120 / 12 = 10, then 10 / 5 = 2.
                         If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
                             ' ConFTypeAU "Main/Alt": multiply by ConFAU, then divide by ConFSU.
                             ' 120 * 2 = 240, then 240 / 5 = 48.
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         Else
                             ' Any other ConFTypeAU leaves a single multiplication by ConFAU, and
                             ' ConFSU is not used.
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = _
-                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), ConfInventoryIxdatix.ItemPriceDecimal)
+                            KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                     End If
 

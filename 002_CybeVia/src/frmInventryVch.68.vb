@@ -60,7 +60,7 @@ Partial Public Class frmInventryVch
                 ' Adding 0 makes the field a number before it is compared. Ask mode shows a yes/no
                 ' prompt, so the user can go on. Yes mode below shows an OK-only message. Items
                 ' that do not maintain stock are skipped.
-                If InventryVchtype = enmVoucherType.SalesReeturn And NewGlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Ask And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem)) Then
+                If InventryVchtype = enmVoucherType.SalesReeturn And GlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Ask And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem)) Then
                     CompInfo.YesNoDefault = False
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
@@ -75,7 +75,7 @@ Partial Public Class frmInventryVch
                         Exit Function
                     End If
                 End If
-                If InventryVchtype = enmVoucherType.SalesReeturn And NewGlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem)) Then
+                If InventryVchtype = enmVoucherType.SalesReeturn And GlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem)) Then
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch
             End If
             ' A group fails when the balance is already below zero or its summed MainQty exceeds
             ' MainStkBalance, for example 12 against a balance of 10.
-            If (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.InventoryIssue) And NewGlobalConstant.ConfWarningVij.ItemVchLevelNegStk = enmYesNoAsk.YNA_Ask And (StkBalance.StkBalance < 0 Or rs.Fields("MainQty").Value + 0 > StkBalance.MainStkBalance) Then
+            If (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.InventoryIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = enmYesNoAsk.YNA_Ask And (StkBalance.StkBalance < 0 Or rs.Fields("MainQty").Value + 0 > StkBalance.MainStkBalance) Then
                 ' Challan-based and order-based vouchers are skipped, and these texts must match
                 ' exactly.
                 If txtType2.TextBox1.Text <> "Against Challan" Then
@@ -126,7 +126,7 @@ Partial Public Class frmInventryVch
                     End If
                 End If
             End If
-            If (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.InventoryIssue) And NewGlobalConstant.ConfWarningVij.ItemVchLevelNegStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQty").Value + 0 > StkBalance.MainStkBalance) Then
+            If (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.InventoryIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQty").Value + 0 > StkBalance.MainStkBalance) Then
                 If txtType2.TextBox1.Text <> "Against Challan" Then
                     If txtMode.TextBox1.Text <> "Against Order" Then
                         If C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem)) Then
@@ -151,7 +151,7 @@ Partial Public Class frmInventryVch
         ' Bin stock is checked only when bins are enabled, and never for opening stock. Quantities
         ' are summed per MasterCode1, MasterCode2 and item. The bin named in the message is
         ' MasterCode2.
-        If NewGlobalConstant.ConfInventoryVij.EnableBin = True Then
+        If GlobalConstant.ConfInventoryVij.EnableBin = True Then
             If InventryVchtype <> enmVoucherType.OpeningStock Then
                 rs = C_EQ.RunTmpSqlQueryExecute("SELECT MasterCode1, MasterCode2, ItemCode , sum(V1) as MainQty from VchBinItem where  FormID = '" & Replace(FormID, "'", "''") & "' group by MasterCode1,MasterCode2,ItemCode", 1)
                 Dim BinStkBalance As MasterService.udtBinStkBalance
@@ -162,7 +162,7 @@ Partial Public Class frmInventryVch
                     ' A zero bin balance fails even when the voucher quantity is zero.
                     ' BinNegativeStock 1 asks and lets the user go on. A value of 2 only shows a
                     ' message and ends the check.
-                    If (BinStkBalance.StkBalance < rs.Fields("MainQty").Value Or BinStkBalance.StkBalance = 0) And NewGlobalConstant.ConfWarningVij.BinNegativeStock = 1 And (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.ProductTranform Or InventryVchtype = enmVoucherType.InventoryIssue) And C_MS.ItemMasterMaintainStk(rs.Fields("ItemCode").Value) Then
+                    If (BinStkBalance.StkBalance < rs.Fields("MainQty").Value Or BinStkBalance.StkBalance = 0) And GlobalConstant.ConfWarningVij.BinNegativeStock = 1 And (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.ProductTranform Or InventryVchtype = enmVoucherType.InventoryIssue) And C_MS.ItemMasterMaintainStk(rs.Fields("ItemCode").Value) Then
                         CompInfo.YesNoDefault = False
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
@@ -177,7 +177,7 @@ Partial Public Class frmInventryVch
                             Exit Function
                         End If
                     End If
-                    If (BinStkBalance.StkBalance < rs.Fields("MainQty").Value Or BinStkBalance.StkBalance = 0) And NewGlobalConstant.ConfWarningVij.BinNegativeStock = 2 And (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.ProductTranform Or InventryVchtype = enmVoucherType.InventoryIssue) Then
+                    If (BinStkBalance.StkBalance < rs.Fields("MainQty").Value Or BinStkBalance.StkBalance = 0) And GlobalConstant.ConfWarningVij.BinNegativeStock = 2 And (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.ProductTranform Or InventryVchtype = enmVoucherType.InventoryIssue) Then
                         CompInfo.YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -208,13 +208,13 @@ Partial Public Class frmInventryVch
         Do While Not rs.EOF
             ' With TreatPurPriceMSP set, the minimum purchase price is the floor, though the
             ' message still names the minimum sale price.
-            If NewGlobalConstant.ConfWarningVij.TreatPurPriceMSP = False Then
+            If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = False Then
                 minPrice = C_MS.GetItemMinimumSalePrice(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem))
             Else
                 minPrice = C_MS.GetItemMinimumPurchasePrice(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem))
             End If
             ' Any other setting leaves prices unchecked.
-            If NewGlobalConstant.ConfWarningVij.MinimumSalePrice = enmYesNoAsk.YNA_Ask Then
+            If GlobalConstant.ConfWarningVij.MinimumSalePrice = enmYesNoAsk.YNA_Ask Then
                 If rs.Fields("NetPriceMU").Value < minPrice Then
                     CompInfo.YesNoDefault = False
                     CompInfo.YesNoClick = 0
@@ -231,7 +231,7 @@ Partial Public Class frmInventryVch
                         Exit Function
                     End If
                 End If
-            ElseIf NewGlobalConstant.ConfWarningVij.MinimumSalePrice = enmYesNoAsk.YNA_Yes Then
+            ElseIf GlobalConstant.ConfWarningVij.MinimumSalePrice = enmYesNoAsk.YNA_Yes Then
                 If rs.Fields("NetPriceMU").Value < minPrice Then
                     CompInfo.YesNoDefault = False
                     CompInfo.YesNoClick = 0

@@ -19,7 +19,7 @@ Partial Public Class frmInventryVch
             Do Until Rst.EOF
                 ' Setting 1 asks Yes/No for each offending row. The user must confirm every one
                 ' for the save to go on.
-                If NewGlobalConstant.ConfWarningIxdatix.SalePriceGreaterMRP = 1 Then
+                If GlobalConstant.ConfWarningVij.SalePriceGreaterMRP = 1 Then
                     ' YesNoClick is reset before each dialog so a value left from an earlier
                     ' dialog cannot count as a confirmation.
                     CompInfo.YesNoClick = 0
@@ -38,7 +38,7 @@ Partial Public Class frmInventryVch
                         KpGridW1.Focus()
                         Exit Do
                     End If
-                ElseIf NewGlobalConstant.ConfWarningIxdatix.MinimumSalePrice = 2 Then
+                ElseIf GlobalConstant.ConfWarningVij.MinimumSalePrice = 2 Then
                     ' Reached only when SalePriceGreaterMRP is not 1, and gated by
                     ' MinimumSalePrice. The OK dialog offers no choice, so the save stops unless
                     ' the dialog itself leaves YesNoClick at something other than 0 or 27.
@@ -100,7 +100,7 @@ Partial Public Class frmInventryVch
                     ' Remaining stock is balance - qty + free qty. Example: balance 10, qty 8,
                     ' free 2 gives 4, which warns when MinQty is 5. A MinQty of 0 or less never
                     ' warns.
-                    If NewGlobalConstant.ConfWarningIxdatix.MinimumLevel = 1 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.MinQty And ItmCRnew.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 1 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.MinQty And ItmCRnew.MinQty > 0 Then
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -117,7 +117,7 @@ Partial Public Class frmInventryVch
                         End If
                     End If
 
-                    If NewGlobalConstant.ConfWarningIxdatix.MinimumLevel = 2 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.MinQty And ItmCRnew.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 2 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.MinQty And ItmCRnew.MinQty > 0 Then
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -133,7 +133,7 @@ Partial Public Class frmInventryVch
                     End If
                 End If
                 '''''''''''''''''''''For  Reorder Level
-                If NewGlobalConstant.ConfWarningIxdatix.ReorderLevel = 1 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.ReOrdQty And ItmCRnew.ReOrdQty > 0 And (InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RPT Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PM Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PME Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RDC) Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 1 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.ReOrdQty And ItmCRnew.ReOrdQty > 0 And (InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RPT Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PM Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PME Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RDC) Then
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -150,7 +150,7 @@ Partial Public Class frmInventryVch
 
                 ' Setting 2 covers only RPT and PM. The message asks no question, but leaving the
                 ' dialog with YesNoClick at 0 still stops the save.
-                If NewGlobalConstant.ConfWarningIxdatix.ReorderLevel = 2 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.ReOrdQty And ItmCRnew.ReOrdQty > 0 And (InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RPT Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PM) Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 2 And StkDate.StkBalance - CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) < ItmCRnew.ReOrdQty And ItmCRnew.ReOrdQty > 0 And (InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RPT Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PM) Then
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -166,7 +166,7 @@ Partial Public Class frmInventryVch
                 End If
                 ''''''''''' For  Maximum Level 
                 If InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.StockJournal Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PurRateDiff Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.Purchase Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.RR Or InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.Pur_Int_Process Then
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 1 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRnew.MaxQty And ItmCRnew.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 1 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRnew.MaxQty And ItmCRnew.MaxQty > 0 Then
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -180,7 +180,7 @@ Partial Public Class frmInventryVch
                             Exit Do
                         End If
                     End If
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 2 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRnew.MaxQty And ItmCRnew.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 2 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRnew.MaxQty And ItmCRnew.MaxQty > 0 Then
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -199,7 +199,7 @@ Partial Public Class frmInventryVch
                 ' For PME the maximum is checked a second time, against ItmCRparty, the level
                 ' looked up with vchData.Party.
                 If InventryVchtype = GALRAZO.InventryVoucherUDT.TranInv_type.PME Then
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 1 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRparty.MaxQty And ItmCRparty.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 1 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRparty.MaxQty And ItmCRparty.MaxQty > 0 Then
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -213,7 +213,7 @@ Partial Public Class frmInventryVch
                             Exit Do
                         End If
                     End If
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 2 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRparty.MaxQty And ItmCRparty.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 2 And StkDate.StkBalance + CDbl(Rst.Fields("qty").Value) + CDbl(Rst.Fields("Freeqty").Value) > ItmCRparty.MaxQty And ItmCRparty.MaxQty > 0 Then
                         CompInfo.YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

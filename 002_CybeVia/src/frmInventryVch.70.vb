@@ -56,7 +56,7 @@ Partial Public Class frmInventryVch
                     ' Projected stock is the balance minus the quantity plus the free quantity.
                     ' For example, a balance of 50, quantity 45 and free 0 gives 5. With a minimum
                     ' of 10 that prompts. A minimum of 0 or less disables the check.
-                    If ConfWarningIxdatix.MinimumLevel = 1 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.MinQty And mCrit.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 1 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.MinQty And mCrit.MinQty > 0 Then
                         ' Reset before every prompt so a value left by an earlier dialog cannot
                         ' count as consent. A value still at 0 after the dialog means the user
                         ' declined.
@@ -77,7 +77,7 @@ Partial Public Class frmInventryVch
                     End If
                     ' Setting 2 shows the same prompt as setting 1 and stops the same way on
                     ' decline.
-                    If ConfWarningIxdatix.MinimumLevel = 2 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.MinQty And mCrit.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 2 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.MinQty And mCrit.MinQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -93,7 +93,7 @@ Partial Public Class frmInventryVch
                     End If
                 End If
                 '----------------CHECK REORDER LEVEL---------------------
-                If ConfWarningIxdatix.ReorderLevel = 1 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.ReOrdQty And mCrit.ReOrdQty > 0 _
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 1 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.ReOrdQty And mCrit.ReOrdQty > 0 _
                    And (InventryVchtype = 8 Or InventryVchtype = 5 Or InventryVchtype = 6) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
@@ -111,7 +111,7 @@ Partial Public Class frmInventryVch
                 ' The reorder checks sit outside the sale-type block and carry their own filter.
                 ' They apply to types 8, 5 and 6 only, never to 9 or 11. A reorder quantity of 0
                 ' or less disables them.
-                If ConfWarningIxdatix.ReorderLevel = 2 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.ReOrdQty And mCrit.ReOrdQty > 0 _
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 2 And StkBalance.StkBalance - CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) < mCrit.ReOrdQty And mCrit.ReOrdQty > 0 _
                     And (InventryVchtype = 8 Or InventryVchtype = 5 Or InventryVchtype = 6) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
@@ -131,7 +131,7 @@ Partial Public Class frmInventryVch
                     ' Receipts add both quantities. For example, a balance of 90, quantity 20 and
                     ' free 0 gives 110. With a maximum of 100 that prompts. A maximum of 0 or less
                     ' disables the check.
-                    If ConfWarningIxdatix.MaximumLevel = 1 And StkBalance.StkBalance + CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) > mCrit.MaxQty And mCrit.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 1 And StkBalance.StkBalance + CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) > mCrit.MaxQty And mCrit.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -146,7 +146,7 @@ Partial Public Class frmInventryVch
                             Exit Function
                         End If
                     End If
-                    If ConfWarningIxdatix.MaximumLevel = 2 And StkBalance.StkBalance + CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) > mCrit.MaxQty And mCrit.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 2 And StkBalance.StkBalance + CDbl(rsData2.Fields("qty").Value) + CDbl(rsData2.Fields("Freeqty").Value) > mCrit.MaxQty And mCrit.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

@@ -70,7 +70,7 @@ Partial Public Class frmInventryVch
         End If
 
         ' Runs only when FullQtyAllocation is set.
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation Then
 
             ' For each voucher item row, totals the serial quantities whose VchItemSN equals that
             ' row's SrNo + 1. An item with no serial rows sums to Null, which the iif turns into
@@ -102,9 +102,9 @@ Partial Public Class frmInventryVch
         ' 0. The helpers return True to stop the save. The consumed grid is checked after the main
         ' grid, and only for production, kit and CashMemo_Inv vouchers. Focus goes to whichever
         ' grid failed.
-        If NewGlobalConstant.ConfWarningVij.MinimumLevel > 0 _
-            Or NewGlobalConstant.ConfWarningVij.ReorderLevel > 0 _
-            Or NewGlobalConstant.ConfWarningVij.MaximumLevel > 0 Then
+        If GlobalConstant.ConfWarningVij.MinimumLevel > 0 _
+            Or GlobalConstant.ConfWarningVij.ReorderLevel > 0 _
+            Or GlobalConstant.ConfWarningVij.MaximumLevel > 0 Then
             If vchBeforeSave_ItemMinMaxReord_check() Then
                 Rtn = False
                 KpGridW1.Focus()
@@ -121,7 +121,7 @@ Partial Public Class frmInventryVch
         End If
         ' The minimum sale price check needs MinimumSalePrice above 0 and applies only to the
         ' voucher types listed.
-        If NewGlobalConstant.ConfWarningVij.MinimumSalePrice > 0 And (InventryVchtype = VchType.Sales Or InventryVchtype = VchType.POS Or InventryVchtype = VchType.CashMemo Or InventryVchtype = VchType.DeliveryNote Or InventryVchtype = VchType.SalesOrder Or InventryVchtype = VchType.Production Or InventryVchtype = VchType.POReturn Or InventryVchtype = VchType.InwardsGatePass) Then
+        If GlobalConstant.ConfWarningVij.MinimumSalePrice > 0 And (InventryVchtype = VchType.Sales Or InventryVchtype = VchType.POS Or InventryVchtype = VchType.CashMemo Or InventryVchtype = VchType.DeliveryNote Or InventryVchtype = VchType.SalesOrder Or InventryVchtype = VchType.Production Or InventryVchtype = VchType.POReturn Or InventryVchtype = VchType.InwardsGatePass) Then
             If vchBeforeSave_ItemMinSalePrice_check() Then
                 Rtn = False
                 KpGridW1.Focus()
@@ -146,7 +146,7 @@ Partial Public Class frmInventryVch
         End If
 
         ' The negative stock check runs only when ItemVchLevelNegStk is above 0.
-        If NewGlobalConstant.ConfWarningVij.ItemVchLevelNegStk > 0 Then
+        If GlobalConstant.ConfWarningVij.ItemVchLevelNegStk > 0 Then
             If vchBeforeSave_ItemNegativeStk_check() Then
                 Rtn = False
                 KpGridW1.Focus()
@@ -155,7 +155,7 @@ Partial Public Class frmInventryVch
         End If
         ' InvalidTaxRate 1 asks Yes/No here; the blocking twins of these checks run when it is 2.
         ' Nothing in either form runs while the sale type box is hidden.
-        If NewGlobalConstant.ConfWarningVij.InvalidTaxRate = 1 And txtSaleType.Visible Then  ' invalid tax % used
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 1 And txtSaleType.Visible Then  ' invalid tax % used
             Fnd = False
             Dim FndTaxCgst As Boolean = False
             Dim FndTaxSgst As Boolean = False
@@ -205,7 +205,7 @@ Partial Public Class frmInventryVch
                     ' At most one message is shown, in this order: both missing, then CGST
                     ' missing, then SGST missing. Nepali companies get VAT wording instead. For
                     ' them, a missing SGST line alone raises nothing.
-                    If Not NewGlobalConstant.CompanyInfoVij.NepaliCompany Then
+                    If Not NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany Then
                         If Not FndTaxCgst And Not FndTaxSgst And txtSaleType.Visible Then ' Both Not
                             YesNoClick = 0             ' Form Msg Yes No closed by ESC & No Button
                             frmMsgYesNo.MsgImg.Image = My.Resources.Question
@@ -245,7 +245,7 @@ Partial Public Class frmInventryVch
                             End If
                         End If
                     Else
-                        If NewGlobalConstant.CompanyInfoVij.NepaliCompany Then
+                        If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany Then
                             If Not FndTaxCgst And Not FndTaxSgst And txtSaleType.Visible Then ' Both Not
                                 YesNoClick = 0             ' Form Msg Yes No closed by ESC & No Button
                                 frmMsgYesNo.MsgImg.Image = My.Resources.Question
@@ -408,7 +408,7 @@ Partial Public Class frmInventryVch
 Label_General_InvalidTaxRate:
 
         ' Same tests as the Yes/No form above, but shown in an OK-only box.
-        If NewGlobalConstant.ConfWarningVij.InvalidTaxRate = 2 And txtSaleType.Visible Then  ' invalid tax % used
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 2 And txtSaleType.Visible Then  ' invalid tax % used
             Fnd = False
             Dim FndTaxCgst As Boolean = False
             Dim FndTaxSgst As Boolean = False
@@ -438,7 +438,7 @@ Label_General_InvalidTaxRate:
                         If tmpBSundry.Nature = BSNature_SGST And STypes.SGST = Val(KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value) Then FndTaxSgst = True
                         If tmpBSundry.Nature = BSNature_VAT And STypes.CGST = Val(KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value) Then FndTaxCgst = True  ' add vat also
                     Next
-                    If Not NewGlobalConstant.CompanyInfoVij.NepaliCompany Then
+                    If Not NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany Then
                         If Not FndTaxCgst And Not FndTaxSgst And txtSaleType.Visible Then ' Both Not
                             frmMsgOk.MsgImg.Image = My.Resources.Question
                             frmMsgOk.lblTitle.Text = "CGST / SGST Not Charged !"
@@ -468,7 +468,7 @@ Label_General_InvalidTaxRate:
                             Exit Function
                         End If
                     Else
-                        If NewGlobalConstant.CompanyInfoVij.NepaliCompany Then
+                        If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany Then
                             If Not FndTaxCgst And Not FndTaxSgst And txtSaleType.Visible Then ' Both Not
                                 frmMsgOk.MsgImg.Image = My.Resources.Question
                                 frmMsgOk.lblTitle.Text = "VAT Not Charged !"
@@ -598,7 +598,7 @@ Label_General_InvalidTaxRate:
 ' From here the checks move from the bill sundry grid KpGridW2 to the item grid KpGridW1. They
 ' compare each item's original tax category with the sale type rates.
 Label_General_InvalidTaxRate_NoText:
-        If NewGlobalConstant.ConfWarningVij.InvalidTaxRate = 1 And txtSaleType.Visible Then     ' invalid tax % used
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 1 And txtSaleType.Visible Then     ' invalid tax % used
             Fnd = False
             Dim FndTaxCgst As Boolean = False
             Dim FndTaxSgst As Boolean = False
@@ -666,7 +666,7 @@ Label_General_InvalidTaxRate_NoText:
             End If
         End If
 
-        If NewGlobalConstant.ConfWarningVij.InvalidTaxRate = 2 And txtSaleType.Visible Then     ' invalid tax % used
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 2 And txtSaleType.Visible Then     ' invalid tax % used
             Fnd = False
             Dim FndTaxCgst As Boolean = False
             Dim FndTaxSgst As Boolean = False
@@ -760,14 +760,14 @@ Label_General_InvalidTaxRate_NoText:
 
         ' POS, debit note and sales return vouchers skip every party, group, cash and PAN check
         ' below unless AccountingPureInventoryVch is set.
-        If Not NewGlobalConstant.ConfInventoryVij.AccountingPureInventoryVch And (InventryVchtype = VchType.POS Or InventryVchtype = VchType.DebitNote Or InventryVchtype = VchType.SalesReturn) Then
+        If Not GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch And (InventryVchtype = VchType.POS Or InventryVchtype = VchType.DebitNote Or InventryVchtype = VchType.SalesReturn) Then
 
         Else
             ' Exposure is net total minus current balance, tested against MaxCrLmt only for
             ' accounts with MaintainCr. Example: a net total of 5,000 and a balance of -12,000
             ' give 17,000, which exceeds a limit of 15,000. lblNetTotal.Text is converted to a
             ' number here, so it must hold numeric text.
-            If Not VchSer.EnableSettlement And NewGlobalConstant.ConfWarningVij.CreditLimit = 1 And lblNetTotal.Text - CurrBalance > Acc.MaxCrLmt And Acc.MaintainCr Then ' credit limit
+            If Not VchSer.EnableSettlement And GlobalConstant.ConfWarningVij.CreditLimit = 1 And lblNetTotal.Text - CurrBalance > Acc.MaxCrLmt And Acc.MaintainCr Then ' credit limit
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgYesNo.MsgImg.Image = My.Resources.Question
@@ -781,7 +781,7 @@ Label_General_InvalidTaxRate_NoText:
                         Exit Function
                     End If
                 End If
-            ElseIf VchSer.EnableSettlement And NewGlobalConstant.ConfWarningVij.CreditLimit = 1 And ((MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - CurrBalance) > Acc.MaxCrLmt) And Acc.MaintainCr Then ' credit limit
+            ElseIf VchSer.EnableSettlement And GlobalConstant.ConfWarningVij.CreditLimit = 1 And ((MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - CurrBalance) > Acc.MaxCrLmt) And Acc.MaintainCr Then ' credit limit
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgYesNo.MsgImg.Image = My.Resources.Question
@@ -795,7 +795,7 @@ Label_General_InvalidTaxRate_NoText:
                         Exit Function
                     End If
                 End If
-            ElseIf Not VchSer.EnableSettlement And NewGlobalConstant.ConfWarningVij.CreditLimit = 2 And lblNetTotal.Text - CurrBalance > Acc.MaxCrLmt And Acc.MaintainCr Then ' credit limit
+            ElseIf Not VchSer.EnableSettlement And GlobalConstant.ConfWarningVij.CreditLimit = 2 And lblNetTotal.Text - CurrBalance > Acc.MaxCrLmt And Acc.MaintainCr Then ' credit limit
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.Question
@@ -808,7 +808,7 @@ Label_General_InvalidTaxRate_NoText:
                         Exit Function
                     End If
                 End If
-            ElseIf VchSer.EnableSettlement And NewGlobalConstant.ConfWarningVij.CreditLimit = 2 And ((MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - CurrBalance) > Acc.MaxCrLmt) And Acc.MaintainCr Then ' credit limit
+            ElseIf VchSer.EnableSettlement And GlobalConstant.ConfWarningVij.CreditLimit = 2 And ((MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - CurrBalance) > Acc.MaxCrLmt) And Acc.MaintainCr Then ' credit limit
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.Question
@@ -833,7 +833,7 @@ Label_General_InvalidTaxRate_NoText:
             ' Applies only to payment and cash payment vouchers whose party's parent group code is
             ' 111. It fires when net total plus group balance is above 0. Example: a balance of
             ' -8,000 and a payment of 9,000 give 1,000, so the message shows.
-            If (InventryVchtype = VchType.Payment Or InventryVchtype = VchType.CashPayment) And udtAccGrp.MasterCode = 111 And NewGlobalConstant.ConfWarningVij.NegativeCash = 1 And lblNetTotal.Text + CurrBalance > 0 Then 'CashBalance
+            If (InventryVchtype = VchType.Payment Or InventryVchtype = VchType.CashPayment) And udtAccGrp.MasterCode = 111 And GlobalConstant.ConfWarningVij.NegativeCash = 1 And lblNetTotal.Text + CurrBalance > 0 Then 'CashBalance
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgYesNo.MsgImg.Image = My.Resources.Question
@@ -849,7 +849,7 @@ Label_General_InvalidTaxRate_NoText:
                 End If
             End If
             ' Same test as above in blocking form: it stops the save without asking.
-            If (InventryVchtype = VchType.Payment Or InventryVchtype = VchType.CashPayment) And udtAccGrp.MasterCode = 111 And NewGlobalConstant.ConfWarningVij.NegativeCash = 2 And lblNetTotal.Text + CurrBalance > 0 Then 'CashBalance
+            If (InventryVchtype = VchType.Payment Or InventryVchtype = VchType.CashPayment) And udtAccGrp.MasterCode = 111 And GlobalConstant.ConfWarningVij.NegativeCash = 2 And lblNetTotal.Text + CurrBalance > 0 Then 'CashBalance
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.Question
@@ -865,7 +865,7 @@ Label_General_InvalidTaxRate_NoText:
             ' The group credit test only warns; CreditLimit 2 has no blocking form at group level.
             ' It uses the same arithmetic as the party test, but against MaintaintCrAmt and only
             ' for groups with MaintainCrLmt.
-            If NewGlobalConstant.ConfWarningVij.CreditLimit = 1 And lblNetTotal.Text - CurrBalance > udtAccGrp.MaintaintCrAmt And udtAccGrp.MaintainCrLmt Then ' credit limit
+            If GlobalConstant.ConfWarningVij.CreditLimit = 1 And lblNetTotal.Text - CurrBalance > udtAccGrp.MaintaintCrAmt And udtAccGrp.MaintainCrLmt Then ' credit limit
                 If Not Fnd Then
                     YesNoClick = 0
                     frmMsgYesNo.MsgImg.Image = My.Resources.Question
@@ -887,16 +887,16 @@ Label_General_InvalidTaxRate_NoText:
             Else
                 ' Runs only when the company name is exactly "India"; the region setting is not
                 ' consulted here.
-                If NewGlobalConstant.CompanyInfoVij.Name = "India" Then
+                If NewGlobalConstant.CompanyInfoIxdatix.Name = "India" Then
                     ' Fires only when net total is strictly above SpcAmtParty and the party's
                     ' ITPan is empty. Production vouchers are exempt, as are vouchers whose first
                     ' GridAccInfo row has Mastercode1 = 1. Example: with SpcAmtParty at 200,000, a
                     ' net total of exactly 200,000 passes.
-                    If Not InventryVchtype = VchType.Production And Not vchData.GridAccInfo(0).Mastercode1 = 1 And NewGlobalConstant.ConfWarningVij.TranGreaterAmtPAN = 1 And CDbl(NewGlobalConstant.ConfWarningVij.SpcAmtParty) < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then  ' Transaction with specific amount FROM party without PAN
+                    If Not InventryVchtype = VchType.Production And Not vchData.GridAccInfo(0).Mastercode1 = 1 And GlobalConstant.ConfWarningVij.TranGreaterAmtPAN = 1 And CDbl(GlobalConstant.ConfWarningVij.SpcAmtParty) < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then  ' Transaction with specific amount FROM party without PAN
                         YesNoClick = 0
                         frmMsgYesNo.MsgImg.Image = My.Resources.Question
                         frmMsgYesNo.lblTitle.Text = "Party without PAN !"
-                        frmMsgYesNo.lblMsg.Text = "You should not transact with Account - " & txtParty.TextBox1.Text & " for Amount > = " & CDbl(NewGlobalConstant.ConfWarningVij.SpcAmtParty) & " , due to unavailability of PAN. Would you like to continue ?"
+                        frmMsgYesNo.lblMsg.Text = "You should not transact with Account - " & txtParty.TextBox1.Text & " for Amount > = " & CDbl(GlobalConstant.ConfWarningVij.SpcAmtParty) & " , due to unavailability of PAN. Would you like to continue ?"
                         frmMsgYesNo.ShowDialog(Me)
                         frmMsgYesNo.Dispose()
                         If YesNoClick = frmMsgYesNo.MsgClick.NoButton Or YesNoClick = 0 Then     ' No,ESC
@@ -906,11 +906,11 @@ Label_General_InvalidTaxRate_NoText:
                     End If
                     ' This blocking form exempts only the Mastercode1 = 1 case, so production
                     ' vouchers are tested here too.
-                    If Not vchData.GridAccInfo(0).Mastercode1 = 1 And NewGlobalConstant.ConfWarningVij.TranGreaterAmtPAN = 2 And CDbl(NewGlobalConstant.ConfWarningVij.SpcAmtParty) < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then ' Transaction with specific amount FROM party without PAN
+                    If Not vchData.GridAccInfo(0).Mastercode1 = 1 And GlobalConstant.ConfWarningVij.TranGreaterAmtPAN = 2 And CDbl(GlobalConstant.ConfWarningVij.SpcAmtParty) < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then ' Transaction with specific amount FROM party without PAN
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.Question
                         frmMsgOk.lblTitle.Text = "Party without PAN !"
-                        frmMsgOk.lblMsg.Text = "You should not transact with Account - " & txtParty.TextBox1.Text & "  for Amount > = " & CDbl(NewGlobalConstant.ConfWarningVij.SpcAmtParty) & " , due to unavailability of PAN."
+                        frmMsgOk.lblMsg.Text = "You should not transact with Account - " & txtParty.TextBox1.Text & "  for Amount > = " & CDbl(GlobalConstant.ConfWarningVij.SpcAmtParty) & " , due to unavailability of PAN."
                         frmMsgOk.ShowDialog(Me)
                         frmMsgOk.Dispose()
                         ' Closing with OK or ESC both stop the save.
@@ -929,11 +929,11 @@ Label_General_InvalidTaxRate_NoText:
                             ' SpcAmtCash. The blocking test below compares the whole net total
                             ' instead, so the two settings can trigger on different amounts. Both
                             ' comparisons are strict, so an equal amount passes.
-                            If vchData.GridAccInfo(i).Mastercode1 = 1 And NewGlobalConstant.ConfWarningVij.TranGreaterAmtCash = 1 And NewGlobalConstant.ConfWarningVij.SpcAmtCash < vchData.GridAccInfo(i).V6 Then ' Transaction with specific amount on V6 on any perticular cash account head
+                            If vchData.GridAccInfo(i).Mastercode1 = 1 And GlobalConstant.ConfWarningVij.TranGreaterAmtCash = 1 And GlobalConstant.ConfWarningVij.SpcAmtCash < vchData.GridAccInfo(i).V6 Then ' Transaction with specific amount on V6 on any perticular cash account head
                                 YesNoClick = 0
                                 frmMsgYesNo.MsgImg.Image = My.Resources.Question
                                 frmMsgYesNo.lblTitle.Text = "Warning !"
-                                frmMsgYesNo.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & CDbl(NewGlobalConstant.ConfWarningVij.SpcAmtCash) & " , has been exceeded. Would you like to Continue ?"
+                                frmMsgYesNo.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & CDbl(GlobalConstant.ConfWarningVij.SpcAmtCash) & " , has been exceeded. Would you like to Continue ?"
                                 frmMsgYesNo.tmpfocusNo = True
                                 frmMsgYesNo.ShowDialog(Me)
                                 frmMsgYesNo.Dispose()
@@ -942,11 +942,11 @@ Label_General_InvalidTaxRate_NoText:
                                     Exit Function
                                 End If
                             End If
-                            If vchData.GridAccInfo(i).Mastercode1 = 1 And NewGlobalConstant.ConfWarningVij.TranGreaterAmtCash = 2 And NewGlobalConstant.ConfWarningVij.SpcAmtCash < CDbl(lblNetTotal.Text) Then ' Transaction with specific amount on V6 on any perticular cash account head
+                            If vchData.GridAccInfo(i).Mastercode1 = 1 And GlobalConstant.ConfWarningVij.TranGreaterAmtCash = 2 And GlobalConstant.ConfWarningVij.SpcAmtCash < CDbl(lblNetTotal.Text) Then ' Transaction with specific amount on V6 on any perticular cash account head
                                 YesNoClick = 0
                                 frmMsgOk.MsgImg.Image = My.Resources.Question
                                 frmMsgOk.lblTitle.Text = "Warning !"
-                                frmMsgOk.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & CDbl(NewGlobalConstant.ConfWarningVij.SpcAmtCash) & " , has been exceeded."
+                                frmMsgOk.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & CDbl(GlobalConstant.ConfWarningVij.SpcAmtCash) & " , has been exceeded."
                                 frmMsgOk.ShowDialog(Me)
                                 frmMsgOk.Dispose()
                                 If YesNoClick = frmMsgOk.MsgClick.OKButton Or YesNoClick = 0 Then     ' Ok,ESC

@@ -48,13 +48,13 @@ Partial Public Class frmInventryVch
             loadGridChanges_Consumed(Rowno, 0, False)
 
             ' Qty and MainQty both take the summed main quantity.
-            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_Qty).Value = KPQuantityFormat(rsUpdate.Fields("tmpMQ").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rsUpdate.Fields("tmpMQ").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rsUpdate.Fields("tmpAQ").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rsUpdate.Fields("tmpSQ").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_Qty).Value = KPQuantityFormat(rsUpdate.Fields("tmpMQ").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rsUpdate.Fields("tmpMQ").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rsUpdate.Fields("tmpAQ").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rsUpdate.Fields("tmpSQ").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_ListPriceMU).Value = _
-                KPCurrencyFormat(rsUpdate.Fields("GrdTag_GrdPrice").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KPCurrencyFormat(rsUpdate.Fields("GrdTag_GrdPrice").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' The net price starts equal to the list price before the row is recalculated.
             KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_NetPriceAllUnit).Value = KpGridConsumed.Grid.Rows(Rowno).Cells(GrdTag_ListPriceMU).Value
 

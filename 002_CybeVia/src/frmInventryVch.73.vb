@@ -14,7 +14,7 @@ Partial Public Class frmInventryVch
 
         ' With multi-godown and item-level locations both enabled, nothing here runs and every row
         ' keeps its own location.
-        If NewGlobalConstant.ConfInventoryVij.EnableMultiGodown = True And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True Then
+        If GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True Then
 
 
             GoTo FunAbort

@@ -106,8 +106,8 @@ Partial Public Class frmInventryVch
             SqlInsert = SqlInsert & " )"
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute(SqlInsert, 1)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItemSrno).Value = BarcodeSrno
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             'then load unit and set first priuce
             UDTMasterItem = GALRAZO.NewMasterService.LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value, 6, 0),
@@ -118,19 +118,19 @@ Partial Public Class frmInventryVch
             ' NetPriceAllUnit and RatePerUnit always get SalePrice1. Any other value leaves every
             ' price cell unchanged.
             If UDTMasterItem.SalePriceAppON = 0 Then
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf UDTMasterItem.SalePriceAppON = 1 Then
                 ' Alt and sub list prices are rounded to 2 decimals, while the main list price
                 ' uses ItemPriceDecimal.
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, 2)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf UDTMasterItem.SalePriceAppON = 2 Then
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, 2)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(TmpRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             ' Recalculation runs only after quantity, serial and price are all set, so the line
             ' totals use the new values. The SubQty edit calculation comes first, then the

@@ -24,13 +24,13 @@ Partial Public Class frmInventryVch
 
         '**************************************************
         'GridColumn Add
-        If ((NewGlobalConstant.ConfInventoryVij.EnableMultiGodown And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False)) Then
+        If ((GlobalConstant.ConfInventoryVij.EnableMultiGodown And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False)) Then
             ' Multi-godown on with item-level MC off shows only the first box and its label.
             ' txtMatCent2 and lblType3 are not touched in this branch, so they keep their current
             ' visibility.
             lblMC.Visible = True
             txtMatCent.Visible = True
-        ElseIf ((NewGlobalConstant.ConfInventoryVij.EnableMultiGodown And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC) And InventryVchtype = 5) Then
+        ElseIf ((GlobalConstant.ConfInventoryVij.EnableMultiGodown And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC) And InventryVchtype = 5) Then
 
             ' Item-level MC on with InventryVchtype = 5 shows both boxes and lblType3. This test
             ' must stay ahead of the general item-level branch below, which would otherwise catch
@@ -39,7 +39,7 @@ Partial Public Class frmInventryVch
             txtMatCent.Visible = True
             txtMatCent2.Visible = True
             lblType3.Visible = True
-        ElseIf ((NewGlobalConstant.ConfInventoryVij.EnableMultiGodown And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC)) Then
+        ElseIf ((GlobalConstant.ConfInventoryVij.EnableMultiGodown And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC)) Then
             ' Item-level MC on for any other voucher type hides all four controls. With
             ' EnableMultiGodown off no branch runs, and the controls keep whatever visibility they
             ' already had.

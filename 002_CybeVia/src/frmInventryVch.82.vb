@@ -12,14 +12,14 @@ Partial Public Class frmInventryVch
         If Not UpdateEditable Then
             ' The same formatted value goes to vchData and to the grid cell. The CDbl comparisons
             ' below read the grid cell, so both must agree.
-            vchData.GridInfo(GridRowIndex).NetPriceAllUnit = KPQuantityFormat(tmpNumberValue, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPQuantityFormat(tmpNumberValue, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            vchData.GridInfo(GridRowIndex).NetPriceAllUnit = KPQuantityFormat(tmpNumberValue, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPQuantityFormat(tmpNumberValue, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' The rate and list price cells are overwritten only when the rate is still zero or
             ' when neither discount nor markup is enabled. Otherwise the existing list price is
             ' kept. Or and And do not short-circuit here, so the grid cell is read in every case.
             If (KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RatePerUnit).Value = 0 Or (Not VchSer.ItmDiscount And Not VchSer.ItmMarkup)) Then
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpNumberValue, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpNumberValue, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpNumberValue, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpNumberValue, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             Dim lv As Long = vchData.GridInfo(tmpR1).ItemCode, _
                 MasterItemInfo As udtMasterItem = LoadItemInfo_Vch(lv, KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItmName).Value, True, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
@@ -309,7 +309,7 @@ Partial Public Class frmInventryVch
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 ElseIf STypes.Region = 0 Then
-                    tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = round(MainQty * NetPriceAllUnit ," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = round(MainQty * NetPriceAllUnit ," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                     tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = 0 ,CGSTAmt = (ItemMRP * MainQty) * CGSTPer/100  , SGSTAmt = (ItemMRP * MainQty) * SGSTPer/100 ,  CessIGSTAmt = (ItemMRP * MainQty) * CessIGSTPer/100 ,  ACessIGSTAmt = (ItemMRP * MainQty) * ACessIGSTPer/100     where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
@@ -319,7 +319,7 @@ Partial Public Class frmInventryVch
                     ' 0.0000000001 nudge makes a stored value such as 2.344999999999 round to 2.35
                     ' at 2 places. Because the parts are rounded separately, 4.005 + 4.005 gives
                     ' 4.01 + 4.01 = 8.02, where rounding the sum would give 8.01.
-                    tmpQry_vchdata = "UPDATE tran2 SET TaxAmt = round(SGSTAmt + 0.0000000001," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  + round(CGSTAmt + 0.0000000001," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") + round(CessIGSTAmt + 0.0000000001 ," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  + round(ACessIGSTAmt + 0.0000000001 ," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET TaxAmt = round(SGSTAmt + 0.0000000001," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  + round(CGSTAmt + 0.0000000001," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") + round(CessIGSTAmt + 0.0000000001 ," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  + round(ACessIGSTAmt + 0.0000000001 ," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                     tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
@@ -409,7 +409,7 @@ Partial Public Class frmInventryVch
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                    tmpQry_vchdata = "UPDATE tran2 SET TaxAmt = round(SGSTAmt + 0.0000000001," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  + round(CGSTAmt + 0.0000000001," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") + round(CessIGSTAmt + 0.0000000001 ," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  + round(ACessIGSTAmt + 0.0000000001 ," & NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET TaxAmt = round(SGSTAmt + 0.0000000001," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  + round(CGSTAmt + 0.0000000001," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") + round(CessIGSTAmt + 0.0000000001 ," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  + round(ACessIGSTAmt + 0.0000000001 ," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                     tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
@@ -466,7 +466,7 @@ Partial Public Class frmInventryVch
         End If
         ' This runs on both paths. On the recalculated path it replaces the value written earlier
         ' with the editor's text, formatted to the item price decimals.
-        KpGridW1.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+        KpGridW1.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ' When moving on is skipped, focus returns to the grid and queued UI messages run before
         ' the caller continues.

@@ -31,12 +31,12 @@ Partial Public Class frmInventryVch
         ' The header-level MatCent controls are shown when multi-godown is on without
         ' item-level MC, and hidden when item-level MC is on. When EnableMultiGodown is off,
         ' neither branch runs and these controls keep the visibility they already had.
-        If (NewGlobalConstant.ConfInventoryVij.EnableMultiGodown = True And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False) Then
+        If (GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = False) Then
 
             lblMC.Visible = True 'MatCent
             txtMatCent.Visible = True 'MatCent
 
-        ElseIf (NewGlobalConstant.ConfInventoryVij.EnableMultiGodown = True And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True) Then
+        ElseIf (GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True) Then
 
             lblMC.Visible = False 'MatCent
             txtMatCent.Visible = False 'MatCent
@@ -140,7 +140,7 @@ Partial Public Class frmInventryVch
                     ' Job process is shown only when both EnableManufactureFeatures and
                     ' EnableProcessManagement are on. When shown, its box shrinks from 350 to
                     ' 180.
-                    If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                         lblJobProcess.Visible = True
                         txtJobProcess.Visible = True
                         txtJobProcess.Width = 180

@@ -105,7 +105,7 @@ Partial Public Class frmInventryVch
                 ' Each half is rounded to the currency's decimal places before summing, so TaxAmt
                 ' always equals CGSTAmt + SGSTAmt exactly. For example, 333.33 at 9% + 9% gives
                 ' 29.9997 per half, which is stored as 30.00 each with TaxAmt 60.00.
-                tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = 0 ,CGSTAmt = round(AmtBeforeTax * CGSTPer/100," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") , SGSTAmt = round(AmtBeforeTax * SGSTPer/100," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,  CessIGSTAmt = 0 , TaxAmt = round((AmtBeforeTax * CGSTPer/100)," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") + round((AmtBeforeTax * SGSTPer/100)," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = 0 ,CGSTAmt = round(AmtBeforeTax * CGSTPer/100," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") , SGSTAmt = round(AmtBeforeTax * SGSTPer/100," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,  CessIGSTAmt = 0 , TaxAmt = round((AmtBeforeTax * CGSTPer/100)," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") + round((AmtBeforeTax * SGSTPer/100)," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' This runs after the rounded tax is stored, so NetAmt is the taxable value plus

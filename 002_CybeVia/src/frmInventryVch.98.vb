@@ -154,7 +154,7 @@ Partial Public Class frmInventryVch
         VchNo = VchNo.PadLeft(20, " "c)
         ' A non-empty result is the message to show; an empty one means the lookup found nothing
         ' to report.
-        tmpStr = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, VchNo, ModVchCode, VchSer.DuplicateVch, CompanyInfoVij.BooksFrom_Roman, CompanyInfoVij.NepaliCompany)
+        tmpStr = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, VchNo, ModVchCode, VchSer.DuplicateVch, CompanyInfoIxdatix.BooksFrom_Roman, CompanyInfoIxdatix.NepaliCompany)
         ' With DuplicateVch 0 the user answers Yes/No; with 1 only an OK box is shown. Any other
         ' value shows nothing.
         If VchSer.DuplicateVch = 0 Then

@@ -43,12 +43,12 @@ Partial Public Class frmInventryVch
             ' when that total is zero, so the division never fails. For example, AmtBeforeTax 300,
             ' netamt 300 of 1000, AfterDisc -50 and expenses 20 give 300 - (-70 * 300) / 1000 =
             ' 321.
-            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(AmtBeforeTax -  ( (AfterDisc - " & dblCostValue & ")  * netamt )/n2," & NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,AmtBeforeTax,netamt ,ItemDisStrature,ItemMarkStrature, DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt, (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
+            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(AmtBeforeTax -  ( (AfterDisc - " & dblCostValue & ")  * netamt )/n2," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,AmtBeforeTax,netamt ,ItemDisStrature,ItemMarkStrature, DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt, (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
         Else
             ' This is the same share as in the tax-included query, but taken off netamt itself.
             ' AfterDisc holds the negated sum of bsuninfo amounts whose AffectGoodsInSale is -1,
             ' so sundries entered as positive amounts raise the cost and negative ones lower it.
-            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(netamt - (netamt * (AfterDisc - " & dblCostValue & "))/n2," & NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,NetAmt, ItemDisStrature,ItemMarkStrature , DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt , (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
+            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(netamt - (netamt * (AfterDisc - " & dblCostValue & "))/n2," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,NetAmt, ItemDisStrature,ItemMarkStrature , DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt , (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
         End If
         rs3 = C_EQ.RunTmpSqlQueryExecute("SELECT sum(NetAmt) as TotalNetValue FROM  tran2   ", 1)
 
@@ -157,7 +157,7 @@ Partial Public Class frmInventryVch
             TotalQty = 0
             MatchQty = 0
 
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
 
                 If Not IsDBNull(rs.Fields("NetPriceAllUnit").Value) Then
                     strCalculation = "update VchItemParameterDetails set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where ItemSrno = " & rs.Fields("SrNo").Value + 1 & " and  FormID = '" & FormID & "'"
@@ -234,7 +234,7 @@ Partial Public Class frmInventryVch
             End If
 
             'BatchWiseDetails
-            If NewGlobalConstant.ConfInventoryVij.EnableBatch = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch = True Then
 
                 If Not IsDBNull(rs.Fields("NetPriceAllUnit").Value) Then
                     strCalculation = "update VchBatchDetails set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where ItemSrno = " & rs.Fields("SrNo").Value + 1 & " and  FormID = '" & FormID & "'"
@@ -289,7 +289,7 @@ Partial Public Class frmInventryVch
 
             End If
             'SerialNoWiseDetails
-            If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
                 If Not IsDBNull(rs.Fields("NetPriceAllUnit").Value) Then
                     strCalculation = "update VchItemSerialNumer set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where VchItemSN = " & rs.Fields("SrNo").Value + 1 & " and  FormID = '" & FormID & "'"
 
@@ -341,7 +341,7 @@ Partial Public Class frmInventryVch
             End If
 
             'MRPWiseDetails
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                 If Not IsDBNull(rs.Fields("NetPriceAllUnit").Value) Then
                     ' Same two-stage share again, applied to MRP rows keyed by ItemSrno.
                     strCalculation = "update VchItemMRPWiseDetails set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where ItemSrno = " & rs.Fields("SrNo").Value + 1 & " and  FormID = '" & FormID & "'"

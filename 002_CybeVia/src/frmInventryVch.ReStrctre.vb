@@ -134,7 +134,7 @@ End Sub
             End If
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
             ' The MRP lookup takes a one-based row number, so grid row 0 is passed as 1.
             lblStk.Text = ItmStkBal.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
         Else
@@ -197,6 +197,29 @@ End Sub
         ListMC.Visible = False
         txtItemSerialNo.Visible = False
         ListMasters.Visible = False
+    End Sub
+
+    Private Sub KpGridW1_RowCol_CellLeave(sender As Object, e As EventArgs) Handles KpGridW1.RowCol_CellLeave
+        If Not IsArray(vchData.GridInfo) Then Exit Sub
+        If IsNothing(KpGridW1.Grid.CurrentCell) Then Exit Sub
+        Dim lastTab As Integer = 0
+        ListMaster.Visible = False
+        ListMC.Visible = False
+        txtItemSerialNo.Visible = False
+        If Me.TabControl1.Visible = True Then
+            For i = 0 To TabControl1.TabCount - 1
+                If TabControl1.TabPages.Item(i).Text = "Item Details" Then
+                    lastTab = i
+                    SideWaysSetting(lastTab, KpGridW1)
+                    Exit For
+                End If
+            Next
+            If vchData.SideWay_Itemcode <> Val(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode) And Val(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode) > 0 Then
+                SideWaysSetting(lastTab, KpGridW1)
+                ItemLst(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode)
+            End If
+        End If
+        If Me.ActiveControl.Name = "KpGridW1" Then WaitAsyncEnterResponse = False
     End Sub
 
 End Class

@@ -211,6 +211,7 @@ Partial Public Class frmInventryVch
     Private tmpJobDueDate As Date
     Private tmpItem_Code As Long
     Private tmpDatekeypress As Boolean
+    Private tmpEnterFromListMasters As Boolean
     Private tmpEnterFromListMasterConsumed As Boolean
     Private tmpItemFromBom_BlockPopupWindow As Boolean
 

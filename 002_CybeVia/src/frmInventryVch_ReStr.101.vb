@@ -170,7 +170,7 @@ Partial Public Class frmInventryVch_ReStr
         ' The duplicate lookup gets the number right-aligned to 20 characters, e.g. "45" becomes
         ' 18 spaces then "45"; text of 20 or more characters is passed unchanged.
         tmpText = tmpText.PadLeft(20, " "c)
-        Var1 = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, tmpText, ModVchCode, VchSer.DuplicateVch, CompanyInfoVij.BooksFrom_Roman, CompanyInfoVij.NepaliCompany)
+        Var1 = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, tmpText, ModVchCode, VchSer.DuplicateVch, CompanyInfoIxdatix.BooksFrom_Roman, CompanyInfoIxdatix.NepaliCompany)
 
         ' A non-empty Var1 is the duplicate message; DuplicateVch 0 asks Yes/No, 1 shows OK only,
         ' and any other setting ignores the message.

@@ -289,12 +289,12 @@ Partial Public Class frmInventryVch_ReStr
 
                             ' False compares as 0, so the modes are 0, 1 and 2. Any other value
                             ' loads nothing, but the progress bar is still hidden.
-                            If NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = False Then
+                            If GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = False Then
                                 LoadPendingVchData_2febItemwise(tmpRefSrno)
-                            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 1 Then
+                            ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 1 Then
                                 LoadPendingVchData_2feb_Consolidate(tmpRefSrno)
 
-                            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 2 Then
+                            ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 2 Then
                                 LoadPendingVchData(tmpVchSrno, tmpRefSrno, tmpItemSrno, tmpParaSrno)
                             End If
 
@@ -347,13 +347,13 @@ Partial Public Class frmInventryVch_ReStr
                             ' Same three modes as the item-wise path, each with its own loader
                             ' that takes a challan code. A value outside 0 to 2 loads nothing, yet
                             ' headers and focus are still refreshed.
-                            If NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = False Then
+                            If GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = False Then
 
                                 LoadPendingVchData_19Dec(tmpChallanCode)
 
-                            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 1 Then
+                            ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 1 Then
                                 LoadPendingVchData_3Jan_Consolidate(tmpChallanCode)
-                            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 2 Then
+                            ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.InternalChalanConsolidated = 2 Then
                                 LoadPendingVchData_2feb(tmpChallanCode)
                             End If
 

@@ -26,7 +26,7 @@ Partial Public Class frmInventryVch_ReStr
         ' after one is False.
         If txtType2.TextBox1.Text = "Stock Transfer" And txtMatCent.TextBox1.Text <> "" And txtMatCent2.TextBox1.Text = txtMatCent.TextBox1.Text And
             InventryVchtype <> InventryVchtypes.SampleIssueOrder And InventryVchtype <> InventryVchtypes.StockAdjustment And InventryVchtype <> InventryVchtypes.LooseRGRN And InventryVchtype <> InventryVchtypes.HandlingChargeNote And
-           InventryVchtype <> InventryVchtypes.FinishedGoodsReceive And InventryVchtype <> InventryVchtypes.QuotationOrder And InventryVchtype <> InventryVchtypes.LooseSGRN And InventryVchtype <> InventryVchtypes.GoodsReceiptNote And InventryVchtype <> InventryVchtypes.OpenBatchesOrder And InventryVchtype <> InventryVchtypes.ProformaInvoice And InventryVchtype <> InventryVchtypes.GoodsCancelationNote And txtType2.TextBox1.Text <> "Production Order" And txtType2.TextBox1.Text <> "Purchase Requisitions" And Not NewGlobalConstant.ConfInventoryVij.EnableBin Then
+           InventryVchtype <> InventryVchtypes.FinishedGoodsReceive And InventryVchtype <> InventryVchtypes.QuotationOrder And InventryVchtype <> InventryVchtypes.LooseSGRN And InventryVchtype <> InventryVchtypes.GoodsReceiptNote And InventryVchtype <> InventryVchtypes.OpenBatchesOrder And InventryVchtype <> InventryVchtypes.ProformaInvoice And InventryVchtype <> InventryVchtypes.GoodsCancelationNote And txtType2.TextBox1.Text <> "Production Order" And txtType2.TextBox1.Text <> "Purchase Requisitions" And Not GlobalConstant.ConfInventoryVij.EnableBin Then
             ' Reset before the dialog so that closing it without a choice leaves 0, which the
             ' check below treats the same as Esc (27).
             CompInfo.YesNoClick = 0
@@ -84,7 +84,7 @@ Partial Public Class frmInventryVch_ReStr
                         Exit For
                     Else
                         '=========================Update Cost/MC========================'
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemCosting(vchData.GridInfoConsumed(i).ItemCode, vchData.MatCent, vchData.VchDate, KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemCosting(vchData.GridInfoConsumed(i).ItemCode, vchData.MatCent, vchData.VchDate, KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         Update_NetPriceAllUnit_Consumed(i, GrdTag_NetPriceAllUnit, KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2), KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value)
                     End If
                 Next
@@ -160,11 +160,11 @@ IF_1:
             KpBackScreen1.ProgBar.Value = 1
 
             '---Case:-CR-0004903
-            If NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 0 Then
                 LoadPendingVchData_Workorder(tmppVchcode, tmppRefcode, tmppItemSrno, tmpparaSrno)
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 1 Then
                 LoadPendingVchData_2feb_Consolidate_Workorder(tmppRefcode)
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.WorkOrderConsolidatedItemWise = 2 Then
                 LoadPendingVchData(tmppVchcode, tmppRefcode, tmppItemSrno, tmpparaSrno)
             End If
             'Following 2 Lines CR-0008191
@@ -182,7 +182,7 @@ IF_1:
                 KpGridW1.Focus()
             End If
             Application.DoEvents()
-        ElseIf (InventryVchtype = InventryVchtypes.JobIssue Or InventryVchtype = InventryVchtypes.GoodsReceiptNote) And Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) = 0 And txtType2.TextBox1.Text = "Against Indent" And NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = True Then '20-Dec-2016 IndentConsolidatedItemWise added
+        ElseIf (InventryVchtype = InventryVchtypes.JobIssue Or InventryVchtype = InventryVchtypes.GoodsReceiptNote) And Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) = 0 And txtType2.TextBox1.Text = "Against Indent" And GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = True Then '20-Dec-2016 IndentConsolidatedItemWise added
             If MasterStuctures.CheckPendingIndent(vchData.MatCent, 5, ModVchCode, vchData.RectypeAdjustID, 0) = True Then
                 frmFetchPendingOrderVch.tmpDate = vchData.VchDate
                 frmFetchPendingOrderVch.tempvchtype = InventryVchtype
@@ -203,11 +203,11 @@ IF_1:
                 frmFetchPendingOrderVch.Dispose()
                 ' IndentConsolidatedItemWise picks the loader. 0 and 1 use only the reference
                 ' code, and 2 also passes the voucher and serials. Any other value loads nothing.
-                If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 0 Then
                     LoadPendingVchData_2febItemwise(tmppRefcode)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 1 Then
                     LoadPendingVchData_2feb_Consolidate(tmppRefcode)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 2 Then
                     LoadPendingVchData_Others(tmppVchcode, tmppRefcode, tmppItemSrno, tmpparaSrno)
                 End If
                 AgainstInfoSetting()
@@ -233,7 +233,7 @@ IF_1:
                     Exit Sub
                 End If
             End If
-        ElseIf (InventryVchtype = InventryVchtypes.JobIssue Or InventryVchtype = InventryVchtypes.GoodsReceiptNote) And Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) = 0 And txtType2.TextBox1.Text = "Against Indent" And NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False Then '20-Dec-2016 IndentConsolidatedItemWise added
+        ElseIf (InventryVchtype = InventryVchtypes.JobIssue Or InventryVchtype = InventryVchtypes.GoodsReceiptNote) And Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) = 0 And txtType2.TextBox1.Text = "Against Indent" And GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False Then '20-Dec-2016 IndentConsolidatedItemWise added
             If MasterStuctures.CheckPendingIndent(vchData.MatCent, 5, ModVchCode, vchData.RectypeAdjustID, 0) = True Then
                 frmPendingVch.tmpPartySaleman = CInt(Acc.SpcSalesman)
                 frmPendingVch.tmpPartyGrp = Acc.UnderGrp
@@ -262,11 +262,11 @@ IF_1:
                 Me.Enabled = False
                 ' Same 0/1/2 choice as the item-wise branch, but each loader here is given only
                 ' the voucher code.
-                If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 0 Then
                     LoadPendingVchData_19Dec(tmppVchcode, "", "", "")
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 1 Then
                     LoadPendingVchData_3Jan_Consolidate(tmppVchcode, "", "", "")
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.IndentConsolidatedItemWise = 2 Then
                     LoadPendingVchData_2feb(tmppVchcode, "", "", "")
                 End If
                 'Following 2 Lines CR-0008191
@@ -293,7 +293,7 @@ IF_1:
                 End If
             End If
 
-        ElseIf (InventryVchtype = InventryVchtypes.PurchaseOrder) And Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) = 0 And txtType2.TextBox1.Text = "Against Indent" And NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False Then
+        ElseIf (InventryVchtype = InventryVchtypes.PurchaseOrder) And Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) = 0 And txtType2.TextBox1.Text = "Against Indent" And GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False Then
 
             ' Purchase orders fetch pending indents for the header centre through the general
             ' loader, whatever the consolidation setting.

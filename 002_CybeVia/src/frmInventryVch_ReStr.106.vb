@@ -74,10 +74,10 @@ Partial Public Class frmInventryVch_ReStr
                 System.Windows.Forms.Application.DoEvents()
                 ' Qty and MainQty both take the main balance. Each quantity is rounded with its
                 ' own unit's decimal setting.
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(mRs.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(mRs.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(mRs.Fields("aqty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(mRs.Fields("sqty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(mRs.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(mRs.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(mRs.Fields("aqty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(mRs.Fields("sqty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 
                 ' A null parameter leaves that cell as the selection left it.
@@ -244,7 +244,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     ' BCN comes from TrackingID only when it is present and UBC purchase order
                     ' entry is enabled. Otherwise it is blank.
-                    If Not IsDBNull(rsTmp1.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
+                    If Not IsDBNull(rsTmp1.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
                         If Len(rsTmp1.Fields("TrackingID").Value) > 0 Then
                             mList.Add(New NewGlobalConstant.Galaxy("BCN", KP_StringValue(rsTmp1.Fields("TrackingID").Value)))
                         End If
@@ -255,7 +255,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     ' LotNo follows the same rule as BCN. If that rule does not apply, the source
                     ' LotNo is used, or blank when it is null.
-                    If Not IsDBNull(rsTmp1.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
+                    If Not IsDBNull(rsTmp1.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
                         If Len(rsTmp1.Fields("TrackingID").Value) > 0 Then
                             mList.Add(New NewGlobalConstant.Galaxy("LotNo", KP_StringValue(rsTmp1.Fields("TrackingID").Value)))
                         End If

@@ -74,10 +74,10 @@ Partial Public Class frmInventryVch_ReStr
             Windows.Forms.Application.DoEvents()
             ' Qty and MainQty both take the summed main quantity. Each unit uses its own decimal
             ' setting.
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(rs2.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rs2.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rs2.Fields("aqty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rs2.Fields("sqty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(rs2.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rs2.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rs2.Fields("aqty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rs2.Fields("sqty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 
             ' Parameter cells are set only when a code exists. Otherwise they keep their current
@@ -239,7 +239,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' When the setting is on and TrackingID is non-null but empty, no BCN column is
                 ' added at all. Only a null TrackingID, or the setting off, writes an empty BCN.
-                If Not IsDBNull(rs1.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
+                If Not IsDBNull(rs1.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
                     If Len(rs1.Fields("TrackingID").Value) > 0 Then
                         alGlxLV.Add(New Galaxy("BCN", KP_StringValue(rs1.Fields("TrackingID").Value)))
                     End If
@@ -249,7 +249,7 @@ Partial Public Class frmInventryVch_ReStr
                 alGlxLV.Add(New Galaxy("AutoBCN", 0))
                 ' LotNo follows the same rule as BCN. A non-null empty TrackingID with the setting
                 ' on leaves LotNo out of the insert.
-                If Not IsDBNull(rs1.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
+                If Not IsDBNull(rs1.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry Then
                     If Len(rs1.Fields("TrackingID").Value) > 0 Then
                         alGlxLV.Add(New Galaxy("LotNo", KP_StringValue(rs1.Fields("TrackingID").Value)))
                     End If
@@ -364,12 +364,5 @@ b1:
         KpGridW1.Focus()
     End Sub
 
-    ''' <summary>
-    ''' Doubles each single quote so the text can sit inside a quoted SQL literal, e.g. A'B becomes
-    ''' A''B. Nothing and DBNull both become an empty string.
-    ''' </summary>
-    Private Shared Function SqlTextLiteral(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
 
 End Class

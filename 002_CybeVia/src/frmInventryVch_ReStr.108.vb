@@ -29,10 +29,10 @@ Partial Public Class frmInventryVch_ReStr
             tmpTask.RunSynchronously()
             Application.DoEvents()
 
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("mqty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("mqty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("aqty").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("sqty").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("aqty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(RsItemQty.Fields("sqty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Para1).Value = GlobalConstant.C_MS.MasterParameterCode2Name(RsJobDet.Fields("Par1").Value)
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Para2).Value = GlobalConstant.C_MS.MasterParameterCode2Name(RsJobDet.Fields("Par2").Value)
@@ -152,7 +152,7 @@ Partial Public Class frmInventryVch_ReStr
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("Para5", KP_StringValue(RsJobPar.Fields("Para5").Value)))
 
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("NepaliDate", KP_StringValue(SetDateString_2_NepaliDateString(vchData.VchDate))))
-                tmpStrArr.Add(New NewGlobalConstant.Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoVij.FYBegin) & "-" & (Year(CompanyInfoVij.FYBegin) + 1))))
+                tmpStrArr.Add(New NewGlobalConstant.Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & (Year(CompanyInfoIxdatix.FYBegin) + 1))))
                 Dim LoopCol As Integer
                 tmpQry = ""
                 tmpQry &= "Insert into  VchItemParameterDetails ("

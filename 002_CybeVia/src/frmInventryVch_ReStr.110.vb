@@ -119,8 +119,8 @@ Partial Public Class frmInventryVch_ReStr
             If SkipItmQty = True And Me.grdTypes.Item(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) <> KpControlType.Calculation_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
             ' A minus (45) is accepted only in Sale or Purchase vouchers, and only when the
             ' matching return-in-voucher setting allows it. Every other voucher type ignores it.
-            If InventryVchtype = VchTypeCode.Sale And NewGlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False And Asc(e.KeyChar) = 45 Then Exit Sub
-            If InventryVchtype = VchTypeCode.Purchase And NewGlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False And Asc(e.KeyChar) = 45 Then Exit Sub
+            If InventryVchtype = VchTypeCode.Sale And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False And Asc(e.KeyChar) = 45 Then Exit Sub
+            If InventryVchtype = VchTypeCode.Purchase And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False And Asc(e.KeyChar) = 45 Then Exit Sub
             If InventryVchtype <> VchTypeCode.Purchase And InventryVchtype <> VchTypeCode.Sale And Asc(e.KeyChar) = 45 Then Exit Sub
 
             ' A column listed both here and in the group further down is handled here first. The
@@ -249,7 +249,7 @@ Partial Public Class frmInventryVch_ReStr
         ' whatever the voucher type or current column. Otherwise the item must carry parameter
         ' details, the voucher type must be in the list, and the cell must be one of the five
         ' parameter columns.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = True Or (Me.Itm_Srno.ParameterDet = True And (InventryVchtype = VchTypeCode.StockJournal Or InventryVchtype = VchTypeCode.PurchaseOrder Or InventryVchtype = VchTypeCode.Purchase Or InventryVchtype = VchTypeCode.Quotation Or _
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = True Or (Me.Itm_Srno.ParameterDet = True And (InventryVchtype = VchTypeCode.StockJournal Or InventryVchtype = VchTypeCode.PurchaseOrder Or InventryVchtype = VchTypeCode.Purchase Or InventryVchtype = VchTypeCode.Quotation Or _
             InventryVchtype = VchTypeCode.BookingOrder Or InventryVchtype = VchTypeCode.ChallanOut Or _
             InventryVchtype = VchTypeCode.ChallanIn Or InventryVchtype = VchTypeCode.Expiry Or _
             InventryVchtype = VchTypeCode.Deterioration Or InventryVchtype = VchTypeCode.Repacking Or _
@@ -342,7 +342,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         '##**************  Adjustment Parameter ***************#####
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = False And Me.Itm_Srno.ParameterDet = True And (InventryVchtype = VchTypeCode.Sale Or InventryVchtype = VchTypeCode.POS Or InventryVchtype = VchTypeCode.ChallanOut Or InventryVchtype = VchTypeCode.ChallanIn Or InventryVchtype = VchTypeCode.Expiry Or InventryVchtype = VchTypeCode.DeliveryChallan) And (Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BCN Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para2 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para3 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para4 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para5) Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = False And Me.Itm_Srno.ParameterDet = True And (InventryVchtype = VchTypeCode.Sale Or InventryVchtype = VchTypeCode.POS Or InventryVchtype = VchTypeCode.ChallanOut Or InventryVchtype = VchTypeCode.ChallanIn Or InventryVchtype = VchTypeCode.Expiry Or InventryVchtype = VchTypeCode.DeliveryChallan) And (Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BCN Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para2 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para3 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para4 Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para5) Then
 
 
             ' A hidden BCN cell means the adjustment list is filtered on parameters only. A
@@ -447,7 +447,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' The combined row-exclusion clause goes in the first list slot, and lists 2 to 5
                 ' follow. The row number is passed 1-based, so grid index 0 is sent as 1. The bin
                 ' comes from the row's first MC/bin reference only.
-                LoadAdjustParameter(Me.RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, Me.ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, strParaRelList, strParaRelList2, strParaRelList3, strParaRelList4, strParaRelList5, vchData.VchDate, False, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, Me.KpGridW1.Grid.CurrentCell.RowIndex + 1)
+                LoadAdjustParameter(Me.RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, Me.ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, strParaRelList, strParaRelList2, strParaRelList3, strParaRelList4, strParaRelList5, vchData.VchDate, False, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, Me.KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                 Me.txtParaAdjust.Text = ""
                 Me.txtParaAdjust.SelectionStart = 1
@@ -555,7 +555,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The trailing ParaTag values tell the BCN loader which list columns hold search
                 ' text, BCN, the five parameters and MRP.
-                LoadAdjustParameter_BCN(Me.RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, Me.ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, strParaRelList, strParaRelList2, strParaRelList3, strParaRelList4, strParaRelList5, vchData.VchDate, False, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, Me.KpGridW1.Grid.CurrentCell.RowIndex + 1, 9, 0, ParaTag_Search, ParaTag_BCN, ParaTag_Par1, ParaTag_Par2, ParaTag_Par3, ParaTag_Par4, ParaTag_Par5, ParaTag_MRP)
+                LoadAdjustParameter_BCN(Me.RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, Me.ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, strParaRelList, strParaRelList2, strParaRelList3, strParaRelList4, strParaRelList5, vchData.VchDate, False, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, Me.KpGridW1.Grid.CurrentCell.RowIndex + 1, 9, 0, ParaTag_Search, ParaTag_BCN, ParaTag_Par1, ParaTag_Par2, ParaTag_Par3, ParaTag_Par4, ParaTag_Par5, ParaTag_MRP)
 
                 Me.txtParaAdjust.Text = ""
                 Me.txtParaAdjust.SelectionStart = 1
@@ -781,13 +781,6 @@ Partial Public Class frmInventryVch_ReStr
 err:
     End Sub
 
-    ''' <summary>
-    ''' Prepares a value for a quoted SQL literal. Nothing becomes "" through the concatenation, and
-    ''' each single quote is doubled, so O'Neil becomes O''Neil.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        Return Replace(CStr("" & value), "'", "''")
-    End Function
 
 
 End Class

@@ -9,15 +9,15 @@ Partial Public Class frmInventryVch_ReStr
         CompInfo.EnterKey_NotValid = False
         txtNumber.BringToFront()
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAllUnit Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemMRP Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAU Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceSU Then
-            txtNumber.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal
+            txtNumber.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
         End If
     End Sub
     ''' <summary>
@@ -28,17 +28,17 @@ Partial Public Class frmInventryVch_ReStr
     Private Sub EnterKeyGrdTag_RatePerUnit(ByRef GridRowIndex As Integer, ByRef GridColIndex As Integer)
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
             ' CDbl throws if the rate cell holds empty text or DBNull.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         ' The row is recalculated from the Qty column.
         Update_GridValues(KpGridW1.Grid.CurrentRow.Index, GrdTag_Qty, False, True, True, False)
         ' This runs after Update_GridValues, so the edited cell ends up holding the typed text
         ' rounded to the price decimals.
-        KpGridW1.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridW1.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' Lets pending messages, such as repaints, run before the key handling returns.
         Application.DoEvents()
     End Sub

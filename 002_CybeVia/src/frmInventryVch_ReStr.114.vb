@@ -39,7 +39,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' warning is set to 1. It also needs either a balance already below zero or a row
                 ' quantity above the main balance. For example, main 5 plus free 1 gives 6, which
                 ' is over a main balance of 5.
-                If vchData.GridInfo(GridRowIndex).ItemMaintainStkBalance And NewGlobalConstant.ConfWarningVij.NegativeStk = 1 And (getBal.StkBalance < 0 Or Qty > SysMainBal) Then
+                If vchData.GridInfo(GridRowIndex).ItemMaintainStkBalance And GlobalConstant.ConfWarningVij.NegativeStk = 1 And (getBal.StkBalance < 0 Or Qty > SysMainBal) Then
                     For mColIndx = 0 To KpGridW1.Grid.ColumnCount - 1
                         KpGridW1.Grid.Rows(GridRowIndex).Cells(mColIndx).Style.BackColor = Color.OrangeRed
                         KpGridW1.Grid.Rows(GridRowIndex).Cells(mColIndx).Style.ForeColor = Color.White

@@ -107,7 +107,7 @@ Partial Public Class frmInventryVch_ReStr
             cn = NewIGSTSrNo
 
             ' cn advances with each cess row, so compaction and renumbering begin after them.
-            If NewGlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1165)
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 Call UpdateBSunRowSetting(NewIGSTSrNo, GrdTag_BSName, True, True)
@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' The position is not advanced after the additional cess row because nothing else is
             ' written at it here. cn still counts the row.
-            If NewGlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 Call UpdateBSunRowSetting(NewIGSTSrNo, GrdTag_BSName, True, True)
@@ -173,7 +173,7 @@ Partial Public Class frmInventryVch_ReStr
             Call recbillsun(cn, 0)
 
             '//------------- Rate GST Nepali---------------//
-        ElseIf NewGlobalConstant.CompanyInfoVij.NepaliCompany = True And STypes.Region = 0 And STypes.TaxType = 0 Then
+        ElseIf NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany = True And STypes.Region = 0 And STypes.TaxType = 0 Then
 
             oRs = C_EQ.RunTmpSqlQueryReturn("SELECT Max(Srno) as M, (select top 1  Srno from BsunInfo as B where  B.FormID = '" & FormID & "' and ( B.Nature = " & BSNature_IGST & " or B.Nature = " & BSNature_CGST & " or B.Nature = " & BSNature_SGST & " or B.Nature = " & BSNature_VAT & " ) order by Srno ) as TSrno FROM BSunInfo where  FormID = '" & FormID & "' ", 1)
             Call C_EQ.RunTmpSqlQueryReturn("delete  from BsunInfo where  FormID = '" & FormID & "' and AppliedOn = 3 and ( Nature = " & BSNature_IGST & " or Nature = " & BSNature_CGST & " or Nature = " & BSNature_SGST & " or Nature = " & BSNature_VAT & " )", 1)
@@ -202,13 +202,13 @@ Partial Public Class frmInventryVch_ReStr
                 NewIGSTSrNo = NewIGSTSrNo + 2
             End If
             cn = NewIGSTSrNo
-            If NewGlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1165)
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 Call UpdateBSunRowSetting(NewIGSTSrNo, GrdTag_BSName, True, True)
                 NewIGSTSrNo = NewIGSTSrNo + 1
             End If
-            If NewGlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 Call UpdateBSunRowSetting(NewIGSTSrNo, GrdTag_BSName, True, True)
@@ -288,13 +288,13 @@ Partial Public Class frmInventryVch_ReStr
             End If
 
             cn = NewIGSTSrNo
-            If NewGlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1165)
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 Call UpdateBSunRowSetting(NewIGSTSrNo, GrdTag_BSName, True, True)
                 NewIGSTSrNo = NewIGSTSrNo + 1
             End If
-            If NewGlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(NewIGSTSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 Call UpdateBSunRowSetting(NewIGSTSrNo, GrdTag_BSName, True, True)
@@ -398,7 +398,7 @@ Partial Public Class frmInventryVch_ReStr
                 oRs.MoveNext()
             Loop
 
-            If NewGlobalConstant.ConfGSTVij.EnableCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True Then
 
                 oRs2 = C_EQ.RunTmpSqlQueryReturn("select Surcharge from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & modVchCode & "  group by Surcharge ", 1)
                 Do While oRs2.EOF = False
@@ -411,7 +411,7 @@ Partial Public Class frmInventryVch_ReStr
                     oRs2.MoveNext()
                 Loop
             End If
-            If NewGlobalConstant.ConfGSTVij.EnableAddCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True Then
 
                 oRs1 = C_EQ.RunTmpSqlQueryReturn("select ACessRate from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & modVchCode & "  group by ACessRate ", 1)
                 Do While oRs1.EOF = False
@@ -522,7 +522,7 @@ Partial Public Class frmInventryVch_ReStr
                 oRs.MoveNext()
             Loop
 
-            If NewGlobalConstant.ConfGSTVij.EnableCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableCess = True Then
 
                 oRs2 = C_EQ.RunTmpSqlQueryReturn("select Surcharge from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & modVchCode & "  group by Surcharge ", 1)
                 Do While oRs2.EOF = False
@@ -535,7 +535,7 @@ Partial Public Class frmInventryVch_ReStr
                     oRs2.MoveNext()
                 Loop
             End If
-            If NewGlobalConstant.ConfGSTVij.EnableAddCess = True Then
+            If GlobalConstant.ConfGSTVij.EnableAddCess = True Then
 
                 oRs1 = C_EQ.RunTmpSqlQueryReturn("select ACessRate from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & modVchCode & "  group by ACessRate ", 1)
                 Do While oRs1.EOF = False
@@ -626,14 +626,14 @@ Partial Public Class frmInventryVch_ReStr
             ' Here the negated NetSaleBalance is added to the voucher amount, and reaching the
             ' limit exactly is enough. Example: limit 5,000,000, amount 200,000 and NetSaleBalance
             ' -4,900,000 give 5,100,000, so the row is added.
-            If NewGlobalConstant.ConfWarningVij.txtTCSWarninglimit <= CDbl(lblAmt.Text) + AccBalance.NetSaleBalance * (-1) And NewGlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
+            If GlobalConstant.ConfWarningVij.txtTCSWarninglimit <= CDbl(lblAmt.Text) + AccBalance.NetSaleBalance * (-1) And GlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
                 KpGridW2.Grid.Rows(g).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 Call UpdateBSunRowSetting(g, GrdTag_BSName, True, True)
             End If
         ElseIf InventryVchtype = 2 Then
             ' Type 2 adds the balance without negation and needs the total strictly above the
             ' limit.
-            If NewGlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AccBalance.NetSaleBalance And NewGlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
+            If GlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AccBalance.NetSaleBalance And GlobalConstant.ConfTDSTCSVij.EnableTCS = True Then
                 KpGridW2.Grid.Rows(g).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 Call UpdateBSunRowSetting(g, GrdTag_BSName, True, True)
             End If
@@ -643,12 +643,12 @@ Partial Public Class frmInventryVch_ReStr
         ' appear in both lists. The first list takes them, so they use the negated balance.
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Then
             ' TDS is tested against the same warning limit field as TCS.
-            If NewGlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AccBalance.NetSaleBalance * (-1) And NewGlobalConstant.ConfTDSTCSVij.EnableTDS = True Then
+            If GlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AccBalance.NetSaleBalance * (-1) And GlobalConstant.ConfTDSTCSVij.EnableTDS = True Then
                 KpGridW2.Grid.Rows(g).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 Call UpdateBSunRowSetting(g, GrdTag_BSName, True, True)
             End If
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10 Then
-            If NewGlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AccBalance.NetSaleBalance And NewGlobalConstant.ConfTDSTCSVij.EnableTDS = True Then
+            If GlobalConstant.ConfWarningVij.txtTCSWarninglimit < CDbl(lblAmt.Text) + AccBalance.NetSaleBalance And GlobalConstant.ConfTDSTCSVij.EnableTDS = True Then
                 KpGridW2.Grid.Rows(g).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1408)
                 Call UpdateBSunRowSetting(g, GrdTag_BSName, True, True)
             End If

@@ -185,7 +185,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(RecordsetGrid2.Fields("CGSTPer").Value, 2)
 
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSPerRs).Value = "%"
-                KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 Dim x As GALRAZO.MasterConfig.udtMasterBillSundry = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(j).Cells(GrdTag_ItmName).Value, MasterConstants.MasterType.BillSundry, 0))
                 ' When the sundry adjusts in the amount, it posts to the sale type's goods
@@ -197,7 +197,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If x.BSFedAs = 3 Then
-                    If KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    If KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
 LabelGoTo:
                 ' The SGST row always sits directly below its CGST row, so each intrastate group
@@ -207,7 +207,7 @@ LabelGoTo:
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(RecordsetGrid2.Fields("SGSTPer").Value, 2)
 
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSPerRs).Value = "%"
-                KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 x = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(j).Cells(GrdTag_ItmName).Value, MasterConstants.MasterType.BillSundry, 0))
 
@@ -218,7 +218,7 @@ LabelGoTo:
                 End If
 
                 If x.BSFedAs = 3 Then
-                    If KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    If KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
 
 
@@ -231,7 +231,7 @@ LabelGoTo:
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(RecordsetGrid2.Fields("IGSTPer").Value, 2)
 
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSPerRs).Value = "%"
-                KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 If x.SaleAdjustInAmt = False Then
                     KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAccountPost).Value = x.SaleAccHeadPost
@@ -239,7 +239,7 @@ LabelGoTo:
                     KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAccountPost).Value = STypes.GoodsAcc
                 End If
                 If x.BSFedAs = 3 Then
-                    If KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    If KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
             End If
 

@@ -80,9 +80,9 @@ Partial Public Class frmInventryVch_ReStr
                             ' In the interstate layout the rate shown is igstper alone, for
                             ' example "18%".
                             saleColumn(0) = rs1.Fields("igstper").Value & "%"
-                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Tax += CDbl(rs1.Fields("TA").Value)
-                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Igst += CDbl(rs1.Fields("IG").Value)
                             ' Row cells drop any commas that KPCurrencyFormat put in. The total
                             ' labels below keep the formatted text unchanged.
@@ -96,9 +96,9 @@ Partial Public Class frmInventryVch_ReStr
                         Loop
                         ' The totals are running sums of the same field values shown in the rows.
                         ' They are formatted only once, at the end.
-                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    ElseIf STypes.Region = 0 And Not NewGlobalConstant.ConfGSTIxdatix.EnableCess Then
+                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    ElseIf STypes.Region = 0 And Not GlobalConstant.ConfGSTVij.EnableCess Then
                         Me.TaxList.Items.Clear()
                         Me.TaxList.Columns.Clear()
                         Me.TaxList.Refresh()
@@ -154,11 +154,11 @@ Partial Public Class frmInventryVch_ReStr
                             Else
                                 saleColumn(0) = rs1.Fields("cgstper").Value & " + " & rs1.Fields("sgstper").Value & "%"
                             End If
-                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Tax += CDbl(rs1.Fields("TA").Value)
-                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Cgst += CDbl(rs1.Fields("CG").Value)
-                            saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Sgst += CDbl(rs1.Fields("SG").Value)
                             saleColumn(1) = Replace(saleColumn(1), ",", "")
                             saleColumn(2) = Replace(saleColumn(2), ",", "")
@@ -167,13 +167,13 @@ Partial Public Class frmInventryVch_ReStr
                             Me.TaxList.Items.Add(listItem)
                             rs1.MoveNext()
                         Loop
-                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' In the intrastate layouts lblTotalsIGST carries the CGST total and
                         ' lblTotalsSGST carries the SGST total.
-                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        Me.lblTotalsSGST.Text = KPCurrencyFormat(_Sgst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        Me.lblTotalsSGST.Text = KPCurrencyFormat(_Sgst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
-                    ElseIf STypes.Region = 1 And NewGlobalConstant.ConfGSTIxdatix.EnableCess Then
+                    ElseIf STypes.Region = 1 And GlobalConstant.ConfGSTVij.EnableCess Then
                         Me.TaxList.Items.Clear()
                         Me.TaxList.Columns.Clear()
                         Me.TaxList.Refresh()
@@ -207,21 +207,21 @@ Partial Public Class frmInventryVch_ReStr
                             ' The cess percent is not part of the rate text here. Cess amounts go
                             ' in the fourth cell.
                             saleColumn(0) = rs1.Fields("igstper").Value & "%"
-                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Tax += CDbl(rs1.Fields("TA").Value)
-                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Igst += CDbl(rs1.Fields("IG").Value)
                             ' CessAmt is the grouped SurchargeAmt plus ACessAmt. Unlike the
                             ' non-cess layouts, these cells keep KPCurrencyFormat's separators.
-                            saleColumn(3) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(3) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Cess += CDbl(rs1.Fields("CessAmt").Value)
                             listItem = New ListViewItem(saleColumn)
                             Me.TaxList.Items.Add(listItem)
                             rs1.MoveNext()
                         Loop
-                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    ElseIf STypes.Region = 0 And NewGlobalConstant.ConfGSTIxdatix.EnableCess Then
+                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    ElseIf STypes.Region = 0 And GlobalConstant.ConfGSTVij.EnableCess Then
                         Me.TaxList.Items.Clear()
                         Me.TaxList.Columns.Clear()
                         Me.TaxList.Refresh()
@@ -264,21 +264,21 @@ Partial Public Class frmInventryVch_ReStr
                             Else
                                 saleColumn(0) = rs1.Fields("cgstper").Value & "+" & rs1.Fields("sgstper").Value & "+" & rs1.Fields("Surcharge").Value & "%"
                             End If
-                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Tax += CDbl(rs1.Fields("TA").Value)
-                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Cgst += CDbl(rs1.Fields("CG").Value)
-                            saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Sgst += CDbl(rs1.Fields("SG").Value)
-                            saleColumn(4) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            saleColumn(4) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             _Cess += CDbl(rs1.Fields("CessAmt").Value)
                             listItem = New ListViewItem(saleColumn)
                             Me.TaxList.Items.Add(listItem)
                             rs1.MoveNext()
                         Loop
-                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        Me.lblTotalsSGST.Text = KPCurrencyFormat(_Sgst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                        Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        Me.lblTotalsSGST.Text = KPCurrencyFormat(_Sgst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' This layout repositions the labels only after the loop, so during the
                         ' fill they still stand where the previous layout put them.
                         Me.lblTotalsSGST.Visible = True
@@ -318,9 +318,9 @@ Partial Public Class frmInventryVch_ReStr
                             Do While Not rs1.EOF
                                 saleColumn(0) = "" : saleColumn(1) = "" : saleColumn(2) = "" : saleColumn(3) = "" : saleColumn(4) = ""
                                 saleColumn(0) = rs1.Fields("igstper").Value & "%"
-                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Tax += CDbl(rs1.Fields("TA").Value)
-                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Igst += CDbl(rs1.Fields("IG").Value)
                                 saleColumn(1) = Replace(saleColumn(1), ",", "")
                                 saleColumn(2) = Replace(saleColumn(2), ",", "")
@@ -328,9 +328,9 @@ Partial Public Class frmInventryVch_ReStr
                                 Me.TaxList.Items.Add(listItem)
                                 rs1.MoveNext()
                             Loop
-                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        ElseIf STypes.Region = 0 And Not NewGlobalConstant.ConfGSTIxdatix.EnableCess Then
+                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        ElseIf STypes.Region = 0 And Not GlobalConstant.ConfGSTVij.EnableCess Then
                             Me.TaxList.Items.Clear()
                             Me.TaxList.Columns.Clear()
                             Me.TaxList.Refresh()
@@ -373,13 +373,13 @@ Partial Public Class frmInventryVch_ReStr
                                     saleColumn(0) = rs1.Fields("cgstper").Value & " %"
                                 End If
 
-                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Tax += CDbl(rs1.Fields("TA").Value)
-                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Cgst += CDbl(rs1.Fields("CG").Value)
                                 ' SG is still summed and written to the fourth cell. With three
                                 ' columns, only CG appears under the VAT header.
-                                saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Sgst += CDbl(rs1.Fields("SG").Value)
                                 saleColumn(1) = Replace(saleColumn(1), ",", "")
                                 saleColumn(2) = Replace(saleColumn(2), ",", "")
@@ -388,11 +388,11 @@ Partial Public Class frmInventryVch_ReStr
                                 Me.TaxList.Items.Add(listItem)
                                 rs1.MoveNext()
                             Loop
-                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             ' Only the CG total is shown, in lblTotalsIGST. lblTotalsSGST was
                             ' hidden above.
-                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        ElseIf STypes.Region = 1 And NewGlobalConstant.ConfGSTIxdatix.EnableCess Then
+                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        ElseIf STypes.Region = 1 And GlobalConstant.ConfGSTVij.EnableCess Then
                             Me.TaxList.Items.Clear()
                             Me.TaxList.Columns.Clear()
                             Me.TaxList.Refresh()
@@ -422,19 +422,19 @@ Partial Public Class frmInventryVch_ReStr
                             Do While Not rs1.EOF
                                 saleColumn(0) = "" : saleColumn(1) = "" : saleColumn(2) = "" : saleColumn(3) = "" : saleColumn(4) = ""
                                 saleColumn(0) = rs1.Fields("igstper").Value & "%"
-                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Tax += CDbl(rs1.Fields("TA").Value)
-                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("IG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Igst += CDbl(rs1.Fields("IG").Value)
-                                saleColumn(3) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(3) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Cess += CDbl(rs1.Fields("CessAmt").Value)
                                 listItem = New ListViewItem(saleColumn)
                                 Me.TaxList.Items.Add(listItem)
                                 rs1.MoveNext()
                             Loop
-                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                        ElseIf STypes.Region = 0 And NewGlobalConstant.ConfGSTIxdatix.EnableCess Then
+                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Igst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        ElseIf STypes.Region = 0 And GlobalConstant.ConfGSTVij.EnableCess Then
                             Me.TaxList.Items.Clear()
                             Me.TaxList.Columns.Clear()
                             Me.TaxList.Refresh()
@@ -472,20 +472,20 @@ Partial Public Class frmInventryVch_ReStr
                                 Else
                                     saleColumn(0) = rs1.Fields("cgstper").Value & "+" & rs1.Fields("sgstper").Value & "+" & rs1.Fields("Surcharge").Value & "%"
                                 End If
-                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(1) = KPCurrencyFormat(rs1.Fields("TA").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Tax += CDbl(rs1.Fields("TA").Value)
-                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(2) = KPCurrencyFormat(rs1.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Cgst += CDbl(rs1.Fields("CG").Value)
-                                saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(3) = KPCurrencyFormat(rs1.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Sgst += CDbl(rs1.Fields("SG").Value)
-                                saleColumn(4) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                saleColumn(4) = KPCurrencyFormat(rs1.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                                 _Cess += CDbl(rs1.Fields("CessAmt").Value)
                                 listItem = New ListViewItem(saleColumn)
                                 Me.TaxList.Items.Add(listItem)
                                 rs1.MoveNext()
                             Loop
-                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                            Me.lblTotalTaxSummary.Text = KPCurrencyFormat(_Tax, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            Me.lblTotalsIGST.Text = KPCurrencyFormat(_Cgst, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             Me.lblTotalTaxSummary.Left = 90
                             Me.lblTotalsIGST.Left = 195
                         End If

@@ -18,57 +18,57 @@ Partial Public Class frmInventryVch_ReStr
 
         If Not IsDBNull(rs.Fields("lblMain").Value) Then
             If InventryVchtype = InventryVchtype Then
-                lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value, ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch Then
-                    lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value + rs.Fields("lblFreeQty").Value, ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                    lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value + rs.Fields("lblFreeQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(rs.Fields("lblSub").Value, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rs.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 End If
             ElseIf InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or _
                 InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-                lblQty.Text = KPQuantityFormat((rs.Fields("lblMain").Value * -1), ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch Then
-                    lblQty.Text = KPQuantityFormat(((rs.Fields("lblMain").Value + rs.Fields("lblFreeQty").Value) * -1), ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat((rs.Fields("lblMain").Value * -1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                    lblQty.Text = KPQuantityFormat(((rs.Fields("lblMain").Value + rs.Fields("lblFreeQty").Value) * -1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat((rs.Fields("lblAlt").Value * -1), ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat((rs.Fields("lblAlt").Value * -1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat((rs.Fields("lblAlt").Value * -1), ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat((rs.Fields("lblSub").Value * -1), ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat((rs.Fields("lblAlt").Value * -1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat((rs.Fields("lblSub").Value * -1), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 End If
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or _
                 InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
-                lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value, ConfInventoryIxdatix.QtyDecimal)
-                If ConfInventoryIxdatix.EnableFreeQtyinVch Then
-                    lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value + rs.Fields("lblFreeQty").Value, ConfInventoryIxdatix.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then
+                    lblQty.Text = KPQuantityFormat(rs.Fields("lblMain").Value + rs.Fields("lblFreeQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 End If
-                If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(rs.Fields("lblSub").Value, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty.Text = "(AU: " & KPQuantityFormat(rs.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(rs.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 End If
             End If
 
-            lblAmt.Text = KPCurrencyFormat(rs.Fields("lblNetAmt").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(rs.Fields("lblNetAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             lblNotionalAmt.Text = rs.Fields("lblNotionalAmt").Value
         Else
-            lblQty.Text = KPQuantityFormat(0, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAmt.Text = KPCurrencyFormat(0, 2)
             lblNotionalAmt.Text = 0
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(0, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
         End If
@@ -256,7 +256,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(0, 0)))
                             End If
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
 
@@ -269,7 +269,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(0, 0)))
                             End If
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
 
@@ -352,7 +352,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(0, 0)))
                             End If
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
                         ElseIf rsInSrno.Fields("BSPerRs").Value = BSFedAs_Percentage Then
@@ -364,7 +364,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(0, 0)))
                             End If
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
                         End If
@@ -383,7 +383,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(0, 0)))
                             End If
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
                         ElseIf rsInSrno.Fields("BSPerRs").Value = BSFedAs_Percentage Then
@@ -395,7 +395,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(0, 0)))
                             End If
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
 
@@ -406,14 +406,14 @@ Partial Public Class frmInventryVch_ReStr
                         If ColNo <> 3 And rsInSrno.Fields("BSPerRs").Value = BSFedAs_Percentage And rsInSrno.Fields("BSType").Value = BSType_Subtractive Then
                             BSamt = ((rsInSrno.Fields("Percentage").Value * rsInSrno.Fields("Calculateon").Value) / 100) * -1
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
 
                         ElseIf ColNo <> 3 And rsInSrno.Fields("BSPerRs").Value = BSFedAs_Percentage Then
                             BSamt = ((rsInSrno.Fields("Percentage").Value * rsInSrno.Fields("Calculateon").Value) / 100)
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
                         End If
@@ -431,7 +431,7 @@ Partial Public Class frmInventryVch_ReStr
                         If ColNo <> 3 And rsInSrno.Fields("BSPerRs").Value = BSFedAs_Percentage And rsInSrno.Fields("BSType").Value = BSType_Subtractive Then
                             BSamt = ((rsInSrno.Fields("Percentage").Value * lblMRPamount) / 100) * -1
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
                             CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(lblMRPamount, 0)))
@@ -439,7 +439,7 @@ Partial Public Class frmInventryVch_ReStr
                         ElseIf ColNo <> 3 And rsInSrno.Fields("BSPerRs").Value = BSFedAs_Percentage Then
                             BSamt = ((rsInSrno.Fields("Percentage").Value * lblMRPamount) / 100)
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
                             CustomGalaxy.Add(New Galaxy("Calculateon", KP_DoubleValue(lblMRPamount, 0)))
@@ -485,7 +485,7 @@ Partial Public Class frmInventryVch_ReStr
                             BSamt = rsmain.Fields("tmpTaxAmount").Value
                             BSamt = ((rsInSrno.Fields("Percentage").Value * BSamt) / 100) * -1
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
 
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
@@ -494,7 +494,7 @@ Partial Public Class frmInventryVch_ReStr
                             BSamt = rsmain.Fields("tmpTaxAmount").Value
                             BSamt = ((rsInSrno.Fields("Percentage").Value * BSamt) / 100)
                             If objBS.RoundOffBS Then
-                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                                BSamt = KPCurrencyFormat((Math.Round((BSamt + 0.01) / objBS.RoundOffNearTo, 0) * objBS.RoundOffNearTo), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             End If
                             CustomGalaxy.Add(New Galaxy("Amount", KP_DoubleValue(BSamt, 0)))
 
@@ -543,9 +543,9 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_BSCalculateOn).Value = rsInSrno.Fields("Calculateon").Value
             If Not IsNothing(KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_BSName).Value) Then
                 If rsInSrno.Fields("Amount").Value < 0 Then
-                    KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((rsInSrno.Fields("Amount").Value * -1), ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat((rsInSrno.Fields("Amount").Value * -1), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 Else
-                    KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(rsInSrno.Fields("Amount").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(rsInSrno.Fields("Amount").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
 
                 Dim objBS As GALRAZO.MasterConfig.udtMasterBillSundry = MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(rowSrno).Cells(GrdTag_ItmName).Value, 9, 0))
@@ -558,7 +558,7 @@ Partial Public Class frmInventryVch_ReStr
         rs = C_EQ.RunTmpSqlQueryReturn("SELECT sum(BSNetAmount) as lblBSAmt from BSunInfo where  FormID = '" & FormID & "' ", 1)
         While rs.EOF = False
             If Not IsDBNull(rs.Fields("lblBSAmt").Value) Then
-                lblNetTotal.Text = KPCurrencyFormat(rs.Fields("lblBSAmt").Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                lblNetTotal.Text = KPCurrencyFormat(rs.Fields("lblBSAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
 
             rs.MoveNext()

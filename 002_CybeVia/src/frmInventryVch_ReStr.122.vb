@@ -72,11 +72,15 @@ Partial Public Class frmInventryVch_ReStr
     End Sub
 
 
+    Private Sub txtNarration1_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNarration1.Text_KeyDown, txtNarration2.Text_KeyDown
+        If e.KeyCode.Equals(Keys.Enter) Then EnterKey_Narration()
+    End Sub
+
     Private Sub EnterKey_Narration()
         ' Voucher type 8 always asks for a job card number when job cards are enabled. Other types
         ' skip the prompt in Fixed Mode.
         If InventryVchtype = 8 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo Then
                 My.Forms.frmJobCardTrack.tmpVchno = Trim(txtVchNo.TextBox1.Text)
                 ' tmpR1 is a zero-based row index, and the tracking form receives a one-based item
                 ' serial number.
@@ -95,7 +99,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
 
         Else
-            If txtMode.TextBox1.Text <> "Fixed Mode" And NewGlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo Then
+            If txtMode.TextBox1.Text <> "Fixed Mode" And GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo Then
                 My.Forms.frmJobCardTrack.tmpVchno = Trim(txtVchNo.TextBox1.Text)
                 My.Forms.frmJobCardTrack.ItemSrno = tmpR1 + 1
                 My.Forms.frmJobCardTrack.VchType = CInt(InventryVchtype)
@@ -176,14 +180,6 @@ Partial Public Class frmInventryVch_ReStr
 
     End Sub
 
-    ''' <summary>
-    ''' Doubles single quotes so that a cell value stays inside one SQL string literal. For example,
-    ''' 5' pipe becomes 5'' pipe. Concatenating with "" turns Nothing into an empty string.
-    ''' </summary>
-    Private Function SqlTextLiteral(ByVal value As Object) As String
-        Dim text As String = "" & value
-        Return text.Replace("'", "''")
-    End Function
 
     Private Sub tmpGridSorting()
         Dim aa, i As Integer

@@ -20,17 +20,17 @@ Partial Public Class frmInventryVch_ReStr
             ' In main units the rate is the main-unit list price, and the other two list prices
             ' are cleared. The amount is rate times main quantity, at currency decimals.
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = _
-            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = "0.00"
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = "0.00"
 
             '----------------------------------------------------
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = _
-            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = _
-            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             ' This divides the amount computed just above by the quantity of whichever unit the
             ' row is in, so those amounts must be written first. Example: an amount of 250.00 with
@@ -38,16 +38,16 @@ Partial Public Class frmInventryVch_ReStr
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
 
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = _
-                KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
 
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = _
-                KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = _
-                KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             End If
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.CurrentCell.Value Then
@@ -57,9 +57,9 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = _
-            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = _
-          KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+          KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.CurrentCell.Value Then
 
@@ -68,7 +68,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = _
-            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RatePerUnit).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             '----------------------------------------------------
 
@@ -92,16 +92,16 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Discounts go through KPQuantityFormat with the discount decimal setting, not the
         ' currency format.
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount1).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount2).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount3).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount4).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Discount5).Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
         ' Amounts are formatted only when the cell holds text, so blank cells stay blank. The net
         ' amount passes the currency decimals. The tax and multi-currency amounts are formatted
         ' without a decimal count.
-        If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value) > 0 Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value) > 0 Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value) > 0 Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt).Value)
         If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt_MultiCurr).Value) > 0 Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_TaxAmt_MultiCurr).Value)
         If Len(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt_MultiCurr).Value) > 0 Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt_MultiCurr).Value)
@@ -150,7 +150,7 @@ Partial Public Class frmInventryVch_ReStr
             ' the location from txtMatCent2 instead of txtMatCent.
             If InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Then
                 ItemStkBalance = C_MS.GetStk_Balance(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
                     ' GetGridMRP is given the row number one above the zero-based grid index.
                     lblStk.Text = ItemStkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
@@ -160,7 +160,7 @@ Partial Public Class frmInventryVch_ReStr
             ElseIf InventryVchtype <> 8 Then
                 ' For Transfer Voucher obj is TXT4 and for Restoration object if TxtMatCent 7 Dec 2005
                 ItemStkBalance = C_MS.GetStk_Balance(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
                     lblStk.Text = ItemStkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = ItemStkBalance.StkBalanceString & "  "
@@ -168,7 +168,7 @@ Partial Public Class frmInventryVch_ReStr
                 Call ItemLst(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode)
             Else
                 ItemStkBalance = C_MS.GetStk_Balance(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
                     lblStk.Text = ItemStkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = ItemStkBalance.StkBalanceString & "  "

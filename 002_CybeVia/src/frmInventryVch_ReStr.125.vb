@@ -237,6 +237,23 @@ Partial Public Class frmInventryVch_ReStr
         frmImageView.Dispose()
     End Sub
 
+    Private Sub VchImage1_DoubleClick(sender As Object, e As EventArgs) Handles VchImage1.DoubleClick
+        frmImageView.ImageView.Image = VchImage1.Image
+        frmImageView.tmpImagePath = VchImage1.ImageLocation
+        frmImageView.ShowDialog(Me)
+        frmImageView.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A picture picked by right-click is kept in the series' image folder as "vch no.jpg". A
+    ''' picture already loaded from there is not written again.
+    ''' </summary>
+    Private Sub VchImage1_LoadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles VchImage1.LoadCompleted, VchImage2.LoadCompleted, VchImage3.LoadCompleted
+        Dim Pic As PictureBox = CType(sender, PictureBox)
+        Dim Target As String = IIf(Pic Is VchImage1, VchSer.udtConfigImageInfo.Image1, IIf(Pic Is VchImage2, VchSer.udtConfigImageInfo.Image2, VchSer.udtConfigImageInfo.Image3)) & "\" & txtVchNo.TextBox1.Text & ".jpg"
+        If e.Error Is Nothing And Pic.ImageLocation <> Target Then Pic.Image.Save(Target)
+    End Sub
+
     Private Sub VchImage1_MouseClick(sender As Object, e As MouseEventArgs) Handles VchImage1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
 

@@ -63,7 +63,7 @@ Partial Public Class frmInventryVch_ReStr
             ' The due date uses the same date format as the voucher date, so both are typed the
             ' same way.
             txtJobDueDate2.TextLoadDateFormat = txtDateNepali.TextLoadDateFormat
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 txtJobProcess.Width = 180
@@ -88,7 +88,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtJobDueDate2.Visible = True
                 lblJobDueDate.Visible = True
 
-                If (NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement) Then
+                If (GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement) Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -152,7 +152,7 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     cmdTaxF4.Visible = False
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
             Else
@@ -184,12 +184,12 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' create voucher can be link via open work order.. 
                 ' open work order list should only visible during sales voucher create.... 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
                 ' This setting removes "Direct" so that a sale can only be made against a challan.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSalesWOChallan Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -216,7 +216,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' This setting removes "Direct" so that a purchase challan can only be made
                 ' against a challan.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurcWOChallan Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -258,20 +258,20 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
                 ' The quote option is added whenever the setting is on. The open quote option also
                 ' needs voucher type 11.
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation Then txtType2.ListBox1.Items.Add("Against Quote")
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation Then txtType2.ListBox1.Items.Add("Against Quote")
                 'To restrict to show open quote in sales invoice (against quote) 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote And InventryVchtype = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote And InventryVchtype = 11 Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then txtType2.ListBox1.Items.Add("Against Order")
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then txtType2.ListBox1.Items.Add("Against Order")
                 'To restrict to show open order in sales invoice (against order) 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder And InventryVchtype = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder And InventryVchtype = 11 Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -295,18 +295,18 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
 
                 txtType2.ListBox1.Text = "Direct"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation Then txtType2.ListBox1.Items.Add("Against Quote")
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote And (InventryVchtype = 4 Or InventryVchtype = 39) Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation Then txtType2.ListBox1.Items.Add("Against Quote")
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote And (InventryVchtype = 4 Or InventryVchtype = 39) Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition And (InventryVchtype = 4 Or InventryVchtype = 39) Then txtType2.ListBox1.Items.Add("Against Requisition")
+                If GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition And (InventryVchtype = 4 Or InventryVchtype = 39) Then txtType2.ListBox1.Items.Add("Against Requisition")
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder Then txtType2.ListBox1.Items.Add("Against Order")
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder And (InventryVchtype = 4 Or InventryVchtype = 39) Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder Then txtType2.ListBox1.Items.Add("Against Order")
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder And (InventryVchtype = 4 Or InventryVchtype = 39) Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
-                If (InventryVchtype = 2 Or InventryVchtype = 13) And (NewGlobalConstant.ConfInventoryIxdatix.EnableIndent And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition) Then
+                If (InventryVchtype = 2 Or InventryVchtype = 13) And (GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
 
@@ -322,30 +322,30 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' Restricting purchase challans to orders leaves "Against Order" plus "Against Open
             ' Order" if that is enabled. The selection is forced to "Against Order".
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder Then 'pop up should offer only against order when purchase challan is selected
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder Then 'pop up should offer only against order when purchase challan is selected
                 txtType2.ListBox1.Items.Clear()
-                If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder Then
+                If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                     lblType2.Visible = True
                     txtType2.Visible = True
                     txtType2.ListBox1.Items.Add("Against Order")
                     txtType2.ListBox1.Text = "Against Order"
                     txtType2.TextBox1.Text = "Against Order"
                 End If
-                If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
+                If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
             End If
 
             ' This is the sales-side version of the order restriction and applies only to voucher
             ' type 11.
-            If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder Then 'pop up should offer only against order when sales challan is selected
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder Then 'pop up should offer only against order when sales challan is selected
                 txtType2.ListBox1.Items.Clear()
-                If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then
+                If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                     lblType2.Visible = True
                     txtType2.Visible = True
                     txtType2.ListBox1.Items.Add("Against Order")
                     txtType2.ListBox1.Text = "Against Order"
                     txtType2.TextBox1.Text = "Against Order"
                 End If
-                If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
+                If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
             End If
 
         Else
@@ -377,27 +377,27 @@ Partial Public Class frmInventryVch_ReStr
         ' whether GST is on or off. When only "Against Order" is left, the check at 441 hides the
         ' picker. The text box still holds "Against Order", so the voucher must still be linked to
         ' an order.
-        If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder Then 'pop up should offer only against order when purchase challan is selected
+        If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder Then 'pop up should offer only against order when purchase challan is selected
             txtType2.ListBox1.Items.Clear()
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder Then
                 lblType2.Visible = True
                 txtType2.Visible = True
                 txtType2.ListBox1.Items.Add("Against Order")
                 txtType2.ListBox1.Text = "Against Order"
                 txtType2.TextBox1.Text = "Against Order"
             End If
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
         End If
-        If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder Then 'pop up should offer only against order when sales challan is selected
+        If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder Then 'pop up should offer only against order when sales challan is selected
             txtType2.ListBox1.Items.Clear()
-            If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then
                 lblType2.Visible = True
                 txtType2.Visible = True
                 txtType2.ListBox1.Items.Add("Against Order")
                 txtType2.ListBox1.Text = "Against Order"
                 txtType2.TextBox1.Text = "Against Order"
             End If
-            If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
         End If
         ' Each job-work mode below clears and rebuilds the list. Any order restriction applied
         ' above is replaced for these modes, and the selection returns to "Direct".
@@ -408,10 +408,10 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Add("Direct")
             ' Issuing for job work uses the outward job-order setting. Issuing after job work,
             ' below, uses the inward one.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then txtType2.ListBox1.Items.Add("Against Job Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork Then txtType2.ListBox1.Items.Add("Against Job Work")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order")
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then txtType2.ListBox1.Items.Add("Against Job Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
+            If GlobalConstant.ConfInventoryVij.EnableJobWork Then txtType2.ListBox1.Items.Add("Against Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order")
             txtType2.TextBox1.Text = "Direct"
         End If
         If InventryVchtype = 11 And txtMode.ListBox1.Text = "Issued after Job Work" Then
@@ -419,11 +419,11 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn Then txtType2.ListBox1.Items.Add("Against Job Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn Then txtType2.ListBox1.Items.Add("Against Job Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
             ' "Against Job Work" also needs finished-goods tracking for inward job work.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods Then txtType2.ListBox1.Items.Add("Against Job Work")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
+            If GlobalConstant.ConfInventoryVij.EnableJobWork And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods Then txtType2.ListBox1.Items.Add("Against Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
             txtType2.TextBox1.Text = "Direct"
         End If
         ' Received for Job Work is handled for voucher types 4 and 39.
@@ -432,10 +432,10 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn Then txtType2.ListBox1.Items.Add("Against Job Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn Then txtType2.ListBox1.Items.Add("Against Job Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
 
         End If
         ' Received after Job Work is handled only for voucher type 4. "Against Job Work" here
@@ -445,10 +445,10 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then txtType2.ListBox1.Items.Add("Against Job Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods Then txtType2.ListBox1.Items.Add("Against Job Work")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then txtType2.ListBox1.Items.Add("Against Job Order")
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods Then txtType2.ListBox1.Items.Add("Against Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then txtType2.ListBox1.Items.Add("Against Work Order")
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
             ' The selection is reset to "Direct" only when ModVchCode is 0. Otherwise the text
             ' already in txtType2 is kept, even though the list was just rebuilt.
             If ModVchCode = 0 Then txtType2.TextBox1.Text = "Direct"
@@ -460,12 +460,12 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut Then txtType2.ListBox1.Items.Add("Against Job Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut Then txtType2.ListBox1.Items.Add("Against Job Order")
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork Then txtType2.ListBox1.Items.Add("Against Job Work")
+            If GlobalConstant.ConfInventoryVij.EnableJobWork Then txtType2.ListBox1.Items.Add("Against Job Work")
             txtType2.TextBox1.Text = "Direct"
         End If
         ' An RGP issue (type 11) can be linked to an RGP In document. An RGP receipt (type 4) can
@@ -477,7 +477,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP In")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
         End If
         If InventryVchtype = 4 And txtMode.TextBox1.Text = "RGP - Returnable Goods" Then
             txtType2.ListBox1.Items.Clear()
@@ -486,7 +486,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP Out")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
         End If
         If txtMode.TextBox1.Text = "NRGP - Non Returnable Goods" Then
             txtType2.ListBox1.Items.Clear()
@@ -494,7 +494,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.Visible = False
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then txtType2.ListBox1.Items.Add("Against Open Work Order") 'add against open work order
         End If
         ' This check can only hide the picker, never show it. A block above that hid it on purpose
         ' stays hidden even when its list holds two entries.
@@ -505,7 +505,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' The type 8 process visibility set here is later hidden at 491 and set again at 657.
         If InventryVchtype = 8 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -522,8 +522,8 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then txtType2.ListBox1.Items.Add("Against Order")
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then txtType2.ListBox1.Items.Add("Against Order")
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder Then txtType2.ListBox1.Items.Add("Against Open Order")
             If txtType2.ListBox1.Items.Count > 1 Then
                 txtType2.Visible = True
                 lblType2.Visible = True
@@ -539,7 +539,7 @@ Partial Public Class frmInventryVch_ReStr
 
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             If txtType2.ListBox1.Items.Count > 1 Then
@@ -555,7 +555,7 @@ Partial Public Class frmInventryVch_ReStr
         ' process and work-order-input flags all on. Types 40, 41, 6, 8 and the job-work modes
         ' show it again in later blocks. Any new case that needs the process field must set it
         ' after this point, or this line will hide it.
-        If InventryVchtype = 5 And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+        If InventryVchtype = 5 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
         Else
@@ -563,7 +563,7 @@ Partial Public Class frmInventryVch_ReStr
             txtJobProcess.Visible = False
         End If
         If InventryVchtype = 40 Then
-            If (txtMode.ListBox1.Text = "Job Issue" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement) Then
+            If (txtMode.ListBox1.Text = "Job Issue" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement) Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 ' The process field is moved onto the reference row, 5 px to the right of the
@@ -581,7 +581,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
         If InventryVchtype = 41 Then
             ' Type 41 tests the selected reference in the list box, not the mode.
-            If (txtType2.ListBox1.Text = "Process Transfer" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement) Then
+            If (txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement) Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top
@@ -682,7 +682,7 @@ Partial Public Class frmInventryVch_ReStr
             lblJobDueDate.Enabled = True
 
             txtJobDueDate2.TextLoadDateFormat = txtDateNepali.TextLoadDateFormat
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -706,7 +706,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtJobDueDate2.Visible = True
                 lblJobDueDate.Visible = True
 
-                If (NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement) Then
+                If (GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement) Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -729,13 +729,13 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Type 6 only shows the field here and never hides it. It is already hidden at 491 when
         ' the flags are off.
-        If InventryVchtype = 6 And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+        If InventryVchtype = 6 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
             txtJobProcess.Width = 180
         End If
         If InventryVchtype = 8 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -746,7 +746,7 @@ Partial Public Class frmInventryVch_ReStr
         ' Type 5 gets the process field on the reference row only when work orders can drive stock
         ' transfers of input goods.
         If InventryVchtype = 5 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top
@@ -761,7 +761,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         If InventryVchtype = 41 Then
-            If (txtType2.ListBox1.Text = "Process Transfer" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement) Then
+            If (txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement) Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top

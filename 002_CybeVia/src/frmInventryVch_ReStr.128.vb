@@ -131,7 +131,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.Visible = False
         End If
 
-        If (CompanyInfoVij.EnableGST = True And (InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 11) And Not InventryVchtype = 5) Then
+        If (CompanyInfoIxdatix.EnableGST = True And (InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 11) And Not InventryVchtype = 5) Then
             If (txtMode.TextBox1.Text = "Sales Challan" Or txtMode.TextBox1.Text = "Purchase Challan") Then
                 ' This reads txtSaleType.Visible before the GST challan block below sets it for
                 ' the current mode. cmdTaxF4 therefore follows the sale-type box's visibility as
@@ -161,7 +161,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' The GST challan modes show the sale/purchase type box, and each mode picks whether it
         ' lists sale or purchase types.
-        If (CompanyInfoVij.EnableGST = True And (txtMode.TextBox1.Text = "Sales Challan" Or txtMode.TextBox1.Text = "Purchase Return Challan" Or txtMode.TextBox1.Text = "Purchase Challan" Or txtMode.TextBox1.Text = "Sales Return Challan")) Then
+        If (CompanyInfoIxdatix.EnableGST = True And (txtMode.TextBox1.Text = "Sales Challan" Or txtMode.TextBox1.Text = "Purchase Return Challan" Or txtMode.TextBox1.Text = "Purchase Challan" Or txtMode.TextBox1.Text = "Sales Return Challan")) Then
 
             lblSalePurType.Visible = True : txtSaleType.Visible = True
 
@@ -362,7 +362,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ElseIf txtMode.TextBox1.Text = "Challan Reversal" Then
             ' Challan reversal shows the sale/purchase type box only when GST is enabled.
-            If (CompanyInfoVij.EnableGST = True) Then
+            If (CompanyInfoIxdatix.EnableGST = True) Then
                 txtSaleType.Visible = True : lblSalePurType.Visible = True
             Else
                 lblSalePurType.Visible = False : txtSaleType.Visible = False

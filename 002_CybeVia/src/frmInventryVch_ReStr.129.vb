@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The process field needs both manufacture features and process management. Otherwise
             ' only job ID and due date stay visible.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 txtJobProcess.Width = 180
@@ -79,7 +79,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtJobDueDate2.Visible = True
                 lblJobDueDate.Visible = True
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -173,7 +173,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' When sales without challan are restricted, "Direct" is removed and "Against
                 ' Challan" becomes the only and selected option.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -198,7 +198,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' When purchases without challan are restricted, "Direct" is removed and "Against
                 ' Challan" becomes the only and selected option.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -241,17 +241,17 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
                 ' Open quotes and open orders are offered on sales challans only for kind 11.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True And InventryVchtype = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True And InventryVchtype = 11 Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True And InventryVchtype = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True And InventryVchtype = 11 Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -271,26 +271,26 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
                 ' Open quotes, open orders and requisitions are offered on purchase challans only
                 ' for kinds 4 and 39.
-                If (NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
-                If (NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
+                If (GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
-                If (NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True) Then
+                If (GlobalConstant.ConfInventoryVij.EnablePurcOrder = True) Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If (NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 ' Kinds 2 and 13 also get "Against Requisition" when indent and purchase
                 ' requisition are both on.
-                If (InventryVchtype = 2 Or InventryVchtype = 13) And (NewGlobalConstant.ConfInventoryIxdatix.EnableIndent = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True) Then
+                If (InventryVchtype = 2 Or InventryVchtype = 13) And (GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True) Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -305,32 +305,32 @@ Partial Public Class frmInventryVch_ReStr
 
             ' A restricted purchase challan must reference an order. The list is cleared and
             ' refilled with "Against Order", plus "Against Open Order" when enabled.
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
                 txtType2.ListBox1.Items.Clear()
-                If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then
+                If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                     lblType2.Visible = True
                     txtType2.Visible = True
                     txtType2.ListBox1.Items.Add("Against Order")
                     txtType2.ListBox1.Text = "Against Order"
                     txtType2.TextBox1.Text = "Against Order"
                 End If
-                If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
             End If
 
             ' A restricted sales challan must reference an order. The list is cleared and refilled
             ' with "Against Order", plus "Against Open Order" when enabled.
-            If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
                 txtType2.ListBox1.Items.Clear()
-                If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     lblType2.Visible = True
                     txtType2.Visible = True
                     txtType2.ListBox1.Items.Add("Against Order")
                     txtType2.ListBox1.Text = "Against Order"
                     txtType2.TextBox1.Text = "Against Order"
                 End If
-                If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -357,30 +357,30 @@ Partial Public Class frmInventryVch_ReStr
         ' block. They apply to kinds 4, 39 and 11 in any mode, unless a job work or RGP block
         ' below rebuilds the list. With open orders off, only "Against Order" remains. The final
         ' count check then hides the list, while TextBox1 still holds "Against Order".
-        If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+        If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
             txtType2.ListBox1.Items.Clear()
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                 lblType2.Visible = True
                 txtType2.Visible = True
                 txtType2.ListBox1.Items.Add("Against Order")
                 txtType2.ListBox1.Text = "Against Order"
                 txtType2.TextBox1.Text = "Against Order"
             End If
-            If (InventryVchtype = 4 Or InventryVchtype = 39) And NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+            If (InventryVchtype = 4 Or InventryVchtype = 39) And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
         End If
 
-        If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+        If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
             txtType2.ListBox1.Items.Clear()
-            If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 lblType2.Visible = True
                 txtType2.Visible = True
                 txtType2.ListBox1.Items.Add("Against Order")
                 txtType2.ListBox1.Text = "Against Order"
                 txtType2.TextBox1.Text = "Against Order"
             End If
-            If InventryVchtype = 11 And NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+            If InventryVchtype = 11 And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
         End If
@@ -393,16 +393,16 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -413,19 +413,19 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
             ' Job work returned after processing is offered only when finished-goods tracking for
             ' job work in is also on.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -436,16 +436,16 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -454,17 +454,17 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
             ' This requires out-site job work and finished-goods tracking for job work out.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -475,16 +475,16 @@ Partial Public Class frmInventryVch_ReStr
             lblType2.Visible = True
             txtType2.Visible = True
             txtType2.ListBox1.Items.Add("Direct")
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                 txtType2.ListBox1.Items.Add("Against Job Order")
             End If
             ' Work order and open work order are added together, and only when stock transfer
             ' against work order input goods is enabled.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
                 txtType2.ListBox1.Items.Add("Against Work Order")
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                 txtType2.ListBox1.Items.Add("Against Job Work")
             End If
             txtType2.TextBox1.Text = "Direct"
@@ -497,7 +497,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP In")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -509,7 +509,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.ListBox1.Items.Add("Against RGP Out")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
         End If
@@ -522,7 +522,7 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.Visible = False
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+            If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                 txtType2.ListBox1.Items.Add("Against Open Work Order")
             End If
 
@@ -536,7 +536,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         If InventryVchtype = 8 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -552,10 +552,10 @@ Partial Public Class frmInventryVch_ReStr
             txtType2.ListBox1.Items.Clear()
             txtType2.ListBox1.Items.Add("Direct")
             txtType2.TextBox1.Text = "Direct"
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Order")
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                 txtType2.ListBox1.Items.Add("Against Open Order")
             End If
             If txtType2.ListBox1.Items.Count > 1 Then
@@ -573,7 +573,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
 
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
@@ -592,7 +592,7 @@ Partial Public Class frmInventryVch_ReStr
         ' including for job work modes. Only kind 5 with manufacture, process management and
         ' CreateStkTransferRefWorkOrderInputGood keeps the field. Only the kind 40 and 41 blocks
         ' below can show it again.
-        If InventryVchtype = 5 And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement And NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
+        If InventryVchtype = 5 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
         Else
@@ -600,7 +600,7 @@ Partial Public Class frmInventryVch_ReStr
             txtJobProcess.Visible = False
         End If
         If InventryVchtype = 40 Then
-            If txtMode.ListBox1.Text = "Job Issue" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If txtMode.ListBox1.Text = "Job Issue" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
 
@@ -618,7 +618,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
         If InventryVchtype = 41 Then
             ' Kind 41 decides this by the selected reference option, not by the mode.
-            If txtType2.ListBox1.Text = "Process Transfer" And NewGlobalConstant.ConfInventoryIxdatix.EnableManufactureFeatures And NewGlobalConstant.ConfInventoryIxdatix.EnableProcessManagement Then
+            If txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
 

@@ -15,7 +15,7 @@ Partial Public Class frmInventryVch_ReStr
         Dim strQuery As String
 
         ' With MRP-wise details turned off, nothing is read and OpnItmInfo is left as passed.
-        If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = False Then Exit Sub
 
         rs1 = New ADODB.Recordset
         ' The filter uses the 1-based item serial, so grid row 0 matches ItemSrno 1. FormID has

@@ -306,7 +306,7 @@ ok:
             ' This gets the item's stock balance at the chosen material centre as of the voucher
             ' date, passing the code of the voucher being modified.
             sblc = GlobalConstant.C_MS.GetStk_Balance((vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode), GlobalConstant.C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), (vchData.VchDate), ModVchCode, 0, 0, False, 0)
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
                 ' GetGridMRP takes a 1-based row number.
                 lblStk2.Text = sblc.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridConsumed.Grid.CurrentRow.Index + 1)
             Else

@@ -141,9 +141,9 @@ Partial Public Class frmInventryVch_ReStr
 
                         ' Main, alternate and sub quantities each pass their own configured
                         ' decimal count. The three amounts always pass 2.
-                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).MainQty = KPCurrencyFormat((adJ.Fields("v1").Value * -1), ConfInventoryIxdatix.QtyDecimal)
-                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).AltQty = KPCurrencyFormat((adJ.Fields("v2").Value * -1), ConfInventoryIxdatix.AltQtyDecimal)
-                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).SubQty = KPCurrencyFormat((adJ.Fields("v3").Value * -1), ConfInventoryIxdatix.SubUnitDecimal)
+                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).MainQty = KPCurrencyFormat((adJ.Fields("v1").Value * -1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).AltQty = KPCurrencyFormat((adJ.Fields("v2").Value * -1), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).SubQty = KPCurrencyFormat((adJ.Fields("v3").Value * -1), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Amount = KPCurrencyFormat((adJ.Fields("v4").Value * -1), 2)
                         vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Discount = KPCurrencyFormat((adJ.Fields("v5").Value * -1), 2)
                         vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).NetAmt = KPCurrencyFormat((adJ.Fields("v6").Value * -1), 2)
@@ -158,8 +158,8 @@ Partial Public Class frmInventryVch_ReStr
                         GetJobIdDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount))
                         ' When bundles are enabled, exactly one of the two bundle loaders runs,
                         ' chosen by MaintainUID. With bundles disabled, neither runs.
-                        If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then GetBundleUIDDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
-                        If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then GetBundleDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then GetBundleUIDDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then GetBundleDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
                     ElseIf InventryVchtype = InventryVoucherEnum.Purchase_Order Or InventryVchtype = InventryVoucherEnum.Challan_Inventory_Purchase Or InventryVchtype = InventryVoucherEnum.Sales_Order Or InventryVchtype = InventryVoucherEnum.ChallanRetail_Sales Or InventryVchtype = InventryVoucherEnum.Task_Completion_IOI Or InventryVchtype = InventryVoucherEnum.detrimental_exchange Or InventryVchtype = InventryVoucherEnum.Assembly_Disassembly Or InventryVchtype = InventryVoucherEnum.Fixed_Assets_Purchase_Order Or InventryVchtype = InventryVoucherEnum.InvPurchase Then
                         ' Forward vouchers use the same field mapping as the branch above, without
                         ' the sign flip. When a bin field is added, both mappings have to be kept
@@ -173,9 +173,9 @@ Partial Public Class frmInventryVch_ReStr
                         Else
                             vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).TargetBin = vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin
                         End If
-                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).MainQty = KPCurrencyFormat((adJ.Fields("v1").Value), ConfInventoryIxdatix.QtyDecimal)
-                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).AltQty = KPCurrencyFormat((adJ.Fields("v2").Value), ConfInventoryIxdatix.AltQtyDecimal)
-                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).SubQty = KPCurrencyFormat((adJ.Fields("v3").Value), ConfInventoryIxdatix.SubUnitDecimal)
+                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).MainQty = KPCurrencyFormat((adJ.Fields("v1").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).AltQty = KPCurrencyFormat((adJ.Fields("v2").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).SubQty = KPCurrencyFormat((adJ.Fields("v3").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Amount = KPCurrencyFormat((adJ.Fields("v4").Value), 2)
                         vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Discount = KPCurrencyFormat((adJ.Fields("v5").Value), 2)
                         vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).NetAmt = KPCurrencyFormat((adJ.Fields("v6").Value), 2)
@@ -186,8 +186,8 @@ Partial Public Class frmInventryVch_ReStr
                         GetBatchDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
                         GetLabourDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
                         GetJobIdDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount))
-                        If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then GetBundleUIDDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
-                        If ConfInventoryIxdatix.EnableBundle = True And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then GetBundleDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then GetBundleUIDDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
+                        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then GetBundleDetails(inCount, vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount), vchData.GridInfo(inCount).udtVchItemMCBinRef(binCount).Bin)
                     End If
                     binCount = binCount + 1
                     adJ.MoveNext()

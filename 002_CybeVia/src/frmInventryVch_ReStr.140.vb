@@ -57,7 +57,7 @@ ErrPart:
     ''' ItemSrno 1.
     ''' </summary>
     Private Sub GetMRPWiseDetails_Consumed(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As udtVchItemMCBin, ByRef BinCode As Long)
-        If Not NewGlobalConstant.ConfInventoryIxdatix.MRPWiseDetails Then
+        If Not GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
             Exit Sub
         End If
 
@@ -142,7 +142,7 @@ ErrPart:
     ''' VchItemSN 1003. That is one more than the AddFldInfo key for the same row.
     ''' </summary>
     Private Sub GetSerialNumberDetails_Consumed(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As udtVchItemMCBin, ByRef BinCode As Long)
-        If Not NewGlobalConstant.ConfInventoryIxdatix.SerialNoWiseDetails Then
+        If Not GlobalConstant.ConfInventoryVij.SerialNoWiseDetails Then
             Exit Sub
         End If
 

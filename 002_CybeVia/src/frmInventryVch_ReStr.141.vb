@@ -8,7 +8,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' OpnItmInfo is left unchanged.
     ''' </summary>
     Private Sub GetParameterDetails_Consumed(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
-        If ConfInventoryIxdatix.ParameterDetails = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = False Then Exit Sub
         Dim rsSubItem As New ADODB.Recordset
         Dim strSql As String
         Dim SrNo As Integer = 0
@@ -159,8 +159,8 @@ Partial Public Class frmInventryVch_ReStr
             ' One scanned serial counts as one unit, so both quantity columns are set to 1 in the
             ' configured quantity precision.
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItemSrno).Value = BarcodeSrno
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(1, ConfInventoryIxdatix.QtyDecimal)
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(1, ConfInventoryIxdatix.QtyDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             Dim ItemInfo As New GALRAZO.NewMasterService.udtMasterItem
             ItemInfo = GALRAZO.NewMasterService.LoadItemInfo_Vch( _
@@ -174,14 +174,14 @@ Partial Public Class frmInventryVch_ReStr
             ' price precision. These writes go to row tmpR1.
             Select Case ItemInfo.SalePriceAppON
                 Case 0
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Case 1
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, 2)
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Case 2
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, 2)
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End Select
 
             ' Recalculates the row after quantity and price are set, as if the sub quantity cell

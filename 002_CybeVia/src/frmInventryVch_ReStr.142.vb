@@ -9,7 +9,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' OpnItmInfo.udtItemBatchRef. It does nothing when batches are disabled.
     ''' </summary>
     Private Sub GetBatchDetails_Consumed(ByVal GridRowIndex As Int32, ByRef OpnItmInfo As udtVchItemMCBin, ByRef BinCode As Long)
-        If (NewGlobalConstant.ConfInventoryVij.EnableBatch) = False Then Exit Sub
+        If (GlobalConstant.ConfInventoryVij.EnableBatch) = False Then Exit Sub
         Dim rsTmp As New Recordset, SqlStr As String, I As Integer
         ' Batch rows are keyed by the grid row plus 1000, so grid row 0 matches ItemSrno 1001.
         ' Bundle and lot tables use the row plus 1 instead, so keep the offsets apart when
@@ -79,7 +79,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' Each lot then gets its bundle lines. It does nothing when bundles are disabled.
     ''' </summary>
     Private Sub GetBundleUIDDetails_Consumed(ByVal GridRowIndex As Int32, ByRef OpnItmInfo As udtVchItemMCBin, ByRef BinCode As Long)
-        If (NewGlobalConstant.ConfInventoryVij.EnableBundle) = False Then Exit Sub
+        If (GlobalConstant.ConfInventoryVij.EnableBundle) = False Then Exit Sub
         Dim rsTmp As New Recordset, SqlStr As String, I As Integer
         SqlStr = "SELECT *  FROM BundleUID  where  FormID = '" & Replace(FormID, "'", "''") & "' and " & _
         " ItemSrno = " & 0 + GridRowIndex + 1 & " and  vchtype = " & Me.InventryVchtype & " and BinCode = " & BinCode & " order by Srno "
@@ -125,7 +125,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' udtItmBundleDetailsInfo.
     ''' </summary>
     Private Sub GetBundleDetails_ConsumedfromLotID(ByVal GridRowIndex As Int32, ByRef OpnItmInfo As udtItmBundleUID_Lot, ByRef BinCode As Long)
-        If (NewGlobalConstant.ConfInventoryVij.EnableBundle) = False Then Exit Sub
+        If (GlobalConstant.ConfInventoryVij.EnableBundle) = False Then Exit Sub
         Dim rsTmp As New Recordset, SqlStr As String, I As Integer
         SqlStr = "SELECT *  FROM MasterBundle  where  FormID = '" & Replace(FormID, "'", "''") & "' and VchItemSrno = " & GridRowIndex + 1 & "" & _
         " and   GridSN = " & OpnItmInfo.SrNo & " and  vchtype = " & Me.InventryVchtype & " and BinCode = " & BinCode & " order by Srno "

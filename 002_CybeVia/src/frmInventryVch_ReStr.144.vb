@@ -165,7 +165,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Each step rounds to 2 places, and only the final net price uses the configured item
         ' price decimals.
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(BL4, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(BL4, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' These recalculations use the grid's current cell and row rather than RowNumber, so the
         ' row being marked up must be the current row.
         GridCellEditCalculate_Consumed(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentRow.Index, False)
@@ -265,15 +265,15 @@ Partial Public Class frmInventryVch_ReStr
         ' The reloaded main sale price goes only into the list price column of whichever unit the
         ' row is entered in.
         If KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_MainUnit).Value Then
-            KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(udtMstItem.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(udtMstItem.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
 
         If KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_AltUnit).Value Then
-            KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(udtMstItem.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(udtMstItem.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
 
         If KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_SubUnit).Value Then
-            KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(udtMstItem.MainSalePrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(udtMstItem.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
 
 

@@ -17,7 +17,7 @@ Partial Public Class frmInventryVch_ReStr
         On Error GoTo ErrLine
         ' The net amount is formatted to the configured currency decimals first, so every later
         ' step that reads this cell works from the formatted value.
-        KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ' Notional charges are handled only when they are enabled for the voucher series and the
         ' row's notional percent cell is hidden. When that cell is visible, this whole block is
         ' skipped and the notional cells stay as entered.
@@ -166,7 +166,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SGSTAmt).Value = ItmV.SGSTAmt
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_TaxAmt).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value
             ' The net amount is formatted to the currency decimals again after the dialog.
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_HSNCode).Value = ItmV.HSNCode
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_TaxType).Value = ItmV.TaxTypeName
         Else
@@ -268,14 +268,14 @@ Partial Public Class frmInventryVch_ReStr
             ' so if two unit names are equal the first match wins. When none matches, no price
             ' cell changes.
             If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Then
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             ' With no tax, the amount before tax and the tax amount cell both take the net amount.
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value
@@ -285,7 +285,7 @@ Partial Public Class frmInventryVch_ReStr
         ' Sales-side salesman commissions. Only the listed voucher types qualify, and the four
         ' mode texts compared here are excluded. The purchase branch below uses a type list with
         ' no overlap with this one.
-        If ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) And txtMode.ListBox1.Text <> "NRGP - Non Returnable Goods" And txtMode.ListBox1.Text <> "RGP - Returnable Goods" And txtMode.ListBox1.Text <> "Against RGP Out" And txtMode.ListBox1.Text <> "Issue against Material Receipt" Then
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) And txtMode.ListBox1.Text <> "NRGP - Non Returnable Goods" And txtMode.ListBox1.Text <> "RGP - Returnable Goods" And txtMode.ListBox1.Text <> "Against RGP Out" And txtMode.ListBox1.Text <> "Issue against Material Receipt" Then
             Dim PartyCode As Long
             ' The party code is looked up from the party name and is used only as a salesman
             ' dialog input.
@@ -293,11 +293,11 @@ Partial Public Class frmInventryVch_ReStr
             ' The dialog path runs when item-wise continuation is off, or on the first row. Every
             ' other row copies empty salesman cells from the row above. That branch never runs for
             ' row 0, so the previous row index is never negative.
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
                 ' With one salesman, the dialog opens only if that commission is not applied at
                 ' voucher level. The two- and three-salesman blocks below open it if any of their
                 ' commissions is item level. A NumberOfSaleman outside 1 to 3 opens no dialog.
-                If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Then
                     ' Reset before every salesman dialog.
                     CompInfo.YesNoClick = 0
                     frmVchItemSalesMan.tmpPartyCode = PartyCode
@@ -384,7 +384,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
 
-                If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level") Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level") Then
                     CompInfo.YesNoClick = 0
                     frmVchItemSalesMan.tmpPartyCode = PartyCode
                     frmVchItemSalesMan.tmpVchMainQty = tmpItmMainQty
@@ -454,7 +454,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
 
-                If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level") Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level") Then
                     CompInfo.YesNoClick = 0
                     frmVchItemSalesMan.tmpPartyCode = PartyCode
                     frmVchItemSalesMan.tmpVchMainQty = Me.KpGridConsumed.Grid.Rows(Me.KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
@@ -628,11 +628,11 @@ Partial Public Class frmInventryVch_ReStr
 
             End If
 
-        ElseIf ConfAcctIxdatix.SalesManBroker = True And ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPurchase = True And (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10) And txtMode.TextBox1.Text <> "Against RGP Out" And txtMode.TextBox1.Text <> "RGP - Returnable Goods" And txtMode.TextBox1.Text <> "NRGP - Non Returnable Goods" Then
+        ElseIf GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase = True And (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10) And txtMode.TextBox1.Text <> "Against RGP Out" And txtMode.TextBox1.Text <> "RGP - Returnable Goods" And txtMode.TextBox1.Text <> "NRGP - Non Returnable Goods" Then
             Dim PartyCode As Long
             PartyCode = MasterName2Code(txtParty.TextBox1.Text, 2)
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
-                If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMItemContinue = False Or KpGridConsumed.Grid.CurrentCell.RowIndex = 0 Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Then
                     CompInfo.YesNoClick = 0
                     frmVchItemSalesMan.tmpPartyCode = PartyCode
                     frmVchItemSalesMan.tmpVchMainQty = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
@@ -703,7 +703,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
 
-                If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level") Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level") Then
                     CompInfo.YesNoClick = 0
                     frmVchItemSalesMan.tmpPartyCode = PartyCode
                     frmVchItemSalesMan.tmpVchMainQty = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
@@ -773,7 +773,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
 
-                If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level") Then
+                If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 <> "Voucher Level" Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 <> "Voucher Level") Then
                     CompInfo.YesNoClick = 0
                     frmVchItemSalesMan.tmpPartyCode = PartyCode
                     frmVchItemSalesMan.tmpVchMainQty = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value

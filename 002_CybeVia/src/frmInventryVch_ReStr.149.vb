@@ -55,10 +55,10 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The conversion factors go into the dialog already rounded to the configured alt
                 ' and sub decimal places, so the dialog never sees the full stored factor.
-                frmQtyOtherUnit.AltConFact = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                frmQtyOtherUnit.AltConFact = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 frmQtyOtherUnit.txtAltQty.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value
                 frmQtyOtherUnit.txtAltPrice.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value
-                frmQtyOtherUnit.SubConFact = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                frmQtyOtherUnit.SubConFact = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 frmQtyOtherUnit.txtSubQty.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value
                 frmQtyOtherUnit.txtSubPrice.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value
                 frmQtyOtherUnit.SubQtyValue = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value
@@ -71,8 +71,8 @@ Partial Public Class frmInventryVch_ReStr
                 frmQtyOtherUnit.GrdTag_Qty = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
                 frmQtyOtherUnit.GrdTag_ListPriceMU = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value
                 frmQtyOtherUnit.QtyPriceFromFormulla = VchSer.udtMasterConfigAddFld.EnableMultiline
-                frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.AltQtyDecimal
-                frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = NewGlobalConstant.ConfInventoryVij.SubUnitDecimal
+                frmQtyOtherUnit.txtFreeAltQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+                frmQtyOtherUnit.txtFreeSubQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
                 ' A negative main quantity is flagged to the dialog separately. The quantity
                 ' itself is passed unchanged.
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value < 0 Then
@@ -149,33 +149,33 @@ Partial Public Class frmInventryVch_ReStr
                 ' sub figures back into the row. Any other value leaves the row as it was before
                 ' the dialog.
                 If CompInfo.YesNoClick = 1 Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpAltConFact, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.tmpAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpAltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.tmpAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpAltFreeQty, 2)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpAltPrice, 2)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubConvFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.tmpSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubConvFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.tmpSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubFreeQty, 2)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubPrice, 2)
                     ' With a positive sub price, the amount comes from sub quantity times sub
                     ' price, and the main-unit net price is that amount spread over the main
                     ' quantity. Example: 24 × 5 = 120, and 120 / 2 gives a net price of 60.
                     If GlobalConstant.tmpSubPrice > 0 Then
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     ' The amount is always rebuilt from the rounded net price times the quantity,
                     ' including when the sub price was not positive. Rounding therefore flows into
                     ' the amount. Example: 100 over a quantity of 3 gives a price of 33.33, so the
                     ' amount becomes 99.99.
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
                     If GlobalConstant.tmpSubPrice > 0 Then
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat((GlobalConstant.tmpSubQty * GlobalConstant.tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                     ' The discount and markup dialogs start from these two cells. Copying here
                     ' gives them the prices just derived from the other-unit entry.
@@ -236,11 +236,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' Discount percentages are formatted to the configured discount decimals, while
                 ' the discount amounts are copied exactly as the dialog left them.
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpListPrice, 2)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt1).Value = GlobalConstant.Vch_tmpDisAmt1
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt2).Value = GlobalConstant.Vch_tmpDisAmt2
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt3).Value = GlobalConstant.Vch_tmpDisAmt3
@@ -250,11 +250,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' price. Otherwise the list price, after-discount price, net price and amount keep
                 ' their earlier values, and only the percentages and amounts change.
                 If GlobalConstant.tmpMainListPrice = True Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpListPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 ' Only this Unit-column discount path calls the edit calculation here. The
                 ' ListPriceMU-column path at 192 does not.
@@ -295,22 +295,22 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Focus()
                 System.Threading.Thread.Sleep(10)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpListPrice, 2)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Value = GlobalConstant.KPQuantityFormat(GlobalConstant.Vch_tmpDisPer5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt1).Value = GlobalConstant.Vch_tmpDisAmt1
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt2).Value = GlobalConstant.Vch_tmpDisAmt2
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt3).Value = GlobalConstant.Vch_tmpDisAmt3
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt4).Value = GlobalConstant.Vch_tmpDisAmt4
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisAmt5).Value = GlobalConstant.Vch_tmpDisAmt5
                 If GlobalConstant.tmpMainListPrice = True Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpListPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
             End If
             ' Markup reuses the discount dialog with a different title and tmpItemDiscount set to
@@ -376,9 +376,9 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkAmt4).Value = GlobalConstant.Vch_tmpDisAmt4
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkAmt5).Value = GlobalConstant.Vch_tmpDisAmt5
                 If GlobalConstant.tmpMainListPrice = True Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
             End If
             If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible And l = GrdTag_AfterDiscount And VchSer.ItmMarkup And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible Then
@@ -427,9 +427,9 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkAmt4).Value = GlobalConstant.Vch_tmpDisAmt4
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkAmt5).Value = GlobalConstant.Vch_tmpDisAmt5
                 If GlobalConstant.tmpMainListPrice = True Then
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * GlobalConstant.Vch_tmpDisEffectPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
             End If
             ' Zero checks run as the loop passes the matching column, after any popup for that
@@ -472,7 +472,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 If l = GrdTag_NetAmt Then
                     If VchSer.udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(0, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(0, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         CompInfo.YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -492,16 +492,16 @@ Partial Public Class frmInventryVch_ReStr
         ' previous value. Example: NetAmt 120 gives 60 per main unit at MainQty 2, and 5 per alt
         ' unit at AltQty 24.
         If Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) > 0 Then
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) > 0 Then
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) > 0 Then
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         If Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) > 0 Then
-            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
         ' Consumed rows are keyed in tran2 by grid row index plus 1001, so grid row 0 is SrNo
         ' 1001. Rows whose stored MainQty is 0 are not updated. CDbl throws if any of the three

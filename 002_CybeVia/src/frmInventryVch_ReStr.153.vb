@@ -36,7 +36,7 @@ Partial Public Class frmInventryVch_ReStr
             Else
                 ' The dialog opens only when bins are enabled in the inventory configuration and
                 ' on at least one of the two material centres.
-                If NewGlobalConstant.ConfInventoryVij.EnableBin And (TmpMCMaster1.EnableBin Or TmpMCMaster2.EnableBin) Then
+                If GlobalConstant.ConfInventoryVij.EnableBin And (TmpMCMaster1.EnableBin Or TmpMCMaster2.EnableBin) Then
 
                     ' Voucher type 8 labels the two centres as consumption and production; the
                     ' other two-centre types use source and target.
@@ -51,11 +51,11 @@ Partial Public Class frmInventryVch_ReStr
                     ' the main quantity is shown. If the alternate unit differs but the sub unit
                     ' equals it, main and alternate are shown. Otherwise all three are shown.
                     If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                        frmVchBinInfo.lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value
+                        frmVchBinInfo.lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.QtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value
                     ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value <> KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                        frmVchBinInfo.lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & " (" & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & ")"
+                        frmVchBinInfo.lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.QtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & " (" & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & ")"
                     ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value <> KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                        frmVchBinInfo.lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & " (" & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & ")" & " (" & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value & ") "
+                        frmVchBinInfo.lblOpnStk.Text = "Main Qty : " & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.QtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & " (" & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & ")" & " (" & GlobalConstant.KPQuantityFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & " " & KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value & ") "
                     End If
                     ' This is cleared before the dialog opens, so a True value afterwards can only
                     ' come from this dialog session.
@@ -104,12 +104,12 @@ Partial Public Class frmInventryVch_ReStr
                     If Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) = 0 Then
                         ' Qty and MainQty get the same value, formatted to the configured quantity
                         ' decimals. Alternate and sub quantities use their own decimal settings.
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         'RETAIN ONLY CONFIG QTY DECIMAL IN MAIN QTY IF ITEM IS OF BIN ENABLE....................................................................................
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         'end RETAIN ONLY CONFIG QTY DECIMAL IN MAIN QTY IF ITEM IS OF BIN ENABLE................................................................................
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(frmVchBinInfo.SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                     ' Every value is read back from the dialog before it is disposed; nothing
                     ' reads it afterwards.
@@ -120,7 +120,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' Without bin selection, the row still gets one default-bin entry under the
                     ' same 1000-offset key, so the voucher carries bin rows whether or not the
                     ' dialog was used.
-                    If Not NewGlobalConstant.ConfInventoryVij.EnableBin Or Not TmpMCMaster1.EnableBin Then
+                    If Not GlobalConstant.ConfInventoryVij.EnableBin Or Not TmpMCMaster1.EnableBin Then
                         GlobalConstant.C_EQ.RunTmpSqlQueryExecute("delete from VchBinItem where  FormID = '" & FormID & "' and GridSrNo = " & 1000 + KpGridConsumed.Grid.CurrentRow.Index + 1 & " ", 1)
                         ' The row's material centre is reset to the first centre before the insert
                         ' below, which reads it for both the centre code and the default bin.

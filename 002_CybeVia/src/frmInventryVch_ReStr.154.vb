@@ -83,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' When bundles are disabled, the function returns the Double default of 0 without
         ' querying.
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Function
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Function
 
         GetBundleNetAmt_Consumed = 0
 
@@ -164,7 +164,7 @@ er1:
         lblNotionalAmt2.Text = "0.00"
         lblAmt2.Text = GlobalConstant.KPCurrencyFormat(0, 2)
         lblAllQty2.Visible = False
-        lblQty2.Text = GlobalConstant.KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        lblQty2.Text = GlobalConstant.KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         Dim rs1 As New ADODB.Recordset
         rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -184,19 +184,19 @@ er1:
            Or InventryVchtype = 10 _
            Then
 
-                lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
-                    lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & GlobalConstant.KPQuantityFormat(rs1.Fields("lblFreeQty").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                    lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & GlobalConstant.KPQuantityFormat(rs1.Fields("lblFreeQty").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 lblAllQty2.Left = lblAllQty.Left
                 lblAllQty2.Visible = False
-                If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty2.Visible = True
                 End If
 
-                If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblSub").Value * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblSub").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
                     lblAllQty2.Visible = True
                 End If
 
@@ -209,20 +209,20 @@ er1:
                            InventryVchtype = 27 Or _
                            InventryVchtype = 3 Then
 
-                lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
-                    lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value + rs1.Fields("lblFreeQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                    lblQty2.Text = GlobalConstant.KPQuantityFormat(rs1.Fields("lblMain").Value + rs1.Fields("lblFreeQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 lblAllQty2.Visible = False
                 lblAllQty2.Left = lblAllQty.Left
 
-                If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                     lblAllQty2.Visible = True
                 End If
 
-                If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblSub").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
+                If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                    lblAllQty2.Text = "(AU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblAlt").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(rs1.Fields("lblSub").Value, GlobalConstant.ConfInventoryVij.QtyDecimal) & ")"
                     lblAllQty2.Visible = True
                 End If
 
@@ -345,7 +345,7 @@ er1:
             ' The due date uses the same date format as the voucher date.
             txtJobDueDate2.TextLoadDateFormat = txtDateNepali.TextLoadDateFormat
 
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -370,7 +370,7 @@ er1:
             txtJobDueDate2.Visible = True
             lblJobDueDate.Visible = True
 
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -390,8 +390,8 @@ er1:
         ' The voucher-type blocks below run after the mode logic and override the process field
         ' visibility set there, so their order matters.
         If InventryVchtype = 6 And _
-              NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True _
-                        And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+              GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True _
+                        And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
             txtJobProcess.Width = 180
@@ -399,7 +399,7 @@ er1:
 
 
         If InventryVchtype = 8 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -412,7 +412,7 @@ er1:
 
             ' Type 5 shows the process field only when work-order input goods create stock
             ' transfer references. The field is then placed right after the type box.
-            If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True And NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top
@@ -428,7 +428,7 @@ er1:
         If InventryVchtype = 41 Then
 
             ' Type 41 tests the list selection, not the text box, for "Process Transfer".
-            If txtType2.ListBox1.Text = "Process Transfer" And NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+            If txtType2.ListBox1.Text = "Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 lblJobProcess.Top = txtType2.Top

@@ -78,22 +78,22 @@ Partial Public Class frmInventryVch_ReStr
             ' Spreads the total by quantity: rate = lblAmt2 / lblQty, times this row's MainQty,
             ' rounded to the currency decimals. Example: 100 over qty 4 gives 25 per unit, so a
             ' row of qty 3 gets 75.00. lblQty must be nonzero.
-            KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((Val(lblAmt2.Text) / Val(lblQty.Text)) * KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((Val(lblAmt2.Text) / Val(lblQty.Text)) * KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             BalanctAmtBeforeLastRow = BalanctAmtBeforeLastRow + KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value
             ' The row's unit decides which list and net price cells get updated. NetPriceAllUnit
             ' is always per main unit.
             If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AmtBeforTax).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value
             UpdateRowSetting(R.Index, GrdTag_NetPriceAllUnit, 0)
@@ -110,9 +110,9 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The list price of whichever unit is chosen for pricing is set to the net price per
             ' main unit.
-            If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubUnit).Value Then KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             CalculateDis(0, False)
             CalculateMark(0, False)
             KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceAllUnit).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value
@@ -142,7 +142,7 @@ Partial Public Class frmInventryVch_ReStr
         ' Row 0 takes the voucher total minus the other rows, so the rounding remainder lands
         ' here. Example: total 100 over three rows of qty 1 gives 33.33 each; rows 1 and 2 sum to
         ' 66.66, so row 0 gets 33.34.
-        KpGridW1.Grid.Rows(0).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(Val(lblAmt2.Text) - BalanctAmtBeforeLastRow, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        KpGridW1.Grid.Rows(0).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(Val(lblAmt2.Text) - BalanctAmtBeforeLastRow, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         GridCellEditCalculate(GrdTag_NetAmt, 0, False)
         GridEditCalculate(GrdTag_MainQty, 0, False)
         GridEditCalculate(GrdTag_ListPriceMU, 0, False)
@@ -153,9 +153,9 @@ Partial Public Class frmInventryVch_ReStr
             C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set v1 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v3 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v5 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , v4 = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & "  where ItemSrno = 1  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
             ' Here a list price is only filled in when it is still zero, so a price already set
             ' for row 0 is kept.
-            If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_AltUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_SubUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_AltUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_SubUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
 
     End Sub

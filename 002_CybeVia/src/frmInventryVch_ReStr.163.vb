@@ -8,7 +8,7 @@ Partial Public Class frmInventryVch_ReStr
         ' main at factor 12 gives 120. If the type matches neither form, AltQty and FreeAU keep
         ' their old values and nothing is written.
         If KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value Then
-            vchData.GridInfo(GridRowIndex).AltQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            vchData.GridInfo(GridRowIndex).AltQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ' The free quantity uses the same factor but is rounded to 2 places rather than
             ' AltQtyDecimal.
             vchData.GridInfo(GridRowIndex).FreeAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
@@ -23,7 +23,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value Then
             '====confaltqty = mainqty/confactor
 
-            vchData.GridInfo(GridRowIndex).AltQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            vchData.GridInfo(GridRowIndex).AltQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ' In the reverse form "MainUnit/AltUnit", 10 main at factor 4 gives 2.5 alternate.
             vchData.GridInfo(GridRowIndex).FreeAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
 
@@ -37,10 +37,10 @@ Partial Public Class frmInventryVch_ReStr
         If KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value And KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value <> KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
             ' AltQty is read back from the grid cell, so the alternate-unit block above must run
             ' first and store its result there.
-            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             vchData.GridInfo(GridRowIndex).FreeSU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
 
@@ -53,11 +53,11 @@ Partial Public Class frmInventryVch_ReStr
             rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
         ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
 
-            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             vchData.GridInfo(GridRowIndex).FreeSU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
 
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & _
@@ -68,10 +68,10 @@ Partial Public Class frmInventryVch_ReStr
 
             ' "SubUnit/MainUnit" skips the alternate unit and converts straight from the main
             ' quantity, so 10 main at factor 6 gives 60.
-            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             vchData.GridInfo(GridRowIndex).FreeSU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
             ' SubQty uses vchData's main quantity as a literal, while FreeSU uses the FreeMU
@@ -81,12 +81,12 @@ Partial Public Class frmInventryVch_ReStr
                 " where SrNo = " & GridRowIndex & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
             rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
         ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
-            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             vchData.GridInfo(GridRowIndex).FreeSU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
 
 
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' Unlike the other branches, this one stores the rounded values it computed instead of
             ' letting the database recompute them.
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & _
@@ -99,7 +99,7 @@ Partial Public Class frmInventryVch_ReStr
             If KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value Then
                 vchData.GridInfo(GridRowIndex).ListPriceMU = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceMU).Value
             ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value > 0 And KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value > 0 Then
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceSU).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceSU).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 vchData.GridInfo(GridRowIndex).ListPriceMU = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceMU).Value
             End If
             tmpQry_vchdata = "UPDATE tran2 SET ListPriceMU = " & vchData.GridInfo(GridRowIndex).ListPriceMU & _

@@ -325,6 +325,9 @@ Partial Public Class frmInventryVch_ReStr
 
     Private Sub txtDateNepali_Text_Validate(sender As System.Object) Handles txtDateNepali.Text_Validate
     End Sub
+    Private Sub txtDateNepali_Text_Valid(sender As Object, errString As String, InValidEntry As Boolean) Handles txtDateNepali.Text_Valid
+        loadChanges(HeaderDate_ChangeIndex)
+    End Sub
 
     ''' <summary>
     ''' Runs when the date field validates. If series tmpSeriescode already has a tran1 voucher

@@ -41,7 +41,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value - (KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_IGSTAmt).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value)), 2)
                 ' In the inclusive case the net amount stays the entered amount and only the split
                 ' changes. It is formatted to the configured currency places instead of 2.
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf STypes.Region = 0 Then
                 ' IGST is cleared so no inter-state amount stays in the row when the row is
                 ' intra-state.
@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' Taxable value again, e.g. 118 - (9 + 9) = 100 when there is no cess.
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value - (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value)), 2)
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
         ElseIf (STypes.TaxType = 2 And STypes.TaxInclu = False And STypes.CalMRP = True) And STypes.TypeTrans = 1 Then
             ' Same region split as above. For a region other than 0 or 1, the net amount below is
@@ -88,7 +88,7 @@ Partial Public Class frmInventryVch_ReStr
                                                                                                           + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value) _
                                                                                                           + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value) _
                                                                                                           + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value) _
-                                                                                                          + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                                                                                                          + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf (STypes.TaxType = 2 And STypes.TaxInclu = False) Then
             ' This branch gets every TaxType 2 row with tax not inclusive that the MRP branch
             ' above did not take, such as CalMRP False or TypeTrans other than 1. As there, a zero
@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value), 2)
             End If
             ' Net is tax plus amount before tax, e.g. 18 + 100 = 118.
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         Else
             ' Every other combination, including tax-inclusive with CalMRP set or any TypeTrans
             ' other than 1, reaches this branch. It clears only cess and TaxAmt. The IGST, CGST

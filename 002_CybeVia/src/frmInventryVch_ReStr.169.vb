@@ -53,7 +53,7 @@ Partial Public Class frmInventryVch_ReStr
                         frmVchItemRef.VchNo = txtVchNo.TextBox1.Text
                         frmVchItemRef.Dated = vchData.VchDate
                         frmVchItemRef.txtDate.TextDateBefore = vchData.VchDate
-                        frmVchItemRef.txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+                        frmVchItemRef.txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
                         frmVchItemRef.Vchcode = ModVchCode
                         ' Only the grid row under the cursor gets this default material centre,
                         ' looked up by the name in txtMatCent. With no current row this throws,

@@ -12,7 +12,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' unchanged.
     ''' </summary>
     Private Sub GetSerialNumberDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
-        If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = False Then Exit Sub
         Dim RSet As Recordset = New Recordset
         ' Stored line numbers start at 1 and grid rows start at 0, so grid row 0 matches VchItemSN
         ' 1. FormID keeps rows from other screens that share the temporary table out of the
@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' contents, and it has the same trailing unfilled element as the serial-number array.
     ''' </summary>
     Private Sub GetBatchDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
-        If NewGlobalConstant.ConfInventoryVij.EnableBatch = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.EnableBatch = False Then Exit Sub
         Dim RSet As Recordset = New Recordset
         Dim strSQL As String = "SELECT *  FROM VchBatchDetails " & _
                                 " where " & _
@@ -172,7 +172,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' returns at once when worker labour charges are disabled.
     ''' </summary>
     Private Sub GetLabourDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As InventryVoucherUDT.udtVchItemMCBin, ByRef BinCode As Long)
-        If NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = False Then Exit Sub
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges = False Then Exit Sub
         Dim RSet As Recordset = New Recordset
         ' This query filters only on FormID and line number, not on vchtype or BinCode. Each call
         ' for the same line returns the same labour rows, whatever the bin.

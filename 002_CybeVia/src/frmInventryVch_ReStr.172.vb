@@ -28,7 +28,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The first flag that is True wins. When no markup mode is set, all five markup cells
             ' start at "0.00".
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_DefItemMaster = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_DefItemMaster = True Then
                 ' Without this replacement an empty string would split into "", "0", ..., and the
                 ' first cell would get an empty string instead of 0. In Visual Basic a Nothing
                 ' string also compares equal to "", so it is replaced as well.
@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch_ReStr
 
 
             'DISCOUNT
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_DefItemMaster = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_DefItemMaster = True Then
                 If Itm.SaleCompDis = "" Then Itm.SaleCompDis = "0+0+0+0+0+0+0"
 
                 tmpSpltDiscount = Split(Itm.SaleCompDis + "+0+0+0+0+0+0", "+")
@@ -69,7 +69,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' discount branch calls it, including the all-zero one.
                 discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_SamePartySameItem = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_SamePartySameItem = True Then
                 If Itm.SaleCompDis = "" Then Itm.SaleCompDis = "0+0+0+0+0+0+0"
                 ' The lookup receives vchData.Party, Itm.MasterCode and the item's discount
                 ' string. Whatever it returns is padded the same way, so indexes 0 to 4 always
@@ -83,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_AnyPartySameItem = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_AnyPartySameItem = True Then
 
                 If Itm.SaleCompDis = "" Then Itm.SaleCompDis = "0+0+0+0+0+0+0"
                 tmpSpltDiscount = Split(C_MS.GetLastVchAnyItemDiscount(vchData.Party, Itm.MasterCode, Itm.SaleCompDis) + "+0+0+0+0+0+0", "+")
@@ -95,7 +95,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Then
                 If Itm.SaleCompDis = "" Then Itm.SaleCompDis = "0+0+0+0+0+0+0"
 
                 tmpSpltDiscount = Split(Itm.SaleCompDis + "+0+0+0+0+0+0", "+")
@@ -115,7 +115,7 @@ Partial Public Class frmInventryVch_ReStr
                 discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
             End If
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_DefItemMaster = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_DefItemMaster = True Then
                 If Itm.SaleCompMarkup = "" Then Itm.SaleCompMarkup = "0+0+0+0+0+0+0"
 
                 tmpSpltMarkup = Split(Itm.SaleCompMarkup + "+0+0+0+0+0+0", "+")
@@ -125,7 +125,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup4).Value = tmpSpltMarkup(3)
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = tmpSpltMarkup(4)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_SamePartySameItem = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_SamePartySameItem = True Then
                 If Itm.SaleCompMarkup = "" Then Itm.SaleCompMarkup = "0+0+0+0+0+0+0"
                 tmpSpltMarkup = Split(C_MS.GetLastVchPartyItemMarkup(vchData.Party, Itm.MasterCode, "") + "+0+0+0+0+0+0", "+")
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup1).Value = tmpSpltMarkup(0)
@@ -134,7 +134,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup4).Value = tmpSpltMarkup(3)
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = tmpSpltMarkup(4)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_AnyPartySameItem = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_AnyPartySameItem = True Then
 
                 If Itm.SaleCompMarkup = "" Then Itm.SaleCompMarkup = "0+0+0+0+0+0+0"
                 tmpSpltMarkup = Split(C_MS.GetLastVchAnyItemMarkup(vchData.Party, Itm.MasterCode, Itm.SaleCompMarkup) + "+0+0+0+0+0+0", "+")
@@ -144,7 +144,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup4).Value = tmpSpltMarkup(3)
                 KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = tmpSpltMarkup(4)
 
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Then
                 If Itm.SaleCompMarkup = "" Then Itm.SaleCompMarkup = "0+0+0+0+0+0+0"
 
                 tmpSpltMarkup = Split(Itm.SaleCompMarkup + "+0+0+0+0+0+0", "+")
@@ -173,7 +173,7 @@ Partial Public Class frmInventryVch_ReStr
             If txtMode.TextBox1.Text <> "Sales Return Challan" And (txtMode.TextBox1.Text = "Purchase Return Challan" Or InventryVchtype = 2 Or InventryVchtype = 28 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10) Then
                 'ITEM MARKUP STARTS
                 'Markup Structure Item Master Wise
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_DefItemMaster = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_DefItemMaster = True Then
                     If Itm.PurCompMarkup = "" Then Itm.PurCompMarkup = "0+0+0+0+0+0+0"
 
                     tmpSpltMarkup = Split(Itm.PurCompMarkup + "+0+0+0+0+0+0", "+")
@@ -191,7 +191,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = "0.00"
                 End If
                 'Price Decimals Item Master Wise
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_DefItemMaster = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_DefItemMaster = True Then
                     ' Despite the comment above, this branch is chosen by the purchase price-mode
                     ' flags in udtInvPriceModeConfigDet, not by the discount-mode flags the sale
                     ' side uses, and it fills the five discount cells. As elsewhere, the first
@@ -207,7 +207,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_SamePartySameItem = True Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_SamePartySameItem = True Then
                     If Itm.PurCompDis = "" Then Itm.PurCompDis = "0+0+0+0+0+0+0"
 
                     tmpSpltDiscount = Split(C_MS.GetLastVchPartyItemDiscount(vchData.Party, Itm.MasterCode, Itm.PurCompDis) + "+0+0+0+0+0+0", "+")
@@ -220,7 +220,7 @@ Partial Public Class frmInventryVch_ReStr
                     discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
 
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_AnyPartySameItem = True Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_AnyPartySameItem = True Then
                     If Itm.PurCompDis = "" Then Itm.PurCompDis = "0+0+0+0+0+0+0"
                     tmpSpltDiscount = Split(C_MS.GetLastVchAnyItemDiscount(vchData.Party, Itm.MasterCode, Itm.PurCompDis) + "+0+0+0+0+0+0", "+")
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount1).Value = tmpSpltDiscount(0)
@@ -231,7 +231,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     discountDecimalsetting(KpGridW1.Grid.CurrentRow.Index)
 
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
                     If Itm.PurCompDis = "" Then Itm.PurCompDis = "0+0+0+0+0+0+0"
 
                     tmpSpltDiscount = Split(Itm.PurCompDis + "+0+0+0+0+0+0", "+")
@@ -245,18 +245,18 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     ' Unlike the sale side, the zero values here are formatted with
                     ' ItemDiscountPriceDecimal, and discountDecimalsetting is not called.
-                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount1).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount2).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount3).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount4).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount5).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount1).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount2).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount3).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount4).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                    KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Discount5).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 End If
 
                 'PUR MARKUP STARTS
                 'END
 
                 'Markup Structure 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_DefItemMaster = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_DefItemMaster = True Then
                     If Itm.PurCompMarkup = "" Then Itm.PurCompMarkup = "0+0+0+0+0+0+0"
 
                     tmpSpltMarkup = Split(Itm.PurCompMarkup + "+0+0+0+0+0+0", "+")
@@ -265,7 +265,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup3).Value = tmpSpltMarkup(2)
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup4).Value = tmpSpltMarkup(3)
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = tmpSpltMarkup(4)
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_SamePartySameItem = True Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_SamePartySameItem = True Then
                     If Itm.PurCompMarkup = "" Then Itm.PurCompMarkup = "0+0+0+0+0+0+0"
                     tmpSpltMarkup = Split(C_MS.GetLastVchPartyItemMarkup(vchData.Party, Itm.MasterCode, "") + "+0+0+0+0+0+0", "+")
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup1).Value = tmpSpltMarkup(0)
@@ -273,7 +273,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup3).Value = tmpSpltMarkup(2)
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup4).Value = tmpSpltMarkup(3)
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = tmpSpltMarkup(4)
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_AnyPartySameItem = True Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_AnyPartySameItem = True Then
                     If Itm.PurCompMarkup = "" Then Itm.PurCompMarkup = "0+0+0+0+0+0+0"
                     tmpSpltMarkup = Split(C_MS.GetLastVchAnyItemMarkup(vchData.Party, Itm.MasterCode, Itm.PurCompMarkup) + "+0+0+0+0+0+0", "+")
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup1).Value = tmpSpltMarkup(0)
@@ -281,7 +281,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup3).Value = tmpSpltMarkup(2)
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup4).Value = tmpSpltMarkup(3)
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup5).Value = tmpSpltMarkup(4)
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Then
                     If Itm.PurCompMarkup = "" Then Itm.PurCompMarkup = "0+0+0+0+0+0+0"
                     tmpSpltMarkup = Split(Itm.PurCompMarkup + "+0+0+0+0+0+0", "+")
                     KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Markup1).Value = tmpSpltMarkup(0)
@@ -309,10 +309,10 @@ Partial Public Class frmInventryVch_ReStr
 
         'ITEM MARKUP ENDS
         'PRICE DECIMALS STARTS
-        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceMU).Value = KPCurrencyFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceMU).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ' Price cells use ItemPriceDecimal, while the net amount uses CurrencyDecimalPlace.
-        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceAU).Value = KPCurrencyFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceSU).Value = KPCurrencyFormat("0.00", NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceAU).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceSU).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_AmtBeforTax).Value = "0.00"
         ' Val takes the leading number with "." as the decimal separator whatever the culture, so
@@ -333,7 +333,7 @@ Partial Public Class frmInventryVch_ReStr
         KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_TaxAmt).Value = "0.00"
         ' Formatted with the currency decimal setting. When Itm.MultiItemQty is above zero, this
         ' value is recomputed below from price and quantity.
-        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetAmt).Value = KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetAmt).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_HSNCode).Value = Itm.HSNCodeGST
         KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NotionalPer).Value = "0.00"
         KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NotionalAmt).Value = "0.00"
@@ -357,9 +357,9 @@ Partial Public Class frmInventryVch_ReStr
         ' All three quantity cells are formatted from the same Qty cell, each with its own decimal
         ' setting. They start equal and differ only in the number of decimals.
         If Itm.MultiItemQty > 0 Then
-            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_MainQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_AltQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_SubQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_MainQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_AltQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_SubQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' Val reads only a leading number, so an empty, blank or non-numeric price gives 0 and
             ' the cell is reset to "0.00". The late-bound multiplications below then work on a
             ' numeric string, not on text that cannot be converted.
@@ -368,7 +368,7 @@ Partial Public Class frmInventryVch_ReStr
             ' price of 12.50 and a quantity of 4 give 50, formatted to CurrencyDecimalPlace
             ' decimals. The amount before tax on the next line is the same product, but always
             ' formatted to 2 decimals.
-            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_Qty).Value, 2)
         End If
         ' This list differs from the one at the top. Types 8 and 6 count as sale types here, so
@@ -423,10 +423,10 @@ Partial Public Class frmInventryVch_ReStr
         ' it comes from the master named in txtMatCent. Any other value leaves the reference group
         ' and credit-days cells untouched. The credit-days lookup receives InventryVchtype on both
         ' the sale and the purchase side.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef = 1 Then
+        If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef = 1 Then
             KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_RefGrp).Value = C_MS.MasterCode2Name(C_MS.MasterCode2RefGrp(Itm.UnderGrp))
             KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_RefGrpCreditDays).Value = C_MS.MasterCode2RefGrpSaleLimit(Itm.UnderGrp, InventryVchtype)
-        ElseIf NewGlobalConstant.ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef = 2 Then
+        ElseIf GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef = 2 Then
             KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_RefGrp).Value = C_MS.MasterCode2Name(C_MS.MasterCode2RefGrp(Module_Variables.MasterName2Code(txtMatCent.TextBox1.Text, 11)))
             KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells.Item(GrdTag_RefGrpCreditDays).Value = C_MS.MasterCode2RefGrpSaleLimit(Module_Variables.MasterName2Code(txtMatCent.TextBox1.Text, 11), InventryVchtype)
         End If

@@ -147,8 +147,8 @@ Partial Public Class frmInventryVch_ReStr
                     ' Cess rates are written only when both the item's category and the global GST
                     ' configuration enable them. Otherwise the cess cells keep whatever they held.
                     ' No other path in this method sets them.
-                    If TaxCat.EnableCess And NewGlobalConstant.ConfGSTVij.EnableCess Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessIGSTPer).Value = TaxCat.SpecifyCessRate
-                    If TaxCat.EnableACess And NewGlobalConstant.ConfGSTVij.EnableAddCess Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessIGSTPer).Value = TaxCat.SpecifyACessRate
+                    If TaxCat.EnableCess And GlobalConstant.ConfGSTVij.EnableCess Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessIGSTPer).Value = TaxCat.SpecifyCessRate
+                    If TaxCat.EnableACess And GlobalConstant.ConfGSTVij.EnableAddCess Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessIGSTPer).Value = TaxCat.SpecifyACessRate
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTAmt).Value = 0
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTAmt).Value = 0
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTAmt).Value = 0
@@ -180,18 +180,18 @@ Partial Public Class frmInventryVch_ReStr
                         ' The rate arguments are read back from the percentage cells written just
                         ' above. The rates must therefore be filled before this call, or the
                         ' lookup gets stale rates.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 Else
                     If STypes.Region = 1 Then
                         ' With no header material centre shown, the material centre comes from
                         ' vchData.GridInfo at the current row index. GridInfo must already hold an
                         ' entry for this row.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 End If
             Else
@@ -235,17 +235,17 @@ Partial Public Class frmInventryVch_ReStr
                     If STypes.Region = 1 Then
                         ' Uses the voucher-level material centre with the rates just written to
                         ' the row.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 Else
                     If STypes.Region = 1 Then
                         ' Uses the per-row material centre. This requires a GridInfo entry at the
                         ' current row index.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 End If
             End If
@@ -302,17 +302,17 @@ Partial Public Class frmInventryVch_ReStr
                     If STypes.Region = 1 Then
                         ' The rates passed here are read from the percentage cells set just above,
                         ' so those writes must stay before this call.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 Else
                     If STypes.Region = 1 Then
                         ' The per-row material centre requires vchData.GridInfo to hold an entry
                         ' for the current row index.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 End If
             Else
@@ -356,17 +356,17 @@ Partial Public Class frmInventryVch_ReStr
                     If STypes.Region = 1 Then
                         ' The voucher-level material centre is used, and IGST is passed as the
                         ' only rate.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.MatCent, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 Else
                     If STypes.Region = 1 Then
                         ' The row's own material centre is used, read from vchData.GridInfo at the
                         ' current row index.
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value, Double), 0, 0, InventryVchtype)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, NewGlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountPost).Value = GlobalConstant.C_MS.GetSalePurchaseAccFromConfig(Itm.MasterCode, Itm.UnderGrp, STypes.MasterCode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, GlobalConstant.ConfInventoryVij.TagSalePurAcc, 0, CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value, Double), CType(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value, Double), InventryVchtype)
                     End If
                 End If
             End If

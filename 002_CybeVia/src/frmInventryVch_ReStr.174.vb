@@ -260,8 +260,8 @@ Partial Public Class frmInventryVch_ReStr
         End If
         ' Cess rates are written only when both the tax category and the global GST settings
         ' enable them; otherwise the cells keep their earlier values.
-        If TaxCat.EnableCess = True And NewGlobalConstant.ConfGSTVij.EnableCess = True Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessIGSTPer).Value = TaxCat.SpecifyCessRate
-        If TaxCat.EnableACess = True And NewGlobalConstant.ConfGSTVij.EnableAddCess = True Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessIGSTPer).Value = TaxCat.SpecifyACessRate
+        If TaxCat.EnableCess = True And GlobalConstant.ConfGSTVij.EnableCess = True Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessIGSTPer).Value = TaxCat.SpecifyCessRate
+        If TaxCat.EnableACess = True And GlobalConstant.ConfGSTVij.EnableAddCess = True Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessIGSTPer).Value = TaxCat.SpecifyACessRate
         ' Posting codes 1115 and 1116 are defaults applied only when the cell holds 0 or Nothing,
         ' so a code already chosen for the row is kept.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = 0 Or KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = 1115
@@ -336,13 +336,13 @@ Partial Public Class frmInventryVch_ReStr
             ' adjustment made above. For example, 8300 at rate 83 gives 100. RatePerUnit and
             ' ListPriceAllUnit were set earlier and are not converted here. The rate must be
             ' nonzero.
-            If NewGlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor = True Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(Itm.MainSalePrice / GlobalConstant.tmpCurrencyConRate, ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(Itm.MainSalePrice / GlobalConstant.tmpCurrencyConRate, ConfInventoryVij.ItemPriceDecimal)
             End If
         ElseIf InventryVchtype = 2 Or InventryVchtype = 28 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10 Then
             ' Same conversion for purchases, based on the raw MainPurPrice.
-            If NewGlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor = True Then
+            If GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor = True Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(Itm.MainPurPrice / GlobalConstant.tmpCurrencyConRate, ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(Itm.MainPurPrice / GlobalConstant.tmpCurrencyConRate, ConfInventoryVij.ItemPriceDecimal)
             End If

@@ -35,10 +35,10 @@ Partial Public Class frmInventryVch_ReStr
                 PictureBox1.Image = My.Resources.NoImage
             Else
                 Try
-                    ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg")
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg"
-                    PictureBox1.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg")
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg"
+                    ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg")
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg"
+                    PictureBox1.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg")
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Itm.Name & ".jpg"
                 Catch ex As Exception
                     ItemImage.Image = My.Resources.NoImage
                     PictureBox1.Image = My.Resources.NoImage
@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch_ReStr
             Else
                 getBal = GlobalConstant.C_MS.GetStk_Balance(Itm.MasterCode, Itm.MCName, vchData.VchDate, ModVchCode, 0, 0, True, Itm.MCName)
             End If
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
                 ' GetGridMRP is given the row index plus one, so grid row 0 is asked for as 1.
                 lblStk.Text = getBal.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
             Else
@@ -68,7 +68,7 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     getBal = GlobalConstant.C_MS.GetStk_Balance(Itm.MasterCode, Itm.MCName, vchData.VchDate, ModVchCode, 0, 0, False, 0)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
                     lblStk.Text = getBal.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = getBal.StkBalanceString & "  "
@@ -81,7 +81,7 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     getBal = GlobalConstant.C_MS.GetStk_Balance(Itm.MasterCode, Itm.MCName, vchData.VchDate, ModVchCode, 0, 0, False, 0)
                 End If
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
                     lblStk.Text = getBal.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = getBal.StkBalanceString & "  "
@@ -89,7 +89,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
         End If
         ' This method never hides the label, it only shows it.
-        If Itm.MaintainStk And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True
+        If Itm.MaintainStk And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True
         ' Looks right of the current column for the first visible cell whose grdTypes entry is 1.
         ' grdTypes needs an entry for every column. If none is found, NextCol stays on the current
         ' column.

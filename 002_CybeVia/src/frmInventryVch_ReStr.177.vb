@@ -6,7 +6,6 @@ Imports DevComponents.DotNetBar
 
 Imports DevComponents.DotNetBar.Controls
 
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmInventryVch_ReStr
     Inherits System.Windows.Forms.Form
 

@@ -4,7 +4,6 @@ Imports System.Linq
 Imports System.Math
 Imports System.Net.NetworkInformation
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
 Partial Public Class frmInventryVch_ReStr
     Inherits System.Windows.Forms.Form
 

@@ -9,7 +9,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' when bundles are disabled.
     ''' </summary>
     Private Sub GetBundleDetailsfromLotID(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As udtItmBundleUID_Lot, ByRef BinCode As Long)
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then
             Exit Sub
         End If
 
@@ -98,7 +98,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' </summary>
     Private Sub GetParameterDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As udtVchItemMCBin, ByRef BinCode As Long)
 
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = False Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = False Then
             Exit Sub
         End If
 

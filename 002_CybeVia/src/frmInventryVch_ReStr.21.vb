@@ -164,12 +164,12 @@ Partial Public Class frmInventryVch_ReStr
 23:         If VchSer.AutoCalculateQty = True Then
 24:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value), 2)
 
-25:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+25:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             Else
-27:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+27:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-28:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+28:             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             End If
 
@@ -254,7 +254,7 @@ Partial Public Class frmInventryVch_ReStr
 112:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = MasterStuctures.ItmV.SGSTAmt
 
 114:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value
-115:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.ItmV.NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+115:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 116:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_HSNCode).Value = MasterStuctures.ItmV.HSNCode
 
 119:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxType).Value = MasterStuctures.ItmV.TaxTypeName
@@ -342,29 +342,29 @@ Partial Public Class frmInventryVch_ReStr
 215:        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, 2)
 
 217:        If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Unit).Value Then
-218:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+218:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-219:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-220:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-222:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+219:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+220:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+222:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-223:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+223:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
 227:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, 2)
-228:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+228:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
-230:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+230:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-231:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+231:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
 233:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value, 2)
-234:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-236:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-237:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+234:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+236:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+237:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-238:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+238:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         End If
 
@@ -386,12 +386,12 @@ Partial Public Class frmInventryVch_ReStr
 
 408:            If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (AddFld <> "Alt Qty" And AddFld2 <> "Alt Qty" And AddFld3 <> "Alt Qty") Then
 409:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-410:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+410:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 411:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-413:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+413:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 414:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
@@ -402,20 +402,20 @@ Partial Public Class frmInventryVch_ReStr
 419:            If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = 0 Or (AddFld <> "Sub Qty" And AddFld2 <> "Sub Qty" And AddFld3 <> "Sub Qty") Then
 
 422:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-423:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+423:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 424:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-427:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+427:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 428:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-431:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+431:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 432:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-435:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+435:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 436:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
                 End If
             End If
@@ -424,12 +424,12 @@ Partial Public Class frmInventryVch_ReStr
 
 443:            If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (AddFld <> "Main Qty" And AddFld2 <> "Main Qty" And AddFld3 <> "Main Qty") Then
 444:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-445:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+445:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 446:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-449:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+449:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 450:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                 End If
@@ -439,19 +439,19 @@ Partial Public Class frmInventryVch_ReStr
 457:            If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = 0 Or (AddFld <> "Sub Qty" And AddFld2 <> "Sub Qty" And AddFld3 <> "Sub Qty") Then
 
 458:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-459:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+459:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 460:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-463:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+463:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 464:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-467:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+467:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 468:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-471:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+471:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 472:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
                 End If
             End If
@@ -461,7 +461,7 @@ Partial Public Class frmInventryVch_ReStr
 481:            If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
 
 482:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (AddFld <> "Alt Qty" And AddFld2 <> "Alt Qty" And AddFld3 <> "Alt Qty") Then
-483:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+483:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 484:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
                 End If
@@ -469,12 +469,12 @@ Partial Public Class frmInventryVch_ReStr
 487:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (AddFld <> "Main Qty" And AddFld2 <> "Main Qty" And AddFld3 <> "Main Qty") Then
 
 488:                    If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-489:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+489:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 490:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-493:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+493:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 494:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
@@ -484,7 +484,7 @@ Partial Public Class frmInventryVch_ReStr
             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
 
 501:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (AddFld <> "Alt Qty" And AddFld2 <> "Alt Qty" And AddFld3 <> "Alt Qty") Then
-502:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+502:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 503:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
                 End If
@@ -492,12 +492,12 @@ Partial Public Class frmInventryVch_ReStr
 506:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (AddFld <> "Main Qty" And AddFld2 <> "Main Qty" And AddFld3 <> "Main Qty") Then
 
 507:                    If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-508:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+508:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 509:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-511:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+511:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 512:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
@@ -507,7 +507,7 @@ Partial Public Class frmInventryVch_ReStr
             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
 
 518:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (AddFld <> "Main Qty" And AddFld2 <> "Main Qty" And AddFld3 <> "Main Qty") Then
-519:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+519:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 520:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
                 End If
@@ -515,12 +515,12 @@ Partial Public Class frmInventryVch_ReStr
 523:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (AddFld <> "Alt Qty" And AddFld2 <> "Alt Qty" And AddFld3 <> "Alt Qty") Then
 
 524:                    If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-525:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+525:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 526:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-529:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+529:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 530:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
@@ -530,7 +530,7 @@ Partial Public Class frmInventryVch_ReStr
             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
 
 536:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = 0 Or (AddFld <> "Main Qty" And AddFld2 <> "Main Qty" And AddFld3 <> "Main Qty") Then
-537:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+537:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 538:                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
                 End If
@@ -538,12 +538,12 @@ Partial Public Class frmInventryVch_ReStr
 541:                If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = 0 Or (AddFld <> "Alt Qty" And AddFld2 <> "Alt Qty" And AddFld3 <> "Alt Qty") Then
 
 542:                    If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value Then
-543:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+543:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 544:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
                     ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
-547:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+547:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 548:                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFAU).Value), 2)
 
@@ -559,22 +559,22 @@ Partial Public Class frmInventryVch_ReStr
 643:    If ColNumber = GrdTag_AltQty Or ColNumber = GrdTag_ConFSU Or ColNumber = GrdTag_ListPriceAU Then
 644:        If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = 0 Or (AddFld <> "Sub Qty" And AddFld2 <> "Sub Qty" And AddFld3 <> "Sub Qty") Then
 645:            If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Unit).Value Then
-646:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-647:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-648:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+646:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+647:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+648:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 649:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 650:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-652:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+652:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 653:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 654:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
             ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-656:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-657:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+656:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_Qty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+657:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 658:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 659:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
             Else
-661:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+661:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubQty).Value = KPQuantityFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 662:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
 663:                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ListPriceAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value), 2)
             End If
@@ -673,12 +673,12 @@ Partial Public Class frmInventryVch_ReStr
         ' With tax-inclusive pricing the taxable value already contains the tax, so the net amount
         ' is AmtBeforTax itself. Example: 1180 stays 1180.
         If STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         Else
             ' Otherwise the tax is added on top: 1000 + 180 = 1180, rounded to the configured
             ' currency decimals. It reads the TaxAmt set in the step above, so it must come after
             ' that step.
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
 
         If STypes.TaxType = 0 Then

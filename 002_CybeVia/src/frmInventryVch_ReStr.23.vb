@@ -24,12 +24,12 @@ Partial Public Class frmInventryVch_ReStr
             ' line takes a share weighted by its netamt over n2. With AfterDisc 100, expenses 20,
             ' netamt 300 and n2 1000, the share is 80 * 300 / 1000 = 24. In the tax-included case
             ' that share comes off AmtBeforeTax rather than netamt.
-            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(AmtBeforeTax -  ( (AfterDisc - " & dblNetAmt & ")  * netamt )/n2," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,AmtBeforeTax,netamt ,ItemDisStrature,ItemMarkStrature, DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt, (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
+            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(AmtBeforeTax -  ( (AfterDisc - " & dblNetAmt & ")  * netamt )/n2," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,AmtBeforeTax,netamt ,ItemDisStrature,ItemMarkStrature, DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt, (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
         Else
             ' Same split as the tax-included query, but the share comes off netamt itself. From
             ' the worked numbers, 300 - 24 = 276. The result is rounded to the configured currency
             ' decimal places.
-            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(netamt - (netamt * (AfterDisc - " & dblNetAmt & "))/n2," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,NetAmt, ItemDisStrature,ItemMarkStrature , DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt , (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
+            rs = C_EQ.RunTmpSqlQueryExecute("select  Round(netamt - (netamt * (AfterDisc - " & dblNetAmt & "))/n2," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") as itemCosting,* from ( SELECT iif((select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1) <> null,(select sum(amount) *-1 from bsuninfo where  FormID = '" & FormID & "' and  AffectGoodsInSale = -1),0) as AfterDisc ,NetPriceAllUnit,(TaxAmt) as NetPriceAllUnit_TaxInclude,SrNo,NetAmt, ItemDisStrature,ItemMarkStrature , DisAmt1,DisAmt2,DisAmt3,DisAmt4,DisAmt5 ,Markamt1,Markamt2,Markamt3,Markamt4,Markamt5,NotionalAmt , (SELECT iif(sum(netamt)<>0,sum(netamt),1) from tran2 as t2  where  FormID = '" & FormID & "') as n2  FROM  tran2 where  FormID = '" & FormID & "'   order by SrNo)", 1)
         End If
 
         rsSumCalVal = C_EQ.RunTmpSqlQueryExecute("SELECT sum(NetAmt) as TotalNetValue FROM  tran2   ", 1)
@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
             Dim dblMainQty As Double = 0
             ' In the parameter breakdown, v1 is the value at the line's unit price and v2 the bill
             ' adjustment. This mirrors the bin step.
-            If ConfInventoryIxdatix.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
                 If IsDBNull(rs.Fields("NetPriceAllUnit").Value) = False Then
                     strsql = "update VchItemParameterDetails set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where ItemSrno = " & (rs.Fields("SrNo").Value + 1) & " and  FormID = '" & FormID & "'"
                 Else
@@ -170,7 +170,7 @@ Partial Public Class frmInventryVch_ReStr
                 Application.DoEvents()
             End If
             ''''''''''''''''''''''Batchwise Column Value & Update In Parameter
-            If ConfInventoryIxdatix.EnableBatch = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch = True Then
                 If IsDBNull(rs.Fields("NetPriceAllUnit").Value) = False Then
                     strsql = "update VchBatchDetails set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where ItemSrno = " & (rs.Fields("SrNo").Value + 1) & " and  FormID = '" & FormID & "'"
                 Else
@@ -211,7 +211,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
             End If
             ''''''''''''''''''''''Serial Number wise Column Value & Update In Parameter
-            If ConfInventoryIxdatix.SerialNoWiseDetails = True Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True Then
                 If IsDBNull(rs.Fields("NetPriceAllUnit").Value) = False Then
                     strsql = "update VchItemSerialNumer set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where VchItemSN = " & (rs.Fields("SrNo").Value + 1) & " and  FormID = '" & FormID & "'"
                 Else
@@ -250,7 +250,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
             End If
             ''''''''''''''''''''''MRP wise Column Value & Update In Parameter
-            If ConfInventoryIxdatix.MRPWiseDetails = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then
                 If IsDBNull(rs.Fields("NetPriceAllUnit").Value) = False Then
                     strsql = "update VchItemMRPWiseDetails set v1 = MainQty * " & rs.Fields("NetPriceAllUnit").Value & " , v2 = " & rs.Fields("AfterDisc").Value & "    where ItemSrno = " & (rs.Fields("SrNo").Value + 1) & " and  FormID = '" & FormID & "'"
                 Else

@@ -361,7 +361,7 @@ Partial Public Class frmInventryVch_ReStr
                 If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
                 ' A remark is asked for only when the configuration requires it and the voucher is
                 ' already saved.
-                If ConfGeneralIxdatix.AskRemarkModCancel And ModVchCode > 0 Then
+                If GlobalConstant.ConfGeneralVij.AskRemarkModCancel And ModVchCode > 0 Then
                     ' The remark goes in and out through the shared VchRemark, which is then
                     ' cleared so the next use does not see it.
                     VchRemark = vchData.CancelModifyRemark : frmRemarkModifyCancel.ShowDialog() : frmRemarkModifyCancel.Dispose() : vchData.CancelModifyRemark = VchRemark : VchRemark = ""

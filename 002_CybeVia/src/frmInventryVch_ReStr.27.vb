@@ -379,22 +379,6 @@ Partial Public Class frmInventryVch_ReStr
 
     End Sub
 
-    ''' <summary>
-    ''' Each comma-separated part must parse as a whole number with an optional leading sign, and it
-    ''' is rewritten in invariant form, so " 12, -3" becomes "12,-3". A blank part, as in "1,,2" or
-    ''' after a trailing comma, throws ArgumentException.
-    ''' </summary>
-    Private Shared Function RefCodeList(ByVal codes As String) As String
-        Dim values As New System.Collections.Generic.List(Of String)
-        For Each part As String In Split(codes, ",")
-            Dim code As Long
-            If Not Long.TryParse(part.Trim(), System.Globalization.NumberStyles.AllowLeadingSign, System.Globalization.CultureInfo.InvariantCulture, code) Then
-                Throw New ArgumentException("Invalid reference code list.", "codes")
-            End If
-            values.Add(code.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        Next
-        Return String.Join(",", values)
-    End Function
 
 
 End Class

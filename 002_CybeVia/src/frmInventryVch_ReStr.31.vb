@@ -45,7 +45,7 @@ Partial Public Class frmInventryVch_ReStr
         rsPend.CursorLocation = CursorLocationEnum.adUseClient
 
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnablePendingSaleOrder = False And vchData.RectypeAdjustID = 3 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = False And vchData.RectypeAdjustID = 3 Then
 
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
                                             "(Select (amount/MainQty) from VchItemRef where    refcode =v.refcode " &
@@ -58,7 +58,7 @@ Partial Public Class frmInventryVch_ReStr
                 rsPend.MoveNext()
             Loop
             udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
 
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
                                             "(Select (amount/MainQty) from VchItemRef where  rectype = " & vchData.RectypeAdjustID & " and   refcode =v.refcode " &
@@ -98,7 +98,7 @@ Partial Public Class frmInventryVch_ReStr
             Loop
             udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
-        ElseIf (vchData.RectypeAdjustID = 1 And NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False) Then
+        ElseIf (vchData.RectypeAdjustID = 1 And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False) Then
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
                                             "(Select (amount/MainQty) from VchItemRef where  rectype = " & vchData.RectypeAdjustID & " and   refcode =v.refcode " &
                                             "and method = 1 ) as tmpPrice, (Select vchcode from VchItemRef where rectype = " & vchData.RectypeAdjustID & " and    refcode =v.refcode and method = 1 ) as tmpVchode , (Select ItemSrno from VchItemRef where  rectype = " & vchData.RectypeAdjustID & " and   refcode =v.refcode " &
@@ -123,7 +123,7 @@ Partial Public Class frmInventryVch_ReStr
             Loop
             udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = 18 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = 18 Then
 
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
                                         "(Select (amount/MainQty) from VchItemRef where  rectype = " & vchData.RectypeAdjustID & " and   refcode =v.refcode " &
@@ -137,7 +137,7 @@ Partial Public Class frmInventryVch_ReStr
             Loop
             udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = 38 Or vchData.RectypeAdjustID = 37) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = 38 Or vchData.RectypeAdjustID = 37) Then
 
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
                                         "(Select (amount/MainQty) from VchItemRef where  rectype = " & vchData.RectypeAdjustID & " and   refcode =v.refcode " &
@@ -151,7 +151,7 @@ Partial Public Class frmInventryVch_ReStr
             Loop
             udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = 44 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = 44 Then
 
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
                                             "(Select (amount/MainQty) from VchItemRef where  rectype = " & vchData.RectypeAdjustID & " and   refcode =v.refcode " &
@@ -234,8 +234,8 @@ Partial Public Class frmInventryVch_ReStr
                 Exit For
             End If
             KpGridW1.Grid.Rows(j).Cells(GrdTag_ItmName).Value = vchData.GridInfo(j).ItemName
-            If j = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j).Cells(GrdTag_ItmName).Value & ".jpg"
-            If j = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j).Cells(GrdTag_ItmName).Value & ".jpg"
+            If j = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j).Cells(GrdTag_ItmName).Value & ".jpg"
+            If j = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j).Cells(GrdTag_ItmName).Value & ".jpg"
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = (j * 100 / i)
             Application.DoEvents()
@@ -258,8 +258,8 @@ Partial Public Class frmInventryVch_ReStr
 
             End If
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).ConFAU, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).ConFSU, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(j).ListPriceAllUnit
             KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(j).ListPriceAllUnit
@@ -273,35 +273,35 @@ Partial Public Class frmInventryVch_ReStr
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or
                             InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 'Subtract
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeAU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeAU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 'Add
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeAU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
 
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).ConFSU, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(j).ConFTypeSU
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or
                             InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 'Subtract
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeSU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeSU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 'Add
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeSU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).ListPriceMU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = vchData.GridInfo(j).GrdTag_UnitName
             KpGridW1.Grid.Rows(j).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(j).MainUnitName
             KpGridW1.Grid.Rows(j).Cells(GrdTag_AltUnit).Value = vchData.GridInfo(j).AltUnitName
@@ -313,27 +313,27 @@ Partial Public Class frmInventryVch_ReStr
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 'Subtract
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(j).FreeUnitName
 
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 'Add
                 If KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(j).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
 
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(j).FreeUnitName
             End If
 
@@ -370,16 +370,16 @@ Partial Public Class frmInventryVch_ReStr
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 'Subtract
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeMU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeAU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeSU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeMU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeAU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfo(j).FreeSU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 'Add
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeMU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeAU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeSU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfo(j).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             End If
 
@@ -413,7 +413,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j).Cells(GrdTag_Para5).Value = vchData.GridInfo(j).Para5
 
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridW1.Grid.Rows(j).Cells(GrdTag_IGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).IGSTPer, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_CGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).CGSTPer, 2)
@@ -432,22 +432,22 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Discount4, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Discount5, 2)
             discountDecimalsetting(j)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).DisAmt1, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_DisAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).DisAmt2, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_DisAmt3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).DisAmt3, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_DisAmt4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).DisAmt4, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_DisAmt5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).DisAmt5, 2)
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markamt1, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_MarkAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markamt2, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_MarkAmt3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).Markamt3, 2)
@@ -460,20 +460,20 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).CGSTAmt, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_SGSTAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).SGSTAmt, 2)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_ItemMRP).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).ItemMRP, 2)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             KpGridW1.Grid.Rows(j).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(j).PerUnitSelectionName
             If KpGridW1.Grid.Rows(j).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows(j).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(j).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(j).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceMU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceAU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceSU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(j).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(j).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(j).TotalDiscount
             KpGridW1.Grid.Rows(j).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfo(j).AfterDiscount
             KpGridW1.Grid.Rows(j).Cells(GrdTag_TotalMrk).Value = vchData.GridInfo(j).TotalMarkup
@@ -566,7 +566,7 @@ Partial Public Class frmInventryVch_ReStr
 
             End If
             If (InventryVchtype = 5 And (txtType2.TextBox1.Text = "Against Indent")) Then
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(j).ItemCode, vchData.GridInfo(j).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value, 0, 0), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(j).ItemCode, vchData.GridInfo(j).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value, 2)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
@@ -614,7 +614,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW2.Grid.Rows(K1).Cells(GrdTag_BSAtRate).Value = GlobalConstant.KPCurrencyFormat(vchData.GridBSInfo(K1).Percentage, 2)
             KpGridW2.Grid.Rows(K1).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(K1).Calculate
             KpGridW2.Grid.Rows(K1).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(K1).BSType
-            KpGridW2.Grid.Rows(K1).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(vchData.GridBSInfo(K1).Amount, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(K1).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(vchData.GridBSInfo(K1).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(K1).Cells(GrdTag_BSAccountPost).Value = GlobalConstant.KPCurrencyFormat(vchData.GridBSInfo(K1).AccountPost, 2)
             KpGridW2.Grid.Rows(K1).Cells(GrdTag_AccountPartyPost).Value = GlobalConstant.KPCurrencyFormat(vchData.GridBSInfo(K1).AccountPartyPost, 2)
 
@@ -675,8 +675,8 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(K5).ItemName
-                If K5 = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItmName).Value & ".jpg"
-                If K5 = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItmName).Value & ".jpg"
+                If K5 = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItmName).Value & ".jpg"
+                If K5 = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItmName).Value & ".jpg"
                 KpBackScreen1.ProgBar.Visible = True
                 KpBackScreen1.ProgBar.Value = (K5 * 100 / F)
                 Application.DoEvents()
@@ -699,8 +699,8 @@ Partial Public Class frmInventryVch_ReStr
 
                 End If
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).ConFAU, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).ConFSU, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(K5).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(K5).RatePerUnit
@@ -715,34 +715,34 @@ Partial Public Class frmInventryVch_ReStr
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or
                              InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     'Subtract
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeAU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeAU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     'Add
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeAU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 End If
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).ConFSU, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(K5).ConFTypeSU
 
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or
                             InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     'Subtract
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeSU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeSU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     'Add
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeSU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).ListPriceMU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(K5).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(K5).MainUnitName
@@ -753,27 +753,27 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                     'Subtract
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(K5).FreeUnitName
 
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     'Add
                     If KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(K5).FreeUnitName
                 End If
 
@@ -811,14 +811,14 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     'Subtract
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeMU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeAU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeSU * (-1)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeMU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeAU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat((vchData.GridInfoConsumed(K5).FreeSU * (-1)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     'Add
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeMU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeAU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeSU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(K5).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 End If
 
@@ -851,7 +851,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(K5).Para4
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(K5).Para5
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_IGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).IGSTPer, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_CGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).CGSTPer, 2)
@@ -870,11 +870,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Discount4, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Discount5, 2)
                 discountDecimalsetting(K5)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).DisAmt1, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_DisAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).DisAmt2, 2)
@@ -882,11 +882,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_DisAmt4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).DisAmt4, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_DisAmt5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).DisAmt5, 2)
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markamt1, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MarkAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markamt2, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MarkAmt3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).Markamt3, 2)
@@ -900,7 +900,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).CGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_SGSTAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).SGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItemMRP).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).ItemMRP, 2)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(K5).PerUnitSelectionName
                 If KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_MainUnit).Value Then
@@ -913,9 +913,9 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceSU).Value, 2)
                 End If
 
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceMU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceAU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceSU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(K5).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(K5).TotalDiscount
                 KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(K5).AfterDiscount
@@ -1005,7 +1005,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 End If
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(K5).ItemCode, vchData.GridInfoConsumed(K5).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value, 0, 0), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(K5).ItemCode, vchData.GridInfoConsumed(K5).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ListPriceMU).Value, 2)
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
                 End If
@@ -1098,41 +1098,41 @@ Partial Public Class frmInventryVch_ReStr
 
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-            lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
-                lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal) & "+" & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True And NewGlobalConstant.ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True And NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = GlobalConstant.KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = GlobalConstant.KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
-                lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal) & "+" & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True And NewGlobalConstant.ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True And NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & GlobalConstant.KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = GlobalConstant.KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = GlobalConstant.KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         End If
-        lblNetTotal.Text = GlobalConstant.KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        lblNetTotal.Text = GlobalConstant.KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
     End Sub
 

@@ -158,8 +158,8 @@ Partial Public Class frmInventryVch_ReStr
             ' Only the first row sets the item image. The path is the image folder, a backslash,
             ' the item name and ".jpg", so an item named "Bolt M8" loads "Bolt M8.jpg" from that
             ' folder.
-            If j1 = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ItmName).Value & ".jpg"
-            If j1 = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ItmName).Value & ".jpg"
+            If j1 = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ItmName).Value & ".jpg"
+            If j1 = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ItmName).Value & ".jpg"
 
             KpBackScreen1.ProgBar.Visible = True
             ' The progress percentage is row index times 100 divided by the row count in i. With 4
@@ -187,8 +187,8 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' The conversion factors use the alt-unit and sub-unit decimal settings, while the
             ' free quantities below use the main quantity decimals.
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(j1).ConFAU, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(j1).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(j1).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(j1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(j1).ListPriceAllUnit
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = vchData.GridInfo(j1).RatePerUnit
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_BCN).Value = vchData.GridInfo(j1).BCN
@@ -198,22 +198,22 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Para4).Value = vchData.GridInfo(j1).Para4
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Para5).Value = vchData.GridInfo(j1).Para5
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(j1).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(j1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ConFTypeSU).Value = vchData.GridInfo(j1).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(j1).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(j1).MainQty, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(j1).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(j1).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(j1).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(j1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(j1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(j1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Unit).Value = vchData.GridInfo(j1).GrdTag_UnitName
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_MainUnit).Value = vchData.GridInfo(j1).MainUnitName
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_AltUnit).Value = vchData.GridInfo(j1).AltUnitName
@@ -223,23 +223,23 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Unit).Value = KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_MainUnit).Value
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeQty * -1, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeUnit).Value = vchData.GridInfo(j1).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(j1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_FreeUnit).Value = vchData.GridInfo(j1).FreeUnitName
             End If
             ' The conversion-type code only decides which unit name goes on which side of the
@@ -264,13 +264,13 @@ Partial Public Class frmInventryVch_ReStr
             End If
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeMU * -1, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(j1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             tmpUdtVchInfo(j1).AddFld = vchData.GridInfo(j1).AddFld
 
@@ -304,7 +304,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_Para5).Value = vchData.GridInfo(j1).Para5
             ' Net amount uses the configured currency decimals, while the GST percentages and
             ' amounts below are always shown with 2 decimals.
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(j1).IGSTPer, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(j1).CGSTPer, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(j1).SGSTPer, 2)
@@ -383,23 +383,23 @@ Partial Public Class frmInventryVch_ReStr
             ' Called once the five discount cells are filled, so it works on this row's loaded
             ' discount values.
             Call discountDecimalsetting(j1)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(j1).DisAmt1, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(j1).DisAmt2, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(j1).DisAmt3, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(j1).DisAmt4, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(j1).DisAmt5, 2)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             ' Markups use the item discount-price decimals, while the discount and markup amounts
             ' use a fixed 2 decimals.
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markamt1, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markamt2, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfo(j1).Markamt3, 2)
@@ -411,21 +411,21 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(j1).CGSTAmt, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(j1).SGSTAmt, 2)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(j1).ItemMRP, 2)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(j1).PerUnitSelectionName
             ' The rate per unit is the list price of whichever unit is named in PerUnitSelection,
             ' checked in the order main, alt, sub, and the first match wins. If none matches, the
             ' cell keeps the raw RatePerUnit written earlier in the row.
             If KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceAU).Value, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceSU).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(j1).TotalDiscount
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfo(j1).AfterDiscount
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_TotalMrk).Value = vchData.GridInfo(j1).TotalMarkup
@@ -531,7 +531,7 @@ Partial Public Class frmInventryVch_ReStr
             ' price. Qty is filled earlier in the row, so this block must stay after the quantity
             ' code.
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                KpGridW1.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(j1).ItemCode, vchData.GridInfo(j1).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(j1).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(j1).ItemCode, vchData.GridInfo(j1).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(j1).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value, 2)
                 ' The edit calculation is run as if the list price had been typed in, so the
                 ' amounts derived from the new costing price are recomputed.
@@ -614,7 +614,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW2.Grid.Rows(tmpBS).Cells.Item(GrdTag_BSType).Value = vchData.GridBSInfo(tmpBS).BSType
             ' The bill-sundry amount uses the configured currency decimals, while the rate uses a
             ' fixed 2 decimals.
-            KpGridW2.Grid.Rows(tmpBS).Cells.Item(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(tmpBS).Amount, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(tmpBS).Cells.Item(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(tmpBS).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(tmpBS).Cells.Item(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(tmpBS).AccountPost, 2)
             KpGridW2.Grid.Rows(tmpBS).Cells.Item(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(tmpBS).AccountPartyPost, 2)
             ' The rate mode only picks the suffix shown next to the rate: "%" for percentage, and
@@ -667,8 +667,8 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(j1).ItemName
                 ' When consumed rows exist, their first item name replaces the image that was set
                 ' from the main grid's first row.
-                If j1 = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItmName).Value & ".jpg"
-                If j1 = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItmName).Value & ".jpg"
+                If j1 = 0 And ItemImage.Enabled = True Then ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItmName).Value & ".jpg"
+                If j1 = 0 And PictureBox1.Enabled = True Then PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItmName).Value & ".jpg"
                 KpBackScreen1.ProgBar.Visible = True
                 KpBackScreen1.ProgBar.Value = j1 * 100 / i
                 Application.DoEvents()
@@ -685,8 +685,8 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeMU).Value = vchData.GridInfoConsumed(j1).FreeMU
                 End If
 
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).ConFAU, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(j1).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(j1).RatePerUnit
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_BCN).Value = vchData.GridInfoConsumed(j1).BCN
@@ -697,22 +697,22 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Para5).Value = vchData.GridInfoConsumed(j1).Para5
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(j1).ConFTypeSU
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).MainQty, ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Unit).Value = vchData.GridInfoConsumed(j1).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(j1).MainUnitName
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_AltUnit).Value = vchData.GridInfoConsumed(j1).AltUnitName
@@ -723,23 +723,23 @@ Partial Public Class frmInventryVch_ReStr
                 If txtType2.TextBox1.Text = "Against Work Order" Then KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_MainUnit).Value
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeQty * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(j1).FreeUnitName
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     If KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(j1).FreeUnitName
                 End If
                 If vchData.GridInfoConsumed(j1).ConFTypeAU = 0 Then KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ConFTypeAU).Value = KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_MainUnit).Value
@@ -760,13 +760,13 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeMU * -1, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(j1).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 tmpUdtVchInfo(j1).AddFld = vchData.GridInfoConsumed(j1).AddFld
@@ -795,7 +795,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Para3).Value = vchData.GridInfoConsumed(j1).Para3
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Para4).Value = vchData.GridInfoConsumed(j1).Para4
                 KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_Para5).Value = vchData.GridInfoConsumed(j1).Para5
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).IGSTPer, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).CGSTPer, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).SGSTPer, 2)
@@ -813,21 +813,21 @@ Partial Public Class frmInventryVch_ReStr
                 ' The discount-decimal call for consumed rows passes the row index j1, the same
                 ' index used for the main grid.
                 Call discountDecimalsetting(j1)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).DisAmt1, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).DisAmt2, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).DisAmt3, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).DisAmt4, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).DisAmt5, 2)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markamt1, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markamt2, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).Markamt3, 2)
@@ -839,7 +839,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).CGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).SGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).ItemMRP, 2)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(j1).PerUnitSelectionName
                 ' These are separate If statements rather than ElseIf, so when two unit names are
                 ' equal the last match wins. For example, if AltUnit and SubUnit share a name, the
@@ -853,9 +853,9 @@ Partial Public Class frmInventryVch_ReStr
                 If KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
                     KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceSU).Value, 2)
                 End If
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(j1).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(j1).TotalDiscount
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(j1).AfterDiscount
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_TotalMrk).Value = vchData.GridInfoConsumed(j1).TotalMarkup
@@ -947,7 +947,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Same indent costing rule as the main grid: the consumed list price becomes the
                 ' item's costing for the Qty already shown, and net price is set to it.
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                    KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(j1).ItemCode, vchData.GridInfoConsumed(j1).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(j1).ItemCode, vchData.GridInfoConsumed(j1).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value, 2)
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
                 End If
@@ -1011,39 +1011,39 @@ Partial Public Class frmInventryVch_ReStr
         ' quantities and the second shows them as stored. Amounts are never flipped. Example: a
         ' stored lblQty of -25 with free quantity -3 shows "25+3" when free quantity is enabled.
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAllQty.Visible = False
             ' The alternate-quantity line is shown only when alt units are enabled. With sub units
             ' also enabled it reads like "(AU: 5 SU: 50)". Otherwise it reads like "(AU: 5)".
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAllQty.Visible = False
             ' Same label rules as above, without the sign flip: alt units alone give "(AU: n)",
             ' and alt plus sub units give "(AU: n SU: m)".
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
         ' The net total is shown as loaded, in currency decimals, before the recalculations below
         ' run.
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         ' The sequence is kept as is: totals, then GST, then totals again. Bill sundries are
         ' recomputed only after that, and GST and totals run once more over the result.

@@ -146,11 +146,11 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value = vchData.GridInfo(i).ItemName
             If i = 0 And ItemImage.Enabled = True Then
 
-                ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
 
             If i = 0 And PictureBox1.Enabled = True Then
-                PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = (i * 100) / iCntItem
@@ -170,9 +170,9 @@ Partial Public Class frmInventryVch_ReStr
             End If
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = _
-            KPQuantityFormat(vchData.GridInfo(i).ConFAU, ConfInventoryIxdatix.AltQtyDecimal)
+            KPQuantityFormat(vchData.GridInfo(i).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = _
-                        KPQuantityFormat(vchData.GridInfo(i).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                        KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(i).ListPriceAllUnit
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(i).RatePerUnit
@@ -185,30 +185,30 @@ Partial Public Class frmInventryVch_ReStr
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = _
-                KPQuantityFormat(vchData.GridInfo(i).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
+                KPQuantityFormat(vchData.GridInfo(i).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = _
-                KPQuantityFormat(vchData.GridInfo(i).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = _
-               KPQuantityFormat(vchData.GridInfo(i).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+               KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(i).ConFTypeSU
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = _
-                    KPQuantityFormat(vchData.GridInfo(i).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KPQuantityFormat(vchData.GridInfo(i).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = _
-                    KPQuantityFormat(vchData.GridInfo(i).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = vchData.GridInfo(i).GrdTag_UnitName
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(i).MainUnitName
@@ -218,23 +218,23 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty * -1, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
             End If
 
@@ -271,13 +271,13 @@ Partial Public Class frmInventryVch_ReStr
             End If
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU * -1, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
 
@@ -316,7 +316,7 @@ Partial Public Class frmInventryVch_ReStr
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfo(i).Para5
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).IGSTPer, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).CGSTPer, 2)
@@ -337,11 +337,11 @@ Partial Public Class frmInventryVch_ReStr
 
             discountDecimalsetting(i)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt1, 2)
@@ -350,11 +350,11 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt4, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt5, 2)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt1, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt2, 2)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt3, 2)
@@ -368,20 +368,20 @@ Partial Public Class frmInventryVch_ReStr
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(i).ItemMRP, 2)
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i).PerUnitSelectionName
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(i).TotalDiscount
@@ -493,7 +493,7 @@ Partial Public Class frmInventryVch_ReStr
 
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
 
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
@@ -565,7 +565,7 @@ Partial Public Class frmInventryVch_ReStr
 
             KpGridW2.Grid.Rows(iCntBS).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(iCntBS).BSType
 
-            KpGridW2.Grid.Rows(iCntBS).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(iCntBS).Amount, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(iCntBS).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(iCntBS).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(iCntBS).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(iCntBS).AccountPost, 2)
             KpGridW2.Grid.Rows(iCntBS).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(iCntBS).AccountPartyPost, 2)
 
@@ -624,11 +624,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(d).ItemName
                 If d = 0 And ItemImage.Enabled = True Then
 
-                    ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
 
                 If d = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 KpBackScreen1.ProgBar.Visible = True
                 KpBackScreen1.ProgBar.Value = (d * 100) / iCntConsumed
@@ -649,9 +649,9 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ConFAU).Value = _
-                KPQuantityFormat(vchData.GridInfoConsumed(d).ConFAU, ConfInventoryIxdatix.AltQtyDecimal)
+                KPQuantityFormat(vchData.GridInfoConsumed(d).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ConFSU).Value = _
-                            KPQuantityFormat(vchData.GridInfoConsumed(d).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                            KPQuantityFormat(vchData.GridInfoConsumed(d).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(d).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(d).RatePerUnit
@@ -664,32 +664,32 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeAU).Value = _
-                    KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeAU).Value = _
-                    KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                    KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ConFSU).Value = _
-                            KPQuantityFormat(vchData.GridInfoConsumed(d).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                            KPQuantityFormat(vchData.GridInfoConsumed(d).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(d).ConFTypeSU
 
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeSU).Value = _
-                        KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                        KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeSU).Value = _
-                        KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                        KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
 
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).MainQty, ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(d).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(d).MainUnitName
@@ -701,23 +701,23 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeQty * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(d).FreeUnitName
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     If KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(d).FreeUnitName
                 End If
 
@@ -754,13 +754,13 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeMU * -1, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU * -1, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU * -1, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(d).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 tmpUdtVchInfo(d).AddFld = vchData.GridInfoConsumed(d).AddFld
@@ -798,7 +798,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(d).Para5
 
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).IGSTPer, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).CGSTPer, 2)
@@ -821,22 +821,22 @@ Partial Public Class frmInventryVch_ReStr
 
 
                 discountDecimalsetting(d)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).DisAmt1, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).DisAmt2, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).DisAmt3, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).DisAmt4, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).DisAmt5, 2)
 
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markamt1, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markamt2, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).Markamt3, 2)
@@ -849,7 +849,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).SGSTAmt, 2)
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).ItemMRP, 2)
 
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(d).PerUnitSelectionName
                 If KpGridConsumed.Grid.Rows(d).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(d).Cells(GrdTag_MainUnit).Value Then
@@ -862,9 +862,9 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceSU).Value, 2)
                 End If
 
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(d).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(d).TotalDiscount
@@ -966,7 +966,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
 
-                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(d).ItemCode, vchData.GridInfoConsumed(d).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(d).ItemCode, vchData.GridInfoConsumed(d).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(d).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(d).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ListPriceMU).Value, 2)
 
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
@@ -1066,46 +1066,46 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-            If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, ConfInventoryIxdatix.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
 
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
 
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-            If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, ConfInventoryIxdatix.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
 
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
 
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         End If
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
     End Sub
 
 End Class

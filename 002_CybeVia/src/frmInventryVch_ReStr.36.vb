@@ -157,11 +157,11 @@ Partial Public Class frmInventryVch_ReStr
                 If vchData.GridInfo(i).ItemCode = 0 Then Exit For
                 Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value = vchData.GridInfo(i).ItemName
                 If i = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
 
                 If i = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 KpBackScreen1.ProgBar.Visible = True
                 KpBackScreen1.ProgBar.Value = (i * 100) / j
@@ -182,8 +182,8 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = vchData.GridInfo(i).FreeMU
                 End If
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = KPQuantityFormat((vchData.GridInfo(i).ConFAU), ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat((vchData.GridInfo(i).ConFSU), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = KPQuantityFormat((vchData.GridInfo(i).ConFAU), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat((vchData.GridInfo(i).ConFSU), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(i).ListPriceAllUnit
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(i).RatePerUnit
@@ -196,26 +196,26 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_Para4).Value = vchData.GridInfo(i).Para4
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfo(i).Para5
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(i).ConFTypeSU
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = vchData.GridInfo(i).GrdTag_UnitName
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(i).MainUnitName
@@ -226,27 +226,27 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
 
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(i).FreeUnitName
 
                 End If
@@ -287,14 +287,14 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 tmpUdtVchInfo(i).AddFld = vchData.GridInfo(i).AddFld
@@ -325,7 +325,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_Para4).Value = vchData.GridInfo(i).Para4
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfo(i).Para5
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).IGSTPer, 2)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(i).CGSTPer, 2)
@@ -340,18 +340,18 @@ Partial Public Class frmInventryVch_ReStr
 
 
                 '----> 13Nov2020
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(i).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 '21Feb2018
                 discountDecimalsetting(i)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 '----> 13Nov2020
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt1, 2)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt2, 2)
@@ -359,11 +359,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt4, 2)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(i).DisAmt5, 2)
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt1, 2)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(i).Markamt2, 2)
@@ -380,21 +380,21 @@ Partial Public Class frmInventryVch_ReStr
 
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(i).ItemMRP, 2)
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i).PerUnitSelectionName
 
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
 
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
 
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 '------>
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_TotalDis).Value = (vchData.GridInfo(i).TotalDiscount)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_AfterDiscount).Value = (vchData.GridInfo(i).AfterDiscount)
@@ -508,7 +508,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
                     GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
                 End If
@@ -587,7 +587,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(i).Calculate
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(i).BSType
 
-                KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(i).Amount, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(i).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(i).AccountPost, 2)
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(i).AccountPartyPost, 2)
 
@@ -623,11 +623,11 @@ Partial Public Class frmInventryVch_ReStr
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(i).ItemName
                 If i = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
 
                 If i = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 KpBackScreen1.ProgBar.Visible = True
                 KpBackScreen1.ProgBar.Value = (i * 100) / j
@@ -648,8 +648,8 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = vchData.GridInfoConsumed(i).FreeMU
                 End If
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = KPQuantityFormat((vchData.GridInfoConsumed(i).ConFAU), ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat((vchData.GridInfoConsumed(i).ConFSU), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = KPQuantityFormat((vchData.GridInfoConsumed(i).ConFAU), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat((vchData.GridInfoConsumed(i).ConFSU), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(i).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(i).RatePerUnit
@@ -663,26 +663,26 @@ Partial Public Class frmInventryVch_ReStr
 
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(i).ConFTypeSU
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(i).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(i).MainUnitName
@@ -695,27 +695,27 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                     KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i).FreeUnitName
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
                     If KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i).FreeUnitName
                 End If
                 ''JUL2018 AU/MU
@@ -756,13 +756,13 @@ Partial Public Class frmInventryVch_ReStr
 
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 tmpUdtVchInfo(i).AddFld = vchData.GridInfoConsumed(i).AddFld
@@ -793,7 +793,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(i).Para4
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(i).Para5
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).IGSTPer, 2)
@@ -815,11 +815,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount5, 2)
                 '21Feb2018
                 discountDecimalsetting(i)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt1, 2)
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt2, 2)
@@ -827,11 +827,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt4, 2)
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt5, 2)
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt1, 2)
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt2, 2)
@@ -848,7 +848,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).ItemMRP, 2)
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(i).PerUnitSelectionName
 
@@ -863,9 +863,9 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
 
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 '------>
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_TotalDis).Value = (vchData.GridInfoConsumed(i).TotalDiscount)
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AfterDiscount).Value = (vchData.GridInfoConsumed(i).AfterDiscount)
@@ -973,7 +973,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
-                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(i).ItemCode, vchData.GridInfoConsumed(i).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(i).ItemCode, vchData.GridInfoConsumed(i).MatCentCode, vchData.VchDate, KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
                     GridCellEditCalculate_Consumed(GrdTag_ListPriceMU, 0, False)
                 End If
@@ -1040,35 +1040,35 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.EnableFreeQtyinVch Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
 
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.EnableFreeQtyinVch Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
         OnEnterSTPT_Type()

@@ -159,10 +159,10 @@ SalTenSelect:
             If vchData.GridInfo(k).ItemCode = 0 Then Exit For
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value = vchData.GridInfo(k).ItemName
             If k = 0 And ItemImage.Enabled = True Then
-                ItemImage.ImageLocation = "" & ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
+                ItemImage.ImageLocation = "" & GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             If k = 0 And PictureBox1.Enabled = True Then
-                PictureBox1.ImageLocation = "" & ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
+                PictureBox1.ImageLocation = "" & GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = (k * 100) / i
@@ -180,8 +180,8 @@ SalTenSelect:
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = vchData.GridInfo(k).FreeMU
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = vchData.GridInfo(k).FreeMU
             End If
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFAU, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(k).ListPriceAllUnit
             KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(k).RatePerUnit
             KpGridW1.Grid.Rows(k).Cells(GrdTag_BCN).Value = vchData.GridInfo(k).BCN
@@ -191,22 +191,22 @@ SalTenSelect:
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Para4).Value = vchData.GridInfo(k).Para4
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Para5).Value = vchData.GridInfo(k).Para5
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(k).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = vchData.GridInfo(k).GrdTag_UnitName
             KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(k).MainUnitName
             KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value = vchData.GridInfo(k).AltUnitName
@@ -221,23 +221,23 @@ SalTenSelect:
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(k).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(k).FreeUnitName
             End If
             If vchData.GridInfo(k).ConFTypeAU = 0 Then
@@ -267,13 +267,13 @@ SalTenSelect:
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemAddFld3).Value = udtAddFieldMultiple_Details(k).Info(0).AddfldNumber3
             End If
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             tmpUdtVchInfo(k).AddFld = vchData.GridInfo(k).AddFld
             tmpUdtVchInfo(k).ItemDesc(0).DesciptionValue = vchData.GridInfo(k).Desc1
@@ -302,7 +302,7 @@ SalTenSelect:
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Para4).Value = vchData.GridInfo(k).Para4
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Para5).Value = vchData.GridInfo(k).Para5
 
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(k).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(k).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(k).IGSTPer, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(k).CGSTPer, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(k).SGSTPer, 2)
@@ -319,11 +319,11 @@ SalTenSelect:
 
             discountDecimalsetting(k)
 
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
 
 
@@ -332,11 +332,11 @@ SalTenSelect:
             KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt3, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt4, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt5, 2)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markamt1, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markamt2, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markamt3, 2)
@@ -350,18 +350,18 @@ SalTenSelect:
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(k).ItemMRP, 2)
 
 
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(k).PerUnitSelectionName
             If KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(k).TotalDiscount
             KpGridW1.Grid.Rows(k).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfo(k).AfterDiscount
             KpGridW1.Grid.Rows(k).Cells(GrdTag_TotalMrk).Value = vchData.GridInfo(k).TotalMarkup
@@ -463,7 +463,7 @@ SalTenSelect:
             End If
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(k).ItemCode, vchData.GridInfo(k).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value), 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(k).ItemCode, vchData.GridInfo(k).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value), 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value), 2)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
@@ -526,7 +526,7 @@ SalTenSelect:
             KpGridW2.Grid.Rows(vvj).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(vchData.GridBSInfo(vvj).Percentage, 2)
             KpGridW2.Grid.Rows(vvj).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(vvj).Calculate
             KpGridW2.Grid.Rows(vvj).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(vvj).BSType
-            KpGridW2.Grid.Rows(vvj).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(vvj).Amount, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW2.Grid.Rows(vvj).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(vvj).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW2.Grid.Rows(vvj).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(vvj).AccountPost, 2)
             KpGridW2.Grid.Rows(vvj).Cells(GrdTag_AccountPartyPost).Value = KPCurrencyFormat(vchData.GridBSInfo(vvj).AccountPartyPost, 2)
             If vchData.GridBSInfo(vvj).BSPerRs = GlobalConstant.BSFedAs_Percentage Then
@@ -562,10 +562,10 @@ SalTenSelect:
             If vchData.GridInfoConsumed(cc).ItemCode = 0 Then Exit For
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(cc).ItemName
             If cc = 0 And ItemImage.Enabled = True Then
-                ItemImage.ImageLocation = "" & ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItmName).Value & ".jpg"
+                ItemImage.ImageLocation = "" & GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             If cc = 0 And PictureBox1.Enabled = True Then
-                PictureBox1.ImageLocation = "" & ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItmName).Value & ".jpg"
+                PictureBox1.ImageLocation = "" & GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = (cc * 100) / jj
@@ -583,8 +583,8 @@ SalTenSelect:
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeQty).Value = vchData.GridInfoConsumed(cc).FreeMU
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeMU).Value = vchData.GridInfoConsumed(cc).FreeMU
             End If
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).ConFAU, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(cc).ListPriceAllUnit
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(cc).RatePerUnit
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_BCN).Value = vchData.GridInfoConsumed(cc).BCN
@@ -594,22 +594,22 @@ SalTenSelect:
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(cc).Para4
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(cc).Para5
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).ConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(cc).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).ListPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).MainQty, ConfInventoryIxdatix.QtyDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(cc).GrdTag_UnitName
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(cc).MainUnitName
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_AltUnit).Value = vchData.GridInfoConsumed(cc).AltUnitName
@@ -620,23 +620,23 @@ SalTenSelect:
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 If KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MainUnit).Value Then
-                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_AltUnit).Value Then
-                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_SubUnit).Value Then
-                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeQty * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(cc).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MainUnit).Value Then
-                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).MainQty, ConfInventoryIxdatix.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_AltUnit).Value Then
-                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).AltQty, ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_SubUnit).Value Then
-                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeQty, ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(cc).FreeUnitName
             End If
             If vchData.GridInfoConsumed(cc).ConFTypeAU = 0 Then
@@ -666,13 +666,13 @@ SalTenSelect:
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItemAddFld3).Value = udtAddFieldMultiple_Details(cc).Info(0).AddfldNumber3
             End If
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeMU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU * (-1), ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU * (-1), ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeMU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeMU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU, ConfInventoryIxdatix.QtyDecimal)
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU, ConfInventoryIxdatix.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(cc).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             tmpUdtVchInfo(cc).AddFld = vchData.GridInfoConsumed(cc).AddFld
             tmpUdtVchInfo(cc).ItemDesc(0).DesciptionValue = vchData.GridInfoConsumed(cc).Desc1
@@ -700,7 +700,7 @@ SalTenSelect:
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Para3).Value = vchData.GridInfoConsumed(cc).Para3
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(cc).Para4
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(cc).Para5
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).IGSTPer, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).CGSTPer, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).SGSTPer, 2)
@@ -717,22 +717,22 @@ SalTenSelect:
 
             discountDecimalsetting(cc)
 
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).DisAmt1, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).DisAmt2, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).DisAmt3, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).DisAmt4, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).DisAmt5, 2)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup1, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup2, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup3, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup4, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup5, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markamt1, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markamt2, 2)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MarkAmt3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).Markamt3, 2)
@@ -746,7 +746,7 @@ SalTenSelect:
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).ItemMRP, 2)
 
 
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceAllUnit, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(cc).PerUnitSelectionName
             If KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_MainUnit).Value Then
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceMU).Value, 2)
@@ -757,9 +757,9 @@ SalTenSelect:
             If KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_SubUnit).Value Then
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceSU).Value, 2)
             End If
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceMU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceAU, ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceSU, ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(cc).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(cc).TotalDiscount
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_AfterDiscount).Value = vchData.GridInfoConsumed(cc).AfterDiscount
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_TotalMrk).Value = vchData.GridInfoConsumed(cc).TotalMarkup
@@ -845,7 +845,7 @@ SalTenSelect:
             End If
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
 
-                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(cc).ItemCode, vchData.GridInfoConsumed(cc).MatCentCode, vchData.VchDate, CDbl(KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value), 0, 0), ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfoConsumed(cc).ItemCode, vchData.GridInfoConsumed(cc).MatCentCode, vchData.VchDate, CDbl(KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_Qty).Value), 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ListPriceMU).Value), 2)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             End If
@@ -891,39 +891,39 @@ SalTenSelect:
         Next
         End If
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), ConfInventoryIxdatix.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * (-1), GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * (-1), GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * (-1), GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.EnableFreeQtyinVch = True Then
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, ConfInventoryIxdatix.QtyDecimal)
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
 
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If ConfInventoryIxdatix.AltUnit = True And ConfInventoryIxdatix.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, ConfInventoryIxdatix.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, ConfInventoryIxdatix.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
         OnEnterSTPT_Type()
         InsertModifyGST_Info()

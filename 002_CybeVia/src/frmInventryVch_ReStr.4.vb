@@ -72,13 +72,13 @@ Partial Public Class frmInventryVch_ReStr
                 InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or _
                 InventryVchtype = 26 Or InventryVchtype = 3 Then
 
-            ItemMasterData = LoadItemInfo_Vch(vchData.GridInfo(ItemGridSrno).ItemCode, ListMasters.TextBox1.Text, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMultiPriceLst).Value, NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList, MasterStuctures.udtPurchaseVch_Det.PurVchCode, MasterStuctures.udtPurchaseVch_Det.PickLastPurPrice, False, 201, "", "", "", 1)
+            ItemMasterData = LoadItemInfo_Vch(vchData.GridInfo(ItemGridSrno).ItemCode, ListMasters.TextBox1.Text, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMultiPriceLst).Value, GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList, MasterStuctures.udtPurchaseVch_Det.PurVchCode, MasterStuctures.udtPurchaseVch_Det.PickLastPurPrice, False, 201, "", "", "", 1)
 
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 8 Or _
                     InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 39 Or _
                         InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10 Then
 
-            ItemMasterData = LoadItemInfo_Vch(vchData.GridInfo(ItemGridSrno).ItemCode, ListMasters.TextBox1.Text, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMultiPriceLst).Value, NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList, MasterStuctures.udtPurchaseVch_Det.PurVchCode, MasterStuctures.udtPurchaseVch_Det.PickLastPurPrice, False, 201, "", "", "", 1)
+            ItemMasterData = LoadItemInfo_Vch(vchData.GridInfo(ItemGridSrno).ItemCode, ListMasters.TextBox1.Text, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMultiPriceLst).Value, GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList, MasterStuctures.udtPurchaseVch_Det.PurVchCode, MasterStuctures.udtPurchaseVch_Det.PickLastPurPrice, False, 201, "", "", "", 1)
         End If
 
         If ItemMasterData.ParameterDet = False Then

@@ -270,10 +270,10 @@ Partial Public Class frmInventryVch_ReStr
                     ' The image path is built from the first row's item name, so an item called
                     ' "Bolt" is looked up as Bolt.jpg in ImgItmFolder. Later rows never change the
                     ' image.
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 If k = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(k).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 KpBackScreen1.ProgBar.Visible = True
                 ' This division only runs for a row the counting loop passed over, so i is at
@@ -300,8 +300,8 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = (vchData.GridInfo(k).FreeMU)
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = (vchData.GridInfo(k).FreeMU)
                 End If
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(k).ListPriceAllUnit
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfo(k).RatePerUnit
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_BCN).Value = vchData.GridInfo(k).BCN
@@ -312,27 +312,27 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_Para4).Value = vchData.GridInfo(k).Para4
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_Para5).Value = vchData.GridInfo(k).Para5
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(k).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 ' The raw ConFTypeSU number is written first. If the value is outside 0 to 3, none
                 ' of the checks below match and the cell keeps that number instead of a unit pair.
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(k).ConFTypeSU
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = vchData.GridInfo(k).GrdTag_UnitName
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(k).MainUnitName
@@ -351,27 +351,27 @@ Partial Public Class frmInventryVch_ReStr
                     ' unit is checked first, so when two unit names are the same, MainQty wins. If
                     ' the name matches none of the three units, the Qty cell is left as it was.
                     If KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     ' This overwrites the FreeQty value written at the top of the loop with a
                     ' formatted value that uses the same sign rule.
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(k).FreeUnitName
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     If KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(k).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(k).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(k).FreeUnitName
                 End If
                 ' ConFTypeAU selects the order of the unit pair label. For example, with alt unit
@@ -411,13 +411,13 @@ Partial Public Class frmInventryVch_ReStr
                     ' These are the final free-quantity values for the row, using the same sign
                     ' rule as above. The VchBinItem insert later adds these exact cells to the
                     ' main, alt and sub quantities.
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(k).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 ' tmpUdtVchInfo is indexed by grid row, so its entry k follows grid row k.
@@ -458,7 +458,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' Net amount uses the configured currency decimals. The GST rates and GST amounts
                 ' always use 2 decimals.
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(k).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(k).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(k).IGSTPer, 2)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(k).CGSTPer, 2)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(k).SGSTPer, 2)
@@ -476,11 +476,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' This runs after Discount1 to Discount5 are filled for row k.
                 discountDecimalsetting(k)
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt1, 2)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt2, 2)
@@ -488,11 +488,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt4, 2)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(k).DisAmt5, 2)
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(k).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(k).Markamt1, 2)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(k).Markamt2, 2)
@@ -509,23 +509,23 @@ Partial Public Class frmInventryVch_ReStr
 
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(k).ItemMRP, 2)
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(k).PerUnitSelectionName
 
                 ' This overwrites the RatePerUnit taken from the source with the list price of the
                 ' unit named in PerUnitSelection. The main unit is checked first. If no unit name
                 ' matches, the source value stays.
                 If KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
 
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ' These cells are overwritten with unformatted values, replacing the 2-decimal
                 ' text written for TotalDis and TotalMrk earlier in the loop.
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_TotalDis).Value = (vchData.GridInfo(k).TotalDiscount)
@@ -643,7 +643,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' For a type 5 voucher against an indent, the list price is replaced by the
                     ' item's cost at the voucher date and material centre. The cost is taken for
                     ' the Qty cell filled above, so this must run after the quantity is set.
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(k).ItemCode, vchData.GridInfo(k).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value, 0, 0), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(k).ItemCode, vchData.GridInfo(k).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ' Net price is copied from the costed list price using 2 decimals, not
                     ' ItemPriceDecimal.
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, 2)
@@ -783,7 +783,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW2.Grid.Rows(Rw1).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(vchData.GridBSInfo(Rw1).Percentage, 2)
                 KpGridW2.Grid.Rows(Rw1).Cells(GrdTag_BSCalculateOn).Value = vchData.GridBSInfo(Rw1).Calculate
                 KpGridW2.Grid.Rows(Rw1).Cells(GrdTag_BSType).Value = vchData.GridBSInfo(Rw1).BSType
-                KpGridW2.Grid.Rows(Rw1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(Rw1).Amount, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridW2.Grid.Rows(Rw1).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(Rw1).Amount, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 ' The account post values are shown formatted to 2 decimals, in the same way as
                 ' the amount columns.
                 KpGridW2.Grid.Rows(Rw1).Cells(GrdTag_BSAccountPost).Value = KPCurrencyFormat(vchData.GridBSInfo(Rw1).AccountPost, 2)
@@ -858,10 +858,10 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ItmName).Value = vchData.GridInfoConsumed(kConsumed).ItemName
                 If kConsumed = 0 And ItemImage.Enabled = True Then
-                    ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ItmName).Value & ".jpg"
+                    ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 If kConsumed = 0 And PictureBox1.Enabled = True Then
-                    PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ItmName).Value & ".jpg"
+                    PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ItmName).Value & ".jpg"
                 End If
                 KpBackScreen1.ProgBar.Visible = True
                 ' As in the main grid, the count is at least 1 here. For example, 3 consumed lines
@@ -883,8 +883,8 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeQty).Value = (vchData.GridInfoConsumed(kConsumed).FreeMU)
                     KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeMU).Value = (vchData.GridInfoConsumed(kConsumed).FreeMU)
                 End If
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(kConsumed).ListPriceAllUnit
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(kConsumed).RatePerUnit
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_BCN).Value = vchData.GridInfoConsumed(kConsumed).BCN
@@ -895,25 +895,25 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(kConsumed).Para4
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(kConsumed).Para5
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(kConsumed).ConFTypeSU
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(kConsumed).GrdTag_UnitName
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(kConsumed).MainUnitName
@@ -927,25 +927,25 @@ Partial Public Class frmInventryVch_ReStr
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                     If KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(kConsumed).FreeUnitName
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                     If KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MainUnit).Value Then
-                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AltUnit).Value Then
-                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     ElseIf KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_SubUnit).Value Then
-                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(kConsumed).FreeUnitName
                 End If
                 isMatch = vchData.GridInfoConsumed(kConsumed).ConFTypeAU = 0
@@ -974,13 +974,13 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeMU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeMU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfoConsumed(kConsumed).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
 
                 tmpUdtVchInfo(kConsumed).AddFld = vchData.GridInfoConsumed(kConsumed).AddFld
@@ -1016,7 +1016,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Para4).Value = vchData.GridInfoConsumed(kConsumed).Para4
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(kConsumed).Para5
 
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).IGSTPer, 2)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).CGSTPer, 2)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).SGSTPer, 2)
@@ -1033,11 +1033,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Discount5, 2)
                 discountDecimalsetting(kConsumed)
 
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).DisAmt1, 2)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).DisAmt2, 2)
@@ -1045,11 +1045,11 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).DisAmt4, 2)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).DisAmt5, 2)
 
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markamt1, 2)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).Markamt2, 2)
@@ -1066,7 +1066,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).ItemMRP, 2)
 
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(kConsumed).PerUnitSelectionName
 
                 ' These three checks are separate, so if unit names repeat, the last match wins.
@@ -1080,9 +1080,9 @@ Partial Public Class frmInventryVch_ReStr
                 If KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_SubUnit).Value Then
                     KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_ListPriceSU).Value, 2)
                 End If
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfoConsumed(kConsumed).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_TotalDis).Value = (vchData.GridInfoConsumed(kConsumed).TotalDiscount)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AfterDiscount).Value = (vchData.GridInfoConsumed(kConsumed).AfterDiscount)
                 KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_TotalMrk).Value = (vchData.GridInfoConsumed(kConsumed).TotalMarkup)
@@ -1269,50 +1269,50 @@ Partial Public Class frmInventryVch_ReStr
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
             ' Totals for these voucher types are shown with the sign flipped, so a stored total
             ' quantity of -10 shows as 10.
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
                 ' With free quantity enabled, the label shows both parts, for example
                 ' "10.00+2.00", and does not add them.
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
             ' The AU/SU label is shown only when alt units are on. It gives AU alone, or AU and SU
             ' when sub units are on too, for example "(AU: 4.00 SU: 48.00)". Otherwise it stays
             ' hidden.
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
             ' The amount total is not sign-flipped, unlike the quantity totals above.
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
             ' For these voucher types quantities keep their stored sign.
-            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            If NewGlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
+            lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.EnableFreeQtyinVch = True Then
                 ' For these voucher types the free quantity is added to the total, so 10 and 2
                 ' show as "12.00", unlike the "10.00+2.00" form above.
-                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty + vchData.FormsTotalLabels.lblFreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             lblAllQty.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & ")"
                 lblAllQty.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.AltUnit = True And NewGlobalConstant.ConfInventoryVij.SubUnit = True Then
-                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
+            If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = True Then
+                lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal) & " SU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal) & ")"
                 lblAllQty.Visible = True
             End If
 
-            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            lblAmt.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         End If
         ' The net total is set for every voucher type, including types that are in neither list
         ' above.
-        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+        lblNetTotal.Text = KPCurrencyFormat(vchData.FormsTotalLabels.lblNetTotal, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
         ' This reload and OnEnterSTPT_Type run for every voucher type, including type 5, which
         ' skipped the earlier call.

@@ -17,7 +17,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' The date stays editable only when VchDate falls between BooksFrom_Roman and one year
         ' later, both ends included. Any other date keeps the field locked.
-        If DateAdd(DateInterval.Year, 1, NewGlobalConstant.CompanyInfoVij.BooksFrom_Roman) >= vchData.VchDate And NewGlobalConstant.CompanyInfoVij.BooksFrom_Roman <= vchData.VchDate Then
+        If DateAdd(DateInterval.Year, 1, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman) >= vchData.VchDate And NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman <= vchData.VchDate Then
             txtDateNepali.TextLocked = KPDateLocked.LockFalse
         Else
             txtDateNepali.TextLocked = KPDateLocked.LockTrue

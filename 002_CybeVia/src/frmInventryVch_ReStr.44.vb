@@ -115,9 +115,9 @@ Partial Public Class frmInventryVch_ReStr
 
                     ' Each quantity is passed with its own configured decimal count (main,
                     ' alternate, sub unit). The money values below use a fixed 2.
-                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).MainQty = KPCurrencyFormat((ConsumedNewRS.Fields("v1").Value * -1), ConfInventoryIxdatix.QtyDecimal)
-                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).AltQty = KPCurrencyFormat((ConsumedNewRS.Fields("v2").Value * -1), ConfInventoryIxdatix.AltQtyDecimal)
-                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).SubQty = KPCurrencyFormat((ConsumedNewRS.Fields("v3").Value * -1), ConfInventoryIxdatix.SubUnitDecimal)
+                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).MainQty = KPCurrencyFormat((ConsumedNewRS.Fields("v1").Value * -1), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).AltQty = KPCurrencyFormat((ConsumedNewRS.Fields("v2").Value * -1), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).SubQty = KPCurrencyFormat((ConsumedNewRS.Fields("v3").Value * -1), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                     vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Amount = KPCurrencyFormat(ConsumedNewRS.Fields("v4").Value * -1, 2)
                     vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Discount = KPCurrencyFormat(ConsumedNewRS.Fields("v5").Value * -1, 2)
@@ -135,10 +135,10 @@ Partial Public Class frmInventryVch_ReStr
                     ' With bundles enabled, MaintainUID picks exactly one of the two bundle
                     ' loaders. With bundles disabled neither runs. VB's And evaluates both
                     ' operands.
-                    If ConfInventoryIxdatix.EnableBundle And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then            '120215
+                    If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then            '120215
                         GetBundleUIDDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
                     End If
-                    If ConfInventoryIxdatix.EnableBundle And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then            '120215
+                    If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then            '120215
                         GetBundleDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
                     End If
                 ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Or InventryVchtype = 6 Then            '080315
@@ -156,9 +156,9 @@ Partial Public Class frmInventryVch_ReStr
                     End If
 
                     ' No negation here. A stored v1 of 5 loads as MainQty 5.
-                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).MainQty = KPCurrencyFormat((ConsumedNewRS.Fields("v1").Value), ConfInventoryIxdatix.QtyDecimal)
-                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).AltQty = KPCurrencyFormat((ConsumedNewRS.Fields("v2").Value), ConfInventoryIxdatix.AltQtyDecimal)
-                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).SubQty = KPCurrencyFormat((ConsumedNewRS.Fields("v3").Value), ConfInventoryIxdatix.SubUnitDecimal)
+                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).MainQty = KPCurrencyFormat((ConsumedNewRS.Fields("v1").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).AltQty = KPCurrencyFormat((ConsumedNewRS.Fields("v2").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).SubQty = KPCurrencyFormat((ConsumedNewRS.Fields("v3").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                     vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Amount = KPCurrencyFormat(ConsumedNewRS.Fields("v4").Value, 2)
                     vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Discount = KPCurrencyFormat(ConsumedNewRS.Fields("v5").Value, 2)
@@ -171,10 +171,10 @@ Partial Public Class frmInventryVch_ReStr
                     GetJobIdDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount))
                     ' Only one bundle loader runs, chosen by MaintainUID, and only when bundles
                     ' are enabled.
-                    If ConfInventoryIxdatix.EnableBundle And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then            '120215
+                    If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then            '120215
                         GetBundleUIDDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
                     End If
-                    If ConfInventoryIxdatix.EnableBundle And ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = False Then            '120215
+                    If GlobalConstant.ConfInventoryVij.EnableBundle And GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = False Then            '120215
                         GetBundleDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
                     End If
                 End If

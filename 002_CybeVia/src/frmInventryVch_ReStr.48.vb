@@ -31,10 +31,10 @@ Partial Public Class frmInventryVch_ReStr
             ' gives "<folder>\Bolt.jpg". A name containing characters that are not valid in a path
             ' gives a path that cannot load.
             If ItmIndex = 0 And ItemImage.Enabled = True Then
-                ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ItmName).Value & ".jpg"
+                ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             If ItmIndex = 0 And PictureBox1.Enabled = True Then
-                PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryIxdatix.ImgItmFolder & "\" & KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ItmName).Value & ".jpg"
+                PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ItemMasterAlias).Value = vchData.GridInfo(ItmIndex).ItemAliasName
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Alias).Value = vchData.GridInfo(ItmIndex).ItemAlias
@@ -66,9 +66,9 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The decimals follow each unit type: AltQtyDecimal for alt, SubUnitDecimal for sub,
             ' and ItemPriceDecimal for prices.
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).ConFAU, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).ConFSU, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ListPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ListPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_BCN).Value = vchData.GridInfo(ItmIndex).BCN
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Para1).Value = vchData.GridInfo(ItmIndex).Para1
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Para2).Value = vchData.GridInfo(ItmIndex).Para2
@@ -78,33 +78,33 @@ Partial Public Class frmInventryVch_ReStr
 
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             ' ConFSU is written a second time with the same value and format.
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).ConFSU, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfo(ItmIndex).ConFTypeSU
 
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
 
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ListPriceMU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty * 1, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty * 1, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
 
@@ -119,23 +119,23 @@ Partial Public Class frmInventryVch_ReStr
                 ' match decides the quantity and its decimals. If two unit names are equal, the
                 ' earlier one wins. If none match, the Qty cell keeps its previous value.
                 If KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty * 1, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty * 1, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeQty * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(ItmIndex).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Qty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeQty, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeQty).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeUnit).Value = vchData.GridInfo(ItmIndex).FreeUnitName
             End If
             ' This builds a readable conversion label from the unit names. With alt "Box" and main
@@ -173,13 +173,13 @@ Partial Public Class frmInventryVch_ReStr
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 ' These replace the raw FreeMU value and the earlier free-quantity text with
                 ' QtyDecimal formatting, using the same voucher-type split as above.
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeMU * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU * 1, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeMU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeMU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeMU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeAU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_FreeSU).Value = KPQuantityFormat(vchData.GridInfo(ItmIndex).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             ' Descriptions go to tmpUdtVchInfo, not to the grid. ItemDesc for this line must
@@ -216,7 +216,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The net amount follows the company currency decimals. The GST percentages and
             ' amounts below always use 2 decimals.
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).IGSTPer, 2)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).CGSTPer, 2)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).SGSTPer, 2)
@@ -230,20 +230,20 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ListPriceAU, 2)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ListPriceSU, 2)
 
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount3).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount4).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Discount5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             ' This runs after the five discount cells hold their stored values and before the
             ' markups are written. The markup cells are written again further down, so anything
             ' this call leaves in them is replaced.
             discountDecimalsetting(ItmIndex)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).DisAmt1, 2)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).DisAmt2, 2)
@@ -252,11 +252,11 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).DisAmt5, 2)
 
             ' This repeats the markup write made above with the same values and format.
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup1, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup2, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup3, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup4, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup5, NewGlobalConstant.ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup3).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup4).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_Markup5).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markamt1, 2)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_MarkAmt2).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).Markamt2, 2)
@@ -271,17 +271,17 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).SGSTAmt, 2)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).ItemMRP, 2)
             ' NetPriceAllUnit is rewritten with the same value and format as above.
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceAllUnit, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(ItmIndex).PerUnitSelectionName
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceMU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceAU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceSU, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             ' This replaces the two-decimal text written to TotalDis earlier with the stored value
             ' as it is. The same happens to TotalMrk two lines below.
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_TotalDis).Value = vchData.GridInfo(ItmIndex).TotalDiscount
-            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AfterDiscount).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).AfterDiscount, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AfterDiscount).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).AfterDiscount, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_TotalMrk).Value = vchData.GridInfo(ItmIndex).TotalMarkup
             KpGridW1.Grid.Rows(ItmIndex).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(vchData.GridInfo(ItmIndex).AmtBeforeTax, 2)
 

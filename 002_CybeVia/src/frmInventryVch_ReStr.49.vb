@@ -22,11 +22,11 @@ Partial Public Class frmInventryVch_ReStr
             ' is the image folder, a backslash, the item name and ".jpg": folder Img and item Bolt
             ' give Img\Bolt.jpg.
             If i = 0 And ItemImage.Enabled = True Then
-                Me.ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                Me.ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
 
             If i = 0 And PictureBox1.Enabled = True Then
-                Me.PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
+                Me.PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItmName).Value & ".jpg"
             End If
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMasterAlias).Value = vchData.GridInfoConsumed(i).ItemAliasName
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Alias).Value = vchData.GridInfoConsumed(i).ItemAlias
@@ -56,8 +56,8 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' Each conversion factor takes the decimal setting of its own unit: alternate uses
             ' AltQtyDecimal and sub uses SubUnitDecimal.
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFAU, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfoConsumed(i).ListPriceAllUnit
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = vchData.GridInfoConsumed(i).RatePerUnit
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_BCN).Value = vchData.GridInfoConsumed(i).BCN
@@ -70,34 +70,34 @@ Partial Public Class frmInventryVch_ReStr
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 ' Free alternate and free sub quantities use QtyDecimal, not the alternate or sub
                 ' decimal settings used for AltQty and SubQty.
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' The raw code goes in first. The label built further down replaces it only for codes
             ' 0 to 3.
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = vchData.GridInfoConsumed(i).ConFTypeSU
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             ' List and net prices use ItemPriceDecimal. ListPriceAU and ListPriceSU further down
             ' use a fixed 2 decimals.
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                 ' MainQty, AltQty and SubQty are each filled with their own decimal setting,
                 ' whichever unit the row uses. Qty below repeats the one matching the row's unit.
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = vchData.GridInfoConsumed(i).GrdTag_UnitName
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value = vchData.GridInfoConsumed(i).MainUnitName
@@ -111,23 +111,23 @@ Partial Public Class frmInventryVch_ReStr
                 If Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
                     ' Each unit keeps its own decimal setting here: main uses QtyDecimal,
                     ' alternate uses AltQtyDecimal and sub uses SubUnitDecimal.
-                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf (Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value) Then
-                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty * 1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf (Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value) Then
-                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty * 1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i).FreeUnitName
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 If Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf (Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AltUnit).Value) Then
-                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf (Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Unit).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value) Then
-                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeQty).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeUnit).Value = vchData.GridInfoConsumed(i).FreeUnitName
             End If
             ' ConFTypeAU sets the direction of the conversion label, built from the unit names
@@ -167,13 +167,13 @@ Partial Public Class frmInventryVch_ReStr
                 Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemAddFld3).Value = udtAddFieldMultiple_Details(i).Info(0).AddfldNumber3
             End If
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU * 1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeMU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeAU, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(vchData.GridInfoConsumed(i).FreeSU, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             ' Descriptions and AddFld are kept in tmpUdtVchInfo at the same index as the grid row.
             ' ItemDesc needs at least 20 slots, 0 to 19, to hold Desc1 to Desc20.
@@ -209,7 +209,7 @@ Partial Public Class frmInventryVch_ReStr
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Para5).Value = vchData.GridInfoConsumed(i).Para5
             ' NetAmt uses the currency decimal setting, while the GST percentages and amounts
             ' below are fixed at 2 decimals.
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetAmt, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).IGSTPer, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).CGSTPer, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).SGSTPer, 2)
@@ -220,20 +220,20 @@ Partial Public Class frmInventryVch_ReStr
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ListPriceSU, 2)
             ' Discount and markup rates use ItemDiscountPriceDecimal, while their amount cells use
             ' a fixed 2 decimals.
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Discount5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Discount5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             ' Called once the five discount cells of row i hold their values. It receives the row
             ' index, not the values.
             discountDecimalsetting(i)
 
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt1, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt2, 2)
@@ -241,11 +241,11 @@ Partial Public Class frmInventryVch_ReStr
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt4, 2)
 
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_DisAmt5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).DisAmt5, 2)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup1, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup2, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup3, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup4).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup4, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_Markup5).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markup5, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt1, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt2).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt2, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_MarkAmt3).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).Markamt3, 2)
@@ -259,7 +259,7 @@ Partial Public Class frmInventryVch_ReStr
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).CGSTAmt, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SGSTAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).SGSTAmt, 2)
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMRP).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).ItemMRP, 2)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(i).PerUnitSelectionName
             ' RatePerUnit is first loaded from the stored value. Here it is replaced by the list
@@ -278,9 +278,9 @@ Partial Public Class frmInventryVch_ReStr
             If Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
                 Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, 2)
             End If
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceMU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceSU, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfoConsumed(i).NetPriceSU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' Total discount, after-discount and total markup go in as stored, without a
             ' formatting call.
             Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_TotalDis).Value = vchData.GridInfoConsumed(i).TotalDiscount

@@ -18,7 +18,7 @@ Partial Public Class frmInventryVch_ReStr
 
         Dim mCount As Integer = 0
 
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo Then
             With GlobalConstant.C_EQ
                 mRs = .RunSqlQueryReturn("select trackid,ItemCode,ProcessCode,JobId from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and method = 1  group by trackid,ItemCode,ProcessCode,JobId", 1)
             End With
@@ -69,10 +69,10 @@ Partial Public Class frmInventryVch_ReStr
                     oTask.RunSynchronously()
                     Windows.Forms.Application.DoEvents()
 
-                    .Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-                    .Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("mqty").Value, ConfInventoryIxdatix.QtyDecimal)
-                    .Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("aqty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                    .Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("sqty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                    .Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    .Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    .Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("aqty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    .Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(mCRsH.Fields("sqty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                     Call Me.GridCellEditCalculate(GrdTag_SubQty, 0, False)
                 End With
@@ -213,7 +213,7 @@ Partial Public Class frmInventryVch_ReStr
                         tmpList.Add(New Galaxy("Markup", 0))
 
                         tmpList.Add(New Galaxy("Amount", 0))
-                        If Not IsDBNull(mRsParaDtl.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
+                        If Not IsDBNull(mRsParaDtl.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
                             If Len(mRsParaDtl.Fields("TrackingID").Value) > 0 Then
                                 tmpList.Add(New Galaxy("BCN", KP_StringValue(mRsParaDtl.Fields("TrackingID").Value)))
                             End If
@@ -222,7 +222,7 @@ Partial Public Class frmInventryVch_ReStr
                         End If
                         tmpList.Add(New Galaxy("AutoBCN", 0))
 
-                        If Not IsDBNull(mRsParaDtl.Fields("TrackingID").Value) And ConfInventoryIxdatix.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
+                        If Not IsDBNull(mRsParaDtl.Fields("TrackingID").Value) And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableUBCPurchaseOrderEntry = True Then
                             If Len(mRsParaDtl.Fields("TrackingID").Value) > 0 Then
                                 tmpList.Add(New Galaxy("LotNo", KP_StringValue(mRsParaDtl.Fields("TrackingID").Value)))
                             End If

@@ -64,14 +64,14 @@ Partial Public Class frmInventryVch_ReStr
                         If tmprs.Fields("Amount").Value <> 0 Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = 0 , " & _
                             "TaxAmt = round(ActualAmt * " & tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'", 1)
+                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'", 1)
 
                         Else
                             ' With a zero voucher Amount the factor falls back to 1, so TaxAmt is
                             ' ActualAmt converted by the currency rate alone.
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = 0 , " & _
                             "TaxAmt = round(ActualAmt * " & 1 & " * " & tmpCurrencyConRate & "," & _
-                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'", 1)
+                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'", 1)
                         End If
 
 
@@ -88,7 +88,7 @@ Partial Public Class frmInventryVch_ReStr
                             ' of 90, CGSTAmt = 210 × 90 / 1050 = 18.
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  " & _
                                             "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  " & _
+                                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  " & _
                                             ",TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & "  where  FormID = '" & FormID & "'", 1)
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  " & _
                                             "CGSTAmt = TaxAmt * " & tmprs.Fields("tmpCGST_BS").Value / tmprs.Fields("XAmt").Value & "  " & _
@@ -105,11 +105,11 @@ Partial Public Class frmInventryVch_ReStr
                         If tmprs.Fields("Amount").Value <> 0 Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = 0 , " & _
                             "TaxAmt = round(ActualAmt * " & tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
+                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
                         Else
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = 0 , " & _
                             "TaxAmt = round(ActualAmt * " & 1 & " * " & tmpCurrencyConRate & "," & _
-                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
+                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
                         End If
                     End If
                 Else
@@ -118,7 +118,7 @@ Partial Public Class frmInventryVch_ReStr
                             If tmprs.Fields("Amount").Value <> 0 Then
                                 C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  " & _
                                          "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
+                                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
                                 C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  " & _
                                          "SGSTAmt = TaxAmt * " & tmprs.Fields("tmpSGST_BS").Value / tmprs.Fields("XAmt").Value & "  " & _
                                          ",TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
@@ -134,7 +134,7 @@ Partial Public Class frmInventryVch_ReStr
                     If STypes.TaxType = GSTTaxType.IGST And tmprs.Fields("Amount").Value > 0 Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , " & _
                         "TaxAmt = round(ActualAmt * " & tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
                     End If
                 Else
                     ' TaxAmt is written first, then IGSTAmt takes the tmpIGST_BS / XAmt share of
@@ -142,7 +142,7 @@ Partial Public Class frmInventryVch_ReStr
                     If STypes.TaxType = GSTTaxType.IGST And STypes.Region = GRegion.Inter_State Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  " & _
                                             "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & ", " & _
-                                            ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
+                                            GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  " & _
                                         "IGSTAmt = TaxAmt * " & tmprs.Fields("tmpIGST_BS").Value / tmprs.Fields("XAmt").Value & "  " & _
                                         ",TaxRate = " & STypes.TaxRate & ",IGSTPer = " & STypes.IGST & ",CGSTPer = " & STypes.CGST & " ,SGSTPer = " & STypes.SGST & " where  FormID = '" & FormID & "'", 1)
@@ -268,7 +268,7 @@ Partial Public Class frmInventryVch_ReStr
                     If tmprs.Fields("Amount").Value <> 0 Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , " & _
                         "TaxAmt = round(ActualAmt * " & tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0 where  FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0 where  FormID = '" & FormID & "'", 1)
                     End If
                 End If
 
@@ -280,7 +280,7 @@ Partial Public Class frmInventryVch_ReStr
                     Do While tmprsBS.EOF = False
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                         ' The sum is read after the TaxAmt update, so the share uses the new
                         ' amounts. IGSTAmt = BSNetAmount / sum × TaxAmt, which makes the matched
                         ' rows' IGSTAmt add up to BSNetAmount. Example: BSNetAmount 36 over rows
@@ -303,7 +303,7 @@ Partial Public Class frmInventryVch_ReStr
                     Do While tmprsBS.EOF = False
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                         tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                         If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & tmprsBS.Fields("BSNetAmount").Value & "/" & tmprsCGSTSum.Fields("tmpSum").Value & "  * TaxAmt   where ItemIGSTPer = " & tmprsBS.Fields("Percentage").Value & " and  FormID = '" & FormID & "'", 1)
@@ -318,7 +318,7 @@ Partial Public Class frmInventryVch_ReStr
                         ' rate is applied. 1050 / 1000 stays 1.05, while 1000 / 3000 becomes 0.33.
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                         tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                         If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
                             ' The ratio is rounded to two decimals before it is applied. For
@@ -335,7 +335,7 @@ Partial Public Class frmInventryVch_ReStr
                         ' row matched by both passes ends with the same TaxAmt.
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                         tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                         If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt =  " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
@@ -353,14 +353,14 @@ Partial Public Class frmInventryVch_ReStr
                 ' Amount factor for every row before the per-rate passes.
                 C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , " & _
                 "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
+                GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
             End If
             If STypes.Region = GRegion.Inter_State Then
                 tmprsBS = C_EQ.RunTmpSqlQueryReturn("Select BSNetAmount,Percentage  from Bsuninfo where  FormID = '" & FormID & "' and   Nature = " & BSNature_IGST & " and BSNetAmount > 0 ", 1)
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
 
@@ -374,7 +374,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -387,7 +387,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -396,7 +396,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -413,7 +413,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' scaled by ZAmt.
                 C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , " & _
                 "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
+                GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
 
 
             End If
@@ -425,7 +425,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
 
@@ -439,7 +439,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -451,7 +451,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
@@ -464,7 +464,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
 
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
@@ -483,7 +483,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' This is the same base pass as the VAT path.
                 C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , " & _
                 "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
+                GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
 
 
             End If
@@ -494,7 +494,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & tmprsBS.Fields("Percentage").Value & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & tmprsBS.Fields("Percentage").Value & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
@@ -510,7 +510,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemCGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & tmprsBS.Fields("Percentage").Value & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & tmprsBS.Fields("Percentage").Value & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
@@ -524,7 +524,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & tmprsBS.Fields("Percentage").Value & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -533,7 +533,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -547,7 +547,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' This is the same base pass as the VAT path.
                 C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = 0 , " & _
                 "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
+                GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where  FormID = '" & FormID & "'", 1)
             End If
 
             If STypes.Region = GRegion.Inter_State Then
@@ -555,7 +555,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -567,7 +567,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -578,7 +578,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set CGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and  FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -587,7 +587,7 @@ Partial Public Class frmInventryVch_ReStr
                 Do While tmprsBS.EOF = False
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & " and FormID = '" & FormID & "'", 1)
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set SGSTAmt = " & KPCurrencyFormat(tmprsBS.Fields("BSNetAmount").Value / tmprsCGSTSum.Fields("tmpSum").Value, 2) & "  * TaxAmt  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
                     tmprsBS.MoveNext()
@@ -609,20 +609,20 @@ Partial Public Class frmInventryVch_ReStr
                 If IsDBNull(tmprs.Fields("XAmt").Value) = False Then
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 , TaxRate = 0 , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & CDbl(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0   where FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & CDbl(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value) * tmpCurrencyConRate & "," & _
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0   where FormID = '" & FormID & "'", 1)
                 ElseIf IsDBNull(tmprs.Fields("XAmt2").Value) = False Then
                     If tmprs.Fields("Amount").Value <> 0 Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 ,TaxRate = 0 , " & _
                         "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & CDbl(tmprs.Fields("XAmt2").Value / tmprs.Fields("Amount").Value) * tmpCurrencyConRate & " ," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")  ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & CDbl(tmprs.Fields("XAmt2").Value / tmprs.Fields("Amount").Value) * tmpCurrencyConRate & " ," & _
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")  ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'", 1)
                     End If
                 Else
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set IGSTAmt = 0 , CGSTAmt = 0 , SGSTAmt = 0 ,TaxRate = 0 , " & _
                     "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                    ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'", 1)
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,CM2 = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("ZAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
+                    GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = 0,CGSTPer = 0,SGSTPer = 0  where FormID = '" & FormID & "'", 1)
                 End If
             End If
 
@@ -637,7 +637,7 @@ Partial Public Class frmInventryVch_ReStr
                     If tmprs.Fields("Amount").Value > 0 Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & CDbl(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value) * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemIGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
                     End If
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemIGSTPer = " & tmprsBS.Fields("Percentage").Value & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
@@ -682,7 +682,7 @@ Partial Public Class frmInventryVch_ReStr
                     If tmprs.Fields("Amount").Value > 0 Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemIGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & CDbl(KPCurrencyFormat(tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value, 2)) * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
                     End If
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & tmprsBS.Fields("Percentage").Value & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
@@ -720,7 +720,7 @@ Partial Public Class frmInventryVch_ReStr
                     If tmprs.Fields("Amount").Value > 0 And Not IsDBNull(tmprs.Fields("XAmt").Value) Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemCGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer ,CGSTPer = ItemCGSTPer ,SGSTPer = ItemSGSTPer  where ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
                     End If
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemCGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then
@@ -742,7 +742,7 @@ Partial Public Class frmInventryVch_ReStr
                         ' pass set it.
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set TaxRate = ItemSGSTPer , " & _
                         "TaxAmt = round(ActualAmt * " & tmprs.Fields("XAmt").Value / tmprs.Fields("Amount").Value * tmpCurrencyConRate & "," & _
-                        ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
+                        GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   ,IGSTPer = ItemIGSTPer  ,SGSTPer = ItemSGSTPer  where ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "  and FormID = '" & FormID & "'", 1)
                     End If
                     tmprsCGSTSum = C_EQ.RunTmpSqlQueryReturn("Select sum(TaxAmt) as tmpSum  from GSTSummary where  FormID = '" & FormID & "' and  ItemSGSTPer = " & KPCurrencyFormat(tmprsBS.Fields("Percentage").Value, 2) & "", 1)
                     If IsDBNull(tmprsCGSTSum.Fields("tmpSum").Value) = False Then

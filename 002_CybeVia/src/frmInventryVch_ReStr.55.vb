@@ -200,7 +200,7 @@ Partial Public Class frmInventryVch_ReStr
                 vchData.GridInfo(GridRowIndex).TaxType = 0
             End If
             rowInfo.Add(New Galaxy("CompState", 0))
-            rowInfo.Add(New Galaxy("CompStateCode", C_MS.MasterName2Code(CompanyInfoVij.State.ToString, ledger_Code.State)))
+            rowInfo.Add(New Galaxy("CompStateCode", C_MS.MasterName2Code(CompanyInfoIxdatix.State.ToString, ledger_Code.State)))
             rowInfo.Add(New Galaxy("GSTRepBasis", 0))
             rowInfo.Add(New Galaxy("TypeOfDealear", 0))
             rowInfo.Add(New Galaxy("RefNo", 0))

@@ -124,7 +124,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     ' The amount is cleared on purpose. The BSFedAs = 3 block below only computes
                     ' an amount that is empty or zero.
-                    KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
                     ' The charge master is looked up by the name just written into the row. The
@@ -158,19 +158,19 @@ Partial Public Class frmInventryVch_ReStr
                     ' 5000 gives 450.00.
                     If BSMaster.BSFedAs = 3 Then
 
-                        If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value > 0 Then
                             If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Or Val(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) = 0 Then
 
-                                KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value) / 100, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                                KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value) / 100, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                             End If
 
                             ' Rounds to the nearest multiple of RoundOffNearTo after adding 0.01.
                             ' Example: 37.46 with a step of 0.5 becomes 37.47 / 0.5 = 74.94, which
                             ' rounds to 75, giving 37.50.
-                            If BSMaster.RoundOffBS Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) + 0.01) / BSMaster.RoundOffNearTo) * BSMaster.RoundOffNearTo, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            If BSMaster.RoundOffBS Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) + 0.01) / BSMaster.RoundOffNearTo) * BSMaster.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         End If
 
@@ -184,7 +184,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value = GlobalConstant.KPCurrencyFormat(udtMultirateDetails(listIndex).CGSTPer, 2)
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSPerRs).Value = "%"
 
-                    KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                     BSMaster = MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_ItmName).Value, 9, 0))
 
@@ -206,16 +206,16 @@ Partial Public Class frmInventryVch_ReStr
 
                     If BSMaster.BSFedAs = 3 Then
 
-                        If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value > 0 Then
                             If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Or Val(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) = 0 Then
 
-                                KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value) / 100, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                                KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value) / 100, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                             End If
 
-                            If BSMaster.RoundOffBS Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) + 0.01) / BSMaster.RoundOffNearTo) * BSMaster.RoundOffNearTo, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            If BSMaster.RoundOffBS Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) + 0.01) / BSMaster.RoundOffNearTo) * BSMaster.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         End If
 
@@ -259,7 +259,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value = GlobalConstant.KPCurrencyFormat(udtMultirateDetails(listIndex).IGSTPer, 2)
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSPerRs).Value = "%"
 
-                    KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
 
                     If BSMaster.SaleAdjustInAmt = False Then
@@ -286,16 +286,16 @@ Partial Public Class frmInventryVch_ReStr
 CheckBSFedAs:
                     If BSMaster.BSFedAs = 3 Then
 
-                        If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value > 0 Then
                             If KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = Nothing Or Val(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) = 0 Then
 
-                                KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value) / 100, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                                KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value) / 100, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                             End If
 
-                            If BSMaster.RoundOffBS Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) + 0.01) / BSMaster.RoundOffNearTo) * BSMaster.RoundOffNearTo, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            If BSMaster.RoundOffBS Then KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value = GlobalConstant.KPCurrencyFormat(Math.Round((CDbl(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAmount).Value) + 0.01) / BSMaster.RoundOffNearTo) * BSMaster.RoundOffNearTo, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         End If
 

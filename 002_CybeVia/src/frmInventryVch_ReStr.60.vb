@@ -38,12 +38,12 @@ Partial Public Class frmInventryVch_ReStr
 
         If VchSer.ItmDiscount = False Then
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
-                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
-                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
         End If
 
@@ -83,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' the alt unit. It derives a main-unit price from the amount and also overwrites
                 ' the NetAmt cell. AltQty 10 at RatePerUnit 5 gives NetAmt 50, and MainQty 2 gives
                 ' ItemPrice 25.
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 ItemPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value
             ElseIf ItemPrice = 0 And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
@@ -310,13 +310,13 @@ Partial Public Class frmInventryVch_ReStr
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
 
                 If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value And Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) = 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value And Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 End If
                 If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
                     If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) = 0 Then
@@ -324,27 +324,27 @@ Partial Public Class frmInventryVch_ReStr
                         ' ConFAU 10 gives NetPriceMU 120, and any other ConFTypeAU divides
                         ' instead, giving 1.2.
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         Else
 
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                     Else
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                         Else
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                     End If
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                     ' From here RatePerUnit holds the discounted alt-unit price. Later steps in
                     ' this call that multiply by RatePerUnit use the discounted rate.
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 End If
 
@@ -355,37 +355,37 @@ Partial Public Class frmInventryVch_ReStr
                     ' requires those two units to differ. A ConFTypeSU matching none of the forms
                     ' leaves the net price cells as they were.
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value <> KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value <> KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                         ' Here the sub-unit price is turned into the alt-unit price first.
                         ' NetPriceMU is then built from NetPriceAU or from SubQty, depending on
                         ' whether MainQty is set.
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                         If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) = 0 Then
                             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             Else
-                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             End If
                         Else
                             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             Else
-                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * ItemPrice * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             End If
                         End If
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value <> KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
 
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = 0 Or KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = 0 Then
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         Else
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, 2)
                         End If
 
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     Else
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value <> KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) = 0 Then
@@ -395,15 +395,15 @@ Partial Public Class frmInventryVch_ReStr
                                         ' ItemPrice 2, ConFSU 6 and ConFAU 3 give NetPriceMU 4.
                                         ' With "alt/main" the next branch multiplies them: 2 × 3 ×
                                         ' 6 = 36.
-                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * (CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value) / CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * (CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value) / CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                     End If
                                 Else
                                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
-                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * (CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value) / CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice * (CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value) / CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                     End If
                                 End If
                             Else
@@ -411,10 +411,10 @@ Partial Public Class frmInventryVch_ReStr
                                 ' Once a sub quantity exists, NetPriceMU comes from the amount
                                 ' instead of the factors. SubQty 12 at RatePerUnit 2 gives NetAmt
                                 ' 24, and MainQty 3 then gives 8.
-                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             End If
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
 
                         End If
@@ -450,17 +450,17 @@ Partial Public Class frmInventryVch_ReStr
         ' ListPriceAllUnit is kept at 2 places, while NetPriceAllUnit uses the configured item
         ' price decimals.
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, 2)
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ItemmrP = ItemPrice
         If VchSer.ItmDiscount = False Then
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
-                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
-                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
-                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                ChangeUnitQty = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
         End If
 
@@ -469,31 +469,31 @@ Partial Public Class frmInventryVch_ReStr
         ' quantity. The divisions are guarded by > 0 tests, so a zero quantity leaves the old cell
         ' value in place.
         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
 
             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value) > 0 Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
 
             ' NetPriceMU from MainQty is written after the one from Qty, so a positive MainQty
             ' wins. NetAmt 50, Qty 10 and MainQty 2 give 5 and then 25.
             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0 Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) > 0 Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
 
             ' tran2 is written here only when ItemPrice is nonzero; the block at the end of the
@@ -517,33 +517,33 @@ Partial Public Class frmInventryVch_ReStr
             ' AfterDiscount is set at 2 places in this branch, where the main-unit branch uses the
             ' item price decimals.
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, 2)
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
                 If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                 ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
                     ' The amount comes from the alt quantity at the current rate: AltQty 10 at
                     ' RatePerUnit 5 gives NetAmt 50. The next step turns it into a main-unit
                     ' price, 50 / MainQty 2 = 25.
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                     If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value) <> 0 Then
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     ' ListPriceMU is overwritten with the derived main-unit price. The next run of
                     ' this method reads ListPriceMU, so it starts from this value instead of the
                     ' earlier list price.
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
                 End If
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             End If
 
 
@@ -551,19 +551,19 @@ Partial Public Class frmInventryVch_ReStr
             ' in, and only when that quantity is positive.
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
                 If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value
                 End If
 
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
                 If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value
                 End If
 
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
                 If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value
 
                 End If
@@ -595,26 +595,26 @@ Partial Public Class frmInventryVch_ReStr
             End If
         ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, 2)
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ' RatePerUnit takes NetPriceSU as it stands before the recalculation below. That is
             ' the value from the discount steps or from an earlier run.
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value
 
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * ItemPrice, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * ItemPrice, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             End If
 
             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0 Then
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) > 0 Then
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value

@@ -92,15 +92,15 @@ List:
                 ' the two cells can differ when QtyDecimal is not 2.
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, 2)
                 stloc = 25
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 stloc = 26
             Else
                 stloc = 27
                 ' Two writes to the same cell; the second, dividing by MainQty, is the one that
                 ' stands.
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 28
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 29
             End If
             stloc = 30
@@ -287,7 +287,7 @@ List:
                     stloc = 115
                     ' NetAmt is formatted with CurrencyDecimalPlace while the tax amounts use 2
                     ' places.
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(.NetAmt, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     stloc = 116
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_HSNCode).Value = .HSNCode
                     stloc = 117
@@ -464,13 +464,13 @@ List:
             ' were.
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                 stloc = 218
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 219
                 ' Two writes to the same cell; the MainQty product on the next write stands.
                 ' Example: price 25 on MainQty 20 gives NetAmt 500.
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 stloc = 220
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 stloc = 221
                 stloc = 222
                 ' The other unit prices are derived from the new amount. Example: NetAmt 500 over
@@ -488,12 +488,12 @@ List:
                 ' main unit when Qty is 20.
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, 2)
                 stloc = 228
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 stloc = 229
                 stloc = 230
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 231
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 232
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                 stloc = 233
@@ -501,14 +501,14 @@ List:
                 ' twice and the MainQty division stands.
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, 2)
                 stloc = 234
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 stloc = 235
                 stloc = 236
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 237
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 238
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 stloc = 239
                 stloc = 240
                 stloc = 241
@@ -550,7 +550,7 @@ List:
                     ' second. If ConFTypeAU matches neither, AltQty is left as it is.
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                         stloc = 410
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         stloc = 411
                         ' Free quantity follows the same factor but is rounded by the currency
                         ' formatter to 2 places, not to AltQtyDecimal.
@@ -558,7 +558,7 @@ List:
                         stloc = 412
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                         stloc = 413
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         stloc = 414
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                         stloc = 415
@@ -578,28 +578,28 @@ List:
                     stloc = 422
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                         stloc = 423
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 424
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 425
                         stloc = 426
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                         stloc = 427
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 428
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 429
                         stloc = 430
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                         stloc = 431
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 432
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 433
                         stloc = 434
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                         stloc = 435
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 436
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 437
@@ -620,14 +620,14 @@ List:
                         stloc = 445
                         ' This is the reverse of the main-unit case: "AltUnit/MainUnit" divides
                         ' here. Example: AltQty 60 with ConFAU 12 gives MainQty 5.
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                         stloc = 446
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                         stloc = 447
                         stloc = 448
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                         stloc = 449
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                         stloc = 450
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                         stloc = 451
@@ -643,28 +643,28 @@ List:
                     stloc = 458
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                         stloc = 459
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 460
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 461
                         stloc = 462
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                         stloc = 463
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 464
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 465
                         stloc = 466
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                         stloc = 467
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 468
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 469
                         stloc = 470
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                         stloc = 471
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         stloc = 472
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 473
@@ -685,7 +685,7 @@ List:
                         stloc = 483
                         ' Example: SubQty 240 with ConFSU 4 in the "SubUnit/AltUnit" form gives
                         ' AltQty 60.
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         stloc = 484
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 485
@@ -696,14 +696,14 @@ List:
                         stloc = 488
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                             stloc = 489
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                             stloc = 490
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 491
                             stloc = 492
                         ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                             stloc = 493
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                             stloc = 494
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 495
@@ -718,7 +718,7 @@ List:
                     stloc = 501
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = 0 Or (AddFldStr1 <> "Alt Qty" And AddFldStr2 <> "Alt Qty" And AddFldStr3 <> "Alt Qty") Then
                         stloc = 502
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         stloc = 503
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 504
@@ -729,13 +729,13 @@ List:
                         stloc = 507
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                             stloc = 508
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                             stloc = 509
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 510
                         ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                             stloc = 511
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                             stloc = 512
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 513
@@ -749,7 +749,7 @@ List:
                     stloc = 518
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = 0 Or (AddFldStr1 <> "Main Qty" And AddFldStr2 <> "Main Qty" And AddFldStr3 <> "Main Qty") Then
                         stloc = 519
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                         stloc = 520
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 521
@@ -760,14 +760,14 @@ List:
                         stloc = 524
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                             stloc = 525
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             stloc = 526
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 527
                             stloc = 528
                         ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                             stloc = 529
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             stloc = 530
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 531
@@ -781,7 +781,7 @@ List:
                     stloc = 536
                     If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = 0 Or (AddFldStr1 <> "Main Qty" And AddFldStr2 <> "Main Qty" And AddFldStr3 <> "Main Qty") Then
                         stloc = 537
-                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                         stloc = 538
                         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value)), 2)
                         stloc = 539
@@ -792,14 +792,14 @@ List:
                         stloc = 542
                         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                             stloc = 543
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             stloc = 544
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 545
                             stloc = 546
                         ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                             stloc = 547
-                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                             stloc = 548
                             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value = GlobalConstant.KPCurrencyFormat(((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFAU).Value)), 2)
                             stloc = 549
@@ -899,34 +899,34 @@ List:
                 ' ConFSU 10 on MainQty 6 gives SubQty 60.
                 If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value Then ''for pcs/pkt
                     stloc = 646
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 647
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 648
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 649
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
                     stloc = 650
                     stloc = 651
                 ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then ''for pkt/pcs
                     stloc = 652
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 653
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
                     stloc = 654
                     stloc = 655
                 ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
                     stloc = 656
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 657
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 658
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
                     stloc = 659
                     stloc = 660
                 Else
                     stloc = 661
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     stloc = 662
                     KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
                     stloc = 663
@@ -937,27 +937,27 @@ List:
                 ' becomes the alternate-unit total over Qty, whichever order ConFTypeAU is in.
                 ' Example: ListPriceAU 2 on AltQty 60 with Qty 5 gives 24.
                 If ColNumber = GrdTag_AltQty And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf ColNumber = GrdTag_AltQty And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value And Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
 
                 ' With a positive ListPriceSU the price is rebuilt from the sub list price. Of the
                 ' two price writes, the one dividing by MainQty stands. Example: SubQty 60 at 0.5
                 ' over MainQty 6 gives 5.
                 If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) > 0 Then
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubQty * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.tmpSubQty * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
 
                 ' NetAmt is recomputed as the resulting price times Qty, replacing any value
                 ' written just above.
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                 If Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value) > 0 Then
                     ' ListPriceMU is written twice; the MainQty division stands.
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 End If
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAllUnit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value
 
@@ -1117,7 +1117,7 @@ List:
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value) - CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value), 2)
             ' Under inclusive pricing NetAmt stays equal to the gross AmtBeforTax, only
             ' reformatted.
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf STypes.Region = 0 And STypes.TaxType = 2 And STypes.TaxInclu And Not STypes.CalMRP Then
             ' Example: 1180 at CGST 9 and SGST 9 with no cess gives 1180 * 9 / 118 = 90 each.
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value) * CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
@@ -1127,7 +1127,7 @@ List:
             ' TaxAmt here is the amount less CGST and SGST: 1180 - 180 = 1000 in the example
             ' above.
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value) - (CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value)), 2)
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf STypes.Region = 1 And STypes.TaxType = 2 And Not STypes.TaxInclu Then
             ' Exclusive: each component is a plain percentage of AmtBeforTax, and NetAmt adds the
             ' total on top. Example: 1000 at IGST 18 gives 180 and NetAmt 1180.
@@ -1135,7 +1135,7 @@ List:
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTPer).Value / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value), 2)
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf STypes.Region = 0 And STypes.TaxType = 2 And Not STypes.TaxInclu Then
             ' Example: 1000 at CGST 9 and SGST 9 gives 90 each, TaxAmt 180 and NetAmt 1180.
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value / 100, 2)
@@ -1143,7 +1143,7 @@ List:
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTPer).Value / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value), 2)
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), NewGlobalConstant.ConfDefaultInfoIxdatix.CurrencyDecimalPlace)
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         Else
             ' Reached when TaxType is not 2, when Region is neither 0 nor 1, or under inclusive
             ' pricing with CalMRP set. Only IGST, cess and TaxAmt are zeroed; CGST, SGST,

@@ -66,13 +66,13 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' The MRP text is appended only when MRP-wise details are on in config and the item is
             ' MRP-wise. GetGridMRP gets the 1-based row number, so row index 0 is passed as 1.
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails And ItemR.MRPWise Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails And ItemR.MRPWise Then
                 lblStk.Text = StockLabel.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
             Else
                 lblStk.Text = StockLabel.StkBalanceString & "  "
             End If
             ' This method only ever shows the label and never hides it here.
-            If ItemR.MaintainStk And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then
+            If ItemR.MaintainStk And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then
                 lblStk.Visible = True
             End If
             ' Lets the new label text paint before any modal dialog below opens.
@@ -85,10 +85,10 @@ Partial Public Class frmInventryVch_ReStr
                     PictureBox1.Image = My.Resources.NoImage
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg")
-                        ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg"
-                        PictureBox1.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg")
-                        PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg"
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg")
+                        ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg"
+                        PictureBox1.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg")
+                        PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemR.Name & ".jpg"
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.NoImage
                         PictureBox1.Image = My.Resources.NoImage
@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Opens only when the SalePriceMode settings ask for a multi price list with
                 ' option 1 and the price-list name column is hidden. The dialog then takes the
                 ' place of that column.
-                If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList And NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And Not (KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible) Then
+                If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And Not (KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible) Then
                     ' The dialog starts from the row's current price-list index.
                     frmVchMultiPriceLst.ItemMultiPriceLst = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value
                     frmVchMultiPriceLst.SalePurType = 9
@@ -123,7 +123,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
             ElseIf NewEntry And (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or (InventryVchtype = 10 And Not (KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible))) Then
                 ' Uses the PurPriceMode settings and tells the dialog SalePurType 2 instead of 9.
-                If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList And NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
                     ' Only this branch clears the flag before its dialog. The SalePriceMode branch
                     ' above leaves it unchanged.
                     tmptestEnter_ProcessComplete = False
@@ -140,18 +140,18 @@ Partial Public Class frmInventryVch_ReStr
             ' The last-transaction list opens for type 9 under the sale setting here, and for
             ' types 2 and 13 under the purchase setting below. Both read the entry count from
             ' ShowLastSaleNumberLastVch.
-            If NewGlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale And InventryVchtype = 9 Then
+            If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale And InventryVchtype = 9 Then
                 frmTranList.tmpVchtype = 9
-                frmTranList.NoofEntryShow = NewGlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
+                frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = ItemR.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
                 frmTranList.ShowDialog(Me)
                 frmTranList.Dispose()
             End If
             ' Types 2 and 13 both open the list as type 2, with the voucher party and this item.
-            If NewGlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase And (InventryVchtype = 2 Or InventryVchtype = 13) Then
+            If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase And (InventryVchtype = 2 Or InventryVchtype = 13) Then
                 frmTranList.tmpVchtype = 2
-                frmTranList.NoofEntryShow = NewGlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
+                frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = ItemR.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
                 frmTranList.ShowDialog(Me)
@@ -165,7 +165,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' Item-level material-centre dialog. It is skipped for type 5 and opens only when
             ' multi-godown and item-level MC are both on and the MC cell is hidden.
-            If InventryVchtype <> 5 And NewGlobalConstant.ConfInventoryVij.EnableMultiGodown And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
+            If InventryVchtype <> 5 And GlobalConstant.ConfInventoryVij.EnableMultiGodown And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
                 EnterKey_NotValid = False
                 ' tmpItemMCCode and tmpMC_Code are seeded from the cell's current name and read
                 ' back after the dialog closes. If the dialog leaves them alone, the existing code
@@ -228,14 +228,14 @@ Partial Public Class frmInventryVch_ReStr
                     StockLabel = C_MS.GetStk_Balance(ItemR.MasterCode, C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11), vchData.VchDate, ModVchCode, 0, 0, False)
                 End If
                 ' Same label rule as the first query, now applied to the chosen material centre.
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails And ItemR.MRPWise Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails And ItemR.MRPWise Then
                     lblStk.Text = StockLabel.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = StockLabel.StkBalanceString & "  "
                 End If
 
                 ItemLst(ItemR.MasterCode)
-                If ItemR.MaintainStk And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then
+                If ItemR.MaintainStk And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then
                     lblStk.Visible = True
                 End If
             End If
@@ -354,23 +354,23 @@ Partial Public Class frmInventryVch_ReStr
                         ' "Main Qty" fills both Qty and MainQty. Qty uses currency formatting and
                         ' MainQty uses QtyDecimal.
                         If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ' "Net Price" fills both NetPriceMU and NetPriceAllUnit, but only
                         ' NetPriceAllUnit is recalculated below.
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ' "Amount" and "Net Amount" both target NetAmt.
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         ' "Main Price" and "Item List Price" both target ListPriceMU.
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(Indx).ValueThrough = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty, KpGridW1.Grid.CurrentRow.Index)
@@ -390,19 +390,19 @@ Partial Public Class frmInventryVch_ReStr
                     ' field 1's value is the one that stays.
                     If ItemR.PickItemInfo = 2 And VchSer.udtMasterConfigAddFld.NoofAddFld = 2 Then
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty, KpGridW1.Grid.CurrentRow.Index)
@@ -417,19 +417,19 @@ Partial Public Class frmInventryVch_ReStr
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Price" Then GridCellEditCalculate(GrdTag_ListPriceSU, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then GridCellEditCalculate(GrdTag_NetAmt, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty, KpGridW1.Grid.CurrentRow.Index)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty, KpGridW1.Grid.CurrentRow.Index)
@@ -464,19 +464,19 @@ Partial Public Class frmInventryVch_ReStr
                     ' overwrites an earlier one on the same column.
                     If ItemR.PickItemInfo = 2 And VchSer.udtMasterConfigAddFld.NoofAddFld = 3 Then
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' The first six field-0 recalculations name row tmpR1. The remaining calls
                         ' in this block leave the row argument out.
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty, tmpR1)
@@ -493,19 +493,19 @@ Partial Public Class frmInventryVch_ReStr
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Price" Then GridCellEditCalculate(GrdTag_ListPriceSU)
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then GridCellEditCalculate(GrdTag_NetAmt)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2)
-                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty)
@@ -520,19 +520,19 @@ Partial Public Class frmInventryVch_ReStr
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Price" Then GridCellEditCalculate(GrdTag_ListPriceSU)
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then GridCellEditCalculate(GrdTag_NetAmt)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3)
-                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty)
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty)
@@ -550,20 +550,20 @@ Partial Public Class frmInventryVch_ReStr
                     ' With a special formula, TotalCopy goes to the column named by
                     ' FormulaStringThrough. The sub-unit price is then rebuilt from the alt price.
                     If VchSer.udtMasterConfigAddFld.SpcFormula = True Then
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy)
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy)
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy)
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy)
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy)
-                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' The conversion type is matched as the text "unit/unit" built from this
                         ' row's unit cells. For "Sub/Main" the sub price is alt price × AltQty /
                         ' SubQty: 50 × 4 / 20 = 10. The divisor is a Double, so a SubQty of 0
@@ -583,10 +583,10 @@ Partial Public Class frmInventryVch_ReStr
                                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value) / CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value))
                             End If
                         End If
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' NetAmt ends as NetPriceAllUnit × Qty, rounded to CurrencyDecimalPlace.
                         ' For example, 12.5 × 4 = 50.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' AfterDiscount takes the main-unit list price unchanged, with no discount
                         ' applied at this step.
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
@@ -625,10 +625,10 @@ Partial Public Class frmInventryVch_ReStr
                     ' SetCountSrNo, for PickItemInfo 0 or 2. PickItemInfo 0 can only get here when
                     ' ShowInItmMaster is off, because the gate above otherwise requires 2. Both
                     ' the cell-level and the row-level recalculation then run for that column.
-                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty)
                     If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty)
                     If (ItemR.PickItemInfo = 2 Or ItemR.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty)
@@ -722,24 +722,24 @@ Partial Public Class frmInventryVch_ReStr
                 ' Only PickItemInfo 1 maps description totals. Up to three targets apply in order:
                 ' TotalCopy, TotalCopy2, TotalCopy3. A later target on the same column wins.
                 If ItemR.PickItemInfo = 1 Then
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ' "List Price" is handled only in this block. It fills ListPriceAllUnit and
                     ' RatePerUnit but triggers no recalculation.
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty)
@@ -766,20 +766,20 @@ Partial Public Class frmInventryVch_ReStr
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Price" Then GridEditCalculate(GrdTag_ListPriceAU, 0, False)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Price" Then GridEditCalculate(GrdTag_ListPriceSU, 0, False)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then GridEditCalculate(GrdTag_NetAmt, 0, False)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty)
@@ -806,20 +806,20 @@ Partial Public Class frmInventryVch_ReStr
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Price" Then GridEditCalculate(GrdTag_ListPriceAU, 0, False)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Price" Then GridEditCalculate(GrdTag_ListPriceSU, 0, False)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then GridEditCalculate(GrdTag_NetAmt, 0, False)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Sub Qty" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Item List Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Disc. 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Markup 1" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MarkAmt1).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Sub Price" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3)
-                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Amount" Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then GridCellEditCalculate(GrdTag_Qty)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then GridCellEditCalculate(GrdTag_MainQty)
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Qty" Then GridCellEditCalculate(GrdTag_AltQty)
@@ -860,8 +860,8 @@ Partial Public Class frmInventryVch_ReStr
                             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value) / CDbl(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value))
                         End If
                     End If
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
                 End If
             End If
@@ -883,11 +883,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' matches, no quantity column changes. When two unit cells hold the same name, the
                 ' main unit is checked first.
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
             ElseIf (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27) And tmpEnterFromListMasters = True Then
                 If ItemR.DefUnitPur = 0 Then
@@ -898,14 +898,14 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value
                 End If
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, 2)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, 2)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 End If
                 ' Called after the price and quantity for the selected unit are set.
@@ -916,57 +916,57 @@ Partial Public Class frmInventryVch_ReStr
             ' rounds to ItemPriceDecimal.
             If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = Nothing Then
                 If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
                     If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                         ' For an "Alt/Main" type, the price per alt unit is main price / ConFAU:
                         ' 120 / 12 = 10. Any other alt type multiplies instead: 120 × 12 = 1440.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     Else
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value Then
                     If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                         ' For a "Sub/Main" type, the main price is divided by ConFSU: 120 / 4 =
                         ' 30.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
                         If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
                             ' When both types are "Alt/Sub", only ConFSU applies: 10 × 2 = 20.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
                             ' With an alt type of "Main/Alt", both factors multiply in two steps,
                             ' each rounded separately: 10 × 12 = 120, then 120 × 2 = 240.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         Else
                             ' Any other alt type divides by ConFAU, then multiplies by ConFSU: 240
                             ' / 12 = 20, then 20 × 2 = 40.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                     Else
                         If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
                             ' For a "Main/Sub" type, the main price is multiplied by ConFSU: 10 ×
                             ' 4 = 40.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
                             If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
                                 ' For "Sub/Alt" together with "Alt/Main", the price is divided by
                                 ' both factors in turn: 240 / 12 = 20, then 20 / 2 = 10.
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             Else
                                 If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
                                     ' For "Sub/Alt" together with "Main/Alt", the price is
                                     ' multiplied by ConFAU, then divided by ConFSU: 10 × 12 = 120,
                                     ' then 120 / 2 = 60.
-                                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                 Else
                                     ' Otherwise only ConFAU applies: 10 × 12 = 120.
-                                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                 End If
                             End If
 

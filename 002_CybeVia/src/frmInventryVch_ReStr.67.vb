@@ -37,7 +37,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' The sale price-list dialog appears only when multi-price lists are on with
                 ' option 1 and the price-list name column is hidden. The row's stored list
                 ' position seeds the dialog.
-                If (NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False) Then
                     frmVchMultiPriceLst.ItemMultiPriceLst = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value
                     frmVchMultiPriceLst.SalePurType = 9 'C_Sale
                     frmVchMultiPriceLst.ShowDialog(Me)
@@ -61,7 +61,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' For purchase-side types the dialog depends only on the purchase price-list
                 ' settings, except type 10. Type 10 also needs the price-list name column hidden.
                 ' The completion flag is cleared while the dialog runs.
-                If (NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True And NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1) Then
                     tmptestEnter_ProcessComplete = False
                     frmVchMultiPriceLst.ItemMultiPriceLst = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value
                     frmVchMultiPriceLst.SalePurType = 2
@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch_ReStr
             ' Location selection per item runs only outside type 5, with multi-godown and
             ' item-level centres enabled. It is offered only while the row's centre cell is
             ' hidden, since the dialog takes the place of typing into it.
-            If InventryVchtype <> 5 And NewGlobalConstant.ConfInventoryVij.EnableMultiGodown = True And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
+            If InventryVchtype <> 5 And GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
                 CompInfo.EnterKey_NotValid = False
                 ' The row's current centre name is turned into a code first, so the dialog starts
                 ' from the existing choice. The code left in tmpItemMCCode after the dialog closes
@@ -170,7 +170,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' The MRP suffix is added only when MRP-wise details are enabled and the item is
                 ' MRP-wise. GetGridMRP is given the 1-based row number, so row index 0 is passed
                 ' as 1.
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
                     lblStk.Text = getBal.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = getBal.StkBalanceString & "  "
@@ -178,7 +178,7 @@ Partial Public Class frmInventryVch_ReStr
                 ItemLst(Itm.MasterCode)
                 ' The stock label is made visible only for stock-maintained items with the balance
                 ' setting on. It is never hidden by this function.
-                If Itm.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
+                If Itm.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
                     lblStk.Visible = True
                 End If
             End If

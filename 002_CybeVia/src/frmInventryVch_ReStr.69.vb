@@ -90,14 +90,14 @@ Partial Public Class frmInventryVch_ReStr
                 End If
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True And tmpItemInfo.MRPWise = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And tmpItemInfo.MRPWise = True Then
                 ' GetGridMRP gets a one-based row number, e.g. row index 0 asks for row 1. It
                 ' reads the live current row, not tmpR1.
                 lblStk.Text = frm.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
             Else
                 lblStk.Text = frm.StkBalanceString & "  "
             End If
-            If tmpItemInfo.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
+            If tmpItemInfo.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
             End If
 
             Application.DoEvents()
@@ -119,12 +119,12 @@ Partial Public Class frmInventryVch_ReStr
                         ' The path is ImgItmFolder, a backslash, the item name and ".jpg"; e.g.
                         ' folder Img and item Bolt give Img\Bolt.jpg. Image.FromFile keeps the
                         ' file open for the life of the returned Image.
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg")
-                        ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg"
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg")
+                        ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg"
                         ' The file is opened a second time for the second box, so each box holds
                         ' its own Image object.
-                        PictureBox1.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg")
-                        PictureBox1.ImageLocation = NewGlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg"
+                        PictureBox1.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg")
+                        PictureBox1.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & tmpItemInfo.Name & ".jpg"
                     Catch ex As Exception
                         ' Any failure lands here: a missing file, an unreadable image, or an item
                         ' name with characters not allowed in a path. Both boxes are reset
@@ -143,7 +143,7 @@ Partial Public Class frmInventryVch_ReStr
             '####################################################################################
 
             If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3 Then
-                If ((NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True) And NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False) Then
+                If ((GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True) And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False) Then
                     frmVchMultiPriceLst.ItemMultiPriceLst = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value
                     frmVchMultiPriceLst.SalePurType = 9
                     ' The dialog is the form's default instance. Its selected index is read back
@@ -161,7 +161,7 @@ Partial Public Class frmInventryVch_ReStr
                     frmVchMultiPriceLst.Dispose()
                 End If
             ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or (InventryVchtype = 10 And (KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False)) Then
-                If ((NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True) And NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1) Then
+                If ((GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True) And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1) Then
                     ' Only this purchase branch clears
                     ' GlobalVariables.tmptestEnter_ProcessComplete before its dialog. The sale
                     ' branch leaves it as it was.
@@ -181,21 +181,21 @@ Partial Public Class frmInventryVch_ReStr
             '          SHOW LAST 5 TRANSACTION DURING INVENTRY SALE ENTRY 
             '####################################################################################
 
-            If NewGlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale = True And InventryVchtype = 9 Then
+            If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringSale = True And InventryVchtype = 9 Then
                 ' Each history dialog is shown only for its own voucher type, 9 here and 2 below.
                 ' It is disposed at once, so the next item gets a new default instance, and the
                 ' item and party codes are set every time before ShowDialog.
                 frmTranList.tmpVchtype = 9
-                frmTranList.NoofEntryShow = NewGlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
+                frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = tmpItemInfo.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
                 frmTranList.ShowDialog(Me)
                 frmTranList.Dispose()
             End If
 
-            If NewGlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase = True And InventryVchtype = 2 Then
+            If GlobalConstant.ConfInventoryVij.ShowLastTransactionDuringPurchase = True And InventryVchtype = 2 Then
                 frmTranList.tmpVchtype = 2
-                frmTranList.NoofEntryShow = NewGlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
+                frmTranList.NoofEntryShow = GlobalConstant.ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = tmpItemInfo.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
                 frmTranList.ShowDialog(Me)
@@ -365,19 +365,19 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF MAIN QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(AddFldPos).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         '"""""" IF ALT QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(AddFldPos).ValueThrough = "Alt Qty" Then
                             ' Alternate and sub quantities each use their own decimal setting:
                             ' AltQtyDecimal and SubUnitDecimal.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         '"""""" IF Sub QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(AddFldPos).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         '"""""" IF ListPriceMU = 1 """"""
@@ -393,17 +393,17 @@ Partial Public Class frmInventryVch_ReStr
                             ' "Net Price" fills both NetPriceMU and NetPriceAllUnit with
                             ' ItemPriceDecimal places. The recalculation further down runs for
                             ' NetPriceAllUnit only.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         If VchSer.udtMasterConfigAddFld.AFields(AddFldPos).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         '"""""" IF NetAmt = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(AddFldPos).ValueThrough = "Amount" Then
                             ' Amounts use the currency decimal places from ConfDefaultInfoVij.
                             ' Discount, markup and list prices are fixed at two decimals.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF DisAmt1 = 1 """"""
@@ -433,7 +433,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetAmount = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(AddFldPos).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF MAIN QTY = 1 """"""
@@ -517,17 +517,17 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF MAIN QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         '"""""" IF ALT QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         '"""""" IF Sub QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         '"""""" IF ListPriceMU = 1 """"""
@@ -537,16 +537,16 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetPriceMU = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         '"""""" IF NetAmt = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF DisAmt1 = 1 """"""
@@ -576,7 +576,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetAmount = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF MAIN QTY = 1 """"""
@@ -653,17 +653,17 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF MAIN QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         '"""""" IF ALT QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         '"""""" IF Sub QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         '"""""" IF ListPriceMU = 1 """"""
@@ -673,16 +673,16 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetPriceMU = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         '"""""" IF NetAmt = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF DisAmt1 = 1 """"""
@@ -712,7 +712,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetAmount = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF MAIN QTY = 1 """"""
@@ -858,17 +858,17 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF MAIN QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         '"""""" IF ALT QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         '"""""" IF Sub QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         '"""""" IF ListPriceMU = 1 """"""
@@ -878,16 +878,16 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetPriceMU = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         '"""""" IF NetAmt = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF DisAmt1 = 1 """"""
@@ -917,7 +917,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetAmount = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(0).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd1, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF MAIN QTY = 1 """"""
@@ -994,17 +994,17 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF MAIN QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         '"""""" IF ALT QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         '"""""" IF Sub QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         '"""""" IF ListPriceMU = 1 """"""
@@ -1014,16 +1014,16 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetPriceMU = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         '"""""" IF NetAmt = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF DisAmt1 = 1 """"""
@@ -1053,7 +1053,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetAmount = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(1).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF MAIN QTY = 1 """"""
@@ -1130,17 +1130,17 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF MAIN QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
                         '"""""" IF ALT QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
 
                         '"""""" IF Sub QTY = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
 
                         '"""""" IF ListPriceMU = 1 """"""
@@ -1150,16 +1150,16 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetPriceMU = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
 
                         '"""""" IF NetAmt = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF DisAmt1 = 1 """"""
@@ -1189,7 +1189,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         '"""""" IF NetAmount = 1 """"""
                         If VchSer.udtMasterConfigAddFld.AFields(2).ValueThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalAdd3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '"""""" IF MAIN QTY = 1 """"""
@@ -1271,21 +1271,21 @@ Partial Public Class frmInventryVch_ReStr
                             ' overwrites any field that targeted the same column. Quantities here
                             ' all use KPQuantityFormat, Qty included. The per-field copies instead
                             ' give Qty two fixed decimals.
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" MAIN QTY = [Main Qty] reason = result to MainQty
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Main Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                         End If
 
 
                         '"""""" MAIN QTY = [Main Qty] """""" ALT QTY = [Main Qty] reason = result to Alt Qty
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Alt Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" SUB QTY = [Main Qty] reason = result to SUB Qty
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Sub Qty" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" ListPriceMU = [Main Qty] reason = result to ListPriceMU
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Item List Price" Then
@@ -1293,16 +1293,16 @@ Partial Public Class frmInventryVch_ReStr
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Price" Then
 
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" NetAmt = [Main Qty] reason = result to NetAmt
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
                         '"""""" MAIN QTY = [Main Qty] """""" DisAmt1 = [Main Qty] reason = result to DisAmt1
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Disc. 1" Then
@@ -1326,7 +1326,7 @@ Partial Public Class frmInventryVch_ReStr
                         End If
                         '"""""" MAIN QTY = [Main Qty] """"""  NetAmount = [Main Qty] reason = result to NetAmount
                         If VchSer.udtMasterConfigAddFld.FormulaStringThrough = "Net Amount" Then
-                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(udtAddFieldMultiple_Details(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         End If
 
                         '""""""  ListPriceSU = ListPriceSU / conf Factor SU""""""
@@ -1360,10 +1360,10 @@ Partial Public Class frmInventryVch_ReStr
                         End If
 
                         '"""""" NetAmount = SUBQTY * LISTPRICESU
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                         '"""""" NetAmount = NETPRICEMU * QTY
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         ' At this point NetAmt holds NetPriceAllUnit × Qty, e.g. 12.50 × 8 =
                         ' 100.00 with two currency decimals. This assignment comes after the
                         ' SubQty × ListPriceSU one just above, so its result is what the cell
@@ -1518,19 +1518,19 @@ Partial Public Class frmInventryVch_ReStr
                         ' PickItemInfo 0 or 2, the count replaces the quantity that SetCountSrNo
                         ' names. Coming after the field copies and the special formula, the count
                         ' wins over both. A zero count leaves the quantities as they were.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     'COUNT OF SERIAL IN THIS CODE
                     If (tmpItemInfo.PickItemInfo = 2 Or tmpItemInfo.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     'COUNT OF SERIAL IN THIS CODE
                     If (tmpItemInfo.PickItemInfo = 2 Or tmpItemInfo.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
                     'COUNT OF SERIAL IN THIS CODE
                     If (tmpItemInfo.PickItemInfo = 2 Or tmpItemInfo.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(udtAddFieldMultiple_Details(tmpR1).TotalCountSrno, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                     If (tmpItemInfo.PickItemInfo = 2 Or tmpItemInfo.PickItemInfo = 0) And udtAddFieldMultiple_Details(tmpR1).TotalCountSrno > 0 And VchSer.udtMasterConfigAddFld.SetCountSrNo = "Main Qty" Then
                         ' Cell-level recalculation runs for every count target before the
@@ -1666,22 +1666,22 @@ Partial Public Class frmInventryVch_ReStr
                     ' recalculated before the next is written, and a later one that names the same
                     ' column overwrites the earlier.
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" MAIN QTY = [Main Qty] reason = result to MainQty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" ALT QTY = [Main Qty] reason = result to Alt Qty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" SUB QTY = [Main Qty] reason = result to SUB Qty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" ListPriceMU = [Main Qty] reason = result to ListPriceMU
@@ -1691,13 +1691,13 @@ Partial Public Class frmInventryVch_ReStr
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Price" Then
 
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
@@ -1706,16 +1706,16 @@ Partial Public Class frmInventryVch_ReStr
                         ' "List Price" is handled only for the first formula, where it fills
                         ' ListPriceAllUnit and RatePerUnit. FormulaStringThrough2 and 3 have no
                         ' such case.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "List Price" Then
 
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                     '"""""" MAIN QTY = [Main Qty] """""" NetAmt = [Main Qty] reason = result to NetAmt
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
                     '"""""" MAIN QTY = [Main Qty] """""" DisAmt1 = [Main Qty] reason = result to DisAmt1
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Disc. 1" Then
@@ -1739,7 +1739,7 @@ Partial Public Class frmInventryVch_ReStr
                     End If
                     '"""""" MAIN QTY = [Main Qty] """"""  NetAmount = [Main Qty] reason = result to NetAmount
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough = "Net Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     '"""""" IF MAIN QTY = 1 """"""
@@ -1853,22 +1853,22 @@ Partial Public Class frmInventryVch_ReStr
                     ' Second formula output, from TotalCopy2. Label matching and column map are
                     ' the same as for the first, minus "List Price".
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" MAIN QTY = [Main Qty] reason = result to MainQty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" ALT QTY = [Main Qty] reason = result to Alt Qty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" SUB QTY = [Main Qty] reason = result to SUB Qty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" ListPriceMU = [Main Qty] reason = result to ListPriceMU
@@ -1878,17 +1878,17 @@ Partial Public Class frmInventryVch_ReStr
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetAmt = [Main Qty] reason = result to NetAmt
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
                     '"""""" MAIN QTY = [Main Qty] """""" DisAmt1 = [Main Qty] reason = result to DisAmt1
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Disc. 1" Then
@@ -1917,7 +1917,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     '"""""" MAIN QTY = [Main Qty] """"""  NetAmount = [Main Qty] reason = result to NetAmount
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough2 = "Net Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy2, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     '"""""" IF MAIN QTY = 1 """"""
@@ -2028,22 +2028,22 @@ Partial Public Class frmInventryVch_ReStr
 
                     ' Third formula output, from TotalCopy3.
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" MAIN QTY = [Main Qty] reason = result to MainQty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Main Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" ALT QTY = [Main Qty] reason = result to Alt Qty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Alt Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" SUB QTY = [Main Qty] reason = result to SUB Qty
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Sub Qty" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value = KPQuantityFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" ListPriceMU = [Main Qty] reason = result to ListPriceMU
@@ -2053,17 +2053,17 @@ Partial Public Class frmInventryVch_ReStr
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetPriceMU = [Main Qty] reason = result to NetPriceMU
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Price" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" NetAmt = [Main Qty] reason = result to NetAmt
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     '"""""" MAIN QTY = [Main Qty] """""" DisAmt1 = [Main Qty] reason = result to DisAmt1
@@ -2093,7 +2093,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     '"""""" MAIN QTY = [Main Qty] """"""  NetAmount = [Main Qty] reason = result to NetAmount
                     If VchSer.udtMasterConfigDesFld.FormulaStringThrough3 = "Net Amount" Then
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(tmpUdtVchInfo(tmpR1).TotalCopy3, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                     End If
 
                     '"""""" IF MAIN QTY = 1 """"""
@@ -2222,10 +2222,10 @@ Partial Public Class frmInventryVch_ReStr
                     End If
 
                     '"""""" NetAmount = SUBQTY * LISTPRICESU
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                     '"""""" NetAmount = NETPRICEMU * QTY
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
                     ' As in the add-field path, NetAmt is left as NetPriceAllUnit × Qty, and
                     ' AfterDiscount copies ListPriceMU.
@@ -2240,7 +2240,7 @@ Partial Public Class frmInventryVch_ReStr
             '            ITEM MATCENT CODE SELECTION 
             '###################################################################################################################
 
-            If InventryVchtype <> 5 And NewGlobalConstant.ConfInventoryVij.EnableMultiGodown = True And NewGlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
+            If InventryVchtype <> 5 And GlobalConstant.ConfInventoryVij.EnableMultiGodown = True And GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True And KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Visible = False Then
 
                 ' Item-level godown runs only when multi godown with item-level MC is on and the
                 ' MC column is hidden, and never for type 5. The dialog stands in for that column.
@@ -2332,7 +2332,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The stock label is rebuilt from the balance for the newly chosen godown, with
                 ' the same MRP suffix rule as at the top.
-                If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True And tmpItemInfo.MRPWise = True Then
+                If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And tmpItemInfo.MRPWise = True Then
                     lblStk.Text = frm.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
                 Else
                     lblStk.Text = frm.StkBalanceString & "  "
@@ -2340,7 +2340,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ItemLst(tmpItemInfo.MasterCode)
                 ' lblStk is made visible here but never hidden by this method.
-                If tmpItemInfo.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
+                If tmpItemInfo.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then
                     lblStk.Visible = True
                 End If
 
@@ -2383,17 +2383,17 @@ Partial Public Class frmInventryVch_ReStr
                         ' The per-unit price takes the chosen unit's list price rounded to
                         ' ItemPriceDecimal, and that unit's quantity takes Qty. E.g. alternate
                         ' unit with ListPriceAU 120 gives 120.00 with two price decimals.
-                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         ' Main and alternate quantities are copied at two fixed decimals through
                         ' KPCurrencyFormat. The sub quantity uses KPQuantityFormat with
                         ' SubUnitDecimal.
                         KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_Qty).Value, 2)
                     ElseIf KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_PerUnitSelection).Value Then
-                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_ListPriceAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                         KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_Qty).Value, 2)
                     ElseIf KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_PerUnitSelection).Value Then
-                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_ListPriceSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_Qty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(CInt(KpGridW1.Grid.CurrentRow.Index)).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                     ' The discount calculation runs after the unit price and quantity are set for
                     ' the chosen unit. Then the unit column's Enter handling runs for the current
@@ -2441,7 +2441,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' matched as "X/Y" from this row's unit names. It uses MainUnit, AltUnit and
                 ' SubUnit here, not Unit, unlike the ListPriceSU recomputation earlier.
                 If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value) Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ElseIf (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value) Then
                     If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value)) Then
                         ' Type "AltUnit/MainUnit" divides and any other type multiplies. With
@@ -2450,57 +2450,57 @@ Partial Public Class frmInventryVch_ReStr
                         ' numeric text is converted and an empty cell counts as 0. So a missing
                         ' factor becomes a division by zero, and its outcome depends on the value
                         ' types held.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     Else
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     End If
                 ElseIf (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Unit).Value) Then
 
                     If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value)) Then
                         ' Type "SubUnit/MainUnit": ListPriceMU / ConFSU, e.g. 100 / 12 = 8.33 with
                         ' two price decimals.
-                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     Else
                         If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value)) Then
 
                             If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value)) Then
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             ElseIf (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value)) Then
                                 ' Two-step case, rounded to ItemPriceDecimal after each step. With
                                 ' ListPriceMU 100, ConFAU 10 and ConFSU 12: 100 × 10 = 1000, then
                                 ' 1000 × 12 = 12000.
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             Else
                                 ' Two-step case, rounded after each step: 100 / 10 = 10, then 10 ×
                                 ' 12 = 120.
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             End If
 
                         Else
                             If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value)) Then
                                 ' Type "MainUnit/SubUnit": ListPriceMU × ConFSU, e.g. 100 × 12 =
                                 ' 1200.
-                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                             Else
                                 If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeSU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value)) Then
 
                                     If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value)) Then
                                         ' Two-step case, both steps dividing, rounded after each:
                                         ' 100 / 10 = 10, then 10 / 12 = 0.83 with two decimals.
-                                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                        KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                     Else
                                         If (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFTypeAU).Value = (KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value)) Then
                                             ' Multiply by ConFAU, round, then divide by ConFSU:
                                             ' 100 × 10 = 1000, then 1000 / 12 = 83.33.
-                                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value / KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                         Else
                                             ' Neither alternate-unit pattern matched, so only
                                             ' ConFAU is applied: 100 × 10 = 1000.
-                                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                                            KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value * KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                                         End If
                                     End If
                                 Else

@@ -69,25 +69,25 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Text = "Direct"
 
                 ' Requisitions need both the indent module and purchase requisitions switched on.
-                If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
 
-                If ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
-                If ConfInventoryIxdatix.EnablePurcOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
                 ' Open order entries need the order module on as well as the open order option;
                 ' open quotes below follow the same pattern.
-                If ConfInventoryIxdatix.EnablePurcOrder = True And ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
-                If ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If ConfInventoryIxdatix.EnablePurcQuotation = True And ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
                 ' This first visibility pass is provisional. The restrictions and job work entries
@@ -104,14 +104,14 @@ Partial Public Class frmInventryVch_ReStr
                 ' With orders enforced on purchase, Direct and every other reference added above
                 ' are dropped. Against Order becomes the default, plus Against Open Order when
                 ' open orders are enabled.
-                If InventryVchtype = DsInventryVchType.RegularPurc And ConfInventoryIxdatix.EnablePurcOrder = True And ConfInventoryIxdatix.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
+                If InventryVchtype = DsInventryVchType.RegularPurc And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.RestrictPurChallanWOOrder = True Then
                     txtType2.ListBox1.Items.Clear()
-                    If InventryVchtype = DsInventryVchType.RegularPurc And ConfInventoryIxdatix.EnablePurcOrder = True Then
+                    If InventryVchtype = DsInventryVchType.RegularPurc And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Order")
                         txtType2.ListBox1.Text = "Against Order"
                         txtType2.TextBox1.Text = "Against Order"
                     End If
-                    If InventryVchtype = DsInventryVchType.RegularPurc And ConfInventoryIxdatix.EnablePurcOrder = True And ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                    If InventryVchtype = DsInventryVchType.RegularPurc And GlobalConstant.ConfInventoryVij.EnablePurcOrder = True And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Open Order")
                     End If
                 End If
@@ -120,11 +120,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' but the challan restriction below clears them again. Either flag also adds
                 ' Received after Job Work to the mode list. That makes the list two entries long
                 ' and shows the mode selector.
-                If InventryVchtype = DsInventryVchType.RegularPurc And ConfInventoryIxdatix.EnableJobWorkOutSite = True And ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Then
+                If InventryVchtype = DsInventryVchType.RegularPurc And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                     txtMode.ListBox1.Items.Add("Received after Job Work")
                 End If
-                If InventryVchtype = DsInventryVchType.RegularPurc And ConfInventoryIxdatix.EnableJobWorkOutSite = True And ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_Purchase = True Then
+                If InventryVchtype = DsInventryVchType.RegularPurc And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_Purchase = True Then
                     txtType2.ListBox1.Items.Add("Against Job Charges")
                     txtMode.ListBox1.Items.Add("Received after Job Work")
                 End If
@@ -132,7 +132,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Runs last of the purchase restrictions, so when it is on it wins over the order
                 ' restriction and the job work entries. The list ends with Against Challan alone
                 ' and the selector is hidden. It does not test EnablePurcChallan.
-                If ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurcWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -178,22 +178,22 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
-                If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
 
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
-                If ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
 
-                If ConfInventoryIxdatix.EnableSalePurcQuotation = True And ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
                 ' Provisional, as in the purchase case; the pass after the restrictions sets the
@@ -208,19 +208,19 @@ Partial Public Class frmInventryVch_ReStr
                 ' With orders enforced on sale, the list becomes Against Order (the default),
                 ' Against Challan if sales challans are enabled, and Against Open Order if open
                 ' orders are enabled. Direct and the quote entries are dropped.
-                If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
+                If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.RestrictSalesChallanWOOrder = True Then
                     txtType2.ListBox1.Items.Clear()
 
-                    If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                    If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Order")
                         txtType2.ListBox1.Text = "Against Order"
                         txtType2.TextBox1.Text = "Against Order"
-                        If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                        If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                             txtType2.ListBox1.Items.Add("Against Challan")
                         End If
                     End If
 
-                    If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                    If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                         txtType2.ListBox1.Items.Add("Against Open Order")
                     End If
                 End If
@@ -228,24 +228,24 @@ Partial Public Class frmInventryVch_ReStr
                 ' Added after the order restriction, so these survive it; the challan restriction
                 ' that follows clears them. Either flag puts Issued after Job Work into the mode
                 ' list and shows the mode selector.
-                If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableJobWork = True And ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
+                If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
-                If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.EnableJobWork = True And ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_Sale = True Then
+                If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_Sale = True Then
                     txtType2.ListBox1.Items.Add("Against Job Charges")
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
                 ' Last restriction for sale. When it is on, the list is Against Challan only,
                 ' whatever was added above, and the selector is hidden.
-                If InventryVchtype = DsInventryVchType.RegularSale And ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
+                If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSalesWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
                     txtType2.ListBox1.Text = "Against Challan"
                 End If
 
-                If InventryVchtype = DsInventryVchType.SaleReturn And ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
+                If InventryVchtype = DsInventryVchType.SaleReturn And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -269,7 +269,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Added after the visibility checks, so this entry does not count toward showing
                 ' the reference selector. If the list held only Direct before, the selector stays
                 ' hidden with this entry in it.
-                If ConfInventoryIxdatix.EnablePackingList = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePackingList = True Then
                     txtType2.ListBox1.Items.Add("Against Packing")
                 End If
 
@@ -291,7 +291,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If InventryVchtype = DsInventryVchType.PurcReturn And ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If InventryVchtype = DsInventryVchType.PurcReturn And GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
 
@@ -314,7 +314,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 ' Runs after the first visibility pass, so a second pass follows. With the
                 ' restriction on, the list is Against Challan alone and the selector ends hidden.
-                If ConfInventoryIxdatix.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.RestrictPurReturnWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -348,7 +348,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Text = "Direct"
 
                 ' Unlike the purchase return, this tests EnableSalePurChallan.
-                If ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtType2.ListBox1.Items.Add("Against Challan")
                 End If
 
@@ -369,7 +369,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 ' Same rule as the purchase return: a challan-only list, with the selector hidden
                 ' by the pass below.
-                If ConfInventoryIxdatix.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.RestrictSaleReturnWOChallan = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Challan")
                     txtType2.TextBox1.Text = "Against Challan"
@@ -396,7 +396,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True And InventryVchtype = DsInventryVchType.SaleQuotation Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True And InventryVchtype = DsInventryVchType.SaleQuotation Then
                     ' Open Mode is the only extra mode; without open quotes the mode selector is
                     ' hidden.
                     txtMode.ListBox1.Items.Add("Open Mode")
@@ -427,7 +427,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And InventryVchtype = DsInventryVchType.PurcQuotation Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And InventryVchtype = DsInventryVchType.PurcQuotation Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
                 If txtMode.ListBox1.Items.Count > 1 Then
@@ -458,12 +458,12 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If InventryVchtype = DsInventryVchType.SaleOrder And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If InventryVchtype = DsInventryVchType.SaleOrder And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
 
                 ' Customer job orders need both job work and job order in switched on.
-                If ConfInventoryIxdatix.EnableJobWork = True And ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobOrderIn = True And InventryVchtype = DsInventryVchType.SaleOrder Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobOrderIn = True And InventryVchtype = DsInventryVchType.SaleOrder Then
                     txtMode.ListBox1.Items.Add("Job Order")
                 End If
 
@@ -477,10 +477,10 @@ Partial Public Class frmInventryVch_ReStr
                 lblType.Visible = True
                 lblType2.Visible = True
 
-                If InventryVchtype = DsInventryVchType.SaleOrder And ConfInventoryIxdatix.EnableSalePurcQuotation = True Then
+                If InventryVchtype = DsInventryVchType.SaleOrder And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If InventryVchtype = DsInventryVchType.SaleOrder And ConfInventoryIxdatix.EnableSalePurcQuotation = True And ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
+                If InventryVchtype = DsInventryVchType.SaleOrder And GlobalConstant.ConfInventoryVij.EnableSalePurcQuotation = True And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
 
@@ -517,19 +517,19 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     txtType2.ListBox1.Items.Add("Against Requisition")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
 
-                If InventryVchtype = DsInventryVchType.PurcOrder And ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+                If InventryVchtype = DsInventryVchType.PurcOrder And GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                     txtMode.ListBox1.Items.Add("Open Mode")
                 End If
 
                 ' Outside job orders need both outside job work and job order out switched on.
-                If ConfInventoryIxdatix.EnableJobWorkOutSite = True And ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True And InventryVchtype = DsInventryVchType.PurcOrder Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True And InventryVchtype = DsInventryVchType.PurcOrder Then
                     txtMode.ListBox1.Items.Add("Job Order")
                 End If
 
@@ -543,10 +543,10 @@ Partial Public Class frmInventryVch_ReStr
                 lblType.Visible = True
                 lblType2.Visible = True
 
-                If InventryVchtype = DsInventryVchType.PurcOrder And ConfInventoryIxdatix.EnablePurcQuotation = True Then
+                If InventryVchtype = DsInventryVchType.PurcOrder And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True Then
                     txtType2.ListBox1.Items.Add("Against Quote")
                 End If
-                If ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And ConfInventoryIxdatix.EnablePurcQuotation = True And InventryVchtype = DsInventryVchType.PurcOrder Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True And GlobalConstant.ConfInventoryVij.EnablePurcQuotation = True And InventryVchtype = DsInventryVchType.PurcOrder Then
                     txtType2.ListBox1.Items.Add("Against Open Quote")
                 End If
 
@@ -616,7 +616,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtMode.ListBox1.Items.Add("Fixed Mode")
                 ' Job Issue needs job card numbers enabled both for the company and for this
                 ' voucher series. The same pair gates Against Open Work Order below.
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtMode.ListBox1.Items.Add("Job Issue")
                 End If
                 txtMode.TextBox1.Text = "Fixed Mode"
@@ -626,20 +626,20 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If ConfInventoryIxdatix.EnableIndent = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True Then
                     txtType2.ListBox1.Items.Add("Against Indent")
                 End If
-                If ConfInventoryIxdatix.EnableWorkOrder = True And ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
 
                 End If
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 ' When shown, the mode selector sits at 500 and is 140 wide. The reference label
@@ -675,7 +675,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The process field needs manufacturing, process management and work order input
                 ' goods for transfers.
-                If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True And ConfInventoryIxdatix.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                     lblJobProcess.Top = txtType2.Top
@@ -703,7 +703,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Runs after the visibility pass. EnableIndent already added Against Indent, so
                 ' the list had at least two entries and the selector stays visible. It now offers
                 ' Against Indent alone, and that is also the default.
-                If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.RistrictStkTransferWithoutIndent = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.RistrictStkTransferWithoutIndent = True Then
                     txtType2.ListBox1.Items.Clear()
                     txtType2.ListBox1.Items.Add("Against Indent")
                     txtType2.ListBox1.Text = "Against Indent"
@@ -748,7 +748,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Consumption is always added, so the mode list has at least two entries and the
                 ' mode selector is always shown for production.
                 txtMode.ListBox1.Items.Add("Consumption")
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtMode.ListBox1.Items.Add("Job Issue")
                 End If
                 txtMode.TextBox1.Text = "Fixed Mode"
@@ -759,18 +759,18 @@ Partial Public Class frmInventryVch_ReStr
 
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
-                If ConfInventoryIxdatix.EnableWorkOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
 
                 ' When indents are enabled, Against Indent replaces Direct as the default, even
                 ' when Against Work Order was added before it.
-                If ConfInventoryIxdatix.EnableIndent = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True Then
                     txtType2.ListBox1.Items.Add("Against Indent")
                     txtType2.ListBox1.Text = "Against Indent"
                     txtType2.TextBox1.Text = "Against Indent"
                 End If
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
                 If txtMode.ListBox1.Items.Count > 1 Then
@@ -794,7 +794,7 @@ Partial Public Class frmInventryVch_ReStr
                     lblType2.Visible = False
                 End If
 
-                If txtType2.TextBox1.Text = "Job Issue" And ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If txtType2.TextBox1.Text = "Job Issue" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                     lblJobProcess.Top = txtType2.Top
@@ -893,7 +893,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Tests the current list selection, which was just set to Against Stock Transfer.
                 ' Both branches set Top, so the field sits on the reference row whenever it is
                 ' shown.
-                If txtType2.ListBox1.Text = "Against Process Transfer" And ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If txtType2.ListBox1.Text = "Against Process Transfer" And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                     lblJobProcess.Top = txtType2.Top
@@ -925,7 +925,7 @@ Partial Public Class frmInventryVch_ReStr
                 cmdItemGenFirstRowAmt.Visible = True
 
                 cmdItemGenFirstRowAmt.Visible = True
-                If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -994,11 +994,11 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Text = "Direct"
 
                 ' Production orders need both indents and production orders enabled.
-                If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = DsInventryVchType.BundleProduction Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = DsInventryVchType.BundleProduction Then
                     txtType2.ListBox1.Items.Add("Against Production Order")
                 End If
 
-                If ConfInventoryIxdatix.EnableWorkOrder = True And InventryVchtype = DsInventryVchType.BundleProduction Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And InventryVchtype = DsInventryVchType.BundleProduction Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
 
@@ -1028,7 +1028,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.Visible = True
                 ' Added before the visibility check. With bundles enabled, the reference selector
                 ' is therefore shown even when no order or work order entry exists.
-                If ConfInventoryIxdatix.EnableBundle = True Then
+                If GlobalConstant.ConfInventoryVij.EnableBundle = True Then
                     txtType2.ListBox1.Items.Add("Bundle Stk.Jrnl")
                 End If
                 If txtType2.ListBox1.Items.Count > 1 Then
@@ -1102,11 +1102,11 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.TextBox1.Text = "Direct"
                 txtType2.ListBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = DsInventryVchType.BOMProduction Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True And InventryVchtype = DsInventryVchType.BOMProduction Then
                     txtType2.ListBox1.Items.Add("Against Production Order")
                 End If
 
-                If ConfInventoryIxdatix.EnableWorkOrder = True And InventryVchtype = DsInventryVchType.BOMProduction Then
+                If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True And InventryVchtype = DsInventryVchType.BOMProduction Then
                     txtType2.ListBox1.Items.Add("Against Work Order")
                 End If
                 If VchSer.EnableJobCardNo = True And InventryVchtype = DsInventryVchType.BOMProduction Then
@@ -1115,10 +1115,10 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' Production can also reference sale orders and open sale orders, under the sale
                 ' order settings.
-                If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
 
@@ -1183,7 +1183,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' AutoSize must be on before the chain below reads lblJobProcess.Width. That way
                 ' the next field is placed after the real width of the text Process.
                 lblJobProcess.AutoSize = True
-                If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+                If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                     lblJobProcess.Visible = True
                     txtJobProcess.Visible = True
                 Else
@@ -1262,12 +1262,12 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' Job order references test only EnableJobOrderOut. The job work reference below
                 ' also needs EnableJobWorkOutSite.
-                If ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobOrderOut = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobOrderOut = True Then
                     txtType2.ListBox1.Items.Add("Against Job Order")
                 End If
 
 
-                If ConfInventoryIxdatix.EnableJobWorkOutSite = True And ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True And GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_TrackFinishGoods = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                 End If
 
@@ -1332,22 +1332,22 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Text = "Direct"
 
                 ' Purchase Requisitions and Production Order are modes here, not references.
-                If ConfInventoryIxdatix.EnableIndent = True And ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition = True Then
+                If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition = True Then
                     txtMode.ListBox1.Items.Add("Purchase Requisitions")
                 End If
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
                 ' Tests only EnableProductionOrder, not EnableIndent.
-                If ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
                     txtMode.ListBox1.Items.Add("Production Order")
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Order")
 
                 End If
-                If ConfInventoryIxdatix.EnableSalePurOrder = True And ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                     txtType2.ListBox1.Items.Add("Against Open Order")
                 End If
                 If txtMode.ListBox1.Items.Count > 1 Then
@@ -1378,7 +1378,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
 
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
@@ -1417,7 +1417,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Each enabled challan type replaces the default mode, the sale type label and the
                 ' sale type list. When both are on, the purchase block runs last, so Purchase
                 ' Return Challan and Purchase Type win.
-                If ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtMode.Visible = True
 
                     If CompanyInfoIxdatix.EnableGST = True Then
@@ -1433,7 +1433,7 @@ Partial Public Class frmInventryVch_ReStr
                     txtSaleType.ListLoadType = ListLoadType.Sale_Type
                 End If
 
-                If ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtMode.Visible = True
 
                     If CompanyInfoIxdatix.EnableGST = True Then
@@ -1444,7 +1444,7 @@ Partial Public Class frmInventryVch_ReStr
                     lblType.Visible = True
                     lblType2.Visible = True
 
-                    If ConfInventoryIxdatix.EnablePurcChallan = True Then
+                    If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                         txtMode.ListBox1.Items.Add("Purchase Return Challan")
                     End If
 
@@ -1456,14 +1456,14 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
                 ' Job work entries are added without changing the default.
-                If InventryVchtype = DsInventryVchType.DeliveryChallan1 And ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                If InventryVchtype = DsInventryVchType.DeliveryChallan1 And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                     txtMode.ListBox1.Items.Add("Issued for Job Work")
                 End If
-                If InventryVchtype = DsInventryVchType.DeliveryChallan1 And ConfInventoryIxdatix.EnableJobWork = True Then
+                If InventryVchtype = DsInventryVchType.DeliveryChallan1 And GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtMode.ListBox1.Items.Add("Issued after Job Work")
                 End If
 
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 
@@ -1501,7 +1501,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' With purchase challans on, Purchase Challan becomes the default mode and the
                 ' type list switches to purchase types.
-                If ConfInventoryIxdatix.EnablePurcChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnablePurcChallan = True Then
                     txtMode.Visible = True
                     If CompanyInfoIxdatix.EnableGST = True Then
                         txtSaleType.Visible = True
@@ -1519,30 +1519,30 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' Sales Return Challan and Challan Reversal are offered but do not change the
                 ' default.
-                If ConfInventoryIxdatix.EnableSalePurChallan = True Then
+                If GlobalConstant.ConfInventoryVij.EnableSalePurChallan = True Then
                     txtMode.ListBox1.Items.Add("Sales Return Challan")
                     txtMode.ListBox1.Items.Add("Challan Reversal")
                 End If
 
-                If InventryVchtype = DsInventryVchType.DeliveryChallan2 And ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                If InventryVchtype = DsInventryVchType.DeliveryChallan2 And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                     txtMode.ListBox1.Items.Add("Received after Job Work")
                 End If
                 ' Tests only the finish goods tracking setting, not EnableJobWork.
-                If InventryVchtype = DsInventryVchType.DeliveryChallan2 And ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
+                If InventryVchtype = DsInventryVchType.DeliveryChallan2 And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_TrackFinishGoods = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
                 End If
-                If InventryVchtype = DsInventryVchType.DeliveryChallan2 And ConfInventoryIxdatix.EnableJobWork = True Then
+                If InventryVchtype = DsInventryVchType.DeliveryChallan2 And GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtMode.ListBox1.Items.Add("Received for Job Work")
                 End If
 
-                If InventryVchtype = DsInventryVchType.Multi_DC And ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+                If InventryVchtype = DsInventryVchType.Multi_DC And GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
                     txtMode.ListBox1.Items.Add("Jobwork Transfer")
                 End If
-                If InventryVchtype = DsInventryVchType.Multi_DC And ConfInventoryIxdatix.EnableJobWork = True Then
+                If InventryVchtype = DsInventryVchType.Multi_DC And GlobalConstant.ConfInventoryVij.EnableJobWork = True Then
                     txtMode.ListBox1.Items.Add("Jobwork Transfer")
                 End If
 
-                If ConfInventoryIxdatix.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
+                If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")
                 End If
 

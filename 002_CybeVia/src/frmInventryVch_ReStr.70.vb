@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' exceeds the main-unit balance. Items that do not maintain stock are never
                 ' checked. Level 1 asks Yes/No, and level 2 shows an OK message. Any other level
                 ' skips the check.
-                If (Me.InventryVchtype = InventrySaleReturn) And NewGlobalConstant.ConfWarningVij.NegativeStk = 1 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value)) Then
+                If (Me.InventryVchtype = InventrySaleReturn) And GlobalConstant.ConfWarningVij.NegativeStk = 1 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value)) Then
                     CompInfo.YesNoClick = 0
                     ' No gets the default focus, so pressing Enter does not accept negative stock
                     ' by accident.
@@ -132,7 +132,7 @@ Partial Public Class frmInventryVch_ReStr
                         GoTo lab1
                     Else
                     End If
-                ElseIf (Me.InventryVchtype = InventrySaleReturn) And NewGlobalConstant.ConfWarningVij.NegativeStk = 2 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value)) Then
+                ElseIf (Me.InventryVchtype = InventrySaleReturn) And GlobalConstant.ConfWarningVij.NegativeStk = 2 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value)) Then
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -163,7 +163,7 @@ Partial Public Class frmInventryVch_ReStr
             ' Lines with Type2 "Against Challan" or Mode "Against Order" are never checked here.
             ' This check applies only to the five outward types listed, and is governed by
             ' ItemVchLevelNegStk, not NegativeStk.
-            If (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And NewGlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 1 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value)) Then
+            If (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 1 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value)) Then
                 CompInfo.YesNoClick = 0
                 frmMsgYesNo.tmpfocusNo = True
                 frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -177,7 +177,7 @@ Partial Public Class frmInventryVch_ReStr
                     GoTo lab1
                 Else
                 End If
-            ElseIf (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And NewGlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 2 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value)) Then
+            ElseIf (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 2 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value)) Then
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -195,7 +195,7 @@ Partial Public Class frmInventryVch_ReStr
         End While
 
         ' The bin stock check is skipped for Opening vouchers and whenever bins are disabled.
-        If (NewGlobalConstant.ConfInventoryVij.EnableBin) AndAlso Not InventryVchtype = InventryOpening Then
+        If (GlobalConstant.ConfInventoryVij.EnableBin) AndAlso Not InventryVchtype = InventryOpening Then
             gridData = CB.RunTmpSqlQueryExecute("SELECT MasterCode1, MasterCode2, ItemCode , sum(V1) as MainQty from VchBinItem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' group by MasterCode1,MasterCode2,ItemCode")
             While gridData.EOF = False
                 ' The bin balance uses the voucher date held in vchData, while the item checks
@@ -203,7 +203,7 @@ Partial Public Class frmInventryVch_ReStr
                 Dim stb1 As GALRAZO.MasterService.udtBinStkBalance = CS.GetBinStk_Balance(gridData.Fields("ItemCode").Value, gridData.Fields("MasterCode1").Value, gridData.Fields("MasterCode2").Value, Me.vchData.VchDate, Me.ModVchCode)
                 ' A bin with a zero balance triggers the warning even when the voucher quantity is
                 ' not larger than it.
-                If ((stb1.StkBalance < gridData.Fields("MainQty").Value) Or stb1.StkBalance = 0) AndAlso (NewGlobalConstant.ConfWarningVij.BinNegativeStock = 1) AndAlso (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryChallan) AndAlso (CS.ItemMasterMaintainStk(gridData.Fields("ItemCode").Value)) Then
+                If ((stb1.StkBalance < gridData.Fields("MainQty").Value) Or stb1.StkBalance = 0) AndAlso (GlobalConstant.ConfWarningVij.BinNegativeStock = 1) AndAlso (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryChallan) AndAlso (CS.ItemMasterMaintainStk(gridData.Fields("ItemCode").Value)) Then
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -218,7 +218,7 @@ Partial Public Class frmInventryVch_ReStr
                     Else
                     End If
 
-                ElseIf ((stb1.StkBalance < gridData.Fields("MainQty").Value) Or stb1.StkBalance = 0) AndAlso (NewGlobalConstant.ConfWarningVij.BinNegativeStock = 2) AndAlso (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryChallan) Then
+                ElseIf ((stb1.StkBalance < gridData.Fields("MainQty").Value) Or stb1.StkBalance = 0) AndAlso (GlobalConstant.ConfWarningVij.BinNegativeStock = 2) AndAlso (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryChallan) Then
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"

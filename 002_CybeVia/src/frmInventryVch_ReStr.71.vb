@@ -32,7 +32,7 @@ Partial Public Class frmInventryVch_ReStr
         Do Until rsTemp.EOF
             ' When TreatPurPriceMSP is on, the floor is the item's minimum purchase price instead
             ' of its minimum sale price.
-            If NewGlobalConstant.ConfWarningIxdatix.TreatPurPriceMSP = False Then ' if false
+            If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = False Then ' if false
                 Min_saleprice = GlobalConstant.C_MS.GetItemMinimumSalePrice(MasterName2Code(rsTemp.Fields("GrdTag_ItmName").Value, 6), Date.MinValue)
             Else
                 Min_saleprice = GlobalConstant.C_MS.GetItemMinimumPurchasePrice(MasterName2Code(rsTemp.Fields("GrdTag_ItmName").Value, 6), Date.MinValue)
@@ -40,7 +40,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' A MinimumSalePrice of 1 asks whether to go on and 2 only shows a message. Any other
             ' value skips the check.
-            If NewGlobalConstant.ConfWarningIxdatix.MinimumSalePrice = 1 Then
+            If GlobalConstant.ConfWarningVij.MinimumSalePrice = 1 Then
                 If rsTemp.Fields("NetPriceMU").Value < Min_saleprice Then
                     ' Reset before each dialog so that a value left by an earlier prompt is not
                     ' read as this answer.
@@ -60,7 +60,7 @@ Partial Public Class frmInventryVch_ReStr
                         Exit Do
                     End If
                 End If
-            ElseIf NewGlobalConstant.ConfWarningIxdatix.MinimumSalePrice = 2 Then
+            ElseIf GlobalConstant.ConfWarningVij.MinimumSalePrice = 2 Then
                 If rsTemp.Fields("NetPriceMU").Value < Min_saleprice Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -103,7 +103,7 @@ EE:
 
         Do Until rsTemp.EOF
             ' A SalePriceGreaterMRP of 1 asks and 2 only informs. Other values show nothing.
-            If NewGlobalConstant.ConfWarningIxdatix.SalePriceGreaterMRP = 1 Then
+            If GlobalConstant.ConfWarningVij.SalePriceGreaterMRP = 1 Then
                 YesNoClick = 0
                 frmMsgYesNo.tmpfocusNo = True
                 frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -117,7 +117,7 @@ EE:
                     KpGridW1.Focus()
                     Exit Do
                 End If
-            ElseIf NewGlobalConstant.ConfWarningIxdatix.SalePriceGreaterMRP = 2 Then
+            ElseIf GlobalConstant.ConfWarningVij.SalePriceGreaterMRP = 2 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Sale Price greater than MRP !"
@@ -183,7 +183,7 @@ EE:
                     ' A MinQty of zero or less disables this warning. Modes 1 and 2 both use the
                     ' Yes/No dialog, and only a result of 0 stops the save; 27 is not tested in
                     ' the level checks.
-                    If NewGlobalConstant.ConfWarningIxdatix.MinimumLevel = 1 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.MinQty And ItemCritical.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 1 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.MinQty And ItemCritical.MinQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -197,7 +197,7 @@ EE:
                             Exit Do
                         End If
                     End If
-                    If NewGlobalConstant.ConfWarningIxdatix.MinimumLevel = 2 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.MinQty And ItemCritical.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 2 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.MinQty And ItemCritical.MinQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -214,7 +214,7 @@ EE:
                 End If
                 ' Reorder mode 1 covers types 9, 11, 5 and 10, using the same projected stock as
                 ' the minimum check. A ReOrdQty of zero or less never warns.
-                If NewGlobalConstant.ConfWarningIxdatix.ReorderLevel = 1 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.ReOrdQty And ItemCritical.ReOrdQty > 0 And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 5 Or InventryVchtype = 10) Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 1 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.ReOrdQty And ItemCritical.ReOrdQty > 0 And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 5 Or InventryVchtype = 10) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -230,7 +230,7 @@ EE:
                 End If
                 ' Reorder mode 2 covers only types 9 and 11. It still uses the Yes/No dialog, so a
                 ' result of 0 stops the save.
-                If NewGlobalConstant.ConfWarningIxdatix.ReorderLevel = 2 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.ReOrdQty And ItemCritical.ReOrdQty > 0 And (InventryVchtype = 9 Or InventryVchtype = 11) Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 2 And (StkBal.StkBalance - CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) < ItemCritical.ReOrdQty And ItemCritical.ReOrdQty > 0 And (InventryVchtype = 9 Or InventryVchtype = 11) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -248,7 +248,7 @@ EE:
                 ' quantity are both added, e.g. 50 + 20 + 2 = 72, and compared with MaxQty; a
                 ' MaxQty of zero or less never warns.
                 If InventryVchtype = 2 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 3 Then
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 1 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > ItemCritical.MaxQty And ItemCritical.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 1 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > ItemCritical.MaxQty And ItemCritical.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -262,7 +262,7 @@ EE:
                             Exit Do
                         End If
                     End If
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 2 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > ItemCritical.MaxQty And ItemCritical.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 2 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > ItemCritical.MaxQty And ItemCritical.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -281,7 +281,7 @@ EE:
                 ' For type 5 the party level's MaxQty is also tested against the same added total.
                 ' PartyCritical is filled only for types 8 and 5.
                 If InventryVchtype = 5 Then
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 1 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > PartyCritical.MaxQty And PartyCritical.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 1 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > PartyCritical.MaxQty And PartyCritical.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -295,7 +295,7 @@ EE:
                             Exit Do
                         End If
                     End If
-                    If NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = 2 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > PartyCritical.MaxQty And PartyCritical.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 2 And (StkBal.StkBalance + CDbl(rsTemp.Fields("qty").Value) + CDbl(rsTemp.Fields("Freeqty").Value)) > PartyCritical.MaxQty And PartyCritical.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

@@ -46,7 +46,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' The projected balance is balance minus quantity plus free quantity. For
                     ' example, with balance 50, qty 30 and free 5 it is 25, which warns when
                     ' MinQty is 30. A MinQty of 0 turns the check off.
-                    If NewGlobalConstant.ConfWarningVij.MinimumLevel = 1 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.MinQty And CLev.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 1 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.MinQty And CLev.MinQty > 0 Then
                         ' YesNoClick is reset before every dialog, so closing the prompt without
                         ' answering counts as No and stops the save.
                         YesNoClick = 0
@@ -66,7 +66,7 @@ Partial Public Class frmInventryVch_ReStr
                     End If
                     ' Setting 2 shows the same prompt as setting 1. Any other setting value skips
                     ' the minimum check.
-                    If NewGlobalConstant.ConfWarningVij.MinimumLevel = 2 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.MinQty And CLev.MinQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MinimumLevel = 2 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.MinQty And CLev.MinQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -83,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 ' The reorder check applies only to voucher types 8, 5 and 6, whatever the type
                 ' test above allows. A ReOrdQty of 0 turns it off.
-                If NewGlobalConstant.ConfWarningVij.ReorderLevel = 1 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.ReOrdQty And CLev.ReOrdQty > 0 And (InventryVchtype = 8 Or InventryVchtype = 5 Or InventryVchtype = 6) Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 1 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.ReOrdQty And CLev.ReOrdQty > 0 And (InventryVchtype = 8 Or InventryVchtype = 5 Or InventryVchtype = 6) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -99,7 +99,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 ' The setting-2 reorder message leaves out the question text, but the answer is
                 ' still read the same way.
-                If NewGlobalConstant.ConfWarningVij.ReorderLevel = 2 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.ReOrdQty And CLev.ReOrdQty > 0 And (InventryVchtype = 8 Or InventryVchtype = 5 Or InventryVchtype = 6) Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 2 And tmpItmBal.StkBalance - rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value < CLev.ReOrdQty And CLev.ReOrdQty > 0 And (InventryVchtype = 8 Or InventryVchtype = 5 Or InventryVchtype = 6) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -118,7 +118,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' are both added, because stock rises.
                 If InventryVchtype = 2 Then
                     ' A MaxQty of 0 turns this check off.
-                    If NewGlobalConstant.ConfWarningVij.MaximumLevel = 1 And tmpItmBal.StkBalance + rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value > CLev.MaxQty And CLev.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 1 And tmpItmBal.StkBalance + rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value > CLev.MaxQty And CLev.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -132,7 +132,7 @@ Partial Public Class frmInventryVch_ReStr
                             Exit Function
                         End If
                     End If
-                    If NewGlobalConstant.ConfWarningVij.MaximumLevel = 2 And tmpItmBal.StkBalance + rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value > CLev.MaxQty And CLev.MaxQty > 0 Then
+                    If GlobalConstant.ConfWarningVij.MaximumLevel = 2 And tmpItmBal.StkBalance + rssGrid.Fields("qty").Value + rssGrid.Fields("Freeqty").Value > CLev.MaxQty And CLev.MaxQty > 0 Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.FullQtyAllocation = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation = True Then
             ' The serial table numbers rows from one and tran2 from zero, so VchItemSN is matched
             ' against tran2.srno+1. The iif turns a missing or zero serial total into 0. An item
             ' row with no serial numbers is therefore reported unless its own MainQty is also 0.
@@ -134,7 +134,7 @@ Partial Public Class frmInventryVch_ReStr
         Dim RetVal As Boolean
         ' The stock-level checks run only when at least one of the minimum, reorder or maximum
         ' level warnings is configured. Each helper returns True to stop the save.
-        If ConfWarningIxdatix.MinimumLevel > 0 Or ConfWarningIxdatix.ReorderLevel > 0 Or ConfWarningIxdatix.MaximumLevel > 0 Then
+        If GlobalConstant.ConfWarningVij.MinimumLevel > 0 Or GlobalConstant.ConfWarningVij.ReorderLevel > 0 Or GlobalConstant.ConfWarningVij.MaximumLevel > 0 Then
             If vchBeforeSave_ItemMinMaxReord_check() = True Then
                 CheckWarning_BeforeSave = False
                 KpGridW1.Focus()
@@ -152,7 +152,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
         End If
 
-        If (ConfWarningIxdatix.MinimumSalePrice > 0 And InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26) Then
+        If (GlobalConstant.ConfWarningVij.MinimumSalePrice > 0 And InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26) Then
             ' True from the helper means stop the save and return to the item grid.
             RetVal = vchBeforeSave_ItemMinSalePrice_check()
             If RetVal = True Then
@@ -178,7 +178,7 @@ Partial Public Class frmInventryVch_ReStr
             Exit Function
         End If
         ' The negative stock check runs only when ItemVchLevelNegStk is above zero.
-        If ConfWarningIxdatix.ItemVchLevelNegStk > 0 Then
+        If GlobalConstant.ConfWarningVij.ItemVchLevelNegStk > 0 Then
             RetVal = vchBeforeSave_ItemNegativeStk_check()
             If RetVal = True Then
                 CheckWarning_BeforeSave = False
@@ -195,7 +195,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Setting 1 asks Yes/No and lets the user continue. The same checks under setting 2
         ' further down use OK-only messages and stop the save.
-        If ConfWarningIxdatix.InvalidTaxRate = 1 Then
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 1 Then
             ' All the tax-rate checks apply only while the sale/purchase type field is shown.
             If txtSaleType.Visible = True Then
                 UserTaxIGST = False
@@ -454,7 +454,7 @@ BreakOut:
 
         ' This mirrors the setting-1 block, but a missing tax charge stops the save after an
         ' OK-only message instead of asking.
-        If ConfWarningIxdatix.InvalidTaxRate = 2 Then
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 2 Then
             If txtSaleType.Visible = True Then
                 UserTaxIGST = False
                 UserTaxCGST = False
@@ -650,7 +650,7 @@ BreakOut1:
         End If
         '-------------------taxation rate-----------------------
 
-        If ConfWarningIxdatix.InvalidTaxRate = 1 Then
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 1 Then
             ' This second pass compares each item row's original tax category against the sale
             ' type's rates. Every mismatching row raises its own prompt, and answering Yes moves
             ' on to the next row.
@@ -720,7 +720,7 @@ BreakOut1:
         End If
 
 
-        If ConfWarningIxdatix.InvalidTaxRate = 2 Then
+        If GlobalConstant.ConfWarningVij.InvalidTaxRate = 2 Then
             ' This is the blocking form of the row comparison. The first mismatching row ends the
             ' check with an OK-only message.
             If txtSaleType.Visible = True Then
@@ -817,7 +817,7 @@ BreakOut1:
         ' For voucher types 11, 4 and 39 with AccountingPureInventoryVch off, only the party
         ' credit limit is skipped. The group balance, negative-cash and group credit checks still
         ' run.
-        If ConfInventoryIxdatix.AccountingPureInventoryVch = False And (InventryVchtype = 11 Or InventryVchtype = 4 Or InventryVchtype = 39) Then
+        If GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch = False And (InventryVchtype = 11 Or InventryVchtype = 4 Or InventryVchtype = 39) Then
             GoTo SkipCreditLimit2
         End If
 
@@ -827,7 +827,7 @@ BreakOut1:
         ' The branches form one ElseIf chain, so at most one credit message appears. In each
         ' branch a message is shown only when the company is not NepaliCompany and
         ' _Reduced_Portion is True.
-        If VchSer.EnableSettlement = False And ConfWarningIxdatix.CreditLimit = 1 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > Acc.MaxCrLmt And _
+        If VchSer.EnableSettlement = False And GlobalConstant.ConfWarningVij.CreditLimit = 1 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > Acc.MaxCrLmt And _
             Acc.MaintainCr = True Then
 
             ' With NepaliCompany set, or with _Reduced_Portion False, an exceeded limit passes
@@ -853,7 +853,7 @@ BreakOut1:
             Else
 
             End If
-        ElseIf VchSer.EnableSettlement = True And ConfWarningIxdatix.CreditLimit = 1 _
+        ElseIf VchSer.EnableSettlement = True And GlobalConstant.ConfWarningVij.CreditLimit = 1 _
         And (MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - TillDateBal_Renamed) > Acc.MaxCrLmt And Acc.MaintainCr = True Then
             If Not NepaliCompany Then
                 If _Reduced_Portion = False Then
@@ -876,7 +876,7 @@ BreakOut1:
             Else
 
             End If
-        ElseIf VchSer.EnableSettlement = False And ConfWarningIxdatix.CreditLimit = 2 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > Acc.MaxCrLmt And _
+        ElseIf VchSer.EnableSettlement = False And GlobalConstant.ConfWarningVij.CreditLimit = 2 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > Acc.MaxCrLmt And _
             Acc.MaintainCr = True Then
             If Not NepaliCompany Then
                 If _Reduced_Portion = False Then
@@ -898,7 +898,7 @@ BreakOut1:
             Else
 
             End If
-        ElseIf VchSer.EnableSettlement = True And ConfWarningIxdatix.CreditLimit = 2 _
+        ElseIf VchSer.EnableSettlement = True And GlobalConstant.ConfWarningVij.CreditLimit = 2 _
         And (MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - TillDateBal_Renamed) > Acc.MaxCrLmt And Acc.MaintainCr = True Then
 
 
@@ -937,7 +937,7 @@ SkipCreditLimit2:
         ' warning is raised when the net total plus the group balance is above zero. Example: net
         ' total 5,000 and group balance -3,000 give 2,000, so the message is shown.
         If (InventryVchtype = 2 Or InventryVchtype = 3) And AccGrp.MasterCode = 111 Then
-            If ConfWarningIxdatix.NegativeCash = 1 And (CDbl(lblNetTotal.Text) + TillDateBal_Renamed) > 0 Then
+            If GlobalConstant.ConfWarningVij.NegativeCash = 1 And (CDbl(lblNetTotal.Text) + TillDateBal_Renamed) > 0 Then
                 If _Reduced_Portion = False Then
 
                 Else
@@ -957,7 +957,7 @@ SkipCreditLimit2:
 
             ' Setting 2 always ends the save once the message is shown. Setting 1 above lets the
             ' user continue.
-            If ConfWarningIxdatix.NegativeCash = 2 And (CDbl(lblNetTotal.Text) + TillDateBal_Renamed) > 0 Then
+            If GlobalConstant.ConfWarningVij.NegativeCash = 2 And (CDbl(lblNetTotal.Text) + TillDateBal_Renamed) > 0 Then
                 If _Reduced_Portion = False Then
 
                 Else
@@ -976,7 +976,7 @@ SkipCreditLimit2:
         ' The group credit limit uses the group's balance and MaintaintCrAmt. It is checked only
         ' under setting 1, and only when _Reduced_Portion is True. Example: net total 80,000,
         ' group balance 30,000 and group limit 40,000 give 50,000, which is over the limit.
-        If ConfWarningIxdatix.CreditLimit = 1 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > (AccGrp.MaintaintCrAmt) And AccGrp.MaintainCrLmt = True Then
+        If GlobalConstant.ConfWarningVij.CreditLimit = 1 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > (AccGrp.MaintaintCrAmt) And AccGrp.MaintainCrLmt = True Then
             If _Reduced_Portion = False Then
 
             Else
@@ -1006,12 +1006,12 @@ SkipCreditLimit2:
         If CompanyInfoIxdatix.Name = "India" Then
             If (InventryVchtype <> 5) And vchData.GridAccInfo(0).Mastercode1 <> 1 Then
 
-                If ConfWarningIxdatix.TranGreaterAmtPAN = 1 And ConfWarningIxdatix.SpcAmtParty < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then
+                If GlobalConstant.ConfWarningVij.TranGreaterAmtPAN = 1 And GlobalConstant.ConfWarningVij.SpcAmtParty < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then
                     YesNoClick = 0
                     frmMsgYesNo.MsgImg.Image = My.Resources.Question
                     frmMsgYesNo.lblTitle.Text = "Party without PAN !"
                     frmMsgYesNo.lblMsg.Text = "You should not transact with Account - " & txtParty.TextBox1.Text & " for Amount > = " & _
-                                                ConfWarningIxdatix.SpcAmtParty & " , due to unavailability of PAN. Would you like to continue ?"
+                                                GlobalConstant.ConfWarningVij.SpcAmtParty & " , due to unavailability of PAN. Would you like to continue ?"
                     frmMsgYesNo.ShowDialog(Me)
                     frmMsgYesNo.Dispose()
                     If YesNoClick = 27 Or YesNoClick = 0 Then
@@ -1023,12 +1023,12 @@ SkipCreditLimit2:
                 If vchData.GridAccInfo(0).Mastercode1 <> 1 Then
 
                     ' Under setting 2 the missing PAN ends with an OK-only message.
-                    If ConfWarningIxdatix.TranGreaterAmtPAN = 2 And ConfWarningIxdatix.SpcAmtParty < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then
+                    If GlobalConstant.ConfWarningVij.TranGreaterAmtPAN = 2 And GlobalConstant.ConfWarningVij.SpcAmtParty < CDbl(lblNetTotal.Text) And Acc.ITPan = "" Then
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.Question
                         frmMsgOk.lblTitle.Text = "Party without PAN !"
                         frmMsgOk.lblMsg.Text = "You should not transact with Account - " & txtParty.TextBox1.Text & "  for Amount > = " & _
-                                                ConfWarningIxdatix.SpcAmtParty & " , due to unavailability of PAN."
+                                                GlobalConstant.ConfWarningVij.SpcAmtParty & " , due to unavailability of PAN."
                         frmMsgOk.ShowDialog(Me)
                         frmMsgOk.Dispose()
                         If YesNoClick = 27 Or YesNoClick = 0 Then
@@ -1050,11 +1050,11 @@ SkipCreditLimit2:
                 For i As Integer = 0 To UBound(vchData.GridAccInfo) - 1
                     ' Each qualifying row can raise its own prompt. Answering Yes moves on to the
                     ' next row.
-                    If vchData.GridAccInfo(i).Mastercode1 = 1 And ConfWarningIxdatix.TranGreaterAmtCash = 1 And ConfWarningIxdatix.SpcAmtCash < vchData.GridAccInfo(i).V6 Then
+                    If vchData.GridAccInfo(i).Mastercode1 = 1 And GlobalConstant.ConfWarningVij.TranGreaterAmtCash = 1 And GlobalConstant.ConfWarningVij.SpcAmtCash < vchData.GridAccInfo(i).V6 Then
                         YesNoClick = 0
                         frmMsgYesNo.MsgImg.Image = My.Resources.Question
                         frmMsgYesNo.lblTitle.Text = "Warning !"
-                        frmMsgYesNo.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & ConfWarningIxdatix.SpcAmtCash & " , has been exceeded. Would you like to Continue ?"
+                        frmMsgYesNo.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & GlobalConstant.ConfWarningVij.SpcAmtCash & " , has been exceeded. Would you like to Continue ?"
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.ShowDialog(Me)
                         frmMsgYesNo.Dispose()
@@ -1063,11 +1063,11 @@ SkipCreditLimit2:
                             Exit Function
                         End If
                     End If
-                    If vchData.GridAccInfo(i).Mastercode1 = 1 And ConfWarningIxdatix.TranGreaterAmtCash = 2 And ConfWarningIxdatix.SpcAmtCash < CDbl(lblNetTotal.Text) Then
+                    If vchData.GridAccInfo(i).Mastercode1 = 1 And GlobalConstant.ConfWarningVij.TranGreaterAmtCash = 2 And GlobalConstant.ConfWarningVij.SpcAmtCash < CDbl(lblNetTotal.Text) Then
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.Question
                         frmMsgOk.lblTitle.Text = "Warning !"
-                        frmMsgOk.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & ConfWarningIxdatix.SpcAmtCash & " , has been exceeded."
+                        frmMsgOk.lblMsg.Text = "Your daily Cash transaction limit of Rs. " & GlobalConstant.ConfWarningVij.SpcAmtCash & " , has been exceeded."
                         frmMsgOk.ShowDialog(Me)
                         frmMsgOk.Dispose()
                         If YesNoClick = 27 Or YesNoClick = 0 Then

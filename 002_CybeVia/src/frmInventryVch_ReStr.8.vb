@@ -86,7 +86,7 @@ Partial Public Class frmInventryVch_ReStr
                 Me.lblTotals.Text = "Totals"
                 Me.KpBackScreen1.lbl_Short21.Visible = True
 
-                If NewGlobalConstant.CompanyInfoVij.NepaliCompany Then
+                If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany Then
                     Me.lblTotalsSGST.Visible = False
                 End If
             Else

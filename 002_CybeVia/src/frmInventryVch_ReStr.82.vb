@@ -89,8 +89,8 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The list price and the net price both take the chosen sale price, rounded to the
                 ' configured item price decimals.
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice1").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice1").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
             ElseIf vchData.ParameterPriceLst = 1 Then
@@ -109,8 +109,8 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' SalePrice2 here replaces the SalePrice1 used for list 0. Otherwise the insert is
                 ' identical.
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice2").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice2").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             ElseIf vchData.ParameterPriceLst = 2 Then
 
@@ -128,8 +128,8 @@ Partial Public Class frmInventryVch_ReStr
 
 
                 ' List 2 takes SalePrice3.
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
             ElseIf vchData.ParameterPriceLst = 3 Then
@@ -147,16 +147,16 @@ Partial Public Class frmInventryVch_ReStr
                     & "# , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
 
                 ' List 3 also takes SalePrice3, the same as list 2.
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             End If
 
             ' Both the main quantity and the displayed quantity become one, formatted with the
             ' configured quantity decimals. This happens after the bin and parameter inserts have
             ' already used the old quantities.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Qty).Value = GlobalConstant.KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ' Recalculates the row from the new quantity and price.
             GridCellEditCalculate(GrdTag_SubQty, 0, False)

@@ -70,7 +70,7 @@ Partial Public Class frmInventryVch_ReStr
 
     Private Function GetBundleNetAmt() As Double
         GetBundleNetAmt = 0
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Function
+        If GlobalConstant.ConfInventoryVij.EnableBundle = False Then Exit Function
         GetBundleNetAmt = 0
         Dim tmprs As ADODB.Recordset
         Dim SqlStr As String

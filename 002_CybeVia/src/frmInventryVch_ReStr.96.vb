@@ -137,7 +137,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' Only this path rounds. Each half is rounded on its own to CurrencyDecimalPlace
                 ' and TaxAmt is the sum of the rounded halves, so it equals CGSTAmt + SGSTAmt.
                 ' Example: base 200.55 at 9% gives 18.0495, stored as 18.05 with two places.
-                tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = 0 ,CGSTAmt = round(AmtBeforeTax * CGSTPer/100," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") , SGSTAmt = round(AmtBeforeTax * SGSTPer/100," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") ,  CessIGSTAmt = 0 , TaxAmt = round((AmtBeforeTax * CGSTPer/100)," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ") + round((AmtBeforeTax * SGSTPer/100)," & ConfDefaultInfoIxdatix.CurrencyDecimalPlace & ")   where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = 0 ,CGSTAmt = round(AmtBeforeTax * CGSTPer/100," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") , SGSTAmt = round(AmtBeforeTax * SGSTPer/100," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") ,  CessIGSTAmt = 0 , TaxAmt = round((AmtBeforeTax * CGSTPer/100)," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ") + round((AmtBeforeTax * SGSTPer/100)," & GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace & ")   where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTIGST_AMT = IGSTAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"

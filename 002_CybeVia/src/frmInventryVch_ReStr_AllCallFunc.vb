@@ -38,7 +38,7 @@ Partial Public Class frmInventryVch_ReStr
         ' For voucher type 31 with value hiding enabled, the amount and net price columns and the
         ' total labels are hidden. Their widths are added to Qty and Unit so the grid keeps its
         ' overall width; for example Qty 80 plus NetAmt 100 gives Qty 180.
-        If NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue = True And Me.InventryVchtype = 31 Then
+        If GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue = True And Me.InventryVchtype = 31 Then
             Me.KpGridW1.Grid.Columns(GrdTag_ItmName).Width = Me.KpGridW1.Grid.Columns(GrdTag_ItmName).Width
             Me.KpGridW1.Grid.Columns(GrdTag_Qty).Width = Me.KpGridW1.Grid.Columns(GrdTag_Qty).Width + Me.KpGridW1.Grid.Columns(GrdTag_NetAmt).Width
             Me.KpGridW1.Grid.Columns(GrdTag_Unit).Width = Me.KpGridW1.Grid.Columns(GrdTag_Unit).Width + Me.KpGridW1.Grid.Columns(GrdTag_NetPriceAllUnit).Width

@@ -16,13 +16,13 @@ Partial Public Class frmItem
 
         ' Any ItemImageBasis other than 0, 1 or 2 keeps the name-based path set above. The chosen
         ' field's text becomes the file name, so an empty field gives a path ending in "\.jpg".
-        If ConfInventoryIxdatix.ItemImageBasis = 0 Then
+        If GlobalConstant.ConfInventoryVij.ItemImageBasis = 0 Then
             tmpmstimgPath = ImgItmFolder + "\" + Me.txtName.TextBox1.Text + ".jpg"
         End If
-        If ConfInventoryIxdatix.ItemImageBasis = 1 Then
+        If GlobalConstant.ConfInventoryVij.ItemImageBasis = 1 Then
             tmpmstimgPath = ImgItmFolder + "\" + Me.txtAlias.TextBox1.Text + ".jpg"
         End If
-        If ConfInventoryIxdatix.ItemImageBasis = 2 Then
+        If GlobalConstant.ConfInventoryVij.ItemImageBasis = 2 Then
             tmpmstimgPath = ImgItmFolder + "\" + Me.txtPrintName.TextBox1.Text + ".jpg"
         End If
 
@@ -279,14 +279,20 @@ Partial Public Class frmItem
             ' stock quantity. Example: alt stock 10 with factor 12 gives 120 for index 0 and 0.83
             ' for index 1 at two decimals. Empty text makes CDbl throw. Any other index leaves the
             ' field unchanged.
-            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text) * CDbl(txtSubConFact.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text) * CDbl(txtSubConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf txtSubConType.ListBox1.SelectedIndex = 1 Then
-            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text) / CDbl(txtSubConFact.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text) / CDbl(txtSubConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf txtSubConType.ListBox1.SelectedIndex = 2 Then
-            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtStkQty.TextBox1.Text) * CDbl(txtSubConFact.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtStkQty.TextBox1.Text) * CDbl(txtSubConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf txtSubConType.ListBox1.SelectedIndex = 3 Then
-            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtStkQty.TextBox1.Text) / CDbl(txtSubConFact.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+            txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtStkQty.TextBox1.Text) / CDbl(txtSubConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
+    End Sub
+
+    Private Sub txtSubConFact_Text_Change(sender As Object, e As System.EventArgs) Handles txtSubConFact.Text_Change
+        ' A new sub factor recomputes the opening sub quantity as a change of sub type does; a
+        ' blank or zero factor (while typing) leaves it.
+        If Val(txtSubConFact.TextBox1.Text) <> 0 Then txtSubConType_Validated(sender, e)
     End Sub
 
     Private Sub cmdQuit_Enter(sender As System.Object, e As System.EventArgs) Handles cmdQuit.Enter
@@ -337,7 +343,7 @@ Partial Public Class frmItem
 
             ' When purchase price is treated as the minimum sale price, the active unit's own
             ' minimum sale box is hidden. The "All Unit" branch does not apply this rule.
-            If ConfWarningIxdatix.TreatPurPriceMSP = True Then
+            If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = True Then
                 Me.lblMinSaleMain.Enabled = False
                 Me.txtMinSale.Visible = False
             Else
@@ -370,7 +376,7 @@ Partial Public Class frmItem
             Me.txtSubMRPPrice.Visible = False
             Me.txtSubMinSale.Visible = False
 
-            If ConfWarningIxdatix.TreatPurPriceMSP = True Then
+            If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = True Then
                 Me.lblMinSaleAlt.Enabled = False
                 Me.txtAltMinSale.Visible = False
             Else
@@ -402,7 +408,7 @@ Partial Public Class frmItem
             Me.txtSubMRPPrice.Visible = True
             Me.txtSubMinSale.Visible = True
 
-            If ConfWarningIxdatix.TreatPurPriceMSP = True Then
+            If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = True Then
                 Me.lblMinSaleSub.Enabled = False
                 Me.txtSubMinSale.Visible = False
             Else

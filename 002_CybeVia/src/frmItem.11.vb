@@ -366,12 +366,12 @@ Partial Public Class frmItem
 
         If BeforeCheck = 0 Then
             Call LoadConfigMastOptFld(102)
-            If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(0).NoofOptFld > 0 Then
-                For I1 = 0 To ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(0).NoofOptFld - 1
-                    LB(I1).Text = ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).Name
+            If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld > 0 Then
+                For I1 = 0 To GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld - 1
+                    LB(I1).Text = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).Name
                     LB(I1).Visible = True
                     TB(I1).Visible = True
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).MaitainData = "Yes" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).MaitainData = "Yes" Then
                         ' Slot n is tied to list type Itm_OF(n+1), for example slot 0 to Itm_OF1
                         ' and slot 19 to Itm_OF20, so each list loads the values kept for its own
                         ' field.
@@ -412,7 +412,7 @@ Partial Public Class frmItem
                         ' can also run other queued event handlers in the middle of the loop.
                         Application.DoEvents()
                     Else
-                        If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).Type = "Text" Then
+                        If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).Type = "Text" Then
                             TB(I1).TextLoadType = TextLoadType.ProperCase
                             TB(I1).Width = 305
                         End If
@@ -420,21 +420,21 @@ Partial Public Class frmItem
                     ' The Numeric, Yes/No and Date settings apply whether or not the field keeps
                     ' maintained data, so a list field still configures its hidden TB(n). Only the
                     ' Text setting is limited to fields without a list.
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).Type = "Numeric" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).Type = "Numeric" Then
                         TB(I1).TextLoadType = TextLoadType.NumbericDeci
-                        TB(I1).TextDecimalLen = ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).Deci
+                        TB(I1).TextDecimalLen = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).Deci
                         TB(I1).Width = 125
                         ' Defaults fill only an empty box, so a value already entered is kept.
                         ' Numeric gets "0.00", Yes/No gets "N", and Date gets FYBegin as
                         ' dd-MM-yyyy.
                         If TB(I1).TextBox1.Text = "" Then TB(I1).TextBox1.Text = "0.00"
                     End If
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).Type = "Yes/No" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).Type = "Yes/No" Then
                         TB(I1).TextLoadType = TextLoadType.YesNo
                         TB(I1).Width = 22
                         If TB(I1).TextBox1.Text = "" Then TB(I1).TextBox1.Text = "N"
                     End If
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(I1).Type = "Date" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(I1).Type = "Date" Then
                         TB(I1).TextLoadType = TextLoadType.DateText
                         TB(I1).Width = 125
                         If TB(I1).TextBox1.Text = "" Then TB(I1).TextBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")
@@ -443,14 +443,14 @@ Partial Public Class frmItem
                 ' Each BringToFront puts a control on top, so walking from the last slot down
                 ' leaves lower-numbered lists above higher ones. With 3 fields the order is LM(2),
                 ' LM(1), LM(0), and LM(0) ends topmost. This pass runs only in the 0 branch.
-                For J1 = ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(0).NoofOptFld To 1 Step -1
+                For J1 = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld To 1 Step -1
                     LM(J1 - 1).BringToFront()
                 Next J1
             End If
         ElseIf BeforeCheck = 1 Then
             ' The count is set to zero so that code reading this configuration afterwards sees no
             ' optional fields for the group.
-            ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(0).NoofOptFld = 0
+            GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld = 0
             For I0 = 0 To 19
                 LB(I0).Visible = False
                 TB(I0).Visible = False
@@ -463,12 +463,12 @@ Partial Public Class frmItem
             ' Loads the configuration keyed by the code found for the group name, as an account
             ' group.
             Call LoadConfigMastOptFld(GlobalConstant.C_MS.MasterName2Code(txtGrpName.TextBox1.Text, ClsSrvType.mtAccGRP, 0))
-            If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(0).NoofOptFld > 0 Then
-                For Ire = 0 To ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(0).NoofOptFld - 1
-                    LB(Ire).Text = ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).Name
+            If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld > 0 Then
+                For Ire = 0 To GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld - 1
+                    LB(Ire).Text = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Name
                     LB(Ire).Visible = True
                     TB(Ire).Visible = True
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).MaitainData = "Yes" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).MaitainData = "Yes" Then
                         If Ire = 0 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF1
                         If Ire = 1 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF2
                         If Ire = 2 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF3
@@ -500,23 +500,23 @@ Partial Public Class frmItem
                         TB(Ire).Visible = False
                         Application.DoEvents()
                     Else
-                        If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).Type = "Text" Then
+                        If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Text" Then
                             TB(Ire).TextLoadType = TextLoadType.ProperCase
                             TB(Ire).Width = 305
                         End If
                     End If
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).Type = "Numeric" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Numeric" Then
                         TB(Ire).TextLoadType = TextLoadType.NumbericDeci
-                        TB(Ire).TextDecimalLen = ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).Deci
+                        TB(Ire).TextDecimalLen = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Deci
                         TB(Ire).Width = 125
                         If TB(Ire).TextBox1.Text = "" Then TB(Ire).TextBox1.Text = "0.00"
                     End If
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).Type = "Yes/No" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Yes/No" Then
                         TB(Ire).TextLoadType = TextLoadType.YesNo
                         TB(Ire).Width = 22
                         If TB(Ire).TextBox1.Text = "" Then TB(Ire).TextBox1.Text = "N"
                     End If
-                    If ConfItmMasterOpnFldIxdatix.udtMasterOpFldConfigItem(Ire).Type = "Date" Then
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Date" Then
                         TB(Ire).TextLoadType = TextLoadType.DateText
                         TB(Ire).Width = 125
                         If TB(Ire).TextBox1.Text = "" Then TB(Ire).TextBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")

@@ -9,45 +9,45 @@ Partial Public Class frmItem
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Reformats the entered price to ConfInventoryIxdatix.ItemPriceDecimal places. CDbl raises an
+    ''' Reformats the entered price to GlobalConstant.ConfInventoryVij.ItemPriceDecimal places. CDbl raises an
     ''' exception on empty or non-numeric text, so the box must hold a number before validation.
     ''' </summary>
     Private Sub txtAltSalePrice_Text_Validate(sender As Object) Handles txtAltSalePrice.Text_Validate
-        txtAltSalePrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltSalePrice.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltSalePrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltSalePrice.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtAltPurPrice_Text_Validate(sender As Object) Handles txtAltPurPrice.Text_Validate
-        txtAltPurPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltPurPrice.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltPurPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltPurPrice.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtAltMRPPrice_Text_Validate(sender As Object) Handles txtAltMRPPrice.Text_Validate
-        txtAltMRPPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltMRPPrice.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltMRPPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltMRPPrice.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtAltMinSale_Text_Validate(sender As Object) Handles txtAltMinSale.Text_Validate
-        txtAltMinSale.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltMinSale.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltMinSale.TextBox1.Text = KPCurrencyFormat(CDbl(txtAltMinSale.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtSubSalePrice_Text_Validate(sender As Object) Handles txtSubSalePrice.Text_Validate
-        txtSubSalePrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubSalePrice.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtSubSalePrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubSalePrice.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtSubPurPrice_Text_Validate(sender As Object) Handles txtSubPurPrice.Text_Validate
-        txtSubPurPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubPurPrice.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtSubPurPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubPurPrice.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtSubMRPPrice_Text_Validate(sender As Object) Handles txtSubMRPPrice.Text_Validate
-        txtSubMRPPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubMRPPrice.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtSubMRPPrice.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubMRPPrice.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtSubMinSale_Text_Validate(sender As Object) Handles txtSubMinSale.Text_Validate
-        txtSubMinSale.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubMinSale.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtSubMinSale.TextBox1.Text = KPCurrencyFormat(CDbl(txtSubMinSale.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtStkValue_Text_Validate(sender As Object) Handles txtStkValue.Text_Validate
-        txtStkValue.TextBox1.Text = KPCurrencyFormat(CDbl(txtStkValue.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtStkValue.TextBox1.Text = KPCurrencyFormat(CDbl(txtStkValue.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     ''' <summary>
     ''' Opening quantities are rounded with the price decimal setting, so they get the same number
     ''' of places as prices.
     ''' </summary>
     Private Sub txtOpAltStk_Text_Validate(sender As Object) Handles txtOpAltStk.Text_Validate
-        txtOpAltStk.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtOpAltStk.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtOpSubQty_Text_Validate(sender As Object) Handles txtOpSubQty.Text_Validate
-        txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpSubQty.TextBox1.Text), ConfInventoryIxdatix.ItemPriceDecimal)
+        txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpSubQty.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
     End Sub
     Private Sub txtDefUnitSale_Load(sender As Object, e As EventArgs) Handles txtDefUnitSale.Load
         ' Which units are offered depends on how the units compare. If main equals alt, only the
@@ -74,7 +74,7 @@ Partial Public Class frmItem
     Private Sub txtPrintName_Validated(sender As Object, e As EventArgs) Handles txtPrintName.Validated
         ' The picture follows the print name only when the image box is enabled and the image
         ' basis setting is 2. An empty print name leaves the current picture in place.
-        If AccImage.Enabled = True And ConfInventoryIxdatix.ItemImageBasis = 2 Then
+        If AccImage.Enabled = True And GlobalConstant.ConfInventoryVij.ItemImageBasis = 2 Then
             If txtPrintName.TextBox1.Text = "" Then : Exit Sub
             Else
                 Try
@@ -290,6 +290,145 @@ Partial Public Class frmItem
         txtUnit.TextListLocked = TextListLocked.LockFalse
         txtUnit.Focus()
         ChageUnitInAll = True
+    End Sub
+
+    ''' <summary>
+    ''' Saves the item the form shows, into the item master fields the item loaders read back
+    ''' (names to codes with the master types the form's other lookups use, Y/N to flags, list
+    ''' choices as their positions), with the serial-number and batch settings the form's
+    ''' setting pieces read. An edit or an F3 add closes the form; a new item blanks it.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        Dim udtItem As GALRAZO.MasterConfig.udtMasterItem
+        Dim udtSrNo As udtItemSerialNoSetting
+        Dim udtBatch As GALRAZO.MasterConfig.udtItemBatchSetting
+        Dim Msg As String = ""
+        If ConfUserControl.MasterDetails.Item_Modify = False And ModMasterCode > 0 Then
+            Msg = "You are not authorized to Modify this master."
+        ElseIf Len(Trim(txtName.TextBox1.Text)) = 0 Then
+            Msg = "Master Name is Blank. "
+        ElseIf C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 6, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 6, 0) Then
+            Msg = "Master Name Already Exists."
+        ElseIf C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 5, 0) = 0 Then
+            Msg = "Invalid Item Group."
+        ElseIf C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0) = 0 Then
+            Msg = "Invalid Unit."
+        End If
+        If Msg <> "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = Msg
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtName.Focus()
+            Exit Sub
+        End If
+        cmdSave.Enabled = False
+        cmdQuit.Enabled = False
+
+        udtItem.MasterCode = ModMasterCode
+        udtItem.Name = txtName.TextBox1.Text
+        udtItem.AliasName = txtAlias.TextBox1.Text
+        udtItem.PrintName = txtPrintName.TextBox1.Text
+        udtItem.UnderGrp = C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 5, 0)
+        udtItem.MainUnit = C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0)
+        udtItem.AltUnit = C_MS.MasterName2Code(txtAltUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0)
+        udtItem.SubUnit = C_MS.MasterName2Code(txtSubUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0)
+        udtItem.AltConFact = Val(Replace(txtConFact.TextBox1.Text, ",", ""))
+        udtItem.AltConType = Math.Max(txtConType.ListBox1.SelectedIndex, 0)
+        udtItem.SubConFact = Val(Replace(txtSubConFact.TextBox1.Text, ",", ""))
+        udtItem.subConType = Math.Max(txtSubConType.ListBox1.SelectedIndex, 0)
+        udtItem.MainOpnBal = Val(Replace(txtStkQty.TextBox1.Text, ",", ""))
+        udtItem.MainOpnStkValue = Val(Replace(txtStkValue.TextBox1.Text, ",", ""))
+        udtItem.AltOpnBal = Val(Replace(txtOpAltStk.TextBox1.Text, ",", ""))
+        udtItem.SubOpnBal = Val(Replace(txtOpSubQty.TextBox1.Text, ",", ""))
+        udtItem.MainSalePrice = Val(Replace(txtSalePrice.TextBox1.Text, ",", "")) : udtItem.MainPurPrice = Val(Replace(txtPurPrice.TextBox1.Text, ",", "")) : udtItem.MainMRPPrice = Val(Replace(txtMRPPrice.TextBox1.Text, ",", "")) : udtItem.MainMinPrice = Val(Replace(txtMinSale.TextBox1.Text, ",", ""))
+        udtItem.AltSalePrice = Val(Replace(txtAltSalePrice.TextBox1.Text, ",", "")) : udtItem.AltPurPrice = Val(Replace(txtAltPurPrice.TextBox1.Text, ",", "")) : udtItem.AltMRPPrice = Val(Replace(txtAltMRPPrice.TextBox1.Text, ",", "")) : udtItem.AltMinPrice = Val(Replace(txtAltMinSale.TextBox1.Text, ",", ""))
+        udtItem.SubSalePrice = Val(Replace(txtSubSalePrice.TextBox1.Text, ",", "")) : udtItem.SubPurPrice = Val(Replace(txtSubPurPrice.TextBox1.Text, ",", "")) : udtItem.SubMRPPrice = Val(Replace(txtSubMRPPrice.TextBox1.Text, ",", "")) : udtItem.SubMinPrice = Val(Replace(txtSubMinSale.TextBox1.Text, ",", ""))
+        udtItem.DefUnitSale = Math.Max(txtDefUnitSale.ListBox1.SelectedIndex, 0)
+        udtItem.DefUnitPur = Math.Max(txtDefUnitPur.ListBox1.SelectedIndex, 0)
+        udtItem.SalePriceAppON = Math.Max(txtSaleAppOn.ListBox1.SelectedIndex, 0)
+        udtItem.PurPriceAppON = Math.Max(txtPurAppOn.ListBox1.SelectedIndex, 0)
+        udtItem.TaxCategory = C_MS.MasterName2Code(txtTaxCategory.TextBox1.Text.Replace("'", "''"), ObjName.TaxCategory, 0)
+        udtItem.HSNCodeGST = txtHSNCode.TextBox1.Text
+        udtItem.TaxInclusiveSale = MasterYesNo2TrueFalse(txtInclusiveSale.TextBox1.Text)
+        udtItem.TaxInclusivePur = MasterYesNo2TrueFalse(txtInclusivePur.TextBox1.Text)
+        udtItem.ItmCategory1 = C_MS.MasterName2Code(txtCategory1.TextBox1.Text.Replace("'", "''"), ObjName.ItemCategory, 0)
+        udtItem.ItmCategory2 = C_MS.MasterName2Code(txtCategory2.TextBox1.Text.Replace("'", "''"), ObjName.ItemSubCategory, 0)
+        udtItem.ItmDesc1 = txtItemDes1.TextBox1.Text : udtItem.ItmDesc2 = txtItemDes2.TextBox1.Text : udtItem.ItmDesc3 = txtItemDes3.TextBox1.Text : udtItem.ItmDesc4 = txtItemDes4.TextBox1.Text : udtItem.ItmDesc5 = txtItemDes5.TextBox1.Text
+        udtItem.ItmDesc6 = txtItemDes6.TextBox1.Text : udtItem.ItmDesc7 = txtItemDes7.TextBox1.Text : udtItem.ItmDesc8 = txtItemDes8.TextBox1.Text : udtItem.ItmDesc9 = txtItemDes9.TextBox1.Text : udtItem.ItmDesc10 = txtItemDes10.TextBox1.Text
+        udtItem.Notes1 = txtItemNotes1.TextBox1.Text : udtItem.Notes2 = txtItemNotes2.TextBox1.Text
+        udtItem.OptFld1 = txtOp1.TextBox1.Text : udtItem.OptFld2 = txtOp2.TextBox1.Text : udtItem.OptFld3 = txtOp3.TextBox1.Text : udtItem.OptFld4 = txtOp4.TextBox1.Text : udtItem.OptFld5 = txtOp5.TextBox1.Text
+        udtItem.OptFld6 = txtOp6.TextBox1.Text : udtItem.OptFld7 = txtOp7.TextBox1.Text : udtItem.OptFld8 = txtOp8.TextBox1.Text : udtItem.OptFld9 = txtOp9.TextBox1.Text : udtItem.OptFld10 = txtOp10.TextBox1.Text
+        udtItem.OptFld11 = txtOp11.TextBox1.Text : udtItem.OptFld12 = txtOp12.TextBox1.Text : udtItem.OptFld13 = txtOp13.TextBox1.Text : udtItem.OptFld14 = txtOp14.TextBox1.Text : udtItem.OptFld15 = txtOp15.TextBox1.Text
+        udtItem.OptFld16 = txtOp16.TextBox1.Text : udtItem.OptFld17 = txtOp17.TextBox1.Text : udtItem.OptFld18 = txtOp18.TextBox1.Text : udtItem.OptFld19 = txtOp19.TextBox1.Text : udtItem.OptFld20 = txtOp20.TextBox1.Text
+        udtItem.MaintainStk = MasterYesNo2TrueFalse(txtMaintainStk.TextBox1.Text)
+        udtItem.TypeOfItem = Math.Max(txtTypeOfItem.ListBox1.SelectedIndex, 0)
+        udtItem.SetCritical = MasterYesNo2TrueFalse(txtSetCritical.TextBox1.Text)
+        udtItem.MRPWise = MasterYesNo2TrueFalse(txtMRPWise.TextBox1.Text)
+        udtItem.ParameterDet = MasterYesNo2TrueFalse(txtParameter.TextBox1.Text)
+        udtItem.SerialNoWise = MasterYesNo2TrueFalse(txtSerialWise.TextBox1.Text)
+        udtItem.ExpiryDays = Val(txtBatchDayExpiry.TextBox1.Text)
+        udtItem.SpcSalesAcc = MasterYesNo2TrueFalse(txtSpcSaleAcc.TextBox1.Text)
+        udtItem.SalesAccName = C_MS.MasterName2Code(txtSaleAcc.TextBox1.Text.Replace("'", "''"), 2, 0)
+        udtItem.SpcPurcAcc = MasterYesNo2TrueFalse(txtSpcPurAcc.TextBox1.Text)
+        udtItem.PurAccName = C_MS.MasterName2Code(txtPurAccount.TextBox1.Text.Replace("'", "''"), 2, 0)
+        udtItem.SpcSalesAccYesNo = MasterYesNo2TrueFalse(txtSaleAccYesNo.TextBox1.Text)
+        udtItem.SpcPurcAccYesNo = MasterYesNo2TrueFalse(txtPurAccYesNo.TextBox1.Text)
+        udtItem.SpcDefMC = MasterYesNo2TrueFalse(txtSpcMC.TextBox1.Text)
+        udtItem.MCName = C_MS.MasterName2Code(txtMC.TextBox1.Text.Replace("'", "''"), 11, 0)
+        udtItem.FreezeMC = MasterYesNo2TrueFalse(txtFrzMC.TextBox1.Text)
+        udtItem.SpcDefVender = MasterYesNo2TrueFalse(txtDefVender.TextBox1.Text)
+        udtItem.SpcSalesDisStru = MasterYesNo2TrueFalse(txtSaleDisStructure.TextBox1.Text)
+        udtItem.SaleDisount = C_MS.MasterName2Code(txtSaleSpcDiscount.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisCountStructure), 0)
+        udtItem.SaleCompDis = txtSaleDisComp.TextBox1.Text
+        udtItem.SpcSalesMarkStru = MasterYesNo2TrueFalse(txtSaleStrucMarkUp.TextBox1.Text)
+        udtItem.SaleMarkup = C_MS.MasterName2Code(txtSaleSpcMarkup.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisMarkupStructure), 0)
+        udtItem.SaleCompMarkup = txtSaleCompMarkUp.TextBox1.Text
+        udtItem.SpcPurDisStru = MasterYesNo2TrueFalse(txtPurDisStructure.TextBox1.Text)
+        udtItem.PurDiscount = C_MS.MasterName2Code(txtPurSpcDiscount.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisCountStructure), 0)
+        udtItem.PurCompDis = txtPurDisComp.TextBox1.Text
+        udtItem.SpcPurMarkStru = MasterYesNo2TrueFalse(txtPurStrucMarkUp.TextBox1.Text)
+        udtItem.PurMarkup = C_MS.MasterName2Code(txtPurSpcMarkup.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisMarkupStructure), 0)
+        udtItem.PurCompMarkup = txtPurCompMarkUp.TextBox1.Text
+        udtItem.SaleNotionalValue = Val(Replace(txtSaleNotionalValue.TextBox1.Text, ",", ""))
+        udtItem.PurNotionalValue = Val(Replace(txtPurNotionalValue.TextBox1.Text, ",", ""))
+        udtItem.EnableDefaultSaleMultiPriceList = MasterYesNo2TrueFalse(txtMultiPriceSale.TextBox1.Text)
+        udtItem.DefaultSaleMultiPriceList = Math.Max(txtDefaultSalePrice.ListBox1.SelectedIndex, 0)
+        udtItem.EnableDefaultPurchaseMultiPriceList = MasterYesNo2TrueFalse(txtMultiPricePur.TextBox1.Text)
+        udtItem.DefaultPurchaseMultiPriceList = Math.Max(txtDefaultPurchasePrice.ListBox1.SelectedIndex, 0)
+        udtItem.EnableSPCalConfig = MasterYesNo2TrueFalse(txtSpCalConfig.TextBox1.Text)
+        udtItem.EnableTagBomProcessBOM = MasterYesNo2TrueFalse(txtEnableTagProcessBom.TextBox1.Text)
+        udtItem.TagBomProcessBOM = C_MS.MasterName2Code(txtTagProccessBom.TextBox1.Text.Replace("'", "''"), 15, 0)
+        udtItem.EnableSalemanCommision = MasterYesNo2TrueFalse(txtSpcSalesman.TextBox1.Text)
+        ' The serial-number and batch structure settings chosen in their dialogs.
+        GetItemSrnoDetails(udtSrNo)
+        GetItemBatchDetails(udtBatch)
+        C_MConfig.SetItemMaster(udtItem, udtSrNo, udtBatch, CurrentUser)
+
+        If ModMasterCode > 0 Then
+            Master_AltM = udtItem.Name
+            ModMasterCode2 = ModMasterCode
+            Me.Close()
+            Exit Sub
+        End If
+        If Master_F3New = True Then
+            Master_F3 = udtItem.Name
+            Master_F3New = False
+            Me.Close()
+            Exit Sub
+        End If
+        txtName.TextBox1.Text = ""
+        txtAlias.TextBox1.Text = ""
+        txtPrintName.TextBox1.Text = ""
+        txtStkQty.TextBox1.Text = "0.00"
+        txtStkValue.TextBox1.Text = "0.00"
+        BlankGrid()
+        cmdSave.Enabled = True
+        cmdQuit.Enabled = True
+        TabControl1.SelectTab(0)
+        txtName.Focus()
     End Sub
 
 

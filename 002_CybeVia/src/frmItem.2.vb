@@ -18,8 +18,8 @@ Partial Public Class frmItem
         FirstTimeActive = True
         ' The lock changes only when auto alias is enabled and the edition is at least standard.
         ' Otherwise txtAlias keeps whatever lock state it already had.
-        If NewGlobalConstant.ConfInventoryVij.EnableAutoAlias And GlobalConstant.CurrentEdition >= GlobalConstant.STANDARD_Edition Then
-            If NewGlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.AutoGenratedAlias_Item = False Then
+        If GlobalConstant.ConfInventoryVij.EnableAutoAlias And GlobalConstant.CurrentEdition >= GlobalConstant.STANDARD_Edition Then
+            If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.AutoGenratedAlias_Item = False Then
                 Me.txtAlias.TextLocked = TextLocked.LockTrue
             Else
                 Me.txtAlias.TextLocked = TextLocked.LockFalse

@@ -97,12 +97,12 @@ Partial Public Class frmItem
 
         FirstTimeActive = False
 
-        If ConfInventoryIxdatix.AltUnit = False Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = False Then
             lblAltU.Enabled = False
             txtAltUnit.Visible = False
         End If
 
-        If ConfInventoryIxdatix.SubUnit = False Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = False Then
             lblSubU.Enabled = False
             txtSubUnit.Visible = False
         End If
@@ -112,7 +112,7 @@ Partial Public Class frmItem
         L_rsPriceconfig.CursorLocation = CursorLocationEnum.adUseClient
 
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 Then
 
             EntOn = "select v2 from Configuration2 where Mastercode = 6 and mastertype = 5"
             L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
@@ -166,7 +166,7 @@ Partial Public Class frmItem
             txtDefaultSalePrice.ListBox1.Sorted = True
         End If
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
 
             ' PriceCaption is not reset before this query, so when it returns no rows the count
             ' read for sale prices drives the purchase captions.
@@ -266,87 +266,87 @@ Partial Public Class frmItem
 
 
         'Items Info tab Fields
-        txtStkQty.TextDecimalLen = ConfInventoryIxdatix.QtyDecimal
+        txtStkQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.QtyDecimal
         ' TextDecimalLen is set first, then the current text is reformatted to the same number of
         ' decimals.
-        txtStkQty.TextBox1.Text = KPCurrencyFormat(txtStkQty.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+        txtStkQty.TextBox1.Text = KPCurrencyFormat(txtStkQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
-        txtConFact.TextDecimalLen = ConfInventoryIxdatix.AltQtyDecimal
-        txtConFact.TextBox1.Text = KPCurrencyFormat(txtConFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+        txtConFact.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+        txtConFact.TextBox1.Text = KPCurrencyFormat(txtConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
-        txtSubConFact.TextDecimalLen = ConfInventoryIxdatix.SubUnitDecimal
-        txtSubConFact.TextBox1.Text = KPCurrencyFormat(txtSubConFact.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+        txtSubConFact.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
+        txtSubConFact.TextBox1.Text = KPCurrencyFormat(txtSubConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
-        txtSalePrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtSalePrice.TextBox1.Text = KPCurrencyFormat(txtSalePrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtSalePrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtSalePrice.TextBox1.Text = KPCurrencyFormat(txtSalePrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtPurPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtPurPrice.TextBox1.Text = KPCurrencyFormat(txtPurPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtPurPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtPurPrice.TextBox1.Text = KPCurrencyFormat(txtPurPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtMRPPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtMRPPrice.TextBox1.Text = KPCurrencyFormat(txtMRPPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtMRPPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtMRPPrice.TextBox1.Text = KPCurrencyFormat(txtMRPPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtMinSale.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtMinSale.TextBox1.Text = KPCurrencyFormat(txtMinSale.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtMinSale.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtMinSale.TextBox1.Text = KPCurrencyFormat(txtMinSale.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtSelfPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtSelfPrice.TextBox1.Text = KPCurrencyFormat(txtSelfPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
-
-
-        txtAltSalePrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtAltSalePrice.TextBox1.Text = KPCurrencyFormat(txtAltSalePrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
-
-        txtAltPurPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtAltPurPrice.TextBox1.Text = KPCurrencyFormat(txtAltPurPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtSelfPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtSelfPrice.TextBox1.Text = KPCurrencyFormat(txtSelfPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
-        txtAltMRPPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtAltMRPPrice.TextBox1.Text = KPCurrencyFormat(txtAltMRPPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltSalePrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtAltSalePrice.TextBox1.Text = KPCurrencyFormat(txtAltSalePrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtAltMinSale.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtAltMinSale.TextBox1.Text = KPCurrencyFormat(txtAltMinSale.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
-
-
-        txtSubSalePrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtSubSalePrice.TextBox1.Text = KPCurrencyFormat(txtSubSalePrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltPurPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtAltPurPrice.TextBox1.Text = KPCurrencyFormat(txtAltPurPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
-        txtSubPurPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtSubPurPrice.TextBox1.Text = KPCurrencyFormat(txtSubPurPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltMRPPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtAltMRPPrice.TextBox1.Text = KPCurrencyFormat(txtAltMRPPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtSubMRPPrice.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtSubMRPPrice.TextBox1.Text = KPCurrencyFormat(txtSubMRPPrice.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtAltMinSale.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtAltMinSale.TextBox1.Text = KPCurrencyFormat(txtAltMinSale.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtSubMinSale.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtSubMinSale.TextBox1.Text = KPCurrencyFormat(txtSubMinSale.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+
+        txtSubSalePrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtSubSalePrice.TextBox1.Text = KPCurrencyFormat(txtSubSalePrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+
+
+        txtSubPurPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtSubPurPrice.TextBox1.Text = KPCurrencyFormat(txtSubPurPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+
+        txtSubMRPPrice.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtSubMRPPrice.TextBox1.Text = KPCurrencyFormat(txtSubMRPPrice.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+
+        txtSubMinSale.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtSubMinSale.TextBox1.Text = KPCurrencyFormat(txtSubMinSale.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ' Stock value always uses two decimals, not a configured setting.
         txtStkValue.TextBox1.Text = KPCurrencyFormat(txtStkValue.TextBox1.Text, 2)
 
 
-        txtOpAltStk.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtOpAltStk.TextBox1.Text = KPCurrencyFormat(txtOpAltStk.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtOpAltStk.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtOpAltStk.TextBox1.Text = KPCurrencyFormat(txtOpAltStk.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-        txtOpSubQty.TextDecimalLen = ConfInventoryIxdatix.ItemPriceDecimal
-        txtOpSubQty.TextBox1.Text = KPCurrencyFormat(txtOpSubQty.TextBox1.Text, ConfInventoryIxdatix.ItemPriceDecimal)
+        txtOpSubQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        txtOpSubQty.TextBox1.Text = KPCurrencyFormat(txtOpSubQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
 
         'Commission Mode
         txtCommMode1.ListBox1.Items.Add("Percentage")
         txtCommMode1.ListBox1.Items.Add("Lumpsum Amt")
         txtCommMode1.ListBox1.Items.Add("Per Main Qty.")
-        If ConfInventoryIxdatix.AltUnit Then
+        If GlobalConstant.ConfInventoryVij.AltUnit Then
             txtCommMode1.ListBox1.Items.Add("Per Alt Qty.")
         End If
 
-        If ConfInventoryIxdatix.SubUnit And CurrentEdition >= STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.SubUnit And CurrentEdition >= STANDARD_Edition Then
             txtCommMode1.ListBox1.Items.Add("Per Sub Qty.")
         End If
 
         txtCommMode1.ListBox1.SelectedIndex = 0
         txtCommMode1.TextBox1.Text = "Percentage"
 
-        If (ConfInventoryIxdatix.EnableBundle Or ConfInventoryIxdatix.EnablePackingList) And CurrentEdition >= STANDARD_Edition Then
+        If (GlobalConstant.ConfInventoryVij.EnableBundle Or GlobalConstant.ConfInventoryVij.EnablePackingList) And CurrentEdition >= STANDARD_Edition Then
             Label30.Enabled = True
             txtTypeOfItem.Visible = True
         Else
@@ -354,7 +354,7 @@ Partial Public Class frmItem
             txtTypeOfItem.Visible = False
         End If
 
-        If ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement Then
+        If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
             Label27.Text = "Tag Bom/Process Bom"
             txtTagProccessBom.ListLoadType = ListLoadType.VchBOMProcessList
         Else
@@ -370,11 +370,11 @@ Partial Public Class frmItem
 
         'Type of Item
         txtTypeOfItem.ListBox1.Items.Add("General")
-        If ConfInventoryIxdatix.EnableBundle Then
+        If GlobalConstant.ConfInventoryVij.EnableBundle Then
             txtTypeOfItem.ListBox1.Items.Add("Bundle")
         End If
 
-        If ConfInventoryIxdatix.EnablePackingList Then
+        If GlobalConstant.ConfInventoryVij.EnablePackingList Then
             txtTypeOfItem.ListBox1.Items.Add("Packing Material")
         End If
 
@@ -382,7 +382,7 @@ Partial Public Class frmItem
         txtTypeOfItem.ListBox1.SelectedIndex = 0
 
 
-        If ConfWarningIxdatix.TreatPurPriceMSP = True Then
+        If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = True Then
             lblMinSaleMain.Enabled = False
             txtMinSale.Visible = False
         Else
@@ -391,7 +391,7 @@ Partial Public Class frmItem
         End If
 
 
-        If ConfInventoryIxdatix.SeparateStkValuationMethodForItems And CurrentEdition >= Basic_Edition Then
+        If GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems And CurrentEdition >= Basic_Edition Then
             Label42.Enabled = False
             txtStkValMethod.Visible = False
             txtStkValMethod.TextBox1.Text = "N"
@@ -401,7 +401,7 @@ Partial Public Class frmItem
             txtStkValMethod.Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList Then
             lblMultiPriceSale.Enabled = True
             txtMultiPriceSale.Visible = True
         Else
@@ -410,7 +410,7 @@ Partial Public Class frmItem
         End If
 
         ''''Multiple godown
-        If ConfInventoryIxdatix.udtInvMultiGodownDet.EnableItemLevelMC = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvMultiGodownDet.EnableItemLevelMC = True Then
             Label38.Enabled = True
             txtSpcMC.Visible = True
         Else
@@ -439,7 +439,7 @@ Partial Public Class frmItem
         udtItemSalemanDetail.Mode3 = 0
         udtItemSalemanDetail.Commission3 = 0
 
-        If Not ConfAcctIxdatix.SalesManBroker Then
+        If Not GlobalConstant.ConfAcctVij.SalesManBroker Then
             lblSpcSalesMan.Enabled = False
             txtSpcSalesman.Visible = False
         Else
@@ -449,7 +449,7 @@ Partial Public Class frmItem
 
 
         '''''Item wise Discount
-        If ConfInventoryIxdatix.EnableItemWiseDiscount Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount Then
             Label64.Enabled = True
             txtSaleDisComp.Visible = True
             Label63.Enabled = True
@@ -473,7 +473,7 @@ Partial Public Class frmItem
 
 
         '''''Item Wise Mark Up
-        If ConfInventoryIxdatix.EnableItemWiseMarkup And CurrentEdition >= STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup And CurrentEdition >= STANDARD_Edition Then
             Label73.Enabled = True
             txtSaleCompMarkUp.Visible = True
             Label70.Enabled = True
@@ -495,7 +495,7 @@ Partial Public Class frmItem
             txtPurSpcMarkup.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList Then
             lblMultiPricePur.Enabled = True
             txtMultiPricePur.Visible = True
         Else
@@ -508,11 +508,11 @@ Partial Public Class frmItem
 
         'Tag SalePur Account ''''''
 
-        If ConfInventoryIxdatix.TagSalePurAcc <> 1 Then
+        If GlobalConstant.ConfInventoryVij.TagSalePurAcc <> 1 Then
             txtSaleAcc.TextBox1.Text = "Sales"
             txtPurAccount.TextBox1.Text = "Purchase"
 
-        ElseIf ConfInventoryIxdatix.TagSalePurAcc = 1 Then
+        ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc = 1 Then
 
             lblSpcSaleAcc.Enabled = True
             lblSpcPurAcc.Enabled = True
@@ -532,9 +532,9 @@ Partial Public Class frmItem
 
         '''''Image
 
-        If ConfInventoryIxdatix.EnableItmImage And CurrentEdition >= STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.EnableItmImage And CurrentEdition >= STANDARD_Edition Then
             AccImage.Enabled = True
-            ImgItmFolder = ConfInventoryIxdatix.ImgItmFolder
+            ImgItmFolder = GlobalConstant.ConfInventoryVij.ImgItmFolder
             cmdBrowse.Enabled = True
         Else
             AccImage.Enabled = False
@@ -543,7 +543,7 @@ Partial Public Class frmItem
 
         '''End Of Image
 
-        If ConfInventoryIxdatix.EnableNotional And CurrentEdition >= STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.EnableNotional And CurrentEdition >= STANDARD_Edition Then
             txtSaleNotionalValue.Visible = True
             txtPurNotionalValue.Visible = True
 
@@ -559,7 +559,7 @@ Partial Public Class frmItem
         End If
 
         'Item Additional Category
-        If ConfInventoryIxdatix.ItemAddCategory And CurrentEdition >= STANDARD_Edition Then
+        If GlobalConstant.ConfInventoryVij.ItemAddCategory And CurrentEdition >= STANDARD_Edition Then
             KpGridW1.Visible = True
         Else
             KpGridW1.Visible = False
@@ -667,7 +667,7 @@ Partial Public Class frmItem
             txtStkValuation.Visible = False
         Else
             'Enable Batch
-            If ConfInventoryIxdatix.EnableBatch And CurrentEdition > Basic_Edition Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch And CurrentEdition > Basic_Edition Then
                 lblBatch.Enabled = True
                 txtBatchDetails.Visible = True
 
@@ -676,7 +676,7 @@ Partial Public Class frmItem
                 ' MaintainExpDate.
                 txtBatchDetails.TextBox1.Text = "Y"
 
-                If txtBatchDetails.TextBox1.Text = "Y" And ConfInventoryIxdatix.udtInvBatchDet.MaintainExpDate Then
+                If txtBatchDetails.TextBox1.Text = "Y" And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainExpDate Then
                     Label22.Enabled = True
                     txtBatchDayExpiry.Visible = True
                 End If
@@ -686,15 +686,15 @@ Partial Public Class frmItem
             End If
 
             'Multi Mrp and enable batch logic
-            If Not ConfInventoryIxdatix.EnableBatch And ConfInventoryIxdatix.ParameterDetails And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And CurrentEdition > Basic_Edition Then
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then
+            If Not GlobalConstant.ConfInventoryVij.EnableBatch And GlobalConstant.ConfInventoryVij.ParameterDetails And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And CurrentEdition > Basic_Edition Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then
                     Label22.Enabled = True
                     txtBatchDayExpiry.Visible = True
                 End If
             End If
 
             'Serial Number Configuration
-            If ConfInventoryIxdatix.SerialNoWiseDetails And CurrentEdition > Basic_Edition Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails And CurrentEdition > Basic_Edition Then
                 Label46.Enabled = True
                 txtSerialWise.Visible = True
                 txtSerialWise.TextBox1.Text = "Y"
@@ -706,7 +706,7 @@ Partial Public Class frmItem
             End If
             'MRP Wise Details
 
-            If ConfInventoryIxdatix.MRPWiseDetails And CurrentEdition > Basic_Edition Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails And CurrentEdition > Basic_Edition Then
                 Label49.Enabled = True
                 txtMRPWise.Visible = True
                 txtMRPWise.TextBox1.Text = "Y"
@@ -718,7 +718,7 @@ Partial Public Class frmItem
 
             'Parameter details configuration
 
-            If ConfInventoryIxdatix.ParameterDetails And CurrentEdition > Basic_Edition Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails And CurrentEdition > Basic_Edition Then
                 Label47.Enabled = True
                 txtParameter.Visible = True
                 txtParameter.TextBox1.Text = "Y"
@@ -729,7 +729,7 @@ Partial Public Class frmItem
                 txtParameter.Visible = False
             End If
 
-            If ConfInventoryIxdatix.PickItemSizeInformation > 0 And CurrentEdition > Basic_Edition Then
+            If GlobalConstant.ConfInventoryVij.PickItemSizeInformation > 0 And CurrentEdition > Basic_Edition Then
                 Label62.Enabled = True
                 txtPickItemInfo.Visible = True
 
@@ -739,7 +739,7 @@ Partial Public Class frmItem
             End If
 
             'STOCK VALUATION
-            If ConfInventoryIxdatix.SeparateStkValuationMethodForItems And CurrentEdition >= Basic_Edition Then
+            If GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems And CurrentEdition >= Basic_Edition Then
                 Label42.Enabled = True
                 txtStkValMethod.Visible = True
             Else
@@ -823,7 +823,7 @@ Partial Public Class frmItem
         SettingAppliedOn()
 
         ' Applied again after the item has been loaded and SettingAppliedOn has run.
-        If ConfWarningIxdatix.TreatPurPriceMSP = True Then
+        If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = True Then
             lblMinSaleMain.Enabled = False
             txtMinSale.Visible = False
         Else
@@ -907,7 +907,7 @@ Partial Public Class frmItem
         ' unlocked. For example, batch flag "Y" with rows in BatchDetails stays locked; with no
         ' rows it can be changed.
         If ModMasterCode > 0 Then
-            If ConfInventoryIxdatix.ParameterDetails Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails Then
                 EntOn = "select vchcode from ItemParameterDetails  where ItemCode =" & ModMasterCode & ""
                 L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
                 If L_rsPriceconfig.RecordCount > 0 Then
@@ -921,7 +921,7 @@ Partial Public Class frmItem
                 End If
             End If
 
-            If ConfInventoryIxdatix.MRPWiseDetails Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
                 EntOn = "select vchcode from ItemMRPWiseDetails  where ItemCode =" & ModMasterCode & ""
                 L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
                 If L_rsPriceconfig.RecordCount > 0 Then
@@ -936,7 +936,7 @@ Partial Public Class frmItem
 
             End If
 
-            If ConfInventoryIxdatix.SerialNoWiseDetails Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails Then
                 EntOn = "select vchcode from ItemSerialNumer  where ItemCode =" & ModMasterCode & ""
                 L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
                 If L_rsPriceconfig.RecordCount > 0 Then
@@ -950,7 +950,7 @@ Partial Public Class frmItem
                 End If
             End If
 
-            If ConfInventoryIxdatix.EnableBatch Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch Then
                 EntOn = "select vchcode from BatchDetails  where MasterCode1 =" & ModMasterCode & ""
                 L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
                 If L_rsPriceconfig.RecordCount > 0 Then

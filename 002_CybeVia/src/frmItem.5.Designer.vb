@@ -90,440 +90,440 @@ Partial Class frmItem
         '
         'txtOp20
         '
-        Me.txtOp20.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp20.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp20.Location = New System.Drawing.Point(578, 235)
         Me.txtOp20.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp20.Name = "txtOp20"
         Me.txtOp20.Size = New System.Drawing.Size(307, 22)
         Me.txtOp20.TabIndex = 15222
-        Me.txtOp20.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp20.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp20.TextControl = ""
         Me.txtOp20.TextDecimalLen = 2
-        Me.txtOp20.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp20.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp20.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp20.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp20.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp20.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp20.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp20.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp20.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp20.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp20.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp20.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp20.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp20.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp20.TextMaxLength = 40
         Me.txtOp20.TextPasswordChar = Nothing
         Me.txtOp20.Visible = False
         '
         'txtOp19
         '
-        Me.txtOp19.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp19.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp19.Location = New System.Drawing.Point(578, 210)
         Me.txtOp19.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp19.Name = "txtOp19"
         Me.txtOp19.Size = New System.Drawing.Size(307, 22)
         Me.txtOp19.TabIndex = 15221
-        Me.txtOp19.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp19.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp19.TextControl = ""
         Me.txtOp19.TextDecimalLen = 2
-        Me.txtOp19.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp19.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp19.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp19.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp19.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp19.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp19.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp19.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp19.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp19.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp19.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp19.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp19.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp19.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp19.TextMaxLength = 40
         Me.txtOp19.TextPasswordChar = Nothing
         Me.txtOp19.Visible = False
         '
         'txtOp18
         '
-        Me.txtOp18.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp18.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp18.Location = New System.Drawing.Point(578, 185)
         Me.txtOp18.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp18.Name = "txtOp18"
         Me.txtOp18.Size = New System.Drawing.Size(307, 22)
         Me.txtOp18.TabIndex = 15220
-        Me.txtOp18.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp18.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp18.TextControl = ""
         Me.txtOp18.TextDecimalLen = 2
-        Me.txtOp18.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp18.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp18.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp18.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp18.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp18.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp18.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp18.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp18.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp18.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp18.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp18.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp18.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp18.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp18.TextMaxLength = 40
         Me.txtOp18.TextPasswordChar = Nothing
         Me.txtOp18.Visible = False
         '
         'txtOp17
         '
-        Me.txtOp17.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp17.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp17.Location = New System.Drawing.Point(578, 160)
         Me.txtOp17.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp17.Name = "txtOp17"
         Me.txtOp17.Size = New System.Drawing.Size(307, 22)
         Me.txtOp17.TabIndex = 15219
-        Me.txtOp17.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp17.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp17.TextControl = ""
         Me.txtOp17.TextDecimalLen = 2
-        Me.txtOp17.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp17.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp17.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp17.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp17.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp17.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp17.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp17.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp17.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp17.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp17.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp17.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp17.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp17.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp17.TextMaxLength = 40
         Me.txtOp17.TextPasswordChar = Nothing
         Me.txtOp17.Visible = False
         '
         'txtOp16
         '
-        Me.txtOp16.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp16.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp16.Location = New System.Drawing.Point(578, 135)
         Me.txtOp16.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp16.Name = "txtOp16"
         Me.txtOp16.Size = New System.Drawing.Size(307, 22)
         Me.txtOp16.TabIndex = 15218
-        Me.txtOp16.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp16.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp16.TextControl = ""
         Me.txtOp16.TextDecimalLen = 2
-        Me.txtOp16.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp16.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp16.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp16.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp16.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp16.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp16.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp16.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp16.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp16.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp16.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp16.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp16.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp16.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp16.TextMaxLength = 40
         Me.txtOp16.TextPasswordChar = Nothing
         Me.txtOp16.Visible = False
         '
         'txtOp15
         '
-        Me.txtOp15.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp15.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp15.Location = New System.Drawing.Point(578, 110)
         Me.txtOp15.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp15.Name = "txtOp15"
         Me.txtOp15.Size = New System.Drawing.Size(307, 22)
         Me.txtOp15.TabIndex = 15217
-        Me.txtOp15.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp15.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp15.TextControl = ""
         Me.txtOp15.TextDecimalLen = 2
-        Me.txtOp15.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp15.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp15.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp15.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp15.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp15.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp15.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp15.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp15.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp15.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp15.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp15.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp15.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp15.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp15.TextMaxLength = 40
         Me.txtOp15.TextPasswordChar = Nothing
         Me.txtOp15.Visible = False
         '
         'txtOp14
         '
-        Me.txtOp14.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp14.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp14.Location = New System.Drawing.Point(578, 85)
         Me.txtOp14.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp14.Name = "txtOp14"
         Me.txtOp14.Size = New System.Drawing.Size(307, 22)
         Me.txtOp14.TabIndex = 15216
-        Me.txtOp14.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp14.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp14.TextControl = ""
         Me.txtOp14.TextDecimalLen = 2
-        Me.txtOp14.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp14.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp14.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp14.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp14.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp14.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp14.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp14.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp14.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp14.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp14.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp14.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp14.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp14.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp14.TextMaxLength = 40
         Me.txtOp14.TextPasswordChar = Nothing
         Me.txtOp14.Visible = False
         '
         'txtOp13
         '
-        Me.txtOp13.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp13.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp13.Location = New System.Drawing.Point(578, 60)
         Me.txtOp13.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp13.Name = "txtOp13"
         Me.txtOp13.Size = New System.Drawing.Size(307, 22)
         Me.txtOp13.TabIndex = 15215
-        Me.txtOp13.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp13.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp13.TextControl = ""
         Me.txtOp13.TextDecimalLen = 2
-        Me.txtOp13.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp13.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp13.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp13.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp13.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp13.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp13.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp13.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp13.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp13.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp13.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp13.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp13.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp13.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp13.TextMaxLength = 40
         Me.txtOp13.TextPasswordChar = Nothing
         Me.txtOp13.Visible = False
         '
         'txtOp12
         '
-        Me.txtOp12.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp12.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp12.Location = New System.Drawing.Point(578, 35)
         Me.txtOp12.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp12.Name = "txtOp12"
         Me.txtOp12.Size = New System.Drawing.Size(307, 22)
         Me.txtOp12.TabIndex = 15214
-        Me.txtOp12.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp12.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp12.TextControl = ""
         Me.txtOp12.TextDecimalLen = 2
-        Me.txtOp12.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp12.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp12.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp12.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp12.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp12.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp12.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp12.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp12.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp12.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp12.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp12.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp12.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp12.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp12.TextMaxLength = 40
         Me.txtOp12.TextPasswordChar = Nothing
         Me.txtOp12.Visible = False
         '
         'txtOp11
         '
-        Me.txtOp11.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp11.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp11.Location = New System.Drawing.Point(578, 10)
         Me.txtOp11.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp11.Name = "txtOp11"
         Me.txtOp11.Size = New System.Drawing.Size(307, 22)
         Me.txtOp11.TabIndex = 15213
-        Me.txtOp11.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp11.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp11.TextControl = ""
         Me.txtOp11.TextDecimalLen = 2
-        Me.txtOp11.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp11.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp11.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp11.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp11.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp11.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp11.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp11.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp11.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp11.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp11.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp11.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp11.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp11.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp11.TextMaxLength = 40
         Me.txtOp11.TextPasswordChar = Nothing
         Me.txtOp11.Visible = False
         '
         'txtOp10
         '
-        Me.txtOp10.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp10.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp10.Location = New System.Drawing.Point(139, 235)
         Me.txtOp10.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp10.Name = "txtOp10"
         Me.txtOp10.Size = New System.Drawing.Size(307, 22)
         Me.txtOp10.TabIndex = 15212
-        Me.txtOp10.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp10.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp10.TextControl = ""
         Me.txtOp10.TextDecimalLen = 2
-        Me.txtOp10.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp10.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp10.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp10.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp10.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp10.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp10.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp10.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp10.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp10.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp10.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp10.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp10.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp10.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp10.TextMaxLength = 40
         Me.txtOp10.TextPasswordChar = Nothing
         Me.txtOp10.Visible = False
         '
         'txtOp9
         '
-        Me.txtOp9.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp9.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp9.Location = New System.Drawing.Point(139, 210)
         Me.txtOp9.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp9.Name = "txtOp9"
         Me.txtOp9.Size = New System.Drawing.Size(307, 22)
         Me.txtOp9.TabIndex = 15211
-        Me.txtOp9.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp9.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp9.TextControl = ""
         Me.txtOp9.TextDecimalLen = 2
-        Me.txtOp9.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp9.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp9.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp9.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp9.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp9.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp9.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp9.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp9.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp9.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp9.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp9.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp9.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp9.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp9.TextMaxLength = 40
         Me.txtOp9.TextPasswordChar = Nothing
         Me.txtOp9.Visible = False
         '
         'txtOp8
         '
-        Me.txtOp8.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp8.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp8.Location = New System.Drawing.Point(139, 185)
         Me.txtOp8.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp8.Name = "txtOp8"
         Me.txtOp8.Size = New System.Drawing.Size(307, 22)
         Me.txtOp8.TabIndex = 15210
-        Me.txtOp8.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp8.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp8.TextControl = ""
         Me.txtOp8.TextDecimalLen = 2
-        Me.txtOp8.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp8.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp8.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp8.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp8.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp8.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp8.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp8.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp8.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp8.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp8.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp8.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp8.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp8.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp8.TextMaxLength = 40
         Me.txtOp8.TextPasswordChar = Nothing
         Me.txtOp8.Visible = False
         '
         'txtOp7
         '
-        Me.txtOp7.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp7.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp7.Location = New System.Drawing.Point(139, 160)
         Me.txtOp7.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp7.Name = "txtOp7"
         Me.txtOp7.Size = New System.Drawing.Size(307, 22)
         Me.txtOp7.TabIndex = 15209
-        Me.txtOp7.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp7.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp7.TextControl = ""
         Me.txtOp7.TextDecimalLen = 2
-        Me.txtOp7.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp7.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp7.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp7.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp7.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp7.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp7.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp7.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp7.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp7.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp7.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp7.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp7.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp7.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp7.TextMaxLength = 40
         Me.txtOp7.TextPasswordChar = Nothing
         Me.txtOp7.Visible = False
         '
         'txtOp6
         '
-        Me.txtOp6.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp6.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp6.Location = New System.Drawing.Point(139, 135)
         Me.txtOp6.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp6.Name = "txtOp6"
         Me.txtOp6.Size = New System.Drawing.Size(307, 22)
         Me.txtOp6.TabIndex = 15208
-        Me.txtOp6.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp6.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp6.TextControl = ""
         Me.txtOp6.TextDecimalLen = 2
-        Me.txtOp6.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp6.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp6.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp6.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp6.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp6.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp6.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp6.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp6.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp6.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp6.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp6.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp6.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp6.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp6.TextMaxLength = 40
         Me.txtOp6.TextPasswordChar = Nothing
         Me.txtOp6.Visible = False
         '
         'txtOp5
         '
-        Me.txtOp5.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp5.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp5.Location = New System.Drawing.Point(139, 110)
         Me.txtOp5.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp5.Name = "txtOp5"
         Me.txtOp5.Size = New System.Drawing.Size(307, 22)
         Me.txtOp5.TabIndex = 15207
-        Me.txtOp5.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp5.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp5.TextControl = ""
         Me.txtOp5.TextDecimalLen = 2
-        Me.txtOp5.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp5.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp5.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp5.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp5.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp5.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp5.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp5.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp5.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp5.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp5.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp5.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp5.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp5.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp5.TextMaxLength = 40
         Me.txtOp5.TextPasswordChar = Nothing
         Me.txtOp5.Visible = False
         '
         'txtOp4
         '
-        Me.txtOp4.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp4.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp4.Location = New System.Drawing.Point(139, 85)
         Me.txtOp4.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp4.Name = "txtOp4"
         Me.txtOp4.Size = New System.Drawing.Size(307, 22)
         Me.txtOp4.TabIndex = 15206
-        Me.txtOp4.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp4.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp4.TextControl = ""
         Me.txtOp4.TextDecimalLen = 2
-        Me.txtOp4.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp4.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp4.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp4.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp4.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp4.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp4.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp4.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp4.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp4.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp4.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp4.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp4.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp4.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp4.TextMaxLength = 40
         Me.txtOp4.TextPasswordChar = Nothing
         Me.txtOp4.Visible = False
         '
         'txtOp3
         '
-        Me.txtOp3.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp3.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp3.Location = New System.Drawing.Point(139, 60)
         Me.txtOp3.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp3.Name = "txtOp3"
         Me.txtOp3.Size = New System.Drawing.Size(307, 22)
         Me.txtOp3.TabIndex = 15205
-        Me.txtOp3.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp3.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp3.TextControl = ""
         Me.txtOp3.TextDecimalLen = 2
-        Me.txtOp3.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp3.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp3.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp3.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp3.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp3.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp3.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp3.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp3.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp3.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp3.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp3.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp3.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp3.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp3.TextMaxLength = 40
         Me.txtOp3.TextPasswordChar = Nothing
         Me.txtOp3.Visible = False
         '
         'txtOp2
         '
-        Me.txtOp2.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp2.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp2.Location = New System.Drawing.Point(139, 35)
         Me.txtOp2.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp2.Name = "txtOp2"
         Me.txtOp2.Size = New System.Drawing.Size(307, 22)
         Me.txtOp2.TabIndex = 15204
-        Me.txtOp2.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp2.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp2.TextControl = ""
         Me.txtOp2.TextDecimalLen = 2
-        Me.txtOp2.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp2.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp2.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp2.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp2.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp2.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp2.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp2.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp2.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp2.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp2.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp2.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp2.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp2.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp2.TextMaxLength = 40
         Me.txtOp2.TextPasswordChar = Nothing
         Me.txtOp2.Visible = False
         '
         'txtOp1
         '
-        Me.txtOp1.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtOp1.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtOp1.Location = New System.Drawing.Point(139, 10)
         Me.txtOp1.Margin = New System.Windows.Forms.Padding(6, 4, 6, 4)
         Me.txtOp1.Name = "txtOp1"
         Me.txtOp1.Size = New System.Drawing.Size(307, 22)
         Me.txtOp1.TabIndex = 15203
-        Me.txtOp1.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtOp1.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtOp1.TextControl = ""
         Me.txtOp1.TextDecimalLen = 2
-        Me.txtOp1.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.txtOp1.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtOp1.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtOp1.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtOp1.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtOp1.TextLoadType = KPTextBox.TextLoadType.ProperCase
-        Me.txtOp1.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtOp1.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtOp1.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtOp1.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtOp1.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtOp1.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtOp1.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtOp1.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtOp1.TextMaxLength = 40
         Me.txtOp1.TextPasswordChar = Nothing
         Me.txtOp1.Visible = False
@@ -619,22 +619,22 @@ Partial Class frmItem
         '
         'KpTextBox1
         '
-        Me.KpTextBox1.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.KpTextBox1.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.KpTextBox1.Location = New System.Drawing.Point(423, 321)
         Me.KpTextBox1.Margin = New System.Windows.Forms.Padding(4)
         Me.KpTextBox1.Name = "KpTextBox1"
         Me.KpTextBox1.Size = New System.Drawing.Size(23, 24)
         Me.KpTextBox1.TabIndex = 15404
-        Me.KpTextBox1.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.KpTextBox1.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.KpTextBox1.TextControl = "N"
         Me.KpTextBox1.TextDecimalLen = 2
-        Me.KpTextBox1.TextFromGrid = KPTextBox.TextFromGrid.NormalText
-        Me.KpTextBox1.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.KpTextBox1.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.KpTextBox1.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.KpTextBox1.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.KpTextBox1.TextLoadType = KPTextBox.TextLoadType.YesNo
-        Me.KpTextBox1.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.KpTextBox1.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.KpTextBox1.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.KpTextBox1.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.KpTextBox1.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.KpTextBox1.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.KpTextBox1.TextLoadType = CybeVia.TextLoadType.YesNo
+        Me.KpTextBox1.TextLocked = CybeVia.TextLocked.LockFalse
         Me.KpTextBox1.TextMaxLength = 0
         Me.KpTextBox1.TextPasswordChar = Nothing
         '
@@ -653,44 +653,44 @@ Partial Class frmItem
         '
         'txtNumber
         '
-        Me.txtNumber.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtNumber.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtNumber.Location = New System.Drawing.Point(556, 75)
         Me.txtNumber.Margin = New System.Windows.Forms.Padding(4)
         Me.txtNumber.Name = "txtNumber"
         Me.txtNumber.Size = New System.Drawing.Size(153, 22)
         Me.txtNumber.TabIndex = 15360
-        Me.txtNumber.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtNumber.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtNumber.TextControl = ""
         Me.txtNumber.TextDecimalLen = 2
-        Me.txtNumber.TextFromGrid = KPTextBox.TextFromGrid.GridText
-        Me.txtNumber.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtNumber.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtNumber.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtNumber.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtNumber.TextLoadType = KPTextBox.TextLoadType.NumbericDeci
-        Me.txtNumber.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtNumber.TextFromGrid = CybeVia.TextFromGrid.GridText
+        Me.txtNumber.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtNumber.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtNumber.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtNumber.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtNumber.TextLoadType = CybeVia.TextLoadType.NumbericDeci
+        Me.txtNumber.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtNumber.TextMaxLength = 0
         Me.txtNumber.TextPasswordChar = Nothing
         Me.txtNumber.Visible = False
         '
         'txtDescription
         '
-        Me.txtDescription.DateGreaterFYear = KP_Date.DateGreaterFYear.DateAllow
+        Me.txtDescription.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtDescription.Location = New System.Drawing.Point(397, 75)
         Me.txtDescription.Margin = New System.Windows.Forms.Padding(4)
         Me.txtDescription.Name = "txtDescription"
         Me.txtDescription.Size = New System.Drawing.Size(153, 22)
         Me.txtDescription.TabIndex = 15358
-        Me.txtDescription.TextAlign = KPTextBox.TextAlign.TextAlignLeft
+        Me.txtDescription.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtDescription.TextControl = ""
         Me.txtDescription.TextDecimalLen = 2
-        Me.txtDescription.TextFromGrid = KPTextBox.TextFromGrid.GridText
-        Me.txtDescription.TextListLocked = KPTextBox.TextListLocked.LockFalse
-        Me.txtDescription.TextLoadDateFinYear = KPTextBox.TextLoadDateFinYear.DateFinYear
-        Me.txtDescription.TextLoadDateFormatIndian = KPTextBox.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtDescription.TextLoadNumericType = KPTextBox.TextLoadNumericType.NumericQty
-        Me.txtDescription.TextLoadType = KPTextBox.TextLoadType.NormalCase
-        Me.txtDescription.TextLocked = KPTextBox.TextLocked.LockFalse
+        Me.txtDescription.TextFromGrid = CybeVia.TextFromGrid.GridText
+        Me.txtDescription.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtDescription.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtDescription.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtDescription.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtDescription.TextLoadType = CybeVia.TextLoadType.NormalCase
+        Me.txtDescription.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtDescription.TextMaxLength = 20
         Me.txtDescription.TextPasswordChar = Nothing
         Me.txtDescription.Visible = False
@@ -727,10 +727,10 @@ Partial Class frmItem
         '
         Me.txtitmProcess.BlockMasterType_CodeAllocate = 0
         Me.txtitmProcess.ListBinMC_CodeAllocate = 201
-        Me.txtitmProcess.ListLoadType = KPListBox.ListLoadType.ProcessMaster
+        Me.txtitmProcess.ListLoadType = CybeVia.ListLoadType.ProcessMaster
         Me.txtitmProcess.ListParameterGrpCode_CodeAllocate = -1
-        Me.txtitmProcess.ListTextCategoryType = KPListBox.TextCategoryType.Category1
-        Me.txtitmProcess.ListTextSeriesType = KPListBox.TextSeriesType.AllSeries
+        Me.txtitmProcess.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtitmProcess.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtitmProcess.Location = New System.Drawing.Point(325, 104)
         Me.txtitmProcess.Margin = New System.Windows.Forms.Padding(4)
         Me.txtitmProcess.Name = "txtitmProcess"
@@ -740,8 +740,8 @@ Partial Class frmItem
         Me.txtitmProcess.TextGridListName = ""
         Me.txtitmProcess.TextListBefore = ""
         Me.txtitmProcess.TextListHeight = 114
-        Me.txtitmProcess.TextListLocked = KPListBox.TextListLocked.LockFalse
-        Me.txtitmProcess.TextListValid = KPListBox.TextListValid.ValidTrue
+        Me.txtitmProcess.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtitmProcess.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtitmProcess.Visible = False
         '
         'KpGridW2
@@ -776,10 +776,10 @@ Partial Class frmItem
         '
         Me.txtCategory1.BlockMasterType_CodeAllocate = 0
         Me.txtCategory1.ListBinMC_CodeAllocate = 201
-        Me.txtCategory1.ListLoadType = KPListBox.ListLoadType.ItemCategory1
+        Me.txtCategory1.ListLoadType = CybeVia.ListLoadType.ItemCategory1
         Me.txtCategory1.ListParameterGrpCode_CodeAllocate = -1
-        Me.txtCategory1.ListTextCategoryType = KPListBox.TextCategoryType.Category1
-        Me.txtCategory1.ListTextSeriesType = KPListBox.TextSeriesType.AllSeries
+        Me.txtCategory1.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtCategory1.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtCategory1.Location = New System.Drawing.Point(835, 107)
         Me.txtCategory1.Margin = New System.Windows.Forms.Padding(4)
         Me.txtCategory1.Name = "txtCategory1"
@@ -789,18 +789,18 @@ Partial Class frmItem
         Me.txtCategory1.TextGridListName = ""
         Me.txtCategory1.TextListBefore = ""
         Me.txtCategory1.TextListHeight = 114
-        Me.txtCategory1.TextListLocked = KPListBox.TextListLocked.LockFalse
-        Me.txtCategory1.TextListValid = KPListBox.TextListValid.ValidTrue
+        Me.txtCategory1.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtCategory1.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtCategory1.Visible = False
         '
         'txtitmCategory
         '
         Me.txtitmCategory.BlockMasterType_CodeAllocate = 0
         Me.txtitmCategory.ListBinMC_CodeAllocate = 201
-        Me.txtitmCategory.ListLoadType = KPListBox.ListLoadType.ItemCategoryBoth
+        Me.txtitmCategory.ListLoadType = CybeVia.ListLoadType.ItemCategoryBoth
         Me.txtitmCategory.ListParameterGrpCode_CodeAllocate = -1
-        Me.txtitmCategory.ListTextCategoryType = KPListBox.TextCategoryType.Category1
-        Me.txtitmCategory.ListTextSeriesType = KPListBox.TextSeriesType.AllSeries
+        Me.txtitmCategory.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtitmCategory.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtitmCategory.Location = New System.Drawing.Point(88, 62)
         Me.txtitmCategory.Margin = New System.Windows.Forms.Padding(4)
         Me.txtitmCategory.Name = "txtitmCategory"
@@ -810,8 +810,8 @@ Partial Class frmItem
         Me.txtitmCategory.TextGridListName = ""
         Me.txtitmCategory.TextListBefore = ""
         Me.txtitmCategory.TextListHeight = 114
-        Me.txtitmCategory.TextListLocked = KPListBox.TextListLocked.LockFalse
-        Me.txtitmCategory.TextListValid = KPListBox.TextListValid.ValidTrue
+        Me.txtitmCategory.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtitmCategory.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtitmCategory.Visible = False
         '
         'KpGridW1
@@ -827,10 +827,10 @@ Partial Class frmItem
         '
         Me.txtCategory2.BlockMasterType_CodeAllocate = 0
         Me.txtCategory2.ListBinMC_CodeAllocate = 201
-        Me.txtCategory2.ListLoadType = KPListBox.ListLoadType.ItemCategory2
+        Me.txtCategory2.ListLoadType = CybeVia.ListLoadType.ItemCategory2
         Me.txtCategory2.ListParameterGrpCode_CodeAllocate = -1
-        Me.txtCategory2.ListTextCategoryType = KPListBox.TextCategoryType.Category2
-        Me.txtCategory2.ListTextSeriesType = KPListBox.TextSeriesType.AllSeries
+        Me.txtCategory2.ListTextCategoryType = CybeVia.TextCategoryType.Category2
+        Me.txtCategory2.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtCategory2.Location = New System.Drawing.Point(636, 108)
         Me.txtCategory2.Margin = New System.Windows.Forms.Padding(4)
         Me.txtCategory2.Name = "txtCategory2"
@@ -840,8 +840,8 @@ Partial Class frmItem
         Me.txtCategory2.TextGridListName = ""
         Me.txtCategory2.TextListBefore = ""
         Me.txtCategory2.TextListHeight = 114
-        Me.txtCategory2.TextListLocked = KPListBox.TextListLocked.LockFalse
-        Me.txtCategory2.TextListValid = KPListBox.TextListValid.ValidTrue
+        Me.txtCategory2.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtCategory2.TextListValid = CybeVia.TextListValid.ValidTrue
         Me.txtCategory2.Visible = False
         '
         'cmdSave
@@ -948,10 +948,10 @@ Partial Class frmItem
         '
         Me.txtTaxCategory.BlockMasterType_CodeAllocate = 0
         Me.txtTaxCategory.ListBinMC_CodeAllocate = 201
-        Me.txtTaxCategory.ListLoadType = KPListBox.ListLoadType.TaxCategory
+        Me.txtTaxCategory.ListLoadType = CybeVia.ListLoadType.TaxCategory
         Me.txtTaxCategory.ListParameterGrpCode_CodeAllocate = -1
-        Me.txtTaxCategory.ListTextCategoryType = KPListBox.TextCategoryType.Category1
-        Me.txtTaxCategory.ListTextSeriesType = KPListBox.TextSeriesType.AllSeries
+        Me.txtTaxCategory.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtTaxCategory.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtTaxCategory.Location = New System.Drawing.Point(627, 45)
         Me.txtTaxCategory.Margin = New System.Windows.Forms.Padding(4)
         Me.txtTaxCategory.Name = "txtTaxCategory"

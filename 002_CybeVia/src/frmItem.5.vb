@@ -34,9 +34,9 @@ Partial Public Class frmItem
         If txtConType.ListBox1.SelectedIndex = 0 Then
             ' The text fields are converted to numbers implicitly; the result is formatted with
             ' the item price decimals, not the quantity decimals.
-            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text * Me.txtConFact.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text * Me.txtConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         Else
-            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text / Me.txtConFact.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text / Me.txtConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
     End Sub
 
@@ -99,15 +99,15 @@ Partial Public Class frmItem
     Private Sub txtConFact_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtConFact.Leave
         ' A blank factor becomes 1 and blank stock becomes 0, so the calculation below never
         ' converts an empty string.
-        If Len(txtConFact.TextBox1.Text) = 0 Then Me.txtConFact.TextBox1.Text = KPCurrencyFormat(1, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-        If Len(txtStkQty.TextBox1.Text) = 0 Then Me.txtStkQty.TextBox1.Text = KPCurrencyFormat(0, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+        If Len(txtConFact.TextBox1.Text) = 0 Then Me.txtConFact.TextBox1.Text = KPCurrencyFormat(1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        If Len(txtStkQty.TextBox1.Text) = 0 Then Me.txtStkQty.TextBox1.Text = KPCurrencyFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         ' Keep this formula in step with txtConType_Leave. Index 0 multiplies: stock 10, factor 12
         ' gives 120. Any other index divides: 10 / 4 gives 2.5.
         If txtConType.ListBox1.SelectedIndex = 0 Then
-            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text * Me.txtConFact.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text * Me.txtConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         Else
-            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text / Me.txtConFact.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.ItemPriceDecimal)
+            Me.txtOpAltStk.TextBox1.Text = KPCurrencyFormat(Me.txtStkQty.TextBox1.Text / Me.txtConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         End If
 
     End Sub

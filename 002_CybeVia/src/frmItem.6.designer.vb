@@ -15,17 +15,17 @@ Partial Class frmItem
         Me.txtTaxCategory.TextGridListName = ""
         Me.txtTaxCategory.TextListBefore = ""
         Me.txtTaxCategory.TextListHeight = 114
-        Me.txtTaxCategory.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtTaxCategory.TextListValid = KP32.TextListValid.ValidTrue
+        Me.txtTaxCategory.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtTaxCategory.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtGrpName
         '
         Me.txtGrpName.BlockMasterType_CodeAllocate = 0
         Me.txtGrpName.ListBinMC_CodeAllocate = CType(201, Long)
-        Me.txtGrpName.ListLoadType = KP32.ListLoadType.ItemGrp
+        Me.txtGrpName.ListLoadType = CybeVia.ListLoadType.ItemGrp
         Me.txtGrpName.ListParameterGrpCode_CodeAllocate = -1
-        Me.txtGrpName.ListTextCategoryType = KP32.TextCategoryType.Category1
-        Me.txtGrpName.ListTextSeriesType = KP32.TextSeriesType.AllSeries
+        Me.txtGrpName.ListTextCategoryType = CybeVia.TextCategoryType.Category1
+        Me.txtGrpName.ListTextSeriesType = CybeVia.TextSeriesType.AllSeries
         Me.txtGrpName.Location = New System.Drawing.Point(122, 120)
         Me.txtGrpName.Margin = New System.Windows.Forms.Padding(4)
         Me.txtGrpName.Name = "txtGrpName"
@@ -35,168 +35,168 @@ Partial Class frmItem
         Me.txtGrpName.TextGridListName = ""
         Me.txtGrpName.TextListBefore = ""
         Me.txtGrpName.TextListHeight = 114
-        Me.txtGrpName.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtGrpName.TextListValid = KP32.TextListValid.ValidTrue
+        Me.txtGrpName.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtGrpName.TextListValid = CybeVia.TextListValid.ValidTrue
         '
         'txtHSNCode
         '
-        Me.txtHSNCode.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtHSNCode.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtHSNCode.Location = New System.Drawing.Point(627, 70)
         Me.txtHSNCode.Margin = New System.Windows.Forms.Padding(4)
         Me.txtHSNCode.Name = "txtHSNCode"
         Me.txtHSNCode.Size = New System.Drawing.Size(101, 22)
         Me.txtHSNCode.TabIndex = 5
-        Me.txtHSNCode.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtHSNCode.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtHSNCode.TextControl = ""
         Me.txtHSNCode.TextDecimalLen = 2
-        Me.txtHSNCode.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtHSNCode.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtHSNCode.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtHSNCode.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtHSNCode.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtHSNCode.TextLoadType = KP32.TextLoadType.UpperCase
-        Me.txtHSNCode.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtHSNCode.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtHSNCode.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtHSNCode.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtHSNCode.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtHSNCode.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtHSNCode.TextLoadType = CybeVia.TextLoadType.UpperCase
+        Me.txtHSNCode.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtHSNCode.TextMaxLength = 10
         Me.txtHSNCode.TextPasswordChar = Nothing
         '
         'txtTypeOfItem
         '
         Me.txtTypeOfItem.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtTypeOfItem.ListLoadType = KP32.ListLoadType.AccDealerType
+        Me.txtTypeOfItem.ListLoadType = CybeVia.ListLoadType.AccDealerType
         Me.txtTypeOfItem.Location = New System.Drawing.Point(627, 119)
         Me.txtTypeOfItem.Name = "txtTypeOfItem"
         Me.txtTypeOfItem.Size = New System.Drawing.Size(177, 22)
         Me.txtTypeOfItem.TabIndex = 6
         Me.txtTypeOfItem.TextControl = "Trading"
-        Me.txtTypeOfItem.TextListDefLocke = KP32.KPListDefault.TextListDefLock.LockFalse
+        Me.txtTypeOfItem.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtTypeOfItem.TextListHeight = 200
         '
         'txtAlias
         '
-        Me.txtAlias.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtAlias.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtAlias.Location = New System.Drawing.Point(122, 70)
         Me.txtAlias.Margin = New System.Windows.Forms.Padding(4)
         Me.txtAlias.Name = "txtAlias"
         Me.txtAlias.Size = New System.Drawing.Size(385, 22)
         Me.txtAlias.TabIndex = 1
-        Me.txtAlias.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtAlias.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtAlias.TextControl = ""
         Me.txtAlias.TextDecimalLen = 2
-        Me.txtAlias.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtAlias.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtAlias.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtAlias.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtAlias.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtAlias.TextLoadType = KP32.TextLoadType.ProperCase
-        Me.txtAlias.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtAlias.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtAlias.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtAlias.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtAlias.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtAlias.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtAlias.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtAlias.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtAlias.TextMaxLength = 50
         Me.txtAlias.TextPasswordChar = Nothing
         '
         'txtTMPSU
         '
-        Me.txtTMPSU.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtTMPSU.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtTMPSU.Enabled = False
         Me.txtTMPSU.Location = New System.Drawing.Point(894, 96)
         Me.txtTMPSU.Margin = New System.Windows.Forms.Padding(4)
         Me.txtTMPSU.Name = "txtTMPSU"
         Me.txtTMPSU.Size = New System.Drawing.Size(111, 22)
         Me.txtTMPSU.TabIndex = 10
-        Me.txtTMPSU.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtTMPSU.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtTMPSU.TextControl = ""
         Me.txtTMPSU.TextDecimalLen = 2
-        Me.txtTMPSU.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtTMPSU.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtTMPSU.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtTMPSU.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtTMPSU.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtTMPSU.TextLoadType = KP32.TextLoadType.NormalCase
-        Me.txtTMPSU.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtTMPSU.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtTMPSU.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtTMPSU.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtTMPSU.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtTMPSU.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtTMPSU.TextLoadType = CybeVia.TextLoadType.NormalCase
+        Me.txtTMPSU.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtTMPSU.TextMaxLength = 0
         Me.txtTMPSU.TextPasswordChar = Nothing
         '
         'txtTMPAU
         '
-        Me.txtTMPAU.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtTMPAU.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtTMPAU.Enabled = False
         Me.txtTMPAU.Location = New System.Drawing.Point(894, 70)
         Me.txtTMPAU.Margin = New System.Windows.Forms.Padding(4)
         Me.txtTMPAU.Name = "txtTMPAU"
         Me.txtTMPAU.Size = New System.Drawing.Size(111, 22)
         Me.txtTMPAU.TabIndex = 9
-        Me.txtTMPAU.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtTMPAU.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtTMPAU.TextControl = ""
         Me.txtTMPAU.TextDecimalLen = 2
-        Me.txtTMPAU.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtTMPAU.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtTMPAU.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtTMPAU.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtTMPAU.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtTMPAU.TextLoadType = KP32.TextLoadType.NormalCase
-        Me.txtTMPAU.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtTMPAU.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtTMPAU.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtTMPAU.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtTMPAU.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtTMPAU.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtTMPAU.TextLoadType = CybeVia.TextLoadType.NormalCase
+        Me.txtTMPAU.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtTMPAU.TextMaxLength = 0
         Me.txtTMPAU.TextPasswordChar = Nothing
         '
         'txtTMPMU
         '
-        Me.txtTMPMU.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtTMPMU.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtTMPMU.Enabled = False
         Me.txtTMPMU.Location = New System.Drawing.Point(894, 45)
         Me.txtTMPMU.Margin = New System.Windows.Forms.Padding(4)
         Me.txtTMPMU.Name = "txtTMPMU"
         Me.txtTMPMU.Size = New System.Drawing.Size(111, 22)
         Me.txtTMPMU.TabIndex = 8
-        Me.txtTMPMU.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtTMPMU.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtTMPMU.TextControl = ""
         Me.txtTMPMU.TextDecimalLen = 2
-        Me.txtTMPMU.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtTMPMU.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtTMPMU.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtTMPMU.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtTMPMU.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtTMPMU.TextLoadType = KP32.TextLoadType.NormalCase
-        Me.txtTMPMU.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtTMPMU.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtTMPMU.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtTMPMU.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtTMPMU.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtTMPMU.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtTMPMU.TextLoadType = CybeVia.TextLoadType.NormalCase
+        Me.txtTMPMU.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtTMPMU.TextMaxLength = 0
         Me.txtTMPMU.TextPasswordChar = Nothing
         '
         'txtPrintName
         '
-        Me.txtPrintName.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtPrintName.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtPrintName.Location = New System.Drawing.Point(122, 95)
         Me.txtPrintName.Margin = New System.Windows.Forms.Padding(4)
         Me.txtPrintName.Name = "txtPrintName"
         Me.txtPrintName.Size = New System.Drawing.Size(682, 22)
         Me.txtPrintName.TabIndex = 2
-        Me.txtPrintName.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtPrintName.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtPrintName.TextControl = ""
         Me.txtPrintName.TextDecimalLen = 2
-        Me.txtPrintName.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtPrintName.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtPrintName.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtPrintName.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtPrintName.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtPrintName.TextLoadType = KP32.TextLoadType.ProperCase
-        Me.txtPrintName.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtPrintName.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtPrintName.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtPrintName.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtPrintName.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtPrintName.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtPrintName.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtPrintName.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtPrintName.TextMaxLength = 100
         Me.txtPrintName.TextPasswordChar = Nothing
         '
         'txtName
         '
-        Me.txtName.DateGreaterFYear = KP32.DateGreaterFYear.DateAllow
+        Me.txtName.DateGreaterFYear = CybeVia.DateGreaterFYear.DateAllow
         Me.txtName.Location = New System.Drawing.Point(122, 45)
         Me.txtName.Margin = New System.Windows.Forms.Padding(4)
         Me.txtName.Name = "txtName"
         Me.txtName.Size = New System.Drawing.Size(385, 22)
         Me.txtName.TabIndex = 0
-        Me.txtName.TextAlign = KP32.TextAlign.TextAlignLeft
+        Me.txtName.TextAlign = CybeVia.TextAlign.TextAlignLeft
         Me.txtName.TextControl = ""
         Me.txtName.TextDecimalLen = 2
-        Me.txtName.TextFromGrid = KP32.TextFromGrid.NormalText
-        Me.txtName.TextListLocked = KP32.TextListLocked.LockFalse
-        Me.txtName.TextLoadDateFinYear = KP32.TextLoadDateFinYear.DateFinYear
-        Me.txtName.TextLoadDateFormatIndian = KP32.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtName.TextLoadNumericType = KP32.TextLoadNumericType.NumericQty
-        Me.txtName.TextLoadType = KP32.TextLoadType.ProperCase
-        Me.txtName.TextLocked = KP32.TextLocked.LockFalse
+        Me.txtName.TextFromGrid = CybeVia.TextFromGrid.NormalText
+        Me.txtName.TextListLocked = CybeVia.TextListLocked.LockFalse
+        Me.txtName.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
+        Me.txtName.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
+        Me.txtName.TextLoadNumericType = CybeVia.TextLoadNumericType.NumericQty
+        Me.txtName.TextLoadType = CybeVia.TextLoadType.ProperCase
+        Me.txtName.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtName.TextMaxLength = 50
         Me.txtName.TextPasswordChar = Nothing
         '

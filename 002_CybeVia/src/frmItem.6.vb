@@ -46,7 +46,7 @@ Partial Public Class frmItem
             OpnItmInfo.udtItemBatchRef(Cls).VchNo = TempQueryRef.Fields("VchNo").Value
             ' The date is not read from the row. Every batch gets the current company's financial
             ' year start, formatted as dd-MM-yyyy.
-            OpnItmInfo.udtItemBatchRef(Cls).Dated = Format(NewGlobalConstant.CompanyInfoVij.FYBegin, "dd-MM-yyyy")
+            OpnItmInfo.udtItemBatchRef(Cls).Dated = Format(NewGlobalConstant.CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")
             ' Expiry and manufacture dates are stored as dd-MM-yyyy text, in the same layout as
             ' Dated above.
             OpnItmInfo.udtItemBatchRef(Cls).ExpDated = Format(TempQueryRef.Fields("ExpDated").Value, "dd-MM-yyyy")

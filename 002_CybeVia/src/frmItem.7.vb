@@ -52,7 +52,7 @@ Partial Public Class frmItem
 
         ' Automatic aliases here come from one sequence shared by all items. They are skipped when
         ' aliases are kept separately per item group.
-        If Not NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp Then
+        If Not GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp Then
             ' The alias is generated only for an item not yet saved. It is recomputed each time
             ' the name loses focus, so it follows the current stored maximum.
             If ModMasterCode = 0 Then
@@ -70,7 +70,7 @@ Partial Public Class frmItem
                 Else
                     TempMaxItemAlias = 0
                 End If
-                If NewGlobalConstant.ConfInventoryIxdatix.EnableAutoAlias Then
+                If GlobalConstant.ConfInventoryVij.EnableAutoAlias Then
                     Dim Prefix As String
                     Dim NumericPart As String
                     Dim First As Long
@@ -78,21 +78,21 @@ Partial Public Class frmItem
                     Dim PaddingChr As String
                     Dim TotalLength As Integer
 
-                    Prefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.Prefix
+                    Prefix = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Prefix
                     ' The next number is the configured start plus the highest stored alias, so
                     ' the start acts as an offset and not a floor. With no items yet, the first
                     ' alias equals StartNumber.
-                    First = NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.StartNumber + TempMaxItemAlias
+                    First = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.StartNumber + TempMaxItemAlias
 
                     NumericPart = First.ToString
 
-                    Suffix = NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.Suffix
+                    Suffix = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.Suffix
 
                     PaddingChr = ""
                     TotalLength = 0
-                    If NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.FixLength Then
-                        PaddingChr = NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.PaddingChr
-                        TotalLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvAutoAliasDet.TotalLength
+                    If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.FixLength Then
+                        PaddingChr = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.PaddingChr
+                        TotalLength = GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.TotalLength
                     End If
                     ' Worked example: StartNumber 1 and stored maximum 41 give 42. With Prefix
                     ' "IT", FixLength on, PaddingChr "0" and TotalLength 5, the alias is
@@ -333,7 +333,7 @@ Partial Public Class frmItem
 
         ' This check comes last so that the SubUnit setting overrides any sub-unit visibility set
         ' above in this handler.
-        If Not NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then
+        If Not GlobalConstant.ConfInventoryVij.SubUnit Then
             lblSubU.Enabled = False
             txtSubUnit.Visible = False
         End If
@@ -389,7 +389,7 @@ Partial Public Class frmItem
             lblSubU.Enabled = True
             txtSubUnit.Visible = True
         End If
-        If Not NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then
+        If Not GlobalConstant.ConfInventoryVij.SubUnit Then
             lblSubU.Enabled = False
             txtSubUnit.Visible = False
         End If

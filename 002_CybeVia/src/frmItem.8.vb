@@ -56,7 +56,7 @@ Partial Public Class frmItem
         ' The picture is looked up by item name only when ItemImageBasis is 0. For example, the
         ' name "Pen" loads "Pen.jpg" from ImgItmFolder. Any error while setting the location is
         ' ignored.
-        If AccImage.Enabled = True And ConfInventoryIxdatix.ItemImageBasis = 0 Then
+        If AccImage.Enabled = True And GlobalConstant.ConfInventoryVij.ItemImageBasis = 0 Then
             If txtName.TextBox1.Text <> "" Then
                 Try
                     AccImage.ImageLocation = ImgItmFolder & "\" & txtName.TextBox1.Text & ".jpg"
@@ -268,7 +268,7 @@ Partial Public Class frmItem
         Dim bAutoAlias As Boolean = False
         ' Auto alias is worked out per item group only when the per-group setting is on. Otherwise
         ' leaving the group field does nothing here.
-        If ConfInventoryIxdatix.udtInvAutoAliasDet.SeperateItemGrp = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvAutoAliasDet.SeperateItemGrp = True Then
             rsAlias = New ADODB.Recordset
             rsAlias.Open("Select B6  from master1 where mastertype=5 and code=" & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 5) & "", GetConnection)
             If rsAlias.RecordCount > 0 Then
@@ -284,7 +284,7 @@ Partial Public Class frmItem
             End If
             ' The alias box is locked or unlocked only when auto alias is enabled and the edition
             ' is Standard or higher. Otherwise its lock state is left as it was.
-            If ConfInventoryIxdatix.EnableAutoAlias = True And CurrentEdition >= STANDARD_Edition Then
+            If GlobalConstant.ConfInventoryVij.EnableAutoAlias = True And CurrentEdition >= STANDARD_Edition Then
                 If bAutoAlias = True Then
                     txtAlias.TextLocked = TextLocked.LockTrue
                 Else
@@ -308,7 +308,7 @@ Partial Public Class frmItem
                     Else
                         TempMaxItemAlias = 0
                     End If
-                    If ConfInventoryIxdatix.EnableAutoAlias = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableAutoAlias = True Then
                         Dim FixedPrefix, varPrefix, varSuffix As String
                         Dim varStarting As String = "1"
                         Dim varPadLength As Integer = 0
@@ -376,7 +376,7 @@ Partial Public Class frmItem
                     Else
                         TempMaxItemAlias = 0
                     End If
-                    If ConfInventoryIxdatix.EnableAutoAlias = True Then
+                    If GlobalConstant.ConfInventoryVij.EnableAutoAlias = True Then
                         Dim FixedPrefix, varPrefix, varSuffix As String
                         Dim varStarting As String = "1"
                         Dim varPadLength As Integer = 0
@@ -435,7 +435,7 @@ Partial Public Class frmItem
             txtHSNCode.TextBox1.Text = C_MS.MasterItmGrpHSNCode(txtGrpName.TextBox1.Text, 5)
         End If
 
-        If ConfInventoryIxdatix.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             Dim udtGrp As New udtMasterItemGrp
             Dim lngMasterCode As Long = C_MS.MasterName2Code(txtGrpName.TextBox1.Text, 5, 0)
             udtGrp = LoadItemGrpMaster(lngMasterCode)
@@ -452,13 +452,13 @@ Partial Public Class frmItem
             ' The batch expiry field is shown for either barcode batch type (1 or 2) when the
             ' group has barcode and batch enabled, or whenever batch is enabled. No branch here
             ' hides it again, so it stays visible after another group is picked.
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtGrp.EnableBCN = True And udtGrp.MaintainUBCBatch = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtGrp.EnableBCN = True And udtGrp.MaintainUBCBatch = 1 Then
                 Label22.Enabled = True
                 txtBatchDayExpiry.Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtGrp.EnableBCN = True And udtGrp.MaintainUBCBatch = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtGrp.EnableBCN = True And udtGrp.MaintainUBCBatch = 1 Then
                 Label22.Enabled = True
                 txtBatchDayExpiry.Visible = True
-            ElseIf ConfInventoryIxdatix.EnableBatch = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.EnableBatch = True Then
                 Label22.Enabled = True
                 txtBatchDayExpiry.Visible = True
             End If

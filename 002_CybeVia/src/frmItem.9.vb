@@ -205,7 +205,7 @@ Partial Public Class frmItem
 
         ' When images are keyed by alias, the picture path is the image folder plus the alias plus
         ' ".jpg". For example, alias "A1" gives ImgItmFolder\A1.jpg.
-        If AccImage.Enabled = True And ConfInventoryIxdatix.ItemImageBasis = ItemImageBasis.AlsaName Then
+        If AccImage.Enabled = True And GlobalConstant.ConfInventoryVij.ItemImageBasis = ItemImageBasis.AlsaName Then
             ' An empty alias would give a path of just ".jpg", so the image is left unchanged.
             If txtAlias.TextBox1.Text = "" Then Exit Sub
             Try
@@ -227,7 +227,7 @@ Partial Public Class frmItem
             cmdPriceListPur.Visible = True
             ' The extra info field for purchase multi-price is shown only when the purchase price
             ' mode is configured as Info. Otherwise it is hidden even when the flag is "Y".
-            If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = PriceModeOption.Info Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = PriceModeOption.Info Then
                 KpTextBox3.Visible = True
                 Label26.Enabled = True
             Else

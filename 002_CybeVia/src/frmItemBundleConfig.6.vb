@@ -99,8 +99,8 @@ Partial Public Class frmItemBundleConfig
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = GlobalConstant.C_MS.MasterCode2Name(getIM.SubUnit)
 
             'Factors
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(getIM.AltConFact, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(getIM.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(getIM.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(getIM.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             'Amount
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalPer).Value = GlobalConstant.KPCurrencyFormat(0, 2)
@@ -130,7 +130,7 @@ Partial Public Class frmItemBundleConfig
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat(getIM.SubMRPPrice, 2)
             End If
 
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(getIM.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(getIM.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' Sub/Alt (type 0) has no branch of its own in the list-price code and falls to the
             ' Else branches there. So does a blank label, which results when subConType is outside
             ' 0 to 3.

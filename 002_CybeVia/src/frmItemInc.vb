@@ -197,7 +197,7 @@ Public Class frmItemInc
         End If
         ' Cess needs both the company setting and the line flag. Additional cess further requires
         ' Cess_Enable.
-        If ConfGSTIxdatix.EnableCess = True And Cess_Enable = True Then
+        If GlobalConstant.ConfGSTVij.EnableCess = True And Cess_Enable = True Then
             txtCessPer.Visible = True
             lblCess.Enabled = True
             lblCessAmt.Enabled = True
@@ -208,7 +208,7 @@ Public Class frmItemInc
             lblCessAmt.Enabled = False
             txtCessAmt.Visible = False
         End If
-        If ConfGSTIxdatix.EnableAddCess = True And Cess_Enable = True And ACess_Enable = True Then
+        If GlobalConstant.ConfGSTVij.EnableAddCess = True And Cess_Enable = True And ACess_Enable = True Then
             txtACessPer.Visible = True
             lblACess.Enabled = True
             lblACessAmt.Enabled = True

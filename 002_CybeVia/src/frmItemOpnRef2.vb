@@ -90,7 +90,7 @@ Public Class frmItemOpnRef2
             udtItemMC = LoadMCMaster(udtItemMCRef(I).MC)
             ' Bins are enabled for a row only when both the inventory setting and that centre's
             ' own setting allow them.
-            If ConfInventoryIxdatix.EnableBin = True And udtItemMC.EnableBin = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBin = True And udtItemMC.EnableBin = True Then
                 udtItemMCRef(I).EnableBin = True
             Else
                 udtItemMCRef(I).EnableBin = False
@@ -122,9 +122,9 @@ ErrPart:
         RsTmp = C_EQ.RunTmpSqlQueryExecute(tmpStr, 1)
         While RsTmp.EOF = False
             KpGridW1.Grid.Rows(count).Cells(GrdTag_MC).Value = C_MS.MasterCode2Name(RsTmp.Fields("MasterCode1").Value)
-            KpGridW1.Grid.Rows(count).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(RsTmp.Fields("v1").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(count).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(RsTmp.Fields("v2").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(count).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(RsTmp.Fields("v3").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(count).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(RsTmp.Fields("v1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(count).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(RsTmp.Fields("v2").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(count).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(RsTmp.Fields("v3").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(count).Cells(GrdTag_Amount).Value = KPCurrencyFormat(RsTmp.Fields("v4").Value, 2)
             count = count + 1
             RsTmp.MoveNext()
@@ -188,9 +188,9 @@ ErrPart:
         ' Example: item total 100 with footer 60 gives 40. Alt, sub and amount are prefilled the
         ' same way.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat((AltQty - lblAltQty.Text), ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((SubQty - lblSubQty.Text), ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat((AltQty - lblAltQty.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((SubQty - lblSubQty.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat((MainAmount - lblAmount.Text), 2)
         End If
 
@@ -289,9 +289,9 @@ ErrPart:
             Master_F3 = ""
             Master_AltM = ""
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat((AltQty - lblAltQty.Text), ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((SubQty - lblSubQty.Text), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat((AltQty - lblAltQty.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((SubQty - lblSubQty.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat((MainAmount - lblAmount.Text), 2)
             End If
             RecalculateGrid()
@@ -401,11 +401,11 @@ ErrPart:
                 txtNumber.TextBox1.Text = "0.00"
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CType(txtNumber.TextBox1.Text, Double), ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CType(txtNumber.TextBox1.Text, Double), GlobalConstant.ConfInventoryVij.QtyDecimal)
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CType(txtNumber.TextBox1.Text, Double), ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CType(txtNumber.TextBox1.Text, Double), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CType(txtNumber.TextBox1.Text, Double), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CType(txtNumber.TextBox1.Text, Double), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ' Must run before the current cell moves. The calculation works on CurrentRow, and the
             ' Else branch below moves it to the next row.
@@ -476,9 +476,9 @@ ErrPart:
             ' When the type reads Alt/Main, alt = factor × main (factor 12, main 5 gives 60).
             ' Otherwise alt = main ÷ factor (main 24 gives 2).
             If tmpAltContype = AltUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat((tmpConFAU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value)), ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat((tmpConFAU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) / tmpConFAU), ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) / tmpConFAU), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             ' Amount follows the average rate of the whole item. Example: MainAmount 1,000 for
             ' MainQty 50 is 20 each, so a row with main 10 gets 200. With MainQty 0 this is a
@@ -486,29 +486,29 @@ ErrPart:
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat(((MainAmount / MainQty) * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), 2)
             'sub Unit Cal
             If tmpSubContype = SubUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
                 ' These branches read the alt cell set just above, so alt must stay computed
                 ' before sub.
                 If tmpSubContype = AltUnit & "/" & SubUnit Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) / tmpConFSU), ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) / tmpConFSU), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ElseIf tmpSubContype = MainUnit & "/" & SubUnit Then    'double main/sub unit issue
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 Else
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value), ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
             End If
         End If
         If ColNumber = GrdTag_AltQty Then
             If tmpSubContype = SubUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
                 If tmpSubContype = AltUnit & "/" & SubUnit Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) / tmpConFSU), ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) / tmpConFSU), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ElseIf tmpSubContype = MainUnit & "/" & SubUnit Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) / tmpConFSU, ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) / tmpConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 Else
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value)), ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat((tmpConFSU * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
             End If
         End If

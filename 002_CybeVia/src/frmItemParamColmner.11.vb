@@ -37,17 +37,17 @@ Partial Public Class frmItemParamColmner
                 ' item total minus the running total shown in its label. For example, MainQty 100
                 ' with lblMainQty "60" gives 40. The label text is converted to Double implicitly,
                 ' so it must hold a number.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Me.MainQty - Me.lblMainQty.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Me.AltQty - Me.lblAltQty.Text, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Me.SubQty - Me.lblSubQty.Text, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Me.MainQty - Me.lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Me.AltQty - Me.lblAltQty.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Me.SubQty - Me.lblSubQty.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ' The single BatchManufactureFormat setting chooses the text form of both dates: 0
                 ' gives day-month-year, and any other value gives month-year.
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(Me.ExpDated, "dd-MM-yyyy")
                 Else
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(Me.ExpDated, "MMM-yyyy")
                 End If
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = Format(Me.Dated, "dd-MM-yyyy")
                 Else
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = Format(Me.Dated, "MMM-yyyy")
@@ -186,7 +186,7 @@ Partial Public Class frmItemParamColmner
             ' An empty main quantity falls back to currentrowtaotal, which is read after
             ' GridRowTotal has run for this row.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Me.currentrowtaotal, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Me.currentrowtaotal, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
 
             Dim tmpamount As Double = 0

@@ -30,9 +30,9 @@ Partial Public Class frmItemParamColmner
         KpGridW1.Grid.Columns(GrdTag_SubQty).Name = SubUnit
 
         KpGridW1.Grid.Columns(GrdTag_MRP).Name = "MRP"
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
         KpGridW1.Grid.Columns(GrdTag_SupplierName).Name = "Supplier Name"
         KpGridW1.Grid.Columns(GrdTag_Amount).Name = "Amount"
         KpGridW1.Grid.Columns(GrdTag_Narration).Name = "Narration"
@@ -258,63 +258,63 @@ Partial Public Class frmItemParamColmner
         ' Barcode mode 1 shows the manual UBC column, while modes 0 and 2 show the generated one.
         ' Batch type 1 shows the batch column, plus the manufacture and expiry columns when those
         ' are kept. Any other value leaves all of them hidden.
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode) Then
-            If (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0) Then
-                If (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 1) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode) Then
+            If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 1) Then
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
-                ElseIf (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 2) Then
+                ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 2) Then
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
-                ElseIf (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 0) Then
+                ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode = 0) Then
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
                 End If
-            ElseIf (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1) Then
+            ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1) Then
                 KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
-                If (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture) Then
                     KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
                 End If
-                If (ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate) Then
+                If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate) Then
                     KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
                 End If
             End If
         End If
 
         lblAmount.Visible = False
-        If (ConfInventoryIxdatix.AltUnit) Then
+        If (GlobalConstant.ConfInventoryVij.AltUnit) Then
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = True
         End If
-        If (ConfInventoryIxdatix.SubUnit) Then
+        If (GlobalConstant.ConfInventoryVij.SubUnit) Then
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = True
         End If
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP) Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber) Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         End If
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo) Then
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
         End If
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration) Then
             KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
         End If
 
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails) Then
             KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         End If
 
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt) Then
             lblAmount.Visible = True
             KpGridW1.Grid.Columns(GrdTag_Amount).Visible = True
         End If
-        If (ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice) Then
             ' The number of price fields shows that many sale price columns, in order. A value
             ' other than 1, 2 or 3 shows none, even when sales price is maintained.
-            If (ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1) Then
+            If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1) Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf (ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2) Then
+            ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2) Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf (ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3) Then
+            ElseIf (GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3) Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True

@@ -28,13 +28,6 @@ Partial Public Class frmItemParamColmner
         YesNoClick = 0 : Me.Close()
     End Sub
 
-    ''' <summary>
-    ''' Doubles each single quote so the value stays inside its SQL string literal. For example, 5'6
-    ''' becomes 5''6.
-    ''' </summary>
-    Private Function SqlText(ByVal Value As Object) As String
-        Return Replace(Value & "", "'", "''")
-    End Function
 
     Private Sub LoadGridModify(ByVal GridRowIndex As Int32)
         Dim I As Int32

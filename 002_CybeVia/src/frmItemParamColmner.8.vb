@@ -18,9 +18,9 @@ Partial Class frmItemParamColmner
 
             ' Only the values 1 and 0 are handled. Any other setting leaves the shared txtDate
             ' with whatever format it last had, for example the expiry format.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1
@@ -67,9 +67,9 @@ Partial Class frmItemParamColmner
             ' itself, as for the manufacture date.
             txtDate.TextDateEnd = New Date(CInt(Now.ToString("2099")), CInt("04"), CInt("01"))
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1

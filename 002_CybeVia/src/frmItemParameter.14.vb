@@ -24,7 +24,7 @@ Partial Public Class frmItemParameter
                 Next
                 ' Duplicates are checked only when the setting forbids them, and only for the
                 ' manual BCN column, or the generated BCN column in semi mode.
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BCN_Manual Then
                         If CheckBCNBatchDuplicate(txtLotNarration.TextBox1.Text, 2, Vchcode, True, ItemMasterCode, 0, "") = True Then
                             YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo : Application.DoEvents()
@@ -58,9 +58,9 @@ Partial Public Class frmItemParameter
                     End If
                     ' The new row gets what is still unallocated: MainQty 100 with lblMainQty
                     ' showing 60 gives 40. CDbl needs numeric label text.
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(MainQty - CDbl(lblMainQty.Text)), ConfInventoryIxdatix.QtyDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(AltQty - CDbl(lblAltQty.Text)), ConfInventoryIxdatix.AltQtyDecimal)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(SubQty - CDbl(lblSubQty.Text)), ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(MainQty - CDbl(lblMainQty.Text)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(AltQty - CDbl(lblAltQty.Text)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(SubQty - CDbl(lblSubQty.Text)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     ' All three sale prices start from the single master sale price, at 2
                     ' decimals.
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(tmpMasterSalePrice, 2)
@@ -155,7 +155,7 @@ Partial Public Class frmItemParameter
     ''' or any load failure shows the placeholder image.
     ''' </summary>
     Private Sub KpGridW1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles KpGridW1.MouseClick
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                 ' Image source order: generated BCN column, then manual batch column, then manual
                 ' BCN or batch.
@@ -163,7 +163,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -173,7 +173,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -187,10 +187,10 @@ Partial Public Class frmItemParameter
                         ' If both manual columns are visible, the batch picture replaces the BCN
                         ' picture. If neither is visible, the image is left as it was.
                         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Visible = True Then
-                            ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                            ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                         End If
                         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Visible = True Then
-                            ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
+                            ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
                         End If
 
 
@@ -203,7 +203,7 @@ Partial Public Class frmItemParameter
         End If
         ' Runs after the barcode image, so when both settings are on, the selected parameter's
         ' picture wins.
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             ' Only values 1 to 5 pick a parameter column. Any other value leaves the image from
             ' above.
             If PNoImage = 1 Then
@@ -211,7 +211,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -221,7 +221,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -231,7 +231,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -241,7 +241,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -251,7 +251,7 @@ Partial Public Class frmItemParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try

@@ -67,9 +67,9 @@ Partial Public Class frmItemParameter
             Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("SalePrice3").Value), 2)
             ' Each quantity is rounded to the decimals configured for its own unit, so main,
             ' alternate and sub quantities may show different precision.
-            Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("MainQty").Value), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("AltQty").Value), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("SubQty").Value), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("MainQty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("AltQty").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("SubQty").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_MainPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("MainPrice").Value), 2)
             Me.KpGridW1.Grid.Rows(RecordCount).Cells(GrdTag_AltPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("AltPrice").Value), 2)

@@ -245,7 +245,7 @@ Partial Public Class frmItemParameter
         ' Barcode duplicates are checked only when the configuration disallows them. The manual
         ' BCN column is checked whenever it is visible. The BCN column is checked only in semi
         ' barcode mode.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
             If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
                 For i = 0 To KpGridW1.Grid.RowCount - 1
                     If KpGridW1.Grid.Rows(i).Cells(GrdTag_BCN_Manual).Value = Nothing Then
@@ -328,7 +328,7 @@ Partial Public Class frmItemParameter
         ' When barcodes are maintained and must be unique, a grid with any row quantity other than
         ' 1 goes through InsertGridChanges2 and the form stays open. In every other setup the form
         ' closes.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = True Then
             If DocForOK = False Then
                 InsertGridChanges2()
             End If

@@ -29,9 +29,9 @@ Partial Public Class frmItemParameter
             Next
         Next
 
-        lblMainQty.Text = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-        lblAltQty.Text = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-        lblSubQty.Text = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        lblMainQty.Text = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         lblAmount.Text = KPCurrencyFormat(0, 2)
 
         Cnt = 1
@@ -62,7 +62,7 @@ Partial Public Class frmItemParameter
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(ORst.Fields("SalePrice1").Value, 2)
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(ORst.Fields("SalePrice2").Value, 2)
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ORst.Fields("SalePrice3").Value, 2)
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(ORst.Fields("MainPrice").Value, 2)
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_AltPrice).Value = KPCurrencyFormat(ORst.Fields("AltPrice").Value, 2)
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_SubPrice).Value = KPCurrencyFormat(ORst.Fields("SubPrice").Value, 2)

@@ -10,7 +10,7 @@ Partial Public Class frmItemParameter
 
 
         txtDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
-        txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
 
         txtDate.TextDateBefore = New Date(Now.ToString("2021"), "04", "01")
         txtDate.TextDateEnd = New Date(Now.ToString("2021"), "04", "01")
@@ -37,9 +37,9 @@ Partial Public Class frmItemParameter
         KpGridW1.Grid.Columns(GrdTag_Param4).Name = "Param 4"
         KpGridW1.Grid.Columns(GrdTag_Param5).Name = "Param 5"
         KpGridW1.Grid.Columns(GrdTag_MRP).Name = "MRP"
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
         ' The quantity columns are named after the item's units. The unit names are compared again
         ' further down to decide which quantity columns appear.
         KpGridW1.Grid.Columns(GrdTag_MainQty).Name = MainUnit
@@ -187,7 +187,7 @@ Partial Public Class frmItemParameter
 
         ' PNoImage ends as the highest enabled image slot. For example, with Image2 and Image4
         ' enabled it is 4. It stays 0 whenever EnableParamterImage is off.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
 
             If ConfigParam.EnableImage1 = True Then PNoImage = 1
             If ConfigParam.EnableImage2 = True Then PNoImage = 2
@@ -226,14 +226,14 @@ Partial Public Class frmItemParameter
             End If
         Next
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then
             KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
             KpGridW1.Grid.Columns(GrdTag_Amount).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             Label17.Visible = True
             ItemImage.Visible = True
         Else
@@ -243,7 +243,7 @@ Partial Public Class frmItemParameter
 
         ' This block runs after the barcode-image check and sets the same two controls. Their
         ' final visibility therefore follows EnableParamterImage alone.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             Label17.Visible = True
             ItemImage.Visible = True
         Else
@@ -252,19 +252,19 @@ Partial Public Class frmItemParameter
         End If
 
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True Then
             KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
         End If
 
@@ -284,69 +284,69 @@ Partial Public Class frmItemParameter
         ' ParaTypeBatch 1 requires MaintainUBCBatch 1 and shows batch columns. ParaTypeBatch 2
         ' follows the group's MaintainUBCBatch. Any other combination, or barcodes turned off,
         ' leaves all four columns hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtMasterItemGrp.EnableBCN = True And udtMasterItemGrp.MaintainUBCBatch = 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtMasterItemGrp.EnableBCN = True And udtMasterItemGrp.MaintainUBCBatch = 0 Then
             ' Manual mode shows the typed column. Automatic and semi-automatic modes show the
             ' generated column and copy length, prefix and format into the tmp fields.
-            If ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+            If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                 KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
 
-            ElseIf ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
+            ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
 
                 KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
 
-                tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
                 ' tmpAlphanumeric_Type is 0 for alphanumeric, 1 for numeric and 2 for continuous.
                 ' If the format matches none of these, it keeps its earlier value.
-                If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
-            ElseIf ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
+            ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
 
                 KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
 
-                tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
                 ' tmpModeBarcodeSemi is only ever set to True in this method, never reset.
                 tmpModeBarcodeSemi = True
 
             End If
 
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtMasterItemGrp.EnableBCN = True And udtMasterItemGrp.MaintainUBCBatch = 1 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtMasterItemGrp.EnableBCN = True And udtMasterItemGrp.MaintainUBCBatch = 1 Then
 
 
-            If ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+            If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                 KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Batch).Visible = False
-            ElseIf ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
+            ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
 
                 KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
 
-                tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
-            ElseIf ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
+            ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
 
                 KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
 
-                tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
                 tmpModeBarcodeSemi = True
 
@@ -355,39 +355,39 @@ Partial Public Class frmItemParameter
 
             ' Manufacture and expiry columns can appear only on the batch path, never with plain
             ' barcodes.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
 
 
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtMasterItemGrp.EnableBCN = True Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtMasterItemGrp.EnableBCN = True Then
 
 
             If udtMasterItemGrp.MaintainUBCBatch = 0 Then
 
-                If ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                ElseIf ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
+                ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
 
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
 
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                    If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                    If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
-                ElseIf ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
+                ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
 
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
 
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                    If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                    If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
 
                     tmpModeBarcodeSemi = True
@@ -397,40 +397,40 @@ Partial Public Class frmItemParameter
             ElseIf udtMasterItemGrp.MaintainUBCBatch = 1 Then
 
 
-                If ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = False
 
 
 
-                ElseIf ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
+                ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Automatic
 
                     KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
 
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                    If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                    If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
-                ElseIf ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
+                ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then 'Semi Automatic
 
                     KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
 
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
-                    If BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
-                    If BarcodeFormat_Continuous_Mode = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 0
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 1
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then tmpAlphanumeric_Type = 2
 
                     tmpModeBarcodeSemi = True
 
                 End If
 
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
 
 
             End If
@@ -443,14 +443,14 @@ Partial Public Class frmItemParameter
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
 
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -546,10 +546,10 @@ Partial Public Class frmItemParameter
         ' locked while the image is in use.
         Try
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
-                ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
             End If
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Visible = True Then
-                ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
+                ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
             End If
 
         Catch ex As Exception
@@ -560,9 +560,9 @@ Partial Public Class frmItemParameter
 
         ConfigMisc3 = LoadConfigMiscInfo3(7)
 
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
 
 
     End Sub

@@ -119,13 +119,13 @@ Partial Public Class frmItemPurchBatch
 
             ' A type of 1 shows month and year only. Any other value shows the full day-month-year
             ' date.
-            If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ExpDate).Value = Format(rsTmp.Fields("ExpDated").Value, "MMM-yyyy")
             Else
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ExpDate).Value = Format(rsTmp.Fields("ExpDated").Value, "dd-MM-yyyy")
             End If
 
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ManufDate).Value = Format(rsTmp.Fields("MfgDated").Value, "MMM-yyyy")
             Else
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ManufDate).Value = Format(rsTmp.Fields("MfgDated").Value, "dd-MM-yyyy")
@@ -155,11 +155,11 @@ Partial Public Class frmItemPurchBatch
             ' MainQty 10 with lblMainQty "4" gives 6. The label text is converted implicitly, so a
             ' non-numeric label raises an InvalidCastException.
             KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_MainQty).Value = _
-                    KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                    KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_AltQty).Value = _
-                    KPQuantityFormat(AltQty - lblAltQty.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                    KPQuantityFormat(AltQty - lblAltQty.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SubQty).Value = _
-                    KPQuantityFormat(SubQty - lblSubQty.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                    KPQuantityFormat(SubQty - lblSubQty.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' The amount uses the list price times the formatted remaining main quantity just
             ' written. For example, 25.50 × 6 gives 153.00. GrdAmount and Amount always receive
             ' the same value.

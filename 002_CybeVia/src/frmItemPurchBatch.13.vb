@@ -2,12 +2,6 @@ Partial Public Class frmItemPurchBatch
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' These hold grid column indices and must all be distinct. ColNumber is tested against each
-    ''' one in turn, and every branch whose index matches would run.
-    ''' </summary>
-    Dim GrdTag_Name, GrdTag_MainQty, GrdTag_AltQty, GrdTag_SubQty, GrdTag_ListPrice, GrdTag_Discount, _
-    GrdTag_Markup, GrdTag_GrdPrice, GrdTag_GrdAmount, GrdTag_Amount As Integer
-    ''' <summary>
     ''' This recomputes the current grid row after the cell in column ColNumber is edited.
     ''' Quantities are converted first, then the price, and the amounts come last.
     ''' </summary>

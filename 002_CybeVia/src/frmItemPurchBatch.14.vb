@@ -222,7 +222,7 @@ Partial Public Class frmItemPurchBatch
             ' The current column decides the storage format: the manufacture and expiry columns
             ' follow their own date type, and any other column gets the text as typed.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate Then
-                If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                     ' CDate needs the typed text to parse as a date. Type 1 stores month and year
                     ' only, and the day is dropped.
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = ChkDateMMMYYYY(Format(CDate(txtDateB.TextBox1.Text), "MMM-yyyy"))
@@ -230,7 +230,7 @@ Partial Public Class frmItemPurchBatch
                     KpGridW1.Grid.CurrentCell.Value = txtDateB.TextBox1.Text
                 End If
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ExpDate Then
-                If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then ' this should MMM-yyyy 
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then ' this should MMM-yyyy 
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = ChkDateMMMYYYY(Format(CDate(txtDateB.TextBox1.Text), "MMM-yyyy"))
                 Else
                     KpGridW1.Grid.CurrentCell.Value = txtDateB.TextBox1.Text
@@ -240,7 +240,7 @@ Partial Public Class frmItemPurchBatch
 
             ' ManuDate is read back from the grid cell after it was written, so it holds the
             ' formatted stored value, not the raw typed text.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 ' Month-year cells hold no day, so "01-" is prepended and the manufacture date is
                 ' taken as the first of that month before the expiry is added.
                 ManuDate = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy"), False)
@@ -254,9 +254,9 @@ Partial Public Class frmItemPurchBatch
             ' days gives 15 Apr, shown as Apr-yyyy. A zero ExpiryDays makes expiry equal
             ' manufacture.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate Then
-                If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(DateAdd("d", Val(ExpiryDays), ManuDate), "dd-MM-yyyy")
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                     ' The same shelf-life addition as the day type, stored as month and year only.
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = ChkDateMMMYYYY(Format(DateAdd("d", Val(ExpiryDays), ManuDate), "MMM-yyyy"))
                 End If
@@ -296,26 +296,26 @@ Partial Public Class frmItemPurchBatch
             frmF3DefaultMaster.lblTitle.Text = "Batch Description Master - Add"
             ' The new master is created under the same description list the current column loads
             ' from. An unmatched load type leaves CreateF3MasterCode as it was.
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_1 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_1
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_2 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_2
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_3 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_3
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_4 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_4
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_5 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_5
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_6 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_6
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_7 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_7
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_8 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_8
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_9 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_9
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_10 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_10
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_11 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_11
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_12 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_12
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_13 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_13
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_14 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_14
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_15 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_15
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_16 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_16
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_17 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_17
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_18 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_18
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_19 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_19
-            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_20 Then frmF3DefaultMaster.CreateF3MasterCode = Prop_Gets.ListLoadType.BatchDescription_20
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_1 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_1
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_2 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_2
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_3 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_3
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_4 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_4
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_5 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_5
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_6 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_6
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_7 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_7
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_8 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_8
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_9 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_9
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_10 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_10
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_11 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_11
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_12 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_12
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_13 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_13
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_14 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_14
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_15 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_15
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_16 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_16
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_17 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_17
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_18 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_18
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_19 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_19
+            If Me.txtDescList.ListLoadType = ListLoadType.BatchDescription_20 Then frmF3DefaultMaster.CreateF3MasterCode = CybeVia.ListLoadType.BatchDescription_20
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
         End If

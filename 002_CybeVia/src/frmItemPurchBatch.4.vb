@@ -23,14 +23,14 @@ Partial Public Class frmItemPurchBatch
             KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_DateWise).Value = Format(Dated, "dd-MM-yyyy")
             ' A setting of 0 shows the full day-month-year date and 1 shows month and year only.
             ' Any other setting leaves the cell as it was.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
                 KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_ManufDate).Value = Format(RSbatch.Fields("MfgDated").Value, "dd-MM-yyyy")
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_ManufDate).Value = Format(RSbatch.Fields("MfgDated").Value, "MMM-yyyy")
             End If
-            If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                 KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_ExpDate).Value = Format(RSbatch.Fields("ExpDated").Value, "dd-MM-yyyy")
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                 KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_ExpDate).Value = Format(RSbatch.Fields("ExpDated").Value, "MMM-yyyy")
             End If
             KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_MRP).Value = KPCurrencyFormat(RSbatch.Fields("MRP").Value, 2)
@@ -44,9 +44,9 @@ Partial Public Class frmItemPurchBatch
             KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(RSbatch.Fields("v4").Value, 2)
             KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(RSbatch.Fields("v3").Value, 2)
             ' Each quantity is rounded to its own configured number of decimals.
-            KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RSbatch.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RSbatch.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RSbatch.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RSbatch.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RSbatch.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RSbatch.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_Narr).Value = RSbatch.Fields("Narration").Value
             ' The same v3 value is stored here raw, unlike the formatted copy in GrdAmount.
             KpGridW1.Grid.Rows(ItemRow).Cells(GrdTag_Amount).Value = RSbatch.Fields("v3").Value

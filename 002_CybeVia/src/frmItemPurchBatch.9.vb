@@ -260,10 +260,10 @@ Partial Public Class frmItemPurchBatch
             ' "01-03-2020". An empty cell gives CDate("01-"), which throws, so the cell must
             ' already hold a month-year value. With type 0 the cell text is passed as it is. Any
             ' other type code leaves the editor's format as it was.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 txtDateB.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
                 txtDateB.TextDateBefore = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy"))
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
                 txtDateB.TextELoadType = TextELoadType.DateText
                 txtDateB.TextDateBefore = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value)
             End If
@@ -301,10 +301,10 @@ Partial Public Class frmItemPurchBatch
 
             ' The expiry cell follows ExpiryDateType, using the same month-year or full-date rule
             ' as the manufacture date.
-            If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                 txtDateB.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
                 txtDateB.TextDateBefore = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ExpDate).Value), "dd-MM-yyyy"))
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                 txtDateB.TextELoadType = TextELoadType.DateText
                 txtDateB.TextDateBefore = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ExpDate).Value)
             End If
@@ -312,7 +312,7 @@ Partial Public Class frmItemPurchBatch
             ' not ExpiryDateType. Any value other than 1 is treated as full-date text here, unlike
             ' the manufacture block, which changes nothing for unknown types. With type 1 an empty
             ' manufacture cell makes CDate throw.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 txtDateB.TextDateStart = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy"))
             Else
                 txtDateB.TextDateStart = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value)

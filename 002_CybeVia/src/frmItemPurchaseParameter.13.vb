@@ -10,7 +10,7 @@ Partial Public Class frmItemPurchaseParameter
     Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
         ' The date box is hidden on every cell focus, whichever column gets focus.
         txtDate.Visible = False
-        If (NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage) Then
             ' The automatic barcode column takes precedence. The manual column is read only when
             ' the automatic one is hidden.
             If (Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible) Then
@@ -22,7 +22,7 @@ Partial Public Class frmItemPurchaseParameter
                     Try
                         ' The file name is the folder, a backslash, the cell value and ".jpg". For
                         ' example, folder C:\Img and value 12345 give C:\Img\12345.jpg.
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ' Any load failure, such as a missing file or an unreadable image, falls
                         ' back to the default picture.
@@ -34,7 +34,7 @@ Partial Public Class frmItemPurchaseParameter
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         Me.ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -43,7 +43,7 @@ Partial Public Class frmItemPurchaseParameter
         End If
         ' This runs after the barcode block. When PNoImage is 1 to 5 it replaces any barcode
         ' picture already shown.
-        If (NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True) Then
             ' Any PNoImage value other than 1 to 5 leaves the current picture unchanged.
             If PNoImage = 1 Then
                 ' A Nothing cell value compares equal to "" in Visual Basic, so an unset parameter
@@ -53,7 +53,7 @@ Partial Public Class frmItemPurchaseParameter
                 Else
                     Try
                         ' Parameter pictures are read from the same folder as barcode pictures.
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         Me.ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -63,7 +63,7 @@ Partial Public Class frmItemPurchaseParameter
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         Me.ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -73,7 +73,7 @@ Partial Public Class frmItemPurchaseParameter
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         Me.ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -83,7 +83,7 @@ Partial Public Class frmItemPurchaseParameter
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         Me.ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -93,7 +93,7 @@ Partial Public Class frmItemPurchaseParameter
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         Me.ItemImage.Image = My.Resources.Itm_Image
                     End Try

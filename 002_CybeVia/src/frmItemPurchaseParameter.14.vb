@@ -21,7 +21,7 @@ Partial Public Class frmItemPurchaseParameter
         If e.KeyCode = Keys.F9 Then
             ' Barcode images are shown only when this option is on. The auto barcode column is
             ' used when it is visible, and the manual one otherwise.
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                     ' = "" is also true for Nothing, so an empty cell shows the default image
                     ' without touching the disk.
@@ -32,7 +32,7 @@ Partial Public Class frmItemPurchaseParameter
                             ' The path is BarcodeImagePath, a backslash, the barcode, then .jpg. A
                             ' missing or unreadable file falls back to the default item image
                             ' instead of stopping the key handler.
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -42,7 +42,7 @@ Partial Public Class frmItemPurchaseParameter
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -53,13 +53,13 @@ Partial Public Class frmItemPurchaseParameter
             ' 1 to 5, the parameter image replaces the barcode image. Any other PNoImage value
             ' leaves the barcode image in place. Parameter images come from the same
             ' BarcodeImagePath folder, named after the cell value with .jpg added.
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 If PNoImage = 1 Then
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -69,7 +69,7 @@ Partial Public Class frmItemPurchaseParameter
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -79,7 +79,7 @@ Partial Public Class frmItemPurchaseParameter
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -89,7 +89,7 @@ Partial Public Class frmItemPurchaseParameter
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -99,7 +99,7 @@ Partial Public Class frmItemPurchaseParameter
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -390,7 +390,7 @@ Partial Public Class frmItemPurchaseParameter
         ' PurchasePriceBasis is 0, ListPrice when it is 1 and GrdPrice when it is 2.
         ' CalcuationType must be 2 and both calculation switches must be on.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MRP And e.KeyCode = Keys.Enter Then
-            If ConfInventoryIxdatix.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 0 Then
+            If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 0 Then
                 If CalcuationType = 2 Then
                     If ProfitBasis = 0 Then
                         ' Only a sale price that is zero and whose column is visible gets filled,
@@ -429,7 +429,7 @@ Partial Public Class frmItemPurchaseParameter
         ' These are the same rules as the MRP block, with GrdPrice as the base when
         ' PurchasePriceBasis is 2.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_GrdPrice And e.KeyCode = Keys.Enter Then
-            If ConfInventoryIxdatix.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 2 Then
+            If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 2 Then
                 If CalcuationType = 2 Then
                     If ProfitBasis = 0 Then
                         If CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value) = 0 And KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True Then
@@ -457,7 +457,7 @@ Partial Public Class frmItemPurchaseParameter
         End If
         ' These are the same rules again, with ListPrice as the base when PurchasePriceBasis is 1.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ListPrice And e.KeyCode = Keys.Enter Then
-            If ConfInventoryIxdatix.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 1 Then
+            If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 1 Then
                 If CalcuationType = 2 Then
                     If ProfitBasis = 0 Then
                         If CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value) = 0 And KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True Then

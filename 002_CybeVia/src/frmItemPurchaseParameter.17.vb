@@ -17,9 +17,9 @@ Partial Public Class frmItemPurchaseParameter
             ' 1 selects month name and year, and 0 selects day, month and year. Any other value
             ' keeps the format txtDate had from its last use, because the same control serves
             ' every date column.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
                 Me.txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                 Me.txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             Me.txtDate.TextBox1.SelectionStart = 1
@@ -58,9 +58,9 @@ Partial Public Class frmItemPurchaseParameter
             Me.txtDate.TextDateEnd = New Date(Now.ToString("2099"), "04", "01")
             Me.txtDate.TextLoadDateType = TextELoadDateType.DateAnyYear
             ' The mapping matches BatchManufactureFormat but reads the expiry setting.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
                 Me.txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
                 Me.txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
 
@@ -300,10 +300,10 @@ Partial Public Class frmItemPurchaseParameter
                 ' Minus is allowed on a quantity column in only two cases: Vchtype 9 with
                 ' AllowSaleRetInSalesVch True, or Vchtype 2 with AllowPurcRetInPurVch True. In
                 ' every other case a minus key ends the handler and txtNumber does not open.
-                If Vchtype = 9 And NewGlobalConstant.ConfInventoryIxdatix.AllowSaleRetInSalesVch = False Then
+                If Vchtype = 9 And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
                     If Asc(e.KeyChar) = Keys.Subtract Or Asc(e.KeyChar) = Asc("-") Then Exit Sub
                 End If
-                If Vchtype = 2 And NewGlobalConstant.ConfInventoryIxdatix.AllowPurcRetInPurVch = False Then
+                If Vchtype = 2 And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
                     If Asc(e.KeyChar) = Keys.Subtract Or Asc(e.KeyChar) = Asc("-") Then Exit Sub
                 End If
                 ' Not binds looser than =, so this reads Not (Vchtype = 2) And Not (Vchtype = 9).
@@ -322,10 +322,10 @@ Partial Public Class frmItemPurchaseParameter
                 EnterKey_NotValid = True
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
                 ' The voucher type rule matches the main quantity column.
-                If Vchtype = 9 And NewGlobalConstant.ConfInventoryIxdatix.AllowSaleRetInSalesVch = False Then
+                If Vchtype = 9 And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
                     If Asc(e.KeyChar) = Keys.Subtract Or Asc(e.KeyChar) = Asc("-") Then Exit Sub
                 End If
-                If Vchtype = 2 And NewGlobalConstant.ConfInventoryIxdatix.AllowPurcRetInPurVch = False Then
+                If Vchtype = 2 And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
                     If Asc(e.KeyChar) = Keys.Subtract Or Asc(e.KeyChar) = Asc("-") Then Exit Sub
                 End If
                 If Not Vchtype = 2 And Not Vchtype = 9 Then
@@ -341,10 +341,10 @@ Partial Public Class frmItemPurchaseParameter
                 Me.txtNumber.TextBox1.SelectionStart = 1
                 EnterKey_NotValid = True
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                If Vchtype = 9 And NewGlobalConstant.ConfInventoryIxdatix.AllowSaleRetInSalesVch = False Then
+                If Vchtype = 9 And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
                     If Asc(e.KeyChar) = Keys.Subtract Or Asc(e.KeyChar) = Asc("-") Then Exit Sub
                 End If
-                If Vchtype = 2 And NewGlobalConstant.ConfInventoryIxdatix.AllowPurcRetInPurVch = False Then
+                If Vchtype = 2 And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
                     If Asc(e.KeyChar) = Keys.Subtract Or Asc(e.KeyChar) = Asc("-") Then Exit Sub
                 End If
                 If Not Vchtype = 2 And Not Vchtype = 9 Then

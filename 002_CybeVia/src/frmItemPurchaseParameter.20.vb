@@ -29,7 +29,7 @@ Partial Public Class frmItemPurchaseParameter
             ' The duplicate check runs only when duplicate barcodes are not allowed. It covers the
             ' manual barcode column, and the barcode column only in semi mode. On a hit the text
             ' is never written and the cursor stays on the cell.
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeDuplicateAllow = False Then
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BCN_Manual Then
                     If MasterStuctures.CheckBCNBatchDuplicate(txtLotNarration.TextBox1.Text, 2, Me.tmpVchCode, False, Me.ItemCode, Me.ItemGridSrno, Me.FormID) = True Then
                         YesNoClick = 0
@@ -72,19 +72,19 @@ Partial Public Class frmItemPurchaseParameter
                     ' passed in less the running total in the label. For example, 10 received with
                     ' 6 already entered gives 4. A zero total gives 0.
                     If Me.MainQty = 0 Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.MainQty - CDbl(lblMainQty.Text)), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.MainQty - CDbl(lblMainQty.Text)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     If Me.AltQty = 0 Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.AltQty - CDbl(lblAltQty.Text)), ConfInventoryIxdatix.AltQtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.AltQty - CDbl(lblAltQty.Text)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                     End If
                     If Me.SubQty = 0 Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     Else
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.SubQty - CDbl(lblSubQty.Text)), ConfInventoryIxdatix.SubUnitDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.SubQty - CDbl(lblSubQty.Text)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                     End If
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(Me.tmpMasterSalePrice, 2)
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat(Me.tmpMasterSalePrice, 2)
@@ -101,11 +101,11 @@ Partial Public Class frmItemPurchaseParameter
                     ElseIf KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Value
                     Else
-                        If ConfInventoryIxdatix.udtInvParameterDet.LotNoConfig = 0 Then
+                        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoConfig = 0 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value = Me.VchNo & "-" & Me.ItemGridSrno
-                        ElseIf ConfInventoryIxdatix.udtInvParameterDet.LotNoConfig = 1 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoConfig = 1 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value = Me.VchNo & "-" & Me.ItemAlias & "-" & Me.ItemGridSrno
-                        ElseIf ConfInventoryIxdatix.udtInvParameterDet.LotNoConfig = 2 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoConfig = 2 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value = Me.VchNo & "-" & Me.ItemAlias & "-" & Me.PartyAlias & "-" & Me.ItemGridSrno
                         End If
                     End If

@@ -55,8 +55,8 @@ Partial Public Class frmItemPurchaseParameter
 
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             RsPart.Close()
             RsPart = Nothing
@@ -93,8 +93,8 @@ Partial Public Class frmItemPurchaseParameter
 
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             RsPart.Close()
             RsPart = Nothing
@@ -114,8 +114,8 @@ Partial Public Class frmItemPurchaseParameter
 
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             RsPart.Close()
             RsPart = Nothing
@@ -151,8 +151,8 @@ Partial Public Class frmItemPurchaseParameter
 
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsPart.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             RsPart.Close()
             RsPart = Nothing

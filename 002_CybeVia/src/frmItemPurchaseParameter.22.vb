@@ -67,32 +67,32 @@ Partial Public Class frmItemPurchaseParameter
     ''' it.
     ''' </summary>
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             ' The key is taken in this order: BCN if visible, then the manual batch if visible,
             ' otherwise the manual BCN.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Visible = True Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value & ".jpg")
             Else
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
             End If
         End If
         ' This is not an Else of the barcode block. When both options are on, the same picture is
         ' saved under the barcode key and again under the attribute value.
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage Then
             ' PNoImage 1 to 5 picks the attribute whose value names the picture file. Any other
             ' value saves nothing here.
             If PNoImage = 1 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
             ElseIf PNoImage = 2 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
             ElseIf PNoImage = 3 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
             ElseIf PNoImage = 4 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
             ElseIf PNoImage = 5 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
             End If
         End If
     End Sub
@@ -102,7 +102,7 @@ Partial Public Class frmItemPurchaseParameter
     ''' empty or its file cannot be loaded.
     ''' </summary>
     Private Sub LoadBCNImage()
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible Then
                 ' A Nothing cell also compares equal to "", so it takes the default picture too.
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
@@ -110,7 +110,7 @@ Partial Public Class frmItemPurchaseParameter
                 Else
                     Try
                         ' Image.FromFile keeps the file open until the Image is disposed.
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -120,7 +120,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -152,13 +152,13 @@ Partial Public Class frmItemPurchaseParameter
 
     Private Sub KpGridW1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles KpGridW1.MouseClick
         ' This block follows the same lookup order as LoadBCNImage.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -168,7 +168,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -177,13 +177,13 @@ Partial Public Class frmItemPurchaseParameter
         End If
         ' This block runs after the barcode block, so for PNoImage 1 to 5 the attribute picture
         ' replaces the barcode picture. Otherwise the barcode picture stays.
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage Then
             If PNoImage = 1 Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -193,7 +193,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -203,7 +203,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -213,7 +213,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -223,7 +223,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex1 As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try

@@ -11,7 +11,7 @@ Partial Public Class frmItemPurchaseParameter
         ' Nothing happens until firstActive is True.
         If firstActive = False Then Exit Sub
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             ' The generated barcode names the picture when its column is visible; otherwise the
             ' manual barcode does. An empty value or a file that fails to load shows the default
             ' picture.
@@ -20,7 +20,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -30,7 +30,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -41,13 +41,13 @@ Partial Public Class frmItemPurchaseParameter
         ' This block runs after the barcode block, so when both options are on, the parameter
         ' picture replaces the barcode picture. A PNoImage outside 1 to 5 leaves the barcode
         ' picture in place.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             If PNoImage = 1 Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -57,7 +57,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -67,7 +67,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -77,7 +77,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -87,7 +87,7 @@ Partial Public Class frmItemPurchaseParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -156,21 +156,21 @@ Partial Public Class frmItemPurchaseParameter
         Rs1 = GlobalConstant.C_EQ.RunSqlQueryReturn(sqlstring1, 1)
         ' With no matching row the label stays blank, since it was cleared above.
         If Rs1.RecordCount > 0 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 ' NumberofPriceFld 1 to 3 chooses how many sale prices are listed. Any other value
                 ' lists none, though the purchase price may still be appended.
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     lblLastMRP.Text = "Sale Price 1 : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("saleprice1").Value, 2)
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     lblLastMRP.Text = "Sale Price 1 : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("saleprice1").Value, 2)
                     lblLastMRP.Text = lblLastMRP.Text & " ; Sale Price 2 : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("saleprice2").Value, 2)
-                ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     lblLastMRP.Text = "Sale Price 1 : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("saleprice1").Value, 2)
                     lblLastMRP.Text = lblLastMRP.Text & " ; Sale Price 2 : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("saleprice2").Value, 2)
                     lblLastMRP.Text = lblLastMRP.Text & " ; Sale Price 3 : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("saleprice3").Value, 2)
                 End If
             End If
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
                 ' A null v4 is shown as 0.00.
                 If IsDBNull(Rs1.Fields("v4").Value) = False Then
                     lblLastMRP.Text = lblLastMRP.Text & " ; Purchase Price : " & GlobalConstant.KPCurrencyFormat(Rs1.Fields("v4").Value, 2)
@@ -222,19 +222,19 @@ Partial Public Class frmItemPurchaseParameter
                 ' lblMainQty showing 40 gives 60. CDbl needs the label to hold a number. A zero
                 ' total gives 0 and skips the label.
                 If MainQty = 0 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Else
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(MainQty - CDbl(lblMainQty.Text)), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(MainQty - CDbl(lblMainQty.Text)), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If AltQty = 0 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 Else
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(AltQty - CDbl(lblAltQty.Text)), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(AltQty - CDbl(lblAltQty.Text)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If SubQty = 0 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 Else
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(SubQty - CDbl(lblSubQty.Text)), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(SubQty - CDbl(lblSubQty.Text)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
 
                 ' All three sale prices start from the same master sale price.

@@ -51,17 +51,17 @@ Partial Public Class frmItemPurchaseParameter
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(RecTmpVchItem.Fields("SalePrice3").Value, 2)
             ' Each quantity column uses the number of decimals configured for its own unit. Prices
             ' always use 2 decimals, and discount and markup share ItemDiscountPriceDecimal.
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("MainPrice").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_AltPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("AltPrice").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SubPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("SubPrice").Value, 2)
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("ListPrice").Value, 2)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Discount).Value = KPQuantityFormat(RecTmpVchItem.Fields("Discount").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup).Value = KPQuantityFormat(RecTmpVchItem.Fields("Markup").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Discount).Value = KPQuantityFormat(RecTmpVchItem.Fields("Discount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup).Value = KPQuantityFormat(RecTmpVchItem.Fields("Markup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Amount).Value = KPCurrencyFormat(RecTmpVchItem.Fields("Amount").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("v4").Value, 2)
@@ -160,17 +160,17 @@ Partial Public Class frmItemPurchaseParameter
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(RecTmpVchItem.Fields("SalePrice1").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(RecTmpVchItem.Fields("SalePrice2").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(RecTmpVchItem.Fields("SalePrice3").Value, 2)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_AltQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_SubQty).Value = KPQuantityFormat(RecTmpVchItem.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("MainPrice").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_AltPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("AltPrice").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_SubPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("SubPrice").Value, 2)
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("ListPrice").Value, 2)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Discount).Value = KPQuantityFormat(RecTmpVchItem.Fields("Discount").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup).Value = KPQuantityFormat(RecTmpVchItem.Fields("Markup").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Discount).Value = KPQuantityFormat(RecTmpVchItem.Fields("Discount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Markup).Value = KPQuantityFormat(RecTmpVchItem.Fields("Markup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Amount).Value = KPCurrencyFormat(RecTmpVchItem.Fields("Amount").Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(RecTmpVchItem.Fields("v4").Value, 2)

@@ -20,7 +20,7 @@ Partial Public Class frmItemPurchaseParameter
         ConfigMisc3 = LoadConfigMiscInfo3(7)
 
         txtDate.TextDateBefore = CompanyInfoIxdatix.BooksFrom
-        txtDate.TextLoadDateFormat = ConfDefaultInfoIxdatix.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
 
         PartyAlias = C_MS.MasterCode2Alias(PartyCode)
         ItemAlias = C_MS.MasterCode2Alias(ItemCode)
@@ -48,9 +48,9 @@ Partial Public Class frmItemPurchaseParameter
         KpGridW1.Grid.Columns(GrdTag_Param5).Name = "Param 5"
 
         KpGridW1.Grid.Columns(GrdTag_MRP).Name = "MRP"
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
         KpGridW1.Grid.Columns(GrdTag_MainQty).Name = MainUnit
         KpGridW1.Grid.Columns(GrdTag_AltQty).Name = AltUnit
         KpGridW1.Grid.Columns(GrdTag_SubQty).Name = SubUnit
@@ -162,7 +162,7 @@ Partial Public Class frmItemPurchaseParameter
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo Then
                 KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
             End If
         End If
@@ -250,8 +250,8 @@ Partial Public Class frmItemPurchaseParameter
         ' party account, depending on PickProfitValueFrom. Each source falls back to the inventory
         ' defaults when its own EnableSPCalConfig is off. If PickProfitValueFrom matches none of
         ' the three, these fields keep whatever values they had before.
-        If ConfInventoryIxdatix.CalSaleFromPurcPrice = True And ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave = False Then
-            If ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.Inventory_Config Then
+        If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave = False Then
+            If GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.Inventory_Config Then
                 If ItemGrpMSD.EnableSPCalConfig = True Then
                     EnableSPCalConfig = ItemGrpMSD.EnableSPCalConfig
                     ProfitBasis = ItemGrpMSD.ProfitBasis
@@ -263,15 +263,15 @@ Partial Public Class frmItemPurchaseParameter
                 Else
                     ' In the fallback, EnableSPCalConfig is always True, since
                     ' CalSaleFromPurcPrice was checked above. PurchasePriceBasis is fixed at 2.
-                    EnableSPCalConfig = ConfInventoryIxdatix.CalSaleFromPurcPrice
-                    ProfitBasis = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.ProfitBasis
-                    CalcuationType = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate
+                    EnableSPCalConfig = GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice
+                    ProfitBasis = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
+                    CalcuationType = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
                     PurchasePriceBasis = 2
-                    Values = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP1
-                    Values1 = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
-                    Values2 = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
+                    Values = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1
+                    Values1 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
+                    Values2 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.Item_Master Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.Item_Master Then
                 Dim ItemMSD As GALRAZO.NewMasterService.udtMasterItem
                 ItemMSD = C_NMS.LoadItemMaster(ItemCode, "", False, 0, 9, Date.MinValue, 0)
                 If ItemMSD.EnableSPCalConfig = True Then
@@ -283,15 +283,15 @@ Partial Public Class frmItemPurchaseParameter
                     Values1 = ItemMSD.udtItemSPCalConfigDetails.Values1
                     Values2 = ItemMSD.udtItemSPCalConfigDetails.Values2
                 Else
-                    EnableSPCalConfig = ConfInventoryIxdatix.CalSaleFromPurcPrice
-                    ProfitBasis = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.ProfitBasis
-                    CalcuationType = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate
+                    EnableSPCalConfig = GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice
+                    ProfitBasis = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
+                    CalcuationType = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
                     PurchasePriceBasis = 2
-                    Values = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP1
-                    Values1 = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
-                    Values2 = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
+                    Values = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1
+                    Values1 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
+                    Values2 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.AcMaster Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.AcMaster Then
                 Dim AcMSD As udtMasterAcc
                 AcMSD = LoadAccMaster(PartyCode, 0)
 
@@ -304,13 +304,13 @@ Partial Public Class frmItemPurchaseParameter
                     Values1 = AcMSD.udtAccSPCalConfigDetails.Values1
                     Values2 = AcMSD.udtAccSPCalConfigDetails.Values2
                 Else
-                    EnableSPCalConfig = ConfInventoryIxdatix.CalSaleFromPurcPrice
-                    ProfitBasis = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.ProfitBasis
-                    CalcuationType = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.PriceUpdate
+                    EnableSPCalConfig = GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice
+                    ProfitBasis = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
+                    CalcuationType = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
                     PurchasePriceBasis = 2
-                    Values = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP1
-                    Values1 = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
-                    Values2 = ConfInventoryIxdatix.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
+                    Values = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1
+                    Values1 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
+                    Values2 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
                 End If
             End If
         Else
@@ -336,7 +336,7 @@ Partial Public Class frmItemPurchaseParameter
         PNoImage = 0
         ' Later checks overwrite earlier ones, so PNoImage ends as the highest enabled image slot.
         ' With Image2 and Image4 enabled it is 4. It is 0 when parameter images are off.
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             If ConfigParam.EnableImage1 = True Then
                 PNoImage = 1
             End If
@@ -384,7 +384,7 @@ Partial Public Class frmItemPurchaseParameter
 
         'Supplier Configuration
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails Then
             KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         End If
         ' This must come after the MaintainSupplierDetails check so that type 31 always hides the
@@ -395,32 +395,32 @@ Partial Public Class frmItemPurchaseParameter
 
         'Lot Number Display or not
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         End If
         ' These voucher types never show the lot number, whatever the inventory setting.
         If (Vchtype = 12) Or (Vchtype = 26) Or (Vchtype = 13) Or (Vchtype = 27) Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False
         End If
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
 
         ' The list price column shows when either discount or markup is maintained.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount Then
             KpGridW1.Grid.Columns(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup Then
             KpGridW1.Grid.Columns(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration Then
             KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
         End If
         ' Row-wise price and amount are never shown for voucher type 30. The total label follows
         ' the amount column.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True And Vchtype <> 30 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True And Vchtype <> 30 Then
             KpGridW1.Grid.Columns(GrdTag_GrdPrice).Visible = True
             KpGridW1.Grid.Columns(GrdTag_GrdAmount).Visible = True
             lblGrdAmt.Visible = True
@@ -443,16 +443,16 @@ Partial Public Class frmItemPurchaseParameter
             ' ParaTypeBatch 1 shows batch columns only for groups with MaintainUBCBatch 1.
             ' ParaTypeBatch 2 lets each group's MaintainUBCBatch choose. In every case both
             ' MaintainBarcode and the group's EnableBCN must be on, otherwise nothing is shown.
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True And ItemGrpMSD.MaintainUBCBatch = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True And ItemGrpMSD.MaintainUBCBatch = 0 Then
                 ' In manual mode the user types the value, so only the manual column shows. The
                 ' automatic and semi-automatic modes show the generated column and record length,
                 ' prefix and format for generation.
-                If ModeBarcode_Manual = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     'Manual BatchNo
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
                     Button1.Visible = False
-                ElseIf ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     ' Automatic Batch Number
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
@@ -460,37 +460,37 @@ Partial Public Class frmItemPurchaseParameter
                     If tmpVchCode = 0 Then
                         Button1.Visible = True
                     End If
-                    tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
                     ' tmpAlphanumeric_Type is 0 for alphanumeric, 1 for numeric and 2 for
                     ' continuous mode. If the format matches none of these, the earlier value is
                     ' kept.
-                    If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 0
                     End If
-                    If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 1
                     End If
-                    If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 2
                     End If
 
-                ElseIf ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     'Semi-Auto BatchNo
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
                     If tmpVchCode = 0 Then
                         Button1.Visible = True
                     End If
-                    tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 0
                     End If
-                    If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 1
                     End If
-                    If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 2
                     End If
                     ' tmpModeBarcodeSemi is only ever set to True in this method, never back to
@@ -498,13 +498,13 @@ Partial Public Class frmItemPurchaseParameter
                     tmpModeBarcodeSemi = True
                 End If
                 'Manufacture /Expiry date configuration
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True And ItemGrpMSD.MaintainUBCBatch = 1 Then
-                If ModeBarcode_Manual = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True And ItemGrpMSD.MaintainUBCBatch = 1 Then
+                If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     'Manual BatchNo
                     KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = False
                     Button1.Visible = False
-                ElseIf ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     ' Automatic Batch Number
                     KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
@@ -512,103 +512,103 @@ Partial Public Class frmItemPurchaseParameter
                     If tmpVchCode = 0 Then
                         Button1.Visible = True
                     End If
-                    tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 0
                     End If
-                    If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 1
                     End If
-                    If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 2
                     End If
 
-                ElseIf ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     'Semi-Auto BatchNo
                     KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
                     If tmpVchCode = 0 Then
                         Button1.Visible = True
                     End If
-                    tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 0
                     End If
-                    If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 1
                     End If
-                    If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = 2
                     End If
                     tmpModeBarcodeSemi = True
                 End If
                 ' Manufacture and expiry dates are offered only together with batch columns, never
                 ' with BCN columns.
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture Then
                     KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
                 End If
 
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then
                     KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
                 End If
 
                 'Sales BCN
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True Then
                 If ItemGrpMSD.MaintainUBCBatch = Enumration_MaintainUBCBatch.BCN Then
-                    If ModeBarcode_Manual = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         'Manual BatchNo
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                         KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
                         Button1.Visible = False
-                    ElseIf ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         ' Automatic Batch Number
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                         KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
                         If tmpVchCode = 0 Then
                             Button1.Visible = True
                         End If
-                        tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                        tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                        If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                        tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                        If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 0
                         End If
-                        If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 1
                         End If
-                        If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 2
                         End If
 
-                    ElseIf ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         'Semi-Auto BatchNo
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
                         KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
                         If tmpVchCode = 0 Then
                             Button1.Visible = True
                         End If
-                        tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                        tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                        If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                        tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                        If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 0
                         End If
-                        If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 1
                         End If
-                        If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 2
                         End If
                         tmpModeBarcodeSemi = True
                     End If
                 ElseIf ItemGrpMSD.MaintainUBCBatch = Enumration_MaintainUBCBatch.Manufacture_Expiry_Date Then
                     'Manufacture /Expiry date configuration
-                    If ModeBarcode_Manual = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         'Manual BatchNo
                         KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True
                         KpGridW1.Grid.Columns(GrdTag_Batch).Visible = False
                         Button1.Visible = False
-                    ElseIf ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         ' Automatic Batch Number
                         KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                         KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
@@ -616,43 +616,43 @@ Partial Public Class frmItemPurchaseParameter
                         If tmpVchCode = 0 Then
                             Button1.Visible = True
                         End If
-                        tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                        tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                        If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                        tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                        If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 0
                         End If
-                        If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 1
                         End If
-                        If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 2
                         End If
 
-                    ElseIf ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         'Semi-Auto BatchNo
                         KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = False
                         KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
                         If tmpVchCode = 0 Then
                             Button1.Visible = True
                         End If
-                        tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                        tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                        If BarcodeFormat_AlphaNumeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                        tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                        If BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 0
                         End If
-                        If BarcodeFormat_Numeric = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 1
                         End If
-                        If BarcodeFormat_Continuous_Mode = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If BarcodeFormat_Continuous_Mode = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = 2
                         End If
                         tmpModeBarcodeSemi = True
                     End If
-                    If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture Then
                         KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
                     End If
 
-                    If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate Then
                         KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
                     End If
                 End If
@@ -676,13 +676,13 @@ Partial Public Class frmItemPurchaseParameter
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
         ' NumberofPriceFld from 1 to 3 shows that many sale price columns. Any other value shows
         ' none.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns.Item(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns.Item(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns.Item(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns.Item(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns.Item(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns.Item(GrdTag_SalePrice3).Visible = True
@@ -690,7 +690,7 @@ Partial Public Class frmItemPurchaseParameter
         End If
         ' When indent values are hidden, type 31 also loses the sale prices and the row-wise price
         ' and amount. This overrides the settings above.
-        If Vchtype = 31 And ConfInventoryIxdatix.udtInvIndentDet.EnableHideValue = True And ConfInventoryIxdatix.EnableIndent = True Then
+        If Vchtype = 31 And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableHideValue = True And GlobalConstant.ConfInventoryVij.EnableIndent = True Then
             KpGridW1.Grid.Columns.Item(GrdTag_SalePrice1).Visible = False
             KpGridW1.Grid.Columns.Item(GrdTag_SalePrice2).Visible = False
             KpGridW1.Grid.Columns.Item(GrdTag_SalePrice3).Visible = False
@@ -771,7 +771,7 @@ Partial Public Class frmItemPurchaseParameter
             ' The image file is BarcodeImagePath\<BCN of the current row>.jpg. Any failure, such
             ' as a missing file, empty BCN or bad path, falls back to the built-in item image.
             ' Image.FromFile keeps the file open while the image is held.
-            ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+            ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
         Catch ex As Exception
             ItemImage.Image = My.Resources.Itm_Image
         End Try

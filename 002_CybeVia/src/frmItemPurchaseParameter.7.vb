@@ -31,7 +31,7 @@ Partial Public Class frmItemPurchaseParameter
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
                 If Vchtype = 9 Then
                     'Sales Voucher
-                    If NewGlobalConstant.ConfInventoryIxdatix.AllowSaleRetInSalesVch = False Then
+                    If GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
                         If Val(txtNumber.TextBox1.Text) < 0 Then
                             ' The string is multiplied by -1 through implicit conversion and
                             ' stored back as text. For example, "-5" becomes "5".
@@ -40,7 +40,7 @@ Partial Public Class frmItemPurchaseParameter
                     End If
                 ElseIf Vchtype = 2 Then
                     'Purchase Voucher
-                    If NewGlobalConstant.ConfInventoryIxdatix.AllowPurcRetInPurVch = False Then
+                    If GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
                         If Val(txtNumber.TextBox1.Text) < 0 Then
                             txtNumber.TextBox1.Text = txtNumber.TextBox1.Text * -1
                         End If
@@ -55,13 +55,13 @@ Partial Public Class frmItemPurchaseParameter
             ' Each quantity column uses its own decimal setting, while every price or amount
             ' column is fixed at 2 decimals.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MRP Then
                 KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
@@ -69,7 +69,7 @@ Partial Public Class frmItemPurchaseParameter
                 ' Only calculation type 2 is handled here; other types leave sale prices
                 ' untouched. Only visible sale price columns are written, so hidden ones keep
                 ' their old values.
-                If NewGlobalConstant.ConfInventoryIxdatix.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 0 Then
+                If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 0 Then
                     If CalcuationType = 2 Then
                         If ProfitBasis = 0 Then
                             ' Percentage margin example: MRP 200 with Values 10 gives 200 - 20 =
@@ -105,7 +105,7 @@ Partial Public Class frmItemPurchaseParameter
                 KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
                 ' With list price as the basis (1), sale prices are marked up from it. Percentage
                 ' example: 100 with Values 25 gives 125.00. Flat example: 100 + 25 gives 125.00.
-                If NewGlobalConstant.ConfInventoryIxdatix.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 1 Then
+                If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 1 Then
                     If CalcuationType = 2 Then
                         If ProfitBasis = 0 Then
                             If KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text) + (CDbl(txtNumber.TextBox1.Text) * Values / 100), 2)
@@ -123,7 +123,7 @@ Partial Public Class frmItemPurchaseParameter
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_GrdPrice Then
                 KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
                 ' Grid price basis (2) uses the same markup rules as list price.
-                If NewGlobalConstant.ConfInventoryIxdatix.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 2 Then
+                If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And EnableSPCalConfig = True And PurchasePriceBasis = 2 Then
                     If CalcuationType = 2 Then
                         If ProfitBasis = 0 Then
                             If KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text) + (CDbl(txtNumber.TextBox1.Text) * Values / 100), 2)

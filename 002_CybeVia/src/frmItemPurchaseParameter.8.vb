@@ -16,25 +16,25 @@ Partial Public Class frmItemPurchaseParameter
             ' Double divisions, so a zero divisor yields Infinity or NaN instead of an exception,
             ' and that value reaches the formatter.
             If tmpAltContype = AltUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Altqty / Mainqty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Altqty / Mainqty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Mainqty / Altqty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Mainqty / Altqty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             ' Sub/Main and the final Else both use subqty / Mainqty, so an unrecognised conversion
             ' string behaves like Sub/Main. The Alt/Sub case does not involve Mainqty at all.
             If tmpSubContype = SubUnit & "/" & MainUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(subqty / Mainqty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(subqty / Mainqty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpSubContype = AltUnit & "/" & SubUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Altqty / subqty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Altqty / subqty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpSubContype = MainUnit & "/" & SubUnit Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Mainqty / subqty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Mainqty / subqty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(subqty / Mainqty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(subqty / Mainqty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ' With a nonzero Mainqty this writes 1, so the alt and sub cells above hold amounts
             ' per single main unit. It must run before the amount lines below, which read the main
             ' quantity back from the cell.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Mainqty / Mainqty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Mainqty / Mainqty, GlobalConstant.ConfInventoryVij.QtyDecimal)
         End If
 
         If ColNumber = GrdTag_MainQty Then

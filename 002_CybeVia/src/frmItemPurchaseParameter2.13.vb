@@ -63,8 +63,8 @@ Partial Public Class frmItemPurchaseParameter2
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("MRP").Value), 2)
                 ' Discount and markup use the configured decimal count, not the fixed 2 used for
                 ' prices.
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             ' The recordset is closed and released before the next stage assigns a new one to the
             ' same variable.
@@ -133,8 +133,8 @@ Partial Public Class frmItemPurchaseParameter2
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("MRP").Value), 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             rsTemp11.Close()
             rsTemp11 = Nothing
@@ -170,8 +170,8 @@ Partial Public Class frmItemPurchaseParameter2
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("MRP").Value), 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             rsTemp11.Close()
             rsTemp11 = Nothing
@@ -237,8 +237,8 @@ Partial Public Class frmItemPurchaseParameter2
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("MRP").Value), 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             rsTemp11.Close()
             rsTemp11 = Nothing

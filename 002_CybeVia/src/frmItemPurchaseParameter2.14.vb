@@ -74,7 +74,7 @@ Partial Public Class frmItemPurchaseParameter2
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
     End Sub
     Private Sub LoadBCNImage()
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             ' The barcode column is used when its cell is visible. Otherwise the manual barcode
             ' column names the file.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible Then
@@ -87,7 +87,7 @@ Partial Public Class frmItemPurchaseParameter2
                         ' The file must be named <barcode>.jpg inside BarcodeImagePath. Any
                         ' failure, such as a missing file or an unreadable image, falls back to
                         ' the default picture.
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -97,7 +97,7 @@ Partial Public Class frmItemPurchaseParameter2
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -124,13 +124,13 @@ Partial Public Class frmItemPurchaseParameter2
         KpGridW1.Focus()
     End Sub
     Private Sub KpGridW1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles KpGridW1.MouseClick
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -140,7 +140,7 @@ Partial Public Class frmItemPurchaseParameter2
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -230,15 +230,15 @@ Partial Public Class frmItemPurchaseParameter2
         strSql = strSql & " order by dated,vchcode  desc,srno  desc"
         rs = C_EQ.RunSqlQueryReturn(strSql, 1)
         If rs.RecordCount > 0 Then
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 ' NumberofPriceFld selects how many sale prices to show, from 1 to 3. Any other
                 ' value shows none.
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     lblLastMRP.Text = "Sale Price 1 : " & GlobalConstant.KPCurrencyFormat(rs.Fields("saleprice1").Value, 2)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     lblLastMRP.Text = "Sale Price 1 : " & GlobalConstant.KPCurrencyFormat(rs.Fields("saleprice1").Value, 2)
                     lblLastMRP.Text = lblLastMRP.Text & " ; Sale Price 2 : " & GlobalConstant.KPCurrencyFormat(rs.Fields("saleprice2").Value, 2)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     lblLastMRP.Text = "Sale Price 1 : " & GlobalConstant.KPCurrencyFormat(rs.Fields("saleprice1").Value, 2)
                     lblLastMRP.Text = lblLastMRP.Text & " ; Sale Price 2 : " & GlobalConstant.KPCurrencyFormat(rs.Fields("saleprice2").Value, 2)
                     lblLastMRP.Text = lblLastMRP.Text & " ; Sale Price 3 : " & GlobalConstant.KPCurrencyFormat(rs.Fields("saleprice3").Value, 2)
@@ -246,7 +246,7 @@ Partial Public Class frmItemPurchaseParameter2
             End If
             ' The purchase price is appended with a leading " ; " even when no sale prices were
             ' written.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
                 ' A null v4 is shown as 0.00.
                 If Not IsDBNull(rs.Fields("v4").Value) Then
                     lblLastMRP.Text = lblLastMRP.Text & " ; Purchase Price : " & GlobalConstant.KPCurrencyFormat(rs.Fields("v4").Value, 2)
@@ -258,13 +258,13 @@ Partial Public Class frmItemPurchaseParameter2
 
 
         ' Runs the same barcode picture lookup as LoadBCNImage against the current row.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -274,7 +274,7 @@ Partial Public Class frmItemPurchaseParameter2
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -310,7 +310,7 @@ Partial Public Class frmItemPurchaseParameter2
         Try
             ' The lot picture is <lot number>.jpg in LotNoImagePath. ImageLocation is set first so
             ' the viewer receives the path.
-            ItemImage.ImageLocation = NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value & ".jpg"
+            ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value & ".jpg"
             ItemImage.Image = Image.FromFile(ItemImage.ImageLocation)
 
         Catch ex As Exception

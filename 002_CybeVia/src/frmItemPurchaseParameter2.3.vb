@@ -128,7 +128,7 @@ Partial Public Class frmItemPurchaseParameter2
 
         ' Rows are split into single units only when barcodes are kept unique, so each unit can
         ' carry its own barcode.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeUnique = True Then
 
 ' After every split the scan restarts from row 0, because inserted rows shift the indexes below.
 ' It ends because split rows hold 1 or a fraction below 1, and neither is more than 1.

@@ -92,7 +92,7 @@ Partial Public Class frmItemPurchaseParameter2
                     If KpGridW1.Grid.Rows(J).Cells(GrdTag_LotNumber).Value = Nothing Then KpGridW1.Grid.Rows(J).Cells(GrdTag_LotNumber).Value = KpGridW1.Grid.Rows(J).Cells(GrdTag_TrackingNo).Value
                     If tmpParaMC2RefCodeMC2 <> 0 Then
                         Dim tmpMainQty As String = KP_StringValue(SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(J).Cells(GrdTag_Date).Value))
-                        Dim tmpMainQty2 As String = KP_StringValue("" & Year(CompanyInfoVij.FYBegin) & "-" & Year(CompanyInfoVij.FYBegin) + 1 & "")
+                        Dim tmpMainQty2 As String = KP_StringValue("" & Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1 & "")
                         KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value = tmpParaMC2RefCodeMC2
                         Dim tmpAltQty As Double = KpGridW1.Grid.Rows(J).Cells(K - GrdColumnerParam + 115).Value
                         Dim tmpSubQty As Double = KpGridW1.Grid.Rows(J).Cells(K - GrdColumnerParam + 130).Value

@@ -35,9 +35,9 @@ Partial Public Class frmItemPurchaseParameter2
         KpGridW1.Grid.Columns(GrdTag_Param4).Name = "Param 4"
         KpGridW1.Grid.Columns(GrdTag_Param5).Name = "Param 5"
         KpGridW1.Grid.Columns(GrdTag_MRP).Name = "MRP"
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
         KpGridW1.Grid.Columns(GrdTag_MainQty).Name = "Main Qty"
         KpGridW1.Grid.Columns(GrdTag_AltQty).Name = "Alt Qty"
         KpGridW1.Grid.Columns(GrdTag_SubQty).Name = "Sub Qty"
@@ -250,19 +250,19 @@ Partial Public Class frmItemPurchaseParameter2
 
         '' End of Finding Item Group Config Code
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then
             KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         End If
 
         ' Voucher type 30 always shows Tracking No. and never shows Lot Number, whatever the
         ' settings say.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = True Or Vchtype = 30 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Or Vchtype = 30 Then
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True And Vchtype <> 30 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True And Vchtype <> 30 Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
             ' The timer runs only when the lot number column is shown.
             Timer1.Enabled = True
@@ -270,31 +270,31 @@ Partial Public Class frmItemPurchaseParameter2
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainDateWise = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDateWise = True Then
             KpGridW1.Grid.Columns(GrdTag_Date).Visible = True
         End If
 
         ' List price is shown when either discount or markup is kept.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount = True Then
             KpGridW1.Grid.Columns(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup = True Then
             KpGridW1.Grid.Columns(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True Then
             KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
         End If
 
         ' Row-wise price and amount, with their total label, are never shown for voucher type 30.
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True And Vchtype <> 30 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True And Vchtype <> 30 Then
 
             KpGridW1.Grid.Columns(GrdTag_GrdPrice).Visible = True
             KpGridW1.Grid.Columns(GrdTag_GrdAmount).Visible = True
@@ -305,40 +305,40 @@ Partial Public Class frmItemPurchaseParameter2
         ' 13, 27, 31 or 32, and an item group with EnableBCN. Manual mode uses the BCN_Manual
         ' column. Automatic and semi-automatic modes use the BCN column and load the length,
         ' prefix and format.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True _
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True _
             And Vchtype <> 13 And Vchtype <> 27 And Vchtype <> 32 And Vchtype <> 31 Then
 
-            If ModeBarcode_Manual = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And CheckItemGrp.EnableBCN = True Then
+            If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And CheckItemGrp.EnableBCN = True Then
                 KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
 
-            ElseIf ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And CheckItemGrp.EnableBCN = True Then
+            ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And CheckItemGrp.EnableBCN = True Then
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
 
-                tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
 
                 ' A format that is neither alphanumeric nor numeric leaves tmpAlphanumeric_Type
                 ' unchanged.
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_AlphaNumeric Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_AlphaNumeric Then
                     tmpAlphanumeric_Type = True
                 End If
 
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_Numeric Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_Numeric Then
                     tmpAlphanumeric_Type = False
                 End If
 
-            ElseIf ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And CheckItemGrp.EnableBCN = True Then
+            ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode And CheckItemGrp.EnableBCN = True Then
                 KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True
 
-                tmpLength = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                tmpPrefix = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
 
 
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_AlphaNumeric Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_AlphaNumeric Then
                     tmpAlphanumeric_Type = True
                 End If
 
-                If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_Numeric Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat = BarcodeFormat_Numeric Then
                     tmpAlphanumeric_Type = False
                 End If
 
@@ -349,7 +349,7 @@ Partial Public Class frmItemPurchaseParameter2
         End If
 
         ' A group with its own parameter setup but barcodes off never shows either barcode column.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And CheckItemGrp.EnableBCN = False And CheckItemGrp.ParameterConfigType > 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And CheckItemGrp.EnableBCN = False And CheckItemGrp.ParameterConfigType > 0 Then
             KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = False
             KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
         End If
@@ -359,13 +359,13 @@ Partial Public Class frmItemPurchaseParameter2
         KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -395,17 +395,17 @@ Partial Public Class frmItemPurchaseParameter2
 
         ' Batch tracking (ParaTypeBatch 1) shows the batch column. Mfg. and Exp. dates follow
         ' their own flags.
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 Then
             KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then
                 KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
             End If
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then
                 KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
             End If
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True And Vchtype <> 30 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True And Vchtype <> 30 Then
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False
@@ -493,7 +493,7 @@ Partial Public Class frmItemPurchaseParameter2
             ' folder. For example, BCN 1001 gives "1001.jpg" there. Image.FromFile keeps the file
             ' locked while the image is in use. Any failure, such as a missing folder or file or
             ' an empty BCN, falls back to the built-in item image.
-            ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
         Catch ex As Exception
             ItemImage.Image = My.Resources.Itm_Image
         End Try

@@ -23,7 +23,7 @@ Partial Public Class frmItemPurchaseParameter2
         ' generated barcode column when that column is visible, otherwise the manually entered
         ' barcode column.
         If e.KeyCode = Keys.F9 Then
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
                         ItemImage.Image = My.Resources.Itm_Image
@@ -34,7 +34,7 @@ Partial Public Class frmItemPurchaseParameter2
                             ' "C:\Img\1001.jpg". A missing or unreadable file falls back to the
                             ' default picture. Image.FromFile keeps the file locked while the
                             ' image is in use.
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -44,7 +44,7 @@ Partial Public Class frmItemPurchaseParameter2
                         ItemImage.Image = My.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Itm_Image
                         End Try
@@ -71,11 +71,11 @@ Partial Public Class frmItemPurchaseParameter2
         ' day-month-four-digit-year. The handler then goes on to the navigation below, so the
         ' cursor still moves on.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = Nothing Then
-            KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+            KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
         End If
 
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ExpDate And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Nothing Then
-            KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoVij.BooksFrom, "dd-MM-yyyy")
+            KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
         End If
 
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SupplierName Then

@@ -35,9 +35,9 @@ Partial Public Class frmItemPurchaseParameter2
             ' the user already typed is kept. These three cells are written on the grid's current
             ' row, while the other cells use rowIndex.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(0, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(0, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(0, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
             ' ListPrice is taken from the stored record here. For sale price options 0 to 3, the
@@ -48,8 +48,8 @@ Partial Public Class frmItemPurchaseParameter2
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("ListPrice").Value, 2)
             ' Discount and markup use the inventory discount decimal setting. Prices and amounts
             ' always use two decimals.
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Discount").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Markup").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Discount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Markup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("Amount").Value, 2)
             ' The sale price option picks which price goes into the grid price and list price: 0
             ' uses SalePrice1, 1 uses SalePrice2, 2 uses SalePrice3, and 3 uses tmpMasterPurPrice.
@@ -106,12 +106,12 @@ Partial Public Class frmItemPurchaseParameter2
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(RsTmp1.Fields("Para5").Value)
             ' A format setting of 0 shows the full day, for example 05-03-2025. Any other value
             ' shows only month and year, for example Mar-2025.
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(RsTmp1.Fields("ExpDated").Value, "dd-MM-yyyy")
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(RsTmp1.Fields("ExpDated").Value, "MMM-yyyy")
             End If
-            If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = Format(RsTmp1.Fields("MfgDated").Value, "dd-MM-yyyy")
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value = Format(RsTmp1.Fields("MfgDated").Value, "MMM-yyyy")
@@ -127,17 +127,17 @@ Partial Public Class frmItemPurchaseParameter2
             ' shown in the label. For example, MainQty 10 with lblMainQty showing 4 fills in 6.
             ' CDbl fails unless each label holds a number.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Me.MainQty - CDbl(lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Me.AltQty - CDbl(lblAltQty.Text), ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Me.SubQty - CDbl(lblSubQty.Text), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Me.MainQty - CDbl(lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Me.AltQty - CDbl(lblAltQty.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Me.SubQty - CDbl(lblSubQty.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainPrice).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("MainPrice").Value, 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltPrice).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("AltPrice").Value, 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubPrice).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("SubPrice").Value, 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("ListPrice").Value, 2)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Discount").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Markup").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Discount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(RsTmp1.Fields("Markup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("Amount").Value, 2)
             If VchSalePriceOption = 0 Then
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = GlobalConstant.KPCurrencyFormat(RsTmp1.Fields("SalePrice1").Value, 2)

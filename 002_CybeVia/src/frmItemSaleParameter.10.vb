@@ -47,17 +47,17 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value = NewPastRS.Fields("BCN").Value
                 ' The record date is written as text in dd-MM-yyyy form.
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Date).Value = Format(NewPastRS.Fields("Dated").Value, "dd-MM-yyyy")
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(NewPastRS.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(NewPastRS.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(NewPastRS.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(NewPastRS.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = KPQuantityFormat(NewPastRS.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = KPQuantityFormat(NewPastRS.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(NewPastRS.Fields("MainPrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltPrice).Value = KPCurrencyFormat(NewPastRS.Fields("AltPrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubPrice).Value = KPCurrencyFormat(NewPastRS.Fields("SubPrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(NewPastRS.Fields("ListPrice").Value, 2)
                 ' Discount and markup always start at zero and use the discount decimal setting,
                 ' whatever the past record held.
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Amount).Value = KPCurrencyFormat(NewPastRS.Fields("Amount").Value, 2)
                 If VchSalePriceOption = 0 And Vchtype <> 10 Then
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(tmpItemPurPrice, 2)
@@ -101,8 +101,8 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltPrice).Value = KPCurrencyFormat(NewPastRS.Fields("AltPrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubPrice).Value = KPCurrencyFormat(NewPastRS.Fields("SubPrice").Value, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(NewPastRS.Fields("ListPrice").Value, 2)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(0, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Amount).Value = KPCurrencyFormat(NewPastRS.Fields("Amount").Value, 2)
 
                 ' Options 0 to 2 take SalePrice1 to SalePrice3 from the record, and option 3 takes

@@ -49,17 +49,17 @@ Partial Public Class frmItemSaleParameter
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param4).Value = GlobalConstant.C_MS.MasterParameterCode2Name(CStr(rs.Fields("Para4").Value))
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param5).Value = GlobalConstant.C_MS.MasterParameterCode2Name(CStr(rs.Fields("Para5").Value))
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Date).Value = Format(rs.Fields("Dated").Value, "dd-MM-yyyy")
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("MainQty").Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("AltQty").Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("SubQty").Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("MainQty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("AltQty").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("SubQty").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("MainPrice").Value), 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("AltPrice").Value), 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("SubPrice").Value), 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("ListPrice").Value), 2)
             ' Discount and markup are reset to zero for the new row and formatted with the item
             ' discount decimals.
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("Amount").Value), 2)
             ' Options 0 to 2 take SalePrice1 to SalePrice3 from the record, and option 3 takes
             ' tmpMasterSalePrice. Each option also resets the row amount to zero. With Vchtype 10,
@@ -155,15 +155,15 @@ Partial Public Class frmItemSaleParameter
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param4).Value = GlobalConstant.C_MS.MasterParameterCode2Name(CStr(rs.Fields("Para4").Value))
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param5).Value = GlobalConstant.C_MS.MasterParameterCode2Name(CStr(rs.Fields("Para5").Value))
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Date).Value = Format(rs.Fields("Dated").Value, "dd-MM-yyyy")
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("MainQty").Value), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("AltQty").Value), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("SubQty").Value), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("MainQty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("AltQty").Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(rs.Fields("SubQty").Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MainPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("MainPrice").Value), 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_AltPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("AltPrice").Value), 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SubPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("SubPrice").Value), 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("ListPrice").Value), 2)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(CStr(0), NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(CStr(0), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(CDbl(rs.Fields("Amount").Value), 2)
             ' This uses the same sale price options as the tracking lookup. There is no costing
             ' override afterwards, so for every Vchtype except 10 the option's price is final

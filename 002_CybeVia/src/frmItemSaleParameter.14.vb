@@ -280,7 +280,7 @@ Partial Public Class frmItemSaleParameter
         End If
 
         If e.KeyCode = Keys.F9 Then
-            If (NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True) Then
+            If (GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True) Then
                 ' The barcode column shown in the row decides the image name: BCN when it is
                 ' visible, BCN_Manual otherwise.
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
@@ -293,7 +293,7 @@ Partial Public Class frmItemSaleParameter
                             ' to load, including a missing file, falls back to the built-in
                             ' Itm_Image. Image.FromFile keeps the file open while the image is in
                             ' use.
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try
@@ -303,7 +303,7 @@ Partial Public Class frmItemSaleParameter
                         ItemImage.Image = My.Resources.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try
@@ -315,13 +315,13 @@ Partial Public Class frmItemSaleParameter
             ' image replaces the barcode image. PNoImage picks which of the five parameter columns
             ' names the file; any other value leaves the barcode result in place. Parameter images
             ' are read from the barcode image folder as well.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 If PNoImage = 1 Then
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                         ItemImage.Image = My.Resources.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try
@@ -331,7 +331,7 @@ Partial Public Class frmItemSaleParameter
                         ItemImage.Image = My.Resources.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try
@@ -341,7 +341,7 @@ Partial Public Class frmItemSaleParameter
                         ItemImage.Image = My.Resources.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try
@@ -351,7 +351,7 @@ Partial Public Class frmItemSaleParameter
                         ItemImage.Image = My.Resources.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try
@@ -361,7 +361,7 @@ Partial Public Class frmItemSaleParameter
                         ItemImage.Image = My.Resources.Resources.Itm_Image
                     Else
                         Try
-                            ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                            ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath + "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                         Catch ex As Exception
                             ItemImage.Image = My.Resources.Resources.Itm_Image
                         End Try

@@ -57,8 +57,8 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_MRP).Value = KPCurrencyFormat(ClsRs.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             ClsRs.Close()
             ClsRs = Nothing
@@ -107,8 +107,8 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_MRP).Value = KPCurrencyFormat(ClsRs.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             ' Each stage closes its recordset before the next stage opens another.
             ClsRs.Close()
@@ -132,8 +132,8 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_MRP).Value = KPCurrencyFormat(ClsRs.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             ClsRs.Close()
             ClsRs = Nothing
@@ -178,8 +178,8 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_MRP).Value = KPCurrencyFormat(ClsRs.Fields("MRP").Value, 2)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(ClsRs.Fields("CompDiscount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+                KpGridW1.Grid.Rows.Item(RowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(ClsRs.Fields("CompMarkup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             ClsRs.Close()
             ClsRs = Nothing

@@ -10,7 +10,7 @@ Partial Public Class frmItemSaleParameter
     ''' parameter picture is the one left showing.
     ''' </summary>
     Private Sub LoadBCNImage()
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
             ' A visible barcode column means the file is named after that barcode; otherwise the
             ' manual barcode column gives the name.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
@@ -22,7 +22,7 @@ Partial Public Class frmItemSaleParameter
                     Try
                         ' Path is folder, backslash, code and ".jpg", e.g. "C:\Img" and "A100"
                         ' give "C:\Img\A100.jpg".
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -32,7 +32,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -40,13 +40,13 @@ Partial Public Class frmItemSaleParameter
             End If
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage Then
             If PNoImage = 1 Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -56,7 +56,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -66,7 +66,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -76,7 +76,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -86,7 +86,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -158,29 +158,29 @@ Partial Public Class frmItemSaleParameter
     ''' the same names LoadBCNImage reads, so it shows again later.
     ''' </summary>
     Private Sub ItemImage_LoadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                 ' Overwrites any file already saved under that code.
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
             Else
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
             End If
         End If
 
         ' When both settings are on, the same picture is also written under the parameter code.
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage Then
             If PNoImage = 1 Then
                 ' Save without a format keeps the picked file's encoding under the .jpg name.
                 ' Image.FromFile detects the format from the content, so it still loads.
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
             ElseIf PNoImage = 2 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
             ElseIf PNoImage = 3 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
             ElseIf PNoImage = 4 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
             ElseIf PNoImage = 5 Then
-                ItemImage.Image.Save(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
             End If
         End If
     End Sub
@@ -211,13 +211,13 @@ Partial Public Class frmItemSaleParameter
     ''' Reloads the picture for the clicked row by the same rules as LoadBCNImage.
     ''' </summary>
     Private Sub KpGridW1_MouseClick(sender As Object, e As MouseEventArgs) Handles KpGridW1.MouseClick
-        If ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -227,7 +227,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -235,13 +235,13 @@ Partial Public Class frmItemSaleParameter
             End If
         End If
 
-        If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage Then
             If PNoImage = 1 Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -251,7 +251,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -261,7 +261,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -271,7 +271,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -281,7 +281,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try

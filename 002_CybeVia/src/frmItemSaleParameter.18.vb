@@ -52,7 +52,7 @@ Partial Public Class frmItemSaleParameter
         ' PNoImage (1 to 5) chooses which parameter column names the picture. A value "RED" loads
         ' BarcodeImagePath & "\RED.jpg". An empty cell, or a file that fails to load, shows the
         ' default Itm_Image.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
 
             If PNoImage = 1 Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
@@ -60,7 +60,7 @@ Partial Public Class frmItemSaleParameter
                 Else
 
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -70,7 +70,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -80,7 +80,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -90,7 +90,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -100,7 +100,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -122,13 +122,13 @@ Partial Public Class frmItemSaleParameter
 
         ' This block runs after the parameter picture, so when BarcodeMaintainImage is on the
         ' barcode picture replaces it. The visible BCN column is used, otherwise BCN_Manual.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -138,7 +138,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = System.Drawing.Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = System.Drawing.Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -167,12 +167,12 @@ Partial Public Class frmItemSaleParameter
             ' Vchtype 2 with AllowPurcRetInPurVch on. In every other case, and for every
             ' non-quantity column, -3 becomes 3.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                If Vchtype = 9 And NewGlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
+                If Vchtype = 9 And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False Then
                     If Val(txtNumber.TextBox1.Text) < 0 Then
                         txtNumber.TextBox1.Text = CDbl(txtNumber.TextBox1.Text) * -1
                     End If
                 End If
-                If Vchtype = 2 And NewGlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
+                If Vchtype = 2 And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch = False Then
                     If Val(txtNumber.TextBox1.Text) < 0 Then
                         txtNumber.TextBox1.Text = CDbl(txtNumber.TextBox1.Text) * -1
                     End If
@@ -189,11 +189,11 @@ Partial Public Class frmItemSaleParameter
             End If
             ' Each column is formatted with its own precision: quantities use their configured
             ' decimals, and money columns use 2 places.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Visible = False Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Visible = False Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MRP Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SalePrice1 Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SalePrice2 Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)

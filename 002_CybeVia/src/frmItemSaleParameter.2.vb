@@ -133,7 +133,7 @@ Partial Public Class frmItemSaleParameter
 
         ' When the configuration disables dropdowns, the toggle button is hidden and F5 only hides
         ' the lists.
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList Then
             cmdDropDown.Visible = False
             cmdDropDown.Text = "Enable Dropdown"
         Else

@@ -209,17 +209,17 @@ Partial Public Class frmItemSaleParameter
 
             ' Each quantity uses its own configured decimal places. Prices and amounts are fixed
             ' at 2.
-            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_MainPrice).Value = GlobalConstant.KPCurrencyFormat(Rs.Fields("MainPrice").Value, 2)
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_AltPrice).Value = GlobalConstant.KPCurrencyFormat(Rs.Fields("AltPrice").Value, 2)
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_SubPrice).Value = GlobalConstant.KPCurrencyFormat(Rs.Fields("SubPrice").Value, 2)
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(Rs.Fields("ListPrice").Value, 2)
-            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("Discount").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("Markup").Value, NewGlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("Discount").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat(Rs.Fields("Markup").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
 
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(Rs.Fields("Amount").Value, 2)
 

@@ -41,9 +41,9 @@ Partial Public Class frmItemSaleParameter
         KpGridW1.Grid.Columns(GrdTag_Param4).Name = "Param 4"
         KpGridW1.Grid.Columns(GrdTag_Param5).Name = "Param 5"
         KpGridW1.Grid.Columns(GrdTag_MRP).Name = "MRP"
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.ParameterSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3
         KpGridW1.Grid.Columns(GrdTag_MainQty).Name = MainUnit
         KpGridW1.Grid.Columns(GrdTag_AltQty).Name = AltUnit
         KpGridW1.Grid.Columns(GrdTag_SubQty).Name = SubUnit
@@ -156,7 +156,7 @@ Partial Public Class frmItemSaleParameter
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = False
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = True Then
                 KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
             End If
         End If
@@ -222,7 +222,7 @@ Partial Public Class frmItemSaleParameter
 
         ' When drop-downs are disabled in configuration, the toggle button is hidden, though its
         ' caption is still set.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.DisableDropDownList = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.DisableDropDownList = True Then
             cmdDropDown.Visible = False
             cmdDropDown.Text = "Enable Dropdown"
         Else
@@ -264,7 +264,7 @@ Partial Public Class frmItemSaleParameter
         ' The last enabled image slot wins. With images 2 and 4 both enabled, PNoImage ends as 4.
         ' It stays 0 when parameter images are off or no slot is enabled.
         PNoImage = 0
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             If ConfigParam.EnableImage1 = True Then PNoImage = 1
             If ConfigParam.EnableImage2 = True Then PNoImage = 2
             If ConfigParam.EnableImage3 = True Then PNoImage = 3
@@ -305,28 +305,28 @@ Partial Public Class frmItemSaleParameter
                 tmpParaSetting(i) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
             End If
         Next i
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber = True Then KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails = True Then KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = True
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails = True Then KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         ' These voucher-type overrides follow the config-driven lines, so they win. Type 31 never
         ' shows Supplier Name, and types 12, 26, 13 and 27 never show Lot Number.
         If Vchtype = 31 Then KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = False
         If (Vchtype = 12) Or (Vchtype = 26) Or (Vchtype = 13) Or (Vchtype = 27) Then KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainMRP = True Then KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMRP = True Then KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
 
         ' The List Price column is shown whenever either Discount or Markup is shown.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainDiscount = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainDiscount = True Then
             KpGridW1.Grid.Columns(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainMarkup = True Then
             KpGridW1.Grid.Columns(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPrice).Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainNarration = True Then KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True Then KpGridW1.Grid.Columns(GrdTag_Narration).Visible = True
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainRowWisePriceAmt = True Then
             KpGridW1.Grid.Columns(GrdTag_GrdPrice).Visible = True
             KpGridW1.Grid.Columns(GrdTag_GrdAmount).Visible = True
             lblGrdAmt.Visible = True
@@ -345,75 +345,75 @@ Partial Public Class frmItemSaleParameter
             ' ParaTypeBatch 1 with MaintainUBCBatch 1 means batch. ParaTypeBatch 2 lets the
             ' group's MaintainUBCBatch pick either. All three paths also require MaintainBarcode
             ' and the group's EnableBCN.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtTempItemGrp.EnableBCN = True And udtTempItemGrp.MaintainUBCBatch = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtTempItemGrp.EnableBCN = True And udtTempItemGrp.MaintainUBCBatch = 0 Then
                 ' In all three barcode modes the entry column is BCN_Manual and BCN stays hidden.
                 ' Automatic and semi-automatic modes also keep the configured length and prefix. A
                 ' BarcodeFormat that is neither alphanumeric nor numeric leaves
                 ' tmpAlphanumeric_Type unchanged.
-                If GlobalConstant.ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                If GlobalConstant.ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                ElseIf GlobalConstant.ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                ElseIf GlobalConstant.ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If GlobalConstant.BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If GlobalConstant.BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = True
                     End If
-                    If GlobalConstant.BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If GlobalConstant.BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = False
                     End If
-                ElseIf GlobalConstant.ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                ElseIf GlobalConstant.ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                     KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                    tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                    tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                    If GlobalConstant.BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                    tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                    If GlobalConstant.BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = True
                     End If
-                    If GlobalConstant.BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                    If GlobalConstant.BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                         tmpAlphanumeric_Type = False
                     End If
                     tmpModeBarcodeSemi = True
                 End If
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtTempItemGrp.EnableBCN = True And udtTempItemGrp.MaintainUBCBatch = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtTempItemGrp.EnableBCN = True And udtTempItemGrp.MaintainUBCBatch = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True And udtTempItemGrp.EnableBCN = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And udtTempItemGrp.EnableBCN = True Then
                 If udtTempItemGrp.MaintainUBCBatch = 0 Then
-                    If GlobalConstant.ModeBarcode_Manual = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    If GlobalConstant.ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                         KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                    ElseIf GlobalConstant.ModeBarcode_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    ElseIf GlobalConstant.ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                         KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                        tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                        tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                        If GlobalConstant.BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                        tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                        If GlobalConstant.BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = True
                         End If
-                        If GlobalConstant.BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If GlobalConstant.BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = False
                         End If
-                    ElseIf GlobalConstant.ModeBarcode_Semi_Automatic = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
+                    ElseIf GlobalConstant.ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
                         KpGridW1.Grid.Columns(GrdTag_BCN).Visible = False
-                        tmpLength = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
-                        tmpPrefix = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
-                        If GlobalConstant.BarcodeFormat_AlphaNumeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        tmpLength = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeLength
+                        tmpPrefix = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodePrefix
+                        If GlobalConstant.BarcodeFormat_AlphaNumeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = True
                         End If
-                        If GlobalConstant.BarcodeFormat_Numeric = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
+                        If GlobalConstant.BarcodeFormat_Numeric = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeFormat Then
                             tmpAlphanumeric_Type = False
                         End If
                         tmpModeBarcodeSemi = True
                     End If
                 ElseIf udtTempItemGrp.MaintainUBCBatch = 1 Then
                     KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True
-                    If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
-                    If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainBatchManufacture = True Then KpGridW1.Grid.Columns(GrdTag_ManufDate).Visible = True
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.MaintainExpiryDate = True Then KpGridW1.Grid.Columns(GrdTag_ExpDate).Visible = True
 
                 End If
             End If
@@ -423,13 +423,13 @@ Partial Public Class frmItemSaleParameter
         KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainSalesPrice = True Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -515,13 +515,13 @@ Partial Public Class frmItemSaleParameter
         End If
         ' An empty row or an image file that cannot be loaded falls back to the built-in item
         ' picture.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -531,7 +531,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -542,14 +542,14 @@ Partial Public Class frmItemSaleParameter
         ' This runs after the barcode image block, so when both features are on, a parameter image
         ' replaces the barcode image. Parameter images also use BarcodeImagePath. For example, a
         ' Param2 value of RED loads RED.jpg from that folder.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
             If PNoImage = 1 Then
                 ' An empty parameter value or an unreadable file shows the built-in item picture.
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -559,7 +559,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -569,7 +569,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -579,7 +579,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -589,7 +589,7 @@ Partial Public Class frmItemSaleParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
+                        ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try

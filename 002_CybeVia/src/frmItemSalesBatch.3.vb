@@ -72,14 +72,14 @@ Partial Public Class frmItemSalesBatch
             ' Every row gets the voucher date, not a date read from the record.
             KpGridW1.Grid.Rows(X).Cells(GrdTag_DateWise).Value = Format(Dated, "dd-MM-yyyy")
             ' For a date type other than these two, the date cell is left unchanged.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = InvoiceDateType.Individual Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = InvoiceDateType.Individual Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ManufDate).Value = Format(rs("MfgDated").Value, "dd-MM-yyyy")
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = InvoiceDateType.MMMYYYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = InvoiceDateType.MMMYYYY Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ManufDate).Value = Format(rs("MfgDated").Value, "MMM-yyyy")
             End If
-            If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = InvoiceDateType.Individual Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = InvoiceDateType.Individual Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ExpDate).Value = Format(rs("ExpDated").Value, "dd-MM-yyyy")
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = InvoiceDateType.MMMYYYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = InvoiceDateType.MMMYYYY Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ExpDate).Value = Format(rs("ExpDated").Value, "MMM-yyyy")
             End If
             KpGridW1.Grid.Rows(X).Cells(GrdTag_MRP).Value = KPCurrencyFormat(rs("MRP").Value, 2)
@@ -90,13 +90,13 @@ Partial Public Class frmItemSalesBatch
             ' sign of MainQty alone decides this, and AltQty and SubQty are flipped with it. For
             ' example, stored -5 / -0.5 / -2 show as 5 / 0.5 / 2.
             If rs("MainQty").Value < 0 Then
-                KpGridW1.Grid.Rows(X).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rs("MainQty").Value * -1, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(X).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rs("AltQty").Value * -1, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(X).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rs("SubQty").Value * -1, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(X).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rs("MainQty").Value * -1, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(X).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rs("AltQty").Value * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(X).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rs("SubQty").Value * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(X).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rs("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(X).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rs("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(X).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rs("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(X).Cells(GrdTag_MainQty).Value = KPQuantityFormat(rs("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(X).Cells(GrdTag_AltQty).Value = KPQuantityFormat(rs("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(X).Cells(GrdTag_SubQty).Value = KPQuantityFormat(rs("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             KpGridW1.Grid.Rows(X).Cells(GrdTag_Narr).Value = rs("Narration").Value
             ' Unlike the price columns, the amount cell takes the raw value without currency

@@ -39,17 +39,17 @@ Partial Public Class frmItemSalesBatch
 
             ' If the date type is neither 0 nor 1, the date keeps the previous row's value, or the
             ' Date default on the first row.
-            If ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
                 BufferDate1 = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(I).Cells(GrdTag_ManufDate).Value, False)
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ManufatureDateType = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 ' Type 1 takes a month-year entry, so "01-" is added to store it as day 1 of that
                 ' month.
                 BufferDate1 = SetDateString_2_DateDDMM("01-" & KpGridW1.Grid.Rows(I).Cells(GrdTag_ManufDate).Value, False)
             End If
             BufferDate2 = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(I).Cells(GrdTag_DateWise).Value, False)
-            If ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                 Buffer = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(I).Cells(GrdTag_ExpDate).Value, False)
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.ExpiryDateType = 1 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                 Buffer = SetDateString_2_DateDDMM("01-" & KpGridW1.Grid.Rows(I).Cells(GrdTag_ExpDate).Value, False)
             End If
 

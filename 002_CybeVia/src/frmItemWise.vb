@@ -206,7 +206,7 @@ Public Class frmItemWise
         End If
 
 
-        If NewGlobalConstant.ConfGSTIxdatix.EnableCess = True And Cess_Enable = True Then
+        If GlobalConstant.ConfGSTVij.EnableCess = True And Cess_Enable = True Then
             txtCessPer.Visible = True
             lblCess.Enabled = True
             lblCessAmt.Enabled = True
@@ -220,7 +220,7 @@ Public Class frmItemWise
 
         ' Additional cess needs the cess flag as well as its own flag and the configuration
         ' setting.
-        If NewGlobalConstant.ConfGSTIxdatix.EnableAddCess = True And Cess_Enable = True And ACess_Enable = True Then
+        If GlobalConstant.ConfGSTVij.EnableAddCess = True And Cess_Enable = True And ACess_Enable = True Then
             txtACessPer.Visible = True
             lblACess.Enabled = True
             lblACessAmt.Enabled = True

@@ -40,7 +40,7 @@ Partial Public Class frmItmGrp
             ' parameter use NumberofPriceFld, MRP uses NoofSalePriceFld, batch uses PriceFld and
             ' bundle uses BundlePriceFld. Only 1, 2 and 3 are handled, so 0 or anything above 3
             ' changes nothing.
-            If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -59,7 +59,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 ' Label33, Label19 and Label37 are enabled in that order as the count grows. A
                 ' count of 2 enables the first two and leaves Label37 disabled.
                 Label33.Enabled = True
@@ -83,7 +83,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -106,7 +106,7 @@ Partial Public Class frmItmGrp
         ElseIf txtcalType.TextBox1.Text = "Parameter Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
             ' Uses the same layout rules as the serial number branch, keyed on the parameter
             ' setting.
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -125,7 +125,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -144,7 +144,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -166,7 +166,7 @@ Partial Public Class frmItmGrp
             End If
         ElseIf txtcalType.TextBox1.Text = "MRP Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
             ' Uses the same layout rules as the serial number branch, keyed on NoofSalePriceFld.
-            If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -185,7 +185,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -204,7 +204,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -226,7 +226,7 @@ Partial Public Class frmItmGrp
             End If
         ElseIf txtcalType.TextBox1.Text = "Batch Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
             ' Uses the same layout rules, keyed on PriceFld.
-            If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -245,7 +245,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -264,7 +264,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -286,7 +286,7 @@ Partial Public Class frmItmGrp
             End If
         ElseIf txtcalType.TextBox1.Text = "Bundle Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
             ' Uses the same layout rules, keyed on BundlePriceFld.
-            If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -305,7 +305,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -324,7 +324,7 @@ Partial Public Class frmItmGrp
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True

@@ -32,7 +32,7 @@ Partial Public Class frmItmGrp
             ElseIf txtcalType.TextBox1.Text = "Serial No Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
                 ' Only the counts 1, 2 and 3 are handled. Any other value, such as 0, leaves the
                 ' previous visibility in place.
-                If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -42,7 +42,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -52,7 +52,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -66,7 +66,7 @@ Partial Public Class frmItmGrp
             ElseIf txtcalType.TextBox1.Text = "Parameter Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
                 ' Parameter Based reads its count from udtInvParameterDet, not from the
                 ' serial-number settings.
-                If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -76,7 +76,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -86,7 +86,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -100,7 +100,7 @@ Partial Public Class frmItmGrp
             ElseIf txtcalType.TextBox1.Text = "MRP Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
                 ' MRP Based reads NoofSalePriceFld. Each calculation type has its own differently
                 ' named count field.
-                If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -110,7 +110,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -120,7 +120,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -133,7 +133,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf txtcalType.TextBox1.Text = "Batch Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
                 ' Batch Based reads PriceFld.
-                If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -143,7 +143,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -153,7 +153,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -166,7 +166,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf txtcalType.TextBox1.Text = "Bundle Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
                 ' Bundle Based reads BundlePriceFld.
-                If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -176,7 +176,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -186,7 +186,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = True
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -217,7 +217,7 @@ Partial Public Class frmItmGrp
                 txtFormula1.Visible = False
                 txtFormula2.Visible = False
             ElseIf txtcalType.TextBox1.Text = "Serial No Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
-                If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -227,7 +227,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -237,7 +237,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -249,7 +249,7 @@ Partial Public Class frmItmGrp
                     txtFormula2.Visible = False
                 End If
             ElseIf txtcalType.TextBox1.Text = "Parameter Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
-                If ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -259,7 +259,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -269,7 +269,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -281,7 +281,7 @@ Partial Public Class frmItmGrp
                     txtFormula2.Visible = False
                 End If
             ElseIf txtcalType.TextBox1.Text = "MRP Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
-                If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -291,7 +291,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -301,7 +301,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -313,7 +313,7 @@ Partial Public Class frmItmGrp
                     txtFormula2.Visible = False
                 End If
             ElseIf txtcalType.TextBox1.Text = "Batch Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
-                If ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -323,7 +323,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -333,7 +333,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBatchDet.PriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -345,7 +345,7 @@ Partial Public Class frmItmGrp
                     txtFormula2.Visible = False
                 End If
             ElseIf txtcalType.TextBox1.Text = "Bundle Based" And txtSPCalConfig.TextBox1.Text = "Y" Then
-                If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -355,7 +355,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -365,7 +365,7 @@ Partial Public Class frmItmGrp
                     txtFormula.Visible = False
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
-                ElseIf ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True

@@ -76,12 +76,12 @@ Partial Public Class frmItmGrp
         ' grid needs at least that many rows and the array that many elements. A count of 0 skips
         ' the loop.
         If ModMasterCode < 105 Then
-            txtAccount.TextBox1.Text = Val(NewGlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld)
-            For j = 0 To (NewGlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld - 1)
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_Decimal).Value = NewGlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).Deci
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_MainDatabase).Value = NewGlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).MaitainData
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_Name).Value = NewGlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).Name
-                KpGridW1.Grid.Rows(j).Cells(GrdTag_Type).Value = NewGlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).Type
+            txtAccount.TextBox1.Text = Val(GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld)
+            For j = 0 To (GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld - 1)
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_Decimal).Value = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).Deci
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_MainDatabase).Value = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).MaitainData
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_Name).Value = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).Name
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_Type).Value = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(j).Type
 
 
                 ' Cells 2 and 3 are addressed by position, not by a GrdTag name, so reordering the
@@ -183,7 +183,7 @@ Partial Public Class frmItmGrp
             If udt.ParameterEntryType4 = 1 Then txtPredefine4.Visible = True
             If udt.ParameterEntryType5 = 1 Then txtPredefine5.Visible = True
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                 If txtEntryType1.TextBox1.Text = "Predefined" Then RBP1.Visible = True
                 If txtEntryType2.TextBox1.Text = "Predefined" Then RBP2.Visible = True
                 If txtEntryType3.TextBox1.Text = "Predefined" Then RBP3.Visible = True
@@ -358,7 +358,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf udt.CalcuationType = 1 Then
                 txtcalType.TextBox1.Text = "Serial No Based"
-                If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -380,7 +380,7 @@ Partial Public Class frmItmGrp
                         txtFormula2.Visible = False
                     End If
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -400,7 +400,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -423,7 +423,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf udt.CalcuationType = 2 Then
                 txtcalType.TextBox1.Text = "Parameter Based"
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -443,7 +443,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -463,7 +463,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -486,7 +486,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf udt.CalcuationType = 3 Then
                 txtcalType.TextBox1.Text = "MRP Based"
-                If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -505,7 +505,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -524,7 +524,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -546,7 +546,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf udt.CalcuationType = 4 Then
                 txtcalType.TextBox1.Text = "Batch Based"
-                If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -565,7 +565,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -584,7 +584,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -606,7 +606,7 @@ Partial Public Class frmItmGrp
                 End If
             ElseIf udt.CalcuationType = 5 Then
                 txtcalType.TextBox1.Text = "Bundle Based"
-                If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -625,7 +625,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -644,7 +644,7 @@ Partial Public Class frmItmGrp
                         txtFormula1.Visible = False
                         txtFormula2.Visible = False
                     End If
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -724,7 +724,7 @@ Partial Public Class frmItmGrp
         End If
         ' Who added and who last changed the record is shown only when both global settings are
         ' on.
-        If (NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList) Then
+        If (GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster And GlobalConstant.ConfGeneralVij.EnableDataCheckList) Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             q = New ADODB.Recordset

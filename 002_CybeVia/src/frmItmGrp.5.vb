@@ -631,7 +631,7 @@ Partial Public Class frmItmGrp
 
 
         'GST Configuration
-        If CompanyInfoVij.EnableGST = False Then
+        If CompanyInfoIxdatix.EnableGST = False Then
             KpGroup2.Enabled = False
             Label6.Enabled = False
             txtSpcHSN.Enabled = False
@@ -653,6 +653,96 @@ Partial Public Class frmItmGrp
             txtPredefine1.Visible = False
             RBP1.Visible = False
         End If
+    End Sub
+
+    ' The same rule for parameters 2 to 5; any of their changes re-applies it to all four.
+    Private Sub txtEntryType2_Text_Change(sender As Object, e As System.EventArgs) Handles txtEntryType2.Text_Change, txtEntryType3.Text_Change, txtEntryType4.Text_Change, txtEntryType5.Text_Change
+        Dim T() As KPListDefault = {txtEntryType2, txtEntryType3, txtEntryType4, txtEntryType5}
+        Dim P() As KPListBox = {txtPredefine2, txtPredefine3, txtPredefine4, txtPredefine5}
+        Dim R() As RadioButton = {RBP2, RBP3, RBP4, RBP5}
+        For i As Integer = 0 To 3
+            P(i).Visible = (T(i).TextBox1.Text = "Predefined")
+            R(i).Visible = P(i).Visible And ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True
+        Next
+    End Sub
+
+    ' A group under another ("N") asks for its parent.
+    Private Sub txtPrimary_Text_Change(sender As Object, e As System.EventArgs) Handles txtPrimary.Text_Change
+        Label5.Enabled = (txtPrimary.TextBox1.Text = "N")
+        txtUnderGrp.Visible = (txtPrimary.TextBox1.Text = "N")
+    End Sub
+
+    ' Each "Specify ..." flag shows the field it specifies.
+    Private Sub txtSpcHSN_Text_Change(sender As Object, e As System.EventArgs) Handles txtSpcHSN.Text_Change
+        lblHsnCode.Enabled = (txtSpcHSN.TextBox1.Text = "Y")
+        txtHSNCode.Visible = (txtSpcHSN.TextBox1.Text = "Y")
+    End Sub
+
+    Private Sub txtSpcTaxCat_Text_Change(sender As Object, e As System.EventArgs) Handles txtSpcTaxCat.Text_Change
+        lblTaxCate.Enabled = (txtSpcTaxCat.TextBox1.Text = "Y")
+        txtTaxCategory.Visible = (txtSpcTaxCat.TextBox1.Text = "Y")
+    End Sub
+
+    Private Sub txtSpcBillRefGrp_Text_Change(sender As Object, e As System.EventArgs) Handles txtSpcBillRefGrp.Text_Change
+        Label10.Enabled = (txtSpcBillRefGrp.TextBox1.Text = "Y")
+        txtBillRefGrp.Visible = (txtSpcBillRefGrp.TextBox1.Text = "Y")
+    End Sub
+
+    ''' <summary>
+    ''' "Configurable" asks for the number of fields; "Default" hides count and grid; any other
+    ''' choice (Not Required) also resets the count to 0. As on the account group master.
+    ''' </summary>
+    Private Sub txtOptFldConfig_Text_Change(sender As Object, e As System.EventArgs) Handles txtOptFldConfig.Text_Change
+        If txtOptFldConfig.TextBox1.Text = "Configurable" Then
+            Label4.Enabled = True
+            Label4.Visible = True
+            txtAccount.Visible = True
+        ElseIf txtOptFldConfig.TextBox1.Text = "Default" Then
+            Label4.Visible = False
+            txtAccount.Visible = False
+            KpGridW1.Visible = False
+        Else
+            Label4.Enabled = False
+            txtAccount.Visible = False
+            KpGridW1.Visible = False
+            txtAccount.TextBox1.Text = 0
+        End If
+    End Sub
+
+    ' The number of optional fields (at most 20) sets the grid's rows.
+    Private Sub txtAccount_Text_Change(sender As Object, e As System.EventArgs) Handles txtAccount.Text_Change
+        If Val(txtAccount.TextBox1.Text) > 20 Then txtAccount.TextBox1.Text = 20
+        KpGridW1.Visible = (Val(txtAccount.TextBox1.Text) <> 0)
+        KpGridW1.Grid.RowCount = Val(txtAccount.TextBox1.Text)
+        For Each r As DataGridViewRow In KpGridW1.Grid.Rows
+            r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Name: not blank, not another item group's name, not the alias. Alias: not another group's
+    ''' name, not the name. As on the account group master, with item groups (type 5).
+    ''' </summary>
+    Private Sub txtName_Validated(sender As Object, e As System.EventArgs) Handles txtName.Validated, txtAlias.Validated
+        If bValidateTextBox = False Then Exit Sub
+        Dim Box As KPTextBox = IIf(sender Is txtAlias, txtAlias, txtName)
+        Dim Msg As String = ""
+        Dim Code As Long = C_MS.MasterName2Code(Box.TextBox1.Text.Replace("'", "''"), 5, 0)
+        If Box Is txtName And Len(Trim(txtName.TextBox1.Text)) = 0 And refreshTest = True Then
+            Msg = "Master Name is Blank. "
+        ElseIf Box.TextBox1.Text <> "" And Code > 0 And ModMasterCode <> Code Then
+            Msg = IIf(Box Is txtName, "Master Name", "Master Alias") & IIf(C_MS.IsMasterDeactivate(Code), " Already Exists as Deactivated Master.", " Already Exists.")
+        ElseIf txtAlias.TextBox1.Text = txtName.TextBox1.Text And Len(txtName.TextBox1.Text) > 0 Then
+            Msg = "Name and Alias Can not be same."
+        End If
+        If Msg = "" Then Exit Sub
+        YesNoClick = 0
+        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+        frmMsgOk.lblTitle.Text = "Invalid Data !"
+        frmMsgOk.lblMsg.Text = Msg
+        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.Dispose()
+        Box.Focus()
     End Sub
 
 End Class

@@ -8,11 +8,11 @@ Partial Public Class frmItmGrp
     ''' for.
     ''' </summary>
     Private Sub KpTextBox3_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNoOfParameter.Text_Change
-        If ConfInventoryIxdatix.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             ' This check runs before the 1–5 clamp below, so a configured limit above 5 passes
             ' here and is then cut to 5. With a limit of 3 and an entry of 4, the message shows,
             ' the text is reset to 3, and three rows are laid out.
-            If Val(txtNoOfParameter.TextBox1.Text) > Val(ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter) Then
+            If Val(txtNoOfParameter.TextBox1.Text) > Val(GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter) Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -24,7 +24,7 @@ Partial Public Class frmItmGrp
                 txtNoOfParameter.Focus()
                 ' If the configured limit is 0, this writes "0" and the check just below raises it
                 ' to "1", so one row stays usable.
-                txtNoOfParameter.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter
+                txtNoOfParameter.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter
             End If
         End If
         ' Image buttons are hidden before any setting is checked. When parameter details are off,
@@ -43,7 +43,7 @@ Partial Public Class frmItmGrp
         ElseIf (Val(txtNoOfParameter.TextBox1.Text) > 5) Then
             txtNoOfParameter.TextBox1.Text = "5"
         End If
-        If ConfInventoryIxdatix.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             ' The text must match this spelling exactly. Any other config value leaves the layout
             ' untouched, apart from the image buttons hidden above.
             If txtParaConfig.TextBox1.Text = "Use Seperate Config" Then
@@ -93,7 +93,7 @@ Partial Public Class frmItmGrp
                     ' A tax-code button needs both the HSN option from inventory features and a
                     ' "Predefined" entry type on its row. A predefined list needs only the entry
                     ' type.
-                    If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         If txtEntryType1.TextBox1.Text = "Predefined" Then
                             RBP1.Visible = True
                         End If
@@ -109,7 +109,7 @@ Partial Public Class frmItmGrp
                     RBImage4.Visible = False
                     RBImage5.Visible = False
                     ' One image button per visible row, and only when the image option is on.
-                    If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                         RBImage1.Visible = True
                     End If
                 ElseIf Val(txtNoOfParameter.TextBox1.Text) = 2 Then
@@ -151,10 +151,10 @@ Partial Public Class frmItmGrp
                     RBP4.Visible = False
                     RBP5.Visible = False
 
-                    If txtEntryType1.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType1.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP1.Visible = True
                     End If
-                    If txtEntryType2.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType2.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP2.Visible = True
                     End If
 
@@ -163,7 +163,7 @@ Partial Public Class frmItmGrp
                     RBImage3.Visible = False
                     RBImage4.Visible = False
                     RBImage5.Visible = False
-                    If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                         RBImage1.Visible = True
                         RBImage2.Visible = True
                     End If
@@ -213,13 +213,13 @@ Partial Public Class frmItmGrp
                     RBP4.Visible = False
                     RBP5.Visible = False
 
-                    If txtEntryType1.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType1.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP1.Visible = True
                     End If
-                    If txtEntryType2.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType2.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP2.Visible = True
                     End If
-                    If txtEntryType3.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType3.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP3.Visible = True
                     End If
                     RBImage1.Visible = False
@@ -227,7 +227,7 @@ Partial Public Class frmItmGrp
                     RBImage3.Visible = False
                     RBImage4.Visible = False
                     RBImage5.Visible = False
-                    If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                         RBImage1.Visible = True
                         RBImage2.Visible = True
                         RBImage3.Visible = True
@@ -279,16 +279,16 @@ Partial Public Class frmItmGrp
                     RBP4.Visible = False
                     RBP5.Visible = False
 
-                    If txtEntryType1.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType1.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP1.Visible = True
                     End If
-                    If txtEntryType2.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType2.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP2.Visible = True
                     End If
-                    If txtEntryType3.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType3.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP3.Visible = True
                     End If
-                    If txtEntryType4.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType4.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP4.Visible = True
                     End If
 
@@ -297,7 +297,7 @@ Partial Public Class frmItmGrp
                     RBImage3.Visible = False
                     RBImage4.Visible = False
                     RBImage5.Visible = False
-                    If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                         RBImage1.Visible = True
                         RBImage2.Visible = True
                         RBImage3.Visible = True
@@ -353,19 +353,19 @@ Partial Public Class frmItmGrp
                     RBP4.Visible = False
                     RBP5.Visible = False
 
-                    If txtEntryType1.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType1.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP1.Visible = True
                     End If
-                    If txtEntryType2.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType2.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP2.Visible = True
                     End If
-                    If txtEntryType3.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType3.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP3.Visible = True
                     End If
-                    If txtEntryType4.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType4.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP4.Visible = True
                     End If
-                    If txtEntryType5.TextBox1.Text = "Predefined" And ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                    If txtEntryType5.TextBox1.Text = "Predefined" And GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                         RBP5.Visible = True
                     End If
                     If txtEntryType1.TextBox1.Text = "Predefined" Then
@@ -388,7 +388,7 @@ Partial Public Class frmItmGrp
                     RBImage3.Visible = False
                     RBImage4.Visible = False
                     RBImage5.Visible = False
-                    If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                         RBImage1.Visible = True
                         RBImage2.Visible = True
                         RBImage3.Visible = True

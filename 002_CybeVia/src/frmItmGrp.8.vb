@@ -205,7 +205,7 @@ Partial Public Class frmItmGrp
             ' user. Only the exact texts "1" through "5" match a branch below. Any other count
             ' leaves every per-slot control as it was, after only the shared labels have been
             ' shown.
-            txtNoOfParameter.TextBox1.Text = ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter
+            txtNoOfParameter.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter
             ' Each count branch first hides every predefine box and HSN choice, and most hide
             ' every image choice too. It then re-shows only those for the active slots, so
             ' lowering the count, for example from 5 to 2, leaves none of the slot 3 to 5 controls
@@ -257,13 +257,13 @@ Partial Public Class frmItmGrp
 
                 ' With parameter images enabled, one image choice is shown per active slot. A
                 ' count of 2 shows RBImage1 and RBImage2.
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                     RBImage1.Visible = True
                 End If
                 ' An HSN choice appears only when the configuration enables HSN codes and the
                 ' slot's entry type is "Predefined". The predefine box below depends on the entry
                 ' type alone.
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                     If txtEntryType1.TextBox1.Text = "Predefined" Then RBP1.Visible = True
                 End If
                 If txtEntryType1.TextBox1.Text = "Predefined" Then txtPredefine1.Visible = True
@@ -313,11 +313,11 @@ Partial Public Class frmItmGrp
                 RBImage4.Visible = False
                 RBImage5.Visible = False
 
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                     RBImage1.Visible = True
                     RBImage2.Visible = True
                 End If
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                     If txtEntryType1.TextBox1.Text = "Predefined" Then RBP1.Visible = True
                     If txtEntryType2.TextBox1.Text = "Predefined" Then RBP2.Visible = True
                 End If
@@ -365,7 +365,7 @@ Partial Public Class frmItmGrp
                 RBP4.Visible = False
                 RBP5.Visible = False
 
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                     If txtEntryType1.TextBox1.Text = "Predefined" Then RBP1.Visible = True
                     If txtEntryType2.TextBox1.Text = "Predefined" Then RBP2.Visible = True
                     If txtEntryType3.TextBox1.Text = "Predefined" Then RBP3.Visible = True
@@ -375,7 +375,7 @@ Partial Public Class frmItmGrp
                 RBImage3.Visible = False
                 RBImage4.Visible = False
                 RBImage5.Visible = False
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                     RBImage1.Visible = True
                     RBImage2.Visible = True
                     RBImage3.Visible = True
@@ -425,7 +425,7 @@ Partial Public Class frmItmGrp
                 RBP4.Visible = False
                 RBP5.Visible = False
 
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                     If txtEntryType1.TextBox1.Text = "Predefined" Then RBP1.Visible = True
                     If txtEntryType2.TextBox1.Text = "Predefined" Then RBP2.Visible = True
                     If txtEntryType3.TextBox1.Text = "Predefined" Then RBP3.Visible = True
@@ -436,7 +436,7 @@ Partial Public Class frmItmGrp
                 RBImage3.Visible = False
                 RBImage4.Visible = False
                 RBImage5.Visible = False
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                     RBImage1.Visible = True
                     RBImage2.Visible = True
                     RBImage3.Visible = True
@@ -487,7 +487,7 @@ Partial Public Class frmItmGrp
                 RBP3.Visible = False
                 RBP4.Visible = False
                 RBP5.Visible = False
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                     If txtEntryType1.TextBox1.Text = "Predefined" Then RBP1.Visible = True
                     If txtEntryType2.TextBox1.Text = "Predefined" Then RBP2.Visible = True
                     If txtEntryType3.TextBox1.Text = "Predefined" Then RBP3.Visible = True
@@ -499,7 +499,7 @@ Partial Public Class frmItmGrp
                 RBImage3.Visible = False
                 RBImage4.Visible = False
                 RBImage5.Visible = False
-                If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                     RBImage1.Visible = True
                     RBImage2.Visible = True
                     RBImage3.Visible = True
@@ -518,7 +518,7 @@ Partial Public Class frmItmGrp
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click, Button1.Click, Button2.Click, Button5.Click
         ' SelectTab raises SelectedIndexChanged before returning, and that handler sets focus by
         ' tab name; the checks below may then move focus again. On the last tab, SelectedIndex + 1
         ' equals TabCount, which SelectTab rejects with ArgumentOutOfRangeException.

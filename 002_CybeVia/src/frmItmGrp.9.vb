@@ -5,7 +5,7 @@ Partial Public Class frmItmGrp
     ''' Steps back one tab and moves focus to the first input on the tab it lands on. Button4 and
     ''' Button8 repeat this logic, so change all three together.
     ''' </summary>
-    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click, Button12.Click
         ' Needs a tab before the current one. From the first tab the index becomes -1, which is
         ' not a valid tab index.
         TabControl1.SelectTab(TabControl1.SelectedIndex - 1)
@@ -178,7 +178,7 @@ Partial Public Class frmItmGrp
 
             ' A row's tax-code option needs both the inventory setting and an entry type of
             ' exactly "Predefined". The comparison is case-sensitive.
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                 If txtEntryType1.TextBox1.Text = "Predefined" Then
                     RBP1.Visible = True
                 End If
@@ -190,7 +190,7 @@ Partial Public Class frmItmGrp
             RBImage5.Visible = False
             ' Image options follow only the inventory setting, one for each active row, whatever
             ' the entry type.
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 RBImage1.Visible = True
             End If
             ' The predefined-value box depends only on the entry type, not on the tax-code
@@ -233,7 +233,7 @@ Partial Public Class frmItmGrp
             RBP3.Visible = False
             RBP4.Visible = False
             RBP5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                 If txtEntryType1.TextBox1.Text = "Predefined" Then
                     RBP1.Visible = True
                 End If
@@ -246,7 +246,7 @@ Partial Public Class frmItmGrp
             RBImage3.Visible = False
             RBImage4.Visible = False
             RBImage5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 RBImage1.Visible = True
                 RBImage2.Visible = True
             End If
@@ -292,7 +292,7 @@ Partial Public Class frmItmGrp
             RBP4.Visible = False
             RBP5.Visible = False
 
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                 If txtEntryType1.TextBox1.Text = "Predefined" Then
                     RBP1.Visible = True
                 End If
@@ -308,7 +308,7 @@ Partial Public Class frmItmGrp
             RBImage3.Visible = False
             RBImage4.Visible = False
             RBImage5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 RBImage1.Visible = True
                 RBImage2.Visible = True
                 RBImage3.Visible = True
@@ -357,7 +357,7 @@ Partial Public Class frmItmGrp
             RBP3.Visible = False
             RBP4.Visible = False
             RBP5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                 If txtEntryType1.TextBox1.Text = "Predefined" Then
                     RBP1.Visible = True
                 End If
@@ -376,7 +376,7 @@ Partial Public Class frmItmGrp
             RBImage3.Visible = False
             RBImage4.Visible = False
             RBImage5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 RBImage1.Visible = True
                 RBImage2.Visible = True
                 RBImage3.Visible = True
@@ -429,7 +429,7 @@ Partial Public Class frmItmGrp
             RBP3.Visible = False
             RBP4.Visible = False
             RBP5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterHSNCode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterHSNCode = True Then
                 If txtEntryType1.TextBox1.Text = "Predefined" Then
                     RBP1.Visible = True
                 End If
@@ -451,7 +451,7 @@ Partial Public Class frmItmGrp
             RBImage3.Visible = False
             RBImage4.Visible = False
             RBImage5.Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.EnableParamterImage = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
                 RBImage1.Visible = True
                 RBImage2.Visible = True
                 RBImage3.Visible = True

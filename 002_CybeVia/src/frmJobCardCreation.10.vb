@@ -192,7 +192,7 @@ Partial Public Class frmJobCardCreation
 
 
                 TrackPair.Add(New Galaxy("NepaliDate", KP_StringValue(SetDateString_2_NepaliDateString(vchData.VchDate))))
-                TrackPair.Add(New Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoVij.FYBegin) & "-" & Year(CompanyInfoVij.FYBegin) + 1)))
+                TrackPair.Add(New Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1)))
                 cmd = ""
                 cmd &= "Insert into  VchItemParameterDetails ("
                 For i = 0 To TrackPair.Count - 1

@@ -241,14 +241,63 @@ Partial Public Class frmJobCardCreation
         ' Only Nepali companies get the extra label. It shows the calendar the entry box is not
         ' using: Roman when the company date type is Nepali, Nepali otherwise. For other companies
         ' the label's visibility is left untouched.
-        If NewGlobalConstant.CompanyInfoVij.NepaliCompany = True Then
+        If NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany = True Then
             lblNepaliDate.Visible = True
-            If NewGlobalConstant.CompanyInfoVij.CompanyDateType = NewGlobalConstant.CompanyDateType_NepaliDate Then
+            If NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType = NewGlobalConstant.CompanyDateType_NepaliDate Then
                 lblNepaliDate.Text = "(" & txtDateNepali.RomanDateText & ")"
             Else
                 lblNepaliDate.Text = "(" & txtDateNepali.NepaliDateText & ")"
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes back what Modify reads: the header fields into vchData and each process row as a
+    ''' line, then saves through SaveTranInventry.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        If Trim(txtVchNo.TextBox1.Text) = "" Or C_MS.MasterName2Code(txtItemToProduce.TextBox1.Text, 6, 0) = 0 Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = IIf(Trim(txtVchNo.TextBox1.Text) = "", "Job Card Number is Blank.", "Invalid Item Name")
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Do you want to save the voucher?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        cmdSave.Enabled = False
+        vchData.VchCode = ModVchCode
+        vchData.VchType = InventryVchtype
+        vchData.SeriesCode = tmpSeriescode
+        vchData.VchDate = txtDateNepali.TextDateBefore
+        vchData.Vchno = txtVchNo.TextBox1.Text.PadLeft(20, " ")
+        vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
+        vchData.MatCent = C_MS.MasterName2Code(txtBom.TextBox1.Text, 15, 0)
+        vchData.SalePurType = C_MS.MasterName2Code(txtProcessbom.TextBox1.Text, 208, 0)
+        vchData.Narr1 = txtNarration.TextBox1.Text
+        vchData.TenderCash = Array.IndexOf(New String() {"Direct", "Against Order", "Against Job Order", "Against Job Work In"}, txtType2.TextBox1.Text)
+        vchData.CashReturn = C_MS.MasterName2Code(txtItemToProduce.TextBox1.Text, 6, 0)
+        vchData.udtSalesman.CommissionAmt1 = Val(txtMainQty.TextBox1.Text)
+        vchData.udtSalesman.CommissionAmt2 = Val(txtAltQty.TextBox1.Text)
+        vchData.udtSalesman.CommissionAmt3 = Val(txtSubQty.TextBox1.Text)
+        vchData.udtSalesman.SpecifySalesman1 = MasterYesNo2TrueFalse(txtEnableParameter.TextBox1.Text)
+        vchData.udtSalesman.Mode1 = C_MS.MasterName2Code(lblMainQty.Text, 8, 0)
+        vchData.STPTSaleAccount = C_MS.MasterName2Code(lblAltQty.Text, 8, 0)
+        vchData.CashCreditOption = C_MS.MasterName2Code(lblSubQty.Text, 8, 0)
+        vchData.T3 = txtTrackID.TextBox1.Text
+        If vchData.GridInfo Is Nothing Then ReDim vchData.GridInfo(99)
+        For i As Integer = 0 To Math.Min(99, UBound(vchData.GridInfo))
+            vchData.GridInfo(i).ItemCode = C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_Process).Value & "", 206, 0)
+        Next
+        SaveTranInventry()
+        If ModVchCode > 0 Then Me.Close() Else cmdSave.Enabled = True
     End Sub
 
     ''' <summary>
@@ -264,7 +313,7 @@ Partial Public Class frmJobCardCreation
         Await Task.Run(Sub()
                            ' The date passed is the books start date from company info, not the
                            ' date entered in txtDateNepali.
-                           Dim vchdate_roman As Date = NewGlobalConstant.CompanyInfoVij.BooksFrom_Roman
+                           Dim vchdate_roman As Date = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman
                            SaveAfterVchcode = SaveData.SaveInvVoucher(vchData, InventryVchtype, progree,
                                                                       vchData.VchCode, FormID, vchdate_roman, False, False)
                        End Sub)

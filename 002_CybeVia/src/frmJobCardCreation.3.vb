@@ -18,15 +18,15 @@ Partial Public Class frmJobCardCreation
         ' An Opening series may only be dated before the books start. The range ends the day
         ' before BooksFrom_Roman and starts at a fixed lower bound.
         If C_MS.MasterCode2Name(tmpSeriescode) = "Opening" Then
-            txtDateNepali.TextDateBefore = DateAdd(DateInterval.Day, -1, CompanyInfoVij.BooksFrom_Roman)
+            txtDateNepali.TextDateBefore = DateAdd(DateInterval.Day, -1, CompanyInfoIxdatix.BooksFrom_Roman)
             txtDateNepali.TextLoadDateType = KPDateType.DateAnyYear
             txtDateNepali.TextDateStart = "15-Aug-1947"
-            txtDateNepali.TextDateEnd = DateAdd(DateInterval.Day, -1, CompanyInfoVij.BooksFrom_Roman)
+            txtDateNepali.TextDateEnd = DateAdd(DateInterval.Day, -1, CompanyInfoIxdatix.BooksFrom_Roman)
         Else
-            If CompanyInfoVij.CompanyDateType = CompanyDateType_NepaliDate Then
-                txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom_Roman
+            If CompanyInfoIxdatix.CompanyDateType = CompanyDateType_NepaliDate Then
+                txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom_Roman
             Else
-                txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom
+                txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom
             End If
         End If
 
@@ -129,14 +129,14 @@ Partial Public Class frmJobCardCreation
         ' The Opening limits are applied again here. Other series get the configured date format
         ' and start from the last voucher date of this series.
         If C_MS.MasterCode2Name(tmpSeriescode) = "Opening" Then
-            txtDateNepali.TextDateBefore = DateAdd(DateInterval.Day, -1, CompanyInfoVij.BooksFrom_Roman)
+            txtDateNepali.TextDateBefore = DateAdd(DateInterval.Day, -1, CompanyInfoIxdatix.BooksFrom_Roman)
             txtDateNepali.TextLoadDateType = KPDateType.DateAnyYear
             txtDateNepali.TextDateStart = "15-Aug-1947"
-            txtDateNepali.TextDateEnd = DateAdd(DateInterval.Day, -1, CompanyInfoVij.BooksFrom_Roman)
+            txtDateNepali.TextDateEnd = DateAdd(DateInterval.Day, -1, CompanyInfoIxdatix.BooksFrom_Roman)
         Else
             txtDateNepali.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
-            txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
-            txtDateNepali.TextDateBefore = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+            txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
+            txtDateNepali.TextDateBefore = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
         End If
 
         TempMaxItemAlias = 0
@@ -192,7 +192,7 @@ Partial Public Class frmJobCardCreation
             Dim udtVchSet As MasterService.udtVchSetting
             ' This overwrites the prefix/number text built above. The current text is passed in,
             ' and the date is sent as dd.MM.yyyy.
-            udtVchSet = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom)
+            udtVchSet = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom)
             txtVchNo.TextBox1.Text = udtVchSet.VchNo
 
             vchData.AutoVchNo = udtVchSet.AutoVchNo
@@ -214,14 +214,14 @@ Partial Public Class frmJobCardCreation
             txtDateNepali.TextLoadDateType = KPDateType.DateAnyYear
 
             Dim udtVchSet As MasterService.udtVchSetting
-            udtVchSet = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, DateAdd(DateInterval.Day, -1, CompanyInfoVij.BooksFrom_Roman))
+            udtVchSet = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, DateAdd(DateInterval.Day, -1, CompanyInfoIxdatix.BooksFrom_Roman))
             txtVchNo.TextBox1.Text = udtVchSet.VchNo
             vchData.AutoVchNo = udtVchSet.AutoVchNo
         Else
             ' VchSer must already be loaded here. A VchDateSetting of 0 reuses the series' last
             ' voucher date, and any other value uses today.
             If VchSer.VchDateSetting = 0 Then
-                txtDateNepali.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+                txtDateNepali.TextDateBefore = C_NMS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
             Else
                 ' This builds today's date from its year, month and day parts, so no time of day
                 ' is kept.
@@ -233,7 +233,7 @@ Partial Public Class frmJobCardCreation
         ' existing voucher keeps whatever Modify loads.
         If ModVchCode = 0 Then
             Dim udtVchSet As MasterService.udtVchSetting
-            udtVchSet = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom)
+            udtVchSet = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom)
             txtVchNo.TextBox1.Text = udtVchSet.VchNo
         End If
         Label6.Visible = False

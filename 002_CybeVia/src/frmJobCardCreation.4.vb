@@ -155,7 +155,7 @@ Partial Public Class frmJobCardCreation
 
         ' The added/modified line is built only when both the user-detail and data-checklist
         ' options are on. Otherwise the label is hidden.
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             rsTmp1 = New ADODB.Recordset
@@ -321,7 +321,7 @@ Partial Public Class frmJobCardCreation
 
         ' Parameter entry needs both the global setting and the item's own flag. Otherwise the
         ' field is hidden and forced to "N".
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And objItemMstr.ParameterDet = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And objItemMstr.ParameterDet = True Then
             txtEnableParameter.Visible = True
             Label11.Enabled = True
         Else

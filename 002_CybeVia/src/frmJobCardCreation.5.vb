@@ -90,7 +90,7 @@ Partial Public Class frmJobCardCreation
         ' characters is sent unchanged.
         tmpVchNo = tmpVchNo.PadLeft(20, " ")
 
-        RetStr = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, tmpVchNo, ModVchCode, 0, CompanyInfoVij.BooksFrom, False)
+        RetStr = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, tmpVchNo, ModVchCode, 0, CompanyInfoIxdatix.BooksFrom, False)
         If RetStr <> "" Then
             ' This is reset before the dialog, so closing it without choosing counts as No.
             YesNoClick = 0

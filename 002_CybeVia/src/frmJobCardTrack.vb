@@ -133,7 +133,7 @@ Err_Handle:
         ' The default process is set before LoadGridModify, so a saved process overrides it. If
         ' the saved JobCardProcess is null, the default stays.
         txtJobProcess.TextBox1.Text = C_MS.MasterCode2Name(1443)
-        If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+        If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
         Else
@@ -146,7 +146,7 @@ Err_Handle:
         ' manufacturing and process management are on. The same rule is repeated in
         ' txtJobCardNo_Validated and txtStatus_Text_Change, and all copies must stay in step.
         If txtStatus.TextBox1.Text = "N" And txtJobCardRequire.TextBox1.Text = "Y" Then
-            If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -177,7 +177,7 @@ Err_Handle:
             txtStatus.Visible = True
             lblJobStatus.Enabled = True
             Button1.Visible = True
-            If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
                 txtJobProcess.Focus()
@@ -220,7 +220,7 @@ Err_Handle:
     End Sub
     Private Sub txtJobCardNo_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtJobCardNo.Validated
         If txtStatus.TextBox1.Text = "N" And txtJobCardRequire.TextBox1.Text = "Y" Then
-            If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else
@@ -235,7 +235,7 @@ Err_Handle:
     Private Sub txtStatus_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStatus.Text_Change
         If txtStatus.TextBox1.Text = "N" And txtJobCardRequire.TextBox1.Text = "Y" Then
 
-            If ConfInventoryIxdatix.EnableManufactureFeatures = True And ConfInventoryIxdatix.EnableProcessManagement = True Then
+            If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
                 lblJobProcess.Visible = True
                 txtJobProcess.Visible = True
             Else

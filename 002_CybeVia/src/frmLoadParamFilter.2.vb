@@ -107,25 +107,25 @@ Partial Public Class frmLoadParamFilter
     End If
 
     ' These options depend on the global inventory settings, not on the item group's ConfigParam.
-    If ConfInventoryIxdatix.udtInvParameterDet.MaintainSupplierDetails Then
+    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSupplierDetails Then
       txtFilterOn.ListBox1.Items.Add("Supplier")
       txtFilterOn1.ListBox1.Items.Add("Supplier")
       txtFilterOn2.ListBox1.Items.Add("Supplier")
     End If
 
-    If ConfInventoryIxdatix.udtInvParameterDet.MaintainLotNumber Then
+    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber Then
       txtFilterOn.ListBox1.Items.Add("Lot No")
       txtFilterOn1.ListBox1.Items.Add("Lot No")
       txtFilterOn2.ListBox1.Items.Add("Lot No")
     End If
 
-    If ConfInventoryIxdatix.udtInvParameterDet.MaintainTrackingNo Then
+    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo Then
       txtFilterOn.ListBox1.Items.Add("Tracking ID")
       txtFilterOn1.ListBox1.Items.Add("Tracking ID")
       txtFilterOn2.ListBox1.Items.Add("Tracking ID")
     End If
 
-    If ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode Then
+    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode Then
       txtFilterOn.ListBox1.Items.Add("BCN")
       txtFilterOn1.ListBox1.Items.Add("BCN")
       txtFilterOn2.ListBox1.Items.Add("BCN")

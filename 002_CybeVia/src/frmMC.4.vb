@@ -269,7 +269,7 @@ Partial Public Class frmMC
 
 
         ''''''''''''''''''''''LblCheckListDetail
-        If ConfGeneralIxdatix.EnableUserDetailVchMaster = True And ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             ' The label ends up as "(Added By - user date  ;   Modify By - user date)". Either
             ' part is left out when no row exists.
             LblCheckListDetail.Visible = True
@@ -413,20 +413,20 @@ Partial Public Class frmMC
         ConfigurationInv = LoadConfigInventry(1)
         ' The sales and purchase account fields appear only when TagSalePurAcc is 3. The stock
         ' account field appears only when TagStkAccWith is 2.
-        If ConfInventoryIxdatix.TagSalePurAcc <> 3 Then
+        If GlobalConstant.ConfInventoryVij.TagSalePurAcc <> 3 Then
             Me.lblSaleAcc.Enabled = False
             Me.txtSalesAcc.Visible = False
             Me.lblPurAcc.Enabled = False
             Me.txtPurAccount.Visible = False
         End If
-        If ConfInventoryIxdatix.EnableBin = True Then
+        If GlobalConstant.ConfInventoryVij.EnableBin = True Then
             Me.Label6.Enabled = True
             Me.txtEnableBinNo.Visible = True
         Else
             Me.Label6.Enabled = False
             Me.txtEnableBinNo.Visible = False
         End If
-        If ConfInventoryIxdatix.TagStkAccWith <> 2 Then
+        If GlobalConstant.ConfInventoryVij.TagStkAccWith <> 2 Then
             Me.lblStkAcc.Enabled = False
             Me.txtStkAccount.Visible = False
         End If
@@ -434,7 +434,7 @@ Partial Public Class frmMC
 
         ' The bill reference section is hidden unless TagBillRef is 2. The same hiding runs again
         ' after the record is loaded.
-        If ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef <> 2 Then
+        If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef <> 2 Then
             txtName.Focus()
             txtSpcBillRefGrp.Visible = False
             Label9.Visible = False
@@ -452,7 +452,7 @@ Partial Public Class frmMC
         If ModMasterCode > 0 Then
             ModifyMaster_Load()
         End If
-        If ConfAcctIxdatix.udtAccountBillByBillConfigDet.TagBillRef <> 2 Then
+        If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef <> 2 Then
             txtName.Focus()
             txtSpcBillRefGrp.Visible = False
             Label9.Visible = False
@@ -471,7 +471,7 @@ Partial Public Class frmMC
         ' or non-numeric text.
         LoadConfigMastOptFld(103)
 
-        If Val(ConfMCMasterOpnFldIxdatix.udtMasterOpFldConfigMC(0).NoofOptFld) = 0 Then
+        If Val(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld) = 0 Then
             TabControl1.TabPages.Remove(TabOptFld)
         End If
 
@@ -479,9 +479,9 @@ Partial Public Class frmMC
         ' The stock transfer option needs pure inventory vouchers and at least one of issue,
         ' receipt or transfer enabled. Because this runs after ModifyMaster_Load, it overrides the
         ' visibility set there.
-        If ConfInventoryIxdatix.AccountingPureInventoryVch = True Then
+        If GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch = True Then
 
-            If ConfInventoryIxdatix.udtInvPureInventoryDet.EnablePureInvMatIssue = True Or ConfInventoryIxdatix.udtInvPureInventoryDet.EnablePureInvMatRece = True Or ConfInventoryIxdatix.udtInvPureInventoryDet.EnablePureInvStkTrans = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvMatIssue = True Or GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvMatRece = True Or GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvStkTrans = True Then
                 lblStkTransfer.Enabled = True
                 txtAccStkYesNo.Visible = True
             Else

@@ -386,12 +386,12 @@ MasterCode1_Lost_SecurityLevel:
             ' The row count comes from element 0's NoofOptFld. cmdSave writes the same count into
             ' every row, so element 0 is enough. txtAccount_Text_Change sets the grid's RowCount
             ' from this count.
-            For i As Integer = 0 To NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld - 1
-                txtAccount.TextBox1.Text = Val(NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value = NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).Deci
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value = NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).MaitainData
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value = NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).Name
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value = NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).Type
+            For i As Integer = 0 To GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld - 1
+                txtAccount.TextBox1.Text = Val(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value = GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).Deci
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value = GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).MaitainData
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value = GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).Name
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value = GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(i).Type
                 ' Cells that do not apply to a type are cleared. Text has no decimal places
                 ' (column 2), Numeric has no maintain-database value (column 3), and Date and
                 ' Yes/No have neither. Columns 2 and 3 are GrdTag_Decimal and GrdTag_MainDatabase.
@@ -417,7 +417,7 @@ MasterCode1_Lost_SecurityLevel:
             Next
         End If
         'LblCheckListDetail Master
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim rsf As New ADODB.Recordset
@@ -517,7 +517,7 @@ MasterCode1_Lost_SecurityLevel:
         Next
         ' The bill-reference tab and its fields stay only when TagBillRef equals 2; otherwise they
         ' are removed and hidden.
-        If NewGlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef <> 2 Then
+        If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.TagBillRef <> 2 Then
             TabControl1.TabPages.Remove(TabPage1)
             txtSpcBillRefGrp.Visible = False
             Label9.Visible = False
@@ -835,7 +835,7 @@ MasterCode1_Lost_SecurityLevel:
             Label4.Visible = True
             txtAccount.Visible = True
         ElseIf txtOptFldConfig.TextBox1.Text = "Default" Then
-            If Val(NewGlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld) = 0 Then
+            If Val(GlobalConstant.ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld) = 0 Then
                 Label4.Visible = False
                 txtAccount.Visible = False
                 KpGridW1.Visible = False

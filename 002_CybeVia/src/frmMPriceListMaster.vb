@@ -322,7 +322,7 @@ Public Class frmMPriceListMaster
             ' The 25 fields T2 to T26 are read by position, so SalePriceMode_MultiPriceLines must
             ' not exceed 25. CStr throws if a caption field is DBNull.
             pRs = C_EQ.RunSqlQueryExecute(" select  T2,T3,T4,T5,T6,T7,T8,T9,T10,T11,T12,T13,T14,T15,T16,T17,T18,T19,T20,T21,T22,T23,T24,T25,T26  from Config   where MasterType = 5 and MasterCode = 6   ", 1, 0, "")
-            For i = 0 To NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceLines - 1
+            For i = 0 To GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceLines - 1
                 tmpString = CStr(pRs.Fields(i).Value)
                 ' Every price line takes three consecutive columns (MU, AU, SU), and only the ones
                 ' matching ItemAppliedOn get a caption. For example, with 4 lines and
@@ -384,7 +384,7 @@ Public Class frmMPriceListMaster
             ' Only 24 fields, T27 to T50, are selected, so PurPriceMode_MultiPriceLines must not
             ' exceed 24.
             pRs = C_EQ.RunSqlQueryExecute(" select  T27,T28,T29,T30,T31,T32,T33,T34,T35,T36,T37,T38,T39,T40,T41,T42,T43,T44,T45,T46,T47,T48,T49,T50  from GridSetting   where  MasterType = 5 and MasterCode = 6     ", 1, 0, "")
-            For i = 0 To NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceLines - 1
+            For i = 0 To GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceLines - 1
                 tmpString = CStr(pRs.Fields(i).Value)
                 If ItemAppliedOn = 0 Then
                     KpGridW1.Grid.Columns(j).Name = tmpString & "(MU)"
@@ -520,7 +520,7 @@ Public Class frmMPriceListMaster
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex)
             ' CDbl throws if the box is empty or not numeric. KPCurrencyFormat is given
             ' ItemPriceDecimal as the decimal count.
-            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtPriceName.TextBox1.Text), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtPriceName.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             txtPriceName.Visible = False
             KpGridW1.Focus()
         Else
@@ -584,8 +584,8 @@ Public Class frmMPriceListMaster
         Do While _RsTmpChk.EOF = False
             KpGridW1.Grid.Rows(i).Cells(0).Value = _RsTmpChk.Fields("PriceListCode").Value
             ' CDbl throws if Price or MRP is DBNull or not numeric text.
-            KpGridW1.Grid.Rows(i).Cells(1).Value = KPCurrencyFormat(CDbl(_RsTmpChk.Fields("Price").Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridW1.Grid.Rows(i).Cells(2).Value = KPCurrencyFormat(CDbl(_RsTmpChk.Fields("MRP").Value), NewGlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(1).Value = KPCurrencyFormat(CDbl(_RsTmpChk.Fields("Price").Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+            KpGridW1.Grid.Rows(i).Cells(2).Value = KPCurrencyFormat(CDbl(_RsTmpChk.Fields("MRP").Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(3).Value = _RsTmpChk.Fields("CompDis").Value
             KpGridW1.Grid.Rows(i).Cells(4).Value = _RsTmpChk.Fields("CompMark").Value
             KpGridW1.Grid.Rows(i).Cells(5).Value = _RsTmpChk.Fields("Notional").Value

@@ -230,12 +230,12 @@ Public Class frmMRPConfig
         Me.KpGridW1.Grid.Columns(GrdTag_Amount).Visible = False
 
 
-        If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
             Me.KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-        ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
             Me.KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-        ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
             Me.KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -270,9 +270,9 @@ Public Class frmMRPConfig
 
             ' Seeded quantities use the configured decimal places, while loaded ones are always
             ' shown with 2.
-            Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_MainQty).Value = KPQuantityFormat(Me.MainQty, ConfInventoryIxdatix.QtyDecimal)
-            Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Me.AltQty, ConfInventoryIxdatix.AltQtyDecimal)
-            Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Me.SubQty, ConfInventoryIxdatix.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_MainQty).Value = KPQuantityFormat(Me.MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Me.AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Me.SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Me.KpGridW1.Grid.Rows.Item(0).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Me.MainAmount, 2)
 
         End If
@@ -330,13 +330,13 @@ Public Class frmMRPConfig
         If rsTemp.RecordCount > 0 Then
 
             lblLastMRP.Text = "MRP : " & KPCurrencyFormat(rsTemp.Fields("mrp").Value, 2)
-            If ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 ' The label lists as many sale prices as there are visible price columns.
                 lblLastMRP.Text = lblLastMRP.Text & " , Sale Price 1 : " & KPCurrencyFormat(rsTemp.Fields("saleprice1").Value, 2)
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 lblLastMRP.Text = lblLastMRP.Text & " , Sale Price 1 : " & KPCurrencyFormat(rsTemp.Fields("saleprice1").Value, 2)
                 lblLastMRP.Text = lblLastMRP.Text & " , Sale Price 2 : " & KPCurrencyFormat(rsTemp.Fields("saleprice2").Value, 2)
-            ElseIf ConfInventoryIxdatix.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 lblLastMRP.Text = lblLastMRP.Text & " , Sale Price 1 : " & KPCurrencyFormat(rsTemp.Fields("saleprice1").Value, 2)
                 lblLastMRP.Text = lblLastMRP.Text & " , Sale Price 2 : " & KPCurrencyFormat(rsTemp.Fields("saleprice2").Value, 2)
                 lblLastMRP.Text = lblLastMRP.Text & " , Sale Price 3 : " & KPCurrencyFormat(rsTemp.Fields("saleprice3").Value, 2)
@@ -350,9 +350,9 @@ Public Class frmMRPConfig
         udtMiscInfoX = LoadConfigMiscInfo3(7)
 
 
-        Me.KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName1
-        Me.KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName2
-        Me.KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvMRPDet.MRPSalePriceName3
+        Me.KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1
+        Me.KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2
+        Me.KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3
 
 
     End Sub

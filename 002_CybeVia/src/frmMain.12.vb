@@ -205,7 +205,7 @@ Partial Public Class frmMain
         ' Editions compare as ordered values. Cheque printing shows from Basic upward, and only
         ' while cheque printing is switched on. And evaluates both sides.
         If GlobalConstant.Basic_Edition <= GlobalConstant.CurrentEdition _
-            And NewGlobalConstant.ConfAcctVij.ChequePrinting = True Then
+            And GlobalConstant.ConfAcctVij.ChequePrinting = True Then
             temp = AdminTV.Nodes.Find("Configuration", True)
             temp(0).Nodes.Add("ChequePrintSetting", "Cheque Print Setting", 1, 1)
         End If
@@ -221,18 +221,18 @@ Partial Public Class frmMain
 
         ' The price-structure parent is added only when at least one of these party-item-wise
         ' modes is on. Its Sales and Purchase children are then added separately below.
-        If (NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True) Then
+        If (GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True) Then
 
             temp = AdminTV.Nodes.Find("Configuration", True)
             AdminTV.Nodes(temp(0).Index).Nodes.Add("PartyItemPriceStructure", "Party-Item Price Structure", 0, 0)
 
-            If (NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True) Then
+            If (GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True) Then
 
                 temp = AdminTV.Nodes.Find("PartyItemPriceStructure", True)
                 temp(0).Nodes.Add("PartyItemWiseSales", "Sales", 1, 1)
 
             End If
-            If (NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Or NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True) Then
+            If (GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Or GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True) Then
 
                 temp = AdminTV.Nodes.Find("PartyItemPriceStructure", True)
                 temp(0).Nodes.Add("PartyItemWisePurc", "Purchase", 1, 1)

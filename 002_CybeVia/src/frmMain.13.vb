@@ -241,7 +241,7 @@ Partial Public Class frmMain
         lblBulkPrint.Enabled = CurrentCompOpen
         ' Timer1 shows the user's pending notifications while a company is open.
         Timer1.Enabled = CurrentCompOpen
-        lblCompCode.Text = "Company : " & CurrentName & " (GSTIN : " & CompanyInfoVij.GSTIN & ") " & CurrentCompCode & " ( F.Y.  From " & Format(CompanyInfoVij.FYBegin, "dd-MM-yyyy") & " ) - User : " & CurrentUser & " ; State - " & CompanyInfoVij.State
+        lblCompCode.Text = "Company : " & CurrentName & " (GSTIN : " & CompanyInfoIxdatix.GSTIN & ") " & CurrentCompCode & " ( F.Y.  From " & Format(CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy") & " ) - User : " & CurrentUser & " ; State - " & CompanyInfoIxdatix.State
         lblCompCode.Visible = CurrentCompOpen
         ' Each of the two acts only in its own state.
         loadCompOpenMenu()

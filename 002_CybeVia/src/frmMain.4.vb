@@ -48,18 +48,18 @@ Partial Public Class frmMain
                     ' ShowDialog returns.
                     frmMsgYesNo.Dispose()
                     ' The key is stored before the reload, so any code that reads LoadDetails
-                    ' during the reload sees the new year. If LoadCompanyInfoVij throws,
-                    ' LoadDetails already holds the new key while CompanyInfoVij still holds the
-                    ' previous details. If the date lookup throws, CompanyInfoVij is new but
+                    ' during the reload sees the new year. If LoadCompanyInfoIxdatix throws,
+                    ' LoadDetails already holds the new key while CompanyInfoIxdatix still holds the
+                    ' previous details. If the date lookup throws, CompanyInfoIxdatix is new but
                     ' BooksFrom_Roman has not been set.
                     LoadDetails = "FY1"
-                    CompanyInfoVij = LoadCompanyInfoVij()
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
                     ' LastCheckDate takes BooksFrom before any conversion. For a Nepali company it
                     ' therefore holds the unconverted date parts, not BooksFrom_Roman.
-                    LastCheckDate = CompanyInfoVij.BooksFrom
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
                     ' The two branches test NepaliCompany for True and for False, so exactly one
                     ' of them fills BooksFrom_Roman on every switch.
-                    If CompanyInfoVij.NepaliCompany Then
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         ' Runs ahead of the lookup query every time a Nepali company's year is
                         ' switched, so the query below follows it.
                         C_DB.NepaliDatabase("")
@@ -70,23 +70,23 @@ Partial Public Class frmMain
                         ' expects BooksFrom's parts to be Nepali calendar values. For example, day
                         ' 1, month 4, year 2080 gives "where NepaliDay = 1 and NepaliMonth = 4 and
                         ' NepaliYear = 2080 ". The parts are integers, so they need no quoting.
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         ' Only a positive count assigns the converted date. With no matching row,
-                        ' BooksFrom_Roman keeps whatever LoadCompanyInfoVij put there. ADO reports
+                        ' BooksFrom_Roman keeps whatever LoadCompanyInfoIxdatix put there. ADO reports
                         ' -1 when the cursor cannot count rows, and that case also skips the
                         ' assignment.
                         If NepaliRS.RecordCount > 0 Then
                             ' If several rows match, the RomanDate of the current row, the first
                             ' one returned, is used.
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
                         ' For other companies BooksFrom_Roman is copied straight from BooksFrom.
                         ' The field is therefore filled for either kind of company, and here the
                         ' two dates are equal.
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
-                    ' Rebuilt only after CompanyInfoVij, LastCheckDate and BooksFrom_Roman are all
+                    ' Rebuilt only after CompanyInfoIxdatix, LastCheckDate and BooksFrom_Roman are all
                     ' in place, so the rebuild runs against the reloaded details.
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -113,18 +113,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY2"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -148,18 +148,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY3"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -183,18 +183,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY4"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -218,18 +218,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY5"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -253,18 +253,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY6"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -288,18 +288,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY7"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -323,18 +323,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY8"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -360,18 +360,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY9"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -395,18 +395,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY10"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -431,18 +431,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY11"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -467,18 +467,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY12"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -502,18 +502,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY13"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -537,18 +537,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY14"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -572,18 +572,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY15"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -608,18 +608,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY16"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -644,18 +644,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY17"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -680,18 +680,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY18"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -716,18 +716,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY19"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -753,18 +753,18 @@ Partial Public Class frmMain
                 Else
                     frmMsgYesNo.Dispose()
                     LoadDetails = "FY20"
-                    CompanyInfoVij = LoadCompanyInfoVij()
-                    LastCheckDate = CompanyInfoVij.BooksFrom
-                    If CompanyInfoVij.NepaliCompany Then
+                    CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+                    LastCheckDate = CompanyInfoIxdatix.BooksFrom
+                    If CompanyInfoIxdatix.NepaliCompany Then
                         C_DB.NepaliDatabase("")
                         Dim NepaliRS As ADODB.Recordset
                         NepaliRS = New ADODB.Recordset
-                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
+                        NepaliRS = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
                         If NepaliRS.RecordCount > 0 Then
-                            CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+                            CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
                         End If
-                    ElseIf CompanyInfoVij.NepaliCompany = False Then
-                        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
+                    ElseIf CompanyInfoIxdatix.NepaliCompany = False Then
+                        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
                     End If
                     LoadAdminTV()
                     frmMsgOk.MsgImg.Image = My.Resources.smile

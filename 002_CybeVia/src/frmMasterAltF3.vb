@@ -71,22 +71,22 @@ Public Class frmMasterAltF3
                 ' the final Else adds a node. Matching is on the exact Name text stored in
                 ' Setting, including "Currency Coversion", so renaming a row there stops it from
                 ' being hidden.
-                If Not ConfInventoryIxdatix.EnableMultiGodown And rsMasterNavigate.Fields("Name").Value = "Material Center" Then
-                ElseIf Not ConfInventoryIxdatix.EnableMultiGodown And rsMasterNavigate.Fields("Name").Value = "Material Center Group" Then
+                If Not GlobalConstant.ConfInventoryVij.EnableMultiGodown And rsMasterNavigate.Fields("Name").Value = "Material Center" Then
+                ElseIf Not GlobalConstant.ConfInventoryVij.EnableMultiGodown And rsMasterNavigate.Fields("Name").Value = "Material Center Group" Then
                 ElseIf Not CompanyInfoIxdatix.EnableGST And rsMasterNavigate.Fields("Name").Value = "Sale Type" Then
                 ElseIf Not CompanyInfoIxdatix.EnableGST And rsMasterNavigate.Fields("Name").Value = "Purchase Type" Then
                 ElseIf Not CompanyInfoIxdatix.EnableGST And rsMasterNavigate.Fields("Name").Value = "Tax Category" Then
-                ElseIf Not ConfAcctIxdatix.AccountAddCategory And rsMasterNavigate.Fields("Name").Value = "Account Category" Then
-                ElseIf Not ConfAcctIxdatix.AccountAddCategory And rsMasterNavigate.Fields("Name").Value = "Account Category Group" Then
-                ElseIf Not ConfInventoryIxdatix.ItemAddCategory And rsMasterNavigate.Fields("Name").Value = "Item Category" Then
-                ElseIf Not ConfInventoryIxdatix.ItemAddCategory And rsMasterNavigate.Fields("Name").Value = "Item Category Group" Then
-                ElseIf Not ConfAcctIxdatix.SalesManBroker And rsMasterNavigate.Fields("Name").Value = "Salesman" Then
-                ElseIf Not ConfAcctIxdatix.MultiCurrency And (rsMasterNavigate.Fields("Name").Value = "Currency" Or rsMasterNavigate.Fields("Name").Value = "Currency Coversion") Then
-                ElseIf Not ConfInventoryIxdatix.EnableItemWiseDiscount And rsMasterNavigate.Fields("Name").Value = "Discount Structure" Then
-                ElseIf Not ConfInventoryIxdatix.EnableItemWiseMarkup And rsMasterNavigate.Fields("Name").Value = "Markup Structure" Then
-                ElseIf Not ConfInventoryIxdatix.EnableMultiGodown And rsMasterNavigate.Fields("Name").Value = "Markup Structure" Then
-                ElseIf Not ConfAcctIxdatix.EnableMultiContacts And rsMasterNavigate.Fields("Name").Value = "Contact" Then
-                ElseIf Not ConfAcctIxdatix.EnableMultiContacts And rsMasterNavigate.Fields("Name").Value = "Contact Group" Then
+                ElseIf Not GlobalConstant.ConfAcctVij.AccountAddCategory And rsMasterNavigate.Fields("Name").Value = "Account Category" Then
+                ElseIf Not GlobalConstant.ConfAcctVij.AccountAddCategory And rsMasterNavigate.Fields("Name").Value = "Account Category Group" Then
+                ElseIf Not GlobalConstant.ConfInventoryVij.ItemAddCategory And rsMasterNavigate.Fields("Name").Value = "Item Category" Then
+                ElseIf Not GlobalConstant.ConfInventoryVij.ItemAddCategory And rsMasterNavigate.Fields("Name").Value = "Item Category Group" Then
+                ElseIf Not GlobalConstant.ConfAcctVij.SalesManBroker And rsMasterNavigate.Fields("Name").Value = "Salesman" Then
+                ElseIf Not GlobalConstant.ConfAcctVij.MultiCurrency And (rsMasterNavigate.Fields("Name").Value = "Currency" Or rsMasterNavigate.Fields("Name").Value = "Currency Coversion") Then
+                ElseIf Not GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount And rsMasterNavigate.Fields("Name").Value = "Discount Structure" Then
+                ElseIf Not GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup And rsMasterNavigate.Fields("Name").Value = "Markup Structure" Then
+                ElseIf Not GlobalConstant.ConfInventoryVij.EnableMultiGodown And rsMasterNavigate.Fields("Name").Value = "Markup Structure" Then
+                ElseIf Not GlobalConstant.ConfAcctVij.EnableMultiContacts And rsMasterNavigate.Fields("Name").Value = "Contact" Then
+                ElseIf Not GlobalConstant.ConfAcctVij.EnableMultiContacts And rsMasterNavigate.Fields("Name").Value = "Contact Group" Then
                 Else
                     ' The node text comes from the "name" column, but the Tag comes from TagName.
                     ' EnterClick dispatches on the Tag, so the two columns must stay paired in

@@ -443,4 +443,62 @@ ErrDesc:        KpBackScreen1.ProgBar.Visible = False
 
     End Sub
 
+    ' F8 on the list deletes the selected masters, as the "F8 - Delete" shortcut label does.
+    Private Sub MastList_KeyDown(sender As Object, e As KeyEventArgs) Handles MastList.KeyDown
+        If e.KeyCode = Keys.F8 Then KpBackScreen1_ShortCutId(KpBackScreen1.lbl_Short4, e)
+    End Sub
+
+    ''' <summary>
+    ''' The first activation fills the list for NewMasterType with its loader, the same loader the
+    ''' F8 delete reloads with; Load clears the flag for each opening.
+    ''' </summary>
+    Private Sub frmMasterList_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        If firsttimeActivate = True Then Exit Sub
+        firsttimeActivate = True
+        Select Case NewMasterType
+            Case 1 : LoadAccountGroupMaster()
+            Case 2 : LoadAccountListMaster()
+            Case 3 : LoadCostCenterGrpMaster()
+            Case 4 : LoadCostCenterMaster()
+            Case 5 : LoadItemGroupMaster()
+            Case 6 : LoadItemMaster()
+            Case 7 : LoadCurrency()
+            Case 8 : LoadUnitMaster()
+            Case 9 : LoadBillSundryMaster()
+            Case 10 : LoadMCGroupMaster()
+            Case 11 : LoadMCMaster()
+            Case 13 : LoadSaleTypeMaster()
+            Case 14 : LoadPurchaseTypeMaster()
+            Case 16 : LoadUnitConvertionMaster()
+            Case 19 : LoadSalesMan()
+            Case 25 : LoadTaxCategory()
+            Case 30 : LoadDiscStructure()
+            Case 31 : LoadMarkStructure()
+            Case 55 : LoadCounty()
+            Case 56 : LoadState()
+            Case 70 : LoadTransport()
+            Case 100, 113 : LoadAccCatGrpMaster()
+            Case 101 : LoadAccCatMaster()
+            Case 102 : LoadItemCatGrpMaster()
+            Case 103, 121 : LoadItemCatMaster()
+            Case 108 : LoadBankAccounts()
+            Case 109 : LoadContactMaster()
+            Case 110 : LoadContactGroupMaster()
+            Case 111 : loadtradelist()
+            Case 112 : LoadDepartement()
+            Case 114 : LoadCity()
+            Case 116 : LoadStandardNarration()
+            Case 130 : LoadBin()
+            Case 201 : LoadTDSTCS()
+            Case 206 : LoadProcessMaster()
+            Case 207 : LoadProcessCategory()
+            Case 208 : LoadProcessBOM()
+            Case 209 : LoadWorkerGroup()
+            Case 210 : LoadWorkerMaster()
+            Case 211 : LoadMachineMaster()
+            Case 9999 : LoadCurrencyCoversion()
+        End Select
+        MastList.Focus()
+    End Sub
+
 End Class

@@ -123,7 +123,7 @@ Partial Public Class frmMatConInJobWork
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = xItemData.AltUnitName
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = xItemData.SubUnitName
 
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(xItemData.AltConFact, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(xItemData.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         If xItemData.AltConType = 0 Then
             ' This reads the Unit and AltUnit cells, so they must be filled first. Type 0 gives
             ' "alt/main", any other type gives "main/alt".
@@ -132,7 +132,7 @@ Partial Public Class frmMatConInJobWork
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value
         End If
 
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(xItemData.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(xItemData.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ' Types 0 to 3 pick the ratio label. Any other value leaves the previous label in the
         ' cell.
         If xItemData.subConType = 0 Then

@@ -57,7 +57,7 @@ Partial Public Class frmMatConInJobWork
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltUnit).Value = udtItemMaster.AltUnitName
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_SubUnit).Value = udtItemMaster.SubUnitName
 
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.AltConFact), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.AltConFact), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ' The label shows the direction of the factor. Type 0 gives "Alt/Main", for example
             ' "Box/Pcs". Any other type gives "Main/Alt".
             If udtItemMaster.AltConType = 0 Then
@@ -66,7 +66,7 @@ Partial Public Class frmMatConInJobWork
                 KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_AltUnit).Value
             End If
 
-            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.SubConFact), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.SubConFact), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' A subConType outside 0 to 3 leaves the ConFTypeSU cell with whatever value it
             ' already held.
             If udtItemMaster.subConType = 0 Then
@@ -198,7 +198,7 @@ Partial Public Class frmMatConInJobWork
             KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_AltUnit).Value = udtItemMaster.AltUnitName
             KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_SubUnit).Value = udtItemMaster.SubUnitName
 
-            KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.AltConFact), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.AltConFact), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ' Conversion labels follow the same rules as in F4BomSetting, so both fill paths show
             ' identical unit text.
             If udtItemMaster.AltConType = 0 Then
@@ -207,7 +207,7 @@ Partial Public Class frmMatConInJobWork
                 KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_AltUnit).Value
             End If
 
-            KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.SubConFact), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(udtItemMaster.SubConFact), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             If udtItemMaster.subConType = 0 Then
                 KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_AltUnit).Value
             ElseIf udtItemMaster.subConType = 1 Then

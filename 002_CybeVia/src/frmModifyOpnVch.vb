@@ -229,10 +229,10 @@ Public Class frmModifyOpnVch
         ' Both branches give TextDateBefore a Roman-calendar date. For Nepali-date companies the
         ' Roman equivalent of the books start is used, so the date passed to the lookups is always
         ' in the same calendar.
-        If CompanyInfoVij.CompanyDateType = CompanyDateType_NepaliDate Then
-            txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom_Roman
+        If CompanyInfoIxdatix.CompanyDateType = CompanyDateType_NepaliDate Then
+            txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom_Roman
         Else
-            txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom
+            txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom
         End If
 
     End Sub

@@ -518,7 +518,7 @@ Public Class frmModifyVch
     Private Sub txtSeries_Validating(sender As Object, e As CancelEventArgs) Handles txtSeries.Validating
 
         Dim tmpVchCode As String = GlobalConstant.C_MS.GetLastVchNo_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType) _
-                                                                           , NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
+                                                                           , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
 
         ' When the series has no vouchers, the number and date boxes keep their previous contents.
         If tmpVchCode = "NOVchFound" Then
@@ -533,14 +533,14 @@ Public Class frmModifyVch
         End If
 
         txtVchNo.TextBox1.Text = GlobalConstant.C_MS.GetLastVchNo_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType) _
-                                                                           , NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
+                                                                           , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
 
         txtDateNepali.TextBox1.Text = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), txtVchNo.TextBox1.Text _
-                                                                           , NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany _
+                                                                           , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany _
                                                                            , NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
 
         txtDateNepali.TextDateBefore = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), txtVchNo.TextBox1.Text _
-                                                                           , NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany _
+                                                                           , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany _
                                                                            , NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
         ' Trimming leaves the bare number in the box. PadLeft only adds spaces on the left, so
         ' stray spaces left here would produce a different 20-character key in the later lookups.
@@ -565,7 +565,7 @@ Public Class frmModifyVch
         Dim result As String
         Dim tmpVchCode As String = txtVchNo.TextBox1.Text
         tmpVchCode = tmpVchCode.PadLeft(20, " ")
-        result = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), tmpVchCode, NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat, NewGlobalConstant.ConfDefaultInfoIxdatix.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany, NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
+        result = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), tmpVchCode, GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany, NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
         If result = "NOVchFound" Then
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo

@@ -179,10 +179,10 @@ Public Class frmMultiCurrency
                     EnterKey_NotValid = True
                 Else
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) > 0 Then
-                        ' Reloads the rate for this row's currency as of CompanyInfoVij.BooksFrom.
+                        ' Reloads the rate for this row's currency as of CompanyInfoIxdatix.BooksFrom.
                         ' tmpCurrencyConRate is a single shared value, so column 3 is always
                         ' computed with the rate loaded most recently.
-                        tmpCurrencyConRate = C_MS.GetCurrencyConverRate(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value, 7, 0), CompanyInfoVij.BooksFrom)
+                        tmpCurrencyConRate = C_MS.GetCurrencyConverRate(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value, 7, 0), CompanyInfoIxdatix.BooksFrom)
                         Label1.Text = "Conversion Rate : " & tmpCurrencyConRate
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = "" Then
@@ -387,7 +387,7 @@ ErrPart:
             txtCurrency.TextBox1.Text = txtCurrency.ListBox1.Text
             ' The rate is looked up before the empty check, so the label changes even when no
             ' currency is chosen.
-            tmpCurrencyConRate = C_MS.GetCurrencyConverRate(C_MS.MasterName2Code(txtCurrency.TextBox1.Text, 7, 0), CompanyInfoVij.BooksFrom)
+            tmpCurrencyConRate = C_MS.GetCurrencyConverRate(C_MS.MasterName2Code(txtCurrency.TextBox1.Text, 7, 0), CompanyInfoIxdatix.BooksFrom)
             Label1.Text = "Conversion Rate : " & tmpCurrencyConRate
             If txtCurrency.TextBox1.Text = "" Then
                 Exit Sub

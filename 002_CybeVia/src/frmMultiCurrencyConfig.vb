@@ -31,14 +31,14 @@ Public Class frmMultiCurrencyConfig
     ''' has still updated these values.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal = txtCurrDecimal.TextBox1.Text
-        ConfAcctIxdatix.udtAccountMultiCurConfigDet.ImpExportCode = txtImpExpCode.TextBox1.Text
-        ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyConversionFactor = MasterYesNo2TrueFalse(txtCalConFactor.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountMultiCurConfigDet.EnableForex = MasterYesNo2TrueFalse(txtEnableForex.TextBox1.Text)
-        ConfAcctIxdatix.udtAccountMultiCurConfigDet.ForexGainLossAccount = MasterName2Code(txtForex.TextBox1.Text, 2)
+        GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal = txtCurrDecimal.TextBox1.Text
+        GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ImpExportCode = txtImpExpCode.TextBox1.Text
+        GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor = MasterYesNo2TrueFalse(txtCalConFactor.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.EnableForex = MasterYesNo2TrueFalse(txtEnableForex.TextBox1.Text)
+        GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ForexGainLossAccount = MasterName2Code(txtForex.TextBox1.Text, 2)
         ' The account is required only while txtForex is visible, which is when gain/loss entries
         ' are enabled; a code of 0 keeps the form open.
-        If ConfAcctIxdatix.udtAccountMultiCurConfigDet.ForexGainLossAccount = 0 And txtForex.Visible = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ForexGainLossAccount = 0 And txtForex.Visible = True Then
             txtForex.Focus()
             Exit Sub
         End If
@@ -61,12 +61,12 @@ Public Class frmMultiCurrencyConfig
     End Sub
 
     Private Sub frmMultiCurrencyConfig_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        txtEnableForex.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountMultiCurConfigDet.EnableForex)
+        txtEnableForex.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.EnableForex)
 
-        txtForex.TextBox1.Text = MasterCode2Name(ConfAcctIxdatix.udtAccountMultiCurConfigDet.ForexGainLossAccount)
-        txtCurrDecimal.TextBox1.Text = ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyDecimal
-        txtImpExpCode.TextBox1.Text = ConfAcctIxdatix.udtAccountMultiCurConfigDet.ImpExportCode
-        txtCalConFactor.TextBox1.Text = MasterTrueFalse2YesNo(ConfAcctIxdatix.udtAccountMultiCurConfigDet.CurrecyConversionFactor)
+        txtForex.TextBox1.Text = MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ForexGainLossAccount)
+        txtCurrDecimal.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal
+        txtImpExpCode.TextBox1.Text = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ImpExportCode
+        txtCalConFactor.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor)
     End Sub
 
     Private Sub KpTextBox1_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEnableForex.Text_Change

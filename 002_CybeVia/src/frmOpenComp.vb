@@ -214,13 +214,13 @@ Public Class frmOpenComp
             Case Else : CurrentEdition = STANDARD_Edition
         End Select
         LoadDetails = "FY" & C_EQ.RunSqlQueryReturn("SELECT max(SrNo) as maxsrno FROM CompanyInfo", 0).Fields("maxsrno").Value
-        CompanyInfoVij = LoadCompanyInfoVij()
-        LastCheckDate = CompanyInfoVij.BooksFrom
-        CompanyInfoVij.BooksFrom_Roman = CompanyInfoVij.BooksFrom
-        If CompanyInfoVij.NepaliCompany Then
+        CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
+        LastCheckDate = CompanyInfoIxdatix.BooksFrom
+        CompanyInfoIxdatix.BooksFrom_Roman = CompanyInfoIxdatix.BooksFrom
+        If CompanyInfoIxdatix.NepaliCompany Then
             C_DB.NepaliDatabase("")
-            Dim NepaliRS As ADODB.Recordset = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoVij.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoVij.BooksFrom.Month & " and NepaliYear = " & CompanyInfoVij.BooksFrom.Year & " ", 1)
-            If NepaliRS.RecordCount > 0 Then CompanyInfoVij.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
+            Dim NepaliRS As ADODB.Recordset = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where NepaliDay = " & CompanyInfoIxdatix.BooksFrom.Day & " and NepaliMonth = " & CompanyInfoIxdatix.BooksFrom.Month & " and NepaliYear = " & CompanyInfoIxdatix.BooksFrom.Year & " ", 1)
+            If NepaliRS.RecordCount > 0 Then CompanyInfoIxdatix.BooksFrom_Roman = NepaliRS.Fields.Item("RomanDate").Value
         End If
         ConfAcctVij = C_Config.LoadConfigAccount()
         ConfDefaultInfoVij = C_Config.LoadConfigDefaultInfo()

@@ -107,7 +107,7 @@ Public Class frmOpenInforSOPOSQPQ
         ' Types 12, 13, 26 and 27 read the sale order, purchase order, sale quotation and purchase
         ' quotation config blocks. Each branch is the same apart from which block it reads.
         If vchtype = 12 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderOpenOrder = True Then
                 KpListDefault1.ListBox1.Items.Add("Open")
                 txtQtyType.Visible = False
                 txtQtyAppliedOn.Visible = False
@@ -116,7 +116,7 @@ Public Class frmOpenInforSOPOSQPQ
                 Label20.Enabled = False
                 Label21.Enabled = False
                 Label22.Enabled = False
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleOrderDet.EnableSaleOrderQty = False Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderQty = False Then
                     txtQtyType.Enabled = False
                 End If
             Else
@@ -130,7 +130,7 @@ Public Class frmOpenInforSOPOSQPQ
                 Label22.Enabled = False
             End If
         ElseIf vchtype = 13 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderOpenOrder = True Then
                 KpListDefault1.ListBox1.Items.Add("Open")
                 txtQtyType.Visible = False
                 txtQtyAppliedOn.Visible = False
@@ -139,7 +139,7 @@ Public Class frmOpenInforSOPOSQPQ
                 Label20.Enabled = False
                 Label21.Enabled = False
                 Label22.Enabled = False
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseOrderDet.EnablePurchOrderQty = False Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderQty = False Then
                     txtQtyType.Enabled = False
                 End If
             Else
@@ -153,7 +153,7 @@ Public Class frmOpenInforSOPOSQPQ
                 Label22.Enabled = False
             End If
         ElseIf vchtype = 26 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationOpenQuote = True Then
                 KpListDefault1.ListBox1.Items.Add("Open")
                 txtQtyType.Visible = False
                 txtQtyAppliedOn.Visible = False
@@ -162,7 +162,7 @@ Public Class frmOpenInforSOPOSQPQ
                 Label20.Enabled = False
                 Label21.Enabled = False
                 Label22.Enabled = False
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvSaleQuotationDet.EnableSaleQuotationQty = False Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationQty = False Then
                     txtQtyType.Enabled = False
                 End If
             Else
@@ -177,7 +177,7 @@ Public Class frmOpenInforSOPOSQPQ
             End If
 
         ElseIf vchtype = 27 Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationOpenQuote = True Then
                 KpListDefault1.ListBox1.Items.Add("Open")
                 txtQtyType.Visible = False
                 txtQtyAppliedOn.Visible = False
@@ -186,7 +186,7 @@ Public Class frmOpenInforSOPOSQPQ
                 Label20.Enabled = False
                 Label21.Enabled = False
                 Label22.Enabled = False
-                If NewGlobalConstant.ConfInventoryIxdatix.udtInvPurchaseQuotationDet.EnablePurchQuotationQty = False Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationQty = False Then
                     txtQtyType.Enabled = False
                 End If
             Else
@@ -291,7 +291,7 @@ Public Class frmOpenInforSOPOSQPQ
 
         ' The parameter line is shown only when parameter details are on globally and for this
         ' item.
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True And udtItem.ParameterDet = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And udtItem.ParameterDet = True Then
             Label18.Visible = True
             lblLastParameter.Visible = True
         Else
@@ -435,7 +435,7 @@ Public Class frmOpenInforSOPOSQPQ
         CmdQuit.Enabled = True
 
         Dim Item As GALRAZO.NewMasterService.udtMasterItem = GlobalConstant.C_NMS.LoadItemMaster(GlobalConstant.C_MS.MasterName2Code(txtItemName.ListBox1.Text, 6))
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True And Item.ParameterDet = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And Item.ParameterDet = True Then
             txtEnableParameter.Visible = True
             Label9.Enabled = True
         Else

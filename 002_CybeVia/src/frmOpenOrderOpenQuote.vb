@@ -82,22 +82,22 @@ Public Class frmOpenOrderOpenQuote
 
         ' The quantity row appears only when the setting for this voucher type is enabled.
         ' Otherwise the type stays hidden at "Fixed".
-        If NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationQty = True And tmpVchtype = 26 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableSaleQuotationQty = True And tmpVchtype = 26 Then
             lblQty.Enabled = True
             txtQtyType.Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationQty = True And tmpVchtype = 27 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePurchQuotationQty = True And tmpVchtype = 27 Then
             lblQty.Enabled = True
             txtQtyType.Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderQty = True And tmpVchtype = 12 Then
+        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderQty = True And tmpVchtype = 12 Then
             lblQty.Enabled = True
             txtQtyType.Visible = True
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderQty = True And tmpVchtype = 13 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePurchOrderQty = True And tmpVchtype = 13 Then
             lblQty.Enabled = True
             txtQtyType.Visible = True
         End If

@@ -85,7 +85,7 @@ Partial Public Class FrmOpnJobCardOpenParam
         Dim ColumnWie As Long
         Dim TabIndex As Integer
         Dim ItemGrp As MasterStuctures.udtMasterItemGrp
-        txtDate.TextDateBefore = CompanyInfoVij.BooksFrom
+        txtDate.TextDateBefore = CompanyInfoIxdatix.BooksFrom
         txtDate.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
         lblAmount.Visible = False
         lblGrdAmt.Visible = False

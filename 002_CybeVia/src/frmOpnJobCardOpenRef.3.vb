@@ -37,9 +37,9 @@ Partial Public Class FrmOpnJobCardOpenRef
                 KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_LotNo).Value = Obj.Fields("T2").Value
                 KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_TrackId).Value = Obj.Fields("T3").Value
 
-                KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_MQ).Value = KPCurrencyFormat(Obj.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_AQ).Value = KPCurrencyFormat(Obj.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_SQ).Value = KPCurrencyFormat(Obj.Fields("SubQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
+                KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_MQ).Value = KPCurrencyFormat(Obj.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_AQ).Value = KPCurrencyFormat(Obj.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_SQ).Value = KPCurrencyFormat(Obj.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
 
                 KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_DueDate).Value = Format(Obj.Fields("DueDate").Value, "dd-MM-yyyy")
@@ -95,7 +95,7 @@ Partial Public Class FrmOpnJobCardOpenRef
 
                 ' The parameter flag is "Y" only when both the inventory setting and the item's
                 ' own parameter flag are set.
-                If ConfInventoryIxdatix.ParameterDetails And UDTSPDT.ParameterDet Then
+                If GlobalConstant.ConfInventoryVij.ParameterDetails And UDTSPDT.ParameterDet Then
                     KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_EnbleParam).Value = "Y"
                 Else
                     KpGridW1.Grid.Rows.Item(IntLoop).Cells(GrdTag_EnbleParam).Value = "N"

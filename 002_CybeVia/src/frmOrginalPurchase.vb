@@ -62,9 +62,9 @@ Public Class frmOrginalPurchase
         ' Only types 3 (sale side, lookup mode 9) and 10 (purchase side, lookup mode 2) issue a
         ' lookup.
         If tmpVchType = 3 Then
-            tmpambc = C_NMS.GetPurchaseVch_Details(9, udtPurchaseVch_Det.PurPartyCode, tmpTranNo, ConfDefaultInfoIxdatix.DateFormat, ConfDefaultInfoIxdatix.DateSeparator)
+            tmpambc = C_NMS.GetPurchaseVch_Details(9, udtPurchaseVch_Det.PurPartyCode, tmpTranNo, GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator)
         ElseIf tmpVchType = 10 Then
-            tmpambc = C_NMS.GetPurchaseVch_Details(2, udtPurchaseVch_Det.PurPartyCode, tmpTranNo, ConfDefaultInfoIxdatix.DateFormat, ConfDefaultInfoIxdatix.DateSeparator)
+            tmpambc = C_NMS.GetPurchaseVch_Details(2, udtPurchaseVch_Det.PurPartyCode, tmpTranNo, GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator)
         End If
 
 
@@ -217,9 +217,9 @@ Public Class frmOrginalPurchase
         tmpVchCodeString = txtVchNo.TextBox1.Text
         tmpVchCodeString = tmpVchCodeString.PadLeft(20, CType(" ", Char))
         If tmpVchType = 3 Then
-            tmpambc = C_NMS.GetPurchaseVch_Details(9, udtPurchaseVch_Det.PurPartyCode, tmpVchCodeString, ConfDefaultInfoIxdatix.DateFormat, ConfDefaultInfoIxdatix.DateSeparator)
+            tmpambc = C_NMS.GetPurchaseVch_Details(9, udtPurchaseVch_Det.PurPartyCode, tmpVchCodeString, GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator)
         ElseIf tmpVchType = 10 Then
-            tmpambc = C_NMS.GetPurchaseVch_Details(2, udtPurchaseVch_Det.PurPartyCode, tmpVchCodeString, ConfDefaultInfoIxdatix.DateFormat, ConfDefaultInfoIxdatix.DateSeparator)
+            tmpambc = C_NMS.GetPurchaseVch_Details(2, udtPurchaseVch_Det.PurPartyCode, tmpVchCodeString, GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator)
         End If
         ' This lookup in Load only sets the type label. It does not overwrite the amounts loaded
         ' above.

@@ -235,7 +235,7 @@ ErrFillGridRow:
         ' Neither Else branch hides it, so this line must come before both checks. For example,
         ' discount on and markup off leaves list price visible.
         KpGridW1.Grid.Columns(GrdTag_ListPriceMU).Visible = False
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID And ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainDiscount Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainDiscount Then
             KpGridW1.Grid.Columns(GrdTag_Discount).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPriceMU).Visible = True
         Else
@@ -244,7 +244,7 @@ ErrFillGridRow:
 
 
 
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID And ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMark Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMark Then
             KpGridW1.Grid.Columns(GrdTag_Markup).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ListPriceMU).Visible = True
         Else

@@ -32,7 +32,7 @@ Partial Public Class frmPackingItems
 
             ' The label is only ever made visible here, never hidden, so it stays shown from an
             ' earlier row.
-            If ItemMasterHandle.MaintainStk And ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True
+            If ItemMasterHandle.MaintainStk And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True
 
             ListMaster.Visible = False
 
@@ -47,8 +47,8 @@ Partial Public Class frmPackingItems
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = C_MS.MasterCode2Name(ItemMasterHandle.AltUnit)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = C_MS.MasterCode2Name(ItemMasterHandle.SubUnit)
 
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(ItemMasterHandle.AltConFact, ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(ItemMasterHandle.SubConFact, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(ItemMasterHandle.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(ItemMasterHandle.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalPer).Value = KPCurrencyFormat(0)
@@ -78,7 +78,7 @@ Partial Public Class frmPackingItems
                 End If
 
 
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(ItemMasterHandle.SubConFact, ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(ItemMasterHandle.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ' SubConType values 0 to 3 each give one label. Any other value leaves ConFTypeSU
                 ' as it was, which sends the list-price code into its Else branches.
                 If ItemMasterHandle.SubConType = 0 Then

@@ -94,7 +94,7 @@ Partial Public Class frmPackingItems
         getBal = GlobalConstant.C_MS.GetStk_BalanceBudle(ItemMaster.MasterCode, MCCode, Dated, tmpVchCode, 0, 0)
         lblStk.Text = getBal.StkBalanceString
         ' This only ever shows the label, and only for stock items when the setting is on.
-        If ItemMaster.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True
+        If ItemMaster.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True
         ListMaster.Visible = False
 
         ' The loop above set this cell to "", and a late-bound compare treats Nothing as "", so
@@ -108,8 +108,8 @@ Partial Public Class frmPackingItems
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = GlobalConstant.C_MS.MasterCode2Name(ItemMaster.MainUnit)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = GlobalConstant.C_MS.MasterCode2Name(ItemMaster.AltUnit)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = GlobalConstant.C_MS.MasterCode2Name(ItemMaster.SubUnit)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(ItemMaster.AltConFact, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(ItemMaster.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(ItemMaster.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(ItemMaster.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalPer).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NotionalAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = GlobalConstant.KPCurrencyFormat(0, 2)
@@ -136,7 +136,7 @@ Partial Public Class frmPackingItems
             End If
 
 
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(ItemMaster.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(ItemMaster.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ' Types 0 to 3 give Sub/Alt, Alt/Sub, Sub/Main and Main/Sub. Any other value leaves
             ' the cell blank, as cleared above.
             If ItemMaster.subConType = 0 Then

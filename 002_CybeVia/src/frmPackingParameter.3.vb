@@ -28,9 +28,9 @@ Partial Public Class frmPackingParameter
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(mRecSet.Fields("Para5").Value)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_MRP).Value = KPCurrencyFormat(mRecSet.Fields("ItemMRP").Value, 2)
             ' Each quantity uses its own configured decimal count.
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(mRecSet.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = KPQuantityFormat(mRecSet.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = KPQuantityFormat(mRecSet.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(mRecSet.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = KPQuantityFormat(mRecSet.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = KPQuantityFormat(mRecSet.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             ' All the price columns show the stored ListPriceMU, with 2 decimals.
             KpGridW1.Grid.Rows(I).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(mRecSet.Fields("ListPriceMU").Value, 2)

@@ -57,21 +57,21 @@ Partial Class frmParameterColumnConfig
         ' before showing the form.
         If GrpCode = -1 Then
             ' Only the first NumberofParameter slots are checked, and indexes past 4 add nothing.
-            For i As Integer = 0 To NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
-                If i = 0 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
-                    KpListDefault1.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1)
+            For i As Integer = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
+                If i = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
+                    KpListDefault1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1)
                 End If
-                If i = 1 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
-                    KpListDefault1.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2)
+                If i = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
+                    KpListDefault1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2)
                 End If
-                If i = 2 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
-                    KpListDefault1.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3)
+                If i = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
+                    KpListDefault1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3)
                 End If
-                If i = 3 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
-                    KpListDefault1.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4)
+                If i = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
+                    KpListDefault1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4)
                 End If
-                If i = 4 And NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
-                    KpListDefault1.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5)
+                If i = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
+                    KpListDefault1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5)
                 End If
             Next
         Else
@@ -107,15 +107,15 @@ Partial Class frmParameterColumnConfig
     ''' </summary>
     Private Sub KpListDefault1_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpListDefault1.Text_Change
         If GrpCode = -1 Then
-            If KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1 Then
+            If KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter1
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter2
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter3
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter4
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter5
             End If
         Else
@@ -142,19 +142,19 @@ Partial Class frmParameterColumnConfig
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         TempParamNO = 0
         If GrpCode = -1 Then
-            If KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1 Then
+            If KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter1
                 TempParamNO = 1
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter2
                 TempParamNO = 2
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter3
                 TempParamNO = 3
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter4
                 TempParamNO = 4
-            ElseIf KpListDefault1.TextBox1.Text = NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5 Then
+            ElseIf KpListDefault1.TextBox1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5 Then
                 txtPara5Predine1.ListLoadType = ListLoadType.Parameter5
                 TempParamNO = 5
             End If

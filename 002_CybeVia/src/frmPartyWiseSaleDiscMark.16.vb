@@ -74,18 +74,18 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         ' Captions, labels and input boxes are switched on per index. Only indexes 0 to 4 have
         ' controls.
-        For i As Integer = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
+        For i As Integer = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
             KpGridW6.Grid.Columns(GrdTag_Param1 + i).Visible = True
-            If i = 0 Then txtApplyOn2.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1)
-            If i = 1 Then txtApplyOn2.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2)
-            If i = 2 Then txtApplyOn2.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3)
-            If i = 3 Then txtApplyOn2.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4)
-            If i = 4 Then txtApplyOn2.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5)
-            If i = 0 Then lblPar6App1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
-            If i = 1 Then lblPar6App2.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
-            If i = 2 Then lblPar6App3.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
-            If i = 3 Then lblPar6App4.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
-            If i = 4 Then lblPar6App5.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
+            If i = 0 Then txtApplyOn2.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1)
+            If i = 1 Then txtApplyOn2.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2)
+            If i = 2 Then txtApplyOn2.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3)
+            If i = 3 Then txtApplyOn2.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4)
+            If i = 4 Then txtApplyOn2.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5)
+            If i = 0 Then lblPar6App1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
+            If i = 1 Then lblPar6App2.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
+            If i = 2 Then lblPar6App3.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
+            If i = 3 Then lblPar6App4.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
+            If i = 4 Then lblPar6App5.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
             If i = 4 Then txtPara6Open5.Visible = True
             If i = 3 Then txtPara6Open4.Visible = True
             If i = 2 Then txtPara6Open3.Visible = True
@@ -208,31 +208,31 @@ Partial Public Class frmPartyWiseSaleDiscMark
         KpGridW5.Grid.Columns(4).Visible = False
         KpGridW5.Grid.Columns(5).Visible = False
 
-        For i As Integer = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
+        For i As Integer = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
             KpGridW5.Grid.Columns(GrdTag_Param1 + i).Visible = True
-            If i = 0 Then txtApplyOn1.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1)
-            If i = 1 Then txtApplyOn1.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2)
-            If i = 2 Then txtApplyOn1.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3)
-            If i = 3 Then txtApplyOn1.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4)
-            If i = 4 Then txtApplyOn1.ListBox1.Items.Add(ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5)
-            If i = 0 Then lblPar5App1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
-            If i = 1 Then lblPar5App2.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
-            If i = 2 Then lblPar5App3.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
-            If i = 3 Then lblPar5App4.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
-            If i = 4 Then lblPar5App5.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
+            If i = 0 Then txtApplyOn1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1)
+            If i = 1 Then txtApplyOn1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2)
+            If i = 2 Then txtApplyOn1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3)
+            If i = 3 Then txtApplyOn1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4)
+            If i = 4 Then txtApplyOn1.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5)
+            If i = 0 Then lblPar5App1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
+            If i = 1 Then lblPar5App2.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
+            If i = 2 Then lblPar5App3.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
+            If i = 3 Then lblPar5App4.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
+            If i = 4 Then lblPar5App5.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
             ' Predefine 1 means the parameter is picked from a list, so the list box is shown.
             ' Predefine 0 means it is typed in, so the open text box is shown. Any other value
             ' shows neither.
-            If i = 0 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
-            If i = 1 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
-            If i = 2 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
-            If i = 3 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
-            If i = 4 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
-            If i = 0 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then txtPara5Open1.Visible = True
-            If i = 1 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then txtPara5Open2.Visible = True
-            If i = 2 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then txtPara5Open3.Visible = True
-            If i = 3 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then txtPara5Open4.Visible = True
-            If i = 4 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then txtPara5Open5.Visible = True
+            If i = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
+            If i = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
+            If i = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
+            If i = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
+            If i = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
+            If i = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then txtPara5Open1.Visible = True
+            If i = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then txtPara5Open2.Visible = True
+            If i = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then txtPara5Open3.Visible = True
+            If i = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then txtPara5Open4.Visible = True
+            If i = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then txtPara5Open5.Visible = True
             If i = 4 Then lblPar5App5.Visible = True
             If i = 3 Then lblPar5App4.Visible = True
             If i = 2 Then lblPar5App3.Visible = True

@@ -17,34 +17,34 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblPar5App5.Visible = True
             ' Each PredefineN flag picks the control for parameter N: 1 shows the preset list and
             ' 0 shows the free-text box. Any other value shows neither.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
                 txtPara5Predine1.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
                 txtPara5Predine2.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
                 txtPara5Predine3.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
                 txtPara5Predine4.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
                 txtPara5Predine5.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then
                 txtPara5Open1.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then
                 txtPara5Open2.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then
                 txtPara5Open3.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then
                 txtPara5Open4.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then
                 txtPara5Open5.Visible = True
             End If
 
@@ -56,14 +56,14 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblPar5App3.Visible = False
             lblPar5App4.Visible = False
             lblPar5App5.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then
                 txtPara5Open1.Visible = True
             End If
             txtPara5Open2.Visible = False
             txtPara5Open3.Visible = False
             txtPara5Open4.Visible = False
             txtPara5Open5.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
                 txtPara5Predine1.Visible = True
             End If
             txtPara5Predine2.Visible = False
@@ -78,13 +78,13 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblPar5App4.Visible = False
             lblPar5App5.Visible = False
             txtPara5Open1.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then
                 txtPara5Open2.Visible = True
             End If
             txtPara5Open3.Visible = False
             txtPara5Open4.Visible = False
             txtPara5Open5.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
                 txtPara5Predine2.Visible = True
             End If
             txtPara5Predine1.Visible = False
@@ -100,12 +100,12 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblPar5App5.Visible = False
             txtPara5Open1.Visible = False
             txtPara5Open2.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then
                 txtPara5Open3.Visible = True
             End If
             txtPara5Open4.Visible = False
             txtPara5Open5.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
                 txtPara5Predine3.Visible = True
             End If
             txtPara5Predine1.Visible = False
@@ -122,11 +122,11 @@ Partial Public Class frmPartyWiseSaleDiscMark
             txtPara5Open1.Visible = False
             txtPara5Open2.Visible = False
             txtPara5Open3.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then
                 txtPara5Open4.Visible = True
             End If
             txtPara5Open5.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
                 txtPara5Predine4.Visible = True
             End If
             txtPara5Predine1.Visible = False
@@ -143,10 +143,10 @@ Partial Public Class frmPartyWiseSaleDiscMark
             txtPara5Open2.Visible = False
             txtPara5Open3.Visible = False
             txtPara5Open4.Visible = False
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then
                 txtPara5Open5.Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
                 txtPara5Predine5.Visible = True
             End If
             txtPara5Predine1.Visible = False

@@ -106,7 +106,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' checks apply.
         If udtMasterCode.SalePriceAppON = 0 And tmpVchtype = 9 Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Then
                 lblMainPrice1.Enabled = True
                 txtTab1SalePrice.Visible = True
             Else
@@ -124,7 +124,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblMainPrice1.Enabled = False
             txtTab1SalePrice.Visible = False
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Then
                 lblAltPrice1.Enabled = True
                 txtTab1AltPrice.Visible = True
             Else
@@ -141,7 +141,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblAltPrice1.Enabled = False
             txtTab1AltPrice.Visible = False
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Then
                 lblSubPrice1.Enabled = True
                 txtTab1SubPrice.Visible = True
             Else
@@ -153,7 +153,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         If udtMasterCode.PurPriceAppON = 0 And tmpVchtype = 2 Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
                 lblMainPrice1.Enabled = True
                 txtTab1SalePrice.Visible = True
             Else
@@ -170,7 +170,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblMainPrice1.Enabled = False
             txtTab1SalePrice.Visible = False
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
                 lblAltPrice1.Enabled = True
                 txtTab1AltPrice.Visible = True
             Else
@@ -187,7 +187,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             lblAltPrice1.Enabled = False
             txtTab1AltPrice.Visible = False
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
                 lblSubPrice1.Enabled = True
                 txtTab1SubPrice.Visible = True
             Else

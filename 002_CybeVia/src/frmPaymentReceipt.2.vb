@@ -186,7 +186,7 @@ Partial Public Class frmPaymentReceipt
         ' are chosen so the visible columns add up to about the same total, e.g. none shown
         ' 50+350+170+170+300 = 1040, PDC only 50+350+140+140+80+100+220 = 1080, both 1050, all
         ' inside the grid width of 1120.
-        If Not ConfAcctIxdatix.PostDated And Not InstruMentEnable Then
+        If Not GlobalConstant.ConfAcctVij.PostDated And Not InstruMentEnable Then
             Me.KpGridW1.Grid.Columns(GrdTag_PDCType).Visible = False
             Me.KpGridW1.Grid.Columns(GrdTag_PDCDate).Visible = False
             Me.KpGridW1.Grid.Columns(GrdTag_InstType).Visible = False
@@ -195,7 +195,7 @@ Partial Public Class frmPaymentReceipt
             Me.KpGridW1.Grid.Columns(GrdTag_Debit).Width = 170
             Me.KpGridW1.Grid.Columns(GrdTag_Credit).Width = 170
             Me.KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 300
-        ElseIf ConfAcctIxdatix.PostDated And Not InstruMentEnable Then
+        ElseIf GlobalConstant.ConfAcctVij.PostDated And Not InstruMentEnable Then
             Me.KpGridW1.Grid.Columns(GrdTag_PDCType).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_PDCDate).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_InstType).Visible = False
@@ -204,7 +204,7 @@ Partial Public Class frmPaymentReceipt
             Me.KpGridW1.Grid.Columns(GrdTag_Debit).Width = 140
             Me.KpGridW1.Grid.Columns(GrdTag_Credit).Width = 140
             Me.KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 220
-        ElseIf Not ConfAcctIxdatix.PostDated And InstruMentEnable Then
+        ElseIf Not GlobalConstant.ConfAcctVij.PostDated And InstruMentEnable Then
             Me.KpGridW1.Grid.Columns(GrdTag_PDCType).Visible = False
             Me.KpGridW1.Grid.Columns(GrdTag_PDCDate).Visible = False
             Me.KpGridW1.Grid.Columns(GrdTag_InstType).Visible = True
@@ -213,7 +213,7 @@ Partial Public Class frmPaymentReceipt
             Me.KpGridW1.Grid.Columns(GrdTag_Debit).Width = 140
             Me.KpGridW1.Grid.Columns(GrdTag_Credit).Width = 140
             Me.KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 220
-        ElseIf ConfAcctIxdatix.PostDated And InstruMentEnable Then
+        ElseIf GlobalConstant.ConfAcctVij.PostDated And InstruMentEnable Then
             Me.KpGridW1.Grid.Columns(GrdTag_PDCType).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_PDCDate).Visible = True
             Me.KpGridW1.Grid.Columns(GrdTag_InstType).Visible = True
@@ -295,6 +295,18 @@ Partial Public Class frmPaymentReceipt
         Me.KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
 
 
+    End Sub
+
+    Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
+        KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.Silver
+        GridValueValid = False
+        ListMaster.Visible = False
+        ListInstType.Visible = False
+        lstDC.Visible = False
+        txtDescription.Visible = False
+        txtNumber.Visible = False
+        txtTranType.Visible = False
+        txtPDCDate.Visible = False
     End Sub
 
 End Class

@@ -217,7 +217,7 @@ Partial Public Class frmPaymentReceipt
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account)
             ' Default salesmen are filled only when the broker option is on and salesman use is
             ' enabled for receipts or payments.
-            If ConfAcctIxdatix.SalesManBroker And (ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt Or ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPayment) Then SetDefaultSalesman(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value)
+            If GlobalConstant.ConfAcctVij.SalesManBroker And (GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt Or GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPayment) Then SetDefaultSalesman(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value)
             ' An empty instrument type gets --N.A.-- so the row always carries a value there.
             If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_InstType).Value) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_InstType).Value = "--N.A.--"
             lblCurBalance.Visible = True

@@ -391,7 +391,7 @@ Public Class frmPendingVch
         Dim dateFilter As String = ""
         ' As with orders, the cut-off is dropped only when both the purchase and the sale
         ' quotation settings are off.
-        If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQShowPendingTillDate = False And NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PQShowPendingTillDate = False And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate = False Then
             dateFilter = ""
         Else
             dateFilter = " and dated<=" & KP_DateQry(tmpDate, 0) & ""
@@ -453,19 +453,19 @@ Public Class frmPendingVch
             ElseIf RectypeID = 17 Then
                 ' PurchQuotationPartyList 0 lists every party, 1 lists parties whose parentgrp is
                 ' tmpPartyGrp, and 2 lists parties sharing PartyCode's v38.
-                If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 0 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 27) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 27) as vchno, " & _
                                              "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
                                              "from VchItemRef as v where   RecType = " & RectypeID & " " & dateFilter & "   group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 1 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 27) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 27) as vchno, " & _
                                              "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
                                              "from VchItemRef as v where   RecType = " & RectypeID & " " & dateFilter & " and PartyCode in(select code from master1 as m where m.mastertype=2 and m.parentgrp=" & tmpPartyGrp & ")   group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 2 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 27) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 27) as vchno, " & _
@@ -483,19 +483,19 @@ Public Class frmPendingVch
             ElseIf RectypeID = 2 Then
                 ' SaleQuotationPartyList follows the same 0, 1, 2 scheme as the purchase setting:
                 ' all parties, the tmpPartyGrp group, or the v38 match.
-                If NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 26) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType =  26) as vchno, " & _
                                              "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
                                              "from VchItemRef as v where      RecType = " & RectypeID & " " & dateFilter & "    group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                             "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 26) as vchcode , " & _
                                             "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType =  26) as vchno, " & _
                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
                                             "from VchItemRef as v where    RecType = " & RectypeID & " " & dateFilter & " and  PartyCode in (select code from master1 as m where m.mastertype=2 and m.parentgrp=" & tmpPartyGrp & ")    group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 2 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                             "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 26) as vchcode , " & _
                                             "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType =  26) as vchno, " & _
@@ -562,7 +562,7 @@ Public Class frmPendingVch
         Dim dateFilter As String = ""
         ' The date cut-off is dropped only when both the purchase and the sale setting are off. If
         ' either one is on, the list is limited to dated <= tmpDate.
-        If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate = False And NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ShowPendingOrderTillVchDate = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate = False And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ShowPendingOrderTillVchDate = False Then
             dateFilter = ""
         Else
             dateFilter = " and dated<=" & KP_DateQry(tmpDate, 0) & ""
@@ -574,21 +574,21 @@ Public Class frmPendingVch
                 ' With EnableSaleOrderParty off, only the current PartyCode is listed. Otherwise
                 ' SaleOrderPartyList picks 0 for all parties, 1 for parties under tmpPartyGrp, and
                 ' 2 for parties sharing PartyCode's v38.
-                If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = False Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = False Then
                     ' In this branch the balance is summed per refcode and Dated pair, so rows of
                     ' one refcode with different dates are tested against zero separately.
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                       "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode , " & _
                                                       "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno,Dated from VchItemRef as v where PartyCode = " & PartyCode & " " & dateFilter & " and   rectype = " & RectypeID & " and (VchType = 12 or VchType = 9 or VchType = 11)  group by refcode,Dated having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                               "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode , " & _
                                                               "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno,Dated from VchItemRef as v where rectype = " & RectypeID & "" & dateFilter & " and (VchType = 12 or VchType = 9 or VchType = 11)  group by refcode,Dated having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                               "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode , " & _
                                                               "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno,Dated from VchItemRef as v where rectype = " & RectypeID & " " & dateFilter & " and  PartyCode in(select code from master1 as m where m.mastertype=2 and m.parentgrp=" & tmpPartyGrp & ")   and (VchType = 12 or VchType = 9 or VchType = 11)  group by refcode,Dated having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                               "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode , " & _
                                                               "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno,Dated from VchItemRef as v where rectype = " & RectypeID & " " & dateFilter & " and  " & selectedPartyQry & "  and (VchType = 12 or VchType = 9 or VchType = 11)  group by refcode,Dated having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
@@ -606,19 +606,19 @@ Public Class frmPendingVch
                 If openVchType = 4 Then
                     ' PurchOrderPartyList uses the same 0, 1, 2 scheme as the sale setting. Here
                     ' the origin row is VchType 13.
-                    If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 0 Then
+                    If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 0 Then
                         mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                           "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 13) as vchcode , " & _
                                                           "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 13) as vchno, " & _
                                                           "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType = 13) as Dated  " & _
                                                           "from VchItemRef as v where  RecType = " & RectypeID & " " & dateFilter & "  and (VchType = 13 or VchType = 2 or VchType = 4)  group by refcode having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                    ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 1 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 1 Then
                         mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                           "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 13) as vchcode , " & _
                                                           "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 13) as vchno, " & _
                                                           "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType = 13) as Dated  " & _
                                                           "from VchItemRef as v where  RecType = " & RectypeID & " " & dateFilter & " and  PartyCode in(select code from master1 as m where m.mastertype=2 and m.parentgrp=" & tmpPartyGrp & ")    and (VchType = 13 or VchType = 2 or VchType = 4)  group by refcode having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                    ElseIf NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 2 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 2 Then
                         mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                           "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 13) as vchcode , " & _
                                                           "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 13) as vchno, " & _
@@ -635,7 +635,7 @@ Public Class frmPendingVch
                 End If
             ElseIf Vchtype = 12 Or Vchtype = 9 Or Vchtype = 11 Then
                 If openVchType = 4 Then
-                    If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = False Then
+                    If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnableSaleOrderParty = False Then
                         ' This query is not wrapped in the outer group by, so a voucher appears
                         ' once for each of its refcodes that still has a positive balance. It also
                         ' fixes rectype at 5 instead of using RectypeID.
@@ -645,19 +645,19 @@ Public Class frmPendingVch
                         mstock = mstock & ", (select top 1 Dated from Vchitemref where refcode = v.refcode and VchType = 12) as Dated"
                         mstock = mstock & " from VchItemRef as v where PartyCode = " & PartyCode & " " & dateFilter & "  and   rectype = 5  group by refcode having Sum(MainQty) <> 0  and Sum(MainQty) > 0"
                     Else
-                        If NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
+                        If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
                             mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ   " & _
                                    ", (select top 1 Dated from Vchitemref where refcode = v.refcode and VchType = 12) as Dated " & _
                                    ",refcode, (select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode " & _
                                        ", (select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno " & _
                                       "from VchItemRef as v where  rectype = " & RectypeID & "" & dateFilter & " and (VchType = 12 or VchType = 9 or VchType = 11)  group by refcode having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
                             mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                               "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode , " & _
                                                               "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno, " & _
                                                               "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  12) as Dated " & _
                                                               " from VchItemRef as v where   rectype = " & RectypeID & " " & dateFilter & " and  PartyCode in(select code from master1 as m where m.mastertype=2 and m.parentgrp=" & tmpPartyGrp & ")   and (VchType = 12 or VchType = 9 or VchType = 11)  group by refcode,Dated having Sum(MainQty) <> 0 and Sum(MainQty) > 0) as b group by vchcode,vchno,Dated"
-                        ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
+                        ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
                             mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                                           "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 12) as vchcode , " & _
                                                           "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 12) as vchno, " & _
@@ -740,7 +740,7 @@ Public Class frmPendingVch
 
 
         Dim dateFilter As String = ""
-        If NewGlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate = False And NewGlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ShowPendingOrderTillVchDate = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.POShowPendingOrderTillVchDate = False And GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.ShowPendingOrderTillVchDate = False Then
             dateFilter = ""
         Else
             dateFilter = " and dated<=" & KP_DateQry(tmpDate, 0) & ""

@@ -119,9 +119,9 @@ Partial Public Class frmPhysicalStkTaking
                 End If
                 ' Quantities are rounded to the configured decimals for each unit; amount,
                 ' discount and net amount use 2.
-                vchData.GridInfo(I).udtVchItemMCBinRef(vI).MainQty = KPCurrencyFormat(rsItmUBC.Fields("v1").Value, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                vchData.GridInfo(I).udtVchItemMCBinRef(vI).AltQty = KPCurrencyFormat(rsItmUBC.Fields("v2").Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                vchData.GridInfo(I).udtVchItemMCBinRef(vI).SubQty = KPCurrencyFormat(rsItmUBC.Fields("v3").Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                vchData.GridInfo(I).udtVchItemMCBinRef(vI).MainQty = KPCurrencyFormat(rsItmUBC.Fields("v1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                vchData.GridInfo(I).udtVchItemMCBinRef(vI).AltQty = KPCurrencyFormat(rsItmUBC.Fields("v2").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                vchData.GridInfo(I).udtVchItemMCBinRef(vI).SubQty = KPCurrencyFormat(rsItmUBC.Fields("v3").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 vchData.GridInfo(I).udtVchItemMCBinRef(vI).Amount = KPCurrencyFormat(rsItmUBC.Fields("v4").Value, 2)
                 vchData.GridInfo(I).udtVchItemMCBinRef(vI).Discount = KPCurrencyFormat(rsItmUBC.Fields("v5").Value, 2)
                 vchData.GridInfo(I).udtVchItemMCBinRef(vI).NetAmt = KPCurrencyFormat(rsItmUBC.Fields("v6").Value, 2)

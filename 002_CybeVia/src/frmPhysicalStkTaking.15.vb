@@ -26,7 +26,7 @@ Partial Public Class frmPhysicalStkTaking
             ' GetGridMRP takes the one-based row number, hence the + 1.
             Me.lblStk.Text = tmpStkBal.StkBalanceString & "  " & GetGridMRP(Me.KpGridW1.Grid.CurrentRow.Index + 1)
 
-            If tmpItemudt1.MaintainStk = True And NewGlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then Me.lblStk.Visible = True
+            If tmpItemudt1.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then Me.lblStk.Visible = True
 
             Application.DoEvents()
             If VchSer.ShowItemGrp = True Then

@@ -60,7 +60,7 @@ Partial Public Class frmPhysicalStkTaking
 
             ' The text is refreshed every time, but the label is only ever made visible here. Once
             ' shown, it stays visible for later items.
-            If udtItem.MaintainStk And NewGlobalConstant.ConfInventoryIxdatix.ShowItemsCurrentBalanceVchEntry Then
+            If udtItem.MaintainStk And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then
                 lblStk.Visible = True
             End If
 
@@ -393,7 +393,7 @@ Partial Public Class frmPhysicalStkTaking
         'Currently Called from Narration1 and Narration2 
 
 
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobCardNo And VchSer.EnableJobCardNo Then '--<<==26/7/10  Chk Add Server Mode
+        If GlobalConstant.ConfInventoryVij.EnableJobCardNo And VchSer.EnableJobCardNo Then '--<<==26/7/10  Chk Add Server Mode
             frmJobCardTrack.tmpVchno = Trim(txtVchNo.TextBox1.Text)
             ' tmpR1 holds the row last handled by GridColEnter_Item_Task. It is sent 1-based, so
             ' row index 0 becomes serial 1.

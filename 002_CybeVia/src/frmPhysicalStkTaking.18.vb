@@ -201,11 +201,11 @@ Partial Public Class frmPhysicalStkTaking
 
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_Item).Value = PstkItem.Name
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ItemGrp).Value = PstkItem.UnderGrp
-        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(ItemQty), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(ItemQty), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(ItemQty), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(ItemQty), GlobalConstant.ConfInventoryVij.QtyDecimal)
+        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(ItemQty), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(ItemQty), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainUnit).Value = PstkItem.MainUnitName
-        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(PstkItem.AltConFact), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(PstkItem.AltConFact), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value = PstkItem.AltUnitName
 
         ' The label text built here is what the checks below compare against to choose between
@@ -216,7 +216,7 @@ Partial Public Class frmPhysicalStkTaking
             Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeAU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value
         End If
 
-        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(PstkItem.SubConFact), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+        Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(PstkItem.SubConFact), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubUnit).Value = PstkItem.SubUnitName
 
         ' subConType 0 to 3 give Sub/Alt, Alt/Sub, Sub/Main and Main/Sub. Any other value leaves
@@ -237,22 +237,22 @@ Partial Public Class frmPhysicalStkTaking
         If Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeAU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainUnit).Value Then
             ' Cell values are formatted strings held as Object, so this arithmetic depends on
             ' late-bound conversion of those strings to numbers.
-            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value * Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value * Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ElseIf Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeAU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value Then
-            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value / Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFAU).Value), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value / Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFAU).Value), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         End If
 
         ' The sub quantity is worked out after the alt quantity because the Sub/Alt and Alt/Sub
         ' cases read the AltQty cell just written. This case also requires the alt and sub unit
         ' names to differ.
         If Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeSU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value And Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value <> Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubUnit).Value Then
-            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value * Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value * Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeSU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubUnit).Value Then
-            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value / Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_AltQty).Value / Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeSU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainUnit).Value Then
-            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value * Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value * Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFTypeSU).Value = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainUnit).Value & "/" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubUnit).Value Then
-            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value / Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_MainQty).Value / Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ConFSU).Value), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
 
         ' Clears the flag the caller set before loading.

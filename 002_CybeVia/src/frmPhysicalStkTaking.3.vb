@@ -3,7 +3,6 @@ Imports ThoughtWorks.QRCode.Codec
 Partial Class frmPhysicalStkTaking
     Inherits System.Windows.Forms.Form
 
-    Public AutoVchNo As Long
 
     Private Sub frmPhysicalStkTaking_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim tmpShortcutUniverse As Boolean
@@ -136,10 +135,10 @@ Partial Class frmPhysicalStkTaking
     End Sub
 
     Private Sub newVchSetting()
-        txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom
+        txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom
         txtDateNepali.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
         ' This date is provisional. VchDateSetting below sets the final value.
-        txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+        txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
 
         VchSer = C_Config.LoadVoucherSeriesConfig(tmpSeriescode, "")
         ' Numbering applies only to a new voucher. Type 0 fills the number and locks the box, type
@@ -151,7 +150,7 @@ Partial Class frmPhysicalStkTaking
                 lblVchno.Visible = True
                 ' The number is computed from the books-from date, not from the date shown on
                 ' screen.
-                Dim tmp As GALRAZO.MasterService.udtVchSetting = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+                Dim tmp As GALRAZO.MasterService.udtVchSetting = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
                 txtVchNo.TextBox1.Text = tmp.VchNo
                 vchData.AutoVchNo = tmp.AutoVchNo
             ElseIf C_MS.GetVchNo_Type(SelectVchSeriesCode) = 1 Then
@@ -166,7 +165,7 @@ Partial Class frmPhysicalStkTaking
 
         ' 0 keeps the series' last voucher date. Any other value uses today's date.
         If VchSer.VchDateSetting = 0 Then
-            txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+            txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
         Else
             txtDateNepali.TextBox1.Text = Format(Now, "dd-MM-yyyy")
         End If

@@ -1,20 +1,6 @@
 Partial Public Class frmPhysicalStkTaking
     Inherits System.Windows.Forms.Form
 
-    Dim GrdTag_ItemGrp As Integer
-    Dim GrdTag_UBC As Integer
-    Dim GrdTag_Para1 As Integer
-    Dim GrdTag_Para3 As Integer
-    Dim GrdTag_Para5 As Integer
-    Dim GrdTag_SerialNo As Integer
-    Dim GrdTag_Bin As Integer
-    Dim GrdTag_AltQty As Integer
-    Dim GrdTag_SubQty As Integer
-    Dim GrdTag_AltUnit As Integer
-    Dim GrdTag_Diffence As Integer
-    Dim GrdTag_ConFSU As Integer
-    Dim GrdTag_ConFTypeSU As Integer
-    Dim GrdTag_ItemAddFld2 As Integer
 
     ''' <summary>
     ''' Builds the column layout from the header fields and inventory settings. It reads txtType2,
@@ -154,11 +140,11 @@ Partial Public Class frmPhysicalStkTaking
         KpGridW1.Grid.Columns(GrdTag_SubUnit).Visible = True
 
         ' Alt and Sub quantities appear only when the inventory settings enable them.
-        If Not ConfInventoryIxdatix.AltUnit Then
+        If Not GlobalConstant.ConfInventoryVij.AltUnit Then
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_AltUnit).Visible = False
         End If
-        If Not ConfInventoryIxdatix.SubUnit Then
+        If Not GlobalConstant.ConfInventoryVij.SubUnit Then
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_SubUnit).Visible = False
         End If
@@ -169,7 +155,7 @@ Partial Public Class frmPhysicalStkTaking
         End If
 
 
-        If ConfInventoryIxdatix.EnableBin Then
+        If GlobalConstant.ConfInventoryVij.EnableBin Then
             KpGridW1.Grid.Columns(GrdTag_Bin).Visible = True
         End If
 
@@ -183,27 +169,27 @@ Partial Public Class frmPhysicalStkTaking
         If txtType2.TextBox1.Text = "Parameter" Then
             cmdDropDown.Visible = True
             ' In Parameter mode, the barcode column shows only when barcodes are maintained.
-            If ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
                 KpGridW1.Grid.Columns(GrdTag_UBC).Visible = True
             End If
 
             ' NumberofParameter shows the first 1 to 5 parameter columns. Any other value shows
             ' none.
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para4).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
@@ -217,21 +203,21 @@ Partial Public Class frmPhysicalStkTaking
             ' UBC stays hidden in UBC mode; only the parameter columns are shown.
             KpGridW1.Grid.Columns(GrdTag_UBC).Visible = False
 
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para4).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
@@ -244,21 +230,21 @@ Partial Public Class frmPhysicalStkTaking
             ' The parameter batch column stays hidden in this mode; only the parameter columns are
             ' shown.
             KpGridW1.Grid.Columns(GrdTag_ParaBatch).Visible = False
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para4).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Para3).Visible = True

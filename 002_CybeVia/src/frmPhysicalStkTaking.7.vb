@@ -366,7 +366,7 @@ Partial Public Class frmPhysicalStkTaking
                     PdFilter = "( " & PdFilter & " )"
 
                     ' The row number passed is 1-based (index + 1).
-                    LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, PdFilter, strPd2List, strPd3List, _
+                    LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, PdFilter, strPd2List, strPd3List, _
                                         strPd4List, strPd5List, vchData.VchDate, False, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                     txtParaAdjust.Text = ""
@@ -530,7 +530,7 @@ Partial Public Class frmPhysicalStkTaking
 
                     ' Unlike the non-barcode call, the bin passed here is the material centre's
                     ' default bin, not the row's own bin reference.
-                    LoadAdjustParameter_BCN(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, txtMC.TextBox1.Text, PdFilter, _
+                    LoadAdjustParameter_BCN(RefListParaAdjust, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, txtMC.TextBox1.Text, PdFilter, _
                                         strPd2List, strPd3List, strPd4List, strPd5List, vchData.VchDate, False, vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, _
                                         C_MS.MasterMC2BinDefCode(vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode), KpGridW1.Grid.CurrentCell.RowIndex + 1, 9, 0, _
                                         GlobalVariables.ParaTag_Search, GlobalVariables.ParaTag_BCN, GlobalVariables.ParaTag_Par1, GlobalVariables.ParaTag_Par2, GlobalVariables.ParaTag_Par3, _

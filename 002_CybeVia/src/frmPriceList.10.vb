@@ -28,7 +28,7 @@ Partial Public Class frmPriceList
     Private Sub cmdTab4Up_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTab4Up.Click
         ' With barcodes kept, the item comes from the UBC or batch number, so the item list,
         ' apply-on and parameter fields are turned off.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.MaintainBarcode = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True Then
             Label16.Text = "Enter UBC/Batch"
             Label10.Visible = True
             LstItemName4.Visible = False

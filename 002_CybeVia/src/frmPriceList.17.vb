@@ -1,5 +1,5 @@
 Imports CybeVia.NewGlobalConstant
-Imports CybeVia.NewGlobalConstant.ConfInventoryIxdatix
+Imports CybeVia.GlobalConstant.ConfInventoryVij
 Imports CybeVia.MasterStuctures
 Partial Public Class frmPriceList
     Inherits System.Windows.Forms.Form
@@ -92,7 +92,7 @@ Partial Public Class frmPriceList
             ' Group-level settings overwrite the shared parameter count, so the new count stays in
             ' effect after this handler returns. For any other config type, the count left by
             ' earlier code is used unchanged.
-            If LIG.ParameterConfigType = 1 Then ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = LIG.ParameterNoOf
+            If LIG.ParameterConfigType = 1 Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = LIG.ParameterNoOf
 
 
             ' The apply-on list is rebuilt with a single choice, so "All Parameters" is always
@@ -115,12 +115,12 @@ Partial Public Class frmPriceList
 
             ' Handles only the first five parameters. A higher count only lengthens the loop and
             ' changes no further control.
-            For k = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
-                If k = 0 Then lblPar5App1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
-                If k = 1 Then lblPar5App2.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
-                If k = 2 Then lblPar5App3.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
-                If k = 3 Then lblPar5App4.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
-                If k = 4 Then lblPar5App5.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
+            For k = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
+                If k = 0 Then lblPar5App1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
+                If k = 1 Then lblPar5App2.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
+                If k = 2 Then lblPar5App3.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
+                If k = 3 Then lblPar5App4.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
+                If k = 4 Then lblPar5App5.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
 
                 If k = 0 And udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
                 If k = 1 And udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
@@ -157,7 +157,7 @@ Partial Public Class frmPriceList
             ' Shows one grid column per parameter, starting at GrdTag_P_Param1, and names it after
             ' the parameter's caption. Every column up to GrdTag_P_Param1 + NumberofParameter - 1
             ' must exist.
-            For i = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
+            For i = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
                 GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Visible = True
                 If i = 0 Then
                     GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
@@ -276,7 +276,7 @@ Partial Public Class frmPriceList
 
                 If LIG.ParameterConfigType = 0 Then ItemGrpCode = -1
 
-                If LIG.ParameterConfigType = 1 Then ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = LIG.ParameterNoOf
+                If LIG.ParameterConfigType = 1 Then GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = LIG.ParameterNoOf
 
 
                 txtApplyOn1.ListBox1.Items.Clear()
@@ -292,12 +292,12 @@ Partial Public Class frmPriceList
                 txtPara5Predine4.TextBox1.Text = C_MS.MasterParameterCode2Name(TempPara4)
                 txtPara5Predine5.TextBox1.Text = C_MS.MasterParameterCode2Name(TempPara5)
 
-                For k = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
-                    If k = 0 Then lblPar5App1.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
-                    If k = 1 Then lblPar5App2.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
-                    If k = 2 Then lblPar5App3.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
-                    If k = 3 Then lblPar5App4.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
-                    If k = 4 Then lblPar5App5.Text = ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
+                For k = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
+                    If k = 0 Then lblPar5App1.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
+                    If k = 1 Then lblPar5App2.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
+                    If k = 2 Then lblPar5App3.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
+                    If k = 3 Then lblPar5App4.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
+                    If k = 4 Then lblPar5App5.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
 
                     If k = 0 And udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
                     If k = 1 And udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
@@ -327,7 +327,7 @@ Partial Public Class frmPriceList
                 If udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
 
 
-                For i = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
+                For i = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
                     GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Visible = True
                     If i = 0 Then
                         GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1

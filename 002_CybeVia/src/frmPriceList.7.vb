@@ -20,9 +20,9 @@ Partial Public Class frmPriceList
             GridItemWise.Grid.Columns(GrdTag_I_Commission).Visible = False
             ' The commission column stays hidden, as set on the line above, unless all three flags
             ' combine to True. The purchase branch checks SMPurchase instead of SMSale.
-            If ((ConfAcctIxdatix.SalesManBroker And _
-                    ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm And _
-                    ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSale) = True) Then _
+            If ((GlobalConstant.ConfAcctVij.SalesManBroker And _
+                    GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm And _
+                    GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale) = True) Then _
                 GridItemWise.Grid.Columns(GrdTag_I_Commission).Visible = True
         Else
             GridItemWise.Grid.Columns(GrdTag_I_PurchasePrice).Visible = True
@@ -30,9 +30,9 @@ Partial Public Class frmPriceList
             GridItemWise.Grid.Columns(GrdTag_I_SalePrice).Visible = False
             GridItemWise.Grid.Columns(GrdTag_I_MinSalesPrice).Visible = False
             GridItemWise.Grid.Columns(GrdTag_I_Commission).Visible = False
-            If ((ConfAcctIxdatix.SalesManBroker And _
-                    ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm And _
-                    ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPurchase) = True) Then _
+            If ((GlobalConstant.ConfAcctVij.SalesManBroker And _
+                    GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm And _
+                    GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase) = True) Then _
                 GridItemWise.Grid.Columns(GrdTag_I_Commission).Visible = True
         End If
 

@@ -29,7 +29,7 @@ Partial Public Class frmPriceList
            Rs = C_EQ.RunSqlQueryReturn("select  distinct top 1 dated from DateWisePriceStracture where type=1 and VchType=0 order by dated desc  ", 0)
            If Rs.RecordCount > 0 Then txtDate1.TextBox1.Text = Format(Rs.Fields("dated").Value, "dd-MM-yyyy")
 
-           If ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True Then  '=======CF8 CASE: PML 
+           If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True Then  '=======CF8 CASE: PML 
                LstPriceList1.Visible = True
                Label3.Enabled = True
            Else
@@ -40,7 +40,7 @@ Partial Public Class frmPriceList
            Rs = C_EQ.RunSqlQueryReturn("select  distinct top 1 dated from DateWisePriceStracture where type=1 and VchType=1 order by dated desc  ", 0)
            If Rs.RecordCount > 0 Then txtDate1.TextBox1.Text = Format(Rs.Fields("dated").Value, "dd-MM-yyyy")
 
-           If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True Then  '=======CF8 CASE: PML 
+           If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True Then  '=======CF8 CASE: PML 
                LstPriceList1.Visible = True
                Label3.Enabled = True
            Else

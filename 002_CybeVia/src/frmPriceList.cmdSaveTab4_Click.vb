@@ -58,20 +58,20 @@ Partial Public Class frmPriceList
             Else   'Set it by physically mapped goups
             End If
             Dim J As Integer
-            For J = 0 To ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter - 1
+            For J = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
                 ' Predefined parameters are stored as "@#@#@#" followed by the code from
                 ' MasterParaName2Code; others are stored as the raw grid text. The lookup below
                 ' compares these strings exactly, so the encoding must match how existing rows
                 ' were written.
-                If J = 0 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
+                If J = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
                     ParaName(J) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(i).Cells(GrdTag_P_Param1).Value, 1, 0, LedgerCode)
-                ElseIf J = 1 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
+                ElseIf J = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
                     ParaName(J) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(i).Cells(GrdTag_P_Param2).Value, 2, 0, LedgerCode)
-                ElseIf J = 2 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
+                ElseIf J = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
                     ParaName(J) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(i).Cells(GrdTag_P_Param3).Value, 3, 0, LedgerCode)
-                ElseIf J = 3 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
+                ElseIf J = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
                     ParaName(J) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(i).Cells(GrdTag_P_Param4).Value, 4, 0, LedgerCode)
-                ElseIf J = 4 And ConfInventoryIxdatix.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
+                ElseIf J = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
                     ParaName(J) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(i).Cells(GrdTag_P_Param5).Value, 5, 0, LedgerCode)
                 Else
                     If J = 0 Then

@@ -102,7 +102,7 @@ Public Class frmProcessBOMPopUp
         txtCostCal.TextBox1.Text = "NA"
         ' Hiding the wastage picker does not stop cmdSave_Click writing its text, so the default
         ' "Percentage" or the restored value is still stored.
-        If ConfInventoryIxdatix.udtInvManufFeatureDet.EnableStandardWastage Then
+        If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage Then
             txtWastageType.Visible = True
             Label11.Enabled = True
         Else
@@ -154,10 +154,10 @@ Public Class frmProcessBOMPopUp
 
         ' Config switches set the starting state. Labour charges can be enabled only when workers
         ' are enabled.
-        If ConfInventoryIxdatix.udtInvProcessManageDet.EnableWorker Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker Then
             Label5.Enabled = True
             txtGridWorker.Enabled = True
-            If ConfInventoryIxdatix.udtInvProcessManageDet.EnableWorkerLabourCharges Then
+            If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges Then
                 Label8.Enabled = True
                 txtLabourCharges.Enabled = True
             Else
@@ -170,14 +170,14 @@ Public Class frmProcessBOMPopUp
             Label8.Enabled = False
             txtLabourCharges.Enabled = False
         End If
-        If ConfInventoryIxdatix.udtInvProcessManageDet.EnableMachine Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine Then
             Label6.Enabled = True
             txtGridMachine.Enabled = True
         Else
             Label6.Enabled = False
             txtGridMachine.Enabled = False
         End If
-        If ConfInventoryIxdatix.EnableBin Then
+        If GlobalConstant.ConfInventoryVij.EnableBin Then
             Label3.Enabled = True
             txtGridBin.Enabled = True
         Else
@@ -532,10 +532,10 @@ Public Class frmProcessBOMPopUp
     ''' process type, as the form load does.
     ''' </summary>
     Private Sub txtGridArea_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGridArea.Text_Change
-        If ConfInventoryIxdatix.udtInvProcessManageDet.EnableWorker Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker Then
             Label5.Enabled = True
             txtGridWorker.Enabled = True
-            If ConfInventoryIxdatix.udtInvProcessManageDet.EnableWorkerLabourCharges Then
+            If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges Then
                 Label8.Enabled = True
                 txtLabourCharges.Enabled = True
             Else
@@ -548,14 +548,14 @@ Public Class frmProcessBOMPopUp
             Label8.Enabled = False
             txtLabourCharges.Enabled = False
         End If
-        If ConfInventoryIxdatix.udtInvProcessManageDet.EnableMachine Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine Then
             Label6.Enabled = True
             txtGridMachine.Enabled = True
         Else
             Label6.Enabled = False
             txtGridMachine.Enabled = False
         End If
-        If ConfInventoryIxdatix.EnableBin Then
+        If GlobalConstant.ConfInventoryVij.EnableBin Then
             Label3.Enabled = True
             txtGridBin.Enabled = True
         Else

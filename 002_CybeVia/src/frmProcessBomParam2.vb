@@ -477,7 +477,7 @@ Public Class frmProcessBomParam2
 
     Private Sub frmProcessBomParam_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblItem.Text = "Process : " & ProcessName & " ; Item : " & ItemName & " ; MC : " & MCName & " ; Bin : " & BINName
-        lblOpnStk.Text = "Main Qty : " & KPQuantityFormat(MainQty, ConfInventoryIxdatix.QtyDecimal)
+        lblOpnStk.Text = "Main Qty : " & KPQuantityFormat(MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
         ConfigMisc3 = LoadConfigMiscInfo3(7)
 
 
@@ -730,7 +730,7 @@ Public Class frmProcessBomParam2
                     ' A row with no quantity yet gets whatever remains to reach MainQty. With
                     ' MainQty 500 and rows already totalling 350, it gets 150.
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = vbNullString Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     RecalculateGrid()
                     Application.DoEvents()
@@ -749,7 +749,7 @@ Public Class frmProcessBomParam2
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = vbNullString Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     RecalculateGrid()
                     Application.DoEvents()
@@ -768,7 +768,7 @@ Public Class frmProcessBomParam2
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = vbNullString Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
 
                     RecalculateGrid()
@@ -788,7 +788,7 @@ Public Class frmProcessBomParam2
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = vbNullString Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     RecalculateGrid()
                     Application.DoEvents()
@@ -808,7 +808,7 @@ Public Class frmProcessBomParam2
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = vbNullString Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - CDbl(lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     RecalculateGrid()
                     Application.DoEvents()
@@ -1276,7 +1276,7 @@ Public Class frmProcessBomParam2
             ' Val gives 0 for blank or non-numeric text, so such entries are stored as a zero
             ' quantity.
             If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
-            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             P_GridChanges = True
             e.Handled = True
             e.SuppressKeyPress = True
@@ -1339,7 +1339,7 @@ Public Class frmProcessBomParam2
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param3).Value = C_MS.MasterParameterCode2Name(RsTmp.Fields("P3").Value)
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param4).Value = C_MS.MasterParameterCode2Name(RsTmp.Fields("P4").Value)
             KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(RsTmp.Fields("P5").Value)
-            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RsTmp.Fields("V1").Value, ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RsTmp.Fields("V1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
             RowIndex = RowIndex + 1
             RsTmp.MoveNext()
         Loop

@@ -97,22 +97,22 @@ Partial Public Class frmProductionPlanning
         KpGridW1.Grid.Columns(GrdTag_Param4).Visible = False
         KpGridW1.Grid.Columns(GrdTag_Param5).Visible = False
 
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param3).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param3).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param4).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param3).Visible = True
@@ -249,13 +249,13 @@ Partial Public Class frmProductionPlanning
         ' also needs its own module enabled. The production-order column needs both indent and its
         ' production-order option enabled.
         If ReportFilters(9) = "Y" Then
-            If NewGlobalConstant.ConfInventoryVij.EnableIndent = True And NewGlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableIndent = True And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder = True Then
                 KpGridW1.Grid.Columns(GrdTag_PendingProdOrder).Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder = True Then
                 KpGridW1.Grid.Columns(GrdTag_PendingWorkOrder).Visible = True
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder = True Then
                 KpGridW1.Grid.Columns(GrdTag_PendingSaleOrder).Visible = True
             End If
             KpGridW1.Grid.Columns(GrdTag_EffectiveStock).Visible = True

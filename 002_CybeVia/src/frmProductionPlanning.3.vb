@@ -109,22 +109,22 @@ Partial Public Class frmProductionPlanning
         ' Parameter columns show only when parameter details are enabled. NumberofParameter from 1
         ' to 5 shows that many columns, starting from Param 1. Any other value leaves all five
         ' hidden.
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param3).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param3).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param4).Visible = True
-            ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_Param3).Visible = True
@@ -147,9 +147,9 @@ Partial Public Class frmProductionPlanning
 
             ' Pending production orders need both indent and production order enabled. VB "And"
             ' evaluates both operands.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnableProductionOrder Then KpGridW1.Grid.Columns(GrdTag_PendingProdOrder).Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableWorkOrder Then KpGridW1.Grid.Columns(GrdTag_PendingWorkOrder).Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then KpGridW1.Grid.Columns(GrdTag_PendingSaleOrder).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnableProductionOrder Then KpGridW1.Grid.Columns(GrdTag_PendingProdOrder).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnableWorkOrder Then KpGridW1.Grid.Columns(GrdTag_PendingWorkOrder).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then KpGridW1.Grid.Columns(GrdTag_PendingSaleOrder).Visible = True
             KpGridW1.Grid.Columns(GrdTag_EffectiveStock).Visible = True
         End If
 
@@ -297,11 +297,11 @@ Partial Public Class frmProductionPlanning
         ' also needs its module enabled in configuration.
         If ReportFilters(9) = "Y" Then
 
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent Then KpGridW1.Grid.Columns(GrdTag_PendingIndent).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnableIndent Then KpGridW1.Grid.Columns(GrdTag_PendingIndent).Visible = True
             ' Pending purchase requisitions need both indent and purchase requisition enabled.
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableIndent And NewGlobalConstant.ConfInventoryIxdatix.udtInvIndentDet.EnablepurcRequition Then KpGridW1.Grid.Columns(GrdTag_PendingPurReq).Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.EnablePurcOrder Then KpGridW1.Grid.Columns(GrdTag_PendingPurOrder).Visible = True
-            If NewGlobalConstant.ConfInventoryIxdatix.EnableSalePurOrder Then KpGridW1.Grid.Columns(GrdTag_PendingSaleOrder).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnableIndent And GlobalConstant.ConfInventoryVij.udtInvIndentDet.EnablepurcRequition Then KpGridW1.Grid.Columns(GrdTag_PendingPurReq).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnablePurcOrder Then KpGridW1.Grid.Columns(GrdTag_PendingPurOrder).Visible = True
+            If GlobalConstant.ConfInventoryVij.EnableSalePurOrder Then KpGridW1.Grid.Columns(GrdTag_PendingSaleOrder).Visible = True
             KpGridW1.Grid.Columns(GrdTag_EffectiveStock).Visible = True
         End If
 

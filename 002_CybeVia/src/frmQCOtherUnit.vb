@@ -158,16 +158,16 @@ Public Class frmQCOtherUnit
         Me.Top = TopGridPosition
         ' Decimal places come from configuration. Both the alt quantity and the alt factor use
         ' AltQtyDecimal, and both sub boxes use SubUnitDecimal.
-        txtMainQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal
-        txtMainQty.TextBox1.Text = FormatNumber(MainQtyValue, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-        txtAltConFact.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal
-        txtAltConFact.TextBox1.Text = FormatNumber(AltConFact, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-        txtAltQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal
-        txtAltQty.TextBox1.Text = FormatNumber(AltQtyValue, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-        txtSubConvFact.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal
-        txtSubConvFact.TextBox1.Text = FormatNumber(SubConFact, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
-        txtSubQty.TextDecimalLen = NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal
-        txtSubQty.TextBox1.Text = FormatNumber(SubQtyValue, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+        txtMainQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.QtyDecimal
+        txtMainQty.TextBox1.Text = FormatNumber(MainQtyValue, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        txtAltConFact.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+        txtAltConFact.TextBox1.Text = FormatNumber(AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        txtAltQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.AltQtyDecimal
+        txtAltQty.TextBox1.Text = FormatNumber(AltQtyValue, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        txtSubConvFact.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
+        txtSubConvFact.TextBox1.Text = FormatNumber(SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        txtSubQty.TextDecimalLen = GlobalConstant.ConfInventoryVij.SubUnitDecimal
+        txtSubQty.TextBox1.Text = FormatNumber(SubQtyValue, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ''New Code
         If GrdTag_AltUnit <> GrdTag_SubUnit Then
             AltLabel1.Visible = True
@@ -269,7 +269,7 @@ Public Class frmQCOtherUnit
         tmpReturnFunc = LoadConfigInventry(1)
         ' Hides the factor column and realigns the title bar to the form width. For a 402-wide
         ' form the close box goes to 402 - 23 = 379.
-        If NewGlobalConstant.ConfInventoryIxdatix.HideConFactor = True Then
+        If GlobalConstant.ConfInventoryVij.HideConFactor = True Then
             Label5.Visible = False
             txtAltConFact.Visible = False
             Label1.Visible = False
@@ -342,27 +342,27 @@ Public Class frmQCOtherUnit
 
 
             'Changes
-            txtAltQty.TextBox1.Text = KPQuantityFormat(MainQtyValue * txtAltConFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
-            txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text * txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+            txtAltQty.TextBox1.Text = KPQuantityFormat(MainQtyValue * txtAltConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text * txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             'end change
             '''
             If GrdTag_ConFTypeAU = GrdTag_AltUnit & "/" & GrdTag_Unit Then
-                txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltConFact.TextBox1.Text * GrdTag_Qty, ConfInventoryIxdatix.AltQtyDecimal)
+                txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltConFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 'Multiple convfcator
             Else
-                txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtAltConFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtAltConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ' divide conv factor
             End If
             ' The sub quantity is worked out four ways depending on GrdTag_ConFTypeSU. The second
             ' and fourth branches read the alt quantity, so it must already be updated above.
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         End If
     End Sub
@@ -397,14 +397,14 @@ Public Class frmQCOtherUnit
             End If
             ''New Code
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ''End New Code
             If e.KeyCode = Keys.Enter And EditText = True Then
@@ -503,23 +503,23 @@ Public Class frmQCOtherUnit
 
             EditText = False
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             ' Sign rule: when tmpNegativeQty is True a positive result is negated, otherwise a
             ' negative one is. For example, 4.5 becomes -4.50 when negative quantities are
             ' expected. Zero passes through the last branch, only reformatted.
             If tmpNegativeQty = True And Val(txtSubQty.TextBox1.Text) > 0 Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpNegativeQty = False And Val(txtSubQty.TextBox1.Text) < 0 Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         End If
     End Sub
@@ -591,21 +591,21 @@ Public Class frmQCOtherUnit
     ''' </summary>
     Private Sub txtSubQty_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSubQty.Validated
         If tmpNegativeQty = True And Val(txtSubQty.TextBox1.Text) > 0 Then
-            txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, ConfInventoryIxdatix.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ElseIf tmpNegativeQty = False And Val(txtSubQty.TextBox1.Text) < 0 Then
-            txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, ConfInventoryIxdatix.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         Else
-            txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+            txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         End If
     End Sub
 
     Private Sub txtAltQty_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAltQty.Validated
         If tmpNegativeQty = True And Val(txtAltQty.TextBox1.Text) > 0 Then
-            txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text * -1, ConfInventoryIxdatix.AltQtyDecimal)
+            txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ElseIf tmpNegativeQty = False And Val(txtAltQty.TextBox1.Text) < 0 Then
-            txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text * -1, ConfInventoryIxdatix.AltQtyDecimal)
+            txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         Else
-            txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+            txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         End If
     End Sub
 
@@ -641,28 +641,28 @@ Public Class frmQCOtherUnit
             '''
 
             If GrdTag_ConFTypeAU = GrdTag_AltUnit & "/" & GrdTag_Unit Then
-                txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltConFact.TextBox1.Text * GrdTag_Qty, ConfInventoryIxdatix.AltQtyDecimal)
+                txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltConFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 'Multiple convfcator
             Else
-                txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtAltConFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtAltConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ' divide conv factor
             End If
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, ConfInventoryIxdatix.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             '''
             If tmpNegativeQty = True And Val(txtSubQty.TextBox1.Text) > 0 Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf tmpNegativeQty = False And Val(txtSubQty.TextBox1.Text) < 0 Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text * -1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text, ConfInventoryIxdatix.SubUnitDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
         End If

@@ -137,7 +137,7 @@ Public Class frmRCMGSTPost
         KpGridW1.Grid.Columns(GrdTag_ITCElibility).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         ' Cess columns show when either the company or the GST configuration enables them. Hidden
         ' columns are skipped by the Enter navigation, so the cursor never lands on them.
-        If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+        If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
             KpGridW1.Grid.Columns(GrdTag_CessPer).Visible = True
             KpGridW1.Grid.Columns(GrdTag_CessAmt).Visible = True
         Else
@@ -145,7 +145,7 @@ Public Class frmRCMGSTPost
             KpGridW1.Grid.Columns(GrdTag_CessAmt).Visible = False
         End If
 
-        If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+        If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
             KpGridW1.Grid.Columns(GrdTag_ACessPer).Visible = True
             KpGridW1.Grid.Columns(GrdTag_ACessAmt).Visible = True
         Else

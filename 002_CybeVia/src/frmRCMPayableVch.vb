@@ -62,7 +62,7 @@ Public Class frmRCMPayableVch
 
         ' Voucher dates cannot fall before the start of the books.
         txtDate.TextDateBefore = CompanyInfoIxdatix.BooksFrom
-        txtDate.TextLoadDateFormat = ConfDefaultInfoIxdatix.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
 
         Dim myDT, tmpDT As Date
         Dim myStr As String

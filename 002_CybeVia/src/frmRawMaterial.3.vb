@@ -138,7 +138,7 @@ Partial Public Class frmRawMaterial
 
         TempAllProcess = True
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
-        If NewGlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+        If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
             Label1.Visible = True
             txtProcessMaster.Visible = True
         Else

@@ -143,8 +143,8 @@ ErrL:
         End If
 
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value = Itm.Name
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat("0.00", NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat("0.00", GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = "0.00"
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = "0.00"
@@ -154,7 +154,7 @@ ErrL:
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value = Itm.AltUnitName
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value = Itm.SubUnitName
 
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(CStr(Itm.AltConFact), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(CStr(Itm.AltConFact), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
 
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(Itm.MainPurPrice, 2)
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(Itm.AltPurPrice, 2)
@@ -173,7 +173,7 @@ ErrL:
         Else
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value
         End If
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(CStr(Itm.SubConFact), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(CStr(Itm.SubConFact), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         ' A subConType outside 0 to 3 leaves this cell as it was, so it can keep a label from the
         ' row's previous item.
         If Itm.subConType = 0 Then

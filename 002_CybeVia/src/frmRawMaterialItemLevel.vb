@@ -151,7 +151,7 @@ Public Class frmRawMaterialItemLevel
     End Sub
 
     Private Sub frmRawMaterial_Load(sender As Object, e As EventArgs) Handles Me.Load
-        If ConfInventoryIxdatix.EnableManufactureFeatures And ConfInventoryIxdatix.EnableProcessManagement = True Then
+        If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
             Label1.Visible = True
             txtProcessMaster.Visible = True
         Else
@@ -173,7 +173,7 @@ Public Class frmRawMaterialItemLevel
     Private Sub txtJobID_Text_Validate(sender As Object) Handles txtJobID.Text_Validate
         Dim ErrorMessage As String = ""
         If (CheckVchItem_JobIDDuplicate(ErrorMessage, PartyCode, Vchcode, Vchtype, txtJobID.TextBox1.Text, ItemSrno, JobTypeDirect) = True) Then
-            If ConfWarningIxdatix.DuplicateJobId = 1 Then
+            If GlobalConstant.ConfWarningVij.DuplicateJobId = 1 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 Call Application.DoEvents()
@@ -185,7 +185,7 @@ Public Class frmRawMaterialItemLevel
                 txtJobID.TextBox1.Text = JobId
                 txtJobID.Focus()
                 Exit Sub
-            ElseIf ConfWarningIxdatix.DuplicateJobId = 2 Then
+            ElseIf GlobalConstant.ConfWarningVij.DuplicateJobId = 2 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 Call Application.DoEvents()

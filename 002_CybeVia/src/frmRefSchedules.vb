@@ -64,8 +64,8 @@ Partial Public Class frmRefSchedules
     End Sub
 
     Private Sub frmRefSchedules_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtDateStart.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
-        txtDateEnd.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtDateStart.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
+        txtDateEnd.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtRefNo.TextBox1.Text = VchNo
         txtDateStart.TextBox1.Text = Format(Dated, "dd-MM-yyyy")
         txtDateEnd.TextBox1.Text = Format(Dated, "dd-MM-yyyy")

@@ -146,7 +146,7 @@ Partial Public Class frmReportLst
     ''' The array stays Nothing until it is ReDim'd, so calling UBound on it before then throws.
     ''' MaxMultiFilter starts at 0 and MultiFilterFormula starts as Nothing, not an empty string.
     ''' </summary>
-    Private UDT_MultiFilter() As TempFltr, MaxMultiFilter As Integer, MultiFilterFormula As String
+    Private MaxMultiFilter As Integer, MultiFilterFormula As String
 
     Private prg As Integer
     Public SelectedMaster() As String

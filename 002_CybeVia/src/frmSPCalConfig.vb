@@ -46,20 +46,20 @@ Public Class frmSPCalConfig
         ' option are both on. List positions therefore shift with configuration: with only Batch
         ' enabled, "Batch Based" sits at index 1, not 4. That is why save and load map the type by
         ' its text rather than by list index.
-        If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
+        If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
             Me.txtcalType.ListBox1.Items.Add("Serial No Based")
         End If
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
             Me.txtcalType.ListBox1.Items.Add("Parameter Based")
         End If
-        If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
+        If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
             Me.txtcalType.ListBox1.Items.Add("MRP Based")
         End If
-        If NewGlobalConstant.ConfInventoryVij.EnableBatch = True And NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
+        If GlobalConstant.ConfInventoryVij.EnableBatch = True And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
             Me.txtcalType.ListBox1.Items.Add("Batch Based")
         End If
 
-        If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+        If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
             Me.txtcalType.ListBox1.Items.Add("Bundle Based")
         End If
 
@@ -184,7 +184,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "Serial No Based" Then
                 'SerialNo Based
-                If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                     ' NumberofPriceFld from the serial-number settings decides how many of the
                     ' three prices apply. Values other than 1, 2 or 3 match no branch and leave
                     ' the previous visibility in place.
@@ -200,7 +200,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -213,7 +213,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -230,7 +230,7 @@ Public Class frmSPCalConfig
             ElseIf txtcalType.TextBox1.Text = "Parameter Based" Then
                 'Parameter Based
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     ' Uses the same count rule, read from udtInvParameterDet.NumberofPriceFld.
                     Label33.Enabled = True
                     Label19.Enabled = False
@@ -244,7 +244,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -257,7 +257,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -273,7 +273,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "MRP Based" Then
                 'MRP Based
-                If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                     ' For MRP the count is NoofSalePriceFld; values outside 1 to 3 change nothing.
                     Label33.Enabled = True
                     Label19.Enabled = False
@@ -287,7 +287,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -300,7 +300,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -316,7 +316,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "Batch Based" Then
                 'Batch Based
-                If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                     ' For batches the count is PriceFld; values outside 1 to 3 change nothing.
                     Label33.Enabled = True
                     Label19.Enabled = False
@@ -330,7 +330,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -343,7 +343,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -360,7 +360,7 @@ Public Class frmSPCalConfig
             ElseIf txtcalType.TextBox1.Text = "Bundle Based" Then
                 'Bundle Based
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                     ' For bundles the count is BundlePriceFld; values outside 1 to 3 change
                     ' nothing.
                     Label33.Enabled = True
@@ -375,7 +375,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -388,7 +388,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = True
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -432,7 +432,7 @@ Public Class frmSPCalConfig
                 txtFormula2.Visible = False
             ElseIf txtcalType.TextBox1.Text = "Serial No Based" Then  '' Serial No Based
                 'SerialNo Based
-                If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                     ' Applies the same count rules as the Formula branch, but shows value boxes
                     ' instead of formula boxes.
                     Label33.Enabled = True
@@ -447,7 +447,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -460,7 +460,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -477,7 +477,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "Parameter Based" Then  '' Parameter Based
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -490,7 +490,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -503,7 +503,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -520,7 +520,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "MRP Based" Then  '' MRP Based
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -533,7 +533,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -546,7 +546,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -563,7 +563,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "Batch Based" Then  '' Batch Based
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -576,7 +576,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -589,7 +589,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -606,7 +606,7 @@ Public Class frmSPCalConfig
 
             ElseIf txtcalType.TextBox1.Text = "Bundle Based" Then
 
-                If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                     Label33.Enabled = True
                     Label19.Enabled = False
                     Label37.Enabled = False
@@ -619,7 +619,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = False
@@ -632,7 +632,7 @@ Public Class frmSPCalConfig
                     txtFormula1.Visible = False
                     txtFormula2.Visible = False
 
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                     Label33.Enabled = True
                     Label19.Enabled = True
                     Label37.Enabled = True
@@ -691,7 +691,7 @@ Public Class frmSPCalConfig
         ElseIf txtcalType.TextBox1.Text = "Serial No Based" Then  '' Serial No Based
             'SerialNo Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 ' This is the serial-number count; a count outside 1 to 3 leaves the form as it
                 ' was.
                 Label33.Enabled = True
@@ -716,7 +716,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -739,7 +739,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -768,7 +768,7 @@ Public Class frmSPCalConfig
         ElseIf txtcalType.TextBox1.Text = "Parameter Based" Then  '' Parameter Based
 
             ' This is the parameter count; a count outside 1 to 3 leaves the form as it was.
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -791,7 +791,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -814,7 +814,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -843,7 +843,7 @@ Public Class frmSPCalConfig
 
             ' This is the MRP count (NoofSalePriceFld); a count outside 1 to 3 leaves the form as
             ' it was.
-            If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -866,7 +866,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -889,7 +889,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -918,7 +918,7 @@ Public Class frmSPCalConfig
 
             ' This is the batch count (PriceFld); a count outside 1 to 3 leaves the form as it
             ' was.
-            If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -941,7 +941,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -964,7 +964,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -993,7 +993,7 @@ Public Class frmSPCalConfig
 
             ' This is the bundle count (BundlePriceFld); a count outside 1 to 3 leaves the form as
             ' it was.
-            If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1016,7 +1016,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1039,7 +1039,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1172,7 +1172,7 @@ Public Class frmSPCalConfig
         ' instead. For example, an account saved with Percentage (0) while the global value is 1
         ' reopens as Absolute.
         If AccUDT.udtAccSPCalConfigDetails.ProfitBasis = 0 Then
-            txtProfitBasis.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
+            txtProfitBasis.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
             ' Copying the list text into TextBox1 keeps the two in step, because every handler
             ' reads TextBox1.Text.
             txtProfitBasis.TextBox1.Text = txtProfitBasis.ListBox1.Text
@@ -1216,7 +1216,7 @@ Public Class frmSPCalConfig
         c = AccUDT.udtAccSPCalConfigDetails.CalcuationType
 
         If AccUDT.udtAccSPCalConfigDetails.CalcuationType = 0 Then
-            c = NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
+            c = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
         End If
 
         ' Uses the same numbering as cmdSave_Click: 0 Item, 1 Serial No, 2 Parameter, 3 MRP, 4
@@ -1231,7 +1231,7 @@ Public Class frmSPCalConfig
 
 
         ElseIf c = 2 Then
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 txtcalType.ListBox1.Text = "Parameter Based"
                 txtcalType.TextBox1.Text = "Parameter Based"
             Else
@@ -1240,7 +1240,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 1 Then
-            If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "Serial No Based"
                 txtcalType.TextBox1.Text = "Serial No Based"
             Else
@@ -1249,7 +1249,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 4 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableBatch = True And NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch = True And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "Batch Based"
                 txtcalType.TextBox1.Text = "Batch Based"
             Else
@@ -1258,7 +1258,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 3 Then
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "MRP Based"
                 txtcalType.TextBox1.Text = "MRP Based"
             Else
@@ -1267,7 +1267,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 5 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
                 txtcalType.ListBox1.Text = "Bundle Based"
                 txtcalType.TextBox1.Text = "Bundle Based"
             Else
@@ -1308,7 +1308,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Serial No Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1332,7 +1332,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1356,7 +1356,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1385,7 +1385,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Parameter Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1409,7 +1409,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1433,7 +1433,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1461,7 +1461,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "MRP Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1485,7 +1485,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1508,7 +1508,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1535,7 +1535,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Batch Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1558,7 +1558,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1581,7 +1581,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1608,7 +1608,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Bundle Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1631,7 +1631,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1654,7 +1654,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1730,13 +1730,13 @@ Public Class frmSPCalConfig
             ' basis, not the one now on screen, which is Nett Price after the default applied
             ' above.
             If AccUDT.udtAccSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
+                txtValues.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
             End If
             If AccUDT.udtAccSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues2.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
+                txtValues2.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
             End If
             If AccUDT.udtAccSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues3.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
+                txtValues3.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
             End If
         End If
 
@@ -1771,7 +1771,7 @@ Public Class frmSPCalConfig
 
         ' A stored 0 (Percentage) counts as unset and takes the global ProfitBasis.
         If ItmUDT.udtItemSPCalConfigDetails.ProfitBasis = 0 Then
-            txtProfitBasis.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
+            txtProfitBasis.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
             txtProfitBasis.TextBox1.Text = txtProfitBasis.ListBox1.Text
         Else
             txtProfitBasis.ListBox1.SelectedIndex = ItmUDT.udtItemSPCalConfigDetails.ProfitBasis
@@ -1808,7 +1808,7 @@ Public Class frmSPCalConfig
 
         ' A stored 0 (Item Based) takes the global PriceUpdate type.
         If ItmUDT.udtItemSPCalConfigDetails.CalcuationType = 0 Then
-            c = NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
+            c = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
         End If
 
         ' Uses the same numbering as cmdSave_Click; disabled types and values outside 0 to 5 end
@@ -1819,7 +1819,7 @@ Public Class frmSPCalConfig
 
 
         ElseIf c = 2 Then
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 txtcalType.ListBox1.Text = "Parameter Based"
                 txtcalType.TextBox1.Text = "Parameter Based"
             Else
@@ -1828,7 +1828,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 1 Then
-            If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "Serial No Based"
                 txtcalType.TextBox1.Text = "Serial No Based"
             Else
@@ -1837,7 +1837,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 4 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableBatch = True And NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch = True And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "Batch Based"
                 txtcalType.TextBox1.Text = "Batch Based"
             Else
@@ -1846,7 +1846,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 3 Then
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "MRP Based"
                 txtcalType.TextBox1.Text = "MRP Based"
             Else
@@ -1855,7 +1855,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 5 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
                 txtcalType.ListBox1.Text = "Bundle Based"
                 txtcalType.TextBox1.Text = "Bundle Based"
             Else
@@ -1894,7 +1894,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Serial No Based" Then  '' Serial No Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1917,7 +1917,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -1940,7 +1940,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -1968,7 +1968,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Parameter Based" Then  '' Parameter Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -1991,7 +1991,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2015,7 +2015,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2043,7 +2043,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "MRP Based" Then  '' MRP Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2067,7 +2067,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2090,7 +2090,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2117,7 +2117,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Batch Based" Then  '' Batch Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2140,7 +2140,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2163,7 +2163,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2190,7 +2190,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Bundle Based" Then  '' Bundle Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2213,7 +2213,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2236,7 +2236,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2300,13 +2300,13 @@ Public Class frmSPCalConfig
             ' Basis 0 here also means MRP. An item saved with MRP as its purchase basis always
             ' reopens showing the global GPDefaultValueSP1 to SP3 in place of its stored values.
             If ItmUDT.udtItemSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
+                txtValues.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
             End If
             If ItmUDT.udtItemSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues2.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
+                txtValues2.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
             End If
             If ItmUDT.udtItemSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues3.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
+                txtValues3.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
             End If
         End If
 
@@ -2337,7 +2337,7 @@ Public Class frmSPCalConfig
         ' A 0 here, including a Percentage just saved by this dialog, takes the global
         ' ProfitBasis.
         If MasterStuctures.udtMasterSPCalConfigDetails.ProfitBasis = 0 Then
-            txtProfitBasis.ListBox1.SelectedIndex = NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
+            txtProfitBasis.ListBox1.SelectedIndex = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.ProfitBasis
             txtProfitBasis.TextBox1.Text = txtProfitBasis.ListBox1.Text
         Else
             txtProfitBasis.ListBox1.SelectedIndex = MasterStuctures.udtMasterSPCalConfigDetails.ProfitBasis
@@ -2374,7 +2374,7 @@ Public Class frmSPCalConfig
         ' A 0 here, including an Item Based just saved by this dialog, takes the global
         ' PriceUpdate type.
         If MasterStuctures.udtMasterSPCalConfigDetails.CalcuationType = 0 Then
-            c = NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
+            c = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PriceUpdate
         End If
 
         ' Uses the same numbering as cmdSave_Click; disabled types and values outside 0 to 5 end
@@ -2385,7 +2385,7 @@ Public Class frmSPCalConfig
 
 
         ElseIf c = 2 Then
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails = True And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 txtcalType.ListBox1.Text = "Parameter Based"
                 txtcalType.TextBox1.Text = "Parameter Based"
             Else
@@ -2394,7 +2394,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 1 Then
-            If NewGlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "Serial No Based"
                 txtcalType.TextBox1.Text = "Serial No Based"
             Else
@@ -2403,7 +2403,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 4 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableBatch = True And NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBatch = True And GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "Batch Based"
                 txtcalType.TextBox1.Text = "Batch Based"
             Else
@@ -2412,7 +2412,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 3 Then
-            If NewGlobalConstant.ConfInventoryVij.MRPWiseDetails = True And NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
+            If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And GlobalConstant.ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
                 txtcalType.ListBox1.Text = "MRP Based"
                 txtcalType.TextBox1.Text = "MRP Based"
             Else
@@ -2421,7 +2421,7 @@ Public Class frmSPCalConfig
             End If
 
         ElseIf c = 5 Then
-            If NewGlobalConstant.ConfInventoryVij.EnableBundle = True And NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
+            If GlobalConstant.ConfInventoryVij.EnableBundle = True And GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainSP = True Then
                 txtcalType.ListBox1.Text = "Bundle Based"
                 txtcalType.TextBox1.Text = "Bundle Based"
             Else
@@ -2460,7 +2460,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Serial No Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2484,7 +2484,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2508,7 +2508,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2537,7 +2537,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Parameter Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2561,7 +2561,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2585,7 +2585,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2613,7 +2613,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "MRP Based" Then
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2637,7 +2637,7 @@ Public Class frmSPCalConfig
                 End If
 
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2660,7 +2660,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2687,7 +2687,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Batch Based" Then  '' Batch Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2710,7 +2710,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2733,7 +2733,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2760,7 +2760,7 @@ Public Class frmSPCalConfig
 
         ElseIf txtcalType.TextBox1.Text = "Bundle Based" Then  '' Bundle Based
 
-            If NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
                 Label33.Enabled = True
                 Label19.Enabled = False
                 Label37.Enabled = False
@@ -2783,7 +2783,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = False
@@ -2806,7 +2806,7 @@ Public Class frmSPCalConfig
                     txtFormula2.Visible = False
                 End If
 
-            ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 3 Then
                 Label33.Enabled = True
                 Label19.Enabled = True
                 Label37.Enabled = True
@@ -2873,13 +2873,13 @@ Public Class frmSPCalConfig
             ' default profit basis. For an account it shows Nett Price, and GPDefaultValueSP1
             ' appears in place of 15, because each 0 is read as unset.
             If MasterStuctures.udtMasterSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
+                txtValues.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP1, 2)
             End If
             If MasterStuctures.udtMasterSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues2.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
+                txtValues2.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2, 2)
             End If
             If MasterStuctures.udtMasterSPCalConfigDetails.PurchasePriceBasis = 0 Then
-                txtValues3.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
+                txtValues3.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3, 2)
             End If
         End If
 

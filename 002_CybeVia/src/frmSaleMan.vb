@@ -105,7 +105,7 @@ Public Class frmSaleMan
 
         ' The added/modified line is shown only when both the user-detail and check-list options
         ' are on. Otherwise the label stays hidden.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
 
@@ -517,8 +517,8 @@ Public Class frmSaleMan
         txtCommMode.ListBox1.Items.Add("Percentage")
         txtCommMode.ListBox1.Items.Add("Lumpsum Amt")
         txtCommMode.ListBox1.Items.Add("Per Main Qty.")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit Then txtCommMode.ListBox1.Items.Add("Per Alt Qty.")
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit Then txtCommMode.ListBox1.Items.Add("Per Sub Qty.")
+        If GlobalConstant.ConfInventoryVij.AltUnit Then txtCommMode.ListBox1.Items.Add("Per Alt Qty.")
+        If GlobalConstant.ConfInventoryVij.SubUnit Then txtCommMode.ListBox1.Items.Add("Per Sub Qty.")
 
         txtCommMode.ListBox1.SelectedIndex = 0
         txtCommMode.TextBox1.Text = "Percentage"
@@ -532,25 +532,25 @@ Public Class frmSaleMan
         ' One to three salesperson captions are listed according to NumberOfSaleman. Only with one
         ' caption is SelectedIndex set. With any other count the list may stay empty and the text
         ' blank.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 1 Then
-            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1))
-            txtSalemanType.TextBox1.Text = C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1)
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 Then
+            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1))
+            txtSalemanType.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1)
             txtSalemanType.ListBox1.SelectedIndex = 0
-        ElseIf NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 2 Then
-            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1))
-            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption2))
-            txtSalemanType.TextBox1.Text = C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1)
+        ElseIf GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 Then
+            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1))
+            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption2))
+            txtSalemanType.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1)
 
-        ElseIf NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 3 Then
-            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1))
-            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption2))
-            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption3))
-            txtSalemanType.TextBox1.Text = C_MS.MasterCode2Name(NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1)
+        ElseIf GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 Then
+            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1))
+            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption2))
+            txtSalemanType.ListBox1.Items.Add(C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption3))
+            txtSalemanType.TextBox1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1)
         End If
 
         ' When default commission is not picked per salesperson, the field is hidden and forced to
         ' "N", so CommDetails saves as False.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMDefCommPick = 0 Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMDefCommPick = 0 Then
             lblDefComm.Enabled = True
             txtDefComm.Visible = True
         Else
@@ -588,7 +588,7 @@ Public Class frmSaleMan
     ''' </summary>
     Private Sub Setting1()
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = False Then
             lblAccCredit.Enabled = False
             txtSalesAccCredit.Visible = False
         Else
@@ -597,7 +597,7 @@ Public Class frmSaleMan
         End If
 
         ' Each posting group appears only when both its own option and SMPostCommAcc are on.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSale = True And NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
             KpGroup4.Enabled = True
             Label13.Enabled = True
             Label14.Enabled = True
@@ -611,7 +611,7 @@ Public Class frmSaleMan
             txtDebitSales.Visible = False
         End If
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPurchase = True And NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPurchase = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
             KpGroup5.Enabled = True
             Label15.Enabled = True
             Label16.Enabled = True
@@ -625,7 +625,7 @@ Public Class frmSaleMan
             txtDebitPurAcc.Visible = False
         End If
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMReceipt = True And NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMReceipt = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
             KpGroup1.Enabled = True
             Label10.Enabled = True
             Label9.Enabled = True
@@ -639,7 +639,7 @@ Public Class frmSaleMan
             txtDebitReceiptAcc.Visible = False
         End If
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPayment = True And NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPayment = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = True Then
             KpGroup3.Enabled = True
             Label12.Enabled = True
             Label11.Enabled = True
@@ -1016,7 +1016,7 @@ Public Class frmSaleMan
 
 
         ' The credit account follows SMPostCommAcc only, whatever the default commission setting.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMPostCommAcc = False Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMPostCommAcc = False Then
             lblAccCredit.Enabled = False
             txtSalesAccCredit.Visible = False
         Else

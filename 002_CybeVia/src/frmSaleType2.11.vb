@@ -363,7 +363,7 @@ Partial Public Class frmSaleType2
     ''' their own set of rules.
     ''' </summary>
     Private Sub txtTaxIncusive_Text_Change(sender As Object, e As EventArgs) Handles txtTaxIncusive.Text_Change
-        If CompanyInfoVij.GSTType = "VAT" Then
+        If CompanyInfoIxdatix.GSTType = "VAT" Then
             AllEnableDisableSetting_VAT()
         Else
             AllEnableDisableSetting()

@@ -202,7 +202,7 @@ Partial Public Class frmSaleType2
                 If tmpMasterData.stptMultitax(i).Taxtype = 0 Then Exit For
                 ' The grid's visibility and Label2 are set only when at least one entry is loaded.
                 ' With no entries they keep their previous state.
-                If (NewGlobalConstant.ConfInventoryIxdatix.TagSalePurAcc > 0) Then KpGridW1.Visible = False Else KpGridW1.Visible = True
+                If (GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0) Then KpGridW1.Visible = False Else KpGridW1.Visible = True
                 Label2.Visible = True
 
                 KpGridW1.Grid.Rows.Item(i).Cells(GrdTag_Taxtype).Value = MasterConstant2String(tmpMasterData.stptMultitax(i).Taxtype)
@@ -230,7 +230,7 @@ Partial Public Class frmSaleType2
 
         ' Shows who added and last changed the record only when both settings are on; otherwise
         ' the label is hidden.
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim RsTemp As ADODB.Recordset

@@ -9,7 +9,7 @@ Partial Public Class frmSaleType2
     ''' <summary>
     ''' Sets the visible and enabled state of the tax, account and grid controls. It reads the
     ''' taxation, region, account-mode, adjust-tax, MRP, inclusive and e-commerce texts, the cess
-    ''' flags and ConfInventoryIxdatix.TagSalePurAcc. Several passes set the same controls one
+    ''' flags and GlobalConstant.ConfInventoryVij.TagSalePurAcc. Several passes set the same controls one
     ''' after another, so the last statement reached on this call decides each control's state, and
     ''' moving a block changes the result. A control that no branch reaches keeps the state the
     ''' previous call left. Calling the method again after any input changes recomputes everything,
@@ -45,7 +45,7 @@ Partial Public Class frmSaleType2
                 Else
                     ' In voucher-wise Tax % Wise, the service account field appears only when
                     ' TagSalePurAcc is not positive. Fixed Account always hides it.
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -57,7 +57,7 @@ Partial Public Class frmSaleType2
             ' The grid is set up only for Tax % Wise. Fixed Account passes through this branch
             ' without touching it.
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     ' A positive TagSalePurAcc hides the grid, but the columns below are still set
                     ' up and Label2 is still shown.
                     KpGridW1.Visible = False
@@ -144,11 +144,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
                 ' A cess column shows when either the company setting or the GST configuration
                 ' enables it. Or evaluates both sides.
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -164,7 +164,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -174,7 +174,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -248,11 +248,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -268,7 +268,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -278,7 +278,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -352,10 +352,10 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
                 ' Unlike the item-wise branches, an enabled cess shows only its rate column here.
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                 End If
             End If
@@ -367,7 +367,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -377,7 +377,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -450,10 +450,10 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                 End If
             End If
@@ -472,8 +472,8 @@ Partial Public Class frmSaleType2
         Else
             ' The goods account field is touched only when TagSalePurAcc is exactly zero. For any
             ' other value it keeps its state here, and the block at 705 hides it.
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -488,7 +488,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -504,8 +504,8 @@ Partial Public Class frmSaleType2
             txtServiceAcc.Visible = False
             lblService.Enabled = False
         Else
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -518,7 +518,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -545,7 +545,7 @@ Partial Public Class frmSaleType2
             Label5.Enabled = False
             txtTaxAcess.Visible = False
         ElseIf ((txtAdjTax.TextBox1.Text = "N") And (txtRegion.TextBox1.Text = "Local") And (txtTaxation.TextBox1.Text = "Multi Tax Item Wise")) Then
-            If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 lblTaxCGST.Enabled = False
                 lblTaxSGST.Enabled = False
                 lblTaxIGST.Enabled = False
@@ -567,11 +567,11 @@ Partial Public Class frmSaleType2
                 txtTaxIGST.Visible = False
                 ' Cess fields are only switched on here, never off. They stay hidden when the flag
                 ' is off because every path that leaves item-wise mode hides them.
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     Label4.Enabled = True
                     txtTaxcess.Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     Label5.Enabled = True
                     txtTaxAcess.Visible = True
                 End If
@@ -583,11 +583,11 @@ Partial Public Class frmSaleType2
             txtTaxCGST.Visible = False
             txtTaxSGST.Visible = False
             txtTaxIGST.Visible = True
-            If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+            If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                 Label4.Enabled = True
                 txtTaxcess.Visible = True
             End If
-            If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+            If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                 Label5.Enabled = True
                 txtTaxAcess.Visible = True
             End If
@@ -709,8 +709,8 @@ Partial Public Class frmSaleType2
             lblService.Enabled = False
 
         Else
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -723,11 +723,11 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
-                        If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                        If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                             lblService.Enabled = False
                             txtServiceAcc.Visible = False
                         Else
@@ -764,7 +764,7 @@ Partial Public Class frmSaleType2
         ' Any nonzero TagSalePurAcc hides the account-mode field and the goods and service account
         ' fields, overriding the branches above. For a positive value this group stays hidden
         ' through the rest of the method.
-        If ConfInventoryIxdatix.TagSalePurAcc <> 0 Then
+        If GlobalConstant.ConfInventoryVij.TagSalePurAcc <> 0 Then
 
             lblAccInfo.Enabled = False
             txtAccInfo.Visible = False
@@ -794,7 +794,7 @@ Partial Public Class frmSaleType2
         ElseIf txtTaxation.TextBox1.Text = "Multi Tax Item Wise" Then
             ' In item-wise mode the adjust-tax option shows only when TagSalePurAcc is not
             ' positive. Calculate-MRP is always offered.
-            If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 Label17.Enabled = False
                 txtAdjTax.Visible = False
             Else
@@ -813,11 +813,11 @@ Partial Public Class frmSaleType2
                 lblCGST.Enabled = True
                 txtSGST.Visible = True
                 txtCGST.Visible = True
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     lblCess.Enabled = True
                     txtCess.Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     lblAddCess.Enabled = True
                     txtADDCess.Visible = True
                 End If
@@ -877,11 +877,11 @@ Partial Public Class frmSaleType2
             lblCGST.Enabled = True
             txtSGST.Visible = True
             txtCGST.Visible = True
-            If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+            If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                 lblCess.Enabled = True
                 txtCess.Visible = True
             End If
-            If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+            If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                 lblAddCess.Enabled = True
                 txtADDCess.Visible = True
             End If
@@ -894,11 +894,11 @@ Partial Public Class frmSaleType2
             lblCGST.Enabled = False
             txtSGST.Visible = False
             txtCGST.Visible = False
-            If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+            If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                 lblCess.Enabled = True
                 txtCess.Visible = True
             End If
-            If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+            If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                 lblAddCess.Enabled = True
                 txtADDCess.Visible = True
             End If
@@ -974,11 +974,11 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
-                        If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                        If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                             lblService.Enabled = False
                             txtServiceAcc.Visible = False
                         Else
@@ -991,7 +991,7 @@ Partial Public Class frmSaleType2
             ' The item-wise grid is shown here; the Else at 1298 hides it again before the pass at
             ' 1331.
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1063,11 +1063,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -1083,11 +1083,11 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
-                        If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                        If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                             lblService.Enabled = False
                             txtServiceAcc.Visible = False
                         Else
@@ -1098,7 +1098,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1170,11 +1170,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -1186,8 +1186,8 @@ Partial Public Class frmSaleType2
             KpGridW1.Visible = False
             ' The goods field is shown here when TagSalePurAcc is zero, even for Specify in
             ' Voucher. The blocks at 1552 and 2048 hide it again for that mode.
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -1213,7 +1213,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -1225,7 +1225,7 @@ Partial Public Class frmSaleType2
 
             ' Voucher-wise Tax % Wise shows the grid here unless TagSalePurAcc is positive.
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1313,7 +1313,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -1323,7 +1323,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1403,8 +1403,8 @@ Partial Public Class frmSaleType2
             KpGridW1.Visible = False
             ' Like the Else at 1093, this can show the goods field for Specify in Voucher until
             ' the later blocks hide it.
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -1452,7 +1452,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -1462,7 +1462,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1535,11 +1535,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -1555,7 +1555,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -1565,7 +1565,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1639,11 +1639,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -1653,8 +1653,8 @@ Partial Public Class frmSaleType2
             ' Voucher-wise Tax % Wise arrives here, and the grid that the pass at 1105 showed is
             ' hidden. The final pass at 1630 shows it again.
             KpGridW1.Visible = False
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -1672,8 +1672,8 @@ Partial Public Class frmSaleType2
             lblGoods.Enabled = False
             txtSalesAcc.Visible = False
         Else
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -1695,7 +1695,7 @@ Partial Public Class frmSaleType2
             Label5.Enabled = False
             txtTaxAcess.Visible = False
         ElseIf ((txtAdjTax.TextBox1.Text = "N") And (txtRegion.TextBox1.Text = "Local") And (txtTaxation.TextBox1.Text = "Multi Tax Item Wise")) Then
-            If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 lblTaxCGST.Enabled = False
                 lblTaxSGST.Enabled = False
                 lblTaxIGST.Enabled = False
@@ -1713,11 +1713,11 @@ Partial Public Class frmSaleType2
                 txtTaxCGST.Visible = True
                 txtTaxSGST.Visible = True
                 txtTaxIGST.Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     Label4.Enabled = True
                     txtTaxcess.Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     Label5.Enabled = True
                     txtTaxAcess.Visible = True
                 End If
@@ -1726,7 +1726,7 @@ Partial Public Class frmSaleType2
             lblTaxCGST.Enabled = False
             txtTaxCGST.Visible = False
             txtTaxSGST.Visible = False
-            If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 lblTaxIGST.Enabled = False
                 txtTaxIGST.Visible = False
                 Label4.Enabled = False
@@ -1736,11 +1736,11 @@ Partial Public Class frmSaleType2
             Else
                 lblTaxIGST.Enabled = True
                 txtTaxIGST.Visible = True
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     Label4.Enabled = True
                     txtTaxcess.Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     Label5.Enabled = True
                     txtTaxAcess.Visible = True
                 End If
@@ -1764,7 +1764,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -1774,7 +1774,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1867,11 +1867,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -1887,7 +1887,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -1897,7 +1897,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -1971,11 +1971,11 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                     KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
                 End If
@@ -1991,7 +1991,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -2001,7 +2001,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -2078,10 +2078,10 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
                 ' In voucher-wise modes a cess flag shows only the rate column. The cess account
                 ' columns stay hidden.
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                 End If
             End If
@@ -2096,7 +2096,7 @@ Partial Public Class frmSaleType2
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
-                    If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -2106,7 +2106,7 @@ Partial Public Class frmSaleType2
                 End If
             End If
             If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     KpGridW1.Visible = False
                 Else
                     KpGridW1.Visible = True
@@ -2180,10 +2180,10 @@ Partial Public Class frmSaleType2
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = False
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = False
-                If CompanyInfoIxdatix.EnableCess Or ConfGSTIxdatix.EnableCess Then
+                If CompanyInfoIxdatix.EnableCess Or GlobalConstant.ConfGSTVij.EnableCess Then
                     KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                 End If
-                If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+                If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
                     KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                 End If
             End If
@@ -2191,8 +2191,8 @@ Partial Public Class frmSaleType2
             ' Final Else. Any combination not covered above hides the grid. When TagSalePurAcc is
             ' zero it shows the goods field, which the next block hides for Specify in Voucher.
             KpGridW1.Visible = False
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -2208,8 +2208,8 @@ Partial Public Class frmSaleType2
             lblGoods.Enabled = False
             txtSalesAcc.Visible = False
         Else
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True

@@ -50,7 +50,7 @@ Partial Public Class frmSaleType2
                 If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
-                ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
@@ -66,7 +66,7 @@ Partial Public Class frmSaleType2
                 If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
-                ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
@@ -82,7 +82,7 @@ Partial Public Class frmSaleType2
                 If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
-                ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
@@ -96,7 +96,7 @@ Partial Public Class frmSaleType2
                     If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
-                    ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                         lblService.Enabled = False
                         txtServiceAcc.Visible = False
                     Else
@@ -158,7 +158,7 @@ Partial Public Class frmSaleType2
         ' Tax % Wise uses the per-rate account grid. With a nonzero TagSalePurAcc the columns are
         ' still set up, but the grid stays hidden.
         If txtAccInfo.TextBox1.Text = "Tax % Wise" Then
-            If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 KpGridW1.Visible = False
             Else
                 KpGridW1.Visible = True
@@ -241,11 +241,11 @@ Partial Public Class frmSaleType2
 
             ' Each cess column shows when either the company info or the GST configuration enables
             ' that cess.
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableCess = True Or NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableCess = True Or GlobalConstant.ConfGSTVij.EnableCess = True Then
                 KpGridW1.Grid.Columns(GrdTag_Cess).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_CessAccount).Visible = True
             End If
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableACess = True Or NewGlobalConstant.ConfGSTIxdatix.EnableAddCess = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableACess = True Or GlobalConstant.ConfGSTVij.EnableAddCess = True Then
                 KpGridW1.Grid.Columns(GrdTag_ACess).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_AcessAccount).Visible = True
             End If
@@ -260,8 +260,8 @@ Partial Public Class frmSaleType2
             lblService.Enabled = False
         Else
             ' The goods account is shown only when TagSalePurAcc is 0.
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -275,7 +275,7 @@ Partial Public Class frmSaleType2
                 If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
-                ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
@@ -290,8 +290,8 @@ Partial Public Class frmSaleType2
             txtServiceAcc.Visible = False
             lblService.Enabled = False
         Else
-            If ConfInventoryIxdatix.TagSalePurAcc = 0 Then
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc = 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     txtSalesAcc.Visible = False
                 Else
                     txtSalesAcc.Visible = True
@@ -303,7 +303,7 @@ Partial Public Class frmSaleType2
                 If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
-                ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
@@ -329,11 +329,11 @@ Partial Public Class frmSaleType2
         If txtTaxation.TextBox1.Text = "Single Tax Voucher Wise" Then
             lblIGST.Enabled = True
             txtIGST.Visible = True
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableCess = True Or NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableCess = True Or GlobalConstant.ConfGSTVij.EnableCess = True Then
                 lblCess.Enabled = True
                 txtCess.Visible = True
             End If
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableACess = True Or NewGlobalConstant.ConfGSTIxdatix.EnableAddCess = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableACess = True Or GlobalConstant.ConfGSTVij.EnableAddCess = True Then
                 lblAddCess.Enabled = True
                 txtADDCess.Visible = True
             End If
@@ -341,7 +341,7 @@ Partial Public Class frmSaleType2
         ' Adjust tax is offered only for Multi Tax Item Wise when TagSalePurAcc is 0. In every
         ' other case it is forced to "N", which can raise its Text_Change and re-run this method.
         If txtTaxation.TextBox1.Text = "Multi Tax Item Wise" Then
-            If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 Label17.Enabled = False
                 txtAdjTax.Visible = False
                 txtAdjTax.TextBox1.Text = "N"
@@ -369,11 +369,11 @@ Partial Public Class frmSaleType2
         If txtAdjTax.TextBox1.Text = "N" And txtTaxation.TextBox1.Text = "Multi Tax Item Wise" Then
             lblTaxIGST.Enabled = True
             txtTaxIGST.Visible = True
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableCess = True Or NewGlobalConstant.ConfGSTIxdatix.EnableCess = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableCess = True Or GlobalConstant.ConfGSTVij.EnableCess = True Then
                 Label4.Enabled = True
                 txtTaxcess.Visible = True
             End If
-            If NewGlobalConstant.CompanyInfoIxdatix.EnableACess = True Or NewGlobalConstant.ConfGSTIxdatix.EnableAddCess = True Then
+            If NewGlobalConstant.CompanyInfoIxdatix.EnableACess = True Or GlobalConstant.ConfGSTVij.EnableAddCess = True Then
                 Label5.Enabled = True
                 txtTaxAcess.Visible = True
             End If
@@ -400,11 +400,11 @@ Partial Public Class frmSaleType2
             If txtAccInfo.TextBox1.Text = "Fixed Account" Then
                 lblService.Enabled = False
                 txtServiceAcc.Visible = False
-            ElseIf ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+            ElseIf GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                 lblService.Enabled = False
                 txtServiceAcc.Visible = False
             Else
-                If ConfInventoryIxdatix.TagSalePurAcc > 0 Then
+                If GlobalConstant.ConfInventoryVij.TagSalePurAcc > 0 Then
                     lblService.Enabled = False
                     txtServiceAcc.Visible = False
                 Else
@@ -415,7 +415,7 @@ Partial Public Class frmSaleType2
         End If
         ' A nonzero TagSalePurAcc hides account info and both the sales and service account
         ' fields, whatever the earlier steps chose. It must stay below them so that it wins.
-        If ConfInventoryIxdatix.TagSalePurAcc <> 0 Then
+        If GlobalConstant.ConfInventoryVij.TagSalePurAcc <> 0 Then
             lblAccInfo.Enabled = False
             txtAccInfo.Visible = False
             txtSalesAcc.Visible = False

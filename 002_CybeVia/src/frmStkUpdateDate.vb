@@ -42,7 +42,7 @@ Public Class frmStkUpdateDate
     End Sub
 
     Private Sub frmStkUpdateDate_Load(sender As Object, e As EventArgs) Handles Me.Load
-        txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoVij.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtDate.TextDateBefore = tmpDualDate
     End Sub
 End Class

@@ -72,20 +72,20 @@ Public Class frmTDSTCSInfo
         txtPartyPayee.ListBox1.SelectedIndex = Account_PartyPayee
         txtPartyPayee.TextBox1.Text = txtPartyPayee.ListBox1.Text
 
-        KpGroup1.TextControl = ConfTDSTCSIxdatix.TDSCaption
+        KpGroup1.TextControl = GlobalConstant.ConfTDSTCSVij.TDSCaption
 
         If C_MS.getExpenseAccountGrp(AccountGrp) = True Then
             ' An expense account gets no dialog when TDS is disabled in both settings.
-            If CompanyInfoIxdatix.EnableTDS = False And ConfTDSTCSIxdatix.EnableTDS = False Then Me.Close()
+            If CompanyInfoIxdatix.EnableTDS = False And GlobalConstant.ConfTDSTCSVij.EnableTDS = False Then Me.Close()
 
             ' Expense accounts use only the TDS flag and category. Everything else is hidden here,
             ' and save forces those values to off.
             Label12.Visible = False
             txtZeroTDSRef.Visible = False
-            Label10.Text = ConfTDSTCSIxdatix.TDSCaption & " on Expense"
-            Label9.Text = ConfTDSTCSIxdatix.TDSCaption & " Category"
+            Label10.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption & " on Expense"
+            Label9.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption & " Category"
 
-            Label11.Text = ConfTDSTCSIxdatix.TDSCaption & " on Pymt./Purc. u/s 194Q"
+            Label11.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption & " on Pymt./Purc. u/s 194Q"
             Label11.Visible = False
             txtTDS194Q.Visible = False
             KpGroup2.Visible = False
@@ -109,9 +109,9 @@ Public Class frmTDSTCSInfo
                 LstTDSCategory.Visible = False
             End If
         ElseIf C_MS.getBillByBillAccountGrp(AccountGrp) = True Then
-            Label10.Text = ConfTDSTCSIxdatix.TDSCaption & " on Expense Booking"
-            Label9.Text = ConfTDSTCSIxdatix.TDSCaption & " Category"
-            Label11.Text = ConfTDSTCSIxdatix.TDSCaption & " on Pymt./Purc. u/s 194Q"
+            Label10.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption & " on Expense Booking"
+            Label9.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption & " Category"
+            Label11.Text = GlobalConstant.ConfTDSTCSVij.TDSCaption & " on Pymt./Purc. u/s 194Q"
             ' Bill-by-bill accounts do not use a TDS category. Save stores 0 for it.
             Label9.Visible = False
             LstTDSCategory.Visible = False
@@ -145,7 +145,7 @@ Public Class frmTDSTCSInfo
         ' TDS controls are turned off only when both the company setting and the TDS/TCS
         ' configuration disable TDS. Either one alone keeps them active. This runs after the
         ' group-specific setup, so it overrides it.
-        If CompanyInfoIxdatix.EnableTDS = False And ConfTDSTCSIxdatix.EnableTDS = False Then
+        If CompanyInfoIxdatix.EnableTDS = False And GlobalConstant.ConfTDSTCSVij.EnableTDS = False Then
             KpGroup1.Enabled = False
             Label10.Enabled = False
             txtTDSApplicable.Visible = False
@@ -158,7 +158,7 @@ Public Class frmTDSTCSInfo
         End If
 
         ' The TCS section follows the same rule as TDS: both settings must be False to disable it.
-        If CompanyInfoIxdatix.EnableTCS = False And ConfTDSTCSIxdatix.EnableTCS = False Then
+        If CompanyInfoIxdatix.EnableTCS = False And GlobalConstant.ConfTDSTCSVij.EnableTCS = False Then
             KpGroup2.Enabled = False
             Label3.Enabled = False
             txtTCSApplicable.Visible = False

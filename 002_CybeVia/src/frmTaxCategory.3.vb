@@ -244,7 +244,7 @@ Partial Public Class frmTaxCategory
             KpGridW1.Grid.Columns(GrdTag_CessBasis).Visible = True
             KpGridW1.Grid.Columns(GrdTag_CessPer1).Visible = False
 
-            If CompanyInfoIxdatix.EnableACess Or ConfGSTIxdatix.EnableAddCess Then
+            If CompanyInfoIxdatix.EnableACess Or GlobalConstant.ConfGSTVij.EnableAddCess Then
 
                 Me.Label8.Enabled = True
                 Me.txtSpecifyACess.Visible = True
@@ -310,7 +310,7 @@ Partial Public Class frmTaxCategory
         End If
 
 
-        If ConfGeneralIxdatix.EnableUserDetailVchMaster = True And ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             '   (1=Item)Method(1=add,2=modify)
             Me.LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("

@@ -14,7 +14,7 @@ Partial Public Class frmTaxCategory
 
         Dim UdtConfigInv As udtConfigInventory
         ' The cess field shows if either the company settings or the GST settings enable cess.
-        If CompanyInfoIxdatix.EnableCess = True Or ConfGSTIxdatix.EnableCess = True Then
+        If CompanyInfoIxdatix.EnableCess = True Or GlobalConstant.ConfGSTVij.EnableCess = True Then
             Label4.Enabled = True
             txtSpecifyCess.Visible = True
         Else
@@ -168,10 +168,10 @@ Partial Public Class frmTaxCategory
 
         ' The stock account picker is offered only when TagStkAccWith is 3. Otherwise it stays
         ' hidden with its "Stock" default.
-        If ConfInventoryIxdatix.TagStkAccWith = 3 Then
+        If GlobalConstant.ConfInventoryVij.TagStkAccWith = 3 Then
             lblStkAcc.Enabled = True
             txtStkAccount.Visible = True
-        ElseIf ConfInventoryIxdatix.TagStkAccWith <> 3 Then
+        ElseIf GlobalConstant.ConfInventoryVij.TagStkAccWith <> 3 Then
 
 
             lblStkAcc.Enabled = False

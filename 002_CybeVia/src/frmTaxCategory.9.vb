@@ -148,7 +148,7 @@ ErrHandler:
     Private Sub txtBasisIGST_Leave(sender As Object, e As EventArgs) Handles txtBasisIGST.Leave
         If Val(txtBasisIGST.TextBox1.Text) > 0 Then
 
-            If CompanyInfoVij.GSTType <> "VAT" Then
+            If CompanyInfoIxdatix.GSTType <> "VAT" Then
                 ' Halves the IGST value to two decimals. For example, 18 gives 9.00 each and 5
                 ' gives 2.50 each.
                 txtBasisCGST.TextBox1.Text = FormatNumber(txtBasisIGST.TextBox1.Text / 2, 2)
@@ -168,7 +168,7 @@ ErrHandler:
     Private Sub txtBasisIGST_Text_Change(sender As Object, e As EventArgs) Handles txtBasisIGST.Text_Change
         If Val(txtBasisIGST.TextBox1.Text) > 0 Then
 
-            If CompanyInfoVij.GSTType <> "VAT" Then
+            If CompanyInfoIxdatix.GSTType <> "VAT" Then
                 txtBasisCGST.TextBox1.Text = FormatNumber(txtBasisIGST.TextBox1.Text / 2, 2)
                 txtBasisSGST.TextBox1.Text = FormatNumber(txtBasisIGST.TextBox1.Text / 2, 2)
             End If
@@ -236,7 +236,7 @@ ErrHandler:
             ' Additional cess is offered only when cess is on and either the company or the GST
             ' configuration enables it. Otherwise those controls keep whatever visibility they
             ' had.
-            If CompanyInfoVij.EnableACess = True Or ConfGSTVij.EnableAddCess = True Then
+            If CompanyInfoIxdatix.EnableACess = True Or ConfGSTVij.EnableAddCess = True Then
                 Label8.Enabled = True
                 txtSpecifyACess.Visible = True
                 If txtSpecifyACess.TextBox1.Text = "Y" Then
@@ -359,7 +359,7 @@ ErrHandler:
     ''' </summary>
     Private Sub txtType_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtType.Text_Change
         If txtType.TextBox1.Text = "Services" Then
-            If CompanyInfoVij.GSTType = "VAT" Then
+            If CompanyInfoIxdatix.GSTType = "VAT" Then
                 Label2.Text = "Service Tax"
                 lblZeroTax.Visible = False
                 txtZeroTax.Visible = False
@@ -409,7 +409,7 @@ ErrHandler:
         Else
             ' Under VAT the IGST field holds the export/import rate and the SGST field the local
             ' rate. CGST is not used.
-            If CompanyInfoVij.GSTType = "VAT" Then
+            If CompanyInfoIxdatix.GSTType = "VAT" Then
                 Label2.Text = "Tax Rate (Exp/Imp)"
                 Label7.Text = "Tax Rate (Local)"
                 Label15.Text = "Tax Rate (Exp/Imp)"
@@ -429,7 +429,7 @@ ErrHandler:
                 txtChangeTax.Visible = True
                 ' The cess picker appears if either the company or the GST configuration enables
                 ' cess.
-                If CompanyInfoVij.EnableCess = True Or ConfGSTVij.EnableCess = True Then
+                If CompanyInfoIxdatix.EnableCess = True Or ConfGSTVij.EnableCess = True Then
                     Label4.Enabled = True
                     txtSpecifyCess.Visible = True
                 Else
@@ -476,7 +476,7 @@ ErrHandler:
                     txtCessPer.Visible = True
                     Label9.Visible = True
                     lstCessBasis.Visible = True
-                    If CompanyInfoVij.EnableACess = True Or ConfGSTVij.EnableAddCess = True Then
+                    If CompanyInfoIxdatix.EnableACess = True Or ConfGSTVij.EnableAddCess = True Then
                         Label8.Enabled = True
                         txtSpecifyACess.Visible = True
                         If txtSpecifyACess.TextBox1.Text = "Y" Then

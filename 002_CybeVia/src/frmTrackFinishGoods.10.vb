@@ -189,7 +189,7 @@ Partial Public Class frmTrackFinishGoods
 
     End Sub
 
-    Private Sub FinishGoodsList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FinishGoodsList.KeyDown
+    Private Sub FinishGoodsList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FinishGoodsList.KeyDown, txtRefFinishGoods.KeyDown
 
 
         If e.KeyCode = Keys.Enter Then
@@ -238,13 +238,5 @@ Partial Public Class frmTrackFinishGoods
         End If
     End Sub
 
-    ''' <summary>
-    ''' Builds the text for a quoted SQL literal. Nothing or DBNull becomes "", and each single
-    ''' quote is doubled, so it's becomes it''s.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return Replace(CStr(value), "'", "''")
-    End Function
 
 End Class

@@ -40,7 +40,7 @@ Partial Public Class frmTrackFinishGoods
         KpGridW1.Grid.Columns(GrdTag_TrackID).Name = "Tracking ID"
 
 
-        If NewGlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = False
@@ -92,10 +92,10 @@ Partial Public Class frmTrackFinishGoods
         KpGridW1.Grid.Columns(GrdTag_MainQty).Visible = True
         ' These columns are only ever hidden here, never shown, so with AltUnit or SubUnit on they
         ' keep their existing visibility.
-        If NewGlobalConstant.ConfInventoryVij.AltUnit = False Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = False Then
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = False
         End If
-        If NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = False Then
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
         End If
         KpGridW1.Grid.Columns(GrdTag_Costing).Visible = False
@@ -103,10 +103,10 @@ Partial Public Class frmTrackFinishGoods
 
 
         KpGridW1.Grid.Columns(GrdTag_MainUnit).Visible = True
-        If NewGlobalConstant.ConfInventoryVij.AltUnit = False Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = False Then
             KpGridW1.Grid.Columns(GrdTag_AltUnit).Visible = False
         End If
-        If NewGlobalConstant.ConfInventoryVij.SubUnit = False Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = False Then
             KpGridW1.Grid.Columns(GrdTag_SubUnit).Visible = False
         End If
         KpGridW1.Grid.Columns(GrdTag_ConFAU).Visible = False
@@ -122,7 +122,7 @@ Partial Public Class frmTrackFinishGoods
 
         Dim GrdColIndex As Integer
 
-        If NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
+        If GlobalConstant.ConfInventoryVij.EnableProcessManagement = True Then
             KpGridW1.Grid.Columns(GrdTag_ProcessName).Visible = True
         End If
 
@@ -134,7 +134,7 @@ Partial Public Class frmTrackFinishGoods
 
         ' Caption k goes to column GrdTag_Param1 + k, so Param1 to Param5 must be consecutive
         ' indexes. A SrNo above 5 makes columns past Param5 visible without a caption.
-        If NewGlobalConstant.ConfInventoryVij.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             ConfigParam = C_Config.LoadConfigParameter(-1)
             txtParaPredifine.ListParameterGrpCode_CodeAllocate = -1
             For UXPC = 0 To ConfigParam.SrNo - 1
@@ -156,7 +156,7 @@ Partial Public Class frmTrackFinishGoods
                 End If
             Next UXPC
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then KpGridW1.Grid.Columns(GrdTag_LotNo).Visible = True
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainLotNumber = True Then KpGridW1.Grid.Columns(GrdTag_LotNo).Visible = True
         ' This runs after the configuration checks above, so the parameter and lot columns end up
         ' hidden whatever those settings say; only their captions remain.
         KpGridW1.Grid.Columns(GrdTag_Param1).Visible = False
@@ -226,31 +226,31 @@ Partial Public Class frmTrackFinishGoods
         ' the row.
         ConfFact = C_MS.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value, 6, 0),,,, 9, Dated,, 0,, 0, 1, MCCode)
 
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(ConfFact.AltConFact, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value = KPQuantityFormat(ConfFact.AltConFact, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = ConfFact.AltConType
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(ConfFact.SubConFact, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(ConfFact.SubConFact, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = ConfFact.subConType
 
         ' Conversion type 0 multiplies and any other type divides. For example, with ConFAU 12 and
         ' MainQty 2, AltQty is 24 for type 0 and 2/12 for other types.
         If ColNumber = GrdTag_MainQty Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = 0 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             ' When sub and alt units are the same, SubQty simply copies AltQty. Otherwise types 0
             ' and 1 work from AltQty, types 2 and 3 from MainQty, and any other type leaves SubQty
             ' as it was.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value <> KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 0 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 1 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 2 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 3 Then
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value
@@ -261,13 +261,13 @@ Partial Public Class frmTrackFinishGoods
         ' Editing AltQty only recomputes SubQty; MainQty is never derived back from it.
         If ColNumber = GrdTag_AltQty Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 0 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 1 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = 2 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
         End If
         ' Amt is MainQty times Costing, recomputed on every edit whatever column changed.
@@ -310,7 +310,7 @@ Partial Public Class frmTrackFinishGoods
             End If
             ' Only the Main Qty column takes its value from the text box; other columns are
             ' recalculated with the value already in the cell.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ' This keeps the Enter key from also being handled by the grid or the text box after
             ' the move below.
             e.Handled = True

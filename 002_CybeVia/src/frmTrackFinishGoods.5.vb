@@ -250,7 +250,7 @@ Partial Public Class frmTrackFinishGoods
             Dim ItemInfo0 As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(CStr(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value), 6, 0), AdjustItemNameText2, True, 0, 9, Dated, 0, False, 0, 0, False, 201, "", "", "", 1)
             ItemID2.Value = AdjustItemNameText2
 
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails And ItemInfo0.ParameterDet Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails And ItemInfo0.ParameterDet Then
 
                 ' The opening quantity label is set only when the main, alt and sub units are all
                 ' the same.
@@ -351,7 +351,7 @@ Partial Public Class frmTrackFinishGoods
             ItemID1.Value = AdjustItemNameText1
 
 
-            If NewGlobalConstant.ConfInventoryVij.ParameterDetails And ItemInfo.ParameterDet Then
+            If GlobalConstant.ConfInventoryVij.ParameterDetails And ItemInfo.ParameterDet Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
                     FrmFGParameterDetails2.lblOpnStk.Text = "Main Qty : " & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value & " " & KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value
                 End If

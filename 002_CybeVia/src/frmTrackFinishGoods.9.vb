@@ -203,13 +203,13 @@ ER:
             If Not IsDBNull(mrsPurchInvList.Fields("LotNo").Value) Then KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_LotNo).Value = mrsPurchInvList.Fields("LotNo").Value
             If Not IsDBNull(mrsPurchInvList.Fields("TrackID").Value) Then KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_TrackID).Value = mrsPurchInvList.Fields("TrackID").Value
 
-            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_MainQty).Value = KPQuantityFormat(mrsPurchInvList.Fields("v1").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_AltQty).Value = KPQuantityFormat(mrsPurchInvList.Fields("v2").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_SubQty).Value = KPQuantityFormat(mrsPurchInvList.Fields("v3").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_MainQty).Value = KPQuantityFormat(mrsPurchInvList.Fields("v1").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_AltQty).Value = KPQuantityFormat(mrsPurchInvList.Fields("v2").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_SubQty).Value = KPQuantityFormat(mrsPurchInvList.Fields("v3").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_ConFAU).Value = KPCurrencyFormat(mrsPurchInvList.Fields("v7").Value)
-            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_ConFTypeAU).Value = KPQuantityFormat(mrsPurchInvList.Fields("v8").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
-            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(mrsPurchInvList.Fields("v9").Value, ConfInventoryIxdatix.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_ConFTypeAU).Value = KPQuantityFormat(mrsPurchInvList.Fields("v8").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
+            KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_ConFSU).Value = KPQuantityFormat(mrsPurchInvList.Fields("v9").Value, GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_ConFTypeSU).Value = KPCurrencyFormat(mrsPurchInvList.Fields("v10").Value)
             If Not IsDBNull(mrsPurchInvList.Fields("v11").Value) Then KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_Costing).Value = KPCurrencyFormat(mrsPurchInvList.Fields("v11").Value)
             If Not IsDBNull(mrsPurchInvList.Fields("v12").Value) Then KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_Amt).Value = KPCurrencyFormat(mrsPurchInvList.Fields("v12").Value)

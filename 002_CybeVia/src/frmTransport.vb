@@ -178,9 +178,9 @@ Public Class frmTransport
     ''' switches, then the saved row. Each later step overwrites the earlier ones.
     ''' </summary>
     Private Sub frmTransport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        txtDateT.TextLoadDateFormat = ConfDefaultInfoIxdatix.DateFormat
-        txtEWayBillDateT.TextLoadDateFormat = ConfDefaultInfoIxdatix.DateFormat
-        txtEWayInvAckDateT.TextLoadDateFormat = ConfDefaultInfoIxdatix.DateFormat
+        txtDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
+        txtEWayBillDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
+        txtEWayInvAckDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         ' TextDateBefore is what save reads, so it is seeded along with the display text.
         txtDateT.TextDateBefore = VchDate
         txtEWayBillDateT.TextDateBefore = VchDate
@@ -259,7 +259,7 @@ Public Class frmTransport
             txtEWayBill.Visible = True
             ' The flag becomes Y only when the net amount reaches the base amount. For example,
             ' with a base of 50000, a net of 50000 sets Y, while 49999 keeps the earlier value.
-            If VchNetAmt >= ConfGSTIxdatix.udtGSTEWayBillDet.EWayBillBaseAmt Then
+            If VchNetAmt >= GlobalConstant.ConfGSTVij.udtGSTEWayBillDet.EWayBillBaseAmt Then
                 txtEWayBill.TextBox1.Text = "Y"
             End If
         Else

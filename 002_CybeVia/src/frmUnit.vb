@@ -83,8 +83,8 @@ Public Class frmUnit
 
         ' The audit line appears only when both the user-detail and check-list options are on. It
         ' has the form "(Added By - user date  ;   Modify By - user date)".
-        If NewGlobalConstant.ConfGeneralIxdatix.EnableUserDetailVchMaster = True And _
-           NewGlobalConstant.ConfGeneralIxdatix.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And _
+           GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
 
@@ -714,7 +714,7 @@ Public Class frmUnit
         txtEInvoice.ListBox1.Items.Add("YARDS")
 
         ' 13.12.22 ewayBill
-        If NewGlobalConstant.ConfGSTIxdatix.EnableEInvoice Then
+        If GlobalConstant.ConfGSTVij.EnableEInvoice Then
             txtEInvoice.Visible = True
             Label6.Enabled = True
         Else
@@ -722,7 +722,7 @@ Public Class frmUnit
             Label6.Enabled = False
         End If
 
-        If NewGlobalConstant.ConfGSTIxdatix.EnableEwayBill Then
+        If GlobalConstant.ConfGSTVij.EnableEwayBill Then
             txtEwayBill.Visible = True
             Label4.Enabled = True
         Else

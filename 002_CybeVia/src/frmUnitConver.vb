@@ -163,7 +163,7 @@ Public Class frmUnitConver
 
         ' The added/modified line appears only when both configuration flags are on, and it is
         ' hidden otherwise.
-        If NewGlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And NewGlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
+        If GlobalConstant.ConfGeneralVij.EnableUserDetailVchMaster = True And GlobalConstant.ConfGeneralVij.EnableDataCheckList = True Then
             LblCheckListDetail.Visible = True
             LblCheckListDetail.Text = "("
             Dim rsloadtempchecklist As New ADODB.Recordset

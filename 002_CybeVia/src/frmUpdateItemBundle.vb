@@ -111,9 +111,9 @@ Public Class frmUpdateItemBundle
             KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice2).Value = KPCurrencyFormat(RS_List.Fields("SalePrice2").Value, 2)
             KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice3).Value = KPCurrencyFormat(RS_List.Fields("SalePrice3").Value, 2)
 
-            KpGridW1.Grid.Rows(I).Cells(Grdtag_MainQty).Value = KPQuantityFormat(RS_List.Fields("MainQty").Value, ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(Grdtag_AltQty).Value = KPQuantityFormat(RS_List.Fields("AltQty").Value, ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(I).Cells(Grdtag_SubQty).Value = KPQuantityFormat(RS_List.Fields("SubQty").Value, ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(I).Cells(Grdtag_MainQty).Value = KPQuantityFormat(RS_List.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(Grdtag_AltQty).Value = KPQuantityFormat(RS_List.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(Grdtag_SubQty).Value = KPQuantityFormat(RS_List.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
 
             KpGridW1.Grid.Rows(I).Cells(Grdtag_LotNo).Value = RS_List.Fields("LotUID").Value
@@ -329,20 +329,20 @@ Public Class frmUpdateItemBundle
                         End If
                     End If
                 End If
-                If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID = True Then
-                    LotPrefix = ConfInventoryIxdatix.udtInvBundleDet.Prefix
+                If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID = True Then
+                    LotPrefix = GlobalConstant.ConfInventoryVij.udtInvBundleDet.Prefix
                     ' The serial always equals StartNo + LotAutoNo - 1. Example: StartNo 1000 with
                     ' a table maximum of 5 gives lot serial 1005 with LotAutoNo 6, then 1006 with
                     ' 7. On an empty table the first row gets StartNo itself with LotAutoNo 1.
-                    LotSerial = ConfInventoryIxdatix.udtInvBundleDet.StartNo + TempMaxID
+                    LotSerial = GlobalConstant.ConfInventoryVij.udtInvBundleDet.StartNo + TempMaxID
                     LotNumber = LotSerial.ToString
-                    LotSuffix = ConfInventoryIxdatix.udtInvBundleDet.Suffix
+                    LotSuffix = GlobalConstant.ConfInventoryVij.udtInvBundleDet.Suffix
                     PadChar = ""
                     PadLength = 0
 
-                    If ConfInventoryIxdatix.udtInvBundleDet.FixLength = True Then
-                        PadChar = ConfInventoryIxdatix.udtInvBundleDet.PaddingChr
-                        PadLength = ConfInventoryIxdatix.udtInvBundleDet.TotalLength
+                    If GlobalConstant.ConfInventoryVij.udtInvBundleDet.FixLength = True Then
+                        PadChar = GlobalConstant.ConfInventoryVij.udtInvBundleDet.PaddingChr
+                        PadLength = GlobalConstant.ConfInventoryVij.udtInvBundleDet.TotalLength
                     End If
 
                     ' Padding applies to the serial only, before the prefix and suffix are added.
@@ -613,9 +613,9 @@ errGrd:
         KpGridW1.Grid.Columns(Grdtag_LotNo_Manual).Name = "LOT No"
 
         KpGridW1.Grid.Columns(Grdtag_MRP).Name = "MRP"
-        KpGridW1.Grid.Columns(Grdtag_SalePrice1).Name = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName1
-        KpGridW1.Grid.Columns(Grdtag_SalePrice2).Name = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName2
-        KpGridW1.Grid.Columns(Grdtag_SalePrice3).Name = ConfInventoryIxdatix.udtInvBundleDet.BundleSPName3
+        KpGridW1.Grid.Columns(Grdtag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName1
+        KpGridW1.Grid.Columns(Grdtag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName2
+        KpGridW1.Grid.Columns(Grdtag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleSPName3
 
         KpGridW1.Grid.Columns(Grdtag_Remarks).Name = "Remarks"
 
@@ -656,16 +656,16 @@ errGrd:
         ' Manual mode shows the typed lot column 0. Automatic and semi-automatic modes show the
         ' generated column 1. With MaintainUID off both are hidden and no lot numbers are
         ' generated.
-        If ConfInventoryIxdatix.udtInvBundleDet.MaintainUID Then
-            If ModeBarcode_Manual = ConfInventoryIxdatix.udtInvBundleDet.ModeOfBundle Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.MaintainUID Then
+            If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvBundleDet.ModeOfBundle Then
                 KpGridW1.Grid.Columns(Grdtag_LotNo_Manual).Visible = True
                 KpGridW1.Grid.Columns(Grdtag_LotNo).Visible = False
 
-            ElseIf ModeBarcode_Automatic = ConfInventoryIxdatix.udtInvBundleDet.ModeOfBundle Then
+            ElseIf ModeBarcode_Automatic = GlobalConstant.ConfInventoryVij.udtInvBundleDet.ModeOfBundle Then
                 KpGridW1.Grid.Columns(Grdtag_LotNo_Manual).Visible = False
                 KpGridW1.Grid.Columns(Grdtag_LotNo).Visible = True
 
-            ElseIf ModeBarcode_Semi_Automatic = ConfInventoryIxdatix.udtInvBundleDet.ModeOfBundle Then
+            ElseIf ModeBarcode_Semi_Automatic = GlobalConstant.ConfInventoryVij.udtInvBundleDet.ModeOfBundle Then
                 KpGridW1.Grid.Columns(Grdtag_LotNo_Manual).Visible = False
                 KpGridW1.Grid.Columns(Grdtag_LotNo).Visible = True
             End If
@@ -674,7 +674,7 @@ errGrd:
             KpGridW1.Grid.Columns(Grdtag_LotNo_Manual).Visible = False
             KpGridW1.Grid.Columns(Grdtag_LotNo).Visible = False
         End If
-        If ConfInventoryIxdatix.udtInvBundleDet.BundleMaintainMRP = False Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundleMaintainMRP = False Then
             KpGridW1.Grid.Columns(Grdtag_MRP).Visible = False
             KpGridW1.Grid.Columns(Grdtag_MRP).Visible = False
         End If
@@ -682,11 +682,11 @@ errGrd:
 
         ' BundlePriceFld 1 keeps only the first sale price and 2 keeps the first two. Any other
         ' value shows all three.
-        If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 1 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 1 Then
             KpGridW1.Grid.Columns(Grdtag_SalePrice2).Visible = False
             KpGridW1.Grid.Columns(Grdtag_SalePrice3).Visible = False
         End If
-        If ConfInventoryIxdatix.udtInvBundleDet.BundlePriceFld = 2 Then
+        If GlobalConstant.ConfInventoryVij.udtInvBundleDet.BundlePriceFld = 2 Then
 
             KpGridW1.Grid.Columns(Grdtag_SalePrice3).Visible = False
         End If

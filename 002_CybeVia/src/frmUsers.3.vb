@@ -74,7 +74,7 @@ Partial Public Class frmUsers
 
         ' With the data checklist switched off in configuration, the field is forced to "N". The
         ' rights check at index 2312 can only set "N" again, never "Y".
-        If ConfGeneralIxdatix.EnableDataCheckList Then
+        If GlobalConstant.ConfGeneralVij.EnableDataCheckList Then
             txtDataCheckList.Enabled = True
             Label19.Enabled = True
         Else
@@ -84,7 +84,7 @@ Partial Public Class frmUsers
 
         End If
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And ConfInventoryIxdatix.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 2 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 2 Then
             Label23.Enabled = True
             txtDefaultSalePrice.Visible = True
         Else
@@ -92,7 +92,7 @@ Partial Public Class frmUsers
             txtDefaultSalePrice.Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True And ConfInventoryIxdatix.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 2 Then
+        If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceList = True And GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 2 Then
             Label24.Enabled = True
             txtDefaultPurchasePrice.Visible = True
         Else
@@ -301,7 +301,7 @@ Partial Public Class frmUsers
         If Me.txtShowReport.TextBox1.Text = "N" Then txtShowReport.Enabled = False : DispTV.Enabled = False : Button9.Visible = False
         If Me.txtShowAdmin.TextBox1.Text = "N" Then txtShowAdmin.Enabled = False : AdminTV.Enabled = False : CmdAdmin3.Visible = False
 
-        If ConfInventoryIxdatix.EnableItemWiseDiscount = True Or ConfInventoryIxdatix.EnableItemWiseMarkup = True Then
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Or GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup = True Then
             Label25.Enabled = True
             txtRistrictDiscMarkupStucture.Visible = True
         Else
@@ -311,7 +311,7 @@ Partial Public Class frmUsers
 
         ' Changes only the in-memory copy of the rights, not the UserControl row. It comes before
         ' the SetupGrid_* calls.
-        If ConfDefaultInfoIxdatix.IRD_Normal = 1 Then
+        If GlobalConstant.ConfDefaultInfoVij.IRD_Normal = 1 Then
             MastControl1(1081) = "M1081F"
             MastControl1(1083) = "M1083F"
             MastControl1(1103) = "M1103F"

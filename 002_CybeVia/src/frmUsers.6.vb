@@ -249,7 +249,7 @@ Partial Public Class frmUsers
         End If
 
         ' Sale Type, Purchase Type and Tax Category all depend on GST being enabled.
-        If CompanyInfoVij.EnableGST = True Then
+        If CompanyInfoIxdatix.EnableGST = True Then
             If MastControl1(101) = "M101T" Then
                 MasterTV.Nodes.Add("M101", "Sale Type", 0)
                 oArrNode1 = MasterTV.Nodes.Find("M101", True)

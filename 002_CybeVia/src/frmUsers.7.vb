@@ -44,7 +44,7 @@ Partial Public Class frmUsers
             End If
             ' Cheque print needs both the edition check and the cheque printing company setting.
             ' An enabled entry alone is not enough.
-            If Basic_Edition <= CurrentEdition And NewGlobalConstant.ConfAcctVij.ChequePrinting = True Then
+            If Basic_Edition <= CurrentEdition And GlobalConstant.ConfAcctVij.ChequePrinting = True Then
                 If MastControl1(2012) = "M2012T" Then SelText(0).Nodes.Add("M2012", "Cheque Print Setting", 1, 1)
             End If
             If MastControl1(2013) = "M2013T" Then SelText(0).Nodes.Add("M2013", "Masters Configuration", 1, 1)
@@ -64,25 +64,25 @@ Partial Public Class frmUsers
             ' The Party-Item Price Structure group needs at least one party-item-wise flag. Its
             ' Sales and Purchase children then each need a flag from their own side, so the group
             ' can still appear with no children.
-            If NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
-            NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or _
-            NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or _
-            NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
+            GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or _
+            GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or _
+            GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
                 If MastControl1(2021) = "M2021T" Then
                     AdminTV.Nodes(SelText(0).Index).Nodes.Add("M2021", "Party-Item Price Structure", 0, 0)
                     SubText = AdminTV.Nodes.Find("M2021", True)
 
-                    If NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
-                NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or _
-                NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or _
-                NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
-                NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
+                GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or _
+                GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or _
+                GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
+                GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Then
                         If MastControl1(2022) = "M2022T" Then SubText(0).Nodes.Add("M2022", "Sales", 1, 1)
                     End If
 
-                    If NewGlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise = True Or _
-                    NewGlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Or _
-                    NewGlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+                    If GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise = True Or _
+                    GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Or _
+                    GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
                         If MastControl1(2023) = "M2023T" Then SubText(0).Nodes.Add("M2023", "Purchase", 1, 1)
                     End If
                 End If
@@ -122,19 +122,19 @@ Partial Public Class frmUsers
             If MastControl1(2038) = "M2038T" Then SelText(0).Nodes.Add("M2038", "Update Daily Message", 1, 1)
             If MastControl1(2039) = "M2039T" Then SelText(0).Nodes.Add("M2039", "List Daily Message", 1, 1)
             If MastControl1(2040) = "M2040T" Then SelText(0).Nodes.Add("M2040", "Update Transport Details", 1, 1)
-            If NewGlobalConstant.ConfInventoryVij.EnableProcessManagement = True And NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges Then
+            If GlobalConstant.ConfInventoryVij.EnableProcessManagement = True And GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorkerLabourCharges Then
                 If MastControl1(2041) = "M2041T" Then SelText(0).Nodes.Add("M2041", "Labour Charges", 1, 1)
             End If
-            If NewGlobalConstant.ConfInventoryVij.EnablePartywiseItems = True And MastControl1(2042) = "M2042T" Then SelText(0).Nodes.Add("M2042", "Party Wise Item Code", 1, 1)
-            If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel = True Then
+            If GlobalConstant.ConfInventoryVij.EnablePartywiseItems = True And MastControl1(2042) = "M2042T" Then SelText(0).Nodes.Add("M2042", "Party Wise Item Code", 1, 1)
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainCriticalLevel = True Then
                 If MastControl1(2043) = "M2043T" Then SelText(0).Nodes.Add("M2043", "Parameter Wise Critical Level", 1, 1)
             End If
-            If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainInstallationDate = True Or _
-           NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainItemSerialWarranty = True Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainInstallationDate = True Or _
+           GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainItemSerialWarranty = True Then
                 If MastControl1(2044) = "M2044T" Then SelText(0).Nodes.Add("M2044", "Item Serial No Installation Detail", 1, 1)
             End If
 
-            If NewGlobalConstant.ConfAcctVij.AccWiseDiscRate = True Then
+            If GlobalConstant.ConfAcctVij.AccWiseDiscRate = True Then
                 If MastControl1(2045) = "M2045T" Then
                     AdminTV.Nodes(SelText(0).Index).Nodes.Add("M2045", "Party Wise Discount Rate", 0, 0)
                     SubText = AdminTV.Nodes.Find("M2045", True)
@@ -142,7 +142,7 @@ Partial Public Class frmUsers
                     If MastControl1(2047) = "M2047T" Then SubText(0).Nodes.Add("M2047", "List", 1, 1)
                 End If
             End If
-            If NewGlobalConstant.ConfAcctVij.AccWiseIntrestRate = True Then
+            If GlobalConstant.ConfAcctVij.AccWiseIntrestRate = True Then
                 If MastControl1(2048) = "M2048T" Then
                     AdminTV.Nodes(SelText(0).Index).Nodes.Add("M2048", "Party Wise Intrest Rate", 0, 0)
                     SubText = AdminTV.Nodes.Find("M2048", True)
@@ -156,15 +156,15 @@ Partial Public Class frmUsers
             AdminTV.Nodes.Add("M2051", "Bulk Updation", 0, 0)
             SelText = AdminTV.Nodes.Find("M2051", True)
             If MastControl1(2052) = "M2052T" Then SelText(0).Nodes.Add("M2052", "Master Bulk updation/Modifcation", 1, 1)
-            If NewGlobalConstant.ConfInventoryVij.EnableDateWiseItemPricing = True Then
+            If GlobalConstant.ConfInventoryVij.EnableDateWiseItemPricing = True Then
                 If MastControl1(2053) = "M2053T" Then SelText(0).Nodes.Add("M2053", "Date Wise Price List", 1, 1)
             End If
             If MastControl1(2054) = "M2054T" Then SelText(0).Nodes.Add("M2054", "Block Master", 1, 1)
             If MastControl1(2055) = "M2055T" Then SelText(0).Nodes.Add("M2055", "Deactivate Master", 1, 1)
-            If NewGlobalConstant.ConfInventoryVij.EnableAutoAlias = True Then
+            If GlobalConstant.ConfInventoryVij.EnableAutoAlias = True Then
                 If MastControl1(2056) = "M2056T" Then SelText(0).Nodes.Add("M2056", "Generate Item Bulk Alias", 1, 1)
             End If
-            If NewGlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
+            If GlobalConstant.ConfAcctVij.EnableAutoAlias = True Then
                 If MastControl1(2057) = "M2057T" Then SelText(0).Nodes.Add("M2057", "Generate Account Bulk Alias", 1, 1)
             End If
         End If

@@ -80,27 +80,27 @@ Public Class frmVchBatchParaSrnoPriceLst
             If ConfInventoryVij.SerialNoWiseDetails And ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
                 ConfMisc3 = LoadConfigMiscInfo3(7)
                 txtPricelst.Visible = True
-                If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
 
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
 
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3)
 
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3)
                 End If
                 ' Selects the first configured name so the text box is not empty. This may be
                 ' replaced by the saved position further down.
@@ -114,26 +114,26 @@ Public Class frmVchBatchParaSrnoPriceLst
             If ConfInventoryVij.EnableBatch And ConfInventoryVij.udtInvBatchDet.MaintainSalePrice = True Then
                 ConfMisc3 = LoadConfigMiscInfo3(7)
                 txtPricelst.Visible = True
-                If NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 1 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 2 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
 
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.PriceFld = 3 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3)
 
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvBatchDet.BatchSalePriceName3)
                 End If
                 txtPricelst.ListBox1.SelectedIndex = 0
                 txtPricelst.TextBox1.Text = txtPricelst.ListBox1.Text
@@ -146,24 +146,24 @@ Public Class frmVchBatchParaSrnoPriceLst
             If ConfInventoryVij.ParameterDetails And ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
                 ConfMisc3 = LoadConfigMiscInfo3(7)
                 txtPricelst.Visible = True
-                If NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 1 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 2 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofPriceFld = 3 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvParameterDet.ParameterSalePriceName3)
                 End If
                 txtPricelst.ListBox1.SelectedIndex = 0
                 txtPricelst.TextBox1.Text = txtPricelst.ListBox1.Text
@@ -174,25 +174,25 @@ Public Class frmVchBatchParaSrnoPriceLst
             If ConfInventoryVij.MRPWiseDetails And ConfInventoryVij.udtInvMRPDet.MaintainSalePrice = True Then
                 ConfMisc3 = LoadConfigMiscInfo3(7)
                 txtPricelst.Visible = True
-                If NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 1 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 2 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3)
-                ElseIf NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3)
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvMRPDet.NoofSalePriceFld = 3 Then
                     txtPricelst.ListBox1.Items.Clear()
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
-                    txtPricelst.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
-                    txtFindIDPostion.ListBox1.Items.Add(NewGlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
+                    txtPricelst.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName1)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName2)
+                    txtFindIDPostion.ListBox1.Items.Add(GlobalConstant.ConfInventoryVij.udtInvMRPDet.MRPSalePriceName3)
                 End If
                 txtPricelst.ListBox1.SelectedIndex = 0
                 txtPricelst.TextBox1.Text = txtPricelst.ListBox1.Text

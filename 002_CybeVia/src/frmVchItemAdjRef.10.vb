@@ -60,24 +60,24 @@ Partial Public Class frmVchItemAdjRef
 
         ' Column order here must match the order the row loop fills ItemListRow: tracking ID,
         ' reference, item, parameters, then the three quantities.
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo Then
             List_obj.Columns.Add("Tracking ID", 120, HorizontalAlignment.Left)
         End If
         List_obj.Columns.Add("Ref No", 80, HorizontalAlignment.Left)
         List_obj.Columns.Add("Item Name", 150, HorizontalAlignment.Left)
         ' The row loop repeats this ladder. Both must give the same number of parameter columns
         ' for each NumberofParameter setting.
-        If ConfInventoryIxdatix.ParameterDetails Then
-            If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 List_obj.Columns.Add("Para1", 100, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                 List_obj.Columns.Add("Para1", 100, HorizontalAlignment.Right)
                 List_obj.Columns.Add("Para2", 100, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                 List_obj.Columns.Add("Para1", 100, HorizontalAlignment.Right)
                 List_obj.Columns.Add("Para2", 100, HorizontalAlignment.Right)
                 List_obj.Columns.Add("Para3", 100, HorizontalAlignment.Right)
-            ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                 List_obj.Columns.Add("Para1", 100, HorizontalAlignment.Right)
                 List_obj.Columns.Add("Para2", 100, HorizontalAlignment.Right)
                 List_obj.Columns.Add("Para3", 100, HorizontalAlignment.Right)
@@ -173,7 +173,7 @@ Partial Public Class frmVchItemAdjRef
             cri = cri & "  rectype = " & RectypeID & "  group by ItemCode,t1,DueDate,Refno,Srno,Para1,Para2,Para3,Para4,Para5"
             cri = cri & "  ,Refcode,ItemSrno ) as v "
         ElseIf (Vchtype = 13 Or Vchtype = 2) And RectypeID = 16 Then
-            If ConfInventoryIxdatix.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 0 Then
                 cri = "select * from (SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo"
                 cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                 cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -185,7 +185,7 @@ Partial Public Class frmVchItemAdjRef
                 cri = cri & "  group by ItemCode,t1,DueDate,Refno,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,ItemSrno ) as v "
             End If
         ElseIf (Vchtype = 12 Or Vchtype = 9) And RectypeID = 1 Then
-            If ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 Then
                 cri = "select * from (SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo"
                 cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                 cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -200,7 +200,7 @@ Partial Public Class frmVchItemAdjRef
             ' PartyList 0 with MIRecType 20 lists OpenVch 2 references of every party. PartyList 1
             ' narrows them to the party's parent group. MIRecType 15 with OpenVchType 1 lists
             ' OpenVch 1 references of this party only. Any other combination sets nothing here.
-            If ConfInventoryIxdatix.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 0 And MIRecType = 20 Then
+            If GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 0 And MIRecType = 20 Then
                 cri = "select * from (SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo"
                 cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                 cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -210,7 +210,7 @@ Partial Public Class frmVchItemAdjRef
                 cri = cri & "  and  ( Vchtype = " & Vchtype & " Or Vchtype = " & 27 & ")   and ItemCode =  " & Master_Code & " "
                 cri = cri & "  and Refcode not in (" & strv24 & ") and OpenVch = 2 and rectype = " & 5 & "  "
                 cri = cri & "  group by ItemCode,t1,DueDate,Refno,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,ItemSrno ) as v "
-            ElseIf ConfInventoryIxdatix.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 1 And MIRecType = 20 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 1 And MIRecType = 20 Then
                 cri = "select * from (SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo"
                 cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                 cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -236,7 +236,7 @@ Partial Public Class frmVchItemAdjRef
         ElseIf (Vchtype = 12 Or Vchtype = 9) And RectypeID = 5 Then
             ' This is the sale-side counterpart. Unlike the purchase side, MIRecType 15 without
             ' OpenVchType 1 still lists OpenVch 2 references of this party.
-            If ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 And MIRecType = 20 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 0 And MIRecType = 20 Then
                 cri = "select * from (SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo"
                 cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                 cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -246,7 +246,7 @@ Partial Public Class frmVchItemAdjRef
                 cri = cri & "  and ( Vchtype =  " & Vchtype & " Or Vchtype = " & 26 & ")   and ItemCode =  " & Master_Code & " "
                 cri = cri & "  and Refcode not in (" & strv24 & ") and OpenVch = 2 and rectype = " & 5 & " "
                 cri = cri & "  group by ItemCode,t1,DueDate,Refno,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,ItemSrno ) as v "
-            ElseIf ConfInventoryIxdatix.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 And MIRecType = 20 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 1 And MIRecType = 20 Then
                 cri = "select * from (SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo"
                 cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                 cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -341,7 +341,7 @@ Partial Public Class frmVchItemAdjRef
             ElseIf RectypeID = 21 Or RectypeID = 17 Then
 
                 ' PartyList 0 lists references of every party for the item.
-                If ConfInventoryIxdatix.udtInvPurchaseOrderDet.PurchOrderPartyList = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 0 Then
                     ' ItemCode is not in this GROUP BY, so it is read by subquery. The WHERE
                     ' clause already limits rows to Master_Code.
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode,Srno,ItemSrno as tmpItemSrNo"
@@ -355,7 +355,7 @@ Partial Public Class frmVchItemAdjRef
                     ' Only the order-based queries sort by refno. The others return rows in
                     ' whatever order the database gives.
                     cri = cri & " ,Refno,t1,DueDate,ItemSrno ) as v  order by refno"
-                ElseIf ConfInventoryIxdatix.udtInvPurchaseOrderDet.PurchOrderPartyList = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 1 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                     cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -369,7 +369,7 @@ Partial Public Class frmVchItemAdjRef
                     cri = cri & " and Refcode not in (" & strv24 & ") and rectype = " & RectypeID & " "
                     cri = cri & " group by Srno,Para1,Para2,Para3,Para4,Para5,Refcode,Refno,t1,DueDate,ItemSrno ) as v "
                     cri = cri & "  order by refno"
-                ElseIf ConfInventoryIxdatix.udtInvPurchaseOrderDet.PurchOrderPartyList = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.PurchOrderPartyList = 2 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno"
                     cri = cri & " ,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode"
                     cri = cri & " ,Srno,ItemSrno as tmpItemSrNo"
@@ -399,7 +399,7 @@ Partial Public Class frmVchItemAdjRef
                 cri = cri & "  group by Refno,ItemCode,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,t1,dated,ItemSrno ) as v "
 
             ElseIf RectypeID = 5 Or RectypeID = 2 Then
-                If ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,"
                     cri = cri & " (select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
@@ -409,7 +409,7 @@ Partial Public Class frmVchItemAdjRef
                     cri = cri & ",Para1,Para2,Para3,Para4,Para5  from vchitemRef where  method=1 and  vchcode <> " & Vchcode & " "
                     cri = cri & " and itemcode=" & Master_Code & " and Refcode not in (" & strv24 & ") and rectype = " & RectypeID & " "
                     cri = cri & "  group by Srno,Para1,Para2,Para3,Para4,Para5,Refcode,Refno,t1,DueDate,ItemSrno ) as v  order by refno"
-                ElseIf ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
                     cri = cri & ", (select sum(AltQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as taq"
@@ -418,7 +418,7 @@ Partial Public Class frmVchItemAdjRef
                     cri = cri & ",Para1,Para2,Para3,Para4,Para5  from vchitemRef where method=1 and   vchcode <> " & Vchcode & " "
                     cri = cri & " and itemcode =" & Master_Code & "     and Refcode not in (" & strv24 & ") and rectype = " & RectypeID & ""
                     cri = cri & "  group by Srno,Para1,Para2,Para3,Para4,Para5,Refcode,Refno,t1,DueDate,ItemSrno ) as v  order by refno"
-                ElseIf ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode"
                     cri = cri & " ,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
@@ -442,7 +442,7 @@ Partial Public Class frmVchItemAdjRef
                 cri = cri & "  and  rectype = " & RectypeID & " group by Refno,ItemCode,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,t1,DueDate,ItemSrno ) as v"
                 cri = cri & "  "
             ElseIf RectypeID = 5 Or RectypeID = 2 Then
-                If ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
+                If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode"
                     cri = cri & " ,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
@@ -452,7 +452,7 @@ Partial Public Class frmVchItemAdjRef
                     cri = cri & ",Para1,Para2,Para3,Para4,Para5  from vchitemRef where  method=1 and  vchcode <> " & Vchcode & " "
                     cri = cri & " and itemcode=" & Master_Code & " and Refcode not in (" & strv24 & ") and rectype = " & RectypeID & " "
                     cri = cri & "  group by Srno,Para1,Para2,Para3,Para4,Para5,Refcode,Refno,t1,DueDate,ItemSrno ) as v  order by refno"
-                ElseIf ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 1 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode"
                     cri = cri & " ,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
@@ -463,7 +463,7 @@ Partial Public Class frmVchItemAdjRef
                     cri = cri & " and itemcode =" & Master_Code & " and partycode  in (select code from master1 as m where   m.mastertype=2 "
                     cri = cri & " and m.parentgrp = " & C_MS.MasterCode2ParGrpCode(PartyCode) & ")    and Refcode not in (" & strv24 & ") "
                     cri = cri & " and rectype = " & RectypeID & " group by Srno,Para1,Para2,Para3,Para4,Para5,Refcode,Refno,t1,DueDate,ItemSrno ) as v  order by refno"
-                ElseIf ConfInventoryIxdatix.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
+                ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 2 Then
                     cri = "select * from (SELECT Refcode,t1,DueDate,Refno,(select top 1 itemcode from vchitemref as v where   v.refcode=vchitemRef.refcode) as itemcode"
                     cri = cri & " ,Srno,ItemSrno as tmpItemSrNo"
                     cri = cri & ", (select sum(MainQty) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as tmq"
@@ -809,7 +809,7 @@ dd:
                 PCode3 = C_MS.MasterParameterCode2Name(RsP.Fields("Para3").Value)
                 PCode4 = C_MS.MasterParameterCode2Name(RsP.Fields("Para4").Value)
                 PCode5 = C_MS.MasterParameterCode2Name(RsP.Fields("Para5").Value)
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo Then
                     ' t1 goes first, under the Tracking ID column that the same setting adds.
                     ItemListRow(do_ListColCount) = RsP.Fields("t1").Value
                     do_ListColCount = do_ListColCount + 1
@@ -819,23 +819,23 @@ dd:
                 ItemListRow(do_ListColCount) = C_MS.MasterCode2Name(RsP.Fields("ItemCode").Value)
                 do_ListColCount = do_ListColCount + 1
 
-                If ConfInventoryIxdatix.ParameterDetails Then
-                    If ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 1 Then
+                If GlobalConstant.ConfInventoryVij.ParameterDetails Then
+                    If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                         ItemListRow(do_ListColCount) = PCode1
                         do_ListColCount = do_ListColCount + 1
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 2 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then
                         ItemListRow(do_ListColCount) = PCode1
                         do_ListColCount = do_ListColCount + 1
                         ItemListRow(do_ListColCount) = PCode2
                         do_ListColCount = do_ListColCount + 1
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 3 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 3 Then
                         ItemListRow(do_ListColCount) = PCode1
                         do_ListColCount = do_ListColCount + 1
                         ItemListRow(do_ListColCount) = PCode2
                         do_ListColCount = do_ListColCount + 1
                         ItemListRow(do_ListColCount) = PCode3
                         do_ListColCount = do_ListColCount + 1
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 4 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 4 Then
                         ItemListRow(do_ListColCount) = PCode1
                         do_ListColCount = do_ListColCount + 1
                         ItemListRow(do_ListColCount) = PCode2
@@ -844,7 +844,7 @@ dd:
                         do_ListColCount = do_ListColCount + 1
                         ItemListRow(do_ListColCount) = PCode4
                         do_ListColCount = do_ListColCount + 1
-                    ElseIf ConfInventoryIxdatix.udtInvParameterDet.NumberofParameter = 5 Then
+                    ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 5 Then
                         ItemListRow(do_ListColCount) = PCode1
                         do_ListColCount = do_ListColCount + 1
                         ItemListRow(do_ListColCount) = PCode2

@@ -61,16 +61,16 @@ Partial Public Class frmVchItemAdjRef
             ' the total shown in lblMainQty. Example: MainQty 10, label 6, reference qty 7 gives 7
             ' > 4, so the else branch writes 4.
             If CDbl(X(7)) <= MainQty - CDbl(Me.lblMainQty.Text) Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(X(7), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(X(8), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(X(9), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(X(7), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(X(8), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(X(9), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
                 ' When capped, alt and sub quantities are each set to their own remaining amount,
                 ' not scaled from the main quantity. CDbl throws if a label holds non-numeric
                 ' text.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(MainQty - CDbl(Me.lblMainQty.Text), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(AltQty - CDbl(Me.lblAltQty.Text), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(SubQty - CDbl(Me.lblSubQty.Text), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(MainQty - CDbl(Me.lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(AltQty - CDbl(Me.lblAltQty.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(SubQty - CDbl(Me.lblSubQty.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
             ' Price and amount are reset to 0 with two decimals whenever a reference is picked.
@@ -139,9 +139,9 @@ Partial Public Class frmVchItemAdjRef
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Param3).Value = X(4)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Param4).Value = X(5)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Param5).Value = X(6)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(X(7), NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(X(8), NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(X(9), NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(X(7), GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(X(8), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(X(9), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Price).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             ' CDate throws if field 13 is not a parseable date.

@@ -94,9 +94,9 @@ Partial Public Class frmVchItemAdjRef
 
             ' Each quantity is rounded to its own configured decimal count, while Amount below
             ' always uses 2.
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(ProductionItemList.Fields("MainQty").Value, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(ProductionItemList.Fields("AltQty").Value, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(ProductionItemList.Fields("SubQty").Value, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(ProductionItemList.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(ProductionItemList.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(ProductionItemList.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             ' Parameter codes are shown as names, not raw codes.
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Param1).Value = C_MS.MasterParameterCode2Name(ProductionItemList.Fields("Para1").Value)

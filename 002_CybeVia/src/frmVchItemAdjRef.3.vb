@@ -138,7 +138,7 @@ Partial Public Class frmVchItemAdjRef
             Cols.Add(New NewGlobalConstant.Galaxy("T5", KP_StringValue(KpGridW1.Grid.Rows(i).Cells(GrdTag_T5).Value)))
             C_EQ.RunTmpSqlQueryExecute("update VchJobDetails set v16 = " & KP_DoubleValue(KpGridW1.Grid.Rows(i).Cells(GrdTag_V1).Value, 0) & " where FormID = '" & FormID & "' and ItemSrNo = " & KP_LongValue(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemSrno).Value), 1)
             Cols.Add(New NewGlobalConstant.Galaxy("NepaliDate", KP_StringValue(GlobalConstant.SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value))))
-            Cols.Add(New NewGlobalConstant.Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoVij.FYBegin) & "-" & Year(CompanyInfoVij.FYBegin) + 1)))
+            Cols.Add(New NewGlobalConstant.Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1)))
             StrSql = ""
             StrSql = StrSql & "UPDATE VchItemRef set "
 

@@ -183,7 +183,7 @@ Partial Public Class frmVchItemRef
             GCnt.Add(New NewGlobalConstant.Galaxy("DueDate", "#" & Format(SetDateString_2_RomanDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value), "dd-MMM-yyyy") & "#"))
             GCnt.Add(New NewGlobalConstant.Galaxy("MfgDate", "#" & Format(SetDateString_2_RomanDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value), "dd-MMM-yyyy") & "#"))
             GCnt.Add(New NewGlobalConstant.Galaxy("NepaliDate", NewGlobalConstant.KP_StringValue(SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value))))
-            GCnt.Add(New NewGlobalConstant.Galaxy("NepaliFY", NewGlobalConstant.KP_StringValue(Year(CompanyInfoVij.FYBegin) & "-" & Year(CompanyInfoVij.FYBegin) + 1)))
+            GCnt.Add(New NewGlobalConstant.Galaxy("NepaliFY", NewGlobalConstant.KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1)))
 
             ''----------------------------------------------------------------------------
             '' SQL Cursor string

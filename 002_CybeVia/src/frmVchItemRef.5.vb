@@ -30,9 +30,9 @@ Partial Public Class frmVchItemRef
         End If
 
         ' The date format is applied before the date value is assigned.
-        txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtDate.TextDateBefore = Dated
-        txtDate.TextLoadDateFormat = NewGlobalConstant.ConfDefaultInfoIxdatix.DateFormat
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
 
         ' ColumnCount must be set before any column is addressed by its tag, and every GrdTag_
         ' value has to be below GrdColumnCount.
@@ -64,7 +64,7 @@ Partial Public Class frmVchItemRef
         KpGridW1.Grid.Columns(GrdTag_JobCharges).Name = "Job Charges"
         KpGridW1.Grid.Columns(GrdTag_JobItemCode).Name = "Job ItemName "
         KpGridW1.Grid.Columns(GrdTag_TrackID).Name = "Tracking ID"
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackID).Visible = False
@@ -137,9 +137,9 @@ Partial Public Class frmVchItemRef
 
         ' The job item column is shown only for voucher types 8 and 6, and only when one of the
         ' two job work reference options is on.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True And (Vchtype = 8 Or Vchtype = 6) Then
+        If GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_EnablePurcRefForMR = True And (Vchtype = 8 Or Vchtype = 6) Then
             KpGridW1.Grid.Columns(GrdTag_JobItemCode).Visible = True
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True And (Vchtype = 8 Or Vchtype = 6) Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_EnableBillRefForMR = True And (Vchtype = 8 Or Vchtype = 6) Then
             KpGridW1.Grid.Columns(GrdTag_JobItemCode).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_JobItemCode).Visible = False
@@ -152,7 +152,7 @@ Partial Public Class frmVchItemRef
 
         Dim udtItem As GALRAZO.NewMasterService.udtMasterItem
         udtItem = GlobalConstant.C_NMS.LoadItemMaster(ItemMasterCode, "", False, 0, 9, Date.MinValue, 0)
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True And udtItem.ParameterDet = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True And udtItem.ParameterDet = True Then
             Dim udtItemGrpMaster As MasterStuctures.udtMasterItemGrp
             udtItemGrpMaster = MasterStuctures.LoadItemGrpMaster(ItemGrpCode)
             ' Type 0 replaces the group code with -1 before the parameter configuration is loaded.
@@ -270,7 +270,7 @@ Partial Public Class frmVchItemRef
                 Dim str As String
                 ' FormID has its quotes doubled before being placed in the SQL, and the item code
                 ' is appended as a number.
-                str = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem
+                str = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem
                 Rs = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(str, 1)
                 If Rs.RecordCount = 0 Then
                     LoadMIRECRef_JobRef(RefList, ItemMasterCode)
@@ -280,7 +280,7 @@ Partial Public Class frmVchItemRef
 
             ElseIf RecTypeID = 29 Then
                 Dim StrJobOult As String
-                StrJobOult = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem
+                StrJobOult = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem
                 Rs = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrJobOult, 1)
                 If Rs.RecordCount = 0 Then
                     LoadMIRECRef_JobRef(RefList, ItemMasterCode)
@@ -290,7 +290,7 @@ Partial Public Class frmVchItemRef
 
             ElseIf RecTypeID = 59 Then
                 Dim retJob As String
-                retJob = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem
+                retJob = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem
                 Rs = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(retJob, 1)
                 If Rs.RecordCount = 0 Then
                     LoadMIRECRef_JobRef(RefList, ItemMasterCode)
@@ -300,7 +300,7 @@ Partial Public Class frmVchItemRef
 
             ElseIf RecTypeID = 55 Then
                 Dim retOutCom As String
-                retOutCom = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & NewGlobalConstant.ConfInventoryIxdatix.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem
+                retOutCom = "select *  from VchItemRef  where FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =  " & GlobalConstant.ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem
                 Rs = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(retOutCom, 1)
                 If Rs.RecordCount = 0 Then
                     Load_PackingRef2(RefList, ItemMasterCode)
@@ -383,13 +383,13 @@ Partial Public Class frmVchItemRef
                 ' Each quantity column is rounded to its own configured decimals, while price and
                 ' job charges always use 2.
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                    KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.QtyDecimal)
+                    KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 End If
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                    KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.AltQtyDecimal)
+                    KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 End If
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                    KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryIxdatix.SubUnitDecimal)
+                    KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_JobCharges Then
                     KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(txtNumber.TextBox1.Text, 2)

@@ -71,13 +71,13 @@ Public Class frmVchItemSalesMan
 
         ' Any NumberOfSaleman other than 1, 2 or 3 leaves all three tabs in place with their
         ' designer captions.
-        If ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 1 Then
-            TabPage1.Text = C_MS.MasterCode2Name(ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1)
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 1 Then
+            TabPage1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1)
             TabPage1.BorderStyle = BorderStyle.None
             txtSalesMan1.ListLoadType = ListLoadType.SalesMan1
             ' A "Voucher Level" salesman is not entered per item. The tab is removed, and "N"
             ' makes Save skip the name check and hides the slot's fields.
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                 TabControl1.TabPages.Remove(TabPage1)
                 txtSpcSalesman1.TextBox1.Text = "N"
             End If
@@ -85,15 +85,15 @@ Public Class frmVchItemSalesMan
             TabControl1.TabPages.Remove(TabPage3)
             txtSpcSalesman2.TextBox1.Text = "N"
             txtSpcSalesman3.TextBox1.Text = "N"
-        ElseIf ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 2 Then
-            TabPage1.Text = C_MS.MasterCode2Name(ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1)
+        ElseIf GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 2 Then
+            TabPage1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1)
             TabPage1.BorderStyle = BorderStyle.None
-            TabPage2.Text = C_MS.MasterCode2Name(ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption2)
+            TabPage2.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption2)
             TabPage2.BorderStyle = BorderStyle.None
             txtSalesMan1.ListLoadType = ListLoadType.SalesMan1
             txtSalesMan2.ListLoadType = ListLoadType.SalesMan2
 
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                 TabControl1.TabPages.Remove(TabPage1)
                 txtSpcSalesman1.TextBox1.Text = "N"
                 txtSpcSalesman2.TabIndex = 0
@@ -102,7 +102,7 @@ Public Class frmVchItemSalesMan
                 ' to.
                 BackTab2.Visible = False
             End If
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
                 TabControl1.TabPages.Remove(TabPage2)
                 txtSpcSalesman2.TextBox1.Text = "N"
                 txtSpcSalesman3.Focus()
@@ -111,30 +111,30 @@ Public Class frmVchItemSalesMan
             End If
             TabControl1.TabPages.Remove(TabPage3)
             txtSpcSalesman3.TextBox1.Text = "N"
-        ElseIf ConfAcctIxdatix.udtAccountSalesManConfigDet.NumberOfSaleman = 3 Then
-            TabPage1.Text = C_MS.MasterCode2Name(ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption1)
+        ElseIf GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.NumberOfSaleman = 3 Then
+            TabPage1.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption1)
             TabPage1.BorderStyle = BorderStyle.None
-            TabPage2.Text = C_MS.MasterCode2Name(ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption2)
+            TabPage2.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption2)
             TabPage2.BorderStyle = BorderStyle.None
-            TabPage3.Text = C_MS.MasterCode2Name(ConfAcctIxdatix.udtAccountSalesManConfigDet.SalesManCaption3)
+            TabPage3.Text = C_MS.MasterCode2Name(GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SalesManCaption3)
             TabPage3.BorderStyle = BorderStyle.None
             txtSalesMan1.ListLoadType = ListLoadType.SalesMan1
             txtSalesMan2.ListLoadType = ListLoadType.SalesMan2
             txtSalesMan3.ListLoadType = ListLoadType.SalesMan3
 
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp1 = "Voucher Level" Then
                 TabControl1.TabPages.Remove(TabPage1)
                 txtSpcSalesman1.TextBox1.Text = "N"
                 txtSpcSalesman2.Focus()
                 BackTab2.Visible = False
             End If
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp2 = "Voucher Level" Then
                 TabControl1.TabPages.Remove(TabPage2)
                 txtSpcSalesman2.TextBox1.Text = "N"
                 txtSpcSalesman3.Focus()
                 BackTab3.Visible = False
             End If
-            If ConfAcctIxdatix.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level" Then
+            If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.CommissionApp3 = "Voucher Level" Then
                 TabControl1.TabPages.Remove(TabPage3)
                 txtSpcSalesman3.TextBox1.Text = "N"
             End If
@@ -144,10 +144,10 @@ Public Class frmVchItemSalesMan
         txtCommMode1.ListBox1.Items.Add("Percentage")
         txtCommMode1.ListBox1.Items.Add("Lumpsum Amt")
         txtCommMode1.ListBox1.Items.Add("Per Main Qty.")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then
             txtCommMode1.ListBox1.Items.Add("Per Alt Qty.")
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then
             txtCommMode1.ListBox1.Items.Add("Per Sub Qty.")
         End If
         txtCommMode1.ListBox1.SelectedIndex = 0
@@ -156,10 +156,10 @@ Public Class frmVchItemSalesMan
         txtCommMode2.ListBox1.Items.Add("Percentage")
         txtCommMode2.ListBox1.Items.Add("Lumpsum Amt")
         txtCommMode2.ListBox1.Items.Add("Per Main Qty.")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then
             txtCommMode2.ListBox1.Items.Add("Per Alt Qty.")
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then
             txtCommMode2.ListBox1.Items.Add("Per Sub Qty.")
         End If
         txtCommMode2.ListBox1.SelectedIndex = 0
@@ -168,10 +168,10 @@ Public Class frmVchItemSalesMan
         txtCommMode3.ListBox1.Items.Add("Percentage")
         txtCommMode3.ListBox1.Items.Add("Lumpsum Amt")
         txtCommMode3.ListBox1.Items.Add("Per Main Qty.")
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = True Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = True Then
             txtCommMode3.ListBox1.Items.Add("Per Alt Qty.")
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = True Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = True Then
             txtCommMode3.ListBox1.Items.Add("Per Sub Qty.")
         End If
         txtCommMode3.ListBox1.SelectedIndex = 0
@@ -495,7 +495,7 @@ Public Class frmVchItemSalesMan
         ' Re-evaluated on every recompute, so switching salesman re-applies the lock. Fields are
         ' disabled when separate commission is off in config or the salesman's commission is
         ' frozen.
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm = False Or tmpSalesMan.CommFrz = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Or tmpSalesMan.CommFrz = True Then
             lblMode1.Enabled = False
             lblComm1.Enabled = False
             lblComAmt1.Enabled = False
@@ -588,7 +588,7 @@ Public Class frmVchItemSalesMan
             End If
         End If
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm = False Or tmpSalesMan.CommFrz = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Or tmpSalesMan.CommFrz = True Then
             lblMode2.Enabled = False
             lblComm2.Enabled = False
             lblComAmt2.Enabled = False
@@ -681,7 +681,7 @@ Public Class frmVchItemSalesMan
             End If
         End If
 
-        If NewGlobalConstant.ConfAcctIxdatix.udtAccountSalesManConfigDet.SMSepComm = False Or tmpSalesMan.CommFrz = True Then
+        If GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSepComm = False Or tmpSalesMan.CommFrz = True Then
             lblMode3.Enabled = False
             lblComm3.Enabled = False
             lblComAmt3.Enabled = False

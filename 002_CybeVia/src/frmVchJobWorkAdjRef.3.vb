@@ -265,7 +265,7 @@ err1:
         Loop
         ' Both totals are compared after formatting to the configured quantity decimals, so
         ' differences finer than that precision do not block the save.
-        If (GlobalConstant.KPQuantityFormat(MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal) <> GlobalConstant.KPQuantityFormat(tmpItemMainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)) Then
+        If (GlobalConstant.KPQuantityFormat(MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal) <> GlobalConstant.KPQuantityFormat(tmpItemMainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)) Then
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"

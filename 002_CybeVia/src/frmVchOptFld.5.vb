@@ -116,6 +116,12 @@ Partial Public Class frmVchOptFld
         Me.Close()
     End Sub
 
+    Private Sub frmVchOptFld_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ' KeyPreview is on: Esc closes as the X label does, and F2 or Alt+S confirms as Ok does.
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Or (e.Alt And e.KeyCode = Keys.S) Then cmdSave_Click(sender, e)
+    End Sub
+
     Private Sub LM1_Load(sender As System.Object, e As System.EventArgs) Handles LM1.Load
     End Sub
 

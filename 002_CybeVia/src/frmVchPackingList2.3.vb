@@ -97,9 +97,9 @@ Partial Public Class frmVchPackingList2
         ' Gives a fresh 21-slot array, indices 0 to 20, discarding the previous voucher's values.
         ReDim MasterStuctures.OFld_Vch(20)
         ' Must be set before the number lookup below, which passes this date to GetVchNumber.
-        txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom
+        txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom
         txtDateNepali.TextLoadDateFormat = ConfDefaultInfoVij.DateFormat
-        txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+        txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
         ' Loaded before VchDateSetting is read below. callAltSubQty also reads EnableMultiline
         ' from this configuration.
         VchSer = C_Config.LoadVoucherSeriesConfig(tmpSeriescode, "")
@@ -113,7 +113,7 @@ Partial Public Class frmVchPackingList2
                 txtVchNo.Enabled = False
                 txtVchNo.Visible = True
                 lblVchno.Visible = True
-                VchSetting = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+                VchSetting = C_MS.GetVchNumber(SelectVchSeriesCode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
                 txtVchNo.TextBox1.Text = VchSetting.VchNo
                 vchData.AutoVchNo = VchSetting.AutoVchNo
             ElseIf C_MS.GetVchNo_Type(SelectVchSeriesCode) = 1 Then
@@ -128,7 +128,7 @@ Partial Public Class frmVchPackingList2
         ' Setting 0 reuses the last date of the series. Any other value uses today's date in
         ' dd-MM-yyyy form.
         If VchSer.VchDateSetting = 0 Then
-            txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+            txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
         Else
             txtDateNepali.TextBox1.Text = Format(Now, "dd-MM-yyyy")
         End If

@@ -168,17 +168,17 @@ Partial Public Class frmVchPackingList2
 
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_ItemName).Value = vchData.GridInfo(lLoop).ItemName
             ' Main, alternate and sub quantities each use their own configured decimal count.
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).MainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_MainUnit).Value = vchData.GridInfo(lLoop).MainUnitName
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).AltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).AltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_AltUnit).Value = vchData.GridInfo(lLoop).AltUnitName
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).SubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).SubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_SubUnit).Value = vchData.GridInfo(lLoop).SubUnitName
 
             ' Conversion factors are turned into strings before KPQuantityFormat, with the same
             ' decimal settings as their quantities.
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(vchData.GridInfo(lLoop).ConFAU), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(vchData.GridInfo(lLoop).ConFSU), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_ConFAU).Value = GlobalConstant.KPQuantityFormat(CStr(vchData.GridInfo(lLoop).ConFAU), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_ConFSU).Value = GlobalConstant.KPQuantityFormat(CStr(vchData.GridInfo(lLoop).ConFSU), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             ' These labels are built from unit cells written just above, so these lines must come
             ' after the unit assignments. For example, alternate unit BOX and main unit PCS give
@@ -199,13 +199,13 @@ Partial Public Class frmVchPackingList2
             ' gross weight and value in Markamt2 and Markamt3.
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackingNo).Value = vchData.GridInfo(lLoop).HSNCode
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_Marka).Value = vchData.GridInfo(lLoop).ItemPriceCategory
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt1, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt1, GlobalConstant.ConfInventoryVij.QtyDecimal)
             ' Packed units are stored as master codes in numeric fields. They are converted to
             ' Long and turned into names for display.
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedUnit).Value = GlobalConstant.C_MS.MasterCode2Name(CLng(vchData.GridInfo(lLoop).DisAmt2))
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedAltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt3, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedAltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedAltUnit).Value = GlobalConstant.C_MS.MasterCode2Name(CLng(vchData.GridInfo(lLoop).DisAmt4))
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedSubQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt5, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedSubQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt5, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedSubUnit).Value = GlobalConstant.C_MS.MasterCode2Name(CLng(vchData.GridInfo(lLoop).Markamt1))
             ' Gross weight and value always show 2 decimals, whatever the quantity settings.
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_GrossWeight).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).Markamt2, 2)

@@ -263,9 +263,9 @@ Partial Public Class frmVchPackingList2
 
                 ' The quantities are always rewritten with the configured decimals, even if
                 ' nothing was picked.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemMainQty, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedAltQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemAltQty, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedSubQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemSubQty, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemMainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedAltQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedSubQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 ' Units and value change only when a main quantity was picked, so a zero pick
                 ' keeps the row's existing units.

@@ -14,9 +14,9 @@ Partial Public Class frmVchPackingList
     ''' </summary>
     Private Sub newVchSetting()
         ReDim OFld_Vch(20)
-        Me.txtDateNepali.TextDateBefore = CompanyInfoVij.BooksFrom
+        Me.txtDateNepali.TextDateBefore = CompanyInfoIxdatix.BooksFrom
         Me.txtDateNepali.TextLoadDateFormat = CInt(ConfDefaultInfoVij.DateFormat)
-        Me.txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+        Me.txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
 
         VchSer = C_Config.LoadVoucherSeriesConfig(tmpSeriescode, "")
 
@@ -33,7 +33,7 @@ Partial Public Class frmVchPackingList
 
                 ' This passes TextDateBefore, which was set from BooksFrom above, as dd.MM.yyyy.
                 ' Moving that assignment changes the date used to build the number.
-                vchNumberSet = C_MS.GetVchNumber(GlobalConstant.SelectVchSeriesCode, CStr(Me.txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy")), Me.txtVchNo.TextBox1.Text, CompanyInfoVij.BooksFrom_Roman)
+                vchNumberSet = C_MS.GetVchNumber(GlobalConstant.SelectVchSeriesCode, CStr(Me.txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy")), Me.txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
 
                 Me.txtVchNo.TextBox1.Text = vchNumberSet.VchNo
                 Me.vchData.AutoVchNo = vchNumberSet.AutoVchNo
@@ -50,7 +50,7 @@ Partial Public Class frmVchPackingList
         ' any other setting uses today's date as dd-MM-yyyy. The earlier assignment is
         ' overwritten.
         If VchSer.VchDateSetting = 0 Then
-            Me.txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoVij.BooksFrom)
+            Me.txtDateNepali.TextBox1.Text = C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom)
         Else
             Me.txtDateNepali.TextBox1.Text = Format(Now, "dd-MM-yyyy")
         End If

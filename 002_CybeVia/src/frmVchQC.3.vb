@@ -9,11 +9,11 @@ Partial Public Class frmVchQC
     Private Sub recalculate(ByRef rowindex As Integer)
         ' Accepted equals quantity minus short, rejected and rework. For example, 100 - (2 + 3 +
         ' 5) = 90. It is rounded to the main-unit decimal setting.
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainAccepted).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainQty).Value - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainShort).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainRejected).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainReWork).Value)), NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_MainAccepted).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainQty).Value - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainShort).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainRejected).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_MainReWork).Value)), GlobalConstant.ConfInventoryVij.QtyDecimal)
         ' Same rule for the alternate unit, rounded to AltQtyDecimal.
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltAccepted).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltQty).Value - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltShort).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltRejected).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltReWork).Value)), NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltAccepted).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltQty).Value - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltShort).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltRejected).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_AltReWork).Value)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         ' Same rule for the sub unit, rounded to SubUnitDecimal.
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubAccepted).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubQty).Value - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubShort).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubRejected).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubReWork).Value)), NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubAccepted).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubQty).Value - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubShort).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubRejected).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells.Item(GrdTag_SubReWork).Value)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
         Dim MainQty As Double = 0, MainShort As Double = 0, MainRejected As Double = 0, MainAccepted As Double = 0, MainReWork As Double = 0
         Dim AltQty As Double = 0, AltShort As Double = 0, AltRejected As Double = 0, AltAccepted As Double = 0, AltReWork As Double = 0
@@ -59,7 +59,7 @@ Partial Public Class frmVchQC
         lblMain5.Top = 550 : lblMain5.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainReWork, 0, False).Left + KpGridW1.Left : lblMain5.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainReWork, 0, False).Width
         ' Alternate-unit totals are filled and made visible only when AltUnit is on. This method
         ' only ever sets Visible to True and never hides them.
-        If NewGlobalConstant.ConfInventoryVij.AltUnit Then
+        If GlobalConstant.ConfInventoryVij.AltUnit Then
             lblAlt1.Text = GlobalConstant.KPCurrencyFormat(AltQty, 2)
             lblAlt1.Top = 550 : lblAlt1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltQty, 0, False).Left + KpGridW1.Left : lblAlt1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltQty, 0, False).Width : lblAlt1.Visible = True
             lblAlt2.Text = GlobalConstant.KPCurrencyFormat(AltShort, 2)
@@ -70,7 +70,7 @@ Partial Public Class frmVchQC
             lblAlt4.Top = 550 : lblAlt4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltAccepted, 0, False).Left + KpGridW1.Left : lblAlt4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltAccepted, 0, False).Width : lblAlt4.Visible = True
         End If
         ' Sub-unit totals follow the same rule under the SubUnit setting.
-        If NewGlobalConstant.ConfInventoryVij.SubUnit Then
+        If GlobalConstant.ConfInventoryVij.SubUnit Then
             lblSub1.Text = GlobalConstant.KPCurrencyFormat(SubQty, 2)
             lblSub1.Top = 550 : lblSub1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, 0, False).Left + KpGridW1.Left : lblSub1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, 0, False).Width : lblSub1.Visible = True
             lblSub2.Text = GlobalConstant.KPCurrencyFormat(SubShort, 2)

@@ -111,7 +111,7 @@ Partial Public Class frmVchQC_Parameter
         KpGridW1.Grid.Columns(GrdTag_SubRejected).Width = 75
 
 
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvQCModuleDet.QCType = 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.QCType = 0 Then
             KpGridW1.Grid.Columns(GrdTag_MainShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_AltShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_SubShort).Visible = True
@@ -122,21 +122,21 @@ Partial Public Class frmVchQC_Parameter
 
         ' QCType 0 shows short and rejected columns, 1 shows short only, and 2 shows rejected
         ' only. Any other value leaves these columns as they were.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvQCModuleDet.QCType = 0 Then
+        If GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.QCType = 0 Then
             KpGridW1.Grid.Columns(GrdTag_MainShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_AltShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_SubShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_MainRejected).Visible = True
             KpGridW1.Grid.Columns(GrdTag_AltRejected).Visible = True
             KpGridW1.Grid.Columns(GrdTag_SubRejected).Visible = True
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvQCModuleDet.QCType = 1 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.QCType = 1 Then
             KpGridW1.Grid.Columns(GrdTag_MainShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_AltShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_SubShort).Visible = True
             KpGridW1.Grid.Columns(GrdTag_MainRejected).Visible = False
             KpGridW1.Grid.Columns(GrdTag_AltRejected).Visible = False
             KpGridW1.Grid.Columns(GrdTag_SubRejected).Visible = False
-        ElseIf NewGlobalConstant.ConfInventoryIxdatix.udtInvQCModuleDet.QCType = 2 Then
+        ElseIf GlobalConstant.ConfInventoryVij.udtInvQCModuleDet.QCType = 2 Then
             KpGridW1.Grid.Columns(GrdTag_MainShort).Visible = False
             KpGridW1.Grid.Columns(GrdTag_AltShort).Visible = False
             KpGridW1.Grid.Columns(GrdTag_SubShort).Visible = False
@@ -147,7 +147,7 @@ Partial Public Class frmVchQC_Parameter
 
         ' The alternate and sub unit switches must come after the QCType block. Otherwise QCType
         ' could make alt or sub short and rejected columns visible again.
-        If NewGlobalConstant.ConfInventoryIxdatix.AltUnit = 0 Then
+        If GlobalConstant.ConfInventoryVij.AltUnit = 0 Then
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_AltUnit).Visible = False
             KpGridW1.Grid.Columns(GrdTag_AltShort).Visible = False
@@ -155,7 +155,7 @@ Partial Public Class frmVchQC_Parameter
             KpGridW1.Grid.Columns(GrdTag_AltAccepted).Visible = False
 
         End If
-        If NewGlobalConstant.ConfInventoryIxdatix.SubUnit = 0 Then
+        If GlobalConstant.ConfInventoryVij.SubUnit = 0 Then
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_SubUnit).Visible = False
             KpGridW1.Grid.Columns(GrdTag_SubShort).Visible = False

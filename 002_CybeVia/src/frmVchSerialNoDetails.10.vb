@@ -165,7 +165,7 @@ Partial Public Class frmVchSerialNoDetails
             RecalculateGrid()
             ' A setting of 1 moves the cursor across the row. Any other value moves straight to
             ' the next row, or to Save from the last row.
-            If NewGlobalConstant.ConfInventoryIxdatix.udtInvSerialNoDet.PurchaseRowColumnCursor = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.PurchaseRowColumnCursor = 1 Then
                 ' VB's And binds tighter than Or, so this reads (current column <> tmpColumnCursor
                 ' And current column <> 85) Or tmpColumnCursor > 85. Both And and Or evaluate
                 ' every operand. Use AndAlso/OrElse or add parentheses only if that exact grouping

@@ -234,7 +234,7 @@ Partial Public Class frmVchSerialNoDetails
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
         ' The picture loads asynchronously, so the file name comes from column 0 of whichever row
         ' is current when loading finishes. An existing file with that name is overwritten.
-        ItemImage.Image.Save(NewGlobalConstant.ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
+        ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
     End Sub
     Private Sub ItemImage_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ItemImage.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then

@@ -197,7 +197,7 @@ Partial Public Class frmVchSerialNoDetails
             End If
         Next
         'For Full Qty Allocation
-        If (KpGridW1.Grid.RowCount - 1 <> i) And ConfInventoryIxdatix.udtInvSerialNoDet.FullQtyAllocation = True Then
+        If (KpGridW1.Grid.RowCount - 1 <> i) And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation = True Then
             YesNoClick = Nothing
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             System.Windows.Forms.Application.DoEvents()
@@ -209,7 +209,7 @@ Partial Public Class frmVchSerialNoDetails
             Exit Sub
         End If
 
-        If (KpGridW1.Grid.RowCount - 1 <> i) And ConfInventoryIxdatix.udtInvSerialNoDet.FullQtyAllocation = False Then
+        If (KpGridW1.Grid.RowCount - 1 <> i) And GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.FullQtyAllocation = False Then
             YesNoClick = Nothing
             frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
             System.Windows.Forms.Application.DoEvents()

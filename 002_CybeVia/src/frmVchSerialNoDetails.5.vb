@@ -146,15 +146,15 @@ Partial Public Class frmVchSerialNoDetails
         KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainSalePrice = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then
             ' Only 1, 2 or 3 price fields show columns. Any other count leaves all three hidden
             ' even when sale prices are maintained.
-            If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True
@@ -165,7 +165,7 @@ Partial Public Class frmVchSerialNoDetails
             KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainAltSubQty = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainAltSubQty = True Then
             ' The alt quantity column shows only when the alt unit differs from the main unit. The
             ' sub quantity column shows only when the sub unit differs from the alt unit.
             If MainUnit <> AltUnit Then
@@ -183,19 +183,19 @@ Partial Public Class frmVchSerialNoDetails
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainMRP = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainMRP = True Then
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainNameofSupplier = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainNameofSupplier = True Then
             KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = False
         End If
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.DateSrnoReceive = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DateSrnoReceive = True Then
             KpGridW1.Grid.Columns(GrdTag_SerialDate).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_SerialDate).Visible = False
@@ -223,20 +223,20 @@ Partial Public Class frmVchSerialNoDetails
         KpGridW1.Grid.Columns(GrdTag_Desc19).Visible = False
         KpGridW1.Grid.Columns(GrdTag_Desc20).Visible = False
 
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainDescription = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainDescription = True Then
             ' The description columns are reached as GrdTag_Desc1 + Cnt, so Desc1 to Desc20 must
             ' hold consecutive indices. DescriptionNumber must be 0 to 20; at 0 the loop does not
             ' run and all description columns stay hidden.
-            For Cnt = 0 To (ConfInventoryIxdatix.udtInvSerialNoDet.DescriptionNumber - 1)
+            For Cnt = 0 To (GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DescriptionNumber - 1)
                 KpGridW1.Grid.Columns(GrdTag_Desc1 + Cnt).Visible = True
                 ' The configured caption replaces the default "Description n" name.
-                KpGridW1.Grid.Columns(GrdTag_Desc1 + Cnt).Name = ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).Caption
+                KpGridW1.Grid.Columns(GrdTag_Desc1 + Cnt).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).Caption
                 ' Each entry packs three settings as
                 ' "DesType@@@@@MaintainDatabase@@@@@DecimalPlaces", at the same index as its
                 ' description column.
-                tmpDesSetting(Cnt) = ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).DesType & "@@@@@" & _
-                    ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).MaintainDatabase & "@@@@@" & _
-                    ConfInventoryIxdatix.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).DecimalPlaces
+                tmpDesSetting(Cnt) = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).DesType & "@@@@@" & _
+                    GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).MaintainDatabase & "@@@@@" & _
+                    GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.udtInvSerialDescriptionDet(Cnt).DecimalPlaces
             Next
         End If
         ' Row headers are numbered from 1 for the rows that exist at this point.
@@ -302,9 +302,9 @@ Partial Public Class frmVchSerialNoDetails
         tmpMiscData3 = LoadConfigMiscInfo3(7)
         ' The configured names overwrite the default "Sale Price n" names. Visibility was already
         ' decided above.
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdQuit.Click

@@ -245,7 +245,7 @@ Partial Public Class frmVchSerialNoDetails
     End Function
 
     Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage = True Then
             ' A blank cell in column 0 shows the default picture.
             If KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
                 Me.ItemImage.Image = My.Resources.Itm_Image
@@ -253,7 +253,7 @@ Partial Public Class frmVchSerialNoDetails
                 Try
                     ' The picture file is named after the column 0 value plus ".jpg" inside
                     ' MaintainImagePath. Any load failure falls back to the default picture.
-                    Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
+                    Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
                 Catch ex As Exception
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 End Try
@@ -270,12 +270,12 @@ Partial Public Class frmVchSerialNoDetails
     ''' is left.
     ''' </summary>
     Private Sub KpGridW1_RowCol_CellLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.RowCol_CellLeave
-        If NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage = True Then
             If KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
                 Me.ItemImage.Image = My.Resources.Itm_Image
             Else
                 Try
-                    Me.ItemImage.Image = Image.FromFile(NewGlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
+                    Me.ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
                 Catch ex As Exception
                     Me.ItemImage.Image = My.Resources.Itm_Image
                 End Try

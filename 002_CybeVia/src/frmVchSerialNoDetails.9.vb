@@ -39,7 +39,7 @@ Partial Public Class frmVchSerialNoDetails
             End If
             ' A typed key opens the serial editor only when picking is enabled or automatic
             ' serials are off. Otherwise the key opens nothing in this column.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SerialNum And (ConfInventoryIxdatix.udtInvSerialNoDet.PickSerialNoMC Or AutomaticSerial = False) Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SerialNum And (GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.PickSerialNoMC Or AutomaticSerial = False) Then
                 txtSrNo.TextBox1.Text = ""
                 txtSrNo.TextBox1.SelectionStart = 1
 
@@ -63,7 +63,7 @@ Partial Public Class frmVchSerialNoDetails
 
                 ' CDbl throws if field 0 is not numeric.
                 If CDbl(tmpDescLoad(0)) = 1 Then 'Number
-                    txtDesc.TextLoadType = KPTextLib.TextLoadType.NumbericDeci
+                    txtDesc.TextLoadType = CybeVia.TextLoadType.NumbericDeci
                     ' For the number type, field 2 must exist.
                     txtDesc.TextDecimalLen = tmpDescLoad(2)
                     txtDesc.TextBox1.SelectionStart = 1
@@ -82,8 +82,8 @@ Partial Public Class frmVchSerialNoDetails
                     txtDesc.TextBox1.SelectionStart = 1
                 ElseIf CDbl(tmpDescLoad(0)) = 2 Then 'Date
 
-                    txtDesc.TextLoadType = KPTextLib.TextLoadType.DateDDMMText
-                    txtDesc.TextLoadDateFinYear = KPTextLib.TextLoadDateFinYear.DateAnyYear
+                    txtDesc.TextLoadType = CybeVia.TextLoadType.DateDDMMText
+                    txtDesc.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateAnyYear
                     txtDesc.TextBox1.SelectionStart = 1
                     txtDesc.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
                     txtDesc.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
@@ -102,7 +102,7 @@ Partial Public Class frmVchSerialNoDetails
                     txtDesc.TextBox1.SelectionStart = 1
 
                 ElseIf CDbl(tmpDescLoad(0)) = 3 Then 'YES / NO
-                    txtDesc.TextLoadType = KPTextLib.TextLoadType.YesNo
+                    txtDesc.TextLoadType = CybeVia.TextLoadType.YesNo
                     txtDesc.TextBox1.SelectionStart = 1
                     txtDesc.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
                     txtDesc.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
@@ -121,7 +121,7 @@ Partial Public Class frmVchSerialNoDetails
                 ElseIf CDbl(tmpDescLoad(0)) = 0 And CBool(tmpDescLoad(1)) = False Then 'Alphanumberic
 
                     txtDesc.TextBox1.Text = ""
-                    txtDesc.TextLoadType = KPTextLib.TextLoadType.ProperCase
+                    txtDesc.TextLoadType = CybeVia.TextLoadType.ProperCase
                     txtDesc.TextBox1.SelectionStart = 1
                     txtDesc.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
                     txtDesc.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
@@ -142,64 +142,64 @@ Partial Public Class frmVchSerialNoDetails
                     ' Each description column loads its own list source. A new description column
                     ' needs both a GrdTag field and a branch here.
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc1 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_1
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_1
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc2 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_2
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_2
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc3 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_3
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_3
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc4 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_4
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_4
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc5 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_5
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_5
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc6 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_6
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_6
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc7 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_7
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_7
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc8 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_8
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_8
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc9 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_9
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_9
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc10 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_10
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_10
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc11 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_11
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_11
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc12 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_12
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_12
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc13 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_13
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_13
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc14 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_14
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_14
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc15 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_15
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_15
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc16 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_16
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_16
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc17 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_17
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_17
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc18 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_18
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_18
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc19 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_19
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_19
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc20 Then
-                        txtDescList.ListLoadType = KPListLib.ListLoadType.SerialDescription_20
+                        txtDescList.ListLoadType = CybeVia.ListLoadType.SerialDescription_20
                     End If
 
                     txtDescList.Visible = True

@@ -570,19 +570,19 @@ ErrorHandler:
         KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = False
         ' A price column is shown only when sale prices are maintained and VchSalePriceOption is
         ' below NumberofPriceFld. With two price fields and option 2, no price column is shown.
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainSalePrice = True Then 'SalePrice is Maintain
-            If ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 1 Then 'Only one sale price Fld is Maintain
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainSalePrice = True Then 'SalePrice is Maintain
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 1 Then 'Only one sale price Fld is Maintain
                 If VchSalePriceOption = 0 Then
                     KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 2 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 2 Then
                 If VchSalePriceOption = 0 Then
                     KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 End If
                 If VchSalePriceOption = 1 Then
                     KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True
                 End If
-            ElseIf ConfInventoryIxdatix.udtInvSerialNoDet.NumberofPriceFld = 3 Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.NumberofPriceFld = 3 Then
                 If VchSalePriceOption = 0 Then
                     KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True
                 End If
@@ -601,7 +601,7 @@ ErrorHandler:
 
         ' The Alt column is shown when MainUnit differs from AltUnit, and the Sub column when
         ' AltUnit differs from SubUnit.
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainAltSubQty Then 'Alt and sub Quantity maintain
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainAltSubQty Then 'Alt and sub Quantity maintain
             If MainUnit <> AltUnit Then
                 KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = True
             Else
@@ -616,13 +616,13 @@ ErrorHandler:
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = False
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
         End If
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainMRP Then 'MRP Fld
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainMRP Then 'MRP Fld
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_MRP).Visible = False
         End If
         KpGridW1.Grid.Columns(GrdTag_Supplier).Visible = False
-        If ConfInventoryIxdatix.udtInvSerialNoDet.DateSrnoReceive Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.DateSrnoReceive Then
             KpGridW1.Grid.Columns(GrdTag_SerialDate).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_SerialDate).Visible = False
@@ -677,9 +677,9 @@ ErrorHandler:
         LoadGridModify(MCSrno)
 
         tmpMasterinfo = LoadConfigMiscInfo3(7)
-        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName1
-        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName2
-        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = ConfInventoryIxdatix.udtInvSerialNoDet.SerialNoSalePriceName3
+        KpGridW1.Grid.Columns(GrdTag_SalePrice1).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1
+        KpGridW1.Grid.Columns(GrdTag_SalePrice2).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2
+        KpGridW1.Grid.Columns(GrdTag_SalePrice3).Name = GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName3
 
     End Sub
 
@@ -758,12 +758,12 @@ ErrorHandler:
     ''' </summary>
     Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
         txtItemBarcode.Visible = False
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
                 ItemImage.Image = My.Resources.Itm_Image
             Else
                 Try
-                    ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
+                    ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
                 Catch Ex As Exception
                     ItemImage.Image = My.Resources.Itm_Image
                 End Try
@@ -775,12 +775,12 @@ ErrorHandler:
     End Sub
 
     Private Sub KpGridW1_RowCol_CellLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.RowCol_CellLeave
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
                 ItemImage.Image = My.Resources.Itm_Image
             Else
                 Try
-                    ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
+                    ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")
                 Catch Ex As Exception
                     ItemImage.Image = My.Resources.Itm_Image
                 End Try
@@ -890,12 +890,12 @@ ErrorHandler:
     Private Sub txtRefList_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRefList.TextChanged
         ' The picture follows the search text while typing and falls back to the default image
         ' when the file is missing.
-        If ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImage Then
+        If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImage Then
             If txtRefList.Text = "" Then
                 ItemImage.Image = My.Resources.Itm_Image
             Else
                 Try
-                    ItemImage.Image = Image.FromFile(ConfInventoryIxdatix.udtInvSerialNoDet.MaintainImagePath & "\" & txtRefList.Text & ".jpg")
+                    ItemImage.Image = Image.FromFile(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & txtRefList.Text & ".jpg")
                 Catch Ex As Exception
                     ItemImage.Image = My.Resources.Itm_Image
                 End Try
@@ -1147,7 +1147,7 @@ ErrorHandler:
                     KpGridW1.Grid.Focus()
                     ' With SalesRowColumnCursor = 1 the cursor moves to the next column. Otherwise
                     ' it moves down to the next row, or to Save on the last row.
-                    If ConfInventoryIxdatix.udtInvSerialNoDet.SalesRowColumnCursor = 1 Then
+                    If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SalesRowColumnCursor = 1 Then
                         If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
                             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                             KpGridW1.Focus()
@@ -1293,7 +1293,7 @@ ErrorHandler:
             Next i
             ' This uses the same cursor rule as the barcode path: across columns when
             ' SalesRowColumnCursor is 1, otherwise down rows.
-            If ConfInventoryIxdatix.udtInvSerialNoDet.SalesRowColumnCursor = 1 Then
+            If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SalesRowColumnCursor = 1 Then
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                     KpGridW1.Focus()

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Settings screen for warning alarms. Each business check is stored as a list index (No Action,
 ''' Warning Only or Don't Allow), alongside Yes/No flags and amount thresholds, in one configuration
-''' record kept in NewGlobalConstant.ConfWarningIxdatix.
+''' record kept in GlobalConstant.ConfWarningVij.
 ''' </summary>
 Public Class frmWarningAlarms
     Public ModMasterCode As Integer = 0
@@ -36,14 +36,14 @@ Public Class frmWarningAlarms
         ' Visibility only affects what the user sees. Every list is loaded and saved whether or
         ' not it is visible, so a hidden setting keeps its stored value unchanged when the form is
         ' saved.
-        If NewGlobalConstant.ConfAcctIxdatix.CreditLimit = False Then
+        If GlobalConstant.ConfAcctVij.CreditLimit = False Then
             lblCreditLimit.Enabled = False
             txtCreditLimit.Visible = False
         Else
             lblCreditLimit.Enabled = True
             txtCreditLimit.Visible = True
         End If
-        If NewGlobalConstant.ConfAcctIxdatix.Budgets = True Then
+        If GlobalConstant.ConfAcctVij.Budgets = True Then
             Label25.Enabled = True
             txtHeadCrossBudgets.Visible = True
         Else
@@ -51,7 +51,7 @@ Public Class frmWarningAlarms
             txtHeadCrossBudgets.Visible = False
         End If
         ' The duplicate Job Id check applies when either job-work option is on.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableJobWork = True Or NewGlobalConstant.ConfInventoryIxdatix.EnableJobWorkOutSite = True Then
+        If GlobalConstant.ConfInventoryVij.EnableJobWork = True Or GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = True Then
             Label26.Enabled = True
             txtDupJobId.Visible = True
         Else
@@ -60,7 +60,7 @@ Public Class frmWarningAlarms
         End If
         ' The parameter-matching, excess-parameter-quantity and parameter negative-stock settings
         ' share one switch.
-        If NewGlobalConstant.ConfInventoryIxdatix.ParameterDetails = True Then
+        If GlobalConstant.ConfInventoryVij.ParameterDetails = True Then
             Label27.Enabled = True
             txtMatchPramRefAdj.Visible = True
             Label28.Enabled = True
@@ -258,104 +258,104 @@ Public Class frmWarningAlarms
 
 
         '''Text List Setting
-        txtBasisNegStk.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.BasisNegative
+        txtBasisNegStk.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.BasisNegative
         ' The saved index overrides the default of 1 set above. The TextBox text is then copied
         ' from the selected list item, so the two always show the same choice.
         txtBasisNegStk.TextBox1.Text = txtBasisNegStk.ListBox1.Text
 
-        txtBlankHSN.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.BlankHSNItem
+        txtBlankHSN.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.BlankHSNItem
         txtBlankHSN.TextBox1.Text = txtBlankHSN.ListBox1.Text
 
-        txtCreditLimit.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.CreditLimit
+        txtCreditLimit.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.CreditLimit
         txtCreditLimit.TextBox1.Text = txtCreditLimit.ListBox1.Text
 
-        txtDueBills.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.DueBillofParty
+        txtDueBills.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.DueBillofParty
         txtDueBills.TextBox1.Text = txtDueBills.ListBox1.Text
 
-        txtInvalidTax.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.InvalidTaxRate
+        txtInvalidTax.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.InvalidTaxRate
         txtInvalidTax.TextBox1.Text = txtInvalidTax.ListBox1.Text
 
-        txtMaxLevel.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.MaximumLevel
+        txtMaxLevel.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.MaximumLevel
         txtMaxLevel.TextBox1.Text = txtMaxLevel.ListBox1.Text
 
-        txtMinLevel.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.MinimumLevel
+        txtMinLevel.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.MinimumLevel
         txtMinLevel.TextBox1.Text = txtMinLevel.ListBox1.Text
 
-        txtMinSalePrice.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.MinimumSalePrice
+        txtMinSalePrice.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.MinimumSalePrice
         txtMinSalePrice.TextBox1.Text = txtMinSalePrice.ListBox1.Text
 
-        txtNegativeCash.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.NegativeCash
+        txtNegativeCash.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.NegativeCash
         txtNegativeCash.TextBox1.Text = txtNegativeCash.ListBox1.Text
 
-        txtNagativeStk.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.NegativeStk
+        txtNagativeStk.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.NegativeStk
         txtNagativeStk.TextBox1.Text = txtNagativeStk.ListBox1.Text
 
-        txtReorder.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.ReorderLevel
+        txtReorder.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.ReorderLevel
         txtReorder.TextBox1.Text = txtReorder.ListBox1.Text
 
-        txtSalePriceMRP.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.SalePriceGreaterMRP
+        txtSalePriceMRP.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.SalePriceGreaterMRP
         txtSalePriceMRP.TextBox1.Text = txtSalePriceMRP.ListBox1.Text
 
         ' The designer texts "2,00,000.00" and "50,00,000.00" are only placeholders. They are
         ' replaced here with the saved amount formatted to 2 decimals.
-        txtSpcAmtCash.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfWarningIxdatix.SpcAmtCash, 2)
-        txtSpcAmtParty.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfWarningIxdatix.SpcAmtParty, 2)
+        txtSpcAmtCash.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfWarningVij.SpcAmtCash, 2)
+        txtSpcAmtParty.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfWarningVij.SpcAmtParty, 2)
 
-        txtTranGretrCash.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.TranGreaterAmtCash
+        txtTranGretrCash.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.TranGreaterAmtCash
         txtTranGretrCash.TextBox1.Text = txtTranGretrCash.ListBox1.Text
 
-        txtHeadCrossBudgets.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.HeadCrossBudgets
+        txtHeadCrossBudgets.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.HeadCrossBudgets
         txtHeadCrossBudgets.TextBox1.Text = txtHeadCrossBudgets.ListBox1.Text
 
-        txtDupJobId.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.DuplicateJobId
+        txtDupJobId.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.DuplicateJobId
         txtDupJobId.TextBox1.Text = txtDupJobId.ListBox1.Text
 
-        txtMatchPramRefAdj.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.MatchPramDuringRefAdj
+        txtMatchPramRefAdj.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.MatchPramDuringRefAdj
         txtMatchPramRefAdj.TextBox1.Text = txtMatchPramRefAdj.ListBox1.Text
 
-        KpListDefault1.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.AllowExecssParamQtyRefAdj
+        KpListDefault1.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.AllowExecssParamQtyRefAdj
         KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
 
-        txtItemVchNegStk.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.ItemVchLevelNegStk
+        txtItemVchNegStk.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.ItemVchLevelNegStk
         txtItemVchNegStk.TextBox1.Text = txtItemVchNegStk.ListBox1.Text
 
-        txtBinVchNegStk.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.BinVchLevelNegStk
+        txtBinVchNegStk.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.BinVchLevelNegStk
         txtBinVchNegStk.TextBox1.Text = txtBinVchNegStk.ListBox1.Text
 
-        txtParamVchNegStk.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.ParamVchLevelNegStk
+        txtParamVchNegStk.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.ParamVchLevelNegStk
         txtParamVchNegStk.TextBox1.Text = txtParamVchNegStk.ListBox1.Text
 
-        txtTCSWarningMsg.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.TCSWarningMsg
+        txtTCSWarningMsg.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.TCSWarningMsg
         txtTCSWarningMsg.TextBox1.Text = txtTCSWarningMsg.ListBox1.Text
 
-        txtTCSWarninglimit.TextBox1.Text = KPCurrencyFormat(NewGlobalConstant.ConfWarningIxdatix.txtTCSWarninglimit, 2)
+        txtTCSWarninglimit.TextBox1.Text = KPCurrencyFormat(GlobalConstant.ConfWarningVij.txtTCSWarninglimit, 2)
 
-        txtTransGreatrAmt.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.TranGreaterAmtPAN
+        txtTransGreatrAmt.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.TranGreaterAmtPAN
         txtTransGreatrAmt.TextBox1.Text = txtTransGreatrAmt.ListBox1.Text
 
         ' txtVatGSTEntry and Label18 are always hidden (Visible = False in the designer). The
         ' stored VATEntryGSTDate value is still loaded here and written back as V13.
-        txtVatGSTEntry.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.VATEntryGSTDate
+        txtVatGSTEntry.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.VATEntryGSTDate
         txtVatGSTEntry.TextBox1.Text = txtVatGSTEntry.ListBox1.Text
 
-        txtTreatPriceMSP.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfWarningIxdatix.TreatPurPriceMSP)
-        txtWarnBackDateAVch.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfWarningIxdatix.WarningBackDateEntryAutoVch)
-        txtWarnCash.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfWarningIxdatix.WarningNagativeCashStartup)
-        txtDiffOpen.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfWarningIxdatix.WarningNagativeOpeningTrail)
-        txtTreatDontAll.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfWarningIxdatix.WarningDontAllowSuperUser)
+        txtTreatPriceMSP.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfWarningVij.TreatPurPriceMSP)
+        txtWarnBackDateAVch.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfWarningVij.WarningBackDateEntryAutoVch)
+        txtWarnCash.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfWarningVij.WarningNagativeCashStartup)
+        txtDiffOpen.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfWarningVij.WarningNagativeOpeningTrail)
+        txtTreatDontAll.TextBox1.Text = MasterTrueFalse2YesNo(GlobalConstant.ConfWarningVij.WarningDontAllowSuperUser)
 
-        txtBinMaxQty.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.BinMaxQty
+        txtBinMaxQty.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.BinMaxQty
         txtBinMaxQty.TextBox1.Text = txtBinMaxQty.ListBox1.Text
 
-        txtBinNagetiveStock.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.BinNegativeStock
+        txtBinNagetiveStock.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.BinNegativeStock
         txtBinNagetiveStock.TextBox1.Text = txtBinNagetiveStock.ListBox1.Text
 
-        txtDrugLicenseExpiry.ListBox1.SelectedIndex = NewGlobalConstant.ConfWarningIxdatix.DrugLicenseExpiry
+        txtDrugLicenseExpiry.ListBox1.SelectedIndex = GlobalConstant.ConfWarningVij.DrugLicenseExpiry
         txtDrugLicenseExpiry.TextBox1.Text = txtDrugLicenseExpiry.ListBox1.Text
 
         ' Drug licence expiry is shown only when batch details maintain a drug licence. Its value
         ' is saved as V19 either way.
-        If NewGlobalConstant.ConfInventoryIxdatix.udtInvBatchDet.MaintainDrugLicence = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainDrugLicence = True Then
             Label24.Enabled = True
             txtDrugLicenseExpiry.Visible = True
         Else
@@ -365,7 +365,7 @@ Public Class frmWarningAlarms
 
         ' Both bin settings (max quantity and negative stock) depend on EnableBin. When bins are
         ' off they stay hidden but are still saved as V17 and V18.
-        If NewGlobalConstant.ConfInventoryIxdatix.EnableBin = False Then
+        If GlobalConstant.ConfInventoryVij.EnableBin = False Then
             Label6.Enabled = False
             txtBinMaxQty.Visible = False
             Label17.Enabled = False
@@ -413,46 +413,46 @@ Public Class frmWarningAlarms
         cmdSave.Enabled = False
         cmdQuit.Enabled = False
         ''Textlist
-        NewGlobalConstant.ConfWarningIxdatix.MasterCode = 7
-        NewGlobalConstant.ConfWarningIxdatix.MasterType = 7
-        NewGlobalConstant.ConfWarningIxdatix.BasisNegative = txtBasisNegStk.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.BlankHSNItem = txtBlankHSN.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.CreditLimit = txtCreditLimit.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.DueBillofParty = txtDueBills.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.InvalidTaxRate = txtInvalidTax.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.MaximumLevel = txtMaxLevel.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.MinimumLevel = txtMinLevel.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.MinimumSalePrice = txtMinSalePrice.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.NegativeCash = txtNegativeCash.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.NegativeStk = txtNagativeStk.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.ReorderLevel = txtReorder.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.SalePriceGreaterMRP = txtSalePriceMRP.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.MasterCode = 7
+        GlobalConstant.ConfWarningVij.MasterType = 7
+        GlobalConstant.ConfWarningVij.BasisNegative = txtBasisNegStk.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.BlankHSNItem = txtBlankHSN.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.CreditLimit = txtCreditLimit.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.DueBillofParty = txtDueBills.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.InvalidTaxRate = txtInvalidTax.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.MaximumLevel = txtMaxLevel.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.MinimumLevel = txtMinLevel.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.MinimumSalePrice = txtMinSalePrice.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.NegativeCash = txtNegativeCash.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.NegativeStk = txtNagativeStk.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.ReorderLevel = txtReorder.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.SalePriceGreaterMRP = txtSalePriceMRP.ListBox1.SelectedIndex
         ' The amount is taken as the displayed text, including any group separators that
         ' KPCurrencyFormat added at load.
-        NewGlobalConstant.ConfWarningIxdatix.SpcAmtCash = txtSpcAmtCash.TextBox1.Text
-        NewGlobalConstant.ConfWarningIxdatix.SpcAmtParty = txtSpcAmtParty.TextBox1.Text
-        NewGlobalConstant.ConfWarningIxdatix.TranGreaterAmtCash = txtTranGretrCash.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.TranGreaterAmtPAN = txtTransGreatrAmt.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.VATEntryGSTDate = txtVatGSTEntry.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.SpcAmtCash = txtSpcAmtCash.TextBox1.Text
+        GlobalConstant.ConfWarningVij.SpcAmtParty = txtSpcAmtParty.TextBox1.Text
+        GlobalConstant.ConfWarningVij.TranGreaterAmtCash = txtTranGretrCash.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.TranGreaterAmtPAN = txtTransGreatrAmt.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.VATEntryGSTDate = txtVatGSTEntry.ListBox1.SelectedIndex
         ' Yes/No fields round-trip as text: MasterTrueFalse2YesNo at load and
         ' MasterYesNo2TrueFalse here. The designer default for these boxes is "N".
-        NewGlobalConstant.ConfWarningIxdatix.TreatPurPriceMSP = MasterYesNo2TrueFalse(txtTreatPriceMSP.TextBox1.Text)
-        NewGlobalConstant.ConfWarningIxdatix.WarningBackDateEntryAutoVch = MasterYesNo2TrueFalse(txtWarnBackDateAVch.TextBox1.Text)
-        NewGlobalConstant.ConfWarningIxdatix.WarningNagativeCashStartup = MasterYesNo2TrueFalse(txtWarnCash.TextBox1.Text)
-        NewGlobalConstant.ConfWarningIxdatix.WarningNagativeOpeningTrail = MasterYesNo2TrueFalse(txtDiffOpen.TextBox1.Text)
-        NewGlobalConstant.ConfWarningIxdatix.WarningDontAllowSuperUser = MasterYesNo2TrueFalse(txtTreatDontAll.TextBox1.Text)
-        NewGlobalConstant.ConfWarningIxdatix.BinMaxQty = txtBinMaxQty.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.BinNegativeStock = txtBinNagetiveStock.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.DrugLicenseExpiry = txtDrugLicenseExpiry.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.TCSWarningMsg = txtTCSWarningMsg.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.txtTCSWarninglimit = txtTCSWarninglimit.TextBox1.Text
-        NewGlobalConstant.ConfWarningIxdatix.HeadCrossBudgets = txtHeadCrossBudgets.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.DuplicateJobId = txtDupJobId.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.MatchPramDuringRefAdj = txtMatchPramRefAdj.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.AllowExecssParamQtyRefAdj = KpListDefault1.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.ItemVchLevelNegStk = txtItemVchNegStk.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.BinVchLevelNegStk = txtBinVchNegStk.ListBox1.SelectedIndex
-        NewGlobalConstant.ConfWarningIxdatix.ParamVchLevelNegStk = txtParamVchNegStk.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.TreatPurPriceMSP = MasterYesNo2TrueFalse(txtTreatPriceMSP.TextBox1.Text)
+        GlobalConstant.ConfWarningVij.WarningBackDateEntryAutoVch = MasterYesNo2TrueFalse(txtWarnBackDateAVch.TextBox1.Text)
+        GlobalConstant.ConfWarningVij.WarningNagativeCashStartup = MasterYesNo2TrueFalse(txtWarnCash.TextBox1.Text)
+        GlobalConstant.ConfWarningVij.WarningNagativeOpeningTrail = MasterYesNo2TrueFalse(txtDiffOpen.TextBox1.Text)
+        GlobalConstant.ConfWarningVij.WarningDontAllowSuperUser = MasterYesNo2TrueFalse(txtTreatDontAll.TextBox1.Text)
+        GlobalConstant.ConfWarningVij.BinMaxQty = txtBinMaxQty.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.BinNegativeStock = txtBinNagetiveStock.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.DrugLicenseExpiry = txtDrugLicenseExpiry.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.TCSWarningMsg = txtTCSWarningMsg.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.txtTCSWarninglimit = txtTCSWarninglimit.TextBox1.Text
+        GlobalConstant.ConfWarningVij.HeadCrossBudgets = txtHeadCrossBudgets.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.DuplicateJobId = txtDupJobId.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.MatchPramDuringRefAdj = txtMatchPramRefAdj.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.AllowExecssParamQtyRefAdj = KpListDefault1.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = txtItemVchNegStk.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.BinVchLevelNegStk = txtBinVchNegStk.ListBox1.SelectedIndex
+        GlobalConstant.ConfWarningVij.ParamVchLevelNegStk = txtParamVchNegStk.ListBox1.SelectedIndex
         txtNegativeCash.Focus()
 
         ' Starts from default values, so the slots not assigned below (B2, B3) are saved with
@@ -460,47 +460,47 @@ Public Class frmWarningAlarms
         ' BasisNegative even though it is loaded first, so never renumber slots to follow screen
         ' order.
         Dim udtSaveData As GALRAZO.ConfigurationInfo.ConfigDetails = Nothing
-        udtSaveData.MasterCode = NewGlobalConstant.ConfWarningIxdatix.MasterCode
-        udtSaveData.MasterType = NewGlobalConstant.ConfWarningIxdatix.MasterType
-        udtSaveData.B1 = NewGlobalConstant.ConfWarningIxdatix.TreatPurPriceMSP
-        udtSaveData.B4 = NewGlobalConstant.ConfWarningIxdatix.WarningNagativeCashStartup
-        udtSaveData.B5 = NewGlobalConstant.ConfWarningIxdatix.WarningBackDateEntryAutoVch
-        udtSaveData.B6 = NewGlobalConstant.ConfWarningIxdatix.WarningNagativeOpeningTrail
-        udtSaveData.B7 = NewGlobalConstant.ConfWarningIxdatix.WarningDontAllowSuperUser
-        udtSaveData.V1 = NewGlobalConstant.ConfWarningIxdatix.NegativeCash
-        udtSaveData.V2 = NewGlobalConstant.ConfWarningIxdatix.NegativeStk
-        udtSaveData.V3 = NewGlobalConstant.ConfWarningIxdatix.MinimumLevel
-        udtSaveData.V4 = NewGlobalConstant.ConfWarningIxdatix.MaximumLevel
-        udtSaveData.V5 = NewGlobalConstant.ConfWarningIxdatix.MinimumSalePrice
-        udtSaveData.V6 = NewGlobalConstant.ConfWarningIxdatix.SalePriceGreaterMRP
-        udtSaveData.V7 = NewGlobalConstant.ConfWarningIxdatix.CreditLimit
-        udtSaveData.V8 = NewGlobalConstant.ConfWarningIxdatix.BlankHSNItem
-        udtSaveData.V9 = NewGlobalConstant.ConfWarningIxdatix.DueBillofParty
-        udtSaveData.V10 = NewGlobalConstant.ConfWarningIxdatix.InvalidTaxRate
-        udtSaveData.V11 = NewGlobalConstant.ConfWarningIxdatix.TranGreaterAmtPAN
-        udtSaveData.V12 = NewGlobalConstant.ConfWarningIxdatix.TranGreaterAmtCash
-        udtSaveData.V13 = NewGlobalConstant.ConfWarningIxdatix.VATEntryGSTDate
-        udtSaveData.V14 = NewGlobalConstant.ConfWarningIxdatix.SpcAmtCash
-        udtSaveData.V15 = NewGlobalConstant.ConfWarningIxdatix.SpcAmtParty
-        udtSaveData.V16 = NewGlobalConstant.ConfWarningIxdatix.ReorderLevel
-        udtSaveData.V17 = NewGlobalConstant.ConfWarningIxdatix.BinMaxQty
-        udtSaveData.V18 = NewGlobalConstant.ConfWarningIxdatix.BinNegativeStock
-        udtSaveData.V19 = NewGlobalConstant.ConfWarningIxdatix.DrugLicenseExpiry
-        udtSaveData.V20 = NewGlobalConstant.ConfWarningIxdatix.TCSWarningMsg
-        udtSaveData.V21 = NewGlobalConstant.ConfWarningIxdatix.txtTCSWarninglimit
+        udtSaveData.MasterCode = GlobalConstant.ConfWarningVij.MasterCode
+        udtSaveData.MasterType = GlobalConstant.ConfWarningVij.MasterType
+        udtSaveData.B1 = GlobalConstant.ConfWarningVij.TreatPurPriceMSP
+        udtSaveData.B4 = GlobalConstant.ConfWarningVij.WarningNagativeCashStartup
+        udtSaveData.B5 = GlobalConstant.ConfWarningVij.WarningBackDateEntryAutoVch
+        udtSaveData.B6 = GlobalConstant.ConfWarningVij.WarningNagativeOpeningTrail
+        udtSaveData.B7 = GlobalConstant.ConfWarningVij.WarningDontAllowSuperUser
+        udtSaveData.V1 = GlobalConstant.ConfWarningVij.NegativeCash
+        udtSaveData.V2 = GlobalConstant.ConfWarningVij.NegativeStk
+        udtSaveData.V3 = GlobalConstant.ConfWarningVij.MinimumLevel
+        udtSaveData.V4 = GlobalConstant.ConfWarningVij.MaximumLevel
+        udtSaveData.V5 = GlobalConstant.ConfWarningVij.MinimumSalePrice
+        udtSaveData.V6 = GlobalConstant.ConfWarningVij.SalePriceGreaterMRP
+        udtSaveData.V7 = GlobalConstant.ConfWarningVij.CreditLimit
+        udtSaveData.V8 = GlobalConstant.ConfWarningVij.BlankHSNItem
+        udtSaveData.V9 = GlobalConstant.ConfWarningVij.DueBillofParty
+        udtSaveData.V10 = GlobalConstant.ConfWarningVij.InvalidTaxRate
+        udtSaveData.V11 = GlobalConstant.ConfWarningVij.TranGreaterAmtPAN
+        udtSaveData.V12 = GlobalConstant.ConfWarningVij.TranGreaterAmtCash
+        udtSaveData.V13 = GlobalConstant.ConfWarningVij.VATEntryGSTDate
+        udtSaveData.V14 = GlobalConstant.ConfWarningVij.SpcAmtCash
+        udtSaveData.V15 = GlobalConstant.ConfWarningVij.SpcAmtParty
+        udtSaveData.V16 = GlobalConstant.ConfWarningVij.ReorderLevel
+        udtSaveData.V17 = GlobalConstant.ConfWarningVij.BinMaxQty
+        udtSaveData.V18 = GlobalConstant.ConfWarningVij.BinNegativeStock
+        udtSaveData.V19 = GlobalConstant.ConfWarningVij.DrugLicenseExpiry
+        udtSaveData.V20 = GlobalConstant.ConfWarningVij.TCSWarningMsg
+        udtSaveData.V21 = GlobalConstant.ConfWarningVij.txtTCSWarninglimit
 
-        udtSaveData.v22 = NewGlobalConstant.ConfWarningIxdatix.HeadCrossBudgets
-        udtSaveData.v23 = NewGlobalConstant.ConfWarningIxdatix.DuplicateJobId
-        udtSaveData.v24 = NewGlobalConstant.ConfWarningIxdatix.MatchPramDuringRefAdj
-        udtSaveData.V25 = NewGlobalConstant.ConfWarningIxdatix.AllowExecssParamQtyRefAdj
-        udtSaveData.V26 = NewGlobalConstant.ConfWarningIxdatix.BasisNegative
-        udtSaveData.V27 = NewGlobalConstant.ConfWarningIxdatix.ItemVchLevelNegStk
-        udtSaveData.V28 = NewGlobalConstant.ConfWarningIxdatix.BinVchLevelNegStk
-        udtSaveData.V29 = NewGlobalConstant.ConfWarningIxdatix.ParamVchLevelNegStk
+        udtSaveData.v22 = GlobalConstant.ConfWarningVij.HeadCrossBudgets
+        udtSaveData.v23 = GlobalConstant.ConfWarningVij.DuplicateJobId
+        udtSaveData.v24 = GlobalConstant.ConfWarningVij.MatchPramDuringRefAdj
+        udtSaveData.V25 = GlobalConstant.ConfWarningVij.AllowExecssParamQtyRefAdj
+        udtSaveData.V26 = GlobalConstant.ConfWarningVij.BasisNegative
+        udtSaveData.V27 = GlobalConstant.ConfWarningVij.ItemVchLevelNegStk
+        udtSaveData.V28 = GlobalConstant.ConfWarningVij.BinVchLevelNegStk
+        udtSaveData.V29 = GlobalConstant.ConfWarningVij.ParamVchLevelNegStk
         C_Config.SaveConfiguration(udtSaveData)
         ' Reloads the global from the saved record, so the rest of the program sees the values as
         ' stored rather than the raw screen text assigned above.
-        NewGlobalConstant.ConfWarningIxdatix = C_Config.LoadConfigWarningAlarm()
+        GlobalConstant.ConfWarningVij = C_Config.LoadConfigWarningAlarm()
         ' The form closes only after the save and reload have both run.
         Me.Close()
         cmdSave.Enabled = True

@@ -1,4 +1,3 @@
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class FrmWorkOrder
     Inherits System.Windows.Forms.Form
 

@@ -197,7 +197,7 @@ SobErr:
         End If
         tmpStr = txtVchNo.TextBox1.Text
         tmpStr = tmpStr.PadLeft(20, " ")
-        tmpStringValues = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, tmpStr, ModVchCode, 0, NewGlobalConstant.CompanyInfoVij.BooksFrom, False)
+        tmpStringValues = C_MS.GetCheckDuplicateVch(InventryVchtype, tmpSeriescode, tmpStr, ModVchCode, 0, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, False)
 
         ' A non-empty result is the message to show.
         If tmpStringValues <> "" Then

@@ -116,7 +116,7 @@ Partial Public Class frmWorkOrderItemsDetails
 
         ' When standard wastage is off, the field is hidden but still keeps "Percentage" or the
         ' passed value, and OK writes it back.
-        If NewGlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage Then
+        If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage Then
             txtWastageType.Visible = True
             Label11.Enabled = True
         Else
@@ -150,7 +150,7 @@ Partial Public Class frmWorkOrderItemsDetails
         KpTextBox2.TextBox1.Text = GlobalConstant.ProcessBom_Remark1
 
         ' Bin visibility is set only here; settingFields never touches the bin field.
-        If NewGlobalConstant.ConfInventoryVij.EnableBin Then
+        If GlobalConstant.ConfInventoryVij.EnableBin Then
             lblBin.Enabled = True
             txtGridBin.Enabled = True
             txtGridBin.Visible = True
@@ -162,14 +162,14 @@ Partial Public Class frmWorkOrderItemsDetails
 
         ' Worker and machine are only enabled or disabled here, while settingFields decides their
         ' visibility. A field can therefore be shown but disabled.
-        If NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker Then
             lblWorker.Enabled = True
             txtGridWorker.Enabled = True
         Else
             lblWorker.Enabled = False
             txtGridWorker.Enabled = False
         End If
-        If NewGlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine Then
+        If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableMachine Then
             lblMachine.Enabled = True
             txtGridMachine.Enabled = True
         Else

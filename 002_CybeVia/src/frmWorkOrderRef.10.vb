@@ -23,17 +23,17 @@ Partial Public Class frmWorkOrderRef
             ' before formatting.
             If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ' Wastage is rounded with the sub-unit precision, the same as the sub quantity.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Wastage Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, NewGlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
 
             ' Recalculation runs before the current cell moves, so it sees the column that was

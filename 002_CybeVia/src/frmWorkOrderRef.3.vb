@@ -22,31 +22,31 @@ Partial Public Class frmWorkOrderRef
         ' becomes O''Neil.
         Dim SqlFormID As String = Replace(FormID, "'", "''")
 
-        If RecTypeID = Global.CybeVia.GlobalConstant.Enum_RefType.ItemWise Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseROG Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseBill Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseCN Or RecTypeID = GlobalConstant.Enum_RefType.MRP Or RecTypeID = GlobalConstant.Enum_RefType.Production Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseOpening Or RecTypeID = GlobalConstant.Enum_RefType.ProductionPlan Then
+        If RecTypeID = GlobalConstant.Enum_RefType.ItemWise Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseROG Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseBill Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseCN Or RecTypeID = GlobalConstant.Enum_RefType.MRP Or RecTypeID = GlobalConstant.Enum_RefType.Production Or RecTypeID = GlobalConstant.Enum_RefType.ItemWiseOpening Or RecTypeID = GlobalConstant.Enum_RefType.ProductionPlan Then
             str = "SELECT *  FROM VchItemRef where   FormID='" & SqlFormID & "' and ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.Issue Or Vchtype = GlobalConstant.Enum_VchType.RECEIPT Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.Issue Or Vchtype = GlobalConstant.Enum_VchType.RECEIPT Then
             str = "SELECT *  FROM VchItemRef where   FormID='" & SqlFormID & "' and ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MIIssue And MIRecType = GlobalConstant.Enum_RefType.ItemWiseBill Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.MIIssue And MIRecType = GlobalConstant.Enum_RefType.ItemWiseBill Then
             str = "SELECT *  FROM VchItemRef where FormID='" & SqlFormID & "' and  ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MiReceipt And MIRecType = GlobalConstant.Enum_RefType.ItemWiseCN Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.MiReceipt And MIRecType = GlobalConstant.Enum_RefType.ItemWiseCN Then
             str = "SELECT *  FROM VchItemRef where FormID='" & SqlFormID & "' and  ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf (Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MIIssue Or Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MiReceipt) And MIRecType <> 0 Then
+        ElseIf (Vchtype = GlobalConstant.Enum_VchType.MIIssue Or Vchtype = GlobalConstant.Enum_VchType.MiReceipt) And MIRecType <> 0 Then
             str = "SELECT *  FROM VchItemRef where FormID='" & SqlFormID & "' and  ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.SalesOrder Or Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.PurchaseOrder Or Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.RecurringVoucher Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.SalesOrder Or Vchtype = GlobalConstant.Enum_VchType.PurchaseOrder Or Vchtype = GlobalConstant.Enum_VchType.RecurringVoucher Then
             str = "SELECT *  FROM VchItemRef where FormID='" & SqlFormID & "' and  ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MIIssue And MIRecType = 0 Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.MIIssue And MIRecType = 0 Then
             str = "SELECT *  FROM VchItemRef where  FormID='" & SqlFormID & "' and ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
 
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MiReceipt And MIRecType = 0 Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.MiReceipt And MIRecType = 0 Then
             str = "SELECT *  FROM VchItemRef where  FormID='" & SqlFormID & "' and ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MIIssue Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.MIIssue Then
             str = "SELECT *  FROM VchItemRef where  FormID='" & SqlFormID & "' and ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " and vchtype = " & GlobalConstant.Enum_VchType.MIIssue & " order by SrNo "
 
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.MiReceipt Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.MiReceipt Then
             str = "SELECT *  FROM VchItemRef where FormID='" & SqlFormID & "' and  ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " and vchtype = " & GlobalConstant.Enum_VchType.MiReceipt & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.JobChallan Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.JobChallan Then
             str = "SELECT *  FROM VchItemRef where  FormID='" & SqlFormID & "' and ItemCode =  " & ItemMasterCode & " and RecType = " & RecTypeID & " and Method = " & GlobalConstant.Enum_RefMethod.KhataMain & " order by SrNo "
-        ElseIf Vchtype = Global.CybeVia.GlobalConstant.Enum_VchType.JobReceipt Then
+        ElseIf Vchtype = GlobalConstant.Enum_VchType.JobReceipt Then
             ' Job receipts skip rows flagged T3 = '1', which are the input references, and match
             ' only rows for the same party, process (v4), machine, working area (v5) and mode
             ' (v6).

@@ -65,7 +65,7 @@ Partial Public Class frmWorkOrderRef
             MySplit.Add(New NewGlobalConstant.Galaxy("T4", KP_StringValue(WastageType)))
             MySplit.Add(New NewGlobalConstant.Galaxy("T5", KP_StringValue("")))
             MySplit.Add(New NewGlobalConstant.Galaxy("NepaliDate", KP_StringValue(GlobalConstant.SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value))))
-            MySplit.Add(New NewGlobalConstant.Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoVij.FYBegin) & "-" & Year(CompanyInfoVij.FYBegin) + 1)))
+            MySplit.Add(New NewGlobalConstant.Galaxy("NepaliFY", KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1)))
 
             PreDefined1 = KpGridW1.Grid.Rows(i).Cells(GrdTag_Param1).Value
             PreDefined2 = KpGridW1.Grid.Rows(i).Cells(GrdTag_Param2).Value

@@ -74,12 +74,12 @@ Partial Public Class frmWorkOrderRef
         KpGridW1.Grid.Columns(GrdTag_RefUsed).Visible = False
 
 
-        If ConfInventoryIxdatix.udtInvManufFeatureDet.EnableStandardWastage = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvManufFeatureDet.EnableStandardWastage = True Then
             KpGridW1.Grid.Columns(GrdTag_Wastage).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_Wastage).Visible = False
         End If
-        If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
+        If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo = True Then
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = True
         Else
             KpGridW1.Grid.Columns(GrdTag_TrackingNo).Visible = False
@@ -105,7 +105,7 @@ Partial Public Class frmWorkOrderRef
 
         ' Parameter columns appear only when the company setting, the item master flag and the
         ' caller's IsPramYesNo all allow them. Otherwise Param1 to Param5 stay hidden.
-        If (ConfInventoryIxdatix.ParameterDetails And tmpItemMaster.ParameterDet) = True And IsPramYesNo = True Then
+        If (GlobalConstant.ConfInventoryVij.ParameterDetails And tmpItemMaster.ParameterDet) = True And IsPramYesNo = True Then
 
             Dim tmpItemGrp As MasterStuctures.udtMasterItemGrp
             tmpItemGrp = LoadItemGrpMaster(ItemGrpCode)
@@ -380,9 +380,9 @@ Partial Public Class frmWorkOrderRef
             ' 100 with lblMainQty at 60 puts 40 here. CDbl needs numeric label text.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
 
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(MainQty - CDbl(lblMainQty.Text)), ConfInventoryIxdatix.QtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(AltQty - CDbl(lblAltQty.Text)), ConfInventoryIxdatix.AltQtyDecimal)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(SubQty - CDbl(lblSubQty.Text)), ConfInventoryIxdatix.SubUnitDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPQuantityFormat(CStr(MainQty - CDbl(lblMainQty.Text)), GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPQuantityFormat(CStr(AltQty - CDbl(lblAltQty.Text)), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(CStr(SubQty - CDbl(lblSubQty.Text)), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
             End If
 

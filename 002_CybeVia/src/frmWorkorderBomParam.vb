@@ -132,48 +132,48 @@ Public Class frmWorkorderBomParam
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Param3).Value = C_MS.MasterParameterCode2Name(rs.Fields("P3").Value)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Param4).Value = C_MS.MasterParameterCode2Name(rs.Fields("P4").Value)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(rs.Fields("P5").Value)
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat((rs.Fields("V1").Value / rs.Fields("tmpTotalQty").Value) * MainQty, ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat((rs.Fields("V1").Value / rs.Fields("tmpTotalQty").Value) * MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
             ' A tracking number is generated only when the cell is empty. BasedOn picks the
             ' pieces, joined by MergerString. 0 gives VchNo and 1 gives VchNo-alias. 2 to 6 give
             ' VchNo-alias-ParamN for Param1 to Param5. 7 to 10 give VchNo-alias-Param1-ParamN for
             ' Param2 to Param5. 11 copies the lot number. Example: BasedOn 7 with VchNo "WO/12",
             ' alias "BOLT", Param1 "Red" and Param2 "M8" gives "WO/12-BOLT-Red-M8".
-            If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 0 Then
                     TrackingNoForGrid = VchNo
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 1 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), "", "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 2 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 2 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 3 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 3 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param2).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 4 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 4 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param3).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 5 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 5 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param4).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 6 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 6 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 7 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 7 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param2).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 8 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 8 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param3).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 9 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 9 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param4).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 10 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 10 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 11 Then
                     TrackingNoForGrid = KpGridW1.Grid.Rows(I).Cells(GrdTag_LotNo).Value
                 End If
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = TrackingNoForGrid
@@ -181,7 +181,7 @@ Public Class frmWorkorderBomParam
 
                 ' With tracking numbers hidden, an empty tracking cell falls back to the voucher
                 ' number alone.
-                If Not ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
+                If Not GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = VchNo
                 End If
             End If
@@ -214,47 +214,47 @@ Public Class frmWorkorderBomParam
             KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(rs.Fields("P5").Value)
             KpGridW1.Grid.Rows(I).Cells(GrdTag_LotNo).Value = rs.Fields("LotNo").Value
             KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = rs.Fields("TrackingID").Value
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat((rs.Fields("V1").Value / rs.Fields("tmpTotalQty").Value) * MainQty, ConfInventoryIxdatix.QtyDecimal)
-            If ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 0 Then
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat((rs.Fields("V1").Value / rs.Fields("tmpTotalQty").Value) * MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 0 Then
                     TrackingNoForGrid = VchNo
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 1 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 1 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), "", "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 2 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 2 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 3 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 3 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param2).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 4 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 4 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param3).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 5 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 5 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param4).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 6 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 6 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value, "", "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 7 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 7 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param2).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 8 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 8 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param3).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 9 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 9 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param4).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 10 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 10 Then
                     TrackingNoForGrid = MergerString(VchNo, C_MS.MasterCode2Alias(ItemMasterCode), KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(I).Cells(GrdTag_Param5).Value, "")
                 End If
-                If ConfInventoryIxdatix.udtInvWorkOrderDet.BasedOn = 11 Then
+                If GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.BasedOn = 11 Then
                     TrackingNoForGrid = KpGridW1.Grid.Rows(I).Cells(GrdTag_LotNo).Value
                 End If
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = TrackingNoForGrid
             Else
-                If Not ConfInventoryIxdatix.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
+                If Not GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.ShowItemTrackingNo And KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = Nothing Then
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_TrackingNo).Value = VchNo
                 End If
             End If
@@ -617,7 +617,7 @@ InsertGridErr:
                     ' A blank quantity defaults to the amount still unassigned, read before
                     ' RecalculateGrid. Example: MainQty 500 with 320 shown gives 180.
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     Call RecalculateGrid()
 
@@ -642,7 +642,7 @@ InsertGridErr:
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     Call RecalculateGrid()
 
@@ -667,7 +667,7 @@ InsertGridErr:
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     Call RecalculateGrid()
 
@@ -692,7 +692,7 @@ InsertGridErr:
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     Call RecalculateGrid()
 
@@ -717,7 +717,7 @@ InsertGridErr:
                     Master_F3 = ""
 
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
                     End If
                     Call RecalculateGrid()
 
@@ -1001,7 +1001,7 @@ InsertGridErr:
 
             KpGridW1.Grid.CurrentCell.Value = txtParaOpen.TextBox1.Text
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             End If
             ColIndex = CurrentColumnIndex
             Call RecalculateGrid()
@@ -1173,7 +1173,7 @@ InsertGridErr:
         ' The remainder default is computed before RecalculateGrid, from the total shown before
         ' this row had a quantity.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(MainQty - lblMainQty.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
         End If
         Call RecalculateGrid()
         Application.DoEvents()
@@ -1232,7 +1232,7 @@ InsertGridErr:
                 txtNumber.TextBox1.Text = "0.00"
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
-                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+                KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
 
             End If

@@ -558,7 +558,7 @@ Public Class frmWorkorderBomParam2
                 ' A blank MainQty cell is filled with whatever is left to split. For example,
                 ' MainQty 500 with 350 already shown in lblMainQty gives 150. RecalculateGrid runs
                 ' after this so the total includes it.
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
 
                 Call RecalculateGrid()
                 Application.DoEvents()
@@ -580,7 +580,7 @@ Public Class frmWorkorderBomParam2
                 frmParameterPreDefine.Dispose()
                 If Master_F3 = "" Then GoTo NextStep Else KpGridW1.Grid.CurrentCell.Value = Master_F3
                 Master_F3 = ""
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Call RecalculateGrid()
                 Application.DoEvents()
             End If
@@ -602,7 +602,7 @@ Public Class frmWorkorderBomParam2
                 frmParameterPreDefine.Dispose()
                 If Master_F3 = "" Then GoTo NextStep Else KpGridW1.Grid.CurrentCell.Value = Master_F3
                 Master_F3 = ""
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Call RecalculateGrid()
                 Application.DoEvents()
             End If
@@ -622,7 +622,7 @@ Public Class frmWorkorderBomParam2
                 frmParameterPreDefine.Dispose()
                 If Master_F3 = "" Then GoTo NextStep Else KpGridW1.Grid.CurrentCell.Value = Master_F3
                 Master_F3 = ""
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Call RecalculateGrid()
                 Application.DoEvents()
             End If
@@ -641,7 +641,7 @@ Public Class frmWorkorderBomParam2
                 frmParameterPreDefine.Dispose()
                 If Master_F3 = "" Then GoTo NextStep Else KpGridW1.Grid.CurrentCell.Value = Master_F3
                 Master_F3 = ""
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Call RecalculateGrid()
                 Application.DoEvents()
             End If
@@ -660,7 +660,7 @@ Public Class frmWorkorderBomParam2
                 frmParameterPreDefine.Dispose()
                 If Master_F3 = "" Then GoTo NextStep Else KpGridW1.Grid.CurrentCell.Value = Master_F3
                 Master_F3 = ""
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
                 Call RecalculateGrid()
                 Application.DoEvents()
             End If
@@ -965,7 +965,7 @@ NextStep:
             P_GridChanges = True
             ' GenerateLotNo runs after the cell is written, so it sees the new parameter value.
             Call GenerateLotNo(KpGridW1.Grid.CurrentRow.Index)
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
             Call RecalculateGrid()
 
             If (Not KpGridW1.Grid.CurrentCell.ColumnIndex = CellCount And Not (Me.KpGridW1.Grid.CurrentCell.ColumnIndex) = 85) Or CellCount > 85 Then
@@ -1105,7 +1105,7 @@ NextStep:
         KpGridW1.Focus()
         Application.DoEvents()
 
-        If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), ConfInventoryIxdatix.QtyDecimal)
+        If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat((MainQty - lblMainQty.Text), GlobalConstant.ConfInventoryVij.QtyDecimal)
         Call RecalculateGrid()
         System.Windows.Forms.Application.DoEvents()
 
@@ -1147,7 +1147,7 @@ NextStep:
             ' A blank or non-numeric entry gives Val = 0 and is stored as "0.00". For example,
             ' "abc" becomes 0.00 before formatting to QtyDecimal places.
             If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
-            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, ConfInventoryIxdatix.QtyDecimal)
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)
             P_GridChanges = True
             e.Handled = True
             e.SuppressKeyPress = True
@@ -1273,7 +1273,7 @@ NextStep:
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
-            ItemImage.ImageLocation = ConfInventoryIxdatix.udtInvParameterDet.LotNoImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNo).Value & ".jpg"
+            ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.udtInvParameterDet.LotNoImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNo).Value & ".jpg"
             ItemImage.Image = Image.FromFile(ItemImage.ImageLocation)
         Catch ex As Exception
             ItemImage.Image = My.Resources.Itm_Image

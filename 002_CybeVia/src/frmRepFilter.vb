@@ -1,0 +1,103 @@
+' Report filter: each report menu entry sets ReportID and opens it. It asks the period (and the account or item of a
+' ledger, or the kind for bulk e-way bills / e-invoices) and opens the report form with NewMasterType = ReportID and the
+' positional ReportFilters those forms read.
+Public Class frmRepFilter
+    Inherits System.Windows.Forms.Form
+
+    Public ReportID As String
+    Public RawMaterialPlanningMRP_Response As String
+    Public QCINOUT_Type As Boolean
+
+    Friend WithEvents KpBackScreen1 As New KPBackScreen With {.Dock = DockStyle.Fill}
+    Friend WithEvents lblMaster As New Label With {.Location = New Point(40, 60), .AutoSize = True, .BackColor = Color.Transparent}
+    Friend WithEvents txtMaster As New TextBox With {.Location = New Point(150, 57), .Width = 280, .AutoCompleteMode = AutoCompleteMode.SuggestAppend, .AutoCompleteSource = AutoCompleteSource.CustomSource}
+    Friend WithEvents lblFrom As New Label With {.Text = "From Date", .Location = New Point(40, 95), .AutoSize = True, .BackColor = Color.Transparent}
+    Friend WithEvents dtFrom As New DateTimePicker With {.Location = New Point(150, 92), .Width = 130, .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd-MM-yyyy"}
+    Friend WithEvents lblTo As New Label With {.Text = "To Date", .Location = New Point(40, 130), .AutoSize = True, .BackColor = Color.Transparent}
+    Friend WithEvents dtTo As New DateTimePicker With {.Location = New Point(150, 127), .Width = 130, .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd-MM-yyyy"}
+    Friend WithEvents lblKind As New Label With {.Text = "Generate", .Location = New Point(40, 165), .AutoSize = True, .BackColor = Color.Transparent}
+    Friend WithEvents cboKind As New ComboBox With {.Location = New Point(150, 162), .Width = 130, .DropDownStyle = ComboBoxStyle.DropDownList}
+    Friend WithEvents cmdOk As New Button With {.Text = "&Ok", .Location = New Point(150, 205), .Width = 80}
+    Friend WithEvents cmdCancel As New Button With {.Text = "&Cancel", .Location = New Point(240, 205), .Width = 80}
+
+    Public Sub New()
+        Me.FormBorderStyle = FormBorderStyle.None
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.Size = New Size(480, 260)
+        Me.KeyPreview = True
+        Me.AcceptButton = cmdOk
+        Me.CancelButton = cmdCancel
+        cboKind.Items.AddRange(New Object() {"E-Way Bill", "E-Invoice", "Both"})
+        cboKind.SelectedIndex = 0
+        Me.Controls.Add(KpBackScreen1)
+        For Each c As Control In New Control() {lblMaster, txtMaster, lblFrom, dtFrom, lblTo, dtTo, lblKind, cboKind, cmdOk, cmdCancel}
+            KpBackScreen1.Controls.Add(c) : c.BringToFront()
+        Next
+    End Sub
+
+    Private Sub frmRepFilter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        KpBackScreen1.frm = Me
+        If KpBackScreen1.lblTitle.Text = "" Then KpBackScreen1.lblTitle.Text = ReportID
+        ' The period defaults to the open financial year, from the books' start.
+        Dim FY As Date = NewGlobalConstant.CompanyInfoIxdatix.FYBegin
+        dtFrom.Value = If(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom > FY, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, FY)
+        dtTo.Value = FY.AddYears(1).AddDays(-1)
+        ' Ledgers ask the account (master type 2) or the item (master type 6) by name.
+        Dim MasterType As Integer = If(ReportID = "Rep5026", 2, If(ReportID = "StockLedgerItemWise", 6, 0))
+        lblMaster.Visible = MasterType <> 0 : txtMaster.Visible = MasterType <> 0
+        lblMaster.Text = If(MasterType = 2, "Account", "Item")
+        If MasterType <> 0 Then
+            Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("select Name from Master1 where MasterType = " & MasterType & " order by Name", 1)
+            Do While Not Rs.EOF
+                txtMaster.AutoCompleteCustomSource.Add(Rs.Fields(0).Value & "")
+                Rs.MoveNext()
+            Loop
+        End If
+        lblKind.Visible = ReportID = "GeneratePrintEInvEway" : cboKind.Visible = lblKind.Visible
+    End Sub
+
+    Private Sub frmRepFilter_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then Me.Close()
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub cmdOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOk.Click
+        If txtMaster.Visible AndAlso Not txtMaster.AutoCompleteCustomSource.Contains(txtMaster.Text) Then
+            MsgBox("Invalid " & lblMaster.Text, MsgBoxStyle.Exclamation) : txtMaster.Focus() : Exit Sub
+        End If
+        If dtFrom.Value.Date > dtTo.Value.Date Then
+            MsgBox("From Date is after To Date", MsgBoxStyle.Exclamation) : dtFrom.Focus() : Exit Sub
+        End If
+        Dim FromDate As String = Format(dtFrom.Value, "dd-MM-yyyy"), ToDate As String = Format(dtTo.Value, "dd-MM-yyyy")
+        Me.Hide()
+        Select Case ReportID
+            Case "TradingAccount", "ProfitAndLoss", "BalanceSheet"
+                ' Date-wise run: index 2 and 4 hold the dates, 1 and 3 the month names of a month-wise run; 5 to 9 are the option flags.
+                Dim Rep As New frmGridViewReportLst
+                Rep.NewMasterType = ReportID
+                Rep.ReportFilters = New ArrayList From {"Date-Wise", "", FromDate, "", ToDate, "N", "N", "N", "N", "N"}
+                Rep.ShowDialog(Me.Owner) : Rep.Dispose()
+            Case "GeneratePrintEInvEway"
+                Dim Rep As New frmBulkEWayEInv
+                Rep.ReportId = ReportID
+                Rep.ReportFilters = New ArrayList From {FromDate, ToDate, cboKind.Text}
+                Rep.ShowDialog(Me.Owner) : Rep.Dispose()
+            Case Else
+                Dim Rep As New frmReportLst
+                Rep.NewMasterType = ReportID
+                If ReportID = "Rep5026" Then
+                    ' The account ledger filters as the grid reports pass them when they open it.
+                    Rep.ReportFilters = New ArrayList From {txtMaster.Text, FromDate, ToDate, "Name", "Single Account (Auto)", "N", "N", "N", "N", "N", "N"}
+                ElseIf txtMaster.Visible Then
+                    Rep.ReportFilters = New ArrayList From {txtMaster.Text, FromDate, ToDate}
+                Else
+                    Rep.ReportFilters = New ArrayList From {FromDate, ToDate}
+                End If
+                Rep.ShowDialog(Me.Owner) : Rep.Dispose()
+        End Select
+        Me.Close()
+    End Sub
+End Class

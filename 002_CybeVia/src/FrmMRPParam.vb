@@ -180,4 +180,20 @@ ErrPart:
     Private Sub KpGridW1_Load(sender As System.Object, e As System.EventArgs) Handles KpGridW1.Load
 
     End Sub
+
+    ''' <summary>
+    ''' Lays out the GrdTag columns (the working copy of the booked quantity hidden) and names the
+    ''' item and its quantity in the heading labels.
+    ''' </summary>
+    Private Sub FrmMRPParam_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Dim Heads() As String = {"Ref. No.", "Lot No.", "Param 1", "Param 2", "Param 3", "Param 4", "Param 5", "Qty.", "Req. Qty.", "Avl. Qty.", "Pending PO", "Final Deficiency", "Qty. Booked", "Kit Ready", "WO Qty.", "Qty./Pcs", ""}
+        KpGridW1.Grid.ColumnCount = GrdTagColumn
+        For c As Integer = 0 To GrdTagColumn - 1
+            KpGridW1.Grid.Columns(c).Name = Heads(c)
+            If c >= GrdTag_Qty Then KpGridW1.Grid.Columns(c).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        Next
+        KpGridW1.Grid.Columns(GrdTag_QtyBookedTemp).Visible = False
+        lblItem.Text = "Item : " & ItemName
+        lblOpnStk.Text = "Main Qty : " & ItemQty
+    End Sub
 End Class

@@ -498,4 +498,21 @@ Shift:
     Private Sub txtProcessBom_Load(sender As Object, e As EventArgs) Handles txtProcessBom.Load
 
     End Sub
+
+    ''' <summary>
+    ''' Gives the grid its four GrdTag columns; the BOM/process column is asked for only when the
+    ''' caller sets AskForBOM.
+    ''' </summary>
+    Private Sub FrmMRP_ItemPlanning_Load(sender As Object, e As EventArgs) Handles Me.Load
+        KpGridW1.Grid.ColumnCount = tmpGrdIndex
+        KpGridW1.Grid.Columns(GrdTag_ItemName).Name = "Item Name"
+        KpGridW1.Grid.Columns(GrdTag_ItemName).Width = 300
+        KpGridW1.Grid.Columns(GrdTag_TrackingID).Name = "Tracking ID"
+        KpGridW1.Grid.Columns(GrdTag_BomProcess).Name = "BOM / Process"
+        KpGridW1.Grid.Columns(GrdTag_BomProcess).Visible = AskForBOM
+        KpGridW1.Grid.Columns(GrdTag_Qty).Name = "Qty."
+        KpGridW1.Grid.Columns(GrdTag_Qty).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        KpGridW1.Grid.RowCount = 100
+        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_ItemName)
+    End Sub
 End Class

@@ -300,7 +300,7 @@ Partial Public Class frmItem
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim udtItem As GALRAZO.MasterConfig.udtMasterItem
-        Dim udtSrNo As udtItemSerialNoSetting
+        Dim udtSrNo As GALRAZO.MasterConfig.udtItemSerialNoSetting
         Dim udtBatch As GALRAZO.MasterConfig.udtItemBatchSetting
         Dim Msg As String = ""
         If ConfUserControl.MasterDetails.Item_Modify = False And ModMasterCode > 0 Then
@@ -311,7 +311,7 @@ Partial Public Class frmItem
             Msg = "Master Name Already Exists."
         ElseIf C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 5, 0) = 0 Then
             Msg = "Invalid Item Group."
-        ElseIf C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0) = 0 Then
+        ElseIf C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0) = 0 Then
             Msg = "Invalid Unit."
         End If
         If Msg <> "" Then
@@ -332,9 +332,9 @@ Partial Public Class frmItem
         udtItem.AliasName = txtAlias.TextBox1.Text
         udtItem.PrintName = txtPrintName.TextBox1.Text
         udtItem.UnderGrp = C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 5, 0)
-        udtItem.MainUnit = C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0)
-        udtItem.AltUnit = C_MS.MasterName2Code(txtAltUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0)
-        udtItem.SubUnit = C_MS.MasterName2Code(txtSubUnit.TextBox1.Text.Replace("'", "''"), enmMasterType.NAME_UNIT, 0)
+        udtItem.MainUnit = C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0)
+        udtItem.AltUnit = C_MS.MasterName2Code(txtAltUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0)
+        udtItem.SubUnit = C_MS.MasterName2Code(txtSubUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0)
         udtItem.AltConFact = Val(Replace(txtConFact.TextBox1.Text, ",", ""))
         udtItem.AltConType = Math.Max(txtConType.ListBox1.SelectedIndex, 0)
         udtItem.SubConFact = Val(Replace(txtSubConFact.TextBox1.Text, ",", ""))
@@ -350,12 +350,12 @@ Partial Public Class frmItem
         udtItem.DefUnitPur = Math.Max(txtDefUnitPur.ListBox1.SelectedIndex, 0)
         udtItem.SalePriceAppON = Math.Max(txtSaleAppOn.ListBox1.SelectedIndex, 0)
         udtItem.PurPriceAppON = Math.Max(txtPurAppOn.ListBox1.SelectedIndex, 0)
-        udtItem.TaxCategory = C_MS.MasterName2Code(txtTaxCategory.TextBox1.Text.Replace("'", "''"), ObjName.TaxCategory, 0)
+        udtItem.TaxCategory = C_MS.MasterName2Code(txtTaxCategory.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterTaxCategory, 0)
         udtItem.HSNCodeGST = txtHSNCode.TextBox1.Text
         udtItem.TaxInclusiveSale = MasterYesNo2TrueFalse(txtInclusiveSale.TextBox1.Text)
         udtItem.TaxInclusivePur = MasterYesNo2TrueFalse(txtInclusivePur.TextBox1.Text)
-        udtItem.ItmCategory1 = C_MS.MasterName2Code(txtCategory1.TextBox1.Text.Replace("'", "''"), ObjName.ItemCategory, 0)
-        udtItem.ItmCategory2 = C_MS.MasterName2Code(txtCategory2.TextBox1.Text.Replace("'", "''"), ObjName.ItemSubCategory, 0)
+        udtItem.ItmCategory1 = C_MS.MasterName2Code(txtCategory1.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterItemCategoryBoth, 0)
+        udtItem.ItmCategory2 = C_MS.MasterName2Code(txtCategory2.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterItemCategoryBoth, 0)
         udtItem.ItmDesc1 = txtItemDes1.TextBox1.Text : udtItem.ItmDesc2 = txtItemDes2.TextBox1.Text : udtItem.ItmDesc3 = txtItemDes3.TextBox1.Text : udtItem.ItmDesc4 = txtItemDes4.TextBox1.Text : udtItem.ItmDesc5 = txtItemDes5.TextBox1.Text
         udtItem.ItmDesc6 = txtItemDes6.TextBox1.Text : udtItem.ItmDesc7 = txtItemDes7.TextBox1.Text : udtItem.ItmDesc8 = txtItemDes8.TextBox1.Text : udtItem.ItmDesc9 = txtItemDes9.TextBox1.Text : udtItem.ItmDesc10 = txtItemDes10.TextBox1.Text
         udtItem.Notes1 = txtItemNotes1.TextBox1.Text : udtItem.Notes2 = txtItemNotes2.TextBox1.Text
@@ -381,16 +381,16 @@ Partial Public Class frmItem
         udtItem.FreezeMC = MasterYesNo2TrueFalse(txtFrzMC.TextBox1.Text)
         udtItem.SpcDefVender = MasterYesNo2TrueFalse(txtDefVender.TextBox1.Text)
         udtItem.SpcSalesDisStru = MasterYesNo2TrueFalse(txtSaleDisStructure.TextBox1.Text)
-        udtItem.SaleDisount = C_MS.MasterName2Code(txtSaleSpcDiscount.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisCountStructure), 0)
+        udtItem.SaleDisount = C_MS.MasterName2Code(txtSaleSpcDiscount.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstDisStructure, 0)
         udtItem.SaleCompDis = txtSaleDisComp.TextBox1.Text
         udtItem.SpcSalesMarkStru = MasterYesNo2TrueFalse(txtSaleStrucMarkUp.TextBox1.Text)
-        udtItem.SaleMarkup = C_MS.MasterName2Code(txtSaleSpcMarkup.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisMarkupStructure), 0)
+        udtItem.SaleMarkup = C_MS.MasterName2Code(txtSaleSpcMarkup.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMarkupStructure, 0)
         udtItem.SaleCompMarkup = txtSaleCompMarkUp.TextBox1.Text
         udtItem.SpcPurDisStru = MasterYesNo2TrueFalse(txtPurDisStructure.TextBox1.Text)
-        udtItem.PurDiscount = C_MS.MasterName2Code(txtPurSpcDiscount.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisCountStructure), 0)
+        udtItem.PurDiscount = C_MS.MasterName2Code(txtPurSpcDiscount.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstDisStructure, 0)
         udtItem.PurCompDis = txtPurDisComp.TextBox1.Text
         udtItem.SpcPurMarkStru = MasterYesNo2TrueFalse(txtPurStrucMarkUp.TextBox1.Text)
-        udtItem.PurMarkup = C_MS.MasterName2Code(txtPurSpcMarkup.TextBox1.Text.Replace("'", "''"), CInt(GlobalEnumCore.ClsSrvType.mtDisMarkupStructure), 0)
+        udtItem.PurMarkup = C_MS.MasterName2Code(txtPurSpcMarkup.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMarkupStructure, 0)
         udtItem.PurCompMarkup = txtPurCompMarkUp.TextBox1.Text
         udtItem.SaleNotionalValue = Val(Replace(txtSaleNotionalValue.TextBox1.Text, ",", ""))
         udtItem.PurNotionalValue = Val(Replace(txtPurNotionalValue.TextBox1.Text, ",", ""))

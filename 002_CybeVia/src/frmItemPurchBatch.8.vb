@@ -230,4 +230,30 @@ Partial Public Class frmItemPurchBatch
         RefList.SelectedIndex = RefList.FindString(txtRefList.Text)
     End Sub
 
+    ''' <summary>
+    ''' Up/Down step through the batch list; Enter puts the chosen batch in the row's name cell,
+    ''' fills the row from that batch (SetBatchInfo, then AlreadyBatchInfo) and returns to the
+    ''' grid; Esc closes the list.
+    ''' </summary>
+    Private Sub txtRefList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRefList.KeyDown
+        Dim Row As Integer = KpGridW1.Grid.CurrentCell.RowIndex
+        If e.KeyCode = Keys.Up And RefList.SelectedIndex > 0 Then
+            RefList.SelectedIndex = RefList.SelectedIndex - 1
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Down And RefList.SelectedIndex < RefList.Items.Count - 1 Then
+            RefList.SelectedIndex = RefList.SelectedIndex + 1
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Escape Or e.KeyCode = Keys.Enter Then
+            txtRefList.Visible = False
+            RefList.Visible = False
+            If e.KeyCode = Keys.Enter And RefList.SelectedIndex >= 0 Then
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Name).Value = RefList.Text
+                SetBatchInfo(Row, RefList.Text)
+                AlreadyBatchInfo(Row)
+            End If
+            e.SuppressKeyPress = True
+            KpGridW1.Focus()
+        End If
+    End Sub
+
 End Class

@@ -3,7 +3,7 @@ Imports GALRAZO
 Partial Public Class frmItemPurchaseParameter2
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtParaOpen_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParaOpen.Validated
+    Private Sub txtParaOpen_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParaOpen.Validated, txtParaPredifine.Validated
         Dim vrow = KpGridW1.Grid.CurrentRow.Index
         Dim udtStk As GALRAZO.MasterService.udtParameterStkBalance
 
@@ -319,5 +319,87 @@ Partial Public Class frmItemPurchaseParameter2
             ' not load.
             ItemImage.ImageLocation = Nothing
         End Try
+    End Sub
+
+    ' A predefined value shows the same stock balance as an open one (txtParaOpen_Validated).
+    Private Sub txtParaPredifine_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParaPredifine.Text_Validate
+        txtParaOpen_Text_Validate(sender)
+    End Sub
+
+    ' Removing or inserting a row recomputes the whole grid, as on the purchase parameter screen.
+    Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow, KpGridW1.Row_InsertRow
+        RecalculateGrid()
+    End Sub
+
+    ''' <summary>
+    ''' F3 or Alt+C adds a predefined value through the picker. Enter takes the chosen name (as the
+    ''' master spells it) and commits it the way the open-entry box commits typed text.
+    ''' </summary>
+    Private Sub txtParaPredifine_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtParaPredifine.Text_KeyDown
+        Dim Srno As Integer = Val(Mid(txtParaPredifine.ListLoadType.ToString, 10))
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt = True) Then
+            frmParameterPreDefine.ParaMaxWidthChr = CallByName(ConfigParam, "ParaMaxChr" & Math.Max(Srno, 1), CallType.Get)
+            frmParameterPreDefine.ParaMasterGrpCode = ItemGrpCode
+            frmParameterPreDefine.ParameterSrno = Srno
+            frmParameterPreDefine.ShowDialog()
+            frmParameterPreDefine.Dispose()
+            If GlobalConstant.Master_F3 = "" Then Exit Sub
+            txtParaPredifine.ListBox1.Items.Clear()
+            txtParaPredifine.ListBox1.Items.Add(GlobalConstant.Master_F3)
+            txtParaPredifine.ListBox1.SelectedIndex = 0
+            txtParaPredifine.TextBox1.Text = GlobalConstant.Master_F3
+            GlobalConstant.Master_F3 = ""
+        ElseIf e.KeyCode = Keys.Enter Then
+            txtParaOpen.TextBox1.Text = C_MS.MasterCode2ParaName(C_MS.MasterParaName2Code(txtParaPredifine.ListBox1.Text, Srno, 0, ItemGrpCode))
+            txtParaPredifine.Visible = False
+            txtParaOpen_Text_KeyDown(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Enter writes the number into the current cell: blank is 0, quantities may stay negative
+    ''' only where the voucher allows returns, prices never; quantities take their unit's
+    ''' decimals and everything else 2. The row is recalculated and the cursor moves on.
+    ''' </summary>
+    Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        e.SuppressKeyPress = True
+        EnterKey_NotValid = True
+        Dim Col As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
+        Dim IsQty As Boolean = (Col = GrdTag_MainQty Or Col = GrdTag_AltQty Or Col = GrdTag_SubQty)
+        Dim Neg As Boolean = IsQty And ((Vchtype = 9 And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch) Or (Vchtype = 2 And GlobalConstant.ConfInventoryVij.AllowPurcRetInPurVch))
+        Dim V As Double = Val(Replace(txtNumber.TextBox1.Text, ",", ""))
+        If V < 0 And Not Neg Then V = -V
+        If Col = GrdTag_MainQty Then
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(V, GlobalConstant.ConfInventoryVij.QtyDecimal)
+        ElseIf Col = GrdTag_AltQty Then
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(V, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        ElseIf Col = GrdTag_SubQty Then
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(V, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        Else
+            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(V, 2)
+        End If
+        txtNumber.Visible = False
+        Call GridCellEditCalculate(Col, KpGridW1.Grid.CurrentRow.Index)
+        Call RecalculateGrid()
+        ' The next visible column of the row, else the first of the next row, else Save.
+        For c As Integer = Col + 1 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(c).Visible = True Then
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(c)
+                KpGridW1.Focus()
+                Exit Sub
+            End If
+        Next
+        If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+            cmdSave.Focus()
+            Exit Sub
+        End If
+        For c As Integer = 0 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(c).Visible = True Then
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(c)
+                Exit For
+            End If
+        Next
+        KpGridW1.Focus()
     End Sub
 End Class

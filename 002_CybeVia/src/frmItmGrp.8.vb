@@ -518,7 +518,7 @@ Partial Public Class frmItmGrp
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click, Button1.Click, Button2.Click, Button5.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' SelectTab raises SelectedIndexChanged before returning, and that handler sets focus by
         ' tab name; the checks below may then move focus again. On the last tab, SelectedIndex + 1
         ' equals TabCount, which SelectTab rejects with ArgumentOutOfRangeException.
@@ -556,6 +556,11 @@ Partial Public Class frmItmGrp
             Exit Sub
         End If
         cmdSave.Focus()
+    End Sub
+
+    ' The other tabs' "Next - F2" buttons do what Button3 does, and on the last tab go to Save.
+    Private Sub NextTab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button2.Click, Button5.Click
+        If TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then Button3_Click(sender, e) Else cmdSave.Focus()
     End Sub
 
     ''' <summary>

@@ -358,5 +358,94 @@ Partial Public Class frmSaleType2
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Saves the sale (13) or purchase (14) type the form shows: the fields ModifyMaster_Load
+    ''' fills, read back the other way, with the multi-tax grid rows up to the first empty one.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        Dim tmpMasterData As MasterConfig.udtMasterSalePurchaseType
+        Dim MType As Integer = IIf(tmpSTPTType_Load = "SaleType", 13, 14)
+        Dim Code = Function(N As Object) C_MS.MasterName2Code(Replace(N & "", "'", "''"), 2, 0)
+        Dim Taxes() As String = {"Single Tax Voucher Wise", "Multi Tax Voucher Wise", "Multi Tax Item Wise", "Exempt", "Non-GST", "Reverse Charge", "Zero Rated", "Nil Rated", "Tax Paid", "Lump-sum Dealer"}
+        Dim Msg As String = ""
+        If Len(Trim(txtSaleTypeName.TextBox1.Text)) = 0 Then
+            Msg = "Master Name is Blank. "
+        ElseIf C_MS.MasterName2Code(txtSaleTypeName.TextBox1.Text.Replace("'", "''"), MType, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtSaleTypeName.TextBox1.Text.Replace("'", "''"), MType, 0) Then
+            Msg = "Master Name Already Exists."
+        End If
+        If Msg <> "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = Msg
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtSaleTypeName.Focus()
+            Exit Sub
+        End If
+        cmdSave.Enabled = False
+
+        tmpMasterData.MasterCode = ModMasterCode
+        tmpMasterData.Name = txtSaleTypeName.TextBox1.Text
+        tmpMasterData.GoodsAcc = Code(txtSalesAcc.TextBox1.Text)
+        tmpMasterData.ServiceAcc = Code(txtServiceAcc.TextBox1.Text)
+        ' "UnReg / RCM" is the purchase name of Reverse Charge (5) and "Tax Free" the VAT name of
+        ' Zero Rated (6).
+        tmpMasterData.TaxType = Math.Max(Array.IndexOf(Taxes, Replace(Replace(txtTaxation.TextBox1.Text, "UnReg / RCM", "Reverse Charge"), "Tax Free", "Zero Rated")), 0)
+        tmpMasterData.Region = IIf(txtRegion.TextBox1.Text = "Local", 0, 1)
+        tmpMasterData.CGST = Val(txtCGST.TextBox1.Text) : tmpMasterData.SGST = Val(txtSGST.TextBox1.Text) : tmpMasterData.IGST = Val(txtIGST.TextBox1.Text)
+        tmpMasterData.Cess = Val(txtCess.TextBox1.Text) : tmpMasterData.AdCess = Val(txtADDCess.TextBox1.Text)
+        tmpMasterData.TaxAccCGST = Code(txtTaxCGST.TextBox1.Text) : tmpMasterData.TaxAccSGST = Code(txtTaxSGST.TextBox1.Text) : tmpMasterData.TaxAccIGST = Code(txtTaxIGST.TextBox1.Text)
+        tmpMasterData.TaxAccCess = Code(txtTaxcess.TextBox1.Text) : tmpMasterData.TaxAccAddcess = Code(txtTaxAcess.TextBox1.Text)
+        ' Under VAT a local type shows its single rate and account in the IGST boxes; they are
+        ' stored in the CGST slots, as the load reads them.
+        If NewGlobalConstant.CompanyInfoIxdatix.GSTType = "VAT" And txtRegion.TextBox1.Text = "Local" Then
+            tmpMasterData.CGST = Val(txtIGST.TextBox1.Text) : tmpMasterData.IGST = 0 : tmpMasterData.SGST = 0
+            tmpMasterData.TaxAccCGST = Code(txtTaxIGST.TextBox1.Text) : tmpMasterData.TaxAccIGST = 0 : tmpMasterData.TaxAccSGST = 0
+        End If
+        tmpMasterData.SaleECom = MasterYesNo2TrueFalse(txtSaleEComm.TextBox1.Text)
+        tmpMasterData.PortalName = C_MS.MasterName2Code(txtEComm.TextBox1.Text.Replace("'", "''"), 0, 0)
+        tmpMasterData.CalMRP = MasterYesNo2TrueFalse(txtCalMRP.TextBox1.Text)
+        tmpMasterData.CalTaxOn = Val(txtCalTaxOn.TextBox1.Text)
+        tmpMasterData.TaxMRPMode = Math.Max(txtMRPMode.ListBox1.SelectedIndex, 0)
+        tmpMasterData.TaxInclu = MasterYesNo2TrueFalse(txtTaxIncusive.TextBox1.Text)
+        tmpMasterData.HideTaxRate = MasterYesNo2TrueFalse(txtHideItmRate.TextBox1.Text)
+        tmpMasterData.AdjTaxInSale = MasterYesNo2TrueFalse(txtAdjTax.TextBox1.Text)
+        tmpMasterData.SkipGST = MasterYesNo2TrueFalse(txtSkipGst.TextBox1.Text)
+        tmpMasterData.EnableTaxInvoice = MasterYesNo2TrueFalse(txtTaxInvoice.TextBox1.Text)
+        tmpMasterData.EnableCapitalPurchase = MasterYesNo2TrueFalse(txtCapitalPurchase.TextBox1.Text)
+        tmpMasterData.InvHeading = txtInvHeading.TextBox1.Text
+        tmpMasterData.InvDescription = txtInvDescr.TextBox1.Text
+        tmpMasterData.AccInfo = Math.Max(Array.IndexOf(New String() {"Fixed Account", "Specify in Voucher", "Tax % Wise"}, txtAccInfo.TextBox1.Text), 0)
+        tmpMasterData.TypeTrans = MasterString2Constant(txtTypeTrans.TextBox1.Text)
+        ' One multi-tax entry per grid row up to the first row without a tax type; the extra
+        ' last slot stays 0, which ends the list when it is read back.
+        Dim n As Integer = 0
+        Do While n < KpGridW1.Grid.RowCount AndAlso Len(Trim(KpGridW1.Grid.Rows(n).Cells(GrdTag_Taxtype).Value & "")) > 0
+            n = n + 1
+        Loop
+        ReDim tmpMasterData.stptMultitax(n)
+        For i As Integer = 0 To n - 1
+            With KpGridW1.Grid.Rows(i)
+                tmpMasterData.stptMultitax(i).Taxtype = MasterString2Constant(.Cells(GrdTag_Taxtype).Value)
+                tmpMasterData.stptMultitax(i).CGSTPer = Val(.Cells(GrdTag_CGST).Value & "") : tmpMasterData.stptMultitax(i).SGSTPer = Val(.Cells(GrdTag_SGST).Value & "") : tmpMasterData.stptMultitax(i).IGSTPer = Val(.Cells(GrdTag_IGST).Value & "")
+                tmpMasterData.stptMultitax(i).CessPer = Val(.Cells(GrdTag_Cess).Value & "") : tmpMasterData.stptMultitax(i).AcessPer = Val(.Cells(GrdTag_ACess).Value & "")
+                tmpMasterData.stptMultitax(i).Type = MasterString2Constant(.Cells(GrdTag_Type).Value & "")
+                tmpMasterData.stptMultitax(i).SaleAcc = Code(.Cells(GrdTag_SaleAccount).Value)
+                tmpMasterData.stptMultitax(i).CGSTAcc = Code(.Cells(GrdTag_CGSTAccount).Value) : tmpMasterData.stptMultitax(i).SGSTAcc = Code(.Cells(GrdTag_SGSTAccount).Value) : tmpMasterData.stptMultitax(i).IGSTAcc = Code(.Cells(GrdTag_IGSTAccount).Value)
+                tmpMasterData.stptMultitax(i).CessAcc = Code(.Cells(GrdTag_CessAccount).Value) : tmpMasterData.stptMultitax(i).AcessAcc = Code(.Cells(GrdTag_AcessAccount).Value)
+            End With
+        Next
+        C_MConfig.SetSaleTypeMaster(tmpMasterData, MType, CurrentUser)
+
+        cmdSave.Enabled = True
+        If ModMasterCode > 0 Then Master_AltM = tmpMasterData.Name
+        If Master_F3New = True Then
+            Master_F3 = tmpMasterData.Name
+            Master_F3New = False
+        End If
+        Me.Close()
+    End Sub
+
 
 End Class

@@ -266,6 +266,33 @@ Partial Public Class FrmWorkOrder
 
     End Sub
 
+    ''' <summary>
+    ''' Like the mode and work-area pickers: Enter copies the chosen process into the process cell,
+    ''' stores the row (UpdateRowSetting keeps its process code) and moves to the next visible cell.
+    ''' </summary>
+    Private Sub txtGridProcess_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtGridProcess.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        Dim ColIndex2 As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
+        Dim ColNo As Integer
+        For ColNo = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColNo).Visible = True Then
+                ColIndex2 = ColNo
+                Exit For
+            End If
+        Next
+        txtGridProcess.TextBox1.Text = txtGridProcess.ListBox1.Text
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ProcessName).Value = txtGridProcess.TextBox1.Text
+        UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, GrdTag_ProcessName)
+        If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex2 And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or ColIndex2 > 85 Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColNo)
+        Else
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+        End If
+        KpGridW1.Focus()
+        Application.DoEvents()
+        txtGridProcess.Visible = False
+    End Sub
+
     Private Sub ListYesNo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListYesNo.Load
 
     End Sub

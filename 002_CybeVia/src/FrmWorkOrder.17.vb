@@ -113,4 +113,11 @@ ErrPart:
     Private Sub txtWType_Load(sender As Object, e As EventArgs) Handles txtWType.Load
 
     End Sub
+
+    ''' <summary>
+    ''' The chosen type's list position is the voucher type that LoadModify_InvData selects back.
+    ''' </summary>
+    Private Sub txtWType_Text_Validate(sender As Object, e As EventArgs) Handles txtWType.Text_Validate
+        vchData.Type = txtWType.ListBox1.SelectedIndex
+    End Sub
 End Class

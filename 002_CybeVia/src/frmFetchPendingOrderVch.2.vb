@@ -51,6 +51,17 @@ Partial Public Class frmFetchPendingOrderVch
 
     End Sub
 
+    ''' <summary>
+    ''' The first activation fills the pending list through FrmActivateEvent; later activations,
+    ''' such as returning from a message box, keep the user's ticks.
+    ''' </summary>
+    Private Sub frmFetchPendingOrderVch_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        Static Done As Boolean
+        If Done Then Exit Sub
+        Done = True
+        FrmActivateEvent()
+    End Sub
+
     Private Sub FrmActivateEvent()
 
         ' The buttons stay disabled while the list loads, so no action can run on a half-filled

@@ -198,6 +198,16 @@ Partial Public Class frmInventryVch
     Private Sub txtParaAdjust_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParaAdjust.TextChanged
     End Sub
 
+    ''' <summary>
+    ''' Up and Down move through the parameter list while typing; Enter takes the selected line as
+    ''' a double-click on the list does.
+    ''' </summary>
+    Private Sub txtParaAdjust_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtParaAdjust.KeyDown
+        If e.KeyCode = Keys.Up And RefListParaAdjust.SelectedIndex > 0 Then RefListParaAdjust.SelectedIndex -= 1 : e.Handled = True
+        If e.KeyCode = Keys.Down And RefListParaAdjust.SelectedIndex < RefListParaAdjust.Items.Count - 1 Then RefListParaAdjust.SelectedIndex += 1 : e.Handled = True
+        If e.KeyCode = Keys.Enter And RefListParaAdjust.SelectedIndex >= 0 Then RefListParaAdjust_DoubleClick(sender, e)
+    End Sub
+
     Private Sub txtParaOpen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtParaOpen.Load
     End Sub
 

@@ -180,12 +180,14 @@ Partial Public Class frmInventryVch
     Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
+#If False Then ' another version's F1 help: HBPopup and KPListDefault.ListIndex exist nowhere, and TextBox2 is no KPListDefault
     Private Async Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         If e.KeyCode = Keys.F1 Then
             ' The sender must be a KPListDefault, or the cast throws.
             HBPopup(CType(sender, KPListDefault).Name, (CType(sender, KPListDefault).ListIndex))
         End If
     End Sub
+#End If
     Private Sub TextBox2_TextChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
     End Sub

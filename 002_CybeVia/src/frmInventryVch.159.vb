@@ -169,6 +169,26 @@ Partial Public Class frmInventryVch
         ListItemForInvVch = False
     End Sub
 
+    ''' <summary>
+    ''' The main-grid twin of KpGridConsumed_Row_InsertRow. Main rows are numbered below 1000:
+    ''' one-based item serials above the current index and zero-based row numbers from it move up
+    ''' by one, then the bill sundries and lines are reloaded.
+    ''' </summary>
+    Private Sub KpGridW1_Row_InsertRow(ByVal sender As Object) Handles KpGridW1.Row_InsertRow
+        On Error GoTo ErrPart
+        Dim Idx As Integer = KpGridW1.Grid.CurrentRow.Index
+        For Each Tbl As String In New String() {"VchBinItem GridSrNo", "VchItemSerialNumer VchItemSN", "LabourCharges ItemSrno", "VchBatchDetails ItemSrno", "VchItemParameterDetails ItemSrno", "VchJobDetails ItemSrno", "VchItemRef ItemSrno", "AddFldInfo GridRowIndex", "tran2 SrNo", "GSTSummary SrNo"}
+            Dim Col As String = Split(Tbl)(1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE " & Split(Tbl)(0) & " SET " & Col & " = " & Col & " + 1 where " & Col & " > " & IIf(Col = "GridRowIndex" Or Col = "SrNo", Idx - 1, Idx) & " and " & Col & " < 1000 and FormID = '" & FormID & "'", 1)
+        Next
+        recbillsun(0, 0)
+        CvsetLoadDataFromInsertGrid(1000)
+        LoadDataFromInsertGrid(1000)
+        KpGridW1.Focus()
+        WaitAsyncEnterResponse = False
+ErrPart:
+    End Sub
+
     Private Sub KpGridConsumed_Row_InsertRow(ByVal sender As Object) Handles KpGridConsumed.Row_InsertRow
         Dim RsTemp As New ADODB.Recordset
         Dim TabIndex As Integer

@@ -39,6 +39,23 @@ err_Renamed:
 
 
     ''' <summary>
+    ''' KeyPreview is on. Quit, save, print, delete and cancel keys run the KpBackScreen1_ShortCutId
+    ''' branch whose caption names the key, as the other voucher forms bind them; Alt+X follows the
+    ''' Cancel/Activate caption that lbl_Short26 shows.
+    ''' </summary>
+    Private Sub frmInventryVch_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim Caption As String = ""
+        If e.KeyCode = Keys.Escape Then Caption = "Esc. - Quit"
+        If e.KeyCode = Keys.F2 Then Caption = "F2 - Save"
+        If e.Alt And e.KeyCode = Keys.P And ModVchCode > 0 Then Caption = "Alt. P - Print"
+        If (e.Alt And e.KeyCode = Keys.D Or e.KeyCode = Keys.F8) And ModVchCode > 0 Then Caption = "Alt. D - Delete"
+        If e.Alt And e.KeyCode = Keys.X And ModVchCode > 0 Then Caption = KpBackScreen1.lbl_Short26.Text
+        If Caption = "" Then Exit Sub
+        e.Handled = True
+        KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
+    End Sub
+
+    ''' <summary>
     ''' Both loaders run on thread-pool threads, so they must not touch form controls directly.
     ''' WaitAll blocks the caller until both finish.
     ''' </summary>
@@ -48,4 +65,38 @@ err_Renamed:
         Dim tList As Task() = New Task() {t1, t2}
         Task.WaitAll(tList)
     End Function
+
+    ''' <summary>
+    ''' Lays the form out like the other voucher screens and builds it from its pieces:
+    ''' FormLoad_TaskA loads VchSer and the header lists, the two grids get their tmpGrdIndex and
+    ''' tmpBSGrdIndex columns before gridcon, SetGrid and SetGrid2 place them, and a stock journal
+    ''' (type 8) also gets its consumed-item grid.
+    ''' </summary>
+    Private Sub frmInventryVch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        FormID = FormUniqueID()
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112
+        Me.Width = ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+        KpBackScreen1.lbl_Short1.Text = "F1 - Help"
+        KpBackScreen1.lbl_Short2.Text = "Esc. - Quit"
+        KpBackScreen1.lbl_Short3.Text = "F2 - Save"
+        KpBackScreen1.lbl_Short22.Text = "Alt. P - Print"
+        KpBackScreen1.lbl_Short25.Text = "Alt. D - Delete"
+        KpBackScreen1.lbl_Short26.Text = "Alt. X - Cancel"
+        KpBackScreen1.lbl_Short27.Text = "List"
+        FormLoad_TaskA()
+        KpGridW1.Grid.ColumnCount = tmpGrdIndex
+        KpGridW2.Grid.ColumnCount = tmpBSGrdIndex
+        gridcon()
+        SetGrid()
+        SetGrid2()
+        If InventryVchtype = 8 Then
+            gridcon3StkJrnl()
+            SetGrid3StkJrnl()
+        End If
+    End Sub
 End Class

@@ -22,6 +22,7 @@ Partial Public Class frmInventryVch
     End Sub
 
     Private Async Sub ListMasters_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListMasters.Text_KeyDown
+        Await ListMasters_KeyDown_Task_Async(sender, e)
     End Sub
 
     ''' <summary>

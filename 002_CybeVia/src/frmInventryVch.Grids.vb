@@ -430,7 +430,7 @@ Partial Public Class frmInventryVch
     Dim tmpGridNewCellNumber As Integer
 
 
-    Private Sub KpGridW1_Row_RepeatRow(rowIndex As Object)
+    Private Sub KpGridW1_Row_RepeatRow(rowIndex As Object) Handles KpGridW1.Row_RepeatRow
 
         Try
 

@@ -211,6 +211,16 @@ Partial Public Class frmInventryVch_ReStr
 
     End Sub
 
+    ''' <summary>
+    ''' As in frmInventryVch: Up and Down move through the parameter list while typing; Enter takes
+    ''' the selected line as a double-click on the list does.
+    ''' </summary>
+    Private Sub txtParaAdjust_KeyDown(sender As Object, e As KeyEventArgs) Handles txtParaAdjust.KeyDown
+        If e.KeyCode = Keys.Up And RefListParaAdjust.SelectedIndex > 0 Then RefListParaAdjust.SelectedIndex -= 1 : e.Handled = True
+        If e.KeyCode = Keys.Down And RefListParaAdjust.SelectedIndex < RefListParaAdjust.Items.Count - 1 Then RefListParaAdjust.SelectedIndex += 1 : e.Handled = True
+        If e.KeyCode = Keys.Enter And RefListParaAdjust.SelectedIndex >= 0 Then RefListParaAdjust_DoubleClick(sender, e)
+    End Sub
+
     Private Sub txtParaOpen_Load(sender As Object, e As EventArgs) Handles txtParaOpen.Load
 
     End Sub

@@ -155,8 +155,41 @@ Partial Public Class frmInventryVch_ReStr
         EnterKey_GridList = False
     End Sub
 
+    ''' <summary>
+    ''' As in frmInventryVch: the item list marks a grid-list pick and is brought above the stock
+    ''' labels, with its LBI list topmost.
+    ''' </summary>
+    Private Sub ListMasters_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListMasters.Text_GotFocus
+        ListItemForInvVch = True
+        lblStk.BringToFront()
+        lblStk2.BringToFront()
+        ListMasters.BringToFront()
+        ListMasters.LBA.BringToFront()
+        ListMasters.LBI.BringToFront()
+    End Sub
+
     Private Sub ListBSMaster_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBSMaster.Text_Validate
         ListItemForInvVch = False
+    End Sub
+
+    ''' <summary>
+    ''' The main-grid twin of KpGridConsumed_Row_InsertRow. Main rows are numbered below 1000:
+    ''' one-based item serials above the current index and zero-based row numbers from it move up
+    ''' by one, then the bill sundries and lines are reloaded.
+    ''' </summary>
+    Private Sub KpGridW1_Row_InsertRow(ByVal sender As Object) Handles KpGridW1.Row_InsertRow
+        On Error GoTo ErrPart
+        Dim Idx As Integer = KpGridW1.Grid.CurrentRow.Index
+        For Each Tbl As String In New String() {"VchBinItem GridSrNo", "VchItemSerialNumer VchItemSN", "LabourCharges ItemSrno", "VchBatchDetails ItemSrno", "VchItemParameterDetails ItemSrno", "VchJobDetails ItemSrno", "VchItemRef ItemSrno", "AddFldInfo GridRowIndex", "tran2 SrNo", "GSTSummary SrNo"}
+            Dim Col As String = Split(Tbl)(1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE " & Split(Tbl)(0) & " SET " & Col & " = " & Col & " + 1 where " & Col & " > " & IIf(Col = "GridRowIndex" Or Col = "SrNo", Idx - 1, Idx) & " and " & Col & " < 1000 and FormID = '" & FormID & "'", 1)
+        Next
+        recbillsun(0, 0)
+        CvsetLoadDataFromInsertGrid(1000)
+        LoadDataFromInsertGrid(1000)
+        KpGridW1.Focus()
+        WaitAsyncEnterResponse = False
+ErrPart:
     End Sub
 
     ''' <summary>

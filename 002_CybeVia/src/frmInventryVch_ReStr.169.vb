@@ -323,10 +323,12 @@ Partial Public Class frmInventryVch_ReStr
     ''' Runs H1 and then H2 on pool threads, blocking the calling thread until each one ends, so H2
     ''' never overlaps H1. If H1 throws, WaitAll raises an AggregateException and H2 does not start.
     ''' </summary>
+#If False Then ' staged item loader of another version: LoadNewItem_Grid_H1/H2 exist nowhere
     Private Sub LoadNewItem_Grid_HI()
         Dim L1 As System.Threading.Tasks.Task = System.Threading.Tasks.Task.Run(AddressOf Me.LoadNewItem_Grid_H1)
         System.Threading.Tasks.Task.WaitAll(L1)
         Dim M1 As System.Threading.Tasks.Task = System.Threading.Tasks.Task.Run(AddressOf Me.LoadNewItem_Grid_H2)
         System.Threading.Tasks.Task.WaitAll(M1)
     End Sub
+#End If
 End Class

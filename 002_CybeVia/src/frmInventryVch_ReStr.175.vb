@@ -121,9 +121,13 @@ Partial Public Class frmInventryVch_ReStr
         KpGridW1.Focus()
         KpGridW1.BackColor = Color.Transparent
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
+#If False Then ' staged loader of another version (frmInventryVch_ReStr.170.vb, left out)
         LoadNewItem_Grid()
+#End If
         GridColEnter_Item()
+#If False Then
         LoadNewItem_Grid_HI()
+#End If
         LoadNewItem_Grid_CrossThread()
         KpGridW1.BackColor = Color.Transparent
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.Silver

@@ -32,6 +32,22 @@ err_:
     Private Sub frmInventryVch_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
 
     End Sub
+
+    ''' <summary>
+    ''' As in frmInventryVch: quit, save, print, delete and cancel keys run the ShortCutId branch
+    ''' whose caption names the key; Alt+X follows the caption lbl_Short26 shows.
+    ''' </summary>
+    Private Sub frmInventryVch_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim Caption As String = ""
+        If e.KeyCode = Keys.Escape Then Caption = "Esc. - Quit"
+        If e.KeyCode = Keys.F2 Then Caption = "F2 - Save"
+        If e.Alt And e.KeyCode = Keys.P And ModVchCode > 0 Then Caption = "Alt. P - Print"
+        If (e.Alt And e.KeyCode = Keys.D Or e.KeyCode = Keys.F8) And ModVchCode > 0 Then Caption = "Alt. D - Delete"
+        If e.Alt And e.KeyCode = Keys.X And ModVchCode > 0 Then Caption = KpBackScreen1.lbl_Short26.Text
+        If Caption = "" Then Exit Sub
+        e.Handled = True
+        KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
+    End Sub
     Private Function FormLoad_Task() As Task
         ' Both loaders run on pool threads, not the UI thread.
         Dim task1 As Task = Task.Run(Sub() FormLoad_TaskA())
@@ -42,5 +58,38 @@ err_:
         Return Nothing
 
     End Function
+
+    ''' <summary>
+    ''' As in frmInventryVch: lays the form out, FormLoad_TaskA loads VchSer and the header lists,
+    ''' the grids get their column counts before gridcon, SetGrid and SetGrid2, and a stock journal
+    ''' (type 8) also gets its consumed-item grid.
+    ''' </summary>
+    Private Sub frmInventryVch_ReStr_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        FormID = FormUniqueID()
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112
+        Me.Width = ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+        KpBackScreen1.lbl_Short1.Text = "F1 - Help"
+        KpBackScreen1.lbl_Short2.Text = "Esc. - Quit"
+        KpBackScreen1.lbl_Short3.Text = "F2 - Save"
+        KpBackScreen1.lbl_Short22.Text = "Alt. P - Print"
+        KpBackScreen1.lbl_Short25.Text = "Alt. D - Delete"
+        KpBackScreen1.lbl_Short26.Text = "Alt. X - Cancel"
+        KpBackScreen1.lbl_Short27.Text = "List"
+        FormLoad_TaskA()
+        KpGridW1.Grid.ColumnCount = tmpGrdIndex
+        KpGridW2.Grid.ColumnCount = tmpBSGrdIndex
+        gridcon()
+        SetGrid()
+        SetGrid2()
+        If InventryVchtype = 8 Then
+            gridcon3StkJrnl()
+            SetGrid3StkJrnl()
+        End If
+    End Sub
 
 End Class

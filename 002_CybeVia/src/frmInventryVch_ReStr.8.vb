@@ -64,6 +64,21 @@ Partial Public Class frmInventryVch_ReStr
         frmImageView.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' As in frmInventryVch: right-click picks a picture for the current row's item and keeps it as
+    ''' ImgItmFolder\item name.jpg, the file the voucher loaders show in ItemImage.
+    ''' </summary>
+    Private Sub ItemImage_MouseClick(sender As Object, e As MouseEventArgs) Handles ItemImage.MouseClick
+        If e.Button <> Windows.Forms.MouseButtons.Right OrElse KpGridW1.Grid.CurrentRow Is Nothing Then Exit Sub
+        Dim ItemName As String = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value & ""
+        If ItemName = "" Then Exit Sub
+        Dim Dlg As New OpenFileDialog()
+        Dlg.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
+        If Dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        FileCopy(Dlg.FileName, GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemName & ".jpg")
+        ItemImage.ImageLocation = GlobalConstant.ConfInventoryVij.ImgItmFolder & "\" & ItemName & ".jpg"
+    End Sub
+
 #End Region
 
     ''' <summary>

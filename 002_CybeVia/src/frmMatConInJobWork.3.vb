@@ -170,6 +170,30 @@ Partial Public Class frmMatConInJobWork
         End If
     End Sub
 
+    ''' <summary>
+    ''' Typing in an editable cell opens the editor RowColEnter opens for that column, seeded with
+    ''' the typed character.
+    ''' </summary>
+    Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
+        Dim Editor As Object
+        Select Case KpGridW1.Grid.CurrentCell.ColumnIndex
+            Case GrdTag_ItmName : Editor = ListMaster
+            Case GrdTag_Unit : Editor = txtUnit
+            Case GrdTag_ConsumedQty, GrdTag_TotalAmt, GrdTag_WastagePer, GrdTag_WastageQty : Editor = txtGrid1Qty
+            Case GrdTag_Remarks : Editor = txtRemarks
+            Case Else : Exit Sub
+        End Select
+        Dim Rect As Rectangle = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False)
+        Editor.Left = Rect.Left + KpGridW1.Left
+        Editor.Top = Rect.Top + KpGridW1.Top
+        Editor.Width = Rect.Width
+        Editor.Visible = True
+        Editor.Focus()
+        Editor.TextBox1.Text = CStr(e.KeyChar)
+        Editor.TextBox1.SelectionStart = 1
+        EnterKey_NotValid = True
+    End Sub
+
     Private Sub KpGridW1_Grid_CellLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellLostFocus
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = System.Drawing.Color.White
     End Sub

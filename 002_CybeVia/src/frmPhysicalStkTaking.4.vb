@@ -331,6 +331,29 @@ Partial Public Class frmPhysicalStkTaking
         cmdUp.Visible = False
     End Sub
 
+    ''' <summary>
+    ''' The reverse of cmdUp: the header is locked and the grid and its buttons are shown for item
+    ''' entry, with the totals brought up to date.
+    ''' </summary>
+    Private Sub cmdDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDown.Click
+        txtDateNepali.Enabled = False
+        txtVchNo.Enabled = False
+        txtMC.Enabled = False
+        txtType2.Enabled = False
+        txtShowUnit.Enabled = False
+        txtNarration1.Enabled = False
+        txtNarration2.Enabled = False
+
+        KpGridW1.Visible = True
+        cmdPaste.Visible = True
+        cmdLoadItem.Visible = True
+        cmdDropDown.Visible = True
+        cmdDown.Visible = False
+        cmdUp.Visible = True
+        UpdateFormTotalLabel()
+        KpGridW1.Focus()
+    End Sub
+
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
         Me.Close()
     End Sub

@@ -137,6 +137,38 @@ Partial Public Class frmPhysicalStkTaking
 ERR1:
     End Sub
 
+    ''' <summary>
+    ''' The reverse of Row_DeleteRow. The grid has already opened a blank row at the current index,
+    ''' so the line data and every working row keyed to this line or later move down by one: the
+    ''' one-based item serials above the index, the zero-based row numbers from it.
+    ''' </summary>
+    Private Sub KpGridW1_Row_InsertRow(ByVal sender As Object) Handles KpGridW1.Row_InsertRow
+        On Error GoTo ERR1
+        Dim CurrRow As Integer = KpGridW1.Grid.CurrentRow.Index
+        Dim ii, jj As Integer
+        If vchData.GridInfo Is Nothing Then ReDim vchData.GridInfo(999)
+        For ii = UBound(vchData.GridInfo) To CurrRow + 1 Step -1
+            For jj = 0 To 19
+                tmpUdtVchInfo(ii).ItemDesc(jj).DesciptionValue = tmpUdtVchInfo(ii - 1).ItemDesc(jj).DesciptionValue
+            Next
+            vchData.GridInfo(ii) = vchData.GridInfo(ii - 1)
+        Next
+        For jj = 0 To 19
+            tmpUdtVchInfo(CurrRow).ItemDesc(jj).DesciptionValue = ""
+        Next
+        vchData.GridInfo(CurrRow) = Nothing
+        For Each Tbl As String In New String() {"VchBinItem GridSrNo", "LabourCharges ItemSrno", "VchBatchDetails ItemSrno", "VchItemMRPWiseDetails ItemSrno", "VchItemSerialNumer VchItemSN", "VchItemParameterDetails ItemSrno", "VchJobDetails ItemSrno", "VchItemRef ItemSrno"}
+            Dim Col As String = Split(Tbl)(1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE " & Split(Tbl)(0) & " SET " & Col & " = " & Col & " + 1 where " & Col & " > " & CurrRow & " and " & Col & " < 1000 and FormID = '" & FormID & "'", 1)
+        Next
+        For Each Tbl As String In New String() {"AddFldInfo GridRowIndex", "tran2 SrNo", "PhysicalStkTrack SrNo", "GSTSummary SrNo"}
+            Dim Col As String = Split(Tbl)(1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE " & Split(Tbl)(0) & " SET " & Col & " = " & Col & " + 1 where " & Col & " >= " & CurrRow & " and " & Col & " < 1000 and FormID = '" & FormID & "'", 1)
+        Next
+        UpdateFormTotalLabel()
+ERR1:
+    End Sub
+
     Private Sub KpGridW1_RowCol_CellLeave(sender As Object, e As EventArgs) Handles KpGridW1.RowCol_CellLeave
         On Error GoTo ERR1
         Dim ClStk As GALRAZO.MasterService.udtStkBalance

@@ -22,6 +22,28 @@ Partial Public Class frmVchJobWorkAdjRef
 
     End Sub
 
+    ''' <summary>
+    ''' Typing in a quantity or due-date cell opens its editor over the cell, seeded with the typed
+    ''' character, as frmVchItemRef does. References and parameters are picked with Enter.
+    ''' </summary>
+    Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
+        Dim Editor As Object
+        Select Case KpGridW1.Grid.CurrentCell.ColumnIndex
+            Case GrdTag_MainQty, GrdTag_AltQty, GrdTag_SubQty : Editor = txtNumber
+            Case GrdTag_DueDate : Editor = txtDate
+            Case Else : Exit Sub
+        End Select
+        Dim Rect As Rectangle = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False)
+        Editor.Left = Rect.Left + KpGridW1.Left
+        Editor.Top = Rect.Top + KpGridW1.Top
+        Editor.Width = Rect.Width
+        Editor.Visible = True
+        Editor.Focus()
+        Editor.TextBox1.Text = CStr(e.KeyChar)
+        Editor.TextBox1.SelectionStart = 1
+        EnterKey_NotValid = True
+    End Sub
+
 
     Private Sub FrmDelevryNoteRef_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Centres the form on the primary screen's working area. Example: width 1920 and form 600

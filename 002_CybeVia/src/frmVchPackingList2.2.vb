@@ -1,6 +1,30 @@
 Partial Public Class frmVchPackingList2
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Lays the form out like the other voucher screens, starts a blank voucher (newVchSetting
+    ''' also loads VchSer, which gridcon reads) and reopens ModVchCode when one is given.
+    ''' </summary>
+    Private Sub frmVchPackingList2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        FormID = FormUniqueID()
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112
+        Me.Width = ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+        KpBackScreen1.lbl_Short1.Text = "F1 - Help"
+        KpBackScreen1.lbl_Short2.Text = "Esc. - Quit"
+        KpBackScreen1.lbl_Short3.Text = "F2 - Save"
+        KpBackScreen1.lbl_Short22.Text = "Alt. P - Print"
+        KpBackScreen1.lbl_Short25.Text = "Alt. D - Delete"
+        KpBackScreen1.lbl_Short26.Text = "Alt. X - Cancel"
+        newVchSetting()
+        gridcon()
+        If ModVchCode > 0 Then LoadModify_InvData()
+    End Sub
+
     Private Sub frmPhysicalStkTaking_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         If firstActive Then

@@ -265,6 +265,19 @@ Partial Public Class frmVchPackingList2
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
     End Sub
 
+    ''' <summary>
+    ''' As in frmPhysicalStkTaking, leaving a cell shows the stock balance of the row's item at the
+    ''' header location and date. A failed lookup leaves the label as it was.
+    ''' </summary>
+    Private Sub KpGridW1_RowCol_CellLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.RowCol_CellLeave
+        On Error GoTo ERR1
+        vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
+        vchData.VchDate = txtDateNepali.TextDateBefore
+        lblStk.Text = C_MS.GetStk_Balance(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value, 6, 0), vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0).StkBalanceString
+        lblStk.Visible = True
+ERR1:
+    End Sub
+
 
     Private Sub KpGridW1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpGridW1.Load
 

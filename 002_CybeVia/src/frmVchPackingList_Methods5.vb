@@ -308,6 +308,85 @@ Partial Public Class frmVchPackingList
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Lays the form out like the other voucher screens, starts a blank voucher (newVchSetting
+    ''' also loads VchSer, which gridcon reads) and reopens ModVchCode when one is given.
+    ''' </summary>
+    Private Sub frmVchPackingList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        FormID = FormUniqueID()
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112
+        Me.Width = ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+        KpBackScreen1.lbl_Short1.Text = "F1 - Help"
+        KpBackScreen1.lbl_Short2.Text = "Esc. - Quit"
+        KpBackScreen1.lbl_Short3.Text = "F2 - Save"
+        KpBackScreen1.lbl_Short22.Text = "Alt. P - Print"
+        KpBackScreen1.lbl_Short25.Text = "Alt. D - Delete"
+        KpBackScreen1.lbl_Short26.Text = "Alt. X - Cancel"
+        newVchSetting()
+        gridcon()
+        If ModVchCode > 0 Then LoadModify_InvData()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the lines held in the working tran2 rows with the header LoadModify_InvData reads
+    ''' back, then marks the packed source voucher with the status picked in frmVchPackStatus,
+    ''' which the delete key resets to 0.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        CvsetLoadDataFromInsertGrid()
+        If vchData.GridInfo(0).ItemCode = 0 Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Invalid Item Name S.No 1"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        YesNoClick = 0
+        frmVchPackStatus.ShowDialog(Me)
+        frmVchPackStatus.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        cmdSave.Enabled = False
+        vchData.VchCode = ModVchCode
+        vchData.VchType = InventryVchtype
+        vchData.SeriesCode = tmpSeriescode
+        vchData.VchDate = txtDateNepali.TextDateBefore
+        vchData.Vchno = txtVchNo.TextBox1.Text.PadLeft(20, " ")
+        vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
+        vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
+        vchData.Narr1 = txtNarration1.TextBox1.Text
+        vchData.Narr2 = txtNarration2.TextBox1.Text
+        vchData.ExternalVchCode = PenVchcode
+        SaveAfterVchcode = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
+        C_EQ.RunSqlQueryExecute("UPDATE tran1 SET  PackStatus = " & frmVchPackStatus.PackingStatus & " where vchcode = " & PenVchcode, 1, 0, "")
+        cmdSave.Enabled = True
+        If ModVchCode > 0 Then
+            Me.Close()
+        Else
+            newVchSetting()
+            BlankGrid()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' As in frmPhysicalStkTaking, leaving a cell shows the stock balance of the row's item at the
+    ''' header location and date. A failed lookup leaves the label as it was.
+    ''' </summary>
+    Private Sub KpGridW1_RowCol_CellLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.RowCol_CellLeave
+        On Error GoTo ERR1
+        vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
+        vchData.VchDate = txtDateNepali.TextDateBefore
+        lblStk.Text = C_MS.GetStk_Balance(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value, 6, 0), vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0).StkBalanceString
+        lblStk.Visible = True
+ERR1:
+    End Sub
+
     Private Sub ListMasters_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListMasters.Load
 
     End Sub

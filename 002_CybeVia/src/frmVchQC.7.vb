@@ -18,6 +18,13 @@ Partial Public Class frmVchQC
     Private Sub KpGridW1_RowCol_CellLeave(sender As Object, e As EventArgs) Handles KpGridW1.RowCol_CellLeave
     End Sub
 
+    ''' <summary>
+    ''' Quit asks the same question as Escape.
+    ''' </summary>
+    Private Sub cmdQuit_Click(sender As Object, e As EventArgs) Handles cmdQuit.Click
+        frmVchQC_KeyDown(sender, New KeyEventArgs(Keys.Escape))
+    End Sub
+
 
     ''' <summary>
     ''' Opens the number box over the current cell when a key is typed in a short, rejected or

@@ -172,6 +172,39 @@ Partial Public Class FrmWorkOrder
 SobErr:
     End Sub
 
+    Private Sub txtDateNepali_Text_Valid(ByVal sender As Object, ByVal errString As String, ByVal InValidEntry As Boolean) Handles txtDateNepali.Text_Valid
+        loadChanges(HeaderDate_ChangeIndex)
+    End Sub
+
+    ''' <summary>
+    ''' Entering a cell closes every floating grid editor, so none stays over another cell, and
+    ''' shows the selection in silver; leaving the grid sets it back to white.
+    ''' </summary>
+    Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
+        ListMaster.Visible = False
+        txtGridQty.Visible = False
+        txtGridUnit.Visible = False
+        txtGridMC.Visible = False
+        txtGridBin.Visible = False
+        txtGridMode.Visible = False
+        txtGridArea.Visible = False
+        txtGridProcess.Visible = False
+        txtLotNo.Visible = False
+        KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.Silver
+    End Sub
+
+    Private Sub KpGridW1_Grid_CellLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellLostFocus
+        KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
+    End Sub
+
+    ''' <summary>
+    ''' As in the other voucher forms, the item list marks a grid-list pick and draws above the grid.
+    ''' </summary>
+    Private Sub ListMaster_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListMaster.Text_GotFocus
+        ListItemForInvVch = True
+        ListMaster.BringToFront()
+    End Sub
+
     Private Sub txtVchNo_Text_Validate(ByVal sender As Object) Handles txtVchNo.Text_Validate
 
         Dim tmpStringValues As String

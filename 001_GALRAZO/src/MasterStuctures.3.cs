@@ -1,0 +1,390 @@
+using System;
+using System.Reflection;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GALRAZO
+{
+	// Saving and deleting Master1 rows, and the master loaders the forms call through
+	// MasterStuctures, which read the master through the shared master configuration service.
+	sealed internal partial class MasterStuctures
+	{
+		// A Master1 column of the recordset, or null when the table has no such column.
+		private static ADODB.Field MasterColumn(ADODB.Recordset rs, string Name)
+		{
+			try
+			{
+				return rs.Fields[Name];
+			}
+			catch (System.Runtime.InteropServices.COMException)
+			{
+				return null;
+			}
+		}
+
+		// **Purpose            :Saves a master (its fields named as the Master1 columns, AliasName
+		//                       for Alias) under MasterType: a new row when Code is 0, else the row
+		//                       of that code. Gives the master's code.
+		public static long SaveAllMaster(object Master, long MasterType)
+		{
+			long Code = GlobalConstant.KP_LongValue(Conversions.ToString(FieldValue(Master, "Code")));
+			ADODB.Command Cmd = new ADODB.Command();
+			if (GlobalConntion.KP_DBFY_Conn.State == 0) GlobalConntion.KP_DBFY_Conn.Open();
+			Cmd.ActiveConnection = GlobalConntion.KP_DBFY_Conn;
+			Cmd.CommandText = "Select * From Master1 where Code = ?";
+			Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, Code));
+			ADODB.Recordset rs = new ADODB.Recordset();
+			rs.Open(Cmd, null, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic);
+			if (rs.EOF) rs.AddNew();
+			rs.Fields["MasterType"].Value = MasterType;
+			foreach (FieldInfo Fld in Master.GetType().GetFields(BindingFlags.Public | BindingFlags.Instance))
+			{
+				string Column = Fld.Name == "AliasName" ? "Alias" : Fld.Name;
+				if (Column == "Code" || Column == "MasterType") continue;
+				object Value = Fld.GetValue(Master);
+				ADODB.Field Target = MasterColumn(rs, Column);
+				if (ReferenceEquals(Target, null) || (Value == null && Fld.FieldType != typeof(string))) continue;
+				Target.Value = Value is bool ? (object)((bool)Value ? -1 : 0) : (Value ?? "");
+			}
+			rs.Update();
+			Code = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["Code"].Value));
+			// MC1 (the modules list a master belongs to) is kept in its MasterHelp row.
+			object MC1 = FieldValue(Master, "MC1");
+			if (MC1 != null)
+			{
+				ADODB.Recordset rsHelp = GlobalConstant.KP_Query("Select count(*) as n From MasterHelp where Mastercode = ?", 1, Code);
+				if (GlobalConstant.KP_LongValue(Conversions.ToString(rsHelp.Fields["n"].Value)) > 0)
+					GlobalConstant.KP_Query("Update MasterHelp set MC1 = ? where Mastercode = ?", 1, MC1, Code);
+				else
+					GlobalConstant.KP_Query("Insert into MasterHelp (Mastercode, Mastertype, MC1) values (?,?,?)", 1, Code, MasterType, MC1);
+			}
+			return Code;
+		}
+
+		// **Purpose            :Deletes a master (of MasterType when that is not 0) with its opening,
+		//                       help, category, alias and tax detail rows
+		public static void DeleteMaster(long MasterCode, long MasterType = 0)
+		{
+			if (MasterType != 0)
+			{
+				ADODB.Recordset rs = GlobalConstant.KP_Query("Select Code From Master1 where Code = ? and MasterType = ?", 1, MasterCode, MasterType);
+				if (rs.EOF) return;
+			}
+			GlobalConstant.KP_Query("Delete From Master1 where Code = ?", 1, MasterCode);
+			foreach (string Table in new string[] { "MasterOpening", "MasterHelp", "MasterCategory", "MasterMultiAlias", "MasterOptional", "MasterSTPTMultiTax", "MasterTDSConfig", "PartyItemCode", "ProcessBomMaster", "MultiCurrency" })
+			{
+				GlobalConstant.KP_Query("Delete From " + Table + " where " + (Table == "MultiCurrency" ? "Code" : "MasterCode") + " = ?", 1, MasterCode);
+			}
+		}
+
+		private static object FieldValue(object Source, string Name)
+		{
+			FieldInfo Fld = Source.GetType().GetField(Name, BindingFlags.Public | BindingFlags.Instance | BindingFlags.IgnoreCase);
+			if (Fld != null) return Fld.GetValue(Source);
+			PropertyInfo Prop = Source.GetType().GetProperty(Name, BindingFlags.Public | BindingFlags.Instance | BindingFlags.IgnoreCase);
+			return Prop == null ? null : Prop.GetValue(Source, null);
+		}
+
+		// The loaded master copied into this module's structure field by field (same names), so
+		// the structure carries the values the configuration service read.
+		private static object CopyByName(object Source, Type Target)
+		{
+			object Result = Activator.CreateInstance(Target);
+			if (Source == null) return Result;
+			foreach (FieldInfo Fld in Target.GetFields(BindingFlags.Public | BindingFlags.Instance))
+			{
+				object Value = FieldValue(Source, Fld.Name);
+				if (Value == null || Information.IsDBNull(Value)) continue;
+				Type T = Fld.FieldType;
+				if (T.IsAssignableFrom(Value.GetType()))
+					Fld.SetValue(Result, Value);
+				else if (T.IsArray && Value is Array Items)
+				{
+					Array Copy = Array.CreateInstance(T.GetElementType(), Items.Length);
+					for (int i = 0; i < Items.Length; i++) Copy.SetValue(CopyByName(Items.GetValue(i), T.GetElementType()), i);
+					Fld.SetValue(Result, Copy);
+				}
+				else if (T.IsValueType && !T.IsPrimitive && !T.IsEnum && T != typeof(DateTime) && T != typeof(decimal))
+					Fld.SetValue(Result, CopyByName(Value, T));
+				else if (T != typeof(object))
+					Fld.SetValue(Result, Conversions.ChangeType(Value, T));
+			}
+			return Result;
+		}
+
+		public static udtMasterItemGrp LoadItemGrpMaster(long MasterCode)
+		{
+			return (udtMasterItemGrp)CopyByName(MasterConfig.LoadItemGrpMaster(MasterCode), typeof(udtMasterItemGrp));
+		}
+		public static udtMasterMC LoadMCMaster(long MasterCode)
+		{
+			return (udtMasterMC)CopyByName(MasterConfig.LoadMCMaster(MasterCode), typeof(udtMasterMC));
+		}
+		public static udtMasterTaxCategory LoadTaxCategory(long MasterCode, DateTime Dated)
+		{
+			return (udtMasterTaxCategory)CopyByName(MasterConfig.LoadTaxCategory(MasterCode, Dated), typeof(udtMasterTaxCategory));
+		}
+		public static udtMasterAcc LoadAccMaster(long MasterCode, long ModVchCode = 0)
+		{
+			return (udtMasterAcc)CopyByName(NewMasterService.LoadAccMaster(MasterCode, ModVchCode), typeof(udtMasterAcc));
+		}
+		public static udtMasterAcc LoadContactMaster(long MasterCode, long ModVchCode = 0)
+		{
+			return (udtMasterAcc)CopyByName(MasterConfig.LoadContactMaster(MasterCode, ModVchCode), typeof(udtMasterAcc));
+		}
+		public static udtMasterAccGrp LoadAccGrpMaster(long MasterCode)
+		{
+			return (udtMasterAccGrp)CopyByName(MasterConfig.LoadAccGrpMaster(MasterCode), typeof(udtMasterAccGrp));
+		}
+		public static udtMasterProcess LoadProcessMaster(long MasterCode)
+		{
+			return (udtMasterProcess)CopyByName(MasterConfig.LoadProcessMaster(MasterCode), typeof(udtMasterProcess));
+		}
+		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string FormID)
+		{
+			return (udtMasterProcessBOM)CopyByName(MasterConfig.LoadProcessBOMMaster(MasterCode, FormID), typeof(udtMasterProcessBOM));
+		}
+		// The item as the item service loads it (its name, with rates for the party, voucher type
+		// and date, price list); the one-argument form loads it for a sale (voucher type 9).
+		public static udtMasterItem LoadItemMaster(long MasterCode, string ItemName = "", bool LoadRate = false, long Party = 0, long VchType = 9, DateTime VchDate = default(DateTime), int MultiPriceItemList = 0)
+		{
+			return (udtMasterItem)CopyByName(NewMasterService.LoadItemMaster(MasterCode, ref ItemName, ref LoadRate, ref Party, ref VchType, ref VchDate, ref MultiPriceItemList), typeof(udtMasterItem));
+		}
+
+		// **Purpose            :Reloads the inventory configuration into GlobalConstant.ConfInventoryVij
+		public static udtConfigInventory LoadConfigInventry(int ConfigType = 1)
+		{
+			GlobalConstant.ConfInventoryVij = GlobalConstant.c_config.LoadConfigInventory();
+			return default(udtConfigInventory);
+		}
+			// **Purpose            :The finished goods tracked on the pending vouchers (a comma list of
+		//                       voucher codes) as item lines: each TrackFinishGoods row gives its
+		//                       item and the quantities (v1, v2, v3) summed over its SrNo. The
+		//                       working bin and consolidation tables are emptied first.
+		public static TranSaleVchHeaderDetails LoadPendingSaleInvVch_ref_TrackFinishGoods(string PencingVchCode, long Vchtype = 0, long CurrentVchcode = 0, long AgainstRefType = 5, string PenSrno = "", string PenRefCode = "", string ParaSrno = "")
+		{
+			GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from  VchBinItem ");
+			GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from  PendingConsolidateItem ");
+			TranSaleVchHeaderDetails UdtInfo = new TranSaleVchHeaderDetails();
+			UdtInfo.GridInfo = new TranInvBodyDetails[1000];
+			UdtInfo.GridInfoConsumed = new TranInvBodyDetails[1000];
+			UdtInfo.udtTranInvItemRef = null;
+			string Codes = "";
+			foreach (string Part in Strings.Split(PencingVchCode, ","))
+			{
+				long Code;
+				if (Strings.Trim(Part).Length == 0) continue;
+				if (!long.TryParse(Strings.Trim(Part), out Code)) throw new ArgumentException("Invalid voucher code list.", "PencingVchCode");
+				Codes += (Codes.Length > 0 ? "," : "") + Conversions.ToString(Code);
+			}
+			int QueryType = 1;
+			string QryString = "select * from TrackFinishGoods where vchcode in ( " + Codes + ") ";
+			ADODB.Recordset rsRows = GlobalConstant.C_EQ.RunSqlQueryReturn(ref QryString, ref QueryType);
+			int n = 0;
+			while (!rsRows.EOF && n < UdtInfo.GridInfo.Length)
+			{
+				ADODB.Recordset rsSum = GlobalConstant.KP_Query("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where Srno = ?", 1, rsRows.Fields["Srno"].Value);
+				UdtInfo.udtTranInvItemRef = new object[1];
+				UdtInfo.GridInfo[n].SrNo = GlobalConstant.KP_LongValue(Conversions.ToString(rsRows.Fields["SrNo"].Value));
+				UdtInfo.GridInfo[n].ItemCode = GlobalConstant.KP_LongValue(Conversions.ToString(rsRows.Fields["ItemCode"].Value));
+				UdtInfo.GridInfo[n].ItemName = GlobalConstant.C_MS.MasterCode2Name(rsRows.Fields["ItemCode"].Value);
+				UdtInfo.GridInfo[n].MainQty = GlobalConstant.KP_DoubleValue(Conversions.ToString(rsSum.Fields["mqty"].Value));
+				UdtInfo.GridInfo[n].AltQty = GlobalConstant.KP_DoubleValue(Conversions.ToString(rsSum.Fields["aqty"].Value));
+				UdtInfo.GridInfo[n].SubQty = GlobalConstant.KP_DoubleValue(Conversions.ToString(rsSum.Fields["sqty"].Value));
+				n++;
+				rsRows.MoveNext();
+			}
+			return UdtInfo;
+		}
+			// **Purpose            :True when the master is blocked (MasterHelp.BlockMaster) for the
+		//                       voucher type, i.e. the type is in its blocked list (BlockVchType,
+		//                       comma separated codes); BlockMasterRemark gives the block note
+		public static bool BlockMasterYesNo(long MasterCode, long Vchtype)
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select BlockMaster, BlockVchType From MasterHelp where Mastercode = ?", 1, MasterCode);
+			if (rs.EOF || Information.IsDBNull(rs.Fields["BlockMaster"].Value) || !Conversions.ToBoolean(rs.Fields["BlockMaster"].Value)) return false;
+			foreach (string Code in Strings.Split(Conversions.ToString(rs.Fields["BlockVchType"].Value), ","))
+			{
+				if (Strings.Trim(Code) == Conversions.ToString(Vchtype)) return true;
+			}
+			return false;
+		}
+		public static string BlockMasterRemark(long MasterCode, long Vchtype)
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select BlockNotes From MasterHelp where Mastercode = ?", 1, MasterCode);
+			return rs.EOF || Information.IsDBNull(rs.Fields["BlockNotes"].Value) ? "" : Conversions.ToString(rs.Fields["BlockNotes"].Value);
+		}
+
+		// **Purpose            :The Dr/Cr side ("D" or "C") of an account group: the group's chain
+		//                       up to its primary group decides; assets, expenses and purchase are
+		//                       debit, capital, liabilities, loans, income and sale credit
+		public static string MasterAccGrpNature(string DatabaseFullPath, string GroupName, int MastType)
+		{
+			long SubType = 0;
+			long Code = GlobalConstant.C_MS.MasterName2Code(GroupName, MastType, ref SubType);
+			for (int Depth = 0; Depth < 30 && Code > 0; Depth++)
+			{
+				switch (Code)
+				{
+					case 102: case 104: case 105: case 107: case 110: case 122: case 123: case 126:
+						return "D";
+					case 101: case 103: case 106: case 108: case 124: case 125: case 127:
+						return "C";
+				}
+				ADODB.Recordset rs = GlobalConstant.KP_Query("Select ParentGrp From Master1 where Code = ?", 1, Code);
+				Code = rs.EOF ? 0 : GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["ParentGrp"].Value));
+			}
+			return "D";
+		}
+
+		// **Purpose            :Where an account group's optional fields come from, its stored choice
+		//                       (0 the common account configuration, 1 none, 2 the group's own)
+		public static int MasterAccGrpOptional(string DatabaseFullPath, string GroupName, int MastType)
+		{
+			long SubType = 0;
+			object Group = MasterConfig.LoadAccGrpMaster(GlobalConstant.C_MS.MasterName2Code(GroupName, MastType, ref SubType));
+			return Conversions.ToInteger(FieldValue(Group, "OptionalFldOption") ?? 0);
+		}
+
+		// **Purpose            :True when the item already has the serial number in a saved voucher
+		//                       (of that voucher type when given), other than the line itself
+		//                       (Vchcode and its item serial ItemGridSrno)
+		public static bool IsSerialDuplicate(string SerialNo, long Vchcode, long VchType, long ItemCode, long ItemGridSrno)
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select count(*) as n From ItemSerialNumer where ItemCode = ? and SerialNo = ? and (? = 0 or VchType = ?) and not (vchcode = ? and VchItemSN = ?)", 1, ItemCode, SerialNo ?? "", VchType, VchType, Vchcode, ItemGridSrno);
+			return !rs.EOF && GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["n"].Value)) > 0;
+		}
+			// A master group's own optional field layout (its Configuration2 rows), as LoadConfigMastOptFld reads it.
+		public static udtConfigMasterOpFld[] udtConfigOptFld_MasterConfig = new udtConfigMasterOpFld[21];
+
+		// **Purpose            :Saves one optional field row of a master's layout in Configuration2,
+		//                       the table of the common layouts (V1 its
+		//                       serial, V2 decimals, V3 field count, T1 maintain data, T2 name, T3
+		//                       type), replacing the row of that serial; a row without a serial
+		//                       (an empty ConfigDetails) removes the master's whole layout
+		public static void SaveConfiguration(ConfigDetails Detail, long MasterCode)
+		{
+			if (Detail.V1 == 0)
+			{
+				GlobalConstant.KP_Query("Delete From Configuration2 where MasterCode = ?", 1, MasterCode);
+				return;
+			}
+			GlobalConstant.KP_Query("Delete From Configuration2 where MasterCode = ? and V1 = ?", 1, MasterCode, Detail.V1);
+			GlobalConstant.KP_Query("Insert into Configuration2 (MasterCode, MasterType, T1, T2, T3, V1, V2, V3) values (?,?,?,?,?,?,?,?)", 1, MasterCode,
+				GlobalConstant.KP_LongValue(Conversions.ToString(Detail.MasterType)), Detail.T1 ?? "", Detail.T2 ?? "", Detail.T3 ?? "", Detail.V1, Detail.V2, Detail.V3);
+		}
+
+		// **Purpose            :Loads the optional field layout of a master: 101 to 104 (account,
+		//                       item, material centre, contact) refresh the common configurations;
+		//                       a group code fills udtConfigOptFld_MasterConfig from its Configuration2 rows
+		public static void LoadConfigMastOptFld(long MasterCode)
+		{
+			switch (MasterCode)
+			{
+				case 101: GlobalConstant.ConfAccMasterOpnFldVij = GlobalConstant.c_config.LoadConfigMasterAccountOpnFld(); return;
+				case 102: GlobalConstant.ConfItmMasterOpnFldVij = GlobalConstant.c_config.LoadConfigMasterItemOpnFld(); return;
+				case 103: GlobalConstant.ConfMCMasterOpnFldVij = GlobalConstant.c_config.LoadConfigMasterMCOpnFld(); return;
+				case 104: GlobalConstant.ConfContactMasterOpnFldVij = GlobalConstant.c_config.LoadConfigMasterContactOpnFld(); return;
+			}
+			udtConfigOptFld_MasterConfig = new udtConfigMasterOpFld[21];
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Configuration2 where MasterCode = ? and V1 > 0 order by V1", 1, MasterCode);
+			for (int i = 0; !rs.EOF && i < udtConfigOptFld_MasterConfig.Length; i++)
+			{
+				udtConfigOptFld_MasterConfig[i] = (udtConfigMasterOpFld)MasterRowIO.Fill(new udtConfigMasterOpFld(), rs, "MasterCode=MasterCode,MasterType=MasterType,SrNo=V1,Deci=V2,NoofOptFld=V3,MaitainData=T1,Name=T2,Type=T3");
+				rs.MoveNext();
+			}
+		}
+
+		// **Purpose            :A sale/purchase type's account choice as its list text (the
+		//                       positions of the type form's list)
+		public static string MasterConstant2StringSTPTType(long AccInfo)
+		{
+			string[] Texts = { "Fixed Account", "Specify in Voucher", "Tax % Wise" };
+			return AccInfo >= 0 && AccInfo < Texts.Length ? Texts[AccInfo] : "";
+		}
+
+		// **Purpose            :How many material centres the company has
+		public static long GetMCCount()
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select count(*) as n From Master1 where MasterType = ?", 1, GlobalConstant.ConstMasterMC);
+			return rs.EOF ? 0 : GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["n"].Value));
+		}
+			// The Master1 row of a code, and a column of it as text or number ("" / 0 when the row or
+		// the column is missing or empty).
+		private static ADODB.Recordset MasterRow(long MasterCode)
+		{
+			return GlobalConstant.KP_Query("Select * From Master1 where Code = ?", 1, MasterCode);
+		}
+		private static string RowText(ADODB.Recordset rs, string Column)
+		{
+			if (rs.EOF) return "";
+			ADODB.Field F = MasterColumn(rs, Column);
+			return ReferenceEquals(F, null) || Information.IsDBNull(F.Value) ? "" : Conversions.ToString(F.Value);
+		}
+		private static double RowNumber(ADODB.Recordset rs, string Column)
+		{
+			return GlobalConstant.KP_DoubleValue(RowText(rs, Column));
+		}
+
+		// **Purpose            :An account category group (113): Name, ParentGrp the group it is
+		//                       under, B1 primary, as its form saves it
+		public static udtMasterAccCateGrp LoadAccCateGrpMaster(long MasterCode)
+		{
+			ADODB.Recordset rs = MasterRow(MasterCode);
+			udtMasterAccCateGrp M = new udtMasterAccCateGrp();
+			M.MasterCode = MasterCode;
+			M.Name = RowText(rs, "Name");
+			M.UnderGrp = Conversions.ToString((long)RowNumber(rs, "ParentGrp"));
+			M.PrimaryGrp = RowNumber(rs, "B1") != 0;
+			return M;
+		}
+		// **Purpose            :A unit conversion (16): V1 main unit, V2 sub unit, V3 factor
+		public static udtMasterUnitConver LoadUnitConverMaster(long MasterCode)
+		{
+			ADODB.Recordset rs = MasterRow(MasterCode);
+			udtMasterUnitConver M = new udtMasterUnitConver();
+			M.MasterCode = MasterCode;
+			M.Name = RowText(rs, "Name");
+			M.MainUnit = (long)RowNumber(rs, "V1");
+			M.SubUnit = (long)RowNumber(rs, "V2");
+			M.ConFactor = RowNumber(rs, "V3");
+			return M;
+		}
+		// **Purpose            :A port code (212): ParentGrp its group, V1 the state, T1 to T4 the
+		//                       address, T5 place, T6 pin code
+		public static udtMasterPortCode LoadPortCodeMaster(long MasterCode)
+		{
+			ADODB.Recordset rs = MasterRow(MasterCode);
+			udtMasterPortCode M = new udtMasterPortCode();
+			M.MasterCode = MasterCode;
+			M.Name = RowText(rs, "Name");
+			M.AliasName = RowText(rs, "Alias");
+			M.PrintName = RowText(rs, "PrintName");
+			M.Group = Conversions.ToString((long)RowNumber(rs, "ParentGrp"));
+			M.State = Conversions.ToString((long)RowNumber(rs, "V1"));
+			M.Add1 = RowText(rs, "T1"); M.Add2 = RowText(rs, "T2"); M.Add3 = RowText(rs, "T3"); M.Add4 = RowText(rs, "T4");
+			M.Place = RowText(rs, "T5");
+			M.Pincode = RowText(rs, "T6");
+			return M;
+		}
+		// **Purpose            :A print format (105/106): V1 its voucher type, T1 to T5 the copy
+		//                       titles, V45 the edition, DefGrp and T100 as saved
+		public static udtMasterPrintFormat LoadPrintFormat(long MasterCode)
+		{
+			ADODB.Recordset rs = MasterRow(MasterCode);
+			udtMasterPrintFormat M = new udtMasterPrintFormat();
+			M.MasterCode = MasterCode;
+			M.SeriesID = MasterCode;
+			M.Name = RowText(rs, "Name");
+			M.AliasName = RowText(rs, "Alias");
+			M.PrintName = RowText(rs, "PrintName");
+			M.Vchtype = (long)RowNumber(rs, "V1");
+			M.CopyTitle1 = RowText(rs, "T1"); M.CopyTitle2 = RowText(rs, "T2"); M.CopyTitle3 = RowText(rs, "T3");
+			M.CopyTitle4 = RowText(rs, "T4"); M.CopyTitle5 = RowText(rs, "T5");
+			M.EditionVer = RowNumber(rs, "V45");
+			M.DefGrp = RowNumber(rs, "DefGrp");
+			M.T100 = RowText(rs, "T100");
+			return M;
+		}
+	}
+}

@@ -14,12 +14,6 @@ Partial Public Class frmItemPurchaseParameter2
 
 
         firstrowselected = 1
-        For iSRNo = firstrowselected To KpGridW1.Grid.RowCount - 1
-            If KpGridW1.Grid.Rows(iSRNo).Cells(KpGridW1.GridColno.KeyId).Value = Nothing Then
-                Exit For
-            End If
-        Next
-        iSRNo = iSRNo - 1
 
         ' The scan stops at the first row whose five parameters and quantity are all empty. Rows
         ' after it are not checked.

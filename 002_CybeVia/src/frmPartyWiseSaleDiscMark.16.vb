@@ -98,10 +98,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
             If i = 0 Then lblPar6App1.Visible = True
         Next
 
-        Dim clsSQLP As New ClsSQL
         RS = New ADODB.Recordset
         RS.CursorLocation = CursorLocationEnum.adUseClient
-        Dim clsSQLP1 As New ClsSQL
         RSReval = New ADODB.Recordset
         RSReval.CursorLocation = CursorLocationEnum.adUseClient
         ' Group rows are stored with Type 6 and matched on PartyGrp, using master type 1 to get
@@ -241,10 +239,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         Next
 
-        Dim clsSQLP As New ClsSQL
         RS = New ADODB.Recordset
         RS.CursorLocation = CursorLocationEnum.adUseClient
-        Dim clsSQLP1 As New ClsSQL
         RSReval = New ADODB.Recordset
         RSReval.CursorLocation = CursorLocationEnum.adUseClient
         ' Party rows are stored with Type 5 and matched on PartyCode, using master type 2 to get

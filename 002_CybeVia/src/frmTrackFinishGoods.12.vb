@@ -6,7 +6,7 @@ Partial Public Class frmTrackFinishGoods
     ''' Every path of this handler ends up filling the current grid row from the item picked in
     ''' ListMasters.
     ''' </summary>
-    Private Async Sub ListMasters_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Async Sub ListMasters_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles ListMasters.Text_KeyDown
         ' Keys are dropped while an item load started below is still pending.
         If NewGlobalConstant.WaitAsyncEnterResponse Then Exit Sub
 

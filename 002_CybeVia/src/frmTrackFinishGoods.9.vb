@@ -44,7 +44,7 @@ Partial Public Class frmTrackFinishGoods
 
             ' When the item's group uses the shared setting, -1 is passed as the group to the
             ' parameter lookups below instead of the item's own group.
-            If mMstItemGrp.ParameterConfigType = eParameterConfigType.ApplyForAllItemGroup Then
+            If mMstItemGrp.ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtGlobal Then
                 Me.ConfigParam = C_Config.LoadConfigParameter
                 Me.ItemGrpCode = -1
             Else
@@ -183,7 +183,7 @@ ER:
         mrsPurchInvList = C_EQ.RunTmpSqlQueryExecute(mSql)
         Do While Not mrsPurchInvList.EOF
             Dim mItemCode As Long = mrsPurchInvList.Fields("ItemCode").Value
-            Dim mItemList = LoadItemInfo_Vch(mItemCode, "", False, 0, 9, Me.Dated, , , , , , Me.MCCode)
+            Dim mItemList = NewMasterService.LoadItemInfo_Vch(mItemCode, "", False, 0, 9, Me.Dated, , , , , , Me.MCCode)
             ' Unit names come from the item's current master record, not from the stored unit
             ' codes in v4 to v6.
             KpGridW1.Grid.Rows(XYZ).Cells(GrdTag_MainUnit).Value = mItemList.MainUnitName
@@ -248,6 +248,7 @@ ER:
         ListMasters.LBA.BringToFront()
         ListMasters.LBI.BringToFront()
     End Sub
+#If False Then ' another version's grid-list keys (KPGrid_MoveRigth, ItemGrpCode exist nowhere); the form's handler is ListMasters_KeyDown
     Private Async Sub ListMasters_Text_KeyDown(sender As Object, e As KeyEventArgs) Handles ListMasters.Text_KeyDown
 
         Const ColIndexForSrno As Integer = -1
@@ -308,5 +309,6 @@ ER:
         Me.ConfigParam = C_Config.LoadConfigParameter(Me.ItemGrpCode)
 
     End Function
+#End If
 
 End Class

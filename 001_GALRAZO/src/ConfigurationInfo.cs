@@ -1691,11 +1691,11 @@ namespace GALRAZO
 			return (T)Box;
 		}
 
-		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, 1, MapAcc);
-		public udtDefaultInfoConfiguration LoadConfigDefaultInfo() => LoadRow(new udtDefaultInfoConfiguration(), 2, 2, MapDefaultInfo);
-		public udtGeneralConfiguration LoadConfigGeneral() => LoadRow(new udtGeneralConfiguration(), 3, 3, MapGeneral);
-		public udtGSTInfoConfiguration LoadConfigGSTInfo() => LoadRow(new udtGSTInfoConfiguration(), 4, 4, MapGST);
-		public udtTDSTCSConfiguration LoadConfigTDSTCS() => LoadRow(new udtTDSTCSConfiguration(), 5, 5, MapTDSTCS);
+		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);
+		public udtDefaultInfoConfiguration LoadConfigDefaultInfo() => LoadRow(new udtDefaultInfoConfiguration(), 2, GlobalConstant.TypeConfigDefaultInfo, MapDefaultInfo);
+		public udtGeneralConfiguration LoadConfigGeneral() => LoadRow(new udtGeneralConfiguration(), 3, GlobalConstant.TypeConfigGeneral, MapGeneral);
+		public udtGSTInfoConfiguration LoadConfigGSTInfo() => LoadRow(new udtGSTInfoConfiguration(), 4, GlobalConstant.TypeConfigGSTInfo, MapGST);
+		public udtTDSTCSConfiguration LoadConfigTDSTCS() => LoadRow(new udtTDSTCSConfiguration(), 5, GlobalConstant.TypeConfigTDSTCS, MapTDSTCS);
 		public udtWarningAlarm LoadConfigWarningAlarm() => LoadRow(new udtWarningAlarm(), 7, 7, MapWarning);
 		public udtConfigAccountSlab LoadConfigAccountSlab() => LoadRow(new udtConfigAccountSlab(), 10, 10, MapAccSlab);
 		public udtConfigItemSlab LoadConfigItemSlab() => LoadRow(new udtConfigItemSlab(), 11, 11, MapItmSlab);
@@ -1705,7 +1705,7 @@ namespace GALRAZO
 		// Inventory settings are spread over four rows of MasterCode 6: types 6, 5, 4 and 3.
 		public udtInventoryConfiguration LoadConfigInventory()
 		{
-			udtInventoryConfiguration Conf = LoadRow(new udtInventoryConfiguration(), 6, 6, MapInventory);
+			udtInventoryConfiguration Conf = LoadRow(new udtInventoryConfiguration(), 6, GlobalConstant.TypeConfigInventory, MapInventory);
 			object Box = Conf;
 			Box = MasterRowIO.FillFirst(Box, ConfigRows(6, 5), MapInventory1);
 			Box = MasterRowIO.FillFirst(Box, ConfigRows(6, 4), MapInventory2);

@@ -13,6 +13,7 @@ namespace GALRAZO
 	{
 		public struct stptMultitaxRow
 		{
+			public long SrNo;
 			public double AcessAcc;
 			public double AcessPer;
 			public double CGSTAcc;
@@ -263,7 +264,7 @@ namespace GALRAZO
 			public string DisCaption;
 			public long MasterCode;
 			public double NatureDis;
-			public string SrNo;
+			public long SrNo;
 			public double ValueCalOn;
 		}
 		public struct udtMasterDisStruc
@@ -400,24 +401,24 @@ namespace GALRAZO
 			public double AltQty;
 			public double Amount;
 			public double BaseItem;
-			public double Bin;
+			public string Bin;
 			public double CostCal;
 			public double ItemCode;
 			public double ItemType;
 			public double LabourCharges;
-			public double MC;
+			public string MC;
 			public double Machine;
 			public double MainQty;
 			public long MasterCode;
-			public double ModeType;
+			public string ModeType;
 			public string ParamYesNo;
 			public double Price;
 			public double ProcessCode;
 			public double ProcessMC;
 			public double Qty;
 			public string Remark;
-			public double Remark1;
-			public string SrNo;
+			public string Remark1;
+			public long SrNo;
 			public double SubQty;
 			public double Unit;
 			public double Wastage;
@@ -428,17 +429,17 @@ namespace GALRAZO
 		public struct udtParamDetailsRow
 		{
 			public double BinCode;
-			public string GridSrNo;
+			public long GridSrNo;
 			public double ItemCode;
 			public double MCCode;
 			public long Mastercode;
-			public double P1;
-			public double P2;
-			public double P3;
-			public double P4;
-			public double P5;
+			public string P1;
+			public string P2;
+			public string P3;
+			public string P4;
+			public string P5;
 			public double ProcessCode;
-			public string SrNo;
+			public long SrNo;
 			public double V1;
 		}
 		public struct udtMasterProcessBOMGridDetailsRow
@@ -1357,7 +1358,7 @@ namespace GALRAZO
 
 		// Writes the master: a new row (next free Code) when MasterCode is 0 or not stored yet,
 		// otherwise the mapped columns of the stored row.
-		private static void SaveMaster(object Master, int MasterType, string Map, long MasterCode)
+		private static long SaveMaster(object Master, int MasterType, string Map, long MasterCode)
 		{
 			int QType = 1, Refresh = 0;
 			string Err = "";
@@ -1391,7 +1392,72 @@ namespace GALRAZO
 				Sql = "INSERT INTO Master1 (" + Names + ") VALUES (" + Vals + ")";
 			}
 			GlobalConstant.C_EQ.RunSqlQueryExecute(ref Sql, ref QType, ref Refresh, ref Err);
+			return MasterCode;
 		}
+
+		private const string MapProcessBOMRow = "SrNo=Srno,AltQty=AltQty,Bin=bin,ItemCode=ItemCode,MC=MC,ModeType=ModeType,ProcessCode=processCode,Qty=Qty,Remark=remark,SubQty=SubQty,Remark1=remark1";
+		private const string MapProcessBOMParam = "GridSrNo=GridSrNo,ProcessCode=ProcessCode,ItemCode=ItemCode,MCCode=MCCode,BinCode=BinCode,SrNo=Srno,P1=P1,P2=P2,P3=P3,P4=P4,P5=P5,V1=V1";
+
+		// A process BOM with its process/item rows (ProcessBomMaster) and their parameters
+		// (ProcessBomParameter).
+		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string BOMName = "")
+		{
+			udtMasterProcessBOM Master = LoadMaster(new udtMasterProcessBOM(), MasterCode, Map_udtMasterProcessBOM);
+			Master.udtGridDetails = MasterRowIO.LoadRows<udtGridDetailsRow>("ProcessBomMaster", "MasterCode", MasterCode, MapProcessBOMRow, "Srno");
+			Master.udtParamDetails = MasterRowIO.LoadRows<udtParamDetailsRow>("ProcessBomParameter", "Mastercode", MasterCode, MapProcessBOMParam, "GridSrNo, Srno");
+			return Master;
+		}
+
+		public static void SetProcessBOMMaster(udtMasterProcessBOM Master, string CurrentUser = "")
+		{
+			long Code = SaveMaster(Master, 208, Map_udtMasterProcessBOM, Master.MasterCode);
+			MasterRowIO.SaveRows("ProcessBomMaster", "MasterCode", Code, Master.udtGridDetails, MapProcessBOMRow);
+			MasterRowIO.SaveRows("ProcessBomParameter", "Mastercode", Code, Master.udtParamDetails, MapProcessBOMParam);
+		}
+
+		private const string MapMultiTax = "SrNo=SrNo,Taxtype=TaxType,CGSTPer=CGST,SGSTPer=SGST,IGSTPer=IGST,CessPer=Cess,AcessPer=ACess,Type=Type,SaleAcc=SaleAcc,CGSTAcc=CGSTAcc,SGSTAcc=SGSTAcc,IGSTAcc=IGSTAcc,CessAcc=CessAcc,AcessAcc=ACessAcc";
+		private const string MapDisRow = "SrNo=srno,AccHeadPost=accheadpost,AccPost=accpost,AffCostGood=AffectCostGoods,DisCaption=discaption,NatureDis=naturedisc,ValueCalOn=ValueCalOn";
+
+		// A sale/purchase type with its tax rows (MasterSTPTMultiTax); with a tax rate given, only
+		// the rows of that rate (IGST, CGST or SGST equal to it).
+		public static udtMasterSalePurchaseType LoadSaleTypeMaster(long MasterCode, double TaxRate = 0)
+		{
+			udtMasterSalePurchaseType Master = LoadMaster(new udtMasterSalePurchaseType(), MasterCode, Map_udtMasterSalePurchaseType);
+			string Filter = (TaxRate == 0) ? "" : " and (IGST = " + MasterRowIO.Literal(TaxRate, typeof(double)) + " or CGST = " + MasterRowIO.Literal(TaxRate, typeof(double)) + " or SGST = " + MasterRowIO.Literal(TaxRate, typeof(double)) + ")";
+			Master.stptMultitax = MasterRowIO.LoadRows<stptMultitaxRow>("MasterSTPTMultiTax", "MasterCode", MasterCode, MapMultiTax, "SrNo", Filter);
+			return Master;
+		}
+
+		// The sale/purchase type as it applies to items of one IGST rate: the goods account is the
+		// rate's own sale account (its tax row) when it has one.
+		public static udtMasterSalePurchaseType LoadSaleTypeItmVchMaster(long MasterCode, double TaxRate)
+		{
+			udtMasterSalePurchaseType Master = LoadSaleTypeMaster(MasterCode, TaxRate);
+			foreach (stptMultitaxRow Row in Master.stptMultitax)
+				if (Row.IGSTPer == TaxRate && Row.SaleAcc != 0)
+				{
+					Master.GoodsAcc = Row.SaleAcc;
+					break;
+				}
+			return Master;
+		}
+
+		public static void SetSaleTypeMaster(udtMasterSalePurchaseType Master, int MType, string CurrentUser = "")
+		{
+			long Code = SaveMaster(Master, MType, Map_udtMasterSalePurchaseType, Master.MasterCode);
+			MasterRowIO.SaveRows("MasterSTPTMultiTax", "MasterCode", Code, Master.stptMultitax, MapMultiTax);
+		}
+
+		// A discount or markup structure with its rows (DisStructure).
+		public static udtMasterDisStruc LoadDisStruct(long MasterCode)
+		{
+			udtMasterDisStruc Master = LoadMaster(new udtMasterDisStruc(), MasterCode, Map_udtMasterDisStruc);
+			Master.udtDisStrdetails = MasterRowIO.LoadRows<udtDisStrdetailsRow>("DisStructure", "mastercode", MasterCode, MapDisRow, "srno");
+			return Master;
+		}
+
+		public static void SetDiscountStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => MasterRowIO.SaveRows("DisStructure", "mastercode", SaveMaster(Master, 30, Map_udtMasterDisStruc, Master.MasterCode), Master.udtDisStrdetails, MapDisRow);
+		public static void SetMarkupStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => MasterRowIO.SaveRows("DisStructure", "mastercode", SaveMaster(Master, 31, Map_udtMasterDisStruc, Master.MasterCode), Master.udtDisStrdetails, MapDisRow);
 
 		public static udtMasterBillSundry LoadBSundryMaster(long MasterCode) => LoadMaster(new udtMasterBillSundry(), MasterCode, Map_udtMasterBillSundry);
 		public static udtMasterAccCategory LoadAccCateMaster(long MasterCode) => LoadMaster(new udtMasterAccCategory(), MasterCode, Map_udtMasterAccCategory);
@@ -1404,17 +1470,14 @@ namespace GALRAZO
 		public static udtMasterCostCenter LoadCostCenterMaster(long MasterCode) => LoadMaster(new udtMasterCostCenter(), MasterCode, Map_udtMasterCostCenter);
 		public static udtCountryMaster LoadCountryMaster(long MasterCode) => LoadMaster(new udtCountryMaster(), MasterCode, Map_udtCountryMaster);
 		public static udtMasterCurrency LoadCurrency(long MasterCode) => LoadMaster(new udtMasterCurrency(), MasterCode, Map_udtMasterCurrency);
-		public static udtMasterDisStruc LoadDisStruct(long MasterCode) => LoadMaster(new udtMasterDisStruc(), MasterCode, Map_udtMasterDisStruc);
 		public static udtMasterItemGrp LoadItemGrpMaster(long MasterCode) => LoadMaster(new udtMasterItemGrp(), MasterCode, Map_udtMasterItemGrp);
 		public static udtMasterItemCategory LoadItmCateMaster(long MasterCode) => LoadMaster(new udtMasterItemCategory(), MasterCode, Map_udtMasterItemCategory);
 		public static udtMasterMCGrp LoadMCGrpMaster(long MasterCode) => LoadMaster(new udtMasterMCGrp(), MasterCode, Map_udtMasterMCGrp);
 		public static udtMasterMC LoadMCMaster(long MasterCode) => LoadMaster(new udtMasterMC(), MasterCode, Map_udtMasterMC);
 		public static udtMasterMachine LoadMachineMaster(long MasterCode) => LoadMaster(new udtMasterMachine(), MasterCode, Map_udtMasterMachine);
 		public static udtMasterContactGrp LoadMasterContactGrp(long MasterCode) => LoadMaster(new udtMasterContactGrp(), MasterCode, Map_udtMasterContactGrp);
-		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string BOMName = "") => LoadMaster(new udtMasterProcessBOM(), MasterCode, Map_udtMasterProcessBOM);
 		public static udtMasterProcessCategory LoadProcessCategory(long MasterCode) => LoadMaster(new udtMasterProcessCategory(), MasterCode, Map_udtMasterProcessCategory);
 		public static udtMasterProcess LoadProcessMaster(long MasterCode) => LoadMaster(new udtMasterProcess(), MasterCode, Map_udtMasterProcess);
-		public static udtMasterSalePurchaseType LoadSaleTypeMaster(long MasterCode, long TaxCategory = 0) => LoadMaster(new udtMasterSalePurchaseType(), MasterCode, Map_udtMasterSalePurchaseType);
 		public static udtMasterSalesMan LoadSalesMan(long MasterCode, long RefCode = 0, bool PartyWise = false) => LoadMaster(new udtMasterSalesMan(), MasterCode, Map_udtMasterSalesMan);
 		public static udtStateMaster LoadStateMaster(long MasterCode) => LoadMaster(new udtStateMaster(), MasterCode, Map_udtStateMaster);
 		public static udtMasterStdNarration LoadStdNarration(long MasterCode) => LoadMaster(new udtMasterStdNarration(), MasterCode, Map_udtMasterStdNarration);
@@ -1436,13 +1499,10 @@ namespace GALRAZO
 		public static void SetCostCenterMaster(udtMasterCostCenter Master, string CurrentUser = "") => SaveMaster(Master, 4, Map_udtMasterCostCenter, Master.MasterCode);
 		public static void SetCountryMaster(udtCountryMaster Master, string CurrentUser = "") => SaveMaster(Master, 55, Map_udtCountryMaster, Master.MasterCode);
 		public static void SetCurrencyMaster(udtMasterCurrency Master, string CurrentUser = "") => SaveMaster(Master, 7, Map_udtMasterCurrency, Master.MasterCode);
-		public static void SetDiscountStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => SaveMaster(Master, 30, Map_udtMasterDisStruc, Master.MasterCode);
-		public static void SetMarkupStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => SaveMaster(Master, 31, Map_udtMasterDisStruc, Master.MasterCode);
 		public static void SetItemCategoryMaster(udtMasterItemCategory Master, string CurrentUser = "") => SaveMaster(Master, 121, Map_udtMasterItemCategory, Master.MasterCode);
 		public static void SetMCGrpMaster(udtMasterMCGrp Master, string CurrentUser = "") => SaveMaster(Master, 10, Map_udtMasterMCGrp, Master.MasterCode);
 		public static void SetMCMaster(udtMasterMC Master, string CurrentUser = "") => SaveMaster(Master, 11, Map_udtMasterMC, Master.MasterCode);
 		public static void SetMachineMaster(udtMasterMachine Master, string CurrentUser = "") => SaveMaster(Master, 211, Map_udtMasterMachine, Master.MasterCode);
-		public static void SetProcessBOMMaster(udtMasterProcessBOM Master, string CurrentUser = "") => SaveMaster(Master, 208, Map_udtMasterProcessBOM, Master.MasterCode);
 		public static void SetProcessCategoryMaster(udtMasterProcessCategory Master, string CurrentUser = "") => SaveMaster(Master, 207, Map_udtMasterProcessCategory, Master.MasterCode);
 		public static void SetProcessMaster(udtMasterProcess Master, string CurrentUser = "") => SaveMaster(Master, 206, Map_udtMasterProcess, Master.MasterCode);
 		public static void SetSaleManMaster(udtMasterSalesMan Master, string CurrentUser = "") => SaveMaster(Master, 19, Map_udtMasterSalesMan, Master.MasterCode);

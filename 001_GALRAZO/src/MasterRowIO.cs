@@ -132,5 +132,57 @@ namespace GALRAZO
 			}
 			return L;
 		}
+
+		// Detail rows of a master (e.g. a sale type's tax rows): every row of Table whose KeyCol is
+		// Key, in Order, each filled through Map.
+		internal static T[] LoadRows<T>(string Table, string KeyCol, long Key, string Map, string Order, string Filter = "") where T : new()
+		{
+			string Sql = "SELECT * FROM " + Table + " where " + KeyCol + " = " + Conversions.ToString(Key) + Filter + " order by " + Order;
+			int QType = 1;
+			ADODB.Recordset rs = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Sql, ref QType);
+			List<T> Rows = new List<T>();
+			while (rs != null && !rs.EOF)
+			{
+				Rows.Add((T)Fill(new T(), rs, Map));
+				rs.MoveNext();
+			}
+			return Rows.ToArray();
+		}
+
+		// Replaces the detail rows of Key in Table with Rows (null rows array: all removed).
+		internal static void SaveRows(string Table, string KeyCol, long Key, Array Rows, string Map)
+		{
+			int QType = 1, Refresh = 0;
+			string Err = "";
+			string Sql = "Delete from " + Table + " where " + KeyCol + " = " + Conversions.ToString(Key);
+			GlobalConstant.C_EQ.RunSqlQueryExecute(ref Sql, ref QType, ref Refresh, ref Err);
+			if (Rows == null) return;
+			foreach (object Row in Rows)
+			{
+				string Names = KeyCol, Vals = Conversions.ToString(Key);
+				foreach (string[] V in Values(Row, Map))
+				{
+					Names += "," + V[0];
+					Vals += "," + V[1];
+				}
+				Sql = "INSERT INTO " + Table + " (" + Names + ") VALUES (" + Vals + ")";
+				GlobalConstant.C_EQ.RunSqlQueryExecute(ref Sql, ref QType, ref Refresh, ref Err);
+			}
+		}
+
+		// Copies the fields of one structure into the same-named fields of another type.
+		internal static object CopyByName(object From, Type To)
+		{
+			object Box = Activator.CreateInstance(To);
+			foreach (FieldInfo F in From.GetType().GetFields())
+			{
+				FieldInfo T = To.GetField(F.Name);
+				object V = F.GetValue(From);
+				if (T == null || V == null) continue;
+				try { T.SetValue(Box, T.FieldType.IsAssignableFrom(F.FieldType) ? V : Convert(V, T.FieldType)); }
+				catch (Exception) { }
+			}
+			return Box;
+		}
 	}
 }

@@ -488,5 +488,24 @@ namespace GALRAZO
 				return Acc;
 			return (udtMasterAcc)MasterRowIO.Fill(Acc, rs, MapAcc);
 		}
+
+		// The sale/purchase type's tax accounts, with its tax rows of the given rate.
+		public static udtMasterSaleType LoadSaleTypeMaster(long MasterCode, double TaxRate = 0)
+		{
+			MasterConfig.udtMasterSalePurchaseType SType = MasterConfig.LoadSaleTypeMaster(MasterCode, TaxRate);
+			udtMasterSaleType Result = (udtMasterSaleType)MasterRowIO.CopyByName(SType, typeof(udtMasterSaleType));
+			Result.stptMultitax = new udtSTPTMultiTax[Math.Max(1, SType.stptMultitax.Length)];
+			for (int i = 0; i < SType.stptMultitax.Length; i++)
+				Result.stptMultitax[i] = (udtSTPTMultiTax)MasterRowIO.CopyByName(SType.stptMultitax[i], typeof(udtSTPTMultiTax));
+			return Result;
+		}
+
+		public static udtMasterTaxCategory LoadTaxCategory(long MasterCode, DateTime VchDate = default(DateTime))
+		{
+			return (udtMasterTaxCategory)MasterRowIO.CopyByName(MasterConfig.LoadTaxCategory(MasterCode, VchDate), typeof(udtMasterTaxCategory));
+		}
+
+		// The date of the series' last voucher, as the master service gives it.
+		public static string GetLastVchDate(object SeriesCode, object BooksFrom) => GlobalConstant.C_MS.GetLastVchDate(SeriesCode, BooksFrom);
 	}
 }

@@ -6,7 +6,6 @@ namespace GALRAZO
 {
 	// Class Name		: NumToWords
 	// Description		: Amounts in words (Indian system: crore, lakh, thousand) and currency text
-	[Microsoft.VisualBasic.CompilerServices.StandardModule]
 	sealed internal class NumToWords
 	{
 		private static readonly string[] Ones = { "", "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine", "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen" };

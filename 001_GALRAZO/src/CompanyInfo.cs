@@ -35,6 +35,7 @@ namespace GALRAZO
 			GlobalConntion.KP_Model = Model;
 			GlobalConntion.KP_OpenConn(GlobalConntion.KP_Conn, SysConnString);
 			GlobalConntion.KP_OpenConn(GlobalConntion.KP_DBFY_Conn, CompConnString);
+			if (Model == "Acc_Model") GlobalConstant.C_DB.TempDatabase(CompConnString);
 		}
 
 		// Closes the open company connections and the shared print recordset, releasing the files.

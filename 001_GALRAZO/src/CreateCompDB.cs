@@ -146,6 +146,19 @@ namespace GALRAZO
 			KP_Insert(Table, Names, All.ToArray());
 		}
 
+		// The voucher forms' working tables (ExecuteQuery.RunTmpSql*): a new Tmp.dds beside the open
+		// financial year's file, with the year's tables, on GlobalConntion.KP_Tmp_Conn.
+		internal void TempDatabase(string CompConnString)
+		{
+			string YearPath = System.Text.RegularExpressions.Regex.Match(CompConnString, @"Data Source\s*=\s*([^;]+)", System.Text.RegularExpressions.RegexOptions.IgnoreCase).Groups[1].Value.Trim();
+			string TmpPath = YearPath.Substring(0, YearPath.LastIndexOfAny(new[] { '\\', '/' }) + 1) + "Tmp.dds";
+			if (GlobalConntion.KP_Tmp_Conn.State == 1) GlobalConntion.KP_Tmp_Conn.Close();
+			if (File.Exists(TmpPath.Replace('\\', Path.DirectorySeparatorChar))) File.Delete(TmpPath.Replace('\\', Path.DirectorySeparatorChar));
+			KP_CreateAccess(TmpPath);
+			GlobalConntion.KP_OpenConn(GlobalConntion.KP_Tmp_Conn, KP_JetProvider + TmpPath);
+			KP_CreateTables(GlobalConntion.KP_Tmp_Conn, "1", false);
+		}
+
 		// Acc_Model: the folder COMPnnnn (next free number) in the data directory, with db.dds and the
 		// financial year file db<year of FYBegin>.dds, both with their tables; the company is then open.
 		public void ACCDatabase(string FYBegin)

@@ -1,4 +1,6 @@
 using System;
+using System.Reflection;
+using Microsoft.VisualBasic;
 
 namespace GALRAZO
 {
@@ -148,6 +150,63 @@ namespace GALRAZO
 			public udtReportDetails ReportDetails;
 			public udtTransactionControl TransactionControl;
 			public udtTransactionDetails TransactionDetails;
+		}
+
+		// The number of each right in C1, from the trees and option boxes of CybeVia's frmUsers, joined to the
+		// field its menus and forms read by the node's caption: per group, a number and the fields from it on,
+		// each next field taking the next number. A name with * is the block frmUsers gives every master and
+		// voucher: N the master, then N+1 Add, N+2 Modify, N+3 List, N+4 Delete, N+5 View (its fields X_Add ...).
+		private static readonly string[] RightNumbers = {
+			"MasterDetails 1 MasterPermission 2 Account* 13 AccountGroup* 24 Item* 35 ItemGroup* 46 MaterialCenter* 57 MaterialCenterGroup* 68 Unit* 90 BillSundry* 101 SaleType* 112 PurchaseType* 123 TaxCategory* 134 AccountCategory* 145 AccountCategoryGroup* 156 ItemCategory* 167 ItemCategoryGroup* 178 Salesman* 189 StandardNarration* 200 TDSCategory* 211 Contact* 222 ContactGroup* 233 Currency* 244 CurrencyCoversion* 255 AdditionalMasters* 256 DiscountStructure* 267 MarkupStructure* 278 State* 289 City* 300 Country* 311 Transport* 322 Bin* 333 CostCenter* 344 CostCenterGroup* 355 ManufacturingMasters* 356 BOM* 367 ProcessMaster* 380 ProcessCategory* 391 ProcessBOM* 402 Worker* 413 WorkerGroup* 424 Machine*",
+			"TransactionDetails 1001 TransactionPermission 1002 Sale_Quotation* 1013 JobWorkTransfer* 1024 Purchase_Quotation* 1035 Purchase_Order* 1046 Purchase* 1057 Purchase_Return* 1068 Sale_Order* 1079 Sales* 1090 Packing_List* 1101 Sale_Return* 1112 Receipt* 1123 Payment* 1134 Journal* 1145 Contra* 1156 Debit_Note* 1167 Credit_Note* 1178 Gate_Pass_In* 1189 Material_Receipt* 1222 Material_Issue* 1233 Gate_Pass_Out* 1244 Indent* 1255 Stock_Transfer* 1266 PStk_Verification* 1277 Work_Order* 1288 Production* 1299 Stock_Journal* 1310 Unassemble Unassemble_Add 1314 Unassemble_List 1316 Unassemble_View 1322 Internal_Challan_Out* 1333 Internal_Challan_In* 1344 Job_Card_Creation*",
+			"AdminDetails 2001 AdminPermission Configuration FeatureOptions VoucherConfig SeriesConfig 2007 PrintingConfiguration StandardDocumentSetting StandardVoucherSetting AdvancedDocumentSetting AdvancedVoucherSetting ChequePrintSetting MastersConfiguration HardwareConfiguration WarningAlerts BackupConfiguration AgeingTimeSlabsAccount AgeingTimeSlabsInventory EMailConfiguration RALBETOConfiguration PartyItemPriceStructure PartyItemWiseSales PartyItemWisePurchase ReferenceManagement ClearBBBReferences AutoAdjustBBBReferences UserSetting UserAdd UserModify UserList DataExportImport ImportAccountsMasterfromExcel ImportItemsMasterfromExcel 2036 MiscellaneousDataEntry DashBoard UpdateDailyMessage ListDailyMessage UpdateTransportDetails LabourCharges PartyWiseItemCode ParameterWiseCriticalLevel ItemSerialNoInstallationDetail PartyWiseDiscountRate AddPartyWiseDiscountRate ListPartyWiseDiscountRate PartyWiseIntrestRate AddPartyWiseIntrestRate ListPartyWiseIntrestRate BulkUpdation MasterBulkUpdation DateWisePriceList BlockMaster DeactivateMaster GenerateItemBulkAlias GenerateAccountBulkAlias BarcodeSetting BarcodeConfig GSTMiscUtilities UpdateHSNSACDescription ReportSizeFontStyle",
+			"ReportDetails 2501 ReportPermission",
+			"GeneralDetails 2305 Hide_Item_Value_Vch 2315 Ristrict_Discount_Markup_Stucture 2318 AllowToCreateNewFY" };
+
+		// The rights of a user from C1 as frmUsers, frmSuperUser and frmChangePassword write it: for each number
+		// N from 1 to 6000, "M" N "T" (granted) or "F", each piece after a U+00C6 separator, so piece N is right N. A right
+		// with a number is granted when piece N is "M" N "T", as frmUsers ticks its node. A right none of the
+		// program's trees numbers (the reports, unit conversion, QC, TransactionControl) is granted: those
+		// writers put "T" at every number no tree node or option box of frmUsers sets.
+		internal static udtUserControl UserRights(string C1)
+		{
+			string[] Piece = Strings.Split(C1, "\u00C6");
+			object UC = new udtUserControl();
+			foreach (FieldInfo Group in typeof(udtUserControl).GetFields())
+			{
+				object Rights = Group.GetValue(UC);
+				foreach (FieldInfo Right in Group.FieldType.GetFields()) Right.SetValue(Rights, true);
+				foreach (string Line in RightNumbers)
+				{
+					string[] Token = Strings.Split(Line, " ");
+					if (Token[0] != Group.Name) continue;
+					int N = 0;
+					for (int i = 1; i < Token.Length; i++)
+					{
+						if (int.TryParse(Token[i], out int At)) { N = At; continue; }
+						string Name = Token[i].TrimEnd('*');
+						string[] Block = Token[i].EndsWith("*") ? new[] { "", "_Add", "_Modify", "_List", "_Delete", "_View" } : new[] { "" };
+						for (int k = 0; k < Block.Length; k++)
+							Group.FieldType.GetField(Name + Block[k])?.SetValue(Rights, N + k < Piece.Length && Piece[N + k] == "M" + (N + k) + "T");
+						N++;
+					}
+				}
+				Group.SetValue(UC, Rights);
+			}
+			return (udtUserControl)UC;
+		}
+
+		// The rights of the user Name of the open company (its UserControl row in db.dds), made the logged-in
+		// user's rights: GlobalConstant.ConfUserControl is set to them too.
+		public static udtUserControl LoadUserControl(string Name)
+		{
+			ADODB.Command cmd = new ADODB.Command();
+			cmd.ActiveConnection = GlobalConntion.KP_ActiveConn(GlobalConntion.KP_Conn);
+			cmd.CommandText = "SELECT C1 FROM UserControl WHERE [Name] = ?";
+			cmd.Parameters.Append(cmd.CreateParameter("Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, Name));
+			ADODB.Recordset rs = cmd.Execute();
+			GlobalConstant.ConfUserControl = UserRights(rs.EOF ? "" : Convert.ToString(rs.Fields["C1"].Value));
+			return GlobalConstant.ConfUserControl;
 		}
 	}
 }

@@ -1233,6 +1233,7 @@ Partial Public Class frmCreateCompany
             Me.Close()
             Me.Dispose()
         End If
+        NewGlobalConstant.ConfUserControl = GALRAZO.UserControl.LoadUserControl(CurrentUser)
 
 
     End Sub

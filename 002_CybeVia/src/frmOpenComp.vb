@@ -206,6 +206,7 @@ Public Class frmOpenComp
             End If
         End If
         If CurrentCompOpen = False Then C_CI.DeActiveDatase() : Exit Sub
+        NewGlobalConstant.ConfUserControl = GALRAZO.UserControl.LoadUserControl(CurrentUser)
         Select Case Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "Edition", Nothing)
             Case "Nano_Edition" : CurrentEdition = NANO_Edition
             Case "Basic_Edition" : CurrentEdition = Basic_Edition

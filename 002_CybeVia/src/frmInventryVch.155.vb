@@ -16,7 +16,7 @@ Partial Public Class frmInventryVch
     Private Sub txtBomList_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBomList.Validated
         Dim BOMType As Long
 
-        Dim BomMaster As udtMasterBOM
+        Dim BomMaster As MasterConfig.udtMasterBOM
         Dim ProcessMaster As udtMasterProcessBOM
         ' Nothing is reloaded when the code matches the one already loaded. Both handled branches
         ' store the new code in tmpBomCode_beforeChange. BOMType is only read after this call, and

@@ -13,7 +13,7 @@ Partial Public Class frmInventryVch
         If Me.Enabled = False Then Exit Sub
         If abc.InvokeRequired Then
             ' Reruns this method on the UI thread, repeating the Enabled check there.
-            abc.Invoke(New g(Sub() Updatevisible(abc)))
+            abc.Invoke(New MethodInvoker(Sub() Updatevisible(abc)))
             Return
         End If
         abc.visible = True

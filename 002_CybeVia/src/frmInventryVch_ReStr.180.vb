@@ -28,7 +28,7 @@ Partial Public Class frmInventryVch_ReStr
         EnterKey_NotValid = True
         Exit Sub
       End If
-    ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And InventryVchtype = VchType.PurchaseReturn And ConfInventoryVij.AllowPurcRetInPurVch = False Then
+    ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And InventryVchtype = VchType.Purchase And ConfInventoryVij.AllowPurcRetInPurVch = False Then
       If e.KeyCode = Windows.Forms.Keys.Subtract Or e.KeyCode = Windows.Forms.Keys.OemMinus Then
         e.SuppressKeyPress = True
         e.Handled = True
@@ -45,7 +45,7 @@ Partial Public Class frmInventryVch_ReStr
     End If
 
     If e.KeyCode = Windows.Forms.Keys.Enter Then
-      Dim tmpItemEnableTable1 As ItemEnableTable_DLL
+      Dim tmpItemEnableTable1 As MasterStuctures.udtMasterItem
       ' Loaded once per Enter for the current row's item. SerialNoWise feeds the serial check
       ' below and SetCritical the stock-level block near the end. GridInfo must hold an entry for
       ' the current row index.
@@ -88,7 +88,7 @@ Partial Public Class frmInventryVch_ReStr
           KpGridW1.Focus()
           Exit Sub
         End If
-      ElseIf e.KeyCode = Windows.Forms.Keys.Subtract And InventryVchtype = VchType.PurchaseReturn And ConfInventoryVij.AllowPurcRetInPurVch = False Then
+      ElseIf e.KeyCode = Windows.Forms.Keys.Subtract And InventryVchtype = VchType.Purchase And ConfInventoryVij.AllowPurcRetInPurVch = False Then
         YesNoClick = 0
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -107,7 +107,7 @@ Partial Public Class frmInventryVch_ReStr
       e.Handled = True
       EnterKey_NotValid = True
 
-      Dim tmpStockBal As StockBalDetail
+      Dim tmpStockBal As MasterService.udtStkBalance
       Dim tmpNextColumn As Integer
       Dim tmpcolumnIndex As Integer
       tmpNextColumn = KpGridW1.Grid.CurrentCell.ColumnIndex

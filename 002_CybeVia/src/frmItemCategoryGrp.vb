@@ -60,7 +60,7 @@ Public Class frmItemCategoryGrp
     ''' Primary is "N".
     ''' </summary>
     Private Sub ModifyMaster_Load()
-        Dim MstCopy As udtMasterItmCateGrp = LoadItmCateGrpMaster(ModMasterCode)
+        Dim MstCopy As MasterStuctures.udtMasterAccCateGrp = MasterStuctures.LoadAccCateGrpMaster(ModMasterCode)
         txtName.TextBox1.Text = MstCopy.Name
         txtUnderGrp.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(MstCopy.UnderGrp)
         txtPrimary.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(MstCopy.PrimaryGrp)
@@ -481,7 +481,7 @@ Public Class frmItemCategoryGrp
         ' for the next entry does not lose them.
         cmdSave.Enabled = False
         cmdQuit.Enabled = False
-        Dim CategoryGroup As udtMasterItmCateGrp
+        Dim CategoryGroup As MasterStuctures.udtMasterAccCateGrp
         CategoryGroup.MasterCode = ModMasterCode
         CategoryGroup.Name = txtName.TextBox1.Text
         CategoryGroup.PrimaryGrp = MasterYesNo2TrueFalse(txtPrimary.TextBox1.Text)

@@ -158,6 +158,32 @@ namespace GALRAZO
 			public double V7;
 			public double V8;
 			public double V9;
+			public bool B12;
+			public bool B13;
+			public double D1;
+			public string T10;
+			public string T11;
+			public string T12;
+			public string T13;
+			public string T14;
+			public string T15;
+			public string T16;
+			public string T17;
+			public string T18;
+			public string T19;
+			public string T21;
+			public string T24;
+			public string T25;
+			public string T26;
+			public string T27;
+			public string T28;
+			public string T29;
+			public string T30;
+			public string T31;
+			public string T32;
+			public object V37;
+			public MasterStuctures.udtGridStracture[] udtItmBatchGridStracture;
+			public MasterStuctures.udtGridStracture[] udtItmSrNoGridStracture;
 		}
 		public struct udtMConfigAddFld
 		{
@@ -181,23 +207,6 @@ namespace GALRAZO
 			public bool PickItemInfo;
 			public long SrNo;
 			public object ValueThrough;
-		}
-		public struct udtAccountRefRow
-		{
-			public object AccountRow;
-			public double Amount;
-			public DateTime Dated;
-			public long DC_Nature;
-			public DateTime DueDate;
-			public long MasterCode;
-			public string Method;
-			public object MultiCur;
-			public string Narration;
-			public double OrgnalBillAmt;
-			public long RefCode;
-			public long RefGrp;
-			public string RefNo;
-			public long SrNo;
 		}
 		public struct udtRegB2B
 		{
@@ -301,9 +310,11 @@ namespace GALRAZO
 			public long SrNo;
 		}
 
+		public static AccountingVoucherUDT C_AccVchUdt = new AccountingVoucherUDT();
 		public static udtMasterOpn[] udtAccountRef;
 		public static udtMasterOpn[] udtAccountRef_New;
-		public static udtAccountRefRow[,] udtAccountRefArray;
+		// The references of each account line (line, reference), the same rows as udtAccountRef.
+		public static udtMasterOpn[,] udtAccountRefArray;
 		public static udtMasterOpn[] udtMasterOpning;
 		public static udtRegB2B[] udtRegB2BRef;
 		public static udtGstPaymentDetails udtGstPayment;
@@ -369,7 +380,17 @@ namespace GALRAZO
 			State = ConstMasterState,
 			City = ConstDefF3City,
 			Voucher_Series = 21,
-			ItemCategoryGroup = 102
+			ItemCategoryGroup = 102,
+			// Names the forms pass to MasterName2Code: the Master1 type of the list the name comes from.
+			Account = ConstMasterAcc, Ledger = ConstMasterAcc, PartyGrp = ConstMasterAccGrp, Item = ConstMasterItem, ItemMaster = ConstMasterItem,
+			ItemName = ConstMasterItem, ItemParGrp = ConstMasterItem, MASTITEM = ConstMasterItem, MASTITEMGRP = ConstMasterItemGrp, ItemGroups = ConstMasterItemGrp,
+			UnitMaster = ConstMasterUnit, ItemUnit = ConstMasterUnit, BillSundry = ConstMasterBSundry, MATERIALCENTRE = ConstMasterMC, MC = ConstMasterMC,
+			CostCentre = ConstMasterMC, _Godown = ConstMasterMC, Agent = ConstMasterMC, CostCenter = ConstMasterBin, Salesman = ConstMasterSaleMan,
+			ItemBOM = ConstMasterBOM, Bom = ConstMasterBOM, MASTLabourProcess = ConstMasterProcessMaster, ProcessName = ConstMasterProcessMaster,
+			Tax = ConstMasterProcessMaster, _Process_BOM = ConstMasterProcessBOM, MastLabourWorkerGrp = ConstMasterWorkerGroup, WorkerName = ConstMasterWorker,
+			RefGrp = 1800,
+			// No code gives these; numbered in order after the reference group.
+			HSNCode = 1801, FormF6Staff = 1802, Area = 1803
 		}
 		// Voucher type codes (and, for the last five, pending reference kinds) under the names one
 		// voucher form tests them by; its twin form tests the same codes as numbers.
@@ -431,7 +452,144 @@ namespace GALRAZO
 			JobReceiveFinishedGoodsOutSource = 5,
 			FinishedProductionPkt = 6,
 			JobReceiveFinishedGoodsInHouse = 8,
-			MaterialIssueToParty = 11
+			MaterialIssueToParty = 11,
+			// The voucher forms test InventryVchtype under these names; the values are the document type
+			// constants of the same name, or the number the twin form compares in the same place. Names
+			// that neither gives are numbered in order from 101.
+			Sales = SALE,
+			Sale = SALE,
+			SaleInvoice = SALE,
+			SALES_INVOICE = SALE,
+			Purchase = PURCHASE,
+			PURCHESE_INVOICE = PURCHASE,
+			PurchaseBill = PURCHASE,
+			GatePassIn = GATE_PASS_IN,
+			GatePassOut = GATE_PASS_OUT,
+			PurchaseReturn = PURCHASE_RETURN,
+			PURCHESE_RETURN = PURCHASE_RETURN,
+			SalesReturn = SALE_RETURN,
+			SALES_RETURN = SALE_RETURN,
+			DeliveryNote = 11,
+			ReceiptNote = 4,
+			JobWorkTransfer = 39,
+			SaleOrder = SALE_ORDER,
+			SALES_ORDER = SALE_ORDER,
+			SalesOrder = SALE_ORDER,
+			PurchaseOrder = PURCHASE_ORDER,
+			PURCHESE_ORDER = PURCHASE_ORDER,
+			Purchase_Order = PURCHASE_ORDER,
+			InternalChallanOut = 40,
+			InternalChallanIn = 41,
+			SaleQuotation = SALE_QUOTATION,
+			SALES_QUOTATION = SALE_QUOTATION,
+			PurchaseQuotation = PURCHASE_QUOTATION,
+			PURCHESE_QUOTATION = PURCHASE_QUOTATION,
+			Purchase_Quotation = PURCHASE_QUOTATION,
+			PurchaseRequisition = PURCHASE_REQUISITION,
+			StockTransfer = STOCK_TRANSFER,
+			STOCK_TRANSFER_IN_SITE = STOCK_TRANSFER,
+			StockTransferOut = STOCK_TRANSFER,
+			StockTransferIn = STOCK_TRANSFER,
+			StockTransferInchlalan = STOCK_TRANSFER,
+			Indent = INDENT,
+			StockJournal = STOCK_JOURNAL,
+			STOCK_JOURNAL = GlobalConstant.STOCK_JOURNAL,
+			ProductionEntry = PRODUCTION,
+			Production = PRODUCTION,
+			Receipt = RECEIPT,
+			ReceiptVoucher = RECEIPT,
+			Payment = PAYMENT,
+			CashPayment = PAYMENT,
+			Journal = JOURNAL,
+			MaterialReceipt = MATERIAL_RECEIPT,
+			Material_Receipt = MATERIAL_RECEIPT,
+			MaterialReceived = MATERIAL_RECEIPT,
+			PURCHESE_CHALLAN = MATERIAL_RECEIPT,
+			MaterialIssue = MATERIAL_ISSUE,
+			MaterialIssued = MATERIAL_ISSUE,
+			SALES_CHALLAN = MATERIAL_ISSUE,
+			DebitNote = DR_NOTE,
+			DebitNoteInward = DR_NOTE,
+			CreditNote = CR_NOTE,
+			CreditNoteOutward = CR_NOTE,
+			SaleReturn = 9,
+			SaleChallanReturn = 11,
+			SaleChallanCancelReturn = 12,
+			SalOrderCancelReturn = 40,
+			JobOrderCancelReturn = 41,
+			PurchaseChallanReturn = 31,
+			JobReceieved = 26,
+			RateDifference = 10,
+			SalesChallan = 12,
+			POSSales = 3,
+			PurchaseChallan = 13,
+			POSPurchase = 10,
+			POS = 11,
+			CashMemo = 12,
+			POReturn = 31,
+			InwardsGatePass = 26,
+			Kit = 5,
+			CashMemo_Inv = 8,
+			ChallanOut = 5,
+			ProductionOrder = 31,
+			PurcReturnChalan = 32,
+			CompositionProduction = 6,
+			Manufacturing = 8,
+			MetalReceive = 6,
+			MRNSaleOrder = 8,
+			MetalIssue = 6,
+			Scrapreceipt = 101,
+			DeliveryChallan = 102,
+			ReturnInward = 103,
+			MaterialReceiveFromParty = 104,
+			JobWorkInpForm99 = 105,
+			ReceiptFromELC = 106,
+			DeliveryOrder = 107,
+			POSSale = 108,
+			SaleAsset = 109,
+			PurchaseAsset = 110,
+			MaterialConversion = 111,
+			MaterialIssueForJobworkFormW = 112,
+			MaterialReceiptForJobWorkFormX = 113,
+			JobWorkOutFrom57 = 114,
+			PurchaseMRNFormMRN_48 = 115,
+			DelevryChallanCancel = 116,
+			SaleChallanCancel = 117,
+			CreditSaleReturn = 118,
+			CreditSaleScrap = 119,
+			DebitSaleReturn = 120,
+			CreditSale = 121,
+			DebitSalescheme = 122,
+			StockIssue = 123,
+			Currency = 124,
+			OrderCancellationIN = 125,
+			JobWorkIssue = 126,
+			SampleOutward = 127,
+			MNCTransactionsOut = 128,
+			OpeningStock = 129,
+			OrderCancellationOut = 130,
+			FreeSample = 131,
+			JobWorkReceipt = 132,
+			InventoryAdjustment = 133,
+			ExportDeliveryOrder = 134,
+			RequestDOinward = 135,
+			DeliveryInchallan = 136,
+			OpenJobCard = 137,
+			Jobwork_Receive = 138,
+			BillReversal = 139,
+			Bill = 140,
+			GoodsReciept = 141,
+			WASTAGE = 142,
+			JOB_WORK_RECEIPT = 143,
+			STOCK_TRANSFER_OUT_SITE = 144,
+			MATERIAL_REQUISITION = 145,
+			Deliveryreturns = 146,
+			DamageEntry = 147,
+			PurchaseScrap = 148,
+			CreditSalescheme = 149,
+			DebitSale = 150,
+			Recinv = 151,
+			StockReceive = 152
 		}
 		// Item reference kinds (VchItemRef.RecType), the reference method and the voucher types the
 		// item reference forms test; the values are the ones their twin form writes as numbers.
@@ -462,9 +620,16 @@ namespace GALRAZO
 			JobReceipt = 31,
 			JobChallan = 32
 		}
+		// Master1 type of the RALBETO send formats; no code gives it, so it takes the next free type
+		// after the master types above.
+		public enum MasterAttRec
+		{
+			ralbetoSend = 1804
+		}
 		public enum ParameterConfigType
 		{
-			Group = 0
+			Group = 0,
+			IsOnlyBatch = 1
 		}
 
 		// Working values handed between the voucher forms and their pop-up dialogs.

@@ -11,7 +11,7 @@ namespace GALRAZO
 	{
 		// Master1 type of each list kind. A kind ending in "All" or starting with "Mod" also lists
 		// deactivated masters (b44); the others list only the active ones.
-		private static readonly Dictionary<string, int> ListKindType = new Dictionary<string, int>(StringComparer.OrdinalIgnoreCase)
+		internal static readonly Dictionary<string, int> ListKindType = new Dictionary<string, int>(StringComparer.OrdinalIgnoreCase)
 		{
 			{"Account", ConstMasterAcc}, {"ModAccount", ConstMasterAcc}, {"AccountGrp", ConstMasterAccGrp}, {"Item", ConstMasterItem}, {"ModItem", ConstMasterItem},
 			{"ItemGrp", ConstMasterItemGrp}, {"Unit", ConstMasterUnit}, {"UnitCover", 16}, {"BSundry", ConstMasterBSundry}, {"MC", ConstMasterMC}, {"MCGrp", ConstMasterMCGrp},

@@ -161,6 +161,7 @@ namespace GALRAZO
 			public object VchSeries;
 			public long VchType;
 			public object VchWiseMC;
+			public long PackStatus;
 		}
 		public struct TranInvBodyDetails
 		{
@@ -709,6 +710,7 @@ namespace GALRAZO
 			public long VchItemSrno;
 			public string VchNo;
 			public long Vchtype;
+			public udtItmParameter[] udtBundleParameterRef;
 		}
 		public struct udtItmBundleUID_Lot
 		{
@@ -739,6 +741,7 @@ namespace GALRAZO
 			public long Vchcode;
 			public string VchNo;
 			public long Vchtype;
+			public udtItmBundle[] udtItmBundleDetailsInfo;
 		}
 		public struct udtItmJobId
 		{
@@ -1062,6 +1065,12 @@ namespace GALRAZO
 			public DateTime PurVchDate;
 			public string PurVchNo;
 			public double VchTaxableAmt;
+			public long PurPartyCode;
+			public double IGSTAmt;
+			public double CGSTAmt;
+			public double SGSTAmt;
+			public long CurrencyCode;
+			public double CurrencyRate;
 		}
 		public struct udtPurAddExpense
 		{
@@ -1070,9 +1079,15 @@ namespace GALRAZO
 			public double ExpenseValue3;
 			public double ExpenseValue4;
 			public double ExpenseValue5;
+			public string ExpenseRemark1;
+			public string ExpenseRemark2;
+			public string ExpenseRemark3;
+			public string ExpenseRemark4;
+			public string ExpenseRemark5;
 		}
 		public struct udtMasterOpn
 		{
+			public object AccountRow;
 			public double Amount;
 			public double CreditAmt;
 			public long CurrencyCode;
@@ -1081,6 +1096,7 @@ namespace GALRAZO
 			public long DC_Nature;
 			public double DebitAmt;
 			public double DefCurrencyAmt;
+			public double DefaultAmtRS;
 			public DateTime DueDate;
 			public long MasterCode;
 			public string Method;
@@ -1132,6 +1148,13 @@ namespace GALRAZO
 			public string T15;
 			public DateTime VchDate;
 			public string Vchno;
+			// The account references, B2B expense rows, advance receipts and GST payment of the voucher.
+			public udtMasterOpn[] OpnInfo;
+			internal GlobalConstant.udtRegB2B[] RegB2B;
+			internal MasterStuctures.udtSelnoviaReceipt[] SelnoviaReceipt;
+			internal GlobalConstant.udtGstPaymentDetails GstPayment;
+			public string[] OFld;
+			public double V15;
 		}
 		public struct TranAccBodyDetails
 		{
@@ -1157,6 +1180,7 @@ namespace GALRAZO
 			public bool SpcSalemanApplied3;
 			public string T2;
 			public double V4;
+			public long V9;
 		}
 		/// <summary>
 		/// Returns an empty voucher for the next entry. Only the voucher number already taken for the

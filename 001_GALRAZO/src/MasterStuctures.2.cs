@@ -23,6 +23,55 @@ namespace GALRAZO
 			public double Values;
 			public double Values1;
 			public double Values2;
+			public string AliasName;
+			public string BillRefGrpName;
+			public double CreditPur;
+			public double CreditSale;
+			public bool EnableAppAllSubGrp;
+			public bool EnableAutoAlias;
+			public bool FixLength;
+			public double Formula1;
+			public double Formula2;
+			public double Formula3;
+			public double HSNCode;
+			public long MasterCode;
+			public double OptionalFldOption;
+			public double PaddingChr;
+			public double ParameterCaption1;
+			public double ParameterCaption2;
+			public double ParameterCaption3;
+			public double ParameterCaption4;
+			public double ParameterCaption5;
+			public double ParameterChrWidth1;
+			public double ParameterChrWidth2;
+			public double ParameterChrWidth3;
+			public double ParameterChrWidth4;
+			public double ParameterChrWidth5;
+			public double ParameterEntryType1;
+			public double ParameterEntryType2;
+			public double ParameterEntryType3;
+			public double ParameterEntryType4;
+			public double ParameterEntryType5;
+			public double ParameterPredifine1;
+			public double ParameterPredifine2;
+			public double ParameterPredifine3;
+			public double ParameterPredifine4;
+			public double ParameterPredifine5;
+			public string Prefix;
+			public bool PrimaryGrp;
+			public double PurAcc;
+			public double RoundOff;
+			public double RoundOffNear;
+			public double SaleAcc;
+			public bool SpcBillRefGrp;
+			public bool SpcHSNCode;
+			public bool SpcTaxCate;
+			public double StartNumber;
+			public double StkAcc;
+			public string Suffix;
+			public double TaxCate;
+			public double TotalLength;
+			public double UnderGrp;
 		}
 		public struct udtMasterAcc
 		{
@@ -134,9 +183,65 @@ namespace GALRAZO
 			public string Ward;
 			public string Website;
 			public string WebsiteAlt;
+			public double AccCategory1;
+			public double AccCategory2;
+			public bool AllocateItemCost;
+			public string AutoAliasSrNo;
+			public double Batch_SalePrice;
+			public double Bundle_SalePrice;
+			public string ChequeFormatName;
+			public string ChequeName;
+			public double CityAlt;
+			public double Classification;
+			public double Contact;
+			public string ContactLedger;
+			public double CostCenterAmt;
+			public double CostCenterDefAcc;
+			public double CountryNameAlt;
+			public string DefaultPurcTypeName;
+			public string DefaultSaleTypeName;
+			public string Department;
+			public DateTime DrugExpiryDate1;
+			public DateTime DrugExpiryDate2;
+			public bool EnableBudget;
+			public bool EnableCostCenterAmt;
+			public bool EnableCostCenterDefAccount;
+			public bool EnableEmailQuery;
+			public bool EnableRALBETOQuery;
+			public bool EnableSPCalConfig;
+			public bool EnableTarget;
+			public bool GSTApplicaple;
+			public string IFSCCode;
+			public double ItemSRNo_SalePrice;
+			public string LBTNo;
+			public string LSTNo;
+			public double LifeInYear;
+			public double MRP_SalePrice;
+			public bool MaintainCr;
+			public double Mode;
+			public double OpnBalOrginal;
+			public string Organisation;
+			public double OriginalCost;
+			public double Parameter_SalePrice;
+			public double PrvBalOrginal;
+			public DateTime PurchaseDate;
+			public double ReverseCharge;
+			public double ScrappedValue;
+			public string ServiceTaxNo;
+			public string Skype;
+			public bool SpcContact;
+			public bool SpcContactLedger;
+			public bool SpcSalesman;
+			public double StateNameAlt;
+			public double TDSTCSAccount;
+			public double TagPurPList;
+			public double TagSalesPList;
+			public string TradeType;
 		}
 		public struct udtMasterItem
 		{
+			// A master loaded through NewMasterService, as this structure (same-named fields).
+			public static implicit operator udtMasterItem(NewMasterService.udtMasterItem Source) => (udtMasterItem)CopyByName(Source, typeof(udtMasterItem));
 			public string AliasName;
 			public double AltConFact;
 			public string AltConType;
@@ -221,6 +326,82 @@ namespace GALRAZO
 			public string TypeOfItem;
 			public udtSPCalConfig udtItemSPCalConfigDetails;
 			public string UnderGrp;
+			public double AltOpnStkValue;
+			public double AltSelfPrice;
+			public string AuthorsNo;
+			public long AutoAliasSrNo;
+			public bool BatchWise;
+			public double DefaultPurchaseMultiPriceList;
+			public double DefaultSaleMultiPriceList;
+			public bool EnableDefaultPurchaseMultiPriceList;
+			public bool EnableDefaultSaleMultiPriceList;
+			public bool EnableSalemanCommision;
+			public bool ExpMfgDate;
+			public double ExpiryDays;
+			public bool FreezeMC;
+			public string FreezeMCName;
+			public long MCName;
+			public bool MRPWise;
+			public double MainSelfPrice;
+			public bool MaintainRG23;
+			public bool MaintainStk;
+			public long MasterCode;
+			public string MatCentreName;
+			public double MultiItemQty;
+			public bool MultiPricePur;
+			public bool MultiPriceSale;
+			public string Notes10;
+			public string Notes3;
+			public string Notes4;
+			public string Notes5;
+			public string Notes6;
+			public string Notes7;
+			public string Notes8;
+			public string Notes9;
+			public double NotionalPer;
+			public double PackingConFactor;
+			public double PackingPurPrice;
+			public double PackingSalePrice;
+			public string PackingUnit;
+			public double PickItemInfo;
+			public string PurAccountName;
+			public double PurNotionalValue;
+			public double PurSpcDiscount;
+			public double PurSpcMarkup;
+			public string SaleCompDis;
+			public double SaleNotionalValue;
+			public double SaleSpcDiscount;
+			public double SaleSpcMarkup;
+			public double SalemanCommission;
+			public long SalemanMode;
+			public string SalesAccountName;
+			public bool SerialNoWise;
+			public bool SetCritical;
+			public bool SpcDefVenderYesNo;
+			public bool SpcPurDisStru;
+			public bool SpcPurMarkStru;
+			public bool SpcPurcAcc;
+			public bool SpcPurcAccYesNo;
+			public bool SpcSalesAcc;
+			public bool SpcSalesAccYesNo;
+			public bool SpcSalesDisStru;
+			public bool SpcSalesMarkStru;
+			public bool StkValuation;
+			public long StkValueMethod;
+			public double SubOpnStkValue;
+			public long SubPriceAppON;
+			public double SubSelfPrice;
+			public string TariffHeading;
+			public string TaxGoods_Service;
+			public bool TaxInclusivePur;
+			public bool TaxInclusiveSale;
+			public string TaxTypeName;
+			public string UnderGrpName;
+			public string VenderName;
+			public double spcPurDiscount;
+			public double spcPurMarkup;
+			public double spcSaleDiscount;
+			public double spcSaleMarkup;
 		}
 		public struct udtMasterProcess
 		{
@@ -416,13 +597,31 @@ namespace GALRAZO
 		}
 		public struct udtMasterAccGrp
 		{
+			// An account group loaded through MasterConfig, as this structure (same-named fields).
+			public static implicit operator udtMasterAccGrp(MasterConfig.udtMasterAccGrp Source) => (udtMasterAccGrp)CopyByName(Source, typeof(udtMasterAccGrp));
 			public bool MaintainCrLmt;
 			public bool MaintaintCrAmt;
 			public long MasterCode;
 			public string Name;
+			public string AliasName;
+			public string DefaultMasterName;
+			public bool EnableAppAllSubGrp;
+			public bool EnableAutoAlias;
+			public bool FixLength;
+			public double OptionalFldOption;
+			public string PaddingChr;
+			public string Prefix;
+			public bool PrimaryGrp;
+			public string StCode;
+			public double StartNumber;
+			public string Suffix;
+			public double TotalLength;
+			public double UnderGrp;
 		}
 		public struct udtMasterTaxCategory
 		{
+			// A master loaded through NewMasterService, as this structure (same-named fields).
+			public static implicit operator udtMasterTaxCategory(NewMasterService.udtMasterTaxCategory Source) => (udtMasterTaxCategory)CopyByName(Source, typeof(udtMasterTaxCategory));
 			public double BasisAmt;
 			public object BasisCGST;
 			public object BasisCGST_ForVch;
@@ -479,6 +678,10 @@ namespace GALRAZO
 			public long SrNo;
 			public double TaxAmt;
 			public double TaxRate;
+			public long TranNature;
+			public string ITC;
+			public string HSNNo;
+			public long UNIT;
 		}
 		public struct udtConfigPrt
 		{
@@ -580,6 +783,8 @@ namespace GALRAZO
 		{
 			public object PartyAccPost;
 			public object SalesAccPost;
+			public bool SaleAcc;
+			public bool PartyAcc;
 		}
 		public struct udtBSunGrid
 		{
@@ -630,6 +835,7 @@ namespace GALRAZO
 		}
 		public struct udtConfigMisc3
 		{
+			public bool MaintainClearAppendReference;
 		}
 		public struct udtConfigInventory
 		{

@@ -58,7 +58,57 @@ namespace GALRAZO
 				else
 					GlobalConstant.KP_Query("Insert into MasterHelp (Mastercode, Mastertype, MC1) values (?,?,?)", 1, Code, MasterType, MC1);
 			}
+			// A batch or serial number structure keeps its component rows (up to the first one
+			// with no component) in BatchStructure / SerialNumerStructure under its code.
+			SaveGridStracture("BatchStructure", Code, FieldValue(Master, "udtItmBatchGridStracture") as udtGridStracture[]);
+			SaveGridStracture("SerialNumerStructure", Code, FieldValue(Master, "udtItmSrNoGridStracture") as udtGridStracture[]);
 			return Code;
+		}
+		private static void SaveGridStracture(string Table, long Code, udtGridStracture[] Rows)
+		{
+			if (Rows == null) return;
+			GlobalConstant.KP_Query("Delete From " + Table + " where itemcode = ?", 1, Code);
+			for (int i = 0; i < Rows.Length && !string.IsNullOrEmpty(Rows[i].Component); i++)
+			{
+				GlobalConstant.KP_Query("Insert into " + Table + " (itemcode, Srno, Component, ChrWidth, PadChr, Alignment) values (?,?,?,?,?,?)", 1, Code, i + 1, Rows[i].Component, Rows[i].ChrWidth, Rows[i].PadChr ?? "", Rows[i].Alignment ?? "");
+			}
+		}
+		// The saved rows of a structure in Srno order, with one empty row after the last, the
+		// shape the forms build and read back (0 to UBound - 1).
+		private static udtGridStracture[] LoadGridStracture(string Table, long Code)
+		{
+			System.Collections.Generic.List<udtGridStracture> Rows = new System.Collections.Generic.List<udtGridStracture>();
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From " + Table + " where itemcode = ? order by Srno", 1, Code);
+			while (!rs.EOF)
+			{
+				udtGridStracture Row = new udtGridStracture();
+				Row.Component = Conversions.ToString(rs.Fields["Component"].Value is DBNull ? "" : rs.Fields["Component"].Value);
+				Row.ChrWidth = GlobalConstant.KP_DoubleValue(Conversions.ToString(rs.Fields["ChrWidth"].Value is DBNull ? null : rs.Fields["ChrWidth"].Value));
+				Row.PadChr = Conversions.ToString(rs.Fields["PadChr"].Value is DBNull ? "" : rs.Fields["PadChr"].Value);
+				Row.Alignment = Conversions.ToString(rs.Fields["Alignment"].Value is DBNull ? "" : rs.Fields["Alignment"].Value);
+				Rows.Add(Row);
+				rs.MoveNext();
+			}
+			Rows.Add(new udtGridStracture());
+			return Rows.ToArray();
+		}
+		public static udtItemBatchStracture LoadMasterBatchStrature(long MasterCode)
+		{
+			udtItemBatchStracture Result = new udtItemBatchStracture();
+			Result.Code = MasterCode;
+			Result.Name = GlobalConstant.C_MS.MasterCode2Name(MasterCode);
+			Result.gridSetting = LoadGridStracture("BatchStructure", MasterCode);
+			Result.udtItmBatchGridStracture = Result.gridSetting;
+			return Result;
+		}
+		public static udtItemSrNumberStracture LoadMasterSrNumberStrature(long MasterCode)
+		{
+			udtItemSrNumberStracture Result = new udtItemSrNumberStracture();
+			Result.Code = MasterCode;
+			Result.Name = GlobalConstant.C_MS.MasterCode2Name(MasterCode);
+			Result.gridSetting = LoadGridStracture("SerialNumerStructure", MasterCode);
+			Result.udtItmSrNoGridStracture = Result.gridSetting;
+			return Result;
 		}
 
 		// **Purpose            :Deletes a master (of MasterType when that is not 0) with its opening,
@@ -385,6 +435,185 @@ namespace GALRAZO
 			M.DefGrp = RowNumber(rs, "DefGrp");
 			M.T100 = RowText(rs, "T100");
 			return M;
+		}
+
+		// True when some item reference opened (its method 1 row) under the given conditions still
+		// has quantity pending: its VchItemRef rows, other than those of the voucher being edited,
+		// do not sum to zero (the pending test the pending-order pickers use).
+		private static bool HasPendingItemRef(long CurrentVchCode, string Filter, params object[] Values)
+		{
+			System.Collections.Generic.List<object> Args = new System.Collections.Generic.List<object> { CurrentVchCode, CurrentVchCode };
+			Args.AddRange(Values);
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select count(*) as n From VchItemRef as r where r.method = 1 and r.vchcode <> ? and (Select sum(a.MainQty) From VchItemRef as a where a.refcode = r.refcode and a.vchcode <> ?) <> 0" + Filter, 1, Args.ToArray());
+			return !rs.EOF && GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["n"].Value)) > 0;
+		}
+		// **Purpose            :Pending indents / transfers of a material centre under the adjust
+		//                       rectype (and of the party when one is given)
+		public static bool CheckPendingIndent(long MCCode, long VchType, long CurrentVchCode, long AdjRecType, long Party = 0)
+		{
+			return Party == 0 ? HasPendingItemRef(CurrentVchCode, " and r.MCCode = ? and r.rectype = ?", MCCode, AdjRecType)
+				: HasPendingItemRef(CurrentVchCode, " and r.MCCode = ? and r.rectype = ? and r.PartyCode = ?", MCCode, AdjRecType, Party);
+		}
+		// **Purpose            :Pending production orders of a material centre
+		public static bool CheckPendingProductionOrder(long MCCode, long VchType, long CurrentVchCode)
+		{
+			return HasPendingItemRef(CurrentVchCode, " and r.MCCode = ?", MCCode);
+		}
+		// **Purpose            :Pending quotations / orders of a party under the adjust rectype,
+		//                       opened on or before the voucher date
+		public static bool CheckPendingQuation(long Party, long VchType, long CurrentVchCode, long MCCode, DateTime VchDate, long AdjRecType)
+		{
+			return HasPendingItemRef(CurrentVchCode, " and r.PartyCode = ? and r.rectype = ? and r.Dated <= ?", Party, AdjRecType, VchDate.Date);
+		}
+
+		// **Purpose            :True (with the message) when the quantity adjusted against a
+		//                       reference is more than is pending on it: the main, alternate or sub
+		//                       quantity beyond what its rows in other vouchers leave open (the
+		//                       form's own working rows, FormID, are not among the saved rows)
+		public static bool CheckVchAdjQty_Excess(ref string Msg, double MQty, double AQty, double SQty, long VchCode, string RefCode, DateTime Dated, string FormID = "")
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq, max(Refno) as rn From VchItemRef where refcode = ? and vchcode <> ?", 1, RefCode, VchCode);
+			if (rs.EOF) return false;
+			double[] Pending = { Math.Abs(Val(rs.Fields["mq"].Value)), Math.Abs(Val(rs.Fields["aq"].Value)), Math.Abs(Val(rs.Fields["sq"].Value)) };
+			double[] Adjusted = { Math.Abs(MQty), Math.Abs(AQty), Math.Abs(SQty) };
+			for (int i = 0; i < 3; i++)
+			{
+				if (Adjusted[i] - Pending[i] > 0.0000001)
+				{
+					Msg = "Excess Quantity Adjusted in Ref. No. " + Conversions.ToString(rs.Fields["rn"].Value is DBNull ? RefCode : rs.Fields["rn"].Value) + " , Pending : " + GlobalConstant.KPQuantityFormat(Pending[i], 2);
+					return true;
+				}
+			}
+			return false;
+		}
+		// **Purpose            :True (with the message) when the reference was opened for another
+		//                       party or material centre than the voucher's
+		public static bool CheckVchAdjRefMC_Match(ref string Msg, long PartyCode, long MCCode, long VchCode, string RefCode)
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select PartyCode, MCCode, Refno From VchItemRef where refcode = ? and method = 1 and vchcode <> ?", 1, RefCode, VchCode);
+			if (rs.EOF) return false;
+			bool OtherParty = Val(rs.Fields["PartyCode"].Value) != PartyCode;
+			bool OtherMC = Val(rs.Fields["MCCode"].Value) != MCCode;
+			if (!OtherParty && !OtherMC) return false;
+			Msg = "Ref. No. " + Conversions.ToString(rs.Fields["Refno"].Value is DBNull ? RefCode : rs.Fields["Refno"].Value) + " belongs to another " + (OtherParty ? "Party" : "Material Centre");
+			return true;
+		}
+		// **Purpose            :True (with the message) when the party already has a reference of
+		//                       this number for the item in another voucher
+		public static bool CheckMIRec_RefDuplicate(ref string Msg, long PartyCode, long ItemCode, string RefNo, long VchCode, long RecType = 0)
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select count(*) as n From VchItemRef where method = 1 and PartyCode = ? and ItemCode = ? and Refno = ? and vchcode <> ?", 1, PartyCode, ItemCode, RefNo, VchCode);
+			if (rs.EOF || Val(rs.Fields["n"].Value) == 0) return false;
+			Msg = "Duplicate Ref No : " + RefNo;
+			return true;
+		}
+		private static double Val(object Value)
+		{
+			return Information.IsDBNull(Value) || Value == null ? 0 : Conversions.ToDouble(Value);
+		}
+
+		// **Purpose            :True when a new bill reference number of the account is already a
+		//                       reference of that account (an opening one or another voucher's)
+		public static bool CheckNew_RefDuplicate(long AccountCode, string RefNo, long VchCode)
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select count(*) as n From MasterOpening where MasterCode = ? and refno = ? and Vchcode <> ?", 1, AccountCode, RefNo, VchCode);
+			return !rs.EOF && Val(rs.Fields["n"].Value) > 0;
+		}
+		// **Purpose            :True when a batch number (Kind 1, of the same item) or a barcode
+		//                       (Kind 2, of any item) is already in another voucher; while a line is
+		//                       typed (not AtSave) the other lines of the form (FormID) count too
+		public static bool CheckBCNBatchDuplicate(string Value, long Kind, long VchCode, bool AtSave, long ItemCode, long ItemSrno, string FormID)
+		{
+			string Column = Kind == 1 ? "BatchNo" : "BCN";
+			string ItemFilter = Kind == 1 ? " and ItemCode = " + Conversions.ToString(ItemCode) : "";
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select count(*) as n From VchItemParameterDetails where " + Column + " = ? and VchCode <> ?" + ItemFilter, 1, Value ?? "", VchCode);
+			if (!rs.EOF && Val(rs.Fields["n"].Value) > 0) return true;
+			if (AtSave || string.IsNullOrEmpty(FormID)) return false;
+			ADODB.Connection Conn = GlobalConntion.KP_Tmp_Conn;
+			if (Conn.State == 0) Conn.Open();
+			ADODB.Command Cmd = new ADODB.Command();
+			Cmd.ActiveConnection = Conn;
+			Cmd.CommandText = "Select count(*) as n From VchItemParameterDetails where FormID = ? and " + Column + " = ? and ItemSrno <> ?" + ItemFilter;
+			foreach (object V in new object[] { FormID, Value ?? "", ItemSrno })
+				Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V));
+			rs = Cmd.Execute();
+			return !rs.EOF && Val(rs.Fields["n"].Value) > 0;
+		}
+
+		// **Purpose            :Saves an inventory voucher (as SaveInvVoucher) and gives its code
+		public static long SaveInvTransaction2(TranSaleVchHeaderDetails vchData, long InventryVchtype, IProgress<int> Progress, long VchCode, string FormID)
+		{
+			return new InventryVoucherUDT().SaveInvVoucher(vchData, InventryVchtype, Progress, VchCode, FormID, DateTime.MinValue, false, false);
+		}
+
+		// **Purpose            :The miscellaneous settings of a settings kind. Of them the forms read
+		//                       only the clear/append bill reference setting, which is the account
+		//                       configuration's; the second set carries none.
+		public static udtConfigMisc3 LoadConfigMiscInfo3(long ConfigType)
+		{
+			udtConfigMisc3 Misc = new udtConfigMisc3();
+			Misc.MaintainClearAppendReference = GlobalConstant.c_config.LoadConfigAccount().udtAccountBillByBillConfigDet.MaintainClearAppendReference;
+			return Misc;
+		}
+		public static udtConfigMisc2 LoadConfigMiscInfo2(long ConfigType)
+		{
+			return new udtConfigMisc2();
+		}
+
+		// **Purpose            :The list kind of a master type (the reverse of MasterString2Constant),
+		//                       "" when no list kind has that type
+		public static string MasterConstant2String(string MasterType)
+		{
+			long Type = GlobalConstant.KP_LongValue(MasterType);
+			foreach (System.Collections.Generic.KeyValuePair<string, int> Kind in GlobalConstant.ListKindType)
+			{
+				if (Kind.Value == Type) return Kind.Key;
+			}
+			return "";
+		}
+
+		// **Purpose            :The quantities still pending on the references (PenRefCode, a comma
+		//                       list of refcodes) as item lines: each reference's item, material
+		//                       centre and voucher come from its opening (method 1) row, the units
+		//                       and list prices from that voucher's item line (Tran2), and the
+		//                       quantities are what its rows outside the current voucher leave open.
+		public static TranSaleVchHeaderDetails LoadPendingSaleInvVch_ref_Others(string PencingVchCode, long Vchtype = 0, long CurrentVchcode = 0, long AgainstRefType = 5, string PenSrno = "", string PenRefCode = "", string ParaSrno = "", string FormID = "")
+		{
+			TranSaleVchHeaderDetails UdtInfo = new TranSaleVchHeaderDetails();
+			System.Collections.Generic.List<TranInvBodyDetails> Lines = new System.Collections.Generic.List<TranInvBodyDetails>();
+			foreach (string Part in Strings.Split(PenRefCode ?? "", ","))
+			{
+				long RefCode;
+				if (!long.TryParse(Strings.Trim(Part), out RefCode) || RefCode < 0) continue;
+				ADODB.Recordset rsRef = GlobalConstant.KP_Query("Select * From VchItemRef where refcode = ? and method = 1", 1, RefCode);
+				ADODB.Recordset rsQty = GlobalConstant.KP_Query("Select sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq From VchItemRef where refcode = ? and vchcode <> ?", 1, RefCode, CurrentVchcode);
+				if (rsRef.EOF || rsQty.EOF || Val(rsQty.Fields["mq"].Value) == 0) continue;
+				TranInvBodyDetails Line = new TranInvBodyDetails();
+				Line.SrNo = Lines.Count + 1;
+				Line.ItemCode = (long)Val(rsRef.Fields["ItemCode"].Value);
+				Line.ItemName = GlobalConstant.C_MS.MasterCode2Name(Line.ItemCode);
+				Line.MatCentCode = (long)Val(rsRef.Fields["MCCode"].Value);
+				Line.MatCentName = GlobalConstant.C_MS.MasterCode2Name(Line.MatCentCode);
+				Line.VchCode = (long)Val(rsRef.Fields["vchcode"].Value);
+				Line.Vchno = Conversions.ToString(rsRef.Fields["vchno"].Value is DBNull ? "" : rsRef.Fields["vchno"].Value);
+				Line.MainQty = Math.Abs(Val(rsQty.Fields["mq"].Value));
+				Line.AltQty = Math.Abs(Val(rsQty.Fields["aq"].Value));
+				Line.SubQty = Math.Abs(Val(rsQty.Fields["sq"].Value));
+				ADODB.Recordset rsLine = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and srno = ? and trantype = 1", 1, Line.VchCode, Val(rsRef.Fields["ItemSrno"].Value));
+				if (!rsLine.EOF)
+				{
+					Line.ListPriceMU = Val(rsLine.Fields["V2"].Value);
+					Line.MainUnit = (long)Val(rsLine.Fields["V4"].Value);
+					Line.ListPriceAU = Val(rsLine.Fields["V6"].Value);
+					Line.AltUnit = (long)Val(rsLine.Fields["V7"].Value);
+					Line.ListPriceSU = Val(rsLine.Fields["V9"].Value);
+					Line.SubUnit = (long)Val(rsLine.Fields["V10"].Value);
+					Line.VchDate = Conversions.ToDate(rsLine.Fields["Dated"].Value is DBNull ? DateTime.MinValue : rsLine.Fields["Dated"].Value);
+				}
+				Lines.Add(Line);
+			}
+			UdtInfo.GridInfo = Lines.ToArray();
+			return UdtInfo;
 		}
 	}
 }

@@ -56,6 +56,7 @@ namespace GALRAZO
 		}
 		public struct udtConfigNotationalSet
 		{
+			public bool NotionalEnable;
 			public bool EffectOfCostInVch;
 			public string NotionalCalOn;
 			public string NotionalCaption;
@@ -139,13 +140,14 @@ namespace GALRAZO
 		{
 			public udtMConfigAddFldRowSet[] AFields;
 			public bool BlankDefValue;
-			public double DefOperatorValue;
+			public string DefOperatorValue;
 			public bool EnableMultiline;
 			public string FormulaString;
 			public string FormulaStringThrough;
 			public long MasterCode;
 			public string NoofAddFld;
-			public long SetCountSrNo;
+			public string SetCountSrNo;
+			public bool ShowInItmMaster;
 			public bool ShowInItmMasterAddField;
 			public bool SpcFormula;
 		}
@@ -762,7 +764,7 @@ namespace GALRAZO
 			public double PriceFld;
 			public string WarningShown;
 			public bool ZeroStkBatchesApped;
-			public double udtInvBatchDescriptionDet;
+			public udtConfigDescriptionRow[] udtInvBatchDescriptionDet;
 		}
 		public struct udtInvBinDetInfo
 		{
@@ -988,7 +990,7 @@ namespace GALRAZO
 			public double PartySaleStructureID;
 			public bool PurPriceMode_AnyPartySameItem;
 			public bool PurPriceMode_DefItemMaster;
-			public string PurPriceMode_MultiPriceLineName;
+			public string[] PurPriceMode_MultiPriceLineName;
 			public double PurPriceMode_MultiPriceLines;
 			public bool PurPriceMode_MultiPriceList;
 			public double PurPriceMode_MultiPriceOption;
@@ -996,7 +998,7 @@ namespace GALRAZO
 			public bool PurPriceMode_SamePartySameItem;
 			public bool SalePriceMode_AnyPartySameItem;
 			public bool SalePriceMode_DefItemMaster;
-			public string SalePriceMode_MultiPriceLineName;
+			public string[] SalePriceMode_MultiPriceLineName;
 			public double SalePriceMode_MultiPriceLines;
 			public bool SalePriceMode_MultiPriceList;
 			public double SalePriceMode_MultiPriceOption;
@@ -1164,7 +1166,7 @@ namespace GALRAZO
 			public string SerialNoSalePriceName1;
 			public string SerialNoSalePriceName2;
 			public string SerialNoSalePriceName3;
-			public double udtInvSerialDescriptionDet;
+			public udtConfigDescriptionRow[] udtInvSerialDescriptionDet;
 		}
 		public struct udtInvWorkOrderDetInfo
 		{
@@ -1180,6 +1182,8 @@ namespace GALRAZO
 		}
 		public struct udtInventoryConfiguration
 		{
+			// Inventory voucher types the pure-inventory account settings apply to.
+			public enum EnumInventryVchtype { MatRece = 4, MatIssue = 11, PackingIssue = 39 }
 			public bool AccountingPureInventoryVch;
 			public bool AllocateAddExpenseCost;
 			public bool AllocateAdditionalExpensesVchWise;
@@ -1524,24 +1528,9 @@ namespace GALRAZO
 			public bool ZeroItemMainPrice;
 			public bool ZeroItemMainQty;
 		}
-		public struct udtMConfigAccCreationFldInfo
-		{
-			public double AccCreationFields;
-			public string AliasFormulaString;
-			public bool EnableCopyAliasMob;
-			public bool EnableSettlementInfo;
-			public double FormCreation;
-			public string FormulaString;
-			public double KeyField;
-			public long MasterCode;
-			public double MasterCreated;
-			public double MasterGroup;
-			public double NumberOtherFields;
-			public string PrintFormulaString;
-			public string Seprater;
-		}
 		public struct udtPOSSettingInfo
 		{
+			public double DateDefType;
 			public bool AutoInsertBSun;
 			public double CashDefType;
 			public double CashFldType;
@@ -1584,7 +1573,7 @@ namespace GALRAZO
 			public double TranFldType;
 			public double VchModeDefType;
 			public double VchModeFldType;
-			public double udtBSundry;
+			public udtPOSBSundryRow[] udtBSundry;
 		}
 		public struct udtPackGrossWeightDetInfo
 		{
@@ -1599,6 +1588,33 @@ namespace GALRAZO
 			public double RoundedMode;
 			public double RoundedNearest;
 			public double RoundedUpper;
+		}
+		// A batch (ConfigDesType 1) or serial number (2) description line, as ConfigDescription holds it.
+		public struct udtConfigDescriptionRow
+		{
+			public double ConfigDesType;
+			public long SrNo;
+			public string Caption;
+			public double DesType;
+			public double DecimalPlaces;
+			public bool MaintainDatabase;
+		}
+		// A bill sundry the POS screen adds, and a voucher series' optional field.
+		public struct udtPOSBSundryRow
+		{
+			public long SrNo;
+			public string BSType;
+			public long BSCode;
+			public string BSAppliedOn;
+		}
+		public struct udtVchOptFldRow
+		{
+			public long SrNo;
+			public string Caption;
+			public double Type;
+			public string Decimals;
+			public bool MaintainDatabase;
+			public long MasterTypecode;
 		}
 		public struct udtVoucherSeriesConfig
 		{
@@ -1644,10 +1660,10 @@ namespace GALRAZO
 			public udtConfigVchOpenJobCardDetInfo udtConfigVchOpenJobCardDet;
 			public udtConfigVchQCDetInfo udtConfigVchQCDet;
 			public udtConfigZeroValidInfo udtConfigZeroValid;
-			public udtMConfigAccCreationFldInfo udtMConfigAccCreationFld;
+			internal GlobalConstant.udtMConfigAccCreation udtMConfigAccCreationFld;
 			public udtMConfigAddFldSet udtMasterConfigAddFld;
-			public udtMConfigAddFldSet udtMasterConfigDesFld;
-			public bool udtMasterOptionalFld;
+			internal GlobalConstant.udtMConfigDesFld udtMasterConfigDesFld;
+			public udtVchOptFldRow[] udtMasterOptionalFld;
 			public udtPOSSettingInfo udtPOSSetting;
 			public udtPackGrossWeightDetInfo udtPackGrossWeightDet;
 			public udtVchudtVchRoundOffDetailInfo udtVchudtVchRoundOffDetail;
@@ -1691,6 +1707,39 @@ namespace GALRAZO
 			return (T)Box;
 		}
 
+		// Columns of a voucher series' settings as the series screens write them: SeriesConfig (notional
+		// field, job card numbering), SeriesConfig2 (e-mail formats) and the series' own Master1 row.
+		private const string MapSeries = "udtConfigNotationalDetails.NotionalCalOn=V36,udtConfigNotationalDetails.NotionalNature=V37,udtConfigNotationalDetails.EffectOfCostInVch=B81,EnableJobCardNo=B89";
+		private const string MapSeries2 = "udtConfigPrtEMail.NoOfFormat=v12,udtConfigPrtEMail.FormatName1=v13,udtConfigPrtEMail.FormatName2=v14,udtConfigPrtEMail.FormatName3=v15,udtConfigPrtEMail.FormatName4=v16,udtConfigPrtEMail.FormatName5=v17,udtConfigPrtEMail.NumberCopies1=v18,udtConfigPrtEMail.NumberCopies2=v19,udtConfigPrtEMail.NumberCopies3=v20,udtConfigPrtEMail.NumberCopies4=v21,udtConfigPrtEMail.NumberCopies5=v22,udtConfigPrtEMail.PromptAftSave1=b21,udtConfigPrtEMail.PromptAftSave2=b22,udtConfigPrtEMail.PromptAftSave3=b23,udtConfigPrtEMail.PromptAftSave4=b24,udtConfigPrtEMail.PromptAftSave5=b25,udtConfigPrtEMail.ShowPrintOption1=b26,udtConfigPrtEMail.ShowPrintOption2=b27,udtConfigPrtEMail.ShowPrintOption3=b28,udtConfigPrtEMail.ShowPrintOption4=b29,udtConfigPrtEMail.ShowPrintOption5=b30,udtConfigPrtEMail.SpcDefNoofCopies1=b31,udtConfigPrtEMail.SpcDefNoofCopies2=b32,udtConfigPrtEMail.SpcDefNoofCopies3=b33,udtConfigPrtEMail.SpcDefNoofCopies4=b34,udtConfigPrtEMail.SpcDefNoofCopies5=b35,udtConfigPrtEMail.CanChangeCopies1=b36,udtConfigPrtEMail.CanChangeCopies2=b37,udtConfigPrtEMail.CanChangeCopies3=b38,udtConfigPrtEMail.CanChangeCopies4=b39,udtConfigPrtEMail.CanChangeCopies5=b40";
+
+		private static ADODB.Recordset SeriesRow(string Table, long Code)
+		{
+			return GlobalConstant.KP_Query("SELECT * FROM " + Table + " where Code = ?", 1, Code);
+		}
+
+		// The settings of voucher series SeriesCode; the notional field counts as enabled when the
+		// inventory notional feature is on and the series names its notional field.
+		public udtVoucherSeriesConfig LoadVoucherSeriesConfig(object SeriesCode, string Window = "")
+		{
+			long Code = Conversions.ToLong(SeriesCode);
+			object Box = new udtVoucherSeriesConfig();
+			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig", Code), MapSeries);
+			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig2", Code), MapSeries2);
+			Box = MasterRowIO.FillFirst(Box, SeriesRow("Master1", Code), "udtConfigNotationalDetails.NotionalCaption=T35");
+			udtVoucherSeriesConfig Conf = (udtVoucherSeriesConfig)Box;
+			Conf.udtConfigNotationalDetails.NotionalEnable = GlobalConstant.ConfInventoryVij.EnableNotional && Strings.Len(Conf.udtConfigNotationalDetails.NotionalCaption) > 0;
+			Conf.udtMasterConfigAddFld.MasterCode = Code;
+			Conf.udtMasterConfigDesFld.MasterCode = Code;
+			Conf.udtMConfigAccCreationFld.MasterCode = Code;
+			// The row arrays end one element past the last row, as the settings screens fill them.
+			Conf.udtMasterConfigAddFld.AFields = new udtMConfigAddFldRowSet[1];
+			Conf.udtMasterConfigDesFld.AFields = new udtMConfigAddFldRowSet[1];
+			Conf.udtMConfigAccCreationFld.AccCreationFields = new GlobalConstant.udtMConfigAccCreationRow[1];
+			Conf.udtPOSSetting.udtBSundry = new udtPOSBSundryRow[1];
+			Conf.udtMasterOptionalFld = new udtVchOptFldRow[1];
+			return Conf;
+		}
+
 		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);
 		public udtDefaultInfoConfiguration LoadConfigDefaultInfo() => LoadRow(new udtDefaultInfoConfiguration(), 2, GlobalConstant.TypeConfigDefaultInfo, MapDefaultInfo);
 		public udtGeneralConfiguration LoadConfigGeneral() => LoadRow(new udtGeneralConfiguration(), 3, GlobalConstant.TypeConfigGeneral, MapGeneral);
@@ -1703,6 +1752,15 @@ namespace GALRAZO
 		public udtLoyalityPoints LoadConfigLoyalityPoint() => LoadRow(new udtLoyalityPoints(), 13, 13, MapLoyality);
 
 		// Inventory settings are spread over four rows of MasterCode 6: types 6, 5, 4 and 3.
+		// The description lines of one kind, with the empty element after the last one that the
+		// settings screens' loops (0 To UBound - 1) expect.
+		private static udtConfigDescriptionRow[] DescriptionRows(int ConfigDesType)
+		{
+			List<udtConfigDescriptionRow> Rows = new List<udtConfigDescriptionRow>(MasterRowIO.LoadRows<udtConfigDescriptionRow>("ConfigDescription", "ConfigDesType", ConfigDesType, "ConfigDesType=ConfigDesType,SrNo=SrNo,Caption=Caption,DesType=DesType,DecimalPlaces=DecimalPlaces,MaintainDatabase=MaintainDatabase", "SrNo"));
+			Rows.Add(new udtConfigDescriptionRow());
+			return Rows.ToArray();
+		}
+
 		public udtInventoryConfiguration LoadConfigInventory()
 		{
 			udtInventoryConfiguration Conf = LoadRow(new udtInventoryConfiguration(), 6, GlobalConstant.TypeConfigInventory, MapInventory);
@@ -1711,6 +1769,18 @@ namespace GALRAZO
 			Box = MasterRowIO.FillFirst(Box, ConfigRows(6, 4), MapInventory2);
 			Box = MasterRowIO.FillFirst(Box, ConfigRows(6, 3), MapInventory3);
 			Conf = (udtInventoryConfiguration)Box;
+			// The 25 sale and purchase price list names: T1-T25 and T26-T50 of row 6/5.
+			ADODB.Recordset Names = ConfigRows(6, 5);
+			bool HasRow = Names != null && !Names.EOF;
+			Conf.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceLineName = new string[25];
+			Conf.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceLineName = new string[25];
+			for (int i = 0; i < 25; i++)
+			{
+				Conf.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceLineName[i] = HasRow ? Conversions.ToString(MasterRowIO.Column(Names, "T" + Conversions.ToString(i + 1)) ?? "") : "";
+				Conf.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceLineName[i] = HasRow ? Conversions.ToString(MasterRowIO.Column(Names, "T" + Conversions.ToString(i + 26)) ?? "") : "";
+			}
+			Conf.udtInvBatchDet.udtInvBatchDescriptionDet = DescriptionRows(1);
+			Conf.udtInvSerialNoDet.udtInvSerialDescriptionDet = DescriptionRows(2);
 			Conf.MasterCode = 6;
 			Conf.MasterType = 6;
 			return Conf;

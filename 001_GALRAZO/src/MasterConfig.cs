@@ -11,6 +11,31 @@ namespace GALRAZO
 	//					  Master1 column of every field (Code, Name, Alias, PrintName, ParentGrp, B, V, T).
 	public class MasterConfig
 	{
+		// Master types of the sale and purchase type masters.
+		public enum MasterGroup { Sale_Type = 13, Purc_Type = 14 }
+
+		// Compacts the database file SourceDB: a copy made at TempDB is compacted and then takes the
+		// place of SourceDB. Returns the message shown to the user.
+		public static string CompactDatabase(string SourceDB, string TempDB, string Password)
+		{
+			try
+			{
+				if (System.IO.File.Exists(TempDB)) System.IO.File.Delete(TempDB);
+				System.IO.File.Copy(SourceDB, TempDB);
+				ADODB.Connection Cn = new ADODB.Connection();
+				Cn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=" + Password + ";Data Source=" + TempDB);
+				Cn.Execute("VACUUM");
+				Cn.Close();
+				System.IO.File.Delete(SourceDB);
+				System.IO.File.Move(TempDB, SourceDB);
+				return "Database compacted successfully.";
+			}
+			catch (Exception ex)
+			{
+				return ex.Message;
+			}
+		}
+
 		public struct stptMultitaxRow
 		{
 			public long SrNo;
@@ -169,6 +194,17 @@ namespace GALRAZO
 		}
 		public struct udtMasterSalesMan
 		{
+			public bool CommDetails;
+			public string Telno;
+			public double SalesManCreditAcc;
+			public double SalesManDebitPurAcc;
+			public double SalesManDebitPurAmt;
+			public double SalesManDebitSaleAcc;
+			public double SalesManDebitSaleAmt;
+			public double SalesManDebitReceiptMode;
+			public double SalesManDebitReceiptAcc;
+			public double SalesManDebitPaymentMode;
+			public double SalesManDebitPaymentAcc;
 			public string Add1;
 			public string Add2;
 			public string Add3;
@@ -561,6 +597,11 @@ namespace GALRAZO
 		}
 		public struct udtMasterUnit
 		{
+			public string AliasName;
+			public string PrintName;
+			public string GSTEReturn;
+			public string EWayBill;
+			public string EInvoice;
 			public long MasterCode;
 			public string Name;
 		}
@@ -778,12 +819,14 @@ namespace GALRAZO
 		}
 		public struct udtMasterItemCategory
 		{
+			public double SelectCatagory;
+			public long UnderGrp;
 			public long MasterCode;
 			public string Name;
 		}
 		public struct OpnInfoMultiCurrRow
 		{
-			public double AccRef;
+			public InventryVoucherUDT.udtMasterOpn[] AccRef;
 			public double Currency;
 			public double DC;
 			public double OpBalCurr;
@@ -793,8 +836,8 @@ namespace GALRAZO
 		public struct udtMasterChequeDepositeOpnRow
 		{
 			public double Amount;
-			public double ClearDate;
-			public double EntryDate;
+			public DateTime ClearDate;
+			public DateTime EntryDate;
 			public string InstNo;
 			public double InstType;
 			public double MasterCode1;
@@ -808,8 +851,8 @@ namespace GALRAZO
 		public struct udtMasterChequeIssuedOpnRow
 		{
 			public double Amount;
-			public double ClearDate;
-			public double EntryDate;
+			public DateTime ClearDate;
+			public DateTime EntryDate;
 			public string InstNo;
 			public double InstType;
 			public double MasterCode1;
@@ -860,6 +903,7 @@ namespace GALRAZO
 		}
 		public struct udtSalemanDetailsInfo
 		{
+			public double Commission2;
 			public double Commission1;
 			public double Commission3;
 			public double Mode1;
@@ -913,16 +957,16 @@ namespace GALRAZO
 			public double CountryNameAlt;
 			public double CreditDayPur;
 			public double CreditDaySale;
-			public double DateOfAnniversary;
-			public double DateofBirth;
+			public DateTime DateOfAnniversary;
+			public DateTime DateofBirth;
 			public double DefaultPurcType;
 			public double DefaultSaleType;
 			public string DefaultSaleTypeName;
 			public string Distance;
-			public double DrugExpiryDate1;
-			public double DrugExpiryDate2;
-			public double DrugLic1;
-			public double DrugLic2;
+			public DateTime DrugExpiryDate1;
+			public DateTime DrugExpiryDate2;
+			public string DrugLic1;
+			public string DrugLic2;
 			public string EMAil;
 			public string EMAilAlt;
 			public bool EnableBudget;
@@ -938,10 +982,10 @@ namespace GALRAZO
 			public bool GSTApplicaple;
 			public double GSTCate;
 			public string GSTIN;
-			public double HSNCode;
+			public string HSNCode;
 			public double HalfDepRate;
 			public string IECode;
-			public double IFSCCode;
+			public string IFSCCode;
 			public double ITCEligibilty;
 			public string ITPan;
 			public double ITRNotFiled;
@@ -958,31 +1002,31 @@ namespace GALRAZO
 			public double MultiDefCurr;
 			public double MultiOpDefCurr;
 			public string Name;
-			public double Notes1;
-			public double Notes10;
-			public double Notes2;
-			public double Notes3;
-			public double Notes4;
-			public double Notes5;
-			public double Notes6;
-			public double Notes7;
-			public double Notes8;
-			public double Notes9;
+			public string Notes1;
+			public string Notes10;
+			public string Notes2;
+			public string Notes3;
+			public string Notes4;
+			public string Notes5;
+			public string Notes6;
+			public string Notes7;
+			public string Notes8;
+			public string Notes9;
 			public double OpnBal;
 			public double OpnBalDRCR;
 			public string OptFld1;
 			public string OptFld10;
-			public double OptFld11;
-			public double OptFld12;
-			public double OptFld13;
-			public double OptFld14;
-			public double OptFld15;
-			public double OptFld16;
-			public double OptFld17;
-			public double OptFld18;
-			public double OptFld19;
+			public string OptFld11;
+			public string OptFld12;
+			public string OptFld13;
+			public string OptFld14;
+			public string OptFld15;
+			public string OptFld16;
+			public string OptFld17;
+			public string OptFld18;
+			public string OptFld19;
 			public string OptFld2;
-			public double OptFld20;
+			public string OptFld20;
 			public string OptFld3;
 			public string OptFld4;
 			public string OptFld5;
@@ -997,7 +1041,7 @@ namespace GALRAZO
 			public string PrintName;
 			public double PrvBal;
 			public double PrvBalDRCR;
-			public double PurchaseDate;
+			public DateTime PurchaseDate;
 			public double ReverseCharge;
 			public double ScrappedValue;
 			public string SkypeAlt;
@@ -1193,6 +1237,10 @@ namespace GALRAZO
 		}
 		public struct udtItemSRNoRefRow
 		{
+			public double v1;
+			public double MainPrice;
+			public double AltPrice;
+			public double SubPrice;
 			public double AltUnit;
 			public string AutoSrNo;
 			public double BINCode;
@@ -1329,7 +1377,7 @@ namespace GALRAZO
 		private const string Map_udtMasterCostCenterGrp = "AliasName=Alias,MasterCode=Code,Name=Name,PrimaryGrp=B1,UnderGrp=ParentGrp";
 		private const string Map_udtMasterCurrency = "CurrencyMode=V1,CurrencyString=V2,CurrencySubString=V3,MasterCode=Code,Name=Name";
 		private const string Map_udtMasterDisStruc = "MasterCode=Code,MaxNo=T1,Name=Name";
-		private const string Map_udtMasterItemCategory = "MasterCode=Code,Name=Name";
+		private const string Map_udtMasterItemCategory = "MasterCode=Code,Name=Name,SelectCatagory=V1,UnderGrp=ParentGrp";
 		private const string Map_udtMasterItemGrp = "AliasName=Alias,BillRefGrpName=T1,CalcuationType=V1,CreditPur=V2,CreditSale=V3,EnableAppAllSubGrp=B1,EnableAutoAlias=B2,EnableBCN=B3,EnableHSNP1=B4,EnableHSNP2=B5,EnableHSNP3=B6,EnableHSNP4=B7,EnableHSNP5=B8,EnableImage1=B9,EnableImage2=B10,EnableImage3=B11,EnableImage4=B12,EnableImage5=B13,EnableSPCalConfig=B14,FixLength=B15,Formula1=V4,Formula2=V5,Formula3=V6,HSNCode=V7,MaintainParaGridSetting=V8,MaintainUBCBatch=V9,MasterCode=Code,Name=Name,OptionalFldOption=V10,PaddingChr=V11,ParameterCaption1=V12,ParameterCaption2=V13,ParameterCaption3=V14,ParameterCaption4=V15,ParameterCaption5=V16,ParameterChrWidth1=V17,ParameterChrWidth2=V18,ParameterChrWidth3=V19,ParameterChrWidth4=V20,ParameterChrWidth5=V21,ParameterConfigType=V22,ParameterEntryType1=V23,ParameterEntryType2=V24,ParameterEntryType3=V25,ParameterEntryType4=V26,ParameterEntryType5=V27,ParameterNoOf=V28,ParameterPredifine1=V29,ParameterPredifine2=V30,ParameterPredifine3=V31,ParameterPredifine4=V32,ParameterPredifine5=V33,Prefix=T2,PrimaryGrp=B16,ProfitBasis=V34,PurAcc=V35,PurchasePriceBasis=V36,RoundOff=V37,RoundOffNear=V38,SaleAcc=V39,SpcBillRefGrp=B17,SpcHSNCode=B18,SpcTaxCate=B19,StartNumber=V40,StkAcc=V41,Suffix=T3,TaxCate=V42,TotalLength=V43,UnderGrp=ParentGrp,Values=V44,Values1=V45,Values2=V46";
 		private const string Map_udtMasterMC = "AccStkTransfer=V1,AccStkTransferYesNo=B1,Add1=T1,Add2=T2,Add3=T3,Add4=T4,AliasName=Alias,BillRefGrpName=T5,CreditPur=V2,CreditSale=V3,EnableBin=B2,Group=V4,MasterCode=Code,Name=Name,Pincode=T6,PrintName=PrintName,PurcAcc=V5,ReflectBSheet=B3,SalesAcc=V6,SpcBillRefGrp=B4,State=V7,Station=T7,StockAccount=V8";
 		private const string Map_udtMasterMCGrp = "AliasName=Alias,BillRefGrpName=T1,CreditPur=T2,CreditSale=T3,MasterCode=Code,Name=Name,OptionalFldOption=V1,PrimaryGrp=B1,SpcBillRefGrp=B2,UnderGrp=ParentGrp";
@@ -1338,11 +1386,11 @@ namespace GALRAZO
 		private const string Map_udtMasterProcessBOM = "AliasName=Alias,Apliedon=T1,EnableParameter=B1,ItemProduce=V1,MasterCode=Code,Name=Name,ProcessBOMCreationDate=V2,ProcessBOMParam1=T2,ProcessBOMParam2=T3,ProcessBOMParam3=T4,ProcessBOMParam4=T5,ProcessBOMParam5=T6,Qty=T7,Unit=V3";
 		private const string Map_udtMasterProcessCategory = "AliasName=Alias,MasterCode=Code,Name=Name,PrimaryYN=B1,UnderCategory=V1";
 		private const string Map_udtMasterSalePurchaseType = "AccInfo=V1,AdCess=T1,AdjTaxInSale=B1,CGST=T2,CalMRP=B2,CalTaxOn=V2,Cess=T3,EnableCapitalPurchase=B3,EnableTaxInvoice=B4,GoodsAcc=V3,HideTaxRate=B5,IGST=T4,InvDescription=V4,InvHeading=V5,MasterCode=Code,Name=Name,PortalName=T5,Region=V6,SGST=T6,SaleECom=B6,ServiceAcc=V7,SkipGST=B7,TaxAccAddcess=V8,TaxAccCGST=V9,TaxAccCess=V10,TaxAccIGST=V11,TaxAccSGST=V12,TaxInclu=B8,TaxMRPMode=V13,TaxRate=T7,TaxType=V14,TypeTrans=V15";
-		private const string Map_udtMasterSalesMan = "Add1=T1,Add2=T2,Add3=T3,Add4=T4,AliasName=Alias,CommFrz=B1,CommMode=V1,Commision=V2,Email=T5,MasterCode=Code,MobNo=T6,Name=Name,PrintName=PrintName,SalesManAppliedOn=V3,SalesManType=V4";
+		private const string Map_udtMasterSalesMan = "Add1=T1,Add2=T2,Add3=T3,Add4=T4,AliasName=Alias,CommFrz=B1,CommMode=V1,Commision=V2,Email=T5,MasterCode=Code,MobNo=T6,Name=Name,PrintName=PrintName,SalesManAppliedOn=V3,SalesManType=V4,CommDetails=B2,Telno=T7,SalesManCreditAcc=V5,SalesManDebitPurAcc=V6,SalesManDebitPurAmt=V7,SalesManDebitSaleAcc=V8,SalesManDebitSaleAmt=V9,SalesManDebitReceiptMode=V10,SalesManDebitReceiptAcc=V11,SalesManDebitPaymentMode=V12,SalesManDebitPaymentAcc=V13";
 		private const string Map_udtMasterStdNarration = "LongNarrtion1=T1,LongNarrtion2=T2,MasterCode=Code,Name=Name,ShrtNarrtion=T3,Vchtype=V1";
 		private const string Map_udtMasterTDS = "Dated=T1,MasterCode=Code,Name=Name,SectionCode=T2";
 		private const string Map_udtMasterTaxCategory = "ACessBasis=V1,BasisAmt=T1,BasisAppOn=V2,BasisCGST=T2,BasisCGST_ForVch=V3,BasisCondition=V4,BasisIGST=T3,BasisIGST_ForVch=V5,BasisSGST=T4,BasisSGST_ForVch=V6,CalTaxOn=T5,CessBasis=V7,EnableACess=B1,EnableCess=B2,EnableGrid=B3,MasterCode=Code,Name=Name,SpecifyACessRate=T6,SpecifyCessRate=T7,StockAccount=V8,TaxCGST=T8,TaxChange=B4,TaxIGST=T9,TaxMRPName=T10,TaxOnMRP=B5,TaxSGST=T11,Type=V9,ZeroTaxType=V10";
-		private const string Map_udtMasterUnit = "MasterCode=Code,Name=Name";
+		private const string Map_udtMasterUnit = "MasterCode=Code,Name=Name,AliasName=Alias,PrintName=PrintName,GSTEReturn=T1,EWayBill=T2,EInvoice=T3";
 		private const string Map_udtMasterWorker = "AddLine1=T1,AddLine2=T2,AddLine3=T3,AddLine4=T4,AliasName=Alias,DefaultAccount=V1,EmailID=T5,MasterCode=Code,Name=Name,ParentWorker=V2,PhoneNo=T6";
 		private const string Map_udtMasterWorkerGroup = "AliasName=Alias,MasterCode=Code,Name=Name,PrimaryYN=B1,UnderWorker=V1";
 		private const string Map_udtStateMaster = "MasterCode=Code,Name=Name,StateCode=V1";
@@ -1511,6 +1559,21 @@ namespace GALRAZO
 		public static void SetTDSMaster(udtMasterTDS Master, string CurrentUser = "") => SaveMaster(Master, 201, Map_udtMasterTDS, Master.MasterCode);
 		public static void SetTaxCategoryMaster(udtMasterTaxCategory Master, string CurrentUser = "") => SaveMaster(Master, 25, Map_udtMasterTaxCategory, Master.MasterCode);
 		public static void SetTransportMaster(udtTransportMaster Master, string CurrentUser = "") => SaveMaster(Master, 70, Map_udtTransportMaster, Master.MasterCode);
+		public static void SetItemGrpMaster(udtMasterItemGrp Master, string CurrentUser = "") => SaveMaster(Master, 5, Map_udtMasterItemGrp, Master.MasterCode);
+		// Accounts (type 2): the columns the account import reads and frmAccContactCreate writes an
+		// account in; TDS/TCS category V45 and TDS/TCS applicable B30 are this class' own.
+		private const string Map_udtMasterAcc = NewMasterService.MapAcc + ",BillByBill=B1,ContactPerson=T6,CountryName=V2,CSTNo=T7,EMAil=T8,Fax=T9,FreezePurType=B2,FreezeSaleType=B3,GSTIN=T10,IECode=T11,ITPan=T12,OpnBal=V1,OpnBalDRCR=V6,PrvBal=V7,PrvBalDRCR=V8,SpcDefPurType=B4,SpcDefSaleType=B5,StateName=V10,Station=T13,TelNo=T14,TIN=T15,Transport=T16,TypeDealer=V11,Ward=T17,MobileNo=T18,MobileNoAlt=T19,Website=T21,AddAlt1=T24,AddAlt2=T25,AddAlt3=T26,AddAlt4=T27,TelNoAlt=T28,ContactPersonAlt=T29,EMAilAlt=T30,SkypeAlt=T31,WebsiteAlt=T32,MultiCurrency=B6,MultiOpDefCurr=V16,MultiDefCurr=V17,City=V18,MaxCrLmt=V24,TaxType=V25,HalfDepRate=V27,BalanceCompAct=V28,TDSApplicable=B9,TCSApplicable=B10,PinCode=T71,PartyPayee=V36,DateofBirth=T90,DateOfAnniversary=T91,SpcDateofBirth=B12,SpcDateOfAnniversry=B13,TDSTCSAccount=V45,TDSTCSApplicable=B30";
+		public static udtMasterAcc LoadAccMaster(long MasterCode, long Mode = 0) => LoadMaster(new udtMasterAcc(), MasterCode, Map_udtMasterAcc);
+		// The opening and previous balances are also kept signed (V12, V13; Dr negative), as the
+		// balance lookups add them up.
+		public static void SetAccountMaster(udtMasterAcc Master, string CurrentUser = "")
+		{
+			long Code = SaveMaster(Master, 2, Map_udtMasterAcc, Master.MasterCode);
+			GlobalConstant.KP_Query("UPDATE Master1 SET V12 = ?, V13 = ? where Code = ?", 1, Master.OpnBalDRCR == 1 ? -Master.OpnBal : Master.OpnBal, Master.PrvBalDRCR == 1 ? -Master.PrvBal : Master.PrvBal, Code);
+		}
+		// Items (type 6), in the columns NewMasterService reads the item master from. The serial-number
+		// and batch structures are kept in their own tables (MasterSerialNumer, MasterBatch).
+		public static void SetItemMaster(NewMasterService.udtMasterItem Master, udtItemSerialNoSetting SrNoSetting, udtItemBatchSetting BatchSetting, string CurrentUser = "") => SaveMaster(Master, 6, NewMasterService.MapItemCols, Master.MasterCode);
 		public static void SetUnitMaster(udtMasterUnit Master, string CurrentUser = "") => SaveMaster(Master, 8, Map_udtMasterUnit, Master.MasterCode);
 		public static void SetWorkerGrpMaster(udtMasterWorkerGroup Master, string CurrentUser = "") => SaveMaster(Master, 209, Map_udtMasterWorkerGroup, Master.MasterCode);
 		public static void SetWorkerMaster(udtMasterWorker Master, string CurrentUser = "") => SaveMaster(Master, 210, Map_udtMasterWorker, Master.MasterCode);

@@ -11,6 +11,8 @@ namespace GALRAZO
 		public enum MasterType { Account = 2, Item = 6 }
 		public enum enuMasterCode { Account = 2, Item = 6 }
 		public enum enuPortalOption { All = 0 }
+		// Authority a master is opened with (passed where the voucher type goes).
+		public enum udtSupAuth { SuperAuth_Edit = 1 }
 
 		public struct udtItemSPCalConfigDetailsInfo
 		{
@@ -36,6 +38,7 @@ namespace GALRAZO
 		}
 		public struct udtMasterItem
 		{
+			public double PickItemInfo;
 			public string AliasName;
 			public double AltConFact;
 			public double AltConType;
@@ -385,7 +388,7 @@ namespace GALRAZO
 			public double CGSTAmt;
 			public double CurrencyCode;
 			public double CurrencyRate;
-			public double DateString;
+			public string DateString;
 			public double IGSTAmt;
 			public string Response;
 			public double SGSTAmt;
@@ -427,8 +430,9 @@ namespace GALRAZO
 
 		// Master1 columns of the item master, as the item import writes them; the *Name fields are
 		// the names of the coded masters, read alongside.
-		private const string MapItem = "MasterCode=Code,Name=Name,AliasName=Alias,PrintName=PrintName,UnderGrp=ParentGrp,AltConFact=V5,AltConType=V6,AltMRPPrice=V26,AltOpnBal=V7,AltPurPrice=V23,AltSalePrice=V20,AltUnit=V4,DefUnitPur=V39,DefUnitSale=V38,HSNCodeGST=T5,ItmCategory1=V46,ItmCategory2=V47,ItmDesc10=T76,ItmDesc1=T1,ItmDesc2=T2,ItmDesc3=T3,ItmDesc4=T4,ItmDesc5=T71,ItmDesc6=T72,ItmDesc7=T73,ItmDesc8=T74,ItmDesc9=T75,MainMRPPrice=V25,MainMinPrice=V28,MainOpnBal=V2,MainOpnStkValue=V3,MainPurPrice=V22,MainSalePrice=V19,MainUnit=V1,Notes1=T77,Notes2=T78,OptFld1=T51,OptFld2=T52,OptFld3=T53,OptFld4=T54,OptFld5=T55,OptFld6=T56,OptFld7=T57,OptFld8=T58,OptFld9=T59,OptFld10=T60,OptFld11=T61,OptFld12=T62,OptFld13=T63,OptFld14=T64,OptFld15=T65,OptFld16=T66,OptFld17=T67,OptFld18=T68,OptFld19=T69,OptFld20=T70,PurAccName=V35,PurCompDis=T7,PurCompMarkup=T9,PurDiscount=V42,PurMarkup=V44,PurPriceAppON=V17,SaleCompMarkup=T8,SaleDisount=V41,SaleMarkup=V43,SalePriceAppON=V16,SalesAccName=V34,SpcDefMC=B3,SpcDefVender=B4,SubConFact=V9,SubMRPPrice=V27,SubMinPrice=V30,SubOpnBal=V11,SubPurPrice=V24,SubSalePrice=V21,SubUnit=V8,TaxCategory=V40,TypeOfItem=V45,subConType=V10,MaintainStk=B18,MainUnitName=MainUnitName,AltUnitName=AltUnitName,SubUnitName=SubUnitName,UnderGrpName=UnderGrpName,SalesAccountName=SalesAccountName,PurAccountName=PurAccountName";
-		private const string MapAcc = "MasterCode=Code,Name=Name,AliasName=Alias,PrintName=PrintName,UnderGrp=ParentGrp,AadhaarNo=T1,Add1=T2,Add2=T3,Add3=T4,Add4=T5,AnnualDepRate=V26,BankAccNo=T37,BankName=T36,BranchName=T38,CreditDayPur=V3,CreditDaySale=V4,DefaultPurcType=V9,DefaultSaleType=V5,Distance=T72,DrugLic1=T33,DrugLic2=T34,Notes1=T40,Notes2=T41,Notes3=T42,Notes4=T43,Notes5=T44,Notes6=T45,Notes7=T46,Notes8=T47,Notes9=T48,Notes10=T49,OptFld1=T51,OptFld2=T52,OptFld3=T53,OptFld4=T54,OptFld5=T55,OptFld6=T56,OptFld7=T57,OptFld8=T58,OptFld9=T59,OptFld10=T60,OptFld11=T61,OptFld12=T62,OptFld13=T63,OptFld14=T64,OptFld15=T65,OptFld16=T66,OptFld17=T67,OptFld18=T68,OptFld19=T69,OptFld20=T70";
+		internal const string MapItemCols = "MasterCode=Code,Name=Name,AliasName=Alias,PrintName=PrintName,UnderGrp=ParentGrp,AltConFact=V5,AltConType=V6,AltMRPPrice=V26,AltOpnBal=V7,AltPurPrice=V23,AltSalePrice=V20,AltUnit=V4,DefUnitPur=V39,DefUnitSale=V38,HSNCodeGST=T5,ItmCategory1=V46,ItmCategory2=V47,ItmDesc10=T76,ItmDesc1=T1,ItmDesc2=T2,ItmDesc3=T3,ItmDesc4=T4,ItmDesc5=T71,ItmDesc6=T72,ItmDesc7=T73,ItmDesc8=T74,ItmDesc9=T75,MainMRPPrice=V25,MainMinPrice=V28,MainOpnBal=V2,MainOpnStkValue=V3,MainPurPrice=V22,MainSalePrice=V19,MainUnit=V1,Notes1=T77,Notes2=T78,OptFld1=T51,OptFld2=T52,OptFld3=T53,OptFld4=T54,OptFld5=T55,OptFld6=T56,OptFld7=T57,OptFld8=T58,OptFld9=T59,OptFld10=T60,OptFld11=T61,OptFld12=T62,OptFld13=T63,OptFld14=T64,OptFld15=T65,OptFld16=T66,OptFld17=T67,OptFld18=T68,OptFld19=T69,OptFld20=T70,PurAccName=V35,PurCompDis=T7,PurCompMarkup=T9,PurDiscount=V42,PurMarkup=V44,PurPriceAppON=V17,SaleCompMarkup=T8,SaleDisount=V41,SaleMarkup=V43,SalePriceAppON=V16,SalesAccName=V34,SpcDefMC=B3,SpcDefVender=B4,SubConFact=V9,SubMRPPrice=V27,SubMinPrice=V30,SubOpnBal=V11,SubPurPrice=V24,SubSalePrice=V21,SubUnit=V8,TaxCategory=V40,TypeOfItem=V45,subConType=V10,PickItemInfo=V53,MaintainStk=B18";
+		private const string MapItem = MapItemCols + ",MainUnitName=MainUnitName,AltUnitName=AltUnitName,SubUnitName=SubUnitName,UnderGrpName=UnderGrpName,SalesAccountName=SalesAccountName,PurAccountName=PurAccountName";
+		internal const string MapAcc = "MasterCode=Code,Name=Name,AliasName=Alias,PrintName=PrintName,UnderGrp=ParentGrp,AadhaarNo=T1,Add1=T2,Add2=T3,Add3=T4,Add4=T5,AnnualDepRate=V26,BankAccNo=T37,BankName=T36,BranchName=T38,CreditDayPur=V3,CreditDaySale=V4,DefaultPurcType=V9,DefaultSaleType=V5,Distance=T72,DrugLic1=T33,DrugLic2=T34,Notes1=T40,Notes2=T41,Notes3=T42,Notes4=T43,Notes5=T44,Notes6=T45,Notes7=T46,Notes8=T47,Notes9=T48,Notes10=T49,OptFld1=T51,OptFld2=T52,OptFld3=T53,OptFld4=T54,OptFld5=T55,OptFld6=T56,OptFld7=T57,OptFld8=T58,OptFld9=T59,OptFld10=T60,OptFld11=T61,OptFld12=T62,OptFld13=T63,OptFld14=T64,OptFld15=T65,OptFld16=T66,OptFld17=T67,OptFld18=T68,OptFld19=T69,OptFld20=T70";
 
 		private static ADODB.Recordset MasterRow(long Code, string Extra)
 		{
@@ -503,6 +507,30 @@ namespace GALRAZO
 		public static udtMasterTaxCategory LoadTaxCategory(long MasterCode, DateTime VchDate = default(DateTime))
 		{
 			return (udtMasterTaxCategory)MasterRowIO.CopyByName(MasterConfig.LoadTaxCategory(MasterCode, VchDate), typeof(udtMasterTaxCategory));
+		}
+
+		// The original voucher (by type, party and stored number) a return refers to, with its taxable
+		// and tax amounts and its sale/purchase type, from the voucher's GST summary rows;
+		// Response is "NOVchFound" when there is none.
+		public static udtPurchaseVch_Details GetPurchaseVch_Details(long VchType, long PartyCode, string VchNo, object DateFormat = null, object DateSeparator = null)
+		{
+			udtPurchaseVch_Details D = new udtPurchaseVch_Details();
+			ADODB.Recordset rs = GlobalConstant.KP_Query("SELECT vchcode, Dated, STPTCode, Sum(ActualAmt) as Taxable, Sum(IGSTAmt) as IGST, Sum(CGSTAmt) as CGST, Sum(SGSTAmt) as SGST FROM GSTSummary where VchType = ? and PartyCode = ? and VchNo = ? group by vchcode, Dated, STPTCode", 1, VchType, PartyCode, VchNo);
+			if (rs == null || rs.EOF)
+			{
+				D.Response = "NOVchFound";
+				return D;
+			}
+			D.VchCode = Conversions.ToDouble(MasterRowIO.Column(rs, "vchcode") ?? 0);
+			object Dated = MasterRowIO.Column(rs, "Dated");
+			D.DateString = Dated == null ? "" : Strings.Format(Conversions.ToDate(Dated), "dd-MM-yyyy");
+			D.STPTType = GlobalConstant.C_MS.MasterCode2Name(MasterRowIO.Column(rs, "STPTCode") ?? 0);
+			D.VchTaxableAmt = Conversions.ToDouble(MasterRowIO.Column(rs, "Taxable") ?? 0);
+			D.IGSTAmt = Conversions.ToDouble(MasterRowIO.Column(rs, "IGST") ?? 0);
+			D.CGSTAmt = Conversions.ToDouble(MasterRowIO.Column(rs, "CGST") ?? 0);
+			D.SGSTAmt = Conversions.ToDouble(MasterRowIO.Column(rs, "SGST") ?? 0);
+			D.Response = "";
+			return D;
 		}
 
 		// The date of the series' last voucher, as the master service gives it.

@@ -874,4 +874,255 @@ Partial Public Class FrmAccountingVch
 
 
 #End Region
+    ' "GET" copies the shared udtVchItemSalemanDetail into the current row; any other value copies the row into it (as in FrmReceiptVch).
+    Private Sub GetOrSerSalesMan(ByVal P_ID As String)
+
+        If P_ID = "GET" Then
+
+            Dim idx As Integer = KpGridW1.Grid.CurrentRow.Index
+
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_Saleman1).Value = udtVchItemSalemanDetail.SalesmanName1
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_Saleman2).Value = udtVchItemSalemanDetail.SalesmanName2
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_Saleman3).Value = udtVchItemSalemanDetail.SalesmanName3
+
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanMode1).Value = udtVchItemSalemanDetail.Mode1
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanMode2).Value = udtVchItemSalemanDetail.Mode2
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanMode3).Value = udtVchItemSalemanDetail.Mode3
+
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanPer1).Value = udtVchItemSalemanDetail.Commission1
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanPer2).Value = udtVchItemSalemanDetail.Commission2
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanPer3).Value = udtVchItemSalemanDetail.Commission3
+
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanAmt1).Value = udtVchItemSalemanDetail.CommissionAmt1
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanAmt2).Value = udtVchItemSalemanDetail.CommissionAmt2
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanAmt3).Value = udtVchItemSalemanDetail.CommissionAmt3
+
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanApplied1).Value = udtVchItemSalemanDetail.SpecifySalesman1
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanApplied2).Value = udtVchItemSalemanDetail.SpecifySalesman2
+            KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanApplied3).Value = udtVchItemSalemanDetail.SpecifySalesman3
+
+        Else ' serser
+
+            Dim idx As Integer = KpGridW1.Grid.CurrentRow.Index
+
+            udtVchItemSalemanDetail.SalesmanName1 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_Saleman1).Value
+            udtVchItemSalemanDetail.SalesmanName2 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_Saleman2).Value
+            udtVchItemSalemanDetail.SalesmanName3 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_Saleman3).Value
+
+            udtVchItemSalemanDetail.Mode1 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanMode1).Value
+            udtVchItemSalemanDetail.Mode2 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanMode2).Value
+            udtVchItemSalemanDetail.Mode3 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanMode3).Value
+
+            udtVchItemSalemanDetail.Commission1 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanPer1).Value
+            udtVchItemSalemanDetail.Commission2 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanPer2).Value
+            udtVchItemSalemanDetail.Commission3 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanPer3).Value
+
+            udtVchItemSalemanDetail.CommissionAmt1 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanAmt1).Value
+            udtVchItemSalemanDetail.CommissionAmt2 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanAmt2).Value
+            udtVchItemSalemanDetail.CommissionAmt3 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanAmt3).Value
+
+            udtVchItemSalemanDetail.SpecifySalesman1 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanApplied1).Value
+            udtVchItemSalemanDetail.SpecifySalesman2 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanApplied2).Value
+            udtVchItemSalemanDetail.SpecifySalesman3 = KpGridW1.Grid.Rows(idx).Cells(GrdTag_SalemanApplied3).Value
+
+        End If
+    End Sub
+    ' Same walk up the groups as FrmReceiptVch's: stops at sundry debtors/creditors (116/117) or the top group.
+    Public Function MasterCode2PrimaryGroupCode(ByVal Master_Code As Long) As Long
+        Dim i As Integer
+        Dim RsTemp As ADODB.Recordset
+        Dim SqlStr As String
+
+        RsTemp = New ADODB.Recordset
+        ' The loop walks up ParentGrp links for at most 1000 steps, so a cyclic chain cannot loop
+        ' forever.
+        For i = 1 To 1000
+            SqlStr = "Select ParentGrp  from master1 where [code] = " & Master_Code & ""
+
+            If RsTemp.State = ADODB.ObjectStateEnum.adStateOpen Then RsTemp.Close()
+            RsTemp.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+
+            RsTemp = C_EQ.RunSqlQueryReturn(SqlStr, 1)
+            ' A parent of 116 or 117 is returned as the result. A parent of 0 or less returns the
+            ' current code, the top of the chain.
+            If Val(RsTemp.Fields(0).Value) = 116 Or Val(RsTemp.Fields(0).Value) = 117 Then
+                Master_Code = RsTemp.Fields(0).Value
+                Exit For
+            ElseIf Val(RsTemp.Fields(0).Value) > 0 Then
+                Master_Code = RsTemp.Fields(0).Value
+            Else
+                Exit For
+            End If
+        Next
+        MasterCode2PrimaryGroupCode = Master_Code
+    End Function
+    ' Instrument codes, the reference list, the currency check and the first-row test as FrmReceiptVch has them.
+    Private Function GetInstNo(ByVal P_InstStr As String) As Long
+        GetInstNo = 0
+        Select Case P_InstStr
+            Case "RTGS"
+                GetInstNo = 1
+            Case "NEFT"
+                GetInstNo = 2
+            Case "CHQ"
+                GetInstNo = 3
+            Case "P.O."
+                GetInstNo = 4
+            Case "D.D."
+                GetInstNo = 5
+            Case "ECS"
+                GetInstNo = 6
+            Case "A2A"
+                GetInstNo = 7
+            Case "Other"
+                GetInstNo = 8
+            Case Else
+                GetInstNo = 0
+        End Select
+
+    End Function
+    Private Function GetInstString(ByVal P_InstStr As Long) As String
+        GetInstString = ""
+        Select Case P_InstStr
+            Case 1
+                GetInstString = "RTGS"
+            Case 2
+                GetInstString = "NEFT"
+            Case 3
+                GetInstString = "CHQ"
+            Case 4
+                GetInstString = "P.O."
+            Case 5
+                GetInstString = "D.D."
+            Case 6
+                GetInstString = "ECS"
+            Case 7
+                GetInstString = "A2A"
+            Case 8
+                GetInstString = "Other"
+            ' 0 and any unknown code give "--N.A.--", which GetInstNo maps back to 0.
+            Case Else
+                GetInstString = "--N.A.--"
+        End Select
+    End Function
+    Sub referencelist()
+        Dim counter, ctr, listcount As Integer
+
+        MastList.Columns.Clear()
+        MastList.Items.Clear()
+        MastList.Refresh()
+        MastList.Columns.Add("Method", 80, HorizontalAlignment.Left)
+        MastList.Columns.Add("Ref No", 80, HorizontalAlignment.Left)
+        MastList.Columns.Add("Amount", 120, HorizontalAlignment.Right)
+        MastList.Columns.Add("Type", 70, HorizontalAlignment.Left)
+        MastList.Columns.Add("Due Date", 100, HorizontalAlignment.Left)
+        MastList.Columns.Add("Currency", 80, HorizontalAlignment.Left)
+        MastList.Columns.Add("Curr Amt", 120, HorizontalAlignment.Right)
+        MastList.Columns.Add("Ref Grp", 120, HorizontalAlignment.Left)
+        MastList.Columns.Add("SalesMan1", 120, HorizontalAlignment.Left)
+
+        Dim details(13) As String
+        Dim ctrls_listview1 As ListViewItem
+
+        MastList.View = View.Details
+        MastList.GridLines = True
+        MastList.FullRowSelect = True
+
+        details(0) = ""
+        details(1) = ""
+        details(2) = ""
+        details(3) = ""
+        details(4) = ""
+        details(5) = ""
+        details(6) = ""
+        details(7) = ""
+        details(8) = ""
+        details(9) = ""
+        details(10) = ""
+        details(11) = ""
+        details(12) = ""
+        details(13) = ""
+
+        Dim PayCtr As Integer = 0
+        For counter = 0 To KpGridW1.Grid.RowCount - 1
+            If Len(KpGridW1.Grid.Rows(counter).Cells(GrdTag_DC).Value) = 0 Or Len(KpGridW1.Grid.Rows(counter).Cells(GrdTag_Account).Value) = 0 Then Exit For
+            PayCtr = counter
+        Next
+
+        listcount = 0
+        ' PayCtr is the last filled grid row. With no filled rows it stays 0, so row 0 is still
+        ' scanned.
+        For ctr = 0 To PayCtr
+            ' UBound with no dimension gives the first bound of the 2-D array. listcount stops at
+            ' the first empty RefNo, which is the number of references stored for row ctr.
+            For listcount = 0 To UBound(udtAccountRefArray)
+                If Len(udtAccountRefArray(ctr, listcount).RefNo) = 0 Then Exit For
+            Next
+
+            ' The upper bound is read once when the loop starts, so it is the reference count
+            ' found above even though listcount is reused as the counter.
+            For listcount = 0 To listcount - 1
+                ' Only references whose master code matches the current row's account are listed,
+                ' gathered across every filled row.
+                If udtAccountRefArray(ctr, listcount).MasterCode = C_MS.MasterName2Code(KpGridW1.Grid.CurrentRow.Cells(GrdTag_Account).Value, 2, 0) Then
+
+                    details(0) = udtAccountRefArray(ctr, listcount).Method
+                    details(1) = udtAccountRefArray(ctr, listcount).RefNo
+                    ' DC_Nature 2 is listed as Cr. with the stored amount negated, so a stored
+                    ' -500 shows as 500 Cr.
+                    If udtAccountRefArray(ctr, listcount).DC_Nature = 2 Then
+                        details(2) = KPCurrencyFormat(udtAccountRefArray(ctr, listcount).Amount * -1, 2)
+                        details(3) = "Cr."
+                        details(6) = KPCurrencyFormat(udtAccountRefArray(ctr, listcount).MiltiCurrAmt * -1, 2)
+                    Else
+                        details(2) = KPCurrencyFormat(udtAccountRefArray(ctr, listcount).Amount, 2)
+                        details(3) = "Dr."
+                        details(6) = KPCurrencyFormat(udtAccountRefArray(ctr, listcount).MiltiCurrAmt, 2)
+                    End If
+                    details(4) = Strings.Format(udtAccountRefArray(ctr, listcount).DueDate, "dd-MM-yyyy")
+                    details(5) = C_MS.MasterCode2Name(udtAccountRefArray(ctr, listcount).MultiCur)
+                    If udtAccountRefArray(ctr, listcount).RefGrp = 0 Then
+                        details(7) = ""
+                    Else
+                        details(7) = C_MS.MasterCode2Name(udtAccountRefArray(ctr, listcount).RefGrp)
+                    End If
+                    ' The salesman comes from the grid row's payment details, not from the
+                    ' reference, so every reference of one row shows the same name.
+                    If udtPaymentGridDetails(ctr).Saleman1 = 0 Then
+                        details(8) = ""
+                    Else
+                        details(8) = C_MS.MasterCode2Name(udtPaymentGridDetails(ctr).Saleman1)
+                    End If
+                    ctrls_listview1 = New ListViewItem(details)
+                    MastList.Items.Add(ctrls_listview1)
+                End If
+            Next listcount
+        Next
+    End Sub
+    Private Function IsCurrencyEnabledAct(ByRef Master_Name As String) As Boolean
+        If GlobalConstant.ConfAcctVij.MultiCurrency = False Then Return True
+        If txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol Then
+            Return True
+        End If
+
+        Dim rs As New ADODB.Recordset
+        ' Doubling quotes keeps a name containing an apostrophe inside the SQL literal. Type 2
+        ' matches the master type used by MasterName2Code on this screen.
+        rs = C_EQ.RunSqlQueryReturn("SELECT B6 FROM Master1 where MasterType=2 and Name='" & Replace(Master_Name, "'", "''") & "'  ", 1)
+        ' The name must match an existing account. With no row, the recordset is at EOF and
+        ' reading the field raises an ADO error.
+        Return rs.Fields("B6").Value
+    End Function
+    Private Function IsDrFirstRow(ByVal P_Row As Integer) As Boolean
+        Dim intCount As Integer = 1
+
+        ' For P_Row 0 the loop does not run, so the first row returns True. Only an exact "D" in
+        ' column 0 counts.
+        For intCount = P_Row - 1 To 0 Step -1
+            If KpGridW1.Grid.Rows(intCount).Cells(0).Value = "D" Then Return False
+        Next
+
+        Return True
+
+    End Function
 End Class

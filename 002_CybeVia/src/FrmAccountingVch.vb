@@ -166,4 +166,9 @@ Partial Public Class FrmAccountingVch
     ''' </summary>
     Private P_FieldChange As Boolean
     Public TempFromRCMReport As Boolean
+    ' Debit and credit totals of the grid.
+    Private Sub ReCalculate()
+        lblDebitAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Debit), 2)
+        lblCreditAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Credit), 2)
+    End Sub
 End Class

@@ -11,6 +11,33 @@ Public Class FrmApplyFormula
         AddHandler cmdSave.Click, AddressOf cmdSave_Click
     End Sub
 
+    ' P_Method is the formula "D1 <operator> <value>" (D1 standing for the field's own value, x written as *);
+    ' an existing one is shown split back into its operator and value.
+    Private Sub FrmApplyFormula_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Parts() As String = Split(Trim(P_Method & ""), " ")
+        If UBound(Parts) = 2 AndAlso Parts(0) = "D1" Then
+            txtOperator.TextBox1.Text = If(Parts(1) = "*", "x", Parts(1))
+            txtValue.TextBox1.Text = Parts(2)
+        End If
+    End Sub
+
+    ' OK: builds the formula from the operator and value; one that cannot be evaluated is refused.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Op As String = Trim(txtOperator.TextBox1.Text)
+        If Op = "x" Then Op = "*"
+        Dim Formula As String = "D1 " & Op & " " & Trim(txtValue.TextBox1.Text)
+        If Not CheckExpression(Formula) Then
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Formula !"
+            frmMsgOk.lblMsg.Text = "The value does not make a valid formula."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        P_Method = Formula
+        Me.Dispose()
+    End Sub
+
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Dispose()
     End Sub

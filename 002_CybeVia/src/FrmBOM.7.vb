@@ -34,7 +34,7 @@ Partial Public Class FrmBOM
                 txtGrid1Item.ListBox1.Items.Add(Master_F3)
                 txtGrid1Item.ListBox1.SelectedIndex = 0
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(0).Value = Master_F3
-                udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_F3, CompInfo.MasterType.Items))
+                udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_F3, ConstMasters.Item))
                 ' A new row starts at quantity 1 and wastage 0, both in the item's main unit, with
                 ' both flags "N" and no alternate item.
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
@@ -53,7 +53,7 @@ Partial Public Class FrmBOM
         If KpGridWConsume.Grid.CurrentCell.ColumnIndex = 0 And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Modify = False Then Exit Sub
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
-            frmItem.ModMasterCode = C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(0).Value, CompInfo.MasterType.Items)
+            frmItem.ModMasterCode = C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(0).Value, ConstMasters.Item)
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
             ' Master_AltM is not cleared before this dialog. The branches here reset it after use
@@ -65,7 +65,7 @@ Partial Public Class FrmBOM
                 txtGrid1Item.ListBox1.Items.Add(Master_AltM)
                 txtGrid1Item.ListBox1.SelectedIndex = 0
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(0).Value = Master_AltM
-                udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_AltM, CompInfo.MasterType.Items))
+                udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(Master_AltM, ConstMasters.Item))
                 ' A modify resets quantity, wastage, units and flags to the add defaults,
                 ' replacing what the row held.
                 KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
@@ -102,7 +102,7 @@ Partial Public Class FrmBOM
         If KpGridWConsume.Grid.CurrentCell.ColumnIndex = GrdTagConsumed_AltItem And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Modify = False Then Exit Sub
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
-            frmItem.ModMasterCode = C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltItem).Value, CompInfo.MasterType.Items)
+            frmItem.ModMasterCode = C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltItem).Value, ConstMasters.Item)
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
             If Master_AltM = "" Then
@@ -292,7 +292,7 @@ Partial Public Class FrmBOM
                 End If
             Next
 
-            udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_ItmName).Value, CompInfo.MasterType.Items))
+            udtMItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_ItmName).Value, ConstMasters.Item))
             If GlobalConstant.ConfInventoryVij.ParameterDetails = True And udtMItem.ParameterDet = True Then
 
                 ' BOM for different Parameter

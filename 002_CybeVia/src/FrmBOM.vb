@@ -113,4 +113,8 @@ Partial Public Class FrmBOM
             MyBase.Dispose(disposing)
         End Try
     End Sub
+    ' Total of the consumed items' quantity column, shown under that grid.
+    Private Sub RecalculateGrid()
+        Label9.Text = KPQuantityFormat(GridColumnTotal(KpGridWConsume.Grid, 1), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -38,7 +38,7 @@ Partial Public Class FrmBOM
             ' keystrokes to the focused box. This only happens when its list already has entries.
             If txtGrid2Item.ListBox1.Items.Count > 0 Then SendKeys.Send(" ")
             If txtGrid2Item.ListBox1.Items.Count > 0 Then SendKeys.Send("{backspace}")
-            CompInfo.EnterKey = False
+            CompInfo.EnterKey_NotValid = True
         ElseIf KpGridWByProduct.Grid.CurrentCell.ColumnIndex = GrdTagByProduct_AltItem And KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_AltYN).Value = "Y" Then
             txtGrid2AltItem.TextBox1.Text = ""
             txtGrid2AltItem.TextBox1.SelectionStart = 1
@@ -51,7 +51,7 @@ Partial Public Class FrmBOM
             txtGrid2AltItem.TextBox1.SelectionStart = 1
             If txtGrid2AltItem.ListBox1.Items.Count > 0 Then SendKeys.Send(" ")
             If txtGrid2AltItem.ListBox1.Items.Count > 0 Then SendKeys.Send("{backspace}")
-            CompInfo.EnterKey = False
+            CompInfo.EnterKey_NotValid = True
         ElseIf KpGridWByProduct.Grid.CurrentCell.ColumnIndex = 2 Then
             txtGrid2Unit.TextBox1.Text = ""
             txtGrid2Unit.TextBox1.SelectionStart = 1
@@ -64,7 +64,7 @@ Partial Public Class FrmBOM
             txtGrid2Unit.TextBox1.SelectionStart = 1
             If txtGrid2Unit.ListBox1.Items.Count > 0 Then SendKeys.Send(" ")
             If txtGrid2Unit.ListBox1.Items.Count > 0 Then SendKeys.Send("{backspace}")
-            CompInfo.EnterKey = False
+            CompInfo.EnterKey_NotValid = True
         Else
 
             ' Loads the row's item master so its ParameterDet flag can be tested together with the

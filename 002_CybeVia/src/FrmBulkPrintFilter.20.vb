@@ -22,6 +22,14 @@ Partial Public Class FrmBulkPrintFilter
         CmdPreview_Click(sender, e)
         SendEmail = False
     End Sub
+    ' Marks the voucher about to be previewed for e-mail and/or RALBETO sending, as the button pressed asked.
+    Private Sub CheckEmailOrRALBETOOption(ByVal VchCode As Long, ByVal FormatCode As Long)
+        UdtSendEmail.SendEmail = SendEmail
+        UdtSendEmail.VchCode = VchCode
+        UdtSendRALBETO.SendRALBETO = SendRALBETO
+        UdtSendRALBETO.VchCode = VchCode
+        UdtSendRALBETO.FormatCode = FormatCode
+    End Sub
     ''' <summary>
     ''' Prints every debit note (voucher type 17) that matches the filters in ss, one modal preview
     ''' per voucher.

@@ -517,7 +517,7 @@ Public Class FrmCostCenterGrp
             Dim RsTemp As ADODB.Recordset
             RsTemp = New ADODB.Recordset
             RsTemp.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-            RsTemp = GlobalConstant.C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & enmMasterType.CostCenterGrp & " order by code desc ", 1)
+            RsTemp = GlobalConstant.C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & ConstMasters.CostCenterGroup & " order by code desc ", 1)
             If RsTemp.RecordCount > 0 Then txtName.TextBox1.Text = RsTemp.Fields("Name").Value
         End If
     End Sub

@@ -27,6 +27,36 @@ Public Class FrmFont
         Me.Dispose()
     End Sub
 
+    ' Lists the installed fonts, sizes 7 to 22 and the styles as frmFontStyle does, and shows the shared values.
+    Private Sub FrmFont_Load(sender As Object, e As EventArgs)
+        For Each family As FontFamily In New System.Drawing.Text.InstalledFontCollection().Families
+            txtFontname.ListBox1.Items.Add(family.Name)
+        Next
+        For sizeValue As Integer = 7 To 22
+            txtFontSize.ListBox1.Items.Add(sizeValue)
+        Next
+        txtFontStyle.ListBox1.Items.AddRange(New Object() {"Bold", "Itelic", "Regular", "Bold Italic"})
+        txtFontname.TextBox1.Text = P_FontName
+        txtFontStyle.TextBox1.Text = P_FontStyle
+        txtFontSize.TextBox1.Text = P_FontSize
+        txtUnderLine.TextBox1.Text = P_UnderLine
+        txtStrikeOut.TextBox1.Text = P_StrikeOut
+        CmdBackColor.BackColor = P_BackColor
+        cmdColors.BackColor = P_ForColor
+    End Sub
+
+    ' OK: the choices become the shared values, and the dialog closes.
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+        P_FontName = Trim(txtFontname.TextBox1.Text)
+        P_FontStyle = Trim(txtFontStyle.TextBox1.Text)
+        P_FontSize = Trim(txtFontSize.TextBox1.Text)
+        P_UnderLine = Trim(txtUnderLine.TextBox1.Text)
+        P_StrikeOut = Trim(txtStrikeOut.TextBox1.Text)
+        P_BackColor = CmdBackColor.BackColor
+        P_ForColor = cmdColors.BackColor
+        Me.Dispose()
+    End Sub
+
     Private Sub PickBackColor_Click(sender As Object, e As EventArgs) Handles PickBackColor.Click
         ' Both pickers share one ColorDialog, so it opens on the last colour chosen. Cancel leaves
         ' the swatch as it was.

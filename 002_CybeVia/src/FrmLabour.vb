@@ -614,4 +614,8 @@ err_Renamed:
 
     End Sub
 
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Qty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

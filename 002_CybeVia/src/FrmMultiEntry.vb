@@ -1217,4 +1217,9 @@ EnterLoop:
     Private Sub KpListBox3_Load(sender As Object, e As EventArgs) Handles KpListBox3.Load
 
     End Sub
+    ' Debit and credit totals of the grid.
+    Private Sub ReCalculate()
+        lblDebitAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridV1.Grid, GrdTag_Debit), 2)
+        lblCreditAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridV1.Grid, GrdTag_Credit), 2)
+    End Sub
 End Class

@@ -25,7 +25,7 @@ Public Class FrmOpnJobCardOpenRefParm
         ' When the group is configured at item level, -1 replaces the group code, and that -1 then
         ' keys the config load and every name-to-code lookup below. ItemGrpCode is a public field,
         ' so the caller's value is overwritten too.
-        If ItmGrp.ParameterConfigType = ParaConfigType.Item_Level Then ItemGrpCode = -1
+        If ItmGrp.ParameterConfigType = 0 Then ItemGrpCode = -1
         ' These are written even when the field is hidden. Load fills hidden fields from the same
         ' globals, so an unchanged hidden value is written back as it was.
         GlobalConstant.OpnJobCardRef_UBC = txtBCN.TextBox1.Text
@@ -106,7 +106,7 @@ Public Class FrmOpnJobCardOpenRefParm
         ItmGrp = MasterStuctures.LoadItemGrpMaster(ItemGrpCode)
         ' Same -1 substitution as on save. The list controls and the F3 dialog receive this value,
         ' so it has to be settled before they are configured below.
-        If ItmGrp.ParameterConfigType = ParaConfigType.Item_Level Then ItemGrpCode = -1
+        If ItmGrp.ParameterConfigType = 0 Then ItemGrpCode = -1
         ConfigParam = GlobalConstant.C_Config.LoadConfigParameter(ItemGrpCode)
         ' The predefined lists load values for this group code, which is -1 for item-level
         ' configuration.

@@ -20,6 +20,7 @@ Partial Public Class FrmPrintingPreview
     Public MasterFormatCode As Long
     Public P_Preview As Boolean
     Public VchCode As Long
+    Public SeriesCode As Long, P_TaxType As Integer, P_ProcessCode As Long, P_FormatName As String, Copies As Integer, PrintCopyTitle As Integer
 
     Private pWidth As Integer
     Private TotalLines() As String

@@ -164,8 +164,8 @@ Partial Public Class FrmProcessBOM
         ItemGrpDet = LoadItemGrpMaster(ItemGrpCode)
         ' Bom groups choose the dialog by the inventory-wide grid setting, Transfer groups by the
         ' group's own setting. Any other type opens no dialog but still reaches PickQty.
-        If ItemGrpDet.ParameterConfigType = udtgrpParaConfigType.Bom Then
-            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = MaintainParaGridSetting.PickParamGrid Then
+        If ItemGrpDet.ParameterConfigType = 0 Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = 2 Then
                 frmProcessBomParam2.MainQty = txtQty.TextBox1.Text
                 frmProcessBomParam2.ItemMasterCode = C_MS.MasterName2Code(txtItemName.TextBox1.Text, MasterType.ItemMaster, 0)
                 frmProcessBomParam2.ItemGrpCode = ItemGrpCode
@@ -200,9 +200,9 @@ Partial Public Class FrmProcessBOM
                 frmProcessBomParam.Dispose()
 
             End If
-        ElseIf ItemGrpDet.ParameterConfigType = udtgrpParaConfigType.Transfer Then
+        ElseIf ItemGrpDet.ParameterConfigType = 1 Then
 
-            If ItemGrpDet.MaintainParaGridSetting = MaintainParaGridSetting.PickParamGrid Then
+            If ItemGrpDet.MaintainParaGridSetting = 2 Then
                 frmProcessBomParam2.MainQty = txtQty.TextBox1.Text
                 frmProcessBomParam2.ItemMasterCode = C_MS.MasterName2Code(txtItemName.TextBox1.Text, MasterType.ItemMaster, 0)
                 frmProcessBomParam2.ItemGrpCode = ItemGrpCode

@@ -38,7 +38,7 @@ Partial Public Class FrmProcessBOM
             End If
             FrmProcessMaster.KpBackScreen1.lblTitle.Text = "Modify Process Master"
             ' The process being modified is looked up from the text currently in the box.
-            FrmProcessMaster.ModMasterCode = C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, enuMasterType.ProcessMaster, 0)
+            FrmProcessMaster.ModMasterCode = C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0)
             FrmProcessMaster.ShowDialog(Me)
             FrmProcessMaster.Dispose()
             If Master_AltM = "" Then
@@ -72,7 +72,7 @@ Partial Public Class FrmProcessBOM
 exitfor:
         ' Takes the list selection, so partly typed text is replaced before the master lookup.
         txtGridProcess.TextBox1.Text = txtGridProcess.ListBox1.Text
-        Dim udtProcessMaster As MasterStuctures.udtMasterProcess = MasterStuctures.LoadProcessMaster(C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, enuMasterType.ProcessMaster, 0))
+        Dim udtProcessMaster As MasterStuctures.udtMasterProcess = MasterStuctures.LoadProcessMaster(C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0))
         ' Runs only when the row switches to a different process. Re-entering the same process
         ' keeps what the row already holds, because the defaults below fill only blank cells.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ProcessName).Value <> udtProcessMaster.Name Then
@@ -253,7 +253,7 @@ exitfor:
                 Dim MRPTime As Integer
                 Dim udtitemMaster As GALRAZO.NewMasterService.udtMasterItem
 
-                Item = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, enuMasterType.ItemMaster, 0)
+                Item = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, ConstMasters.Item, 0)
 
                 MainUOM = ""
                 HSNFlag = False

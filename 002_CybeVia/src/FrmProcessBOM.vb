@@ -121,4 +121,9 @@ Partial Public Class FrmProcessBOM
         InitializeComponent()
     End Sub
 
+    ' Totals of the quantity and amount columns shown under the grid.
+    Private Sub RecalculateGrid()
+        Label9.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Qty), ConfInventoryVij.QtyDecimal)
+        Label3.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Amount), 2)
+    End Sub
 End Class

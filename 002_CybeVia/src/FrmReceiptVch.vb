@@ -124,4 +124,9 @@ Partial Public Class FrmReceiptVch
     Public Sub New()
         InitializeComponent()
     End Sub
+    ' Debit and credit totals of the grid.
+    Private Sub ReCalculate()
+        lblDebitAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridV1.Grid, GrdTag_Debit), 2)
+        lblCreditAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridV1.Grid, GrdTag_Credit), 2)
+    End Sub
 End Class

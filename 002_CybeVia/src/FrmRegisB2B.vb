@@ -831,4 +831,9 @@ Alok:
         YesNoClick = 0
         Me.Close()
     End Sub
+    ' Escape closes without saving; F2 saves as the Save button does.
+    Private Sub FrmRegisB2B_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
 End Class

@@ -542,4 +542,11 @@ Public Class FrmTDSDeduction
             ReCalculate()
         End If
     End Sub
+    ' Totals of the grid columns shown under the grid.
+    Private Sub ReCalculate()
+        lblExpAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_ExpAmt), 2)
+        lblTDSAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_TDSAmt), 2)
+        lblSurAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SurAmt), 2)
+        lblTotalAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_TotalTax), 2)
+    End Sub
 End Class

@@ -34,13 +34,13 @@ Partial Public Class FrmWorkOrder
         l_ItemgrpMstr = MasterStuctures.LoadItemGrpMaster(l_ItemgrpCode)
         ' Company-level setup reads the grid setting from inventory configuration; item-group
         ' setup reads it from the group master instead.
-        If l_ItemgrpMstr.ParameterConfigType = ParamConfigType.Company Then
+        If l_ItemgrpMstr.ParameterConfigType = 0 Then
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainParaGridSetting = 2 Then
                 ParamWindowType = 2
             Else
                 ParamWindowType = 1
             End If
-        ElseIf l_ItemgrpMstr.ParameterConfigType = ParamConfigType.ItemGrp Then
+        ElseIf l_ItemgrpMstr.ParameterConfigType = 1 Then
             If l_ItemgrpMstr.MaintainParaGridSetting = 2 Then
                 ParamWindowType = 2
             Else

@@ -32,7 +32,7 @@ Partial Public Class FrmWorkOrder
         ElseIf (e.Alt = True And e.KeyCode = Windows.Forms.Keys.M) Or (e.Control = True And e.KeyCode = Windows.Forms.Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Modify = False Then Exit Sub
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
-            frmItem.ModMasterCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, NewMasterType.Item)
+            frmItem.ModMasterCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, ConstMasters.Item)
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
             ' An empty Master_AltM after the dialog means no changed name came back, so the
@@ -75,11 +75,11 @@ Partial Public Class FrmWorkOrder
         ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
         ' The block is checked per voucher type through InventryVchtype. A blocked item clears the
         ' text and returns focus to the list without touching the grid row.
-        If BlockMasterYesNo(C_MS.MasterName2Code(ListMaster.TextBox1.Text, NewMasterType.Item), InventryVchtype) = True Then
+        If BlockMasterYesNo(C_MS.MasterName2Code(ListMaster.TextBox1.Text, ConstMasters.Item), InventryVchtype) = True Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Block Master"
-            frmMsgOk.lblMsg.Text = ListMaster.TextBox1.Text & " Master is blocked .( " & BlockMasterRemark(C_MS.MasterName2Code(ListMaster.TextBox1.Text, NewMasterType.Item), InventryVchtype) & " )"
+            frmMsgOk.lblMsg.Text = ListMaster.TextBox1.Text & " Master is blocked .( " & BlockMasterRemark(C_MS.MasterName2Code(ListMaster.TextBox1.Text, ConstMasters.Item), InventryVchtype) & " )"
             frmMsgOk.ShowDialog()
             frmMsgOk.Dispose()
             ListMaster.TextBox1.Text = ""
@@ -155,7 +155,7 @@ Partial Public Class FrmWorkOrder
 
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ParamYesNo).Value = False
 
-        Dim tmpItemCode As Long = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, NewMasterType.Item)
+        Dim tmpItemCode As Long = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, ConstMasters.Item)
 
         Dim UdtItem As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(tmpItemCode, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value)
 
@@ -163,7 +163,7 @@ Partial Public Class FrmWorkOrder
         ' only when this row and the one above share a parameter group.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Index > 0 And UdtItem.ParameterDet = True Then
             CheckParamEnable(KpGridW1.Grid.CurrentRow.Index)
-            If C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, NewMasterType.Item)) = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_Item).Value, NewMasterType.Item)) Then
+            If C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, ConstMasters.Item)) = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_Item).Value, ConstMasters.Item)) Then
                 SavePrevParamDetail(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentRow.Index + 1)
             End If
         End If
@@ -197,7 +197,7 @@ Partial Public Class FrmWorkOrder
         Call KpGridW1.Grid.ClearSelection()
 
         Dim ItemCode As Long
-        ItemCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, NewMasterType.Item)
+        ItemCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, ConstMasters.Item)
 
         Dim UdtItem As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(ItemCode, ListMaster.TextBox1.Text)
 

@@ -201,7 +201,7 @@ Partial Public Class FrmWorkOrder
             If ConfUserControl.MasterDetails.ProcessBOM_Modify = False Then Exit Sub
 
             FrmProcessBOM.KpBackScreen1.lblTitle.Text = "Modify Process BOM"
-            FrmProcessBOM.ModMasterCode = C_MS.MasterName2Code(txtProcessBom.TextBox1.Text, MasterNos.ProcessBOM, 0)
+            FrmProcessBOM.ModMasterCode = C_MS.MasterName2Code(txtProcessBom.TextBox1.Text, ConstMasters.PROCESSBOM, 0)
             FrmProcessBOM.ShowDialog(Me)
             FrmProcessBOM.Dispose()
             ' An empty value leaves the current selection unchanged.

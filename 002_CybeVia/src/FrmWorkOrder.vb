@@ -203,4 +203,8 @@ Partial Public Class FrmWorkOrder
         End Try
     End Sub
 
+    ' Total of the quantity column shown under the grid.
+    Private Sub RecalculateGrid()
+        lblQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Qty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -173,6 +173,7 @@ Module NewGlobalConstant
     Public ConfigMiscIxdatix As New MasterStuctures.udtConfigMisc
     Public ConfigMiscIxdatix2 As New MasterStuctures.udtConfigMisc2
     Public ConfigMiscIxdatix3 As New MasterStuctures.udtConfigMisc3
+    Public Enum MsgReturn : Save_Cancel = 0 : Esc = 27 : End Enum ' YesNoClick after frmMsgYesNo: Cancel/No, Esc
     Public ConfWarningIxdatix As New ConfigurationInfo.udtWarningAlarm
     Public ConfAccMasterOpnFldIxdatix As New ConfigurationInfo.udtAccountMasterOpFldConfig
     Public ConfItmMasterOpnFldIxdatix As New ConfigurationInfo.udtItemMasterOpFldConfig

@@ -496,4 +496,53 @@ Module GlobalVariables
         ' above.
         If TempModel = 1 Then KP_DateQry = " #" & Format(KPDate, "dd-MMM-yyyy") & "# "
     End Function
+    ' Item-row salesman details exchanged between the voucher grids and frmVchItemSalesMan.
+    Public udtVchItemSalemanDetail As InventryVoucherUDT.udtVchSaleman
+    ' Inventory voucher types, by the numbers the voucher forms compare InventryVchtype against.
+    Public Enum InventryVchtype
+        Sales = 2
+        SaleReturn = 3
+        MaterialReceipt = 4
+        Production = 5
+        Purchase = 6
+        JobWorkReceipt = 8
+        PurchaseChallan = 9
+        Receipt = 10
+        SaleChallan = 11
+        JobReceived = 12
+        PurchaseOrder = 13
+        Order = 26
+        CreditNote = 27
+        JobIssue = 31
+        PurchaseReturn = 32
+        Receipt_Debit_Credit_Note = 39
+        WorkOrder = 40
+        MaterialConsumed = 41
+    End Enum
+    ' Reference (adjustment) types a voucher is made against: vchData.RectypeAdjustID and the pending loaders' AgainstRefType.
+    Public Enum VoucherAdjustment
+        AgainstChallan = 1
+        AgainstReturn = 2
+        Received_Voucher = 3
+        Against_Order = 4
+        Against_Quote = 5
+        AgainstChallan_RGPout = 6
+        Against_Challan = 8
+        Agst_Jobwork_OutWardRM = 12
+        Against_Indent = 15
+        AgainstChallanCancel = 16
+        AgainstChallanReverse = 17
+        AgainstJobWork = 18
+        Against_Job_Order = 20
+        AgainstExchange = 21
+        AgainstChallan_RGPIn = 23
+        Against_Jwork_Return_Outward = 25
+        Agst_Jobwrok_InwardFinishGoods = 29
+        AgainstIndent = 37
+        AgainstMaterialRequest = 38
+        AgainstProductionOrder = 39
+        Against_Workorder = 41
+        Against_Jwork_Return_Inward = 45
+        AgainstChallan_Workorder = 50
+    End Enum
 End Module

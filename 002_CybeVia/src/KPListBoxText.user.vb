@@ -851,4 +851,9 @@ Partial Public Class KPListBoxText
         RaiseEvent Text_KeyDown(sender, e)
     End Sub
 
+    ' The bottom details of the list's current selection, rebuilt after the selection moves.
+    Private Sub ProcCalculate()
+        aa()
+        RaiseEvent Text_BottomInfo()
+    End Sub
 End Class

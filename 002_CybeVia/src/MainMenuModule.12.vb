@@ -124,13 +124,13 @@ Partial Module MainMenuModule
                 Schemeconfig = AdminTV.Nodes.Find("SchemeConfig", True)
                 ' SchemesType selects the leaves. Combination adds both, and any other value
                 ' leaves the group empty.
-                If ConfInventoryVij.SchemesType = GlobalEnum.SchemesType.SingleVoucher Then
+                If ConfInventoryVij.SchemesType = 0 Then
                     Schemeconfig(0).Nodes.Add("SingleVchSchem", "Single Voucher Schemes", 1, 1)
                 End If
-                If ConfInventoryVij.SchemesType = GlobalEnum.SchemesType.TargetBased Then
+                If ConfInventoryVij.SchemesType = 1 Then
                     Schemeconfig(0).Nodes.Add("TargetBaseSchem", "Target Based Schemes", 1, 1)
                 End If
-                If ConfInventoryVij.SchemesType = GlobalEnum.SchemesType.Combination Then
+                If ConfInventoryVij.SchemesType = 2 Then
                     Schemeconfig(0).Nodes.Add("SingleVchSchem", "Single Voucher Schemes", 1, 1)
                     Schemeconfig(0).Nodes.Add("TargetBaseSchem", "Target Based Schemes", 1, 1)
                 End If

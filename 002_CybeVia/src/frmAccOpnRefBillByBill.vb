@@ -520,4 +520,8 @@ NoError1:
     Private Sub lblTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTitle.Click
 
     End Sub
+    ' Allocated total and the part of the account amount left on account.
+    Private Sub RecalculateGrid()
+        OnAccountAmount = BillRefRecalculate(KpGridV1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
+    End Sub
 End Class

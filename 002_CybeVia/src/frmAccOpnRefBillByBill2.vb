@@ -814,4 +814,8 @@ errHand:
     Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
     End Sub
+    ' Allocated total and the part of the account amount left on account.
+    Private Sub RecalculateGrid()
+        OnAccountAmount = BillRefRecalculate(KpGridW1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
+    End Sub
 End Class

@@ -1048,4 +1048,8 @@ ErrPart:
 
         End If
     End Sub
+    ' Allocated total and the part of the account amount left on account.
+    Private Sub RecalculateGrid()
+        OnAccountAmount = BillRefRecalculate(KpGridW1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
+    End Sub
 End Class

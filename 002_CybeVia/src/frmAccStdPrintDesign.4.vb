@@ -742,4 +742,51 @@ Partial Public Class frmAccStdPrintDesign
         End If
     End Sub
 
+    ' Shows this format's stored setting (the StandardPrintSetting row of Type 1 that SaveConfigPrint writes) and takes
+    ' its fonts and copy captions into StandardPrintConfig; with no stored row the form opens as a first invoice open.
+    Private Sub LoadConfigPrint()
+        Dim Cmd As New ADODB.Command
+        Cmd.ActiveConnection = CompInfo.KP_Conn
+        Cmd.CommandText = "select * from StandardPrintSetting where [Type] = 1 and [code] = ?"
+        Cmd.Parameters.Append(Cmd.CreateParameter("code", Value:=ModMasterCode))
+        Dim Rs As ADODB.Recordset = Cmd.Execute()
+        FirstTimeInvoiceOpen = Rs.EOF
+        If Rs.EOF Then Exit Sub
+        Dim Pairs() As Object = { _
+            "B1", EnableTopLeft, "B2", EnableTopCenter, "B3", EnableTopRight, "B8", txtInvcopytype, "B31", txtTopLogoLeft, "B32", txtTopRightLogo, "B33", txtPrePrinted, "B34", KpTextBox1, "B35", KpTextBox12, "B36", txtOuter, "B37", KpTextBox2, "B38", KpTextBox4, _
+            "B39", KpTextBox9, "B40", KpTextBox5, "B41", KpTextBox6, "B42", KpTextBox3, "B43", KpTextBox7, "B44", KpTextBox8, "B46", CheckBoxTermsCondition, "B47", CheckBoxSignatory, "B48", KpTextBox13, "B49", txtPrintReceiver, "B50", txtDailyMessage, "B51", txtLogoBottom, _
+            "B52", txtPageNumber, "B54", txtEnableAdd1, "B55", txtEnableAdd2, "B56", txtEnableMobile, "B57", txtEnableStaturary, "B58", txtEnableDesc1, "B59", txtEnableDesc2, "B60", KpTextBox10, "B61", KpTextBox11, "B62", KpTextBox14, "B63", KpTextBox15, "B64", KpTextBox16, _
+            "B65", KpTextBox17, "T6", txtTopLeftCaption, "T7", txtFixedTax, "T52", txtLogoPath1, "T53", txtLogoPath2, "T54", txtCompanyName, "T55", txtAdd1, "T56", txtAdd2, "T57", txtMobile, "T58", txtStaturaryDetails, "T59", txtCompanyDes1, "T60", txtCompanyDes2, _
+            "T61", txtFooterTerms1, "T62", txtFooterTerms2, "T63", txtFooterTerms3, "T64", txtFooterTerms4, "T65", txtFooterTerms5, "T66", txtFooterTerms6, "T67", txtFooterSign1, "T68", txtFooterSign2, "T69", txtDailyMessageCaption, "T70", txtFooterLogoPath1, "T71", txtFooterLogoPath2, "T72", txtFooterLogoPath3, _
+            "T73", txtFooterLogoPath4, "T74", txtFooterLogoPath5, "T75", txtBillByBillLevel, "V23", txtHeightLogo1, "V24", txtWidthLogo1, "V25", txtHeightLogo2, "V26", txtWidthLogo2, "V27", txtNoLineSkip, "V29", txtFooterLogoTop1, "V30", txtFooterLogoTop2, "V31", txtFooterLogoTop3, "V32", txtFooterLogoTop4, _
+            "V33", txtFooterLogoTop5, "V34", txtFooterLogoLeft1, "V35", txtFooterLogoLeft2, "V36", txtFooterLogoLeft3, "V37", txtFooterLogoLeft4, "V38", txtFooterLogoLeft5, "V66", txtFooterLogoHeight1, "V67", txtFooterLogoHeight2, "V68", txtFooterLogoHeight3, "V69", txtFooterLogoHeight4, "V70", txtFooterLogoHeight5, "V71", txtFooterLogoWidth1, _
+            "V72", txtFooterLogoWidth2, "V73", txtFooterLogoWidth3, "V74", txtFooterLogoWidth4, "V75", txtFooterLogoWidth5, "V76", txtFooterNoOfLogo}
+        For I As Integer = 0 To UBound(Pairs) Step 2
+            Dim V As Object = Rs.Fields(Pairs(I)).Value
+            Select Case Mid(Pairs(I), 1, 1)
+                Case "B" : Pairs(I + 1).TextBox1.Text = MasterTrueFalse2YesNo(Val(V & "") <> 0 Or UCase(V & "") = "TRUE")
+                Case "T" : Pairs(I + 1).TextBox1.Text = V & ""
+                Case "V" : Pairs(I + 1).TextBox1.Text = Val(V & "")
+            End Select
+        Next
+        Dim F(21) As StdPrintFontInfo
+        ' Header n: name T(n+7), style T(n+29), size V(n), underline B(n+8).
+        For N As Integer = 1 To 22
+            F(N - 1).FontName = Rs.Fields("T" & (N + 7)).Value & ""
+            F(N - 1).FontStyle = Rs.Fields("T" & (N + 29)).Value & ""
+            F(N - 1).FontSize = Val(Rs.Fields("V" & N).Value & "")
+            F(N - 1).FontUnderLine = Val(Rs.Fields("B" & (N + 8)).Value & "") <> 0 Or UCase(Rs.Fields("B" & (N + 8)).Value & "") = "TRUE"
+        Next
+        With StandardPrintConfig
+            .FontConfigHeader1 = F(0) : .FontConfigHeader2 = F(1) : .FontConfigHeader3 = F(2) : .FontConfigHeader4 = F(3) : .FontConfigHeader5 = F(4) : .FontConfigHeader6 = F(5)
+            .FontConfigHeader7 = F(6) : .FontConfigHeader8 = F(7) : .FontConfigHeader9 = F(8) : .FontConfigHeader10 = F(9) : .FontConfigHeader11 = F(10) : .FontConfigHeader12 = F(11)
+            .FontConfigHeader13 = F(12) : .FontConfigHeader14 = F(13) : .FontConfigHeader15 = F(14) : .FontConfigHeader16 = F(15) : .FontConfigHeader17 = F(16) : .FontConfigHeader18 = F(17)
+            .FontConfigHeader19 = F(18) : .FontConfigHeader20 = F(19) : .FontConfigHeader21 = F(20) : .FontConfigHeader22 = F(21)
+            .PrintInvoiceCopyType.FirstCopy = Rs.Fields("T1").Value & ""
+            .PrintInvoiceCopyType.SecondCopy = Rs.Fields("T2").Value & ""
+            .PrintInvoiceCopyType.ThirdCopy = Rs.Fields("T3").Value & ""
+            .PrintInvoiceCopyType.FourthCopy = Rs.Fields("T4").Value & ""
+            .PrintInvoiceCopyType.FifthCopy = Rs.Fields("T5").Value & ""
+        End With
+    End Sub
 End Class

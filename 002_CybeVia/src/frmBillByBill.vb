@@ -436,4 +436,8 @@ Partial Public Class frmBillByBill
 
     End Sub
 
+    ' Allocated total and the part of the account amount left on account.
+    Private Sub RecalculateGrid()
+        OnAccountAmount = BillRefRecalculate(KpGridV1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
+    End Sub
 End Class

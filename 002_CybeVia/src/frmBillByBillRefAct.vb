@@ -228,7 +228,7 @@ Public Class frmBillByBillRefAct
             ' "Adj. Ref." and "Append Ref." are offered only when their loaders return True. "New
             ' Ref." and "Advance" are always offered.
             If LoadPendingAdjust(RefList, C_MS.MasterName2Code(AccountName, 2, 0), AccountDC_Nataure, C_MS.MasterName2Code(MultiCurrSymbol, 7, 0), tmp_ListPending, CrOpDate, False, tmpModvchcode) Then ListMethod.ListBox1.Items.Add("Adj. Ref.")
-            If LoadAppendAdjust(RefList, C_MS.MasterName2Code(AccountName, 2, 0), AccountDC_Nataure, C_MS.MasterName2Code(MultiCurrSymbol, 7, 0), tmp_ListPending, CrOpDate, False, tmpModvchcode, NewGlobalConstant.ConfigMiscVij3.MaintainClearAppendReference) Then ListMethod.ListBox1.Items.Add("Append Ref.")
+            If LoadAppendAdjust(RefList, C_MS.MasterName2Code(AccountName, 2, 0), AccountDC_Nataure, C_MS.MasterName2Code(MultiCurrSymbol, 7, 0), tmp_ListPending, CrOpDate, False, tmpModvchcode, NewGlobalConstant.ConfigMiscIxdatix3.MaintainClearAppendReference) Then ListMethod.ListBox1.Items.Add("Append Ref.")
             ListMethod.ListBox1.Items.Add("New Ref.")
             ListMethod.ListBox1.Items.Add("Advance")
             Application.DoEvents()
@@ -605,4 +605,8 @@ Public Class frmBillByBillRefAct
         End If
     End Sub
 
+    ' Allocated total and the part of the account amount left on account.
+    Private Sub RecalculateGrid()
+        OnAccountAmount = BillRefRecalculate(KpGridW1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
+    End Sub
 End Class

@@ -4,6 +4,7 @@ Public Class frmConfigBin
     Private mousey As Integer
     Public VchBinType As Boolean    '// false means Master Picking. True means Transfer Voucher.
     Public MCSrno As Integer
+    Dim udtItemBinRef(999) As InventryVoucherUDT.udtVchItemMCBin
     Public GridSrNo As Integer
     Public MCCode As Long
 
@@ -553,5 +554,12 @@ er:
 
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
 
+    End Sub
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+        lblAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Amount), 2)
     End Sub
 End Class

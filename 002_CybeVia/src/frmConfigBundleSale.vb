@@ -121,4 +121,12 @@ Partial Public Class frmConfigBundleSale
     Private GrdTag_AltUnit, GrdTag_SubUnit As Integer
     Private GrdTag_ConFAU, GrdTag_ConFSU, GrdTag_ConFTypeAU, GrdTag_ConFTypeSU As Integer
     Private GrdTag_BundleID, GrdTag_NotionalPer, GrdTag_NotionalAmt, GrdTag_Index As Integer
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+        lblAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Amount), 2)
+        lblGrdAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_GrdAmount), 2)
+    End Sub
 End Class

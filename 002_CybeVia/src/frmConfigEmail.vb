@@ -9,6 +9,7 @@ Public Class frmConfigEmail
     ''' It chooses the list type in Load and the category number in Button2_Click.
     ''' </summary>
     Public vchseries As String
+    Private udtConfigPrtEMail As MasterStuctures.udtConfigPrintOption
     ''' <summary>
     ''' Code of the SeriesConfig2 row written by Save. It must be set before Save runs and defaults
     ''' to 0.

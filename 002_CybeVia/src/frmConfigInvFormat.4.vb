@@ -188,4 +188,203 @@ Partial Public Class frmConfigInvFormat
     Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         TabControl1.SelectTab(8)
     End Sub
+    ' Field insertion and the field list of the current tab, as the twin frmConfigInvRegFormat has them.
+    Private Sub PrintFldAvlable(ByVal SelectedFeild As String)
+        Dim Z1 As Integer
+        ' The empty case leaves the text and the field picker as they are.
+        If SelectedFeild = "" Then
+            If TabControl1.SelectedTab.Text = "Header-F5" Then
+                ' The caret position is read before Focus and then set again, so returning focus
+                ' leaves the caret where the user left it.
+                Z1 = txtHeaderSetting.SelectionStart
+                txtHeaderSetting.Focus()
+                txtHeaderSetting.SelectionStart = Z1
+                txtHeaderSetting.SelectionLength = 0
+                txtHeaderSetting.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Sub Header" Then
+                Z1 = txtSubHeader.SelectionStart
+                txtSubHeader.Focus()
+                txtSubHeader.SelectionStart = Z1
+                txtSubHeader.SelectionLength = 0
+                txtSubHeader.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Item Details-F6" Then
+                Z1 = txtItemDetails.SelectionStart
+                txtItemDetails.Focus()
+                txtItemDetails.SelectionStart = Z1
+                txtItemDetails.SelectionLength = 0
+                txtItemDetails.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Sub Total-F7" Then
+                Z1 = txtSubTotal.SelectionStart
+                txtSubTotal.Focus()
+                txtSubTotal.SelectionStart = Z1
+                txtSubTotal.SelectionLength = 0
+                txtSubTotal.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Grand Total-F9" Then
+                Z1 = txtGrandTotal.SelectionStart
+                txtGrandTotal.Focus()
+                txtGrandTotal.SelectionStart = Z1
+                txtGrandTotal.SelectionLength = 0
+                txtGrandTotal.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Total Carry Over-F10" Then
+                Z1 = txtCarryOver.SelectionStart
+                txtCarryOver.Focus()
+                txtCarryOver.SelectionStart = Z1
+                txtCarryOver.SelectionLength = 0
+                txtCarryOver.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Bill Sundries-F8" Then
+                Z1 = txtBillSundry.SelectionStart
+                txtBillSundry.Focus()
+                txtBillSundry.SelectionStart = Z1
+                txtBillSundry.SelectionLength = 0
+                txtBillSundry.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Total Brought Down-F11" Then
+                Z1 = txtBroughtDown.SelectionStart
+                txtBroughtDown.Focus()
+                txtBroughtDown.SelectionStart = Z1
+                txtBroughtDown.SelectionLength = 0
+                txtBroughtDown.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Footer-F12" Then
+                Z1 = txtFooterSetting.SelectionStart
+                txtFooterSetting.Focus()
+                txtFooterSetting.SelectionStart = Z1
+                txtFooterSetting.SelectionLength = 0
+                txtFooterSetting.ScrollToCaret()
+            End If
+        Else
+            ' Insert places the field at SelectionStart and leaves any selected text in place
+            ' rather than replacing it.
+            If TabControl1.SelectedTab.Text = "Header-F5" Then
+                ' The caret is saved before Text is replaced, because assigning Text moves the
+                ' caret to the start of the box.
+                Z1 = txtHeaderSetting.SelectionStart
+                txtHeaderSetting.Text = txtHeaderSetting.Text.Insert(txtHeaderSetting.SelectionStart, SelectedFeild)
+                txtHeaderSetting.Focus()
+                ' The caret ends just after the inserted field. For example, a caret at 5 and a
+                ' field of 7 characters gives a caret at 12.
+                Z1 = Z1 + Len(SelectedFeild)
+                txtHeaderSetting.SelectionStart = Z1
+                txtHeaderSetting.SelectionLength = 0
+                txtHeaderSetting.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Sub Header" Then
+                Z1 = txtSubHeader.SelectionStart
+                txtSubHeader.Text = txtSubHeader.Text.Insert(txtSubHeader.SelectionStart, SelectedFeild)
+                txtSubHeader.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtSubHeader.SelectionStart = Z1
+                txtSubHeader.SelectionLength = 0
+                txtSubHeader.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Item Details-F6" Then
+                Z1 = txtItemDetails.SelectionStart
+                txtItemDetails.Text = txtItemDetails.Text.Insert(txtItemDetails.SelectionStart, SelectedFeild)
+                txtItemDetails.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtItemDetails.SelectionStart = Z1
+                txtItemDetails.SelectionLength = 0
+                txtItemDetails.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Sub Total-F7" Then
+                Z1 = txtSubTotal.SelectionStart
+                txtSubTotal.Text = txtSubTotal.Text.Insert(txtSubTotal.SelectionStart, SelectedFeild)
+                txtSubTotal.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtSubTotal.SelectionStart = Z1
+                txtSubTotal.SelectionLength = 0
+                txtSubTotal.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Grand Total-F9" Then
+                Z1 = txtGrandTotal.SelectionStart
+                txtGrandTotal.Text = txtGrandTotal.Text.Insert(txtGrandTotal.SelectionStart, SelectedFeild)
+                txtGrandTotal.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtGrandTotal.SelectionStart = Z1
+                txtGrandTotal.SelectionLength = 0
+                txtGrandTotal.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Total Carry Over-F10" Then
+                Z1 = txtCarryOver.SelectionStart
+                txtCarryOver.Text = txtCarryOver.Text.Insert(txtCarryOver.SelectionStart, SelectedFeild)
+                txtCarryOver.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtCarryOver.SelectionStart = Z1
+                txtCarryOver.SelectionLength = 0
+                txtCarryOver.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Bill Sundries-F8" Then
+                Z1 = txtBillSundry.SelectionStart
+                txtBillSundry.Text = txtBillSundry.Text.Insert(txtBillSundry.SelectionStart, SelectedFeild)
+                txtBillSundry.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtBillSundry.SelectionStart = Z1
+                txtBillSundry.SelectionLength = 0
+                txtBillSundry.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Total Brought Down-F11" Then
+                Z1 = txtBroughtDown.SelectionStart
+                txtBroughtDown.Text = txtBroughtDown.Text.Insert(txtBroughtDown.SelectionStart, SelectedFeild)
+                txtBroughtDown.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtBroughtDown.SelectionStart = Z1
+                txtBroughtDown.SelectionLength = 0
+                txtBroughtDown.ScrollToCaret()
+            ElseIf TabControl1.SelectedTab.Text = "Footer-F12" Then
+                Z1 = txtFooterSetting.SelectionStart
+                txtFooterSetting.Text = txtFooterSetting.Text.Insert(txtFooterSetting.SelectionStart, SelectedFeild)
+                txtFooterSetting.Focus()
+                Z1 = Z1 + Len(SelectedFeild)
+                txtFooterSetting.SelectionStart = Z1
+                txtFooterSetting.SelectionLength = 0
+                txtFooterSetting.ScrollToCaret()
+            End If
+            ' The picker controls are hidden only after a field has been inserted.
+            ListDefault.Visible = False
+            cmdAlphabetic.Visible = False
+            cmdCategorized.Visible = False
+            TreeCategory.Visible = False
+        End If
+    End Sub
+    Sub LoadDefault()
+        Dim Ctr As Integer
+        Dim rsMaster As ADODB.Recordset
+        Dim rsCategory As ADODB.Recordset
+
+        If TabControl1.SelectedTab.Text = "Page Setting-F3" Then
+        Else
+            ListDefault.Visible = True
+            If PrvListDefault_Select = TabControl1.SelectedTab.Text Then
+                Exit Sub
+            End If
+            PrvListDefault_Select = TabControl1.SelectedTab.Text
+            ListDefault.Focus()
+            ListDefault.Items.Clear()
+
+            Ctr = 0
+
+            rsCategory = New ADODB.Recordset
+            rsCategory.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            rsMaster = New ADODB.Recordset
+            rsMaster.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            If rsCategory.State = ADODB.ObjectStateEnum.adStateOpen Then rsCategory.Close()
+            If TabControl1.SelectedTab.Text = "Header-F5" Then
+                rsCategory.Open("select FieldName from PrintCategory where Header= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Sub Header" Then
+                rsCategory.Open("select FieldName from PrintCategory where SubHeader= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Item Details-F6" Then
+                rsCategory.Open("select FieldName from PrintCategory where ItemDetails= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Grand Total-F9" Then
+                rsCategory.Open("select FieldName from PrintCategory where GrandTotal= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Sub Total-F7" Then
+                rsCategory.Open("select FieldName from PrintCategory where SubTotal= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Total Carry Over-F10" Then
+                rsCategory.Open("select FieldName from PrintCategory where CarryOver= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Bill Sundries-F8" Then
+                rsCategory.Open("select FieldName from PrintCategory where BillSundry= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Total Brought Down-F11" Then
+                rsCategory.Open("select FieldName from PrintCategory where BroughtDown= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ElseIf TabControl1.SelectedTab.Text = "Footer-F12" Then
+                rsCategory.Open("select FieldName from PrintCategory where Footer= true order by FieldName", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            End If
+
+            Do While Not rsCategory.EOF
+                ListDefault.Items.Add(rsCategory.Fields("FieldName").Value)
+                Ctr = Ctr + 1
+                rsCategory.MoveNext()
+            Loop
+            ListDefault.Focus()
+        End If
+    End Sub
 End Class

@@ -4,6 +4,7 @@ Public Class frmConfigRALBETO
     ''' Button2_Click picks the lookup arguments from it, so both must handle the same codes.
     ''' </summary>
     Public vchseries As String
+    Private udtConfigPrtRALBETO As MasterStuctures.udtConfigPrintOption
     ''' <summary>
     ''' Code of the SeriesConfig2 row that Button2_Click updates.
     ''' </summary>

@@ -1,5 +1,6 @@
 Public Class frmConfigRndOff
     Dim firstTimeActive As Boolean
+    Dim udtVchudtVchRoundOffDetail As ConfigurationInfo.udtVchudtVchRoundOffDetailInfo
 
     Public Sub New()
         InitializeComponent()

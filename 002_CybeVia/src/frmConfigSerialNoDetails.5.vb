@@ -273,7 +273,7 @@ Partial Public Class frmConfigSerialNoDetails
         If ItemOpnValue > 30000 Then
             YesNoClick = 0
             My.Forms.frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             My.Forms.frmMsgOk.lblTitle.Text = "Invalid Data !"
             My.Forms.frmMsgOk.lblMsg.Text = " Limit for item serial number rows in a single window is greater than 30000 not Allowed."
             My.Forms.frmMsgOk.ShowDialog(Me)

@@ -159,4 +159,11 @@ Partial Public Class frmConfigSerialNoDetails
     Dim GrdTag_MainQty As Integer = 29
     Dim GrdTag_AutoSrNo As Integer = 30
     Dim GrdTag_Amount As Integer = 31
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+        lblAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Amount), 2)
+    End Sub
 End Class

@@ -214,4 +214,17 @@ Public Class frmCostCenterDetail
         Application.DoEvents()
     End Sub
 
+    ' Net of the allocated Dr (D) and Cr (C) amounts (column 1 nature, column 2 amount), shown in
+    ' lblExpAmt; UnAdjAmt is what is left of the amount to allocate (Dr positive).
+    Private Sub RecalculateGrid()
+        Dim Net As Double = 0
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Not R.IsNewRow AndAlso CStr(R.Cells(1).Value & "") <> "" Then
+                Dim A As Double = Val(Replace(CStr(R.Cells(2).Value & ""), ",", ""))
+                If CStr(R.Cells(1).Value) = "C" Then Net -= A Else Net += A
+            End If
+        Next
+        lblExpAmt.Text = KPCurrencyFormat(Math.Abs(Net), 2)
+        UnAdjAmt = Math.Round(If(Strings.Left(CCDC & "", 1) = "C", -CCAmt, CCAmt) - Net, 2)
+    End Sub
 End Class

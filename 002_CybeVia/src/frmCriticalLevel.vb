@@ -80,6 +80,21 @@ Public Class frmCriticalLevel
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
+    ' Takes the grid back into udtMasterItemCriticalDetails, one entry per row down to the first row without a
+    ' centre (the end mark Load stops at), and closes.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ReDim udtMasterItemCriticalDetails(999)
+        For I As Integer = 0 To KpGridW1.Grid.RowCount - 1
+            Dim MC As String = KpGridW1.Grid.Rows(I).Cells(0).Value & ""
+            If Len(Trim(MC)) = 0 Or I >= UBound(udtMasterItemCriticalDetails) Then Exit For
+            udtMasterItemCriticalDetails(I).SrNo = I + 1
+            udtMasterItemCriticalDetails(I).MCCode = C_MS.MasterName2Code(MC, 11, 0)
+            udtMasterItemCriticalDetails(I).MinQty = Val(KpGridW1.Grid.Rows(I).Cells(1).Value & "")
+            udtMasterItemCriticalDetails(I).MaxQty = Val(KpGridW1.Grid.Rows(I).Cells(2).Value & "")
+            udtMasterItemCriticalDetails(I).ReOrdQty = Val(KpGridW1.Grid.Rows(I).Cells(3).Value & "")
+        Next
+        Me.Close()
+    End Sub
 
     Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         ' VB's And binds tighter than Or, so this matches F3 alone or Alt+C. It is skipped while

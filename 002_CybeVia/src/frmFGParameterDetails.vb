@@ -417,4 +417,10 @@ Partial Public Class frmFGParameterDetails
     Friend WithEvents txtParaPredifine As CybeVia.KPListBox
     Friend WithEvents txtParaOpen As CybeVia.KPTextBox
     Friend WithEvents txtNumber As CybeVia.KPTextBox
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+    End Sub
 End Class

@@ -8,6 +8,18 @@ Partial Public Class frmFeatureOption
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
+    ' The work-order tracking number choices of the feature list (udtInvWorkOrderDet.BasedOn).
+    Private Const VchNo As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedPerForm, VchNo_ItemAlias As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedPerPurchase, VchNo_ItemAlias_Param1 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam1Based, VchNo_ItemAlias_Param2 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam2Based, VchNo_ItemAlias_Param3 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam3Based
+    Private Const VchNo_ItemAlias_Param4 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam4Based, VchNo_ItemAlias_Param5 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam5Based, VchNo_Param1_Param2 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam1Param2Based, VchNo_Param1_Param3 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam1Param3Based, VchNo_Param1_Param4 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam1Param4Based
+    Private Const VchNo_Param1_Param5 As Integer = ENUM_TRACKINGNO_BASEDON.SystemGeneratedParam1Param5Based, LotNo As Integer = ENUM_TRACKINGNO_BASEDON.LotNoBased, AutoRandom As Integer = ENUM_TRACKINGNO_BASEDON.AutoNumber, AutoContinues As Integer = ENUM_TRACKINGNO_BASEDON.FormWise
+    ' The other stored choices the save writes, valued as the load (frmFeatureOption.3) reads them.
+    Private Const Ask As Integer = 0, GPRatio As Integer = 1, Manually As Integer = 2, StkStuItemWise As Integer = 3, StkStuParamWise As Integer = 4, StkStuBatchWise As Integer = 5, StkStuSNWise As Integer = 6
+    Private Const GSTv As Integer = 0, NonGST As Integer = 1, Regular As Integer = 0, Composition As Integer = 1, ItemGroup As Integer = 1, MaterialCentre As Integer = 2, TaxCategory As Integer = 3
+    Private Const SingleVchSchemes As Integer = 0, TargetBasedSchemes As Integer = 1, BothTypeOfSchemes As Integer = 2
+    Private Enum MasterTab As Integer
+        CountryName = 55
+        StateName = 56
+    End Enum
 
     Friend WithEvents txtEnableSaleMarkStruc As CybeVia.KPTextBox
     Friend WithEvents Label199 As System.Windows.Forms.Label

@@ -363,4 +363,11 @@ Public Class frmGSTInfo
 
 #End Region     ' Subroutines ==============================================================================
 
+    ' The column totals in the footer labels under the list, and their place under the columns.
+    Private Sub Load_Totals_Footer()
+        TotalsFooterShow(Me, Throw_Total_Footer)
+    End Sub
+    Private Sub Load_Totals_Footer_Location(ByVal L As ListView)
+        TotalsFooterPlace(Me, L)
+    End Sub
 End Class

@@ -13,6 +13,7 @@ Partial Public Class frmImportVchFromExcel
 
     End Sub
 
+#If False Then
     ''' <summary>
     ''' GridRowIndex is zero-based while GridSrNo in VchBinItem is one-based, so grid row 0
     ''' reads the rows with GridSrNo 1.
@@ -104,6 +105,7 @@ Partial Public Class frmImportVchFromExcel
         Loop
 
     End Sub
+#End If
 
     ''' <summary>
     ''' Fills OpnItmInfo.udtItmParameterRef with the parameter rows for one grid line. The rows

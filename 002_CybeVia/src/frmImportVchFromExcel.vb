@@ -251,4 +251,10 @@ Partial Public Class frmImportVchFromExcel
     Dim TaxCat As MasterStuctures.udtMasterTaxCategory
     Dim VchSer As GALRAZO.ConfigurationInfo.udtVoucherSeriesConfig
     Dim Acc As GALRAZO.NewMasterService.udtMasterAcc
+    ' Appends one rejected-row message to Error.txt beside the program.
+    Private Sub createErrorFile(ByVal Msg As String)
+        Using SW As New System.IO.StreamWriter(System.IO.Path.Combine(Application.StartupPath, "Error.txt"), True)
+            SW.WriteLine(Msg)
+        End Using
+    End Sub
 End Class

@@ -79,7 +79,7 @@ Partial Public Class frmInventryVch
             Dim tmpItemGrp As MasterStuctures.udtMasterItemGrp = MasterStuctures.LoadItemGrpMaster(tmpStockLoc)
             ' For groups configured without parameters, -1 is passed to the name lookup instead of
             ' the group code.
-            If tmpItemGrp.ParameterConfigType = ParaConfigType.WithOut Then tmpStockLoc = -1
+            If tmpItemGrp.ParameterConfigType = 0 Then tmpStockLoc = -1
 
             ' The name-to-code-to-name round trip replaces the list text with the name as stored
             ' in the master.

@@ -40,7 +40,7 @@ Partial Public Class frmInventryVch
     ''' OpnItmInfo.udtBundleParameterRef, in Srno order, one slot per row.
     ''' </summary>
     Private Sub GetBundleParameterDetails(ByVal GridRowIndex As Integer,
-                                              ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtItmBundleDetails,
+                                              ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtItmBundle,
                                               ByRef BinCode As Long)
 
         ' With bundles disabled, OpnItmInfo is left exactly as passed in.

@@ -31,7 +31,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
     If Len(ItmFromListMasters.Name) > 0 Then
         ItemInfo = ItmFromListMasters
     Else
-        ItemInfo = GALRAZO.NewMasterService.LoadItemInfo_Vch(vchData.GridInfo.Item(tmpR1).ItemCode, "", True, vchData.Party, vchData.VchType, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+        ItemInfo = GALRAZO.NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(tmpR1).ItemCode, "", True, vchData.Party, vchData.VchType, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
 
     End If
     ' DoEvents processes every pending window message, so other handlers on this form can run
@@ -48,25 +48,25 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
         If txtMatCent.TextBox1.Visible = True Then
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, True, vchData.Party)
         Else
-            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo.Item(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, True, vchData.GridInfo.Item(tmpR1).PartyCode)
+            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, True, vchData.GridInfo(tmpR1).PartyCode)
         End If
     ElseIf InventryVchtype = 8 Or InventryVchtype = 6 Then
         If txtMatCent.TextBox1.Visible = True Then
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.Party, vchData.VchDate, ModVchCode, 0, 0, False, 0)
         Else
-            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo.Item(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
+            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
         End If
     ElseIf InventryVchtype <> 8 Then
         If txtMatCent.TextBox1.Visible = True Then
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0)
         Else
-            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo.Item(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
+            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
         End If
     Else
         If txtMatCent.TextBox1.Visible = True Then
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.Party, vchData.VchDate, ModVchCode, 0, 0, False, 0)
         Else
-            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo.Item(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
+            ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, vchData.GridInfo(tmpR1).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
         End If
     End If
     ' GetGridMRP takes a 1-based row number, hence Index + 1. The MRP is appended only when both
@@ -253,19 +253,19 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
         If InventryVchtype = 31 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Then
             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value = MasterCode2Name(tmpItemMCCode)
             tmpMC_Code = tmpItemMCCode
-            vchData.GridInfo.Item(tmpR1).MatCentCode = tmpItemMCCode
+            vchData.GridInfo(tmpR1).MatCentCode = tmpItemMCCode
             txtMatCent.TextBox1.Text = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, GlobalConstant.C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
         ElseIf InventryVchtype <> 8 Then
             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value = MasterCode2Name(tmpItemMCCode)
             tmpMC_Code = tmpItemMCCode
-            vchData.GridInfo.Item(tmpR1).MatCentCode = tmpItemMCCode
+            vchData.GridInfo(tmpR1).MatCentCode = tmpItemMCCode
             txtMatCent.TextBox1.Text = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, GlobalConstant.C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
         Else
             KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value = MasterCode2Name(tmpItemMCCode)
             tmpMC_Code = tmpItemMCCode
-            vchData.GridInfo.Item(tmpR1).MatCentCode = tmpItemMCCode
+            vchData.GridInfo(tmpR1).MatCentCode = tmpItemMCCode
             txtMatCent2.TextBox1.Text = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value
             ItmStk = GlobalConstant.C_MS.GetStk_Balance(ItemInfo.MasterCode, GlobalConstant.C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
         End If

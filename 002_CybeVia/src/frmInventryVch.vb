@@ -343,4 +343,8 @@ Partial Public Class frmInventryVch
     Private oneTimeActivate As Boolean
     Private BeforeSaveDate As Boolean
 
+    ' Item grid row -> tran2 working row (the row writer is kept as UpdateRowSetting_FromPending).
+    Private Sub UpdateRowSetting(ByVal GridRowIndex As Integer, Optional ByVal GridColIndex As Integer = 0, Optional ByRef ItemTaxCat As Long = 0)
+        UpdateRowSetting_FromPending(GridRowIndex, GridColIndex, ItemTaxCat)
+    End Sub
 End Class

@@ -5,7 +5,7 @@ Partial Public Class frmInventryVch_ReStr
 
 
 
-    Private Sub GetBundleParameterDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtItmBundleDetails,
+    Private Sub GetBundleParameterDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtItmBundle,
                                   ByRef BinCode As Long)
         ' Any error is swallowed. The caller keeps the rows filled before it, and Close is
         ' skipped.

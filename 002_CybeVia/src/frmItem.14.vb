@@ -299,7 +299,7 @@ Partial Public Class frmItem
     ''' setting pieces read. An edit or an F3 add closes the form; a new item blanks it.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        Dim udtItem As GALRAZO.MasterConfig.udtMasterItem
+        Dim udtItem As GALRAZO.NewMasterService.udtMasterItem
         Dim udtSrNo As GALRAZO.MasterConfig.udtItemSerialNoSetting
         Dim udtBatch As GALRAZO.MasterConfig.udtItemBatchSetting
         Dim Msg As String = ""

@@ -46,7 +46,7 @@ Partial Public Class frmItem
     Private Sub txtUnit_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUnit.Leave
 
         ' When the item name is blank, nothing changes here, not even the stock tracking flag.
-        If C_MS.MasterName2Code(txtUnit.TextBox1.Text, enmMasterType.NAME_UNIT, 0) = enmDefaultMaster.UNIT_COMMON_NOS Then
+        If C_MS.MasterName2Code(txtUnit.TextBox1.Text, ConstMasters.Unit, 0) = enmDefaultMaster.UNIT_COMMON_NOS Then
             If Len(Trim(txtName.TextBox1.Text)) > 0 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -77,7 +77,7 @@ Partial Public Class frmItem
     Private Sub txtAltUnit_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAltUnit.Leave
         ' Each unit field sets the Y/N flag on leaving, so whichever of the three is left last
         ' decides it.
-        If C_MS.MasterName2Code(txtAltUnit.TextBox1.Text, enmMasterType.NAME_UNIT, 0) = enmDefaultMaster.UNIT_COMMON_NOS Then
+        If C_MS.MasterName2Code(txtAltUnit.TextBox1.Text, ConstMasters.Unit, 0) = enmDefaultMaster.UNIT_COMMON_NOS Then
             Me.txtMaintainStk.TextBox1.Text = "N"
             Me.txtMaintainStk.Enabled = False
         Else
@@ -86,7 +86,7 @@ Partial Public Class frmItem
         End If
     End Sub
     Private Sub txtSubUnit_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSubUnit.Leave
-        If C_MS.MasterName2Code(txtSubUnit.TextBox1.Text, enmMasterType.NAME_UNIT, 0) = enmDefaultMaster.UNIT_COMMON_NOS Then
+        If C_MS.MasterName2Code(txtSubUnit.TextBox1.Text, ConstMasters.Unit, 0) = enmDefaultMaster.UNIT_COMMON_NOS Then
             Me.txtMaintainStk.TextBox1.Text = "N"
             Me.txtMaintainStk.Enabled = False
         Else

@@ -55,7 +55,7 @@ Partial Public Class frmItem
             frmItmGrp.KpBackScreen1.lblTitle.Text = "Modify Item Group Master"
             ' The dialog is opened on the master whose name is currently in the box. It works from
             ' the code, not the name.
-            frmItmGrp.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtGrpName.TextBox1.Text, ObjName.ItemGroup)
+            frmItmGrp.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtGrpName.TextBox1.Text, ConstMasters.ItemGroup)
             frmItmGrp.ShowDialog(Me)
             frmItmGrp.Dispose()
             ' A non-empty Master_AltM is taken as the modified name. This relies on every handler
@@ -106,7 +106,7 @@ Partial Public Class frmItem
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.Unit_Modify = False Then Exit Sub
             frmUnit.KpBackScreen1.lblTitle.Text = "Modify Unit Master"
-            frmUnit.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtUnit.TextBox1.Text, ObjName.Unit)
+            frmUnit.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtUnit.TextBox1.Text, ConstMasters.Unit)
             frmUnit.ShowDialog(Me)
             frmUnit.Dispose()
             If Master_AltM = "" Then
@@ -153,7 +153,7 @@ Partial Public Class frmItem
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.TaxCategory_Modify = False Then Exit Sub
             frmTaxCategory.KpBackScreen1.lblTitle.Text = "Modify Tax Category Master"
-            frmTaxCategory.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtTaxCategory.TextBox1.Text, ObjName.TaxCategory)
+            frmTaxCategory.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtTaxCategory.TextBox1.Text, ConstMasters.TaxCategory)
             frmTaxCategory.ShowDialog(Me)
             frmTaxCategory.Dispose()
             If Master_AltM = "" Then
@@ -177,11 +177,11 @@ Partial Public Class frmItem
         Dim ErrMsg As String
         ' An alias is rejected only when it matches some item other than the one being edited. The
         ' own-code check lets an item keep an alias equal to its own stored name or alias.
-        If txtAlias.TextBox1.Text <> "" And GlobalConstant.C_MS.MasterName2Code(txtAlias.TextBox1.Text, ObjName.Item) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterName2Code(txtAlias.TextBox1.Text, ObjName.Item) Then
+        If txtAlias.TextBox1.Text <> "" And GlobalConstant.C_MS.MasterName2Code(txtAlias.TextBox1.Text, ConstMasters.Item) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterName2Code(txtAlias.TextBox1.Text, ConstMasters.Item) Then
             ' The message tells a deactivated item apart from an active one, since a deactivated
             ' match is not visible in normal lists.
-            If GlobalConstant.C_MS.IsMasterDeactivate(GlobalConstant.C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), ObjName.Item)) = True Then ErrMsg = "Master Alias Already Exists as Deactivated Master." Else ErrMsg = "Master Alias Already Exists."
-            YesNoClick = OptionMsgClick.None
+            If GlobalConstant.C_MS.IsMasterDeactivate(GlobalConstant.C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), ConstMasters.Item)) = True Then ErrMsg = "Master Alias Already Exists as Deactivated Master." Else ErrMsg = "Master Alias Already Exists."
+            YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
             frmMsgOk.lblMsg.Text = ErrMsg
@@ -194,7 +194,7 @@ Partial Public Class frmItem
 
         ' A blank alias is allowed. Only a non-empty alias equal to the name is refused.
         If txtAlias.TextBox1.Text = txtName.TextBox1.Text And txtAlias.TextBox1.Text <> "" Then
-            YesNoClick = OptionMsgClick.None
+            YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
             frmMsgOk.lblMsg.Text = "Name and Alias Can Not Be Same."
@@ -205,7 +205,7 @@ Partial Public Class frmItem
 
         ' When images are keyed by alias, the picture path is the image folder plus the alias plus
         ' ".jpg". For example, alias "A1" gives ImgItmFolder\A1.jpg.
-        If AccImage.Enabled = True And GlobalConstant.ConfInventoryVij.ItemImageBasis = ItemImageBasis.AlsaName Then
+        If AccImage.Enabled = True And GlobalConstant.ConfInventoryVij.ItemImageBasis = 1 Then
             ' An empty alias would give a path of just ".jpg", so the image is left unchanged.
             If txtAlias.TextBox1.Text = "" Then Exit Sub
             Try
@@ -227,7 +227,7 @@ Partial Public Class frmItem
             cmdPriceListPur.Visible = True
             ' The extra info field for purchase multi-price is shown only when the purchase price
             ' mode is configured as Info. Otherwise it is hidden even when the flag is "Y".
-            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = PriceModeOption.Info Then
+            If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_MultiPriceOption = 1 Then
                 KpTextBox3.Visible = True
                 Label26.Enabled = True
             Else
@@ -361,7 +361,7 @@ Partial Public Class frmItem
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.ItemCategory_Modify = False Then Exit Sub
             frmItemCategory.KpBackScreen1.lblTitle.Text = "Modify Item Category Master"
-            frmItemCategory.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtCategory1.TextBox1.Text, ObjName.ItemCategory)
+            frmItemCategory.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtCategory1.TextBox1.Text, ConstMasters.ItemCategory)
             frmItemCategory.ShowDialog(Me)
             frmItemCategory.Dispose()
             If Master_AltM = "" Then
@@ -402,7 +402,7 @@ Partial Public Class frmItem
             frmItemCategory.KpBackScreen1.lblTitle.Text = "Modify Item Category Master"
             ' The second category box resolves its name as a sub-category, while the same category
             ' form is opened.
-            frmItemCategory.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtCategory2.TextBox1.Text, ObjName.ItemSubCategory)
+            frmItemCategory.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtCategory2.TextBox1.Text, ConstMasters.ItemCategory)
             frmItemCategory.ShowDialog(Me)
             frmItemCategory.Dispose()
             If Master_AltM = "" Then
@@ -552,7 +552,7 @@ Partial Public Class frmItem
         If ModMasterCode = 0 Then
         Else
             PrvMasterCode = ModMasterCode
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), ObjName.Item)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), ConstMasters.Item)
             ' A zero code means there is no earlier item. The code being edited is restored, so
             ' the screen stays on the current record.
             If ModMasterCode = 0 Then
@@ -564,7 +564,7 @@ Partial Public Class frmItem
                 frmMsgOk.Dispose()
             Else
                 If ModMasterCode = 0 Then
-                    ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), ObjName.Item)
+                    ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), ConstMasters.Item)
                 End If
                 ModifyMaster_Load()
             End If
@@ -580,7 +580,7 @@ Partial Public Class frmItem
         If ModMasterCode = 0 Then
         Else
             PrvMasterCode = ModMasterCode
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item"), ObjName.Item)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item"), ConstMasters.Item)
 
             ' At the end of the list the lookup yields the same code again, so the end is detected
             ' by equality rather than by zero.

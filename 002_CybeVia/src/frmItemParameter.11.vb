@@ -18,9 +18,9 @@ Partial Public Class frmItemParameter
             ' If the format is neither MMMYYY nor DDMMYY, the editor keeps its previous format.
             ' TextLoadDateType is not set here, so DateAnyYear stays in effect after an expiry
             ' edit.
-            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = TYPE_BatchManuDateFormat.MMMYYY Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = TYPE_BatchManuDateFormat.DDMMYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1
@@ -58,9 +58,9 @@ Partial Public Class frmItemParameter
             txtDate.TextLoadDateType = TextELoadDateType.DateAnyYear
             txtDate.TextDateBefore = New Date(Now.ToString(Year(Dated).ToString), Month(Dated).ToString, Dated.Day)
             txtDate.TextDateEnd = New Date(Now.ToString("2099"), "04", "01")
-            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = TYPE_BatchExpiryDateFormat.MMMYYY Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = TYPE_BatchExpiryDateFormat.DDMMYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1

@@ -21,7 +21,7 @@ Partial Public Class frmItemParameter
         On Error GoTo ErrHandler
         ReDim G_RecordSet_Arry(0)
 
-        Dim RsTemp As New ADODB.Recordset
+        Dim RsTemp As New ADODB.Recordset, Qry As String
         'Delete all the rows
         Qry = "Delete from  ItemParameterDetails where  bincode = " & BinCode & " "
         RsTemp = C_EQ.RunTmpSqlQueryExecute(Qry, 1)

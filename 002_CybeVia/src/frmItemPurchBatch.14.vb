@@ -32,7 +32,7 @@ Partial Public Class frmItemPurchBatch
         ElseIf (e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(ListSupplier.TextBox1.Text, Prop_Gets.ClosingStockType.Account, 0)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(ListSupplier.TextBox1.Text, ConstMasters.Account, 0)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             ' An empty Master_AltM after the dialog means nothing was modified.
@@ -64,7 +64,7 @@ Partial Public Class frmItemPurchBatch
         ' was partial.
         ListSupplier.TextBox1.Text = ListSupplier.ListBox1.Text
         ' The cell takes the name looked up again from its code, not the text as typed.
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SupplierName).Value = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListSupplier.TextBox1.Text, Prop_Gets.ClosingStockType.Account, 0))
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SupplierName).Value = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListSupplier.TextBox1.Text, ConstMasters.Account, 0))
 
         ' An empty selection reports "No Item Found" and leaves the list open without moving
         ' focus.
@@ -129,7 +129,7 @@ Partial Public Class frmItemPurchBatch
         ElseIf (e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(ListManufac.TextBox1.Text, Prop_Gets.ClosingStockType.Account, 0)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(ListManufac.TextBox1.Text, ConstMasters.Account, 0)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If Master_AltM = "" Then Exit Sub
@@ -155,7 +155,7 @@ Partial Public Class frmItemPurchBatch
             End If
         Next
         ListManufac.TextBox1.Text = ListManufac.ListBox1.Text
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufactureName).Value = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListManufac.TextBox1.Text, Prop_Gets.ClosingStockType.Account, 0))
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufactureName).Value = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListManufac.TextBox1.Text, ConstMasters.Account, 0))
 
         If ListManufac.TextBox1.Text = "" Then
             YesNoClick = 0

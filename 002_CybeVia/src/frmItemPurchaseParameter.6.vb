@@ -251,7 +251,7 @@ Partial Public Class frmItemPurchaseParameter
         ' defaults when its own EnableSPCalConfig is off. If PickProfitValueFrom matches none of
         ' the three, these fields keep whatever values they had before.
         If GlobalConstant.ConfInventoryVij.CalSaleFromPurcPrice = True And GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.SalePriceCalAfterSave = False Then
-            If GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.Inventory_Config Then
+            If GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = 0 Then
                 If ItemGrpMSD.EnableSPCalConfig = True Then
                     EnableSPCalConfig = ItemGrpMSD.EnableSPCalConfig
                     ProfitBasis = ItemGrpMSD.ProfitBasis
@@ -271,7 +271,7 @@ Partial Public Class frmItemPurchaseParameter
                     Values1 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
                     Values2 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
                 End If
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.Item_Master Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = 1 Then
                 Dim ItemMSD As GALRAZO.NewMasterService.udtMasterItem
                 ItemMSD = C_NMS.LoadItemMaster(ItemCode, "", False, 0, 9, Date.MinValue, 0)
                 If ItemMSD.EnableSPCalConfig = True Then
@@ -291,7 +291,7 @@ Partial Public Class frmItemPurchaseParameter
                     Values1 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP2
                     Values2 = GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.GPDefaultValueSP3
                 End If
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = Enumration_PickProfitValueFrom.AcMaster Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvCalSaleFromPurchDet.PickProfitValueFrom = 2 Then
                 Dim AcMSD As udtMasterAcc
                 AcMSD = LoadAccMaster(PartyCode, 0)
 
@@ -322,7 +322,7 @@ Partial Public Class frmItemPurchaseParameter
         ' This must stay after LoadItemGrpMaster. ItemGrpMSD keeps the real group's barcode and
         ' price settings, while ItemGrpCode becomes -1 for the rest of the form. From here on, the
         ' parameter config and txtParaPredifine use the default set, not the group's own.
-        If ItemGrpMSD.ParameterConfigType = Enumration_ParameterConfigType.Default Then
+        If ItemGrpMSD.ParameterConfigType = 0 Then
             ItemGrpCode = -1
         End If
 
@@ -556,7 +556,7 @@ Partial Public Class frmItemPurchaseParameter
 
                 'Sales BCN
             ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.ParaTypeBatch = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainBarcode = True And ItemGrpMSD.EnableBCN = True Then
-                If ItemGrpMSD.MaintainUBCBatch = Enumration_MaintainUBCBatch.BCN Then
+                If ItemGrpMSD.MaintainUBCBatch = 0 Then
                     If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         'Manual BatchNo
                         KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True
@@ -601,7 +601,7 @@ Partial Public Class frmItemPurchaseParameter
                         End If
                         tmpModeBarcodeSemi = True
                     End If
-                ElseIf ItemGrpMSD.MaintainUBCBatch = Enumration_MaintainUBCBatch.Manufacture_Expiry_Date Then
+                ElseIf ItemGrpMSD.MaintainUBCBatch = 1 Then
                     'Manufacture /Expiry date configuration
                     If ModeBarcode_Manual = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMode Then
                         'Manual BatchNo

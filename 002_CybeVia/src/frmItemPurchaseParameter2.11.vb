@@ -22,9 +22,9 @@ Partial Public Class frmItemPurchaseParameter2
             txtDate.TextDateEnd = New Date(CInt(DateAndTime.Now.ToString(DateAndTime.Year(Dated).ToString)), CInt("04"), CInt("01"))
             ' Only the two listed formats set TextLoadDateFormat. Any other configured value
             ' leaves whatever format txtDate last had.
-            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = FormatOFDate.DateMMMYYYY Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = FormatOFDate.DateDDMMYYYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchManufactureFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
 
@@ -70,9 +70,9 @@ Partial Public Class frmItemPurchaseParameter2
             txtDate.TextLoadDateType = TextELoadDateType.DateAnyYear
             ' Only the two listed expiry formats set TextLoadDateFormat. Any other value keeps the
             ' format txtDate last had, which may be the manufacture format.
-            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = FormatOFDate.DateMMMYYYY Then
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 1 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateMMMYYYY
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = FormatOFDate.DateDDMMYYYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BatchExpiryDateFormat = 0 Then
                 txtDate.TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY
             End If
             txtDate.TextBox1.SelectionStart = 1

@@ -312,4 +312,166 @@ Partial Public Class frmItemPurchaseParameter2
         End Try
     End Sub
 
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+        lblAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Amount), 2)
+        lblGrdAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_GrdAmount), 2)
+    End Sub
+    ' The dependent cells of row RowIndex after ColNumber was edited, as in frmItemPurchaseParameter:
+    ' alt/sub quantities from the main one by the conversion types, prices and amounts by the list
+    ' price's unit, discount and markup.
+    Private Sub GridCellEditCalculate(ByRef ColNumber As Integer, ByVal RowIndex As Integer)
+        Dim R As DataGridViewRow = KpGridW1.Grid.Rows(RowIndex)
+        If ColNumber = GrdTag_MainQty Then
+            If tmpAltContype = AltUnit & "/" & MainUnit Then
+                R.Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(tmpConFAU * R.Cells(GrdTag_MainQty).Value), ConfInventoryVij.AltQtyDecimal)
+            Else
+                R.Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(R.Cells(GrdTag_MainQty).Value / tmpConFAU), ConfInventoryVij.AltQtyDecimal)
+            End If
+
+            R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpItemAmount / MainQty * R.Cells(GrdTag_MainQty).Value, 2)
+
+            If ListPriceAppliedOn = 0 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 1 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 2 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            End If
+
+            If tmpSubContype = SubUnit & "/" & MainUnit Then
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(tmpConFSU * R.Cells(GrdTag_MainQty).Value), ConfInventoryVij.SubUnitDecimal)
+            ElseIf tmpSubContype = AltUnit & "/" & SubUnit Then
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(R.Cells(GrdTag_AltQty).Value / tmpConFSU), ConfInventoryVij.SubUnitDecimal)
+            ElseIf tmpSubContype = MainUnit & "/" & SubUnit Then
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(R.Cells(GrdTag_MainQty).Value / tmpConFSU), ConfInventoryVij.SubUnitDecimal)
+            Else
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(tmpConFSU * R.Cells(GrdTag_AltQty).Value), ConfInventoryVij.SubUnitDecimal)
+            End If
+        End If
+
+        If ColNumber = GrdTag_AltQty Then
+            If tmpSubContype = SubUnit & "/" & MainUnit Then
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(tmpConFSU * R.Cells(GrdTag_MainQty).Value), ConfInventoryVij.SubUnitDecimal)
+            ElseIf tmpSubContype = AltUnit & "/" & SubUnit Then
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(R.Cells(GrdTag_AltQty).Value / tmpConFSU), ConfInventoryVij.SubUnitDecimal)
+            ElseIf tmpSubContype = MainUnit & "/" & SubUnit Then
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(R.Cells(GrdTag_MainQty).Value / tmpConFSU), ConfInventoryVij.SubUnitDecimal)
+            Else
+                R.Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(tmpConFSU * R.Cells(GrdTag_AltQty).Value), ConfInventoryVij.SubUnitDecimal)
+            End If
+        End If
+
+        If ColNumber = GrdTag_MainQty Then
+            R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value * R.Cells(GrdTag_MainQty).Value, 2)
+            If ListPriceAppliedOn = 0 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 1 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 2 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            End If
+        End If
+
+        If ColNumber = GrdTag_GrdPrice Then
+            R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value * R.Cells(GrdTag_MainQty).Value, 2)
+            If ListPriceAppliedOn = 0 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 1 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 2 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            End If
+        End If
+
+        If ColNumber = GrdTag_ListPrice Then
+            R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_ListPrice).Value
+            If Val(R.Cells(GrdTag_Discount).Value) > 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_ListPrice).Value - CDbl(R.Cells(GrdTag_ListPrice).Value * (R.Cells(GrdTag_Discount).Value / 100)), 2)
+            End If
+            If Val(R.Cells(GrdTag_Markup).Value) > 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value + CDbl(R.Cells(GrdTag_GrdPrice).Value * (R.Cells(GrdTag_Markup).Value / 100)), 2)
+            End If
+            R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value * R.Cells(GrdTag_MainQty).Value, 2)
+
+            If ListPriceAppliedOn = 0 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 1 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 2 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            End If
+        End If
+
+        If ColNumber = GrdTag_Discount Then
+            R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_ListPrice).Value
+            If Val(R.Cells(GrdTag_Discount).Value) > 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_ListPrice).Value - CDbl(R.Cells(GrdTag_ListPrice).Value * (R.Cells(GrdTag_Discount).Value / 100)), 2)
+            ElseIf Val(R.Cells(GrdTag_Discount).Value) = 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_ListPrice).Value
+            End If
+            If Val(R.Cells(GrdTag_Markup).Value) > 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value + CDbl(R.Cells(GrdTag_GrdPrice).Value * (R.Cells(GrdTag_Markup).Value / 100)), 2)
+            ElseIf Val(R.Cells(GrdTag_Markup).Value) = 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_GrdPrice).Value
+            End If
+            R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value * R.Cells(GrdTag_MainQty).Value, 2)
+            If ListPriceAppliedOn = 0 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 1 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 2 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            End If
+        End If
+
+        If ColNumber = GrdTag_Markup Then
+            R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_ListPrice).Value
+            If Val(R.Cells(GrdTag_Discount).Value) > 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_ListPrice).Value - CDbl(R.Cells(GrdTag_ListPrice).Value * (R.Cells(GrdTag_Discount).Value / 100)), 2)
+            ElseIf Val(R.Cells(GrdTag_Discount).Value) = 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_ListPrice).Value
+            End If
+            If Val(R.Cells(GrdTag_Markup).Value) > 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value + CDbl(R.Cells(GrdTag_GrdPrice).Value * (R.Cells(GrdTag_Markup).Value / 100)), 2)
+            ElseIf Val(R.Cells(GrdTag_Markup).Value) = 0 Then
+                R.Cells(GrdTag_GrdPrice).Value = R.Cells(GrdTag_GrdPrice).Value
+            End If
+            R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdPrice).Value * R.Cells(GrdTag_MainQty).Value, 2)
+            If ListPriceAppliedOn = 0 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_MainQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 1 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_AltQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            ElseIf ListPriceAppliedOn = 2 Then
+                R.Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+                R.Cells(GrdTag_Amount).Value = KPCurrencyFormat(R.Cells(GrdTag_SubQty).Value * R.Cells(GrdTag_GrdPrice).Value, 2)
+            End If
+        End If
+
+        If ColNumber = GrdTag_GrdAmount Then
+            R.Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(R.Cells(GrdTag_GrdAmount).Value / R.Cells(GrdTag_MainQty).Value, 2)
+        End If
+
+
+    End Sub
 End Class

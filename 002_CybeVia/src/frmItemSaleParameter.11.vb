@@ -62,26 +62,26 @@ Partial Public Class frmItemSaleParameter
             ' The sale-price options below replace both the grid price and the list price set
             ' above, and reset the grid amount to zero. Sales orders skip them and keep the
             ' record's ListPrice.
-            If VchSalePriceOption = SalePriceOption.SalePrice1 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
+            If VchSalePriceOption = 0 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat((rs.Fields("SalePrice1").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat((rs.Fields("SalePrice1").Value), 2)
             End If
 
-            If VchSalePriceOption = SalePriceOption.SalePrice2 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
+            If VchSalePriceOption = 1 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat((rs.Fields("SalePrice2").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat((rs.Fields("SalePrice2").Value), 2)
             End If
 
-            If VchSalePriceOption = SalePriceOption.SalePrice3 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
+            If VchSalePriceOption = 2 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat((rs.Fields("SalePrice3").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat((rs.Fields("SalePrice3").Value), 2)
             End If
 
             ' tmpMasterSalePrice is used as it stands, so it must be set before this call.
-            If VchSalePriceOption = SalePriceOption.MasterSalePrice And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
+            If VchSalePriceOption = 3 And Vchtype <> GALRAZO.CurrTransaction.VchType.SalesOrder Then
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(tmpMasterSalePrice, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(tmpMasterSalePrice, 2)

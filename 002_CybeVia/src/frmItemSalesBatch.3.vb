@@ -72,14 +72,14 @@ Partial Public Class frmItemSalesBatch
             ' Every row gets the voucher date, not a date read from the record.
             KpGridW1.Grid.Rows(X).Cells(GrdTag_DateWise).Value = Format(Dated, "dd-MM-yyyy")
             ' For a date type other than these two, the date cell is left unchanged.
-            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = InvoiceDateType.Individual Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ManufDate).Value = Format(rs("MfgDated").Value, "dd-MM-yyyy")
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = InvoiceDateType.MMMYYYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ManufDate).Value = Format(rs("MfgDated").Value, "MMM-yyyy")
             End If
-            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = InvoiceDateType.Individual Then
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ExpDate).Value = Format(rs("ExpDated").Value, "dd-MM-yyyy")
-            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = InvoiceDateType.MMMYYYY Then
+            ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then
                 KpGridW1.Grid.Rows(X).Cells(GrdTag_ExpDate).Value = Format(rs("ExpDated").Value, "MMM-yyyy")
             End If
             KpGridW1.Grid.Rows(X).Cells(GrdTag_MRP).Value = KPCurrencyFormat(rs("MRP").Value, 2)

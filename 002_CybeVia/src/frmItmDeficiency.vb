@@ -91,7 +91,7 @@ Public Class frmItmDeficiency
         mrs = New ADODB.Recordset
         ' Single quotes are doubled so a series name with an apostrophe stays inside the SQL
         ' literal.
-        str = "select code from master1 as m where m.name='" & Replace(txtSeriesList.TextBox1.Text, "'", "''") & "' and m.mastertype=21 and m.v1 = " & ACC_Series_TYPE.Purchase_Order & ""
+        str = "select code from master1 as m where m.name='" & Replace(txtSeriesList.TextBox1.Text, "'", "''") & "' and m.mastertype=21 and m.v1 = " & GlobalConstant.PURCHASE_ORDER & ""
         mrs = C_EQ.RunSqlQueryExecute(str, 1, 0, "")
         tempseriescode = mrs.Fields("code").Value
         str = "select b21,V37 from master1 as m where m.code=" & tempitemcode & " and m.mastertype=6"

@@ -453,7 +453,7 @@ Partial Public Class frmItmGrp
             GetRS.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             ' Ordering item groups by code descending and taking the top row gives the name with
             ' the highest code.
-            GetRS = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1 " & " where  mastertype =" & EnumMaster.ItemGroup & " order by code desc ", 1)
+            GetRS = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1 " & " where  mastertype =" & ConstMasters.ItemGroup & " order by code desc ", 1)
             ' When there are no item groups yet, the name stays empty.
             If GetRS.RecordCount > 0 Then
                 txtName.TextBox1.Text = GetRS.Fields("Name").Value
@@ -505,7 +505,7 @@ Partial Public Class frmItmGrp
             ModifyFrm.KpBackScreen1.lblTitle.Text = "Modify Item Group Master"
             ' The group being edited is found by the name currently in the field, using a third
             ' argument of 0.
-            ModifyFrm.ModMasterCode = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, EnumMaster.ItemGroup, 0)
+            ModifyFrm.ModMasterCode = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, ConstMasters.ItemGroup, 0)
             ModifyFrm.ShowDialog(Me)
             ModifyFrm.Dispose()
             ' An empty result after the dialog closes leaves the parent group unchanged. Unlike

@@ -327,7 +327,7 @@ Partial Public Class frmJobCardCreation
         ElseIf (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.ProcessMaster_Modify = False Then Exit Sub
             FrmProcessMaster.KpBackScreen1.lblTitle.Text = "Modify Process Master"
-            FrmProcessMaster.ModMasterCode = C_MS.MasterName2Code(ListProcess.TextBox1.Text, MasterTypes.PROCESSMASTER, 0)
+            FrmProcessMaster.ModMasterCode = C_MS.MasterName2Code(ListProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0)
             FrmProcessMaster.ShowDialog(Me)
             FrmProcessMaster.Dispose()
             If Master_AltM = "" Then
@@ -375,7 +375,7 @@ Partial Public Class frmJobCardCreation
 
         ' The name goes through a code lookup and back, so the cell gets the master's stored name
         ' rather than the typed text.
-        ListProcess.TextBox1.Text = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListProcess.ListBox1.Text, MasterTypes.PROCESSMASTER, 0))
+        ListProcess.TextBox1.Text = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListProcess.ListBox1.Text, ConstMasters.ProcessMaster, 0))
 
         KpGridW1.Grid.CurrentCell.Value = ListProcess.TextBox1.Text
         ' After a pick, the cursor moves down to the process column of the next row.

@@ -66,15 +66,15 @@ Partial Public Class frmJobCardCreation
                 If GrpData.ParameterConfigType = MasterStuctures.ConfigDefinedType.NoConfig Then ParGrp = -1
 
                 For I = 0 To ConfigParam.SrNo - 1
-                    If I = 0 And ConfigParam.Predefine1 = ConfigType.yes Then
+                    If I = 0 And ConfigParam.Predefine1 = 1 Then
                         LPara1 = "@#@#@#" & C_MS.MasterParaName2Code(LPara1, 1, 0, ParGrp)
-                    ElseIf I = 1 And ConfigParam.Predefine2 = ConfigType.yes Then
+                    ElseIf I = 1 And ConfigParam.Predefine2 = 1 Then
                         LPara2 = "@#@#@#" & C_MS.MasterParaName2Code(LPara2, 2, 0, ParGrp)
-                    ElseIf I = 2 And ConfigParam.Predefine3 = ConfigType.yes Then
+                    ElseIf I = 2 And ConfigParam.Predefine3 = 1 Then
                         LPara3 = "@#@#@#" & C_MS.MasterParaName2Code(LPara3, 3, 0, ParGrp)
-                    ElseIf I = 3 And ConfigParam.Predefine4 = ConfigType.yes Then
+                    ElseIf I = 3 And ConfigParam.Predefine4 = 1 Then
                         LPara4 = "@#@#@#" & C_MS.MasterParaName2Code(LPara4, 4, 0, ParGrp)
-                    ElseIf I = 4 And ConfigParam.Predefine5 = ConfigType.yes Then
+                    ElseIf I = 4 And ConfigParam.Predefine5 = 1 Then
                         LPara5 = "@#@#@#" & C_MS.MasterParaName2Code(LPara5, 5, 0, ParGrp)
                     End If
                 Next

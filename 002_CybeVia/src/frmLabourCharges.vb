@@ -1018,4 +1018,8 @@ Partial Public Class frmLabourCharges
     Private Sub txtWorker_Text_Validate(sender As Object, e As EventArgs) Handles txtWorker.Text_Validate
 
     End Sub
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Qty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -5,6 +5,10 @@ Partial Public Class frmLoadParamFilter
     Inherits System.Windows.Forms.Form
 
 #Region "Variable"
+    ' Voucher types and series whose parameter values the value list reads or leaves out (the
+    ' same codes the other filter lists use).
+    Private Enum Vch : Bill = 3 : PO = 2 : GateEntry = 10 : Order = 9 : StockJournal = 11 : LocationTransfer = 4 : ToolIssue = 5 : Service = 8 : DeliveryChallan = 6 : End Enum
+    Private Enum SrsSR : SrsPurchaseReturn = 1289 : SrsReportdReturn = 1290 : SrsObsoleteReturn = 1291 : SrsOpeningStock = 1374 : SrsBOMOPerationPrd = 1375 : SrsBOMOPerationCons = 1485 : SrsJobReceipt = 1486 : SrsJobChallan = 1487 : SrsSampleChallan = 1488 : SrsDeliveryReturn = 1489 : SrsFixedAssetChallan = 1490 : SrsFixedAssetReturn = 1491 : End Enum
     Public ItemGrp As Long
     Public ItemCode As Long
     Public MCCode As Long

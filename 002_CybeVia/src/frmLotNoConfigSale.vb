@@ -937,4 +937,15 @@ ErrPart:
     Private Sub txtRefList_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRefList.TextChanged
 
     End Sub
+    ' Each lot row's amounts from its quantities and unit list prices (main, alt, sub), so the
+    ' saved amounts follow the quantities shown.
+    Private Sub RecalculateGrid()
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Not R.IsNewRow AndAlso CStr(R.Cells(GrdTag_MainQty).Value & "") <> "" Then
+                R.Cells(GrdTag_MainAmt).Value = KPCurrencyFormat(Val(R.Cells(GrdTag_MainQty).Value & "") * Val(R.Cells(GrdTag_ListPriceMU).Value & ""), 2)
+                R.Cells(GrdTag_AltAmt).Value = KPCurrencyFormat(Val(R.Cells(GrdTag_AltQty).Value & "") * Val(R.Cells(GrdTag_ListPriceAU).Value & ""), 2)
+                R.Cells(GrdTag_SubAmt).Value = KPCurrencyFormat(Val(R.Cells(GrdTag_SubQty).Value & "") * Val(R.Cells(GrdTag_ListPriceSU).Value & ""), 2)
+            End If
+        Next
+    End Sub
 End Class

@@ -6,6 +6,7 @@
 Public Class frmMRPConfigAdjustment
 
     Public FormID As String
+    Dim tmpMRPPrice As Double
     Private ConfigMisc As MasterStuctures.udtConfigMisc
     Private drag As Boolean
     Private mousex As Integer

@@ -517,4 +517,11 @@ Partial Public Class frmMatConInJobWork
         Me.PerformLayout()
 
     End Sub
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblTotalAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_TotalAmt), 2)
+        lblWastageAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_WastageAmt), 2)
+        lblWastageQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_WastageQty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -1,4 +1,8 @@
 Public Class frmMsgOk
+    ' YesNoClick value of an OK answer, as frmMsgYesNo's OK button writes it.
+    Public Enum MsgClick
+        OKButton = 1
+    End Enum
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
     End Sub

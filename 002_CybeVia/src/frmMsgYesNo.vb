@@ -1,4 +1,8 @@
 Public Class frmMsgYesNo
+    ' YesNoClick values the buttons write (No/Cancel and X write 0).
+    Public Enum MsgClick
+        NoButton = 0
+    End Enum
     Public tmpImageIndex As Integer
     Public tmpfocusNo As Boolean
     Public tmpYesNo As Boolean

@@ -90,9 +90,9 @@ Partial Public Class frmPackingItems
                 ElseIf ItemMasterHandle.SubConType = 3 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value
                 End If
-                ' For sales and POS, all three price cells get the same figure, taken from
+                ' For sales (POS sales included), all three price cells get the same figure, taken from
                 ' whichever unit SalePriceAppON names, with no unit conversion.
-                If VchType = VchTypes.Sales Or VchType = VchTypes.POS Then
+                If VchType = 9 Then
                     If ItemMasterHandle.SalePriceAppON = 0 Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(ItemMasterHandle.MainSalePrice)
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltPrice).Value = KPCurrencyFormat(ItemMasterHandle.MainSalePrice)
@@ -107,7 +107,7 @@ Partial Public Class frmPackingItems
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubPrice).Value = KPCurrencyFormat(ItemMasterHandle.SubSalePrice)
                     End If
                 End If
-                If VchType = VchTypes.Purchase Or VchType = VchTypes.CreditNote Or VchType = VchTypes.StockTransfer Then
+                If VchType = 2 Or VchType = 3 Or VchType = 5 Then
                     If ItemMasterHandle.PurPriceAppON = 0 Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(ItemMasterHandle.MainPurPrice)
                     ElseIf ItemMasterHandle.PurPriceAppON = 1 Then

@@ -23,7 +23,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         Dim tmpItemDet As New NewMasterService.udtMasterItem
 
-        tmpItemDet = C_NMS.LoadItemMaster(GlobalConstant.C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, e_OtherMasterType._ItemMaster))
+        tmpItemDet = C_NMS.LoadItemMaster(GlobalConstant.C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, ConstMasters.Item))
 
         If tmpItemDet.ParameterDet = False Then
 
@@ -50,13 +50,13 @@ Partial Public Class frmPartyWiseSaleDiscMark
             Exit Sub
         End If
 
-        ItemGrpCode = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, e_OtherMasterType._ItemMaster))
+        ItemGrpCode = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, ConstMasters.Item))
         Dim tmpMasterGrp As MasterStuctures.udtMasterItemGrp
         Dim j As Integer
         tmpMasterGrp = MasterStuctures.LoadItemGrpMaster(ItemGrpCode)
 
         ' With MasterGroup configuration, the lists get -1 instead of the item's group code.
-        If tmpMasterGrp.ParameterConfigType = e_Parametergrpconfig.MasterGroup Then
+        If tmpMasterGrp.ParameterConfigType = 0 Then
             ItemGrpCode = -1
         Else
 
@@ -70,7 +70,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         ' Only Parameter configuration overwrites the shared parameter count. Otherwise the value
         ' already held in ConfInventoryVij is used for everything below.
-        If tmpMasterGrp.ParameterConfigType = e_Parametergrpconfig.Parameter Then
+        If tmpMasterGrp.ParameterConfigType = 1 Then
             ConfInventoryVij.udtInvParameterDet.NumberofParameter = tmpMasterGrp.ParameterNoOf
         End If
         ' The list is rebuilt on every validation. Index 0 is "All Parameters" and index n is
@@ -163,7 +163,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         ' The saved row is keyed by date (as a long from getLongDate), item code, party code and
         ' voucher type, and limited to Type 5.
-        sSql = "SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab5Date.TextBox1.Text)) & " and ItemCode = " & C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, e_OtherMasterType._ItemMaster) & "  and PartyCode = " & C_MS.MasterName2Code(txtTab5Party.TextBox1.Text, e_OtherMasterType._AccountMaster) & "  and VchType = " & tmpVchtype & " and Type = 5 "
+        sSql = "SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab5Date.TextBox1.Text)) & " and ItemCode = " & C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, ConstMasters.Item) & "  and PartyCode = " & C_MS.MasterName2Code(txtTab5Party.TextBox1.Text, ConstMasters.Account) & "  and VchType = " & tmpVchtype & " and Type = 5 "
         tmpRecSet2 = C_EQ.RunSqlQueryReturn(sSql)
 
         Dim tmpI As Integer = 0

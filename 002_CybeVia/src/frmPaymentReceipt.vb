@@ -120,4 +120,9 @@ Partial Public Class frmPaymentReceipt
         End Try
     End Sub
 
+    ' Totals of the grid columns shown under the grid.
+    Private Sub ReCalculate()
+        lblDebitAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Debit), 2)
+        lblCreditAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Credit), 2)
+    End Sub
 End Class

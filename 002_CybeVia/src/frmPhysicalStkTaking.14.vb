@@ -62,7 +62,7 @@ Partial Public Class frmPhysicalStkTaking
         ElseIf sender.text = "Alt. F8 - Sales" Then
             Dim rstA As ADODB.Recordset
 
-            WaitQryResponse(Me, rstA, " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & SeriesVchType.SaleInvoice & "    ")
+            WaitQryResponse(Me, rstA, " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & GlobalConstant.SALE & "    ")
             ' With exactly one sale series, the voucher opens directly in that series. With none
             ' or several, the user picks one from the series menu below.
             If rstA.RecordCount = 1 Then
@@ -88,7 +88,7 @@ Partial Public Class frmPhysicalStkTaking
             ' YesNoClick is set to 1 before the series menu opens, which follows the same pattern
             ' as the purchase branch.
             YesNoClick = 1
-            frmSeriesMenu.MasterVchType = SeriesVchType.SaleInvoice
+            frmSeriesMenu.MasterVchType = GlobalConstant.SALE
             frmSeriesMenu.SelectedNodeText = "SalesAddTest"
             frmSeriesMenu.ShowDialog(Me)
             frmSeriesMenu.Dispose()
@@ -96,7 +96,7 @@ Partial Public Class frmPhysicalStkTaking
         ElseIf sender.text = "Alt. F9 - Purchase" Then
             Dim rstA As ADODB.Recordset
 
-            WaitQryResponse(Me, rstA, " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & SeriesVchType.PurchaseInvoice & "    ")
+            WaitQryResponse(Me, rstA, " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & GlobalConstant.PURCHASE & "    ")
             If rstA.RecordCount = 1 Then
 
                 Dim frmPurchase As New frmInventryVch
@@ -117,7 +117,7 @@ Partial Public Class frmPhysicalStkTaking
 
             rstA.Close()
             YesNoClick = 1
-            frmSeriesMenu.MasterVchType = SeriesVchType.PurchaseInvoice
+            frmSeriesMenu.MasterVchType = GlobalConstant.PURCHASE
             frmSeriesMenu.SelectedNodeText = "PurchaseAddTest"
             frmSeriesMenu.ShowDialog(Me)
             frmSeriesMenu.Dispose()
@@ -156,7 +156,7 @@ Partial Public Class frmPhysicalStkTaking
         ElseIf sender.text = "Alt. F8 - Sales" Then
             Dim rstA As ADODB.Recordset
 
-            WaitQryResponse(Me, rstA, " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & SeriesVchType.SaleInvoice & "    ")
+            WaitQryResponse(Me, rstA, " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & GlobalConstant.SALE & "    ")
             If rstA.RecordCount = 1 Then
 
                 Dim frmSales As New frmInventryVch
@@ -199,7 +199,7 @@ Partial Public Class frmPhysicalStkTaking
                 frmVchPrint.lblInvAcc.Visible = True
                 frmVchPrint.PrintTypeInvAcc = PrintType.Preview
                 frmVchPrint.VchType = InventryVchtype
-                frmVchPrint.SeriesCode = C_MS.MasterSeriesName2Code(tmpSeriesName, SeriesVchType.SaleInvoice)
+                frmVchPrint.SeriesCode = C_MS.MasterSeriesName2Code(tmpSeriesName, GlobalConstant.SALE)
                 frmVchPrint.VchCode = ModVchCode
 
                 If ctr = 0 Then frmVchPrint.FormatCode = tmpSeries.udtConfigPrintOpt.FormatName1

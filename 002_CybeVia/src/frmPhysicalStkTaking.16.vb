@@ -82,7 +82,7 @@ Partial Public Class frmPhysicalStkTaking
 
             'Addfld click event
             'code shifted from cmditem click event 
-            If ((udtItem.PickItemInfo = PickItemInfo.ItemAddFld And (VchSer.udtMasterConfigAddFld.NoofAddFld > 0 And VchSer.AddFld And VchSer.udtMasterConfigAddFld.EnableMultiline And VchSer.udtMasterConfigAddFld.ShowInItmMaster)) _
+            If ((udtItem.PickItemInfo = 2 And (VchSer.udtMasterConfigAddFld.NoofAddFld > 0 And VchSer.AddFld And VchSer.udtMasterConfigAddFld.EnableMultiline And VchSer.udtMasterConfigAddFld.ShowInItmMaster)) _
                 Or ((VchSer.udtMasterConfigAddFld.NoofAddFld > 0 And VchSer.AddFld And VchSer.udtMasterConfigAddFld.EnableMultiline And (Not VchSer.udtMasterConfigAddFld.ShowInItmMaster)))) Then
 
 
@@ -92,13 +92,13 @@ Partial Public Class frmPhysicalStkTaking
                 ' ItemAddFld when it is on.
                 CompInfo.EnterKey_NotValid = False
 
-                If udtItem.PickItemInfo = PickItemInfo.NotRequired Then
+                If udtItem.PickItemInfo = 0 Then
                     frmAddFldMultiple.lblTitle.Text = "Item   " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Item).Value
                     frmAddFldMultiple.lblTitle2.Text = "Pick Item Sizing Information (Not Required)"
-                ElseIf udtItem.PickItemInfo = PickItemInfo.ItemDescription Then
+                ElseIf udtItem.PickItemInfo = 1 Then
                     frmAddFldMultiple.lblTitle.Text = "Item   " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Item).Value
                     frmAddFldMultiple.lblTitle2.Text = "Pick Item Sizing Information (Item Description)"
-                ElseIf udtItem.PickItemInfo = PickItemInfo.ItemAddFld Then
+                ElseIf udtItem.PickItemInfo = 2 Then
                     frmAddFldMultiple.lblTitle.Text = "Item   " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Item).Value
                     frmAddFldMultiple.lblTitle2.Text = "Pick Item Sizing Information (Item Add. Feild)"
                 End If
@@ -109,7 +109,7 @@ Partial Public Class frmPhysicalStkTaking
                 frmAddFldMultiple.tmpItemGridSrno = tmpR1
                 frmAddFldMultiple.tmpItemDesFld = VchSer.udtMasterConfigDesFld.NoofAddFld ' Total No Of Add Fld Passing.
                 frmAddFldMultiple.tmpMaxDesChar = VchSer.ItemDesFldChar ' Max No Of Characters Per Add Fld 
-                If udtItem.PickItemInfo = PickItemInfo.ItemAddFld Then frmAddFldMultiple.tmpNotReure = True
+                If udtItem.PickItemInfo = 2 Then frmAddFldMultiple.tmpNotReure = True
 
                 ' Cleared before refilling from vchData, so entries from an earlier opening of
                 ' this row do not remain when the saved list is shorter or empty.
@@ -186,7 +186,7 @@ Partial Public Class frmPhysicalStkTaking
 
             'Item desc  click event 
             'Call Item Description form 
-            If ((udtItem.PickItemInfo = PickItemInfo.ItemDescription And (VchSer.udtMasterConfigDesFld.NoofAddFld > 0 And VchSer.ItmDescription And VchSer.udtMasterConfigDesFld.ShowInItmMaster)) _
+            If ((udtItem.PickItemInfo = 1 And (VchSer.udtMasterConfigDesFld.NoofAddFld > 0 And VchSer.ItmDescription And VchSer.udtMasterConfigDesFld.ShowInItmMaster)) _
                 Or (VchSer.udtMasterConfigDesFld.NoofAddFld > 0 And VchSer.ItmDescription And (Not VchSer.udtMasterConfigDesFld.ShowInItmMaster))) Then
 
 
@@ -201,13 +201,13 @@ Partial Public Class frmPhysicalStkTaking
                     frmVchItemDesc.tmpItemDesFld = VchSer.udtMasterConfigDesFld.NoofAddFld ' Total No Of Add Fld Passing.
                     frmVchItemDesc.tmpMaxDesChar = VchSer.ItemDesFldChar ' Max No Of Characters Per Add Fld 
 
-                    If udtItem.PickItemInfo = PickItemInfo.ItemDescription Then frmVchItemDesc.tmpNotReure = True
+                    If udtItem.PickItemInfo = 1 Then frmVchItemDesc.tmpNotReure = True
 
-                    If udtItem.PickItemInfo = PickItemInfo.NotRequired Then
+                    If udtItem.PickItemInfo = 0 Then
                         frmVchItemDesc.lblTitle2.Text = "Pick Item Sizing Information (Not Required)"
-                    ElseIf udtItem.PickItemInfo = PickItemInfo.ItemDescription Then
+                    ElseIf udtItem.PickItemInfo = 1 Then
                         frmVchItemDesc.lblTitle2.Text = "Pick Item Sizing Information (Item Description)"
-                    ElseIf udtItem.PickItemInfo = PickItemInfo.ItemAddFld Then
+                    ElseIf udtItem.PickItemInfo = 2 Then
                         frmVchItemDesc.lblTitle2.Text = "Pick Item Sizing Information (Item Add. Feild)"
                     End If
 

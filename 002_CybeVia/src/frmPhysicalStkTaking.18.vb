@@ -48,7 +48,7 @@ Partial Public Class frmPhysicalStkTaking
 
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
 
-            frmItem.ModMasterCode = GlobalConstant.C_MS.MasterName2Code((Me.ListMasters.TextBox1.Text), DllMasters.mItem, 0)
+            frmItem.ModMasterCode = GlobalConstant.C_MS.MasterName2Code((Me.ListMasters.TextBox1.Text), ConstMasters.Item, 0)
 
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
@@ -103,13 +103,13 @@ Partial Public Class frmPhysicalStkTaking
 
 
         '******************  STARTS CHECKING IF MASTER IS BLOCKED.            ******************
-        If MasterStuctures.BlockMasterYesNo(GlobalConstant.C_MS.MasterName2Code((Me.ListMasters.TextBox1.Text), DllMasters.mItem, 0), Me.InventryVchtype) Then
+        If MasterStuctures.BlockMasterYesNo(GlobalConstant.C_MS.MasterName2Code((Me.ListMasters.TextBox1.Text), ConstMasters.Item, 0), Me.InventryVchtype) Then
 
 
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Block Master"
-            frmMsgOk.lblMsg.Text = Me.ListMasters.TextBox1.Text & " Master is blocked .( " & MasterStuctures.BlockMasterRemark(GlobalConstant.C_MS.MasterName2Code((Me.ListMasters.TextBox1.Text), DllMasters.mItem, 0), Me.InventryVchtype) & " )"
+            frmMsgOk.lblMsg.Text = Me.ListMasters.TextBox1.Text & " Master is blocked .( " & MasterStuctures.BlockMasterRemark(GlobalConstant.C_MS.MasterName2Code((Me.ListMasters.TextBox1.Text), ConstMasters.Item, 0), Me.InventryVchtype) & " )"
 
             frmMsgOk.ShowDialog()
             frmMsgOk.Dispose()
@@ -197,7 +197,7 @@ Partial Public Class frmPhysicalStkTaking
 
         Dim PstkItem As NewMasterService.udtMasterItem
 
-        PstkItem = NewMasterService.LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(Me.ListMasters.TextBox1.Text, DllMasters.mItem, 0), Me.ListMasters.TextBox1.Text, False, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
+        PstkItem = NewMasterService.LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(Me.ListMasters.TextBox1.Text, ConstMasters.Item, 0), Me.ListMasters.TextBox1.Text, False, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
 
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_Item).Value = PstkItem.Name
         Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_ItemGrp).Value = PstkItem.UnderGrp

@@ -164,7 +164,7 @@ Partial Public Class frmPhysicalStkTaking
                     ' Open keeps free text, limited to the configured length and set to proper
                     ' case. This branch does not exit, so the checks further down still run for
                     ' this key.
-                    If Val(strTemp(1)) = ParameterLoadType.Open Then
+                    If Val(strTemp(1)) = 0 Then
                         txtParaOpen.TextLoadType = TextLoadType.ProperCase
                         txtParaOpen.TextMaxLength = strTemp(0)
                         txtParaOpen.TextBox1.SelectionStart = 1
@@ -178,7 +178,7 @@ Partial Public Class frmPhysicalStkTaking
                         txtParaOpen.TextBox1.Text = e.KeyChar
                         txtParaOpen.TextBox1.SelectionStart = 1
 
-                    ElseIf Val(strTemp(1)) = ParameterLoadType.Predefine Then
+                    ElseIf Val(strTemp(1)) = 1 Then
 
                         ' Predefined values come from a list. ListLoadType below picks which
                         ' parameter's values it shows.

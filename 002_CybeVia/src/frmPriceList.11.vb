@@ -162,15 +162,15 @@ Partial Public Class frmPriceList
             ' Parameter1 to Parameter5 must build the same form to match.
             For m = 0 To ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
 
-                If m = 0 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = udtInvParameterSettingDetail.udtYesNo.YES Then
+                If m = 0 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then
                     strConditions(m) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(j).Cells(GrdTag_P_Param1).Value, 1, 0, CurGrid_ItemGrpCode)
-                ElseIf m = 1 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = udtInvParameterSettingDetail.udtYesNo.YES Then
+                ElseIf m = 1 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then
                     strConditions(m) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(j).Cells(GrdTag_P_Param2).Value, 2, 0, CurGrid_ItemGrpCode)
-                ElseIf m = 2 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = udtInvParameterSettingDetail.udtYesNo.YES Then
+                ElseIf m = 2 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then
                     strConditions(m) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(j).Cells(GrdTag_P_Param3).Value, 3, 0, CurGrid_ItemGrpCode)
-                ElseIf m = 3 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = udtInvParameterSettingDetail.udtYesNo.YES Then
+                ElseIf m = 3 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then
                     strConditions(m) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(j).Cells(GrdTag_P_Param4).Value, 4, 0, CurGrid_ItemGrpCode)
-                ElseIf m = 4 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = udtInvParameterSettingDetail.udtYesNo.YES Then
+                ElseIf m = 4 And ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then
                     strConditions(m) = "@#@#@#" & C_MS.MasterParaName2Code(GridParameter.Grid.Rows(j).Cells(GrdTag_P_Param5).Value, 5, 0, CurGrid_ItemGrpCode)
                 Else
                     If m = 0 Then

@@ -122,18 +122,18 @@ Partial Public Class frmPriceList
                 If k = 3 Then lblPar5App4.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
                 If k = 4 Then lblPar5App5.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
 
-                If k = 0 And udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
-                If k = 1 And udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
-                If k = 2 And udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
-                If k = 3 And udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
-                If k = 4 And udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
+                If k = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
+                If k = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
+                If k = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
+                If k = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
+                If k = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
 
 
-                If k = 0 And udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then txtPara5Open1.Visible = True
-                If k = 1 And udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then txtPara5Open2.Visible = True
-                If k = 2 And udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then txtPara5Open3.Visible = True
-                If k = 3 And udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then txtPara5Open4.Visible = True
-                If k = 4 And udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then txtPara5Open5.Visible = True
+                If k = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then txtPara5Open1.Visible = True
+                If k = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then txtPara5Open2.Visible = True
+                If k = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then txtPara5Open3.Visible = True
+                If k = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then txtPara5Open4.Visible = True
+                If k = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then txtPara5Open5.Visible = True
 
 
                 ' Labels are made visible only up to the item's parameter count. Nothing here
@@ -147,11 +147,11 @@ Partial Public Class frmPriceList
             Next
             ' Unlike the loop above, these lines ignore NumberofParameter, so a predefined box is
             ' shown even for a parameter beyond the item's count.
-            If udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
-            If udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
-            If udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
-            If udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
-            If udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
+            If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
 
 
             ' Shows one grid column per parameter, starting at GrdTag_P_Param1, and names it after
@@ -160,28 +160,28 @@ Partial Public Class frmPriceList
             For i = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
                 GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Visible = True
                 If i = 0 Then
-                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
+                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
                     ' Each entry is the parameter's maximum length and its predefine flag joined
                     ' by "@@@@@"; for example ParaMaxChr1 = 20 and Predefine1 = 1 give "20@@@@@1".
                     ' tmpParaSetting must already hold at least NumberofParameter entries, since
                     ' it is declared without bounds and assigning past its end throws.
-                    tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr1 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine1
+                    tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr1 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1
                 End If
                 If i = 1 Then
-                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
-                    tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr2 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine2
+                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
+                    tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr2 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2
                 End If
                 If i = 2 Then
-                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
-                    tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr3 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine3
+                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
+                    tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr3 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3
                 End If
                 If i = 3 Then
-                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
-                    tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr4 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine4
+                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
+                    tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr4 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4
                 End If
                 If i = 4 Then
-                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
-                    tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr5 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine5
+                    GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
+                    tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr5 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5
                 End If
 
             Next
@@ -299,18 +299,18 @@ Partial Public Class frmPriceList
                     If k = 3 Then lblPar5App4.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
                     If k = 4 Then lblPar5App5.Text = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
 
-                    If k = 0 And udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
-                    If k = 1 And udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
-                    If k = 2 And udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
-                    If k = 3 And udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
-                    If k = 4 And udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
+                    If k = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
+                    If k = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
+                    If k = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
+                    If k = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
+                    If k = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
 
 
-                    If k = 0 And udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then txtPara5Open1.Visible = True
-                    If k = 1 And udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then txtPara5Open2.Visible = True
-                    If k = 2 And udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then txtPara5Open3.Visible = True
-                    If k = 3 And udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then txtPara5Open4.Visible = True
-                    If k = 4 And udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then txtPara5Open5.Visible = True
+                    If k = 0 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 0 Then txtPara5Open1.Visible = True
+                    If k = 1 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 0 Then txtPara5Open2.Visible = True
+                    If k = 2 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 0 Then txtPara5Open3.Visible = True
+                    If k = 3 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 0 Then txtPara5Open4.Visible = True
+                    If k = 4 And GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 0 Then txtPara5Open5.Visible = True
 
 
                     If k = 4 Then lblPar5App5.Visible = True
@@ -320,34 +320,34 @@ Partial Public Class frmPriceList
                     If k = 0 Then lblPar5App1.Visible = True
 
                 Next
-                If udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
-                If udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
-                If udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
-                If udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
-                If udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara5Predine1.Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara5Predine2.Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara5Predine3.Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara5Predine4.Visible = True
+                If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara5Predine5.Visible = True
 
 
                 For i = 0 To GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1
                     GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Visible = True
                     If i = 0 Then
-                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
-                        tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr1 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine1
+                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption1
+                        tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr1 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1
                     End If
                     If i = 1 Then
-                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
-                        tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr2 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine2
+                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption2
+                        tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr2 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2
                     End If
                     If i = 2 Then
-                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
-                        tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr3 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine3
+                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption3
+                        tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr3 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3
                     End If
                     If i = 3 Then
-                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
-                        tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr4 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine4
+                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption4
+                        tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr4 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4
                     End If
                     If i = 4 Then
-                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
-                        tmpParaSetting(i) = udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr5 & "@@@@@" & udtInvParameterDet.udtInvParameterSettingDet.Predefine5
+                        GridParameter.Grid.Columns(GrdTag_P_Param1 + i).Name = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaCaption5
+                        tmpParaSetting(i) = GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.ParaMaxChr5 & "@@@@@" & GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5
                     End If
 
                 Next

@@ -351,14 +351,14 @@ Partial Public Class FrmProcessBOM
 
             ' Any cost text other than the three known labels is saved as NotApplicable.
             If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_CostCal).Value = "NA" Then
-                udt.udtGridDetails(cnt).CostCal = CostCal.NotApplicable
+                udt.udtGridDetails(cnt).CostCal = 0
             ElseIf KpGridW1.Grid.Rows(cnt).Cells(GrdTag_CostCal).Value = "Self Valuation" Then
-                udt.udtGridDetails(cnt).CostCal = CostCal.SemiFinishedGoods
+                udt.udtGridDetails(cnt).CostCal = 1
             ElseIf KpGridW1.Grid.Rows(cnt).Cells(GrdTag_CostCal).Value = "Input Material" Then
-                udt.udtGridDetails(cnt).CostCal = CostCal.FinishedGoods
+                udt.udtGridDetails(cnt).CostCal = 2
 
             Else
-                udt.udtGridDetails(cnt).CostCal = CostCal.NotApplicable
+                udt.udtGridDetails(cnt).CostCal = 0
             End If
             ' Cost Factor rows resolve the item against master type 9, not 6. They keep only item,
             ' unit code and quantity. Every other field is zeroed.
@@ -384,16 +384,16 @@ Partial Public Class FrmProcessBOM
 
                 ' ItemType and WastageType are set only on an exact label match. Other text leaves
                 ' the field at its default.
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Raw Material" Then udt.udtGridDetails(cnt).ItemType = SemiProcessItemType.Rawmaterials
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Semi FG (Previous Process)" Then udt.udtGridDetails(cnt).ItemType = SemiProcessItemType.semiFGPreviousProcess
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Stock" Then udt.udtGridDetails(cnt).ItemType = SemiProcessItemType.Stock
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Next Process" Then udt.udtGridDetails(cnt).ItemType = SemiProcessItemType.FinishedGoods
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Raw Material" Then udt.udtGridDetails(cnt).ItemType = 0
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Semi FG (Previous Process)" Then udt.udtGridDetails(cnt).ItemType = 1
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Stock" Then udt.udtGridDetails(cnt).ItemType = 2
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_ItemType).Value = "Next Process" Then udt.udtGridDetails(cnt).ItemType = 3
 
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Percentage" Then udt.udtGridDetails(cnt).WastageType = Enum_WastageType.Percentage
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Lumsum" Then udt.udtGridDetails(cnt).WastageType = Enum_WastageType.LumSum
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Per Main Qty." Then udt.udtGridDetails(cnt).WastageType = Enum_WastageType.BasicQty
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Per Alt. Qty." Then udt.udtGridDetails(cnt).WastageType = Enum_WastageType.AltQty
-                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Per Sub Qty." Then udt.udtGridDetails(cnt).WastageType = Enum_WastageType.SubQty
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Percentage" Then udt.udtGridDetails(cnt).WastageType = 0
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Lumsum" Then udt.udtGridDetails(cnt).WastageType = 1
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Per Main Qty." Then udt.udtGridDetails(cnt).WastageType = 2
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Per Alt. Qty." Then udt.udtGridDetails(cnt).WastageType = 3
+                If KpGridW1.Grid.Rows(cnt).Cells(GrdTag_WasteageType).Value = "Per Sub Qty." Then udt.udtGridDetails(cnt).WastageType = 4
 
                 udt.udtGridDetails(cnt).BaseItem = MasterYesNo2TrueFalse(KpGridW1.Grid.Rows(cnt).Cells(GrdTag_BaseItem).Value)
                 udt.udtGridDetails(cnt).Remark = KpGridW1.Grid.Rows(cnt).Cells(GrdTag_Remark).Value

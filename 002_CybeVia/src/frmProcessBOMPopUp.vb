@@ -58,7 +58,7 @@ Public Class frmProcessBOMPopUp
         Dim tempLngCode As Long = 0
         Label1.Text = ItemName
         ' Work area choices come from the process master found by ProcessName.
-        udtProcessMaster = LoadProcessMaster(C_MS.MasterName2Code(ProcessName, EnumMaster.Process, tempLngCode))
+        udtProcessMaster = LoadProcessMaster(C_MS.MasterName2Code(ProcessName, ConstMasters.ProcessMaster, tempLngCode))
         txtGridArea.ListBox1.Items.Clear()
         ' Any ProcessWorkArea other than 0, 1 or 2 leaves the work area list empty.
         If udtProcessMaster.ProcessWorkArea = 0 Then 'WorkArea = In-house,outer,Both
@@ -113,7 +113,7 @@ Public Class frmProcessBOMPopUp
 
         ' Bin choices are tied to an MC code, so the filter is set from the saved MC before the
         ' saved bin text is restored.
-        txtGridBin.ListBinMC_CodeAllocate = C_MS.MasterName2Code(GlobalConstant.ProcessBom_MC, EnumMaster.MC, tempLngCode)
+        txtGridBin.ListBinMC_CodeAllocate = C_MS.MasterName2Code(GlobalConstant.ProcessBom_MC, ConstMasters.Location, tempLngCode)
         txtGridArea.TextBox1.Text = GlobalConstant.ProcessBom_WorkArea
         txtGridMC.TextBox1.Text = GlobalConstant.ProcessBom_MC
         txtGridBin.TextBox1.Text = GlobalConstant.ProcessBom_BIN

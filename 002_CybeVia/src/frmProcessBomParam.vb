@@ -1370,4 +1370,8 @@ ErrHandler:
         Loop
     End Sub
 
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -189,13 +189,13 @@ Public Class frmProcessBomParam2
         ' MainQty of 500. A mismatch blocks the save only when the dialog leaves YesNoClick at
         ' Cancel or None.
         If lblMainQty.Text <> MainQty Then
-            YesNoClick = MsgBoxBtn.None
+            YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
             frmMsgOk.lblMsg.Text = "Parameter quantity is not matched with Item's Quantity."
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
-            If YesNoClick = MsgBoxBtn.Cancel Or YesNoClick = MsgBoxBtn.None Then
+            If YesNoClick = 27 Or YesNoClick = 0 Then
                 KpGridW1.Focus()
                 Exit Sub
             End If
@@ -215,7 +215,7 @@ Public Class frmProcessBomParam2
                     ' A predefined value must resolve to a non-zero master code; 0 counts as not
                     ' found.
                     If GlobalConstant.C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param1).Value, 1, 0, ItemGrpCode) = 0 Then
-                        YesNoClick = MsgBoxBtn.None
+                        YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
                         frmMsgOk.lblMsg.Text = "Invalid Paramater1 in Row No " & RowIndex + 1 & "."
@@ -227,7 +227,7 @@ Public Class frmProcessBomParam2
                     End If
                 ElseIf ColumnIndex = 1 And ConfigParam.Predefine2 = 1 And GrdColumnerParam <> GrdTag_Param2 Then
                     If GlobalConstant.C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param2).Value, 2, 0, ItemGrpCode) = 0 Then
-                        YesNoClick = MsgBoxBtn.None
+                        YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
                         frmMsgOk.lblMsg.Text = "Invalid Paramater2 in Row No " & RowIndex + 1 & "."
@@ -239,7 +239,7 @@ Public Class frmProcessBomParam2
                     End If
                 ElseIf ColumnIndex = 2 And ConfigParam.Predefine3 = 1 And GrdColumnerParam <> GrdTag_Param3 Then
                     If GlobalConstant.C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param3).Value, 3, 0, ItemGrpCode) = 0 Then
-                        YesNoClick = MsgBoxBtn.None
+                        YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
                         frmMsgOk.lblMsg.Text = "Invalid Paramater3 in Row No " & RowIndex + 1 & "."
@@ -251,7 +251,7 @@ Public Class frmProcessBomParam2
                     End If
                 ElseIf ColumnIndex = 3 And ConfigParam.Predefine4 = 1 And GrdColumnerParam <> GrdTag_Param4 Then
                     If GlobalConstant.C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param4).Value, 4, 0, ItemGrpCode) = 0 Then
-                        YesNoClick = MsgBoxBtn.None
+                        YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
                         frmMsgOk.lblMsg.Text = "Invalid Paramater4 in Row No " & RowIndex + 1 & "."
@@ -263,7 +263,7 @@ Public Class frmProcessBomParam2
                     End If
                 ElseIf ColumnIndex = 4 And ConfigParam.Predefine5 = 1 And GrdColumnerParam <> GrdTag_Param5 Then
                     If GlobalConstant.C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Param5).Value, 5, 0, ItemGrpCode) = 0 Then
-                        YesNoClick = MsgBoxBtn.None
+                        YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
                         frmMsgOk.lblMsg.Text = "Invalid Paramater5 in Row No " & RowIndex + 1 & "."
@@ -311,14 +311,14 @@ Public Class frmProcessBomParam2
             Sql = "Select ItemCode,P1,P2,P3,P4,P5,V1 from  ProcessBomParameter where  GridSrNo = -1  and Mastercode =" & ModifyCode & " Order By P1,P2,P3,P4,P5,V1"
             rs2 = C_EQ.RunTmpSqlQueryReturn(Sql, 1)
             If P_GridChanges = True Then
-                YesNoClick = MsgBoxBtn.None
+                YesNoClick = 0
                 frmMsgYesNo.MsgImg.Image = My.Resources.save
                 frmMsgYesNo.lblTitle.Text = "Records Changed ?"
                 frmMsgYesNo.lblMsg.Text = "Do you want to apply changes to items ?"
                 frmMsgYesNo.ShowDialog(Me)
                 frmMsgYesNo.Dispose()
 
-                If YesNoClick = MsgBoxBtn.None Or YesNoClick = MsgBoxBtn.Cancel Then
+                If YesNoClick = 0 Or YesNoClick = 27 Then
                     Sql = "Delete from  ProcessBomParameter where  GridSrNo =-100  and Mastercode =" & ModifyCode & ""
                     C_EQ.RunTmpSqlQueryExecute(Sql, 1)
                 Else
@@ -371,7 +371,7 @@ Public Class frmProcessBomParam2
         End If
         ' Set only on this path. Quit, Esc and the close label close the form without touching
         ' YesNoClick.
-        YesNoClick = MsgBoxBtn.Ok
+        YesNoClick = 1
         Me.Close()
     End Sub
     'Save Gird changes to databsae
@@ -1382,4 +1382,8 @@ Public Class frmProcessBomParam2
     End Sub
 
 
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -72,4 +72,8 @@ Public Class frmPurcAddExpCost
         Me.Close()
     End Sub
 
+    ' Total of the five expense values.
+    Private Sub CalculateWidth()
+        Label1.Text = KPCurrencyFormat(Val(txtV1.TextBox1.Text) + Val(txtV2.TextBox1.Text) + Val(txtV3.TextBox1.Text) + Val(txtV4.TextBox1.Text) + Val(txtV5.TextBox1.Text), 2)
+    End Sub
 End Class

@@ -1239,4 +1239,17 @@ Public Class frmRCMGSTPost
         End If
     End Sub
 
+    ' Tax amounts of every filled row from its taxable amount and the GST and cess percentages.
+    Private Sub ReCalculate()
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Not R.IsNewRow AndAlso CStr(R.Cells(GrdTag_TaxableAmt).Value & "") <> "" Then
+                Dim Taxable As Double = Val(Replace(CStr(R.Cells(GrdTag_TaxableAmt).Value), ",", ""))
+                R.Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat(Taxable * Val(R.Cells(GrdTag_IGSTPer).Value & "") / 100, 2)
+                R.Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(Taxable * Val(R.Cells(GrdTag_CGSTPer).Value & "") / 100, 2)
+                R.Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(Taxable * Val(R.Cells(GrdTag_SGSTPer).Value & "") / 100, 2)
+                R.Cells(GrdTag_CessAmt).Value = KPCurrencyFormat(Taxable * Val(R.Cells(GrdTag_CessPer).Value & "") / 100, 2)
+                R.Cells(GrdTag_ACessAmt).Value = KPCurrencyFormat(Taxable * Val(R.Cells(GrdTag_ACessPer).Value & "") / 100, 2)
+            End If
+        Next
+    End Sub
 End Class

@@ -456,4 +456,8 @@ Partial Public Class frmRawMaterial
     Friend WithEvents cmdDefItem As System.Windows.Forms.Button
     Friend WithEvents lblAltSubTotal As System.Windows.Forms.Label
     Friend WithEvents lblTotalAmt As System.Windows.Forms.Label
+    ' Total of the quantity column shown under the grid.
+    Private Sub RecalculateGrid()
+        Label9.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Qty), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

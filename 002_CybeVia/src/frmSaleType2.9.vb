@@ -41,7 +41,7 @@ Partial Public Class frmSaleType2
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
             ' The account to modify is looked up from whatever name is in the box now.
             ' Master_F3New is not set on this path.
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtTaxIGST.TextBox1.Text, Common_Operation.AccountGroup.Account_)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtTaxIGST.TextBox1.Text, ConstMasters.Account)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             ' Empty means the dialog gave back no modified name. The box is left unchanged.
@@ -79,7 +79,7 @@ Partial Public Class frmSaleType2
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtTaxSGST.TextBox1.Text, Common_Operation.AccountGroup.Account_)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtTaxSGST.TextBox1.Text, ConstMasters.Account)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -115,7 +115,7 @@ Partial Public Class frmSaleType2
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtTaxCGST.TextBox1.Text, Common_Operation.AccountGroup.Account_)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtTaxCGST.TextBox1.Text, ConstMasters.Account)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -151,7 +151,7 @@ Partial Public Class frmSaleType2
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtServiceAcc.TextBox1.Text, Common_Operation.AccountGroup.Account_)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtServiceAcc.TextBox1.Text, ConstMasters.Account)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -183,7 +183,7 @@ Partial Public Class frmSaleType2
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtSalesAcc.TextBox1.Text, Common_Operation.AccountGroup.Account_)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtSalesAcc.TextBox1.Text, ConstMasters.Account)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub

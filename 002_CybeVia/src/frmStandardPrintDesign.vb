@@ -32,4 +32,12 @@ Partial Public Class frmStandardPrintDesign
         End Try
     End Sub
 
+    ' Printed line width in characters: the item columns, the tax columns and both together.
+    Private Sub CalculateWidth()
+        Dim TaxW As Double = PrintColumnsWidth(Me, True)
+        Dim ItemW As Double = PrintColumnsWidth(Me, False)
+        lblItemWidth.Text = ItemW
+        lblTaxWidth.Text = TaxW
+        lblTotalWidth.Text = ItemW + TaxW
+    End Sub
 End Class

@@ -66,4 +66,8 @@ Partial Public Class frmStandardPrintDesign2
     Private DlrBodyHdrLines As Integer
     Private DlrFtrLines As Integer
 
+    ' Printed line width in characters of all the columns.
+    Private Sub CalculateWidth()
+        lblTotalWidth.Text = PrintColumnsWidth(Me, False) + PrintColumnsWidth(Me, True)
+    End Sub
 End Class

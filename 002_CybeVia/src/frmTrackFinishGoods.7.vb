@@ -77,7 +77,7 @@ Partial Public Class frmTrackFinishGoods
                                                     , MasterType.Item, 0)))
 
                 Dim ItemGrpInfo As MasterStuctures.udtMasterItemGrp = MasterStuctures.LoadItemGrpMaster(ItemGrpCode)
-                If ItemGrpInfo.ParameterConfigType = ParameterConfigTypeEnum.Common Then
+                If ItemGrpInfo.ParameterConfigType = 0 Then
                     ItemGrpCode = -1
                 Else
                 End If
@@ -108,7 +108,7 @@ Partial Public Class frmTrackFinishGoods
                                                     , MasterType.Item, 0)))
 
                     Dim ItemGrpInfo As MasterStuctures.udtMasterItemGrp = MasterStuctures.LoadItemGrpMaster(ItemGrpCode)
-                    If ItemGrpInfo.ParameterConfigType = ParameterConfigTypeEnum.Common Then
+                    If ItemGrpInfo.ParameterConfigType = 0 Then
                         ItemGrpCode = -1
                     Else
                     End If

@@ -296,4 +296,11 @@ Public Class frmVchAccountCheck
         Me.Width = Val(TextBox1.Text)
         MastList.Width = Me.Width - 21
     End Sub
+    ' The column totals in the footer labels under the list, and their place under the columns.
+    Private Sub Load_Totals_Footer()
+        TotalsFooterShow(Me, Throw_Total_Footer)
+    End Sub
+    Private Sub Load_Totals_Footer_Location(ByVal L As ListView)
+        TotalsFooterPlace(Me, L)
+    End Sub
 End Class

@@ -414,4 +414,9 @@ Partial Public Class frmVchBillingDetails
         End If
 
     End Sub
+    ' Escape closes without saving; F2 saves as the OK button does.
+    Private Sub frmVchBillingDetails_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Then cmdOk_Click(sender, e)
+    End Sub
 End Class

@@ -1,5 +1,6 @@
 Partial Public Class frmVchBinInfo
     Public FormID As String
+    Dim udtItemBinRef(999) As InventryVoucherUDT.udtVchItemMCBin
     Dim drag As Boolean
     Dim mousex As Integer
     Dim mousey As Integer
@@ -795,5 +796,11 @@ ErrPart:
         lblClose.Left = Me.Width - lblClose.Width
         lblp.Width = Me.Width
         PictureBox1.Width = Me.Width
+    End Sub
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
     End Sub
 End Class

@@ -68,4 +68,9 @@ Public Class frmVchFreeQty
             txtFreeQty.TextBox1.Text = KPQuantityFormat(txtFreeQty.TextBox1.Text, ConfInventoryVij.QtyDecimal)
         End If
     End Sub
+    ' Escape closes without saving; F2 saves as the Save button does.
+    Private Sub frmVchFreeQty_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
 End Class

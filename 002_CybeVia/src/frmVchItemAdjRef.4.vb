@@ -327,15 +327,15 @@ Partial Public Class frmVchItemAdjRef
         If ConfInventoryVij.ParameterDetails = True And RsxItemInfo.ParameterDet = True Then
             Dim rxItemGroupInfo As MasterStuctures.udtMasterItemGrp
             rxItemGroupInfo = LoadItemGrpMaster(RsxItemInfo.UnderGrp)
-            ' Groups set up as ParameterMaster load their configuration under enuTransfer.Parent
+            ' Groups set up as ParameterMaster (type 0) load the common configuration (-1)
             ' instead of their own group code.
-            If rxItemGroupInfo.ParameterConfigType = enuParameterConfigType.ParameterMaster Then ItemGrpCode = enuTransfer.Parent
+            If rxItemGroupInfo.ParameterConfigType = 0 Then ItemGrpCode = -1
             ConfigParam = C_Config.LoadConfigParameter(ItemGrpCode)
             txtParaPredifine.ListParameterGrpCode_CodeAllocate = ItemGrpCode
             ConfigNoOfParaDefine = ConfigParam.SrNo
             ' ItemNoOfParaDefine is set only for Item configuration and otherwise keeps whatever
             ' value it already had.
-            If rxItemGroupInfo.ParameterConfigType = enuParameterConfigType.Item Then ItemNoOfParaDefine = ConfigParam.SrNo
+            If rxItemGroupInfo.ParameterConfigType = 1 Then ItemNoOfParaDefine = ConfigParam.SrNo
             ' Param1 to Param5 must be consecutive column indexes, because the loop reaches them
             ' as GrdTag_Param1 + i. Only i from 0 to 4 get a caption and a setting.
             For i As Integer = 0 To ConfigParam.SrNo - 1

@@ -22,7 +22,7 @@ Public Class frmVchItemMC
                 txtMCName.TextBox1.Text = txtMCName.ListBox1.Text
             End If
             ' Only the first 40 characters of the typed name are matched.
-            tmpItemMCCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), CONSUMERENTITY.MATERIALCENTRE, 0)
+            tmpItemMCCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), ConstMasters.Location, 0)
 
             ' The code is stored before the zero check, so an unmatched name leaves GridItemCode
             ' at 0 while the form stays open.
@@ -35,7 +35,7 @@ Public Class frmVchItemMC
         If e.KeyCode = Keys.Escape Then
             ' Escape always closes and returns whatever the current text resolves to, which may be
             ' 0.
-            tmpItemMCCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), CONSUMERENTITY.MATERIALCENTRE, 0)
+            tmpItemMCCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), ConstMasters.Location, 0)
             GridItemCode = tmpItemMCCode
 
             Me.Close()
@@ -102,7 +102,7 @@ Public Class frmVchItemMC
             If ConfUserControl.MasterDetails.MaterialCenter_Modify = False Then Exit Sub
             ProcessComplete = False
             frmMC.KpBackScreen1.lblTitle.Text = "Modify Material Centre Master"
-            frmMC.ModMasterCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), CONSUMERENTITY.MATERIALCENTRE, 0)
+            frmMC.ModMasterCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), ConstMasters.Location, 0)
             frmMC.ShowDialog(Me)
             frmMC.Dispose()
 
@@ -125,7 +125,7 @@ Public Class frmVchItemMC
         End If
         If e.KeyCode = Keys.Enter Then
             txtMCName.TextBox1.Text = txtMCName.ListBox1.Text
-            tmpItemMCCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), CONSUMERENTITY.MATERIALCENTRE, 0)
+            tmpItemMCCode = C_MS.MasterName2Code(Mid(txtMCName.TextBox1.Text, 1, 40), ConstMasters.Location, 0)
             If tmpItemMCCode = 0 Then Exit Sub
             ProcessComplete = True
             Me.Close()

@@ -87,7 +87,7 @@ Partial Public Class frmVchItemRef
             ' Multiply means alt = factor × main, and any other type means alt = main ÷ factor.
             ' With factor 12 and main 5, that gives 60, or about 0.4167 before formatting. The
             ' divide form needs a non-zero factor.
-            If tmpAltContype = Quantity.Multiply Then
+            If tmpAltContype = 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(tmpConFAU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFAU, 2)
@@ -95,11 +95,11 @@ Partial Public Class frmVchItemRef
             ' Sub has four rules. Multiply is factor × main, Divide is alt ÷ factor, DivideWNR is
             ' main ÷ factor, and any other type is factor × alt. Keep this chain identical to the
             ' one under the alt column.
-            If tmpSubContype = Quantity.Multiply Then
+            If tmpSubContype = 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
-            ElseIf tmpSubContype = Quantity.Divide Then
+            ElseIf tmpSubContype = 1 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, 2)
-            ElseIf tmpSubContype = Quantity.DivideWNR Then
+            ElseIf tmpSubContype = 2 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, 2)
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, 2)
@@ -107,11 +107,11 @@ Partial Public Class frmVchItemRef
         End If
 
         If ColNumber = GrdTag_AltQty Then
-            If tmpSubContype = Quantity.Multiply Then
+            If tmpSubContype = 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
-            ElseIf tmpSubContype = Quantity.Divide Then
+            ElseIf tmpSubContype = 1 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value / tmpConFSU, 2)
-            ElseIf tmpSubContype = Quantity.DivideWNR Then
+            ElseIf tmpSubContype = 2 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value / tmpConFSU, 2)
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPCurrencyFormat(tmpConFSU * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, 2)

@@ -501,4 +501,10 @@ Partial Class frmVchItemRefJobID
     Friend WithEvents RefList As System.Windows.Forms.ListBox
     Friend WithEvents txtRefList As System.Windows.Forms.TextBox
     Friend WithEvents txtReference As CybeVia.KPTextBox
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+    End Sub
 End Class

@@ -1130,4 +1130,9 @@ Errout:
         Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex - 1)
     End Sub
 
+    ' Escape closes without saving; F2, Ctrl+S or Alt+S saves as the Save button does.
+    Private Sub frmVchSalesMan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Or (e.KeyCode = Keys.S And (e.Control Or e.Alt)) Then cmdSave_Click(sender, e)
+    End Sub
 End Class

@@ -130,4 +130,9 @@ Public Class frmVchNotes
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
     End Sub
+    ' Escape closes without saving; F2 saves as the Save button does.
+    Private Sub frmVchNotes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
 End Class

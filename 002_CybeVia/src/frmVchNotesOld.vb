@@ -48,4 +48,9 @@ Public Class frmVchNotesOld
         txtNotes10.TextBox1.Text = MasterStuctures.VchNotesDetails.VchNotes10
     End Sub
 
+    ' Escape closes without saving; F2 saves as the Save button does.
+    Private Sub frmVchNotes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
 End Class

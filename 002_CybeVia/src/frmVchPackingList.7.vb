@@ -43,7 +43,7 @@ Partial Public Class frmVchPackingList
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Modify = False Then Exit Sub
 
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
-            frmItem.ModMasterCode = (C_MS.MasterName2Code(ListPackMaterial.TextBox1.Text, MasterEnum.MasterType.Item, 0))
+            frmItem.ModMasterCode = (C_MS.MasterName2Code(ListPackMaterial.TextBox1.Text, ConstMasters.Item, 0))
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
             If Master_AltM = "" Then Exit Sub
@@ -88,10 +88,10 @@ Partial Public Class frmVchPackingList
             Dim tmpMaterialDet As NewMasterService.udtMasterItem
 
 
-            tmpMaterialDet = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value, MasterEnum.MasterType.Item, 0), "", False, 0, 9, System.DateTime.MinValue, 0)
+            tmpMaterialDet = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value, ConstMasters.Item, 0), "", False, 0, 9, System.DateTime.MinValue, 0)
 
             ' MatCent is set from the box even when the box is hidden.
-            vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, MasterEnum.MasterType.CostCenter, 0)
+            vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0)
             vchData.VchDate = txtDateNepali.TextDateBefore
 
             ' With the cost-center box hidden, stock is taken for the item's own MCName instead of

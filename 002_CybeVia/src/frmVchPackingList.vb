@@ -85,6 +85,7 @@ Partial Public Class frmVchPackingList
     Friend WithEvents txtMatCent2 As CybeVia.KPListBox
 
     Dim SaveData As New InventryVoucherUDT
+    Private getBal As GALRAZO.MasterService.udtStkBalance
     Dim PenVchcode As Long
     Dim PenRefCode As String
     Dim PenVchtype As String

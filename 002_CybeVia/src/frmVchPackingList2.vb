@@ -52,6 +52,9 @@ Partial Public Class frmVchPackingList2
 
     Dim SaveData As New GALRAZO.InventryVoucherUDT
     Private PenVchcode As Long
+    Private getBal As GALRAZO.MasterService.udtStkBalance
+    Dim Record_Set, Record_SetTmp As ADODB.Recordset
+    Dim SqlCmd, SqlCmdTmp As String
     Private PenRefCode As String
     Private PenVchtype As String
     Public hsize1 As Integer, hsize2 As Integer, hsize3 As Integer, hsize4 As Integer, hsize5 As Integer

@@ -646,4 +646,63 @@ errHand:
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 
     End Sub
+    ' A salesman slot's commission amount from its mode and rate: a percentage of the taxable or
+    ' the tax-included amount (as the salesman master says), a lump sum, or per main/alt/sub unit.
+    Private Sub calComm1()
+        CalCommSlot(txtSalesMan1, txtCommMode1, txtComm1, txtCommAmt1, lblAppliedOn1)
+    End Sub
+    Private Sub calComm2()
+        CalCommSlot(txtSalesMan2, txtCommMode2, txtComm2, txtCommAmt2, lblAppliedOn2)
+    End Sub
+    Private Sub calComm3()
+        CalCommSlot(txtSalesMan3, txtCommMode3, txtComm3, txtCommAmt3, lblAppliedOn3)
+    End Sub
+    Private Sub CalCommSlot(ByVal SalesMan As KPListBox, ByVal Mode As KPListDefault, ByVal Comm As KPTextBox, ByVal Amt As KPTextBox, ByVal AppliedOn As Label)
+        Dim Rate As Double = Val(Replace(Comm.TextBox1.Text, ",", ""))
+        Dim OnTaxable As Boolean = C_MConfig.LoadSalesMan(C_MS.MasterName2Code(SalesMan.TextBox1.Text, 19, 0), 0, False).SalesManAppliedOn = 1
+        AppliedOn.Text = If(OnTaxable, "Applied on (Taxable Amount)", "Applied on (Tax Include Amount)")
+        Dim Qty As Double = 0
+        Select Case Mode.TextBox1.Text
+            Case "Percentage" : Amt.TextBox1.Text = KPCurrencyFormat(If(OnTaxable, tmpVchTaxableAmt, tmpVchNetAmt) * Rate / 100, 2) : Exit Sub
+            Case "Lumpsum Amt" : Amt.TextBox1.Text = KPCurrencyFormat(Rate, 2) : AppliedOn.Text = "Applied on Lumpsum Amount" : Exit Sub
+            Case "Per Main Qty." : Qty = tmpVchMainQty
+            Case "Per Alt Qty." : Qty = tmpVchAltQty
+            Case "Per Sub Qty." : Qty = tmpVchSubQty
+            Case Else : Exit Sub
+        End Select
+        Amt.TextBox1.Text = KPCurrencyFormat(Qty * Rate, 2)
+        AppliedOn.Text = KPCurrencyFormat(Qty, 2) & " x " & KPCurrencyFormat(Rate, 2)
+    End Sub
+    ' Escape closes without saving; F2, Ctrl+S or Alt+S saves as the Save button does.
+    Private Sub frmVchSalesMan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Or (e.KeyCode = Keys.S And (e.Control Or e.Alt)) Then cmdSave_Click(sender, e)
+    End Sub
+    ' One tab per configured salesman (captions from the salesman settings). A salesman whose
+    ' commission applies at item level is entered per item, so its tab is removed and "N" makes
+    ' Save skip it, as are the slots beyond the configured number.
+    Private Sub frmVchSalesMan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TabControl1.Appearance = Windows.Forms.TabAppearance.Normal
+        TabControl1.DrawMode = Windows.Forms.TabDrawMode.OwnerDrawFixed
+        TabControl1.ItemSize = New System.Drawing.Size(50, 22)
+        TabControl1.Padding = New System.Drawing.Point(40, 0)
+        With GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet
+            Dim Tabs() As TabPage = {TabPage1, TabPage2, TabPage3}
+            Dim Spc() As KPTextBox = {txtSpcSalesman1, txtSpcSalesman2, txtSpcSalesman3}
+            Dim Names() As KPListBox = {txtSalesMan1, txtSalesMan2, txtSalesMan3}
+            Dim Captions() As Object = {.SalesManCaption1, .SalesManCaption2, .SalesManCaption3}
+            Dim Apps() As Object = {.CommissionApp1, .CommissionApp2, .CommissionApp3}
+            Dim Loads() As ListLoadType = {ListLoadType.SalesMan1, ListLoadType.SalesMan2, ListLoadType.SalesMan3}
+            For N As Integer = 0 To 2
+                If N < .NumberOfSaleman And Apps(N) & "" = "Voucher Level" Then
+                    Tabs(N).Text = C_MS.MasterCode2Name(Captions(N))
+                    Tabs(N).BorderStyle = BorderStyle.None
+                    Names(N).ListLoadType = Loads(N)
+                Else
+                    TabControl1.TabPages.Remove(Tabs(N))
+                    Spc(N).TextBox1.Text = "N"
+                End If
+            Next
+        End With
+    End Sub
 End Class

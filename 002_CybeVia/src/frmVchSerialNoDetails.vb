@@ -127,4 +127,10 @@ Partial Public Class frmVchSerialNoDetails
     Dim GrdTag_Supplier As Integer = 28
     Dim GrdTag_MainQty As Integer = 29
     Dim GrdTag_AutoSrno As Integer = 30
+    ' Totals of the grid columns shown under the grid.
+    Private Sub RecalculateGrid()
+        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
+        lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
+    End Sub
 End Class

@@ -376,13 +376,13 @@ Partial Public Class frmWorkOrderRef
     ''' </summary>
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
         Dim IsRST As New ADODB.Recordset
-        IsRST = GetQueryRecordset("Delete from  MatIssRecRef  where SrNo = " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
-        IsRST = GetQueryRecordset("UPDATE MatIssRecRef SET  SrNo = SrNo -1 where SrNo > " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
+        IsRST = C_EQ.RunTmpSqlQueryExecute("Delete from  MatIssRecRef  where SrNo = " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
+        IsRST = C_EQ.RunTmpSqlQueryExecute("UPDATE MatIssRecRef SET  SrNo = SrNo -1 where SrNo > " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
 
         ' VchItemRef is also scoped by FormID and PartyCode. Quotes in FormID are doubled to keep
         ' the SQL string literal intact.
-        IsRST = GetQueryRecordset("Delete from  VchItemRef  where  FormID='" & Replace(FormID, "'", "''") & "' and   PartyCode = " & PartyCode & " and  SrNo = " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
-        IsRST = GetQueryRecordset("UPDATE VchItemRef SET  SrNo = SrNo -1 where  FormID='" & Replace(FormID, "'", "''") & "' and  PartyCode = " & PartyCode & " and  SrNo > " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
+        IsRST = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef  where  FormID='" & Replace(FormID, "'", "''") & "' and   PartyCode = " & PartyCode & " and  SrNo = " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
+        IsRST = C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemRef SET  SrNo = SrNo -1 where  FormID='" & Replace(FormID, "'", "''") & "' and  PartyCode = " & PartyCode & " and  SrNo > " & KpGridW1.Grid.CurrentRow.Index & " and itemcode = " & ItemMasterCode & "")
     End Sub
 
     ''' <summary>

@@ -217,7 +217,7 @@ Public Class frmWorker
             frmMsgOk.Dispose()
             txtName.Focus()
             cmdSave.Enabled = True
-        ElseIf C_MS.MasterName2Code(txtName.TextBox1.Text, Master_Type.Worker_Master, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, Master_Type.Worker_Master, 0) Then
+        ElseIf C_MS.MasterName2Code(txtName.TextBox1.Text, ConstMasters.WorkerMaste, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, ConstMasters.WorkerMaste, 0) Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -226,7 +226,7 @@ Public Class frmWorker
             frmMsgOk.Dispose()
             txtName.Focus()
 
-        ElseIf txtAlias.TextBox1.Text <> "" And C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), Master_Type.Worker_Master, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), Master_Type.Worker_Master, 0) Then
+        ElseIf txtAlias.TextBox1.Text <> "" And C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), ConstMasters.WorkerMaste, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), ConstMasters.WorkerMaste, 0) Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -284,8 +284,8 @@ Public Class frmWorker
             udtMaster.AliasName = txtAlias.TextBox1.Text
             ' Group and account are stored by code, so the names in the text boxes are converted
             ' back here.
-            udtMaster.ParentWorker = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, Master_Type.Worker_Group_Master, 0)
-            udtMaster.DefaultAccount = C_MS.MasterName2Code(txtDefaultAcc.TextBox1.Text, Master_Type.Account_Master, 0)
+            udtMaster.ParentWorker = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, ConstMasters.WorkerMasteGroup, 0)
+            udtMaster.DefaultAccount = C_MS.MasterName2Code(txtDefaultAcc.TextBox1.Text, ConstMasters.Account, 0)
             udtMaster.PhoneNo = txtPhoneNo.TextBox1.Text
             udtMaster.EmailID = txtEmailId.TextBox1.Text
             udtMaster.AddLine1 = txtAddLine1.TextBox1.Text
@@ -337,10 +337,10 @@ Public Class frmWorker
             frmMsgOk.Dispose()
             txtName.Focus()
         End If
-        If C_MS.MasterName2Code(txtName.TextBox1.Text, Master_Type.Worker_Master, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, Master_Type.Worker_Master, 0) Then
+        If C_MS.MasterName2Code(txtName.TextBox1.Text, ConstMasters.WorkerMaste, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, ConstMasters.WorkerMaste, 0) Then
             ' A match that is deactivated gets its own message, since it is not visible as an
             ' active worker.
-            If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), Master_Type.Worker_Master, 0)) = True Then
+            If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), ConstMasters.WorkerMaste, 0)) = True Then
                 MsgStr = "Master Name Already Exists as Deactivated Master."
             Else
                 MsgStr = "Master Name Already Exists."
@@ -366,9 +366,9 @@ Public Class frmWorker
     End Sub
 
     Private Sub txtAlias_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlias.Validated
-        If txtAlias.TextBox1.Text <> "" And C_MS.MasterName2Code(txtAlias.TextBox1.Text, Master_Type.Worker_Master, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtAlias.TextBox1.Text, Master_Type.Worker_Master, 0) Then
+        If txtAlias.TextBox1.Text <> "" And C_MS.MasterName2Code(txtAlias.TextBox1.Text, ConstMasters.WorkerMaste, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtAlias.TextBox1.Text, ConstMasters.WorkerMaste, 0) Then
             Dim MsgStr As String
-            If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), Master_Type.Worker_Master, 0)) = True Then
+            If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), ConstMasters.WorkerMaste, 0)) = True Then
                 MsgStr = "Master Alias Already Exists as Deactivated Master."
             Else
                 MsgStr = "Master Alias Already Exists."
@@ -423,7 +423,7 @@ Public Class frmWorker
             End If
             frmWorkerGroup.KpBackScreen1.lblTitle.Text = "Modify Worker Group Master"
             ' The modify form is opened on the code of the group name currently in the box.
-            frmWorkerGroup.ModMasterCode = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, Master_Type.Worker_Group_Master, 0)
+            frmWorkerGroup.ModMasterCode = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, ConstMasters.WorkerMasteGroup, 0)
             frmWorkerGroup.ShowDialog(Me)
             frmWorkerGroup.Dispose()
             If Master_AltM = "" Then
@@ -464,7 +464,7 @@ Public Class frmWorker
                 Exit Sub
             End If
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtDefaultAcc.TextBox1.Text, Master_Type.Account_Master, 0)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtDefaultAcc.TextBox1.Text, ConstMasters.Account, 0)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If Master_AltM = "" Then
@@ -486,7 +486,7 @@ Public Class frmWorker
             Dim strError As String
             pRs.CursorLocation = CursorLocationEnum.adUseClient
             strError = "SELECT top 1 Name FROM Master1 " & _
-            " where mastertype =" & Master_Type.Worker_Master & " order by code desc "
+            " where mastertype =" & ConstMasters.WorkerMaste & " order by code desc "
             pRs = C_EQ.RunSqlQueryReturn(strError, 1)
             If pRs.RecordCount > 0 Then
                 txtName.TextBox1.Text = pRs("Name").Value

@@ -1,0 +1,33 @@
+' Column settings of a voucher series' item grid (GridSetting rows), as the grid-setting screens edit and save them.
+Public Module GridSettings
+    Public Enum Grid_FieldType
+        Fixed = 1
+        Variable = 2
+        SemiVariable = 3
+    End Enum
+
+    Public Structure GridSetInfo
+        Public Srno As Integer
+        Public Caption As String
+        Public SeriesCode As Long
+        Public Width As Double
+        Public GrdTagNameID As String
+        Public Visible As Boolean
+        Public FieldType As Grid_FieldType
+    End Structure
+
+    ' One entry per grid column, filled by the screen before UpdateGridConfig.
+    Public udtudtGridSets() As GridSetInfo
+
+    ' Writes udtudtGridSets back to the series' GridSetting rows, matched on GridID: place (SrNo), caption,
+    ' width, visibility (-1/0 as Access stores True/False) and field type. Entries with no GridID are left out.
+    Public Sub UpdateGridConfig(ByVal SeriesCode As Long)
+        If udtudtGridSets Is Nothing Then Exit Sub
+        For Each G As GridSetInfo In udtudtGridSets
+            If Len(G.GrdTagNameID) = 0 Then Continue For
+            GlobalConstant.C_EQ.RunSqlQueryExecute("update GridSetting set SrNo = " & G.Srno & ", Caption = '" & Replace(G.Caption & "", "'", "''") _
+                & "', Width = " & Str(G.Width) & ", Visible = " & If(G.Visible, -1, 0) & ", FldType = " & CInt(G.FieldType) _
+                & " where SeriesCode = " & SeriesCode & " and GridID = '" & Replace(G.GrdTagNameID, "'", "''") & "'", 1, 0, "")
+        Next
+    End Sub
+End Module

@@ -1,0 +1,95 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+' The KP controls turn keys in their inner boxes into the Text_* events the forms handle. Keys are
+' fed as Windows delivers them: KeyDown, then KeyPress unless KeyDown suppressed it. The controls
+' stay unparented, so a list shown inside one counts as visible without showing a form.
+Public Class ControlEventTests
+
+    Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
+        c.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    Private Shared Function Key(box As TextBox, k As Keys, Optional ch As Char = Nothing) As KeyEventArgs
+        Dim e As New KeyEventArgs(k)
+        Raise(box, "OnKeyDown", e)
+        If ch <> Nothing AndAlso Not e.SuppressKeyPress Then Raise(box, "OnKeyPress", New KeyPressEventArgs(ch))
+        Return e
+    End Function
+
+    ' What the host form sees, with the box text at that moment.
+    Private Class EventLog
+        Inherits List(Of String)
+        Private ReadOnly box As TextBox
+        Sub New(b As TextBox)
+            box = b
+        End Sub
+        Sub Change()
+            Add("Change " & box.Text)
+        End Sub
+        Sub KeyDown(s As Object, e As KeyEventArgs)
+            Add("KeyDown " & e.KeyCode.ToString() & " " & box.Text)
+        End Sub
+        Sub Validate()
+            Add("Validate " & box.Text)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub KPTextBox_EnterRaisesKeyDownThenValidate_InAGridTabIsEnterAndNoKeyPress()
+        Using c As New KPTextBox
+            Dim log As New EventLog(c.TextBox1)
+            AddHandler c.Text_Change, AddressOf log.Change
+            AddHandler c.Text_KeyDown, AddressOf log.KeyDown
+            AddHandler c.Text_Validate, AddressOf log.Validate
+            c.TextBox1.Text = "Cash"
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Assert.Equal({"Change Cash", "KeyDown Enter Cash", "Validate Cash", "KeyDown Enter Cash", "Validate Cash"}, log)
+
+            log.Clear() : c.TextFromGrid = TextFromGrid.GridText
+            Assert.True(Key(c.TextBox1, Keys.Enter, ChrW(13)).SuppressKeyPress)
+            Dim tab As New PreviewKeyDownEventArgs(Keys.Tab)
+            Raise(c.TextBox1, "OnPreviewKeyDown", tab)
+            Assert.True(tab.IsInputKey)
+            Assert.Equal({"KeyDown Enter Cash", "KeyDown Enter Cash"}, log)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KPListDefault_TypingPicksEntry_ArrowsMoveInList_EnterTakesItAndValidates()
+        Using c As New KPListDefault
+            c.ListBox1.Items.AddRange({"Cash", "Credit", "Debit"})
+            Dim log As New EventLog(c.TextBox1)
+            AddHandler c.Text_Change, AddressOf log.Change
+            AddHandler c.Text_KeyDown, AddressOf log.KeyDown
+            AddHandler c.Text_Validate, AddressOf log.Validate
+            Key(c.TextBox1, Keys.C, "c"c)
+            Key(c.TextBox1, Keys.Down) : Key(c.TextBox1, Keys.Down) : Key(c.TextBox1, Keys.Up)
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Assert.Equal({"KeyDown C ", "Change Cash", "Change Credit", "KeyDown Enter Credit", "Validate Credit"}, log)
+            Assert.False(c.ListBox1.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KPListBox_TypingMovesHighlight_EnterTakesItAndValidates_LockedPassesNothing()
+        Using c As New KPListBox
+            c.ListBox1.Items.AddRange({"Cash", "Credit", "Debit"})
+            c.ListBox1.Visible = True
+            Dim log As New EventLog(c.TextBox1)
+            AddHandler c.Text_Change, AddressOf log.Change
+            AddHandler c.Text_KeyDown, AddressOf log.KeyDown
+            AddHandler c.Text_Validate, AddressOf log.Validate
+            Key(c.TextBox1, Keys.D, "d"c)
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Assert.Equal({"KeyDown D ", "KeyDown Enter ", "Change Debit", "Validate Debit"}, log)
+            Assert.False(c.ListBox1.Visible)
+
+            log.Clear() : c.TextListLocked = TextListLocked.LockTrue
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Assert.Empty(log)
+        End Using
+    End Sub
+End Class

@@ -117,4 +117,13 @@ Public Class FrmBCodingStruct
         KpTextBox1.TextControl = ""
         KpTextBox2.TextControl = ""
     End Sub
+    ' The saved coding structures (masters of type 1103) in KpListBox1's list, as FrmMainBarCode lists its formats.
+    Private Sub ShowList()
+        Dim P_Recordset As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select name From master1 Where MasterType=1103 Order By Name", 1)
+        KpListBox1.ListBox1.Items.Clear()
+        While P_Recordset.EOF = False
+            KpListBox1.ListBox1.Items.Add(P_Recordset.Fields("Name").Value)
+            P_Recordset.MoveNext()
+        End While
+    End Sub
 End Class

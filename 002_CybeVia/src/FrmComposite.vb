@@ -633,4 +633,13 @@ Public Class FrmComposite
     Private Sub KpGridW1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpGridW1.Load
 
     End Sub
+    ' The saved composite structures (masters of type 1102) in KpListBox1's list, as FrmMainBarCode lists its formats.
+    Private Sub ShowList()
+        Dim P_Recordset As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select name From master1 Where MasterType=1102 Order By Name", 1)
+        KpListBox1.ListBox1.Items.Clear()
+        While P_Recordset.EOF = False
+            KpListBox1.ListBox1.Items.Add(P_Recordset.Fields("Name").Value)
+            P_Recordset.MoveNext()
+        End While
+    End Sub
 End Class

@@ -524,4 +524,14 @@ NoaccessRow:
     Private Sub RecalculateGrid()
         OnAccountAmount = BillRefRecalculate(KpGridW1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
     End Sub
+    ' tmpBalance: the references on the grid netted on the account's own side (its D/C adds, the other subtracts).
+    Private Sub Balance_reCalculate()
+        tmpBalance = 0
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            Dim DC As String = Strings.Left(R.Cells(GrdTag_DC).Value & "", 1)
+            If DC = "" Then Continue For
+            Dim A As Double = Val(Replace(R.Cells(GrdTag_Amount).Value & "", ",", ""))
+            If DC = Strings.Left(AccountDC_Nataure & "", 1) Then tmpBalance += A Else tmpBalance -= A
+        Next
+    End Sub
 End Class

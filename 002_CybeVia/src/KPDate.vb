@@ -987,8 +987,9 @@ Public Class KPDate
             LoadDate()
         End If
         ' This is raised after any validation that did not refuse, including when no key was
-        ' typed.
+        ' typed. Text_Validate reports the same accepted date to hosts that take only the sender.
         RaiseEvent Text_Valid(sender, "Valid", False)
+        RaiseEvent Text_Validate(sender)
     End Sub
     ''' <summary>
     ''' Returns False when the date is refused. Only the any-year branch raises Text_Validvij on

@@ -381,6 +381,8 @@ Partial Public Class KPText
                 WaitEnterResponse = False
                 Exit Sub
             End If
+            ' An accepted Enter is reported before focus moves on, as KPTextBox does; not for a locked box.
+            If Me.TextLocked <> TextELocked.LockTrue Then RaiseEvent Text_Validate(sender)
         End If
 
         ' A locked box swallows every key except Enter and shows red.
@@ -626,6 +628,7 @@ Partial Public Class KPText
         ' The background is reset to white, not to the Window colour set by the designer.
         TextBox1.BackColor = System.Drawing.Color.White
         WaitEnterResponse = False
+        RaiseEvent Text_LostFocus(sender, e)
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged

@@ -60,7 +60,8 @@ Public Class KPTextBarcode
 
 
         End If
-
+        ' Enter ends a scan and hands the value to the host, after Text_KeyDown, as in KPTextBox.
+        If e.KeyChar = ChrW(13) Then RaiseEvent Text_Validate(sender)
 
     End Sub
 
@@ -68,9 +69,10 @@ Public Class KPTextBarcode
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
         refreshTest = True
         TextBox1.BackColor = Color.White
+        RaiseEvent Text_LostFocus(sender, e)
     End Sub
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
-
+        RaiseEvent Text_Change(sender, e)
     End Sub
 
     Private Sub TextBox1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.GotFocus

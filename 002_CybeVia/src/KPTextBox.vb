@@ -218,7 +218,7 @@ Public Class KPTextBox
         End If
 
         If Me.TextLoadType = CybeVia.TextLoadType.NumbericDeci Then
-            If Asc(e.KeyCode) = 109 Then Exit Sub
+            If e.KeyCode = Keys.Subtract Then Exit Sub
         End If
         ' A list-locked field turns red and the key is marked handled. Text_KeyDown is not raised.
         If Me.TextListLocked = CybeVia.TextListLocked.LockTrue Then
@@ -287,6 +287,7 @@ Public Class KPTextBox
     ''' </summary>
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If WaitEnterResponse = True Then Exit Sub
+        RaiseEvent Text_KeyPress(sender, e)
         ' Enter sets WaitEnterResponse before any other check, so KeyDown and KeyPress ignore
         ' further keys until KeyUp of Enter, Validated, LostFocus or the Text_Validate handler
         ' clears it. This keeps a held-down Enter from re-running the date checks and message

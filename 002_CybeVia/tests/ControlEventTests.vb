@@ -58,6 +58,18 @@ Public Class ControlEventTests
     End Sub
 
     <Fact>
+    Public Sub KPTextBarcode_ScanEndingInEnterRaisesKeyDownThenValidateWithTheCode()
+        Using c As New KPTextBarcode
+            Dim log As New EventLog(c.TextBox1)
+            AddHandler c.Text_KeyDown, AddressOf log.KeyDown
+            AddHandler c.Text_Validate, AddressOf log.Validate
+            c.TextBox1.Text = "8901234" : c.TextBox1.SelectionStart = 7
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Assert.Equal({"KeyDown Enter 8901234", "Validate 8901234"}, log)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KPListDefault_TypingPicksEntry_ArrowsMoveInList_EnterTakesItAndValidates()
         Using c As New KPListDefault
             c.ListBox1.Items.AddRange({"Cash", "Credit", "Debit"})

@@ -436,7 +436,7 @@ namespace GALRAZO
 			public double Predefine3;
 			public double Predefine4;
 			public double Predefine5;
-			public string SrNo;
+			public int SrNo;
 		}
 		public struct udtAccountAutoAliasConfigDetInfo
 		{

@@ -114,7 +114,7 @@ Partial Public Class FrmPrintingPreview
                     Else
                         aa = CallByName(p_print, aa, 1, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                     End If
-                    If PRINT_XXXXX_PREVIEW And aa = "" Then aa = StrDup(tmpDesLins(1), "X")
+                    If PRINT_XXXXX_PREVIEW And aa = "" Then aa = StrDup(CInt(tmpDesLins(1)), "X")
                     CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE)
                     If Val(Val(tmpDesLins(1)) - aa.Length()) <> 0 Then
                         LEFT_POSTION = (((Val(tmpDesLins(1)) - aa.Length()) / 2) * FONT_SPACE) + LEFT_POSTION

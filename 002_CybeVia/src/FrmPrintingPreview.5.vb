@@ -161,7 +161,7 @@ Partial Public Class FrmPrintingPreview
                         End If
                         ' The placeholder is exactly the column width, so the centring offset
                         ' below becomes 0.
-                        If PRINT_XXXXX_PREVIEW = True And cstr_formulaname = "" Then cstr_formulaname = StrDup(tmpDesLins(1), "X")
+                        If PRINT_XXXXX_PREVIEW = True And cstr_formulaname = "" Then cstr_formulaname = StrDup(CInt(tmpDesLins(1)), "X")
 
                         CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE)
                         If Val(Val((tmpDesLins(1) - cstr_formulaname.Length))) <> 0 Then

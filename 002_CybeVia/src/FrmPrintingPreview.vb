@@ -23,6 +23,9 @@ Partial Public Class FrmPrintingPreview
     Public SeriesCode As Long, P_TaxType As Integer, P_ProcessCode As Long, P_FormatName As String, Copies As Integer, PrintCopyTitle As Integer
 
     Private pWidth As Integer
+    Private fontWaterMark As System.Drawing.Font
+    Private PageBlankFullUse, PageLandscape As Boolean
+    Private PrintPageNum As Integer
     Private TotalLines() As String
     Public PageStartPostion As Integer
     Private TOP_POSTION As Integer

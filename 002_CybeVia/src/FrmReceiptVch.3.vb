@@ -88,7 +88,7 @@ Partial Public Class FrmReceiptVch
             Me.Label5.Enabled = False
             Me.txtGSTNature.Visible = False
             ' With GST off, the nature control is hidden but carries the text "Not Applicable".
-            CType(Me.txtGSTNature, UserControl).Text = "Not Applicable"
+            CType(Me.txtGSTNature, System.Windows.Forms.UserControl).Text = "Not Applicable"
         End If
 
         tmpCurrencyCode = VchHead.CurrencyCode

@@ -294,6 +294,10 @@ Partial Module GlobalVariables
         If String.IsNullOrEmpty(Text) Then Return Text
         Return Char.ToUpper(Text(0)) & Text.Substring(1)
     End Function
+    ' TDS payee categories as stored in MasterTDSConfig.PayeeCategory and the account's V36 (list order 0 to 11).
+    Public Const TDSPayeeCat_DomesticCompany As Integer = 0, TDSPayeeCat_PartnershipFirm As Integer = 1, TDSPayeeCat_IndividualResidents As Integer = 2, TDSPayeeCat_IndividualNonResidents As Integer = 3
+    Public Const TDSPayeeCat_CooperativeSociety As Integer = 4, TDSPayeeCat_GovtBody As Integer = 5, TDSPayeeCat_ForeignCompany As Integer = 6, TDSPayeeCat_BodyOfIndividuals As Integer = 7
+    Public Const TDSPayeeCat_AssociationOfPersons As Integer = 8, TDSPayeeCat_HinduUndividedFamily As Integer = 9, TDSPayeeCat_Trust As Integer = 10, TDSPayeeCat_Others As Integer = 11
 End Module
 
 Partial Module CompInfo
@@ -334,5 +338,43 @@ Partial Module CompInfo
         If GlobalConstant.ConfDefaultInfoVij.DateSeparator = DateSeparator_Point Then Sep = "."
         LastCheckDate = New Date(Y, M, D).ToString(If(DayFirst, "dd'" & Sep & "'MM", "MM'" & Sep & "'dd") & "'" & Sep & "'yyyy")
         Return True
+    End Function
+End Module
+
+Partial Module NewGlobalConstant
+    ' The day, month and year typed in a date box (parts split by ".", "/", "-" or a space, in the box's
+    ' format: KPDateFormat or TextELoadDateFormat), parts left out taken from Def; a two-digit year is 20xx.
+    ' Element 3 is 1 when the year was typed.
+    Private Function DateBoxParts(ByVal DateText As String, ByVal DateFormat As Integer, ByVal DefD As Integer, ByVal DefM As Integer, ByVal DefY As Integer) As Integer()
+        Dim P() As String = (Trim(DateText) & "//").Split("."c, "/"c, "-"c, " "c), D, M, Y As String
+        Select Case DateFormat
+            Case KPDateFormat.DateMMDDYYYY : M = P(0) : D = P(1) : Y = P(2)
+            Case KPDateFormat.DateYYYYMMDD : Y = P(0) : M = P(1) : D = P(2)
+            Case KPDateFormat.DateMMMYYYY : M = P(0) : Y = P(1) : D = "1"
+            Case Else : D = P(0) : M = P(1) : Y = P(2)
+        End Select
+        If M <> "" And Not IsNumeric(M) Then M = Array.FindIndex(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.AbbreviatedMonthNames, Function(N) N <> "" AndAlso M.StartsWith(N, StringComparison.OrdinalIgnoreCase)) + 1
+        Return New Integer() {If(D = "", DefD, CInt(D)), If(M = "", DefM, CInt(M)), If(Y = "", DefY, CInt(Y) + If(Y.Length = 2, 2000, 0)), If(Y = "", 0, 1)}
+    End Function
+    ' A Roman date typed in an any-year date box; PrevDate (dd.MM.yyyy) is the date the box held.
+    Public Function SetDateString_2_DateAnyYear(ByVal DateText As String, ByVal PrevDate As String, ByVal DateFormat As Integer) As Date
+        Dim Prev As Date = Date.ParseExact(PrevDate, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim R() As Integer = DateBoxParts(DateText, DateFormat, Prev.Day, Prev.Month, Prev.Year)
+        Return New Date(R(2), R(1), R(0))
+    End Function
+    ' A Roman date typed in a financial-year date box: a year left out is the one that puts the month
+    ' in the open financial year (months before the year's first month fall in its second calendar year).
+    Public Function SetDateString_2_DateIxdatix(ByVal DateText As String, ByVal PrevDate As String, ByVal DateFormat As Integer) As Date
+        Dim Prev As Date = Date.ParseExact(PrevDate, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim R() As Integer = DateBoxParts(DateText, DateFormat, Prev.Day, Prev.Month, Prev.Year)
+        If R(3) = 0 Then R(2) = CompanyInfoIxdatix.FYBegin.Year + If(R(1) < CompanyInfoIxdatix.FYBegin.Month, 1, 0)
+        Return New Date(R(2), R(1), R(0))
+    End Function
+    ' A Nepali date typed in a date box as its Roman date (Nepalidate table); parts left out come from
+    ' the Nepali date of PrevDate (dd-MMM-yyyy, Roman). A Nepali date not in the table gives Date.MinValue.
+    Public Function SetNepaliDateString_2_Date(ByVal DateText As String, ByVal PrevDate As String, ByVal DateFormat As Integer) As Date
+        Dim PrevN() As String = Split(GlobalConstant.SetDate_2_RomanNepali(Date.ParseExact(PrevDate, "dd-MMM-yyyy", Globalization.CultureInfo.CurrentCulture)) & "--", "-")
+        Dim R() As Integer = DateBoxParts(DateText, DateFormat, Val(PrevN(0)), Val(PrevN(1)), Val(PrevN(2)))
+        Return GlobalConstant.SetDateString_2_RomanDate(R(0) & "-" & R(1) & "-" & R(2))
     End Function
 End Module

@@ -1,9 +1,20 @@
 ' Column settings of a voucher series' item grid (GridSetting rows), as the grid-setting screens edit and save them.
 Public Module GridSettings
+    ' KPGridV.Grd_Nature codes by the editor KPGridV opens for them.
+    Public Enum Enum_Grd_Nature
+        TextNumBox = 1
+        LookUp = 3
+        TextNumDate = 4
+        TextMaster = 5
+        ComboBox = 6
+        MasterLookUp = 7
+        TextAutoLookup = 14
+    End Enum
+    ' GridSetting.FldType as frmConfigGridSetting2 reads it: 0 Fixed, 1 Semi-Variable, 2 Variable.
     Public Enum Grid_FieldType
-        Fixed = 1
+        Fixed = 0
+        SemiVariable = 1
         Variable = 2
-        SemiVariable = 3
     End Enum
 
     Public Structure GridSetInfo

@@ -51,4 +51,48 @@ Public Module IUD_SIS
             List.Items.Add(Item)
         End Sub
     End Class
+    ' YesNoClick answers of the message dialogs (frmMsgYesNo, frmMsgOk...): 0 no/cancel, 1 yes/ok.
+    Public Enum Enum_YesNo
+        No = 0
+        Yes = 1
+    End Enum
+    ' Enter in the optional-field grid of the group masters (Name, Type, Decimal Places, Maintain
+    ' Database): an empty cell opens its editor over the cell (Decimal Places only on Numeric rows,
+    ' Maintain Database only on Text rows); otherwise the cursor moves on, past the cells the row's
+    ' type does not use, to the next row or to Save after the last row.
+    Public Sub OptFieldGridRowColEnter(ByVal G As KPGridW, ByVal e As KeyEventArgs, ByVal txtNameGrid As KPTextBox, ByVal ListType As KPListDefault, ByVal ListYesNo As KPListDefault, ByVal cmdSave As Control)
+        Dim Cell As DataGridViewCell = G.Grid.CurrentCell
+        If Cell Is Nothing Or e.KeyCode <> Keys.Enter Then Exit Sub
+        e.Handled = True
+        Dim Row As DataGridViewRow = G.Grid.Rows(Cell.RowIndex)
+        Dim RowType As String = Row.Cells(1).Value & ""
+        Dim Editor As Control = Nothing
+        If Len(Cell.Value & "") = 0 Then
+            Select Case Cell.ColumnIndex
+                Case 0 : txtNameGrid.TextLoadType = TextLoadType.ProperCase : Editor = txtNameGrid
+                Case 1 : Editor = ListType
+                Case 2 : If RowType = "Numeric" Then txtNameGrid.TextLoadType = TextLoadType.NumbericOnly : Editor = txtNameGrid
+                Case 3 : If RowType = "Text" Then Editor = ListYesNo
+            End Select
+        End If
+        If Editor IsNot Nothing Then
+            Dim Rc As Rectangle = G.Grid.GetCellDisplayRectangle(Cell.ColumnIndex, Cell.RowIndex, False)
+            Editor.Left = Rc.Left + G.Left : Editor.Top = Rc.Top + G.Top : Editor.Width = Rc.Width
+            If TypeOf Editor Is KPTextBox Then CType(Editor, KPTextBox).TextBox1.Text = "" Else CType(Editor, KPListDefault).TextBox1.Text = ""
+            Editor.Visible = True
+            Editor.Focus()
+            EnterKey_NotValid = True
+            Exit Sub
+        End If
+        Dim NextCol As Integer = Cell.ColumnIndex + 1
+        If RowType = "Text" And NextCol = 2 Then NextCol = 3
+        If (RowType = "Numeric" And NextCol = 3) Or ((RowType = "Date" Or RowType = "Yes/No") And NextCol = 2) Then NextCol = 4
+        If NextCol < G.Grid.ColumnCount Then
+            G.Grid.CurrentCell = Row.Cells(NextCol)
+        ElseIf Cell.RowIndex + 1 < G.Grid.RowCount Then
+            G.Grid.CurrentCell = G.Grid.Rows(Cell.RowIndex + 1).Cells(0)
+        Else
+            cmdSave.Focus()
+        End If
+    End Sub
 End Module

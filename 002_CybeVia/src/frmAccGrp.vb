@@ -1233,6 +1233,9 @@ ErrGridPress:
             Application.DoEvents()
         End If
     End Sub
+    Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        OptFieldGridRowColEnter(KpGridW1, e, txtNameGrid, ListType, ListYesNo, cmdSave)
+    End Sub
     Private Sub txtNameGrid_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNameGrid.Text_LostFocus
         txtNameGrid.Visible = False
     End Sub

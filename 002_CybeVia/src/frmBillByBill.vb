@@ -436,6 +436,46 @@ Partial Public Class frmBillByBill
 
     End Sub
 
+    ' Writes the grid rows back into udtAccountRef (the fields Load shows), up to the first row with
+    ' no Method; a part left on account is accepted only after the message is answered.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If lblOnAccount.Visible = True Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Bill By Bill Amount is Not Fully Allocated. " & lblOnAccount.Text
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            If YesNoClick = 0 Then Exit Sub
+        End If
+        Dim AccCode As Long = C_MS.MasterName2Code(AccountName, 2, Nothing)
+        For i As Integer = 0 To UBound(udtAccountRef)
+            udtAccountRef(i) = Nothing
+        Next
+        For i As Integer = 0 To Math.Min(KpGridV1.Grid.Rows.Count - 1, UBound(udtAccountRef))
+            Dim R As DataGridViewRow = KpGridV1.Grid.Rows(i)
+            If R.Cells(GrdTag_Method).Value = Nothing Then Exit For
+            udtAccountRef(i).SrNo = i + 1
+            udtAccountRef(i).Method = R.Cells(GrdTag_Method).Value
+            udtAccountRef(i).MasterCode = AccCode
+            udtAccountRef(i).RefNo = R.Cells(GrdTag_Ref).Value
+            udtAccountRef(i).Amount = Val(Replace(R.Cells(GrdTag_Amount).Value & "", ",", ""))
+            udtAccountRef(i).DC_Nature = MasterDrCr2Code(R.Cells(GrdTag_DC).Value)
+            udtAccountRef(i).Dated = CrOpDate
+            udtAccountRef(i).DueDate = DateTime.ParseExact(R.Cells(GrdTag_DueDate).Value, "dd-MM-yyyy", Nothing)
+            If udtAccountRef(i).Method = "Adj. Ref." Then udtAccountRef(i).RefCode = C_MS.GetAdjustment_RefCode(AccCode, udtAccountRef(i).RefNo)
+            If MultiCurrINAccount = True Then udtAccountRef(i).MultiCur = Val(Replace(R.Cells(GrdTag_MultiCurr).Value & "", ",", ""))
+            If ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration = True Then udtAccountRef(i).Narration = R.Cells(GrdTag_Narration).Value
+            If ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef = True Then udtAccountRef(i).RefGrp = C_MS.MasterName2Code(R.Cells(GrdTag_Group).Value, 115, 0)
+        Next
+        Me.Close()
+    End Sub
+
+    ' The totals under the grid, refreshed from its rows.
+    Private Sub reCalculate()
+        RecalculateGrid()
+    End Sub
+
     ' Allocated total and the part of the account amount left on account.
     Private Sub RecalculateGrid()
         OnAccountAmount = BillRefRecalculate(KpGridV1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)

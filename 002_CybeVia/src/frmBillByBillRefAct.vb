@@ -605,6 +605,11 @@ Public Class frmBillByBillRefAct
         End If
     End Sub
 
+    ' The totals under the grid, refreshed from its rows.
+    Private Sub reCalculate()
+        RecalculateGrid()
+    End Sub
+
     ' Allocated total and the part of the account amount left on account.
     Private Sub RecalculateGrid()
         OnAccountAmount = BillRefRecalculate(KpGridW1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)

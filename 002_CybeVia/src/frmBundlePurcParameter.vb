@@ -167,4 +167,23 @@ Partial Public Class frmBundlePurcParameter
         lblAmount.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Amount), 2)
         lblGrdAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_GrdAmount), 2)
     End Sub
+
+    ' A new barcode in the BCN cell of the current row, AutonumberWidth long: the prefix and random
+    ' letters/digits for an alphanumeric format, else the prefix and the running number tmpStartBCN
+    ' padded with zeros (which then moves on).
+    Private Sub AutugenrateBCN(ByRef prefix As String, ByRef AutonumberWidth As Integer)
+        Dim Code As String
+        If tmpAlphanumeric_Type Then
+            Dim chars() As Char = "ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789".ToCharArray
+            Dim r As New Random
+            Code = prefix & ""
+            While Code.Length < AutonumberWidth
+                Code &= chars(r.Next(0, chars.Length))
+            End While
+        Else
+            Code = prefix & tmpStartBCN.ToString.PadLeft(Math.Max(AutonumberWidth - Len(prefix & ""), 0), "0"c)
+            tmpStartBCN += 1
+        End If
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Code
+    End Sub
 End Class

@@ -555,6 +555,34 @@ er:
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
 
     End Sub
+    ' As FrmConfigBatch saves its rows: a quantity short of the item's asks first, an amount not
+    ' matching it stops; then the bin rows are written and the form closes with YesNoClick 1.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        RecalculateGrid()
+        If CDbl(lblMainQty.Text) <> MainQty Then
+            CompInfo.YesNoClick = 0
+            frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
+            frmMsgYesNo.tmpfocusNo = True
+            frmMsgYesNo.lblTitle.Text = "Save"
+            frmMsgYesNo.lblMsg.Text = "Adjusted quantity is less than available quantity. Do you want to continue?"
+            frmMsgYesNo.ShowDialog(Me)
+            frmMsgYesNo.Dispose()
+            If CompInfo.YesNoClick = 0 Then Exit Sub
+        End If
+        If CDbl(lblAmount.Text) <> MainAmount Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Bin Amount. and Item Amount. are not matching."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            If CompInfo.YesNoClick = 27 Or CompInfo.YesNoClick = 0 Then KpGridW1.Focus() : Exit Sub
+        End If
+        InsertGridBinChanges(MCSrno)
+        CompInfo.YesNoClick = 1
+        Me.Close()
+    End Sub
+
     ' Totals of the grid columns shown under the grid.
     Private Sub RecalculateGrid()
         lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)

@@ -805,4 +805,44 @@ Public Class frmConfigGridSetting2
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
     End Sub
+
+    Private Sub frmConfigGridSetting2_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ListYesNo.ListBox1.Items.Clear()
+        ListYesNo.ListBox1.Items.AddRange(New Object() {"Yes", "No"})
+        ListPriceOn.ListBox1.Items.Clear()
+        ListPriceOn.ListBox1.Items.AddRange(New Object() {"Fixed", "Variable", "Semi-Variable"})
+        SetupGrid_Trans()
+    End Sub
+
+    ' Writes the line names back to udtMasterItemDes and each KpGridW1 row (caption, visible, width,
+    ' field type) back to the GridSetting record of the series whose GridID DataGridTrans row m carries.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Save this Grid Setting ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        For i = 0 To Math.Min(KpGridV1.Grid.RowCount, UBound(GlobalConstant.udtMasterItemDes) + 1) - 1
+            GlobalConstant.udtMasterItemDes(i) = KpGridV1.Grid.Rows(i).Cells(0).Value & ""
+        Next
+        ReDim udtudtGridSets(KpGridW1.Grid.RowCount - 1)
+        For m = 0 To KpGridW1.Grid.RowCount - 1
+            Dim R As DataGridViewRow = KpGridW1.Grid.Rows(m)
+            udtudtGridSets(m).Srno = m
+            udtudtGridSets(m).SeriesCode = tmpSeriesCode
+            udtudtGridSets(m).GrdTagNameID = If(m < DataGridTrans.RowCount, DataGridTrans.Rows(m).Tag & "", "")
+            udtudtGridSets(m).Caption = R.Cells(0).Value & ""
+            udtudtGridSets(m).Visible = GlobalConstant.MasterYesNo2TrueFalse(R.Cells(1).Value & "")
+            udtudtGridSets(m).Width = Val(R.Cells(2).Value & "")
+            Select Case R.Cells(3).Value & ""
+                Case "Variable" : udtudtGridSets(m).FieldType = Grid_FieldType.Variable
+                Case "Semi-Variable" : udtudtGridSets(m).FieldType = Grid_FieldType.SemiVariable
+                Case Else : udtudtGridSets(m).FieldType = Grid_FieldType.Fixed
+            End Select
+        Next
+        UpdateGridConfig(tmpSeriesCode)
+        Me.Close()
+    End Sub
 End Class

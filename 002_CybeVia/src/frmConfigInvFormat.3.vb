@@ -341,7 +341,7 @@ Partial Public Class frmConfigInvFormat
 
 
         If sender.text = "Preview" Then
-            cmdPreview_Click(sender, e)
+            cmdPrev_Click(sender, e)
         ElseIf sender.text = "Alt + F4 - Flds Avail" Then
             ' The field list and the print style list share the same space, so the other one is
             ' hidden first.

@@ -990,4 +990,27 @@ Partial Public Class frmConfigInvFormat
     End Sub
 
 
+    ' Inserts Token at the caret of the open tab's section box (as PrintStyles does for each tab)
+    ' and leaves the caret after it; iPosition is where it went in.
+    Private Sub SetListFieldValue(ByRef iPosition As Integer, ByVal Token As String)
+        Dim Box As TextBoxBase = Nothing
+        Select Case TabControl1.SelectedTab.Text
+            Case "Header-F5" : Box = txtHeaderSetting
+            Case "Sub Header" : Box = txtSubHeader
+            Case "Sub Total-F7" : Box = txtSubTotal
+            Case "Item Details-F6" : Box = txtItemDetails
+            Case "Grand Total-F9" : Box = txtGrandTotal
+            Case "Total Carry Over-F10" : Box = txtCarryOver
+            Case "Bill Sundries-F8" : Box = txtBillSundry
+            Case "Total Brought Down-F11" : Box = txtBroughtDown
+            Case "Footer-F12" : Box = txtFooterSetting
+        End Select
+        If Box Is Nothing Then Exit Sub
+        iPosition = Box.SelectionStart
+        Box.Text = Box.Text.Insert(iPosition, Token)
+        Box.Focus()
+        Box.SelectionStart = iPosition + Len(Token)
+        Box.SelectionLength = 0
+        Box.ScrollToCaret()
+    End Sub
 End Class

@@ -180,7 +180,7 @@ Partial Public Class frmConfigInvFormat
         cmdPrev.Enabled = False
         cmdSavePrev.Enabled = False
         cmdSave_Click(sender, e)
-        cmdPreview_Click(sender, e)
+        cmdPrev_Click(sender, e)
         cmdSave.Enabled = True
         cmdPrev.Enabled = True
         cmdSavePrev.Enabled = True

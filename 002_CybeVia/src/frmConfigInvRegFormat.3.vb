@@ -273,7 +273,7 @@ Partial Public Class frmConfigInvRegFormat
             Case "F4 - Std. Narration"
             Case "F5 - Change Series"
             Case "Preview"
-                cmdPreview_Click(sender, e)
+                cmdPrev_Click(sender, e)
             Case "Alt + F4 - Flds Avail"
                 ' Only one of the two lists is shown at a time.
                 If ListPrintStyle.Visible Then ListPrintStyle.Visible = False

@@ -138,7 +138,7 @@ Partial Public Class frmConfigInvRegFormat
         cmdSavePrev.Enabled = False
 
         cmdSave_Click(sender, e)
-        cmdPreview_Click(sender, e)
+        cmdPrev_Click(sender, e)
 
         cmdSave.Enabled = True
         cmdPrev.Enabled = True

@@ -250,6 +250,17 @@ Public Class frmConfigMultiPrice
         End If
     End Sub
 
+    ' Enter steps down the price-name column; after the last row it goes to Ok.
+    Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode <> Keys.Enter Or KpGridW1.Grid.CurrentCell Is Nothing Then Exit Sub
+        e.Handled = True
+        If KpGridW1.Grid.CurrentCell.RowIndex + 1 < KpGridW1.Grid.RowCount Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex + 1).Cells(0)
+        Else
+            cmdSave.Focus()
+        End If
+    End Sub
+
     Private Sub KpGridW1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpGridW1.Load
     End Sub
 

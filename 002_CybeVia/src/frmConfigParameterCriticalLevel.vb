@@ -858,6 +858,48 @@ Public Class frmConfigParameterCriticalLevel
         txtItemName.Enabled = True
         txtItemName.Focus()
     End Sub
+    ' Replaces the item's ParamCriticalLevel rows with the grid rows that carry a value in any
+    ' column, in grid order (the columns cmdTab1Down_Click loads, names turned back into codes).
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim ItemCode As Long = C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType)
+        If ItemCode = 0 Or KpGridW1.Grid.RowCount = 0 Then Exit Sub
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Do you want to save ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        C_EQ.RunSqlQueryExecute("delete from ParamCriticalLevel where ItemCode = " & ItemCode, 1, 0, "")
+        Dim SrNo As Integer = 0
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            Dim Filled As Boolean = False
+            For c = 0 To tmpGrdIndex - 1
+                If Len(R.Cells(c).Value & "") > 0 Then Filled = True
+            Next
+            If Not Filled Then Continue For
+            SrNo += 1
+            Dim Predef() As Integer = {ConfigParam.Predefine1, ConfigParam.Predefine2, ConfigParam.Predefine3, ConfigParam.Predefine4, ConfigParam.Predefine5}
+            Dim Cmd As New ADODB.Command
+            Cmd.ActiveConnection = CompInfo.KP_Conn
+            Cmd.CommandText = "insert into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
+            Cmd.Parameters.Append(Cmd.CreateParameter("ItemCode", Value:=ItemCode))
+            Cmd.Parameters.Append(Cmd.CreateParameter("SrNo", Value:=SrNo))
+            Cmd.Parameters.Append(Cmd.CreateParameter("MCCode", Value:=C_MS.MasterName2Code(R.Cells(GrdTag_MC).Value & "", ListLoadType.MC)))
+            ' A predefined parameter is stored as "@#@#@#" and its code, any other as typed (as MasterParameterCode2Name reads it back).
+            For c = 0 To 4
+                Dim V As String = R.Cells(GrdTag_Param1 + c).Value & ""
+                If Len(V) > 0 And Predef(c) = 1 Then V = "@#@#@#" & C_MS.MasterParaName2Code(V, c + 1, 0, ItemGrpCode)
+                Cmd.Parameters.Append(Cmd.CreateParameter("Param" & (c + 1), Value:=V))
+            Next
+            For Each c In New Integer() {GrdTag_MinLevel, GrdTag_ReorderLevel, GrdTag_MaxLevel}
+                Cmd.Parameters.Append(Cmd.CreateParameter("L" & c, Value:=Val(Replace(R.Cells(c).Value & "", ",", ""))))
+            Next
+            Cmd.Execute()
+        Next
+        Button1_Click(sender, e)
+    End Sub
+
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
         Me.Close()
     End Sub

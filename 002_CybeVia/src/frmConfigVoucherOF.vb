@@ -440,6 +440,10 @@ err_keyPress:
     Private Sub KpGridW1_RowColValid(ByVal sender As Object)
     End Sub
 
+    Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        OptFieldGridRowColEnter(KpGridW1, e, txtName, ListType, ListYesNo, cmdSave)
+    End Sub
+
     Private Sub KpGridW1_RowColEnter2(ByVal sender As Object)
     End Sub
 

@@ -1173,6 +1173,9 @@ Public Class frmContactGrp
     ''' Losing focus always hides the overlay editor, so it never stays over a cell after focus
     ''' leaves.
     ''' </summary>
+    Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        OptFieldGridRowColEnter(KpGridW1, e, txtNameGrid, ListType, ListYesNo, cmdSave)
+    End Sub
     Private Sub txtNameGrid_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNameGrid.Text_LostFocus
         txtNameGrid.Visible = False
     End Sub

@@ -562,6 +562,29 @@ err_:
 
     End Sub
 
+    ' Replaces the rates saved for the date in txtDate with the grid rows that name a currency
+    ' (srno from 1 in grid order; currency as its master code, type 7).
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim D As Date = SetDateString_2_DateDDMM(txtDate.TextBox1.Text, False)
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Do you want to save this Currency Conversion ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        C_EQ.RunSqlQueryExecute("Delete from CurrencyConver where [Date] = " & KP_DateQry(D), 1, 0, "")
+        Dim SrNo As Integer = 0
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Len(R.Cells(0).Value & "") = 0 Then Continue For
+            SrNo += 1
+            C_EQ.RunSqlQueryExecute("insert into CurrencyConver (srno, [date], mastercode, stdrate, sellrate, buyrate) values (" & SrNo & ", " & KP_DateQry(D) & ", " _
+                & C_MS.MasterName2Code(R.Cells(0).Value, 7, 0) & ", " & Str(Val(Replace(R.Cells(1).Value & "", ",", ""))) & ", " _
+                & Str(Val(Replace(R.Cells(2).Value & "", ",", ""))) & ", " & Str(Val(Replace(R.Cells(3).Value & "", ",", ""))) & ")", 1, 0, "")
+        Next
+        Me.Close()
+    End Sub
+
     Private Sub txtListMaster_Text_KeyPress(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtListMaster.Text_KeyPress
 
     End Sub

@@ -393,6 +393,23 @@ Public Class frmDisMarkupUpdate
     ''' the source index into tmpVchGridInfoDetails. That lets a grid row map back to its voucher
     ''' line even when the group filter skips some lines.
     ''' </summary>
+    ' Fills CalNature and ValueCalOn from the steps of discount/markup structure StructCode
+    ' (disstructure rows in srno order; naturedisc 0 Percent, 1 Amount, 2-4 Main/Alt/Sub Qty;
+    ' ValueCalOn 0 Item Price, 1 Item MRP, 2 Item ListPrice).
+    Private Sub loadStracture(ByVal StructCode As Object)
+        ReDim CalNature(4)
+        ReDim ValueCalOn(4)
+        Dim rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("select naturedisc, ValueCalOn from disstructure where mastercode = " & CLng(Val(StructCode & "")) & " order by srno", 1)
+        Dim i As Integer = 0
+        While Not rs.EOF And i <= 4
+            CalNature(i) = Choose(Val(rs.Fields("naturedisc").Value & "") + 1, "Percent", "Amount", "Main Qty", "Alt Qty", "Sub Qty") & ""
+            If CalNature(i) = "Percent" Then ValueCalOn(i) = Choose(Val(rs.Fields("ValueCalOn").Value & "") + 1, "Item Price", "Item MRP", "Item ListPrice") & ""
+            i += 1
+            rs.MoveNext()
+        End While
+        rs.Close()
+    End Sub
+
     Private Sub txtValueUpdated_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim i As Integer
         If txtValueUpdated.TextBox1.Text = "Item wise Discount" Then

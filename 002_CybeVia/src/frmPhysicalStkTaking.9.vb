@@ -26,7 +26,7 @@ Partial Public Class frmPhysicalStkTaking
         While Not Rst.EOF
             ' Each stored serial number is quoted and comma-joined. Doubling quotes stops a serial
             ' containing an apostrophe from breaking the list.
-            Str = Str & ",'" & Replace(Convert.ToString(Rst.Fields("SerialNo").Value), "'", "''") & "'"
+            Str = Str & ",'" & Replace(System.Convert.ToString(Rst.Fields("SerialNo").Value), "'", "''") & "'"
             Rst.MoveNext()
         End While
 

@@ -569,7 +569,7 @@ Public Class frmUpdateItemBundle
                     BINCode & ",1 , " & I + 1 & ", " & CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_MainQty).Value) & ", " & CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_AltQty).Value) & _
                     "  , " & CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_SubQty).Value) & ", " & _
                     CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_MRP).Value) & ", " & CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice1).Value) & ", " & CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice2).Value) & ", " & CDbl(KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice3).Value) & ", '" & _
-                    Replace(Convert.ToString(KpGridW1.Grid.Rows(I).Cells(Grdtag_Remarks).Value), "'", "''") & "' , '" & Replace(Convert.ToString(KpGridW1.Grid.Rows(I).Cells(Grdtag_LotNo).Value), "'", "''") & "', " & Val(KpGridW1.Grid.Rows(I).Cells(Grdtag_LotAutoNo).Value) & "  ) "
+                    Replace(System.Convert.ToString(KpGridW1.Grid.Rows(I).Cells(Grdtag_Remarks).Value), "'", "''") & "' , '" & Replace(System.Convert.ToString(KpGridW1.Grid.Rows(I).Cells(Grdtag_LotNo).Value), "'", "''") & "', " & Val(KpGridW1.Grid.Rows(I).Cells(Grdtag_LotAutoNo).Value) & "  ) "
                 RS_List = C_EQ.RunSqlQueryExecute(SpValue, 1, 0, "")
 
             End If

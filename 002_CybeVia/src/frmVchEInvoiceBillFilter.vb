@@ -27,8 +27,8 @@ Public Class frmVchEInvoiceBillFilter
             Dim StrPath As String = KpTextBox1.TextBox1.Text + "\E_Invoice_" + Me.vchno + ".json"
             ' StreamWriter below opens in append mode, so an existing file is deleted first;
             ' otherwise the new JSON would be added after the old contents.
-            If IO.File.Exists(StrPath) = True Then
-                IO.File.Delete(StrPath)
+            If System.IO.File.Exists(StrPath) = True Then
+                System.IO.File.Delete(StrPath)
             End If
             Dim SW As New System.IO.StreamWriter(StrPath, True)
             SW.WriteLine(Main_JSon)
@@ -76,8 +76,8 @@ Public Class frmVchEInvoiceBillFilter
                     ' The voucher code is part of the name, so each voucher in the batch gets its
                     ' own file.
                     Dim StrPath As String = KpTextBox1.TextBox1.Text + "\E_Invoice_" + SSplit(SSplit2) + "_" + Me.vchno + ".json"
-                    If IO.File.Exists(StrPath) = True Then
-                        IO.File.Delete(StrPath)
+                    If System.IO.File.Exists(StrPath) = True Then
+                        System.IO.File.Delete(StrPath)
                     End If
                     Dim SW As New System.IO.StreamWriter(StrPath, True)
                     SW.WriteLine(Main_JSon)

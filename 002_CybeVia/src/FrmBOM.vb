@@ -117,4 +117,8 @@ Partial Public Class FrmBOM
     Private Sub RecalculateGrid()
         Label9.Text = KPQuantityFormat(GridColumnTotal(KpGridWConsume.Grid, 1), ConfInventoryVij.QtyDecimal)
     End Sub
+    ' Total of the by-product items' quantity column, shown under that grid (Label10).
+    Private Sub RecalculateGrid2()
+        Label10.Text = KPQuantityFormat(GridColumnTotal(KpGridWByProduct.Grid, 1), ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -277,4 +277,34 @@ Partial Public Class FrmGSTAdjustment
 
         Me.Close()
     End Sub
+    ' Esc quits and F2 saves, as the bottom line says.
+    Private Sub FrmGSTAdjustment_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then cmdQuit_Click(sender, e)
+        If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
+
+    ' The adjustment kinds Save knows, in the order of their PayMentID.
+    Private Sub FrmGSTAdjustment_Load(ByVal sender As Object, ByVal e As EventArgs)
+        txtGSTType.ListBox1.Items.Clear()
+        txtGSTType.ListBox1.Items.AddRange(New Object() {"Cross Adjustment (IGST<->CGST/SGST)", "Input/Output Adjustment (Same Tax)", "RCM to Regular Adjustment", _
+            "ITC Reversal/Ineligible ITC", "ITC Reclaim", "TDS to Output Adjustment", "TCS to Output Adjustment", "Transaction Credit Through Tran-1", _
+            "Transaction Credit Through Tran-2", "Input to be Claimed in Next Period", "Input Claimed for Previous Period"})
+        SetControls(txtGSTType.TextBox1.Text)
+    End Sub
+
+    ' Only the two ITC kinds take an input adjustment type (with the choices Save maps to I1), a
+    ' description and typed amounts; the other kinds use the amounts the caller passes in.
+    Private Sub SetControls(ByVal P_Type As String)
+        Dim ITC As Boolean = (P_Type = "ITC Reversal/Ineligible ITC" Or P_Type = "ITC Reclaim")
+        txtInputAdj.ListBox1.Items.Clear()
+        If P_Type = "ITC Reversal/Ineligible ITC" Then
+            txtInputAdj.ListBox1.Items.AddRange(New Object() {"Rule 37(2)", "Rule 42(1)(m)", "Rule 42(2)(a)", "Rule 42(2)(b)", "Rule 43(1)(h)", "Rule 17(5)", "Any Other"})
+        ElseIf P_Type = "ITC Reclaim" Then
+            txtInputAdj.ListBox1.Items.AddRange(New Object() {"ITC Received from ISD", "Any Other"})
+        End If
+        txtInputAdj.TextBox1.Text = ""
+        txtInputAdj.Visible = ITC
+        Label10.Visible = ITC
+        GroupBox1.Visible = ITC
+    End Sub
 End Class

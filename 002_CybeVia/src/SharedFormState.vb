@@ -96,3 +96,13 @@ Public Module IUD_SIS
         End If
     End Sub
 End Module
+
+' TDS on a payment to a TDS-applicable party (accounting vouchers): FrmTDSCalculate with the party's
+' own TDS account, which the payment rows do not pass in.
+Public Class TDSPaymentCalculate
+    Inherits FrmTDSCalculate
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        TDS_Acc = GlobalConstant.C_MS.MasterCode2TDSAccount(Acc_Code)
+        MyBase.OnLoad(e)
+    End Sub
+End Class

@@ -25,6 +25,46 @@ Public Class frmAccountRefSaleman
         Me.Close()
     End Sub
 
+    ' Escape cancels and F2, Ctrl+S or Alt+S saves, as the Quit and Save buttons do.
+    Private Sub frmAccountSaleman_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then
+            cmdQuit_Click(sender, e)
+        ElseIf e.KeyCode = Keys.F2 Or (e.KeyCode = Keys.S And (e.Control Or e.Alt)) Then
+            cmdSave_Click(sender, e)
+        End If
+    End Sub
+
+    ' As frmAccountSaleman: one tab per configured salesman (captions and lists from the salesman
+    ' configuration), filled from udtAccountRefSalemanDetail, which Save writes back.
+    Private Sub frmAccountSaleman_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim Cfg = ConfAcctVij.udtAccountSalesManConfigDet
+        Dim Tabs() As TabPage = {TabPage1, TabPage2, TabPage3}
+        Dim Lists() As KPListBox = {txtSalesMan1, txtSalesMan2, txtSalesMan3}
+        Dim Caps() As Object = {Cfg.SalesManCaption1, Cfg.SalesManCaption2, Cfg.SalesManCaption3}
+        Dim OwnList() As ListLoadType = {ListLoadType.SalesMan1, ListLoadType.SalesMan2, ListLoadType.SalesMan3}
+        Me.TabControl1.DrawMode = TabDrawMode.OwnerDrawFixed
+        Me.TabControl1.ItemSize = New Size(50, 22)
+        Me.TabControl1.Padding = New Point(40, 0)
+        If Cfg.NumberOfSaleman >= 1 And Cfg.NumberOfSaleman <= 3 Then
+            For i = 0 To 2
+                If i < Cfg.NumberOfSaleman Then
+                    Tabs(i).Text = C_MS.MasterCode2Name(Caps(i))
+                    Lists(i).ListLoadType = If(Cfg.AllCommissionMasterShow, ListLoadType.SalesMan, OwnList(i))
+                Else
+                    Me.TabControl1.TabPages.Remove(Tabs(i))
+                End If
+            Next
+        End If
+        With MasterStuctures.udtAccountRefSalemanDetail
+            txtSpcSalesman1.TextBox1.Text = MasterTrueFalse2YesNo(.SpecifySalesman1)
+            txtSalesMan1.TextBox1.Text = C_MS.MasterCode2Name(.SalesmanName1)
+            txtSpcSalesman2.TextBox1.Text = MasterTrueFalse2YesNo(.SpecifySalesman2)
+            txtSalesMan2.TextBox1.Text = C_MS.MasterCode2Name(.SalesmanName2)
+            txtSpcSalesman3.TextBox1.Text = MasterTrueFalse2YesNo(.SpecifySalesman3)
+            txtSalesMan3.TextBox1.Text = C_MS.MasterCode2Name(.SalesmanName3)
+        End With
+    End Sub
+
     Private Sub cmdQuit_Click(sender As System.Object, e As System.EventArgs) Handles cmdQuit.Click
         CompInfo.YesNoClick = 0
         Me.Close()

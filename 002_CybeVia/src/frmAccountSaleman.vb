@@ -234,6 +234,15 @@ Public Class frmAccountSaleman
         Me.txtSalesMan3.BringToFront()
     End Sub
 
+    ' Escape cancels and F2, Ctrl+S or Alt+S saves, as the Quit and Save buttons do.
+    Private Sub frmAccountSaleman_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then
+            cmdQuit_Click(sender, e)
+        ElseIf e.KeyCode = Keys.F2 Or (e.KeyCode = Keys.S And (e.Control Or e.Alt)) Then
+            cmdSave_Click(sender, e)
+        End If
+    End Sub
+
     Private Sub cmdQuit_Click(sender As System.Object, e As System.EventArgs) Handles cmdQuit.Click
         ' 0 marks cancel, and udtAccountSalemanDetail keeps whatever it held before the form
         ' opened.

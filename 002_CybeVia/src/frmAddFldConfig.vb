@@ -806,6 +806,16 @@ Line_Err:
         End If
     End Sub
 
+    ' The grid holds one row per additional field (its 3 columns: caption, pick item, value through),
+    ' rows numbered from 1; Load fills them after setting the count.
+    Private Sub txtNoAddFld_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        If KpGridV1.Grid.ColumnCount = 0 Then KpGridV1.Grid.ColumnCount = 3
+        KpGridV1.Grid.RowCount = Math.Max(0, CInt(Val(txtNoAddFld.TextBox1.Text)))
+        For Each r As DataGridViewRow In KpGridV1.Grid.Rows
+            r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
+        Next
+    End Sub
+
     Private Sub txtNoAddFld_Text_Validate(sender As Object) Handles txtNoAddFld.Text_Validate
     End Sub
 

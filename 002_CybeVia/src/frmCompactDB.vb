@@ -187,4 +187,9 @@ Partial Public Class FrmCompactDB
     Private Sub Button1_Click(sender As Object, e As EventArgs)
 
     End Sub
+    ' The selected company's fields (its Tag, split on ";"), as frmOpenComp keeps them.
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView1.SelectedItems.Count > 0 Then itemcoll = Split(ListView1.SelectedItems(0).Tag, ";")
+    End Sub
+
 End Class

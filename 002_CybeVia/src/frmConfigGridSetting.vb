@@ -1715,4 +1715,73 @@ Public Class frmConfigGridSetting
 Err1:
         MsgBox(Err.Description)
     End Sub
+    ' As frmConfigGridSetting3: the series' GridSetting rows build the preview columns and the editor rows.
+    Private Sub frmConfigGridSetting_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ListPriceOn.ListBox1.Items.Clear()
+        ListPriceOn.ListBox1.Items.AddRange(New Object() {"Fixed", "Variable", "Semi-Variable"})
+        ShowGridSetting("SrNo")
+        SetupGrid_Trans()
+    End Sub
+
+    ' Reset Default: every column back to its default place (DefSeq) and width.
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ShowGridSetting("DefSeq")
+    End Sub
+
+    Private Sub ShowGridSetting(ByVal P_Order As String)
+        Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select * from GridSetting where SeriesCode = " & tmpSeriesCode & " order by " & P_Order, 1)
+        If Rs.RecordCount = 0 Then Exit Sub
+        tmpGrdIndex = Rs.RecordCount
+        KpGridV2.Grid.CurrentCell = Nothing
+        KpGridV1.Grid.ColumnCount = tmpGrdIndex
+        KpGridV2.Grid.ColumnCount = 6
+        KpGridV2.Grid.RowCount = tmpGrdIndex
+        Dim Caps() As String = {"Caption", "Width", "Position", "Visible", "Field", "Field Type"}
+        For I As Integer = 0 To 5
+            KpGridV2.Grid.Columns(I).Name = Caps(I)
+            KpGridV2.Grid.Columns(I).Visible = (I = 0 Or I = 1 Or I = 5)
+        Next
+        Dim FldType(tmpGrdIndex - 1) As String
+        For I As Integer = 0 To tmpGrdIndex - 1
+            KpGridV1.Grid.Columns(I).Name = Rs.Fields("Caption").Value & ""
+            KpGridV1.Grid.Columns(I).Width = Math.Max(5, Val(Rs.Fields(If(P_Order = "DefSeq", "Defwidth", "Width")).Value & ""))
+            KpGridV1.Grid.Columns(I).Tag = Rs.Fields("GridID").Value & ""
+            KpGridV1.Grid.Columns(I).Visible = Val(Rs.Fields("Visible").Value & "") <> 0 Or UCase(Rs.Fields("Visible").Value & "") = "TRUE"
+            FldType(I) = "Semi-Variable"
+            If Val(Rs.Fields("FldType").Value & "") = Grid_FieldType.Fixed Then FldType(I) = "Fixed"
+            If Val(Rs.Fields("FldType").Value & "") = Grid_FieldType.Variable Then FldType(I) = "Variable"
+            Rs.MoveNext()
+        Next
+        G1()
+        For I As Integer = 0 To tmpGrdIndex - 1
+            KpGridV2.Grid.Rows(I).Cells(5).Value = FldType(I)
+        Next
+        T1()
+        grdCal()
+    End Sub
+
+    ' One udtudtGridSets entry per column from the editor rows, then UpdateGridConfig for the series.
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        CompInfo.YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Save ?"
+        frmMsgYesNo.lblMsg.Text = "Save this Grid Setting ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If CompInfo.YesNoClick = 0 Then Exit Sub
+        ReDim udtudtGridSets(tmpGrdIndex)
+        For i As Integer = 0 To Math.Min(KpGridV1.Grid.ColumnCount, KpGridV2.Grid.RowCount) - 1
+            udtudtGridSets(i).Srno = i
+            udtudtGridSets(i).Caption = KpGridV2.Grid.Rows(i).Cells(0).Value
+            udtudtGridSets(i).SeriesCode = tmpSeriesCode
+            udtudtGridSets(i).Width = Val(KpGridV2.Grid.Rows(i).Cells(1).Value & "")
+            udtudtGridSets(i).GrdTagNameID = KpGridV2.Grid.Rows(i).Cells(4).Value & ""
+            udtudtGridSets(i).Visible = KpGridV2.Grid.Rows(i).Visible
+            If KpGridV2.Grid.Rows(i).Cells(5).Value = "Fixed" Then udtudtGridSets(i).FieldType = Grid_FieldType.Fixed
+            If KpGridV2.Grid.Rows(i).Cells(5).Value = "Variable" Then udtudtGridSets(i).FieldType = Grid_FieldType.Variable
+            If KpGridV2.Grid.Rows(i).Cells(5).Value = "Semi-Variable" Then udtudtGridSets(i).FieldType = Grid_FieldType.SemiVariable
+        Next
+        UpdateGridConfig(tmpSeriesCode)
+        Me.Close()
+    End Sub
 End Class

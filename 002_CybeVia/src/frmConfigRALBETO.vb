@@ -669,4 +669,13 @@ ErrPart:
             End If
         End If
     End Sub
+    ' At most 5 formats; only the tabs of the formats counted can be filled in (as frmConfigInvoice).
+    Private Sub KpTextBox2_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Val(txtNoofFormat.TextBox1.Text) > 5 Then txtNoofFormat.TextBox1.Text = 5
+        Dim Pages() As TabPage = {TabPage1, TabPage2, TabPage3, TabPage4, TabPage5}
+        For I As Integer = 0 To 4
+            Pages(I).Enabled = I < Val(txtNoofFormat.TextBox1.Text)
+        Next
+    End Sub
+
 End Class

@@ -498,6 +498,32 @@ Module GlobalVariables
     End Function
     ' Item-row salesman details exchanged between the voucher grids and frmVchItemSalesMan.
     Public udtVchItemSalemanDetail As InventryVoucherUDT.udtVchSaleman
+    ' Decimal places the voucher pieces read unqualified: the inventory configuration's values.
+    Public ReadOnly Property QtyDecimal As Double
+        Get
+            Return GlobalConstant.ConfInventoryVij.QtyDecimal
+        End Get
+    End Property
+    Public ReadOnly Property AltQtyDecimal As Double
+        Get
+            Return GlobalConstant.ConfInventoryVij.AltQtyDecimal
+        End Get
+    End Property
+    Public ReadOnly Property SubUnitDecimal As Double
+        Get
+            Return GlobalConstant.ConfInventoryVij.SubUnitDecimal
+        End Get
+    End Property
+    Public ReadOnly Property ItemPriceDecimal As Double
+        Get
+            Return GlobalConstant.ConfInventoryVij.ItemPriceDecimal
+        End Get
+    End Property
+    Public ReadOnly Property ItemDiscountPriceDecimal As Double
+        Get
+            Return GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal
+        End Get
+    End Property
     ' Inventory voucher types, by the numbers the voucher forms compare InventryVchtype against.
     Public Enum InventryVchtype
         Sales = 2
@@ -544,5 +570,153 @@ Module GlobalVariables
         Against_Workorder = 41
         Against_Jwork_Return_Inward = 45
         AgainstChallan_Workorder = 50
+    End Enum
+    ' Other names the voucher form pieces use for the InventryVchtype numbers (read off their twin pieces).
+    Public Enum enuVchType
+        PurchaseGst_InterState = 2
+        STMSales = 3
+        Transfer_Din_Inward = 4
+        Sales_Manufucturing = 5
+        Debit_Note_SaleRate = 6
+        Debit_Note_PurRate = 8
+        Sales = 9
+        AvergaPriceJournal = 10
+        Job_Work_Receipt = 11
+        Sale_Gst_InterState = 12
+        BomProduction = 13
+        SaleReturns = 26
+        STMPurchase = 27
+        ConsumptionVoucher = 31
+        PurchaseGst_WithInState = 32
+        Job_New = 39
+        DeliveryChallanCash = 40
+        DeliveryChallanCredit = 41
+    End Enum
+    Public Enum InvVchType
+        Purchase_Bill = 2
+        Purchase_Challan = 4
+        Issue_Slip = 5
+        Expenses = 8
+        Sales_Challan = 11
+        Production = 12
+        Material_Center_Issue = 13
+        Stock_Transfer = 31
+        Purchase_Return = 39
+        Jobwork_In = 40
+        Process_Out = 41
+    End Enum
+    Public Enum VoucherType
+        GoodsSaleInvoice = 2
+        SaleOrder = 3
+        ChallanSale = 4
+        PurchaseScrap = 5
+        RetailSale = 6
+        CashMemo = 8
+        InteriorCuttingJournal = 9
+        PurchaseOrder = 10
+        Assemble = 11
+        Disassemble = 12
+        PurchaseConsigmentQuery = 13
+        ProductionOrder = 26
+        Taxinvoice = 27
+        PurchaseReturn = 31
+        SaleConsigmentOut = 32
+        GoodsPurchaseInvoice = 39
+        PackingJournal = 40
+        UnPackingJournal = 41
+    End Enum
+    Public Enum EntryType
+        Receipt_of_Goods = 2
+        Delivery_Note = 3
+        Material_Receipt = 4
+        Material_Issue = 5
+        Production_Entry_Against_Order = 6
+        Production_Entry = 8
+        DeliveryChallan = 9
+        Purchase_Invoice = 10
+        Purchase_Return = 11
+        Sales_Return = 12
+        Return_From_Customer = 13
+        Sales_Invoice = 26
+        Material_Receipt_Against_MI = 27
+        Issues_of_Goods = 31
+        Inward_Gate = 32
+        Learning_DailyActivity = 40
+        Learning_Performance = 41
+    End Enum
+    Public Enum VchTypeCode
+        Purchase = 2
+        InvPurchaseVch = 3
+        Repacking = 4
+        Expiry = 5
+        BookingOrder = 8
+        Sale = 9
+        DeliveryChallan = 10
+        POS = 11
+        PurchaseOrder = 12
+        OrderProcess = 13
+        StockJournal = 26
+        ProductionOrderWOBOM = 27
+        Deterioration = 31
+        Quotation = 32
+        PickList = 39
+        ChallanOut = 40
+        ChallanIn = 41
+    End Enum
+    Public Enum InventryVchtypes
+        Purchase_Invoice = 2
+        Material_Receipt = 3
+        Credit_Note = 4
+        JobWork_Receive_Invoice = 5
+        Purchase_Order = 6
+        Purchase_Challan = 8
+        Sales_Invoice = 9
+        Purchase_Return_GST = 10
+        Purchase_Return = 11
+        Sales_Jobwork_Order = 12
+        Purchase_Request = 13
+        Sales_Work_Order = 26
+        Purchase_Jobwork_Order = 27
+        Sales_Invoice_GST = 31
+        Purchase_Invoice_GST = 32
+        Sales_Return = 39
+        PurchaseOrder = 40
+        Sales_Estimate = 40
+        Sales_Packing_List = 41
+    End Enum
+    Public Enum Voucher_Type
+        Sales = 2
+        Sales_Order = 3
+        Stock_Transfer = 4
+        Branch_Sales = 5
+        Job_Receipt = 6
+        Purc = 8
+        Sales_Return = 9
+        Barcode = 10
+        Purc_Return = 11
+        DeliveryChallan = 13
+        Opening = 26
+        Purchase_Order = 27
+        Branch_Sales_Return = 31
+        GRN = 39
+        Stock_Reversal = 40
+        Job_Reversal = 41
+    End Enum
+    Public Enum VchTypCode
+        ProductionVoucher = 3
+        PurchaseExecutiveVoucher = 4
+        Purchase = 5
+        DebitNote = 8
+        CreditNote = 10
+        MaterialReceive = 11
+        ConsumptionVoucher = 13
+        VoucherRejected = 26
+        PhysicalStock = 27
+        OpeningStock = 31
+        StockTransfer = 31
+        ByPass = 32
+        PurchaseExecutiveReturn = 39
+        SaleExecutiveReturn = 40
+        SalesOrder = 41
     End Enum
 End Module

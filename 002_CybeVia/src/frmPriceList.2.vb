@@ -46,15 +46,15 @@ Partial Public Class frmPriceList
                 Exit Sub
             ElseIf TabControl1.SelectedTab.Name = "SerialNoWise" Then
                 Call cmdSaveTab2_Click(sender, e)
-                Call Button3_Click_1(sender, e)
+                Call cmdNext_Click(sender, e)
                 Exit Sub
             ElseIf TabControl1.SelectedTab.Name = "BatchWise" Then
                 Call cmdSaveTab3_Click(sender, e)
-                Call Button2_Click(sender, e)
+                Call cmdNext_Click(sender, e)
                 Exit Sub
             ElseIf TabControl1.SelectedTab.Name = "ParameterWise" Then
                 Call cmdSaveTab4_Click(sender, e)
-                Call Button5_Click(sender, e)
+                Call cmdNext_Click(sender, e)
                 Exit Sub
             ElseIf TabControl1.SelectedTab.Name = "MRPWise" Then
                 Call cmdSaveTab5_Click(sender, e)

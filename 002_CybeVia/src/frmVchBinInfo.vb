@@ -797,6 +797,31 @@ ErrPart:
         lblp.Width = Me.Width
         PictureBox1.Width = Me.Width
     End Sub
+    ' Saves the line's bin rows. While the line has no quantity yet (ZeroMainQty) the bin totals
+    ' become its quantities (MainQty, AltQty, SubQty, read back by the voucher); otherwise the bins
+    ' must hold the line's main quantity. SubFormValid tells the voucher the bins were saved.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        RecalculateGrid()
+        Dim BinMain As Double = GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty)
+        If ZeroMainQty Then
+            MainQty = BinMain
+            AltQty = GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty)
+            SubQty = GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty)
+        ElseIf Math.Round(BinMain, CInt(ConfInventoryVij.QtyDecimal)) <> Math.Round(MainQty, CInt(ConfInventoryVij.QtyDecimal)) Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Bin Qty. and Item Qty. are not matching."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            KpGridW1.Focus()
+            Exit Sub
+        End If
+        InsertGridBinChanges(MCSrno)
+        CompInfo.SubFormValid = True
+        Me.Close()
+    End Sub
+
     ' Totals of the grid columns shown under the grid.
     Private Sub RecalculateGrid()
         lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)

@@ -311,4 +311,97 @@ Public Class frmVchItemDesc
     Private Sub txtDes3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDes3.Load
 
     End Sub
+
+    ' The three formula results, copied to TotalCopy, TotalCopy2 and TotalCopy3 on save.
+    Private Res(2) As Double
+
+    Private Sub frmVchItemDesc_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        TB = New KPTextBox() {txtDes1, txtDes2, txtDes3, txtDes4, txtDes5, txtDes6, txtDes7, txtDes8, txtDes9, txtDes10, txtDes11, txtDes12, txtDes13, txtDes14, txtDes15, txtDes16, txtDes17, txtDes18, txtDes19, txtDes20}
+        LB = New Label() {lblDes1, lblDes2, lblDes3, lblDes4, lblDes5, lblDes6, lblDes7, lblDes8, lblDes9, lblDes10, lblDes11, lblDes12, lblDes13, lblDes14, lblDes15, lblDes16, lblDes17, lblDes18, lblDes19, lblDes20}
+        Dim AF() As GALRAZO.ConfigurationInfo.udtMConfigAddFldRowSet = VchSer.udtMasterConfigDesFld.AFields
+        ' Only the configured number of lines is shown; each takes its caption from the series setup
+        ' and the line's current text from the calling form's row.
+        For I As Integer = 0 To 19
+            TB(I).Visible = I < tmpItemDesFld : LB(I).Visible = I < tmpItemDesFld
+            If AF IsNot Nothing AndAlso I <= UBound(AF) AndAlso Len(AF(I).Caption) > 0 Then LB(I).Text = AF(I).Caption
+            If tmpMaxDesChar > 0 Then TB(I).TextMaxLength = tmpMaxDesChar
+            TB(I).TextBox1.Text = tmpUdtVchInfo(tmpItemGridSrno).ItemDesc(I).DesciptionValue
+        Next
+        Call Recalculate()
+        Call Recalculate2()
+        Call Recalculate3()
+    End Sub
+
+    Private Sub frmVchItemDesc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.F2 Or (e.KeyCode = Keys.S And e.Alt = True) Then cmdSave_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the lines and the three formula results back to the caller's row in tmpUdtVchInfo.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call Recalculate()
+        Call Recalculate2()
+        Call Recalculate3()
+        For I As Integer = 0 To 19
+            tmpUdtVchInfo(tmpItemGridSrno).ItemDesc(I).DesciptionValue = TB(I).TextBox1.Text
+        Next
+        tmpUdtVchInfo(tmpItemGridSrno).TotalCopy = Res(0)
+        tmpUdtVchInfo(tmpItemGridSrno).TotalCopy2 = Res(1)
+        tmpUdtVchInfo(tmpItemGridSrno).TotalCopy3 = Res(2)
+        Me.Close()
+    End Sub
+
+    Private Sub Recalculate()
+        ShowFormula(0, VchSer.udtMasterConfigDesFld.FormulaString, VchSer.udtMasterConfigDesFld.FormulaStringThrough, lblResultTo)
+    End Sub
+    Private Sub Recalculate2()
+        ShowFormula(1, VchSer.udtMasterConfigDesFld.FormulaString2, VchSer.udtMasterConfigDesFld.FormulaStringThrough2, lblResultTo2)
+    End Sub
+    Private Sub Recalculate3()
+        ShowFormula(2, VchSer.udtMasterConfigDesFld.FormulaString3, VchSer.udtMasterConfigDesFld.FormulaStringThrough3, lblResultTo3)
+    End Sub
+
+    ''' <summary>
+    ''' Evaluates formula number Idx (placeholders L1 to L20 stand for the lines marked as values;
+    ''' a blank line takes BlankDefValue) and shows it as "Result to : target (value)". Formulas
+    ''' beyond NoofFormula, or all of them when the item needs no sizing or SpcFormula is off, give 0
+    ''' and are hidden.
+    ''' </summary>
+    Private Sub ShowFormula(ByVal Idx As Integer, ByVal FormulaStr As String, ByVal Through As String, ByVal lblResult As Label)
+        Dim AF() As GALRAZO.ConfigurationInfo.udtMConfigAddFldRowSet = VchSer.udtMasterConfigDesFld.AFields
+        Dim RetV As Object
+        Res(Idx) = 0
+        ' Replaced from L20 down so that L1 does not match the start of L10 to L19.
+        For I As Integer = Math.Min(tmpItemDesFld, 20) - 1 To 0 Step -1
+            If AF IsNot Nothing AndAlso I <= UBound(AF) AndAlso AF(I).PickItemInfo = True Then
+                If Len(Trim(TB(I).TextBox1.Text)) > 0 Then
+                    FormulaStr = Replace(FormulaStr, "L" & (I + 1), "(" & TB(I).TextBox1.Text & ")")
+                Else
+                    FormulaStr = Replace(FormulaStr, "L" & (I + 1), "(" & Val(VchSer.udtMasterConfigDesFld.BlankDefValue) & ")")
+                End If
+            End If
+        Next
+        If Len(Trim(FormulaStr)) > 0 Then
+            RetV = (New DataTable).Compute(Replace(FormulaStr, ",", ""), Nothing)
+            If Not IsDBNull(RetV) Then Res(Idx) = CDbl(RetV)
+        End If
+        If tmpNotReure = False Or VchSer.udtMasterConfigDesFld.SpcFormula = False Or Idx >= VchSer.udtMasterConfigDesFld.NoofFormula Then
+            Res(Idx) = 0 : lblResult.Visible = False
+        Else
+            lblResult.Visible = True
+        End If
+        Dim Shown As String
+        If Through = "Main Qty" Then
+            Shown = KPQuantityFormat(Res(Idx), GlobalConstant.ConfInventoryVij.QtyDecimal)
+        ElseIf Through = "Alt Qty" Then
+            Shown = KPQuantityFormat(Res(Idx), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        ElseIf Through = "Sub Qty" Then
+            Shown = KPQuantityFormat(Res(Idx), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        Else
+            Shown = KPCurrencyFormat(Res(Idx), 2)
+        End If
+        lblResult.Text = "Result to : " & Through & "  (" & Shown & ")"
+    End Sub
 End Class

@@ -50,7 +50,7 @@ Partial Public Class FrmBOM
             ItemGrpCode = GlobalConstant.C_MS.MasterCode2ParGrpCode(udtMasterBOMInfo.ItemProduce)
 
             ItmGrp = MasterStuctures.LoadItemGrpMaster(ItemGrpCode)
-            If ItmGrp.ParameterConfigType = configparameterdef.DefineCommon Then
+            If ItmGrp.ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtGlobal Then
                 ' A group set to the common definition loads the shared parameter setting, which
                 ' is requested with -1 in place of the group code.
                 ItemGrpCode = -1

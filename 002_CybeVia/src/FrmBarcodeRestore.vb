@@ -46,13 +46,13 @@ Public Class FrmBarcodeRestore
             TextBox1.Focus()
             Exit Sub
         Else
-            With FrmMessageDialogue
-                .LblQuestion.Visible = True
+            With frmMsgYesNo
+                YesNoClick = 0 : .MsgImg.Image = My.Resources.Question
                 .lblTitle.Text = "Restore"
-                .lblMessage.Text = "Do you want to restore format"
+                .lblMsg.Text = "Do you want to restore format"
                 .TopMost = True
                 .ShowDialog(Me)
-                If .OK = False Then
+                If YesNoClick = 0 Then
                     TextBox1.Focus()
                     Exit Sub
                 End If
@@ -77,13 +77,13 @@ Public Class FrmBarcodeRestore
 
             Dim My_Rs1 As New ADODB.Recordset
             If P_Code > 0 Then
-                With FrmMessageDialogue
-                    .LblQuestion.Visible = True
+                With frmMsgYesNo
+                    YesNoClick = 0 : .MsgImg.Image = My.Resources.Question
                     .lblTitle.Text = "Restore"
-                    .lblMessage.Text = "Format Allready Exist , Do you want to Over Write it?"
+                    .lblMsg.Text = "Format Allready Exist , Do you want to Over Write it?"
                     .TopMost = True
                     .ShowDialog(Me)
-                    If .OK = False Then TextBox1.Focus() : Exit Sub
+                    If YesNoClick = 0 Then TextBox1.Focus() : Exit Sub
                 End With
                 ' Removing the old design row makes the select below find nothing, so a fresh row
                 ' is added for this code.
@@ -131,15 +131,15 @@ Public Class FrmBarcodeRestore
 
 
             If Val(M1Code) > 0 Then
-                With FrmMessageDialogue
-                    .LblQuestion.Visible = True
+                With frmMsgYesNo
+                    YesNoClick = 0 : .MsgImg.Image = My.Resources.Question
                     .lblTitle.Text = "Overwrite Composite Structure"
-                    .lblMessage.Text = "Composite Barcode Structure allready exist  , Do you want to Overwrite it ?"
+                    .lblMsg.Text = "Composite Barcode Structure allready exist  , Do you want to Overwrite it ?"
                     .TopMost = True
                     .ShowDialog(Me)
                     ' Declining sets the code to 0, which leaves the existing composite rows
                     ' untouched.
-                    If .OK = False Then M1Code = 0
+                    If YesNoClick = 0 Then M1Code = 0
                 End With
             Else
                 ' If no composite structure exists, one is created under MasterType 1102 and

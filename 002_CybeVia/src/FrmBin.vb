@@ -82,7 +82,7 @@ Public Class FrmBin
             End If
             ' A non-empty result means the bin is still used elsewhere. That text becomes the
             ' refusal message.
-            If Len(Trim(GetMasterExistInMaster(ModMasterCode))) > 0 Then
+            If Len(Strings.Trim(GetMasterExistInMaster(ModMasterCode))) > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.delete
                 frmMsgOk.lblTitle.Text = "Delete Master ?"
                 frmMsgOk.lblMsg.Text = GetMasterExistInMaster(ModMasterCode)
@@ -119,7 +119,7 @@ Public Class FrmBin
         End If
         Dim udtMasterBin As MasterConfig.udtMasterBin
         Dim udtmcCnfg As udtMasterMC
-        If Len(Trim(txtName.TextBox1.Text)) = 0 Then
+        If Len(Strings.Trim(txtName.TextBox1.Text)) = 0 Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -244,7 +244,7 @@ Public Class FrmBin
             End If
             ' The text starts as "(" (length 1). It exceeds 5 only if the "Added By" part was
             ' appended, so the separator appears only between two entries.
-            If Len(Trim(LblCheckListDetail.Text)) > 5 Then
+            If Len(Strings.Trim(LblCheckListDetail.Text)) > 5 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & "  ;  "
             End If
             recDT = C_EQ.RunSqlQueryReturn("select top 1 username,entrydate from checklist where type=1 and method=2 and vchcode=" & ModMasterCode & " order by entrydate1 desc", 1)
@@ -380,7 +380,7 @@ Public Class FrmBin
                     frmMsgOk.Dispose()
                     Exit Sub
                 End If
-                If Len(Trim(GetMasterExistInMaster(ModMasterCode))) > 0 Then
+                If Len(Strings.Trim(GetMasterExistInMaster(ModMasterCode))) > 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.delete
                     frmMsgOk.lblTitle.Text = "Delete Master ?"
                     frmMsgOk.lblMsg.Text = GetMasterExistInMaster(ModMasterCode)
@@ -530,7 +530,7 @@ Public Class FrmBin
     Private Sub txtName_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtName.Validated
         Dim strMsg As String
         If bValidateTextBox = False Then Exit Sub
-        If Len(Trim(txtName.TextBox1.Text)) = 0 And refreshTest = True Then
+        If Len(Strings.Trim(txtName.TextBox1.Text)) = 0 And refreshTest = True Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -671,7 +671,7 @@ Public Class FrmBin
     Private Sub txtName_Text_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtName.Text_KeyDown
         ' F7 in an empty name box fills in the bin with the highest code, the most recently added
         ' one.
-        If e.KeyCode = Windows.Forms.Keys.F7 And Len(Trim(txtName.TextBox1.Text)) = 0 Then
+        If e.KeyCode = Windows.Forms.Keys.F7 And Len(Strings.Trim(txtName.TextBox1.Text)) = 0 Then
             Dim recDT As New ADODB.Recordset
             recDT.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             recDT = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & 130 & " order by code desc ", 1)

@@ -621,6 +621,18 @@ erring:
 
     End Sub
 
+    ' The cost centre's opening balance is the net of the grid's account openings (Dr less Cr).
+    Private Sub RecalculateGrid()
+        Dim Net As Double = 0
+        For i As Integer = 0 To KpGridW1.Grid.RowCount - 1
+            If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then Exit For
+            Dim A As Double = Val(Replace(KpGridW1.Grid.Rows(i).Cells(2).Value & "", ",", ""))
+            If Strings.Left(KpGridW1.Grid.Rows(i).Cells(1).Value & "", 1) = "C" Then Net -= A Else Net += A
+        Next
+        txtOpnBal.TextBox1.Text = GlobalConstant.KPCurrencyFormat(Math.Abs(Net), 2)
+        txtOpDrCr.TextBox1.Text = If(Net < 0, "C", "D")
+    End Sub
+
     Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridOpnBal.Text_KeyDown
         Dim intColIndex As Integer
         Dim cnter As Integer

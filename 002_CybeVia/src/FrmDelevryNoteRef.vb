@@ -177,7 +177,7 @@ Public Class FrmDelevryNoteRef
                 ' For a group that uses group-level configuration, ItemGrpCode is overwritten with
                 ' -1 before the configuration is loaded. Every later use on this form then sees
                 ' -1, including the predefined-list lookups and name/code conversions.
-                If tmpGrpMstr.ParameterConfigType = EnumDefineConfig.DefineGrpConfig Then
+                If tmpGrpMstr.ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtGlobal Then
                     Me.ItemGrpCode = -1
                 End If
 
@@ -190,7 +190,7 @@ Public Class FrmDelevryNoteRef
 
                 ' ItemNoOfParaDefine is set only for item-level configuration. Otherwise it keeps
                 ' its earlier value, which is 0 on a fresh form.
-                If tmpGrpMstr.ParameterConfigType = EnumDefineConfig.DefineItemConfig Then
+                If tmpGrpMstr.ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtItemGrp Then
                     Me.ItemNoOfParaDefine = ConfigParam.SrNo
                 End If
 
@@ -982,6 +982,17 @@ Public Class FrmDelevryNoteRef
             End If
 
         End If
+    End Sub
+
+    ' F9: the current row goes and an empty row is appended, as the grid's own Delete Row does;
+    ' rows are renumbered and the totals refreshed.
+    Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object)
+        KpGridW1.Grid.Rows.RemoveAt(KpGridW1.Grid.CurrentRow.Index)
+        KpGridW1.Grid.Rows.Insert(KpGridW1.Grid.Rows.Count, New Object() {})
+        For Each objRow As DataGridViewRow In KpGridW1.Grid.Rows
+            objRow.HeaderCell.Value = String.Format("{0}", objRow.Index + 1)
+        Next
+        RecalculateGrid()
     End Sub
 
     ' Totals of the grid columns shown under the grid.

@@ -169,6 +169,12 @@ Module GlobalVariables
     Public Process_GetCurrentProcess_Id As Integer
     Public tmptestEnter As Integer
     Public tmptestEnter_End As Integer
+    ' Values the item-line dialogs (frmVchItemAccPost, frmVchItemMrp, frmVchNotational) exchange with the voucher grid.
+    Public tmpItemPostAccCode As Long, tmpItemMRP As Double, tmpItemNotationalPer As Double, tmpItemNotationalAmt As Double
+    ' Copy/paste slot of the stock journal, transfer and production screens (other vouchers use CopiedVchCode).
+    Public CopiedVchCode_1000 As Long, CopiedVchType_1000 As Long
+    ' The Escape key code that the message boxes leave in YesNoClick (27), under its VB6 names.
+    Public Const vbKeyEscape As Integer = 27, vbEscape As Integer = 27
     ''' <summary>
     ''' This starts as True rather than the Boolean default of False.
     ''' </summary>

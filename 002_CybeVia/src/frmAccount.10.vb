@@ -649,4 +649,16 @@ Partial Public Class frmAccount
 
         DisableOptWOGST()
     End Sub
+    ' True when the account group lies under the primary group 109 "Revenue Accounts" (expenses,
+    ' income, purchase, sale), walking its parent groups up as MasterAccGrpNature does.
+    Private Function MasterAccGrpRevenueAcc(ByVal DatabaseFullPath As String, ByVal GroupName As String, ByVal MastType As Integer) As Boolean
+        Dim Code As Long = C_MS.MasterName2Code(GroupName, MastType, 0)
+        For Depth As Integer = 0 To 29
+            If Code <= 0 Then Exit For
+            If Code = 109 Then Return True
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ParentGrp From Master1 where Code = ?", 1, Code)
+            Code = If(Rs.EOF, 0, Val(Rs.Fields("ParentGrp").Value & ""))
+        Next
+        Return False
+    End Function
 End Class

@@ -125,7 +125,7 @@ Partial Public Class frmAccount
             End If
             If e.KeyCode = Keys.F11 And e.Alt = False Then
                 If cmdQuit.Enabled = False Then Exit Sub
-                frmListFilter.NewMasterType1 = MasterList_1.Account
+                frmListFilter.NewMasterType1 = ConstMasters.Account
                 frmListFilter.ShowDialog(Me)
                 frmListFilter.Dispose()
             End If

@@ -117,7 +117,7 @@ Partial Public Class frmAccount
             End If
             Exit Sub
         ElseIf sender.text = "F11 - Show List" Then
-            frmListFilter.NewMasterType1 = MastType.Account
+            frmListFilter.NewMasterType1 = ConstMasters.Account
             frmListFilter.ShowDialog(Me)
             frmListFilter.Dispose()
         ElseIf sender.text = "Alt.F - Configuration" Then
@@ -211,4 +211,8 @@ Partial Public Class frmAccount
 
     End Sub
 
+    ' A balance where debits are negative, shown as its amount with Dr. or Cr.
+    Private Function CrDrBalances(ByVal Bal As Double) As String
+        Return KPCurrencyFormat(Math.Abs(Bal), 2) & If(Bal < 0, " Dr.", " Cr.")
+    End Function
 End Class

@@ -114,7 +114,7 @@ Partial Public Class frmAccount
                 ' Each BringToFront puts that control on top, so walking from the last slot down
                 ' to 1 leaves LM(0) frontmost. For example, a count of 3 raises LM(2), then LM(1),
                 ' then LM(0).
-                For I = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
+                For I As Integer = GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld To 1 Step -1
                     LM(I - 1).BringToFront()
                 Next
             End If
@@ -190,7 +190,7 @@ Partial Public Class frmAccount
                             If TB(I).TextBox1.Text = "" Then TB(I).TextBox1.Text = C_MS.GetLastVchDate(0, CompanyInfoIxdatix.BooksFrom)
                         End If
                     Next
-                    For I = udtConfigOptFld_MasterConfig(0).NoofOptFld To 1 Step -1
+                    For I As Integer = udtConfigOptFld_MasterConfig(0).NoofOptFld To 1 Step -1
                         LM(I - 1).BringToFront()
                     Next
                 End If

@@ -297,6 +297,48 @@ Public Class frmAdjDrCrNote
         Me.Close()
     End Sub
 
+    ' Grid rows back into udtSelnoviaReceiptRef (the reverse of LoadData), then closes with YesNoClick = 1.
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        Dim i As Integer
+        ReDim udtSelnoviaReceiptRef(KpGridW1.Grid.RowCount)
+        For i = 0 To KpGridW1.Grid.RowCount - 1
+            With KpGridW1.Grid.Rows(i)
+                If .Cells(GrdTag_Amount).Value = Nothing Then Exit For
+                udtSelnoviaReceiptRef(i).SrNo = i + 1
+                udtSelnoviaReceiptRef(i).RefNo = Trim(.Cells(GrdTag_VchNo).Value & "")
+                udtSelnoviaReceiptRef(i).HSNNo = .Cells(GrdTag_HSN).Value & ""
+                udtSelnoviaReceiptRef(i).UNIT = C_MS.MasterName2Code(.Cells(GrdTag_Unit).Value & "", 8)
+                udtSelnoviaReceiptRef(i).SelnoviaAmt = Val(Replace(.Cells(GrdTag_Amount).Value & "", ",", ""))
+                udtSelnoviaReceiptRef(i).TaxRate = Val(.Cells(GrdTag_GSTTax).Value & "")
+                udtSelnoviaReceiptRef(i).IGSTAmt = Val(Replace(.Cells(GrdTag_IGSTAmt).Value & "", ",", ""))
+                udtSelnoviaReceiptRef(i).CGSTAmt = Val(Replace(.Cells(GrdTag_CGSTAmt).Value & "", ",", ""))
+                udtSelnoviaReceiptRef(i).SGSTAmt = Val(Replace(.Cells(GrdTag_SGSTAmt).Value & "", ",", ""))
+                Dim n As Integer = ListITC.ListBox1.Items.IndexOf(.Cells(GrdTag_ITC).Value & "")
+                udtSelnoviaReceiptRef(i).ITC = IIf(n < 0, "", CStr(n))
+                n = LstTranNature.ListBox1.Items.IndexOf(.Cells(GrdTag_TranNature).Value & "")
+                udtSelnoviaReceiptRef(i).TranNature = IIf(n < 0, 1, n)
+                udtSelnoviaReceiptRef(i).IGSTPer = Val(.Cells(GrdTag_IGSTPer).Value & "")
+                udtSelnoviaReceiptRef(i).CGSTPer = Val(.Cells(GrdTag_CGSTPer).Value & "")
+                udtSelnoviaReceiptRef(i).SGSTPer = Val(.Cells(GrdTag_SGSTPer).Value & "")
+            End With
+        Next
+        YesNoClick = 1
+        Me.Close()
+    End Sub
+
+    ' Grid total (taxable + IGST + CGST + SGST) against the party amount; the rest is shown as still to adjust.
+    Private Sub reCalculate()
+        Dim i As Integer, Tot As Double
+        For i = 0 To KpGridW1.Grid.RowCount - 1
+            With KpGridW1.Grid.Rows(i)
+                If .Cells(GrdTag_Amount).Value = Nothing Then Exit For
+                Tot = Tot + Val(Replace(.Cells(GrdTag_Amount).Value & "", ",", "")) + Val(Replace(.Cells(GrdTag_IGSTAmt).Value & "", ",", "")) + Val(Replace(.Cells(GrdTag_CGSTAmt).Value & "", ",", "")) + Val(Replace(.Cells(GrdTag_SGSTAmt).Value & "", ",", ""))
+            End With
+        Next
+        OnAccountAmount = tmpAccountAmt - Tot
+        lblCrDr_Amt.Text = KPCurrencyFormat(OnAccountAmount, 2)
+    End Sub
+
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
         YesNoClick = 0
         Me.Close()

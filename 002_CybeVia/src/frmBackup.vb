@@ -72,7 +72,7 @@ Public Class frmBackup
         frmMsgYesNo.lblMsg.Text = "Proceeding for the backup of the company," & lblTitle.Text & " (" & tmpFYCode & ") at location " & txtDataDir.TextBox1.Text & "."
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        If YesNoClick = 0 Or YesNoClick = vbKeyEscape Then
+        If YesNoClick = 0 Or YesNoClick = Keys.Escape Then
             txtDataDir.Focus()
         Else
 
@@ -139,7 +139,7 @@ Public Class frmBackup
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
         ' Escape counts as No, and the form closes as well as returning False.
-        If YesNoClick = 0 Or YesNoClick = vbKeyEscape Then
+        If YesNoClick = 0 Or YesNoClick = Keys.Escape Then
             CheckAccessBackup = False
             Me.Close()
         End If

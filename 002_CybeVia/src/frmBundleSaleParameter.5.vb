@@ -522,7 +522,7 @@ Partial Public Class frmBundleSaleParameter
     Private Function SqlNumber(ByVal value As Object) As String
         Dim d As Double
         If value Is Nothing OrElse IsDBNull(value) Then Return "0"
-        If Not Double.TryParse(Convert.ToString(value), d) Then Return "0"
+        If Not Double.TryParse(System.Convert.ToString(value), d) Then Return "0"
         ' "R" keeps enough digits to read back the same Double.
         Return d.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
     End Function

@@ -470,7 +470,7 @@ Partial Public Class frmBundleSaleParameter
     ''' an empty cell gives ''.
     ''' </summary>
     Private Shared Function SqlText(ByVal value As Object) As String
-        Return Replace(Convert.ToString(value), "'", "''")
+        Return Replace(System.Convert.ToString(value), "'", "''")
     End Function
 
 End Class

@@ -88,6 +88,45 @@ Partial Public Class FrmCompactDB
         Me.Close()
     End Sub
 
+    ' Lists the Access companies of the data directory as frmBackupCompany does; the Tag is
+    ' "name;code;finyear;" with finyear "2023-2024" from the latest db20yy.dds, which cmdSave reads.
+    Private Sub frmOpenComp_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        KP_Model = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", vbNullString)
+        Dim SetDataDir As String = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing)
+        lblDirServer.Text = "( Data Directory : " & SetDataDir & " )"
+        ListView1.Columns.Clear()
+        ListView1.Items.Clear()
+        ListView1.View = View.Details
+        ListView1.FullRowSelect = True
+        ListView1.Columns.Add("Company Name", 365, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Code", 100, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Fin. Year", 120, HorizontalAlignment.Right)
+        ListView1.Columns.Add("Size (MB)", 100, HorizontalAlignment.Right)
+        If Len(SetDataDir) = 0 OrElse Not Directory.Exists(SetDataDir) Then MsgBox("Data Directory Not Set") : Exit Sub
+        Dim Cnn As New System.Data.OleDb.OleDbConnection
+        For Each dir As String In Directory.GetDirectories(SetDataDir, "COMP*")
+            If Not File.Exists(dir & "\db.dds") Then Continue For
+            Cnn.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;data source=" & dir & "\db.dds"
+            Cnn.Open()
+            Dim Cmd As New System.Data.OleDb.OleDbCommand("SELECT Name FROM CompanyInfo", Cnn)
+            Dim CompName As String = ""
+            Dim Rd As System.Data.OleDb.OleDbDataReader = Cmd.ExecuteReader()
+            If Rd.Read Then CompName = Rd(0).ToString
+            Rd.Close()
+            Cnn.Close()
+            Dim LastFY As Integer = 0
+            For Each fi As String In Directory.GetFiles(dir, "db2*.dds")
+                If Val(Replace(Path.GetFileNameWithoutExtension(fi), "db", "")) > LastFY Then LastFY = Val(Replace(Path.GetFileNameWithoutExtension(fi), "db", ""))
+            Next
+            If LastFY = 0 Then Continue For
+            Dim FinYear As String = LastFY & "-" & (LastFY + 1)
+            Dim item As New ListViewItem(New String() {CompName, Path.GetFileName(dir), FinYear, Format(DirectorySize(New DirectoryInfo(dir), True) / 1048576, "0.0")})
+            item.Tag = CompName & ";" & Path.GetFileName(dir) & ";" & FinYear & ";"
+            ListView1.Items.Add(item)
+        Next
+        If ListView1.Items.Count > 0 Then ListView1.Items(0).Selected = True : ListView1.Items(0).Focused = True
+    End Sub
+
     Private Sub DollarForm1_Load_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub

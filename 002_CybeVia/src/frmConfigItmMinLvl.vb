@@ -57,6 +57,23 @@ Public Class frmConfigItmMinLvl
 
     End Sub
 
+    ' Material centres are the masters of type 11: their count sizes the grid, and LoadMCMasterq
+    ' writes their names, in name order, into the Material Center column.
+    Private Function CountMCName() As Long
+        Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select count(*) from master1 where mastertype=11", 1)
+        Return Val(Rs.Fields(0).Value & "")
+    End Function
+
+    Private Sub LoadMCMasterq()
+        Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select name from master1 where mastertype=11 order by name", 1)
+        Dim i As Integer = 0
+        Do While Not Rs.EOF And i < KpGridView1.Grid.RowCount
+            KpGridView1.Grid.Rows(i).Cells(GrdTag_MCName).Value = Rs.Fields("name").Value & ""
+            i += 1
+            Rs.MoveNext()
+        Loop
+    End Sub
+
     Private Sub txtMaterialWise_Load(sender As Object, e As EventArgs) Handles txtMaterialWise.Load
 
     End Sub

@@ -245,6 +245,12 @@ Public Class frmConfigLoyalityPoints
         End If
     End Sub
 
+    ' Silver marks the selection while a grid cell has focus; the floating number editor is put away.
+    Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+        KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.Silver
+        txtGridNoWDec.Visible = False
+    End Sub
+
     Private Sub KpGridW1_Grid_CellLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellLostFocus
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
     End Sub

@@ -40,6 +40,12 @@ Public Class frmConfigRndOff
     ''' The form has no border, so this "X" label is the only close. Closing here leaves the
     ''' configuration unchanged.
     ''' </summary>
+    ' Escape closes unchanged; Alt+S or F2 saves, as the sibling configuration dialogs do (KeyPreview is on).
+    Private Sub frmConfigRndOff_KeyDown(sender As Object, e As KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.S And e.Alt Or e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
+
     Private Sub Label4_Click(sender As System.Object, e As System.EventArgs) Handles Label4.Click
         Me.Close()
     End Sub

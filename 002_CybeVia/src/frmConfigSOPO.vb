@@ -16,7 +16,7 @@ Public Class frmConfigSOPO
         End If
 
         rsTemp = New ADODB.Recordset
-        rsTemp = C_EQ.RunSqlQueryReturn(strSQLQuery, NGlobalDataAccess.QueryReturnType.RecordSet)
+        rsTemp = C_EQ.RunSqlQueryReturn(strSQLQuery, 1)
         ' Any existing order of this kind forces the open-order flag to "Y" before saving, so it
         ' cannot be switched off once such orders exist, whatever the user typed.
         If rsTemp.RecordCount > 0 Then
@@ -98,7 +98,7 @@ Public Class frmConfigSOPO
         End If
 
         rsTemp = New ADODB.Recordset
-        rsTemp = C_EQ.RunSqlQueryReturn(strSQLQuery, NGlobalDataAccess.QueryReturnType.RecordSet)
+        rsTemp = C_EQ.RunSqlQueryReturn(strSQLQuery, 1)
         ' With orders of this kind present, the open-order option is locked on "Y" and its config
         ' button is shown.
         If rsTemp.RecordCount > 0 Then

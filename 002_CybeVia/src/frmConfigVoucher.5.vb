@@ -210,13 +210,13 @@ Partial Public Class frmConfigVoucher
                     ' Index 0 means the count restarts each day. The first row is skipped by the
                     ' empty-tracker test because VDCnt already starts at 1.
                     If txtRenumFreq.ListBox1.SelectedIndex = 0 And dtTrack <> "" Then
-                        If Format(rst11.Fields("dated").Value, "dd-MM-yyyy") <> dtTrack Then
+                        If Strings.Format(rst11.Fields("dated").Value, "dd-MM-yyyy") <> dtTrack Then
                             ' Reset before this voucher is numbered. The increment after MoveNext
                             ' makes the next voucher 2.
                             VDCnt = 1
                         End If
 
-                        dtTrack = Format(rst11.Fields("dated").Value, "dd-MM-yyyy")
+                        dtTrack = Strings.Format(rst11.Fields("dated").Value, "dd-MM-yyyy")
                     End If
 
                     ' Index 1 means the count restarts when the month name differs from the
@@ -226,14 +226,14 @@ Partial Public Class frmConfigVoucher
                             VDCnt = 1
                         End If
 
-                        dtTrack = Format(rst11.Fields("dated").Value, "dd-MM-yyyy")
+                        dtTrack = Strings.Format(rst11.Fields("dated").Value, "dd-MM-yyyy")
                     End If
                     ' Both trackers are updated on every row, whatever the frequency, so the
                     ' comparison on the next row always has the previous voucher's date.
-                    dtTrack = Format(rst11.Fields("dated").Value, "dd-MM-yyyy")
+                    dtTrack = Strings.Format(rst11.Fields("dated").Value, "dd-MM-yyyy")
                     MonthTrack = MonthName(Month(rst11.Fields("dated").Value))
                     ' The date is passed as a dd-MM-yyyy string, not as a date value.
-                    C_MS.ReVchNumbering(MastDetails.Code, rst11.Fields("Vchcode").Value, VDCnt, Format(rst11.Fields("dated").Value, "dd-MM-yyyy"))
+                    C_MS.ReVchNumbering(MastDetails.Code, rst11.Fields("Vchcode").Value, VDCnt, Strings.Format(rst11.Fields("dated").Value, "dd-MM-yyyy"))
                     rst11.MoveNext()
                     VDCnt += 1
                 End While

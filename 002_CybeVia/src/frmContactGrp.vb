@@ -542,7 +542,7 @@ Public Class frmContactGrp
         cmdQuit.Enabled = False
 
         Dim udtMasterContactGrp As MasterConfig.udtMasterContactGrp
-        Dim x As MasterStuctures.udtMasterContactGrp
+        Dim x As MasterConfig.udtMasterContactGrp
         Dim ConfigMasterOpFld() As MasterStuctures.udtConfigMasterOpFld
         Dim ConfigDetail As MasterStuctures.ConfigDetails
 
@@ -563,7 +563,7 @@ Public Class frmContactGrp
         ' DefaultGrpName is set only for predefined groups loaded by ModifyMaster_Load. Every
         ' other group takes the default name of its parent group.
         If DefaultGrpName = "" Then
-            x = LoadMasterContactGrp(C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, 110, 0))
+            x = C_MConfig.LoadMasterContactGrp(C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, 110, 0))
             udtMasterContactGrp.DefaultMasterName = x.DefaultMasterName
         Else
             udtMasterContactGrp.DefaultMasterName = DefaultGrpName

@@ -70,7 +70,7 @@ Public Class frmHSNUpdateUtility
         frmMsgYesNo.Dispose()
         ' YesNoClick is reset to 0 first so a stale answer cannot pass; Escape or no answer aborts
         ' and re-enables OK.
-        If YesNoClick = vbEscape Or YesNoClick = 0 Then cmdSave.Enabled = True : Exit Sub
+        If YesNoClick = Keys.Escape Or YesNoClick = 0 Then cmdSave.Enabled = True : Exit Sub
 
         ' The empty checks only apply to the visible picker, so ALL and SELECTED skip both.
         If Len(txtOneItem.TextBox1.Text) <= 0 And txtOneItem.Visible = True Then

@@ -8,6 +8,7 @@ Imports System.String
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmImportVchFromExcel
     Inherits System.Windows.Forms.Form
+    Dim ConfigParam As ConfigurationInfo.udtInvParameterSetting
 
     ''' <summary>
     ''' InitializeComponent must run before anything else touches a control field, because every

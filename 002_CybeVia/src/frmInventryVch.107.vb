@@ -329,7 +329,7 @@ Partial Public Class frmInventryVch
                     ' the '' entry, so any non-empty value there lets a record through.
                     For i As Integer = 0 To ConfigParam.SrNo - 1
 
-                        If i = 0 And ConfigParam.Predefine1 = Predefine.Yes Then
+                        If i = 0 And ConfigParam.Predefine1 = PredefineStatus.Yes Then
                             ' Predefined parameters are compared in coded form, "@#@#@#" followed
                             ' by the code from MasterParaName2Code. Open parameters are compared
                             ' as the quoted cell text. The same row can therefore yield a
@@ -337,19 +337,19 @@ Partial Public Class frmInventryVch
                             tmpPara1All = tmpPara1All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para1).Value, 1, 0, MNCGrpCode) & "'"
                             tmpFndCndtn1 = "(Para1 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para1).Value, 1, 0, MNCGrpCode) & "'"
 
-                        ElseIf i = 1 And ConfigParam.Predefine2 = Predefine.Yes Then
+                        ElseIf i = 1 And ConfigParam.Predefine2 = PredefineStatus.Yes Then
                             tmpPara2All = tmpPara2All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para2).Value, 2, 0, MNCGrpCode) & "'"
                             tmpFndCndtn2 = " or Para2 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para2).Value, 2, 0, MNCGrpCode) & "'"
 
-                        ElseIf i = 2 And ConfigParam.Predefine3 = Predefine.Yes Then
+                        ElseIf i = 2 And ConfigParam.Predefine3 = PredefineStatus.Yes Then
                             tmpPara3All = tmpPara3All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para3).Value, 3, 0, MNCGrpCode) & "'"
                             tmpFndCndtn3 = " or Para3 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para3).Value, 3, 0, MNCGrpCode) & "'"
 
-                        ElseIf i = 3 And ConfigParam.Predefine4 = Predefine.Yes Then
+                        ElseIf i = 3 And ConfigParam.Predefine4 = PredefineStatus.Yes Then
                             tmpPara4All = tmpPara4All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para4).Value, 4, 0, MNCGrpCode) & "'"
                             tmpFndCndtn4 = " or Para4 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para4).Value, 4, 0, MNCGrpCode) & "'"
 
-                        ElseIf i = 4 And ConfigParam.Predefine5 = Predefine.Yes Then
+                        ElseIf i = 4 And ConfigParam.Predefine5 = PredefineStatus.Yes Then
                             tmpPara5All = tmpPara5All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para5).Value, 5, 0, MNCGrpCode) & "'"
                             tmpFndCndtn5 = " or Para5 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para5).Value, 5, 0, MNCGrpCode) & "'"
 
@@ -451,23 +451,23 @@ Partial Public Class frmInventryVch
                         tmpFndCndtn6 = " or BCN not in (" & "'" & SqlLiteralText(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_BCN).Value) & "'"
 
                         For i As Integer = 0 To ConfigParam.SrNo - 1
-                            If i = 0 And ConfigParam.Predefine1 = Predefine.Yes Then
+                            If i = 0 And ConfigParam.Predefine1 = PredefineStatus.Yes Then
                                 tmpPara1All = tmpPara1All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para1).Value, 1, 0, MNCGrpCode) & "'"
                                 tmpFndCndtn1 = "(Para1 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para1).Value, 1, 0, MNCGrpCode) & "'"
 
-                            ElseIf i = 1 And ConfigParam.Predefine2 = Predefine.Yes Then
+                            ElseIf i = 1 And ConfigParam.Predefine2 = PredefineStatus.Yes Then
                                 tmpPara2All = tmpPara2All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para2).Value, 2, 0, MNCGrpCode) & "'"
                                 tmpFndCndtn2 = " or Para2 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para2).Value, 2, 0, MNCGrpCode) & "'"
 
-                            ElseIf i = 2 And ConfigParam.Predefine3 = Predefine.Yes Then
+                            ElseIf i = 2 And ConfigParam.Predefine3 = PredefineStatus.Yes Then
                                 tmpPara3All = tmpPara3All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para3).Value, 3, 0, MNCGrpCode) & "'"
                                 tmpFndCndtn3 = " or Para3 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para3).Value, 3, 0, MNCGrpCode) & "'"
 
-                            ElseIf i = 3 And ConfigParam.Predefine4 = Predefine.Yes Then
+                            ElseIf i = 3 And ConfigParam.Predefine4 = PredefineStatus.Yes Then
                                 tmpPara4All = tmpPara4All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para4).Value, 4, 0, MNCGrpCode) & "'"
                                 tmpFndCndtn4 = " or Para4 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para4).Value, 4, 0, MNCGrpCode) & "'"
 
-                            ElseIf i = 4 And ConfigParam.Predefine5 = Predefine.Yes Then
+                            ElseIf i = 4 And ConfigParam.Predefine5 = PredefineStatus.Yes Then
                                 tmpPara5All = tmpPara5All & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para5).Value, 5, 0, MNCGrpCode) & "'"
                                 tmpFndCndtn5 = " or Para5 not in (" & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para5).Value, 5, 0, MNCGrpCode) & "'"
 

@@ -72,7 +72,7 @@ Partial Public Class frmInventryVch
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAU Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceSU Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_IGSTPer Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Markup1 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Markup2 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Markup3 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Markup4 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Markup5 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Discount1 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Discount2 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Discount3 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Discount4 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Discount5 Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_FreeMU Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_FreeQty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ACessIGSTAmt Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ACessIGSTPer Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AfterDiscount Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AmtBeforTax Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_CessIGSTAmt Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_CessIGSTPer Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_CessIGSTPer Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_CGSTAmt Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_CGSTPer Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ConFAU Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ConFSU Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_RatePerUnit Then
                 ' With SkipItmQty set, typing opens the number box only for discount-slab columns
                 ' or NetAmt. Every other numeric column ignores the key.
-                If SkipItmQty = True And grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) <> GridTypes.DiscountSlab And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
+                If VchSer.SkipItmQty = True And grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) <> GridTypes.DiscountSlab And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
                 ' A minus seed is accepted only when AllowSaleRetInSalesVch is on. Otherwise the
                 ' key press is dropped.
                 If ConfInventoryVij.AllowSaleRetInSalesVch = False AndAlso Asc(e.KeyChar) = 45 Then Exit Sub
@@ -91,7 +91,7 @@ Partial Public Class frmInventryVch
 
             ' The two item-name branches have complementary conditions, so exactly one opens: the
             ' item list, or the barcode box when POS barcode picking is on.
-            If (EnablePOS = False OrElse udtPOSSetting.PickBarcode = False) AndAlso KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
+            If (VchSer.EnablePOS = False OrElse VchSer.udtPOSSetting.PickBarcode = False) AndAlso KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
                 ListMastersConsumed.TextBox1.Text = ""
                 ListMastersConsumed.TextBox1.SelectionStart = 1
                 ListMastersConsumed.Left = KpGridConsumed.Grid.GetCellDisplayRectangle(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentCell.RowIndex, False).Left + KpGridConsumed.Left
@@ -108,7 +108,7 @@ Partial Public Class frmInventryVch
                 Exit Sub
             End If
 
-            If EnablePOS AndAlso udtPOSSetting.PickBarcode AndAlso KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
+            If VchSer.EnablePOS AndAlso VchSer.udtPOSSetting.PickBarcode AndAlso KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
                 txtItemBarcodeConsumed.TextBox1.Text = ""
                 txtItemBarcodeConsumed.TextBox1.SelectionStart = 1
                 txtItemBarcodeConsumed.Left = KpGridConsumed.Grid.GetCellDisplayRectangle(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentCell.RowIndex, False).Left + KpGridConsumed.Left

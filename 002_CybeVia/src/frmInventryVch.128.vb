@@ -112,7 +112,7 @@ Partial Public Class frmInventryVch
                 ' 19: 1000 or 1200 gets the Tax rates, and 800 keeps Tax as the original rates but
                 ' sets the current rates to Basis. Any other condition, a zero TaxType or
                 ' TaxChange False falls through to the _ForVch rates.
-                If TaxType <> 0 And udtTaxCat.BasisCondition = 20 And udtTaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
+                If STypes.TaxType <> 0 And udtTaxCat.BasisCondition = 20 And udtTaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.BasisIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.BasisCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.BasisSGST
@@ -121,7 +121,7 @@ Partial Public Class frmInventryVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = udtTaxCat.BasisCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = udtTaxCat.BasisSGST
 
-                ElseIf TaxType <> 0 And udtTaxCat.BasisCondition = 19 And udtTaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And udtTaxCat.BasisCondition = 19 And udtTaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.TaxIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.TaxCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.TaxSGST
@@ -131,7 +131,7 @@ Partial Public Class frmInventryVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = udtTaxCat.TaxSGST
 
 
-                ElseIf TaxType <> 0 And udtTaxCat.BasisCondition = 20 And udtTaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And udtTaxCat.BasisCondition = 20 And udtTaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.TaxIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.TaxCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.TaxSGST
@@ -140,7 +140,7 @@ Partial Public Class frmInventryVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = udtTaxCat.TaxCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = udtTaxCat.TaxSGST
 
-                ElseIf TaxType <> 0 And udtTaxCat.BasisCondition = 19 And udtTaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And udtTaxCat.BasisCondition = 19 And udtTaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.TaxIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.TaxCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.TaxSGST
@@ -150,7 +150,7 @@ Partial Public Class frmInventryVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = udtTaxCat.BasisSGST
 
 
-                ElseIf TaxType <> 0 And udtTaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And udtTaxCat.TaxChange = True Then
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.BasisIGST_ForVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.BasisCGST_ForVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.BasisSGST_ForVch
@@ -188,7 +188,7 @@ Partial Public Class frmInventryVch
             End If
             ' The popup is used only when item discounts are on and all five discount columns are
             ' hidden, so that the discounts are entered there instead of in the grid.
-            If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU And e.KeyCode = Keys.Enter And ItmDiscount = True And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible = False Then
+            If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU And e.KeyCode = Keys.Enter And VchSer.ItmDiscount = True And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible = False And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible = False Then
                 ' Cleared while the discount popup is open, and set again once it has closed.
                 EnterKey_NotValid = False
                 FrmItemPriceDiscount.tmpItemDiscount = True
@@ -338,7 +338,7 @@ Partial Public Class frmInventryVch
                 ' Tax-exclusive entry: the amount typed is the taxable value. At 18% IGST on 1000,
                 ' the IGST is 180; at 9% CGST and 9% SGST, each is 90. Region 1 fills only IGST,
                 ' and any other region fills only CGST and SGST.
-                If TaxType = 2 And TaxInclu = False Then
+                If STypes.TaxType = 2 And STypes.TaxInclu = False Then
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value, 2)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     If Region = 1 Then
@@ -348,7 +348,7 @@ Partial Public Class frmInventryVch
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value) / 100, 2)
                     End If
 
-                ElseIf TaxType = 2 And TaxInclu = True And CalMRP = False And TypeTrans = 1 Then
+                ElseIf STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
 
                     If Region = 1 Then
                         ' The taxable value is taken out of the inclusive amount: 1180 at 18%
@@ -625,12 +625,12 @@ Partial Public Class frmInventryVch
                 End If
             End If
 
-            If ConfigZeroValidation = True Then
+            If VchSer.ConfigZeroValidation = True Then
                 ' For all three quantity columns the test reads the Qty cell, so an alternate or
                 ' sub entry is refused whenever the main quantity is zero. The cell is reset and
                 ' the handler exits without moving on.
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                    If udtConfigZeroValid.ZeroItemMainQty = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = Fix(0) Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainQty = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = Fix(0) Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = 0
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = 0
                         YesNoClick = 0
@@ -645,7 +645,7 @@ Partial Public Class frmInventryVch
                 End If
 
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Then
-                    If udtConfigZeroValid.ZeroItemMainPrice = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = Fix(0) Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainPrice = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = Fix(0) Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = "0.00"
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -659,7 +659,7 @@ Partial Public Class frmInventryVch
                 End If
 
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Then
-                    If udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = Fix(0) Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = Fix(0) Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(0, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -713,7 +713,7 @@ Partial Public Class frmInventryVch
 
             ' On this path the popup check runs for the target column unless that column is 78,
             ' and the handler exits before UpdateRowSetting_Consumed.
-            If SkipItmQty = True Or grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) = 2 Then
+            If VchSer.SkipItmQty = True Or grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) = 2 Then
                 e.Handled = True
                 If EnterColumnindex <> 78 Then
                     CheckSkipPopForm_Consumed(EnterColumnindex)

@@ -149,7 +149,7 @@ Partial Public Class frmInventryVch
             ' This opens the discount dialog on the Unit step when the list price column and all
             ' five discount columns are hidden. Without it, discounts could never be entered for
             ' such rows. The ElseIf below covers the visible list price column.
-            If Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible And i = GrdTag_Unit And ItmDiscount = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible Then
+            If Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible And i = GrdTag_Unit And VchSer.ItmDiscount = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible Then
                 EnterKey_NotValid = False
                 ' True puts the shared FrmItemPriceDiscount form into discount mode; the markup
                 ' blocks set it to False.
@@ -234,7 +234,7 @@ Partial Public Class frmInventryVch
                 ' below does not call this.
                 GridCellEditCalculate_Consumed(i, 0, False)
 
-            ElseIf i = GrdTag_ListPriceMU And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible = True And ItmDiscount = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible Then
+            ElseIf i = GrdTag_ListPriceMU And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible = True And VchSer.ItmDiscount = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible Then
                 EnterKey_NotValid = False
                 FrmItemPriceDiscount.tmpItemDiscount = True
                 FrmItemPriceDiscount.tmpQty = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value
@@ -301,12 +301,12 @@ Partial Public Class frmInventryVch
             ' call has already updated AfterDiscount, which is the base the markup works from. As
             ' with discounts, it opens on the Unit step when AfterDiscount and all five markup
             ' columns are hidden.
-            If Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible And i = GrdTag_Unit And ItmMarkup = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible Then
+            If Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible And i = GrdTag_Unit And VchSer.ItmMarkup = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible Then
                 EnterKey_NotValid = False
                 FrmItemPriceDiscount.lblTitle.Text = "Item Price And Markup"
                 ' The list-text lock in the markup dialog follows whether item discounts are
                 ' enabled.
-                If ItmDiscount = True Then
+                If VchSer.ItmDiscount = True Then
                     FrmItemPriceDiscount.LockedListText = True
                 Else
                     FrmItemPriceDiscount.LockedListText = False
@@ -381,7 +381,7 @@ Partial Public Class frmInventryVch
                 End If
 
 
-            ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible = True And i = GrdTag_AfterDiscount And ItmMarkup = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible Then
+            ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible = True And i = GrdTag_AfterDiscount And VchSer.ItmMarkup = True And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible Then
                 EnterKey_NotValid = False
                 FrmItemPriceDiscount.lblTitle.Text = "Item Price And Markup"
                 FrmItemPriceDiscount.tmpItemDiscount = False
@@ -448,11 +448,11 @@ Partial Public Class frmInventryVch
             ' when the target is its own column. A failing check blanks the value to zero, shows a
             ' message and exits. That skips the net-price update, the tran2 write, the cell move
             ' and the final EnterKey_NotValid reset.
-            If ConfigZeroValidation Then
+            If VchSer.ConfigZeroValidation Then
                 If i = GrdTag_Qty Or i = GrdTag_AltQty Or i = GrdTag_SubQty Then
                     ' Val of a blank cell is 0, so an empty quantity is rejected like a typed
                     ' zero. Main and displayed quantities are both reset.
-                    If (udtConfigZeroValid.ZeroItemMainQty And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = "0") Then
+                    If (VchSer.udtConfigZeroValid.ZeroItemMainQty And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = "0") Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = 0
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = 0
                         ' YesNoClick is reset so a pending unit-dialog confirmation is not acted
@@ -470,7 +470,7 @@ Partial Public Class frmInventryVch
                 If i = GrdTag_NetPriceAllUnit Then
                     ' The price check reads NetPriceAllUnit as it stands after any dialogs above
                     ' have run.
-                    If (udtConfigZeroValid.ZeroItemMainPrice And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = "0") Then
+                    If (VchSer.udtConfigZeroValid.ZeroItemMainPrice And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = "0") Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = "0.00"
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -485,7 +485,7 @@ Partial Public Class frmInventryVch
                 If i = GrdTag_NetAmt Then
                     ' The amount is reset to zero formatted with the currency decimal places,
                     ' unlike the fixed "0.00" used for price.
-                    If (udtConfigZeroValid.ZeroItemMainAmount And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = "0") Then
+                    If (VchSer.udtConfigZeroValid.ZeroItemMainAmount And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = "0") Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(0, ConfDefaultInfoVij.CurrencyDecimalPlace)
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo

@@ -60,11 +60,11 @@ Partial Public Class frmInventryVch
             ' The tax block runs only when the edited column is not NetAmt, and then only if the
             ' row already has a nonzero TaxAmt or rates are hidden. A row whose TaxAmt is 0, with
             ' visible rates, skips this recalculation.
-            If (Not ColNumber = GrdTag_NetAmt) And (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value <> 0 Or HideTaxRate = True) Then
+            If (Not ColNumber = GrdTag_NetAmt) And (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value <> 0 Or STypes.HideTaxRate = True) Then
 
                 If STypes.Region = 1 Then
 
-                    If STypes.Region = 1 And TaxType = 2 Then
+                    If STypes.Region = 1 And STypes.TaxType = 2 Then
                         ' The CGST and SGST rates are cleared before CESSRate is summed. They then
                         ' add nothing to the divisor, and their amounts below come out as 0.
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTPer).Value = 0
@@ -107,7 +107,7 @@ Partial Public Class frmInventryVch
                 Else
                     ' Tax-inclusive applies here only when Region is exactly 0. Unlike Region 1,
                     ' no rate is cleared first, so all five rates enter CESSRate.
-                    If STypes.Region = 0 And TaxType = 2 Then
+                    If STypes.Region = 0 And STypes.TaxType = 2 Then
                         CESSRate = Val(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTPer).Value) + Val(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) + Val((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTPer).Value) + (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTPer).Value) + (KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value))
                         '------------------------------------------------------
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value / (100 + CESSRate)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTPer).Value, 2)
@@ -139,7 +139,7 @@ Partial Public Class frmInventryVch
                 ' This tests the grid's current cell, not ColNumber. It divides by the rates held
                 ' in ItmV, not by the row's rate cells. Cess rates are not in the divisor.
                 ' Example: NetAmt 118 at 18% IGST gives 118 / 118 × 100 = 100.
-                If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit And (TaxType = 2 And TaxInclu = True And CalMRP = False) And TypeTrans = 1 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit And (STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False) And STypes.TypeTrans = 1 Then
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value / ((ItmV.IGSTPer + ItmV.CGSTPer + ItmV.SGSTPer) + 100)) * 100, 2)
                 End If
 
@@ -175,7 +175,7 @@ Partial Public Class frmInventryVch
                     '*************************************************************************************************************
                     '*******************************For live Change in Textile Module*********************************************************
                     '*************************************************************************************************************************
-                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt And (TaxType = 2 And TaxInclu = False) And TypeTrans = 1 Then
+                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt And (STypes.TaxType = 2 And STypes.TaxInclu = False) And STypes.TypeTrans = 1 Then
                         'Selecting Network Item and Taking the values from corresponding tax category
                         structItem = GALRAZO.NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ItmName).Value, 6, 0), KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
                         ' Reached only when the grid's current cell is NetAmt, tax is exclusive
@@ -217,7 +217,7 @@ Partial Public Class frmInventryVch
                         ItmV.ACessAmt = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value
 
                         'Setting the Tax Information for Selected Item in the Tax Info Form
-                        If HideTaxRate = False Then
+                        If STypes.HideTaxRate = False Then
                             ' The dialog opens only when rates are visible. When HideTaxRate is
                             ' True, the write-back below still runs, but it copies back the same
                             ' row values that were just loaded into ItmV.
@@ -261,7 +261,7 @@ Partial Public Class frmInventryVch
 
                     ' This is the tax-inclusive counterpart of the branch above. It runs only when
                     ' CalMRP is False. Here the dialog opens whether or not rates are hidden.
-                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt And (TaxType = 2 And TaxInclu = True And CalMRP = False) And TypeTrans = 1 Then
+                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt And (STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False) And STypes.TypeTrans = 1 Then
                         'Selecting Network Item and Taking the values from corresponding tax category
                         structMasterCharge = GALRAZO.NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ItmName).Value, 6, 0), KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
                         frmItemInc.ItmHSNCode = structMasterCharge.HSNCodeGST
@@ -625,8 +625,8 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
             ' Final tax pass. Inclusive pricing with TypeTrans 1 keeps the amounts worked out
             ' above unchanged.
-            If TaxType = 2 And (TaxInclu = True And CalMRP = False) And TypeTrans = 1 Then
-            ElseIf TaxType = 2 And (TaxInclu = False) And TypeTrans = 0 Then
+            If STypes.TaxType = 2 And (STypes.TaxInclu = True And STypes.CalMRP = False) And STypes.TypeTrans = 1 Then
+            ElseIf STypes.TaxType = 2 And (STypes.TaxInclu = False) And STypes.TypeTrans = 0 Then
                 ' Here the cess amount is a percentage of the IGST amount, not of the taxable
                 ' value. TaxAmt then adds all five amount cells, so CGST, SGST and additional cess
                 ' left by earlier steps still count. Example: 1000 × 18 / 100 = 180 IGST; a 1%
@@ -635,13 +635,13 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value), Double), 2)
 
-            ElseIf TaxType = 2 And Not TaxInclu = True And TypeTrans = 1 And STypes.Region = 1 Then
+            ElseIf STypes.TaxType = 2 And Not STypes.TaxInclu = True And STypes.TypeTrans = 1 And STypes.Region = 1 Then
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTPer).Value) / 100, 2)
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value), Double), 2)
 
                 '----------------------
-            ElseIf TaxType = 2 And Not TaxInclu = True And TypeTrans = 1 And STypes.Region = 0 Then
+            ElseIf STypes.TaxType = 2 And Not STypes.TaxInclu = True And STypes.TypeTrans = 1 And STypes.Region = 0 Then
 
                 ' In Region 0, CGST and SGST are worked out from AmtBeforTax. Cess is a percentage
                 ' of the IGST cell, so it is 0 whenever IGSTAmt is 0.
@@ -662,7 +662,7 @@ Partial Public Class frmInventryVch
 
             ' For inclusive pricing, AmtBeforTax already holds the gross value. Otherwise NetAmt
             ' adds the tax on top. Example: 1000 + 180 = 1180.
-            If TaxType = 2 And TaxInclu = True And CalMRP = False And TypeTrans = 1 Then
+            If STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             Else
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value, Double) + CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, Double), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
@@ -672,7 +672,7 @@ Partial Public Class frmInventryVch
             ' final tax pass has already set TaxAmt to 0, so NetAmt equals AmtBeforTax, and TaxAmt
             ' then takes that same figure. Example: AmtBeforTax 500 gives TaxAmt 0, then NetAmt
             ' 500, then TaxAmt 500.
-            If TaxType = 0 Then
+            If STypes.TaxType = 0 Then
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value
             End If
             ' This is the last step. It is passed the grid's current column index, not ColNumber.

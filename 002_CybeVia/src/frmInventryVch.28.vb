@@ -41,11 +41,11 @@ Partial Public Class frmInventryVch
         ' matches. The fourth argument is the reference type the loader reads. When nothing
         ' matches, rss_VchDetail keeps its default value and no pending lines are loaded.
         If vchData.RectypeAdjustID = 1 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 2 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 16 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 17 Then
 
             Dim qstr As String
@@ -78,69 +78,69 @@ Partial Public Class frmInventryVch
                 rs.MoveNext()
             Loop
 
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 3 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 5 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 44 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 44, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 44, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 41 And InventryVchtype = 8 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ' Only this call fills rss_ConsumedDetail. On every other path GridInfoConsumed is
             ' taken from the unfilled variable, and the IsArray test before the consumed loop then
             ' skips the consumed grid.
             rss_ConsumedDetail = LoadPendingSaleInvVch_ref_Consumd_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 41 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 18 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 21 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Quote" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Open Quote" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Requisition" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Indent" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Production Order" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Order" Then
         ElseIf txtType2.TextBox1.Text = "Against Open Order" Then
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then ''AFTER Coversion of SALE INVOICES
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10) Then ''AFTER Coversion of PURCHASE INVOICES
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And vchData.RectypeAdjustID = 8 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And vchData.RectypeAdjustID = 25 Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against RGP In" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against RGP Out" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtType2.TextBox1.Text = "Challan Reversal" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf InventryVchtype = 11 And txtType2.TextBox1.Text = "Challan Reversal" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Requisition" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Received after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf InventryVchtype = 39 And txtType2.TextBox1.Text = "Jobwork Transfer" And txtType2.TextBox1.Text = "Against Job Order" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Issued after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-            rss_VchDetail = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            rss_VchDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf InventryVchtype = 2 And txtType2.TextBox1.Text = "Against Job Charges" Then
             ' Job charges and job work are read through the job-work-sales loader with reference
             ' types 29 and 12, not through the general loader.

@@ -57,13 +57,13 @@ Partial Public Class frmInventryVch
             End While
             ' Passes the freshly built PendingRefCode. This replaces whatever the caller supplied
             ' for RectypeAdjustID 16 when the pending-purchase-quotation option is off.
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 16 And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
             ' With the option on, no query runs here. The caller's own PendingRefCode and
             ' PendingItemSrno go to the loader unchanged.
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 17 And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' This If chain is separate from the one above, so RectypeAdjustID 16 with the option on
@@ -88,9 +88,9 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 16 And GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
         ' RectypeAdjustID 29 uses the TrackFinishGoods loader, which takes no FormID. It
         ' overwrites any VchGridInfo set by an earlier block.
@@ -117,9 +117,9 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 8 And GlobalConstant.ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' RectypeAdjustID 1 with the pending-sale-quotation option off. The query sums every
@@ -140,9 +140,9 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 1 And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
         ' The condition order is reversed here compared with the blocks above, but the logic is
         ' the same. The option is off and RectypeAdjustID is 18.
@@ -166,9 +166,9 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And vchData.RectypeAdjustID = 18 Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
         ' The Rectype = 34 test must come before the general RectypeAdjustID 3 branch at the next
         ' ElseIf. Otherwise a Rectype 34 voucher would take the filtered query instead of this
@@ -190,7 +190,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf Not GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 Then
             ' For RectypeAdjustID 3 on any other Rectype, only rectype 3 rows with a method other
             ' than 3 are summed. The refcode lookup itself is not filtered.
@@ -210,13 +210,13 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 38 Or vchData.RectypeAdjustID = 37 Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 39 Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And vchData.RectypeAdjustID = 3 Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' RectypeAdjustID 25 with the pending-purchase-challan option off. The outer VchItemRef
@@ -238,9 +238,9 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rst.Fields("refcode").Value
                 rst.MoveNext()
             End While
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And vchData.RectypeAdjustID = 25 Then
-            VchGridInfo = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            VchGridInfo = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         End If
 
         ' VchGridInfo is assigned only in the branches above. For a RectypeAdjustID none of them

@@ -78,7 +78,7 @@ Partial Public Class frmInventryVch
 
             ' The loader receives PendingVchCode as passed in, not SafeVchCode. It also gets the
             ' refcode list built above and the caller's item and para serial strings.
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
             ' Same pending-balance query and refcode list, for RectypeAdjustID 16 when
@@ -101,7 +101,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3 Or InventryVchtype = 4) Then
             ' Same query for "Against Challan" on voucher types 9, 3 and 4. It is reached only
@@ -124,7 +124,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10 Or InventryVchtype = 11) Then
             ' Same query for "Against Challan" on voucher types 2, 10 and 11.
             rsemp = C_EQ.RunSqlQueryReturn("select * from (" &
@@ -145,7 +145,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 1 And ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False Then
             ' Same query for RectypeAdjustID 1 when EnablePendingSaleQuotation is False.
             rsemp = C_EQ.RunSqlQueryReturn("select * from (" &
@@ -166,7 +166,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
             rsemp = C_EQ.RunSqlQueryReturn("select * from (" &
             "select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from " &
@@ -186,7 +186,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = 18 Then
             ' Same query for RectypeAdjustID 18 when EnablePendingPurchOrder is False.
             rsemp = C_EQ.RunSqlQueryReturn("select * from (" &
@@ -207,7 +207,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = 38 Or vchData.RectypeAdjustID = 37) Then
             ' Same query for RectypeAdjustID 37 or 38 when PendingChallanItemWise is False.
@@ -229,7 +229,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = 44 Then
 
@@ -251,7 +251,7 @@ Partial Public Class frmInventryVch
                 PendingRefCode = PendingRefCode & "," & rsemp.Fields("refcode").Value
                 rsemp.MoveNext()
             Loop
-            PendingVchData = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         End If
 

@@ -72,9 +72,9 @@ Partial Public Class frmInventryVch
         vchData.udtSalesman.CommissionAmt3 = udtVchSalemanDetail.CommissionAmt3
 
         vchData.SalePurType = udtVchSaleDetails.SalePurType
-        If EnablePOS = True Then
-            txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(udtPOSSetting.SaleDefType)
-            vchData.SalePurType = udtPOSSetting.SaleDefType
+        If VchSer.EnablePOS = True Then
+            txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(VchSer.udtPOSSetting.SaleDefType)
+            vchData.SalePurType = VchSer.udtPOSSetting.SaleDefType
         ElseIf vchData.RectypeAdjustID = 55 Then
             vchData.SalePurType = 1198
         End If

@@ -14,27 +14,27 @@ Partial Public Class frmInventryVch
         Dim PendingItemSrnos As String() = Split(PendingItemSrno, ",")
 
         If vchData.RectypeAdjustID = VoucherAdjustment.AgainstChallan Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallan, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallan, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.AgainstChallan_Workorder Then
             udtSVch_Consumed = LoadPendingSaleInvVch_ref_Consumd_Workorder_DLL(PendingVchCode, InventryVchtype, ModVchCode,
                                     VoucherAdjustment.AgainstChallan_Workorder, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.AgainstReturn Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstReturn, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstReturn, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.Against_Jwork_Return_Inward Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Jwork_Return_Inward, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Jwork_Return_Inward, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.AgainstChallanCancel Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanCancel, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanCancel, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.AgainstChallanReverse Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanReverse, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanReverse, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.Received_Voucher Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Received_Voucher, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Received_Voucher, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.Against_Quote Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.Against_Workorder And InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan Then
             udtSVch = LoadPendingSaleInvVch_ref_Workorder_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Workorder, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
@@ -49,72 +49,72 @@ Partial Public Class frmInventryVch
             udtSVch = LoadPendingSaleInvVch_ref_Workorder_2jan_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Workorder, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             udtSVch_Consumed = LoadPendingSaleInvVch_ref_Consumd_Workorder_2jan_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Workorder, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.Against_Workorder Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Workorder, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Workorder, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.AgainstJobWork Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstJobWork, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstJobWork, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = VoucherAdjustment.AgainstExchange Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstExchange, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstExchange, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
 
         ElseIf txtType2.TextBox1.Text = "Against Quote" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Open Quote" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Requisition" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstMaterialRequest, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstMaterialRequest, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Indent" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstIndent, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstIndent, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Production Order" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstProductionOrder, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstProductionOrder, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf txtType2.TextBox1.Text = "Against Order" Then
         ElseIf txtType2.TextBox1.Text = "Against Open Order" Then
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = GlobalVariables.InventryVchtype.PurchaseChallan Or InventryVchtype = GlobalVariables.InventryVchtype.SaleReturn) Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Challan, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Challan, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = GlobalVariables.InventryVchtype.Sales Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt) Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Jwork_Return_Outward, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Jwork_Return_Outward, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf txtType2.TextBox1.Text = "Against Challan" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Challan, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Challan, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against RGP In" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallan_RGPIn, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallan_RGPIn, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against RGP Out" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallan_RGPout, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallan_RGPout, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note) And txtType2.TextBox1.Text = "Challan Reversal" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanCancel, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanCancel, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan And txtType2.TextBox1.Text = "Challan Reversal" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanReverse, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.AgainstChallanReverse, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan And txtMode.TextBox1.Text = "Sales Challan" And _
         (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note) And txtMode.TextBox1.Text = "Purchase Challan" And _
         (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan And txtMode.TextBox1.Text = "Sales Challan" And _
         txtType2.TextBox1.Text = "Against Quote" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note) And txtMode.TextBox1.Text = "Purchase Challan" And _
         txtType2.TextBox1.Text = "Against Quote" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Quote, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note) And txtMode.TextBox1.Text = "Purchase Challan" And _
         txtType2.TextBox1.Text = "Against Requisition" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Indent, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Indent, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = GlobalVariables.InventryVchtype.MaterialReceipt Or InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note) And txtMode.TextBox1.Text = "Received after Job Work" And _
         txtType2.TextBox1.Text = "Against Job Order" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Job_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Job_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.Receipt_Debit_Credit_Note And _
         txtType2.TextBox1.Text = "Jobwork Transfer" And txtType2.TextBox1.Text = "Against Job Order" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.SaleChallan And txtMode.TextBox1.Text = "Issued after Job Work" And _
         txtType2.TextBox1.Text = "Against Job Order" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Against_Order, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.Sales And txtType2.TextBox1.Text = "Against Job Work" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Agst_Jobwrok_InwardFinishGoods, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Agst_Jobwrok_InwardFinishGoods, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = GlobalVariables.InventryVchtype.PurchaseChallan And txtType2.TextBox1.Text = "Against Job Work" Then
-            udtSVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Agst_Jobwork_OutWardRM, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            udtSVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, VoucherAdjustment.Agst_Jobwork_OutWardRM, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 
         vchData.GridInfo = udtSVch.GridInfo

@@ -9,7 +9,7 @@ Partial Public Class frmInventryVch
         Dim tmpUDTData As TranSaleVchHeaderDetails
 
         If vchData.RectypeAdjustID = 1 Then 'Tag Section
-            tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         Else
             If InventryVchtype = 8 And vchData.RectypeAdjustID = 50 Then
@@ -23,22 +23,22 @@ Partial Public Class frmInventryVch
                     tmpUDTData = LoadPendingSaleInvVch_ref_OpenJobOrder2_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
                 ElseIf vchData.RectypeAdjustID = 2 Then 'Sale
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 45 Then 'Manufac
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 45, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 45, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 16 Then 'Debit Note
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 17 Then 'Credit Note
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 3 Then 'Sale Return
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 5 Then 'Against Quote
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 41 And InventryVchtype = 11 Then
                     tmpUDTData = LoadPendingSaleInvVch_ref_Workorder_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
@@ -54,28 +54,28 @@ Partial Public Class frmInventryVch
                     tmpUDTData = LoadPendingSaleInvVch_ref_Consumd_Workorder_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
                 ElseIf vchData.RectypeAdjustID = 41 Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 18 Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf vchData.RectypeAdjustID = 21 Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Quote" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Open Quote" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Requisition" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Indent" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Production Order" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Order" Then
 
@@ -83,55 +83,55 @@ Partial Public Class frmInventryVch
 
 
                 ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10) Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against Challan" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against RGP In" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf txtType2.TextBox1.Text = "Against RGP Out" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtType2.TextBox1.Text = "Challan Reversal" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 11 And txtType2.TextBox1.Text = "Challan Reversal" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Requisition" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Received after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 39 And txtMode.TextBox1.Text = "Jobwork Transfer" And txtType2.TextBox1.Text = "Against Job Order" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Issued after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 2 And txtType2.TextBox1.Text = "Against Job Work" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 29, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 29, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
                 ElseIf InventryVchtype = 9 And txtType2.TextBox1.Text = "Against Job Work" Then
-                    tmpUDTData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 12, PendingItemSrno, PendingRefCode, ParaSrno, "")
+                    tmpUDTData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 12, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
 
                 End If

@@ -41,7 +41,7 @@ Partial Public Class frmInventryVch
 
         ' SingleRate is the quantity in the selected pricing unit times RatePerUnit, e.g. MainQty
         ' 12 at 5.50 gives 66.00. It is only computed when ItmDiscount is False.
-        If ItmDiscount = False Then
+        If VchSer.ItmDiscount = False Then
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                 SingleRate = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
@@ -469,7 +469,7 @@ Partial Public Class frmInventryVch
 
         TempListPrice = ListPrice
 
-        If ItmDiscount = False Then
+        If VchSer.ItmDiscount = False Then
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
                 SingleRate = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then

@@ -53,14 +53,14 @@ Partial Public Class frmInventryVch
                 ' When the header material centre is shown, it applies to every row. Otherwise
                 ' each row's own centre is used.
                 If txtMatCent.Visible = True Then
-                    StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem), C_MS.MasterName2Code(txtMatCent.TextBox1.Text, enmLedgerType.MasterCenter), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
+                    StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("ItemName").Value, ConstMasters.Item), C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
                 Else
-                    StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem), C_MS.MasterName2Code(rs.Fields("MCName").Value, enmLedgerType.MasterCenter), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
+                    StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("ItemName").Value, ConstMasters.Item), C_MS.MasterName2Code(rs.Fields("MCName").Value, ConstMasters.Location), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
                 End If
                 ' Adding 0 makes the field a number before it is compared. Ask mode shows a yes/no
                 ' prompt, so the user can go on. Yes mode below shows an OK-only message. Items
                 ' that do not maintain stock are skipped.
-                If InventryVchtype = enmVoucherType.SalesReeturn And GlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Ask And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem)) Then
+                If InventryVchtype = enmVoucherType.SalesReeturn And GlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Ask And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, ConstMasters.Item)) Then
                     CompInfo.YesNoDefault = False
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
@@ -75,7 +75,7 @@ Partial Public Class frmInventryVch
                         Exit Function
                     End If
                 End If
-                If InventryVchtype = enmVoucherType.SalesReeturn And GlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, enmLedgerType.InventryItem)) Then
+                If InventryVchtype = enmVoucherType.SalesReeturn And GlobalConstant.ConfWarningVij.NegativeStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQtyP").Value + 0 > StkBalance.MainStkBalance) And C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("ItemName").Value, ConstMasters.Item)) Then
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -97,9 +97,9 @@ Partial Public Class frmInventryVch
         rs = C_EQ.RunTmpSqlQueryExecute("SELECT GrdTag_ItmName,Min(GrdTag_qty ) as qty , GrdTag_MC,sum(GrdTag_MainQty) as MainQty from Grid1Saleman where  FormID = '" & Replace(FormID, "'", "''") & "' group by GrdTag_ItmName,GrdTag_MainUnit, GrdTag_MC", 1)
         Do While Not rs.EOF
             If txtMatCent.Visible = True Then
-                StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem), C_MS.MasterName2Code(txtMatCent.TextBox1.Text, enmLedgerType.MasterCenter), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
+                StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, ConstMasters.Item), C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
             Else
-                StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem), C_MS.MasterName2Code(rs.Fields("GrdTag_MC").Value, enmLedgerType.MasterCenter), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
+                StkBalance = C_MS.GetStk_Balance(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, ConstMasters.Item), C_MS.MasterName2Code(rs.Fields("GrdTag_MC").Value, ConstMasters.Location), SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text),, ModVchCode)
             End If
             ' A group fails when the balance is already below zero or its summed MainQty exceeds
             ' MainStkBalance, for example 12 against a balance of 10.
@@ -108,7 +108,7 @@ Partial Public Class frmInventryVch
                 ' exactly.
                 If txtType2.TextBox1.Text <> "Against Challan" Then
                     If txtMode.TextBox1.Text <> "Against Order" Then
-                        If C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem)) Then
+                        If C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("GrdTag_ItmName").Value, ConstMasters.Item)) Then
                             CompInfo.YesNoDefault = False
                             CompInfo.YesNoClick = 0
                             frmMsgYesNo.tmpfocusNo = True
@@ -129,7 +129,7 @@ Partial Public Class frmInventryVch
             If (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.InventoryIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = enmYesNoAsk.YNA_Yes And (StkBalance.StkBalance < 0 Or rs.Fields("MainQty").Value + 0 > StkBalance.MainStkBalance) Then
                 If txtType2.TextBox1.Text <> "Against Challan" Then
                     If txtMode.TextBox1.Text <> "Against Order" Then
-                        If C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem)) Then
+                        If C_MS.ItemMasterMaintainStk(C_MS.MasterName2Code(rs.Fields("GrdTag_ItmName").Value, ConstMasters.Item)) Then
                             CompInfo.YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -209,9 +209,9 @@ Partial Public Class frmInventryVch
             ' With TreatPurPriceMSP set, the minimum purchase price is the floor, though the
             ' message still names the minimum sale price.
             If GlobalConstant.ConfWarningVij.TreatPurPriceMSP = False Then
-                minPrice = C_MS.GetItemMinimumSalePrice(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem))
+                minPrice = C_MS.GetItemMinimumSalePrice(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, ConstMasters.Item))
             Else
-                minPrice = C_MS.GetItemMinimumPurchasePrice(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, enmLedgerType.InventryItem))
+                minPrice = C_MS.GetItemMinimumPurchasePrice(MasterName2Code(rs.Fields("GrdTag_ItmName").Value, ConstMasters.Item))
             End If
             ' Any other setting leaves prices unchecked.
             If GlobalConstant.ConfWarningVij.MinimumSalePrice = enmYesNoAsk.YNA_Ask Then

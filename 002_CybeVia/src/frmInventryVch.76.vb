@@ -152,7 +152,7 @@ Partial Public Class frmInventryVch
             End If
 
             'Discount
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible = False And i = GrdTag_Unit And ItmDiscount = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible = False) Then
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible = False And i = GrdTag_Unit And VchSer.ItmDiscount = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible = False) Then
 
                 ' Reached at the GrdTag_Unit step only when the list-price column and all five
                 ' discount columns are hidden and ItmDiscount is on. When the list-price column is
@@ -240,7 +240,7 @@ Partial Public Class frmInventryVch
                 GridCellEditCalculate(i, 0, False)
             End If
 
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible = True And i = GrdTag_ListPriceMU And ItmDiscount = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible = False) Then
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Visible = True And i = GrdTag_ListPriceMU And VchSer.ItmDiscount = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible = False) Then
 
                 EnterKey_NotValid = False
                 FrmItemPriceDiscount.tmpItemDiscount = True
@@ -310,7 +310,7 @@ Partial Public Class frmInventryVch
             ' markup as tmpListPrice, with ListPriceAllUnit as tmpMarkUpListPrice. It needs the
             ' AfterDiscount column and all five markup columns hidden; when AfterDiscount is
             ' shown, the block at that column opens the dialog instead.
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible = False And i = GrdTag_Unit And ItmMarkup = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible = False) Then
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible = False And i = GrdTag_Unit And VchSer.ItmMarkup = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible = False) Then
                 'Markup
 
                 EnterKey_NotValid = False
@@ -318,7 +318,7 @@ Partial Public Class frmInventryVch
                 ' False, the markup percentages travel in the tmpDisPer fields, and the results
                 ' come back in Vch_tmpDisPer and Vch_tmpDisAmt.
                 FrmItemPriceDiscount.lblTitle.Text = "Item Price And Markup"
-                If ItmDiscount = True Then
+                If VchSer.ItmDiscount = True Then
                     FrmItemPriceDiscount.LockedListText = True
                 Else
                     FrmItemPriceDiscount.LockedListText = False
@@ -383,7 +383,7 @@ Partial Public Class frmInventryVch
 
             ' Column-step counterpart of the markup block above, taken when the AfterDiscount
             ' column is visible.
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible = True And i = GrdTag_AfterDiscount And ItmMarkup = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible = False) Then
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AfterDiscount).Visible = True And i = GrdTag_AfterDiscount And VchSer.ItmMarkup = True And (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup1).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup2).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup3).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup4).Visible = False And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup5).Visible = False) Then
                 'Markup
 
                 EnterKey_NotValid = False
@@ -443,11 +443,11 @@ Partial Public Class frmInventryVch
 
             ' ConfigZeroValidation switches on all three checks. Each failing check resets its
             ' cell to zero, shows a message and leaves the method.
-            If ConfigZeroValidation = True Then
+            If VchSer.ConfigZeroValidation = True Then
                 ' All three quantity steps test the main Qty cell. Val treats blank or non-numeric
                 ' text as 0, so an empty cell fails the check too.
                 If i = GrdTag_Qty Or i = GrdTag_AltQty Or i = GrdTag_SubQty Then
-                    If udtConfigZeroValid.ZeroItemMainQty = True And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainQty = True And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = 0
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = 0
                         YesNoClick = 0
@@ -464,7 +464,7 @@ Partial Public Class frmInventryVch
                     End If
                 End If
                 If i = GrdTag_NetPriceAllUnit Then
-                    If udtConfigZeroValid.ZeroItemMainPrice = True And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainPrice = True And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = 0 Then
                         ' The price is reset to the text "0.00", while the quantity and amount are
                         ' reset to the number 0.
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = "0.00"
@@ -479,7 +479,7 @@ Partial Public Class frmInventryVch
                     End If
                 End If
                 If i = GrdTag_NetAmt Then
-                    If udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = 0
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo

@@ -129,7 +129,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' example, with BasisAmt 1000 and condition 20: a price of 1200 gets the Basis
                 ' rates, 800 gets the Tax rates, and 1000 gets the Basis rates because the "<="
                 ' branch is tested first.
-                If TaxType <> 0 And TaxCat.BasisCondition = 20 And TaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
+                If STypes.TaxType <> 0 And TaxCat.BasisCondition = 20 And TaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
 
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.BasisIGST
@@ -139,7 +139,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_IGSTPer).Value = TaxCat.BasisIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = TaxCat.BasisCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = TaxCat.BasisSGST
-                ElseIf TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt <= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
 
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.TaxIGST
@@ -150,7 +150,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_IGSTPer).Value = TaxCat.TaxIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = TaxCat.TaxCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = TaxCat.TaxSGST
-                ElseIf TaxType <> 0 And TaxCat.BasisCondition = 20 And TaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And TaxCat.BasisCondition = 20 And TaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
 
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.TaxIGST
@@ -161,7 +161,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_IGSTPer).Value = TaxCat.TaxIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = TaxCat.TaxCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = TaxCat.TaxSGST
-                ElseIf TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
 
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.TaxIGST
@@ -172,7 +172,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_IGSTPer).Value = TaxCat.BasisIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = TaxCat.BasisCGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = TaxCat.BasisSGST
-                ElseIf TaxType <> 0 And TaxCat.TaxChange = True Then
+                ElseIf STypes.TaxType <> 0 And TaxCat.TaxChange = True Then
 
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.BasisIGST_ForVch
@@ -231,7 +231,7 @@ Partial Public Class frmInventryVch_ReStr
             ' The discount dialog replaces in-grid discount entry. It opens only on the
             ' ListPriceMU column with item discounts enabled, and only when none of the five
             ' discount columns is visible in this row.
-            If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU And e.KeyCode = Keys.Enter And ItmDiscount = True And (Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible) Then
+            If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceMU And e.KeyCode = Keys.Enter And VchSer.ItmDiscount = True And (Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount1).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount2).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount3).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount4).Visible And Not KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Discount5).Visible) Then
 
                 ' EnterKey_NotValid is False only while the discount dialog is open and is set
                 ' back to True once it closes.
@@ -375,7 +375,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' With tax-exclusive entry the typed amount is the pre-tax amount, and tax is
                 ' added as a percentage of it. For example, NetAmt 1000 with IGST 18% gives IGST
                 ' 180. Region 1 uses IGST only; any other region splits tax into CGST and SGST.
-                If TaxType = 2 And TaxInclu = False Then
+                If STypes.TaxType = 2 And STypes.TaxInclu = False Then
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
@@ -386,7 +386,7 @@ Partial Public Class frmInventryVch_ReStr
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SGSTPer).Value) / 100)
                     End If
 
-                ElseIf TaxType = 2 And TaxInclu = True And CalMRP = False And TypeTrans = 1 Then
+                ElseIf STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
                     If Region = 1 Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / (KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value + 100) * 100)
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value) / 100)
@@ -673,9 +673,9 @@ Partial Public Class frmInventryVch_ReStr
 
             ' Zero validation resets the offending cell to zero and returns without moving on. The
             ' user therefore stays on the same cell, and no overlay is reopened.
-            If ConfigZeroValidation = True Then
+            If VchSer.ConfigZeroValidation = True Then
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                    If udtConfigZeroValid.ZeroItemMainQty = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainQty = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = 0
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = 0
                         YesNoClick = 0
@@ -689,7 +689,7 @@ Partial Public Class frmInventryVch_ReStr
                     End If
                 End If
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Then
-                    If udtConfigZeroValid.ZeroItemMainPrice = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainPrice = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = 0 Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = "0.00"
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -702,7 +702,7 @@ Partial Public Class frmInventryVch_ReStr
                     End If
                 End If
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Then
-                    If udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainAmount = True And Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(0, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -767,7 +767,7 @@ Partial Public Class frmInventryVch_ReStr
             ' With SkipItmQty set, or on a column whose grdTypes is 2, the generic row update is
             ' skipped and the cursor moves on at once. The skip-popup check runs unless the next
             ' column is 78.
-            If SkipItmQty Or grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) = 2 Then
+            If VchSer.SkipItmQty Or grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) = 2 Then
 
                 e.Handled = True
                 If EnterKeyColIndx <> 78 Then CheckSkipPopForm_Consumed(EnterKeyColIndx)

@@ -228,6 +228,27 @@ Partial Public Class frmInventryVch
     Private tmpItmDefcommPer As Double
     Private tmpDualDate_gotFoucs As Boolean
     Private tmpPostAcc_Code As Long
+    ' STypes.TaxType / Region / TypeTrans codes as frmInventryVch_ReStr.Update_NetAmtValues tests them.
+    Private Enum TaxType
+        ManualandNone = 0
+        InvoiceValue = 2
+    End Enum
+    Private Enum FormTaxType
+        No_Tax = 0
+        Exclusive_Tax = 2
+    End Enum
+    Private Enum Regions
+        OutofState = 0
+        IntraState = 0
+        InState = 1
+        Interstate = 1
+    End Enum
+    Private Enum EnumMasterType
+        Billsundry = ConstMasters.BillSundry
+    End Enum
+    Private Enum TransactionType
+        Local = 1
+    End Enum
 
     Private tmpR1 As Integer
     Private tmpC1 As Integer

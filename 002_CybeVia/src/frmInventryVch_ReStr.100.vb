@@ -314,7 +314,7 @@ Partial Public Class frmInventryVch_ReStr
                     CompInfo.EnterKey_GridList = False
                     ' In POS mode, quantities and amounts are recalculated at once. DoEvents lets
                     ' pending messages run between the steps.
-                    If EnablePOS Then
+                    If VchSer.EnablePOS Then
                         GridCellEditCalculate(GrdTag_MainQty, 0)
                         GridCellEditCalculate(GrdTag_Qty, 0)
                         GridEditCalculate(GrdTag_Qty, 0)
@@ -1113,8 +1113,8 @@ Testlp:
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty AndAlso e.KeyCode = Keys.Enter Then
                     WaitAsyncEnterResponse = True
                     EnterKeyGrdTag_Qty(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex)
-                    If ConfigZeroValidation Then
-                        If udtConfigZeroValid.ZeroItemMainQty AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
+                    If VchSer.ConfigZeroValidation Then
+                        If VchSer.udtConfigZeroValid.ZeroItemMainQty AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = 0
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = 0
                             YesNoClick = 0
@@ -1414,7 +1414,7 @@ Testlp:
                     Update_TagNetAmtAsync()
 
                     tmptestEnter_ProcessComplete = True
-                    If udtConfigZeroValid.ZeroItemMainAmount AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
+                    If VchSer.udtConfigZeroValid.ZeroItemMainAmount AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(0, ConfDefaultInfoVij.CurrencyDecimalPlace)
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -1431,7 +1431,7 @@ Testlp:
 
                 ' With barcode picking off, Enter on an empty item cell opens the item list over
                 ' the cell. With barcode picking on, the barcode box below is used instead.
-                If EnablePOS = False OrElse udtPOSSetting.PickBarcode = False Then
+                If VchSer.EnablePOS = False OrElse VchSer.udtPOSSetting.PickBarcode = False Then
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName And e.KeyCode = Keys.Enter Then
                         If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value) = 0 Then
                             ListMasters.TextBox1.Text = ""
@@ -1466,7 +1466,7 @@ Testlp:
                 Else
 
                     ' The barcode box is placed exactly over the current item cell.
-                    If EnablePOS AndAlso udtPOSSetting.PickBarcode AndAlso KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName AndAlso e.KeyCode = Keys.Enter AndAlso Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value) = 0 Then
+                    If VchSer.EnablePOS AndAlso VchSer.udtPOSSetting.PickBarcode AndAlso KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName AndAlso e.KeyCode = Keys.Enter AndAlso Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value) = 0 Then
 
 
                         tmptestEnter_ProcessComplete = False
@@ -1487,7 +1487,7 @@ Testlp:
                 End If
                 ' F4 with barcode picking opens picker 5. An empty Master_AltM means nothing was
                 ' chosen. tmpR1 is set before F4Setting fills that row.
-                If e.KeyCode = Keys.F4 AndAlso KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName AndAlso udtPOSSetting.PickBarcode Then
+                If e.KeyCode = Keys.F4 AndAlso KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName AndAlso VchSer.udtPOSSetting.PickBarcode Then
                     frmF4List.F4Id = 5
                     frmF4List.ShowDialog(Me)
                     frmF4List.Dispose()
@@ -1549,7 +1549,7 @@ Testlp:
 
                             GridCellEditCalculate(KpGridW1.Grid.CurrentCell.ColumnIndex, 0)
 
-                            If SkipItmQty = True OrElse grdTypes(KpGridW1.Grid.CurrentCell.ColumnIndex) = Enum_GridColumnType.FreeField Then
+                            If VchSer.SkipItmQty = True OrElse grdTypes(KpGridW1.Grid.CurrentCell.ColumnIndex) = Enum_GridColumnType.FreeField Then
                                 e.Handled = True
                                 If tmpColumn <> 78 Then
                                     CheckSkipPopForm(tmpColumn)
@@ -1722,7 +1722,7 @@ Testlp:
                 (e.Control = True And e.KeyCode = Keys.M) Then
                 If VchSer.ConfigZeroValidation Then
                     If (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty) Then
-                        If udtConfigZeroValid.ZeroItemMainQty AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
+                        If VchSer.udtConfigZeroValid.ZeroItemMainQty AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = 0
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPQuantityFormat(0, ConfInventoryVij.QtyDecimal)
                             YesNoClick = 0
@@ -1739,7 +1739,7 @@ Testlp:
                     ' A zero price is refused without resetting the cell, unlike the zero quantity
                     ' and zero amount checks beside it.
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Then
-                        If udtConfigZeroValid.ZeroItemMainPrice AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = 0 Then
+                        If VchSer.udtConfigZeroValid.ZeroItemMainPrice AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value) = 0 Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -1754,7 +1754,7 @@ Testlp:
                         End If
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Then
-                        If udtConfigZeroValid.ZeroItemMainAmount AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
+                        If VchSer.udtConfigZeroValid.ZeroItemMainAmount AndAlso Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value) = 0 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(0, ConfDefaultInfoVij.CurrencyDecimalPlace)
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -1768,7 +1768,7 @@ Testlp:
                         End If
                     End If
                 End If
-                If SkipItmQty = True Then
+                If VchSer.SkipItmQty = True Then
                     e.Handled = True
                     If i <> 78 Then
                         CheckSkipPopForm(i)

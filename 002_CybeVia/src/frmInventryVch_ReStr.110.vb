@@ -62,7 +62,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' In the item name column, the master list opens unless POS is enabled with barcode
         ' picking, in which case the barcode box below opens instead.
-        If (EnablePOS = False Or udtPOSSetting.PickBarcode = False) And Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
+        If (VchSer.EnablePOS = False Or VchSer.udtPOSSetting.PickBarcode = False) And Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
             ListMasters.TextBox1.Text = ""
             ListMasters.TextBox1.SelectionStart = 1
             ' Each popup is placed over the current cell: grid offset plus the cell's display
@@ -84,7 +84,7 @@ Partial Public Class frmInventryVch_ReStr
             Exit Sub
         End If
 
-        If EnablePOS = True And udtPOSSetting.PickBarcode = True And Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
+        If VchSer.EnablePOS = True And VchSer.udtPOSSetting.PickBarcode = True And Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
             Me.txtItemBarcode.TextBox1.Text = ""
             Me.txtItemBarcode.TextBox1.SelectionStart = 1
             Me.txtItemBarcode.Left = Me.KpGridW1.Left + Me.KpGridW1.Grid.GetCellDisplayRectangle(Me.KpGridW1.Grid.CurrentCell.ColumnIndex, Me.KpGridW1.Grid.CurrentCell.RowIndex, False).Left
@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
                Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_CGSTAmt Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_CGSTPer Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ConFAU Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ConFSU Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_RatePerUnit Then
             ' With SkipItmQty set, only Calculation_Ctrl columns and NetAmt accept typing here.
             ' Other quantity and price columns ignore the key.
-            If SkipItmQty = True And Me.grdTypes.Item(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) <> KpControlType.Calculation_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
+            If VchSer.SkipItmQty = True And Me.grdTypes.Item(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) <> KpControlType.Calculation_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
             ' A minus (45) is accepted only in Sale or Purchase vouchers, and only when the
             ' matching return-in-voucher setting allows it. Every other voucher type ignores it.
             If InventryVchtype = VchTypeCode.Sale And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False And Asc(e.KeyChar) = 45 Then Exit Sub
@@ -386,19 +386,19 @@ Partial Public Class frmInventryVch_ReStr
                     ' LoadConfigParameter call stored, and SrNo decides how many parameters get
                     ' per-row entries.
                     For c0 = 0 To ConfigParam.SrNo - 1
-                        If c0 = 0 And ConfigParam.Predefine1 = M_Predefine.Predefine_With Then
+                        If c0 = 0 And ConfigParam.Predefine1 = PredefineStatus.Yes Then
                             strParaRelList1 = strParaRelList1 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para1).Value), 1, 0, ItmGrpCode) & "'"
                             strParaNotIn1 = "(Para1 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para1).Value), 1, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 1 And ConfigParam.Predefine2 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 1 And ConfigParam.Predefine2 = PredefineStatus.Yes Then
                             strParaRelList2 = strParaRelList2 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para2).Value), 2, 0, ItmGrpCode) & "'"
                             strParaNotIn2 = " or Para2 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para2).Value), 2, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 2 And ConfigParam.Predefine3 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 2 And ConfigParam.Predefine3 = PredefineStatus.Yes Then
                             strParaRelList3 = strParaRelList3 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para3).Value), 3, 0, ItmGrpCode) & "'"
                             strParaNotIn3 = " or Para3 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para3).Value), 3, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 3 And ConfigParam.Predefine4 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 3 And ConfigParam.Predefine4 = PredefineStatus.Yes Then
                             strParaRelList4 = strParaRelList4 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para4).Value), 4, 0, ItmGrpCode) & "'"
                             strParaNotIn4 = " or Para4 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para4).Value), 4, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 4 And ConfigParam.Predefine5 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 4 And ConfigParam.Predefine5 = PredefineStatus.Yes Then
                             strParaRelList5 = strParaRelList5 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para5).Value), 5, 0, ItmGrpCode) & "'"
                             strParaNotIn5 = " or Para5 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para5).Value), 5, 0, ItmGrpCode) & "'"
                         Else
@@ -504,19 +504,19 @@ Partial Public Class frmInventryVch_ReStr
                     strParaNotIn0 = " or BCN not in ('" & SqlText(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_BCN).Value) & "'"
                     Dim c0 As Integer
                     For c0 = 0 To ConfigParam.SrNo - 1
-                        If c0 = 0 And ConfigParam.Predefine1 = M_Predefine.Predefine_With Then
+                        If c0 = 0 And ConfigParam.Predefine1 = PredefineStatus.Yes Then
                             strParaRelList1 = strParaRelList1 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para1).Value), 1, 0, ItmGrpCode) & "'"
                             strParaNotIn1 = "(Para1 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para1).Value), 1, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 1 And ConfigParam.Predefine2 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 1 And ConfigParam.Predefine2 = PredefineStatus.Yes Then
                             strParaRelList2 = strParaRelList2 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para2).Value), 2, 0, ItmGrpCode) & "'"
                             strParaNotIn2 = " or Para2 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para2).Value), 2, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 2 And ConfigParam.Predefine3 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 2 And ConfigParam.Predefine3 = PredefineStatus.Yes Then
                             strParaRelList3 = strParaRelList3 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para3).Value), 3, 0, ItmGrpCode) & "'"
                             strParaNotIn3 = " or Para3 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para3).Value), 3, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 3 And ConfigParam.Predefine4 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 3 And ConfigParam.Predefine4 = PredefineStatus.Yes Then
                             strParaRelList4 = strParaRelList4 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para4).Value), 4, 0, ItmGrpCode) & "'"
                             strParaNotIn4 = " or Para4 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para4).Value), 4, 0, ItmGrpCode) & "'"
-                        ElseIf c0 = 4 And ConfigParam.Predefine5 = M_Predefine.Predefine_With Then
+                        ElseIf c0 = 4 And ConfigParam.Predefine5 = PredefineStatus.Yes Then
                             strParaRelList5 = strParaRelList5 & ",'@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para5).Value), 5, 0, ItmGrpCode) & "'"
                             strParaNotIn5 = " or Para5 not in ('@#@#@#" & C_MS.MasterParaName2Code(CStr(Me.KpGridW1.Grid.Rows(tmprow.Index).Cells(GrdTag_Para5).Value), 5, 0, ItmGrpCode) & "'"
                         Else

@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
             ' Columns that are also listed in the first test never get here, so these checks do
             ' not apply to them. With SkipItmQty set, only columns whose grdTypes entry is 2, or
             ' NetAmt, accept typing.
-            If SkipItmQty = True And Not grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) = 2 _
+            If VchSer.SkipItmQty = True And Not grdTypes(KpGridConsumed.Grid.CurrentCell.ColumnIndex) = 2 _
             And Not KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetAmt Then
                 Exit Sub
             End If
@@ -138,7 +138,7 @@ Partial Public Class frmInventryVch_ReStr
             txtNumberConsumed.Focus()
             txtNumberConsumed.TextBox1.Text = e.KeyChar
             txtNumberConsumed.TextBox1.SelectionStart = 1
-        ElseIf (Not EnablePOS Or Not udtPOSSetting.PickBarcode) And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
+        ElseIf (Not VchSer.EnablePOS Or Not VchSer.udtPOSSetting.PickBarcode) And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
 
             ListMastersConsumed.TextBox1.Text = ""
             ListMastersConsumed.TextBox1.SelectionStart = 1
@@ -155,7 +155,7 @@ Partial Public Class frmInventryVch_ReStr
             SendKeys.Send(" ")
             SendKeys.Send("{backspace}")
 
-        ElseIf EnablePOS And udtPOSSetting.PickBarcode And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
+        ElseIf VchSer.EnablePOS And VchSer.udtPOSSetting.PickBarcode And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ItmName Then
             ' With POS barcode picking on, the item name cell takes a barcode.
             txtItemBarcodeConsumed.TextBox1.Text = ""
             txtItemBarcodeConsumed.TextBox1.SelectionStart = 1

@@ -98,7 +98,7 @@ Partial Public Class frmInventryVch_ReStr
             dblTemp = 0
             strsql = "select sum(v4) from VchBinItem   where  FormID = '" & FormID & "' and  GridSrNo = " & (rs.Fields("SrNo").Value + 1)
             ' rs1 is reused for every lookup, so it is closed before each new query.
-            If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+            If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
             rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
             If IsDBNull(rs1.Fields(0).Value) = False Then
                 dblTemp = rs1.Fields(0).Value
@@ -127,7 +127,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 Application.DoEvents()
                 strsql = "select sum(v3), sum(MainQty) from VchItemParameterDetails where  FormID = '" & FormID & "'  and ItemSrno = " & (rs.Fields("SrNo").Value + 1)
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then
@@ -136,7 +136,7 @@ Partial Public Class frmInventryVch_ReStr
                 If IsDBNull(rs1.Fields(1).Value) = False Then dblMainQty = rs1.Fields(1).Value
 
                 strsql = "select sum(v1),sum(MainQty) as sMainQty from VchItemParameterDetails where  FormID = '" & FormID & "'"
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 ' v5 is written only when the form has a non-null v1 total.
@@ -160,7 +160,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ''''''''''''''''''''''''''''''''''''''''''''''''''''Purchase Rate'''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             strsql = "select sum(MainQty) as sMainQty from VchItemRef where  FormID = '" & FormID & "'"
-            If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+            If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
             rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
             If IsDBNull(rs1.Fields(0).Value) = False Then
                 ' Only rows with Amount = 0 are filled, so a rate already entered on a reference
@@ -185,7 +185,7 @@ Partial Public Class frmInventryVch_ReStr
                 dblQtyMainUnit = 0
                 dblMainQty = 0
                 strsql = "select sum(v3), sum(MainQty) from VchBatchDetails where  FormID = '" & FormID & "'  and ItemSrno = " & (rs.Fields("SrNo").Value + 1)
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then
@@ -194,7 +194,7 @@ Partial Public Class frmInventryVch_ReStr
                 If IsDBNull(rs1.Fields(1).Value) = False Then dblMainQty = rs1.Fields(1).Value
 
                 strsql = "select sum(v1),sum(MainQty) as sMainQty from VchBatchDetails where  FormID = '" & FormID & "'"
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then
@@ -224,7 +224,7 @@ Partial Public Class frmInventryVch_ReStr
                 dblQtyMainUnit = 0
                 dblMainQty = 0
                 strsql = "select sum(v3), sum(MainQty) from VchItemSerialNumer where  FormID = '" & FormID & "'  and VchItemSN = " & (rs.Fields("SrNo").Value + 1)
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then
@@ -233,7 +233,7 @@ Partial Public Class frmInventryVch_ReStr
                 If IsDBNull(rs1.Fields(1).Value) = False Then dblMainQty = rs1.Fields(1).Value
 
                 strsql = "select sum(v1),sum(MainQty) as sMainQty from VchItemSerialNumer where  FormID = '" & FormID & "'"
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then
@@ -263,7 +263,7 @@ Partial Public Class frmInventryVch_ReStr
                 dblQtyMainUnit = 0
                 dblMainQty = 0
                 strsql = "select sum(v3), sum(MainQty) from VchItemMRPWiseDetails where  FormID = '" & FormID & "'  and ItemSrno = " & (rs.Fields("SrNo").Value + 1)
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then
@@ -272,7 +272,7 @@ Partial Public Class frmInventryVch_ReStr
                 If IsDBNull(rs1.Fields(1).Value) = False Then dblMainQty = rs1.Fields(1).Value
 
                 strsql = "select sum(v1),sum(MainQty) as sMainQty from VchItemMRPWiseDetails where  FormID = '" & FormID & "'"
-                If rs1.State = e_ObjectState.adStateOpen Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
 
                 If IsDBNull(rs1.Fields(0).Value) = False Then

@@ -28,12 +28,12 @@ Partial Public Class frmInventryVch_ReStr
         ' document to read, and different branches can pass the same code. If no branch matches,
         ' UdtPendingSaleVch keeps the value it was declared with.
         If vchData.RectypeAdjustID = 1 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 2 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 16 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 17 Then
             ' Only digits, commas and minus signs survive, so the list can be spliced into the IN
@@ -63,86 +63,86 @@ Partial Public Class frmInventryVch_ReStr
             Loop
             ' The loader gets the rebuilt PendingRefCode, so refs whose net main quantity came to
             ' zero are not passed on.
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 3 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 5 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 44 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 44, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 44, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 41 And InventryVchtype = 8 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             UdtPendingSaleVch_Cons = LoadPendingSaleInvVch_ref_Consumd_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 41 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf vchData.RectypeAdjustID = 18 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 21 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf txtType2.TextBox1.Text = "Against Quote" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf txtType2.TextBox1.Text = "Against Open Quote" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Requisition" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf txtType2.TextBox1.Text = "Against Indent" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf txtType2.TextBox1.Text = "Against Production Order" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf txtType2.TextBox1.Text = "Against Order" Then
         ElseIf txtType2.TextBox1.Text = "Against Open Order" Then
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
             ' For challans the voucher type picks the code: types 9 and 3 read with 8, and types 2
             ' and 10 with 25. Other types fall back to RectypeAdjustID 8 or 25 below.
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10) Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And vchData.RectypeAdjustID = 8 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And vchData.RectypeAdjustID = 25 Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against RGP In" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf txtType2.TextBox1.Text = "Against RGP Out" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtType2.TextBox1.Text = "Challan Reversal" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf InventryVchtype = 11 And txtType2.TextBox1.Text = "Challan Reversal" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Requisition" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Received after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf InventryVchtype = 39 And txtType2.TextBox1.Text = "Jobwork Transfer" And txtType2.TextBox1.Text = "Against Job Order" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Issued after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-            UdtPendingSaleVch = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            UdtPendingSaleVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf InventryVchtype = 2 And txtType2.TextBox1.Text = "Against Job Charges" Then
             ' Job charges and job work read through the separate job-work loader, with codes 29

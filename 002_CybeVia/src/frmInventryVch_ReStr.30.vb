@@ -94,16 +94,16 @@ Partial Public Class frmInventryVch_ReStr
                     rs.MoveNext()
                 Loop
                 ' The loader receives the freshly built refcode list through PendingRefCode.
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ' With the pending option on, PendingRefCode is passed through exactly as the caller
             ' gave it.
             ElseIf .RectypeAdjustID = 16 And ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ' Rectype 17 is loaded only when the purchase quotation pending option is on. With the
             ' option off, no branch here sets pvt for 17.
             ElseIf .RectypeAdjustID = 17 And ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Rectype 21 uses the same shape of query as rectype 16. Here the outer rows are
             ' limited to rectype 21 and method = 1, so the sums cover only those rows.
@@ -124,10 +124,10 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf .RectypeAdjustID = 16 And ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Rectype 29 goes through the finished-goods loader, which takes no FormID argument.
             If .RectypeAdjustID = 29 Then
@@ -153,10 +153,10 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf .RectypeAdjustID = 8 And ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
 
             'Here We are Getting Pending & its Reffere Voucher Code 
@@ -179,12 +179,12 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ' With pending sale quotations on, PendingRefCode from the caller is used unchanged.
             ElseIf .RectypeAdjustID = 1 And ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
 
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Purchase order (18). Only refcodes that appear on rectype 18 rows with method other
             ' than 3 in the chosen vouchers are picked. The sums still take every row of those
@@ -206,10 +206,10 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And .RectypeAdjustID = 18 Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' This Rectype = 34 test must stay ahead of the plain RectypeAdjustID = 3 test below,
             ' because that ElseIf would also match. Here the outer rows carry no rectype filter.
@@ -231,7 +231,7 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = False And .RectypeAdjustID = 3 Then
 
@@ -253,16 +253,16 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ' Rectypes 37, 38 and 39 always reach these ElseIfs, since the branches above them
             ' require RectypeAdjustID = 3.
             ElseIf .RectypeAdjustID = 38 Or .RectypeAdjustID = 37 Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ElseIf .RectypeAdjustID = 39 Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ElseIf ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And .RectypeAdjustID = 3 Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Purchase challan (25) limits the summed rows to rectype 25.
             If ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = False And .RectypeAdjustID = 25 Then
@@ -283,10 +283,10 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And .RectypeAdjustID = 25 Then
-                pvt = LoadPendingSaleInvVch_ref_Others_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             End If
             ' Grid data comes from whichever loader branch ran. If RectypeAdjustID matched none of

@@ -57,7 +57,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
 
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
@@ -70,7 +70,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (txtType2.TextBox1.Text = "Against Challan") And (InventryVchtype = 9 Or InventryVchtype = 3 Or InventryVchtype = 4) Then
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
@@ -83,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (txtType2.TextBox1.Text = "Against Challan") And (InventryVchtype = 2 Or InventryVchtype = 10 Or InventryVchtype = 11) Then
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
@@ -96,7 +96,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (vchData.RectypeAdjustID = 1 And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False) Then
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
@@ -109,7 +109,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf (txtType2.TextBox1.Text = "Against Challan") And (InventryVchtype = 9 Or InventryVchtype = 3) Then
             rsPend = C_EQ.RunSqlQueryReturn("select * from (select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from ( select refcode,v6,sum(MainQty) as mqty1 , sum(AltQty) as aqty1, sum(SubQty) as sqty1 , " &
@@ -121,7 +121,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = 18 Then
 
@@ -135,7 +135,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = 38 Or vchData.RectypeAdjustID = 37) Then
 
@@ -149,7 +149,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = 44 Then
 
@@ -163,7 +163,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & rsPend.Fields("refcode").Value
                 rsPend.MoveNext()
             Loop
-            udtVch = LoadPendingSaleInvVch_ref_19Dec_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+            udtVch = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
         End If
 

@@ -17,21 +17,21 @@ Partial Public Class frmInventryVch_ReStr
         Dim PendingVchCodeA() = Split(PendingVchCode, ",")
         Dim PendingItemSrnoA() = Split(PendingItemSrno, ",")
         If vchData.RectypeAdjustID = 1 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 50 Then
             Workorder_VchTranHeader_TMP = LoadPendingSaleInvVch_ref_Consumd_Workorder_DLL(PendingVchCode, InventryVchtype, ModVchCode, 50, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 2 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 45 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 45, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 45, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 16 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 17 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 3 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 5 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 41 And InventryVchtype = 11 Then
             SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_Workorder_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 41 And InventryVchtype = 4 Then
@@ -42,59 +42,59 @@ Partial Public Class frmInventryVch_ReStr
             SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_Workorder_2jan_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             Workorder_VchTranHeader_TMP = LoadPendingSaleInvVch_ref_Consumd_Workorder_2jan_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 41 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 18 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 21 Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Quote" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Open Quote" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Requisition" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Indent" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Production Order" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Order" Then
             GoTo SalTenSelect
         ElseIf txtType2.TextBox1.Text = "Against Open Order" Then
             GoTo SalTenSelect
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10) Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Challan" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against RGP In" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against RGP Out" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtType2.TextBox1.Text = "Challan Reversal" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtType2.TextBox1.Text = "Challan Reversal" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Requisition" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Received after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 39) And txtType2.TextBox1.Text = "Jobwork Transfer" And txtType2.TextBox1.Text = "Against Job Order" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Issued after Job Work" And txtType2.TextBox1.Text = "Against Job Order" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 2) And txtType2.TextBox1.Text = "Against Job Work" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 29, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 29, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 9) And txtType2.TextBox1.Text = "Against Job Work" Then
-            SaleVchTranHeader_TMP = LoadPendingSaleInvVch_ref_DLL(PendingVchCode, InventryVchtype, ModVchCode, 12, PendingItemSrno, PendingRefCode, ParaSrno, "")
+            SaleVchTranHeader_TMP = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, 12, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 SalTenSelect:
         vchData.GridInfo = SaleVchTranHeader_TMP.GridInfo

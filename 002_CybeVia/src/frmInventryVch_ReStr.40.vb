@@ -18,7 +18,7 @@ Partial Public Class frmInventryVch_ReStr
         If vchData.RectypeAdjustID = 1 Then
             ' Most generic loads pass the adjustment code as a literal and an empty form id. The
             ' work order, 50 and 52 loaders receive FormID instead.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 1, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf InventryVchtype = 8 And vchData.RectypeAdjustID = 50 Then
@@ -33,23 +33,23 @@ Partial Public Class frmInventryVch_ReStr
             UdttmpVchData = LoadPendingSaleInvVch_ref_OpenJobOrder2_DLL(PendingVchCode,
                                                           InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 2 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 2, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = 45 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 45, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 16 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 17 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 3 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 3, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 5 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = 41 And InventryVchtype = 11 Then
@@ -72,33 +72,33 @@ Partial Public Class frmInventryVch_ReStr
             UdttmpVchData2 = LoadPendingSaleInvVch_ref_Consumd_Workorder_DLL(PendingVchCode,
                                                                    InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         ElseIf vchData.RectypeAdjustID = 41 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                                  InventryVchtype, ModVchCode, 41, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf vchData.RectypeAdjustID = 18 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 18, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf vchData.RectypeAdjustID = 21 Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 21, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Quote" Then
             ' The txtType2 and txtMode captions are matched as literal text, so renaming a caption
             ' changes which loader runs.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf txtType2.TextBox1.Text = "Against Open Quote" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Requisition" Then
             ' Requisition, indent and production order load with codes 38, 37 and 39.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 38, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Indent" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 37, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Production Order" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 39, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Order" Then
 
@@ -107,67 +107,67 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
             ' Challans use code 8 for voucher types 9 and 3, code 25 for types 2 and 10, and code
             ' 8 for any other type.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
             '8 used in receive after challan
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10) Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 25, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against Challan" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 8, PendingItemSrno, PendingRefCode, ParaSrno, "")
             '8 used in receive after challan
         ElseIf txtType2.TextBox1.Text = "Against RGP In" Then
             ' RGP In loads with code 23 and RGP Out with code 6.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 23, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf txtType2.TextBox1.Text = "Against RGP Out" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 6, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtType2.TextBox1.Text = "Challan Reversal" Then
             ' Challan reversal uses code 16 for voucher types 4 and 39, and code 17 for type 11.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 16, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtType2.TextBox1.Text = "Challan Reversal" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 17, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
             ' A sales challan against an order or open order on a type 11 voucher uses code 4. A
             ' purchase challan on types 4 and 39 uses the same code.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And (txtType2.TextBox1.Text = "Against Order" Or txtType2.TextBox1.Text = "Against Open Order") Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Sales Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Quote" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 5, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Purchase Challan" And txtType2.TextBox1.Text = "Against Requisition" Then
             ' A purchase challan against a requisition uses code 15, not the 38 used by the
             ' caption-only branch above.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 15, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf (InventryVchtype = 4 Or InventryVchtype = 39) And txtMode.TextBox1.Text = "Received after Job Work" And (txtType2.TextBox1.Text = "Against Job Order") Then
             ' Receipt after job work against a job order uses code 20.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 20, PendingItemSrno, PendingRefCode, ParaSrno, "")
 
         ElseIf (InventryVchtype = 39) And txtType2.TextBox1.Text = "Jobwork Transfer" And (txtType2.TextBox1.Text = "Against Job Order") Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                           InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 11 And txtMode.TextBox1.Text = "Issued after Job Work" And (txtType2.TextBox1.Text = "Against Job Order") Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                          InventryVchtype, ModVchCode, 4, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 2 And txtType2.TextBox1.Text = "Against Job Work" Then
             ' Job work uses code 29 on type 2 vouchers and code 12 on type 9 vouchers.
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                          InventryVchtype, ModVchCode, 29, PendingItemSrno, PendingRefCode, ParaSrno, "")
         ElseIf InventryVchtype = 9 And txtType2.TextBox1.Text = "Against Job Work" Then
-            UdttmpVchData = LoadPendingSaleInvVch_ref_DLL(PendingVchCode,
+            UdttmpVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode,
                                                          InventryVchtype, ModVchCode, 12, PendingItemSrno, PendingRefCode, ParaSrno, "")
         End If
 

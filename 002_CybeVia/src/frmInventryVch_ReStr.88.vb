@@ -312,8 +312,8 @@ Partial Public Class frmInventryVch_ReStr
       recbillsun(0, 0)
       ' Material centre names are resolved to codes. The bin dialog opens when bins are enabled in
       ' configuration and either material centre enables them.
-      Dim udtMC_P As UDTMasterMC = LoadMCMaster(C_MS.MasterName2Code(txtMatCent.TextBox1.Text, eMasterID.eMatCent, 0))
-      Dim UdtMC_T As UDTMasterMC = LoadMCMaster(C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, eMasterID.eMatCent, 0))
+      Dim udtMC_P As UDTMasterMC = LoadMCMaster(C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0))
+      Dim UdtMC_T As UDTMasterMC = LoadMCMaster(C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0))
 
       'Update Bin Ststem
       If ConfInventoryVij.EnableBin = True And (udtMC_P.EnableBin = True Or UdtMC_T.EnableBin = True) Then
@@ -366,16 +366,16 @@ Partial Public Class frmInventryVch_ReStr
 
         ' 1000 + index + 1 matches the one-based +1001 key used for VchBinItem above.
         frmVchBinInfo.GridSrNo = 1000 + GridRowIndex + 1
-        frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, eMasterID.eMatCent, 0)
-        frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, eMasterID.eMatCent, 0)
+        frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0)
+        frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0)
         ' For metal receive and metal issue vouchers, the source and target material centres are
         ' swapped. This overwrites the two codes assigned just above.
         If InventryVchtype = VchType.MetalReceive Or InventryVchtype = VchType.MetalIssue Then
-          frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, eMasterID.eMatCent, 0)
-          frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, eMasterID.eMatCent, 0)
+          frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0)
+          frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0)
         Else
-          frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, eMasterID.eMatCent, 0)
-          frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, eMasterID.eMatCent, 0)
+          frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0)
+          frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0)
         End If
         frmVchBinInfo.Vchcode = vchData.VchCode
 

@@ -38,11 +38,11 @@ Partial Public Class frmInventryVch_ReStr
                         If txtMatCent2.Visible = False Then
                             ' With one centre, both masters are the same record. Otherwise
                             ' MCMaster is the second centre and MCMaster1 the first.
-                            MCMaster = LoadMCMaster(C_MS.MasterName2Code(txtMatCent.TextBox1.Text, MsMstType.Mc, 0))
+                            MCMaster = LoadMCMaster(C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0))
                             MCMaster1 = MCMaster
                         Else
-                            MCMaster = LoadMCMaster(C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, MsMstType.Mc, 0))
-                            MCMaster1 = LoadMCMaster(C_MS.MasterName2Code(txtMatCent.TextBox1.Text, MsMstType.Mc, 0))
+                            MCMaster = LoadMCMaster(C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0))
+                            MCMaster1 = LoadMCMaster(C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0))
                         End If
 
                         ' The dialog opens if either centre uses bins.
@@ -108,11 +108,11 @@ Partial Public Class frmInventryVch_ReStr
                             ' For types 8 and 6 the source is the second material centre and the
                             ' target is the first, the reverse of the other types.
                             If InventryVchtype = 8 Or InventryVchtype = 6 Then
-                                frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, MsMstType.Mc, 0)
-                                frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, MsMstType.Mc, 0)
+                                frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0)
+                                frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0)
                             Else
-                                frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, MsMstType.Mc, 0)
-                                frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, MsMstType.Mc, 0)
+                                frmVchBinInfo.MCCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location, 0)
+                                frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location, 0)
                             End If
                             frmVchBinInfo.ItemMasterCode = vchData.GridInfo(GridRowIndex).ItemCode
                             frmVchBinInfo.FormID = FormID

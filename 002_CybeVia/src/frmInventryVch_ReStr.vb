@@ -305,6 +305,53 @@ Partial Public Class frmInventryVch_ReStr
 
 
     Dim tmpPostAcc_Code As Long
+    ' STypes.Region and STypes.TaxType codes as frmInventryVch.UpdateGSTTax tests them.
+    Private Enum GRegion
+        Intra_State = 0
+        Inter_State = 1
+    End Enum
+    Private Enum GSTTaxType
+        IGST = 0
+        UTGST = 1
+        SGST = 3
+        ExternalTax = 4
+        VATTax = 5
+        CSTTax = 6
+        ExemptTax = 7
+    End Enum
+    ' The same codes under the names Update_NetPriceAllUnit_Consumed and Update_TagQty_Consumed use
+    ' (their frmInventryVch twins test the numbers).
+    Private Enum TaxType
+        NoTax = 0
+        Excisable = 2
+    End Enum
+    Private Enum VchRegion
+        Local = 0
+        InterState = 1
+    End Enum
+    Private Enum Inventory_VchType
+        Purchase = 0
+        Sales = 1
+    End Enum
+    ' Master1 types under the names of another version; the values are those its frmInventryVch twins pass.
+    Private Enum EnumMasterType
+        M_BillSundry = ConstMasters.BillSundry
+        M_MatCent = ConstMasters.Location
+    End Enum
+    Private Enum MasterNo
+        AC_Group = ConstMasters.Account
+        AccountPosting = ConstMasters.Account
+        Inventory = ConstMasters.Item
+        UnitMaster = ConstMasters.Unit
+        BillSundry = ConstMasters.BillSundry
+        BillSundrys = ConstMasters.BillSundry
+        MaterialCentre = ConstMasters.Location
+        BR_Category = 115
+    End Enum
+    Private Enum TypeTrans
+        Sale = 0
+        Purchase = 1
+    End Enum
 
 #End Region
 

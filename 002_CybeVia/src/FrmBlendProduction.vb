@@ -334,7 +334,7 @@ Partial Public Class FrmBlendProduction
                 Exit Sub
             End If
             FrmProcessMaster.KpBackScreen1.lblTitle.Text = "Modify Process Master"
-            FrmProcessMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ENUM_MASTERNAME.MAS_PROCESS, 0)
+            FrmProcessMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0)
             FrmProcessMaster.ShowDialog(Me)
             FrmProcessMaster.Dispose()
             If GlobalConstant.Master_AltM = "" Then
@@ -371,7 +371,7 @@ Partial Public Class FrmBlendProduction
         txtGridProcess.TextBox1.Text = txtGridProcess.ListBox1.Text
 
         ' Column 0 receives the Name loaded from the process master, not the raw list text.
-        Vch_Process_Info = MasterStuctures.LoadProcessMaster(GlobalConstant.C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ENUM_MASTERNAME.MAS_PROCESS, 0))
+        Vch_Process_Info = MasterStuctures.LoadProcessMaster(GlobalConstant.C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0))
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTagProcessName).Value = Vch_Process_Info.Name
 
         If txtGridProcess.TextBox1.Text = "" Then

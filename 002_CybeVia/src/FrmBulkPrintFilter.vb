@@ -61,6 +61,7 @@ Partial Public Class FrmBulkPrintFilter
     ''' NodeId is Nothing until the caller sets it, so code reading it must allow for that.
     ''' </summary>
     Public NodeId As String        '-- FORM Node ID
+    Private Enum MasterNo : FormatName = 105 : End Enum ' print-format master type, as the .14 twin piece passes it
     ''' <summary>
     ''' A Boolean field starts as False, so this stays False until code sets it.
     ''' </summary>

@@ -47,6 +47,10 @@ Partial Public Class FrmInvPrint
         Me.Dispose()
     End Sub
 
+    Private Sub cmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Close()
+    End Sub
+
     Private Sub FrmInvPrint_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
     End Sub
 

@@ -265,7 +265,7 @@ Partial Public Class FrmReceiptVch
 
         rstVchDetail = New ADODB.Recordset
         strSql = "Select  v38,v39,v40,v41,v42,v43,v44,v45,v46 From Master1 " & _
-                 " Where MasterType=" & MasterTable.Saleman & " and Name='" & Replace(P_MastName, "'", "''") & "'"
+                 " Where MasterType=" & ConstMasters.Saleman & " and Name='" & Replace(P_MastName, "'", "''") & "'"
 
         rstVchDetail.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         rstVchDetail = C_EQ.RunSqlQueryReturn(strSql)

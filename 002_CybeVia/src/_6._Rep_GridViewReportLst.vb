@@ -274,7 +274,7 @@ Public Class frmGridViewReportLst
             ' The result of getAccGrpCode is placed directly before "-1" inside IN (...), so it
             ' must be empty or end with a comma. For example, "12,14," gives IN (12,14,-1). When
             ' it is empty, the -1 still leaves the list valid.
-            GetBudgetTargetQuery = GetBudgetTargetQuery & " where mastercode in (select code from master1 as m where m.parentgrp in (" & getAccGrpCode(ParentGrpCode) & "-1))) as annualamt  "
+            GetBudgetTargetQuery = GetBudgetTargetQuery & " where mastercode in (select code from master1 as m where m.parentgrp in (" & frmAccount.getAccGrpCode(ParentGrpCode) & "-1))) as annualamt  "
 
 
         Else

@@ -451,7 +451,7 @@ NoError1:
         ' Every key press in the reference column resets its Grd_Nature to IntegerValue and its
         ' Grd_TextChr to 25.
         If KpGridV1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref Then
-            KpGridV1.Grd_Nature(GrdTag_Ref) = GrdTextType.IntegerValue
+            KpGridV1.Grd_Nature(GrdTag_Ref) = Enum_Grd_Nature.TextNumBox
             KpGridV1.Grd_TextChr(GrdTag_Ref) = 25
         End If
     End Sub

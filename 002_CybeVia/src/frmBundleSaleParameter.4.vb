@@ -210,7 +210,7 @@ Partial Public Class frmBundleSaleParameter
             ' For prefix-type groups the configuration lookup and the predefine list below use -1
             ' instead of the group's own code. Because ItemGrpCode is a public field, the caller's
             ' value is overwritten for the rest of this form's life.
-            If IG.ParameterConfigType = ItemParameterType.PrefixParameter Then ItemGrpCode = -1
+            If IG.ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtGlobal Then ItemGrpCode = -1
 
             ConfigParam = C_Config.LoadConfigParameter(ItemGrpCode)
 
@@ -222,7 +222,7 @@ Partial Public Class frmBundleSaleParameter
             ConfigNoOfParaDefine = ConfigParam.SrNo
             ' ItemNoOfParaDefine is set only for item-wise parameter groups; otherwise it is left
             ' unchanged.
-            If IG.ParameterConfigType = ItemParameterType.ItemWiseParameter Then ItemNoOfParaDefine = ConfigParam.SrNo
+            If IG.ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtItemGrp Then ItemNoOfParaDefine = ConfigParam.SrNo
 
             ' This relies on Param1 to Param5 having consecutive column indices. SrNo of 3 shows
             ' Param1 to Param3 and fills tmpParaSetting(0) to (2). SrNo of 0 runs no iteration and

@@ -17,7 +17,7 @@ Partial Public Class frmConfigBundleSale
     ''' F4MainQty. tmpRow is advanced by reference, so the caller learns the next free row.
     ''' </summary>
     Private Sub F4BomSetting(ByRef tmpBomName As String, ByRef tmpRow As Integer, Optional ByVal F4MainQty As Double = 1)
-        Dim tmpMasterBOM As GALRAZO.MasterConfig.udtMasterBOM = C_MConfig.LoadBOMMaster(C_MS.MasterName2Code(tmpBomName, GeneralMasterCode.BOM))
+        Dim tmpMasterBOM As GALRAZO.MasterConfig.udtMasterBOM = C_MConfig.LoadBOMMaster(C_MS.MasterName2Code(tmpBomName, ConstMasters.BillOfMaterail))
         ' An empty array has UBound -1, so the loop body never runs. A Nothing array makes UBound
         ' throw.
         For tmpBOMItemRow As Integer = 0 To UBound(tmpMasterBOM.udtMasterBOMRawConsumedDetails) - 1
@@ -33,7 +33,7 @@ Partial Public Class frmConfigBundleSale
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Name)
                 ' The item is loaded from the name now in the cell, not directly from the BOM
                 ' entry's code.
-                Dim tmpMaster As GALRAZO.NewMasterService.udtMasterItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, GeneralMasterCode.Item))
+                Dim tmpMaster As GALRAZO.NewMasterService.udtMasterItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, ConstMasters.Item))
                 getBal = C_MS.GetStk_BalanceBudle(tmpMaster.MasterCode, MCCode, Dated, tmpVchCode)
                 lblStk.Text = getBal.StkBalanceString
                 If tmpMaster.MaintainStk And ConfInventoryVij.ShowItemsCurrentBalanceVchEntry Then lblStk.Visible = True

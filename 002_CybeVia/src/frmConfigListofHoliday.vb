@@ -52,11 +52,11 @@ Public Class frmConfigListofHoliday
 
         KpGridView1.Grid.Columns(0).Name = "Date"
         KpGridView1.Grid.Columns(0).Width = 100
-        KpGridView1.Grd_Nature(0) = DataGridCellInputType.Date_Type
+        KpGridView1.Grd_Nature(0) = Enum_Grd_Nature.TextNumDate
 
         KpGridView1.Grid.Columns(1).Name = "Description"
         KpGridView1.Grid.Columns(1).Width = 270
-        KpGridView1.Grd_Nature(1) = DataGridCellInputType.MEMO
+        KpGridView1.Grd_Nature(1) = Enum_Grd_Nature.TextMaster
 
         ' Runs after RowCount so every row is numbered; index 0 shows "1" and the last row, index
         ' 98, shows "99".

@@ -9,6 +9,7 @@ Imports System.String
 Partial Public Class frmImportVchFromExcel
     Inherits System.Windows.Forms.Form
     Dim ConfigParam As ConfigurationInfo.udtInvParameterSetting
+    Private Enum StockTrans : Sale = 0 : End Enum ' STypes.TypeTrans: 0 sale, 1 purchase (as frmInventryVch_ReStr's TypeTrans)
 
     ''' <summary>
     ''' InitializeComponent must run before anything else touches a control field, because every

@@ -251,7 +251,7 @@ NextRecord:
     End Sub
 
     Private Shared Function SqlTextLiteral(ByVal value As Object) As String
-        Return "'" & Convert.ToString(value).Replace("'", "''") & "'"
+        Return "'" & System.Convert.ToString(value).Replace("'", "''") & "'"
     End Function
 #End Region
 End Class

@@ -134,7 +134,7 @@ Partial Public Class frmInventryVch
             ' lookup reads it back from that same cell. Rows keep their own price list only in
             ' changeItemPriceCategory.
             KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
-            ItemCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, Item, 0)
+            ItemCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, ConstMasters.Item, 0)
             masterInfo = NewMasterService.LoadItemInfo_Vch(ItemCode, KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
             ' The new sale price goes only into the list-price column whose unit matches the row's
@@ -183,7 +183,7 @@ Partial Public Class frmInventryVch
         Dim masterInfo As New udtMasterItem
         tmpItem_Code = masterInfo.MasterCode
         Dim ItemCode As Long
-        ItemCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, Item, 0)
+        ItemCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, ConstMasters.Item, 0)
         masterInfo = NewMasterService.LoadItemInfo_Vch(ItemCode, KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItmName).Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(rw).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
         If KpGridW1.Grid.Rows(rw).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(rw).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(rw).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(masterInfo.MainSalePrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

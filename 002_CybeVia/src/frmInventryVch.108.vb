@@ -434,7 +434,7 @@ Partial Public Class frmInventryVch
             ' set.
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_MC AndAlso txtMatCent.Visible = False Then
                 'If Mc is Disable then it is not open list
-                Dim udtMas As udtMasterItem = LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItmName).Value, 6), KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+                Dim udtMas As udtMasterItem = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItmName).Value, 6), KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
                 If udtMas.FreezeMC = True Then Exit Sub
 
                 ListMCConsumed.TextBox1.Text = ""

@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch
                 Dim udt As New udtMasterItem
                 ' The row comes from tmpR1, not from CurrentRow, and every tax cell written below
                 ' uses that same row.
-                udt = LoadItemInfo_Vch(vchData.GridInfoConsumed(tmpR1).ItemCode, KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ItmName).Value, True, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
+                udt = NewMasterService.LoadItemInfo_Vch(vchData.GridInfoConsumed(tmpR1).ItemCode, KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ItmName).Value, True, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
 609:
                 Dim udtTaxCat As MasterStuctures.udtMasterTaxCategory = LoadTaxCategory(udt.TaxCategory, vchData.VchDate)
                 ' The branches are tested in order and the first match wins, so a price equal to
@@ -341,7 +341,7 @@ Partial Public Class frmInventryVch
                 If STypes.TaxType = 2 And STypes.TaxInclu = False Then
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value, 2)
                     KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    If Region = 1 Then
+                    If STypes.Region = 1 Then
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value) / 100, 2)
                     Else
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat((KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value * KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_CGSTPer).Value) / 100, 2)
@@ -350,7 +350,7 @@ Partial Public Class frmInventryVch
 
                 ElseIf STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
 
-                    If Region = 1 Then
+                    If STypes.Region = 1 Then
                         ' The taxable value is taken out of the inclusive amount: 1180 at 18%
                         ' gives 1000, with an IGST of 180.
                         KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(((KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value / (KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_IGSTPer).Value + 100)) * 100), 2)
@@ -517,7 +517,7 @@ Partial Public Class frmInventryVch
                 End If
             End If
             ' Loaded for every column, but each level check inside also requires the Qty column.
-            Dim udtMasterItem = LoadItemInfo_Vch(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentCell.RowIndex).ItemCode, "", False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+            Dim udtMasterItem = NewMasterService.LoadItemInfo_Vch(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentCell.RowIndex).ItemCode, "", False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
             If udtMasterItem.SetCritical = True Then
 
 

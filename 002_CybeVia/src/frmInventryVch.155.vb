@@ -41,7 +41,7 @@ Partial Public Class frmInventryVch
             txtJobProcess.TextListLocked = TextListLocked.LockTrue
 
         ElseIf BOMType = 208 Then
-            ProcessMaster = LoadProcessBOMMaster(C_MS.MasterBOMName2Code(txtBomList.TextBox1.Text))
+            ProcessMaster = LoadProcessBOMMaster(C_MS.MasterBOMName2Code(txtBomList.TextBox1.Text), "")
             txtJobProcess.Visible = False
             txtJobProcess.TextListLocked = TextListLocked.LockFalse
 

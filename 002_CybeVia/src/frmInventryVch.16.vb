@@ -224,7 +224,7 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(r).Cells(GrdTag_SGSTPer).Value = KpGridW1.Grid.Rows(r).Cells(GrdTag_OrginalTaxCategory_SGST).Value
 
                 UpdateRowSetting(r, GrdTag_AccountPost)
-                Call ReSetforSTPTChanges(r)
+                Call ReSetforSTPTChanges(r, 0)
             Next
         End If
 
@@ -297,7 +297,7 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(r).Cells(GrdTag_SGSTAmt).Value = 0
 
                 UpdateRowSetting(r, GrdTag_AccountPost)
-                Call ReSetforSTPTChanges(r)
+                Call ReSetforSTPTChanges(r, 0)
             Next
         End If
 

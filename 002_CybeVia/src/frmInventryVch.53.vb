@@ -112,7 +112,7 @@ Partial Public Class frmInventryVch
         lstvariable.Add(New NewGlobalConstant.Galaxy("TaxCat", itmMaster.TaxCategory))
         ' Single quotes are doubled so a quote inside the code cannot end the SQL literal early:
         ' A'B is written as 'A''B'.
-        lstvariable.Add(New NewGlobalConstant.Galaxy("HSNCode", "'" & Replace("" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_HSNCode).Value, "'", "''") & "'"))
+        lstvariable.Add(New NewGlobalConstant.Galaxy("HSNCode", "'" & Strings.Replace("" & KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_HSNCode).Value, "'", "''") & "'"))
         lstvariable.Add(New NewGlobalConstant.Galaxy("SENo", 0))
         lstvariable.Add(New NewGlobalConstant.Galaxy("STPTCode", STypes.MasterCode))
         lstvariable.Add(New NewGlobalConstant.Galaxy("TaxOnMrp", 0))

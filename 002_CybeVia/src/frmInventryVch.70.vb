@@ -44,7 +44,7 @@ Partial Public Class frmInventryVch
             tSql2 = ""
             ' The item code comes from the name with key 6, so rows whose name does not resolve to
             ' an item get no critical-level lookup.
-            mItmInfo = LoadItemInfo_Vch(iCls, tSql2, False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+            mItmInfo = NewMasterService.LoadItemInfo_Vch(iCls, tSql2, False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
             StkBalance = C_MS.GetStk_Balance(mItmInfo.MasterCode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0)
             ' Levels are read per item and material centre, and only for items flagged
             ' SetCritical. Other items are never prompted.

@@ -240,7 +240,7 @@ Partial Public Class frmInventryVch_ReStr
                     Me.Enabled = False
                     KpBackScreen1.ProgBar.Visible = True
                     KpBackScreen1.ProgBar.Value = 1
-                    TrackFinishGood_IntChallan(tmpppVchcode)
+                    TrackFinishGood_IntChallan(tmpppVchcode, 0)
 
 
                     ' Headers are rebuilt after the load so they show the name of tmpCurrencyCode.

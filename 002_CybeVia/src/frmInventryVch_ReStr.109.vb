@@ -59,14 +59,14 @@ Partial Public Class frmInventryVch_ReStr
                 frmSaleType2.tmpSTPTType_Load = "PurchaseType"
 
                 frmSaleType2.KpBackScreen1.lblTitle.Text = "Modify Purchase Type Master"
-                frmSaleType2.ModMasterCode = C_MS.MasterName2Code(txtSaleType.TextBox1.Text, MasterType.Purchase_Type, 0)
+                frmSaleType2.ModMasterCode = C_MS.MasterName2Code(txtSaleType.TextBox1.Text, MasterService.MasterType.Purchase_Type, 0)
 
             ElseIf txtSaleType.ListLoadType = ListLoadType.Sale_Type Then
                 If ConfUserControl.MasterDetails.SaleType_Modify = False Then Exit Sub
                 frmSaleType2.tmpSTPTType_Load = "SaleType"
 
                 frmSaleType2.KpBackScreen1.lblTitle.Text = "Modify Sale Type Master"
-                frmSaleType2.ModMasterCode = C_MS.MasterName2Code(txtSaleType.TextBox1.Text, MasterType.Sale_Type, 0)
+                frmSaleType2.ModMasterCode = C_MS.MasterName2Code(txtSaleType.TextBox1.Text, MasterService.MasterType.Sale_Type, 0)
 
             End If
             frmSaleType2.ShowDialog(Me)
@@ -138,7 +138,7 @@ Partial Public Class frmInventryVch_ReStr
             Master_Code = C_MS.MasterName2Code(KpGridW1.Grid.Rows(Ind).Cells(GrdTag_ItmName).Value, Master1Type.ITEM_ALL, 0)
             With KpGridW1.Grid.Rows(Ind).Cells(GrdTag_ItmName)
 
-                Itm = LoadItemInfo_Vch(Master_Code, .Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(Ind).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+                Itm = NewMasterService.LoadItemInfo_Vch(Master_Code, .Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(Ind).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
             End With
 
@@ -198,7 +198,7 @@ Partial Public Class frmInventryVch_ReStr
         Master_Code = C_MS.MasterName2Code(KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItmName).Value, Master1Type.ITEM_ALL, 0)
         With KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItmName)
 
-            Itm = LoadItemInfo_Vch(Master_Code, .Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+            Itm = NewMasterService.LoadItemInfo_Vch(Master_Code, .Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
         End With
 

@@ -23,7 +23,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Additional_Ctrl columns are read-only to typing, except the three QC quantity columns,
         ' which fall through to their own editor below.
-        If Me.grdTypes.Item(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) = KpControlType.Additional_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_QC_MainQty And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_QC_AltQty And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_QC_SubQty Then Exit Sub
+        If Me.grdTypes(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) = KpControlType.Additional_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_QC_MainQty And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_QC_AltQty And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_QC_SubQty Then Exit Sub
         ' While the row's serial number cell is visible, the main quantity cell ignores typed
         ' keys.
         If Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty And Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSrno).Visible = True Then Exit Sub
@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
                Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_CGSTAmt Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_CGSTPer Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ConFAU Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ConFSU Or Me.KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_RatePerUnit Then
             ' With SkipItmQty set, only Calculation_Ctrl columns and NetAmt accept typing here.
             ' Other quantity and price columns ignore the key.
-            If VchSer.SkipItmQty = True And Me.grdTypes.Item(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) <> KpControlType.Calculation_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
+            If VchSer.SkipItmQty = True And Me.grdTypes(Me.KpGridW1.Grid.CurrentCell.ColumnIndex) <> KpControlType.Calculation_Ctrl And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Then Exit Sub
             ' A minus (45) is accepted only in Sale or Purchase vouchers, and only when the
             ' matching return-in-voucher setting allows it. Every other voucher type ignores it.
             If InventryVchtype = VchTypeCode.Sale And GlobalConstant.ConfInventoryVij.AllowSaleRetInSalesVch = False And Asc(e.KeyChar) = 45 Then Exit Sub

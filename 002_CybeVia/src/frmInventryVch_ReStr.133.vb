@@ -148,7 +148,7 @@ Partial Public Class frmInventryVch_ReStr
             System.Windows.Forms.Application.DoEvents()
             GridCellEditCalculate_Consumed(GrdTag_MainQty)
             InsertParameterSaleGrid_Consumed(KpGridConsumed.Grid.CurrentCell.RowIndex)
-            UpdateRowSetting_Consumed(KpGridConsumed.Grid.CurrentCell.RowIndex)
+            UpdateRowSetting_Consumed(KpGridConsumed.Grid.CurrentCell.RowIndex, 0, 0)
 
             ' Focus moves only after the recalculation, because those calls read the row from
             ' CurrentCell.

@@ -56,8 +56,8 @@ Partial Public Class frmInventryVch_ReStr
         ' Dates go in as # delimited literals with the month written as a name, so the day and
         ' month cannot be read in the wrong order. For example, 5 March 2019 is written as
         ' #05-Mar-2019#.
-        ColEntries.Add(New Galaxy("VchDate", "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#"))
-        ColEntries.Add(New Galaxy("VchDualDate", "#" & Format(vchData.VchDualDate, "dd-MMM-yyyy") & "#"))
+        ColEntries.Add(New Galaxy("VchDate", "#" & Strings.Format(vchData.VchDate, "dd-MMM-yyyy") & "#"))
+        ColEntries.Add(New Galaxy("VchDualDate", "#" & Strings.Format(vchData.VchDualDate, "dd-MMM-yyyy") & "#"))
         ColEntries.Add(New Galaxy("VchNo", KP_StringValue(vchData.Vchno)))
         ColEntries.Add(New Galaxy("MatCentCode", C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MC).Value, MasterNo.MaterialCentre, 0)))
         ColEntries.Add(New Galaxy("MainUnit", C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value, MasterNo.UnitMaster, 0)))

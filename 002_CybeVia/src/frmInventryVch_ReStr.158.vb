@@ -49,7 +49,7 @@ Partial Public Class frmInventryVch_ReStr
                 txtJobProcess.TextListLocked() = TextListLocked.LockTrue
             ElseIf TmpCode = 208 Then
                 Dim mm As MasterStuctures.udtMasterProcessBOM
-                mm = LoadProcessBOMMaster(C_MS.MasterBOMName2Code(txtBomList.TextBox1.Text), "")
+                mm = MasterStuctures.LoadProcessBOMMaster(C_MS.MasterBOMName2Code(txtBomList.TextBox1.Text), "")
 
                 txtJobProcess.Visible = False
                 txtJobProcess.TextListLocked() = TextListLocked.LockFalse

@@ -29,7 +29,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' entry for every row before that one.
                 If Len(KpGridW1.Grid.Rows(i1).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
                 Dim abc As Int64 = vchData.GridInfo(i1).ItemCode
-                Itm = LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i1).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i1).Cells(GrdTag_ItmName).Value)
                 ' tmpItem_Code is a form-level value; after the loops it holds the code of the
                 ' last row processed.
                 tmpItem_Code = Itm.MasterCode
@@ -94,7 +94,7 @@ Partial Public Class frmInventryVch_ReStr
             For i As Int32 = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
                 Dim abc As Int64 = vchData.GridInfo(i).ItemCode
-                Itm = LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
                 tmpItem_Code = Itm.MasterCode
                 If Itm.SpcSalesAcc = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = Itm.SalesAccountName
@@ -141,7 +141,7 @@ Partial Public Class frmInventryVch_ReStr
             For i As Int32 = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
                 Dim abc As Int64 = vchData.GridInfo(i).ItemCode
-                Itm = LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
                 tmpItem_Code = Itm.MasterCode
                 If Itm.SpcSalesAcc = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = Itm.SalesAccountName
@@ -206,7 +206,7 @@ Partial Public Class frmInventryVch_ReStr
             For i As Int32 = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
                 Dim abc As Int64 = vchData.GridInfo(i).ItemCode
-                Itm = LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
                 tmpItem_Code = Itm.MasterCode
                 If Itm.SpcSalesAcc = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = Itm.SalesAccountName

@@ -26,7 +26,7 @@ Partial Public Class frmInventryVch_ReStr
 
     End Sub
     Private Async Sub privedexAsync2()
-        Await changeModeTypes()
+        Await Task.Run(Sub() changeModeTypes())
 
     End Sub
     Private Async Sub privedexAsync4()

@@ -342,7 +342,7 @@ Partial Public Class frmInventryVch_ReStr
                     frmAddFldMultiple.Dispose()
                     ' loadGridAddField and InsertGridAddFeildChanges must run before the totals
                     ' below are read.
-                    loadGridAddField(tmpR1)
+                    loadGridAddField(tmpR1, 0)
                     InsertGridAddFeildChanges(tmpR1)
                     ' With one field, TotalAdd1 goes to the column named by ValueThrough. The
                     ' names are compared as exact text, so a label not in this list writes

@@ -158,7 +158,7 @@ EE:
         rsTemp = GlobalConstant.C_EQ.RunTmpSqlQueryExecute("SELECT GrdTag_ItmName,Min(GrdTag_NetPriceMU ),sum(GrdTag_MainQty) as qty,sum(GrdTag_FreeMU) as Freeqty from Grid1Saleman where  FormID = '" & FormID & "' group by GrdTag_ItmName", 1)
 
         Do Until rsTemp.EOF
-            rsMast = LoadItemInfo_Vch(MasterName2Code(rsTemp.Fields("GrdTag_ItmName").Value, 6), "", False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+            rsMast = NewMasterService.LoadItemInfo_Vch(MasterName2Code(rsTemp.Fields("GrdTag_ItmName").Value, 6), "", False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
             'calculation operation
             StkBal = GlobalConstant.C_MS.GetStk_Balance(rsMast.MasterCode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0)
             ' Items without SetCritical are never level-checked.

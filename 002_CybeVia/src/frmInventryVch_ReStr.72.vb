@@ -35,7 +35,7 @@ Partial Public Class frmInventryVch_ReStr
         ' An empty result skips the loop and returns False, so nothing blocks the save.
         While rssGrid.EOF = False
             M_code = MasterName2Code(rssGrid.Fields("GrdTag_ItmName").Value, 6)
-            mt = LoadItemInfo_Vch(M_code, "", False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+            mt = NewMasterService.LoadItemInfo_Vch(M_code, "", False, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
             tmpItmBal = C_MS.GetStk_Balance(mt.MasterCode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0)
             ' Only items flagged SetCritical have their levels checked. All other items pass
             ' silently.

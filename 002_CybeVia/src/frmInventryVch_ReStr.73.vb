@@ -832,7 +832,7 @@ BreakOut1:
 
             ' With NepaliCompany set, or with _Reduced_Portion False, an exceeded limit passes
             ' this check silently.
-            If Not NepaliCompany Then
+            If Not CompanyInfoIxdatix.NepaliCompany Then
                 If _Reduced_Portion = False Then
 
                 Else
@@ -855,7 +855,7 @@ BreakOut1:
             End If
         ElseIf VchSer.EnableSettlement = True And GlobalConstant.ConfWarningVij.CreditLimit = 1 _
         And (MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - TillDateBal_Renamed) > Acc.MaxCrLmt And Acc.MaintainCr = True Then
-            If Not NepaliCompany Then
+            If Not CompanyInfoIxdatix.NepaliCompany Then
                 If _Reduced_Portion = False Then
 
                 Else
@@ -878,7 +878,7 @@ BreakOut1:
             End If
         ElseIf VchSer.EnableSettlement = False And GlobalConstant.ConfWarningVij.CreditLimit = 2 And (CDbl(lblNetTotal.Text) - TillDateBal_Renamed) > Acc.MaxCrLmt And _
             Acc.MaintainCr = True Then
-            If Not NepaliCompany Then
+            If Not CompanyInfoIxdatix.NepaliCompany Then
                 If _Reduced_Portion = False Then
 
                 Else
@@ -902,7 +902,7 @@ BreakOut1:
         And (MasterStuctures_DLL.udtVchSettlementDetail_DLL.AmtParty - TillDateBal_Renamed) > Acc.MaxCrLmt And Acc.MaintainCr = True Then
 
 
-            If Not NepaliCompany Then
+            If Not CompanyInfoIxdatix.NepaliCompany Then
                 If _Reduced_Portion = False Then
 
                 Else

@@ -56,7 +56,7 @@ Partial Public Class frmInventryVch_ReStr
             Dim ItemExpDate As String = ""
             Dim ItemBarCode As String = ""
             Dim ItemLevel As Integer = 1
-            Dim tmpItemInfo = LoadItemInfo_Vch(ItemCode, ItemName, returnBoolean, ItemGroup, ItemMinReLevel, ItemLastPurDate, ItemLastPurRate, ItemLastPurFlag, ItemLastPurAcCode, ItemPartyFlag, ItemAutoFlag, ItemautoPerforma, ItemDiv, ItemExpDate, ItemBarCode, ItemLevel)
+            Dim tmpItemInfo = NewMasterService.LoadItemInfo_Vch(ItemCode, ItemName, returnBoolean, ItemGroup, ItemMinReLevel, ItemLastPurDate, ItemLastPurRate, ItemLastPurFlag, ItemLastPurAcCode, ItemPartyFlag, ItemAutoFlag, ItemautoPerforma, ItemDiv, ItemExpDate, ItemBarCode, ItemLevel)
 
             ' Whatever name LoadItemInfo_Vch leaves in the ByRef ItemName is written back to the
             ' grid cell.

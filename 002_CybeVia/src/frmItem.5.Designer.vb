@@ -641,7 +641,7 @@ Partial Class frmItem
         'ListUnit
         '
         Me.ListUnit.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ListUnit.ListLoadType = KPListDefault.ListLoadType.AccCategory
+        Me.ListUnit.ListLoadType = CybeVia.ListLoadType.AccCategory
         Me.ListUnit.Location = New System.Drawing.Point(259, 75)
         Me.ListUnit.Name = "ListUnit"
         Me.ListUnit.Size = New System.Drawing.Size(100, 24)

@@ -520,6 +520,10 @@ Quiterr_Renamed:
 er_Renamed:
         Resume Quiterr_Renamed
     End Sub
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        InsertGridChanges()
+        Me.Close()
+    End Sub
     Private Sub cmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
         Me.Close()
     End Sub

@@ -616,6 +616,10 @@ Public Class frmMRPConfig
         End With
         rsTmp.Close()
     End Sub
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        InsertGridChanges()
+        Me.Close()
+    End Sub
     Private Sub InsertGridChanges()
         Dim I As Integer
         ' Any error jumps to ErrLine, which returns without a message, so rows deleted or inserted

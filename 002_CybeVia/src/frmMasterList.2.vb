@@ -168,7 +168,7 @@ Partial Public Class frmMasterList
         ' up when lines are skipped.
         If Len(CompanyInfoIxdatix.Name) > 0 Then
             mRange = oSheet.Range("A" & CStr(iSheet), RangSt & CStr(iSheet))
-            mRange.Merge(System.Reflection.Missing.Value)
+            mRange.Merge()
             mRange.FormulaR1C1 = CompanyInfoIxdatix.Name
             mRange.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
             mRange.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
@@ -181,7 +181,7 @@ Partial Public Class frmMasterList
         ' of 1. The test passes only when the two parts hold at least 3 characters between them.
         If Len(CompanyInfoIxdatix.Add1 & " " & CompanyInfoIxdatix.Add2) > 3 Then
             mRange = oSheet.Range("A" & CStr(iSheet), RangSt & CStr(iSheet))
-            mRange.Merge(System.Reflection.Missing.Value)
+            mRange.Merge()
             mRange.Font.Bold = True
             mRange.FormulaR1C1 = CompanyInfoIxdatix.Add1 & " " & CompanyInfoIxdatix.Add2
             mRange.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
@@ -193,7 +193,7 @@ Partial Public Class frmMasterList
         ' least 3 characters together.
         If Len(CompanyInfoIxdatix.Add3 & " " & CompanyInfoIxdatix.Add4) > 3 Then
             mRange = oSheet.Range("A" & CStr(iSheet), RangSt & CStr(iSheet))
-            mRange.Merge(System.Reflection.Missing.Value)
+            mRange.Merge()
             mRange.Font.Bold = True
             mRange.FormulaR1C1 = CompanyInfoIxdatix.Add3 & " " & CompanyInfoIxdatix.Add4
             mRange.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
@@ -203,7 +203,7 @@ Partial Public Class frmMasterList
         End If
         If Len(Me.KpBackScreen1.lblTitle.Text) > 0 Then
             mRange = oSheet.Range("A" & CStr(iSheet), RangSt & CStr(iSheet))
-            mRange.Merge(System.Reflection.Missing.Value)
+            mRange.Merge()
             mRange.Font.Bold = True
             mRange.FormulaR1C1 = Me.KpBackScreen1.lblTitle.Text
             mRange.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter

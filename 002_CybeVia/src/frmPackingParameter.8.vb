@@ -164,7 +164,7 @@ Partial Public Class frmPackingParameter
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param3).Value = C_MS.MasterParameterCode2Name(rsTmp.Fields("Para3").Value)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param4).Value = C_MS.MasterParameterCode2Name(rsTmp.Fields("Para4").Value)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(rsTmp.Fields("Para5").Value)
-            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Date).Value = Format(rsTmp.Fields("Dated").Value, "dd-MM-yyyy")
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Date).Value = Strings.Format(rsTmp.Fields("Dated").Value, "dd-MM-yyyy")
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MRP).Value = KPCurrencyFormat(rsTmp.Fields("MRP").Value, 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(rsTmp.Fields("SalePrice1").Value, 2)
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(rsTmp.Fields("SalePrice2").Value, 2)

@@ -40,7 +40,7 @@ Public Class frmPrintFormat
             ' Single quotes are doubled so the name stays inside the SQL string literal. The row
             ' is matched by code and master type 105.
             aString = New String() {"UPDATE Master1 SET  Name = '", Replace(Me.txtSeriesName.TextBox1.Text, "'", "''"), "'   where code = ", ModMasterCode, " and mastertype  = 105"}
-            Successfull = C_EQ.RunSqlQueryExecute(String.Concat(aString), False, False, "")
+            C_EQ.RunSqlQueryExecute(String.Concat(aString), False, False, "")
 
             ' Hands the new name back to the caller through Master_AltM.
             Master_AltM = Me.txtSeriesName.TextBox1.Text

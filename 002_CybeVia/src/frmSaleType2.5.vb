@@ -365,7 +365,7 @@ Partial Public Class frmSaleType2
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim tmpMasterData As MasterConfig.udtMasterSalePurchaseType
         Dim MType As Integer = IIf(tmpSTPTType_Load = "SaleType", 13, 14)
-        Dim Code = Function(N As Object) C_MS.MasterName2Code(Replace(N & "", "'", "''"), 2, 0)
+        Dim Code = Function(Nm As Object) C_MS.MasterName2Code(Replace(Nm & "", "'", "''"), 2, 0)
         Dim Taxes() As String = {"Single Tax Voucher Wise", "Multi Tax Voucher Wise", "Multi Tax Item Wise", "Exempt", "Non-GST", "Reverse Charge", "Zero Rated", "Nil Rated", "Tax Paid", "Lump-sum Dealer"}
         Dim Msg As String = ""
         If Len(Trim(txtSaleTypeName.TextBox1.Text)) = 0 Then

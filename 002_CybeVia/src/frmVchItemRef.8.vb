@@ -321,7 +321,7 @@ Partial Public Class frmVchItemRef
         ' Disposing the default instance means the next use gets a fresh dialog.
         frmMsgYesNo.Dispose()
 
-        If YesNoClick = Answer.BtmYes Or YesNoClick = Keys.Escape Then
+        If YesNoClick = 1 Or YesNoClick = Keys.Escape Then
 
             YesNoClick = 0
             Me.Close()
@@ -364,7 +364,7 @@ Partial Public Class frmVchItemRef
             ' the stored-data check below uses Trim.
             For m = KpGridW1.Grid.CurrentCell.RowIndex - 1 To 0 Step -1
 
-                If txtReference.TextBox1.Text = KpGridW1.Grid.Rows(m).Cells(Table.RefNo).Value Then
+                If txtReference.TextBox1.Text = KpGridW1.Grid.Rows(m).Cells(GrdTag_RefNo).Value Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     ' Lets pending paints finish before the modal message opens.

@@ -139,7 +139,7 @@ namespace GALRAZO
 		public struct udtMConfigAddFldSet
 		{
 			public udtMConfigAddFldRowSet[] AFields;
-			public bool BlankDefValue;
+			public double BlankDefValue;
 			public string DefOperatorValue;
 			public bool EnableMultiline;
 			public string FormulaString;

@@ -188,7 +188,7 @@ namespace GALRAZO
 		public struct udtMConfigAddFld
 		{
 			public udtMConfigAddFldRow[] AFields;
-			public bool BlankDefValue;
+			public double BlankDefValue;
 			public double DefOperatorValue;
 			public bool EnableMultiline;
 			public string FormulaString;

@@ -18,7 +18,7 @@ namespace GALRAZO
 		public struct udtMConfigDesFld
 		{
 			public ConfigurationInfo.udtMConfigAddFldRowSet[] AFields;
-			public bool BlankDefValue;
+			public double BlankDefValue;
 			public string FormulaString;
 			public string FormulaString2;
 			public string FormulaString3;

@@ -58,21 +58,6 @@ namespace GALRAZO
 			public double Abroad;
 			public double India;
 		}
-		public struct enmRegionInfo
-		{
-			public double enmRegionIndia;
-			public double enmRegionOther;
-		}
-		public struct enmTaxTypeInfo
-		{
-			public double enmTaxTypeGST;
-			public double enmTaxTypeNone;
-		}
-		public struct enmTrnTypeInfo
-		{
-			public double enmTrnTypePurchase;
-			public double enmTrnTypeSales;
-		}
 		public struct udtMasterSalePurchaseType
 		{
 			public double AccInfo;
@@ -108,9 +93,9 @@ namespace GALRAZO
 			public string TaxRate;
 			public double TaxType;
 			public double TypeTrans;
-			public enmRegionInfo enmRegion;
-			public enmTaxTypeInfo enmTaxType;
-			public enmTrnTypeInfo enmTrnType;
+			public enum enmRegion { enmRegionOther = 0, enmRegionIndia = 1 }
+			public enum enmTaxType { enmTaxTypeNone = 0, enmTaxTypeGST = 2 }
+			public enum enmTrnType { enmTrnTypePurchase = 0, enmTrnTypeSales = 1 }
 			public stptMultitaxRow[] stptMultitax;
 		}
 		public struct udtMasterBillSundry
@@ -377,7 +362,7 @@ namespace GALRAZO
 			public double SGSTPer;
 			public string SrNo;
 			public double TaxType;
-			public double WEF;
+			public DateTime WEF;
 		}
 		public struct udtMasterTaxCategory
 		{
@@ -416,7 +401,7 @@ namespace GALRAZO
 			public double Alignment;
 			public double ChrWidth;
 			public double Component;
-			public double Dated;
+			public DateTime Dated;
 			public double PadChr;
 			public double PayeeCategory;
 			public string SrNo;
@@ -1297,12 +1282,14 @@ namespace GALRAZO
 			public udtItemBatchRefRow[] udtItemBatchRef;
 			public udtItmParameterRefRow[] udtItmParameterRef;
 			public udtItmMRPWiseRefRow[] udtItmMRPWiseRef;
-			public double[] udtItemBinRef;
+			public udtMasterOpnItemMCBin[] udtItemBinRef;
 			public udtItemSRNoRefRow[] udtItemSRNoRef;
 		}
 		public struct udtMasterOpnItemMCBin
 		{
 			public long MasterCode;
+			public double AltQty, Amount, MainQty, NetAmt, SubQty;
+			public long Bin, MCCode, MCSrNo, SrNo;
 			public string Name;
 			public udtItemBatchRefRow[] udtItemBatchRef;
 			public udtItmParameterRefRow[] udtItmParameterRef;

@@ -632,9 +632,23 @@ namespace GALRAZO
 			IsOnlyBatch = 1
 		}
 
+		// Passwords and company lock values are kept in the database as Base64 of their UTF-8 text;
+		// the ...1 forms are used for the copy kept in CompanyInfo and read back the same way.
+		public static string EncryptPassword(object Text)
+		{
+			return Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(Conversions.ToString(Text) ?? ""));
+		}
+		public static string DecryptPassword(object Text)
+		{
+			return System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(Conversions.ToString(Text) ?? ""));
+		}
+		public static string EncryptPassword1(object Text) { return EncryptPassword(Text); }
+		public static string DecryptPassword1(object Text) { return DecryptPassword(Text); }
+
 		// Working values handed between the voucher forms and their pop-up dialogs.
 		public static string Master_F3, Master_AltM, Master_F3_HSNCode, Master_F3_Category;
 		public static string Lic_Model, Lic_Serial_No, Lic_Organsation, Lic_InstallBy, Lic_ContactPerson, Lic_ContactMobile;
+		public static string Lic_Reg_Email, Lic_Version, Lic_Edition, Lic_Add1, Lic_Add2, Lic_Pincode, Lic_Hardisk, Lic_Mac_Address, Lic_Processor_ID, Lic_Public_ID, Lic_Public_ID_country, Lic_Hardware_Status, Lic_Email, Lic_Devel_By;
 		public static bool Lic_Demo;
 		public static double Lic_Count, Lic_PendingDays;
 		public static DateTime Lic_RegUpto;

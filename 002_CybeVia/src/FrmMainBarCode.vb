@@ -42,7 +42,7 @@ Public Class FrmMainBarCode
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        My.Forms.FrmBarcodeConfigure.ShowDialog(Me)
+        cmdSave_Click(sender, e)
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

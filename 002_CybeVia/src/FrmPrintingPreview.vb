@@ -25,6 +25,7 @@ Partial Public Class FrmPrintingPreview
     Private pWidth As Integer
     Private fontWaterMark As System.Drawing.Font
     Private PageBlankFullUse, PageLandscape As Boolean
+    Private PrintOuter As Boolean ' the format's outer frame (B6)
     Private PrintPageNum As Integer
     Private TotalLines() As String
     Public PageStartPostion As Integer

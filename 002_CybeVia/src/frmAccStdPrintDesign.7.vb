@@ -1,0 +1,13 @@
+Partial Public Class frmAccStdPrintDesign
+
+    ''' <summary>Set Default Fonts for this format.</summary>
+    Private Sub UpdateDefaultFont()
+        SetDefaultPrintFonts(ModMasterCode)
+    End Sub
+
+    ''' <summary>Stores the setting on screen and previews this format with sample values.</summary>
+    Private Sub cmdPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SaveConfigPrint()
+        PreviewPrintFormat(Me, ModMasterCode, MasterType, tmpVchType)
+    End Sub
+End Class

@@ -656,6 +656,7 @@ Module GlobalVariables
         Repacking = 4
         Expiry = 5
         BookingOrder = 8
+        Adjustment = 8
         Sale = 9
         DeliveryChallan = 10
         POS = 11
@@ -689,6 +690,8 @@ Module GlobalVariables
         PurchaseOrder = 40
         Sales_Estimate = 40
         Sales_Packing_List = 41
+        HandlingChargeNote = 4 : GoodsReceiptNote = 6 : JobIssue = 8 : GoodsCancelationNote = 8 : ProformaInvoice = 8 : OpenBatchesOrder = 3 : FinishedGoodsReceive = 11
+        QuotationOrder = 12 : SampleIssueOrder = 13 : JobOrder = 31 : LooseRGRN = 31 : StockAdjustment = 32 : LooseSGRN = 39
     End Enum
     Public Enum Voucher_Type
         Sales = 2
@@ -707,6 +710,7 @@ Module GlobalVariables
         GRN = 39
         Stock_Reversal = 40
         Job_Reversal = 41
+        Debit_Note = 12 : Credit_Note = 32
     End Enum
     Public Enum VchTypCode
         ProductionVoucher = 3

@@ -94,7 +94,7 @@ Partial Public Class frmInventryVch
             rs.MoveNext()
         End While
 
-        Pvd = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_Consolidate_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+        Pvd = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
 
         vchData.GridInfo = Pvd.GridInfo
 

@@ -1274,7 +1274,7 @@ Partial Public Class frmInventryVch
 
                 ' Row settings are refreshed only after all twenty descriptions are back in
                 ' vchData.
-                UpdateRowSetting2(tmpR1, 0, 0L)
+                UpdateRowSetting(tmpR1, 0, 0L)
 
 
 

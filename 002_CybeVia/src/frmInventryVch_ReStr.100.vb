@@ -222,7 +222,7 @@ Partial Public Class frmInventryVch_ReStr
                 C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set ItemCode = " & tmpLngItemCode & " where ItemSrno =  " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and FormID = '" & FormID & "'")
 
                 ' Redraws the row after its name, alias and stored code changed.
-                UpdateRowSetting2(KpGridW1.Grid.CurrentRow.Index, Nothing, 0)
+                UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, Nothing, 0)
             End If
 
 
@@ -916,7 +916,7 @@ Partial Public Class frmInventryVch_ReStr
                     Dim objGroupDet As New udtMasterItemGrp
 
 
-                    objGroupDet.ParameterConfigType = GetParameterConfigType_fromItmGrp(tmptestItmGrp)
+                    objGroupDet.ParameterConfigType = MasterConfig.LoadItemGrpMaster(tmptestItmGrp).ParameterConfigType
                     ' A group whose ParameterConfigType is 0 is replaced by -1 both for list code
                     ' allocation and for loading the parameter config.
                     If objGroupDet.ParameterConfigType = 0 Then
@@ -1554,7 +1554,7 @@ Testlp:
                                 If tmpColumn <> 78 Then
                                     CheckSkipPopForm(tmpColumn)
                                 End If
-                                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumn And KpGridW1.Grid.CurrentCell.ColumnIndex <> PrMasGrid_ItemCode) Or tmpColumn > PrMasGrid_ItemCode Then
+                                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumn And KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt) Or tmpColumn > GrdTag_NetAmt Then
                                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColumn)
                                     KpGridW1.Focus()
                                 Else
@@ -1562,7 +1562,7 @@ Testlp:
                                     KpGridW1.Focus()
                                 End If
                             End If
-                            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumn And KpGridW1.Grid.CurrentCell.ColumnIndex <> PrMasGrid_ItemCode) Or tmpColumn > PrMasGrid_ItemCode Then
+                            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumn And KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt) Or tmpColumn > GrdTag_NetAmt Then
                                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColumn)
                                 KpGridW1.Focus()
                             Else
@@ -1775,7 +1775,7 @@ Testlp:
                     End If
                     If KpGridW1.Grid.CurrentCell.ColumnIndex <> i Then UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex)
                     Application.DoEvents()
-                    If KpGridW1.Grid.CurrentCell.ColumnIndex <> i AndAlso (KpGridW1.Grid.CurrentCell.ColumnIndex <> PrMasGrid_NetAmount Or i > PrMasGrid_NetAmount) Then
+                    If KpGridW1.Grid.CurrentCell.ColumnIndex <> i AndAlso (KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Or i > GrdTag_NetAmt) Then
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(k)
                     Else
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

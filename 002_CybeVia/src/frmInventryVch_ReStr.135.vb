@@ -82,10 +82,10 @@ Partial Public Class frmInventryVch_ReStr
         ' grid MainQty of 5 is written as -5. For a voucher type not named in either branch, none
         ' of these quantity or amount columns are set, and tran2 keeps whatever the row already
         ' held.
-        If InventryVchtype = InventryVchType.SaleOrderCancel Or InventryVchtype = InventryVchType.MaterialIssue Or _
-          InventryVchtype = InventryVchType.MaterialReceive Or InventryVchtype = InventryVchType.IssueNote Or _
-          InventryVchtype = InventryVchType.ReceiptNote Or InventryVchtype = InventryVchType.Sales Or _
-          InventryVchtype = InventryVchType.Purchase Or InventryVchtype = InventryVchType.PurchaseChallan Then
+        If InventryVchtype = ConsumedVchType.SaleOrderCancel Or InventryVchtype = ConsumedVchType.MaterialIssue Or _
+          InventryVchtype = ConsumedVchType.MaterialReceive Or InventryVchtype = ConsumedVchType.IssueNote Or _
+          InventryVchtype = ConsumedVchType.ReceiptNote Or InventryVchtype = ConsumedVchType.Sales Or _
+          InventryVchtype = ConsumedVchType.Purchase Or InventryVchtype = ConsumedVchType.PurchaseChallan Then
 
             ColEntries.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * -1)))
             ColEntries.Add(New Galaxy("FreeMU", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * -1)))
@@ -96,7 +96,7 @@ Partial Public Class frmInventryVch_ReStr
             ColEntries.Add(New Galaxy("FreeQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * -1)))
             ColEntries.Add(New Galaxy("Amount", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value * -1)))
 
-        ElseIf InventryVchtype = InventryVchType.SaleReturn Then
+        ElseIf InventryVchtype = ConsumedVchType.SaleReturn Then
 
             ColEntries.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * -1)))
             ColEntries.Add(New Galaxy("FreeMU", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * -1)))
@@ -107,9 +107,9 @@ Partial Public Class frmInventryVch_ReStr
             ColEntries.Add(New Galaxy("FreeQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * -1)))
             ColEntries.Add(New Galaxy("Amount", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value * -1)))
 
-        ElseIf InventryVchtype = InventryVchType.MaterialReceive Or InventryVchtype = InventryVchType.IssueNote Or _
-          InventryVchtype = InventryVchType.ReceiptNote Or InventryVchtype = InventryVchType.Sales Or _
-          InventryVchtype = InventryVchType.Purchase Or InventryVchtype = InventryVchType.PurchaseChallan Then
+        ElseIf InventryVchtype = ConsumedVchType.MaterialReceive Or InventryVchtype = ConsumedVchType.IssueNote Or _
+          InventryVchtype = ConsumedVchType.ReceiptNote Or InventryVchtype = ConsumedVchType.Sales Or _
+          InventryVchtype = ConsumedVchType.Purchase Or InventryVchtype = ConsumedVchType.PurchaseChallan Then
 
 
             ColEntries.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value)))
@@ -331,10 +331,10 @@ Partial Public Class frmInventryVch_ReStr
         ' The main-plus-free totals and the billed quantities are stored negated for these voucher
         ' types, which include MaterialReceipt. The QC quantities are never negated in either
         ' branch.
-        If InventryVchtype = InventryVchType.SaleOrderCancel Or InventryVchtype = InventryVchType.MaterialIssue Or _
-          InventryVchtype = InventryVchType.MaterialReceive Or InventryVchtype = InventryVchType.IssueNote Or _
-          InventryVchtype = InventryVchType.ReceiptNote Or InventryVchtype = InventryVchType.Sales Or _
-          InventryVchtype = InventryVchType.Purchase Or InventryVchtype = InventryVchType.PurchaseChallan Or InventryVchtype = InventryVchType.MaterialReceipt Then
+        If InventryVchtype = ConsumedVchType.SaleOrderCancel Or InventryVchtype = ConsumedVchType.MaterialIssue Or _
+          InventryVchtype = ConsumedVchType.MaterialReceive Or InventryVchtype = ConsumedVchType.IssueNote Or _
+          InventryVchtype = ConsumedVchType.ReceiptNote Or InventryVchtype = ConsumedVchType.Sales Or _
+          InventryVchtype = ConsumedVchType.Purchase Or InventryVchtype = ConsumedVchType.PurchaseChallan Or InventryVchtype = ConsumedVchType.MaterialReceipt Then
 
             'Add For Reports Getting Dual Unit Qty
             ColEntries.Add(New Galaxy("MainQtyPlusFreeQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * -1) + KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value * -1)))
@@ -360,9 +360,9 @@ Partial Public Class frmInventryVch_ReStr
             ColEntries.Add(New Galaxy("QCSubQty", KP_DoubleValue(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_QC_SubQty).Value)))
             'End Add
 
-        ElseIf InventryVchtype = InventryVchType.MaterialReceive Or InventryVchtype = InventryVchType.IssueNote Or _
-          InventryVchtype = InventryVchType.ReceiptNote Or InventryVchtype = InventryVchType.Sales Or _
-              InventryVchtype = InventryVchType.Purchase Or InventryVchtype = InventryVchType.PurchaseChallan Or InventryVchtype = InventryVchType.SaleReturn Or InventryVchtype = InventryVchType.MaterialIssue Or InventryVchtype = InventryVchType.PurchaseReturn Then
+        ElseIf InventryVchtype = ConsumedVchType.MaterialReceive Or InventryVchtype = ConsumedVchType.IssueNote Or _
+          InventryVchtype = ConsumedVchType.ReceiptNote Or InventryVchtype = ConsumedVchType.Sales Or _
+              InventryVchtype = ConsumedVchType.Purchase Or InventryVchtype = ConsumedVchType.PurchaseChallan Or InventryVchtype = ConsumedVchType.SaleReturn Or InventryVchtype = ConsumedVchType.MaterialIssue Or InventryVchtype = ConsumedVchType.PurchaseReturn Then
 
 
             'Add For Reports Getting Dual Unit Qty

@@ -95,7 +95,6 @@ Partial Public Class frmInventryVch_ReStr
                 Dim aLLo As Date = Nothing
                 Dim ACount As Integer = 0
                 Dim fsp As Boolean = False
-                Dim ghj As Boolean = False
                 Dim klk As Long = 0
                 Dim rfr As Boolean = False
                 Dim tre As Boolean = False
@@ -111,7 +110,6 @@ Partial Public Class frmInventryVch_ReStr
                                                                     aLLo,
                                                                     ACount,
                                                                     fsp,
-                                                                    ghj,
                                                                     klk,
                                                                     rfr,
                                                                     tre,

@@ -49,7 +49,7 @@ Partial Public Class frmInventryVch_ReStr
       ' Loaded once per Enter for the current row's item. SerialNoWise feeds the serial check
       ' below and SetCritical the stock-level block near the end. GridInfo must hold an entry for
       ' the current row index.
-      tmpItemEnableTable1 = LoadItemEnableInfo_DLL(vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode)
+      tmpItemEnableTable1 = MasterStuctures.LoadItemMaster(vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).ItemCode)
       If ConfInventoryVij.SerialNoWiseDetails = True Then
         ' For serial-number-wise items in the listed voucher types, Enter in Qty accepts only a
         ' typed quantity of exactly 1 while the ItemSrno cell is visible. Any other value shows

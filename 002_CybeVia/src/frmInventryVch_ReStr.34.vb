@@ -72,7 +72,7 @@ Partial Public Class frmInventryVch_ReStr
             tmpRSAdo_vchRef.MoveNext()
         End While
 
-        tmpUdtVchHeader = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_3Jan_Consolidate_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+        tmpUdtVchHeader = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         vchData.GridInfo = tmpUdtVchHeader.GridInfo
         vchData.GridInfoConsumed = tmpUdtVchRefConsumedDetail.GridInfoConsumed
         vchData.GridBSInfo = tmpUdtVchHeader.GridBSInfo

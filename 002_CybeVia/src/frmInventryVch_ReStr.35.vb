@@ -79,7 +79,7 @@ Partial Public Class frmInventryVch_ReStr
         Loop
 
 
-        udtTmpAbc = LoadPendingSaleInvVch_ref_2feb_Consolidate_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+        udtTmpAbc = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
 
         vchData.GridInfo = udtTmpAbc.GridInfo
 

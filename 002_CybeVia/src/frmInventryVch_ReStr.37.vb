@@ -127,10 +127,10 @@ Partial Public Class frmInventryVch_ReStr
             m_rcConsolidate.MoveNext()
         Loop
 
-        udtPartyPendingDetail = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_Consolidate_Workorder_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+        udtPartyPendingDetail = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
 
         vchData.GridInfo = udtPartyPendingDetail.GridInfo
-        If (InventryVchtype <> Forms.FormsID.WorkOrder) Then vchData.GridInfoConsumed = udtVchSaleOrderDetail.GridInfoConsumed
+        If (InventryVchtype <> FormsID.WorkOrder) Then vchData.GridInfoConsumed = udtVchSaleOrderDetail.GridInfoConsumed
         vchData.GridBSInfo = udtPartyPendingDetail.GridBSInfo
 
         vchData.udtSalesman.SpecifySalesman1 = MasterStuctures.udtVchSalemanDetail.SpecifySalesman1
@@ -156,7 +156,7 @@ Partial Public Class frmInventryVch_ReStr
 
         STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
 
-        If (InventryVchtype <> Forms.FormsID.ProductionTransfer) Then
+        If (InventryVchtype <> FormsID.ProductionTransfer) Then
 
             vchData.MatCent = udtPartyPendingDetail.MatCent
             txtMatCent.TextBox1.Text = C_MS.MasterCode2Name(udtPartyPendingDetail.MatCent)

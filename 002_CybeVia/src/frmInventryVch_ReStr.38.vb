@@ -70,7 +70,7 @@ Partial Public Class frmInventryVch_ReStr
             End While
             ' Header, item and bill-sundry details are loaded for the refcodes just collected.
             ' Everything below reads from this result.
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = False And vchData.RectypeAdjustID = 16 Then
             ' Branch for purchase quotations (adjust type 16) when pending purchase quotations are
             ' off. Same query and steps as above.
@@ -90,7 +90,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
             ' Against challan for voucher types 9 and 3.
             SQL_Vchdetails = "select * from (" &
@@ -109,7 +109,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 2 Or InventryVchtype = 10) Then
             ' Against challan for voucher types 2 and 10.
             SQL_Vchdetails = "select * from (" &
@@ -128,7 +128,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf vchData.RectypeAdjustID = 1 And GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = False Then
             ' Adjust type 1 when pending sale quotations are off.
             SQL_Vchdetails = "select * from (" &
@@ -147,7 +147,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf txtType2.TextBox1.Text = "Against Challan" And (InventryVchtype = 9 Or InventryVchtype = 3) Then
             SQL_Vchdetails = "select * from (" &
             "select refcode,v6,tmpprice,tmpVchode,tmpItemsrono,tmpSrno,sum(mqty1) as mqty,sum(aqty1) as aqty, sum(sqty1) as sqty from " &
@@ -165,7 +165,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = False And vchData.RectypeAdjustID = 18 Then
             ' Adjust type 18 when pending purchase orders are off.
             SQL_Vchdetails = "select * from (" &
@@ -184,7 +184,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And vchData.RectypeAdjustID = 38 Then
             ' Adjust type 38 when item-wise pending challans for indents are off.
             SQL_Vchdetails = "select * from (" &
@@ -203,7 +203,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvIndentDet.PendingChallanItemWise = False And (vchData.RectypeAdjustID = 38 Or vchData.RectypeAdjustID = 37) Then
             ' Adjust type 38 with PendingChallanItemWise False is taken by the branch above, so
             ' this branch is reached for 37.
@@ -223,7 +223,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         ElseIf GlobalConstant.ConfInventoryVij.udtInvICSystemDet.ShowItemWisePendRef = False And vchData.RectypeAdjustID = 44 Then
             ' Adjust type 44 when item-wise pending references for the IC system are off.
             SQL_Vchdetails = "select * from (" &
@@ -242,7 +242,7 @@ Partial Public Class frmInventryVch_ReStr
                 PendingRefCode = PendingRefCode & "," & (rsTemp.Fields("refcode").Value)
                 rsTemp.MoveNext()
             End While
-            UdtTranSaleVchHeaderDetails = MasterStuctures_DLL.LoadPendingSaleInvVch_ref_2feb_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
+            UdtTranSaleVchHeaderDetails = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
         End If
 
         ' Each single quote in FormID is doubled, so the value stays inside the quoted literal in

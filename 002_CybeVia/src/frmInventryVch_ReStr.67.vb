@@ -32,7 +32,7 @@ Partial Public Class frmInventryVch_ReStr
             ' Codes 40, 41, 5 and 31 also appear in the purchase test below. Because that test is
             ' an ElseIf on this flag, those codes only ever get the sale price-list dialog. If its
             ' settings are off, they get no price-list dialog at all.
-            tmpSalePricemode = (InventryVchtype = InVchType.sale Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3)
+            tmpSalePricemode = (InventryVchtype = VchType.sale Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3)
             If tmpSalePricemode = True Then
                 ' The sale price-list dialog appears only when multi-price lists are on with
                 ' option 1 and the price-list name column is hidden. The row's stored list
@@ -54,7 +54,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' Disposing first would discard the selection.
                     frmVchMultiPriceLst.Dispose()
                 End If
-            ElseIf InventryVchtype = InVchType.Purchase Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or _
+            ElseIf InventryVchtype = VchType.Purchase Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or _
             InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or _
             InventryVchtype = 39 Or _
             InventryVchtype = 13 Or InventryVchtype = 27 Or (InventryVchtype = 10 And KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = False) Then
@@ -75,8 +75,8 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' The last-sale list opens only on sale vouchers with the setting on. It is filtered
             ' by the current item and the voucher's party.
-            If ConfInventoryVij.ShowLastTransactionDuringSale = True And InventryVchtype = InVchType.sale Then
-                frmTranList.tmpVchtype = InVchType.sale
+            If ConfInventoryVij.ShowLastTransactionDuringSale = True And InventryVchtype = VchType.sale Then
+                frmTranList.tmpVchtype = VchType.sale
                 frmTranList.NoofEntryShow = ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = Itm.MasterCode
                 frmTranList.tempPartyCode = vchData.Party
@@ -85,8 +85,8 @@ Partial Public Class frmInventryVch_ReStr
             End If
             ' The last-purchase list covers purchase and type 13. Both pass the purchase voucher
             ' type to the list.
-            If ConfInventoryVij.ShowLastTransactionDuringPurchase = True And (InventryVchtype = InVchType.Purchase Or InventryVchtype = 13) Then
-                frmTranList.tmpVchtype = InVchType.Purchase
+            If ConfInventoryVij.ShowLastTransactionDuringPurchase = True And (InventryVchtype = VchType.Purchase Or InventryVchtype = 13) Then
+                frmTranList.tmpVchtype = VchType.Purchase
                 frmTranList.NoofEntryShow = ConfInventoryVij.ShowLastSaleNumberLastVch
                 frmTranList.tempItemCode = Itm.MasterCode
                 frmTranList.tempPartyCode = vchData.Party

@@ -1653,7 +1653,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' UpdateRowSetting2 runs after the descriptions are saved into vchData and before
                 ' any description total is copied into the grid.
-                UpdateRowSetting2(tmpR1, 0, 0)
+                UpdateRowSetting(tmpR1, 0, 0)
                 '####################################################################################################
                 'CALCULATION AND DESCRIPTION PATTERN FROM CALCULATION PATTERN
                 '####################################################################################################

@@ -24,17 +24,17 @@ Partial Public Class frmInventryVch_ReStr
             ' Bin V1 is negated, so any srno whose sum is not zero is a mismatch. For example, a
             ' line with MainQty 10 and FreeMU 2 gives 12, and bins of 5 and 7 give -12, which sums
             ' to 0 and passes. Bins totalling 11 leave 1, and that srno is reported.
-            crsData = CB.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
+            crsData = C_EQ.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 *-1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         ElseIf Me.InventryVchtype = InventryPurchaseReturn Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryChallan Or Me.InventryVchtype = InventryFranchiseSales Then
             ' For these outward types, V1 is added without negation, so the pair only sums to zero
             ' when the bin rows carry the opposite sign to the voucher quantity.
-            crsData = CB.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
+            crsData = C_EQ.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         ElseIf Me.InventryVchtype = InventryPurchase Or Me.InventryVchtype = InventryProductionIn Or Me.InventryVchtype = InventryStockJournal Or Me.InventryVchtype = InventryScrapPurchase Or Me.InventryVchtype = InventryJobworkIn Or Me.InventryVchtype = InventryCreditNote Or Me.InventryVchtype = InventrySaleReturn Or Me.InventryVchtype = InventryDespatchFromBranch Or Me.InventryVchtype = InventryDebitNote Or Me.InventryVchtype = InventryServiceRecive Or Me.InventryVchtype = InventryOpening Then
-            crsData = CB.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
+            crsData = C_EQ.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 *-1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         End If
@@ -71,15 +71,15 @@ Partial Public Class frmInventryVch_ReStr
         ' This repeats the bin quantity match from vchBeforeSave_BinQty_Mismatch, with the same
         ' sign rules per voucher type.
         If Me.InventryVchtype = InventrySale Then
-            gridData = CB.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
+            gridData = C_EQ.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 *-1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         ElseIf Me.InventryVchtype = InventryPurchaseReturn Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryChallan Or Me.InventryVchtype = InventryFranchiseSales Then
-            gridData = CB.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
+            gridData = C_EQ.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         ElseIf Me.InventryVchtype = InventryPurchase Or Me.InventryVchtype = InventryProductionIn Or Me.InventryVchtype = InventryStockJournal Or Me.InventryVchtype = InventryScrapPurchase Or Me.InventryVchtype = InventryJobworkIn Or Me.InventryVchtype = InventryCreditNote Or Me.InventryVchtype = InventrySaleReturn Or Me.InventryVchtype = InventryDespatchFromBranch Or Me.InventryVchtype = InventryDebitNote Or Me.InventryVchtype = InventryServiceRecive Or Me.InventryVchtype = InventryOpening Then
-            gridData = CB.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
+            gridData = C_EQ.RunTmpSqlQueryReturn((" select top 1 srno,sum(mfqty)  as mqty  from (" _
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 *-1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         End If
@@ -103,20 +103,20 @@ Partial Public Class frmInventryVch_ReStr
         ' Sale return lines are the tran2 rows with serial above 999. They are summed per item and
         ' material centre, so one item split over several lines is checked once for its total.
         If InventryVchtype = InventrySaleReturn Then
-            gridData = CB.RunTmpSqlQueryExecute("SELECT ItemName,Min(MainQty ) as qty , MCName,sum(MainQty) as MainQtyP from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno > 999 group by ItemName, MCName")
+            gridData = C_EQ.RunTmpSqlQueryExecute("SELECT ItemName,Min(MainQty ) as qty , MCName,sum(MainQty) as MainQtyP from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno > 999 group by ItemName, MCName")
             While gridData.EOF = False
                 ' When the header material centre box is shown, it overrides the centre stored on
                 ' each row.
                 If txtMatCent.Visible = True Then
-                    stb = CS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value), CS.MasterName2Code(txtMatCent.TextBox1.Text), CBS.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
+                    stb = C_MS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value, ConstMasters.Item), C_MS.MasterName2Code(txtMatCent.TextBox1.Text), GlobalConstant.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
                 Else
-                    stb = CS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value), CS.MasterName2Code(gridData.Fields("MCName").Value), CBS.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
+                    stb = C_MS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value, ConstMasters.Item), C_MS.MasterName2Code(gridData.Fields("MCName").Value), GlobalConstant.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
                 End If
                 ' A warning is raised when the balance is already negative or the summed quantity
                 ' exceeds the main-unit balance. Items that do not maintain stock are never
                 ' checked. Level 1 asks Yes/No, and level 2 shows an OK message. Any other level
                 ' skips the check.
-                If (Me.InventryVchtype = InventrySaleReturn) And GlobalConstant.ConfWarningVij.NegativeStk = 1 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value)) Then
+                If (Me.InventryVchtype = InventrySaleReturn) And GlobalConstant.ConfWarningVij.NegativeStk = 1 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso C_MS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value, ConstMasters.Item)) Then
                     CompInfo.YesNoClick = 0
                     ' No gets the default focus, so pressing Enter does not accept negative stock
                     ' by accident.
@@ -132,7 +132,7 @@ Partial Public Class frmInventryVch_ReStr
                         GoTo lab1
                     Else
                     End If
-                ElseIf (Me.InventryVchtype = InventrySaleReturn) And GlobalConstant.ConfWarningVij.NegativeStk = 2 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value)) Then
+                ElseIf (Me.InventryVchtype = InventrySaleReturn) And GlobalConstant.ConfWarningVij.NegativeStk = 2 AndAlso (stb.StkBalance < 0 Or ((gridData.Fields("MainQtyP").Value + 0) > stb.MainStkBalance)) AndAlso C_MS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("ItemName").Value, ConstMasters.Item)) Then
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -153,17 +153,17 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Grouping also uses the main unit, so the same item entered in two units gives two rows.
         ' Each row is checked against the balance on its own, not as a combined total.
-        gridData = CB.RunTmpSqlQueryExecute("SELECT GrdTag_ItmName,Min(GrdTag_qty ) as qty , GrdTag_MC,sum(GrdTag_MainQty) as MainQty from Grid1Saleman where  FormID = '" & Replace(Me.FormID, "'", "''") & "' group by GrdTag_ItmName,GrdTag_MainUnit, GrdTag_MC")
+        gridData = C_EQ.RunTmpSqlQueryExecute("SELECT GrdTag_ItmName,Min(GrdTag_qty ) as qty , GrdTag_MC,sum(GrdTag_MainQty) as MainQty from Grid1Saleman where  FormID = '" & Replace(Me.FormID, "'", "''") & "' group by GrdTag_ItmName,GrdTag_MainUnit, GrdTag_MC")
         While gridData.EOF = False
             If txtMatCent.Visible = True Then
-                stbGrid = CS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value), CS.MasterName2Code(txtMatCent.TextBox1.Text), CBS.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
+                stbGrid = C_MS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value, ConstMasters.Item), C_MS.MasterName2Code(txtMatCent.TextBox1.Text), GlobalConstant.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
             Else
-                stbGrid = CS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value), CS.MasterName2Code(gridData.Fields("GrdTag_MC").Value), CBS.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
+                stbGrid = C_MS.GetStk_Balance(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value, ConstMasters.Item), C_MS.MasterName2Code(gridData.Fields("GrdTag_MC").Value), GlobalConstant.SetDateString_2_DateDDMM(txtDateNepali.TextBox1.Text, False), Me.ModVchCode)
             End If
             ' Lines with Type2 "Against Challan" or Mode "Against Order" are never checked here.
             ' This check applies only to the five outward types listed, and is governed by
             ' ItemVchLevelNegStk, not NegativeStk.
-            If (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 1 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value)) Then
+            If (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 1 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso C_MS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value, ConstMasters.Item)) Then
                 CompInfo.YesNoClick = 0
                 frmMsgYesNo.tmpfocusNo = True
                 frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -177,7 +177,7 @@ Partial Public Class frmInventryVch_ReStr
                     GoTo lab1
                 Else
                 End If
-            ElseIf (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 2 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso CS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value)) Then
+            ElseIf (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryServiceIssue) And GlobalConstant.ConfWarningVij.ItemVchLevelNegStk = 2 AndAlso (stbGrid.StkBalance < 0 Or ((gridData.Fields("MainQty").Value + 0) > stbGrid.MainStkBalance)) AndAlso Not (txtType2.TextBox1.Text = "Against Challan") AndAlso Not (txtMode.TextBox1.Text = "Against Order") AndAlso C_MS.ItemMasterMaintainStk(Module_Variables.MasterName2Code(gridData.Fields("GrdTag_ItmName").Value, ConstMasters.Item)) Then
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -196,19 +196,19 @@ Partial Public Class frmInventryVch_ReStr
 
         ' The bin stock check is skipped for Opening vouchers and whenever bins are disabled.
         If (GlobalConstant.ConfInventoryVij.EnableBin) AndAlso Not InventryVchtype = InventryOpening Then
-            gridData = CB.RunTmpSqlQueryExecute("SELECT MasterCode1, MasterCode2, ItemCode , sum(V1) as MainQty from VchBinItem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' group by MasterCode1,MasterCode2,ItemCode")
+            gridData = C_EQ.RunTmpSqlQueryExecute("SELECT MasterCode1, MasterCode2, ItemCode , sum(V1) as MainQty from VchBinItem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' group by MasterCode1,MasterCode2,ItemCode")
             While gridData.EOF = False
                 ' The bin balance uses the voucher date held in vchData, while the item checks
                 ' above convert the date text box.
-                Dim stb1 As GALRAZO.MasterService.udtBinStkBalance = CS.GetBinStk_Balance(gridData.Fields("ItemCode").Value, gridData.Fields("MasterCode1").Value, gridData.Fields("MasterCode2").Value, Me.vchData.VchDate, Me.ModVchCode)
+                Dim stb1 As GALRAZO.MasterService.udtBinStkBalance = C_MS.GetBinStk_Balance(gridData.Fields("ItemCode").Value, gridData.Fields("MasterCode1").Value, gridData.Fields("MasterCode2").Value, Me.vchData.VchDate, Me.ModVchCode)
                 ' A bin with a zero balance triggers the warning even when the voucher quantity is
                 ' not larger than it.
-                If ((stb1.StkBalance < gridData.Fields("MainQty").Value) Or stb1.StkBalance = 0) AndAlso (GlobalConstant.ConfWarningVij.BinNegativeStock = 1) AndAlso (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryChallan) AndAlso (CS.ItemMasterMaintainStk(gridData.Fields("ItemCode").Value)) Then
+                If ((stb1.StkBalance < gridData.Fields("MainQty").Value) Or stb1.StkBalance = 0) AndAlso (GlobalConstant.ConfWarningVij.BinNegativeStock = 1) AndAlso (Me.InventryVchtype = InventrySale Or Me.InventryVchtype = InventryDespatchToBranch Or Me.InventryVchtype = InventryScrapSale Or Me.InventryVchtype = InventryProductionOUT Or Me.InventryVchtype = InventryServiceIssue Or Me.InventryVchtype = InventryJobWorkIssue Or Me.InventryVchtype = InventryChallan) AndAlso (C_MS.ItemMasterMaintainStk(gridData.Fields("ItemCode").Value)) Then
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
                     frmMsgYesNo.lblTitle.Text = "Invalid Data !"
-                    frmMsgYesNo.lblMsg.Text = "Stock of Item : " & CS.MasterCode2Name(gridData.Fields("ItemCode").Value) & " ( Stock of Bin : " & CS.MasterCode2Name(gridData.Fields("MasterCode2").Value) & " )  is going negative. Would you like to continue ?"
+                    frmMsgYesNo.lblMsg.Text = "Stock of Item : " & C_MS.MasterCode2Name(gridData.Fields("ItemCode").Value) & " ( Stock of Bin : " & C_MS.MasterCode2Name(gridData.Fields("MasterCode2").Value) & " )  is going negative. Would you like to continue ?"
                     frmMsgYesNo.ShowDialog(Me)
                     frmMsgYesNo.Dispose()
                     If CompInfo.YesNoClick = vbEscape Or CompInfo.YesNoClick = Windows.Forms.DialogResult.No Then
@@ -222,7 +222,7 @@ Partial Public Class frmInventryVch_ReStr
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
-                    frmMsgOk.lblMsg.Text = "Stock of Item : " & CS.MasterCode2Name(gridData.Fields("ItemCode").Value) & " ( Stock of Bin : " & CS.MasterCode2Name(gridData.Fields("MasterCode2").Value) & " )  is going negative."
+                    frmMsgOk.lblMsg.Text = "Stock of Item : " & C_MS.MasterCode2Name(gridData.Fields("ItemCode").Value) & " ( Stock of Bin : " & C_MS.MasterCode2Name(gridData.Fields("MasterCode2").Value) & " )  is going negative."
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
 

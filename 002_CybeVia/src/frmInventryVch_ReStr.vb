@@ -352,6 +352,11 @@ Partial Public Class frmInventryVch_ReStr
         Sale = 0
         Purchase = 1
     End Enum
+    Private Shadows Enum Region
+        UnionTerritory = 0 : SameState = 1
+    End Enum
+    ' Credit-limit messages show while True (the twin's Not Fnd).
+    Private _Reduced_Portion As Boolean = True
 
 #End Region
 

@@ -345,7 +345,7 @@ Partial Public Class FrmBOM
 
             ' The message box reads YesNoClick for its button style, so it is set before the
             ' dialog is shown. The dialog is disposed once it closes.
-            YesNoClick = MsgBoxStyleNew.OkOnly
+            YesNoClick = frmMsgOk.MsgClick.OKButton
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Master duplicate !"
             frmMsgOk.lblMsg.Text = "Master duplicated successfully. Change the name of the master to save it."

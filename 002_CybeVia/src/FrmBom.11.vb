@@ -71,7 +71,7 @@ Partial Public Class FrmBOM
             ' company setting.
             Dim gs As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster( _
             C_MS.MasterName2Code(CStr(KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_ItmName).Value), Master_Types.ItemMaster, 0), _
-            "", False, 0, Module_Types.Inv, DateTime.MinValue, 0)
+            "", False, 0, 9, DateTime.MinValue, 0)
             ' This uses the bitwise And of the company setting and the item flag. Any nonzero
             ' result counts as true, so both must be set before the parameter choice opens.
             If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = GrdTagByProduct_YN And (GlobalConstant.ConfInventoryVij.ParameterDetails And gs.ParameterDet) Then
@@ -181,7 +181,7 @@ ErrHandler:
 
         Dim gs As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster( _
         C_MS.MasterName2Code(txtGrid2AltItem.TextBox1.Text, Master_Types.ItemMaster, 0), _
-        "", False, 0, Module_Types.Inv, DateTime.MinValue, 0)
+        "", False, 0, 9, DateTime.MinValue, 0)
         ' The cell takes the name from the item master record, not the text as typed.
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_AltItem).Value = gs.Name
 
@@ -274,7 +274,7 @@ ExitHere:
         End If
         Dim gs As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster( _
         C_MS.MasterName2Code(txtGrid2Item.TextBox1.Text, Master_Types.ItemMaster, 0), _
-        "", False, 0, Module_Types.Inv, DateTime.MinValue, 0)
+        "", False, 0, 9, DateTime.MinValue, 0)
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_ItmName).Value = gs.Name
         ' A newly chosen item starts with quantity 1 and wastage 0, both in the item's main unit.
         ' It also starts with no parameters and no alternate item, so any earlier values for the

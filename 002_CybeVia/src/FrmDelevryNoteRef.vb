@@ -996,6 +996,41 @@ Public Class FrmDelevryNoteRef
     End Sub
 
     ' Totals of the grid columns shown under the grid.
+    ' Fills the grid from the references this voucher line already holds (its VchItemRef working rows, method 1,
+    ' of FormID and line ItemGridSrno), in SrNo order.
+    Private Sub LoadGridBinModify()
+        If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
+        Dim Cmd As New ADODB.Command
+        Cmd.ActiveConnection = GlobalConntion.KP_Tmp_Conn
+        Cmd.CommandText = "select * from VchItemRef where FormID = ? and ItemCode = ? and ItemSrno = ? and Method = 1 order by SrNo"
+        For Each V As Object In New Object() {FormID, ItemMasterCode, ItemGridSrno}
+            Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V))
+        Next
+        Dim Rs As ADODB.Recordset = Cmd.Execute()
+        Dim k As Integer = 0
+        Do While Not Rs.EOF And k < KpGridW1.Grid.RowCount
+            With KpGridW1.Grid.Rows(k)
+                .Cells(GrdTag_RefNo).Value = Rs.Fields("RefNo").Value & ""
+                Dim ParaCols() As Integer = {GrdTag_Param1, GrdTag_Param2, GrdTag_Param3, GrdTag_Param4, GrdTag_Param5}
+                For p As Integer = 0 To 4
+                    .Cells(ParaCols(p)).Value = C_MS.MasterParameterCode2Name(Rs.Fields("Para" & (p + 1)).Value)
+                Next
+                .Cells(GrdTag_MainQty).Value = KPCurrencyFormat(Val(Rs.Fields("MainQty").Value & ""), 2)
+                .Cells(GrdTag_AltQty).Value = KPCurrencyFormat(Val(Rs.Fields("AltQty").Value & ""), 2)
+                .Cells(GrdTag_SubQty).Value = KPCurrencyFormat(Val(Rs.Fields("SubQty").Value & ""), 2)
+                .Cells(GrdTag_Amount).Value = KPCurrencyFormat(Val(Rs.Fields("Amount").Value & ""), 2)
+                .Cells(GrdTag_Price).Value = KPCurrencyFormat(If(Val(Rs.Fields("MainQty").Value & "") = 0, 0, Val(Rs.Fields("Amount").Value & "") / Val(Rs.Fields("MainQty").Value & "")), 2)
+                .Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(Rs.Fields("DueDate").Value)
+                .Cells(GrdTag_ItemCode).Value = Rs.Fields("ItemCode").Value
+                .Cells(GrdTag_MCCode).Value = Rs.Fields("MCCode").Value
+                .Cells(GrdTag_BinCode).Value = Rs.Fields("BinCode").Value
+                .Cells(GrdTag_Srno).Value = Rs.Fields("Srno").Value
+            End With
+            k += 1
+            Rs.MoveNext()
+        Loop
+    End Sub
+
     Private Sub RecalculateGrid()
         lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
         lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)

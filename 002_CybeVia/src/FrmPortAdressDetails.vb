@@ -43,7 +43,7 @@ Public Class FrmPortAdressDetails
             .Name = txtPortCode.TextBox1.Text
             .AliasName = ""
             .PrintName = txtPortCode.TextBox1.Text
-            .Group = 0
+            .Group = "0"
             .Add1 = txtAdd1.TextBox1.Text
             .Add2 = txtAdd2.TextBox1.Text
             .Add3 = txtAdd3.TextBox1.Text
@@ -52,7 +52,7 @@ Public Class FrmPortAdressDetails
             .Pincode = txtPincode.TextBox1.Text
             ' State is stored as its code from master type 56; quotes are doubled before the name
             ' lookup.
-            .State = C_MS.MasterName2Code(txtState.TextBox1.Text.Replace("'", "''"), 56, 0)
+            .State = CStr(C_MS.MasterName2Code(txtState.TextBox1.Text.Replace("'", "''"), 56, 0))
 
             Dim udtNew As New GlobalConstant.MasterDetails
             With udtNew
@@ -60,9 +60,9 @@ Public Class FrmPortAdressDetails
                 .Name = udtMaster.Name
                 .AliasName = udtMaster.AliasName
                 .PrintName = udtMaster.PrintName
-                .ParentGrp = udtMaster.Group
+                .ParentGrp = CLng(udtMaster.Group)
 
-                .V1 = udtMaster.State
+                .V1 = CDbl(udtMaster.State)
                 .T1 = udtMaster.Add1
                 .T2 = udtMaster.Add2
                 .T3 = udtMaster.Add3

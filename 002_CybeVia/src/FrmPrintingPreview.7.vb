@@ -4,7 +4,7 @@ Partial Public Class FrmPrintingPreview
 
     ''' <summary>
     ''' Starts a page: pen and rule lists ready, margins and size from the printing document
-    ''' (PrintDocument2 when P_Print, else PrintDocument1; A4 when there is none), positions at the
+    ''' (PrintDocument2 when P_Print, else PrintDocument1; A4 with no document or printer), positions at the
     ''' top-left below the skipped lines plus P_Top, and the default style (Courier New 10, black,
     ''' no watermark). Units are hundredths of an inch.
     ''' </summary>
@@ -14,7 +14,7 @@ Partial Public Class FrmPrintingPreview
         If myList2 Is Nothing Then myList2 = New List(Of String)
         myList1.Clear() : myList2.Clear()
         Dim Doc As PrintDocument = If(P_Print, PrintDocument2, PrintDocument1)
-        If Doc Is Nothing Then
+        If Doc Is Nothing OrElse PrinterSettings.InstalledPrinters.Count = 0 Then
             pWidth = If(PageLandscape, 1169, 827) : pHeight = If(PageLandscape, 827, 1169)
             Leftmargin = 50 : TopMargin = 50
         Else

@@ -111,7 +111,7 @@ Public Class FrmRegisB2B
         KpGridV1.Grd_Nature(GrdTag_SGST) = 1
         KpGridV1.Grid.Columns(GrdTag_ITC).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         KpGridV1.Grd_Nature(GrdTag_ITC) = 17
-        KpGridV1.GrdVchtype = Voucher_Type.Purchase_A
+        KpGridV1.GrdVchtype = Voucher_Type.Purc
 
         KpGridV1.Grid.Columns(GrdTag_Account).Width = 240
         KpGridV1.Grid.Columns(GrdTag_PurInv).Width = 100

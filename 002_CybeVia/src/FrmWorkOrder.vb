@@ -73,7 +73,7 @@ Partial Public Class FrmWorkOrder
     Public SubUnit As String
 
     Private FormID As String
-    Private Enum RecType : cSaleQuotation = 1 : cSaleOrder = 3 : cSaleChallanOrderRequestSlip = 8 : cPurchaseQuotation = 16 : cPurchaseOrder = 18 : cPurchaseChallanOrderRequestSlip = 21 : cTrackFinishGoods = 29 : End Enum
+    Private Enum RecType : cSaleQuotation = 1 : cSaleOrder = 3 : cSaleChallanOrderRequestSlip = 8 : cPurchaseQuotation = 16 : cPurchaseOrder = 18 : cPurchaseChallanOrderRequestSlip = 21 : cTrackFinishGoods = 29 : cSaleReplacement = 101 : End Enum ' cSaleReplacement: no record type ID of that kind is given anywhere, so it takes the next free number after ModeTypeRectype's
     Public InventryVchtype As Long
     Public ExternalCreationDate As String
     Public MRP_Type_Direct As Boolean

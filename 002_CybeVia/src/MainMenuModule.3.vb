@@ -14,7 +14,7 @@ Partial Module MainMenuModule
             Case "BlendModify"
                 Dim ObjFrmWindowList As New frmModMaster
                 ObjFrmWindowList.KpBackScreen1.lblTitle.Text = "Select Blend to Modify"
-                ObjFrmWindowList.NewMasterType = OpeningType.Blend
+                ObjFrmWindowList.NewMasterType = -123 ' the blend master type frmModMaster lists
                 ObjFrmWindowList.ShowDialog()
                 ObjFrmWindowList.Dispose()
 

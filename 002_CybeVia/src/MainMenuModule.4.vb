@@ -291,11 +291,12 @@ Partial Module MainMenuModule
                 frmModMaster.Dispose()
 
             Case "PBOMList"
-                ' This list goes through frmReportType rather than a list screen, so only
-                ' tmpreportval is set and no title is given.
-                frmReportType.tmpreportval = 0
-                frmReportType.ShowDialog()
-                frmReportType.Dispose()
+                ' The same Process BOM list MasterEnterClick2 opens.
+                Dim PBOMList As New frmMasterList
+                PBOMList.KpBackScreen1.lblTitle.Text = "List of Process BOM"
+                PBOMList.NewMasterType = ConstMasters.PROCESSBOM
+                PBOMList.ShowDialog()
+                PBOMList.Dispose()
                 'Worker Master
             Case "WorkMastAdd"
                 frmWorker.KpBackScreen1.lblTitle.Text = "Worker Add"

@@ -139,6 +139,14 @@ Public Class frmAccCreationConfig
         ' The form closes after saving on every path. Nothing is checked before the save.
         Me.Close()
     End Sub
+    ' The number of other fields sets the grid's rows (caption, nature, map with), each headed by its line number.
+    Private Sub txtNoOtherFld_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        If KpGridW1.Grid.ColumnCount = 0 Then KpGridW1.Grid.ColumnCount = 3
+        KpGridW1.Grid.RowCount = Math.Max(0, CInt(Val(txtNoOtherFld.TextBox1.Text)))
+        For Each r As DataGridViewRow In KpGridW1.Grid.Rows
+            r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
+        Next
+    End Sub
     Private Sub txtNoOtherFld_Load(sender As Object, e As EventArgs) Handles txtNoOtherFld.Load
 
     End Sub

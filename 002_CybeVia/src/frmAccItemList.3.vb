@@ -648,4 +648,48 @@ Partial Public Class frmAccItemList
 
     End Sub
 
+    ' The account master list, built as LoadItemMaster builds the item one: the columns configured for type 2
+    ' (accitemlistconfig list 2) in srno order, one row per account (Master1 type 2) in name order. Name, Alias,
+    ' Print_Name and Under_Group read as for items; another column shows the Master1 field of its name.
+    Private Sub LoadAccMaster()
+        KpBackScreen1.lblTitle.Text = " Account  Master List"
+        MastList.Columns.Clear()
+        MastList.Items.Clear()
+        MastList.View = View.Details
+        MastList.GridLines = True
+        MastList.FullRowSelect = True
+        Dim TmpRs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select fieldname from accitemlistconfig where list=2 and type=2 order by srno", 1)
+        Do While Not TmpRs.EOF
+            MastList.Columns.Add(TmpRs.Fields!FieldName.Value, 150, HorizontalAlignment.Left)
+            TmpRs.MoveNext()
+        Loop
+        If MastList.Columns.Count = 0 Then Exit Sub
+        TmpRs = C_EQ.RunSqlQueryReturn("SELECT * FROM Master1 where mastertype=2 order by name", 1)
+        Dim intCount As Integer = 1
+        Do While Not TmpRs.EOF
+            If TmpRs.RecordCount > 0 Then KpBackScreen1.ProgBar.Value = (intCount / TmpRs.RecordCount) * 100
+            KpBackScreen1.ProgBar.Visible = True
+            intCount += 1
+            Dim arrdata(MastList.Columns.Count - 1) As String
+            For n As Integer = 0 To MastList.Columns.Count - 1
+                Select Case MastList.Columns(n).Text
+                    Case "Name" : arrdata(n) = TmpRs.Fields!Name.Value & ""
+                    Case "Alias" : arrdata(n) = TmpRs.Fields!Alias.Value & ""
+                    Case "Print_Name" : arrdata(n) = TmpRs.Fields!PrintName.Value & ""
+                    Case "Under_Group" : arrdata(n) = C_MS.MasterCode2Name(TmpRs.Fields!ParentGrp.Value)
+                    Case Else
+                        Try
+                            arrdata(n) = TmpRs.Fields(MastList.Columns(n).Text).Value & ""
+                        Catch ex As Exception
+                            arrdata(n) = ""
+                        End Try
+                End Select
+            Next
+            MastList.Items.Add(New ListViewItem(arrdata))
+            TmpRs.MoveNext()
+        Loop
+        KpBackScreen1.ProgBar.Visible = False
+        Application.DoEvents()
+    End Sub
+
 End Class

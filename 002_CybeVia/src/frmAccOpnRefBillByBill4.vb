@@ -1052,4 +1052,127 @@ ErrPart:
     Private Sub RecalculateGrid()
         OnAccountAmount = BillRefRecalculate(KpGridW1.Grid, GrdTag_Amount, GrdTag_DC, AccountAmount, AccountDC_Nataure, lblCrDr_Amt, lblCrDr_Nature, lblOnAccount)
     End Sub
+
+    ' Sets up the reference grid of one currency's opening balance (its columns by the bill-by-bill settings) and
+    ' fills it from udtRefresh.udtRefreshMasterOpn, the references frmMultiCurrency hands over.
+    Private Sub frmAccOpnRefBillByBill4_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Dim BBB = GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet
+        Dim Nepali As Boolean = (NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType = CompanyDateType_NepaliDate)
+        If CrOpDate = Nothing Then CrOpDate = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
+        KpGridW1.Grid.ColumnCount = tmpGrdIndex
+        Dim Names() As String = {"Ref. No.", "Date", "Amount", "Orig. Amount", "D/C", "Due Date", "Currency", "Currency Amt.", "Ref. Group", "Narration", "Salesman 1", "Salesman 2", "Salesman 3", "", "", "", "Conv. Rate", "Amount (Rs.)", "Due Date", "Date", "Nepali Date"}
+        For k As Integer = 0 To tmpGrdIndex - 1
+            KpGridW1.Grid.Columns(k).Name = Names(k)
+            KpGridW1.Grid.Columns(k).SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+        For Each k As Integer In New Integer() {GrdTag_MultiCurr, GrdTag_MultiCurrAmt, GrdTag_SaleManEnable1, GrdTag_SaleManEnable2, GrdTag_SaleManEnable3, GrdTag_NepaliDueDate, GrdTag_NepaliDated}
+            KpGridW1.Grid.Columns(k).Visible = False
+        Next
+        KpGridW1.Grid.Columns(GrdTag_NepaliDate).Visible = Nepali
+        KpGridW1.Grid.Columns(GrdTag_Group).Visible = BBB.EnableGrpRef
+        KpGridW1.Grid.Columns(GrdTag_Narration).Visible = BBB.EnableBillRefNarration
+        For Each k As Integer In New Integer() {GrdTag_SaleMan1, GrdTag_SaleMan2, GrdTag_SaleMan3}
+            KpGridW1.Grid.Columns(k).Visible = BBB.EnableSaleMan And MasterAccountSaleman
+        Next
+        For k As Integer = tmpGrdIndex - 1 To 0 Step -1
+            If KpGridW1.Grid.Columns(k).Visible Then lastVisible_Colindex = k : Exit For
+        Next
+        KpGridW1.Grid.RowCount = 100
+        For Each Row As DataGridViewRow In KpGridW1.Grid.Rows
+            Row.HeaderCell.Value = String.Format("{0}", Row.Index + 1)
+        Next
+        txtDC.ListBox1.Items.Clear()
+        txtDC.ListBox1.Items.Add("D")
+        txtDC.ListBox1.Items.Add("C")
+        lblTitle.Text = "Bill By Bill Reference : " & AccountName & " (" & MultiCurrSymbol & ")"
+
+        Dim Refs() As InventryVoucherUDT.udtMasterOpn = udtRefresh.udtRefreshMasterOpn
+        If Refs IsNot Nothing Then
+            For i As Integer = 0 To Math.Min(Refs.Length, KpGridW1.Grid.RowCount) - 1
+                If Len(Trim(Refs(i).RefNo)) = 0 Then Exit For
+                With KpGridW1.Grid.Rows(i)
+                    .Cells(GrdTag_Ref).Value = Refs(i).RefNo
+                    .Cells(GrdTag_Dated).Value = Format(If(Refs(i).Dated = Nothing, CrOpDate, Refs(i).Dated), "dd-MM-yyyy")
+                    .Cells(GrdTag_Amount).Value = KPCurrencyFormat(Math.Abs(Refs(i).Amount), 2)
+                    .Cells(GrdTag_OrigAmt).Value = KPCurrencyFormat(Math.Abs(Refs(i).OrgnalBillAmt), 2)
+                    .Cells(GrdTag_DC).Value = GlobalConstant.MasterCode2DrCr(Refs(i).DC_Nature)
+                    .Cells(GrdTag_DueDate).Value = If(Refs(i).DueDate = Nothing, "", Format(Refs(i).DueDate, "dd-MM-yyyy"))
+                    .Cells(GrdTag_Group).Value = C_MS.MasterCode2Name(Refs(i).RefGrp)
+                    .Cells(GrdTag_Narration).Value = Refs(i).Narration
+                    .Cells(GrdTag_SaleMan1).Value = Refs(i).SaleMan1
+                    .Cells(GrdTag_SaleMan2).Value = Refs(i).SaleMan2
+                    .Cells(GrdTag_SaleMan3).Value = Refs(i).SaleMan3
+                    .Cells(GrdTag_SaleManEnable1).Value = Refs(i).SaleManEnable1
+                    .Cells(GrdTag_SaleManEnable2).Value = Refs(i).SaleManEnable2
+                    .Cells(GrdTag_SaleManEnable3).Value = Refs(i).SaleManEnable3
+                    .Cells(GrdTag_ConvRate).Value = If(Refs(i).CurrencyRate = 0, CurrConverRate, Refs(i).CurrencyRate)
+                    .Cells(GrdTag_AmountRS).Value = KPCurrencyFormat(Math.Abs(Refs(i).DefaultAmtRS), 2)
+                    If Nepali Then .Cells(GrdTag_NepaliDate).Value = GlobalConstant.SetDateString_2_NepaliDateString(.Cells(GrdTag_Dated).Value)
+                End With
+            Next
+        End If
+        RecalculateGrid()
+        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_Ref)
+    End Sub
+
+    ' Hands the references back in udtRefresh.udtRefreshMasterOpn (rows up to the first without a reference number;
+    ' credit amounts negative) with YesNoClick 1; an amount left on account is reported first and may be accepted.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If lblOnAccount.Visible = True Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Bill By Bill Amount is Not Fully Allocated. : " & OnAccountAmount & " " & AccountDC_Nataure & "r and Allocated Amt. : " & lblCrDr_Amt.Text & " " & lblCrDr_Nature.Text & " Bill By Bill Ref. is not fully adjusted."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            If CompInfo.YesNoClick = 0 Then Exit Sub
+        End If
+        Dim Refs(0) As InventryVoucherUDT.udtMasterOpn
+        Dim n As Integer = 0
+        For i As Integer = 0 To KpGridW1.Grid.RowCount - 1
+            With KpGridW1.Grid.Rows(i)
+                If Len(Trim(.Cells(GrdTag_Ref).Value & "")) = 0 Then Exit For
+                If .Cells(GrdTag_Group).Value & "" = "" And KpGridW1.Grid.Columns(GrdTag_Group).Visible = True Then
+                    frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+                    frmMsgOk.lblTitle.Text = "Invalid Data !"
+                    frmMsgOk.lblMsg.Text = "Invalid Ref Group Name Row No : " & (i + 1)
+                    frmMsgOk.ShowDialog(Me)
+                    frmMsgOk.Dispose()
+                    Exit Sub
+                End If
+                ReDim Preserve Refs(n + 1)
+                Dim Credit As Boolean = (.Cells(GrdTag_DC).Value & "") <> "D"
+                Dim Amt As Double = Val(Replace(.Cells(GrdTag_Amount).Value & "", ",", ""))
+                Refs(n).SrNo = n + 1
+                Refs(n).MasterCode = MasterCode
+                Refs(n).Method = "New Ref."
+                Refs(n).RefNo = Trim(.Cells(GrdTag_Ref).Value & "")
+                Dim D As Date
+                Refs(n).Dated = If(Date.TryParseExact(.Cells(GrdTag_Dated).Value & "", "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.None, D), D, CrOpDate)
+                If Date.TryParseExact(.Cells(GrdTag_DueDate).Value & "", "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.None, D) Then Refs(n).DueDate = D
+                Refs(n).DC_Nature = GlobalConstant.MasterDrCr2Code(If(Credit, "C", "D"))
+                If Credit Then Refs(n).CreditAmt = Amt Else Refs(n).DebitAmt = Amt
+                Refs(n).Amount = If(Credit, -Amt, Amt)
+                Refs(n).OrgnalBillAmt = Val(Replace(.Cells(GrdTag_OrigAmt).Value & "", ",", ""))
+                Refs(n).CurrencyCode = C_MS.MasterName2Code(MultiCurrSymbol, 7, 0)
+                Refs(n).MultiCur = Refs(n).CurrencyCode
+                Refs(n).MiltiCurrAmt = Refs(n).Amount
+                Refs(n).CurrencyRate = If(Val(.Cells(GrdTag_ConvRate).Value & "") = 0, CurrConverRate, Val(.Cells(GrdTag_ConvRate).Value & ""))
+                Refs(n).DefaultAmtRS = Val(Replace(.Cells(GrdTag_AmountRS).Value & "", ",", "")) * If(Credit, -1, 1)
+                Refs(n).DefCurrencyAmt = Refs(n).DefaultAmtRS
+                Refs(n).Narration = .Cells(GrdTag_Narration).Value & ""
+                Refs(n).RefGrp = C_MS.MasterName2Code(.Cells(GrdTag_Group).Value & "", 115, 0)
+                Refs(n).SaleMan1 = Val(.Cells(GrdTag_SaleMan1).Value & "")
+                Refs(n).SaleMan2 = Val(.Cells(GrdTag_SaleMan2).Value & "")
+                Refs(n).SaleMan3 = Val(.Cells(GrdTag_SaleMan3).Value & "")
+                Refs(n).SaleManEnable1 = CBool(If(.Cells(GrdTag_SaleManEnable1).Value, False))
+                Refs(n).SaleManEnable2 = CBool(If(.Cells(GrdTag_SaleManEnable2).Value, False))
+                Refs(n).SaleManEnable3 = CBool(If(.Cells(GrdTag_SaleManEnable3).Value, False))
+                n += 1
+            End With
+        Next
+        udtRefresh.udtRefreshMasterOpn = Refs
+        CompInfo.YesNoClick = 1
+        Me.Close()
+    End Sub
 End Class

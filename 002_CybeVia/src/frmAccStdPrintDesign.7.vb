@@ -6,7 +6,7 @@ Partial Public Class frmAccStdPrintDesign
     End Sub
 
     ''' <summary>Stores the setting on screen and previews this format with sample values.</summary>
-    Private Sub cmdPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPreview.Click
         SaveConfigPrint()
         PreviewPrintFormat(Me, ModMasterCode, MasterType, tmpVchType)
     End Sub

@@ -739,4 +739,22 @@ LabTabNext1:
     Private Sub txtTaxAppliedOn3_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtTaxAppliedOn3.Text_GotFocus
         txtTaxAppliedOn3.BringToFront()
     End Sub
+    ' A chosen salesman brings his commission mode and rate from the salesman master.
+    Private Sub txtSalesMan1_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        SalesManDefaults(txtSalesMan1, txtCommMode1, txtComm1)
+    End Sub
+    Private Sub txtSalesMan2_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        SalesManDefaults(txtSalesMan2, txtCommMode2, txtComm2)
+    End Sub
+    Private Sub txtSalesMan3_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        SalesManDefaults(txtSalesMan3, txtCommMode3, txtComm3)
+    End Sub
+    Private Sub SalesManDefaults(ByVal SalesMan As Object, ByVal Mode As Object, ByVal Comm As Object)
+        Dim Code As Long = C_MS.MasterName2Code(SalesMan.TextBox1.Text, 19, 0)
+        If Code = 0 Then Exit Sub
+        Dim udtSalesMan As GALRAZO.MasterConfig.udtMasterSalesMan = C_MConfig.LoadSalesMan(Code, 0, False)
+        If udtSalesMan.CommMode < Mode.ListBox1.Items.Count Then Mode.ListBox1.SelectedIndex = udtSalesMan.CommMode
+        Mode.TextBox1.Text = Mode.ListBox1.Text
+        Comm.TextBox1.Text = KPCurrencyFormat(udtSalesMan.Commision, 2)
+    End Sub
 End Class

@@ -4,6 +4,7 @@ Public Class frmAddFldConfig
     ''' Stored as MasterCode on save, so it must be set before Ok is pressed.
     ''' </summary>
     Public ModSeriesCode As Long
+    Dim udtMasterItemAddFldChr As Integer ' character width of an additional field
     Public DescAddFld As Integer
     ''' <summary>
     ''' These flags add the item list price, discount and markup choices, so they must be set before

@@ -395,6 +395,37 @@ ErrHand:
         KpBackScreen1.ProgBar.Value = 85
         Application.DoEvents()
     End Sub
+    ' The server backups of one financial year: the company database (Dollar<code>_db) and that year's database
+    ' (Dollar<code>_db<year>), written as .bak files into DataDS, with the Disk.DS header the overwrite check reads.
+    Private Sub BackupSingleFY_SQL(ByVal FYCode As String)
+        WriteSQLBackupHeader("0")
+        SQLBackupReport(SqlBackup1(SetServer_CC, SetUser_CC, SetPassword_CC, "Dollar" & tmpSelectCompCode & "_db", txtDataDir.TextBox1.Text))
+        SQLBackupReport(SqlBackup1(SetServer_CC, SetUser_CC, SetPassword_CC, "Dollar" & tmpSelectCompCode & "_db" & FYCode, txtDataDir.TextBox1.Text))
+    End Sub
+    ' The server backups of a company with all its financial year databases (Dollar<code>_db2...).
+    Private Sub BackupAllFY_SQL(ByVal CompCode As String)
+        WriteSQLBackupHeader(Mid(CompCode, 5, 4))
+        Dim DBNames As New List(Of String) From {"Dollar" & CompCode & "_db"}
+        Using conn As New SqlConnection("Data Source=" & SetServer_CC & ";Initial Catalog=master;Persist Security Info=True;User ID=" & SetUser_CC & ";Password=" & SetPassword_CC)
+            conn.Open()
+            Dim com1 As New SqlCommand("select Name from master.sys.databases where name like 'Dollar' + @CompCode + '_db2%'", conn)
+            com1.Parameters.AddWithValue("@CompCode", CStr(CompCode))
+            Using read1 As SqlDataReader = com1.ExecuteReader
+                Do While read1.Read : DBNames.Add(read1(0).ToString) : Loop
+            End Using
+        End Using
+        For Each DBName As String In DBNames
+            SQLBackupReport(SqlBackup1(SetServer_CC, SetUser_CC, SetPassword_CC, DBName, txtDataDir.TextBox1.Text))
+        Next
+    End Sub
+    Private Sub WriteSQLBackupHeader(ByVal Part As String)
+        Using Wr = New System.IO.StreamWriter(txtDataDir.TextBox1.Text & "\Disk.DS", False)
+            Wr.WriteLine(lblTitle.Text & "ƒ" & Part & "ƒ" & KP_Model & "ƒ")
+        End Using
+    End Sub
+    Private Sub SQLBackupReport(ByVal Result As String)
+        If Result <> "success" Then MsgBox(Result, MsgBoxStyle.Information, "Backup")
+    End Sub
     ''' <summary>
     ''' Returns "success", or the error description instead of throwing, so callers must test the
     ''' string.

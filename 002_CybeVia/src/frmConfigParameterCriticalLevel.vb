@@ -775,7 +775,7 @@ Public Class frmConfigParameterCriticalLevel
         ' When the group's ParameterConfigType is ParamConfig_ConfigtoItem, -1 is used instead of
         ' the group code. That applies both to loading parameter settings and to the
         ' predefined-value list.
-        If LoadItemGrpMaster(ItemGrpCode).ParameterConfigType = ParamConfig_ConfigtoItem Then
+        If LoadItemGrpMaster(ItemGrpCode).ParameterConfigType = MasterStuctures.udtMasterItemGrp_ParameterConfigType.ParameterConfiguredAtGlobal Then
             ItemGrpCode = -1
         End If
 

@@ -611,7 +611,7 @@ ErrPart:
         If Err.Description <> "" Then
             ' Str puts a leading space before a positive number. Example: Str(5) is " 5", so the
             ' line reads " 5: " followed by the description.
-            MsgBoxGalaxy(MsgTitle.Information, vbOKOnly + vbInformation, MsgTitle.Error, "There was a problem, Please Contact Support Desk with below info" & vbCrLf & vbCrLf & Str(Err.Number) & ": " & Err.Description, MsgReply.Ok)
+            MsgBox("There was a problem, Please Contact Support Desk with below info" & vbCrLf & vbCrLf & Str(Err.Number) & ": " & Err.Description, vbOKOnly + vbInformation, "Error")
         End If
     End Sub
 

@@ -112,7 +112,7 @@ Public Class frmConfigSalePurchQuotOrder
     Private Sub frmConfigSalePurchQuotOrder_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim TempSQl As String
 
-        ConfigMisc3 = LoadConfigMiscInfo3(ConfigurableMiscTables.ConfigOpenVoucherOrderQuot)
+        ConfigMisc3 = LoadConfigMiscInfo3(7)
 
         ' Items must be added before the stored index is applied below. Their order gives the
         ' saved index its meaning: 0 all, 1 same group, 2 same salesman. A stored index past the

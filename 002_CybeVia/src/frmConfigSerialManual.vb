@@ -157,7 +157,7 @@ Public Class frmConfigSerialManual
 
         Dim GBoolean As MasterStuctures.udtConfigMisc3
 
-        GBoolean = MasterStuctures.LoadConfigMiscInfo3(LoadConfigFormTypeConstants.frmInvSerialNoDetails)
+        GBoolean = MasterStuctures.LoadConfigMiscInfo3(7)
 
         lblSalePrice1.Text = ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName1
         lblSalePrice2.Text = ConfInventoryVij.udtInvSerialNoDet.SerialNoSalePriceName2

@@ -688,6 +688,15 @@ Public Class frmConfigVchDesc2
     ''' without the Ok checks. Alt+S and F2 run the same save as Ok, but only while the button is
     ''' visible.
     ''' </summary>
+    ' The number of description fields sets the grid's rows, each headed by its line number.
+    Private Sub txtNoAddFld_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        If KpGridV1.Grid.ColumnCount = 0 Then KpGridV1.Grid.ColumnCount = 2
+        KpGridV1.Grid.RowCount = Math.Max(0, CInt(Val(txtNoAddFld.TextBox1.Text)))
+        For Each r As DataGridViewRow In KpGridV1.Grid.Rows
+            r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
+        Next
+    End Sub
+
     Private Sub frmConfigVchDesc2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then Me.Close()
         If (e.KeyCode = Keys.S And e.Alt = True) Or e.KeyCode = Keys.F2 Then

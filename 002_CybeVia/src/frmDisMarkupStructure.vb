@@ -88,6 +88,116 @@ Public Class frmDisMarkupStructure
 
         End If
     End Sub
+    ' Sets up the screen: shortcut captions (as KpBackScreen1_ShortCutId reads them), the grid's six columns and the
+    ' pick lists of its cells (the captions cmdSave_Click and ModifyMaster_Load translate), one default row, then
+    ' loads the master being modified.
+    Private Sub GMarkupStructure_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim Discount As Boolean = (MarkupDiscountType = "Discount")
+        KpBackScreen1.frm = Me
+        KpBackScreen1.lbl_Short1.Text = "Alt F1 - Help"
+        KpBackScreen1.lbl_Short2.Text = "Esc - Quit"
+        KpBackScreen1.lbl_Short3.Text = "F2/Alt S - Save"
+        KpBackScreen1.lbl_Short4.Text = "F8/Alt D - Delete"
+        KpBackScreen1.lbl_Short5.Text = "F12- Copy/Duplicate"
+        KpBackScreen1.lbl_Short6.Text = "Alt V - Paste"
+        KpBackScreen1.lbl_Short7.Text = "F11 - Show List"
+        KpBackScreen1.lbl_Short8.Text = "Alt F - Configuration"
+        KpBackScreen1.lbl_Short4.Visible = ModMasterCode > 0
+        KpBackScreen1.lbl_Short5.Visible = ModMasterCode > 0
+        If Discount Then
+            If (NewGlobalConstant.ConfUserControl.MasterDetails.DiscountStructure_Modify = False And ModMasterCode > 0) Or NewGlobalConstant.ConfUserControl.MasterDetails.DiscountStructure_Add = False Then cmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = NewGlobalConstant.ConfUserControl.MasterDetails.DiscountStructure_List
+        Else
+            If (NewGlobalConstant.ConfUserControl.MasterDetails.MarkupStructure_Modify = False And ModMasterCode > 0) Or NewGlobalConstant.ConfUserControl.MasterDetails.MarkupStructure_Add = False Then cmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = NewGlobalConstant.ConfUserControl.MasterDetails.MarkupStructure_List
+        End If
+        Me.Height = CInt(ScreenHeight - 112)
+        Me.Width = CInt(ScreenWidth)
+        Me.Left = 0
+        Me.Top = 22
+        KpBackScreen1.Left = 0
+        KpBackScreen1.Top = 0
+
+        KpGridW1.Grid.ColumnCount = 6
+        KpGridW1.Grid.Columns(GrdTag_Markup_Caption).Name = If(Discount, "Discount Caption", "Markup Caption")
+        KpGridW1.Grid.Columns(GrdTag_Nature_Markup).Name = If(Discount, "Nature of Discount", "Nature of Markup")
+        KpGridW1.Grid.Columns(GrdTag_ValueCalulted).Name = "Value Calculated On"
+        KpGridW1.Grid.Columns(GrdTag_AccountPostingYesNo).Name = "Account Posting"
+        KpGridW1.Grid.Columns(GrdTag_AccountHeadPost).Name = "Account Head to Post"
+        KpGridW1.Grid.Columns(GrdTag_AffectThegoodSold).Name = "Affect Cost of Goods Sold"
+        NatureList.ListBox1.Items.Clear()
+        For Each Nature As String In New String() {"Percentage", "Absolute Amt", "Per Main Qty", "Per Alt. Qty", "Per Sub. Qty", "Percentage Including", "Multiplication"}
+            NatureList.ListBox1.Items.Add(Nature)
+        Next
+        ItemCalOn.ListBox1.Items.Clear()
+        For Each CalOn As String In New String() {"Item Price", "Item MRP", "Item List Price"}
+            ItemCalOn.ListBox1.Items.Add(CalOn)
+        Next
+        For Each YesNo As Object In New Object() {ListYesNo, ListYesNo2}
+            YesNo.ListBox1.Items.Clear()
+            YesNo.ListBox1.Items.Add("Y")
+            YesNo.ListBox1.Items.Add("N")
+        Next
+
+        txtMaxNo.TextBox1.Text = 1
+        KpGridW1.Grid.Rows(0).Cells(GrdTag_Markup_Caption).Value = If(Discount, "Discount ", "MarkUp ") & 1
+        KpGridW1.Grid.Rows(0).Cells(GrdTag_AccountPostingYesNo).Value = "N"
+        KpGridW1.Grid.Rows(0).Cells(GrdTag_AffectThegoodSold).Value = "Y"
+        If ModMasterCode > 0 Then
+            ModifyMaster_Load()
+            If Master_Duplicate = True Then ModMasterCode = 0 : KpBackScreen1.lblTitleSeries.Visible = True : KpBackScreen1.lblTitleSeries.Text = "Copy of '" & txtName.TextBox1.Text & "'"
+        End If
+    End Sub
+
+    ' The form's keys run the shortcut of the same caption (KpBackScreen1_ShortCutId); Page Up / Page Down move
+    ' to the previous / next structure.
+    Private Sub GMarkupStructure_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim Caption As String = ""
+        If e.KeyCode = Keys.Escape Then
+            Caption = "Esc - Quit"
+        ElseIf e.KeyCode = Keys.F2 Or (e.Alt And e.KeyCode = Keys.S) Then
+            If cmdSave.Enabled = False Then Exit Sub
+            Caption = "F2/Alt S - Save"
+        ElseIf e.KeyCode = Keys.F8 Or (e.Alt And e.KeyCode = Keys.D) Then
+            Caption = "F8/Alt D - Delete"
+        ElseIf e.KeyCode = Keys.F12 Then
+            Caption = "F12- Copy/Duplicate"
+        ElseIf e.Alt And e.KeyCode = Keys.V Then
+            Caption = "Alt V - Paste"
+        ElseIf e.KeyCode = Keys.F11 Then
+            Caption = "F11 - Show List"
+        ElseIf e.Alt And e.KeyCode = Keys.F1 Then
+            Caption = "Alt F1 - Help"
+        ElseIf e.Alt And e.KeyCode = Keys.F Then
+            Caption = "Alt F - Configuration"
+        ElseIf e.KeyCode = Keys.PageUp Then
+            PageUp_MasterPrv()
+        ElseIf e.KeyCode = Keys.PageDown Then
+            PageDown_MasterNext()
+        End If
+        If Caption <> "" Then KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
+    End Sub
+
+    ' Keys pressed while the entry group has the focus work as the form's keys.
+    Private Sub KpGroup1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        GMarkupStructure_KeyDown(sender, e)
+    End Sub
+
+    ' The number of steps sets the grid's rows, each headed by its step number.
+    Private Sub KpTextBox1_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        KpGridW1.Grid.RowCount = Math.Max(1, CInt(Val(txtMaxNo.TextBox1.Text)))
+        For Each r As DataGridViewRow In KpGridW1.Grid.Rows
+            r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
+        Next
+    End Sub
+
+    ' A voucher line carries five discount and five markup values (Discount1..5, Markup1..5), so a structure has
+    ' one to five steps.
+    Private Sub KpTextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Val(txtMaxNo.TextBox1.Text) > 5 Then txtMaxNo.TextBox1.Text = 5
+        If Val(txtMaxNo.TextBox1.Text) < 1 Then txtMaxNo.TextBox1.Text = 1
+    End Sub
+
     Private Sub ModifyMaster_Load()
         Dim mDis As GALRAZO.MasterConfig.udtMasterDisStruc
         mDis = GlobalConstant.C_MConfig.LoadDisStruct(ModMasterCode)

@@ -525,4 +525,34 @@ Public Class frmDisMarkupUpdate
             Next
         End If
     End Sub
+
+    ' Column 2 shows a line's present discount (markup) structure: its name and what each step is taken on
+    ' ("% on Item Price", "Amount", "Per <unit>" for the quantity steps).
+    Private Sub newDiscountSetting(ByVal Row As Integer, ByVal StructCode As Long, ByVal MainUnit As Long, ByVal AltUnit As Long, ByVal SubUnit As Long)
+        KpGridW1.Grid.Rows(Row).Cells(2).Value = StructureText(StructCode, MainUnit, AltUnit, SubUnit)
+    End Sub
+    Private Sub newMarkupSetting(ByVal Row As Integer, ByVal StructCode As Long, ByVal MainUnit As Long, ByVal AltUnit As Long, ByVal SubUnit As Long)
+        KpGridW1.Grid.Rows(Row).Cells(2).Value = StructureText(StructCode, MainUnit, AltUnit, SubUnit)
+    End Sub
+    ' Column 2 shows a line's present notional value.
+    Private Sub newNotionalSetting(ByVal Row As Integer, ByVal NotionalPer As Double)
+        KpGridW1.Grid.Rows(Row).Cells(2).Value = KPCurrencyFormat(NotionalPer, 2)
+    End Sub
+    Private Function StructureText(ByVal StructCode As Long, ByVal MainUnit As Long, ByVal AltUnit As Long, ByVal SubUnit As Long) As String
+        If StructCode = 0 Then Return ""
+        loadStracture(StructCode)
+        Dim Steps As New List(Of String)
+        For i As Integer = 0 To 4
+            Select Case CalNature(i) & ""
+                Case "" : Exit For
+                Case "Percent" : Steps.Add("% on " & ValueCalOn(i))
+                Case "Main Qty" : Steps.Add("Per " & C_MS.MasterCode2Name(MainUnit))
+                Case "Alt Qty" : Steps.Add("Per " & C_MS.MasterCode2Name(AltUnit))
+                Case "Sub Qty" : Steps.Add("Per " & C_MS.MasterCode2Name(SubUnit))
+                Case Else : Steps.Add(CalNature(i))
+            End Select
+        Next
+        StructureText = C_MS.MasterCode2Name(StructCode)
+        If Steps.Count > 0 Then StructureText &= " (" & String.Join(", ", Steps) & ")"
+    End Function
 End Class

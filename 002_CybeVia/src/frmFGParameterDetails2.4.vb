@@ -373,5 +373,14 @@ Partial Public Class FrmFGParameterDetails2
         End If
     End Sub
 
-
+    ' In the columnar layout (one parameter's values as columns GrdColumnerParam+1 to +15) the row's main quantity
+    ' is the sum of its value columns.
+    Private Sub CalRowWise(ByVal RowIndex As Integer)
+        If GrdColumnerParam = 0 Then Exit Sub
+        Dim M As Double
+        For k As Integer = 1 To 15
+            M += Val(Replace(KpGridW1.Grid.Rows(RowIndex).Cells(GrdColumnerParam + k).Value & "", ",", ""))
+        Next
+        KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(M, GlobalConstant.ConfInventoryVij.QtyDecimal)
+    End Sub
 End Class

@@ -1761,9 +1761,9 @@ Partial Public Class frmFeatureOption
 		C_AccVchUdt.LoadConfiguration()
 		
 		CompanyInfoIxdatix = LoadCompanyInfoIxdatix()
-		ConfInvIxdatix = LoadConfigInventryIxdatix(Exe_Voucher)
+		ConfInvIxdatix = LoadConfigInventry()
 		ConfigMiscIxdatix = LoadConfigMiscInfoIxdatix(Exe_Countrywise, -1)
-        ConfigMiscIxdatix3 = LoadConfigMiscInfo3(Exe_ThermPrintDefault)
+        ConfigMiscIxdatix3 = LoadConfigMiscInfo3(7)
 
         ' This is reset from the reloaded company info, so it follows the books start date after
         ' every save.

@@ -130,4 +130,21 @@ Partial Public Class frmFetchPenOrderVchSelect
 
         LoadTrackingid()
     End Sub
+
+    ' Lists the values of the pending references (tempPendingRefDet, filled by the pending order screen) to pick
+    ' from: their reference numbers, item names, or else the t1 column the filter box searches.
+    Private Sub LoadTrackingid()
+        Dim Col As String = "t1"
+        If txtPreFilterType = "Ref No" Then Col = "refno"
+        If txtPreFilterType = "Item Name" Then Col = "itemname"
+        Dim Rs As ADODB.Recordset = C_EQ.RunTmpSqlQueryReturn("select distinct " & Col & " from tempPendingRefDet where " & Col & " is not null order by " & Col, 1)
+        CheckedListBox1.Items.Clear()
+        Do While Not Rs.EOF
+            If Len(Rs.Fields(Col).Value & "") > 0 Then CheckedListBox1.Items.Add(Rs.Fields(Col).Value & "")
+            Rs.MoveNext()
+        Loop
+        CheckedListBox1.Enabled = CheckedListBox1.Items.Count > 0
+        CmdSelectAll.Visible = CheckedListBox1.Items.Count > 0
+        CmdSelectAll.Text = "Select All"
+    End Sub
 End Class

@@ -1,4 +1,4 @@
-Imports System
+﻿Imports System
 Imports System.Data.OleDb
 Imports System.Array
 Imports System.Runtime.InteropServices
@@ -351,7 +351,7 @@ Partial Public Class frmImportExcelAccount
                 ' no name came back.
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Account Add"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.OpeningVchImportFormatAcc
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.OpeningVchImportFormatAcc
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -369,7 +369,7 @@ Partial Public Class frmImportExcelAccount
                 frmF3DefaultMaster.Master_F3New = True
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Item Add"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.OpeningVchImportFormatItem
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.OpeningVchImportFormatItem
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -386,7 +386,7 @@ Partial Public Class frmImportExcelAccount
                 frmF3DefaultMaster.Master_F3New = True
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Account Grp Add"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.ItemMasterimportformatAcGrp
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.ItemMasterimportformatAcGrp
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -402,7 +402,7 @@ Partial Public Class frmImportExcelAccount
                 frmF3DefaultMaster.Master_F3New = True
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Item Grp Add"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.ItemMasterimportformatItemGrp
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.ItemMasterimportformatItemGrp
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -418,7 +418,7 @@ Partial Public Class frmImportExcelAccount
                 frmF3DefaultMaster.Master_F3New = True
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Item Grp Add"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.ItemMasterimportformatAcOpn
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.ItemMasterimportformatAcOpn
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -435,7 +435,7 @@ Partial Public Class frmImportExcelAccount
                 frmF3DefaultMaster.Master_F3New = True
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Open Job Card Vch"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.ItemMasterimportformatOpnJobCardVCH
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.ItemMasterimportformatOpnJobCardVCH
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -451,7 +451,7 @@ Partial Public Class frmImportExcelAccount
                 frmF3DefaultMaster.Master_F3New = True
                 GlobalConstant.Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Import Format Open Job Card Ref"
-                frmF3DefaultMaster.CreateF3MasterCode = SearchMaster.GeneralNameType.ItemMasterimportformatOpJobCardRef
+                frmF3DefaultMaster.CreateF3MasterCode = GeneralNameType.ItemMasterimportformatOpJobCardRef
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
                 If GlobalConstant.Master_F3 = "" Then
@@ -521,7 +521,7 @@ Partial Public Class frmImportExcelAccount
         MD1.Name = Trim(MCName)
         MD1.PrintName = Trim(MCName)
         MD1.ParentGrp = 0
-        MD1.V1 = C_MS.MasterName2Code(MCName, SearchMaster.GeneralNameType.MachineMaster, 0)
+        MD1.V1 = C_MS.MasterName2Code(MCName, GeneralNameType.MachineMaster, 0)
         MD1.B2 = True
         SaveAllMaster(MD1, GeneralNameType.SubMasterMachine)
 

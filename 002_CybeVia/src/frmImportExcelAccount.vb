@@ -13,6 +13,8 @@ Partial Public Class frmImportExcelAccount
     Dim formclose As Boolean = False
     Dim OpnBalType As Boolean = False
     Dim OpnBalType2 As String = ""
+    ' Master1 types the import saves and lists: groups, units, material centres with their same-named bin, and the import-format masters each tempimportfilenum lists (frmImportExcelAccount.2).
+    Private Enum GeneralNameType : AccountGroupMaster = ConstMasterAccGrp : ItemGroupMaster = ConstMasterItemGrp : UnitMaster = ConstMasterUnit : MachineMaster = ConstMasterMC : SubMasterMachine = ConstMasterBin : OpeningVchImportFormatAcc = 1200 : OpeningVchImportFormatItem = 1201 : ItemMasterimportformatAcGrp = 1801 : ItemMasterimportformatItemGrp = 1802 : ItemMasterimportformatAcOpn = 1803 : ItemMasterimportformatOpnJobCardVCH = 1805 : ItemMasterimportformatOpJobCardRef = 1806 : End Enum
 
     ''' <summary>
     ''' Every WithEvents control above is Nothing until InitializeComponent runs, so any setup code

@@ -10,6 +10,9 @@ Partial Public Class frmImportVchFromExcel
     Inherits System.Windows.Forms.Form
     Dim ConfigParam As ConfigurationInfo.udtInvParameterSetting
     Private Enum StockTrans : Sale = 0 : End Enum ' STypes.TypeTrans: 0 sale, 1 purchase (as frmInventryVch_ReStr's TypeTrans)
+    Private Enum EnumTaxType : TaxOnAmount = 2 : End Enum ' STypes.TaxType 2, tax on the amount (the tax-inclusive branch of .9 and frmInventryVch.12 test 2)
+    Private Enum TransactionType : ItemDetails = 1 : End Enum ' VchBinItem/TranType kind of an item line, the 1 the other voucher forms write
+    Private Enum VchMasterType : VchSeries = MasterType.Voucher_Series : End Enum
 
     ''' <summary>
     ''' InitializeComponent must run before anything else touches a control field, because every

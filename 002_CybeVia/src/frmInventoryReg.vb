@@ -53,6 +53,30 @@ Public Class frmInventoryReg
 
     End Sub
 
+    ' Lists under each series node (Tag "SalesMain" ...) the register formats frmAddFormat saved for it: Master1
+    ' rows of type 205 whose Alias is the series tag, tagged "Alias-Name" as MasterSeriesIDName2Code reads them.
+    Private Sub LoadAllSeries()
+        SeriesTV.BeginUpdate()
+        For Each Root As TreeNode In SeriesTV.Nodes
+            For Each Series As TreeNode In Root.Nodes
+                Series.Nodes.Clear()
+                Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("select Name, Alias from Master1 where MasterType = 205 and Alias = ? order by Name", 1, CStr(Series.Tag))
+                Do While Not Rs.EOF
+                    Dim Format As New TreeNode(CStr(Rs.Fields("Name").Value & ""), 1, 1)
+                    Format.Tag = CStr(Series.Tag) & "-" & Format.Text
+                    Series.Nodes.Add(Format)
+                    Rs.MoveNext()
+                Loop
+            Next
+        Next
+        SeriesTV.EndUpdate()
+    End Sub
+
+    ' Esc closes the register screen.
+    Private Sub frmInventoryReg_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
+    End Sub
+
     Private Sub SeriesTV_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
 
     End Sub

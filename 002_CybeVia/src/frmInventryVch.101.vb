@@ -95,7 +95,7 @@ Partial Public Class frmInventryVch
 
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
 
-            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtParty.TextBox1.Text, E_Master.Account, 0)
+            frmAccount.ModMasterCode = C_MS.MasterName2Code(txtParty.TextBox1.Text, ConstMasters.Account, 0)
 
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()

@@ -64,14 +64,14 @@ Partial Public Class frmInventryVch
                 frmSaleType2.KpBackScreen1.lblTitle.Text = "Modify Purchase Type Master"
                 ' The current text is turned into a master code so the dialog opens that record
                 ' for editing.
-                frmSaleType2.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtSaleType.TextBox1.Text, PurchaseType, 0)
+                frmSaleType2.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtSaleType.TextBox1.Text, ConstMasters.PurchaseType, 0)
             ElseIf txtSaleType.ListLoadType = ListLoadType.Sale_Type Then
                 If NewGlobalConstant.ConfUserControl.MasterDetails.SaleType_Modify = False Then
                     Exit Sub
                 End If
                 frmSaleType2.tmpSTPTType_Load = "SaleType"
                 frmSaleType2.KpBackScreen1.lblTitle.Text = "Modify Sale Type Master"
-                frmSaleType2.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtSaleType.TextBox1.Text, SaleType, 0)
+                frmSaleType2.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtSaleType.TextBox1.Text, ConstMasters.SaleType, 0)
             End If
 
             frmSaleType2.ShowDialog(Me)

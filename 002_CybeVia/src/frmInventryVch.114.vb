@@ -20,7 +20,7 @@ Partial Public Class frmInventryVch
         End If
         ' SrNo is 1-based, so grid row 0 is stored as SrNo 1.
         vchData.GridBSInfo(GridRowIndex).SrNo = GridRowIndex + 1
-        vchData.GridBSInfo(GridRowIndex).TranType = EnumTransactionType.Sale
+        vchData.GridBSInfo(GridRowIndex).TranType = NewTranType.Tran2
         vchData.GridBSInfo(GridRowIndex).SeriesCode = vchData.SeriesCode
         vchData.GridBSInfo(GridRowIndex).BSCode = C_MS.MasterName2Code(KpGridW2.Grid.Rows(GridRowIndex).Cells(GrdTag_BSName).Value, EnumMasterType.Billsundry, BSCode)
         udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(vchData.GridBSInfo(GridRowIndex).BSCode)

@@ -373,7 +373,7 @@ Partial Public Class frmInventryVch
                 ' While the material-centre field is visible, its current name is converted to a
                 ' code and overrides the code saved on the row.
                 If txtMatCent.Visible = True Then
-                    vchData.GridInfoConsumed(MRow).MatCentCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ModName.clsMaterialCentre)
+                    vchData.GridInfoConsumed(MRow).MatCentCode = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, ConstMasters.Location)
                 Else
                     vchData.GridInfoConsumed(MRow).MatCentCode = CLng(tmpRecordset_Info.Fields("MatCentCode").Value)
                 End If

@@ -98,6 +98,7 @@ Partial Public Class frmInventryVch
     End Sub
 
 
+#If False Then
     ''' <summary>
     ''' Fills consecutive rows from tmpRow, one per distinct item code. Because tmpRow is ByRef,
     ''' the caller gets back the row after the last one filled.
@@ -134,6 +135,7 @@ Partial Public Class frmInventryVch
         Loop
 
     End Sub
+#End If
 
 
 #End Region

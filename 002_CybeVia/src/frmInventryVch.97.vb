@@ -16,7 +16,7 @@ Partial Public Class frmInventryVch
     ''' </summary>
     Private Sub F4BomSetting_consumed(ByRef tmpBomName As String, ByRef tmpRow As Integer, Optional ByVal F4MainQty As Double = 1)
         Dim g_BomMaster As MasterConfig.udtMasterBOM
-        g_BomMaster = GlobalConstant.C_MConfig.LoadBOMMaster(GlobalConstant.C_MS.MasterName2Code(tmpBomName, enumMasterName.BOM))
+        g_BomMaster = GlobalConstant.C_MConfig.LoadBOMMaster(GlobalConstant.C_MS.MasterName2Code(tmpBomName, ConstMasters.BillOfMaterail))
         Dim rowF4 As Integer
         ' The loop ends one short of UBound, so the last slot of the details array is never read.
         For rowF4 = 0 To UBound(g_BomMaster.udtMasterBOMRawConsumedDetails) - 1
@@ -52,7 +52,7 @@ Partial Public Class frmInventryVch
                     ' When the second store box is shown, its code overwrites vchData.Party. Later
                     ' rows and the code after this loop see the new value. Both bin codes then
                     ' come from that one store.
-                    vchData.Party = GlobalConstant.C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, enumMasterName.MatCent)
+                    vchData.Party = GlobalConstant.C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location)
                     GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Insert into  VchBinItem VALUES ('" & FormID & "'," & 1000 + tmpRow + 1 & ", 1 ," & vchData.GridInfoConsumed(tmpRow).ItemCode & " ," & vchData.Party & "," & GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.Party) & "," & GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.Party) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeMU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeAU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeSU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & ",0,0) ", 1)
                 End If
                 ' The GoTo skips only the parameter step. The row counter still advances below.
@@ -67,7 +67,7 @@ Partial Public Class frmInventryVch
                     ' fills both bin columns.
                     GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Insert into  VchBinItem VALUES ('" & FormID & "'," & 1000 + tmpRow + 1 & ", 1 ," & vchData.GridInfoConsumed(tmpRow).ItemCode & " ," & vchData.MatCent & "," & GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeMU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeAU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeSU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & ",0,0) ", 1)
                 Else
-                    vchData.Party = GlobalConstant.C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, enumMasterName.MatCent)
+                    vchData.Party = GlobalConstant.C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, ConstMasters.Location)
                     ' The source bin comes from the material centre and the target bin from the
                     ' store chosen in the second box.
                     GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Insert into  VchBinItem VALUES ('" & FormID & "'," & 1000 + tmpRow + 1 & ", 1 ," & vchData.GridInfoConsumed(tmpRow).ItemCode & " ," & vchData.MatCent & "," & GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.Party) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeMU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_AltQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeAU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_SubQty).Value) + CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_FreeSU).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(tmpRow).Cells(GrdTag_NetAmt).Value) & ",0,0) ", 1)

@@ -520,6 +520,43 @@ Quiterr_Renamed:
 er_Renamed:
         Resume Quiterr_Renamed
     End Sub
+    ' Enter writes the editor's value into the current cell (quantities to their decimals, MRP and
+    ' prices to two), recalculates the row and totals and moves to the next visible column.
+    Private Sub txtqty_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then
+            txtNumber.Visible = False
+            KpGridW1.Focus()
+            Exit Sub
+        End If
+        If e.KeyCode <> Keys.Return Then Exit Sub
+        Dim Col As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
+        Dim NextCol As Integer = Col
+        For i As Integer = Col + 1 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i).Visible = True Then NextCol = i : Exit For
+        Next
+        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
+        If Col = GrdTag_MainQty Then
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(CDbl(txtNumber.TextBox1.Text), ConfInventoryVij.QtyDecimal)
+        ElseIf Col = GrdTag_AltQty Then
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(CDbl(txtNumber.TextBox1.Text), ConfInventoryVij.AltQtyDecimal)
+        ElseIf Col = GrdTag_SubQty Then
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(CDbl(txtNumber.TextBox1.Text), ConfInventoryVij.SubUnitDecimal)
+        Else
+            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
+        End If
+        GridCellEditCalculate(Col)
+        e.Handled = True
+        e.SuppressKeyPress = True
+        EnterKey_NotValid = True
+        If NextCol <> Col Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(NextCol)
+        ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+        End If
+        txtNumber.Visible = False
+        KpGridW1.Focus()
+        RecalculateGrid()
+    End Sub
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         InsertGridChanges()
         Me.Close()

@@ -113,6 +113,7 @@ Partial Class frmItemParameter
 
     Private PNoImage As Integer = 0
     Private AutoNumber As Long
+    Dim G_RecordSet_Arry() As ADODB.Recordset
     ''' <summary>
     ''' Each grid tag below needs its own value. The manual barcode and batch tags (0, 1) are
     ''' separate from GrdTag_BCN and GrdTag_Batch (28, 29), so the two must not be merged.

@@ -402,4 +402,52 @@ Partial Public Class frmItemPurchaseParameter2
         Next
         KpGridW1.Focus()
     End Sub
+
+    ' Shows the stock of the current row's parameter combination (as frmItemPurchaseParameter does): predefined
+    ' parameters are passed by code ("@#@#@#" & code), the others by their text.
+    Private Sub lblCurrentStk()
+        KpGridW1.Focus()
+        If IsNothing(KpGridW1.Grid.CurrentCell) Then Exit Sub
+        If Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_Param1).Value) = 0 Then Exit Sub
+        Dim xRow As Integer = KpGridW1.Grid.CurrentRow.Index
+        Dim ParaCols() As Integer = {GrdTag_Param1, GrdTag_Param2, GrdTag_Param3, GrdTag_Param4, GrdTag_Param5}
+        Dim ParaList(5) As String
+        ConfigParam = C_Config.LoadConfigParameter(ItemGrpCode)
+        Dim Predefine() As Double = {ConfigParam.Predefine1, ConfigParam.Predefine2, ConfigParam.Predefine3, ConfigParam.Predefine4, ConfigParam.Predefine5}
+        For k As Integer = 0 To Math.Min(ConfigParam.SrNo, 5) - 1
+            If Predefine(k) = 1 Then
+                ParaList(k) = "@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(xRow).Cells(ParaCols(k)).Value, k + 1, 0, ItemGrpCode)
+            Else
+                ParaList(k) = KpGridW1.Grid.Rows(xRow).Cells(ParaCols(k)).Value
+            End If
+        Next
+        Dim m As GALRAZO.MasterService.udtParameterStkBalance = C_MS.GetParameterStk_Balance(ItemCode, MCCode, BinCode, Dated, ParaList(0), ParaList(1), ParaList(2), ParaList(3), ParaList(4), "", "", Vchcode, "")
+        lblStk.Text = m.StkBalanceString
+        lblStk.Visible = True
+    End Sub
+
+    ' In the columnar layout (one parameter's values as columns GrdColumnerParam+1 to +15, with their alternate and
+    ' sub quantities in AltQty1..15 and SubQty1..15) the row's quantities are the sums of its value columns.
+    Private Sub CalRowWise(ByVal RowIndex As Integer)
+        If GrdColumnerParam = 0 Then Exit Sub
+        Dim M, A, S As Double
+        With KpGridW1.Grid.Rows(RowIndex)
+            For k As Integer = 1 To 15
+                M += Val(Replace(.Cells(GrdColumnerParam + k).Value & "", ",", ""))
+                A += Val(Replace(.Cells(GrdTag_AltQty1 + k - 1).Value & "", ",", ""))
+                S += Val(Replace(.Cells(GrdTag_SubQty1 + k - 1).Value & "", ",", ""))
+            Next
+            .Cells(GrdTag_MainQty).Value = KPQuantityFormat(M, ConfInventoryVij.QtyDecimal)
+            .Cells(GrdTag_AltQty).Value = KPQuantityFormat(A, ConfInventoryVij.AltQtyDecimal)
+            .Cells(GrdTag_SubQty).Value = KPQuantityFormat(S, ConfInventoryVij.SubUnitDecimal)
+        End With
+    End Sub
+
+    ' A new line takes its quantities from the line above it.
+    Private Sub PickLastLineQty(ByVal RowIndex As Integer)
+        If RowIndex < 1 Then Exit Sub
+        For Each Col As Integer In New Integer() {GrdTag_MainQty, GrdTag_AltQty, GrdTag_SubQty}
+            KpGridW1.Grid.Rows(RowIndex).Cells(Col).Value = KpGridW1.Grid.Rows(RowIndex - 1).Cells(Col).Value
+        Next
+    End Sub
 End Class

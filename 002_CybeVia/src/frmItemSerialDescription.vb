@@ -5,6 +5,11 @@ Public Class frmItemSerialDescription
         AddHandler txtDescription.Text_Change, AddressOf txtDescription_Text_Change
     End Sub
 
+    ' The number of descriptions typed in the box sets the number of caption rows in the grid.
+    Private Sub txtDescription_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        KpGridW1.Grid.RowCount = Val(txtDescription.TextBox1.Text)
+    End Sub
+
     Private Sub frmItemSerialDescription_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Esc closes without saving; F2 runs the same save as the OK button.
         If e.KeyCode = Keys.Escape Then Me.Close()

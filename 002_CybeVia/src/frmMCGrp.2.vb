@@ -15,7 +15,7 @@ Partial Public Class frmMCGrp
 
     Public Sub New()
         InitializeComponent()
-        AddHandler KpGridW1.RowColEnter, AddressOf KpGridW1_RowColEnter
+        AddHandler KpGridW1.RowColEnter, AddressOf KpGridW1_Grid_CellkeyDown
     End Sub
 
     Private Sub cmdQuit_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.MouseEnter

@@ -251,11 +251,11 @@ Partial Public Class frmParameterColumnConfig
                     ' text that Val reads as 0, is such a value.
                     KpGridV1.Grid.Columns(I).Width = (Val(RecX.Fields("width").Value))
                 ElseIf RecX.Fields("GridNo").Value = 3 Then
-                    ' GridNo 3 rows size columns of KpGridOUT, not KpGridV1. The same
+                    ' GridNo 3 rows size columns of KpGridV2 (the third grid), not KpGridV1. The same
                     ' SrNo-as-index rule applies, checked against that grid's own column count.
                     ' Rows with any other GridNo and neither known tag name are read and skipped.
                     I = RecX.Fields("srno").Value
-                    KpGridOUT.Grid.Columns(I).Width = (Val(RecX.Fields("width").Value))
+                    KpGridV2.Grid.Columns(I).Width = (Val(RecX.Fields("width").Value))
                 End If
                 RecX.MoveNext()
             End While

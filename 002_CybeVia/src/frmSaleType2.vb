@@ -65,6 +65,7 @@ Partial Public Class frmSaleType2
 
     Public Master_Duplicate As Boolean
     Dim ConfInv As MasterStuctures.udtConfigInventory
+    Private Enum MasterNo : Account = ConstMasterAcc : SaleType = ConstMasterSale_Type : PurchaseType = ConstMasterPurc_Type : End Enum
 
 #Region "Variable"
     Public tmpSTPTType_Load As String

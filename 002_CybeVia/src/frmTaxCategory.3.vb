@@ -174,7 +174,7 @@ Partial Public Class frmTaxCategory
                 If udtMaster.Info(i).WEF = Date.MinValue Then Exit For
                 ' Grid.Rows(i) is indexed directly, so the grid must already hold at least as many
                 ' rows as there are dated entries.
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_wef).Value = Format(udtMaster.Info(i).WEF, "dd-MM-yyyy")
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_wef).Value = Strings.Format(udtMaster.Info(i).WEF, "dd-MM-yyyy")
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = KPCurrencyFormat(udtMaster.Info(i).IGSTPer)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = KPCurrencyFormat(udtMaster.Info(i).CGSTPer)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = KPCurrencyFormat(udtMaster.Info(i).SGSTPer)

@@ -11,6 +11,9 @@ Public Class frmUnit
     ''' 0 means add mode. Navigation, delete and the audit line all require a positive code.
     ''' </summary>
     Public ModMasterCode As Long = 0
+    ' Checklist rows: type 1 is a master's history, method 1 its creation and 2 a modification (as the other master forms query them).
+    Private Enum ChecklistHistoryType : DataMaster = 1 : End Enum
+    Private Enum CheckListMethod : Added = 1 : Modified = 2 : End Enum
     ''' <summary>
     ''' When set, a successful save returns the name through Master_F3 and disposes the form.
     ''' </summary>

@@ -32,6 +32,8 @@ Partial Public Class frmVchItemAdjRef
     Dim mousey As Integer
 
     Public OpenVchType As Integer
+    ' Record types of the adjusted references (RectypeID) under the names the save checks use: ModeTypeRectype's IDs where one is of that kind; the rest, which no ID gives, are numbered from 101.
+    Private Enum enuRecordType : SellingOrder = RecTypeID_SaleOrd_FixMode : GodownTransfer = RecTypeID_StkTransfer_FixMode : PurchaseOrder = RecTypeID_PurOrd_FixMode : Sales = RecTypeID_Sales_FixMode : DeliveryNote = RecTypeID_Del_SaleChallan : Purchase = RecTypeID_Pur_FixMode : Production = RecTypeID_Production_FixMode : StockAdjustment = RecTypeID_StkJournal_FixMode : ProcessOrder = RecTypeID_Indent_ProductionOrder : Invoice = 101 : BillOfMaterial = 102 : ProcessVoucher = 103 : PurchaseRateRevision = 104 : End Enum
     Dim ConfigParam As udtInvParameterSetting
     Public RectypeID As Integer
     Public PickIssueReceive As Integer

@@ -150,6 +150,7 @@ Partial Public Class FrmWorkOrder
                 .Narr2 = txtNarration2.TextBox1.Text
             End If
 
+#If False ' both branches are empty; the voucher-type names exist nowhere in this version
             If InventryVchtype = VchType.Sales Or InventryVchtype = VchType.ExSales Or InventryVchtype = VchType.PurchaseReturn _
                 Or InventryVchtype = VchType.ExPurchaseReturn Or InventryVchtype = VchType.ExPurchase Or InventryVchtype = VchType.PurchaseReturn _
                 Or InventryVchtype = VchType.ExPurchaseReturn Or InventryVchtype = VchType.PaymentReceipt Or InventryVchtype = VchType.SalesReturn Then
@@ -157,6 +158,7 @@ Partial Public Class FrmWorkOrder
                 Or InventryVchtype = VchType.ConvertOrderToSales Or InventryVchtype = VchType.ConvertOrderToPurchase Or InventryVchtype = VchType.Production Then
 
             End If
+#End If
 
             ' A value of -1 is replaced by 1.
             If .CashCreditOption = -1 Then .CashCreditOption = 1

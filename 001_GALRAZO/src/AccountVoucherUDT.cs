@@ -8,7 +8,7 @@ namespace GALRAZO
 	// Class Name		: AccountingVoucherUDT
 	// Description		: The accounting voucher forms' header and line structures (TranHeaderDetails,
 	//				  TranAccBodyDetails), the same types as MasterStuctures' through InventryVoucherUDT.
-	public class AccountingVoucherUDT : InventryVoucherUDT
+	public partial class AccountingVoucherUDT : InventryVoucherUDT
 	{
 		private const string MapAccHeader = "SeriesCode=seriescode,VchDate=dated,Vchno=VchNo,AutoVchNo=AutoVchNo,amount=amount,Narr1=Narration1,Narr2=Narration2,CurrencyCode=v23,T15=t15,V15=v15";
 		private const string MapAccLine = "Mastercode1=mastercode1,Narration=t1,T2=t2,V4=v4,V9=v9,Saleman1=Saleman1,Saleman2=Saleman2,Saleman3=Saleman3,SalemanMode1=SalemanMode1,SalemanMode2=SalemanMode2,SalemanMode3=SalemanMode3," +

@@ -7,7 +7,7 @@ namespace GALRAZO
 	// Additions to GlobalConstant: the constants, shared state and helpers CybeVia reads through it.
 	sealed internal partial class GlobalConstant : InventryVoucherUDT
 	{
-		public struct MasterDetails
+		public partial struct MasterDetails
 		{
 			public string AliasName;
 			public bool B1;

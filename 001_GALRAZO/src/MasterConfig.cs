@@ -9,7 +9,7 @@ namespace GALRAZO
 	// Description		: The smaller masters (bill sundries, sale types, salesmen, units, groups, ...). Each
 	//					  is one Master1 row of its MasterType; the map of each structure names the
 	//					  Master1 column of every field (Code, Name, Alias, PrintName, ParentGrp, B, V, T).
-	public class MasterConfig
+	public partial class MasterConfig
 	{
 		// Master types of the sale and purchase type masters.
 		public enum MasterGroup { Sale_Type = 13, Purc_Type = 14 }

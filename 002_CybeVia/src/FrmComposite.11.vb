@@ -6,6 +6,7 @@ Partial Public Class FrmComposite
         For Each C As Control In New Control() {Label1, KpListDefault1, Label2, KpTextBox2, Label3, KpGridW1, Label9, CmdConfigure, CmdQuit}
             C.Visible = True
         Next
+        LoadStructure()
         SetControls()
         KpListDefault1.Focus()
     End Sub

@@ -1031,6 +1031,30 @@ Public Class FrmDelevryNoteRef
         Loop
     End Sub
 
+    ' Fills List_obj, one line each (ref. no., date, main, alt and sub qty), with the item's references still pending (VchItemRef, method 1, whose
+    ' quantities less what other vouchers adjusted are not nil) of the party, other than this
+    ' voucher's and those already in the grid; True when there is one.
+    Private Function LoadMIRECRef(ByVal List_obj As ListBox, ByVal Master_Code As Long) As Boolean
+        List_obj.Items.Clear()
+        Dim Taken As New List(Of String)
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Len(Trim(R.Cells(GrdTag_RefNo).Value & "")) > 0 And Not R.Index = KpGridW1.Grid.CurrentCell.RowIndex Then Taken.Add(Trim(R.Cells(GrdTag_RefNo).Value & ""))
+        Next
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select r.Refno, r.Dated, (Select sum(a.MainQty) From VchItemRef as a where a.refcode = r.refcode and a.vchcode <> ?) as mq, " & _
+            "(Select sum(a.AltQty) From VchItemRef as a where a.refcode = r.refcode and a.vchcode <> ?) as aq, (Select sum(a.SubQty) From VchItemRef as a where a.refcode = r.refcode and a.vchcode <> ?) as sq " & _
+            "From VchItemRef as r where r.method = 1 and r.ItemCode = ? and r.vchcode <> ? and (r.PartyCode = ? or ? = 0) order by r.Dated, r.Refno", 1, Vchcode, Vchcode, Vchcode, Master_Code, Vchcode, PartyCode, PartyCode)
+        Do While Not Rs.EOF
+            Dim RefNo As String = Trim(Rs.Fields("Refno").Value & "")
+            If Val(Rs.Fields("mq").Value & "") <> 0 And Not Taken.Contains(RefNo) Then
+                List_obj.Items.Add(Microsoft.VisualBasic.Left(RefNo, 25).PadRight(26) & If(IsDate(Rs.Fields("Dated").Value), Format(CDate(Rs.Fields("Dated").Value), "dd-MM-yyyy"), "").PadRight(11) & _
+                    KPQuantityFormat(Val(Rs.Fields("mq").Value & ""), ConfInventoryVij.QtyDecimal).PadLeft(14) & KPQuantityFormat(Val(Rs.Fields("aq").Value & ""), ConfInventoryVij.AltQtyDecimal).PadLeft(14) & _
+                    KPQuantityFormat(Val(Rs.Fields("sq").Value & ""), ConfInventoryVij.SubUnitDecimal).PadLeft(14))
+            End If
+            Rs.MoveNext()
+        Loop
+        Return List_obj.Items.Count > 0
+    End Function
+
     Private Sub RecalculateGrid()
         lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
         lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)

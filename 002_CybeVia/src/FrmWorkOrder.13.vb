@@ -81,7 +81,7 @@ Partial Public Class FrmWorkOrder
 
 
 
-            Dim Resultarr As NewMasterService.udtMasterItem = LoadItemInfo_Vch(ProcessDetails.udtMasterProcessBOMGridDetails(i).ItemCode, KpGridW1.Grid.Rows(i).Cells(GrdTag_Item).Value, True, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
+            Dim Resultarr As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(ProcessDetails.udtMasterProcessBOMGridDetails(i).ItemCode, KpGridW1.Grid.Rows(i).Cells(GrdTag_Item).Value, True, 0, 9, Date.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)
             With Resultarr
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value = .MainUnitName
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value = .AltUnitName

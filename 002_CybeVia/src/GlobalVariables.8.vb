@@ -48,8 +48,9 @@ Partial Module GlobalVariables
     Public Const _PurchaseQuote As Integer = GlobalConstant.PURCHASE_QUOTATION, _PurchaseRequest As Integer = GlobalConstant.PURCHASE_REQUISITION, _Order As Integer = GlobalConstant.INDENT
     Public Const _ProFormaSales As Integer = 101, _EcommerceSales As Integer = 102, _RejectionIn As Integer = 103, _MSale As Integer = 104
     Public Const _ProFormaPurchase As Integer = 105, _PSaleOrder As Integer = 106, _SaleRequest As Integer = 107
-    ' Grid column kinds (grdTypes): 0 takes no typing, 2 stays editable when item quantity is skipped.
+    ' Grid column kinds (grdTypes): 0 takes no typing, 1 numeric (the Enter key moves to it), 2 stays editable when item quantity is skipped.
     Public Enum GridTypes : Ignore = 0 : DiscountSlab = 2 : End Enum
+    Public Enum GrdTags : GrdTagInteger = 1 : End Enum
     ' Item group ParameterConfigType: 0 parameters set per item (no group setting), 1 per group/unit.
     Public Enum ParamGrpType : ItemWise = 0 : UnitWise = 1 : End Enum
     Public Const FreeParaConfig As Integer = 0
@@ -120,5 +121,11 @@ Partial Module GlobalVariables
         Pending.GridInfoConsumed = Pending.GridInfo
         Pending.GridInfo = New InventryVoucherUDT.TranInvBodyDetails() {}
         Return Pending
+    End Function
+    ' A new recordset with a client-side cursor, for the GST tax passes' working recordsets.
+    Public Function RecordSetOpen() As ADODB.Recordset
+        Dim Rs As New ADODB.Recordset
+        Rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Return Rs
     End Function
 End Module

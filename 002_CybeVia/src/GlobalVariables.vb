@@ -728,5 +728,7 @@ Module GlobalVariables
         PurchaseExecutiveReturn = 39
         SaleExecutiveReturn = 40
         SalesOrder = 41
+        Sales = 9
+        SaleExecutiveVoucher = 12
     End Enum
 End Module

@@ -312,6 +312,16 @@ Partial Public Class frmGatePassInOut
     ''' Moving into a grid cell hides the pop-up editors and marks the current cell value as not yet
     ''' validated.
     ''' </summary>
+    ' The screen's key captions (the keys frmGatePassInOut_KeyDown handles) and, for a new pass,
+    ' the default material centre.
+    Private Sub FormLoad_TaskC()
+        KpBackScreen1.lbl_Short1.Text = "F1 - Help"
+        KpBackScreen1.lbl_Short2.Text = "Esc. - Quit"
+        KpBackScreen1.lbl_Short3.Text = "F2 - Save"
+        KpBackScreen1.lbl_Short25.Text = "Alt. D - Delete"
+        If ModVchCode = 0 And Len(Trim(txtMatCent.TextBox1.Text)) = 0 Then txtMatCent.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(201) 'Main Store
+    End Sub
+
     Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
         CompInfo.GridValueValid = False
         KpGridW1.BackColor = Color.Transparent

@@ -51,7 +51,7 @@ Partial Public Class frmInventryVch
 
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName)
                 tmpEnterFromListMasters = True
-                Dim newThread As Task = New Task(AddressOf iw) : newThread.RunSynchronously()
+                Dim newThread As Task = New Task(AddressOf ListMasters_ItemToRow) : newThread.RunSynchronously()
                 Application.DoEvents()
 
                 KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(Rs3.Fields("mqty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal)

@@ -50,7 +50,7 @@ Partial Public Class frmInventryVch
             tmpEnterFromListMasters = True
 
 
-            Dim tmpTask1 = New Task(AddressOf KeyEnterI)
+            Dim tmpTask1 = New Task(AddressOf ListMasters_ItemToRow)
 
             tmpTask1.RunSynchronously()
 

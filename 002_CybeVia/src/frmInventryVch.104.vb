@@ -48,7 +48,7 @@ Partial Public Class frmInventryVch
                 .CurrentCell = .Rows(tmpRow).Cells(GrdTag_ItmName)
 
                 tmpEnterFromListMasters = True
-                Dim t1 As New Task(AddressOf ListItemDoubleClick)
+                Dim t1 As New Task(AddressOf ListMasters_ItemToRow)
                 t1.RunSynchronously()
                 Application.DoEvents()
                 .Rows(tmpRow).Cells(GrdTag_Qty).Value = KPQuantityFormat(CStr(AdjDetail.Fields("mqty").Value), GlobalConstant.ConfInventoryVij.QtyDecimal)

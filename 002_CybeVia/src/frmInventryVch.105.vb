@@ -26,7 +26,7 @@ Partial Public Class frmInventryVch
             ListMasters.TextBox1.Text = KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName).Value
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName)
             tmpEnterFromListMasters = True
-            Dim tmpTask1 = New Task(Sub() ListMasters_ListEnter_Single("Item Master", GrdTag_ItmName))
+            Dim tmpTask1 = New Task(AddressOf ListMasters_ItemToRow)
 
             tmpTask1.RunSynchronously()
 

@@ -243,8 +243,8 @@ Partial Public Class frmInventryVch
         tmpC1 = GrdTag_ItmName
 
         tmpEnterFromListMasters = True
-        Task_CheckData = New System.Threading.Tasks.Task(AddressOf jp)
-        ' RunSynchronously runs jp on the calling thread and returns only when it finishes. This
+        Task_CheckData = New System.Threading.Tasks.Task(AddressOf ListMastersConsumed_ItemToRow)
+        ' RunSynchronously runs the item entry on the calling thread and returns only when it finishes. This
         ' is why tmpR1, tmpC1 and tmpEnterFromListMasters are set before it and the flag is
         ' cleared after.
         Task_CheckData.RunSynchronously()

@@ -30,7 +30,7 @@ Partial Public Class frmInventryVch
             ReDim Preserve OpnItmInfo.udtItemBatchRef(Indx + 1)
             OpnItmInfo.udtItemBatchRef(Indx).Vchcode = ModVchCode
             ' Vchtype is set to Sales here, not to the InventryVchtype used in the query filter.
-            OpnItmInfo.udtItemBatchRef(Indx).Vchtype = InventryVch.Sales
+            OpnItmInfo.udtItemBatchRef(Indx).Vchtype = VchTypCode.Sales
             OpnItmInfo.udtItemBatchRef(Indx).VchNo = txtVchNo.TextBox1.Text
             ' Rebuilt with the same 1000-offset formula the query used, so it matches the stored
             ' rows.
@@ -100,7 +100,7 @@ Partial Public Class frmInventryVch
             ' array is untouched.
             ReDim Preserve OpnItmInfo.udtItmBundleUID_LotRef(Indx + 1)
             OpnItmInfo.udtItmBundleUID_LotRef(Indx).Vchcode = ModVchCode
-            OpnItmInfo.udtItmBundleUID_LotRef(Indx).Vchtype = InventryVch.Sales
+            OpnItmInfo.udtItmBundleUID_LotRef(Indx).Vchtype = VchTypCode.Sales
             OpnItmInfo.udtItmBundleUID_LotRef(Indx).Method = "New"
             OpnItmInfo.udtItmBundleUID_LotRef(Indx).VchNo = txtVchNo.TextBox1.Text
             OpnItmInfo.udtItmBundleUID_LotRef(Indx).Dated = RSBArry.Fields("Dated").Value

@@ -22,9 +22,9 @@ Partial Public Class frmInventryVch
 
         ' This flag is set before the leave handler runs and is not cleared in this method.
         tmpEnterFromListMasters = True
-        ' RunSynchronously blocks until ProcessMatCenter_Leave has finished, so the quantity cells
-        ' below are written only after that handler's changes are in the grid.
-        Dim tmpTask1 As New System.Threading.Tasks.Task(New Action(AddressOf ProcessMatCenter_Leave))
+        ' RunSynchronously blocks until the item entry has finished, so the quantity cells
+        ' below are written only after its changes are in the grid.
+        Dim tmpTask1 As New System.Threading.Tasks.Task(New Action(AddressOf ListMastersConsumed_ItemToRow))
         tmpTask1.RunSynchronously()
         Application.DoEvents()
 

@@ -72,8 +72,8 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ItmName)
 
             tmpR1 = GridSrNo
-            Dim t2 As New Task(AddressOf Me.LoadItems)
-            ' RunSynchronously runs LoadItems on this thread and returns after it finishes, so
+            Dim t2 As New Task(AddressOf ListMasters_ItemToRow)
+            ' RunSynchronously runs the item entry on this thread and returns after it finishes, so
             ' the quantity and price cells below are written after it.
             t2.RunSynchronously()
 

@@ -45,7 +45,7 @@ Partial Public Class frmInventryVch
 
             KpGridW1.Grid.Rows(I1).Cells(GrdTag_ItmName).Value = C_MS.MasterCode2Name(RsMain.Fields("MasterCode1").Value)
 
-            ' The item name, list text, current cell and tmpR1 are all set before AddRawItemBom
+            ' The item name, list text, current cell and tmpR1 are all set before the item entry
             ' runs. Keep them ahead of the task.
             ListMasters.TextBox1.Text = KpGridW1.Grid.Rows(I1).Cells(GrdTag_ItmName).Value
 
@@ -53,7 +53,7 @@ Partial Public Class frmInventryVch
 
             tmpR1 = I1
 
-            Dim xx As New System.Threading.Tasks.Task(AddressOf AddRawItemBom)
+            Dim xx As New System.Threading.Tasks.Task(AddressOf ListMasters_ItemToRow)
 
             ' RunSynchronously runs the task on the calling UI thread and blocks until it
             ' finishes. So grid access stays on that thread, and the lines below see the rows it

@@ -915,7 +915,7 @@ Partial Public Class frmInventryVch
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 _
                Or InventryVchtype = 26 Or InventryVchtype = 10 Then
             lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, QtyDecimal)
-            If EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, QtyDecimal)
+            If ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty * -1, QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty * -1, QtyDecimal)
             lblAllQty.Visible = False
             If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
                 lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty * -1, AltQtyDecimal) & ")"
@@ -931,7 +931,7 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 4 Or InventryVchtype = 39 _
                 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
                 lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, QtyDecimal)
-                If EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, QtyDecimal)
+                If ConfInventoryVij.EnableFreeQtyinVch = True Then lblQty.Text = KPQuantityFormat(vchData.FormsTotalLabels.lblQty, QtyDecimal) & "+" & KPQuantityFormat(vchData.FormsTotalLabels.lblFreeQty, QtyDecimal)
                 lblAllQty.Visible = False
                 If GlobalConstant.ConfInventoryVij.AltUnit = True And GlobalConstant.ConfInventoryVij.SubUnit = False Then
                     lblAllQty.Text = "(AU: " & KPQuantityFormat(vchData.FormsTotalLabels.lblAltQty, AltQtyDecimal) & ")"

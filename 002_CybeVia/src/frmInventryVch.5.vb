@@ -55,6 +55,7 @@ err_Renamed:
         KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
     End Sub
 
+#If False Then
     ''' <summary>
     ''' Both loaders run on thread-pool threads, so they must not touch form controls directly.
     ''' WaitAll blocks the caller until both finish.
@@ -65,6 +66,7 @@ err_Renamed:
         Dim tList As Task() = New Task() {t1, t2}
         Task.WaitAll(tList)
     End Function
+#End If
 
     ''' <summary>
     ''' Lays the form out like the other voucher screens and builds it from its pieces:

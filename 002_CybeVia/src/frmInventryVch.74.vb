@@ -165,7 +165,6 @@ End Function
             vchData.GridInfo(i).Desc20 = tmpUdtVchInfo(i).ItemDesc(19).DesciptionValue
         Next i
 
-        ConnectToDb(CnStr)
 
         Rsa = New ADODB.Recordset
 

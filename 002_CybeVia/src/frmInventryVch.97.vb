@@ -83,6 +83,7 @@ GoToNextRow:
             tmpRow = tmpRow + 1
         Next
     End Sub
+#If False Then
     ''' <summary>
     ''' Stops at the first selected row whose check returns True, which also skips the final call on
     ''' the current row. The return value is never assigned, so the task always completes with
@@ -117,6 +118,7 @@ GoToNextRow:
         ' version passes -1 instead.
         FormSetting_RowChangeConsumedWhileSelected(KpGridConsumed.Grid.CurrentCell.RowIndex)
     End Function
+#End If
     Private Async Sub KpGridW1_RowColEnter(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
     End Sub
     ''' <summary>

@@ -17,9 +17,9 @@ Partial Public Class frmInventryVch
         tmpC1 = GrdTag_ItmName
         ' Set before iv runs, so the flag is already true during that call.
         tmpEnterFromListMasters = True
-        ' RunSynchronously runs iv before the quantity lines below, so its row changes are already
+        ' RunSynchronously runs the item entry before the quantity lines below, so its row changes are already
         ' in place.
-        Dim tmpTask = New Task(AddressOf iv)
+        Dim tmpTask = New Task(AddressOf ListMasters_ItemToRow)
         tmpTask.RunSynchronously()
 
         Application.DoEvents()

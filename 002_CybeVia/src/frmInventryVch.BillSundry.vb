@@ -79,6 +79,13 @@ Partial Public Class frmInventryVch
         Return True
     End Function
 
+    ' The sale/purchase type a pending voucher brought in (txtSaleType, STypes) is applied as when it is entered: the
+    ' header keeps it and the filled rows get its posting accounts and tax rates.
+    Private Sub OnEnterSTPT_Type()
+        loadChanges(HeaderSalePurType_ChangeIndex)
+        stpt()
+    End Sub
+
     ' New SQL on the working (tmp) database with ? placeholders.
     Private Function TmpQuery(ByVal Sql As String, ByVal ParamArray Values() As Object) As ADODB.Recordset
         Dim Cmd As New ADODB.Command

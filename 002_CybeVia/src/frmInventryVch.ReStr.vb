@@ -816,9 +816,7 @@ Partial Public Class frmInventryVch_ReStr
         Exit Sub
 
 Err_Sub:
-        Mid(MyError.Source, Len(My.Resources.Project_Name) + 2, 0) = "frmInventoryVoucher.ComponentTxtNumberConsumed.Text_keyDown ; "
-        Call MyError.SaveLog(Err)
-        frmMsgOk.lblTitle.Text = "Error !! " + My.Resources.RunError
+        frmMsgOk.lblTitle.Text = "Error !!"
         frmMsgOk.lblMsg.Text = Err.Description
         frmMsgOk.ShowDialog(Me)
         frmMsgOk.Dispose()

@@ -468,7 +468,7 @@ Partial Public Class frmInventryVch_ReStr
 
                             ' Passes the row's first bin entry and its 1-based serial. The row
                             ' must hold at least one entry in udtVchItemMCBinRef.
-                            LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, ParaAll, Para1, Para2, Para3, Para4, Para5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
+                            LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, ParaAll, Para2, Para3, Para4, Para5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                             txtParaAdjust.Text = ""
                             txtParaAdjust.SelectionStart = 1
@@ -550,7 +550,7 @@ Partial Public Class frmInventryVch_ReStr
                             ParaAll = "( " & ParaAll & " )"
                             ' The ParaTag values tell LoadAdjustParameter_BCN which list columns
                             ' hold search text, BCN, the five parameters and MRP.
-                            LoadAdjustParameter_BCN(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, ParaAll, Para1, Para2, Para3, Para4, Para5, vchData.VchDate, False, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1, , , , , , , , , , , , , , ParaTag_Search, ParaTag_BCN, ParaTag_Par1, ParaTag_Par2, ParaTag_Par3, ParaTag_Par4, ParaTag_Par5, ParaTag_MRP)
+                            LoadAdjustParameter_BCN(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, ParaAll, Para2, Para3, Para4, Para5, vchData.VchDate, False, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1, 9, 0, ParaTag_Search, ParaTag_BCN, ParaTag_Par1, ParaTag_Par2, ParaTag_Par3, ParaTag_Par4, ParaTag_Par5, ParaTag_MRP)
 
                             txtParaAdjust.Text = ""
                             txtParaAdjust.SelectionStart = 1
@@ -757,7 +757,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         ' Same call as in the earlier branch: the row's first bin and its 1-based
                         ' serial.
-                        LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, ParaAll, Para1, Para2, Para3, Para4, Para5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
+                        LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, ParaAll, Para2, Para3, Para4, Para5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                         txtParaAdjust.Text = ""
                         txtParaAdjust.SelectionStart = 1
@@ -879,7 +879,7 @@ Partial Public Class frmInventryVch_ReStr
 
                         para_All_Grp_Code = "( " & para_All_Grp_Code & " )"
 
-                        LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, para_All_Grp_Code, para_Grp_Code, pgcs2, pgcs3, pgcs4, pgcs5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
+                        LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, para_All_Grp_Code, pgcs2, pgcs3, pgcs4, pgcs5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                         txtParaAdjust.Text = ""
                         txtParaAdjust.SelectionStart = 1

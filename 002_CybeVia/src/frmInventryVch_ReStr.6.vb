@@ -48,6 +48,7 @@ err_:
         e.Handled = True
         KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
     End Sub
+#If False Then ' as in frmInventryVch: nothing calls it (the form's Load runs FormLoad_TaskA itself), and FormLoad_TaskB exists nowhere
     Private Function FormLoad_Task() As Task
         ' Both loaders run on pool threads, not the UI thread.
         Dim task1 As Task = Task.Run(Sub() FormLoad_TaskA())
@@ -58,6 +59,7 @@ err_:
         Return Nothing
 
     End Function
+#End If
 
     ''' <summary>
     ''' As in frmInventryVch: lays the form out, FormLoad_TaskA loads VchSer and the header lists,

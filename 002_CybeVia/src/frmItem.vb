@@ -8,6 +8,7 @@ Imports System.IO.Compression
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmItem
     Inherits System.Windows.Forms.Form
+    Private Enum enmDefaultMaster : UNIT_COMMON_NOS = 455 : End Enum 'the predefined unit frmUnit never deletes
 
     ''' <summary>
     ''' Designer code can register non-control components here for disposal. The field stays Nothing

@@ -4,6 +4,7 @@ Imports CybeVia.MasterStuctures
 ''' a positive value is the code of the record being edited.
 ''' </summary>
 Public Class frmItemCategoryGrp
+    Private Enum MasterNo : BaseItemGroup_Code_Group = 1280 : LedMulti_Code_Ledger = 1390 : End Enum 'as frmAccCategoryGrp
     Public Master_F3New As Boolean
     ''' <summary>
     ''' Nothing on an Integer is 0, so the tests "= Nothing" and "&gt; Nothing" in this form mean "=

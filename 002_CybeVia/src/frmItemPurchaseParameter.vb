@@ -5,6 +5,7 @@ Imports Galrazo.EditInfo
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmItemPurchaseParameter
     Inherits System.Windows.Forms.Form
+    Private Enum enumObjectType : MasterItem = 0 : End Enum 'item master opening stock (no voucher type)
 
     ''' <summary>
     ''' The WithEvents control fields are Nothing until InitializeComponent runs, so nothing may use

@@ -433,7 +433,7 @@ ErrHndlr:
         ' the call just above it.
         MsgBox(Now, , TimeNow)
         TimeNow = Now
-        getAllUnderGrp("111, 112, 116, 117, 128")
+        C_MS.getAllUnderGrp("111, 112, 116, 117, 128")
         MsgBox(Now, , TimeNow)
 
         Dim ConTmp As New System.Data.OleDb.OleDbConnection

@@ -373,7 +373,7 @@ ErrGTR:
             txtParty.Visible = False
             frmProcessList.tempdate = txtDateNepali.TextDateBefore
             frmProcessList.tmpvchtype = InventryVchtype
-            frmProcessList.tmprectype = vchRecType.PackingListInv
+            frmProcessList.tmprectype = 50 ' open work order, as frmVchPackingList2 passes it
             frmProcessList.ShowDialog(Me)
             tmppVchcode = frmProcessList.tmppVchcode
             tmppRefcode = frmProcessList.tmppRefcode

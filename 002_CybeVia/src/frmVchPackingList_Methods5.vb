@@ -137,7 +137,7 @@ Partial Public Class frmVchPackingList
         LoadModify_InvVch_GridInfo_DLL(ModVchCode, InventryVchtype, vchData.GridInfo, FormID)
         ' The third argument is left out, so the pack rows are loaded with that parameter's
         ' default.
-        LoadModify_InvVch_GridInfo_Pack(ModVchCode, InventryVchtype, , FormID)
+        LoadModify_InvVch_GridInfo_Pack(ModVchCode, InventryVchtype, Nothing, FormID)
         ' Codes 13, 14, 15 and any code above 24 match no line, so the text is left unchanged.
         ' Codes 4 and 17 both show "Against Job Work".
         If vchData.Type = 0 Then Me.txtType2.TextBox1.Text = "Direct"

@@ -25,7 +25,7 @@ Partial Public Class FrmWorkOrder
         ' recomputed for the row that is then current, before LoadDataFromInsertGrid runs.
         If e.KeyCode = Keys.F9 Then
             KpGridW1_Row_DeleteRow(sender)
-            GridInfoWorkOrder(KpGridW1.Grid.CurrentRow.Index).ItemCode = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, 6, 0)
+            vchData.GridInfoWorkOrder(KpGridW1.Grid.CurrentRow.Index).ItemCode = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, 6, 0)
             LoadDataFromInsertGrid(1000)
             Exit Sub
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ProcessName And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt) Then

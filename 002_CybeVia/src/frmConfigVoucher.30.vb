@@ -1,0 +1,42 @@
+Partial Public Class frmConfigVoucher
+    ' The voucher types OriginalPosition1 lays out, with their voucher type numbers (the series' V1).
+    Private Shared ReadOnly SeriesVchTypes() As Object = {"Sales Quotations", 26, "Sales Orders", 12, "Delivery Note", 11, "Sales", 9, "Sales Return", 3, "Purchase Quotations", 27, "Purchase Orders", 13, "Material Receipt Note", 4, "Job Work Transfer", 39, "Purchase Return", 10, "Purchase", 2, "Receipt", 14, "Payment", 19, "Journal", 16, "Contra", 15, "Debit Note (W/o Qty.)", 17, "Credit Note (W/o Qty.)", 18, "Stock Transfer", 5, "Stock Journal", 8, "Production Voucher", 6, "Un-Assemble Voucher", 7, "Physical Stock Taking", 36, "Packing List", 35, "Gate Pass IN", 28, "Gate Pass Out", 29, "Indent", 31, "Work Order", 30, "Job Card", 42, "Internal Challan Issue", 40, "Internal Challan Receipt", 41}
+
+    ' The series tree: one node per voucher type (Tag its type number, which a new series keeps as its alias)
+    ' holding its series (master type 21 of that type, Tag "alias-name" as MasterSeriesIDName2Code reads it).
+    Private Sub LoadAllSeries()
+        SeriesTV.Nodes.Clear()
+        For I As Integer = 0 To UBound(SeriesVchTypes) Step 2
+            Dim Root As TreeNode = SeriesTV.Nodes.Add(CStr(SeriesVchTypes(I)))
+            Root.Tag = CStr(SeriesVchTypes(I + 1))
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select Name, Alias From Master1 Where MasterType = 21 And (V1 = ? Or Alias = ?) Order By Code", 1, SeriesVchTypes(I + 1), Root.Tag)
+            While Not Rs.EOF
+                Root.Nodes.Add(Rs.Fields("Name").Value & "").Tag = Rs.Fields("Alias").Value & "-" & Rs.Fields("Name").Value
+                Rs.MoveNext()
+            End While
+        Next
+    End Sub
+
+    ' Save: the series' numbering (its Master1 row, the columns renumbering writes and LoadVchSeries' series row
+    ' carries) and its job card numbering (SeriesConfig B89, as the series settings read it); then back to the tree.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
+        ModMasterCode = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
+        If ModMasterCode = 0 Then Exit Sub
+        GlobalConstant.KP_Query("Update Master1 Set V3 = ?, V4 = ?, V5 = ?, V6 = ?, V7 = ?, T1 = ?, T2 = ?, T3 = ?, T4 = ?, T40 = ?, V9 = ?, V10 = ?, V11 = ?, V12 = ?, V13 = ? Where Code = ?", 1,
+            txtNumberType.ListBox1.SelectedIndex, txtDuplicateVch.ListBox1.SelectedIndex, txtBlankVchNum.ListBox1.SelectedIndex, txtRenumFreq.ListBox1.SelectedIndex, txtEmbYear.ListBox1.SelectedIndex,
+            txtYearSeparator.TextBox1.Text, txtPrefix.TextBox1.Text, txtSuffix.TextBox1.Text, txtWarningMsg.TextBox1.Text, txtPaddChr.TextBox1.Text,
+            CLng(Val(txtStartingNo.TextBox1.Text)), CLng(Val(txtEndNo.TextBox1.Text)), CLng(Val(txtWarningLeft.TextBox1.Text)), CLng(Val(txtBookSize.TextBox1.Text)), CLng(Val(txtTotalLen.TextBox1.Text)), ModMasterCode)
+        If GlobalConstant.KP_Query("Select Code From SeriesConfig Where Code = ?", 1, ModMasterCode).EOF Then GlobalConstant.KP_Query("Insert Into SeriesConfig (Code) Values (?)", 1, ModMasterCode)
+        GlobalConstant.KP_Query("Update SeriesConfig Set B89 = ? Where Code = ?", 1, IIf(txtEnableJobcard.TextBox1.Text = "Y", -1, 0), ModMasterCode)
+        YesNoClick = 0
+        frmMsgOk.MsgImg.Image = My.Resources.smile
+        frmMsgOk.lblTitle.Text = "Saved !"
+        frmMsgOk.lblMsg.Text = "Voucher Series Configuration Saved."
+        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.Dispose()
+        KpGroup2.Visible = False : TabControl1.Visible = False
+        lblVchSeries.Text = "Select the Voucher Series to Configure"
+        SeriesTV.Focus()
+    End Sub
+End Class

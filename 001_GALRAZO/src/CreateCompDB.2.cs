@@ -10,7 +10,7 @@ namespace GALRAZO
 			"1 AddFldInfo(FormID,VchCode LONG,GridRowIndex LONG,SrNo LONG,AddFld1,AddFld2,AddFld3,CopyToResult)",
 			"1 AdvanceGSTSummary(SrNo LONG,vchcode LONG,ACessAmt DOUBLE,ACessRate DOUBLE,ActualAmt DOUBLE,CGSTAmt DOUBLE,CGSTPer DOUBLE,FormID,IGSTAmt DOUBLE,IGSTPer DOUBLE,PartyCode LONG,PartyState,PartyStateCode LONG,RefNo LONG,SGSTAmt DOUBLE,SGSTPer DOUBLE,Surcharge,SurchargeAmt DOUBLE,TaxAmt DOUBLE,TaxRate DOUBLE)",
 			"1 atBarcodeDesign(FCode LONG,M1,C1..10,D1..10)",
-			"1 atComposite(FCode LONG)",
+			"1 atComposite(FCode LONG,C1..5,D1..5 DOUBLE)",
 			"1 BankRCOpn(SrNo LONG,Vchcode LONG,ClearDate DATETIME,EntryDate DATETIME,InstNo LONG,InstType LONG,Narration MEMO,type LONG,Vchno,MasterCode1..2 DOUBLE,v1..1 DOUBLE)",
 			"1 BatchDetails(vchcode LONG,Vchtype LONG,Method,VchNo,Dated DATETIME,ExpDated DATETIME,MfgDated DATETIME,BatchNo,BinCode LONG,ItemSrno LONG,Srno LONG,MainQty DOUBLE,MainPrice DOUBLE,AltQty DOUBLE,AltPrice DOUBLE,SubQty DOUBLE,SubPrice DOUBLE,MRP DOUBLE,Narration MEMO,DrugLic1,DrugLic2,ManufactureName DOUBLE,SupplierName DOUBLE,ListPrice DOUBLE,Discount DOUBLE,Markup DOUBLE,GrdPrice DOUBLE,GrdAmount DOUBLE,NepaliDate,NepaliFY,AutoNo LONG,Desc1..20,MasterCode1..2 DOUBLE,SalePrice1..3 DOUBLE,v1..6 DOUBLE)",
 			"1 BatchStructure(itemcode LONG,Srno LONG,Component,ChrWidth DOUBLE,PadChr,Alignment)",

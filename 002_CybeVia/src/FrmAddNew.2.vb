@@ -39,4 +39,14 @@ Partial Public Class FrmAddNew
             Master_AltM = P_MName
         End If
     End Function
+
+    ' Deletes the format and what was configured under it (barcode design and composite rows); YesCancel
+    ' tells the list owner to reload without a selection.
+    Private Sub DeleteMaster(ByVal P_Code As Long)
+        If P_Code = 0 Then Exit Sub
+        GlobalConstant.KP_Query("Delete From atBarcodeDesign Where FCode = ?", 1, P_Code)
+        GlobalConstant.KP_Query("Delete From atComposite Where FCode = ?", 1, P_Code)
+        GlobalConstant.KP_Query("Delete From Master1 Where Code = ?", 1, P_Code)
+        YesCancel = True
+    End Sub
 End Class

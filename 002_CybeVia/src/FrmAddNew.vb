@@ -47,6 +47,7 @@ Public Class FrmAddNew
             ' Add mode has nothing to delete.
             If P_InputMode = 1 Then Exit Sub
             If MsgBox("All Old Transaction with this Do you want to Delete ........ ", MsgBoxStyle.YesNo, "Alert") = MsgBoxResult.Yes Then
+                C_ME.DeleteMaster(Var_CastCode_Clicked)
                 MsgBox("Delete Successful ..... ", MsgBoxStyle.OkOnly, "info")
                 Me.Dispose()
             End If

@@ -478,7 +478,7 @@ Partial Public Class frmInventryVch
 
             ' The user's delete right is checked before references, so a blocked user never
             ' reaches the confirmation.
-            If MasterStuctures.UserVchDeleteBlock(InventryVchtype) Then
+            If UserVchDeleteBlock(InventryVchtype) Then
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
                 frmMsgOk.lblMsg.Text = "You are not allowed to Delete this Voucher."
@@ -551,7 +551,7 @@ Partial Public Class frmInventryVch
 
             ' The cancel right is enforced only for a voucher that has already been saved
             ' (ModVchCode > 0).
-            If MasterStuctures.UserVchCancelBlock(InventryVchtype) And ModVchCode > 0 Then
+            If UserVchCancelBlock(InventryVchtype) And ModVchCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
                 frmMsgOk.lblMsg.Text = "You are not allowed to Cancel this Voucher."

@@ -197,7 +197,7 @@ Partial Public Class frmPhysicalStkTaking
                 frmVchPrint.lblTitle.Text = "Select Voucher to Print"
 
                 frmVchPrint.lblInvAcc.Visible = True
-                frmVchPrint.PrintTypeInvAcc = PrintType.Preview
+                frmVchPrint.PrintTypeInvAcc = 3 ' an inventory voucher's print, as frmInventryVch passes it
                 frmVchPrint.VchType = InventryVchtype
                 frmVchPrint.SeriesCode = C_MS.MasterSeriesName2Code(tmpSeriesName, GlobalConstant.SALE)
                 frmVchPrint.VchCode = ModVchCode

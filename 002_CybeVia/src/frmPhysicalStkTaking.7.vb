@@ -31,7 +31,7 @@ Partial Public Class frmPhysicalStkTaking
         End If
 
         '------Item---------------
-        If (EnablePOS = False Or udtPOSSetting.PickBarcode = False) And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Item Then
+        If (VchSer.EnablePOS = False Or VchSer.udtPOSSetting.PickBarcode = False) And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Item Then
             ListMasters.TextBox1.Text = ""
             ListMasters.TextBox1.SelectionStart = 1
             ' Cell rectangles are relative to the grid, so the grid's own Left and Top are added
@@ -564,7 +564,7 @@ Partial Public Class frmPhysicalStkTaking
 
             ' In POS barcode mode the item column opens the barcode box instead of the item
             ' picker. This is the exact opposite of the first branch's condition.
-            If EnablePOS = True And udtPOSSetting.PickBarcode = True And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Item Then
+            If VchSer.EnablePOS = True And VchSer.udtPOSSetting.PickBarcode = True And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Item Then
 
                 txtItemBarcode.TextBox1.Text = ""
                 txtItemBarcode.TextBox1.SelectionStart = 1

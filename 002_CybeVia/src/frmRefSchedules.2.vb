@@ -1,5 +1,6 @@
 Partial Public Class frmRefSchedules
-    ' Apply: the item line's references (VchItemRef rows of this form and ItemGridSrno) are
+    ' Apply: the item line's references (VchItemRef rows of this form and ItemGridSrno, of the kind
+    ' (method) its first row has) are
     ' replaced by a schedule from the start to the end date, one reference per day, week or month
     ' numbered RefNo/1, RefNo/2 ..., each due on its date. "Average" spreads MainQty evenly (the
     ' last takes the rounding rest); "Equal" gives each the typed quantity. Alt and sub
@@ -27,7 +28,7 @@ Partial Public Class frmRefSchedules
         If txtBasis.TextBox1.Text = "Average" Then Per = Math.Round(MainQty / Steps.Count, CInt(ConfInventoryVij.QtyDecimal))
         Dim ItemCode As Object = Src.Fields("ItemCode").Value, Party As Object = Src.Fields("PartyCode").Value, Rec As Object = Src.Fields("rectype").Value
         Dim MC As Object = Src.Fields("MCCode").Value, AdjRec As Object = Src.Fields("AdjRecType").Value, Method As Object = Src.Fields("method").Value
-        C_EQ.RunTmpSqlQueryExecute("delete from VchItemRef where FormID = '" & SqlFormID & "' and ItemSrNo = " & ItemGridSrno, 1)
+        C_EQ.RunTmpSqlQueryExecute("delete from VchItemRef where FormID = '" & SqlFormID & "' and ItemSrNo = " & ItemGridSrno & " and method = " & Val(Method & ""), 1)
         Dim Given As Double = 0
         For n As Integer = 0 To Steps.Count - 1
             Dim Qty As Double = If(txtBasis.TextBox1.Text = "Average" And n = Steps.Count - 1, MainQty - Given, Per)

@@ -1,0 +1,53 @@
+using System;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GALRAZO
+{
+	public partial class InventryVoucherUDT
+	{
+		// Tran1 columns of an inventory voucher and the header fields SaveInvVoucher writes them from.
+		private const string Tran1HeaderMap =
+			"VchCode=vchcode,VchType=vchtype,SeriesCode=seriescode,VchDate=dated,Vchno=VchNo,AutoVchNo=AutoVchNo,VchAmount=amount,Narr1=Narration1," +
+			"Narr2=Narration2,CancelVch=Cancelled,Rectype=RecType,RectypeAdjustID=AdjRecType,MatIssRecType=MatIssRecType,ExternalVchCode=ExternalVchCode," +
+			"Type=type,T1=t1,T3=t3,Party=v1,MatCent=v2,SalePurType=v3,CurrencyCode=v23,ItemMultiPriceLst=v25,Party2=v38,JobCardProcess=v39,PackStatus=PackStatus";
+
+		// **Purpose            :A saved inventory voucher's header read back from Tran1 as
+		//                       SaveInvVoucher writes it, with its series, party and material centre
+		//                       names; an unknown code gives an empty header
+		public TranSaleVchHeaderDetails LoadInvVoucher(long VchCode)
+		{
+			object Head = MasterRowIO.FillFirst(new TranSaleVchHeaderDetails(), GlobalConstant.KP_Query("Select * From Tran1 where vchcode = ?", 1, VchCode), Tran1HeaderMap);
+			TranSaleVchHeaderDetails H = (TranSaleVchHeaderDetails)Head;
+			H.SeriesName = GlobalConstant.C_MS.MasterCode2Name(H.SeriesCode);
+			H.PartyName = GlobalConstant.C_MS.MasterCode2Name(H.Party);
+			H.MatCentName = GlobalConstant.C_MS.MasterCode2Name(H.MatCent);
+			return H;
+		}
+
+		// **Purpose            :The voucher's item lines (Tran2, TranType 1) in SrNo order, read with
+		//                       the column layout SaveInvVoucher writes, with item, material centre
+		//                       and unit names; GridInfo gets one entry per line (at least 1000 slots,
+		//                       as the voucher grids index it)
+		public void LoadInvVoucherLines(long VchCode, ref TranInvBodyDetails[] GridInfo)
+		{
+			System.Text.StringBuilder Map = new System.Text.StringBuilder("VchCode=vchcode,TranType=TranType");
+			foreach (string Pair in Tran2ItemLayout.Split(','))
+			{
+				string[] Part = Pair.Split('=');
+				Map.Append(",").Append(Part[1]).Append("=").Append(Part[0]);
+			}
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = 1 order by SrNo", 1, VchCode);
+			System.Collections.Generic.List<TranInvBodyDetails> Lines = new System.Collections.Generic.List<TranInvBodyDetails>();
+			while (!rs.EOF)
+			{
+				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
+				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
+				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
+				Lines.Add(L);
+				rs.MoveNext();
+			}
+			GridInfo = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];
+			Lines.CopyTo(GridInfo);
+		}
+	}
+}

@@ -66,7 +66,7 @@ namespace GALRAZO
 			"1 MasterHelp(mastercode LONG,Mastertype LONG,MC1,BlockMaster YESNO,BlockNotes MEMO,BlockVchType,DeactivateMaster DOUBLE,DeactivateNotes MEMO)",
 			"1 MasterMCItem(SrNo LONG,mastercode1,v1..4 DOUBLE)",
 			"1 MasterMultiAlias(MasterCode LONG,AliasCode LONG,Name,v1..6 DOUBLE)",
-			"1 MasterOpening(MasterCode LONG,SrNo LONG,Vchcode LONG,Amount DOUBLE,CreditAmount DOUBLE,currcode LONG,CurrRate DOUBLE,Dated DATETIME,dc,DebitAmt DOUBLE,DefCurrAmt DOUBLE,duedate DATETIME,EnableSaleman1 YESNO,EnableSaleman2 YESNO,EnableSaleman3 YESNO,itemsrno LONG,method,multiamount DOUBLE,MultiCurSymbol,Narration MEMO,OrginalBillAmt DOUBLE,refgrp LONG,refno LONG,saleman1,Saleman2,Saleman3)",
+			"1 MasterOpening(MasterCode LONG,SrNo LONG,Vchcode LONG,Amount DOUBLE,CreditAmount DOUBLE,currcode LONG,CurrRate DOUBLE,Dated DATETIME,dc,DebitAmt DOUBLE,DefCurrAmt DOUBLE,duedate DATETIME,EnableSaleman1 YESNO,EnableSaleman2 YESNO,EnableSaleman3 YESNO,itemsrno LONG,method,multiamount DOUBLE,MultiCurSymbol,Narration MEMO,OrginalBillAmt DOUBLE,refgrp LONG,refno,saleman1,Saleman2,Saleman3)",
 			"1 MasterOpnItem(SrNo LONG,MasterCode1..2 DOUBLE,v1..4 DOUBLE)",
 			"1 MasterOptional(MasterCode LONG)",
 			"1 MasterSerialNumer(FormID,InstallationMonth LONG,ItemSerialType LONG,PurchaseMonth LONG,RenumberFrequency,SaleMonth LONG,startingNumber,structureName,TrackInstallation,TrackPurchase,TrackSale)",

@@ -12,11 +12,7 @@ Partial Module GlobalVariables
             If VchRightRoot(i, 0) = VchType Then N = VchRightRoot(i, 1) + Offset
         Next
         If N = 0 Then Return False
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = GlobalConntion.KP_ActiveConn(GlobalConntion.KP_Conn)
-        cmd.CommandText = "SELECT C1 FROM UserControl WHERE [Name] = ?"
-        cmd.Parameters.Append(cmd.CreateParameter("Name", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CurrentUser))
-        Dim rs As ADODB.Recordset = cmd.Execute()
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("SELECT C1 FROM UserControl WHERE [Name] = ?", 0, CurrentUser)
         If rs.EOF Then Return True
         Dim Piece() As String = Split(CStr(rs.Fields("C1").Value & ""), ChrW(&HC6))
         Return Not (N < Piece.Length AndAlso Piece(N) = "M" & N & "T")
@@ -34,13 +30,7 @@ Partial Module GlobalVariables
     ' ErrMsg then names that voucher. An empty job ID is never a duplicate.
     Public Function CheckVchItem_JobIDDuplicate(ByRef ErrMsg As String, ByVal Party As Long, ByVal VchCode As Long, ByVal VchType As Long, ByVal JobID As String, Optional ByVal ItemSrNo As Long = 0, Optional ByVal JobType As String = "") As Boolean
         If Trim(JobID) = "" Then Return False
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = GlobalConntion.KP_ActiveConn(GlobalConntion.KP_DBFY_Conn)
-        cmd.CommandText = "SELECT VchNo FROM VchJobDetails WHERE JobID = ? AND vchtype = ? AND vchcode <> ?"
-        cmd.Parameters.Append(cmd.CreateParameter("JobID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, Trim(JobID)))
-        cmd.Parameters.Append(cmd.CreateParameter("vchtype", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, VchType))
-        cmd.Parameters.Append(cmd.CreateParameter("vchcode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, VchCode))
-        Dim rs As ADODB.Recordset = cmd.Execute()
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("SELECT VchNo FROM VchJobDetails WHERE JobID = ? AND vchtype = ? AND vchcode <> ?", 1, Trim(JobID), VchType, VchCode)
         If rs.EOF Then Return False
         ErrMsg = "Job ID " & Trim(JobID) & " is already used in Voucher No. " & rs.Fields("VchNo").Value & ""
         Return True
@@ -53,13 +43,7 @@ Partial Module GlobalVariables
         Public Function LoadMissInfo(ByVal Particular As String, ByVal Party As Long, ByVal ItemCode As Long, ByVal MatCent As Long, ByVal VchCode As Long, ByVal SeriesCode As Long, ByVal VchDate As Date, ByVal BCN As String) As String
             Select Case Particular
                 Case "Voucher_Code", "Voucher_Number", "Voucher_Date", "Amount_Grand_Total"
-                    Dim cmd As New ADODB.Command
-                    cmd.ActiveConnection = GlobalConntion.KP_ActiveConn(GlobalConntion.KP_DBFY_Conn)
-                    cmd.CommandText = "SELECT TOP 1 vchcode, VchNo, dated, amount FROM Tran1 WHERE seriescode = ? AND vchcode <> ? AND dated <= ? ORDER BY dated DESC, vchcode DESC"
-                    cmd.Parameters.Append(cmd.CreateParameter("seriescode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, SeriesCode))
-                    cmd.Parameters.Append(cmd.CreateParameter("vchcode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, VchCode))
-                    cmd.Parameters.Append(cmd.CreateParameter("dated", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, 8, VchDate))
-                    Dim rs As ADODB.Recordset = cmd.Execute()
+                    Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("SELECT TOP 1 vchcode, VchNo, dated, amount FROM Tran1 WHERE seriescode = ? AND vchcode <> ? AND dated <= ? ORDER BY dated DESC, vchcode DESC", 1, SeriesCode, VchCode, VchDate)
                     If rs.EOF Then Return ""
                     Select Case Particular
                         Case "Voucher_Code" : Return rs.Fields("vchcode").Value & ""

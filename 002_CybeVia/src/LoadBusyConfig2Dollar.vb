@@ -1158,13 +1158,13 @@ Public Class LoadBusyConfig2Dollar
         ' All inventory description rows are deleted first and then rebuilt from DescLines. For
         ' example, DescLines "3" inserts Desc1, Desc2 and Desc3 with numbers 1 to 3. A value of 0
         ' leaves none.
-        strConfActivity = "Delete from ConfigDescription where ConfigDesType = " & GlobalConstant.MasterConfig.Inventory
+        strConfActivity = "Delete from ConfigDescription where ConfigDesType = " & 2
         C_EQ.RunSqlQueryExecute(strConfActivity, 1, 0, "")
         ' DescLines is a String used as a loop bound, so it is converted to a number here and
         ' non-numeric text throws.
         For i = 0 To DescLines - 1
             ConfigDescReq = "Desc" & (i + 1)
-            DescMasterType = GlobalConstant.MasterConfig.Inventory
+            DescMasterType = 2
             DescMasterCode2 = 2
             DescMasterCode = 0
             DescFlag = GlobalConstant.MasterYesNo2TrueFalse("N")

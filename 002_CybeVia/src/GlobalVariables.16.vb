@@ -1,4 +1,4 @@
-' Voucher user-right blocks and the job ID check the inventory voucher forms share.
+' Voucher user-right blocks, the job ID check and the side-panel values the inventory voucher forms share.
 Partial Module GlobalVariables
     ' The root number frmUsers gives each voucher type's block of rights (document type, root), as its tree numbers them.
     Private ReadOnly VchRightRoot As Integer(,) = {{GlobalConstant.SALE_QUOTATION, 1002}, {GlobalConstant.SALE_ORDER, 1068}, {GlobalConstant.MATERIAL_ISSUE, 1222}, {GlobalConstant.SALE, 1079}, {GlobalConstant.SALE_RETURN, 1101}, {GlobalConstant.PURCHASE_QUOTATION, 1024}, {GlobalConstant.PURCHASE_ORDER, 1035}, {GlobalConstant.GATE_PASS_IN, 1178}, {GlobalConstant.GATE_PASS_OUT, 1233}, {GlobalConstant.MATERIAL_RECEIPT, 1189}, {GlobalConstant.PURCHASE, 1046}, {GlobalConstant.PURCHASE_RETURN, 1057}, {GlobalConstant.RECEIPT, 1112}, {GlobalConstant.PAYMENT, 1123}, {GlobalConstant.JOURNAL, 1134}, {GlobalConstant.CONTRA, 1145}, {GlobalConstant.DR_NOTE, 1156}, {GlobalConstant.CR_NOTE, 1167}, {GlobalConstant.STOCK_TRANSFER, 1255}, {GlobalConstant.STOCK_JOURNAL, 1299}, {GlobalConstant.PRODUCTION, 1288}, {GlobalConstant.UNASSEMBLE, 1310}, {GlobalConstant.INDENT, 1244}, {GlobalConstant.WORK_ORDER, 1277}, {GlobalConstant.PACKING_LIST, 1090}, {GlobalConstant.PSTK_VERIFICATION, 1266}}
@@ -27,14 +27,16 @@ Partial Module GlobalVariables
     End Function
 
     ' True when JobID is already the job ID of another saved voucher of the same type (its VchJobDetails rows);
-    ' ErrMsg then names that voucher. An empty job ID is never a duplicate.
+    ' ErrMsg then names that voucher. Only a job ID the voucher gives itself (type "Direct") is checked: one taken
+    ' over against another voucher repeats that voucher's on purpose.
     Public Function CheckVchItem_JobIDDuplicate(ByRef ErrMsg As String, ByVal Party As Long, ByVal VchCode As Long, ByVal VchType As Long, ByVal JobID As String, Optional ByVal ItemSrNo As Long = 0, Optional ByVal JobType As String = "") As Boolean
-        If Trim(JobID) = "" Then Return False
+        If Trim(JobID) = "" Or (JobType <> "" And JobType <> "Direct") Then Return False
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("SELECT VchNo FROM VchJobDetails WHERE JobID = ? AND vchtype = ? AND vchcode <> ?", 1, Trim(JobID), VchType, VchCode)
         If rs.EOF Then Return False
         ErrMsg = "Job ID " & Trim(JobID) & " is already used in Voucher No. " & rs.Fields("VchNo").Value & ""
         Return True
     End Function
+
     Public C_MissInfo As New MissInfo
 
     ' The values of the voucher forms' side panels (seriessideways: 0 previous bill, 1 party, 2 item), each by its

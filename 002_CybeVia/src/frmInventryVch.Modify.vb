@@ -14,10 +14,10 @@ Partial Public Class frmInventryVch
     Private Sub InsertSerialSaleGrid(ByVal GridRowIndex As Integer)
         Dim Line As InventryVoucherUDT.TranInvBodyDetails
         If GridRowIndex >= 1000 Then
-            If GridRowIndex - 1000 > UBound(vchData.GridInfoConsumed) Then Exit Sub
+            If vchData.GridInfoConsumed Is Nothing OrElse GridRowIndex - 1000 > UBound(vchData.GridInfoConsumed) Then Exit Sub
             Line = vchData.GridInfoConsumed(GridRowIndex - 1000)
         Else
-            If GridRowIndex < 0 Or GridRowIndex > UBound(vchData.GridInfo) Then Exit Sub
+            If GridRowIndex < 0 OrElse vchData.GridInfo Is Nothing OrElse GridRowIndex > UBound(vchData.GridInfo) Then Exit Sub
             Line = vchData.GridInfo(GridRowIndex)
         End If
         If Line.ItemCode = 0 Then Exit Sub
@@ -60,11 +60,16 @@ Partial Public Class frmInventryVch
         txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(vchData.SalePurType)
 
         Dim I As Integer
+        If vchData.GridInfo Is Nothing Then ReDim vchData.GridInfo(0)
         For I = 0 To UBound(vchData.GridInfo)
             If vchData.GridInfo(I).ItemCode = 0 Then Exit For
             If I >= KpGridW1.Grid.RowCount Then KpGridW1.Grid.Rows.Add()
             FillModifyRow(KpGridW1, vchData.GridInfo(I), I)
-            LoadModify_InvGridInfo_ItemSerialNumer(ModVchCode, InventryVchtype, vchData.GridInfo, FormID, I + 1)
+            ' The loader puts the first serial on the array slot of the line's number (I + 1), so it gets its own array.
+            Dim SN(I + 1) As InventryVoucherUDT.TranInvBodyDetails
+            LoadModify_InvGridInfo_ItemSerialNumer(ModVchCode, InventryVchtype, SN, FormID, I + 1)
+            If SN(I + 1).ItemSerialNo & "" <> "" Then KpGridW1.Grid.Rows(I).Cells(GrdTag_ItemSrno).Value = SN(I + 1).ItemSerialNo
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(I).Cells(0)
             Update_GridValues(I, GrdTag_Qty, False, True, True, False)
         Next
         If Not vchData.GridInfoConsumed Is Nothing Then
@@ -72,6 +77,8 @@ Partial Public Class frmInventryVch
                 If vchData.GridInfoConsumed(I).ItemCode = 0 Then Exit For
                 If I >= KpGridConsumed.Grid.RowCount Then KpGridConsumed.Grid.Rows.Add()
                 FillModifyRow(KpGridConsumed, vchData.GridInfoConsumed(I), I)
+                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(I).Cells(0)
+                UpdateRowSetting_Consumed(I, GrdTag_Qty)
             Next
         End If
         UpdateGSTTax(True)

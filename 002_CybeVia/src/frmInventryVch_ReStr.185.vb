@@ -266,4 +266,11 @@ Partial Public Class frmInventryVch_ReStr
         txtNarration2.TextBox1.Text = ""
         UpdateFormTotalLabel(True)
     End Sub
+    ' F6: the "Change Inventry Voucher Type" dialog for this voucher's type, as in frmInventryVch.
+    Private Sub ChangeVch_Setting()
+        frmChangeVch.MasterVchType = InventryVchtype
+        frmChangeVch.lblTitleText = KpBackScreen1.lblTitle.Text
+        frmChangeVch.ShowDialog(Me)
+        frmChangeVch.Dispose()
+    End Sub
 End Class

@@ -47,3 +47,21 @@ Partial Public Class FrmWorkOrder
             ProcessCode & "," & WorkArea & "," & ModeType & "," & PartyCode & "," & BinCode & ",'" & Replace(TrackingID, "'", "''") & "','','')", 1)
     End Sub
 End Class
+
+Partial Public Class FrmWorkOrder
+    ' The "List of Lot No." box: the lot numbers of this work order's parameter rows for the process BOM.
+    Private Sub ListNotNo(ByVal BomCode As Long)
+        ListBox1.Items.Clear()
+        Dim Rs As ADODB.Recordset = C_EQ.RunTmpSqlQueryReturn("Select distinct LotNo From WorkOrderProcessParameter where FormID = '" & Replace(FormID, "'", "''") & "' and Mastercode = " & BomCode & " and LotNo <> '' order by LotNo", 1)
+        Do Until Rs.EOF
+            ListBox1.Items.Add(Rs.Fields("LotNo").Value & "")
+            Rs.MoveNext()
+        Loop
+    End Sub
+
+    ' Run from the background task after the modify screen is built: focus goes to the voucher grid, on the
+    ' form's own thread.
+    Private Sub TrialFocus1()
+        If Me.IsHandleCreated Then Me.BeginInvoke(Sub() KpGridW1.Focus())
+    End Sub
+End Class

@@ -53,6 +53,10 @@ Partial Public Class frmImportExcelAccount
             If Grp = "" Then Grp = TxtParentGrp.TextBox1.Text
             If Grp <> "" AndAlso C_MS.MasterName2Code(Grp, 1, 0) = 0 Then CreateAccGrp(Grp)
             CreateAccMaster(Nm, Grp) : N += 1
+            ' Alias, address T2-T5, GSTIN T10, opening balance V1 with its Dr/Cr in V6, as the account master keeps them.
+            Dim Opn As Double = Val(Replace(Fld(Row, "Opening_Balance"), ",", ""))
+            GlobalConstant.KP_Query("Update Master1 Set Alias = ?, T2 = ?, T3 = ?, T4 = ?, T5 = ?, T10 = ?, V1 = ?, V6 = ? Where code = ?", 1, Fld(Row, "Alias"), Fld(Row, "Add1"), Fld(Row, "Add2"), Fld(Row, "Add3"), Fld(Row, "Add4"),
+                UCase(Fld(Row, "GSTIN/UIN", "GSTIN")), Math.Abs(Opn), If(GlobalConstant.MasterDrCr2Code(Fld(Row, "Opening_Balance_Type")) = 2 OrElse Opn < 0, 2, 1), C_MS.MasterName2Code(Nm, 2, 0))
         Next
         ImportDone(N)
     End Sub
@@ -60,7 +64,7 @@ Partial Public Class frmImportExcelAccount
     Private Sub ImportItemMasterMaster()
         Dim N As Integer
         For Each Row In ExcelRows()
-            Dim Nm As String = Fld(Row, "Item_Name", "Name")
+            Dim Nm As String = Fld(Row, "Name", "Item_Name")
             If Nm = "" OrElse C_MS.MasterName2Code(Nm, 6, 0) <> 0 Then Continue For
             Dim Grp As String = Fld(Row, "Group", "Under_Group") : If Grp = "" Then Grp = TxtParentGrp.TextBox1.Text
             Dim MU As String = Fld(Row, "Main_Unit") : If MU = "" Then MU = txtUnit.TextBox1.Text
@@ -70,7 +74,9 @@ Partial Public Class frmImportExcelAccount
             For Each U In {MU, AU, SU}
                 If U <> "" AndAlso C_MS.MasterName2Code(U, 8, 0) = 0 Then CreateUnit(U)
             Next
-            CreateItemMaster(Nm, Grp, MU, AU, SU, Val(Fld(Row, "Main_Qty")), Val(Fld(Row, "Alt_Qty")), Val(Fld(Row, "Sub_Qty"))) : N += 1
+            Dim AltF As Double = Val(Fld(Row, "Alternate_Unit_Conversion_Factor"))
+            CreateItemMaster(Nm, Grp, MU, AU, SU, If(AltF > 0, 1, Val(Fld(Row, "Main_Qty"))), If(AltF > 0, AltF, Val(Fld(Row, "Alt_Qty"))), Val(Fld(Row, "Sub_Qty"))) : N += 1
+            GlobalConstant.KP_Query("Update Master1 Set Alias = ?, T5 = ? Where code = ?", 1, Fld(Row, "Alias"), Fld(Row, "HSN_Code"), C_MS.MasterName2Code(Nm, 6, 0))
         Next
         ImportDone(N)
     End Sub
@@ -81,6 +87,7 @@ Partial Public Class frmImportExcelAccount
             Dim Nm As String = Fld(Row, "Name", "Group_Name", "Group")
             If Nm = "" OrElse C_MS.MasterName2Code(Nm, 1, 0) <> 0 Then Continue For
             CreateAccGrp(Nm) : N += 1
+            SetGrpParent(Nm, 1, If(Fld(Row, "Under_Group") <> "", Fld(Row, "Under_Group"), TxtParentGrp.TextBox1.Text), Fld(Row, "Alias"))
         Next
         ImportDone(N)
     End Sub
@@ -91,19 +98,79 @@ Partial Public Class frmImportExcelAccount
             Dim Nm As String = Fld(Row, "Name", "Group_Name", "Group")
             If Nm = "" OrElse C_MS.MasterName2Code(Nm, 5, 0) <> 0 Then Continue For
             CreateItmGrp(Nm) : N += 1
+            SetGrpParent(Nm, 5, If(Fld(Row, "Under_Group") <> "", Fld(Row, "Under_Group"), TxtParentGrp.TextBox1.Text), Fld(Row, "Alias"))
         Next
         ImportDone(N)
     End Sub
 
-    ' Predefined parameters, numbered in sheet order, under the item group of the row or the picker.
+    ' A new group goes under the named parent group (MasterType 1 or 5) when one is given.
+    Private Sub SetGrpParent(ByVal Nm As String, ByVal GrpType As Integer, ByVal Parent As String, ByVal AliasName As String)
+        GlobalConstant.KP_Query("Update Master1 Set ParentGrp = ?, Alias = ? Where code = ?", 1, C_MS.MasterName2Code(Parent, GrpType, 0), AliasName, C_MS.MasterName2Code(Nm, GrpType, 0))
+    End Sub
+
+    ' Predefined parameter values: Item_Name is the value, Location the parameter's number (1 when not
+    ' given), Group the item group it belongs to (else the picker).
     Private Sub ImportItemParameterMaster()
         Dim N As Integer
         For Each Row In ExcelRows()
-            Dim Nm As String = Fld(Row, "Parameter", "Parameter_Name", "Name")
+            Dim Nm As String = Fld(Row, "Item_Name", "Parameter", "Name")
             If Nm = "" Then Continue For
-            Dim Grp As String = Fld(Row, "Group", "Location") : If Grp = "" Then Grp = TxtParentGrp.TextBox1.Text
+            Dim Grp As String = Fld(Row, "Group") : If Grp = "" Then Grp = TxtParentGrp.TextBox1.Text
+            AddPredefineParameter(Nm, If(Val(Fld(Row, "Location")) > 0, CInt(Val(Fld(Row, "Location"))), 1), Fld(Row, "HSN_Code"), C_MS.MasterName2Code(Grp, 5, 0))
             N += 1
-            AddPredefineParameter(Nm, N, Fld(Row, "HSN_Code", "HSNCode", "HSN"), C_MS.MasterName2Code(Grp, 5, 0))
+        Next
+        ImportDone(N)
+    End Sub
+
+    ' Opening job cards (vchtype 42), one per row, stored as FrmOpnJobCardOpening reads them: an
+    ' OpenJobCardOpn row of trantype 1 with party (MasterCode1), BOM (2), process BOM (3), item to
+    ' produce (4), quantities and units, narration T1 and track ID T2. Missing parties and items are
+    ' created under the group pickers. Gives the card's vchcode.
+    Private Function SaveOpenJobCard(Row As Dictionary(Of String, String)) As Long
+        Dim Party As String = Fld(Row, "Party_Name"), Item As String = Fld(Row, "Item_Name")
+        If Party <> "" AndAlso C_MS.MasterName2Code(Party, 2, 0) = 0 Then CreateAccMaster(Party, If(Fld(Row, "Under_Group") <> "", Fld(Row, "Under_Group"), AccParentGrp.TextBox1.Text))
+        Dim MU As String = Fld(Row, "Main_Unit") : If MU = "" Then MU = txtUnit.TextBox1.Text
+        Dim AU As String = Fld(Row, "Alternate_Unit", "Alt_Unit") : If AU = "" Then AU = If(txtAltUnit.TextBox1.Text <> "", txtAltUnit.TextBox1.Text, MU)
+        Dim SU As String = Fld(Row, "Sub_Unit") : If SU = "" Then SU = If(txtSubUnit.TextBox1.Text <> "", txtSubUnit.TextBox1.Text, AU)
+        If Item <> "" AndAlso C_MS.MasterName2Code(Item, 6, 0) = 0 Then
+            Dim Grp As String = Fld(Row, "Group") : If Grp = "" Then Grp = TxtParentGrp.TextBox1.Text
+            If Grp <> "" AndAlso C_MS.MasterName2Code(Grp, 5, 0) = 0 Then CreateItmGrp(Grp)
+            For Each U In {MU, AU, SU}
+                If U <> "" AndAlso C_MS.MasterName2Code(U, 8, 0) = 0 Then CreateUnit(U)
+            Next
+            CreateItemMaster(Item, Grp, MU, AU, SU, Val(Fld(Row, "Main_Qty", "Qty")), Val(Fld(Row, "Alt_Qty")), Val(Fld(Row, "Sub_Qty")))
+        End If
+        Dim VchCode As Long = GetMaxVchcode()
+        Dim D As String = Fld(Row, "Date", "Voucher_Date")
+        Dim Dated As Date = If(D <> "", GlobalConstant.SetDateString_2_DateDDMM(D), CDate(NewGlobalConstant.CompanyInfoIxdatix.FYBegin))
+        GlobalConstant.KP_Query("Insert into OpenJobCardOpn (srno, vchcode, VchType, trantype, dated, VchNo, MasterCode1, MasterCode2, MasterCode3, MasterCode4, MainQty, MainUnit, AltQty, AltUnit, SubQty, SubUnit, T1, T2, B1) values (1,?,42,1,?,?,?,?,?,?,?,?,?,?,?,?,?,?,0)", 1,
+            VchCode, Dated, Fld(Row, "Job_Card_No", "Vch_No", "Voucher_No"), C_MS.MasterName2Code(Party, 2, 0), C_MS.MasterName2Code(Fld(Row, "BOM", "Bom_Name"), 15, 0),
+            C_MS.MasterName2Code(Fld(Row, "Process_BOM", "Process_Bom"), 208, 0), C_MS.MasterName2Code(Item, 6, 0), Val(Fld(Row, "Main_Qty", "Qty")), C_MS.MasterName2Code(MU, 8, 0),
+            Val(Fld(Row, "Alt_Qty")), C_MS.MasterName2Code(AU, 8, 0), Val(Fld(Row, "Sub_Qty")), C_MS.MasterName2Code(SU, 8, 0), Fld(Row, "Narration"), Fld(Row, "Track_ID", "TrackID"))
+        Return VchCode
+    End Function
+
+    Private Sub ImportOpenJobCardVch()
+        Dim N As Integer
+        For Each Row In ExcelRows()
+            If Fld(Row, "Item_Name") = "" AndAlso Fld(Row, "Party_Name") = "" Then Continue For
+            SaveOpenJobCard(Row) : N += 1
+        Next
+        ImportDone(N)
+    End Sub
+
+    ' A party reference (OpenJobCardRef, TranType 1300) of the opening job card numbered in the row;
+    ' the card is created from the row first when no card has that number.
+    Private Sub ImportOpenJobCardVchRef()
+        Dim N As Integer
+        For Each Row In ExcelRows()
+            If Fld(Row, "Item_Name") = "" AndAlso Fld(Row, "Party_Name") = "" Then Continue For
+            Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select vchcode From OpenJobCardOpn Where VchType = 42 And trantype = 1 And VchNo = ?", 1, Fld(Row, "Job_Card_No", "Vch_No", "Voucher_No"))
+            Dim VchCode As Long = If(rs.EOF OrElse Fld(Row, "Job_Card_No", "Vch_No", "Voucher_No") = "", SaveOpenJobCard(Row), CLng(rs.Fields("vchcode").Value))
+            Dim Party As String = Fld(Row, "Party_Name")
+            If Party <> "" AndAlso C_MS.MasterName2Code(Party, 2, 0) = 0 Then CreateAccMaster(Party, If(Fld(Row, "Under_Group") <> "", Fld(Row, "Under_Group"), AccParentGrp.TextBox1.Text))
+            GlobalConstant.KP_Query("Insert into OpenJobCardRef (RefCode, vchcode, PartyCode, TranType) values (?,?,?,1300)", 1, GetMaxRefcode(), VchCode, C_MS.MasterName2Code(Party, 2, 0))
+            N += 1
         Next
         ImportDone(N)
     End Sub

@@ -291,7 +291,7 @@ Partial Public Class frmPhysicalStkTaking
 
         Dim GridInfo As Object
 
-        InventryModify_DLL.LoadModify_PhyStkVch_GridInfo_DLL(Me.ModVchCode, Me.InventryVchtype, GridInfo, Me.FormID)
+        InventryModify_DLL.LoadModify_InvVch_GridInfo_DLL(Me.ModVchCode, Me.InventryVchtype, GridInfo, Me.FormID)
         Me.vchData.GridInfo = GridInfo
 
     End Function

@@ -187,7 +187,7 @@ ERR1:
     End Sub
 
     Private Async Sub KpGridW1_RowColEnter(sender As Object, e As KeyEventArgs) Handles KpGridW1.RowColEnter
-        Await LoadNewItemSetting_Task_vijAsync(-1)
+        Await LoadNewItemSetting_Task_ixdatixAsync(-1)
     End Sub
 
     Private Sub txtNumber_Load(sender As Object, e As EventArgs) Handles txtNumber.Load

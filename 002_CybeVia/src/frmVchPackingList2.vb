@@ -83,6 +83,7 @@ Partial Public Class frmVchPackingList2
     Dim vchData As GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails
     Dim tmpR1 As Integer, tmpC1 As Integer
     Dim FormID As String
+    Dim SetEditTypeTemp As Boolean
 
     ''' <summary>
     ''' Grid column positions. Each tag is a distinct index, numbered 0 to 41 with no gaps, so

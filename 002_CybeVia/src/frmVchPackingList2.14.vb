@@ -1,0 +1,64 @@
+Partial Public Class frmVchPackingList2
+    Private Sub UpdateRowSetting(ByVal GridRowIndex As Integer, Optional ByVal GridColIndex As Integer = 0)
+        UpdateRowSetting_FromGrid(GridRowIndex, GridColIndex, 0)
+    End Sub
+
+    ' A grid line into its working tran2 row (SrNo = grid index), in the fields the load reads back
+    ' (frmVchPackingList2.4/.9): packed quantities/units in DisAmt1-5 and Markamt1, gross weight and value
+    ' in Markamt2/3, packing no. in HSNCode, marka in ItemPriceCategory, remarks in ItemAlias.
+    Private Sub UpdateRowSetting_FromGrid(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, ByVal ItemTaxCat As Long)
+        Dim R As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
+        If Len(R.Cells(GrdTag_ItemName).Value) = 0 Then Exit Sub
+        Dim U As Func(Of Integer, Long) = Function(c) C_MS.MasterName2Code(R.Cells(c).Value & "", 8, 0)
+        Dim N As Func(Of Integer, Double) = Function(c) Val(Replace(R.Cells(c).Value & "", ",", ""))
+        Dim T As Func(Of Integer, String) = Function(c) R.Cells(c).Value & ""
+        Dim Main As String = T(GrdTag_MainUnit), Alt As String = T(GrdTag_AltUnit), Subu As String = T(GrdTag_SubUnit)
+        Dim TypeAU As Integer = If(T(GrdTag_ConFTypeAU) = Main & "/" & Alt, 1, 0)
+        Dim TypeSU As Integer = Array.IndexOf(New String() {Subu & "/" & Alt, Alt & "/" & Subu, Subu & "/" & Main, Main & "/" & Subu}, T(GrdTag_ConFTypeSU))
+        If TypeSU < 0 Then TypeSU = 0
+        RunTmp("Delete from tran2 where FormID = ? and SrNo = " & GridRowIndex, FormID)
+        RunTmp("Insert into tran2 (FormID, SrNo, SeriesCode, TranType, ItemCode, ItemName, VchDate, Vchno, MainQty, MainUnit, AltQty, AltUnit, SubQty, SubUnit, ConFAU, ConFTypeAU, ConFSU, ConFTypeSU, " &
+            "HSNCode, ItemPriceCategory, DisAmt1, DisAmt2, DisAmt3, DisAmt4, DisAmt5, Markamt1, Markamt2, Markamt3, ItemAlias, " &
+            "Desc1, Desc2, Desc3, Desc4, Desc5, Desc6, Desc7, Desc8, Desc9, Desc10, Desc11, Desc12, Desc13, Desc14, Desc15, Desc16, Desc17, Desc18, Desc19, Desc20) Values (?, " & GridRowIndex & ", " &
+            vchData.SeriesCode & ", " & InventryVchtype & ", " & C_MS.MasterName2Code(T(GrdTag_ItemName), 6, 0) & ", ?, " & C_MS.getLongDate(vchData.VchDate) & ", ?, " &
+            N(GrdTag_MainQty) & ", " & U(GrdTag_MainUnit) & ", " & N(GrdTag_AltQty) & ", " & U(GrdTag_AltUnit) & ", " & N(GrdTag_SubQty) & ", " & U(GrdTag_SubUnit) & ", " &
+            N(GrdTag_ConFAU) & ", " & TypeAU & ", " & N(GrdTag_ConFSU) & ", " & TypeSU & ", ?, ?, " &
+            N(GrdTag_PackedQty) & ", " & U(GrdTag_PackedUnit) & ", " & N(GrdTag_PackedAltQty) & ", " & U(GrdTag_PackedAltUnit) & ", " & N(GrdTag_PackedSubQty) & ", " & U(GrdTag_PackedSubUnit) & ", " &
+            N(GrdTag_GrossWeight) & ", " & N(GrdTag_Value) & ", ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
+            FormID, T(GrdTag_ItemName), vchData.Vchno & "", T(GrdTag_PackingNo), T(GrdTag_Marka), T(GrdTag_Remarks),
+            T(GrdTag_Desc1), T(GrdTag_Desc2), T(GrdTag_Desc3), T(GrdTag_Desc4), T(GrdTag_Desc5), T(GrdTag_Desc6), T(GrdTag_Desc7), T(GrdTag_Desc8), T(GrdTag_Desc9), T(GrdTag_Desc10),
+            T(GrdTag_Desc11), T(GrdTag_Desc12), T(GrdTag_Desc13), T(GrdTag_Desc14), T(GrdTag_Desc15), T(GrdTag_Desc16), T(GrdTag_Desc17), T(GrdTag_Desc18), T(GrdTag_Desc19), T(GrdTag_Desc20))
+    End Sub
+
+    ' The job cards of the chosen process still open for packing (the references callJob reads: process v4,
+    ' adjrectype 50/35, card number t5), numbers starting with Filter; Tag is refcode;card no.
+    Private Sub LoadJobCardRef(ByVal Filter As String)
+        PenJobRefList.Items.Clear()
+        PenJobRefList.Columns.Clear()
+        PenJobRefList.View = View.Details
+        PenJobRefList.FullRowSelect = True
+        PenJobRefList.GridLines = True
+        PenJobRefList.Columns.Add("Job Card No.", 200, HorizontalAlignment.Left)
+        PenJobRefList.Columns.Add("Pending Qty.", 120, HorizontalAlignment.Right)
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select refcode, t5, sum(MainQty) as mq From vchitemref where v4 = ? and adjrectype in (50,35) and t5 <> '' and t5 like ? and DueDate <= " &
+            KP_DateQry(txtDateNepali.TextDateBefore, 0) & " group by refcode, t5 having sum(MainQty) > 0 order by t5", 1, C_MS.MasterName2Code(txtJobProcess.TextBox1.Text, 206, 0), Trim(Filter) & "%")
+        Do While Not Rs.EOF
+            Dim Row As New ListViewItem(New String() {Rs.Fields("t5").Value & "", KPQuantityFormat(Val(Rs.Fields("mq").Value & ""), ConfInventoryVij.QtyDecimal)})
+            Row.Tag = Rs.Fields("refcode").Value & ";" & Rs.Fields("t5").Value
+            PenJobRefList.Items.Add(Row)
+            Rs.MoveNext()
+        Loop
+    End Sub
+
+    ' SQL with ? values on the working (temporary) database.
+    Private Function RunTmp(ByVal Sql As String, ByVal ParamArray Values() As Object) As ADODB.Recordset
+        If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
+        Dim Cmd As New ADODB.Command
+        Cmd.ActiveConnection = GlobalConntion.KP_Tmp_Conn
+        Cmd.CommandText = Sql
+        For Each V As Object In Values
+            Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V))
+        Next
+        Return Cmd.Execute()
+    End Function
+End Class

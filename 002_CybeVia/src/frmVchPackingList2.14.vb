@@ -16,18 +16,16 @@ Partial Public Class frmVchPackingList2
         Dim TypeAU As Integer = If(T(GrdTag_ConFTypeAU) = Main & "/" & Alt, 1, 0)
         Dim TypeSU As Integer = Array.IndexOf(New String() {Subu & "/" & Alt, Alt & "/" & Subu, Subu & "/" & Main, Main & "/" & Subu}, T(GrdTag_ConFTypeSU))
         If TypeSU < 0 Then TypeSU = 0
-        RunTmp("Delete from tran2 where FormID = ? and SrNo = " & GridRowIndex, FormID)
-        RunTmp("Insert into tran2 (FormID, SrNo, SeriesCode, TranType, ItemCode, ItemName, VchDate, Vchno, MainQty, MainUnit, AltQty, AltUnit, SubQty, SubUnit, ConFAU, ConFTypeAU, ConFSU, ConFTypeSU, " &
-            "HSNCode, ItemPriceCategory, DisAmt1, DisAmt2, DisAmt3, DisAmt4, DisAmt5, Markamt1, Markamt2, Markamt3, ItemAlias, " &
-            "Desc1, Desc2, Desc3, Desc4, Desc5, Desc6, Desc7, Desc8, Desc9, Desc10, Desc11, Desc12, Desc13, Desc14, Desc15, Desc16, Desc17, Desc18, Desc19, Desc20) Values (?, " & GridRowIndex & ", " &
-            vchData.SeriesCode & ", " & InventryVchtype & ", " & C_MS.MasterName2Code(T(GrdTag_ItemName), 6, 0) & ", ?, " & C_MS.getLongDate(vchData.VchDate) & ", ?, " &
-            N(GrdTag_MainQty) & ", " & U(GrdTag_MainUnit) & ", " & N(GrdTag_AltQty) & ", " & U(GrdTag_AltUnit) & ", " & N(GrdTag_SubQty) & ", " & U(GrdTag_SubUnit) & ", " &
-            N(GrdTag_ConFAU) & ", " & TypeAU & ", " & N(GrdTag_ConFSU) & ", " & TypeSU & ", ?, ?, " &
-            N(GrdTag_PackedQty) & ", " & U(GrdTag_PackedUnit) & ", " & N(GrdTag_PackedAltQty) & ", " & U(GrdTag_PackedAltUnit) & ", " & N(GrdTag_PackedSubQty) & ", " & U(GrdTag_PackedSubUnit) & ", " &
-            N(GrdTag_GrossWeight) & ", " & N(GrdTag_Value) & ", ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
-            FormID, T(GrdTag_ItemName), vchData.Vchno & "", T(GrdTag_PackingNo), T(GrdTag_Marka), T(GrdTag_Remarks),
+        If RunTmp("Select SrNo From tran2 where FormID = ? and SrNo = " & GridRowIndex, FormID).EOF Then RunTmp("Insert into tran2 (FormID, SrNo) Values (?, " & GridRowIndex & ")", FormID)
+        RunTmp("Update tran2 set SeriesCode = " & vchData.SeriesCode & ", TranType = " & InventryVchtype & ", ItemCode = " & C_MS.MasterName2Code(T(GrdTag_ItemName), 6, 0) & ", ItemName = ?, VchDate = " & C_MS.getLongDate(vchData.VchDate) & ", Vchno = ?, " &
+            "MainQty = " & N(GrdTag_MainQty) & ", MainUnit = " & U(GrdTag_MainUnit) & ", AltQty = " & N(GrdTag_AltQty) & ", AltUnit = " & U(GrdTag_AltUnit) & ", SubQty = " & N(GrdTag_SubQty) & ", SubUnit = " & U(GrdTag_SubUnit) & ", " &
+            "ConFAU = " & N(GrdTag_ConFAU) & ", ConFTypeAU = " & TypeAU & ", ConFSU = " & N(GrdTag_ConFSU) & ", ConFTypeSU = " & TypeSU & ", HSNCode = ?, ItemPriceCategory = ?, " &
+            "DisAmt1 = " & N(GrdTag_PackedQty) & ", DisAmt2 = " & U(GrdTag_PackedUnit) & ", DisAmt3 = " & N(GrdTag_PackedAltQty) & ", DisAmt4 = " & U(GrdTag_PackedAltUnit) & ", DisAmt5 = " & N(GrdTag_PackedSubQty) & ", Markamt1 = " & U(GrdTag_PackedSubUnit) & ", " &
+            "Markamt2 = " & N(GrdTag_GrossWeight) & ", Markamt3 = " & N(GrdTag_Value) & ", ItemAlias = ?, Desc1 = ?, Desc2 = ?, Desc3 = ?, Desc4 = ?, Desc5 = ?, Desc6 = ?, Desc7 = ?, Desc8 = ?, Desc9 = ?, Desc10 = ?, " &
+            "Desc11 = ?, Desc12 = ?, Desc13 = ?, Desc14 = ?, Desc15 = ?, Desc16 = ?, Desc17 = ?, Desc18 = ?, Desc19 = ?, Desc20 = ? where FormID = ? and SrNo = " & GridRowIndex,
+            T(GrdTag_ItemName), vchData.Vchno & "", T(GrdTag_PackingNo), T(GrdTag_Marka), T(GrdTag_Remarks),
             T(GrdTag_Desc1), T(GrdTag_Desc2), T(GrdTag_Desc3), T(GrdTag_Desc4), T(GrdTag_Desc5), T(GrdTag_Desc6), T(GrdTag_Desc7), T(GrdTag_Desc8), T(GrdTag_Desc9), T(GrdTag_Desc10),
-            T(GrdTag_Desc11), T(GrdTag_Desc12), T(GrdTag_Desc13), T(GrdTag_Desc14), T(GrdTag_Desc15), T(GrdTag_Desc16), T(GrdTag_Desc17), T(GrdTag_Desc18), T(GrdTag_Desc19), T(GrdTag_Desc20))
+            T(GrdTag_Desc11), T(GrdTag_Desc12), T(GrdTag_Desc13), T(GrdTag_Desc14), T(GrdTag_Desc15), T(GrdTag_Desc16), T(GrdTag_Desc17), T(GrdTag_Desc18), T(GrdTag_Desc19), T(GrdTag_Desc20), FormID)
     End Sub
 
     ' The job cards of the chosen process still open for packing (the references callJob reads: process v4,

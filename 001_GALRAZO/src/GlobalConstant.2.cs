@@ -650,7 +650,7 @@ namespace GALRAZO
 		public static string Lic_Model, Lic_Serial_No, Lic_Organsation, Lic_InstallBy, Lic_ContactPerson, Lic_ContactMobile;
 		public static string Lic_Reg_Email, Lic_Version, Lic_Edition, Lic_Add1, Lic_Add2, Lic_Pincode, Lic_Hardisk, Lic_Mac_Address, Lic_Processor_ID, Lic_Public_ID, Lic_Public_ID_country, Lic_Hardware_Status, Lic_Email, Lic_Devel_By;
 		public static bool Lic_Demo;
-		public static double Lic_Count, Lic_PendingDays;
+		public static string Lic_Count, Lic_PendingDays;
 		public static DateTime Lic_RegUpto;
 		public static string SetServer_CC, SetPassword_CC, SetUser_CC, SetSQLDatabase_CC;
 		public static long CopiedMaster, CopiedVchCode, tmpCurrencyCode, tmpItemMCCode, tmpMC_Code, tmpMaxCode, tmpSelectedMCStockOfItemCode;

@@ -1,0 +1,71 @@
+using System;
+using System.Reflection;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GALRAZO
+{
+	public partial class InventryVoucherUDT
+	{
+		// **Purpose            :Saves the consumed-item lines (vchData.GridInfoConsumed) of a voucher
+		//                       SaveInvVoucher has saved as its Tran2 rows with TranType 2, in the
+		//                       same column layout as the item lines; earlier consumed lines of the
+		//                       voucher are replaced
+		public void SaveInvVoucherConsumed(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
+		{
+			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 2", 1, VchCode);
+			string[] Layout = Strings.Split(Tran2ItemLayout, ",");
+			System.Collections.Generic.List<string> Tran2Columns = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From Tran2 where 1 = 0", 1));
+			TranInvBodyDetails[] Lines = vchData.GridInfoConsumed ?? new TranInvBodyDetails[0];
+			for (int n = 0; n < Lines.Length; n++)
+			{
+				if (Lines[n].ItemCode == 0) continue;
+				object Line = Lines[n];
+				string Columns = "vchcode,TranType";
+				string Marks = "?,?";
+				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 2 };
+				foreach (string Pair in Layout)
+				{
+					string[] Part = Strings.Split(Pair, "=");
+					FieldInfo Fld = typeof(TranInvBodyDetails).GetField(Part[1], BindingFlags.Public | BindingFlags.Instance);
+					if (Fld == null || !Tran2Columns.Exists(c => string.Equals(c, Part[0], StringComparison.OrdinalIgnoreCase))) continue;
+					object Value = Fld.GetValue(Line);
+					if (Value is bool) Value = (bool)Value ? -1 : 0;
+					if (Part[0] == "SeriesCode") Value = vchData.SeriesCode;
+					if (Part[0] == "VchType") Value = InventryVchtype;
+					if (Part[0] == "Dated") Value = vchData.VchDate;
+					if (Part[0] == "Vchno") Value = vchData.Vchno ?? "";
+					if (Value == null) continue;
+					Columns += "," + Part[0];
+					Marks += ",?";
+					Values.Add(Value);
+				}
+				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
+			}
+		}
+		// **Purpose            :The voucher's consumed-item lines (Tran2, TranType 2) as
+		//                       SaveInvVoucherConsumed writes them, in SrNo order, read as
+		//                       LoadInvVoucherLines reads the item lines
+		public void LoadInvVoucherLinesConsumed(long VchCode, ref TranInvBodyDetails[] GridInfoConsumed)
+		{
+			System.Text.StringBuilder Map = new System.Text.StringBuilder("VchCode=vchcode,TranType=TranType");
+			foreach (string Pair in Tran2ItemLayout.Split(','))
+			{
+				string[] Part = Pair.Split('=');
+				Map.Append(",").Append(Part[1]).Append("=").Append(Part[0]);
+			}
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = 2 order by SrNo", 1, VchCode);
+			System.Collections.Generic.List<TranInvBodyDetails> Lines = new System.Collections.Generic.List<TranInvBodyDetails>();
+			while (!rs.EOF)
+			{
+				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
+				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
+				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
+				Lines.Add(L);
+				rs.MoveNext();
+			}
+			GridInfoConsumed = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];
+			Lines.CopyTo(GridInfoConsumed);
+		}
+	}
+}

@@ -87,16 +87,6 @@ namespace GALRAZO
 			{
 				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1]);
 			}
-			ADODB.Connection Format = new ADODB.Connection();
-			Format.Open(KP_JetProvider + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Format.dds"));
-			ADODB.Recordset Rs = Format.Execute("SELECT Code, MasterType, DefaultName FROM DefaultSetting WHERE MasterType IN (1,2) ORDER BY Code");
-			while (!Rs.EOF)
-			{
-				int Type = Conversions.ToInteger(Rs.Fields["MasterType"].Value) == 1 ? GlobalConstant.ConstMasterCountry : GlobalConstant.ConstMasterState;
-				KP_Master(999 + Conversions.ToInteger(Rs.Fields["Code"].Value), Type, Conversions.ToString(Rs.Fields["DefaultName"].Value));
-				Rs.MoveNext();
-			}
-			Format.Close();
 			for (int i = 0; i < KP_AccGroups.Length; i += 3) KP_Master((int) KP_AccGroups[i], GlobalConstant.ConstMasterAccGrp, KP_AccGroups[i + 1], "ParentGrp", KP_AccGroups[i + 2]);
 			for (int i = 0; i < KP_Accounts.Length; i += 3)
 			{
@@ -125,6 +115,21 @@ namespace GALRAZO
 				KP_Master(1470, GlobalConstant.ConstMasterTaxCategory, "Tax Rate 1");
 				KP_Master(1471, GlobalConstant.ConstMasterTaxCategory, "Tax Rate 2");
 			}
+			// The countries and states last: one whose 999 + code another default master holds already
+			// (the later countries reach the Cash account's 1083) takes the next free code after all.
+			ADODB.Connection Format = new ADODB.Connection();
+			Format.Open(KP_JetProvider + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Format.dds"));
+			ADODB.Recordset Rs = Format.Execute("SELECT Code, MasterType, DefaultName FROM DefaultSetting WHERE MasterType IN (1,2) ORDER BY Code");
+			while (!Rs.EOF)
+			{
+				int Type = Conversions.ToInteger(Rs.Fields["MasterType"].Value) == 1 ? GlobalConstant.ConstMasterCountry : GlobalConstant.ConstMasterState;
+				int Code = 999 + Conversions.ToInteger(Rs.Fields["Code"].Value);
+				if (!KP_Conn("Master1").Execute("SELECT Code FROM Master1 WHERE Code = " + Code).EOF)
+					Code = 1 + Conversions.ToInteger(KP_Conn("Master1").Execute("SELECT MAX(Code) FROM Master1").Fields[0].Value);
+				KP_Master(Code, Type, Conversions.ToString(Rs.Fields["DefaultName"].Value));
+				Rs.MoveNext();
+			}
+			Format.Close();
 		}
 
 		// The block and deactivate record of every master made so far, none blocked: frmMasterBlock

@@ -44,7 +44,7 @@ namespace GALRAZO.Tests
 			ADODB.Connection F = new ADODB.Connection();
 			F.Open(Jet(Format));
 			F.Execute("CREATE TABLE DefaultSetting ([Code] float, [MasterType] float, [DefaultName] TEXT(50))");
-			foreach (string Row in new[] { "1, 1, 'India'", "5, 1, 'Nepal'", "28, 2, 'Delhi'", "30, 2, 'Gujarat'" })
+			foreach (string Row in new[] { "1, 1, 'India'", "5, 1, 'Nepal'", "28, 2, 'Delhi'", "30, 2, 'Gujarat'", "84, 1, 'Uganda'" })
 				F.Execute("INSERT INTO  DefaultSetting (Code,MasterType,DefaultName) VALUES (" + Row + ");");
 			F.Close();
 

@@ -69,6 +69,8 @@ namespace GALRAZO
 
 		public ADODB.Recordset RunNepaliSqlQueryReturn(string SqlQuery, int QueryType = 1)
 		{
+			// The calendar table ships with the program; every date box reads it, so it is opened on first use.
+			if (string.IsNullOrEmpty(GlobalConntion.KP_Nepali_Conn.ConnectionString)) GlobalConstant.C_DB.NepaliDatabase();
 			return KP_Return(GlobalConntion.KP_Nepali_Conn, SqlQuery);
 		}
 

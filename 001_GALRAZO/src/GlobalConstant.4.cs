@@ -110,6 +110,10 @@ namespace GALRAZO
 			{
 				rs = KP_Query("Select Name From PreDefineParameter where ParameterSrno = ? and ItemGrpCode = ? order by Name", 1, Conversions.ToInteger(ListKind.Substring(9)), ListCode);
 			}
+			else if (ListKind == "UserNames")
+			{
+				rs = KP_Query("Select Name From UserControl order by Name", 0);
+			}
 			else
 			{
 				string PrintVch;

@@ -191,7 +191,7 @@ Module NewGlobalConstant
     ''' The CompanyInfo row of the financial year that LoadDetails names ("FY1", "FY2", ...).
     ''' </summary>
     Public Function LoadCompanyInfoIxdatix() As udtCompanyInfo
-        Dim S As CompanyInfo.udtCompanyInfo = C_CI.LoadCompanyInfo(LoadDetails), R As Object = New udtCompanyInfo
+        Dim S As CompanyInfo.udtCompanyInfo = C_CI.LoadCompanyInfo(LoadDetails), R As ValueType = New udtCompanyInfo
         For Each F As Reflection.FieldInfo In GetType(udtCompanyInfo).GetFields() : F.SetValue(R, GetType(CompanyInfo.udtCompanyInfo).GetField(F.Name).GetValue(S)) : Next
         Return R
     End Function

@@ -416,7 +416,7 @@ Partial Public Class frmAccount
             '*****************HSN Detail**********************
             txtHSNCode.TextBox1.Text = udtAccount.HSNCode
             '************************Reverse Charge*************************************************
-            txtReverse.ListBox1.Text = udtAccount.ReverseCharge
+            txtReverse.ListBox1.SelectedIndex = udtAccount.ReverseCharge
             txtReverse.TextBox1.Text = txtReverse.ListBox1.Text
             '*********************************************************************
             txtPurchaseDate.TextBox1.Text = Format(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")

@@ -407,7 +407,7 @@ Partial Public Class frmAccount
         udtAccount.TDSTCSApplicable = MasterYesNo2TrueFalse(txtTDSTCSApplicable.TextBox1.Text)
         udtAccount.AnnualDepRate = Val(txtRateDep1.TextBox1.Text)
         udtAccount.HalfDepRate = Val(txtRateDep2.TextBox1.Text)
-        udtAccount.Classification = txtClassification.TextBox1.Text
+        udtAccount.Classification = Val(txtClassification.TextBox1.Text)
         udtAccount.FSSAINo = txtFSSAINo.TextBox1.Text
         udtAccount.OriginalCost = Val(Replace(txtOriginalCost.TextBox1.Text, ",", ""))
         udtAccount.LifeInYear = Val(txtLifeInYear.TextBox1.Text)
@@ -425,7 +425,7 @@ Partial Public Class frmAccount
         udtAccount.ITCEligibilty = Math.Max(txtITCEligibilty.ListBox1.SelectedIndex, 0)
         udtAccount.GSTCate = Code(txtGSTCate)
         udtAccount.HSNCode = txtHSNCode.TextBox1.Text
-        udtAccount.ReverseCharge = txtReverse.TextBox1.Text
+        udtAccount.ReverseCharge = Math.Max(txtReverse.ListBox1.SelectedIndex, 0)
         udtAccount.DrugLic1 = txtPartyDrug1.TextBox1.Text
         udtAccount.DrugLic2 = txtPartyDrug2.TextBox1.Text
         udtAccount.ChequeName = txtChequeName.TextBox1.Text

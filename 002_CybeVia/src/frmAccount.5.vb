@@ -458,10 +458,10 @@ Partial Public Class frmAccount
         ' The address and alternate address both start from the company's country and state.
         txtCountry.TextBox1.Text = CompanyInfoIxdatix.Country
         txtState.TextBox1.Text = CompanyInfoIxdatix.State
-        Label27.Text = "State " + C_MS.MasterState2StateCode(CompanyInfoIxdatix.State, 56)
+        Label27.Text = "State " & C_MS.MasterState2StateCode(CompanyInfoIxdatix.State, 56)
         txtAltCountry.TextBox1.Text = CompanyInfoIxdatix.Country
         txtAltState.TextBox1.Text = CompanyInfoIxdatix.State
-        Label25.Text = "State " + C_MS.MasterState2StateCode(CompanyInfoIxdatix.State, 56)
+        Label25.Text = "State " & C_MS.MasterState2StateCode(CompanyInfoIxdatix.State, 56)
 
         If ConfAcctVij.CostCentres = True Then
             Label61.Enabled = True

@@ -56,7 +56,7 @@ Public Class frmChangePassword
         Me.cmdSave.Enabled = False
         Me.cmdQuit.Enabled = False
         C_EQ.RunSqlQueryExecute("  UPDATE UserControl SET [name] ='" & Replace(txtUserName.TextBox1.Text, "'", "''") & "', " & _
-        " [Password] = '" & Replace(EncryptPassword(txtNewPassword.TextBox1.Text), "'", "''") & "' WHERE [name] ='" & Replace(CurrentUser, "'", "''") & "'", 0, 0, "")
+        " [Password] = '" & Replace(EncryptPassword(UCase(txtNewPassword.TextBox1.Text)), "'", "''") & "' WHERE [name] ='" & Replace(CurrentUser, "'", "''") & "'", 0, 0, "")
 
         If txtDataCheckList.Visible = True Then
             Dim MaintainAuditTrail As String

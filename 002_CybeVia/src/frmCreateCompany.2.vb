@@ -1208,7 +1208,6 @@ Partial Public Class frmCreateCompany
                 CompInfo.UserType = 2
 
                 Me.Close()
-                Me.Dispose()
             Else
                 CurrentCompOpen = True
                 SecurityPassword = True
@@ -1216,14 +1215,12 @@ Partial Public Class frmCreateCompany
                 frmSuperUser.ShowDialog(Me)
                 frmSuperUser.Dispose()
                 Me.Close()
-                Me.Dispose()
             End If
         ElseIf txtAuthentication.TextBox1.Text = "N" Then
             CurrentCompOpen = True
             SecurityPassword = False
             Call InsertWithoutDatabase()
             Me.Close()
-            Me.Dispose()
         Else
             CurrentCompOpen = True
             SecurityPassword = True
@@ -1231,7 +1228,6 @@ Partial Public Class frmCreateCompany
             frmSuperUser.ShowDialog(Me)
             frmSuperUser.Dispose()
             Me.Close()
-            Me.Dispose()
         End If
         NewGlobalConstant.ConfUserControl = GALRAZO.UserControl.LoadUserControl(CurrentUser)
 

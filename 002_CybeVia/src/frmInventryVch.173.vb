@@ -8,6 +8,8 @@ Partial Public Class frmInventryVch
         If ModVchCode > 0 Then
             LoadModify_InvData()
         Else
+            ' As the other voucher forms: the series' last voucher date, or today when the series is set so.
+            txtDateNepali.TextDateBefore = If(VchSer.VchDateSetting = 0, Date.ParseExact(C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom), "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture), Today)
             vchData.VchDate = txtDateNepali.TextDateBefore
             NewBlankVchSetting()
         End If

@@ -223,6 +223,8 @@ Partial Public Class frmMain
                 End If
                 Me.Close()
         End Select
+        ' Activated does not come back to the window under every window system after a dialog.
+        If Not IsDisposed Then frmMain_Activated(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>

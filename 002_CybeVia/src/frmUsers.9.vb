@@ -684,7 +684,7 @@ Partial Public Class frmUsers
                 Str2 = "  UPDATE UserControl " & _
  "SET [Name] " & _
  "= '" & Replace(txtUserName.TextBox1.Text, "'", "''") & "', [Password] " & _
- "= '" & Replace(EncryptPassword(txtPassword.TextBox1.Text), "'", "''") & "', [C1] " & _
+ "= '" & Replace(EncryptPassword(UCase(txtPassword.TextBox1.Text)), "'", "''") & "', [C1] " & _
  "= '" & Str & "',[PersonName]='" & Replace(txtPersonName.TextBox1.Text, "'", "''") & "',[ImagePath]='" & Replace(txtImagePath.TextBox1.Text, "'", "''") & "',[UT]=" & l_NodeIndex & " ,[DefaultSalePrice]='" & CInt(TempSalePrice.ListBox1.SelectedIndex) & "',[DefaultPurPrice]='" & CInt(tempPurchaseSaleprice.ListBox1.SelectedIndex) & "',[VchSeriesGrp]=" & C_MS.MasterName2Code(txtSeriesGrp.TextBox1.Text, 51, 0) & ",[MasterGrp]=" & C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 51, 0) & "  WHERE [name] " & _
        "='" & Replace(tmpUserName, "'", "''") & "'"
 
@@ -693,13 +693,13 @@ Partial Public Class frmUsers
                 Str2 = "Insert into UserControl "
                 Str2 = Str2 & " ([Name],[SuperUser],[Password],[C1],[PersonName],[ImagePath],[UT],[UnderUser],[DefaultSalePrice],[DefaultPurPrice],[VchSeriesGrp],[MasterGrp],[SrNo])"
                 Str2 = Str2 & " Values "
-                Str2 = Str2 & " ('" & Replace(txtUserName.TextBox1.Text, "'", "''") & "',0,'" & Replace(EncryptPassword(txtPassword.TextBox1.Text), "'", "''") & "','" & Str & "','" & Replace(txtPersonName.TextBox1.Text, "'", "''") & "','" & Replace(txtImagePath.TextBox1.Text, "'", "''") & "'," & l_NodeIndex & ",'" & Replace(txtUnderUser.TextBox1.Text, "'", "''") & "' ,'" & CInt(TempSalePrice.ListBox1.SelectedIndex) & "' ,'" & CInt(tempPurchaseSaleprice.ListBox1.SelectedIndex) & "'," & C_MS.MasterName2Code(txtSeriesGrp.TextBox1.Text, 51, 0) & "," & C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 51, 0) & "," & mL_SerialNo & " )"
+                Str2 = Str2 & " ('" & Replace(txtUserName.TextBox1.Text, "'", "''") & "',0,'" & Replace(EncryptPassword(UCase(txtPassword.TextBox1.Text)), "'", "''") & "','" & Str & "','" & Replace(txtPersonName.TextBox1.Text, "'", "''") & "','" & Replace(txtImagePath.TextBox1.Text, "'", "''") & "'," & l_NodeIndex & ",'" & Replace(txtUnderUser.TextBox1.Text, "'", "''") & "' ,'" & CInt(TempSalePrice.ListBox1.SelectedIndex) & "' ,'" & CInt(tempPurchaseSaleprice.ListBox1.SelectedIndex) & "'," & C_MS.MasterName2Code(txtSeriesGrp.TextBox1.Text, 51, 0) & "," & C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 51, 0) & "," & mL_SerialNo & " )"
             End If
         Else
             Str2 = "Insert into UserControl "
             Str2 = Str2 & " ([Name],[SuperUser],[Password],[C1],[PersonName],[ImagePath],[UT],[UnderUser],[DefaultSalePrice],[DefaultPurPrice],[VchSeriesGrp],[MasterGrp],[SrNo])"
             Str2 = Str2 & " Values "
-            Str2 = Str2 & " ('" & Replace(txtUserName.TextBox1.Text, "'", "''") & "',0,'" & Replace(EncryptPassword(txtPassword.TextBox1.Text), "'", "''") & "','" & Str & "','" & Replace(txtPersonName.TextBox1.Text, "'", "''") & "','" & Replace(txtImagePath.TextBox1.Text, "'", "''") & "'," & l_NodeIndex & ",'" & Replace(txtUnderUser.TextBox1.Text, "'", "''") & "' ,'" & CInt(TempSalePrice.ListBox1.SelectedIndex) & "' ,'" & CInt(tempPurchaseSaleprice.ListBox1.SelectedIndex) & "'," & C_MS.MasterName2Code(txtSeriesGrp.TextBox1.Text, 51, 0) & "," & C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 51, 0) & "," & mL_SerialNo & "  )"
+            Str2 = Str2 & " ('" & Replace(txtUserName.TextBox1.Text, "'", "''") & "',0,'" & Replace(EncryptPassword(UCase(txtPassword.TextBox1.Text)), "'", "''") & "','" & Str & "','" & Replace(txtPersonName.TextBox1.Text, "'", "''") & "','" & Replace(txtImagePath.TextBox1.Text, "'", "''") & "'," & l_NodeIndex & ",'" & Replace(txtUnderUser.TextBox1.Text, "'", "''") & "' ,'" & CInt(TempSalePrice.ListBox1.SelectedIndex) & "' ,'" & CInt(tempPurchaseSaleprice.ListBox1.SelectedIndex) & "'," & C_MS.MasterName2Code(txtSeriesGrp.TextBox1.Text, 51, 0) & "," & C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 51, 0) & "," & mL_SerialNo & "  )"
         End If
         C_EQ.RunSqlQueryExecute(Str2, 0, 0, "")
 

@@ -173,7 +173,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Sub Close()
-            r.Close()
+            ' A reader whose connection was closed first went with it.
+            If cmd.Connection IsNot Nothing AndAlso cmd.Connection.State = ConnectionState.Open Then r.Close()
             cmd.Dispose()
         End Sub
     End Class

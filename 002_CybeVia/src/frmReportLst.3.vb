@@ -1,0 +1,79 @@
+' The account reports frmRepFilter opens here: the trial balance (BalancesOnly: each account's balance up to the To
+' date; ClosingTrialGrpBalance: the same summed by the account's group) and the account ledger (Rep5026). Opening balances are Master1.V1 with V6 1 Dr / 2 Cr; postings are Tran2 rows
+' with trantype 0 (Amount: debit +, credit -), cancelled vouchers left out.
+Partial Class frmReportLst
+    Private Sub frmReportLst_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Select Case NewMasterType
+            Case "BalancesOnly" : LoadTrialBalance(False)
+            Case "ClosingTrialGrpBalance" : LoadTrialBalance(True)
+            Case "Rep5026" : LoadAccLedger()
+        End Select
+    End Sub
+
+    Private Sub frmReportLst_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then Me.Close()
+    End Sub
+
+    Private Sub Btn_Quit_Click(sender As Object, e As EventArgs) Handles Btn_Quit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub RepColumns(ByVal Title As String, ByVal ParamArray Cols() As String)
+        KeyPreview = True
+        KpBackScreen1.lblTitle.Text = Title
+        Lbl_Header2.Text = CompanyInfoIxdatix.Name : Lbl_Header3.Text = "" : Lbl_Header4.Text = "" : Lbl_Header5.Text = ""
+        Lbl_Footer1.Text = "" : Lbl_Footer2.Text = "" : Lbl_Footer3.Text = "" : Lbl_Footer4.Text = ""
+        MastList.Items.Clear() : MastList.Columns.Clear()
+        For i As Integer = 0 To Cols.Length - 1
+            MastList.Columns.Add(Cols(i), If(i = 0, 360, 160), If(i = 0, HorizontalAlignment.Left, HorizontalAlignment.Right))
+        Next
+    End Sub
+
+    Private Shared Function DrCr(ByVal Amt As Double) As String()
+        Return {If(Amt > 0, Format(Amt, "0.00"), ""), If(Amt < 0, Format(-Amt, "0.00"), "")}
+    End Function
+
+    Private Sub LoadTrialBalance(ByVal Grouped As Boolean)
+        Dim EDate As Date = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(1))
+        RepColumns("Trial Balance", If(Grouped, "Group", "Account"), "Debit", "Credit")
+        Lbl_Header3.Text = "Up to " & Format(EDate, "dd-MM-yyyy")
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.name, M.V1, M.V6, (Select name From Master1 G Where G.code = M.parentgrp) as Grp, (Select sum(Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0 And T.dated <= ? And T.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0)) as Amt From Master1 M Where M.mastertype = 2 Order By M.name", 1, EDate)
+        Dim TDr As Double, TCr As Double, Bals As New SortedDictionary(Of String, Double)
+        Do While Not rs.EOF
+            Dim K As String = rs.Fields(If(Grouped, "Grp", "name")).Value & ""
+            If Not Bals.ContainsKey(K) Then Bals(K) = 0
+            Bals(K) += Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1) + Val(rs.Fields("Amt").Value & "")
+            rs.MoveNext()
+        Loop
+        For Each K In Bals.Keys
+            If Math.Round(Bals(K), 2) = 0 Then Continue For
+            Dim A() As String = DrCr(Bals(K))
+            MastList.Items.Add(New ListViewItem({K, A(0), A(1)}))
+            If Bals(K) > 0 Then TDr += Bals(K) Else TCr -= Bals(K)
+        Next
+        MastList.Items.Add(New ListViewItem({"Total", Format(TDr, "0.00"), Format(TCr, "0.00")}))
+        Lbl_Footer1.Text = "Difference : " & Format(Math.Abs(TDr - TCr), "0.00")
+    End Sub
+
+    Private Sub LoadAccLedger()
+        Dim SDate As Date = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(1)), EDate As Date = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(2))
+        RepColumns("Account Ledger - " & ReportFilters(0), "Particulars", "Date", "Vch No.", "Debit", "Credit", "Balance")
+        Lbl_Header3.Text = Format(SDate, "dd-MM-yyyy") & " to " & Format(EDate, "dd-MM-yyyy")
+        Dim m As ADODB.Recordset = GlobalConstant.KP_Query("Select code, V1, V6 From Master1 Where mastertype = 2 And name = ?", 1, ReportFilters(0))
+        If m.EOF Then Exit Sub
+        Dim Code As Long = CLng(m.Fields("code").Value)
+        Dim Bal As Double = Val(m.Fields("V1").Value & "") * If(Val(m.Fields("V6").Value & "") = 2, -1, 1)
+        Bal += Val(GlobalConstant.KP_Query("Select sum(Amount) as Amt From Tran2 Where mastercode1 = ? And trantype = 0 And dated < ? And vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0)", 1, Code, SDate).Fields("Amt").Value & "")
+        MastList.Items.Add(New ListViewItem({"Opening Balance", Format(SDate, "dd-MM-yyyy"), "", "", "", Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.dated, V.VchNo, V.Narration1, T.Amount From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = ? And T.trantype = 0 And T.dated >= ? And T.dated <= ? And Not (V.Cancelled <> 0) Order By T.dated, T.vchcode", 1, Code, SDate, EDate)
+        Dim TDr As Double, TCr As Double
+        Do While Not rs.EOF
+            Dim Amt As Double = Val(rs.Fields("Amount").Value & "") : Bal += Amt
+            Dim A() As String = DrCr(Amt)
+            If Amt > 0 Then TDr += Amt Else TCr -= Amt
+            MastList.Items.Add(New ListViewItem({rs.Fields("Narration1").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), rs.Fields("VchNo").Value & "", A(0), A(1), Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))
+            rs.MoveNext()
+        Loop
+        MastList.Items.Add(New ListViewItem({"Total", "", "", Format(TDr, "0.00"), Format(TCr, "0.00"), Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))
+    End Sub
+End Class

@@ -1199,6 +1199,8 @@ Partial Public Class frmCreateCompany
         frmMsgOk.ShowDialog(Me)
         frmMsgOk.Dispose()
         C_CI.DeActiveDatase()
+        ' Enabled again so that Close can end the dialog (a disabled form is not closed).
+        Me.Enabled = True
         If StrModel = "Acc_Model" Then
 
             If txtAuthentication.TextBox1.Text = "N" Then

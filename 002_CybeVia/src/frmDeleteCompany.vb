@@ -179,9 +179,9 @@ Partial Public Class frmDeleteCompany
         frmDelete.ComapnyCode = ListView1.SelectedItems(0).Text
         frmDelete.ShowDialog()
         frmDelete.Dispose()
-        ' The screen disposes itself once the delete dialog returns, whether or not anything was
-        ' deleted, so the list is never shown again with stale rows.
-        Me.Dispose()
+        ' The screen closes once the delete dialog returns, whether or not anything was deleted,
+        ' and its caller disposes it, so the list is never shown again with stale rows.
+        Me.Close()
 
     End Sub
 

@@ -19,7 +19,7 @@ Partial Public Class frmMain
         ' That prefix is 34 characters, so Mid from 35 yields the label text, including the &
         ' mnemonic. Renaming a label, or raising this from another control type, silently stops
         ' its branch from matching.
-        If Mid(sender.ToString(), 35) = "&Delete Company" And sender.Visible = True Then frmDeleteCompany.ShowDialog(Me)
+        If Mid(sender.ToString(), 35) = "&Delete Company" And sender.Visible = True Then frmDeleteCompany.ShowDialog(Me) : frmDeleteCompany.Dispose()
         If Mid(sender.ToString(), 35) = "&Model Selection" And sender.Visible = True Then
             frmModel.ShowDialog(Me)
             ' The model may have changed, so the company tree is reloaded and the transaction and

@@ -17,6 +17,7 @@ Partial Public Class frmRestore
         Me.BackColor = Default_Form_BackScreen
         txtDataDir.TextBox1.Text = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetBackUp", Nothing))
         If txtDataDir.TextBox1.Text = "" Then txtDataDir.TextBox1.Text = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing))
+        tmpSetDataDir = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing))
         Dim Model As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", Nothing))
         If Model = Nothing Or Model = "Acc_Model" Then
             LoadAccessCompany()

@@ -273,8 +273,8 @@ ErrGoTo:
             tmpT = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing)
             Dim i1 As Integer = 1
             tmpRestoreCode = "COMP" & Format(i1, "0000")
-            For Each dir As String In System.IO.Directory.GetDirectories(tmpT, "COMP*")
-                If Replace(dir, tmpT & "\", "") = "COMP" & Format(i1, "0000") Then
+            For Each dir As String In System.IO.Directory.GetDirectories(tmpT, "COMP*").OrderBy(Function(D) D)
+                If Path.GetFileName(dir) = "COMP" & Format(i1, "0000") Then
                     i1 = i1 + 1
                     tmpRestoreCode = "COMP" & Format(i1, "0000")
                 Else
@@ -522,7 +522,7 @@ ErrGoTo:
         SetDataDir = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", Nothing)
         On Error GoTo Err_1
         Dim ch As String
-        For Each dir As String In System.IO.Directory.GetDirectories(SetDataDir, "COMP*")
+        For Each dir As String In System.IO.Directory.GetDirectories(SetDataDir, "COMP*").OrderBy(Function(D) D)
             If cnnOLEDB.State = ConnectionState.Open Then
                 cnnOLEDB.Close()
             End If
@@ -538,7 +538,7 @@ ErrGoTo:
                 reader2.Close()
             End If
             Dim item As ListViewItem = New ListViewItem(Ch1)
-            item.SubItems.Add(Replace(dir, tmpSetDataDir & "\", ""))
+            item.SubItems.Add(Path.GetFileName(dir))
             ListView1.Items.Add(item)
 
             ListView1.Focus()

@@ -94,6 +94,8 @@ namespace ADODB
                 try { return DateTime.TryParse(r.GetString(i), CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out var d) ? (object)d : r.GetString(i); }
                 catch (InvalidCastException) { return DBNull.Value; }
             }
+            // An expression column (max(fybegin) ...) has no declared type: text in the stored date form is a date, as Jet gives it.
+            if (t == null && v is string ds && Regex.IsMatch(ds, @"^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}$")) return DateTime.ParseExact(ds, "yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture);
             if (t == null) return v is long l ? (l >= int.MinValue && l <= int.MaxValue ? (object)(int)l : (double)l) : v is float f ? (double)f : v;
             if (v.GetType() == t) return v;
             try { return t == typeof(bool) ? Convert.ToBoolean(v) : Convert.ChangeType(v, t, CultureInfo.InvariantCulture); }

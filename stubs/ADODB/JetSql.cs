@@ -165,7 +165,7 @@ namespace ADODB
             {
                 code = Regex.Replace(code, @"\b(memo|longtext|longchar)\b", "LONGTEXT COLLATE NOCASE", I);
                 code = Regex.Replace(code, @"\b(text|varchar|char|nvarchar)\b(\s*\(\s*\d+\s*\))?", "$1$2 COLLATE NOCASE", I);
-                code = Regex.Replace(code, @"\b(yesno|logical|boolean)\b", "BIT", I);
+                code = Regex.Replace(code, @"\b(yesno|logical|boolean|bit)\b", "BIT DEFAULT 0", I);   // a Jet yes/no is No until set
                 code = Regex.Replace(code, @"\b(counter|autoincrement)\b(\s*\(\s*\d+\s*,\s*\d+\s*\))?", Regex.IsMatch(code, @"primary\s+key", I) ? "INTEGER" : "INTEGER PRIMARY KEY AUTOINCREMENT", I);
                 code = Regex.Replace(code, @"\blong\b", "INTEGER", I);
                 code = Regex.Replace(code, @"\bshort\b", "SMALLINT", I);

@@ -138,8 +138,7 @@ namespace GALRAZO
 		// **Purpose            :HSN code of the named item group ("" when none)
 		public string MasterItmGrpHSNCode(string GrpName, int MastType)
 		{
-			double HSN = MasterConfig.LoadItemGrpMaster(GrpCode(GrpName, MastType)).HSNCode;
-			return HSN == 0 ? "" : Conversions.ToString(HSN);
+			return MasterConfig.LoadItemGrpMaster(GrpCode(GrpName, MastType)).HSNCode ?? "";
 		}
 
 		// Item groups (5) and material centres (11) carry a bill reference group and credit days.

@@ -34,6 +34,8 @@ namespace GALRAZO
 				Vch.GridInfo.Add(Line);
 				rs.MoveNext();
 			}
+			// The forms walk rows 0 to 99 up to the first with DC_Nature 0.
+			while (Vch.GridInfo.Count < 100) Vch.GridInfo.Add(new TranAccBodyDetails());
 			List<udtMasterOpn> Refs = new List<udtMasterOpn>();
 			rs = GlobalConstant.KP_Query("Select * From MasterOpening where Vchcode = ? order by MasterCode, SrNo", 1, VchCode);
 			while (!rs.EOF)

@@ -41,5 +41,46 @@ namespace GALRAZO.Tests
 			Assert.Equal(8.0, Convert.ToDouble(rs.Fields["v1"].Value));
 			Assert.Equal(1, TestCompany.Rows("Select * from Tran2 where vchcode = " + VchCode + " and trantype = 2").RecordCount);
 		}
+
+		[Fact]
+		public void SaveAccVoucher_Receipt_LoadsBackThroughLoadCopDupVch()
+		{
+			TestCompany.Open();
+			AccountingVoucherUDT Acc = new AccountingVoucherUDT();
+			AccountingVoucherUDT.TranHeaderDetails Vch = default(AccountingVoucherUDT.TranHeaderDetails);
+			Vch.SeriesCode = 260;
+			Vch.VchDate = new DateTime(2024, 6, 2);
+			Vch.Vchno = "R1";
+			Vch.amount = 750.0;
+			Vch.Narr1 = "Cash received";
+			Vch.GridInfo = new System.Collections.Generic.List<AccountingVoucherUDT.TranAccBodyDetails>
+			{
+				new AccountingVoucherUDT.TranAccBodyDetails { DC_Nature = 1, Mastercode1 = 1010, DebitAmt = 750, Narration = "cash" },
+				new AccountingVoucherUDT.TranAccBodyDetails { DC_Nature = 2, Mastercode1 = 1083, CreditAmt = 750, T2 = "CHQ 12", V4 = 2 },
+				new AccountingVoucherUDT.TranAccBodyDetails()   // the grid's empty last row
+			};
+			long VchCode = Acc.SaveAccVoucher(Vch, 14, 0);
+			Vch.Narr2 = "modified";
+			Assert.Equal(VchCode, Acc.SaveAccVoucher(Vch, 14, VchCode));
+
+			AccountingVoucherUDT.TranHeaderDetails Back = Acc.LoadCopDupVch(VchCode);
+			Assert.Equal(260, Back.SeriesCode);
+			Assert.Equal(new DateTime(2024, 6, 2), Back.VchDate);
+			Assert.Equal("R1", Back.Vchno);
+			Assert.Equal(750.0, Convert.ToDouble(Back.amount));
+			Assert.Equal("Cash received", Back.Narr1);
+			Assert.Equal("modified", Back.Narr2);
+			Assert.Equal(0, Back.GridInfo[2].DC_Nature);   // the rest are empty rows
+			Assert.Equal(1, Back.GridInfo[0].DC_Nature);
+			Assert.Equal(1010, Back.GridInfo[0].Mastercode1);
+			Assert.Equal(750.0, Back.GridInfo[0].DebitAmt);
+			Assert.Equal("cash", Back.GridInfo[0].Narration);
+			Assert.Equal(2, Back.GridInfo[1].DC_Nature);
+			Assert.Equal(1083, Back.GridInfo[1].Mastercode1);
+			Assert.Equal(750.0, Back.GridInfo[1].CreditAmt);
+			Assert.Equal("CHQ 12", Back.GridInfo[1].T2);
+			Assert.Equal(2.0, Back.GridInfo[1].V4);
+			Assert.Equal(14, Convert.ToInt32(TestCompany.Rows("Select vchtype from Tran1 where vchcode = " + VchCode).Fields["vchtype"].Value));
+		}
 	}
 }

@@ -8,7 +8,7 @@ Partial Public Class FrmAccountingVch
 
 #Region "Grid Transaction"
 
-    Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         ' F3 or Alt+C in the account column quickly adds an account. Users without add rights get
         ' no response. Master_F3 is cleared before the dialog so a name left from an earlier add
         ' is not taken as this dialog's result.

@@ -8,7 +8,7 @@ Partial Public Class FrmAccountingVch
     ''' Each column test is a separate If. The amount tests end the handler early when the row has
     ''' no account yet.
     ''' </summary>
-    Private Sub KpGridW1_RowColKeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub KpGridW1_RowColKeyPress(sender As Object, e As KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
         Dim DrCount, DrRow, CrCount, CrRow As Integer
 
         ' Tab, Enter and Backspace fall through so the grid keeps handling navigation and

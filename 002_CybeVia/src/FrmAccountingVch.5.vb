@@ -49,7 +49,7 @@ Partial Public Class FrmAccountingVch
 
         ' This needs at least 23 columns, so tmpGrdIndex must be 23 or more.
         For i = 7 To 22
-            KpGridW1.Grid.Columns(i).Width = 0
+            KpGridW1.Grid.Columns(i).Width = KpGridW1.Grid.Columns(i).MinimumWidth ' the least width (.NET clamps 0 to it)
             KpGridW1.Grid.Columns(i).Visible = False
         Next i
 

@@ -1,0 +1,61 @@
+using System;
+using System.Reflection;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GALRAZO
+{
+	public partial class AccountingVoucherUDT
+	{
+		// **Purpose            :Saves an accounting voucher as LoadCopDupVch reads it back: the Tran1
+		//                       header (a new row when VchCode is 0 or not found, else that row) and
+		//                       its account lines as Tran2 rows of TranType 0 in grid order, a debit
+		//                       as a positive Amount and a credit as a negative one; earlier account
+		//                       lines of the voucher are replaced. Returns the voucher's code.
+		public long SaveAccVoucher(TranHeaderDetails vchData, long AccVchType, long VchCode)
+		{
+			ADODB.Connection Conn = GlobalConntion.KP_DBFY_Conn;
+			if (Conn.State == 0) Conn.Open();
+			ADODB.Command Cmd = new ADODB.Command();
+			Cmd.ActiveConnection = Conn;
+			Cmd.CommandText = "Select * From Tran1 where vchcode = ?";
+			Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, VchCode));
+			ADODB.Recordset rs = new ADODB.Recordset();
+			rs.Open(Cmd, null, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic);
+			if (rs.EOF) rs.AddNew();
+			rs.Fields["vchtype"].Value = AccVchType;
+			rs.Fields["ModificationTime"].Value = DateAndTime.Now;
+			object Head = vchData;
+			foreach (string Pair in Strings.Split(MapAccHeader, ","))
+			{
+				string[] Part = Strings.Split(Pair, "=");
+				object Value = typeof(TranHeaderDetails).GetField(Part[0], BindingFlags.Public | BindingFlags.Instance).GetValue(Head);
+				rs.Fields[Part[1]].Value = Value ?? (Part[0] == "amount" ? (object)0.0 : "");
+			}
+			rs.Update();
+			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));
+			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);
+			int SrNo = 0;
+			foreach (TranAccBodyDetails Line in vchData.GridInfo ?? new System.Collections.Generic.List<TranAccBodyDetails>())
+			{
+				if (Line.Mastercode1 == 0) continue;
+				SrNo++;
+				string Columns = "vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,Amount";
+				string Marks = "?,?,?,?,?,?,?,?";
+				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 0, SrNo, AccVchType, vchData.SeriesCode, vchData.VchDate, vchData.Vchno ?? "", Line.DC_Nature == 2 ? -Line.CreditAmt : Line.DebitAmt };
+				object Row = Line;
+				foreach (string Pair in Strings.Split(MapAccLine, ","))
+				{
+					string[] Part = Strings.Split(Pair, "=");
+					object Value = typeof(TranAccBodyDetails).GetField(Part[0], BindingFlags.Public | BindingFlags.Instance).GetValue(Row);
+					if (Value is bool) Value = (bool)Value ? -1 : 0;
+					Columns += "," + Part[1];
+					Marks += ",?";
+					Values.Add(Value ?? "");
+				}
+				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
+			}
+			return VchCode;
+		}
+	}
+}

@@ -1,0 +1,124 @@
+Partial Public Class FrmAccountingVch
+
+    ' Form load: the grid's column tags (D/C, account, debit, credit, instrument type and number, short
+    ' narration, then the hidden salesman columns 7 to 21) laid out by Setgrid; then the voucher ModVchCode
+    ' read back by the copy piece of its type for modifying, or a blank voucher of the series.
+    Private Sub FrmAccountingVch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        GrdTag_DC = 0 : GrdTag_Account = 1 : GrdTag_Debit = 2 : GrdTag_Credit = 3 : GrdTag_InstType = 4 : GrdTag_InstNO = 5 : GrdTag_ShortNarr = 6
+        GrdTag_Saleman1 = 7 : GrdTag_Saleman2 = 8 : GrdTag_Saleman3 = 9
+        GrdTag_SalemanMode1 = 10 : GrdTag_SalemanMode2 = 11 : GrdTag_SalemanMode3 = 12
+        GrdTag_SalemanPer1 = 13 : GrdTag_SalemanPer2 = 14 : GrdTag_SalemanPer3 = 15
+        GrdTag_SalemanAmt1 = 16 : GrdTag_SalemanAmt2 = 17 : GrdTag_SalemanAmt3 = 18
+        GrdTag_SalemanApplied1 = 19 : GrdTag_SalemanApplied2 = 20 : GrdTag_SalemanApplied3 = 21
+        tmpGrdIndex = 23
+        ' Instrument type and number are kept for bank reconciliation.
+        InstruMentEnable = ConfAcctVij.BankReconcilation
+        Setgrid()
+        ReDim GlobalConstant.udtAccountRefArray(100, 100)
+        If tmpSeriesName = "" Then tmpSeriesName = C_MS.MasterCode2Name(tmpSeriescode)
+        txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol
+        GlobalConstant.tmpCurrencyCode = C_MS.MasterName2Code(CompanyInfoIxdatix.CurrSymbol, 7, 0)
+        GlobalConstant.tmpCurrencyConRate = 1
+        txtConRate.TextBox1.Text = FormatNumber(1, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
+        txtConRate.TextLocked = TextLocked.LockTrue
+        lblConRate.Enabled = False
+        txtGSTNature.Visible = ConfGSTVij.EnableGST And CompanyInfoIxdatix.GSTType <> "VAT"
+        Label5.Visible = txtGSTNature.Visible
+        If Not ConfGSTVij.EnableGST Then txtGSTNature.Text = "Not Applicable"
+        txtTranType.TextBox1.Text = "Regular"
+        lblType.Visible = ConfAcctVij.PostDated : txtTranType.Visible = ConfAcctVij.PostDated
+        lblPdcDate.Visible = False : txtPDCDate.Visible = False
+        Select Case If(ModVchCode > 0, Vchtype, 0L)
+            Case 14 : CopDupRECEIPTVch(ModVchCode)
+            Case 19 : CopDupPAYMENTVch(ModVchCode)
+            Case 16 : CopDupJournalVch(ModVchCode)
+            Case 15 : CopDupCONTRAVch(ModVchCode)
+            Case 17 : CopDupDR_NOTEVch(ModVchCode)
+            Case 18 : CopDupCR_NOTEVch(ModVchCode)
+            Case Else
+                ' As the other voucher forms: the series' last voucher date, or today when the series is set so.
+                txtDateNepali.TextDateBefore = If(C_Config.LoadVoucherSeriesConfig(tmpSeriescode, "").VchDateSetting = 0, Date.ParseExact(C_MS.GetLastVchDate(tmpSeriescode, CompanyInfoIxdatix.BooksFrom), "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture), Today)
+                txtDateNepali.TextBox1.Text = Format(txtDateNepali.TextDateBefore, "dd-MM-yyyy")
+                NewVchNumber()
+        End Select
+        If ModVchCode > 0 Then KpBackScreen1.lblTitle.Text = Replace(KpBackScreen1.lblTitle.Text, "Add ", "Modify ")
+        ReCalculate()
+    End Sub
+
+    ' The voucher number as the series numbers it: given for automatic numbering (locked), typed for manual,
+    ' hidden when the series keeps no number.
+    Private Sub NewVchNumber()
+        Select Case C_MS.GetVchNo_Type(tmpSeriescode)
+            Case 0
+                Dim udtSetting As MasterService.udtVchSetting = C_MS.GetVchNumber(tmpSeriescode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
+                txtVchNo.TextBox1.Text = udtSetting.VchNo
+                AutoVchNo = udtSetting.AutoVchNo
+                txtVchNo.Enabled = False
+            Case 1
+                txtVchNo.Enabled = True
+            Case 2
+                txtVchNo.Visible = False : lblVchno.Visible = False
+        End Select
+    End Sub
+
+    ' Save: the header from the form and the grid's account lines down to the first row without an account go
+    ' to Tran1/Tran2 through SaveAccVoucher (the layout LoadCopDupVch reads). A saved modification closes the
+    ' form, a new entry starts a blank voucher of the same series and date.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        Dim Vch As New AccountingVoucherUDT.TranHeaderDetails
+        Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails)
+        For i As Integer = 0 To KpGridW1.Grid.RowCount - 1
+            With KpGridW1.Grid.Rows(i)
+                If Len(Trim(.Cells(GrdTag_Account).Value & "")) = 0 Then Exit For
+                Dim L As New AccountingVoucherUDT.TranAccBodyDetails
+                L.DC_Nature = MasterDrCr2Code(.Cells(GrdTag_DC).Value & "")
+                L.Mastercode1 = C_MS.MasterName2Code(.Cells(GrdTag_Account).Value & "", 2, 0)
+                L.DebitAmt = KP_DoubleValue(.Cells(GrdTag_Debit).Value & "")
+                L.CreditAmt = KP_DoubleValue(.Cells(GrdTag_Credit).Value & "")
+                L.Narration = .Cells(GrdTag_ShortNarr).Value & ""
+                L.V4 = GetInstNo(.Cells(GrdTag_InstType).Value & "")
+                L.T2 = .Cells(GrdTag_InstNO).Value & ""
+                L.Saleman1 = Val(.Cells(GrdTag_Saleman1).Value & "") : L.Saleman2 = Val(.Cells(GrdTag_Saleman2).Value & "") : L.Saleman3 = Val(.Cells(GrdTag_Saleman3).Value & "")
+                L.SalemanMode1 = Val(.Cells(GrdTag_SalemanMode1).Value & "") : L.SalemanMode2 = Val(.Cells(GrdTag_SalemanMode2).Value & "") : L.SalemanMode3 = Val(.Cells(GrdTag_SalemanMode3).Value & "")
+                L.SalemanPer1 = Val(.Cells(GrdTag_SalemanPer1).Value & "") : L.SalemanPer2 = Val(.Cells(GrdTag_SalemanPer2).Value & "") : L.SalemanPer3 = Val(.Cells(GrdTag_SalemanPer3).Value & "")
+                L.SalemanAmt1 = Val(.Cells(GrdTag_SalemanAmt1).Value & "") : L.SalemanAmt2 = Val(.Cells(GrdTag_SalemanAmt2).Value & "") : L.SalemanAmt3 = Val(.Cells(GrdTag_SalemanAmt3).Value & "")
+                L.SpcSalemanApplied1 = .Cells(GrdTag_SalemanApplied1).Value = True : L.SpcSalemanApplied2 = .Cells(GrdTag_SalemanApplied2).Value = True : L.SpcSalemanApplied3 = .Cells(GrdTag_SalemanApplied3).Value = True
+                Vch.GridInfo.Add(L)
+            End With
+        Next
+        If Vch.GridInfo.Count = 0 Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Invalid Account Name S.No 1"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        Vch.SeriesCode = tmpSeriescode
+        Vch.VchDate = txtDateNepali.TextDateBefore
+        Vch.Vchno = txtVchNo.TextBox1.Text
+        Vch.AutoVchNo = AutoVchNo
+        Vch.amount = GridColumnTotal(KpGridW1.Grid, GrdTag_Debit)
+        Vch.Narr1 = txtNarration1.TextBox1.Text
+        Vch.Narr2 = txtNarration2.TextBox1.Text
+        Vch.CurrencyCode = GlobalConstant.tmpCurrencyCode
+        Vch.T15 = GlobalConstant.VchRemark
+        Vch.V15 = ExterNalVoucherCode
+        cmdSave.Enabled = False
+        C_AccVchUdt.SaveAccVoucher(Vch, Vchtype, ModVchCode)
+        cmdSave.Enabled = True
+        If ModVchCode > 0 Then Me.Close() : Exit Sub
+        For Each dr As DataGridViewRow In KpGridW1.Grid.Rows
+            For Each c As DataGridViewCell In dr.Cells
+                c.Value = Nothing
+            Next
+        Next
+        ReDim GlobalConstant.udtAccountRefArray(100, 100)
+        txtNarration1.TextBox1.Text = "" : txtNarration2.TextBox1.Text = ""
+        txtVchNo.TextBox1.Text = ""
+        NewVchNumber()
+        ReCalculate()
+        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_DC)
+    End Sub
+End Class

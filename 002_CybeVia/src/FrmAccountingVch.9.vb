@@ -121,4 +121,8 @@ Partial Public Class FrmAccountingVch
         ReCalculate()
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_DC)
     End Sub
+    ' Quit closes the voucher, as the inventory voucher's Quit does.
+    Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
+        Me.Close()
+    End Sub
 End Class

@@ -59,11 +59,12 @@ namespace GALRAZO
 			{"OpenSalesOrder", 37}, {"OpenPurchaseOrder", 38}
 		};
 
-		// Runs SQL with ? placeholders and their values on a database (QueryType 0 the company,
-		// otherwise the financial year database); a statement gives a closed recordset.
+		// Runs SQL with ? placeholders and their values on a database (QueryType 0 the company, -1 the Nepali
+		// calendar, 2 the working (temporary) database, otherwise the financial year database); a statement
+		// gives a closed recordset.
 		internal static ADODB.Recordset KP_Query(string SqlQuery, int QueryType, params object[] Values)
 		{
-			ADODB.Connection Conn = QueryType == 0 ? GlobalConntion.KP_Conn : (QueryType == -1 ? GlobalConntion.KP_Nepali_Conn : GlobalConntion.KP_DBFY_Conn);
+			ADODB.Connection Conn = QueryType == 0 ? GlobalConntion.KP_Conn : QueryType == -1 ? GlobalConntion.KP_Nepali_Conn : QueryType == 2 ? GlobalConntion.KP_Tmp_Conn : GlobalConntion.KP_DBFY_Conn;
 			if (Conn.State == 0) Conn.Open();
 			ADODB.Command Cmd = new ADODB.Command();
 			Cmd.ActiveConnection = Conn;

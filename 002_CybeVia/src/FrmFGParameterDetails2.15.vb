@@ -8,14 +8,7 @@ Partial Public Class FrmFGParameterDetails2
         If GrdColumnerParam = 0 Then LoadGridModify(GridRowIndex) : Exit Sub
         Dim ParaCols() As Integer = {GrdTag_Param1, GrdTag_Param2, GrdTag_Param3, GrdTag_Param4, GrdTag_Param5}
         Dim ColPara As Integer = Array.IndexOf(ParaCols, GrdColumnerParam)
-        If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
-        Dim Cmd As New ADODB.Command
-        Cmd.ActiveConnection = GlobalConntion.KP_Tmp_Conn
-        Cmd.CommandText = "SELECT * FROM FGParameterDetails where FormID = ? and ItemSrno = ? and vchtype = ? and ItemCode = ? order by Srno"
-        For Each V As Object In New Object() {FormID, ItemGridSrno, Vchtype, ItemCode}
-            Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V))
-        Next
-        Dim Rst As ADODB.Recordset = Cmd.Execute()
+        Dim Rst As ADODB.Recordset = GlobalConstant.KP_Query("SELECT * FROM FGParameterDetails where FormID = ? and ItemSrno = ? and vchtype = ? and ItemCode = ? order by Srno", 2, FormID, ItemGridSrno, Vchtype, ItemCode)
         Dim k As Integer = -1
         Dim LastKey As String = Nothing
         Do While Not Rst.EOF

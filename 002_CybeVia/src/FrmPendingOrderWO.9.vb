@@ -74,13 +74,6 @@ Partial Public Class FrmPendingOrderWO
 
     ' SQL with ? values on the working (temporary) database.
     Private Function RunTmp(ByVal Sql As String, ByVal ParamArray Values() As Object) As ADODB.Recordset
-        If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
-        Dim Cmd As New ADODB.Command
-        Cmd.ActiveConnection = GlobalConntion.KP_Tmp_Conn
-        Cmd.CommandText = Sql
-        For Each Vl As Object In Values
-            Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, Vl))
-        Next
-        Return Cmd.Execute()
+        Return GlobalConstant.KP_Query(Sql, 2, Values)
     End Function
 End Class

@@ -35,12 +35,7 @@ Partial Module GlobalVariables
             Rs.MoveNext()
         Loop
         If Mode <> 1 Then Exit Function
-        If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
-        Dim Cmd As New ADODB.Command
-        Cmd.ActiveConnection = GlobalConntion.KP_Tmp_Conn
-        Cmd.CommandText = "select AutoBCN from VchItemParameterDetails where FormID = ?"
-        Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, FormID))
-        Rs = Cmd.Execute()
+        Rs = GlobalConstant.KP_Query("select AutoBCN from VchItemParameterDetails where FormID = ?", 2, FormID)
         Do While Not Rs.EOF
             GetBCNAutoNo = Math.Max(GetBCNAutoNo, CLng(Val(Rs.Fields("AutoBCN").Value & "")))
             Rs.MoveNext()

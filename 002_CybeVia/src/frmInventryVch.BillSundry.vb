@@ -88,12 +88,6 @@ Partial Public Class frmInventryVch
 
     ' New SQL on the working (tmp) database with ? placeholders.
     Private Function TmpQuery(ByVal Sql As String, ByVal ParamArray Values() As Object) As ADODB.Recordset
-        Dim Cmd As New ADODB.Command
-        Cmd.ActiveConnection = GlobalConntion.KP_ActiveConn(GlobalConntion.KP_Tmp_Conn)
-        Cmd.CommandText = Sql
-        For Each V As Object In Values
-            Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V))
-        Next
-        Return Cmd.Execute()
+        Return GlobalConstant.KP_Query(Sql, 2, Values)
     End Function
 End Class

@@ -19,13 +19,8 @@ Partial Public Class frmInventryVch_ReStr
             Line = vchData.GridInfo(GridRowIndex)
         End If
         If Line.ItemCode = 0 Then Exit Sub
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = GlobalConntion.KP_ActiveConn(GlobalConntion.KP_Tmp_Conn)
-        cmd.CommandText = "UPDATE VchItemSerialNumer SET vchcode = ?, vchtype = ?, Dated = ?, ItemCode = ?, MCCode = ?, bincode = ? WHERE FormID = ? AND VchItemSN = ?"
-        For Each V As Object In New Object() {ModVchCode, InventryVchtype, vchData.VchDate, Line.ItemCode, Line.MatCentCode, C_MS.MasterMC2BinDefCode(Line.MatCentCode), FormID, GridRowIndex + 1}
-            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V))
-        Next
-        cmd.Execute()
+        GlobalConstant.KP_Query("UPDATE VchItemSerialNumer SET vchcode = ?, vchtype = ?, Dated = ?, ItemCode = ?, MCCode = ?, bincode = ? WHERE FormID = ? AND VchItemSN = ?", 2,
+            ModVchCode, InventryVchtype, vchData.VchDate, Line.ItemCode, Line.MatCentCode, C_MS.MasterMC2BinDefCode(Line.MatCentCode), FormID, GridRowIndex + 1)
     End Sub
     ' Loads the saved voucher ModVchCode into the form for modifying: its header (Tran1) into vchData and the header
     ' controls, its item and consumed lines (Tran2) into vchData and the two grids, the serial numbers of each line

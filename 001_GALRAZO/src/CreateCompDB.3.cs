@@ -58,6 +58,10 @@ namespace GALRAZO
 			"L/GST-MultiRate", 1, 0, false, "I/GST-MultiRate", 1, 1, false, "L/GST-Exempt", 3, 0, false, "I/GST-Exempt", 3, 1, false,
 			"L/GST-Nil Rated", 7, 0, false, "I/GST-Nil Rated", 7, 1, false, "Non-GST", 4, 0, false };
 
+		// GST state code of each default state (the state master's V1, which the GSTIN, GST return and
+		// e-way state lookups read).
+		private const string KP_StateGSTCodes = "Jammu and Kashmir=1,Himachal Pradesh=2,Punjab=3,Chandigarh=4,Uttarakhand=5,Haryana=6,Delhi=7,Rajasthan=8,Uttar Pradesh=9,Bihar=10,Sikkim=11,Arunachal Pradesh=12,Nagaland=13,Manipur=14,Mizoram=15,Tripura=16,Meghalaya=17,Assam=18,West Bengal=19,Jharkhand=20,Odisha=21,Chhattisgarh=22,Madhya Pradesh=23,Gujarat=24,Daman and Diu=25,Dadra and Nagar Haveli=26,Maharashtra=27,Karnataka=29,Goa=30,Lakshadweep=31,Kerala=32,Tamil Nadu=33,Puducherry=34,Andaman and Nicobar Islands=35,Telangana=36,Andhra Pradesh=37,Ladakh=38";
+
 		private static void KP_Master(int Code, int Type, object Name, params object[] More)
 		{
 			List<object> Values = new List<object> { Code, Type, Name, Name };
@@ -126,7 +130,12 @@ namespace GALRAZO
 				int Code = 999 + Conversions.ToInteger(Rs.Fields["Code"].Value);
 				if (!KP_Conn("Master1").Execute("SELECT Code FROM Master1 WHERE Code = " + Code).EOF)
 					Code = 1 + Conversions.ToInteger(KP_Conn("Master1").Execute("SELECT MAX(Code) FROM Master1").Fields[0].Value);
-				KP_Master(Code, Type, Conversions.ToString(Rs.Fields["DefaultName"].Value));
+				string Name = Conversions.ToString(Rs.Fields["DefaultName"].Value);
+				int At = ("," + KP_StateGSTCodes).IndexOf("," + Name + "=", StringComparison.Ordinal);
+				if (Type == GlobalConstant.ConstMasterState && At >= 0)
+					KP_Master(Code, Type, Name, "V1", Conversions.ToInteger(KP_StateGSTCodes.Substring(At + Name.Length + 1).Split(',')[0]));
+				else
+					KP_Master(Code, Type, Name);
 				Rs.MoveNext();
 			}
 			Format.Close();

@@ -23,7 +23,7 @@ namespace GALRAZO
 			{"ProcessBOM", ConstMasterProcessBOM}, {"Worker", ConstMasterWorker}, {"WorkerGroup", ConstMasterWorkerGroup}, {"Machine", ConstMasterMachine},
 			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
-			{"BankCashVchAcc", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
+			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
 			{"AccountSundryDrCr", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
 			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}
 		};
@@ -293,7 +293,7 @@ namespace GALRAZO
 		//                       removing rows at the end, and numbers the row headers from 1
 		public static void GridRemoveAdd(object KpGrid, double RowCount)
 		{
-			System.Windows.Forms.DataGridView Grid = (System.Windows.Forms.DataGridView)NewLateBinding.LateGet(KpGrid, null, "Grid", new object[0], null, null, null);
+			System.Windows.Forms.DataGridView Grid = (System.Windows.Forms.DataGridView)((System.Windows.Forms.Control)KpGrid).Controls["Grid"];
 			int Rows = (int)Math.Max(0, Math.Floor(RowCount));
 			int NewRow = Grid.AllowUserToAddRows ? 1 : 0;
 			while (Grid.Rows.Count - NewRow > Rows) Grid.Rows.RemoveAt(Grid.Rows.Count - NewRow - 1);

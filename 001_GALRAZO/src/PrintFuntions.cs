@@ -4,7 +4,7 @@ using ADODB;
 using System.Windows;
 namespace GALRAZO
 {
-    public class PrintFuntions
+    public partial class PrintFuntions
     {
         /// <summary>
         /// Returns the second line of the voucher amount in words, starting after TempChar

@@ -208,5 +208,24 @@ namespace GALRAZO
 			GlobalConstant.ConfUserControl = UserRights(rs.EOF ? "" : Convert.ToString(rs.Fields["C1"].Value));
 			return GlobalConstant.ConfUserControl;
 		}
+
+		// The master menu of frmMasterAltF3 for the logged-in user: its Setting rows (NodeID TreeMaster, the
+		// current edition's, in SrNo order) from index 1, each "True±" or "False±" and the row's name. True when
+		// the user has that master's right (the MasterDetails field of the name without spaces); a row with no
+		// such field is granted, as UserRights grants the rights no tree numbers.
+		public static string[] MasterTreeSetting()
+		{
+			ADODB.Recordset rs = GlobalConstant.KP_Query("select [Name] from Setting where [EditionType] <= ? and [NodeID] = ? order by SrNo", 1, GlobalConstant.CurrentEdition, GlobalConstant.TreeMaster);
+			System.Collections.Generic.List<string> Rows = new System.Collections.Generic.List<string> { "" };
+			object Rights = GlobalConstant.ConfUserControl.MasterDetails;
+			while (!rs.EOF)
+			{
+				string Name = Convert.ToString(rs.Fields["Name"].Value);
+				FieldInfo Right = typeof(udtMasterDetails).GetField(Name.Replace(" ", ""));
+				Rows.Add((Right == null || (bool)Right.GetValue(Rights) ? "True" : "False") + "\u00B1" + Name);
+				rs.MoveNext();
+			}
+			return Rows.ToArray();
+		}
 	}
 }

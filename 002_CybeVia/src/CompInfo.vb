@@ -62,7 +62,8 @@ Partial Module CompInfo
     Public CurrentUserEnforceBackup As Boolean
 
 
-    Public KP_Conn As New ADODB.Connection
+    ' The open company's financial year database (master1, tran1, print formats ...), as GALRAZO opens it.
+    Public KP_Conn As ADODB.Connection = GALRAZO.GlobalConntion.KP_DBFY_Conn
     Public KP_dr As New ADODB.Recordset
 
     Public KP_Comp_conn As New ADODB.Connection

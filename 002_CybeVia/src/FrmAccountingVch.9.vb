@@ -11,6 +11,12 @@ Partial Public Class FrmAccountingVch
         GrdTag_SalemanAmt1 = 16 : GrdTag_SalemanAmt2 = 17 : GrdTag_SalemanAmt3 = 18
         GrdTag_SalemanApplied1 = 19 : GrdTag_SalemanApplied2 = 20 : GrdTag_SalemanApplied3 = 21
         tmpGrdIndex = 23
+        ' Laid out like the other voucher screens; the pick lists get their fixed entries.
+        KpBackScreen1.frm = Me
+        Me.Height = ScreenHeight - 112 : Me.Width = ScreenWidth : Me.Left = 0 : Me.Top = 22
+        lstDC.ListBox1.Items.AddRange(New Object() {"D", "C"})
+        ListInstType.ListBox1.Items.AddRange(New Object() {"--N.A.--", "RTGS", "NEFT", "CHQ", "P.O.", "D.D.", "ECS", "A2A", "Other"})
+        BtnDelete.Visible = ModVchCode > 0
         ' Instrument type and number are kept for bank reconciliation.
         InstruMentEnable = ConfAcctVij.BankReconcilation
         Setgrid()
@@ -41,7 +47,14 @@ Partial Public Class FrmAccountingVch
                 txtDateNepali.TextBox1.Text = Format(txtDateNepali.TextDateBefore, "dd-MM-yyyy")
                 NewVchNumber()
         End Select
-        If ModVchCode > 0 Then KpBackScreen1.lblTitle.Text = Replace(KpBackScreen1.lblTitle.Text, "Add ", "Modify ")
+        If ModVchCode > 0 Then
+            ' A modified voucher keeps its number, and its bill references are taken up for saving again.
+            Dim Saved As AccountingVoucherUDT.TranHeaderDetails = C_AccVchUdt.LoadCopDupVch(ModVchCode)
+            txtVchNo.TextBox1.Text = Saved.Vchno : AutoVchNo = Saved.AutoVchNo
+            ReDim MasterStuctures.OFld_Vch(20)
+            LoadUdtData(Saved)
+            KpBackScreen1.lblTitle.Text = Replace(KpBackScreen1.lblTitle.Text, "Add ", "Modify ")
+        End If
         ReCalculate()
     End Sub
 
@@ -61,8 +74,8 @@ Partial Public Class FrmAccountingVch
         End Select
     End Sub
 
-    ' Save: the header from the form and the grid's account lines down to the first row without an account go
-    ' to Tran1/Tran2 through SaveAccVoucher (the layout LoadCopDupVch reads). A saved modification closes the
+    ' Save: the header from the form, the grid's account lines down to the first row without an account and their
+    ' bill references go to Tran1/Tran2/MasterOpening through SaveAccVoucher (the layout LoadCopDupVch reads). A saved modification closes the
     ' form, a new entry starts a blank voucher of the same series and date.
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim Vch As New AccountingVoucherUDT.TranHeaderDetails
@@ -95,6 +108,17 @@ Partial Public Class FrmAccountingVch
             frmMsgOk.Dispose()
             Exit Sub
         End If
+        ' The bill references of each line: row i of udtAccountRefArray, up to the first without a number.
+        Dim Refs As New List(Of InventryVoucherUDT.udtMasterOpn)
+        For i As Integer = 0 To Vch.GridInfo.Count - 1
+            For n As Integer = 0 To UBound(GlobalConstant.udtAccountRefArray, 2)
+                Dim R As InventryVoucherUDT.udtMasterOpn = GlobalConstant.udtAccountRefArray(i, n)
+                If Len(Trim(R.RefNo)) = 0 Then Exit For
+                R.MasterCode = Vch.GridInfo(i).Mastercode1 : R.SrNo = n + 1 : R.AccountRow = i + 1
+                Refs.Add(R)
+            Next
+        Next
+        Vch.OpnInfo = Refs.ToArray()
         Vch.SeriesCode = tmpSeriescode
         Vch.VchDate = txtDateNepali.TextDateBefore
         Vch.Vchno = txtVchNo.TextBox1.Text

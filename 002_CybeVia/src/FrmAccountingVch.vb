@@ -166,9 +166,10 @@ Partial Public Class FrmAccountingVch
     ''' </summary>
     Private P_FieldChange As Boolean
     Public TempFromRCMReport As Boolean
-    ' Debit and credit totals of the grid.
+    ' Debit and credit totals of the grid, also kept as the running totals (tmpAccountAmt, tmpAccountAmtCr).
     Private Sub ReCalculate()
-        lblDebitAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Debit), 2)
-        lblCreditAmt.Text = KPCurrencyFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_Credit), 2)
+        tmpAccountAmt = GridColumnTotal(KpGridW1.Grid, GrdTag_Debit) : tmpAccountAmtCr = GridColumnTotal(KpGridW1.Grid, GrdTag_Credit)
+        lblDebitAmt.Text = KPCurrencyFormat(tmpAccountAmt, 2)
+        lblCreditAmt.Text = KPCurrencyFormat(tmpAccountAmtCr, 2)
     End Sub
 End Class

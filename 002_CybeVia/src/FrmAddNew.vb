@@ -9,11 +9,11 @@ Public Class FrmAddNew
     Public P_R1 As Long
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub lblClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
     Private Function GetMaxCode() As Long
         Dim MRs As ADODB.Recordset
@@ -28,20 +28,20 @@ Public Class FrmAddNew
         If P_InputMode = 3 Then Exit Sub
         If e.KeyCode = Keys.F2 Then
             ' A blank or spaces-only name is rejected, and the key is swallowed.
-            If Trim(UCase(TextBox1.Text)) = "" Then
+            If Trim(UCase(TextBox1.TextControl)) = "" Then
                 MsgBox("Invalid Name ...... ", MsgBoxStyle.Information)
                 TextBox1.Focus()
                 e.SuppressKeyPress = True
                 Exit Sub
             End If
             If P_InputMode = 1 Then
-                If C_ME.CheckMasterRef(P_MasterType, Trim(UCase(TextBox1.Text)), P_R1) = True Then MsgBox("Name Already exsit ...", MsgBoxStyle.Information) : Exit Sub
+                If C_ME.CheckMasterRef(P_MasterType, Trim(UCase(TextBox1.TextControl)), P_R1) = True Then MsgBox("Name Already exsit ...", MsgBoxStyle.Information) : Exit Sub
             Else
-                If C_ME.CheckMasterRef(P_MasterType, Trim(UCase(TextBox1.Text)), P_R1, False, Var_CastCode_Clicked) = True Then MsgBox("Name Already exsit ...", MsgBoxStyle.Information) : Exit Sub
+                If C_ME.CheckMasterRef(P_MasterType, Trim(UCase(TextBox1.TextControl)), P_R1, False, Var_CastCode_Clicked) = True Then MsgBox("Name Already exsit ...", MsgBoxStyle.Information) : Exit Sub
             End If
             ' The name is saved trimmed and uppercased, the same form the duplicate check used.
-            P_R1 = C_ME.SaveMaster(P_MasterType, Trim(UCase(TextBox1.Text)))
-            Me.Dispose()
+            P_R1 = C_ME.SaveMaster(P_MasterType, Trim(UCase(TextBox1.TextControl)))
+            Me.Close() : Me.Dispose()
         End If
         If e.KeyCode = Keys.F8 Then
             ' Add mode has nothing to delete.
@@ -49,7 +49,7 @@ Public Class FrmAddNew
             If MsgBox("All Old Transaction with this Do you want to Delete ........ ", MsgBoxStyle.YesNo, "Alert") = MsgBoxResult.Yes Then
                 C_ME.DeleteMaster(Var_CastCode_Clicked)
                 MsgBox("Delete Successful ..... ", MsgBoxStyle.OkOnly, "info")
-                Me.Dispose()
+                Me.Close() : Me.Dispose()
             End If
             e.SuppressKeyPress = True
             Exit Sub
@@ -59,11 +59,11 @@ Public Class FrmAddNew
     Private Sub FrmAddNew_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If P_InputMode = 1 Then
             lblTitle.Text = "Add New Format"
-            TextBox1.Text = ""
+            TextBox1.TextControl = ""
             TextBox1.Enabled = True
         Else
             lblTitle.Text = "Modify Format"
-            TextBox1.Text = P_Name
+            TextBox1.TextControl = P_Name
             If P_InputMode = 3 Then
                 Button1.Visible = False
                 Label1.Visible = False

@@ -66,15 +66,15 @@ Partial Public Class FrmBCnfg
         P_SkipLabels = KpTextBox2.TextBox1.Text
         P_BarcodeType = KpListBox3.TextBox1.Text
         P_BarcodeStructure = If(P_BarcodeType = "Composite", KpListBox4.TextBox1.Text, "")
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         ' Escape also ends here, with nothing saved.
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub lblClose_Click(sender As Object, e As EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 End Class

@@ -122,7 +122,7 @@ Partial Public Class FrmBarCodeDesigner
     End Sub
     Private Sub lblClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         P_FormSave = False
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
     Private Sub FrmBarCodeDesigner_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Alt+S does the same as Button6.

@@ -269,7 +269,7 @@ Partial Public Class FrmBarCodeDesigner
         Rs.Update()
         Rs.Close()
         P_FormSave = True
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     ''' <summary>

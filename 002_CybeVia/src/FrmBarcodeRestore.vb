@@ -20,7 +20,7 @@ Public Class FrmBarcodeRestore
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     ''' <summary>Browse for the barcode backup file (DollarBarcodeFormat.ini).</summary>
@@ -180,7 +180,7 @@ Public Class FrmBarcodeRestore
                 .lblMessage.Text = "Format Restore Successfully !!!!"
                 .ShowDialog(Me)
             End With
-            Me.Dispose()
+            Me.Close() : Me.Dispose()
         End If
     End Sub
     ''' <summary>

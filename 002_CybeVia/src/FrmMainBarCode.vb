@@ -20,7 +20,7 @@ Public Class FrmMainBarCode
     End Sub
 
     Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dispose()
+        Close() : Dispose()
     End Sub
 
     Private Sub FrmMainBarCode_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -38,7 +38,7 @@ Public Class FrmMainBarCode
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dispose()
+        Close() : Dispose()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -63,7 +63,7 @@ Public Class FrmMainBarCode
     End Sub
 
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
-        Dispose()
+        Close() : Dispose()
     End Sub
 
     Private Sub txtFormatName_Text_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFormatName.Text_LostFocus

@@ -39,18 +39,18 @@ Public Class FrmPrintMasterLabel
     End Sub
 
     Private Sub lblClose_Click(sender As System.Object, e As System.EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub KpListDefault1_Load(sender As System.Object, e As System.EventArgs) Handles KpListDefault1.Load
         KpListDefault1.ListBox1.Items.Clear()
         Dim Rs As New Recordset
         If MasterType = 2 Then
-            ' Only formats whose design is marked 'Account Based' or 'Item Based' are offered,
+            ' Only formats whose design is marked 'Account Master Based' or 'Item Master Based' are offered,
             ' matching the master type.
-            Rs = C_EQ.RunSqlQueryReturn("Select   Name   From Master1  Where  Code in (Select  FCode  from   atBarcodeDesign   Where  C1='Account Based')   Order By Name", 1)
+            Rs = C_EQ.RunSqlQueryReturn("Select   Name   From Master1  Where  Code in (Select  FCode  from   atBarcodeDesign   Where  C1='Account Master Based')   Order By Name", 1)
         Else
-            Rs = C_EQ.RunSqlQueryReturn("Select   Name   From Master1  Where  Code in (Select  FCode  from   atBarcodeDesign   Where  C1='Item Based')   Order By Name", 1)
+            Rs = C_EQ.RunSqlQueryReturn("Select   Name   From Master1  Where  Code in (Select  FCode  from   atBarcodeDesign   Where  C1='Item Master Based')   Order By Name", 1)
         End If
 
         Do While Not Rs.EOF
@@ -72,7 +72,7 @@ Public Class FrmPrintMasterLabel
         SetControls()
     End Sub
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Dim NumOfRecords As Long = 0

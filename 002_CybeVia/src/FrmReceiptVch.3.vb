@@ -17,7 +17,7 @@ Partial Public Class FrmReceiptVch
         Dim recordset1 As ADODB.Recordset
         Dim query As String
 
-        VchHead = LoadModifyVch(ModVchCode)
+        VchHead = C_AccVchUdt.LoadCopDupVch(ModVchCode)
 
         Call LoadOfValues()
        

@@ -86,7 +86,7 @@ Partial Public Class FrmReceiptVch
 
 
             Dim tmpSeries As udtMasterVchSeries
-            tmpSeries = LoadAccVchSeries(tmpSeriescode)
+            tmpSeries = LoadVchSeries(tmpSeriescode)
 
             frmVchPrint.lblTitle.Text = "Select Voucher to Print"
             frmVchPrint.lblInvAcc.Visible = True

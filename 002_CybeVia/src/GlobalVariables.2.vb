@@ -229,10 +229,9 @@ Module NewGlobalConstant
         ' copied unchanged here and rewritten by the loop below.
         sqlQry = sqlQry & " select top 1 name ,printname,ShortName,LockUser,Country,State,"
         ' The new year begins on 1 April of the year after the latest FYBegin, e.g. latest
-        ' 01-04-2023 gives fno 2024 and 01-04-2024. CDate reads this text in the current
-        ' culture's day-month order.
-        sqlQry = sqlQry & KP_DateQry(CDate("01-04-" & fno), 0) & ","
-        sqlQry = sqlQry & KP_DateQry(CDate("01-04-" & fno), 0) & ""
+        ' 01-04-2023 gives fno 2024 and 01-04-2024.
+        sqlQry = sqlQry & KP_DateQry(DateSerial(fno, 4, 1), 0) & ","
+        sqlQry = sqlQry & KP_DateQry(DateSerial(fno, 4, 1), 0) & ""
         sqlQry = sqlQry & " ,CurrSymbol,CurrString,CurrSubString,CurrFont,CurrChar,Add1,Add2,Add3,Add4,CIN,PAN,TelNo,Email,Fax,EnableGST,EnableCess"
         sqlQry = sqlQry & ",EnableACess,GSTIN,GSTType,CessCaption,ACessCaption,TypeDealer,TaxRate1,TaxRate2,EnableTDS,EnableTCS,EnableTANNo"
         sqlQry = sqlQry & ",EnableTTDSTCS,EnableSHE,PayCategory,CurrFormat,TANNo,TDSCircle,UTState,BackupDate,FyNo,SrNo+1,[DateType],NepaliFyDate,NepaliBooksDate,TIN from companyinfo order by srno desc"

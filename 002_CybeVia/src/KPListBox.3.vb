@@ -65,9 +65,10 @@ Partial Public Class KPListBox
 
         ' Each load type picks one fetch routine and one key string. The second argument is
         ' TextBox1.Text, which was empty at the length test above, and nothing in this method
-        ' changes it in between. A load type with no Case here loads nothing and leaves the list
-        ' as it was. Key strings are not checked by the compiler, so each must match exactly what
-        ' its routine accepts.
+        ' changes it in between. A plain master kind shares the Case of its FY twin (City with
+        ' CityFY). A load type with no Case here loads nothing and leaves the list as it was.
+        ' Key strings are not checked by the compiler, so each must match exactly what its
+        ' routine accepts.
         Select Case myListLoadType
             Case ListLoadType.Country
                 ' Country and State go through fetchListLoad with a fourth argument and no fifth.
@@ -295,7 +296,7 @@ Partial Public Class KPListBox
             Case ListLoadType.UserNames
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "UserNames", 0, 0)
 
-            Case ListLoadType.CityFY
+            Case ListLoadType.CityFY, ListLoadType.City
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "City", 0, 0)
 
             Case ListLoadType.TradeType
@@ -321,13 +322,13 @@ Partial Public Class KPListBox
             Case ListLoadType.SalesMan3
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "SalesMan3", 0, 0)
 
-            Case ListLoadType.DealerTypeFY
+            Case ListLoadType.DealerTypeFY, ListLoadType.DealerType
                 ' DealerTypeFY goes through fetchListGSTUnitFY, which takes four arguments, so
                 ' this type has no fifth filter value. UnitFY_GTS further down is the other case
                 ' here that uses this routine.
                 fetchListGSTUnitFY(Me.ListBox1, Me.TextBox1.Text, "DealerType", 0)
 
-            Case ListLoadType.ItemFY
+            Case ListLoadType.ItemFY, ListLoadType.Item
                 ' With no grid list name set, the item list loads like any other type. When
                 ' TextGridListName holds a name, LoadNextListGrid_Item receives that name where
                 ' the box text would go, along with the same "Item" key and a fourth argument of
@@ -354,22 +355,22 @@ Partial Public Class KPListBox
             Case ListLoadType.ItemWithoutPackingFY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemWithoutPacking", 0, 0)
 
-            Case ListLoadType.CurrencyFY
+            Case ListLoadType.CurrencyFY, ListLoadType.Currency
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Currency", 0, 0)
-            Case ListLoadType.XCurrencyFY
+            Case ListLoadType.XCurrencyFY, ListLoadType.Currency_BaseHide
                 ' XCurrencyFY passes "Currency_BaseHide", a key distinct from CurrencyFY's
                 ' "Currency", though both use fetchListFY with 0, 0.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Currency_BaseHide", 0, 0)
 
 
-            Case ListLoadType.itemgroupFY
+            Case ListLoadType.itemgroupFY, ListLoadType.ItemGrp
                 ' The keys from here to the work order stock group are shortened forms, not the
                 ' enum names. itemgroupFY passes "ItemGrp", AccountUnderStockGroupFY passes
                 ' "AccUdrStkGrp" and accountWorkOrderStockGroup passes "AccWOStkGrp".
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemGrp", 0, 0)
 
 
-            Case ListLoadType.AccountUnderStockGroupFY
+            Case ListLoadType.AccountUnderStockGroupFY, ListLoadType.AccUdrStkGrp
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccUdrStkGrp", 0, 0)
 
 
@@ -380,7 +381,7 @@ Partial Public Class KPListBox
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "TaxCategory", 0, 0)
 
 
-            Case ListLoadType.BinFY
+            Case ListLoadType.BinFY, ListLoadType.Bin
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Bin", 0, 0)
 
             Case ListLoadType.SerialStructureName
@@ -397,14 +398,14 @@ Partial Public Class KPListBox
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BinAllocateMC", 0, ListBinMC_CodeAllocate)
 
 
-            Case ListLoadType.AccountFY
+            Case ListLoadType.AccountFY, ListLoadType.Account
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Account", 0, 0)
 
 
-            Case ListLoadType.ModAccountFY
+            Case ListLoadType.ModAccountFY, ListLoadType.ModAccount
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ModAccount", 0, 0)
 
-            Case ListLoadType.ModItemFY
+            Case ListLoadType.ModItemFY, ListLoadType.ModItem
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ModItem", 0, 0)
 
             Case ListLoadType.AccountDeprFY
@@ -439,14 +440,14 @@ Partial Public Class KPListBox
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "RevenueGrpAcc", 0, 0)
 
 
-            Case ListLoadType.BankCashVchAccountFY
+            Case ListLoadType.BankCashVchAccountFY, ListLoadType.BankCashVchAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BankCashVchAcc", 0, 0)
 
 
-            Case ListLoadType.AccountSundryDrCrFY
+            Case ListLoadType.AccountSundryDrCrFY, ListLoadType.AccountSundryDrCr
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccountSundryDrCr", 0, 0)
 
-            Case ListLoadType.AccountingVchPartyFY
+            Case ListLoadType.AccountingVchPartyFY, ListLoadType.AccountingVchPartyList
                 ' The key adds a word the enum name lacks: AccountingVchPartyFY passes
                 ' "AccountingVchPartyList".
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccountingVchPartyList", 0, 0)
@@ -455,7 +456,7 @@ Partial Public Class KPListBox
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "TDSDutiesTaxesAccount", 0, 0)
 
 
-            Case ListLoadType.AccountGroupFY
+            Case ListLoadType.AccountGroupFY, ListLoadType.AccountGrp
                 ' AccountGroupFY passes "AccountGrp" and RepAccountGroup passes "RepAccountGrp".
                 ' Both keys shorten Group to Grp.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccountGrp", 0, 0)
@@ -702,7 +703,7 @@ Partial Public Class KPListBox
                 fetchListFY_F4(Me.ListBox1, Me.TextBox1.Text, "F4AddFeild_3", 0, 0)
 
 
-            Case ListLoadType.MC_FY
+            Case ListLoadType.MC_FY, ListLoadType.MC
                 ' MC_FY passes "MC", and MC_FY_WithCurrStock passes "MC_WithCurrStk". The key
                 ' drops FY and shortens the suffix.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "MC", 0, 0)
@@ -723,10 +724,10 @@ Partial Public Class KPListBox
             Case ListLoadType.RefGrpFY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "RefGrp", 0, 0)
 
-            Case ListLoadType.MCGrpFY
+            Case ListLoadType.MCGrpFY, ListLoadType.MCGrp
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "MCGrp", 0, 0)
 
-            Case ListLoadType.TDS_TCSFY
+            Case ListLoadType.TDS_TCSFY, ListLoadType.TDS_TCS
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "TDS_TCS", 0, 0)
 
             Case ListLoadType.VouchSeriesGroupFY
@@ -734,32 +735,32 @@ Partial Public Class KPListBox
                 ' Series cases at the end, which pass a numeric series value.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "VchSeriesGroup", 0, 0)
 
-            Case ListLoadType.WorkerFY
+            Case ListLoadType.WorkerFY, ListLoadType.Worker
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Worker", 0, 0)
 
-            Case ListLoadType.WorkerGroupFY
+            Case ListLoadType.WorkerGroupFY, ListLoadType.WorkerGroup
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "WorkerGroup", 0, 0)
 
 
-            Case ListLoadType.MachineFY
+            Case ListLoadType.MachineFY, ListLoadType.Machine
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Machine", 0, 0)
 
-            Case ListLoadType.ContactFY
+            Case ListLoadType.ContactFY, ListLoadType.Contact
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Contact", 0, 0)
 
-            Case ListLoadType.ContactGrpFY
+            Case ListLoadType.ContactGrpFY, ListLoadType.ContactGrp
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ContactGrp", 0, 0)
 
             Case ListLoadType.ChequeFormatNameFY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ChequeFormatName", 0, 0)
 
-            Case ListLoadType.DiscountStructFY
+            Case ListLoadType.DiscountStructFY, ListLoadType.DiscountStruct
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "DiscountStruct", 0, 0)
 
-            Case ListLoadType.MarkupStructFY
+            Case ListLoadType.MarkupStructFY, ListLoadType.MarkupStruct
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "MarkupStruct", 0, 0)
 
-            Case ListLoadType.PurchaseTypeFY
+            Case ListLoadType.PurchaseTypeFY, ListLoadType.Purc_Type
                 ' Purchase and sale types each come in a plain key and an _All key. The enum names
                 ' spell Purchase out, but the keys use Purc_.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Purc_Type", 0, 0)
@@ -767,24 +768,24 @@ Partial Public Class KPListBox
             Case ListLoadType.PurchaseTypeAllFY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Purc_Type_All", 0, 0)
 
-            Case ListLoadType.SaleTypeFY
+            Case ListLoadType.SaleTypeFY, ListLoadType.Sale_Type
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Sale_Type", 0, 0)
 
             Case ListLoadType.SaleTypeAllFY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Sale_Type_All", 0, 0)
 
-            Case ListLoadType.UnitFY_GTS
+            Case ListLoadType.UnitFY_GTS, ListLoadType.UnitGST
                 ' UnitFY_GTS goes through fetchListGSTUnitFY with the key "UnitGST" and no fifth
                 ' argument. UnitFY and UnitCoverFY below use fetchListFY.
                 fetchListGSTUnitFY(Me.ListBox1, Me.TextBox1.Text, "UnitGST", 0)
 
-            Case ListLoadType.UnitFY
+            Case ListLoadType.UnitFY, ListLoadType.Unit
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Unit", 0, 0)
 
-            Case ListLoadType.UnitCoverFY
+            Case ListLoadType.UnitCoverFY, ListLoadType.UnitCover
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "UnitCover", 0, 0)
 
-            Case ListLoadType.BSundryLoadFY
+            Case ListLoadType.BSundryLoadFY, ListLoadType.BSundry
                 ' BSundryLoadFY passes "BSundry"; the Load part of the enum name is not in the
                 ' key.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BSundry", 0, 0)
@@ -792,7 +793,7 @@ Partial Public Class KPListBox
             Case ListLoadType.BSundry_CostOfProdFY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BSundry_CostOfProd", 0, 0)
 
-            Case ListLoadType.BOMFY
+            Case ListLoadType.BOMFY, ListLoadType.BOM
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BOM", 0, 0)
 
             Case ListLoadType.ProcessMaster
@@ -825,11 +826,11 @@ Partial Public Class KPListBox
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BudgetAccGrp", 0, 0)
 
 
-            Case ListLoadType.CostCenterFY
+            Case ListLoadType.CostCenterFY, ListLoadType.CostCenter
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "CostCenter", 0, 0)
 
 
-            Case ListLoadType.CostCenterGrpFY
+            Case ListLoadType.CostCenterGrpFY, ListLoadType.CostCenterGrp
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "CostCenterGrp", 0, 0)
 
             Case ListLoadType.AccDealerTypeFY
@@ -837,20 +838,20 @@ Partial Public Class KPListBox
                 ' just the list, the text and the key, with no numeric arguments.
                 fetchListAccDealer(Me.ListBox1, Me.TextBox1.Text, "AccDealerType")
 
-            Case ListLoadType.AccCategoryFY
+            Case ListLoadType.AccCategoryFY, ListLoadType.AccCategory
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccCategory", 0, 0)
 
-            Case ListLoadType.AccCategory1FY
+            Case ListLoadType.AccCategory1FY, ListLoadType.AccCategory1
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccCategory1", 0, 0)
 
-            Case ListLoadType.AccCategory2FY
+            Case ListLoadType.AccCategory2FY, ListLoadType.AccCategory2
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccCategory2", 0, 0)
 
-            Case ListLoadType.AccGrpCategoryFY
+            Case ListLoadType.AccGrpCategoryFY, ListLoadType.AccGrpCategory
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccGrpCategory", 0, 0)
 
 
-            Case ListLoadType.ItemCategoryBothFY
+            Case ListLoadType.ItemCategoryBothFY, ListLoadType.ItemCategoryBoth
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemCategoryBoth", 0, 0)
 
             Case ListLoadType.ItemCategory1FY
@@ -859,7 +860,7 @@ Partial Public Class KPListBox
             Case ListLoadType.ItemCategory2FY
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemCategory2", 0, 0)
 
-            Case ListLoadType.ItemGrpCategoryFY
+            Case ListLoadType.ItemGrpCategoryFY, ListLoadType.ItemGrpCategory
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemGrpCategory", 0, 0)
 
             Case ListLoadType.Sale_ObjectView_1

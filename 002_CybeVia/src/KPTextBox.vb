@@ -626,7 +626,7 @@ Public Class KPTextBox
             TextBox1.Text = UppercaseFirstLetter(TextBox1.Text)
             TextBox1.SelectionStart = tmpPosition
 
-        ElseIf Me.TextLoadType = CybeVia.TextLoadType.FormullaText Then
+        ElseIf Me.TextLoadType = CybeVia.TextLoadType.FormullaText Or Me.TextLoadType = CybeVia.TextLoadType.UpperCase Then
             TextBox1.Text = UCase(TextBox1.Text)
             TextBox1.SelectionStart = tmpPosition
 

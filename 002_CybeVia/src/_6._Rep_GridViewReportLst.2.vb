@@ -9,7 +9,7 @@ Partial Class frmGridViewReportLst
         KpGridW1 = New KPGridW With {.Dock = DockStyle.Fill}
         Lbl_Header2 = New Label With {.Dock = DockStyle.Top, .Height = 26, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 11, FontStyle.Bold)}
         Controls.Add(KpGridW1) : Controls.Add(Lbl_Header2)
-        KeyPreview = True : WindowState = FormWindowState.Maximized
+        KeyPreview = True : WindowState = FormWindowState.Maximized : StartPosition = FormStartPosition.Manual : Bounds = Screen.PrimaryScreen.WorkingArea
     End Sub
 
     Private Sub frmGridViewReportLst_Load(sender As Object, e As EventArgs) Handles MyBase.Load

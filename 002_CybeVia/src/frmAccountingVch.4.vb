@@ -23,7 +23,7 @@ Partial Public Class FrmAccountingVch
     ''' follow-up steps for that row. Most of those steps run only when the current column is short
     ''' narration.
     ''' </summary>
-    Private Sub txtDescription_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtDescription_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDescription.Text_KeyDown
 
         If e.KeyCode = Keys.Enter Then
             txtDescription.Visible = False

@@ -478,10 +478,10 @@ Partial Public Class frmBillByBillRef4
                 ' The method list is rebuilt on every open. "Adj. Ref." and "Append Ref." appear
                 ' only when their loads return True, and "New Ref." is always offered last.
                 ListMethod.ListBox1.Items.Clear()
-                If MasterStuctures.LoadPendingAdjust(Me.RefList, GlobalConstant.C_MS.MasterName2Code(AccountName, 2), Me.AccountDC_Nataure, GlobalConstant.C_MS.MasterName2Code(MultiCurrSymbol, 7), tmpStr, CrOpDate, , tmpVchCode) = True Then
+                If MasterStuctures.LoadPendingAdjust(Me.RefList, GlobalConstant.C_MS.MasterName2Code(AccountName, 2), Me.AccountDC_Nataure, GlobalConstant.C_MS.MasterName2Code(MultiCurrSymbol, 7), tmpStr, CrOpDate, False, tmpVchCode) = True Then
                     Call Me.ListMethod.ListBox1.Items.Add("Adj. Ref.")
                 End If
-                If MasterStuctures.LoadAppendAdjust(Me.RefList, GlobalConstant.C_MS.MasterName2Code(AccountName, 2), Me.AccountDC_Nataure, GlobalConstant.C_MS.MasterName2Code(MultiCurrSymbol, 7), tmpStr, CrOpDate, , tmpVchCode, NewGlobalConstant.ConfigMiscIxdatix3.MaintainClearAppendReference) = True Then
+                If MasterStuctures.LoadAppendAdjust(Me.RefList, GlobalConstant.C_MS.MasterName2Code(AccountName, 2), Me.AccountDC_Nataure, GlobalConstant.C_MS.MasterName2Code(MultiCurrSymbol, 7), tmpStr, CrOpDate, False, tmpVchCode, NewGlobalConstant.ConfigMiscIxdatix3.MaintainClearAppendReference) = True Then
                     Call Me.ListMethod.ListBox1.Items.Add("Append Ref.")
                 End If
                 Call Me.ListMethod.ListBox1.Items.Add("New Ref.")

@@ -58,7 +58,7 @@ Partial Public Class frmConfigBundleSale
                 ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
                 KpGridW1.Grid.CurrentCell.Value = ListMaster.TextBox1.Text
                 KpGridW1.Focus()
-                MasterDetails = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, CommonProcedures.Controltype.ItemRow, 0), "", False, 0, NewMasterService.udtSupAuth.SuperAuth_Edit, Nothing, 0)
+                MasterDetails = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, NodeTypes.Item, 0), "", False, 0, NewMasterService.udtSupAuth.SuperAuth_Edit, Nothing, 0)
 
                 ListMaster.Visible = False
 
@@ -144,7 +144,7 @@ Partial Public Class frmConfigBundleSale
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Modify = False Then Exit Sub
 
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
-            frmItem.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.CurrentCell.Value, CommonProcedures.Controltype.ItemRow, 0)
+            frmItem.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.CurrentCell.Value, NodeTypes.Item, 0)
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
             ' An empty name after the modify dialog leaves the row as it was.
@@ -183,7 +183,7 @@ Partial Public Class frmConfigBundleSale
 
         ' Reached on Enter, and also after F3 has put a newly added item name into the cell. In
         ' both cases the item master is reloaded from the name now in the row.
-        MasterDetails = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, CommonProcedures.Controltype.ItemRow, 0), "", False, 0, NewMasterService.udtSupAuth.SuperAuth_Edit, Nothing, 0)
+        MasterDetails = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, NodeTypes.Item, 0), "", False, 0, NewMasterService.udtSupAuth.SuperAuth_Edit, Nothing, 0)
         lblStk.Text = ""
         ' The stock label is always refilled. It is made visible only for stock-maintained items
         ' when the balance display setting is on.

@@ -1231,7 +1231,10 @@ Partial Public Class frmCreateCompany
             frmSuperUser.Dispose()
             Me.Close()
         End If
-        NewGlobalConstant.ConfUserControl = GALRAZO.UserControl.LoadUserControl(CurrentUser)
+        ' The new company then opens as frmOpenComp opens one: its code and year file, then the load.
+        DatabaseFullPath = C_DB.CompanyDatabase_path : DBFY = Path.GetFileName(DatabaseFullPath) : CurrentDataPath = Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "SetDataDir", vbNullString)
+        CurrentCompCode = If(StrModel = "Acc_Model", Path.GetFileName(Path.GetDirectoryName(DatabaseFullPath)), Mid(DBFY, 7, Len(DBFY) - 13)) : tmpSelectCompCode = CurrentCompCode
+        frmOpenComp.LoadCompany()
 
 
     End Sub

@@ -34,6 +34,8 @@ Public Class frmMasterAltF3
         KpBackScreen1.BackGroundScreen.BackColor = Default_Form_BackScreen
         Me.BackColor = Default_Form_BackScreen
 
+        ' The user's master menu rows, from the rights loaded with the company.
+        MasterTreeSetting = GALRAZO.UserControl.MasterTreeSetting()
         LoadMasterTV()
 
     End Sub

@@ -206,6 +206,15 @@ Public Class frmOpenComp
             End If
         End If
         If CurrentCompOpen = False Then C_CI.DeActiveDatase() : Exit Sub
+        LoadCompany()
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Loads the open company for its user: rights, edition, latest year, details and
+    ''' configuration. frmCreateCompany hands a new company on to it too.
+    ''' </summary>
+    Public Shared Sub LoadCompany()
         NewGlobalConstant.ConfUserControl = GALRAZO.UserControl.LoadUserControl(CurrentUser)
         Select Case Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "Edition", Nothing)
             Case "Nano_Edition" : CurrentEdition = NANO_Edition
@@ -241,7 +250,6 @@ Public Class frmOpenComp
         C_MConfig.LoadConfiguration()
         C_AccVchUdt.LoadConfiguration()
         loadData2()
-        Me.Close()
     End Sub
 
     ''' <summary>

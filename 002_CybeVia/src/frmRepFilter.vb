@@ -37,6 +37,8 @@ Public Class frmRepFilter
 
     Private Sub frmRepFilter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         KpBackScreen1.frm = Me
+        ' The menu's Ledger entry is the account ledger the L key opens.
+        If ReportID = "Ledger" Then ReportID = "Rep5026"
         If KpBackScreen1.lblTitle.Text = "" Then KpBackScreen1.lblTitle.Text = ReportID
         ' The period defaults to the open financial year, from the books' start.
         Dim FY As Date = NewGlobalConstant.CompanyInfoIxdatix.FYBegin

@@ -1,5 +1,5 @@
 ' The account reports frmRepFilter opens here: the trial balance (BalancesOnly: each account's balance up to the To
-' date; ClosingTrialGrpBalance: the same summed by the account's group) and the account ledger (Rep5026). Opening balances are Master1.V1 with V6 1 Dr / 2 Cr; postings are Tran2 rows
+' date; ClosingTrialGrpBalance: the same summed by the account's group) and the account ledger (Rep5026); the rest in frmReportLst.4. Opening balances are Master1.V1 with V6 1 Dr / 2 Cr; postings are Tran2 rows
 ' with trantype 0 (Amount: debit +, credit -), cancelled vouchers left out.
 Partial Class frmReportLst
     Private Sub frmReportLst_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -7,6 +7,17 @@ Partial Class frmReportLst
             Case "BalancesOnly" : LoadTrialBalance(False)
             Case "ClosingTrialGrpBalance" : LoadTrialBalance(True)
             Case "Rep5026" : LoadAccLedger()
+            Case "DayBook" : LoadDayBook()
+            Case "ClosingTrialAlphabetical" : LoadTrialDetailed(False)
+            Case "ClosingTrialDetailed" : LoadTrialDetailed(True)
+            Case "AmountReceivables" : LoadAmountOutstanding("Amount Receivable Summary", "Sundry Debtors", 1)
+            Case "AmountPayable" : LoadAmountOutstanding("Amount Payable Summary", "Sundry Creditors", -1)
+            Case "ClosingStockAlphabeticalBalancesOnly" : LoadStockStatus(False)
+            Case "ClosingStockAlphabeticalDetailed" : LoadStockStatus(True)
+            Case "StockLedgerItemWise" : LoadItemLedger()
+            Case "GSTSummary" : LoadGSTSummary()
+            Case "GSTR1" : LoadGSTR1()
+            Case "GSTR3B" : LoadGSTR3B()
         End Select
     End Sub
 

@@ -1,0 +1,31 @@
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GALRAZO
+{
+    public partial class InventryVchRegenrate
+    {
+        // **Purpose            :Rebuilds what a saved sales voucher derives from its lines (its GSTSummary
+        //                       rows, by the voucher's sale type, Tran1.v3) after its header or settlement
+        //                       changed. SeriesCode and the flags the caller passes do not change the rebuild.
+        public void Regenrate_SaleType(long VchCode, long SeriesCode, bool Flag1, object Progress, string FormID, bool Flag2)
+        {
+            RegenrateByType(VchCode, FormID);
+        }
+
+        // **Purpose            :As Regenrate_SaleType, for a purchase voucher (its purchase type)
+        public void Regenrate_PurchType(long VchCode, long SeriesCode, bool Flag1, object Progress, string FormID, bool Flag2)
+        {
+            RegenrateByType(VchCode, FormID);
+        }
+
+        private void RegenrateByType(long VchCode, string FormID)
+        {
+            ADODB.Recordset rs = GlobalConstant.KP_Query("Select v3 From Tran1 where vchcode = ?", 1, VchCode);
+            if (rs.EOF) return;
+            long TypeCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["v3"].Value is System.DBNull ? 0 : rs.Fields["v3"].Value));
+            InventryVoucherUDT.udtMasterSaleType STypes = (InventryVoucherUDT.udtMasterSaleType)MasterRowIO.CopyByName(NewMasterService.LoadSaleTypeMaster(TypeCode), typeof(InventryVoucherUDT.udtMasterSaleType));
+            StopRegenarateProcess = false;
+            RegenrateGSTSummary(ref VchCode, ref STypes, FormID);
+        }
+    }
+}

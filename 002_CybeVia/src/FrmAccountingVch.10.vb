@@ -15,7 +15,6 @@ Partial Public Class FrmAccountingVch
         If e.KeyCode <> Keys.Enter Then Exit Sub
         e.SuppressKeyPress = True
         EnterKey_NotValid = True : EnterKey_GridList = True
-        If lstDC.ListBox1.SelectedIndex >= 0 Then lstDC.TextBox1.Text = lstDC.ListBox1.Text
         If lstDC.TextBox1.Text <> "D" And lstDC.TextBox1.Text <> "C" Then Exit Sub
         ' A row carries an amount on its own side only.
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(If(lstDC.TextBox1.Text = "C", GrdTag_Debit, GrdTag_Credit)).Value = ""
@@ -83,7 +82,6 @@ Partial Public Class FrmAccountingVch
     Private Sub ListInstType_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListInstType.Text_KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
         e.SuppressKeyPress = True
-        If ListInstType.ListBox1.SelectedIndex >= 0 Then ListInstType.TextBox1.Text = ListInstType.ListBox1.Text
         If ListInstType.TextBox1.Text = "--N.A.--" Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_InstNO).Value = ""
         GridCellPicked(GrdTag_InstType, ListInstType.TextBox1.Text, ListInstType)
         ListInstType.TextBox1.Text = ""

@@ -133,9 +133,10 @@ Partial Public Class FrmAccountingVch
 
 
                 Else
-                    ' A zero amount on the row's own side only shows a warning. Everything else in
-                    ' this handler sits in the Else branches, so nothing more runs for this key.
-                    If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Credit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "C" Then
+                    ' Enter on a zero amount on the row's own side only shows a warning (a digit typed there
+                    ' opens the amount box). Everything else in this handler sits in the Else branches, so
+                    ' nothing more runs for this key.
+                    If e.KeyCode = Keys.Enter And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Credit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "C" Then
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -144,7 +145,7 @@ Partial Public Class FrmAccountingVch
                         frmMsgOk.Dispose()
 
                     Else
-                        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Debit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "D" Then
+                        If e.KeyCode = Keys.Enter And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Debit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "D" Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"

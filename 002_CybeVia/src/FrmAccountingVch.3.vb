@@ -23,6 +23,7 @@ Partial Public Class FrmAccountingVch
                 lstDC.Visible = True
                 lstDC.Focus()
                 lstDC.TextBox1.Text = e.KeyChar
+                lstDC.ListBox1.SelectedIndex = lstDC.ListBox1.FindString(e.KeyChar)
                 lstDC.TextBox1.SelectionStart = 1
                 ' Every popup except the account list sets this flag when it takes the keystroke.
                 CompInfo.EnterKey_NotValid = True
@@ -201,6 +202,7 @@ Partial Public Class FrmAccountingVch
                 ListInstType.Visible = True
                 ListInstType.Focus()
                 ListInstType.TextBox1.Text = e.KeyChar
+                ListInstType.ListBox1.SelectedIndex = ListInstType.ListBox1.FindString(e.KeyChar)
                 ListInstType.TextBox1.SelectionStart = 1
                 CompInfo.EnterKey_NotValid = True
             End If

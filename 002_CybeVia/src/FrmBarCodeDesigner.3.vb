@@ -347,6 +347,15 @@ Partial Public Class FrmBarCodeDesigner
         TabControl1.SelectTab(1)
     End Sub
 
+    ' The design tab's own Prev./Next, as CmdNext1 and BtnPrev3 step between the tabs.
+    Private Sub BtnPrev2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrev2.Click
+        TabControl1.SelectTab(0)
+    End Sub
+
+    Private Sub BtnNext2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnNext2.Click
+        TabControl1.SelectTab(2)
+    End Sub
+
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         ' Both radio handlers test RadioButton2. Because CheckedChanged fires on each button
         ' during a switch, the same result is applied twice.

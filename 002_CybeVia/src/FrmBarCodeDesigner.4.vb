@@ -180,7 +180,7 @@ Partial Public Class FrmBarCodeDesigner
                     End Using
                 End If
             ElseIf .Labeltype = "Bar-Code" And .BarCaptionOnly <> "Y" Then
-                Btn.Image = New Bitmap(BarImage(SelectedButn, If(.Value & "" = "", "12345678", .Value & "")), Math.Max(1, Btn.Width), Math.Max(1, Btn.Height))
+                Btn.Image = New Bitmap(BarImage(SelectedButn, "12345678"), Math.Max(1, Btn.Width), Math.Max(1, Btn.Height))
             Else
                 Btn.Text = GetVerticalAlignText(.Caption & If(.Labeltype = "Plain Text", .Value, "<" & KpListBox2.TextControl & ">"), .PlaceMentofText)
             End If

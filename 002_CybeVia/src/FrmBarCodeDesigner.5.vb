@@ -74,7 +74,7 @@ Partial Public Class FrmBarCodeDesigner
                             End Using
                         End If
                     ElseIf .Labeltype = "Bar-Code" And .BarCaptionOnly <> "Y" Then
-                        G.DrawImage(BarImage(N, If(.Value & "" = "", "12345678", .Value & "")), R)
+                        G.DrawImage(BarImage(N, "12345678"), R)
                     Else
                         Using F As Font = LabelFont(N, P_Scale), Fore As New SolidBrush(.ForeColor)
                             G.DrawString(GetVerticalAlignText(.Caption & If(.Labeltype = "Plain Text", .Value, "<" & If(P_PickBrCde = "Excel Sheet", .ExcelColumn, .Value) & ">"), .PlaceMentofText), F, Fore, R)

@@ -336,7 +336,9 @@ Partial Public Class frmImportExcelAccount
     End Sub
 
     Private Sub ListMaster_Load(sender As Object, e As EventArgs) Handles ListMaster.Load
-
+        ' The closed list must keep a row's height: Mono's list box otherwise scrolls past the new
+        ' format the F3 handlers select, and fails drawing it.
+        ListMaster.ListBox1.MinimumSize = New Size(0, 2 * ListMaster.ListBox1.ItemHeight)
     End Sub
 
     ''' <summary>

@@ -2,7 +2,7 @@ Partial Public Class frmInventryVch
     Dim FirstActivated As Boolean
 
     ' First activation: the voucher ModVchCode is read back for modifying, else a blank voucher on the date shown.
-    Private Sub frmInventryVch_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmInventryVch_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If FirstActivated Then Exit Sub
         FirstActivated = True
         If ModVchCode > 0 Then

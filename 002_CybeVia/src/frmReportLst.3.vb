@@ -30,7 +30,11 @@ Partial Class frmReportLst
     End Sub
 
     Private Sub RepColumns(ByVal Title As String, ByVal ParamArray Cols() As String)
-        KeyPreview = True
+        KeyPreview = True : Bounds = Screen.PrimaryScreen.WorkingArea
+        ' These reports give their totals as the last row, so the column total labels stay hidden.
+        For Each c As Control In Controls
+            If c.Name.StartsWith("Lbl_Totals") Then c.Visible = False
+        Next
         KpBackScreen1.lblTitle.Text = Title
         Lbl_Header2.Text = CompanyInfoIxdatix.Name : Lbl_Header3.Text = "" : Lbl_Header4.Text = "" : Lbl_Header5.Text = ""
         Lbl_Footer1.Text = "" : Lbl_Footer2.Text = "" : Lbl_Footer3.Text = "" : Lbl_Footer4.Text = ""

@@ -46,7 +46,7 @@ namespace GALRAZO
 			1122, "SGST Payable (RCM)", 118, 1123, "CGST Payable (RCM)", 118, 1124, "IGST Payable (RCM)", 118, 1125, "Cess Payable (RCM)", 118,
 			1126, "SGST Input Available (RCM)", 118, 1127, "CGST Input Available (RCM)", 118, 1128, "IGST Input Available (RCM)", 118, 1129, "Cess Input Available (RCM)", 118 };
 
-		// The bill sundries (type 9, V2 the BSNature) the voucher code puts in by code: 1162 CGST,
+		// The bill sundries (type 9, V9 the BSNature) the voucher code puts in by code: 1162 CGST,
 		// 1163 SGST, 1164 IGST, 1165 cess, 1167 additional cess, 1408 TCS.
 		private static readonly object[] KP_BSundries = { 1162, "CGST", 4, 1163, "SGST", 5, 1164, "IGST", 6, 1165, "Cess on GST", 7, 1167, "Add. Cess on GST", 8, 1408, "TCS", 20 };
 
@@ -100,12 +100,12 @@ namespace GALRAZO
 			for (int i = 0; i < KP_BSundries.Length; i += 3)
 			{
 				string Name = (string) KP_BSundries[i + 1];
-				KP_Master((int) KP_BSundries[i], GlobalConstant.ConstMasterBSundry, UTState && Name == "SGST" ? "UTGST" : Name, "V2", KP_BSundries[i + 2]);
+				KP_Master((int) KP_BSundries[i], GlobalConstant.ConstMasterBSundry, UTState && Name == "SGST" ? "UTGST" : Name, "V9", KP_BSundries[i + 2]);
 			}
 			for (int i = 0; i < KP_STPTs.Length; i += 4)
 			{
-				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V1", KP_STPTs[i + 1], "V2", 4, "V5", KP_STPTs[i + 2], "B1", KP_STPTs[i + 3]);
-				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V1", KP_STPTs[i + 1], "V2", 5, "V5", KP_STPTs[i + 2], "B1", KP_STPTs[i + 3]);
+				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V2", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3]);
+				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V2", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3]);
 			}
 			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store");
 			KP_Master(1149, GlobalConstant.ConstMasterUnit, "Pcs.");
@@ -115,7 +115,7 @@ namespace GALRAZO
 			KP_Master(526, GlobalConstant.ConstMarkupStructure, "Default Markup");
 			if (GSTType == "VAT")
 			{
-				KP_Master(1467, GlobalConstant.ConstMasterBSundry, "VAT", "V2", GlobalConstant.BSNature_VAT);
+				KP_Master(1467, GlobalConstant.ConstMasterBSundry, "VAT", "V9", GlobalConstant.BSNature_VAT);
 				KP_Master(1470, GlobalConstant.ConstMasterTaxCategory, "Tax Rate 1");
 				KP_Master(1471, GlobalConstant.ConstMasterTaxCategory, "Tax Rate 2");
 			}

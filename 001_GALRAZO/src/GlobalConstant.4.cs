@@ -23,7 +23,7 @@ namespace GALRAZO
 			{"ProcessBOM", ConstMasterProcessBOM}, {"Worker", ConstMasterWorker}, {"WorkerGroup", ConstMasterWorkerGroup}, {"Machine", ConstMasterMachine},
 			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
-			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
+			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
 			{"AccountSundryDrCr", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
 			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}
 		};
@@ -114,6 +114,10 @@ namespace GALRAZO
 			else if (ListKind == "UserNames")
 			{
 				rs = KP_Query("Select Name From UserControl order by Name", 0);
+			}
+			else if (ListKind == "BlendMaster")
+			{
+				rs = KP_Query("Select Name From BlendMaster where Type = 0 order by Name", 1);
 			}
 			else
 			{

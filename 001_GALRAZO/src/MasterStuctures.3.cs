@@ -540,10 +540,20 @@ namespace GALRAZO
 			return !rs.EOF && Val(rs.Fields["n"].Value) > 0;
 		}
 
-		// **Purpose            :Saves an inventory voucher (as SaveInvVoucher) and gives its code
+		// **Purpose            :Saves an inventory voucher (as SaveInvVoucher) with its consumed lines
+		//                       and its other fields (OFld as VchOtherInfo OP1 up) and gives its code
 		public static long SaveInvTransaction2(TranSaleVchHeaderDetails vchData, long InventryVchtype, IProgress<int> Progress, long VchCode, string FormID)
 		{
-			return new InventryVoucherUDT().SaveInvVoucher(vchData, InventryVchtype, Progress, VchCode, FormID, DateTime.MinValue, false, false);
+			InventryVoucherUDT Udt = new InventryVoucherUDT();
+			VchCode = Udt.SaveInvVoucher(vchData, InventryVchtype, Progress, VchCode, FormID, DateTime.MinValue, false, false);
+			Udt.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode);
+			GlobalConstant.KP_Query("Delete From VchOtherInfo where vchcode = ?", 1, VchCode);
+			string[] O = vchData.OFld ?? new string[0];
+			object[] Values = new object[21];
+			Values[0] = VchCode;
+			for (int i = 0; i < 20; i++) Values[i + 1] = i < O.Length ? O[i] ?? "" : "";
+			GlobalConstant.KP_Query("Insert into VchOtherInfo (vchcode,OP1,OP2,OP3,OP4,OP5,OP6,OP7,OP8,OP9,OP10,OP11,OP12,OP13,OP14,OP15,OP16,OP17,OP18,OP19,OP20) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1, Values);
+			return VchCode;
 		}
 
 		// **Purpose            :The miscellaneous settings of a settings kind. Of them the forms read

@@ -123,6 +123,7 @@ Partial Public Class FrmAccountingVch
                 ' The key that opened the popup becomes its first character, with the caret after
                 ' it, so the keystroke is not lost.
                 ListMaster.TextBox1.Text = e.KeyChar
+                ListMaster.ListBox1.SelectedIndex = ListMaster.ListBox1.FindString(e.KeyChar)
                 ListMaster.TextBox1.SelectionStart = 1
                 ' Sending a space and then a backspace leaves the seeded text as it was, but it
                 ' makes the list react as though the first character had been typed.

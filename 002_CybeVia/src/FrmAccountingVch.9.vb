@@ -50,7 +50,7 @@ Partial Public Class FrmAccountingVch
         If ModVchCode > 0 Then
             ' A modified voucher keeps its number, and its bill references are taken up for saving again.
             Dim Saved As AccountingVoucherUDT.TranHeaderDetails = C_AccVchUdt.LoadCopDupVch(ModVchCode)
-            txtVchNo.TextBox1.Text = Saved.Vchno : AutoVchNo = Saved.AutoVchNo
+            txtVchNo.TextBox1.Text = Trim(Saved.Vchno) : AutoVchNo = Saved.AutoVchNo
             ReDim MasterStuctures.OFld_Vch(20)
             LoadUdtData(Saved)
             KpBackScreen1.lblTitle.Text = Replace(KpBackScreen1.lblTitle.Text, "Add ", "Modify ")
@@ -121,7 +121,7 @@ Partial Public Class FrmAccountingVch
         Vch.OpnInfo = Refs.ToArray()
         Vch.SeriesCode = tmpSeriescode
         Vch.VchDate = txtDateNepali.TextDateBefore
-        Vch.Vchno = txtVchNo.TextBox1.Text
+        Vch.Vchno = Trim(txtVchNo.TextBox1.Text).PadLeft(20, " "c)   ' stored right-aligned in 20, as the other vouchers
         Vch.AutoVchNo = AutoVchNo
         Vch.amount = GridColumnTotal(KpGridW1.Grid, GrdTag_Debit)
         Vch.Narr1 = txtNarration1.TextBox1.Text

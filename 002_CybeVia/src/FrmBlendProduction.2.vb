@@ -60,7 +60,7 @@ Partial Public Class FrmBlendProduction
     End Sub
 
     ' A saved voucher: its Tran1 header, its other fields (VchOtherInfo OP1-OP18 in cmdSave's TmpStr order)
-    ' and its consumed lines (Tran2 rows SrNo 1001 up, Desc1-Desc10 = grid columns).
+    ' and its consumed lines (Tran2 rows SrNo 1001 up, T1-T10 = grid columns).
     Private Sub LoadVoucher(ByVal Code As Long)
         Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select * From Tran1 Where VchCode = ?", 1, Code)
         If Rs.EOF Then Exit Sub
@@ -79,7 +79,7 @@ Partial Public Class FrmBlendProduction
         Dim R As Integer = 0
         While Not Rs.EOF And R < KpGridW1.Grid.RowCount
             For C As Integer = 0 To GrdTagConsumed_ColCount - 1
-                KpGridW1.Grid.Rows(R).Cells(C).Value = Rs.Fields("Desc" & (C + 1)).Value & ""
+                KpGridW1.Grid.Rows(R).Cells(C).Value = Rs.Fields("T" & (C + 1)).Value & ""
             Next
             R += 1
             Rs.MoveNext()

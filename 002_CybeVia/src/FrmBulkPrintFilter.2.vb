@@ -62,6 +62,8 @@ Partial Public Class FrmBulkPrintFilter
             TB(I).Left = lblWidthMax + 30 : TB(I).Top = LB(I).Top - 3
             LD(I).Left = TB(I).Left : LD(I).Top = TB(I).Top
             LM(I).Left = TB(I).Left : LM(I).Top = TB(I).Top
+            ' Rows shown at run time go above the group box behind them.
+            LB(I).BringToFront() : TB(I).BringToFront() : LD(I).BringToFront() : LM(I).BringToFront()
         Next
     End Sub
 

@@ -76,4 +76,13 @@ Partial Public Class FrmPendingOrderWO
     Private Function RunTmp(ByVal Sql As String, ByVal ParamArray Values() As Object) As ADODB.Recordset
         Return GlobalConstant.KP_Query(Sql, 2, Values)
     End Function
+    ' OK beside the target material centre (voucher type 5), as in frmFetchPendingOrderVch: on to the pending list.
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        If Me.MastList.Items.Count > 0 Then
+            Me.MastList.TopItem.Selected = True
+            Me.MastList.Focus()
+        Else
+            Me.Button2.Focus()
+        End If
+    End Sub
 End Class

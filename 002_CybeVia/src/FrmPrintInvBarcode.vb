@@ -174,7 +174,7 @@ Public Class FrmPrintInvBarcode
                     If My.Computer.FileSystem.FileExists((NewRow(6)).ToString) = True Then
                         Dim bmp As New Bitmap((NewRow(6)).ToString)
                         Dim bmpnew As New Bitmap(bmp, NewRow(14), NewRow(13))
-                        e.Graphics.DrawImage(bmpnew, NewRow(12), NewRow(11))
+                        e.Graphics.DrawImage(bmpnew, CInt(NewRow(12)), CInt(NewRow(11)))
                     End If
 
                 ElseIf NewRow(2) = "Bar-Code" And DF_YN = "N" Then
@@ -209,7 +209,7 @@ Public Class FrmPrintInvBarcode
                         ' The same file in the application folder is overwritten for every barcode
                         ' element.
                         b.SaveImage(My.Application.Info.DirectoryPath.ToString & "\" & "RENVIDEX_BarCode.Jpeg", SaveTypes.JPG)
-                        e.Graphics.DrawImage(image, NewRow(12), NewRow(11), NewRow(14), CInt(NewRow(13)))
+                        e.Graphics.DrawImage(image, CInt(NewRow(12)), CInt(NewRow(11)), CInt(NewRow(14)), CInt(NewRow(13)))
                         image.Dispose()
                         b.Dispose()
                     Else
@@ -217,7 +217,7 @@ Public Class FrmPrintInvBarcode
                         ' field 23 (font size) sets the module scale.
                         Dim img_Bit As Bitmap = GetQrCodeImage(fieldval1, Color.FromArgb(NewRow(17)), Color.FromArgb(NewRow(18)), NewRow(23))
                         Dim bmpnew11 As New Bitmap(img_Bit, NewRow(14), NewRow(13))
-                        e.Graphics.DrawImage(bmpnew11, NewRow(12), NewRow(11))
+                        e.Graphics.DrawImage(bmpnew11, CInt(NewRow(12)), CInt(NewRow(11)))
                     End If
                 End If
 

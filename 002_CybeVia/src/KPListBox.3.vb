@@ -809,7 +809,7 @@ Partial Public Class KPListBox
             Case ListLoadType.ProcessBOM
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ProcessBOM", 0, 0)
 
-            Case ListLoadType.BlendMasterFY
+            Case ListLoadType.BlendMasterFY, ListLoadType.BlendMaster
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "BlendMaster", 0, 0)
 
             Case ListLoadType.VchBomProcessList

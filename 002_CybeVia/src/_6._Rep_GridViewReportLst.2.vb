@@ -7,7 +7,7 @@ Partial Class frmGridViewReportLst
     Public Sub New()
         ReportFilters = New ArrayList
         KpGridW1 = New KPGridW With {.Dock = DockStyle.Fill}
-        Lbl_Header2 = New Label With {.Dock = DockStyle.Top, .Height = 26, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 11, FontStyle.Bold)}
+        Lbl_Header2 = New Label With {.Dock = DockStyle.Top, .Height = 26, .TextAlign = ContentAlignment.MiddleCenter, .UseMnemonic = False, .Font = New Font("Arial", 11, FontStyle.Bold)}
         Controls.Add(KpGridW1) : Controls.Add(Lbl_Header2)
         KeyPreview = True : WindowState = FormWindowState.Maximized : StartPosition = FormStartPosition.Manual : Bounds = Screen.PrimaryScreen.WorkingArea
     End Sub

@@ -99,6 +99,17 @@ Partial Public Class frmItemSaleParameter
 
     End Sub
 
+    ' The info box under the open list shows the highlighted line: each filled column with its title.
+    Private Sub PendingList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LotNoList.SelectedIndexChanged, BCNList.SelectedIndexChanged, batchList.SelectedIndexChanged, ParameterList.SelectedIndexChanged
+        Dim L As ListView = CType(sender, ListView)
+        If L.SelectedItems.Count = 0 Then Exit Sub
+        Dim T As String = ""
+        For c As Integer = 0 To Math.Min(L.Columns.Count, L.SelectedItems(0).SubItems.Count) - 1
+            If Len(Trim(L.SelectedItems(0).SubItems(c).Text)) > 0 Then T &= L.Columns(c).Text & " : " & L.SelectedItems(0).SubItems(c).Text & "   "
+        Next
+        lblMasterInfo.Text = T
+    End Sub
+
     Private Sub ParameterList_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles ParameterList.ItemSelectionChanged
 
     End Sub

@@ -109,6 +109,13 @@ Partial Public Class frmItemSalesBatch
         lblMasterInfo.BringToFront()
     End Sub
 
+    ' The info box under the list shows the highlighted batch (its Tag: batch;main;alt;sub qty;mfg;exp;list price;MRP;sale price).
+    Private Sub batchList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles batchList.SelectedIndexChanged
+        If batchList.SelectedItems.Count = 0 OrElse batchList.SelectedItems(0).Tag Is Nothing Then Exit Sub
+        Dim T() As String = Split(batchList.SelectedItems(0).Tag, ";")
+        lblMasterInfo.Text = "Batch No. : " & T(0) & vbCrLf & "Mfg. : " & T(4) & "   Exp. : " & T(5) & vbCrLf & "MRP : " & KPCurrencyFormat(Val(T(7)), 2) & "   Price : " & KPCurrencyFormat(Val(T(8)), 2) & vbCrLf & "Stock : " & KPQuantityFormat(Val(T(1)), ConfInventoryVij.QtyDecimal)
+    End Sub
+
     Private Sub batchList_KeyDown(sender As Object, e As KeyEventArgs) Handles batchList.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' The tag holds semicolon-separated fields: 0 is the batch number, 1 the pending

@@ -24,6 +24,32 @@ Partial Public Class frmPhysicalStkTaking
             RefListParaAdjust.SelectedIndex = RefListParaAdjust.FindString(txtParaAdjust.Text)
         End If
     End Sub
+    ' Up/Down move in the parameter list; Enter fills the row's parameters (and barcode, when the barcode
+    ' column is shown) from the chosen line, as the voucher forms' list does, and goes on to the next column.
+    Private Sub txtParaAdjust_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtParaAdjust.KeyDown
+        Dim I As Integer = RefListParaAdjust.SelectedIndex
+        If e.KeyCode = Keys.Up And I > 0 Then RefListParaAdjust.SelectedIndex -= 1 : e.Handled = True
+        If e.KeyCode = Keys.Down And I < RefListParaAdjust.Items.Count - 1 Then RefListParaAdjust.SelectedIndex += 1 : e.Handled = True
+        If e.KeyCode <> Keys.Enter Or I < 0 Then Exit Sub
+        Dim Row As Integer = KpGridW1.Grid.CurrentCell.RowIndex
+        Dim C() As Integer = {GrdTag_Para1, GrdTag_Para2, GrdTag_Para3, GrdTag_Para4, GrdTag_Para5}
+        With KpGridW1.Grid.Rows(Row)
+            If .Cells(GrdTag_UBC).Visible Then
+                .Cells(GrdTag_UBC).Value = Trim(GlobalVariables.ParaTag_BCN(I))
+                Dim P() As String = {GlobalVariables.ParaTag_Par1(I), GlobalVariables.ParaTag_Par2(I), GlobalVariables.ParaTag_Par3(I), GlobalVariables.ParaTag_Par4(I), GlobalVariables.ParaTag_Par5(I)}
+                For k As Integer = 0 To 4 : .Cells(C(k)).Value = Trim(P(k)) : Next
+            Else
+                For k As Integer = 0 To 4 : .Cells(C(k)).Value = Trim(Mid(RefListParaAdjust.Text, k * 10 + 1, 10)) : Next
+            End If
+        End With
+        e.SuppressKeyPress = True
+        RefListParaAdjust.Visible = False
+        txtParaAdjust.Text = "" : txtParaAdjust.Visible = False
+        InsertParameterSaleGrid(Row)
+        UpdateRowSetting(Row, KpGridW1.Grid.CurrentCell.ColumnIndex, 0)
+        If KpGridW1.Grid.CurrentCell.ColumnIndex + 1 < KpGridW1.Grid.ColumnCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(Row).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
+        KpGridW1.Grid.Focus()
+    End Sub
     Private Sub txtParaAdjust_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParaAdjust.Leave
 
     End Sub

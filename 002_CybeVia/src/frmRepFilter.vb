@@ -76,7 +76,7 @@ Public Class frmRepFilter
         Dim FromDate As String = Format(dtFrom.Value, "dd-MM-yyyy"), ToDate As String = Format(dtTo.Value, "dd-MM-yyyy")
         Me.Hide()
         Select Case ReportID
-            Case "TradingAccount", "ProfitAndLoss", "BalanceSheet"
+            Case "TradingAccount", "ProfitAndLoss", "BalanceSheet", "RatioAnalysis", "VATReports_VATAccount"
                 ' Date-wise run: index 2 and 4 hold the dates, 1 and 3 the month names of a month-wise run; 5 to 9 are the option flags.
                 Dim Rep As New frmGridViewReportLst
                 Rep.NewMasterType = ReportID

@@ -18,6 +18,17 @@ Partial Class frmReportLst
             Case "GSTSummary" : LoadGSTSummary()
             Case "GSTR1" : LoadGSTR1()
             Case "GSTR3B" : LoadGSTR3B()
+            Case "InventoryDayBook" : LoadInventoryDayBook()
+            Case "SalesRegister" : LoadRegister(9)
+            Case "PurchaseRegister" : LoadRegister(2)
+            Case "SalesReturnRegister" : LoadRegister(3)
+            Case "PurchaseReturnRegister" : LoadRegister(10)
+            Case "PaymentRegister" : LoadRegister(19)
+            Case "ReceiptRegister" : LoadRegister(14)
+            Case "JournalRegister" : LoadRegister(16)
+            Case "ContraRegister" : LoadRegister(15)
+            Case "DebitNoteRegister" : LoadRegister(17)
+            Case "CreditNoteRegister" : LoadRegister(18)
         End Select
     End Sub
 

@@ -1,7 +1,7 @@
-' More of the reports frmRepFilter opens here, on the layout frmReportLst.3 reads: the day book, the detailed trial
-' balance, the amount receivable/payable summaries, stock status and the item ledger (item lines are Tran2 rows of
-' trantype 1, mastercode1 the item, v1 the main quantity; a transfer, production or journal's consumed lines are
-' trantype 2) and the GST summaries from GSTSummary (sales and purchase returns stored negative, TaxAmt the taxable value).
+' More of the reports frmRepFilter opens here, on the layout frmReportLst.3 reads: the day book, the account registers,
+' the detailed trial balance, the amount receivable/payable summaries, stock status, the item ledger and inventory day
+' book (item lines are Tran2 rows of trantype 1, mastercode1 the item, v1 the main quantity; a transfer, production or
+' journal's consumed lines are trantype 2) and the GST summaries from GSTSummary (sales and purchase returns stored negative, TaxAmt the taxable value).
 Partial Class frmReportLst
     Private Const NotCancelled As String = " And T.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0)"
     ' Stock vouchers, as the stock balances count them: purchase, sale and returns unless adjusted (AdjRecType 25 or 8).
@@ -212,5 +212,32 @@ Partial Class frmReportLst
         rs = GSTSums("1", "2,10", SDate, EDate)
         MastList.Items.Add(If(rs.EOF, New ListViewItem({"4 (A) Eligible ITC", "0.00", "0.00", "0.00", "0.00", "0.00"}), GSTRow("4 (A) Eligible ITC", rs, 1, Itc)))
         MastList.Items.Add(New ListViewItem({"Tax Payable", "", Format(OutT(1) - Itc(1), "0.00"), Format(OutT(2) - Itc(2), "0.00"), Format(OutT(3) - Itc(3), "0.00"), Format(OutT(4) - Itc(4), "0.00")}))
+    End Sub
+
+    ' An account register: the period's vouchers of one type with their party (the first account line where the
+    ' voucher has none), narration and amount.
+    Private Sub LoadRegister(ByVal VchType As Integer)
+        RepColumns(VchName(VchType) & " Register", "Particulars", "Date", "Vch No.", "Narration", "Amount")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
+        Dim Tot As Double
+        Do While Not rs.EOF
+            Tot += Val(rs.Fields("amount").Value & "")
+            MastList.Items.Add(New ListViewItem({If(rs.Fields("Party").Value & "" <> "", rs.Fields("Party").Value & "", rs.Fields("Acc").Value & ""), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Narration1").Value & "", Format(Val(rs.Fields("amount").Value & ""), "0.00")}))
+            rs.MoveNext()
+        Loop
+        MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot, "0.00")}))
+    End Sub
+
+    ' Inventory day book: every stock line of the period with its item, voucher and party.
+    Private Sub LoadInventoryDayBook()
+        RepColumns("Inventory Day Book", "Item", "Date", "Vch Type", "Vch No.", "Party", "Inward", "Outward")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim rs As ADODB.Recordset = StockLines(EDate, 0)
+        Do While Not rs.EOF
+            Dim N As Double = Val(rs.Fields("Qty").Value & "")
+            If CDate(rs.Fields("dated").Value) >= SDate Then MastList.Items.Add(New ListViewItem({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("mastercode1").Value), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Party").Value & "", If(N > 0, Format(N, "0.00"), ""), If(N < 0, Format(-N, "0.00"), "")}))
+            rs.MoveNext()
+        Loop
     End Sub
 End Class

@@ -10,7 +10,7 @@ Public Class frmSeriesMenu
         AddHandler Me.KeyDown, AddressOf frmSeriesMenu_KeyDown
     End Sub
 
-    Private Sub frmSeriesMenu_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
+    Private Sub frmSeriesMenu_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Activated fires again each time the form regains focus, so this flag limits the
         ' automatic pick to the first activation. It is public, so a caller that sets it to True
         ' before showing the form turns the auto-pick off.

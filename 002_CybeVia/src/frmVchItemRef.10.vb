@@ -66,4 +66,19 @@ Partial Public Class frmVchItemRef
         Msg = "Parameter Qty. of the item is not adjusted against references"
         Return True
     End Function
+    ' The reference search box: Up/Down move in the list; Enter puts the chosen entry (the item row, or the
+    ' ref. no. of a reference line) in the row's item-row or ref. no. cell; Escape closes the list.
+    Private Sub txtRefList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRefList.KeyDown
+        If e.KeyCode = Keys.Up And RefList.SelectedIndex > 0 Then
+            RefList.SelectedIndex -= 1 : e.Handled = True
+        ElseIf e.KeyCode = Keys.Down And RefList.SelectedIndex < RefList.Items.Count - 1 Then
+            RefList.SelectedIndex += 1 : e.Handled = True
+        ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Escape Then
+            txtRefList.Visible = False
+            RefList.Visible = False
+            If e.KeyCode = Keys.Enter And RefList.SelectedIndex >= 0 Then KpGridW1.Grid.CurrentRow.Cells(If(KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemSrno, GrdTag_ItemSrno, GrdTag_RefNo)).Value = Trim(Microsoft.VisualBasic.Left(RefList.Text, 25))
+            e.SuppressKeyPress = True
+            KpGridW1.Focus()
+        End If
+    End Sub
 End Class

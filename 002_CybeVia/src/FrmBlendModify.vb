@@ -1,8 +1,7 @@
 Public Class FrmBlendModify
 
     Private Sub cmdQuit_Click(sender As System.Object, e As System.EventArgs) Handles cmdQuit.Click
-        ' Disposing closes the dialog and frees its controls; it cannot be shown again.
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub FrmBlendModify_Load(sender As Object, e As System.EventArgs) Handles Me.Load
@@ -49,6 +48,6 @@ Public Class FrmBlendModify
         FrmBlendProduction.KpBackScreen1.lblTitle.Text = "Modify Blend Production"
         FrmBlendProduction.ShowDialog(Me)
         FrmBlendProduction.Dispose()
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

@@ -834,7 +834,7 @@ errhand:
         ' In modify mode the form closes after saving. For a new entry the grid, settings and
         ' header fields are reset for the next voucher.
         If ModVchCode > 0 Then
-            Me.Dispose()
+            Me.Close()
         Else
             Call SetGrid()
             Call LoadVchSetting()

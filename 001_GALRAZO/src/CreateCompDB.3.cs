@@ -178,11 +178,12 @@ namespace GALRAZO
 		}
 
 		// The Config rows that company creation and the option screens update (8 is added by the form),
-		// and the OtherConfig row (type 1) the feature and salesman options update.
+		// the OtherConfig row (type 1) the feature and salesman options update, then the Standard print formats.
 		public void InsertDefaultMaster_Config()
 		{
 			foreach (int Code in new int[] { 1, 2, 5, 6, 7, 10, 103 }) KP_InsertRow("Config", "[MasterCode],[MasterType]", Code, Code);
 			KP_InsertRow("OtherConfig", "[type]", 1);
+			InsertDefaultMaster_StandardPrint();
 		}
 
 		// Font settings of the batch, serial number and parameter grids: size 9 and type 0 (bold),

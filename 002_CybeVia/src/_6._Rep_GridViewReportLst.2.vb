@@ -3,6 +3,7 @@
 Partial Class frmGridViewReportLst
     Private Grps As Dictionary(Of Long, Object())
     Private Accs As Dictionary(Of Long, Object())
+    Private OpStk, ClStk As Double
 
     Public Sub New()
         ReportFilters = New ArrayList
@@ -152,9 +153,30 @@ Partial Class frmGridViewReportLst
         Return T
     End Function
 
-    ' Gross profit (+) or loss (-) of the period: sales and direct income less purchases and direct expenses.
+    ' Stock value at the end of day D: each item's quantity (master opening V2 and its stock lines, as the stock status
+    ' counts them) at the weighted average cost of its opening value V3 and inward lines (V45, the value before tax).
+    Private Function StockValue(ByVal D As Date) As Double
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.trantype = 2 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
+            "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", 1, D, D, D)
+        Dim Tot As Double
+        Do While Not rs.EOF
+            Dim Q As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("Q").Value & ""), InQ As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("InQ").Value & "")
+            If Q <> 0 AndAlso InQ <> 0 Then Tot += Q * (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ
+            rs.MoveNext()
+        Loop
+        Return Math.Round(Tot, 2)
+    End Function
+
+    Private Const StkCond As String = " And (T.trantype = 1 Or (T.trantype = 2 And V.vchtype In (5,6,8))) And T.dated <= ? And Not (V.Cancelled <> 0) And (V.vchtype In (5,8,6,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
+
+    ' Opening stock (the value before SDate) and closing stock (at EDate) of the run.
+    Private Sub SetStock(ByVal SDate As Date, ByVal EDate As Date)
+        OpStk = StockValue(SDate.AddDays(-1)) : ClStk = StockValue(EDate)
+    End Sub
+
+    ' Gross profit (+) or loss (-) of the period: sales, direct income and closing stock less opening stock, purchases and direct expenses.
     Private Function GrossProfit(B As Dictionary(Of Long, Double)) As Double
-        Return GrpTotal(B, 127, -1) + GrpTotal(B, 124, -1) - GrpTotal(B, 126, 1) - GrpTotal(B, 122, 1)
+        Return GrpTotal(B, 127, -1) + GrpTotal(B, 124, -1) - GrpTotal(B, 126, 1) - GrpTotal(B, 122, 1) + ClStk - OpStk
     End Function
 
     Private Function NetProfit(B As Dictionary(Of Long, Double)) As Double
@@ -165,8 +187,10 @@ Partial Class frmGridViewReportLst
     ' from a ledger); every reload recomputes and keeps the focused cell.
     Private Sub loadTradingAccount(ByVal Mode As Integer)
         Dim SDate, EDate As Date : RepDates(SDate, EDate) : LoadMasters()
-        Dim B = AccBalances(SDate, EDate, False)
+        Dim B = AccBalances(SDate, EDate, False) : SetStock(SDate, EDate)
         Dim Dr = SideRows(B, {126, 122}, 1, "  "), Cr = SideRows(B, {127, 124}, -1, "  ")
+        If OpStk <> 0 Then Dr.Insert(0, {"Opening Stock", "", Format(OpStk, "0.00")})
+        If ClStk <> 0 Then Cr.Add({"Closing Stock", "", Format(ClStk, "0.00")})
         Dim GP As Double = GrossProfit(B)
         If GP >= 0 Then Dr.Add({"Gross Profit c/o", "", Format(GP, "0.00")}) Else Cr.Add({"Gross Loss c/o", "", Format(-GP, "0.00")})
         Dr.Add({"Total", "", Format(SumOf(Dr), "0.00")}) : Cr.Add({"Total", "", Format(SumOf(Cr), "0.00")})
@@ -175,7 +199,7 @@ Partial Class frmGridViewReportLst
 
     Private Sub loadProfitLossAcc(ByVal Mode As Integer)
         Dim SDate, EDate As Date : RepDates(SDate, EDate) : LoadMasters()
-        Dim B = AccBalances(SDate, EDate, False)
+        Dim B = AccBalances(SDate, EDate, False) : SetStock(SDate, EDate)
         Dim Dr As New List(Of Object()), Cr As New List(Of Object())
         Dim GP As Double = GrossProfit(B), NP As Double = NetProfit(B)
         If GP >= 0 Then Cr.Add({"Gross Profit b/f", "", Format(GP, "0.00")}) Else Dr.Add({"Gross Loss b/f", "", Format(-GP, "0.00")})
@@ -190,8 +214,9 @@ Partial Class frmGridViewReportLst
     ' start is the "Profit/Loss to be adjusted" row; any remainder is the opening difference.
     Private Sub loadBalanceSheet(ByVal Mode As Integer)
         Dim SDate, EDate As Date : RepDates(SDate, EDate) : LoadMasters()
-        Dim B = AccBalances(CDate(CompanyInfoIxdatix.BooksFrom), EDate, True)
+        Dim B = AccBalances(CDate(CompanyInfoIxdatix.BooksFrom), EDate, True) : SetStock(CDate(CompanyInfoIxdatix.BooksFrom), EDate)
         Dim Liab = SideRows(B, {101, 106, 103, 110, 108}, -1, ChrW(183) & " "), Asst = SideRows(B, {104, 105, 102, 107}, 1, ChrW(183) & " ")
+        If ClStk <> 0 Then Asst.Add({"Closing Stock", "", Format(ClStk, "0.00")})
         Dim NP As Double = NetProfit(B)
         If NP >= 0 Then Liab.Add({"Profit to be adjusted", "", Format(NP, "0.00")}) Else Asst.Add({"Loss to be adjusted", "", Format(-NP, "0.00")})
         Dim Diff As Double = Math.Round(SumOf(Liab) - SumOf(Asst), 2)
@@ -203,8 +228,8 @@ Partial Class frmGridViewReportLst
 
     Private Sub loadRatioAnalysis()
         Dim SDate, EDate As Date : RepDates(SDate, EDate) : LoadMasters()
-        Dim B = AccBalances(CDate(CompanyInfoIxdatix.BooksFrom), EDate, True), P = AccBalances(SDate, EDate, False)
-        Dim CA As Double = GrpTotal(B, 102, 1), CL As Double = GrpTotal(B, 103, -1), Stk As Double = GrpTotal(B, 115, 1)
+        Dim B = AccBalances(CDate(CompanyInfoIxdatix.BooksFrom), EDate, True), P = AccBalances(SDate, EDate, False) : SetStock(SDate, EDate)
+        Dim CA As Double = GrpTotal(B, 102, 1) + ClStk, CL As Double = GrpTotal(B, 103, -1), Stk As Double = GrpTotal(B, 115, 1) + ClStk
         Dim Cap As Double = GrpTotal(B, 101, -1), Loans As Double = GrpTotal(B, 106, -1), Sales As Double = GrpTotal(P, 127, -1)
         Dim R As New List(Of Object()) From {
             New Object() {"Current Ratio", If(CL <> 0, Format(CA / CL, "0.00"), ""), "(Current Assets : Current Liabilities)"},

@@ -197,7 +197,7 @@ Partial Public Class frmInventryVch
     End Sub
 
     ' A blank voucher in the form (after a save, before another voucher is loaded): this form's working rows go from
-    ' the temp tables, the grids are emptied (BlankGrid) and vchData starts again with empty lines for the series
+    ' the temp tables, the lines' descriptions start blank, the grids are emptied (BlankGrid) and vchData starts again with empty lines for the series
     ' and date in hand; the voucher number and narrations are cleared.
     Private Sub NewBlankVchSetting()
         For Each T As String In New String() {"tran2", "LabourCharges", "TrackFinishGoods", "VchTransport", "vchgatepassref", "JobCard", "GSTSummary", "AdvanceGSTSummary",
@@ -205,6 +205,9 @@ Partial Public Class frmInventryVch
                                               "VchItemParameterDetails", "BSunInfo", "TDS", "TCS", "TranCostCenter", "MatIssRecRef", "VchMatIssRecRef", "VchItemRef",
                                               "VchItemRef2", "BundleUID", "VchJobDetails", "VchBundleParameterDetails", "VchBinItem", "AddFldInfo", "VchAccountCheck"}
             TmpQuery("Delete from " & T & " where FormID = ?", FormID)
+        Next
+        For i As Integer = 0 To 999
+            ReDim tmpUdtVchInfo(i).ItemDesc(20)
         Next
         BlankGrid()
         Dim VchDate As Date = vchData.VchDate

@@ -45,7 +45,7 @@ Public Class frmRepFilter
         dtFrom.Value = If(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom > FY, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, FY)
         dtTo.Value = FY.AddYears(1).AddDays(-1)
         ' Ledgers ask the account (master type 2) or the item (master type 6) by name.
-        Dim MasterType As Integer = If(ReportID = "Rep5026", 2, If(ReportID = "StockLedgerItemWise", 6, 0))
+        Dim MasterType As Integer = If(ReportID = "Rep5026" OrElse ReportID = "DailyBalances" OrElse ReportID = "Dailysummary1" OrElse ReportID = "Monthlysummary", 2, If(ReportID = "StockLedgerItemWise", 6, 0))
         lblMaster.Visible = MasterType <> 0 : txtMaster.Visible = MasterType <> 0
         lblMaster.Text = If(MasterType = 2, "Account", "Item")
         If MasterType <> 0 Then
@@ -82,6 +82,12 @@ Public Class frmRepFilter
                 Rep.NewMasterType = ReportID
                 Rep.ReportFilters = New ArrayList From {"Date-Wise", "", FromDate, "", ToDate, "N", "N", "N", "N", "N"}
                 Rep.ShowDialog(Me.Owner) : Rep.Dispose()
+            Case "CashFlow"
+                ' The cash flow statement is the grid's month run: the month of the From date.
+                Dim Rep As New frmGridViewReportLst
+                Rep.NewMasterType = "CashFlowdetails"
+                Rep.ReportFilters = New ArrayList From {MonthName(dtFrom.Value.Month)}
+                Rep.ShowDialog(Me.Owner) : Rep.Dispose()
             Case "GeneratePrintEInvEway"
                 Dim Rep As New frmBulkEWayEInv
                 Rep.ReportId = ReportID
@@ -93,7 +99,7 @@ Public Class frmRepFilter
                 If ReportID = "Rep5026" Then
                     ' The account ledger filters as the grid reports pass them when they open it.
                     Rep.ReportFilters = New ArrayList From {txtMaster.Text, FromDate, ToDate, "Name", "Single Account (Auto)", "N", "N", "N", "N", "N", "N"}
-                ElseIf ReportID = "StockLedgerItemWise" Then
+                ElseIf txtMaster.Visible Then
                     Rep.ReportFilters = New ArrayList From {txtMaster.Text, FromDate, ToDate}
                 Else
                     Rep.ReportFilters = New ArrayList From {FromDate, ToDate}

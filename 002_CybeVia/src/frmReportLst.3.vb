@@ -1,5 +1,5 @@
 ' The account reports frmRepFilter opens here: the trial balance (BalancesOnly: each account's balance up to the To
-' date; ClosingTrialGrpBalance: the same summed by the account's group) and the account ledger (Rep5026); the rest in frmReportLst.4. Opening balances are Master1.V1 with V6 1 Dr / 2 Cr; postings are Tran2 rows
+' date; ClosingTrialGrpBalance: the same summed by the account's group) and the account ledger (Rep5026); the rest in frmReportLst.4 and .5. Opening balances are Master1.V1 with V6 1 Dr / 2 Cr; postings are Tran2 rows
 ' with trantype 0 (Amount: debit +, credit -), cancelled vouchers left out.
 Partial Class frmReportLst
     Private Sub frmReportLst_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -29,6 +29,29 @@ Partial Class frmReportLst
             Case "ContraRegister" : LoadRegister(15)
             Case "DebitNoteRegister" : LoadRegister(17)
             Case "CreditNoteRegister" : LoadRegister(18)
+            Case "Consolidatesummary" : LoadTrialDetailed(False)
+            Case "ConsolidatesummaryGroup" : LoadTrialDetailed(True)
+            Case "DailyBalances" : LoadAccSummary(False, True)
+            Case "Dailysummary1" : LoadAccSummary(False, False)
+            Case "Monthlysummary" : LoadAccSummary(True, False)
+            Case "Cash&BankBook" : LoadCashBankBook()
+            Case "ClosingStockGroupWise" : LoadStockGrouped(False, False)
+            Case "ClosingStockAlphabeticalColumnar" : LoadStockGrouped(True, False)
+            Case "ClosingStockHierarchicalBalancesOnly" : LoadStockGrouped(False, True)
+            Case "ClosingStockHierarchicalDetailed" : LoadStockGrouped(True, True)
+            Case "ItemBatchNoStk", "ParameterItemBatchNoStk" : LoadParamStock("B")
+            Case "ClBalanceOnly" : LoadParamStock("P")
+            Case "ItemSerialNoStk" : LoadParamStock("S")
+            Case "SaleRegisterGST", "BillWiseSalesGSTReg" : LoadGSTRegister("GST Sales Register", "9,3", -1, "V")
+            Case "PurchaseRegisterGST" : LoadGSTRegister("GST Purchase Register", "2,10", 1, "V")
+            Case "ItmWiseSalesGSTReg" : LoadGSTRegister("Item Wise GST Sales Register", "9,3", -1, "I")
+            Case "HSNWiseSalesGSTReg" : LoadGSTRegister("HSN Wise GST Sales Register", "9,3", -1, "H")
+            Case "OutstandingBillsReceivable" : LoadBillOutstanding("Bill Receivable", "Sundry Debtors", 1, 0)
+            Case "BillsReceivableSummary" : LoadBillOutstanding("Bill Receivable Summary", "Sundry Debtors", 1, 1)
+            Case "AgeingReceivables" : LoadBillOutstanding("Ageing (Receivables)", "Sundry Debtors", 1, 2)
+            Case "OutstandingBillsPayable" : LoadBillOutstanding("Bill Payable", "Sundry Creditors", -1, 0)
+            Case "BillsPayableSummary" : LoadBillOutstanding("Bill Payable Summary", "Sundry Creditors", -1, 1)
+            Case "AgeingPayable" : LoadBillOutstanding("Ageing (Payables)", "Sundry Creditors", -1, 2)
         End Select
     End Sub
 

@@ -109,6 +109,17 @@ Partial Class frmReportLst
     Private Sub LoadStockStatus(ByVal Detailed As Boolean)
         If Detailed Then RepColumns("Stock Status", "Item", "Opening", "Inward", "Outward", "Closing", "Unit") Else RepColumns("Stock Status", "Item", "Closing", "Unit")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim Q As Dictionary(Of Long, Double()) = StockQty(SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select code, name, V1 From Master1 Where mastertype = 6 Order By name", 1)
+        Do While Not rs.EOF
+            Dim V As Double() = Q(CLng(rs.Fields("code").Value)), Unit As String = GlobalConstant.C_MS.MasterCode2Name(Val(rs.Fields("V1").Value & ""))
+            If V(0) <> 0 OrElse V(1) <> 0 OrElse V(2) <> 0 Then MastList.Items.Add(StkRow(rs.Fields("name").Value & "", V, Unit, Detailed))
+            rs.MoveNext()
+        Loop
+    End Sub
+
+    ' Each item's opening (master opening and movement before SDate), inward and outward quantity up to EDate.
+    Private Function StockQty(ByVal SDate As Date, ByVal EDate As Date) As Dictionary(Of Long, Double())
         Dim Q As New Dictionary(Of Long, Double())
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select code, V2 From Master1 Where mastertype = 6", 1)
         Do While Not rs.EOF
@@ -129,16 +140,8 @@ Partial Class frmReportLst
             End If
             rs.MoveNext()
         Loop
-        rs = GlobalConstant.KP_Query("Select code, name, V1 From Master1 Where mastertype = 6 Order By name", 1)
-        Do While Not rs.EOF
-            Dim V As Double() = Q(CLng(rs.Fields("code").Value)), Unit As String = GlobalConstant.C_MS.MasterCode2Name(Val(rs.Fields("V1").Value & ""))
-            If V(0) <> 0 OrElse V(1) <> 0 OrElse V(2) <> 0 Then
-                Dim Cl As String = Format(V(0) + V(1) - V(2), "0.00")
-                MastList.Items.Add(New ListViewItem(If(Detailed, New String() {rs.Fields("name").Value & "", Format(V(0), "0.00"), Format(V(1), "0.00"), Format(V(2), "0.00"), Cl, Unit}, New String() {rs.Fields("name").Value & "", Cl, Unit})))
-            End If
-            rs.MoveNext()
-        Loop
-    End Sub
+        Return Q
+    End Function
 
     ' Item ledger: the item's opening quantity, then each stock line of the period with the running balance.
     Private Sub LoadItemLedger()

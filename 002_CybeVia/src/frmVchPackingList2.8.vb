@@ -184,7 +184,44 @@ Partial Public Class frmVchPackingList2
             txtNumber.Visible = False
         End If
     End Sub
+    ' As frmVchPackingList's save: the lines from the working tran2 rows, the status picked in
+    ' frmVchPackStatus, and the voucher saved by el.frw off the UI thread with the progress bar.
     Private Async Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         SetEditTypeTemp = True
+        CvsetLoadDataFromInsertGrid()
+        If vchData.GridInfo(0).ItemCode = 0 Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Invalid Item Name S.No 1"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        YesNoClick = 0
+        frmVchPackStatus.ShowDialog(Me)
+        frmVchPackStatus.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        cmdSave.Enabled = False
+        vchData.VchCode = ModVchCode
+        vchData.VchType = InventryVchtype
+        vchData.SeriesCode = tmpSeriescode
+        vchData.VchDate = txtDateNepali.TextDateBefore
+        vchData.Vchno = txtVchNo.TextBox1.Text.PadLeft(20, " ")
+        vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
+        vchData.MatCent = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
+        vchData.Narr1 = txtNarration1.TextBox1.Text
+        vchData.Narr2 = txtNarration2.TextBox1.Text
+        vchData.ExternalVchCode = PenVchcode
+        vchData.PackStatus = frmVchPackStatus.PackingStatus
+        Dim Saver As New el With {.frv = Me, .fru = New Progress(Of Integer)(Sub(x) KpBackScreen1.ProgBar.Value = x)}
+        Await Task.Run(AddressOf Saver.frw)
+        cmdSave.Enabled = True
+        If ModVchCode > 0 Then
+            Me.Close()
+        Else
+            newVchSetting()
+            BlankGrid()
+        End If
     End Sub
 End Class

@@ -1,0 +1,62 @@
+using System;
+using System.Collections.Generic;
+
+namespace GALRAZO
+{
+	public partial class CreateCompDB
+	{
+		// The "Standard" print formats frmConfigStandardPrint opens by code: code, voucher type;
+		// document formats (master type 105) then voucher formats (106).
+		private static readonly int[] KP_StdDocFormats = { 1314, 2, 1315, 3, 1316, 4, 1317, 5, 1318, 6, 1319, 7, 1320, 8, 1321, 9, 1322, 10, 1323, 11, 1324, 12, 1325, 13, 1326, 14, 1327, 15, 1328, 16, 1329, 17, 1330, 18, 1331, 19, 1332, 26, 1333, 27, 1334, 28, 1335, 29, 1336, 30, 1337, 31, 1339, 33, 1340, 34, 1341, 35, 1342, 36, 1376, 12, 1377, 13, 1460, 40, 1461, 41, 1516, 42 };
+		private static readonly int[] KP_StdVchFormats = { 1344, 2, 1345, 3, 1346, 5, 1350, 10, 1351, 11, 1353, 4, 1355, 14, 1356, 15, 1357, 16, 1358, 17, 1359, 18, 1360, 19, 1372, 9, 1462, 40, 1463, 41 };
+
+		// Layout of an item voucher's Standard document, in the print format's sections (P1 header,
+		// P3 item line, P5 sub total, P7 bill sundry, P4 grand total, P9 footer; {field,width,align}
+		// calls the PrintFuntions field, {TEXT,text,width,align} prints text), as frmConfigInvFormat
+		// saves a format.
+		private static readonly string[] KP_StdItemLayout = {
+			"P1", "{BOLD_ON}{Company_Name,85,C}{BOLD_OFF}|{Company_Add_Line,85,C}|{TEXT,GSTIN :,9,L}{Company_GST_Number,30,L}|{HORIZ_LINE_FULL}|{BOLD_ON}{Vouhcer_Type,85,C}{BOLD_OFF}|{TEXT,No.     :,9,L}{Voucher_Number,30,L}{TEXT,Date :,7,L}{Voucher_Date,12,L}|{TEXT,Party   :,9,L}{Party_Name,76,L}|{TEXT,Address :,9,L}{Party_Add_Line,76,L}|{TEXT,GSTIN   :,9,L}{Party_GSTNo,30,L}|{HORIZ_LINE_FULL}|{TEXT,S.N.,4,L}{TEXT,Description of Item,30,L}{TEXT,HSN,9,L}{TEXT,Qty.,10,R}{BLANK_SPACE,1}{TEXT,Unit,6,L}{TEXT,Rate,10,R}{TEXT,Amount,14,R}|{HORIZ_LINE_FULL}",
+			"P3", "{Item_SrNo,4,L}{Item_Name,30,L}{Item_HSN_Code,9,L}{Item_Qty_Main_Unit,10,R}{BLANK_SPACE,1}{Item_Main_Unit,6,L}{Item_Price,10,R}{Item_Amount,14,R}",
+			"P5", "{HORIZ_LINE_FULL}|{BLANK_SPACE,33}{TEXT,Total,9,L}{Quantity_Grand_Total_Main_Unit,10,R}{BLANK_SPACE,17}{Item_Grand_Total,14,R}",
+			"P7", "{BLANK_SPACE,40}{BS_Name,20,L}{BS_Percentage,9,R}{BS_Amount,14,R}",
+			"P4", "{HORIZ_LINE_FULL}|{BLANK_SPACE,40}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,14,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}{Amount_Grand_Total_In_Words,68,L}|{HORIZ_LINE_FULL}",
+			"P9", "{TEXT,Narration :,12,L}{Narration1,73,L}||{BLANK_SPACE,55}{TEXT,For,4,L}{Company_Print_Name,26,L}||{BLANK_SPACE,55}{TEXT,Authorised Signatory,30,L}"
+		};
+
+		// The Standard print formats every company starts with: a Master1 row each (name
+		// "Standard", V1 its voucher type; an item voucher's document gets KP_StdItemLayout, with V2
+		// header, V3 item and V4 footer lines and the outer frame B6) and its two StandardPrintSetting
+		// rows: type 1 with every font group Courier New 10 Regular (as Set Default Fonts) and the
+		// columns Reset Configuration gives, type 2 with their Rate and Amount captions.
+		public void InsertDefaultMaster_StandardPrint()
+		{
+			foreach (int[] Formats in new int[][] { KP_StdDocFormats, KP_StdVchFormats })
+			{
+				int Type = Formats == KP_StdDocFormats ? 105 : 106;
+				for (int i = 0; i < Formats.Length; i += 2)
+				{
+					int VchType = Formats[i + 1];
+					List<object> More = new List<object> { "V1", VchType };
+					if (Type == 105 && Array.IndexOf(new int[] { 14, 15, 16, 17, 18, 19 }, VchType) < 0)
+					{
+						for (int s = 0; s < KP_StdItemLayout.Length; s += 2) More.AddRange(new object[] { KP_StdItemLayout[s], KP_StdItemLayout[s + 1].Replace("|", "\r\n") });
+						More.AddRange(new object[] { "V2", KP_StdItemLayout[1].Split('|').Length, "V3", 20, "V4", KP_StdItemLayout[11].Split('|').Length, "B6", true });
+					}
+					KP_Master(Formats[i], Type, "Standard", More.ToArray());
+					KP_InsertRow("MasterHelp", "[mastercode],[Mastertype]", Formats[i], Type);
+					List<string> Cols = new List<string> { "[code]", "[Type]" };
+					List<object> Values = new List<object> { Formats[i], 1 };
+					for (int n = 1; n <= 22; n++)
+					{
+						Cols.AddRange(new[] { "[T" + (n + 7) + "]", "[T" + (n + 29) + "]", "[V" + n + "]" });
+						Values.AddRange(new object[] { "Courier New", "Regular", 10 });
+					}
+					Cols.AddRange(new[] { "[V28]", "[V29]", "[V32]", "[V38]", "[V39]", "[V55]", "[V57]", "[T62]", "[T63]", "[T66]" });
+					Values.AddRange(new object[] { 4, 40, 9, 12, 8, 9, 14, "S.N.", "Description of Item", "HSN" });
+					KP_InsertRow("StandardPrintSetting", string.Join(",", Cols), Values.ToArray());
+					KP_InsertRow("StandardPrintSetting", "[code],[Type],[T9],[T11]", Formats[i], 2, "Rate", "Amount");
+				}
+			}
+		}
+	}
+}

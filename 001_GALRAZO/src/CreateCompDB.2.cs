@@ -16,7 +16,7 @@ namespace GALRAZO
 			"1 BatchStructure(itemcode LONG,Srno LONG,Component,ChrWidth DOUBLE,PadChr,Alignment)",
 			"1 BillSettlement(vchcode LONG,aadharno,DealerType LONG,emailid,GSTReport,gsttin,itpan,mobileno,partyname,statename,add1..4)",
 			"1 BlendMaster(Code LONG,Type LONG,Name,Alias,T1..5,V1..10 DOUBLE)",
-			"1 BomMaster(MasterCode LONG,ItemProduce DOUBLE)",
+			"1 BomMaster(MasterCode LONG,ItemProduce DOUBLE,Srno LONG,Type LONG,ItemCode LONG,Qty DOUBLE,Unit LONG,YesNo,SubBom LONG,ParamYesNo,Param1..5,BomType LONG,WastageQty DOUBLE,WastageUnit LONG,BSFedAsOn DOUBLE)",
 			"1 BSunInfo(FormID,Dated DATETIME,SrNo LONG,SeriesCode LONG,VchType LONG,Amount DOUBLE,BSNetAmount DOUBLE,TaxAmount DOUBLE,ZeroTax DOUBLE,VchCode LONG,AccountPartyPost DOUBLE,AccountPost DOUBLE,AdjustInSaleAmt YESNO,AffectAccounting DOUBLE,AffectGoodsInSale DOUBLE,AppliedOn DOUBLE,BS_Adjustment DOUBLE,BS_CurrCode LONG,BS_CurrRate DOUBLE,BS_MultiCurrency DOUBLE,BSCode LONG,BSPerRs DOUBLE,BSType LONG,Calculateon DOUBLE,Nature LONG,Percentage DOUBLE,RecIssStk_AdjustHeadPost DOUBLE,RecIssStk_AdjustHere DOUBLE,RecIssStk_AdjustParty DOUBLE,RecIssStk_AffectAcc DOUBLE,RecIssStk_AffectHeadPost DOUBLE,RecIssStk_OtherSideHere DOUBLE,TranType LONG,VchNo)",
 			"1 BundleUID(FormID,vchcode LONG,vchtype LONG,Method,VchNo,Dated DATETIME,bincode LONG,ItemSrno LONG,Srno LONG,MainQty DOUBLE,AltQty DOUBLE,SubQty DOUBLE,MRP DOUBLE,Narration MEMO,LotUID,LotAutoNo LONG,ConFAU DOUBLE,ConFSU DOUBLE,ConFTypeAU DOUBLE,ConFTypeSU DOUBLE,ListPriceMU DOUBLE,ListPriceAU DOUBLE,ListPriceSU DOUBLE,AmountMU DOUBLE,AmountAU DOUBLE,AmountSU DOUBLE,MasterCode1..2 DOUBLE,SalePrice1..3 DOUBLE)",
 			"1 CheckList(vchcode LONG,entrydate DATETIME,entrydate1,method DOUBLE,type LONG,username)",

@@ -231,8 +231,9 @@ namespace GALRAZO
                 ExecuteQuery UN = GlobalConstant.C_EQ;
                 // partyState is the v10 of the party master named by v80. It is null when that
                 // master row is missing, and that null is what the party check below tests. Lines
-                // with MasterCode2 = 0 are left out, so they never get a summary row.
-                Value3 = "Select *,(select v10 from master1 where code = tran2.v80 ) as partyState from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and MasterCode2 > 0 order by srno ";
+                // with MasterCode2 = 0 are left out, so they never get a summary row. Tran2 has no
+                // RecType, so the lines carry their voucher's (Tran1) for the summary rows.
+                Value3 = "Select *,(select v10 from master1 where code = tran2.v80 ) as partyState,(select RecType from Tran1 where vchcode = tran2.vchcode) as RecType from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and MasterCode2 > 0 order by srno ";
                 j = 1;
                 rs3 = UN.RunSqlQueryReturn(ref Value3, ref j);
                 // Each mode first deletes the voucher's existing summary rows, so running this

@@ -210,11 +210,11 @@ namespace GALRAZO
 		{
 			public double BomType;
 			public long MasterCode;
-			public double Param1;
-			public double Param2;
-			public double Param3;
-			public double Param4;
-			public double Param5;
+			public string Param1;
+			public string Param2;
+			public string Param3;
+			public string Param4;
+			public string Param5;
 			public string ParamYesNo;
 			public double Qty;
 			public string SrNo;
@@ -229,11 +229,11 @@ namespace GALRAZO
 		{
 			public double BomType;
 			public long MasterCode;
-			public double Param1;
-			public double Param2;
-			public double Param3;
-			public double Param4;
-			public double Param5;
+			public string Param1;
+			public string Param2;
+			public string Param3;
+			public string Param4;
+			public string Param5;
 			public string ParamYesNo;
 			public double Qty;
 			public string SrNo;
@@ -1497,7 +1497,7 @@ namespace GALRAZO
 		public static udtMasterBillSundry LoadBSundryMaster(long MasterCode) => LoadMaster(new udtMasterBillSundry(), MasterCode, Map_udtMasterBillSundry);
 		public static udtMasterAccCategory LoadAccCateMaster(long MasterCode) => LoadMaster(new udtMasterAccCategory(), MasterCode, Map_udtMasterAccCategory);
 		public static udtMasterAccGrp LoadAccGrpMaster(long MasterCode) => LoadMaster(new udtMasterAccGrp(), MasterCode, Map_udtMasterAccGrp);
-		public static udtMasterBOM LoadBOMMaster(long MasterCode) => LoadMaster(new udtMasterBOM(), MasterCode, Map_udtMasterBOM);
+		public static udtMasterBOM LoadBOMMaster(long MasterCode) => LoadBOMLines(LoadMaster(new udtMasterBOM(), MasterCode, Map_udtMasterBOM));
 		public static udtMasterBin LoadBinMaster(long MasterCode) => LoadMaster(new udtMasterBin(), MasterCode, Map_udtMasterBin);
 		public static udtCityMaster LoadCityMaster(long MasterCode) => LoadMaster(new udtCityMaster(), MasterCode, Map_udtCityMaster);
 		public static udtMasterContact LoadContactMaster(long MasterCode, long Mode = 0) => LoadMaster(new udtMasterContact(), MasterCode, Map_udtMasterContact);
@@ -1526,7 +1526,7 @@ namespace GALRAZO
 		public static void SetAccountGrpMaster(udtMasterAccGrp Master, string CurrentUser = "") => SaveMaster(Master, 1, Map_udtMasterAccGrp, Master.MasterCode);
 		public static void SetBillSundryMaster(udtMasterBillSundry Master, string CurrentUser = "") => SaveMaster(Master, 9, Map_udtMasterBillSundry, Master.MasterCode);
 		public static void SetBinMaster(udtMasterBin Master, string CurrentUser = "") => SaveMaster(Master, 130, Map_udtMasterBin, Master.MasterCode);
-		public static void SetBomMaster(udtMasterBOM Master, string CurrentUser = "") => SaveMaster(Master, 15, Map_udtMasterBOM, Master.MasterCode);
+		public static void SetBomMaster(udtMasterBOM Master, string CurrentUser = "") => SaveBOMLines(Master, SaveMaster(Master, 15, Map_udtMasterBOM, Master.MasterCode));
 		public static void SetCityMaster(udtCityMaster Master, string CurrentUser = "") => SaveMaster(Master, 114, Map_udtCityMaster, Master.MasterCode);
 		public static void SetContactGrpMaster(udtMasterContactGrp Master, string CurrentUser = "") => SaveMaster(Master, 110, Map_udtMasterContactGrp, Master.MasterCode);
 		public static void SetContactMaster(udtMasterContact Master, string CurrentUser = "") => SaveMaster(Master, 109, Map_udtMasterContact, Master.MasterCode);

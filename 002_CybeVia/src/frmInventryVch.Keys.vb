@@ -78,6 +78,22 @@ Partial Public Class frmInventryVch
     Private Sub ListMasters_ItemToRow()
         tmpC1 = GrdTag_ItmName
         ItmFromListMasters = GALRAZO.NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(ListMasters.TextBox1.Text, 6, 0), "", True, vchData.Party, vchData.VchType, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+        ' The row's group, MRP, units and conversions, and the item's default unit (purchase side or sale side), as the
+        ' twin form and the consumed grid fill them.
+        Dim It As NewMasterService.udtMasterItem = ItmFromListMasters
+        With KpGridW1.Grid.Rows(tmpR1)
+            .Cells(GrdTag_PriceCategory).Value = "A"
+            .Cells(GrdTag_ItemGRP).Value = It.UnderGrpName
+            .Cells(GrdTag_ItemMRP).Value = KPCurrencyFormat(It.MainMRPPrice, 2)
+            .Cells(GrdTag_MainUnit).Value = It.MainUnitName : .Cells(GrdTag_AltUnit).Value = It.AltUnitName : .Cells(GrdTag_SubUnit).Value = It.SubUnitName
+            .Cells(GrdTag_ConFAU).Value = KPQuantityFormat(It.AltConFact, ConfInventoryVij.AltQtyDecimal)
+            .Cells(GrdTag_ConFSU).Value = KPQuantityFormat(It.SubConFact, ConfInventoryVij.SubUnitDecimal)
+            .Cells(GrdTag_ConFTypeAU).Value = If(It.AltConType = 0, It.AltUnitName & "/" & It.MainUnitName, It.MainUnitName & "/" & It.AltUnitName)
+            .Cells(GrdTag_ConFTypeSU).Value = Choose(It.subConType + 1, It.SubUnitName & "/" & It.AltUnitName, It.AltUnitName & "/" & It.SubUnitName, It.SubUnitName & "/" & It.MainUnitName, It.MainUnitName & "/" & It.SubUnitName)
+            Dim DefUnit As Long = If(Array.IndexOf(New Integer() {2, 28, 32, 8, 6, 40, 41, 5, 31, 4, 39, 13, 27, 10}, InventryVchtype) >= 0, It.DefUnitPur, It.DefUnitSale)
+            .Cells(GrdTag_Unit).Value = If(DefUnit = 1, It.AltUnitName, If(DefUnit = 2, It.SubUnitName, It.MainUnitName))
+            .Cells(GrdTag_PerUnitSelection).Value = .Cells(GrdTag_Unit).Value
+        End With
         GridColEnter_Item_Task()
         ItmFromListMasters = Nothing
     End Sub

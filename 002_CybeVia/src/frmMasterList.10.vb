@@ -21,8 +21,9 @@ Partial Public Class frmMasterList
         Public Sub New(ByVal control As Control)
             sender = control
             ' Reading Handle creates the control's window if needed; the listener then receives
-            ' that window's messages.
+            ' that window's messages until the window goes.
             Me.AssignHandle(sender.Handle)
+            AddHandler sender.HandleDestroyed, Sub() Me.ReleaseHandle()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -59,8 +59,10 @@ namespace GALRAZO.Tests
 				new AccountingVoucherUDT.TranAccBodyDetails { DC_Nature = 2, Mastercode1 = 1083, CreditAmt = 750, T2 = "CHQ 12", V4 = 2 },
 				new AccountingVoucherUDT.TranAccBodyDetails()   // the grid's empty last row
 			};
+			Vch.OpnInfo = new[] { new InventryVoucherUDT.udtMasterOpn { MasterCode = 1083, SrNo = 1, RefNo = "B1", Amount = -750, DC_Nature = 2 } };
 			long VchCode = Acc.SaveAccVoucher(Vch, 14, 0);
 			Vch.Narr2 = "modified";
+			Vch.OpnInfo[0].RefNo = "B2";   // a modify replaces the voucher's bill references
 			Assert.Equal(VchCode, Acc.SaveAccVoucher(Vch, 14, VchCode));
 
 			AccountingVoucherUDT.TranHeaderDetails Back = Acc.LoadCopDupVch(VchCode);
@@ -81,6 +83,30 @@ namespace GALRAZO.Tests
 			Assert.Equal("CHQ 12", Back.GridInfo[1].T2);
 			Assert.Equal(2.0, Back.GridInfo[1].V4);
 			Assert.Equal(14, Convert.ToInt32(TestCompany.Rows("Select vchtype from Tran1 where vchcode = " + VchCode).Fields["vchtype"].Value));
+			Assert.Single(Back.OpnInfo);
+			Assert.Equal("B2", Back.OpnInfo[0].RefNo);
+			Assert.Equal(2, Back.OpnInfo[0].DC_Nature);
+			Assert.Equal(2, Convert.ToInt32(Back.OpnInfo[0].AccountRow));
+		}
+
+		[Fact]
+		public void SaveInvTransaction2_BlendProduction_KeepsIngredientLinesAndOtherFieldsOnceAfterModify()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(0, 1);
+			Vch.GridInfoConsumed = new InventryVoucherUDT.TranInvBodyDetails[3];
+			for (int i = 0; i < 2; i++) { Vch.GridInfoConsumed[i].ItemCode = 4; Vch.GridInfoConsumed[i].SrNo = 1001 + i; Vch.GridInfoConsumed[i].MainQty = 2.5 + i; }
+			Vch.OFld = new[] { "batch 9", "blend" };
+			long VchCode = MasterStuctures.SaveInvTransaction2(Vch, 9, null, 0, "F2");
+			Vch.OFld[1] = "blend 2";
+			Assert.Equal(VchCode, MasterStuctures.SaveInvTransaction2(Vch, 9, null, VchCode, "F2"));
+			Assert.Equal(1, TestCompany.Rows("Select * from Tran1 where vchcode = " + VchCode).RecordCount);
+			ADODB.Recordset rs = TestCompany.Rows("Select v1 from Tran2 where vchcode = " + VchCode + " and trantype = 2 order by srno");
+			Assert.Equal(2, rs.RecordCount);
+			Assert.Equal(2.5, Convert.ToDouble(rs.Fields["v1"].Value));
+			rs = TestCompany.Rows("Select OP1, OP2 from VchOtherInfo where vchcode = " + VchCode);
+			Assert.Equal(1, rs.RecordCount);
+			Assert.Equal("blend 2", Convert.ToString(rs.Fields["OP2"].Value));
 		}
 	}
 }

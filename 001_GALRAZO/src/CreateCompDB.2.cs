@@ -60,7 +60,7 @@ namespace GALRAZO
 			"1 Master1(code COUNTER,mastertype LONG,alias,G1 DOUBLE,G2 DOUBLE,name,parentgrp LONG,printname,b1..44 YESNO,D2 DOUBLE,P1..9,t1..99,V1..70 DOUBLE)",
 			"1 MasterAddFldDesc(mastercode LONG,AddDesType LONG,PickItemInfo DOUBLE)",
 			"1 MasterBatch(ItemBatchType LONG,RenumberFrequency,startingNumber,structureName)",
-			"1 MasterBinItem(vchcode LONG,vchtype LONG,VchNo,Dated DATETIME,MasterCode LONG,MCSrNo LONG,SrNo LONG,TargetBin DOUBLE,BranchCode LONG,Rectype LONG,NepaliDate,NepaliFY,FormID,MasterCode1..2 DOUBLE,V1..6 DOUBLE)",
+			"1 MasterBinItem(vchcode LONG,vchtype LONG,VchNo,Dated DATETIME,MasterCode LONG,MCSrNo LONG,SrNo LONG,MasterCode1..2 DOUBLE,TargetBin DOUBLE,V1..6 DOUBLE,BranchCode LONG,Rectype LONG,NepaliDate,NepaliFY,FormID)",
 			"1 MasterBundle(FormID,vchcode LONG,vchtype LONG,VchNo,VchItemSrno LONG,GridSN DOUBLE,Dated DATETIME,ItemCode LONG,MCCode LONG,BinCode LONG,Srno LONG,GridItemCode LONG,GrdTag_MRP DOUBLE,MainQty DOUBLE,AltQty DOUBLE,SubQty DOUBLE,MainUnit DOUBLE,AltUnit DOUBLE,SubUnit DOUBLE,MainPrice DOUBLE,AltPrice DOUBLE,SubPrice DOUBLE,ConFAU DOUBLE,ConFSU DOUBLE,ConFTypeAU DOUBLE,ConFTypeSU DOUBLE,ListPriceMU DOUBLE,ListPriceAU DOUBLE,ListPriceSU DOUBLE,Discount DOUBLE,Markup DOUBLE,LotUID,NotionalPer DOUBLE,NotionalAmt DOUBLE,GrdTag_GrdPrice DOUBLE,GrdTag_GrdAmount DOUBLE,GrdTag_Narration,v1..3 DOUBLE)",
 			"1 MasterCategory(mastercode LONG,catecode LONG,SNo LONG)",
 			"1 MasterHelp(mastercode LONG,Mastertype LONG,MC1,BlockMaster YESNO,BlockNotes MEMO,BlockVchType,DeactivateMaster DOUBLE,DeactivateNotes MEMO)",

@@ -146,6 +146,7 @@ namespace GALRAZO
 				object Value = FieldValue(Source, Fld.Name);
 				if (Value == null || Information.IsDBNull(Value)) continue;
 				Type T = Fld.FieldType;
+				if (Value is string Blank && Blank.Length == 0 && T.IsPrimitive) continue;   // a blank text field leaves a number or flag at 0
 				if (T.IsAssignableFrom(Value.GetType()))
 					Fld.SetValue(Result, Value);
 				else if (T.IsArray && Value is Array Items)

@@ -12,7 +12,7 @@ Partial Public Class frmImportVchFromExcel
     Private Enum StockTrans : Sale = 0 : End Enum ' STypes.TypeTrans: 0 sale, 1 purchase (as frmInventryVch_ReStr's TypeTrans)
     Private Enum EnumTaxType : TaxOnAmount = 2 : End Enum ' STypes.TaxType 2, tax on the amount (the tax-inclusive branch of .9 and frmInventryVch.12 test 2)
     Private Enum TransactionType : ItemDetails = 1 : End Enum ' VchBinItem/TranType kind of an item line, the 1 the other voucher forms write
-    Private Enum VchMasterType : VchSeries = MasterType.Voucher_Series : End Enum
+    Private Enum VchMasterType : VchSeries = 1800 : End Enum ' the import formats' master type (F3 - Add New, CreateF3MasterCode 1800)
 
     ''' <summary>
     ''' InitializeComponent must run before anything else touches a control field, because every

@@ -149,6 +149,8 @@ Partial Public Class frmInventryVch
 
         TmpObjInt64.Add(New NewGlobalConstant.Galaxy("NetAmt", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value, 0)))
         TmpObjInt64.Add(New NewGlobalConstant.Galaxy("HSNCode", "'" & Replace(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_HSNCode).Value & "", "'", "''") & "'"))
+        TmpObjInt64.Add(New NewGlobalConstant.Galaxy("AccPostTaxableNameCess", CellAccountCode(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessAccPost).Value)))
+        TmpObjInt64.Add(New NewGlobalConstant.Galaxy("AccPostTaxableNameACess", CellAccountCode(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessAccPost).Value)))
         '---------------------------------------------------------------
         TmpObjInt64.Add(New NewGlobalConstant.Galaxy("TaxType", 0))
         '-------------------------------------------------------------------------

@@ -99,7 +99,7 @@ Public Class frmRepFilter
                 If ReportID = "Rep5026" Then
                     ' The account ledger filters as the grid reports pass them when they open it.
                     Rep.ReportFilters = New ArrayList From {txtMaster.Text, FromDate, ToDate, "Name", "Single Account (Auto)", "N", "N", "N", "N", "N", "N"}
-                ElseIf txtMaster.Visible Then
+                ElseIf txtMaster.Text <> "" Then
                     Rep.ReportFilters = New ArrayList From {txtMaster.Text, FromDate, ToDate}
                 Else
                     Rep.ReportFilters = New ArrayList From {FromDate, ToDate}

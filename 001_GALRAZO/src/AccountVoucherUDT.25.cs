@@ -41,9 +41,11 @@ namespace GALRAZO
 			{
 				if (Line.Mastercode1 == 0) continue;
 				SrNo++;
-				string Columns = "vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,Amount";
-				string Marks = "?,?,?,?,?,?,?,?";
-				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 0, SrNo, AccVchType, vchData.SeriesCode, vchData.VchDate, vchData.Vchno ?? "", Line.DC_Nature == 2 ? -Line.CreditAmt : Line.DebitAmt };
+				// Amount is Dr positive; V3, which the account balances read, is Dr negative.
+				double Amount = Line.DC_Nature == 2 ? -Line.CreditAmt : Line.DebitAmt;
+				string Columns = "vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,Amount,V3";
+				string Marks = "?,?,?,?,?,?,?,?,?";
+				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 0, SrNo, AccVchType, vchData.SeriesCode, vchData.VchDate, vchData.Vchno ?? "", Amount, -Amount };
 				object Row = Line;
 				foreach (string Pair in Strings.Split(MapAccLine, ","))
 				{

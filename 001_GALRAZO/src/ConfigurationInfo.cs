@@ -1708,8 +1708,8 @@ namespace GALRAZO
 		}
 
 		// Columns of a voucher series' settings as the series screens write them: SeriesConfig (notional
-		// field, job card numbering), SeriesConfig2 (e-mail formats) and the series' own Master1 row.
-		private const string MapSeries = "udtConfigNotationalDetails.NotionalCalOn=V36,udtConfigNotationalDetails.NotionalNature=V37,udtConfigNotationalDetails.EffectOfCostInVch=B81,EnableJobCardNo=B89";
+		// field, job card numbering, grid rows and header height), SeriesConfig2 (e-mail formats) and the series' own Master1 row.
+		private const string MapSeries = "udtConfigNotationalDetails.NotionalCalOn=V36,udtConfigNotationalDetails.NotionalNature=V37,udtConfigNotationalDetails.EffectOfCostInVch=B81,EnableJobCardNo=B89,RowsShowItem=V30,RowsShowBSun=V31,ColHeight=V32";
 		private const string MapSeries2 = "udtConfigPrtEMail.NoOfFormat=v12,udtConfigPrtEMail.FormatName1=v13,udtConfigPrtEMail.FormatName2=v14,udtConfigPrtEMail.FormatName3=v15,udtConfigPrtEMail.FormatName4=v16,udtConfigPrtEMail.FormatName5=v17,udtConfigPrtEMail.NumberCopies1=v18,udtConfigPrtEMail.NumberCopies2=v19,udtConfigPrtEMail.NumberCopies3=v20,udtConfigPrtEMail.NumberCopies4=v21,udtConfigPrtEMail.NumberCopies5=v22,udtConfigPrtEMail.PromptAftSave1=b21,udtConfigPrtEMail.PromptAftSave2=b22,udtConfigPrtEMail.PromptAftSave3=b23,udtConfigPrtEMail.PromptAftSave4=b24,udtConfigPrtEMail.PromptAftSave5=b25,udtConfigPrtEMail.ShowPrintOption1=b26,udtConfigPrtEMail.ShowPrintOption2=b27,udtConfigPrtEMail.ShowPrintOption3=b28,udtConfigPrtEMail.ShowPrintOption4=b29,udtConfigPrtEMail.ShowPrintOption5=b30,udtConfigPrtEMail.SpcDefNoofCopies1=b31,udtConfigPrtEMail.SpcDefNoofCopies2=b32,udtConfigPrtEMail.SpcDefNoofCopies3=b33,udtConfigPrtEMail.SpcDefNoofCopies4=b34,udtConfigPrtEMail.SpcDefNoofCopies5=b35,udtConfigPrtEMail.CanChangeCopies1=b36,udtConfigPrtEMail.CanChangeCopies2=b37,udtConfigPrtEMail.CanChangeCopies3=b38,udtConfigPrtEMail.CanChangeCopies4=b39,udtConfigPrtEMail.CanChangeCopies5=b40";
 
 		private static ADODB.Recordset SeriesRow(string Table, long Code)

@@ -15,13 +15,14 @@ namespace GALRAZO
 		// calls the PrintFuntions field, {TEXT,text,width,align} prints text), as frmConfigInvFormat
 		// saves a format.
 		private static readonly string[] KP_StdItemLayout = {
-			"P1", "{BOLD_ON}{Company_Name,85,C}{BOLD_OFF}|{Company_Add_Line,85,C}|{TEXT,GSTIN :,9,L}{Company_GST_Number,30,L}|{HORIZ_LINE_FULL}|{BOLD_ON}{Vouhcer_Type,85,C}{BOLD_OFF}|{TEXT,No.     :,9,L}{Voucher_Number,30,L}{TEXT,Date :,7,L}{Voucher_Date,12,L}|{TEXT,Party   :,9,L}{Party_Name,76,L}|{TEXT,Address :,9,L}{Party_Add_Line,76,L}|{TEXT,GSTIN   :,9,L}{Party_GSTNo,30,L}|{HORIZ_LINE_FULL}|{TEXT,S.N.,4,L}{TEXT,Description of Item,30,L}{TEXT,HSN,9,L}{TEXT,Qty.,10,R}{BLANK_SPACE,1}{TEXT,Unit,6,L}{TEXT,Rate,10,R}{TEXT,Amount,14,R}|{HORIZ_LINE_FULL}",
-			"P3", "{Item_SrNo,4,L}{Item_Name,30,L}{Item_HSN_Code,9,L}{Item_Qty_Main_Unit,10,R}{BLANK_SPACE,1}{Item_Main_Unit,6,L}{Item_Price,10,R}{Item_Amount,14,R}",
-			"P5", "{HORIZ_LINE_FULL}|{BLANK_SPACE,33}{TEXT,Total,9,L}{Quantity_Grand_Total_Main_Unit,10,R}{BLANK_SPACE,17}{Item_Grand_Total,14,R}",
-			"P7", "{BLANK_SPACE,40}{BS_Name,20,L}{BS_Percentage,9,R}{BS_Amount,14,R}",
-			"P4", "{HORIZ_LINE_FULL}|{BLANK_SPACE,40}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,14,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}{Amount_Grand_Total_In_Words,68,L}|{HORIZ_LINE_FULL}",
-			"P9", "{TEXT,Narration :,12,L}{Narration1,73,L}||{BLANK_SPACE,55}{TEXT,For,4,L}{Company_Print_Name,26,L}||{BLANK_SPACE,55}{TEXT,Authorised Signatory,30,L}"
+			"P1", "{BOLD_ON}{Company_Name,69,C}{BOLD_OFF}|{Company_Add_Line,69,C}|{TEXT,GSTIN :,9,L}{Company_GST_Number,30,L}|{HORIZ_LINE_FULL}|{TEXT,No.     :,9,L}{Voucher_Number,30,L}{TEXT,Date :,7,L}{Voucher_Date,12,L}|{TEXT,Party   :,9,L}{Party_Name,60,L}|{TEXT,Address :,9,L}{Party_Add_Line,60,L}|{TEXT,GSTIN   :,9,L}{Party_GSTNo,30,L}|{HORIZ_LINE_FULL}|{TEXT,S.N.,4,L}{TEXT,Description of Item,22,L}{TEXT,HSN,8,L}{TEXT,Qty.,9,R}{BLANK_SPACE,1}{TEXT,Unit,5,L}{TEXT,Rate,9,R}{TEXT,Amount,11,R}|{HORIZ_LINE_FULL}",
+			"P3", "{Item_SrNo,4,L}{Item_Name,22,L}{Item_HSN_Code,8,L}{Item_Qty_Main_Unit,9,R}{BLANK_SPACE,1}{Item_Main_Unit,5,L}{Item_Price,9,R}{Item_Amount,11,R}",
+			"P5", "{HORIZ_LINE_FULL}|{BLANK_SPACE,26}{TEXT,Total,8,L}{Quantity_Grand_Total_Main_Unit,9,R}{BLANK_SPACE,15}{Item_Grand_Total,11,R}",
+			"P7", "{BLANK_SPACE,29}{BS_Name,20,L}{BS_Percentage,9,R}{BS_Amount,11,R}",
+			"P4", "{HORIZ_LINE_FULL}|{BLANK_SPACE,29}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,11,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}{Amount_Grand_Total_In_Words,52,L}|{HORIZ_LINE_FULL}",
+			"P9", "{TEXT,Narration :,12,L}{Narration1,57,L}||{BLANK_SPACE,41}{TEXT,For,4,L}{Company_Print_Name,24,L}||{BLANK_SPACE,45}{TEXT,Authorised Signatory,24,L}"
 		};
+
 
 		// The Standard print formats every company starts with: a Master1 row each (name
 		// "Standard", V1 its voucher type; an item voucher's document gets KP_StdItemLayout, with V2

@@ -161,12 +161,13 @@ namespace GALRAZO
 			}
 		}
 
-		// One configuration row for each pre-defined series.
+		// One configuration row for each pre-defined series: 10 item rows, 5 bill sundry rows and 23-pixel
+		// headers shown, the grid setting screen's defaults.
 		public void InsertDefaultSeriesConfig()
 		{
 			foreach (int[] Series in new int[][] { KP_MainSeries, KP_OpeningSeries })
 			{
-				for (int i = 0; i < Series.Length; i += 2) KP_InsertRow("SeriesConfig", "[Code]", Series[i]);
+				for (int i = 0; i < Series.Length; i += 2) KP_InsertRow("SeriesConfig", "[Code],[V30],[V31],[V32]", Series[i], 10, 5, 23);
 			}
 		}
 
@@ -210,14 +211,14 @@ namespace GALRAZO
 
 		// The item grid layout of series SeriesCode (voucher type VchType): every column in order,
 		// captioned by its name in words ("ListPriceMU" gives "List Price MU"); item name, quantity,
-		// unit, price and amount shown.
+		// unit, price and amount shown, with FldType 1 (typed, Enter stops there); the others 0 (not typed).
 		public void InsertDefaultMaster_GridSetting(int SeriesCode, int VchType)
 		{
 			string Shown = ",ItmName,Qty,Unit,ListPriceAllUnit,NetAmt,";
 			for (int i = 0; i < KP_GridIDs.Length; i++)
 			{
 				int Width = KP_GridIDs[i] == "ItmName" ? 300 : 100;
-				KP_InsertRow("GridSetting", "[SeriesCode],[SrNo],[GridID],[Caption],[width],[Visible],[Defwidth],[DefSeq],[FldType]", SeriesCode, i, "GrdTag_" + KP_GridIDs[i], System.Text.RegularExpressions.Regex.Replace(KP_GridIDs[i], "(?<=[a-z0-9])(?=[A-Z])", " "), Width, Shown.Contains("," + KP_GridIDs[i] + ","), Width, i, 0);
+				KP_InsertRow("GridSetting", "[SeriesCode],[SrNo],[GridID],[Caption],[width],[Visible],[Defwidth],[DefSeq],[FldType]", SeriesCode, i, "GrdTag_" + KP_GridIDs[i], System.Text.RegularExpressions.Regex.Replace(KP_GridIDs[i], "(?<=[a-z0-9])(?=[A-Z])", " "), Width, Shown.Contains("," + KP_GridIDs[i] + ","), Width, i, Shown.Contains("," + KP_GridIDs[i] + ",") ? 1 : 0);
 			}
 		}
 

@@ -21,18 +21,21 @@ namespace GALRAZO
 			ListName.SelectedIndex = ListName.FindString(SearchText ?? "");
 		}
 
+		// A party's GST dealer types in the order of their stored codes 0 to 3 (Master1 V11 of an
+		// account, as the billing details screen saves them).
+		internal static readonly string[] KP_DealerTypes = { "Un-Registered", "Registered", "Composition", "UIN Holder" };
+
 		// **Purpose            :The fixed GST lists: "UnitGST" the unit quantity codes, "DealerType"
-		//                       the company's GST dealer types (as the company forms offer them)
+		//                       the party dealer types the account form offers
 		public static void fetchListGSTUnitFY(System.Windows.Forms.ListBox ListName, string SearchText, string ListKind, int KeyAscii = 0)
 		{
-			FillFixedList(ListName, SearchText, ListKind == "UnitGST" ? KP_GSTUnits : ListKind == "DealerType" ? new[] { "Regular", "Composition" } : new string[0]);
+			FillFixedList(ListName, SearchText, ListKind == "UnitGST" ? KP_GSTUnits : ListKind == "DealerType" ? KP_DealerTypes : new string[0]);
 		}
 
-		// **Purpose            :"AccDealerType": a party's GST dealer types in the order of their
-		//                       stored codes 0 to 3 (as the billing details screen saves them)
+		// **Purpose            :"AccDealerType": a party's GST dealer types
 		public static void fetchListAccDealer(System.Windows.Forms.ListBox ListName, string SearchText, string ListKind)
 		{
-			FillFixedList(ListName, SearchText, ListKind == "AccDealerType" ? new[] { "Un-Registered", "Registered", "Composition", "UIN Holder" } : new string[0]);
+			FillFixedList(ListName, SearchText, ListKind == "AccDealerType" ? KP_DealerTypes : new string[0]);
 		}
 	}
 }

@@ -697,10 +697,10 @@ namespace GALRAZO
 			return Operators.CompareString(Strings.UCase(Strings.Left(Strings.Trim(YesNo), 1)), "Y", false) == 0;
 		}
 
-		// **Purpose            :True gives "Yes" and False "No", the text the Yes/No boxes show.
+		// **Purpose            :True gives "Y" and False "N", the text the Yes/No boxes show.
 		public static string MasterTrueFalse2YesNo(bool TrueFalse)
 		{
-			return TrueFalse ? "Yes" : "No";
+			return TrueFalse ? "Y" : "N";
 		}
 
 		// **Purpose            :A new id for one open form, used to keep its working rows (FormID) apart.

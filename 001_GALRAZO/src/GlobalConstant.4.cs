@@ -167,11 +167,13 @@ namespace GALRAZO
 		}
 
 		// **Purpose            :The master type a new master is created under from a list kind (the
-		//                       F3 new master of an optional field list), 0 when there is none
+		//                       F3 new master of an optional field list), 0 when there is none; a
+		//                       party dealer type gives its stored code (KP_DealerTypes)
 		public static long MasterString2Constant(string ListKind)
 		{
 			string PrintVch;
-			return ListKind2MasterType(ListKind, out PrintVch);
+			int Dealer = Array.IndexOf(KP_DealerTypes, ListKind);
+			return Dealer >= 0 ? Dealer : ListKind2MasterType(ListKind, out PrintVch);
 		}
 
 		// **Purpose            :The name before (LoadPrvMasterCode) or after (LoadNextMasterCode)

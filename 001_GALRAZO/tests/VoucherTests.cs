@@ -60,7 +60,9 @@ namespace GALRAZO.Tests
 				new AccountingVoucherUDT.TranAccBodyDetails()   // the grid's empty last row
 			};
 			Vch.OpnInfo = new[] { new InventryVoucherUDT.udtMasterOpn { MasterCode = 1083, SrNo = 1, RefNo = "B1", Amount = -750, DC_Nature = 2 } };
+			double Before = GlobalConstant.C_MS.GetAccountBalance(1083, "01-07-2024", 0, true, false);
 			long VchCode = Acc.SaveAccVoucher(Vch, 14, 0);
+			Assert.Equal(Before + 750, GlobalConstant.C_MS.GetAccountBalance(1083, "01-07-2024", 0, true, false));   // credited
 			Vch.Narr2 = "modified";
 			Vch.OpnInfo[0].RefNo = "B2";   // a modify replaces the voucher's bill references
 			Assert.Equal(VchCode, Acc.SaveAccVoucher(Vch, 14, VchCode));

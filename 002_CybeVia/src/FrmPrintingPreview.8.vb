@@ -36,7 +36,6 @@ Partial Public Class FrmPrintingPreview
     ''' </summary>
     Private Sub FrmPrintingPreview_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         lblwait.Refresh()
-        Console.Error.WriteLine("HNDBG shown " & D_PrintID & " vch " & VchCode & " fmt " & MasterFormatCode & " printer " & D_PrinterName)
         Select Case D_PrintID
             Case 2 : Button3_Click(sender, e)
             Case 3 : Button6_Click(sender, e)
@@ -44,7 +43,8 @@ Partial Public Class FrmPrintingPreview
                 If PrinterSettings.InstalledPrinters.Count = 0 Then ShowPages(RenderPages()) : Exit Sub
                 Button2_Click(sender, e)
         End Select
-        Me.Close()
+        ' Ends the dialog as Close does; Mono leaves it open on a Close once printing has run.
+        DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>Lays the voucher out in pages for PrintDocument2, as copy P_Copy.</summary>
@@ -103,7 +103,6 @@ Partial Public Class FrmPrintingPreview
         PrintDocument2.DocumentName = If(D_PrinterTitle & "" = "", P_FormatName & "", D_PrinterTitle)
         For N As Integer = 1 To Math.Max(1, Copies)
             BuildPages(N)
-            Console.Error.WriteLine("HNDBG pages " & txtFinalPrinting)
             PrintDocument2.Print()
         Next
     End Sub

@@ -2,19 +2,20 @@
 Partial Public Class KPGridW
     Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         RaiseEvent RowColEnter(sender, e)
+        ' A host that takes Enter in RowColEnter moves on itself, so the grid's own Enter move (a row down) is left out.
+        If e.KeyCode = Keys.Enter AndAlso RowColEnterEvent IsNot Nothing Then e.Handled = True
     End Sub
 
     Private Sub Grid_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         RaiseEvent RowColKeyPress(sender, e)
     End Sub
 
-    ' The hosts move on Enter themselves (RowColEnter) and edit through their pop-ups. Mono's DataGridView still moves a
-    ' row down after KeyDown even when the key was handled, and a click on the current cell begins native editing
-    ' whatever the EditMode, so the inner grid keeps both to itself.
+    ' Mono's DataGridView runs its own key handling after KeyDown even when a handler marked the key handled, and a
+    ' click on the current cell begins native editing whatever the EditMode; the hosts edit through their pop-ups.
     Friend Class KPGrid
         Inherits DataGridView
         Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
-            Return e.KeyCode = Keys.Enter OrElse MyBase.ProcessDataGridViewKey(e)
+            Return e.Handled OrElse MyBase.ProcessDataGridViewKey(e)
         End Function
         Public Overrides Function BeginEdit(ByVal selectAll As Boolean) As Boolean
             Return EditMode <> DataGridViewEditMode.EditProgrammatically AndAlso MyBase.BeginEdit(selectAll)

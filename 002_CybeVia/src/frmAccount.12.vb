@@ -449,10 +449,10 @@ Partial Public Class frmAccount
             txtTeleNo.TextBox1.Text = udtAccount.TelNo
             txtTransport.TextBox1.Text = udtAccount.Transport
 
-            ' A dealer type of 0 or below shows "Un-Registered". Positive values are turned into
-            ' text by MasterConstant2String.
+            ' A dealer type of 0 or below shows "Un-Registered". Positive values show the dealer type
+            ' of that code, as MasterString2Constant saved it; a code that is none shows blank.
             If udtAccount.TypeDealer > 0 Then
-                txtTypeDealer.TextBox1.Text = MasterStuctures.MasterConstant2String(CStr(udtAccount.TypeDealer))
+                txtTypeDealer.TextBox1.Text = GlobalConstant.KP_DealerTypes.ElementAtOrDefault(CInt(udtAccount.TypeDealer))
             Else
                 txtTypeDealer.TextBox1.Text = "Un-Registered"
             End If

@@ -605,6 +605,58 @@ Public Class frmBillByBillRefAct
         End If
     End Sub
 
+    ' Ok, as in frmBillByBillRef: the rows down to the first without a method become line AccountRow of
+    ' udtAccountRefArray, which the accounting voucher lists and saves, and the allocated total goes back in
+    ' Allocated_AccAmount. An amount left on account is kept only when the message leaves YesNoClick non-zero.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSave.Click
+        GlobalConstant.FullAllocation_RefAmt = True
+        If lblOnAccount.Visible Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Bill By Bill Amount is Not Fully Allocated. : " & OnAccountAmount & " " & AccountDC_Nataure & "r and Allocated Amt. : " & lblCrDr_Amt.Text & " " & lblCrDr_Nature.Text & " Bill By Bill Ref. is not fully adjusted."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            GlobalConstant.FullAllocation_RefAmt = False
+            If CompInfo.YesNoClick = 0 Then Exit Sub
+        End If
+        GlobalConstant.Allocated_AccAmount = lblCrDr_Amt.Text
+        Dim Last As Integer = UBound(GlobalConstant.udtAccountRefArray, 2)
+        For i As Integer = 0 To Last
+            GlobalConstant.udtAccountRefArray(AccountRow, i) = Nothing
+        Next
+        For i As Integer = 0 To Math.Min(KpGridW1.Grid.Rows.Count - 1, Last)
+            Dim Row As DataGridViewRow = KpGridW1.Grid.Rows(i)
+            If Row.Cells(GrdTag_Method).Value = Nothing Then Exit For
+            Dim R As InventryVoucherUDT.udtMasterOpn = Nothing
+            R.SrNo = i + 1
+            R.Method = Row.Cells(GrdTag_Method).Value
+            R.MasterCode = C_MS.MasterName2Code(AccountName, 2, 0)
+            R.RefNo = Row.Cells(GrdTag_Ref).Value
+            ' Credit rows are stored negated: 250 Cr gives Amount -250, 250 Dr gives 250.
+            If Row.Cells(GrdTag_DC).Value = "D" Then
+                R.DebitAmt = Row.Cells(GrdTag_Amount).Value
+                R.Amount = R.DebitAmt
+            Else
+                R.CreditAmt = Row.Cells(GrdTag_Amount).Value
+                R.Amount = -R.CreditAmt
+            End If
+            R.OrgnalBillAmt = Row.Cells(GrdTag_OrigAmt).Value
+            If R.Method = "Adj. Ref." Or R.Method = "Append Ref." Then R.RefCode = C_MS.GetAdjustment_RefCode(R.MasterCode, R.RefNo)
+            R.Dated = CrOpDate
+            R.DC_Nature = GlobalConstant.MasterDrCr2Code(Row.Cells(GrdTag_DC).Value)
+            R.DueDate = Date.ParseExact(Trim(Row.Cells(GrdTag_DueDate).Value), "dd-MM-yyyy", Nothing)
+            If MultiCurrINAccount Then
+                R.MultiCur = C_MS.MasterName2Code(Row.Cells(GrdTag_MultiCurr).Value, 7, 0)
+                R.MiltiCurrAmt = Row.Cells(GrdTag_MultiCurrAmt).Value
+            End If
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration Then R.Narration = Row.Cells(GrdTag_Narration).Value
+            If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef Then R.RefGrp = C_MS.MasterName2Code(Row.Cells(GrdTag_Group).Value, 115, 0)
+            GlobalConstant.udtAccountRefArray(AccountRow, i) = R
+        Next
+        Me.Close()
+    End Sub
+
     ' The totals under the grid, refreshed from its rows.
     Private Sub reCalculate()
         RecalculateGrid()

@@ -72,7 +72,7 @@ Partial Public Class frmImportVchFromExcel
            End If
 
            K.Add(New Galaxy("PartyCode", vchData.Party))
-           K.Add(New Galaxy("PartyState", Acc.StateName))
+           K.Add(New Galaxy("PartyState", KP_StringValue(Acc.StateName)))
            K.Add(New Galaxy("PartyStateCode", C_MS.MasterName2Code(Acc.StateName, 56, 0)))
 
            K.Add(New Galaxy("LocalInterstate", STypes.Region))

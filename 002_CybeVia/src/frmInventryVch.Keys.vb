@@ -98,6 +98,41 @@ Partial Public Class frmInventryVch
         ItmFromListMasters = Nothing
     End Sub
 
+    ' Enter in the barcode box (POS barcode picking): the item whose name or alias was scanned, else the item of the
+    ' scanned serial number, goes on the current row as a pick from the item list does; a serial number is then taken
+    ' for the row (BarcodeSrno_Error / BarcodeSrno_setting: quantity 1 and its price).
+    Private Sub txtItemBarcode_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemBarcode.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        Dim Code As String = Trim(txtItemBarcode.TextBox1.Text)
+        Dim ItemName As String = If(C_MS.MasterName2Code(Code.Replace("'", "''"), 6, 0) > 0, Code, C_MS.MasterAlias2Name(Code.Replace("'", "''"), 6))
+        Dim SerialItem As Long = 0
+        If ItemName = "" Then
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ItemCode From ItemSerialNumer where SerialNo = ?", 1, Code)
+            If Not Rs.EOF Then SerialItem = Rs.Fields("ItemCode").Value : ItemName = C_MS.MasterCode2Name(SerialItem)
+        End If
+        If ItemName = "" Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Item Found"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtItemBarcode.TextBox1.Text = ""
+            Exit Sub
+        End If
+        Dim Row As Integer = KpGridW1.Grid.CurrentRow.Index
+        ListMasters.TextBox1.Text = ItemName
+        KpGridW1.Grid.Rows(Row).Cells(GrdTag_ItmName).Value = ItemName
+        tmpR1 = Row
+        tmpEnterFromListMasters = True
+        ListMasters_ItemToRow()
+        tmpEnterFromListMasters = False
+        If SerialItem > 0 AndAlso Not BarcodeSrno_Error(Code, Row, 0, SerialItem) Then BarcodeSrno_setting(Code, Row, 0, SerialItem)
+        txtItemBarcode.Visible = False
+        KpGridW1.Focus()
+        loadGridChanges(Row, 0, False)
+    End Sub
+
     ' F5: another series of this voucher type is picked in the series menu, and the voucher in hand moves to it (its
     ' series code, the series settings VchSer and the title). Closing the menu without a series changes nothing.
     Private Sub settingF5_changeSeries()

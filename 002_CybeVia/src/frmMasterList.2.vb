@@ -410,7 +410,7 @@ ErrDesc:        KpBackScreen1.ProgBar.Visible = False
     End Sub
     Private Sub frmMasterList_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Dispose()
+            Close()
         End If
         ' Either Alt or Ctrl with the same letter starts the same action.
         If (e.Alt = True And e.KeyCode = System.Windows.Forms.Keys.C) Or (e.Control = True And e.KeyCode = System.Windows.Forms.Keys.C) Then

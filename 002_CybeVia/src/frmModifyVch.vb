@@ -528,7 +528,7 @@ Public Class frmModifyVch
             frmMsgOk.lblMsg.Text = "No Vch. Found."
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
-            txtSeries.Focus()
+            e.Cancel = True
             Exit Sub
         End If
 
@@ -539,7 +539,8 @@ Public Class frmModifyVch
                                                                            , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany _
                                                                            , NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
 
-        txtDateNepali.TextDateBefore = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), txtVchNo.TextBox1.Text _
+        ' A last voucher whose number finds no date gives "NOVchFound", which is no date; the date kept is the one before.
+        If txtDateNepali.TextBox1.Text <> "NOVchFound" Then txtDateNepali.TextDateBefore = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), txtVchNo.TextBox1.Text _
                                                                            , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany _
                                                                            , NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
         ' Trimming leaves the bare number in the box. PadLeft only adds spaces on the left, so
@@ -573,7 +574,7 @@ Public Class frmModifyVch
             frmMsgOk.lblMsg.Text = "No Vch. Found."
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
-            txtVchNo.Focus()
+            e.Cancel = True
             Exit Sub
         End If
         txtDateNepali.TextBox1.Text = result

@@ -1,5 +1,5 @@
-' Report filter: each report menu entry sets ReportID and opens it. It asks the period (and the account or item of a
-' ledger, or the kind for bulk e-way bills / e-invoices) and opens the report form with NewMasterType = ReportID and the
+' Report filter: each report menu entry sets ReportID and opens it. It asks the period (and the account or item of a ledger or
+' account summary, or the kind for bulk e-way bills / e-invoices) and opens the report form with NewMasterType = ReportID and the
 ' positional ReportFilters those forms read.
 Public Class frmRepFilter
     Inherits System.Windows.Forms.Form

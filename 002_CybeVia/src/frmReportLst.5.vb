@@ -234,4 +234,85 @@ Partial Class frmReportLst
         Loop
         MastList.Items.Add(New ListViewItem(If(Mode = 0, {"Total", "", "", "", "", Format(Tot(4), "0.00"), ""}, If(Mode = 1, {"Total", Format(Tot(4), "0.00")}, {"Total", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00"), Format(Tot(3), "0.00"), Format(Tot(4), "0.00")}))))
     End Sub
+
+    ' Trial balance as a tree of the account groups (Master1 type 1 chained by parentgrp): each group's total (its
+    ' sub-groups taken in) before its sub-groups and accounts; Detailed gives opening, period debit, credit and closing.
+    Private Sub LoadTrialTree(ByVal Detailed As Boolean)
+        If Detailed Then RepColumns("Trial Balance (Tree View)", "Group / Account", "Opening", "Debit", "Credit", "Closing") Else RepColumns("Trial Balance (Tree View)", "Group / Account", "Debit", "Credit")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim Sub1 As String = "(Select sum(Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0" & NotCancelled
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.code, M.mastertype, M.name, M.parentgrp, M.V1, M.V6, " & Sub1 & " And T.dated < ?) as Bef, " & Sub1 & " And T.Amount > 0 And T.dated >= ? And T.dated <= ?) as Dr, " & Sub1 & " And T.Amount < 0 And T.dated >= ? And T.dated <= ?) as Cr From Master1 M Where M.mastertype In (1, 2) Order By M.name", 1, SDate, SDate, EDate, SDate, EDate)
+        Dim Grps As New Dictionary(Of Long, Object()), Accs As New List(Of Object())
+        Do While Not rs.EOF
+            Dim P As Long = Val(rs.Fields("parentgrp").Value & "")
+            If Val(rs.Fields("mastertype").Value & "") = 1 Then
+                Grps(CLng(rs.Fields("code").Value)) = {rs.Fields("name").Value & "", P}
+            Else
+                Dim V As Double() = {Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1) + Val(rs.Fields("Bef").Value & ""), Val(rs.Fields("Dr").Value & ""), -Val(rs.Fields("Cr").Value & "")}
+                If Math.Round(Math.Abs(V(0)) + V(1) + V(2), 2) <> 0 Then Accs.Add({rs.Fields("name").Value & "", P, V})
+            End If
+            rs.MoveNext()
+        Loop
+        Dim Row As Func(Of String, Double(), ListViewItem) = Function(N, V)
+                                                                 Dim A() As String = DrCr(V(0) + V(1) - V(2))
+                                                                 Return New ListViewItem(If(Detailed, {N, BalText(V(0)), Format(V(1), "0.00"), Format(V(2), "0.00"), BalText(V(0) + V(1) - V(2))}, {N, A(0), A(1)}))
+                                                             End Function
+        Dim InGrp As Func(Of Long, Long, Boolean) = Function(G, Under)
+                                                        For n As Integer = 0 To 50
+                                                            If G = Under Then Return True
+                                                            If G = 0 OrElse Not Grps.ContainsKey(G) Then Return False
+                                                            G = CLng(Grps(G)(1))
+                                                        Next
+                                                        Return False
+                                                    End Function
+        Dim Emit As Action(Of Long, String) = Nothing
+        Emit = Sub(G, Indent)
+                   Dim T(2) As Double, Any As Boolean
+                   For Each A In Accs.FindAll(Function(x) InGrp(CLng(x(1)), G))
+                       For i As Integer = 0 To 2 : T(i) += CType(A(2), Double())(i) : Next
+                       Any = True
+                   Next
+                   If Not Any Then Exit Sub
+                   MastList.Items.Add(Row(Indent & CStr(Grps(G)(0)), T))
+                   For Each K In Grps.Keys.Where(Function(x) CLng(Grps(x)(1)) = G).ToList()
+                       Emit(K, Indent & "   ")
+                   Next
+                   For Each A In Accs.FindAll(Function(x) CLng(x(1)) = G)
+                       MastList.Items.Add(Row(Indent & "   " & CStr(A(0)), CType(A(2), Double())))
+                   Next
+               End Sub
+        For Each K In Grps.Keys.Where(Function(x) Not Grps.ContainsKey(CLng(Grps(x)(1)))).ToList()
+            Emit(K, "")
+        Next
+        Dim Tot(2) As Double, TDr, TCr As Double
+        For Each A In Accs
+            Dim V As Double() = CType(A(2), Double()), C As Double = V(0) + V(1) - V(2)
+            For n As Integer = 0 To 2 : Tot(n) += V(n) : Next
+            If C > 0 Then TDr += C Else TCr -= C
+        Next
+        MastList.Items.Add(If(Detailed, Row("Total", Tot), New ListViewItem({"Total", Format(TDr, "0.00"), Format(TCr, "0.00")})))
+    End Sub
+
+    ' Monthly summary (columnar): each account's net movement (Dr / Cr) in each month of the period.
+    Private Sub LoadMonthlyColumnar()
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim Months As New List(Of String) From {"Account"}
+        Dim D As Date = New Date(SDate.Year, SDate.Month, 1)
+        Do While D <= EDate
+            Months.Add(Format(D, "MMM yyyy")) : D = D.AddMonths(1)
+        Loop
+        RepColumns("Monthly Summary (Columnar)", Months.ToArray())
+        Lbl_Header3.Text = Format(SDate, "dd-MM-yyyy") & " to " & Format(EDate, "dd-MM-yyyy")
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select (Select name From Master1 Where code = T.mastercode1) as Acc, T.dated, T.Amount From Tran2 T Where T.trantype = 0 And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By 1", 1, SDate, EDate)
+        Dim Rows As New SortedDictionary(Of String, Double())
+        Do While Not rs.EOF
+            Dim K As String = rs.Fields("Acc").Value & "", Dt As Date = CDate(rs.Fields("dated").Value)
+            If Not Rows.ContainsKey(K) Then Rows(K) = New Double(Months.Count - 2) {}
+            Rows(K)((Dt.Year - SDate.Year) * 12 + Dt.Month - SDate.Month) += Val(rs.Fields("Amount").Value & "")
+            rs.MoveNext()
+        Loop
+        For Each K In Rows.Keys
+            MastList.Items.Add(New ListViewItem(New String() {K}.Concat(Rows(K).Select(Function(x) BalText(x))).ToArray()))
+        Next
+    End Sub
 End Class

@@ -22,6 +22,9 @@ namespace GALRAZO.Tests
 			Assert.Equal(252, C_MS.MasterSeriesName2Code("Main", (int)Return));
 			Assert.Equal(0, C_MS.MasterName2Code("Cash", 1, ref z));
 			Assert.Equal("", C_MS.MasterCode2Name(987654));
+			// A seeded GST category loads with its rates, from the columns the tax category list shows (V2 IGST, V3 CGST, V4 SGST).
+			MasterConfig.udtMasterTaxCategory Gst = MasterConfig.LoadTaxCategory(C_MS.MasterName2Code("GST 18%", GlobalConstant.ConstMasterTaxCategory, ref z));
+			Assert.Equal(new[] { 18.0, 9.0, 9.0 }, new[] { Convert.ToDouble(Gst.TaxIGST), Convert.ToDouble(Gst.TaxCGST), Convert.ToDouble(Gst.TaxSGST) });
 		}
 
 		[Fact]

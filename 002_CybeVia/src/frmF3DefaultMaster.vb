@@ -327,6 +327,7 @@ Public Class frmF3DefaultMaster
                 Dim mP As GlobalConstant.MasterDetails
                 mP.Code = ModMasterCode
                 mP.Name = txtName.TextBox1.Text
+                mP.V3 = Vchtype   ' the voucher type the import formats' list selects by
                 MasterStuctures.SaveAllMaster(mP, CreateF3MasterCode)
                 GlobalConstant.Master_AltM = rstTemp.Name
                 If Master_F3New = True Then

@@ -516,7 +516,8 @@ Public Class frmModifyVch
     ''' voucher. The user can then accept them or type another number.
     ''' </summary>
     Private Sub txtSeries_Validating(sender As Object, e As CancelEventArgs) Handles txtSeries.Validating
-
+        ' As in the number and date boxes, no series means nothing to look up (cmdOk_Click empties it after each voucher).
+        If txtSeries.TextBox1.Text = "" Then Exit Sub
         Dim tmpVchCode As String = GlobalConstant.C_MS.GetLastVchNo_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType) _
                                                                            , GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
 

@@ -101,7 +101,7 @@ namespace GALRAZO
 			"1 SerialAutoGenrate(Component,Chr,PadChr,Alignment)",
 			"1 SerialNumerStructure(itemcode LONG,Srno LONG,Component,ChrWidth DOUBLE,PadChr,Alignment)",
 			"1 SeriesConfig(code LONG,b1..89 YESNO,V1..37 DOUBLE)",
-			"1 SeriesConfig2(Code LONG)",
+			"1 SeriesConfig2(Code LONG,b1..40 YESNO,v1..22 DOUBLE)",
 			"1 SeriesSideWays(code LONG,srno LONG,caption,particular,sidewaytype LONG)",
 			"1 Setting(SrNo LONG,EditionType LONG,Name,NodeID LONG,TagName)",
 			"1 Settlement(Vchcode LONG,Card10Acc DOUBLE,Card10Amt DOUBLE,Card1Acc DOUBLE,CARD1AMT DOUBLE,Card2Acc DOUBLE,CARD2AMT DOUBLE,Card3Acc DOUBLE,CARD3AMT DOUBLE,Card4Acc DOUBLE,Card4Amt DOUBLE,Card5Acc DOUBLE,Card5Amt DOUBLE,Card6Acc DOUBLE,Card6Amt DOUBLE,Card7Acc DOUBLE,Card7Amt DOUBLE,Card8Acc DOUBLE,Card8Amt DOUBLE,Card9Acc DOUBLE,Card9Amt DOUBLE,CashAcc DOUBLE,CASHAMT DOUBLE,ChequeAcc DOUBLE,CHEQUEAMT DOUBLE,PartyAcc DOUBLE,PARTYAMT DOUBLE)",

@@ -168,6 +168,8 @@ namespace GALRAZO
 			foreach (int[] Series in new int[][] { KP_MainSeries, KP_OpeningSeries })
 			{
 				for (int i = 0; i < Series.Length; i += 2) KP_InsertRow("SeriesConfig", "[Code],[V30],[V31],[V32]", Series[i], 10, 5, 23);
+				// the print and e-mail format rows that the series' print settings update
+				for (int i = 0; i < Series.Length; i += 2) KP_InsertRow("SeriesConfig2", "[Code]", Series[i]);
 			}
 		}
 

@@ -120,6 +120,9 @@ namespace GALRAZO.Tests
 			Assert.Equal(1, rs.RecordCount);
 			Assert.Equal(1000.0, Convert.ToDouble(rs.Fields["V5"].Value));
 			Assert.Equal("Paise", rs.Fields["T3"].Value);
+			// Each series has its print/e-mail format row, which frmConfigEmail updates and the series settings read.
+			GlobalConstant.KP_Query("UPDATE SeriesConfig2 SET v12=2,v13=5,b21=True where Code = 258", 1);
+			Assert.Equal(2, Convert.ToInt32(GlobalConstant.c_config.LoadVoucherSeriesConfig(258).udtConfigPrtEMail.NoOfFormat));
 
 			// An item as the Excel import saves one (frmImportExcelAccount.CreateItemMaster), sold in a
 			// sales voucher (type 9, series "Main") as SaveInvVoucher writes it, read back as

@@ -439,8 +439,8 @@ Public Class KPTextBox
                     ' Tab, so the grid decides where focus goes.
                     If Me.TextFromGrid = CybeVia.TextFromGrid.GridText Then EnterKey_NotValid = True : e.Handled = True
                     ' EnterKey_NotValid is consumed here. When it is set, it is cleared and no Tab
-                    ' is sent; when it is clear, it is set and focus moves on with Tab.
-                    If Not EnterKey_NotValid Then EnterKey_NotValid = True : SendKeys.Send("{TAB}") Else EnterKey_NotValid = False
+                    ' is sent; when it is clear, focus moves on with Tab.
+                    If Not EnterKey_NotValid Then SendKeys.Send("{TAB}") Else EnterKey_NotValid = False
                     e.Handled = True
                 End If
 

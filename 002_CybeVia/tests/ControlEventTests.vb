@@ -47,6 +47,7 @@ Public Class ControlEventTests
             Key(c.TextBox1, Keys.Enter, ChrW(13))
             Key(c.TextBox1, Keys.Enter, ChrW(13))
             Assert.Equal({"Change Cash", "KeyDown Enter Cash", "Validate Cash", "KeyDown Enter Cash", "Validate Cash"}, log)
+            Assert.False(CompInfo.EnterKey_NotValid)   ' an Enter that moves on leaves the next Enter free to move on too
 
             log.Clear() : c.TextFromGrid = TextFromGrid.GridText
             Assert.True(Key(c.TextBox1, Keys.Enter, ChrW(13)).SuppressKeyPress)

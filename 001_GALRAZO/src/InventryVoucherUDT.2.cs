@@ -37,7 +37,7 @@ namespace GALRAZO
 		// **Purpose            :Saves an inventory voucher: its Tran1 header (v1 party, v2 material
 		//                       centre, v3 sale/purchase type, v23 currency, v25 price list, v38 second
 		//                       party, v39 job card process) and its item lines as Tran2 rows
-		//                       (TranType 1). VchCode 0 makes a new voucher; otherwise the voucher's
+		//                       (TranType 1), and posts it to its accounts (SaveInvVoucherAccounts). VchCode 0 makes a new voucher; otherwise the voucher's
 		//                       lines are replaced. Progress goes from 0 to 100. Gives the voucher code.
 		//                       BooksFromRoman, and the two flags both callers pass as False, do not
 		//                       change the save.
@@ -100,6 +100,7 @@ namespace GALRAZO
 				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
 				Progress?.Report((int)((n + 1) * 100L / Lines.Length));
 			}
+			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
 			Progress?.Report(100);
 			return VchCode;
 		}

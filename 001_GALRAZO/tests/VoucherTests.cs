@@ -43,6 +43,29 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_SaleWithGST_PostsPartySalesAndTaxes()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(236, 2);   // 2 x 100 + CGST 9% + SGST 9%
+			Vch.GridInfo[0].ListPriceMU = 100; Vch.GridInfo[0].NetAmt = 236; Vch.GridInfo[0].CGSTPer = 9; Vch.GridInfo[0].SGSTPer = 9;
+			Vch.GridInfo[0].CGSTAmt = 18; Vch.GridInfo[0].SGSTAmt = 18;
+			Vch.GridInfo[0].AccPostName = "4"; Vch.GridInfo[0].AccPostTax_CGST = 1118; Vch.GridInfo[0].AccPostTax_SGST = 1117;
+			double Before = GlobalConstant.C_MS.GetAccountBalance(1083, "01-07-2024", 0, true, false);
+			InventryVoucherUDT SaveData = new InventryVoucherUDT();
+			long VchCode = SaveData.SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			Assert.Equal(VchCode, SaveData.SaveInvVoucher(Vch, 9, null, VchCode, "F2", DateTime.MinValue, false, false));   // a modify replaces the lines
+			ADODB.Recordset rs = TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
+			Assert.Equal(4, rs.RecordCount);
+			foreach (double[] Want in new[] { new double[] { 1083, 236 }, new double[] { 4, -200 }, new double[] { 1118, -18 }, new double[] { 1117, -18 } })
+			{
+				Assert.Equal(Want[0], Convert.ToDouble(rs.Fields["mastercode1"].Value));
+				Assert.Equal(Want[1], Convert.ToDouble(rs.Fields["Amount"].Value));
+				rs.MoveNext();
+			}
+			Assert.Equal(Before - 236, GlobalConstant.C_MS.GetAccountBalance(1083, "01-07-2024", 0, true, false));   // debited
+		}
+
+		[Fact]
 		public void SaveAccVoucher_Receipt_LoadsBackThroughLoadCopDupVch()
 		{
 			TestCompany.Open();

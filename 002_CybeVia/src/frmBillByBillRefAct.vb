@@ -506,7 +506,7 @@ Public Class frmBillByBillRefAct
     ''' txtDescription serves two columns: the reference for "New Ref."/"Advance" rows and the
     ''' narration. Enter writes its text back to whichever of the two is current.
     ''' </summary>
-    Private Sub txtDescription_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDescription.KeyDown
+    Private Sub txtDescription_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDescription.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             Dim I_R1 As Integer
             txtDescription.Visible = False

@@ -7,16 +7,18 @@ Partial Public Class frmInventryVch
     Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
         ' And binds tighter than Or here. Ctrl+M counts only on "Slab No.", and Alt+M counts
         ' whenever the text is not exactly "Slab No.". Ctrl+J, F6 and Alt+3/4/5 always count. Any
-        ' other key hides the box and returns focus to the item grid.
+        ' other Enter or Escape hides the box and returns focus to the item grid; Enter then goes to the grid's Enter
+        ' path with the typed value. Other keys are typing.
         If (txtNumber.TextBox1.Text = "Slab No.") And (e.KeyData = (Keys.Control + Keys.M)) Or
             ((e.Alt And e.KeyCode = Keys.M) And (txtNumber.TextBox1.Text.ToUpper = "ITEM DESCRIPTION" Or
             txtNumber.TextBox1.Text.ToUpper = "DESCRIPTION" Or txtNumber.TextBox1.Text <> "Slab No.")) Or
             (e.KeyData = (Keys.Control + Keys.J)) Or (e.KeyData = (Keys.F6)) _
             Or (e.Alt And e.KeyCode = Keys.D3) Or (e.Alt And e.KeyCode = Keys.D4) Or (e.Alt And e.KeyCode = Keys.D5) Then
 
-        Else
+        ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Escape Then
             txtNumber.Visible = False
             KpGridW1.Focus()
+            KpGridW1_RowColEnter(txtNumber, e)
         End If
 
     End Sub

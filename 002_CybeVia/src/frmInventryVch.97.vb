@@ -119,7 +119,29 @@ GoToNextRow:
         FormSetting_RowChangeConsumedWhileSelected(KpGridConsumed.Grid.CurrentCell.RowIndex)
     End Function
 #End If
+    ' Enter on an item cell (raised by the grid, or by txtNumber with the number typed over the cell): the number goes
+    ' into the cell and the row is recalculated and stored, the column's worker runs, then the cursor moves on (a row
+    ' down after the last input column).
     Private Async Sub KpGridW1_RowColEnter(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
+        If e.KeyCode <> Keys.Enter OrElse WaitAsyncEnterResponse OrElse KpGridW1.Grid.CurrentCell Is Nothing Then Exit Sub
+        Dim r As Integer = KpGridW1.Grid.CurrentRow.Index, c As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
+        If Len(KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName).Value) = 0 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName) : Exit Sub
+        If sender Is txtNumber Then
+            If c = GrdTag_NetPriceAllUnit Then Update_NetPriceAllUnit(r, c, False, Val(txtNumber.TextBox1.Text)) : Exit Sub
+            KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, If(c = GrdTag_Qty Or c = GrdTag_MainQty, ConfInventoryVij.QtyDecimal, If(c = GrdTag_AltQty, ConfInventoryVij.AltQtyDecimal, If(c = GrdTag_SubQty, ConfInventoryVij.SubUnitDecimal, ConfInventoryVij.ItemPriceDecimal))))
+            If c <> GrdTag_RatePerUnit Then Update_GridValues(r, c, True, True, True, False)
+        End If
+        If c = GrdTag_Qty Then WaitAsyncEnterResponse = True : EnterKeyGrdTag_Qty(r, c)
+        If c = GrdTag_AltQty Then EnterKeyGrdTag_AltQty(r, c)
+        If c = GrdTag_SubQty Then EnterKeyGrdTag_SubQty(r, c)
+        If c = GrdTag_MC Then EnterKeyGrdTag_MC(r, c)
+        If c = GrdTag_ListPriceMU Then EnterKeyGrdTag_ListPriceMU(r, c)
+        If c = GrdTag_AfterDiscount Then EnterKeyGrdTag_AfterDiscount(r, c)
+        If c = GrdTag_RatePerUnit Then EnterKeyGrdTag_RatePerUnit(r, c)
+        If c = GrdTag_PerUnitSelection Then EnterKeyGrdTag_PerUnitSelection(r)
+        If c = GrdTag_NetAmt Then EnterKeyGrdTag_NetAmt(r, c)
+        Await MoveToNextColumn()
+        KpGridW1.Focus()
     End Sub
     ''' <summary>
     ''' The only branch with any action is the main-unit column. A column index matches only the

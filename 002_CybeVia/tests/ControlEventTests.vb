@@ -45,9 +45,9 @@ Public Class ControlEventTests
             AddHandler c.Text_Validate, AddressOf log.Validate
             c.TextBox1.Text = "Cash"
             Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Assert.False(CompInfo.EnterKey_NotValid)   ' an Enter that moves on leaves the next Enter free to move on too
             Key(c.TextBox1, Keys.Enter, ChrW(13))
             Assert.Equal({"Change Cash", "KeyDown Enter Cash", "Validate Cash", "KeyDown Enter Cash", "Validate Cash"}, log)
-            Assert.False(CompInfo.EnterKey_NotValid)   ' an Enter that moves on leaves the next Enter free to move on too
 
             log.Clear() : c.TextFromGrid = TextFromGrid.GridText
             Assert.True(Key(c.TextBox1, Keys.Enter, ChrW(13)).SuppressKeyPress)

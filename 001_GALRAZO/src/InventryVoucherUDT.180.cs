@@ -1,0 +1,78 @@
+using System;
+using System.Collections.Generic;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GALRAZO
+{
+	public partial class InventryVoucherUDT
+	{
+		// **Purpose            :Posts a saved sale, purchase or return voucher to its accounts as Tran2
+		//                       rows of TranType 0 (Amount Dr positive, V3 Dr negative, as SaveAccVoucher
+		//                       writes them), replacing the voucher's earlier account lines. Each item
+		//                       line posts its taxes (IGST/CGST/SGST, cess, additional cess) to its tax
+		//                       accounts and the rest of its net amount (NetAmt holds the taxes, as the
+		//                       regenerate engine takes v45 = v11 - taxes) to its sale/purchase account;
+		//                       an account left 0 on the line is the sale/purchase type's. A bill sundry
+		//                       that affects accounts posts its amount to its account, an additive one on
+		//                       the goods side and a subtractive one on the party side. The party takes
+		//                       the total on its side: Dr in a sale or purchase return, Cr in a purchase
+		//                       or sale return. Other voucher types post nothing.
+		private void SaveInvVoucherAccounts(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
+		{
+			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);
+			double PartySide;
+			if (InventryVchtype == GlobalConstant.SALE || InventryVchtype == GlobalConstant.PURCHASE_RETURN) PartySide = 1;
+			else if (InventryVchtype == GlobalConstant.PURCHASE || InventryVchtype == GlobalConstant.SALE_RETURN) PartySide = -1;
+			else return;
+			long SType = (long)Conversion.Val(vchData.SalePurType ?? "");
+			MasterConfig.udtMasterSalePurchaseType Types = MasterConfig.LoadSaleTypeMaster(SType);
+			// Account code -> amount in party-side sign (positive on the goods side), in first-use order.
+			List<long> Accounts = new List<long>();
+			Dictionary<long, double> Amounts = new Dictionary<long, double>();
+			Action<object, double, double> Post = (Acc, Fallback, Amt) =>
+			{
+				long Code = (long)Conversion.Val(Conversions.ToString(Acc ?? ""));
+				if (Code == 0) Code = (long)Fallback;
+				if (Code == 0 || Amt == 0) return;
+				if (!Amounts.ContainsKey(Code)) { Accounts.Add(Code); Amounts[Code] = 0; }
+				Amounts[Code] += Amt;
+			};
+			foreach (TranInvBodyDetails L in vchData.GridInfo ?? new TranInvBodyDetails[0])
+			{
+				if (L.ItemCode == 0) continue;
+				double Rate = L.IGSTPer != 0 ? L.IGSTPer : L.CGSTPer + L.SGSTPer;
+				double Goods = L.NetAmt - (L.IGSTAmt + L.CGSTAmt + L.SGSTAmt + L.CessIGSTAmt + L.ACessIGSTAmt);
+				Post(L.AccPostName, Conversion.Val(L.AccPostName ?? "") == 0 && Goods != 0 ? MasterConfig.LoadSaleTypeItmVchMaster(SType, Rate).GoodsAcc : 0, Goods);
+				Post(L.AccPostTax_IGST, Types.TaxAccIGST, L.IGSTAmt);
+				Post(L.AccPostTax_CGST, Types.TaxAccCGST, L.CGSTAmt);
+				Post(L.AccPostTax_SGST, Types.TaxAccSGST, L.SGSTAmt);
+				Post(L.AccPostTaxableNameCess, Types.TaxAccCess, L.CessIGSTAmt);
+				Post(L.AccPostTaxableNameACess, Types.TaxAccAddcess, L.ACessIGSTAmt);
+			}
+			foreach (TranInvBSundry B in vchData.GridBSInfo ?? new TranInvBSundry[0])
+			{
+				if (B.BSCode == 0 || B.BS_NonAffectiveNature == "0") continue;
+				double Sign = Conversion.Val(Conversions.ToString(B.BSType ?? "")) == GlobalConstant.BSType_Subtractive ? -1 : 1;
+				Post(B.AccountPost, 0, Sign * Math.Abs(B.Amount));
+			}
+			double Total = 0;
+			foreach (long Code in Accounts) Total += Math.Round(Amounts[Code], 2);
+			Total = Math.Round(Total, 2);
+			if (vchData.Party == 0 || Total == 0) return;
+			int SrNo = 0;
+			Action<long, double> Line = (Code, Amount) =>
+			{
+				SrNo++;
+				GlobalConstant.KP_Query("Insert into Tran2 (vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,mastercode1,Amount,V3) values (?,?,?,?,?,?,?,?,?,?)", 1,
+					VchCode, 0, SrNo, InventryVchtype, vchData.SeriesCode, vchData.VchDate, vchData.Vchno ?? "", Code, Amount, -Amount);
+			};
+			Line(vchData.Party, PartySide * Total);
+			foreach (long Code in Accounts)
+			{
+				double Amount = Math.Round(Amounts[Code], 2);
+				if (Amount != 0) Line(Code, -PartySide * Amount);
+			}
+		}
+	}
+}

@@ -177,7 +177,7 @@ namespace GALRAZO
 		}
 		public static udtMasterAcc LoadAccMaster(long MasterCode, long ModVchCode = 0)
 		{
-			return (udtMasterAcc)CopyByName(NewMasterService.LoadAccMaster(MasterCode, ModVchCode), typeof(udtMasterAcc));
+			return (udtMasterAcc)CopyByName(MasterConfig.LoadAccMaster(MasterCode, ModVchCode), typeof(udtMasterAcc));
 		}
 		public static udtMasterAcc LoadContactMaster(long MasterCode, long ModVchCode = 0)
 		{

@@ -709,10 +709,9 @@ Partial Public Class FrmAccountingVch
                                     End If
                                 End If
 
-                                ' The balance is read again for any row that has an account. A
-                                ' zero credit asks for the balance without this row's amount,
-                                ' using the voucher currency and ModVchCode. A nonzero credit
-                                ' passes that amount instead.
+                                ' The balance is read again for any row that has an account, without
+                                ' this voucher (ModVchCode) and without the row's amount, which
+                                ' AccountBalance adds from the grid.
                                 If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value) > 0 Then
                                     lblCurBalance.Visible = True
                                     Dim CurAccountBalance As Double = 0
@@ -720,7 +719,7 @@ Partial Public Class FrmAccountingVch
                                         If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 Then
                                             getBal = GlobalConstant.C_MS.GetAccountBal(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, GlobalConstant.tmpCurrencyCode, ModVchCode, NewGlobalConstant.CompanyInfoIxdatix.FYBegin, NewGlobalConstant.LoadDetails)
                                         Else
-                                            getBal = GlobalConstant.C_MS.GetAccountBal(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value, 0, 0, NewGlobalConstant.CompanyInfoIxdatix.FYBegin, NewGlobalConstant.LoadDetails)
+                                            getBal = GlobalConstant.C_MS.GetAccountBal(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, GlobalConstant.tmpCurrencyCode, ModVchCode, NewGlobalConstant.CompanyInfoIxdatix.FYBegin, NewGlobalConstant.LoadDetails)
                                         End If
                                         ' The base balance is shown when the voucher currency is
                                         ' the company currency. Otherwise the foreign-currency
@@ -732,7 +731,7 @@ Partial Public Class FrmAccountingVch
                                             If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) = 0 Then
                                                 getBal = GlobalConstant.C_MS.GetAccountBal(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, GlobalConstant.tmpCurrencyCode, ModVchCode, NewGlobalConstant.CompanyInfoIxdatix.FYBegin, NewGlobalConstant.LoadDetails)
                                             Else
-                                                getBal = GlobalConstant.C_MS.GetAccountBal(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value * (-1), 0, 0, NewGlobalConstant.CompanyInfoIxdatix.FYBegin, NewGlobalConstant.LoadDetails)
+                                                getBal = GlobalConstant.C_MS.GetAccountBal(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, GlobalConstant.tmpCurrencyCode, ModVchCode, NewGlobalConstant.CompanyInfoIxdatix.FYBegin, NewGlobalConstant.LoadDetails)
                                             End If
                                             If txtCurrency.TextBox1.Text = NewGlobalConstant.CompanyInfoIxdatix.CurrSymbol Then CurAccountBalance = getBal.AccountBalance Else CurAccountBalance = getBal.AccountCurrencyBalance
                                         End If

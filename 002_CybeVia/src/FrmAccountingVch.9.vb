@@ -149,4 +149,24 @@ Partial Public Class FrmAccountingVch
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
         Me.Close()
     End Sub
+    ' KeyPreview brings the keys here first, as in the payment/receipt twin: Escape quits (asking first unless the first row
+    ' is empty; No, X and Escape on the question, 0 and 27, keep the voucher); F2, Ctrl+S and Alt+S save as the Save button.
+    Private Sub FrmAccountingVch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            e.Handled = True : e.SuppressKeyPress = True
+            If Len(Trim(KpGridW1.Grid.Rows(0).Cells(GrdTag_Account).Value & "")) > 0 Then
+                YesNoClick = 0
+                frmMsgYesNo.MsgImg.Image = My.Resources.save
+                frmMsgYesNo.lblTitle.Text = "Quit ?"
+                frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
+                frmMsgYesNo.ShowDialog(Me)
+                frmMsgYesNo.Dispose()
+                If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
+            End If
+            Me.Close()
+        ElseIf e.KeyCode = Keys.F2 Or (e.KeyCode = Keys.S And (e.Control Or e.Alt)) Then
+            e.Handled = True : e.SuppressKeyPress = True
+            If cmdSave.Enabled Then cmdSave_Click(sender, e)
+        End If
+    End Sub
 End Class

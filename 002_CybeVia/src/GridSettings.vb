@@ -40,5 +40,7 @@ Public Module GridSettings
                 & "', Width = " & Str(G.Width) & ", Visible = " & If(G.Visible, -1, 0) & ", FldType = " & CInt(G.FieldType) _
                 & " where SeriesCode = " & SeriesCode & " and GridID = '" & Replace(G.GrdTagNameID, "'", "''") & "'", 1, 0, "")
         Next
+        ' the grid's rows and header height, kept with the series where LoadVoucherSeriesConfig reads them
+        GlobalConstant.KP_Query("update SeriesConfig set V30 = ?, V31 = ?, V32 = ? where Code = ?", 1, ConfVoucherSeries.RowsShowItem, ConfVoucherSeries.RowsShowBSun, ConfVoucherSeries.ColHeight, SeriesCode)
     End Sub
 End Module

@@ -36,13 +36,15 @@ Partial Public Class FrmAccountingVch
         KpGridW1.Grid.Columns(GrdTag_Credit).Width = 140
         KpGridW1.Grid.Columns(GrdTag_InstType).Width = 80
         KpGridW1.Grid.Columns(GrdTag_InstNO).Width = 150
-        KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 90 ' all columns within the grid, so it never scrolls sideways
+        KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 150
 
         KpGridW1.Grid.RowCount = 100
 
         If InstruMentEnable = False Then
             KpGridW1.Grid.Columns(GrdTag_Account).Width = 475
-            KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 170
+            KpGridW1.Grid.Columns(GrdTag_ShortNarr).Width = 230
+            ' The hidden instrument columns go last: Mono counts hidden widths when it decides whether the cell it moves to is in view.
+            KpGridW1.Grid.Columns(GrdTag_InstNO).DisplayIndex = tmpGrdIndex - 1 : KpGridW1.Grid.Columns(GrdTag_InstType).DisplayIndex = tmpGrdIndex - 1
             KpGridW1.Grid.Columns(GrdTag_InstType).Visible = False
             KpGridW1.Grid.Columns(GrdTag_InstNO).Visible = False
         End If

@@ -98,7 +98,7 @@ Public Class FrmPrintFromExcel
         Dim P_PrinterType As Object
         Dim P_Recordset As New ADODB.Recordset
         P_Recordset.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        P_Recordset.Open("Select * from atBarcodeDesign Where FCode=" & MasterName2Code(KpListBox1.TextControl, 1), CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
+        P_Recordset.Open("Select * from atBarcodeDesign Where FCode=" & MasterName2Code(KpListBox1.TextControl, 1101), CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
         If P_Recordset.RecordCount = 0 Then
             P_Recordset.Close()
             KpListBox1.Focus()

@@ -71,8 +71,8 @@ Partial Class frmBillByBillRefAct
         If e.KeyCode <> Keys.Enter Then Exit Sub
         e.SuppressKeyPress = True
         CompInfo.EnterKey_NotValid = True : CompInfo.EnterKey_GridList = True
-        Dim Method As String = ListMethod.TextBox1.Text
-        If ListMethod.ListBox1.FindStringExact(Method) < 0 Then Exit Sub
+        Dim Method As String = ListPick(ListMethod)
+        If Method = "" Then Exit Sub
         Dim Row As DataGridViewRow = KpGridW1.Grid.CurrentRow
         If Row.Cells(GrdTag_Method).Value & "" <> Method Then Row.Cells(GrdTag_Ref).Value = Nothing
         Dim Others As String = "-99999,-99999"
@@ -91,12 +91,19 @@ Partial Class frmBillByBillRefAct
         ListMethod.TextBox1.Text = ""
     End Sub
 
+    ' The entry a pop-up's text stands for: the entry itself or the first it begins (a key typed on the cell seeds
+    ' the text as typed, e.g. "c"), "" for none.
+    Private Function ListPick(ByVal L As KPListDefault) As String
+        Dim I As Integer = If(Len(L.TextBox1.Text) = 0, -1, L.ListBox1.FindString(L.TextBox1.Text))
+        Return If(I < 0, "", L.ListBox1.Items(I).ToString())
+    End Function
+
     Private Sub lstDC_Text_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lstDC.Text_KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
         e.SuppressKeyPress = True
         CompInfo.EnterKey_NotValid = True : CompInfo.EnterKey_GridList = True
-        If lstDC.TextBox1.Text <> "D" And lstDC.TextBox1.Text <> "C" Then Exit Sub
-        CellPicked(GrdTag_DC, lstDC.TextBox1.Text, lstDC)
+        If ListPick(lstDC) = "" Then Exit Sub
+        CellPicked(GrdTag_DC, ListPick(lstDC), lstDC)
         lstDC.TextBox1.Text = ""
     End Sub
 

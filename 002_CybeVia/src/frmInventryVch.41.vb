@@ -394,9 +394,9 @@ Partial Public Class frmInventryVch
 1411:       vchData.GridInfo(rowStart).TotalMarkup = TmpRs.Fields("TotalMarkup").Value
 
 1413:       vchData.GridInfo(rowStart).NetPriceAllUnit = TmpRs.Fields("NetPriceAllUnit").Value
-1416:       vchData.GridInfo(rowStart).NetPriceMU = TmpRs.Fields("NetPriceMU").Value
-1417:       vchData.GridInfo(rowStart).NetPriceAU = TmpRs.Fields("NetPriceAU").Value
-1418:       vchData.GridInfo(rowStart).NetPriceSU = TmpRs.Fields("NetPriceSU").Value
+1416:       vchData.GridInfo(rowStart).NetPriceMU = KP_DoubleValue(TmpRs.Fields("NetPriceMU").Value)
+1417:       vchData.GridInfo(rowStart).NetPriceAU = KP_DoubleValue(TmpRs.Fields("NetPriceAU").Value)
+1418:       vchData.GridInfo(rowStart).NetPriceSU = KP_DoubleValue(TmpRs.Fields("NetPriceSU").Value)
 1420:       vchData.GridInfo(rowStart).AmtBeforeTax = KP_DoubleValue(TmpRs.Fields("AmtBeforeTax").Value, 2)
 
 1424:       vchData.GridInfo(rowStart).GSTIGST = KP_DoubleValue(TmpRs.Fields("GSTIGST").Value, 2)

@@ -121,15 +121,19 @@ GoToNextRow:
 #End If
     ' Enter on an item cell (raised by the grid, or by txtNumber with the number typed over the cell): the number goes
     ' into the cell and the row is recalculated and stored, the column's worker runs, then the cursor moves on (a row
-    ' down after the last input column).
+    ' down after the last input column). A price typed in either all-unit price column is the row's price
+    ' (Update_NetPriceAllUnit writes both, works out the amount and moves on itself).
     Private Async Sub KpGridW1_RowColEnter(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         If e.KeyCode <> Keys.Enter OrElse WaitAsyncEnterResponse OrElse KpGridW1.Grid.CurrentCell Is Nothing Then Exit Sub
         Dim r As Integer = KpGridW1.Grid.CurrentRow.Index, c As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
         If Len(KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName).Value) = 0 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName) : Exit Sub
         If sender Is txtNumber Then
-            If c = GrdTag_NetPriceAllUnit Then Update_NetPriceAllUnit(r, c, False, Val(txtNumber.TextBox1.Text)) : Exit Sub
+            If c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit Then Update_NetPriceAllUnit(r, c, False, Val(txtNumber.TextBox1.Text)) : Exit Sub
             KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, If(c = GrdTag_Qty Or c = GrdTag_MainQty, ConfInventoryVij.QtyDecimal, If(c = GrdTag_AltQty, ConfInventoryVij.AltQtyDecimal, If(c = GrdTag_SubQty, ConfInventoryVij.SubUnitDecimal, ConfInventoryVij.ItemPriceDecimal))))
-            If c <> GrdTag_RatePerUnit Then Update_GridValues(r, c, True, True, True, False)
+            ' A quantity typed in Qty is also the quantity of the row's own unit (main, alt or sub), which the row works from.
+            Dim u As Object = KpGridW1.Grid.Rows(r).Cells(GrdTag_Unit).Value, q As Integer = c
+            If c = GrdTag_Qty Then q = If(u = KpGridW1.Grid.Rows(r).Cells(GrdTag_MainUnit).Value, GrdTag_MainQty, If(u = KpGridW1.Grid.Rows(r).Cells(GrdTag_AltUnit).Value, GrdTag_AltQty, GrdTag_SubQty)) : KpGridW1.Grid.Rows(r).Cells(q).Value = KpGridW1.Grid.CurrentCell.Value
+            If c <> GrdTag_RatePerUnit Then Update_GridValues(r, q, True, True, True, False)
         End If
         If c = GrdTag_Qty Then WaitAsyncEnterResponse = True : EnterKeyGrdTag_Qty(r, c)
         If c = GrdTag_AltQty Then EnterKeyGrdTag_AltQty(r, c)

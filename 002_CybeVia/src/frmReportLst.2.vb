@@ -114,12 +114,14 @@ Partial Public Class frmReportLst
 
             CSVLine = ""
             ' The totals row is aligned to the list columns, one Throw_Total_Footer entry per
-            ' column. An entry that is Nothing is written as an empty quoted field.
-            For j As Integer = 1 To MastList.Columns.Count
-                CSVLine += """" + Throw_Total_Footer(j - 1) + ""","
-            Next
-            CSVLine = CSVLine.Remove(CSVLine.Length - 1, 1)
-            CsvWriter.WriteLine(CSVLine)
+            ' column. An entry that is Nothing is written as an empty quoted field; no row while the array is Nothing.
+            If Throw_Total_Footer IsNot Nothing Then
+                For j As Integer = 1 To MastList.Columns.Count
+                    CSVLine += """" + Throw_Total_Footer(j - 1) + ""","
+                Next
+                CSVLine = CSVLine.Remove(CSVLine.Length - 1, 1)
+                CsvWriter.WriteLine(CSVLine)
+            End If
             CSVLine = ""
 
 
@@ -150,6 +152,43 @@ Partial Public Class frmReportLst
 
         ' DataPath here already ends in ".csv" and has its separators collapsed, so the message
         ' shows the exact file written.
+        frmMsgOk.lblMsg.Text = DataPath & " Created Successfully"
+        frmMsgOk.ShowDialog()
+        frmMsgOk.Dispose()
+    End Sub
+
+    ' The same lines as ExportCSVFile, one field a cell, in a workbook saved as DataPath plus ".xls".
+    Private Sub ExportXls()
+        Dim Lines As New List(Of String())
+        If Len(CompanyInfoIxdatix.Name) > 0 Then Lines.Add({CompanyInfoIxdatix.Name})
+        If Len(CompanyInfoIxdatix.Add1 + " " + CompanyInfoIxdatix.Add2) > 3 Then Lines.Add({CompanyInfoIxdatix.Add1 + " " + CompanyInfoIxdatix.Add2})
+        If Len(CompanyInfoIxdatix.Add3 + " " + CompanyInfoIxdatix.Add4) > 3 Then Lines.Add({CompanyInfoIxdatix.Add3 + " " + CompanyInfoIxdatix.Add4})
+        If Len(KpBackScreen1.lblTitle.Text) > 0 Then Lines.Add({KpBackScreen1.lblTitle.Text})
+        If Len(Lbl_Header2.Text) > 3 Or Len(Lbl_Header3.Text) > 3 Then Lines.Add({Lbl_Header2.Text, Lbl_Header3.Text})
+        If Len(Lbl_Header4.Text) > 3 Or Len(Lbl_Header5.Text) > 3 Then Lines.Add({Lbl_Header4.Text, Lbl_Header5.Text})
+        Lines.Add(MastList.Columns.Cast(Of ColumnHeader).Select(Function(C) C.Text).ToArray())
+        For Each It As ListViewItem In MastList.Items
+            Lines.Add(It.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(S) S.Text).ToArray())
+        Next
+        If Throw_Total_Footer IsNot Nothing Then Lines.Add(Throw_Total_Footer.Take(MastList.Columns.Count).ToArray())
+        If Len(Lbl_Footer1.Text) > 3 Or Len(Lbl_Footer2.Text) > 3 Then Lines.Add({Lbl_Footer1.Text, Lbl_Footer2.Text})
+        If Len(Lbl_Footer3.Text) > 3 Or Len(Lbl_Footer4.Text) > 3 Then Lines.Add({Lbl_Footer3.Text, Lbl_Footer4.Text})
+        Me.Cursor = Cursors.WaitCursor
+        Dim oXL As Microsoft.Office.Interop.Excel.Application = CreateObject("Excel.Application")
+        Dim oWb As Microsoft.Office.Interop.Excel.Workbook = oXL.Workbooks.Add()
+        Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet = oWb.Sheets(1)
+        For R As Integer = 0 To Lines.Count - 1
+            For C As Integer = 0 To Lines(R).Length - 1
+                oSheet.Cells(R + 1, C + 1) = Lines(R)(C)
+            Next
+        Next
+        DataPath = Replace(DataPath & ".xls", "\\", "\")
+        oWb.SaveAs(DataPath)
+        oWb.Close()
+        oXL.Quit()
+        Me.Cursor = Cursors.Default
+        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+        frmMsgOk.lblTitle.Text = "File Create"
         frmMsgOk.lblMsg.Text = DataPath & " Created Successfully"
         frmMsgOk.ShowDialog()
         frmMsgOk.Dispose()

@@ -60,6 +60,14 @@ Partial Class frmReportLst
 
     Private Sub frmReportLst_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then Me.Close()
+        ' Alt+E or Ctrl+E exports the report, as in the master lists.
+        If (e.Alt Or e.Control) And e.KeyCode = Keys.E Then
+            frmExport.FilePath = "\" & KpBackScreen1.lblTitle.Text & " " & Format(Now, "dd-MM-yyyy")
+            frmExport.ShowDialog()
+            frmExport.Dispose()
+            If CompInfo.YesNoClick = 0 Then Exit Sub
+            If FormatType = "Excel" Then ExportXls() Else If FormatType = "CSV" Then ExportCSVFile()
+        End If
     End Sub
 
     Private Sub Btn_Quit_Click(sender As Object, e As EventArgs) Handles Btn_Quit.Click

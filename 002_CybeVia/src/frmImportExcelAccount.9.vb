@@ -76,7 +76,7 @@ Partial Public Class frmImportExcelAccount
             Next
             Dim AltF As Double = Val(Fld(Row, "Alternate_Unit_Conversion_Factor"))
             CreateItemMaster(Nm, Grp, MU, AU, SU, If(AltF > 0, 1, Val(Fld(Row, "Main_Qty"))), If(AltF > 0, AltF, Val(Fld(Row, "Alt_Qty"))), Val(Fld(Row, "Sub_Qty"))) : N += 1
-            GlobalConstant.KP_Query("Update Master1 Set Alias = ?, T5 = ? Where code = ?", 1, Fld(Row, "Alias"), Fld(Row, "HSN_Code"), C_MS.MasterName2Code(Nm, 6, 0))
+            GlobalConstant.KP_Query("Update Master1 Set Alias = ?, T5 = ?, V19 = ? Where code = ?", 1, Fld(Row, "Alias"), Fld(Row, "HSN_Code"), Val(Replace(Fld(Row, "Main_Unit_Sales_Price"), ",", "")), C_MS.MasterName2Code(Nm, 6, 0))
         Next
         ImportDone(N)
     End Sub

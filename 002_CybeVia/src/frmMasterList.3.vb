@@ -524,7 +524,7 @@ Partial Public Class frmMasterList
         Pleasewait.Show("Processing......... , Please Wait...", Me, Me.PointToClient(mspoint))
         Rs = New Recordset
         Rs = C_EQ. _
-        RunSqlQueryReturn(" select  code,alias,name,b1," & _
+        RunSqlQueryReturn(" select  code,alias,name,b5," & _
                                         "(select m.name from master1 as m where m.code=master1.parentgrp) as UnderGroup,Parentgrp " & _
                                         " from master1 where mastertype=1 order by name asc ", 1)
 
@@ -543,16 +543,16 @@ Partial Public Class frmMasterList
             ms_items(0) = Rs.Fields("name").Value
             ms_items(1) = Rs.Fields("alias").Value
 
-            ' For account groups the b1 flag, not Parentgrp, decides the Primary column. The
-            ' parent name is shown only when b1 is 0.
-            If Rs.Fields("b1").Value = 0 Then
+            ' For account groups the b5 flag (PrimaryGrp), not Parentgrp, decides the Primary column. The
+            ' parent name is shown only when b5 is 0.
+            If Rs.Fields("b5").Value = 0 Then
                 ms_items(2) = "N"
 
                 If Not IsDBNull(Rs.Fields("UnderGroup").Value) Then
                     ms_items(3) = Rs.Fields("UnderGroup").Value
                 End If
 
-            ElseIf Rs.Fields("b1").Value <> 0 Then
+            ElseIf Rs.Fields("b5").Value <> 0 Then
                 ms_items(2) = "Y"
                 ms_items(3) = ""
             End If

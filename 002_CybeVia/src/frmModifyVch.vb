@@ -442,6 +442,12 @@ Public Class frmModifyVch
                 Call tmpfrmAccountVch.Dispose()
 
             ElseIf MasterVchType = 2 Then 'Purchase
+                Dim tmpFrm As New frmInventryVch
+                tmpFrm.InventryVchtype = 2
+                tmpFrm.tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType)
+                tmpFrm.ModVchCode = Val(DataK_Vch)
+                tmpFrm.ShowDialog(Me)
+                tmpFrm.Dispose()
             ElseIf MasterVchType = 10 Then 'DebitNote     
                 Dim tmpfrmInventryVch As New frmInventryVch
                 tmpfrmInventryVch.InventryVchtype = 10
@@ -450,6 +456,12 @@ Public Class frmModifyVch
                 tmpfrmInventryVch.ShowDialog(Me)
                 Call tmpfrmInventryVch.Dispose()
             ElseIf MasterVchType = 9 Then 'Sales
+                Dim tmpFrm As New frmInventryVch
+                tmpFrm.InventryVchtype = 9
+                tmpFrm.tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType)
+                tmpFrm.ModVchCode = Val(DataK_Vch)
+                tmpFrm.ShowDialog(Me)
+                tmpFrm.Dispose()
             ElseIf MasterVchType = 3 Then 'CreditNote
                 Dim tmpFrmSale As New frmInventryVch
                 tmpFrmSale.InventryVchtype = 3

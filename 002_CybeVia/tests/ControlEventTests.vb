@@ -105,4 +105,18 @@ Public Class ControlEventTests
             Assert.Empty(log)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub KPGridW_EnterGoesToTheHostsRowColEnter_AndTheGridStaysOnItsRow()
+        Using f As New Form, c As New KPGridW
+            f.Controls.Add(c) : f.CreateControl()
+            c.Grid.ColumnCount = 2 : c.Grid.RowCount = 3
+            c.Grid.CurrentCell = c.Grid(1, 0)
+            Dim seen As New List(Of Keys)
+            AddHandler c.RowColEnter, Sub(s, e) seen.Add(e.KeyCode)
+            Raise(c.Grid, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(Keys.Enter, Assert.Single(seen))
+            Assert.Equal(0, c.Grid.CurrentCell.RowIndex)
+        End Using
+    End Sub
 End Class

@@ -43,6 +43,7 @@ namespace GALRAZO
 				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
 				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
 				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
+				L.MainUnitName = GlobalConstant.C_MS.MasterCode2Name(L.MainUnit); L.AltUnitName = GlobalConstant.C_MS.MasterCode2Name(L.AltUnit); L.SubUnitName = GlobalConstant.C_MS.MasterCode2Name(L.SubUnit); L.GrdTag_UnitName = GlobalConstant.C_MS.MasterCode2Name(L.GrdTag_Unit);
 				Lines.Add(L);
 				rs.MoveNext();
 			}

@@ -12,7 +12,7 @@ Partial Public Class frmInventryVch
 
         ' The stored item references are deleted only after oneTimeActivate is set and only while
         ' the party field itself has focus.
-        If oneTimeActivate And Me.ActiveControl.Name = "txtParty" Then
+        If oneTimeActivate And Me.ActiveControl Is txtParty Then
 
             C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where FormID = '" & FormID & "' ", 1)
 

@@ -60,6 +60,10 @@ Partial Public Class frmInventryVch
             If vchData.GridInfo(I).ItemCode = 0 Then Exit For
             If I >= KpGridW1.Grid.RowCount Then KpGridW1.Grid.Rows.Add()
             FillModifyRow(KpGridW1, vchData.GridInfo(I), I)
+            ' The line's additional fields and twenty descriptions go where the row save reads them (Desc1 to Desc20 in ItemDesc(0 to 19)).
+            ReDim tmpUdtVchInfo(I).ItemDesc(20)
+            tmpUdtVchInfo(I).AddFld = vchData.GridInfo(I).AddFld
+            For K As Integer = 0 To 19 : tmpUdtVchInfo(I).ItemDesc(K).DesciptionValue = CallByName(vchData.GridInfo(I), "Desc" & (K + 1), CallType.Get) : Next
             ' The loader puts the first serial on the array slot of the line's number (I + 1), so it gets its own array.
             Dim SN(I + 1) As InventryVoucherUDT.TranInvBodyDetails
             LoadModify_InvGridInfo_ItemSerialNumer(ModVchCode, InventryVchtype, SN, FormID, I + 1)
@@ -102,6 +106,8 @@ Partial Public Class frmInventryVch
         R.Cells(GrdTag_Qty).Value = KPQuantityFormat(If(L.GrdTag_UnitName = L.AltUnitName And L.AltUnitName <> "", L.AltQty, If(L.GrdTag_UnitName = L.SubUnitName And L.SubUnitName <> "", L.SubQty, L.MainQty)), GlobalConstant.ConfInventoryVij.QtyDecimal)
         R.Cells(GrdTag_ConFAU).Value = KPQuantityFormat(L.ConFAU, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
         R.Cells(GrdTag_ConFSU).Value = KPQuantityFormat(L.ConFSU, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        R.Cells(GrdTag_ConFTypeAU).Value = Choose(L.ConFTypeAU + 1, L.AltUnitName & "/" & L.MainUnitName, L.MainUnitName & "/" & L.AltUnitName)
+        R.Cells(GrdTag_ConFTypeSU).Value = Choose(L.ConFTypeSU + 1, L.SubUnitName & "/" & L.AltUnitName, L.AltUnitName & "/" & L.SubUnitName, L.SubUnitName & "/" & L.MainUnitName, L.MainUnitName & "/" & L.SubUnitName)
         R.Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(L.ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         R.Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(L.NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         R.Cells(GrdTag_RatePerUnit).Value = L.RatePerUnit

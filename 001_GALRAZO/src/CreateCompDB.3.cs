@@ -104,8 +104,8 @@ namespace GALRAZO
 			}
 			for (int i = 0; i < KP_STPTs.Length; i += 4)
 			{
-				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V2", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3]);
-				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V2", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3]);
+				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1118, "V12", 1117, "V11", 1119, "V10", 1120, "V8", 1121);
+				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1113, "V12", 1112, "V11", 1114, "V10", 1115, "V8", 1116);
 			}
 			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store");
 			KP_Master(1149, GlobalConstant.ConstMasterUnit, "Pcs.");

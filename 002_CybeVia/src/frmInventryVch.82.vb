@@ -27,6 +27,7 @@ Partial Public Class frmInventryVch
             method = MasterItemInfo
             ' The tax category is loaded as of the voucher date, so the rates follow that date.
             Dim tmpTax As udtMasterTaxCategory = LoadTaxCategory(method.TaxCategory, vchData.VchDate)
+            tmpTax.BasisAmt = Val(tmpTax.BasisAmt) ' BasisAmt is text, blank in a category without a basis (e.g. Exempt); read as 0.
             ' The rates for the line are picked by comparing the new net price with the category's
             ' BasisAmt. The comparisons use And, which does not short-circuit in VB, so CDbl on
             ' the grid cell runs even when TaxType is 0. When the price equals BasisAmt exactly,

@@ -63,6 +63,13 @@ namespace GALRAZO.Tests
 				rs.MoveNext();
 			}
 			Assert.Equal(Before - 236, GlobalConstant.C_MS.GetAccountBalance(1083, "01-07-2024", 0, true, false));   // debited
+
+			// Lines without their own accounts post to the default sale type's (L/GST-ItemWise) sales and GST accounts.
+			Vch.GridInfo[0].AccPostName = ""; Vch.GridInfo[0].AccPostTax_CGST = 0; Vch.GridInfo[0].AccPostTax_SGST = 0;
+			Vch.SalePurType = "1183";
+			SaveData.SaveInvVoucher(Vch, 9, null, VchCode, "F2", DateTime.MinValue, false, false);
+			rs = TestCompany.Rows("Select mastercode1 from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
+			foreach (double Want in new double[] { 1083, 4, 1118, 1117 }) { Assert.Equal(Want, Convert.ToDouble(rs.Fields["mastercode1"].Value)); rs.MoveNext(); }
 		}
 
 		[Fact]

@@ -13,17 +13,24 @@ namespace GALRAZO
 		//                       voucher are replaced
 		public void SaveInvVoucherConsumed(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
 		{
-			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 2", 1, VchCode);
+			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 2, vchData.GridInfoConsumed, null);
+		}
+
+		// The voucher's lines of one TranType (1 items, 2 consumed items) as Tran2 rows in the column layout
+		// Tran2ItemLayout names (only the columns the table has), replacing its earlier lines of that TranType.
+		private void SaveInvVoucherLines(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, int TranType, TranInvBodyDetails[] Lines, IProgress<int> Progress)
+		{
+			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = ?", 1, VchCode, TranType);
 			string[] Layout = Strings.Split(Tran2ItemLayout, ",");
 			System.Collections.Generic.List<string> Tran2Columns = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From Tran2 where 1 = 0", 1));
-			TranInvBodyDetails[] Lines = vchData.GridInfoConsumed ?? new TranInvBodyDetails[0];
+			Lines = Lines ?? new TranInvBodyDetails[0];
 			for (int n = 0; n < Lines.Length; n++)
 			{
 				if (Lines[n].ItemCode == 0) continue;
 				object Line = Lines[n];
 				string Columns = "vchcode,TranType";
 				string Marks = "?,?";
-				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 2 };
+				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, TranType };
 				foreach (string Pair in Layout)
 				{
 					string[] Part = Strings.Split(Pair, "=");
@@ -41,6 +48,7 @@ namespace GALRAZO
 					Values.Add(Value);
 				}
 				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
+				Progress?.Report((int)((n + 1) * 100L / Lines.Length));
 			}
 		}
 		// **Purpose            :The voucher's consumed-item lines (Tran2, TranType 2) as

@@ -68,38 +68,7 @@ namespace GALRAZO
 			}
 			rs.Update();
 			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));
-			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 1", 1, VchCode);
-
-			string[] Layout = Strings.Split(Tran2ItemLayout, ",");
-			// Only the columns the Tran2 table has are written.
-			System.Collections.Generic.List<string> Tran2Columns = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From Tran2 where 1 = 0", 1));
-			TranInvBodyDetails[] Lines = vchData.GridInfo ?? new TranInvBodyDetails[0];
-			for (int n = 0; n < Lines.Length; n++)
-			{
-				if (Lines[n].ItemCode == 0) continue;
-				object Line = Lines[n];
-				string Columns = "vchcode,TranType";
-				string Marks = "?,?";
-				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 1 };
-				foreach (string Pair in Layout)
-				{
-					string[] Part = Strings.Split(Pair, "=");
-					FieldInfo Fld = typeof(TranInvBodyDetails).GetField(Part[1], BindingFlags.Public | BindingFlags.Instance);
-					if (Fld == null || !Tran2Columns.Exists(c => string.Equals(c, Part[0], StringComparison.OrdinalIgnoreCase))) continue;
-					object Value = Fld.GetValue(Line);
-					if (Value is bool) Value = (bool)Value ? -1 : 0;
-					if (Part[0] == "SeriesCode") Value = vchData.SeriesCode;
-					if (Part[0] == "VchType") Value = InventryVchtype;
-					if (Part[0] == "Dated") Value = vchData.VchDate;
-					if (Part[0] == "Vchno") Value = vchData.Vchno ?? "";
-					if (Value == null) continue;
-					Columns += "," + Part[0];
-					Marks += ",?";
-					Values.Add(Value);
-				}
-				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
-				Progress?.Report((int)((n + 1) * 100L / Lines.Length));
-			}
+			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 1, vchData.GridInfo, Progress);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
 			Progress?.Report(100);
 			return VchCode;

@@ -30,25 +30,32 @@ namespace GALRAZO
 		//                       as the voucher grids index it)
 		public void LoadInvVoucherLines(long VchCode, ref TranInvBodyDetails[] GridInfo)
 		{
+			GridInfo = LoadInvVoucherLines(VchCode, 1);
+		}
+
+		// The voucher's Tran2 lines of one TranType (1 items with their unit names, 2 consumed items).
+		private TranInvBodyDetails[] LoadInvVoucherLines(long VchCode, int TranType)
+		{
 			System.Text.StringBuilder Map = new System.Text.StringBuilder("VchCode=vchcode,TranType=TranType");
 			foreach (string Pair in Tran2ItemLayout.Split(','))
 			{
 				string[] Part = Pair.Split('=');
 				Map.Append(",").Append(Part[1]).Append("=").Append(Part[0]);
 			}
-			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = 1 order by SrNo", 1, VchCode);
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = ? order by SrNo", 1, VchCode, TranType);
 			System.Collections.Generic.List<TranInvBodyDetails> Lines = new System.Collections.Generic.List<TranInvBodyDetails>();
 			while (!rs.EOF)
 			{
 				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
 				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
 				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
-				L.MainUnitName = GlobalConstant.C_MS.MasterCode2Name(L.MainUnit); L.AltUnitName = GlobalConstant.C_MS.MasterCode2Name(L.AltUnit); L.SubUnitName = GlobalConstant.C_MS.MasterCode2Name(L.SubUnit); L.GrdTag_UnitName = GlobalConstant.C_MS.MasterCode2Name(L.GrdTag_Unit);
+				if (TranType == 1) { L.MainUnitName = GlobalConstant.C_MS.MasterCode2Name(L.MainUnit); L.AltUnitName = GlobalConstant.C_MS.MasterCode2Name(L.AltUnit); L.SubUnitName = GlobalConstant.C_MS.MasterCode2Name(L.SubUnit); L.GrdTag_UnitName = GlobalConstant.C_MS.MasterCode2Name(L.GrdTag_Unit); }
 				Lines.Add(L);
 				rs.MoveNext();
 			}
-			GridInfo = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];
-			Lines.CopyTo(GridInfo);
+			TranInvBodyDetails[] Grid = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];
+			Lines.CopyTo(Grid);
+			return Grid;
 		}
 	}
 }

@@ -56,24 +56,7 @@ namespace GALRAZO
 		//                       LoadInvVoucherLines reads the item lines
 		public void LoadInvVoucherLinesConsumed(long VchCode, ref TranInvBodyDetails[] GridInfoConsumed)
 		{
-			System.Text.StringBuilder Map = new System.Text.StringBuilder("VchCode=vchcode,TranType=TranType");
-			foreach (string Pair in Tran2ItemLayout.Split(','))
-			{
-				string[] Part = Pair.Split('=');
-				Map.Append(",").Append(Part[1]).Append("=").Append(Part[0]);
-			}
-			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = 2 order by SrNo", 1, VchCode);
-			System.Collections.Generic.List<TranInvBodyDetails> Lines = new System.Collections.Generic.List<TranInvBodyDetails>();
-			while (!rs.EOF)
-			{
-				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
-				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
-				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
-				Lines.Add(L);
-				rs.MoveNext();
-			}
-			GridInfoConsumed = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];
-			Lines.CopyTo(GridInfoConsumed);
+			GridInfoConsumed = LoadInvVoucherLines(VchCode, 2);
 		}
 	}
 }

@@ -97,6 +97,10 @@ Partial Class KPListBox
         TextBox1.Focus()
     End Sub
 
+    Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
+        ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
+        If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
+    End Sub
     Private Sub HideList()
         ListBox1.Visible = False : lblMasterInfo.Visible = False
         Me.Height = TextBox1.Height + 2

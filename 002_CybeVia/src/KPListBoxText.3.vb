@@ -157,6 +157,11 @@ Partial Public Class KPListBoxText
         ' Leaving without Enter still lets the host check what was typed.
         If Not ValidTextbox Then RaiseEvent TextLostFocus_Validate(sender, e)
     End Sub
+    Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
+        ' A click whose button came up while the focus handlers pumped messages keeps no mouse
+        ' capture (as on Windows); Mono would hand the next click to this box.
+        If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
+    End Sub
     Private Function CallConfigSetting(ByVal P_String As String)
         Dim PrintF As New GALRAZO.PrintFuntions()
         P_String = Replace(P_String, "{", "")

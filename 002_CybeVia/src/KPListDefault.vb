@@ -139,6 +139,10 @@ Public Class KPListDefault
         RaiseEvent Text_LostFocus(sender, e)
     End Sub
 
+    Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
+        ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
+        If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
+    End Sub
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         RaiseEvent Text_Change(sender, e)
     End Sub

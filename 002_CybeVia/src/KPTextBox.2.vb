@@ -4,6 +4,10 @@ Partial Public Class KPTextBox
         RaiseEvent Text_GotFocus(sender, e)
     End Sub
 
+    Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
+        ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
+        If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
+    End Sub
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         RaiseEvent Text_LostFocus(sender, e)
     End Sub

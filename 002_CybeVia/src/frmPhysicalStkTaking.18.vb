@@ -293,6 +293,19 @@ Partial Public Class frmPhysicalStkTaking
 
         InventryModify_DLL.LoadModify_InvVch_GridInfo_DLL(Me.ModVchCode, Me.InventryVchtype, GridInfo, Me.FormID)
         Me.vchData.GridInfo = GridInfo
+        ' The saved lines go into the grid and, through UpdateRowSetting, into the working
+        ' PhysicalStkTrack rows that CvsetLoadDataFromInsertGrid and the save read.
+        Dim C() As Integer = {GrdTag_Item, GrdTag_MainQty, GrdTag_AltQty, GrdTag_SubQty, GrdTag_MainUnit, GrdTag_AltUnit, GrdTag_SubUnit, GrdTag_ConFAU, GrdTag_ConFSU, GrdTag_MRP, GrdTag_UBC, GrdTag_Para1, GrdTag_Para2, GrdTag_Para3, GrdTag_Para4, GrdTag_Para5, GrdTag_ItemAddFld1, GrdTag_ItemAddFld2, GrdTag_ItemAddFld3}
+        For i As Integer = 0 To UBound(Me.vchData.GridInfo)
+            Dim L As InventryVoucherUDT.TranInvBodyDetails = Me.vchData.GridInfo(i)
+            If L.ItemCode = 0 Then Exit For
+            Dim V() As Object = {L.ItemName, KPQuantityFormat(L.MainQty, ConfInventoryVij.QtyDecimal), KPQuantityFormat(L.AltQty, ConfInventoryVij.AltQtyDecimal), KPQuantityFormat(L.SubQty, ConfInventoryVij.SubUnitDecimal), L.MainUnitName, L.AltUnitName, L.SubUnitName,
+                KPQuantityFormat(L.ConFAU, ConfInventoryVij.AltQtyDecimal), KPQuantityFormat(L.ConFSU, ConfInventoryVij.SubUnitDecimal), L.ItemMRP, L.BCN, L.Para1, L.Para2, L.Para3, L.Para4, L.Para5, L.AddFld1, L.AddFld2, L.AddFld3}
+            For k As Integer = 0 To UBound(C) : Me.KpGridW1.Grid.Rows(i).Cells(C(k)).Value = V(k) : Next
+            Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFTypeAU).Value = If(L.ConFTypeAU = 1, L.MainUnitName & "/" & L.AltUnitName, L.AltUnitName & "/" & L.MainUnitName)
+            Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_ConFTypeSU).Value = Choose(L.ConFTypeSU + 1, L.SubUnitName & "/" & L.AltUnitName, L.AltUnitName & "/" & L.SubUnitName, L.SubUnitName & "/" & L.MainUnitName, L.MainUnitName & "/" & L.SubUnitName)
+            Me.UpdateRowSetting(i, 0, 0)
+        Next
 
     End Function
 

@@ -23,12 +23,13 @@ Partial Public Class frmPhysicalStkTaking
         Setgrid()
         If ModVchCode > 0 Then
             LoadModifyVch_Async()
-            LoadModifyGridInfo_Async()
             txtDateNepali.TextDateBefore = vchData.VchDate
             txtVchNo.TextBox1.Text = Trim(vchData.Vchno)
             txtMC.TextBox1.Text = vchData.MatCentName
             txtNarration1.TextBox1.Text = vchData.Narr1
             txtNarration2.TextBox1.Text = vchData.Narr2
+            ' After the header: the lines' working rows take the location shown in txtMC.
+            LoadModifyGridInfo_Async()
             CvsetLoadDataFromInsertGrid()
         End If
     End Sub

@@ -173,6 +173,7 @@ Partial Class frmPhysicalStkTaking
         Dim objVchData As New GALRAZO.InventryVoucherUDT
 
         vchData = objVchData.ClearForNew_InventryVch(vchData)
+        ReDim vchData.GridInfo(999)
 
         ' Doubling single quotes keeps FormID inside the SQL string literal in each delete below.
         Dim tmpFormID As String = Replace(FormID, "'", "''")

@@ -282,6 +282,7 @@ Partial Public Class frmPhysicalStkTaking
         ' lblQty lines up over the on-screen Main Qty cell of the current row.
         ' GetCellDisplayRectangle returns an empty rectangle for a cell that is not displayed, so
         ' the label then sits at the grid's left edge.
+        If KpGridW1.Grid.CurrentRow Is Nothing Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_Item)
         lblQty.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainQty, KpGridW1.Grid.CurrentRow.Index, False).Left + KpGridW1.Left
         lblQty.Width = KpGridW1.Grid.Columns(GrdTag_MainQty).Width
         ' lblAllQty sits 10 pixels to the right of lblQty.
@@ -393,6 +394,7 @@ Partial Public Class frmPhysicalStkTaking
         Dim ItemPK As Integer
 
         Application.DoEvents()
+        GridColEnter_Item_Task_Async(e)
     End Sub
 
     ''' <summary>

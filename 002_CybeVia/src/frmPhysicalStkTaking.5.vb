@@ -187,6 +187,8 @@ ERR1:
     End Sub
 
     Private Async Sub KpGridW1_RowColEnter(sender As Object, e As KeyEventArgs) Handles KpGridW1.RowColEnter
+        ' The grid hands every key on as RowColEnter; only Enter is this handler's.
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         Await LoadNewItemSetting_Task_ixdatixAsync(-1)
     End Sub
 

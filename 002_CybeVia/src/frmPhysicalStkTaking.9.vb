@@ -77,13 +77,28 @@ Partial Public Class frmPhysicalStkTaking
         KpGridW1.Focus()
     End Sub
 
+    ' A grid line into its working PhysicalStkTrack row (SrNo = grid index) in the columns
+    ' CvsetLoadDataFromInsertGrid reads back: unit codes, conversion types as numbers (as
+    ' frmInventryVch stores them), the header location as MCCode, descriptions from vchData.
     Private Async Sub UpdateRowSetting(GridRowIndex As Integer, GridColIndex As Integer, Optional ByVal ItemTaxCat As Long = 0)
-        Dim ret As Integer
-        If ItemTaxCat = -1 Then
-
-        Else
-
-        End If
+        Dim R As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
+        If Len(R.Cells(GrdTag_Item).Value) = 0 Then Exit Sub
+        Dim U As Func(Of Integer, Long) = Function(c) C_MS.MasterName2Code(R.Cells(c).Value & "", 8, 0)
+        Dim N As Func(Of Integer, Double) = Function(c) Val(Replace(R.Cells(c).Value & "", ",", ""))
+        Dim T As Func(Of Integer, String) = Function(c) R.Cells(c).Value & ""
+        Dim Main As String = T(GrdTag_MainUnit), Alt As String = T(GrdTag_AltUnit), Subu As String = T(GrdTag_SubUnit)
+        Dim TypeSU As Integer = Math.Max(0, Array.IndexOf(New String() {Subu & "/" & Alt, Alt & "/" & Subu, Subu & "/" & Main, Main & "/" & Subu}, T(GrdTag_ConFTypeSU)))
+        Dim G As InventryVoucherUDT.TranInvBodyDetails = vchData.GridInfo(GridRowIndex)
+        If GlobalConstant.KP_Query("Select SrNo From PhysicalStkTrack where FormID = ? and SrNo = " & GridRowIndex, 2, FormID).EOF Then GlobalConstant.KP_Query("Insert into PhysicalStkTrack (FormID, SrNo) Values (?, " & GridRowIndex & ")", 2, FormID)
+        GlobalConstant.KP_Query("Update PhysicalStkTrack set SeriesCode = " & tmpSeriescode & ", TranType = " & InventryVchtype & ", ItemCode = " & C_MS.MasterName2Code(T(GrdTag_Item), 6, 0) & ", ItemName = ?, MCCode = " & C_MS.MasterName2Code(txtMC.TextBox1.Text, 11, 0) & ", " &
+            "MainQty = " & N(GrdTag_MainQty) & ", MainUnit = " & U(GrdTag_MainUnit) & ", AltQty = " & N(GrdTag_AltQty) & ", AltUnit = " & U(GrdTag_AltUnit) & ", SubQty = " & N(GrdTag_SubQty) & ", SubUnit = " & U(GrdTag_SubUnit) & ", " &
+            "ConFAU = " & N(GrdTag_ConFAU) & ", ConFTypeAU = " & If(T(GrdTag_ConFTypeAU) <> Alt & "/" & Main And T(GrdTag_ConFTypeAU) = Main & "/" & Alt, 1, 0) & ", ConFSU = " & N(GrdTag_ConFSU) & ", ConFTypeSU = " & TypeSU & ", MRP = " & N(GrdTag_MRP) & ", SerialNo = ?, ParaBCN = ?, " &
+            "Para1 = ?, Para2 = ?, Para3 = ?, Para4 = ?, Para5 = ?, AddFld1 = ?, AddFld2 = ?, AddFld3 = ?, Desc1 = ?, Desc2 = ?, Desc3 = ?, Desc4 = ?, Desc5 = ?, Desc6 = ?, Desc7 = ?, Desc8 = ?, Desc9 = ?, Desc10 = ?, " &
+            "Desc11 = ?, Desc12 = ?, Desc13 = ?, Desc14 = ?, Desc15 = ?, Desc16 = ?, Desc17 = ?, Desc18 = ?, Desc19 = ?, Desc20 = ? where FormID = ? and SrNo = " & GridRowIndex, 2,
+            T(GrdTag_Item), T(GrdTag_SerialNo), T(GrdTag_UBC), T(GrdTag_Para1), T(GrdTag_Para2), T(GrdTag_Para3), T(GrdTag_Para4), T(GrdTag_Para5), T(GrdTag_ItemAddFld1), T(GrdTag_ItemAddFld2), T(GrdTag_ItemAddFld3),
+            G.Desc1 & "", G.Desc2 & "", G.Desc3 & "", G.Desc4 & "", G.Desc5 & "", G.Desc6 & "", G.Desc7 & "", G.Desc8 & "", G.Desc9 & "", G.Desc10 & "",
+            G.Desc11 & "", G.Desc12 & "", G.Desc13 & "", G.Desc14 & "", G.Desc15 & "", G.Desc16 & "", G.Desc17 & "", G.Desc18 & "", G.Desc19 & "", G.Desc20 & "", FormID)
+        UpdateFormTotalLabel()
     End Sub
 
     Private Async Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
@@ -95,6 +110,35 @@ Partial Public Class frmPhysicalStkTaking
         Dim ColCheck As Boolean
         Dim ClientDataset1 As ADODB.Recordset
         Dim StrDocNosave As String
+        ' As frmVchPackingList's save: the count lines from the working PhysicalStkTrack rows and
+        ' the header from the form; a modified voucher is replaced in place and the form closes.
+        CvsetLoadDataFromInsertGrid()
+        If vchData.GridInfo(0).ItemCode = 0 Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Invalid Item Name S.No 1"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        cmdSave.Enabled = False
+        vchData.VchCode = ModVchCode
+        vchData.VchType = InventryVchtype
+        vchData.SeriesCode = tmpSeriescode
+        vchData.VchDate = txtDateNepali.TextDateBefore
+        vchData.Vchno = txtVchNo.TextBox1.Text.PadLeft(20, " ")
+        vchData.MatCent = C_MS.MasterName2Code(txtMC.TextBox1.Text, 11, 0)
+        vchData.Narr1 = txtNarration1.TextBox1.Text
+        vchData.Narr2 = txtNarration2.TextBox1.Text
+        SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
+        cmdSave.Enabled = True
+        If ModVchCode > 0 Then
+            Me.Close()
+        Else
+            newVchSetting()
+            BlankGrid()
+        End If
     End Sub
 
     ''' <summary>

@@ -73,6 +73,24 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_PostsStock_BalanceIsOpeningPlusPurchaseLessSale()
+		{
+			TestCompany.Open();
+			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
+			It.Name = "Stock Item"; It.MainOpnBal = 10; It.MCName = 201;
+			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
+			long Item = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Stock Item'").Fields["Code"].Value);
+			InventryVoucherUDT SaveData = new InventryVoucherUDT();
+			foreach (double[] V in new[] { new double[] { 2, 5 }, new double[] { 9, 3 } })   // a purchase of 5, a sale of 3
+			{
+				InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(0, V[1]);
+				Vch.GridInfo[0].ItemCode = Item; Vch.GridInfo[0].MatCentCode = 201;
+				SaveData.SaveInvVoucher(Vch, (long)V[0], null, 0, "F2", DateTime.MinValue, false, false);
+			}
+			Assert.Equal(12.0, GlobalConstant.C_MS.GetStk_Balance(Item, 201, new DateTime(2024, 7, 1)).StkBalance);
+		}
+
+		[Fact]
 		public void SaveAccVoucher_Receipt_LoadsBackThroughLoadCopDupVch()
 		{
 			TestCompany.Open();

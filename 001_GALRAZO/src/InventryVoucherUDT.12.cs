@@ -33,7 +33,7 @@ namespace GALRAZO
 			GridInfo = LoadInvVoucherLines(VchCode, 1);
 		}
 
-		// The voucher's Tran2 lines of one TranType (1 items with their unit names, 2 consumed items).
+		// The voucher's Tran2 lines of one TranType (1 items, 2 consumed items), with their unit names.
 		private TranInvBodyDetails[] LoadInvVoucherLines(long VchCode, int TranType)
 		{
 			System.Text.StringBuilder Map = new System.Text.StringBuilder("VchCode=vchcode,TranType=TranType");
@@ -49,7 +49,7 @@ namespace GALRAZO
 				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
 				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
 				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
-				if (TranType == 1) { L.MainUnitName = GlobalConstant.C_MS.MasterCode2Name(L.MainUnit); L.AltUnitName = GlobalConstant.C_MS.MasterCode2Name(L.AltUnit); L.SubUnitName = GlobalConstant.C_MS.MasterCode2Name(L.SubUnit); L.GrdTag_UnitName = GlobalConstant.C_MS.MasterCode2Name(L.GrdTag_Unit); }
+				L.MainUnitName = GlobalConstant.C_MS.MasterCode2Name(L.MainUnit); L.AltUnitName = GlobalConstant.C_MS.MasterCode2Name(L.AltUnit); L.SubUnitName = GlobalConstant.C_MS.MasterCode2Name(L.SubUnit); L.GrdTag_UnitName = GlobalConstant.C_MS.MasterCode2Name(L.GrdTag_Unit); L.PerUnitSelectionName = GlobalConstant.C_MS.MasterCode2Name(L.PerUnitSelection);
 				Lines.Add(L);
 				rs.MoveNext();
 			}

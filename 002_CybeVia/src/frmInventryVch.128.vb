@@ -84,6 +84,8 @@ Partial Public Class frmInventryVch
             Else
                 KpGridConsumed.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(CStr(txtNumberConsumed.TextBox1.Text)), 2)
             End If
+            ' A price typed in List Price All Unit is the row's net price too (as in the item grid), so the amount follows.
+            If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAllUnit Then KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KpGridConsumed.Grid.CurrentCell.Value : GridCellEditCalculate_Consumed(GrdTag_NetPriceAllUnit, 0, False)
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_RatePerUnit Then
                 EnterKeyGrdTag_RatePerUnit_Consumed(KpGridConsumed.Grid.CurrentRow.Index, GrdTag_RatePerUnit)
             End If

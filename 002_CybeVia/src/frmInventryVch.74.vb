@@ -75,8 +75,11 @@ Private Function vchTransport()
 End Function
 #End Region
     Private Async Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ' The save finishes before this handler returns, because run1 blocks.
-        run1(True)
+        ' The save finishes before this handler returns, because run1 blocks. A voucher with the consumed-items grid
+        ' (stock journal) saves its consumed lines too.
+        If KpGridConsumed.Visible Then run1_Consumed(True) Else run1(True)
+        ' F2 disables Save while it runs; a save stopped by a check leaves the voucher open to be put right and saved again.
+        cmdSave.Enabled = True
     End Sub
 
     ''For Execute Sql 

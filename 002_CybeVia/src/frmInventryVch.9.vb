@@ -209,6 +209,10 @@ Partial Public Class frmInventryVch
             KpGridW1.TabIndex = 12
 
 
+            ' Each visible row takes 22.2, and one extra row is counted for the header.
+            ' Example: RowsShowItem 8 gives 9 * 22.2 = 199.8, stored as 200. A value of 0
+            ' leaves room for the header only.
+            KpGridConsumed.Height = (VchSer.RowsShowItem + 1) * 22.2
             ' The totals labels sit 30 below the consumed grid's bottom edge. Example: a grid
             ' at 110 that is 200 high puts them at 340.
             lblQty2.Top = KpGridConsumed.Height + KpGridConsumed.Top + 30
@@ -225,10 +229,6 @@ Partial Public Class frmInventryVch
             lblItmGenerated.Visible = False
             lblItmGenerated.Top = lblStk2.Top + 20
 
-            ' Each visible row takes 22.2, and one extra row is counted for the header.
-            ' Example: RowsShowItem 8 gives 9 * 22.2 = 199.8, stored as 200. A value of 0
-            ' leaves room for the header only.
-            KpGridConsumed.Height = (VchSer.RowsShowItem + 1) * 22.2
             ' KpGridW2 uses the same formula with RowsShowBSun. Example: 4 rows give 5 * 22.2
             ' = 111.
             KpGridW2.Height = (VchSer.RowsShowBSun + 1) * 22.2
@@ -251,6 +251,8 @@ Partial Public Class frmInventryVch
 
             KpGridW2.Top = lblQty.Top + lblQty.Height + 1
             lblNetTotal.Top = KpGridW2.Height + KpGridW2.Top + 1
+            ' The side panel sits beside the bill sundry grid, as on the other vouchers, clear of the generated grid.
+            TabControl1.Top = KpGridW2.Top
 
 
         End If

@@ -121,14 +121,15 @@ GoToNextRow:
 #End If
     ' Enter on an item cell (raised by the grid, or by txtNumber with the number typed over the cell): the number goes
     ' into the cell and the row is recalculated and stored, the column's worker runs, then the cursor moves on (a row
-    ' down after the last input column). A price typed in either all-unit price column is the row's price
-    ' (Update_NetPriceAllUnit writes both, works out the amount and moves on itself).
+    ' down after the last input column). A price typed in either all-unit price column, or the one already there (the
+    ' item's master price), is the row's price (Update_NetPriceAllUnit writes both, works out the amount and moves on itself).
     Private Async Sub KpGridW1_RowColEnter(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         If e.KeyCode <> Keys.Enter OrElse WaitAsyncEnterResponse OrElse KpGridW1.Grid.CurrentCell Is Nothing Then Exit Sub
         Dim r As Integer = KpGridW1.Grid.CurrentRow.Index, c As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
         If Len(KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName).Value) = 0 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName) : Exit Sub
+        If (c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit) And sender IsNot txtNumber Then txtNumber.TextBox1.Text = KpGridW1.Grid.CurrentCell.Value
+        If c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit Then Update_NetPriceAllUnit(r, c, False, Val(txtNumber.TextBox1.Text)) : Exit Sub
         If sender Is txtNumber Then
-            If c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit Then Update_NetPriceAllUnit(r, c, False, Val(txtNumber.TextBox1.Text)) : Exit Sub
             KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, If(c = GrdTag_Qty Or c = GrdTag_MainQty, ConfInventoryVij.QtyDecimal, If(c = GrdTag_AltQty, ConfInventoryVij.AltQtyDecimal, If(c = GrdTag_SubQty, ConfInventoryVij.SubUnitDecimal, ConfInventoryVij.ItemPriceDecimal))))
             ' A quantity typed in Qty is also the quantity of the row's own unit (main, alt or sub), which the row works from.
             Dim u As Object = KpGridW1.Grid.Rows(r).Cells(GrdTag_Unit).Value, q As Integer = c
@@ -189,7 +190,5 @@ GoToNextRow:
         ElseIf e.ColumnIndex = GrdTag_MainUnit Then
         ElseIf e.ColumnIndex = GrdTag_Alias Then
         End If
-    End Sub
-    Private Async Sub KpGridConsumed_RowColEnter(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles KpGridConsumed.RowColEnter
     End Sub
 End Class

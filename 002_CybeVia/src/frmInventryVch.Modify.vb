@@ -52,6 +52,8 @@ Partial Public Class frmInventryVch
         txtParty.TextControl = vchData.PartyName
         txtParty.TextListBefore = vchData.PartyName
         txtMatCent.TextBox1.Text = vchData.MatCentName
+        ' A two-location voucher (stock journal) keeps its target location as the voucher's party.
+        If txtMatCent2.Visible Then txtMatCent2.TextBox1.Text = vchData.PartyName
         txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(vchData.SalePurType)
 
         Dim I As Integer
@@ -70,12 +72,16 @@ Partial Public Class frmInventryVch
             If SN(I + 1).ItemSerialNo & "" <> "" Then KpGridW1.Grid.Rows(I).Cells(GrdTag_ItemSrno).Value = SN(I + 1).ItemSerialNo
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(I).Cells(0)
             Update_GridValues(I, GrdTag_Qty, False, True, True, False)
+            ' The line's default bin row, as Enter on its quantity writes it (the save checks the bin quantities).
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty) : EnterKeyGrdTag_Qty(I, GrdTag_Qty)
         Next
         If Not vchData.GridInfoConsumed Is Nothing Then
             For I = 0 To UBound(vchData.GridInfoConsumed)
                 If vchData.GridInfoConsumed(I).ItemCode = 0 Then Exit For
                 If I >= KpGridConsumed.Grid.RowCount Then KpGridConsumed.Grid.Rows.Add()
                 FillModifyRow(KpGridConsumed, vchData.GridInfoConsumed(I), I)
+                ' The row save reads the line descriptions of the same row number (UpdateRowSetting_Consumed).
+                If tmpUdtVchInfo(I).ItemDesc Is Nothing Then ReDim tmpUdtVchInfo(I).ItemDesc(20)
                 KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(I).Cells(0)
                 UpdateRowSetting_Consumed(I, GrdTag_Qty)
             Next
@@ -110,6 +116,8 @@ Partial Public Class frmInventryVch
         R.Cells(GrdTag_ConFTypeSU).Value = Choose(L.ConFTypeSU + 1, L.SubUnitName & "/" & L.AltUnitName, L.AltUnitName & "/" & L.SubUnitName, L.SubUnitName & "/" & L.MainUnitName, L.MainUnitName & "/" & L.SubUnitName)
         R.Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(L.ListPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         R.Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(L.NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        R.Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(L.ListPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+        R.Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(L.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         R.Cells(GrdTag_RatePerUnit).Value = L.RatePerUnit
         R.Cells(GrdTag_PerUnitSelection).Value = L.PerUnitSelectionName
         R.Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(L.NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

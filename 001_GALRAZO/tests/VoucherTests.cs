@@ -91,6 +91,21 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucherConsumed_StockJournal_GeneratedLinesAddStockConsumedLinesTakeIt()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(0, 2);
+			Vch.GridInfo[0].ItemCode = 9101; Vch.GridInfo[0].MatCentCode = 201;
+			Vch.GridInfoConsumed = new InventryVoucherUDT.TranInvBodyDetails[2];
+			Vch.GridInfoConsumed[0].ItemCode = 9102; Vch.GridInfoConsumed[0].SrNo = 1; Vch.GridInfoConsumed[0].MainQty = 3; Vch.GridInfoConsumed[0].MatCentCode = 201;
+			InventryVoucherUDT SaveData = new InventryVoucherUDT();
+			long VchCode = SaveData.SaveInvVoucher(Vch, GlobalConstant.STOCK_JOURNAL, null, 0, "F2", DateTime.MinValue, false, false);
+			SaveData.SaveInvVoucherConsumed(Vch, GlobalConstant.STOCK_JOURNAL, VchCode);
+			Assert.Equal(2.0, GlobalConstant.C_MS.GetStk_Balance(9101, 201, new DateTime(2024, 7, 1)).StkBalance);
+			Assert.Equal(-3.0, GlobalConstant.C_MS.GetStk_Balance(9102, 201, new DateTime(2024, 7, 1)).StkBalance);
+		}
+
+		[Fact]
 		public void SaveAccVoucher_Receipt_LoadsBackThroughLoadCopDupVch()
 		{
 			TestCompany.Open();

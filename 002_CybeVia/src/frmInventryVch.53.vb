@@ -133,7 +133,7 @@ Partial Public Class frmInventryVch
         End If
 
         lstvariable.Add(New NewGlobalConstant.Galaxy("PartyCode", vchData.Party))
-        lstvariable.Add(New NewGlobalConstant.Galaxy("PartyState", Acc.StateName))
+        lstvariable.Add(New NewGlobalConstant.Galaxy("PartyState", KP_StringValue(Acc.StateName)))
         lstvariable.Add(New NewGlobalConstant.Galaxy("PartyStateCode", C_MS.MasterName2Code(Acc.StateName, 56, 0)))
 
         lstvariable.Add(New NewGlobalConstant.Galaxy("LocalInterstate", STypes.Region))

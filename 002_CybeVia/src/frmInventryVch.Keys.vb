@@ -90,10 +90,11 @@ Partial Public Class frmInventryVch
             .Cells(GrdTag_ConFSU).Value = KPQuantityFormat(It.SubConFact, ConfInventoryVij.SubUnitDecimal)
             .Cells(GrdTag_ConFTypeAU).Value = If(It.AltConType = 0, It.AltUnitName & "/" & It.MainUnitName, It.MainUnitName & "/" & It.AltUnitName)
             .Cells(GrdTag_ConFTypeSU).Value = Choose(It.subConType + 1, It.SubUnitName & "/" & It.AltUnitName, It.AltUnitName & "/" & It.SubUnitName, It.SubUnitName & "/" & It.MainUnitName, It.MainUnitName & "/" & It.SubUnitName)
-            Dim DefUnit As Long = If(Array.IndexOf(New Integer() {2, 28, 32, 8, 6, 40, 41, 5, 31, 4, 39, 13, 27, 10}, InventryVchtype) >= 0, It.DefUnitPur, It.DefUnitSale)
+            Dim DefUnit As Long = If(Array.IndexOf(New Long() {2, 28, 32, 8, 6, 40, 41, 5, 31, 4, 39, 13, 27, 10}, InventryVchtype) >= 0, It.DefUnitPur, It.DefUnitSale)
             .Cells(GrdTag_Unit).Value = If(DefUnit = 1, It.AltUnitName, If(DefUnit = 2, It.SubUnitName, It.MainUnitName))
             .Cells(GrdTag_PerUnitSelection).Value = .Cells(GrdTag_Unit).Value
         End With
+        ItemRow_MasterPrice(tmpR1, It)
         GridColEnter_Item_Task()
         ItmFromListMasters = Nothing
     End Sub

@@ -151,7 +151,7 @@ Partial Public Class frmInventryVch
                 If BSun.SaleSpcAccHere = True Then
                     lcollist.Add(New Galaxy("AccountPost", CStr(BSun.SaleAccHeadPost)))
                 Else
-                    lcollist.Add(New Galaxy("AccountPost", CStr(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_BSAccountPost).Value)))
+                    lcollist.Add(New Galaxy("AccountPost", CStr(Val(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_BSAccountPost).Value))))
                 End If
                 lcollist.Add(New Galaxy("AdjustInSaleAmt", CStr(BSun.SaleAdjustInAmt)))
             ElseIf BSun.SaleAdjustInAmt And vchData.VchType = InventryVchtype Then
@@ -165,7 +165,7 @@ Partial Public Class frmInventryVch
                 If BSun.PurSpcAccHere = True Then
                     lcollist.Add(New Galaxy("AccountPost", CStr(BSun.PurAccHeadPost)))
                 Else
-                    lcollist.Add(New Galaxy("AccountPost", CStr(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_BSAccountPost).Value)))
+                    lcollist.Add(New Galaxy("AccountPost", CStr(Val(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_BSAccountPost).Value))))
                 End If
                 lcollist.Add(New Galaxy("AdjustInSaleAmt", CStr(BSun.PurAdjustInAmt)))
             ElseIf BSun.PurAdjustInAmt And vchData.VchType = InventryVchtype Then
@@ -180,7 +180,7 @@ Partial Public Class frmInventryVch
                 If BSun.SaleSpcPartyHere = True Then
                     lcollist.Add(New Galaxy("AccountPartyPost", CStr(BSun.SalePartyHeadPost)))
                 Else
-                    lcollist.Add(New Galaxy("AccountPartyPost", CStr(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_AccountPartyPost).Value)))
+                    lcollist.Add(New Galaxy("AccountPartyPost", CStr(Val(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_AccountPartyPost).Value))))
                 End If
             ElseIf BSun.SaleAdjustPartyAmt And vchData.VchType = InventryVchtype Then
                 lcollist.Add(New Galaxy("AccountPartyPost", CStr(CStr(0))))
@@ -190,7 +190,7 @@ Partial Public Class frmInventryVch
                 If BSun.PurSpcPartyHere = True Then
                     lcollist.Add(New Galaxy("AccountPartyPost", CStr(BSun.PurPartyHeadPost)))
                 Else
-                    lcollist.Add(New Galaxy("AccountPartyPost", CStr(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_AccountPartyPost).Value)))
+                    lcollist.Add(New Galaxy("AccountPartyPost", CStr(Val(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_AccountPartyPost).Value))))
                 End If
             ElseIf BSun.PurAdjustPartyAmt And vchData.VchType = InventryVchtype Then
                 lcollist.Add(New Galaxy("AccountPartyPost", CStr(CStr(0))))

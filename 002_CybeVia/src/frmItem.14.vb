@@ -343,7 +343,7 @@ Partial Public Class frmItem
         udtItem.MainOpnStkValue = Val(Replace(txtStkValue.TextBox1.Text, ",", ""))
         udtItem.AltOpnBal = Val(Replace(txtOpAltStk.TextBox1.Text, ",", ""))
         udtItem.SubOpnBal = Val(Replace(txtOpSubQty.TextBox1.Text, ",", ""))
-        udtItem.MainSalePrice = Val(Replace(txtSalePrice.TextBox1.Text, ",", "")) : udtItem.MainPurPrice = Val(Replace(txtPurPrice.TextBox1.Text, ",", "")) : udtItem.MainMRPPrice = Val(Replace(txtMRPPrice.TextBox1.Text, ",", "")) : udtItem.MainMinPrice = Val(Replace(txtMinSale.TextBox1.Text, ",", ""))
+        udtItem.MainSalePrice = Val(Replace(txtSalePrice.TextBox1.Text, ",", "")) : udtItem.MainPurPrice = Val(Replace(txtPurPrice.TextBox1.Text, ",", "")) : udtItem.MainMRPPrice = Val(Replace(txtMRPPrice.TextBox1.Text, ",", "")) : udtItem.MainMinPrice = Val(Replace(txtMinSale.TextBox1.Text, ",", "")) : udtItem.MainSelfPrice = Val(Replace(txtSelfPrice.TextBox1.Text, ",", ""))
         udtItem.AltSalePrice = Val(Replace(txtAltSalePrice.TextBox1.Text, ",", "")) : udtItem.AltPurPrice = Val(Replace(txtAltPurPrice.TextBox1.Text, ",", "")) : udtItem.AltMRPPrice = Val(Replace(txtAltMRPPrice.TextBox1.Text, ",", "")) : udtItem.AltMinPrice = Val(Replace(txtAltMinSale.TextBox1.Text, ",", ""))
         udtItem.SubSalePrice = Val(Replace(txtSubSalePrice.TextBox1.Text, ",", "")) : udtItem.SubPurPrice = Val(Replace(txtSubPurPrice.TextBox1.Text, ",", "")) : udtItem.SubMRPPrice = Val(Replace(txtSubMRPPrice.TextBox1.Text, ",", "")) : udtItem.SubMinPrice = Val(Replace(txtSubMinSale.TextBox1.Text, ",", ""))
         udtItem.DefUnitSale = Math.Max(txtDefUnitSale.ListBox1.SelectedIndex, 0)

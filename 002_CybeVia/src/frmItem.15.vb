@@ -18,7 +18,7 @@ Partial Public Class frmItem
         txtSubConFact.TextBox1.Text = I.SubConFact : Lst(txtSubConType, I.subConType)
         txtStkQty.TextBox1.Text = Num(I.MainOpnBal) : txtStkValue.TextBox1.Text = Num(I.MainOpnStkValue)
         txtOpAltStk.TextBox1.Text = Num(I.AltOpnBal) : txtOpSubQty.TextBox1.Text = Num(I.SubOpnBal)
-        txtSalePrice.TextBox1.Text = Num(Val(I.MainSalePrice)) : txtPurPrice.TextBox1.Text = Num(I.MainPurPrice) : txtMRPPrice.TextBox1.Text = Num(I.MainMRPPrice) : txtMinSale.TextBox1.Text = Num(I.MainMinPrice)
+        txtSalePrice.TextBox1.Text = Num(Val(I.MainSalePrice)) : txtPurPrice.TextBox1.Text = Num(I.MainPurPrice) : txtMRPPrice.TextBox1.Text = Num(I.MainMRPPrice) : txtMinSale.TextBox1.Text = Num(I.MainMinPrice) : txtSelfPrice.TextBox1.Text = Num(I.MainSelfPrice)
         txtAltSalePrice.TextBox1.Text = Num(I.AltSalePrice) : txtAltPurPrice.TextBox1.Text = Num(I.AltPurPrice) : txtAltMRPPrice.TextBox1.Text = Num(I.AltMRPPrice) : txtAltMinSale.TextBox1.Text = Num(I.AltMinPrice)
         txtSubSalePrice.TextBox1.Text = Num(I.SubSalePrice) : txtSubPurPrice.TextBox1.Text = Num(I.SubPurPrice) : txtSubMRPPrice.TextBox1.Text = Num(I.SubMRPPrice) : txtSubMinSale.TextBox1.Text = Num(I.SubMinPrice)
         Lst(txtDefUnitSale, I.DefUnitSale) : Lst(txtDefUnitPur, I.DefUnitPur) : Lst(txtSaleAppOn, I.SalePriceAppON) : Lst(txtPurAppOn, I.PurPriceAppON)

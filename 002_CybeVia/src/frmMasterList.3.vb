@@ -106,7 +106,7 @@ Partial Public Class frmMasterList
         Rs = New Recordset
 
         Rs = C_EQ. _
-        RunSqlQueryReturn(" select code,name,v1," & _
+        RunSqlQueryReturn(" select code,name,b1 as v1," & _
                                         "(select m.name from master1 as m where m.code=master1.parentgrp) as UnderGroup,parentgrp " & _
                                         " from master1 where mastertype=10 order by name ", 1)
 
@@ -130,7 +130,7 @@ Partial Public Class frmMasterList
 
             ms_items(0) = Rs.Fields("name").Value
 
-            ' Here v1 drives the Primary column. Only non-primary groups show their parent in
+            ' Here B1 (read as v1) drives the Primary column. Only non-primary groups show their parent in
             ' "Under Group"; primary groups always get an empty parent cell.
             If Rs.Fields("v1").Value = 0 Then
                 ms_items(1) = "N"
@@ -256,7 +256,7 @@ Partial Public Class frmMasterList
         Rs = New Recordset
 
         Rs = C_EQ. _
-        RunSqlQueryReturn(" select code,name,b1," & _
+        RunSqlQueryReturn(" select code,name,b16 as b1," & _
                                                         "(select m.name from master1 as m where m.code=master1.parentgrp) as UnderGroup,Parentgrp " & _
                                          " from master1 where mastertype=5 order by name asc ", 1)
 
@@ -276,7 +276,7 @@ Partial Public Class frmMasterList
             ms_items(0) = Rs.Fields("name").Value
 
 
-            ' For item groups the b1 flag decides primary. The parent name is shown only for
+            ' For item groups B16 (read as b1) decides primary. The parent name is shown only for
             ' non-primary groups.
             If Rs.Fields("b1").Value = 0 Then
                 ms_items(1) = "N"

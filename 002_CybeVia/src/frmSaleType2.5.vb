@@ -444,6 +444,9 @@ Partial Public Class frmSaleType2
             Master_F3 = tmpMasterData.Name
             Master_F3New = False
         End If
+        ' The saved master is now this form's own, so its name is no duplicate when the name box
+        ' validates as the form closes.
+        ModMasterCode = C_MS.MasterName2Code(tmpMasterData.Name.Replace("'", "''"), MType, 0)
         Me.Close()
     End Sub
 

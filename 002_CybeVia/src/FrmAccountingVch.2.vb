@@ -226,11 +226,8 @@ Partial Public Class FrmAccountingVch
                                 ListMaster.Focus()
                                 ListMaster.TextBox1.Text = ""
                                 ListMaster.TextBox1.SelectionStart = 1
-                                ' A space followed by a backspace is typed into the focused list.
-                                ' Its text ends up empty, but its key and text events are still
-                                ' raised.
-                                SendKeys.Send(" ")
-                                SendKeys.Send("{backspace}")
+                                ' No space and backspace are sent into the empty box: the list would take that
+                                ' backspace as one on an empty box, which clears the list and leaves it.
                                 EnterKey_NotValid = True
 
                             Else

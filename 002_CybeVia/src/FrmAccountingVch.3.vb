@@ -30,7 +30,8 @@ Partial Public Class FrmAccountingVch
             End If
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Account Then
-                ListMaster.ListBox1.Items.Clear()
+                ' The key's KeyDown (RowColEnter) may already have opened and loaded the list; the key then only seeds it.
+                If Not ListMaster.Visible Then ListMaster.ListBox1.Items.Clear()
                 ' The list depends on Vchtype and on the side in column 0. Vchtype values not
                 ' tested here keep the earlier load type.
                 If Vchtype = 14 Then
@@ -95,7 +96,7 @@ Partial Public Class FrmAccountingVch
                             End If
                             If KpGridW1.Grid.Rows(DrRow).Cells(0).Value = "D" Then DrCount = DrCount + 1
                         Next
-                        ListMaster.ListBox1.Items.Clear()
+                        If Not ListMaster.Visible Then ListMaster.ListBox1.Items.Clear()
                         If DrCount = 1 Then ListMaster.ListLoadType = ListLoadType.BankCashVchAcc
                         If DrCount > 1 Then ListMaster.ListLoadType = ListLoadType.Account
                     ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "C" Then
@@ -107,7 +108,7 @@ Partial Public Class FrmAccountingVch
                             End If
                             If KpGridW1.Grid.Rows(CrRow).Cells(0).Value = "C" Then CrCount = CrCount + 1
                         Next
-                        ListMaster.ListBox1.Items.Clear()
+                        If Not ListMaster.Visible Then ListMaster.ListBox1.Items.Clear()
                         If CrCount = 1 Then ListMaster.ListLoadType = ListLoadType.BankCashVchAcc
                         If CrCount > 1 Then ListMaster.ListLoadType = ListLoadType.Account
                     End If

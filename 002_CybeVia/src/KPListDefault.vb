@@ -90,8 +90,9 @@ Public Class KPListDefault
         TextBox1.Width = Me.Width - 1
         Me.ListBox1.Width = Me.Width - 1
         ' The 28 matches the list's designer top of 28, so a control 114 high gives an 86-high
-        ' list.
-        Me.ListBox1.Height = Me.Height - 28
+        ' list. Collapsed to the text box the list keeps its height (under one item high, Mono's
+        ' list can not select an item).
+        If Me.Height - 28 >= Me.ListBox1.ItemHeight Then Me.ListBox1.Height = Me.Height - 28
     End Sub
 
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown

@@ -51,7 +51,7 @@ namespace GALRAZO
 		private static readonly object[] KP_BSundries = { 1162, "CGST", 4, 1163, "SGST", 5, 1164, "IGST", 6, 1165, "Cess on GST", 7, 1167, "Add. Cess on GST", 8, 1408, "TCS", 20 };
 
 		// The sale types (13, from code 1183) and purchase types (14, from 1205): name, TaxType
-		// (STPTTaxationType_), Region (STPTTypesRegion_), tax inclusive; all of type of transaction "Others". The voucher looks up
+		// (STPTTaxationType_), Region (STPTTypesRegion_), tax inclusive; all of type of transaction "Others", rates and cess 0 as frmSaleType2 saves them. The voucher looks up
 		// "I/GST-Exempt" by name; 1193 and 1215 (the eleventh) are the ones a non-GST company keeps.
 		private static readonly object[] KP_STPTs = {
 			"L/GST-ItemWise", 2, 0, false, "I/GST-ItemWise", 2, 1, false, "L/GST-TaxIncl.", 2, 0, true, "I/GST-TaxIncl.", 2, 1, true,
@@ -104,8 +104,8 @@ namespace GALRAZO
 			}
 			for (int i = 0; i < KP_STPTs.Length; i += 4)
 			{
-				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1118, "V12", 1117, "V11", 1119, "V10", 1120, "V8", 1121, "V15", GlobalConstant.STPTTypeTrans_Others);
-				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1113, "V12", 1112, "V11", 1114, "V10", 1115, "V8", 1116, "V15", GlobalConstant.STPTTypeTrans_Others);
+				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1118, "V12", 1117, "V11", 1119, "V10", 1120, "V8", 1121, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
+				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1113, "V12", 1112, "V11", 1114, "V10", 1115, "V8", 1116, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 			}
 			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store");
 			KP_Master(1149, GlobalConstant.ConstMasterUnit, "Pcs.");

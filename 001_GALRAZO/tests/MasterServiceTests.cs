@@ -25,6 +25,7 @@ namespace GALRAZO.Tests
 			// A seeded GST category loads with its rates, from the columns the tax category list shows (V2 IGST, V3 CGST, V4 SGST).
 			MasterConfig.udtMasterTaxCategory Gst = MasterConfig.LoadTaxCategory(C_MS.MasterName2Code("GST 18%", GlobalConstant.ConstMasterTaxCategory, ref z));
 			Assert.Equal(new[] { 18.0, 9.0, 9.0 }, new[] { Convert.ToDouble(Gst.TaxIGST), Convert.ToDouble(Gst.TaxCGST), Convert.ToDouble(Gst.TaxSGST) });
+			Assert.Equal(new[] { 18.0, 9.0, 9.0 }, new[] { Gst.BasisIGST_ForVch, Gst.BasisCGST_ForVch, Gst.BasisSGST_ForVch });   // the rates a voucher line takes
 		}
 
 		[Fact]

@@ -214,6 +214,8 @@ Partial Public Class frmInventryVch
     Private Async Sub txtSaleType_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSaleType.Text_Validate
 
         Try
+            ' The entered type is the voucher's (STypes): its tax type, region and tax-inclusive flag drive each line's tax.
+            loadChanges(HeaderSalePurType_ChangeIndex) : STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0) : stpt()
             If CompInfo.EnterKey_PerfomValidation = True Then GoTo CheckItemCode
             CompInfo.EnterKey_PerfomValidation = False
 

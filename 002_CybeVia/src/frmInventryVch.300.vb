@@ -35,22 +35,9 @@ Partial Public Class frmInventryVch
     Private Sub txtItemBarcodeConsumed_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemBarcodeConsumed.Text_KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
         Dim Code As String = Trim(txtItemBarcodeConsumed.TextBox1.Text)
-        Dim ItemName As String = If(C_MS.MasterName2Code(Code.Replace("'", "''"), 6, 0) > 0, Code, C_MS.MasterAlias2Name(Code.Replace("'", "''"), 6))
         Dim SerialItem As Long = 0
-        If ItemName = "" Then
-            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ItemCode From ItemSerialNumer where SerialNo = ?", 1, Code)
-            If Not Rs.EOF Then SerialItem = Rs.Fields("ItemCode").Value : ItemName = C_MS.MasterCode2Name(SerialItem)
-        End If
-        If ItemName = "" Then
-            CompInfo.YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Item Found"
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-            txtItemBarcodeConsumed.TextBox1.Text = ""
-            Exit Sub
-        End If
+        Dim ItemName As String = BarcodeItemName(Code, SerialItem)
+        If ItemName = "" Then txtItemBarcodeConsumed.TextBox1.Text = "" : Exit Sub
         Dim Row As Integer = KpGridConsumed.Grid.CurrentRow.Index
         ListMastersConsumed.TextBox1.Text = ItemName
         tmpEnterFromListMasters = True

@@ -105,22 +105,9 @@ Partial Public Class frmInventryVch
     Private Sub txtItemBarcode_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemBarcode.Text_KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
         Dim Code As String = Trim(txtItemBarcode.TextBox1.Text)
-        Dim ItemName As String = If(C_MS.MasterName2Code(Code.Replace("'", "''"), 6, 0) > 0, Code, C_MS.MasterAlias2Name(Code.Replace("'", "''"), 6))
         Dim SerialItem As Long = 0
-        If ItemName = "" Then
-            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ItemCode From ItemSerialNumer where SerialNo = ?", 1, Code)
-            If Not Rs.EOF Then SerialItem = Rs.Fields("ItemCode").Value : ItemName = C_MS.MasterCode2Name(SerialItem)
-        End If
-        If ItemName = "" Then
-            CompInfo.YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Item Found"
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-            txtItemBarcode.TextBox1.Text = ""
-            Exit Sub
-        End If
+        Dim ItemName As String = BarcodeItemName(Code, SerialItem)
+        If ItemName = "" Then txtItemBarcode.TextBox1.Text = "" : Exit Sub
         Dim Row As Integer = KpGridW1.Grid.CurrentRow.Index
         ListMasters.TextBox1.Text = ItemName
         KpGridW1.Grid.Rows(Row).Cells(GrdTag_ItmName).Value = ItemName
@@ -133,6 +120,25 @@ Partial Public Class frmInventryVch
         KpGridW1.Focus()
         loadGridChanges(Row, 0, False)
     End Sub
+
+    ' The item a scanned code names: an item name, an item alias, else the item of a serial number (SerialItem);
+    ' "" after "No Item Found" when none.
+    Private Function BarcodeItemName(ByVal Code As String, ByRef SerialItem As Long) As String
+        Dim ItemName As String = If(C_MS.MasterName2Code(Code.Replace("'", "''"), 6, 0) > 0, Code, C_MS.MasterAlias2Name(Code.Replace("'", "''"), 6))
+        If ItemName = "" Then
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ItemCode From ItemSerialNumer where SerialNo = ?", 1, Code)
+            If Not Rs.EOF Then SerialItem = Rs.Fields("ItemCode").Value : ItemName = C_MS.MasterCode2Name(SerialItem)
+        End If
+        If ItemName = "" Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Item Found"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+        End If
+        Return ItemName
+    End Function
 
     ' F5: another series of this voucher type is picked in the series menu, and the voucher in hand moves to it (its
     ' series code, the series settings VchSer and the title). Closing the menu without a series changes nothing.

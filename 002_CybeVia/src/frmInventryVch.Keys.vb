@@ -256,7 +256,7 @@ Partial Public Class frmInventryVch
 
     ' A blank voucher in the form (after a save, before another voucher is loaded): this form's working rows go from
     ' the temp tables, the lines' descriptions start blank, the grids are emptied (BlankGrid) and vchData starts again with empty lines for the series
-    ' and date in hand; the voucher number and narrations are cleared.
+    ' and date in hand; the voucher number, narrations, sale type and tax summary are cleared.
     Private Sub NewBlankVchSetting()
         For Each T As String In New String() {"tran2", "LabourCharges", "TrackFinishGoods", "VchTransport", "vchgatepassref", "JobCard", "GSTSummary", "AdvanceGSTSummary",
                                               "VchItemSerialNumer", "vchOpenRefSetting", "FGParameterDetails", "VchItemMRPWiseDetails", "MasterBundle", "VchBatchDetails",
@@ -281,6 +281,8 @@ Partial Public Class frmInventryVch
         txtVchNo.TextBox1.Text = ""
         txtNarration1.TextBox1.Text = ""
         txtNarration2.TextBox1.Text = ""
+        If txtSaleType.Visible Then txtSaleType.TextListBefore = "" : txtSaleType.TextBox1.Text = "" : txtSaleType.ListBox1.Text = ""
+        LoadListGstDetails()
         UpdateFormTotalLabel(True)
     End Sub
 End Class

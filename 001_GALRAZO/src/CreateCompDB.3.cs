@@ -38,7 +38,7 @@ namespace GALRAZO
 		// items' default accounts, 1083 the one frmCreateCompany addresses apart, the GST input and
 		// output accounts the VAT set-up renames or deletes (1112-1121) and the RCM accounts of
 		// frmRCMPayableVch (1122-1129, captions from its labels). "SGST" reads "UTGST" in a Union
-		// Territory.
+		// Territory. None names a state (V10 0, as the account form saves a blank state).
 		private static readonly object[] KP_Accounts = {
 			4, "Sales", 127, 5, "Purchase", 126, 1083, "Cash", 111,
 			1112, "SGST Input", 118, 1113, "CGST Input", 118, 1114, "IGST Input", 118, 1115, "Cess on GST Input", 118, 1116, "Add. Cess on GST Input", 118,
@@ -95,7 +95,7 @@ namespace GALRAZO
 			for (int i = 0; i < KP_Accounts.Length; i += 3)
 			{
 				string Name = (string) KP_Accounts[i + 1];
-				KP_Master((int) KP_Accounts[i], GlobalConstant.ConstMasterAcc, UTState ? Name.Replace("SGST", "UTGST") : Name, "ParentGrp", KP_Accounts[i + 2]);
+				KP_Master((int) KP_Accounts[i], GlobalConstant.ConstMasterAcc, UTState ? Name.Replace("SGST", "UTGST") : Name, "ParentGrp", KP_Accounts[i + 2], "V10", 0);
 			}
 			for (int i = 0; i < KP_BSundries.Length; i += 3)
 			{

@@ -106,6 +106,49 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_SaleWithGST_WritesItsGSTSummary()
+		{
+			TestCompany.Open();
+			// An item and a debtor in the company's state (Gujarat).
+			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
+			It.Name = "GST Item"; It.MCName = 201;
+			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
+			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
+			long z = 0;
+			MD.Name = "GST Party"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116; MD.V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref z);
+			long Party = MasterStuctures.SaveAllMaster(MD, 2);
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(236, 2);
+			Vch.Party = Party; Vch.MatCent = 201; Vch.SalePurType = "1183";
+			Vch.GridInfo[0].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'GST Item'").Fields["Code"].Value);
+			Vch.GridInfo[0].MatCentCode = 201; Vch.GridInfo[0].ListPriceMU = 100; Vch.GridInfo[0].NetAmt = 236; Vch.GridInfo[0].AmtBeforeTax = 200;
+			Vch.GridInfo[0].CGSTPer = 9; Vch.GridInfo[0].SGSTPer = 9; Vch.GridInfo[0].CGSTAmt = 18; Vch.GridInfo[0].SGSTAmt = 18; Vch.GridInfo[0].TaxAmt = 36;
+			Vch.GridInfo[0].GSTCGST_AMT = 18; Vch.GridInfo[0].GSTSGST_AMT = 18;
+			InventryVoucherUDT SaveData = new InventryVoucherUDT();
+			long VchCode = SaveData.SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			Assert.Equal(VchCode, SaveData.SaveInvVoucher(Vch, 9, null, VchCode, "F2", DateTime.MinValue, false, false));   // a modify replaces its rows
+			ADODB.Recordset rs = TestCompany.Rows("Select * from GSTSummary where vchcode = " + VchCode);
+			Assert.Equal(1, rs.RecordCount);
+			Assert.Equal(Party, Convert.ToInt64(rs.Fields["PartyCode"].Value));
+			Assert.Equal(-200.0, Convert.ToDouble(rs.Fields["TaxAmt"].Value));   // a sale's amounts stored negative
+			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["CGSTAmt"].Value));
+			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["SGSTAmt"].Value));
+		}
+
+		[Fact]
+		public void SaveInvVoucher_SaleAgainstOrder_LeavesTheRestOfTheOrderPending()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT SaveData = new InventryVoucherUDT();
+			// The reference forms' working rows: the order's new reference of 5, then the sale's adjustment of 3 against it.
+			GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemCode, method, refcode, MainQty) values ('SO', 1, 4, 1, 0, 5)", 2);
+			SaveData.SaveInvVoucher(Sale(0, 5), 12, null, 0, "SO", DateTime.MinValue, false, false);
+			long RefCode = Convert.ToInt64(TestCompany.Rows("Select max(refcode) as rc from VchItemRef").Fields["rc"].Value);
+			GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemCode, method, refcode, MainQty) values ('SA', 1, 4, 2, ?, 3)", 2, RefCode);
+			SaveData.SaveInvVoucher(Sale(0, 3), 9, null, 0, "SA", DateTime.MinValue, false, false);
+			Assert.Equal(2.0, Convert.ToDouble(TestCompany.Rows("Select sum(MainQty) as q from VchItemRef where refcode = " + RefCode).Fields["q"].Value));
+		}
+
+		[Fact]
 		public void SaveAccVoucher_Receipt_LoadsBackThroughLoadCopDupVch()
 		{
 			TestCompany.Open();

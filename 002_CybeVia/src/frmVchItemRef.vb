@@ -161,9 +161,10 @@ Partial Public Class frmVchItemRef
         End Try
     End Sub
 
-    ' Totals of the grid columns shown under the grid.
+    ' Totals of the grid columns shown under the grid; the main quantity total is the quantity the save checks.
     Private Sub RecalculateGrid()
-        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        tmpItemMainQty = GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty)
+        lblMainQty.Text = KPQuantityFormat(tmpItemMainQty, ConfInventoryVij.QtyDecimal)
         lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
         lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
     End Sub

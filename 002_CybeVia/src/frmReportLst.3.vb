@@ -125,13 +125,13 @@ Partial Class frmReportLst
         Dim Bal As Double = Val(m.Fields("V1").Value & "") * If(Val(m.Fields("V6").Value & "") = 2, -1, 1)
         Bal += Val(GlobalConstant.KP_Query("Select sum(Amount) as Amt From Tran2 Where mastercode1 = ? And trantype = 0 And dated < ? And vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0)", 1, Code, SDate).Fields("Amt").Value & "")
         MastList.Items.Add(New ListViewItem({"Opening Balance", Format(SDate, "dd-MM-yyyy"), "", "", "", Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.dated, V.VchNo, (Select name From Master1 Where code = (Select top 1 O.mastercode1 From Tran2 O Where O.vchcode = T.vchcode And O.trantype = 0 And O.Amount * T.Amount < 0 Order By O.SrNo)) as Acc, T.Amount From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = ? And T.trantype = 0 And T.dated >= ? And T.dated <= ? And Not (V.Cancelled <> 0) Order By T.dated, T.vchcode", 1, Code, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, T.dated, V.VchNo, (Select name From Master1 Where code = (Select top 1 O.mastercode1 From Tran2 O Where O.vchcode = T.vchcode And O.trantype = 0 And O.Amount * T.Amount < 0 Order By O.SrNo)) as Acc, T.Amount From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = ? And T.trantype = 0 And T.dated >= ? And T.dated <= ? And Not (V.Cancelled <> 0) Order By T.dated, T.vchcode", 1, Code, SDate, EDate)
         Dim TDr As Double, TCr As Double
         Do While Not rs.EOF
             Dim Amt As Double = Val(rs.Fields("Amount").Value & "") : Bal += Amt
             Dim A() As String = DrCr(Amt)
             If Amt > 0 Then TDr += Amt Else TCr -= Amt
-            MastList.Items.Add(New ListViewItem({rs.Fields("Acc").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), rs.Fields("VchNo").Value & "", A(0), A(1), Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))
+            MastList.Items.Add(New ListViewItem({rs.Fields("Acc").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), rs.Fields("VchNo").Value & "", A(0), A(1), Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}) With {.Tag = VchTag(rs)})
             rs.MoveNext()
         Loop
         MastList.Items.Add(New ListViewItem({"Total", "", "", Format(TDr, "0.00"), Format(TCr, "0.00"), Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))

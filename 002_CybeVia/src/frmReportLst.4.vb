@@ -44,12 +44,12 @@ Partial Class frmReportLst
     Private Sub LoadDayBook()
         RepColumns("Day Book", "Account", "Date", "Vch Type", "Vch No.", "Debit", "Credit")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.dated, V.vchtype, V.VchNo, (Select name From Master1 Where code = T.mastercode1) as Acc, T.Amount From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 0 And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode, T.SrNo", 1, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = T.mastercode1) as Acc, T.Amount From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 0 And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode, T.SrNo", 1, SDate, EDate)
         Dim TDr, TCr As Double, Last As Long = -1
         Do While Not rs.EOF
             Dim Amt As Double = Val(rs.Fields("Amount").Value & ""), A() As String = DrCr(Amt), First As Boolean = CLng(rs.Fields("vchcode").Value) <> Last
             If Amt > 0 Then TDr += Amt Else TCr -= Amt
-            MastList.Items.Add(New ListViewItem({rs.Fields("Acc").Value & "", If(First, Format(rs.Fields("dated").Value, "dd-MM-yyyy"), ""), If(First, VchName(Val(rs.Fields("vchtype").Value & "")), ""), If(First, Trim(rs.Fields("VchNo").Value & ""), ""), A(0), A(1)}))
+            MastList.Items.Add(New ListViewItem({rs.Fields("Acc").Value & "", If(First, Format(rs.Fields("dated").Value, "dd-MM-yyyy"), ""), If(First, VchName(Val(rs.Fields("vchtype").Value & "")), ""), If(First, Trim(rs.Fields("VchNo").Value & ""), ""), A(0), A(1)}) With {.Tag = VchTag(rs)})
             Last = CLng(rs.Fields("vchcode").Value)
             rs.MoveNext()
         Loop
@@ -103,7 +103,7 @@ Partial Class frmReportLst
     ' (sales, purchase returns, delivery notes, challans out and consumed lines) take away; a stock transfer moves
     ' its lines between two locations (out of its own, into the target) and leaves the quantity as it was.
     Private Function StockLines(ByVal EDate As Date, ByVal ItemCode As Long) As ADODB.Recordset
-        Return GlobalConstant.KP_Query("Select T.mastercode1, T.dated, V.vchtype, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, T.v1 * (Case When V.vchtype = 5 Then 0 When T.trantype = 2 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as Qty From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where (T.trantype = 1 Or (T.trantype = 2 And V.vchtype In (5,6,8))) And T.dated <= ?" & If(ItemCode <> 0, " And T.mastercode1 = " & ItemCode, "") & NotCancelled & StockVch & " Order By T.dated, T.vchcode, T.SrNo", 1, EDate)
+        Return GlobalConstant.KP_Query("Select T.mastercode1, T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, T.v1 * (Case When V.vchtype = 5 Then 0 When T.trantype = 2 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as Qty From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where (T.trantype = 1 Or (T.trantype = 2 And V.vchtype In (5,6,8))) And T.dated <= ?" & If(ItemCode <> 0, " And T.mastercode1 = " & ItemCode, "") & NotCancelled & StockVch & " Order By T.dated, T.vchcode, T.SrNo", 1, EDate)
     End Function
 
     ' Stock status: each item's opening (master opening and earlier movement), inward, outward and closing quantity.
@@ -160,7 +160,7 @@ Partial Class frmReportLst
             Bal += N
             If Opened Then
                 If N > 0 Then TIn += N Else TOut -= N
-                MastList.Items.Add(New ListViewItem({rs.Fields("Party").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), If(N > 0, Format(N, "0.00"), ""), If(N < 0, Format(-N, "0.00"), ""), Format(Bal, "0.00")}))
+                MastList.Items.Add(New ListViewItem({rs.Fields("Party").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), If(N > 0, Format(N, "0.00"), ""), If(N < 0, Format(-N, "0.00"), ""), Format(Bal, "0.00")}) With {.Tag = VchTag(rs)})
             End If
             rs.MoveNext()
         Loop
@@ -223,11 +223,11 @@ Partial Class frmReportLst
     Private Sub LoadRegister(ByVal VchType As Integer)
         RepColumns(VchName(VchType) & " Register", "Particulars", "Date", "Vch No.", "Narration", "Amount")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
         Dim Tot As Double
         Do While Not rs.EOF
             Tot += Val(rs.Fields("amount").Value & "")
-            MastList.Items.Add(New ListViewItem({If(rs.Fields("Party").Value & "" <> "", rs.Fields("Party").Value & "", rs.Fields("Acc").Value & ""), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Narration1").Value & "", Format(Val(rs.Fields("amount").Value & ""), "0.00")}))
+            MastList.Items.Add(New ListViewItem({If(rs.Fields("Party").Value & "" <> "", rs.Fields("Party").Value & "", rs.Fields("Acc").Value & ""), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Narration1").Value & "", Format(Val(rs.Fields("amount").Value & ""), "0.00")}) With {.Tag = VchTag(rs)})
             rs.MoveNext()
         Loop
         MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot, "0.00")}))
@@ -240,7 +240,7 @@ Partial Class frmReportLst
         Dim rs As ADODB.Recordset = StockLines(EDate, 0)
         Do While Not rs.EOF
             Dim N As Double = Val(rs.Fields("Qty").Value & "")
-            If CDate(rs.Fields("dated").Value) >= SDate Then MastList.Items.Add(New ListViewItem({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("mastercode1").Value), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Party").Value & "", If(N > 0, Format(N, "0.00"), ""), If(N < 0, Format(-N, "0.00"), "")}))
+            If CDate(rs.Fields("dated").Value) >= SDate Then MastList.Items.Add(New ListViewItem({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("mastercode1").Value), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Party").Value & "", If(N > 0, Format(N, "0.00"), ""), If(N < 0, Format(-N, "0.00"), "")}) With {.Tag = VchTag(rs)})
             rs.MoveNext()
         Loop
     End Sub

@@ -58,17 +58,17 @@ Partial Class frmReportLst
         Dim Row As New List(Of String) From {"Opening Balance", Format(SDate, "dd-MM-yyyy"), ""}
         For Each B In Bal : Row.Add(BalText(B)) : Next
         MastList.Items.Add(New ListViewItem(Row.ToArray()))
-        rs = GlobalConstant.KP_Query("Select T.vchcode, T.dated, V.vchtype, V.VchNo, T.mastercode1, T.Amount, (Select name From Master1 Where code = (Select X.mastercode1 From Tran2 X Where X.vchcode = T.vchcode And X.trantype = 0 And X.SrNo = (Select min(Y.SrNo) From Tran2 Y Where Y.vchcode = T.vchcode And Y.trantype = 0 And Y.mastercode1 Not In (" & List & ")))) as Other From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 0 And T.dated >= ? And T.dated <= ? And T.mastercode1 In (" & List & ")" & NotCancelled & " Order By T.dated, T.vchcode, T.SrNo", 1, SDate, EDate)
-        Dim Last As Long = -1, Amt(Codes.Count - 1) As Double
+        rs = GlobalConstant.KP_Query("Select T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, T.mastercode1, T.Amount, (Select name From Master1 Where code = (Select X.mastercode1 From Tran2 X Where X.vchcode = T.vchcode And X.trantype = 0 And X.SrNo = (Select min(Y.SrNo) From Tran2 Y Where Y.vchcode = T.vchcode And Y.trantype = 0 And Y.mastercode1 Not In (" & List & ")))) as Other From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 0 And T.dated >= ? And T.dated <= ? And T.mastercode1 In (" & List & ")" & NotCancelled & " Order By T.dated, T.vchcode, T.SrNo", 1, SDate, EDate)
+        Dim Last As Long = -1, Amt(Codes.Count - 1) As Double, Tg As Object = Nothing
         Do
             If Last <> -1 AndAlso (rs.EOF OrElse CLng(rs.Fields("vchcode").Value) <> Last) Then
                 For i As Integer = 0 To Codes.Count - 1 : Row.Add(BalText(Amt(i))) : Bal(i) += Amt(i) : Amt(i) = 0 : Next
-                MastList.Items.Add(New ListViewItem(Row.ToArray()))
+                MastList.Items.Add(New ListViewItem(Row.ToArray()) With {.Tag = Tg})
             End If
             If rs.EOF Then Exit Do
             If CLng(rs.Fields("vchcode").Value) <> Last Then
                 Row = New List(Of String) From {If(rs.Fields("Other").Value & "" <> "", rs.Fields("Other").Value & "", VchName(Val(rs.Fields("vchtype").Value & ""))), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & "")}
-                Last = CLng(rs.Fields("vchcode").Value)
+                Last = CLng(rs.Fields("vchcode").Value) : Tg = VchTag(rs)
             End If
             Amt(Codes.IndexOf(CLng(rs.Fields("mastercode1").Value))) += Val(rs.Fields("Amount").Value & "")
             rs.MoveNext()
@@ -175,7 +175,7 @@ Partial Class frmReportLst
         RepColumns(Title, Heads.Concat({"Taxable", "IGST", "CGST", "SGST", "Cess", "Total"}).ToArray())
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Dim K As String = If(By = "V", "T.vchcode", If(By = "I", "T.ItemCode", "T.HSNCode"))
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select " & K & " as K, max(T.PartyCode) as P, max(T.Dated) as D, max(T.VchNo) as N, sum(ItmMainQty) as Q, sum(TaxAmt) as Taxable, sum(IGSTAmt) as IGST, sum(CGSTAmt) as CGST, sum(SGSTAmt) as SGST, sum(SurchargeAmt) + sum(ACessAmt) as Cess From GSTSummary T Where T.VchType In (" & Types & ") And T.Dated >= ? And T.Dated <= ?" & NotCancelled & " Group By " & K & " Order By " & If(By = "V", "3, 1", "1"), 1, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select " & K & " as K, max(T.PartyCode) as P, max(T.Dated) as D, max(T.VchNo) as N, sum(ItmMainQty) as Q, sum(TaxAmt) as Taxable, sum(IGSTAmt) as IGST, sum(CGSTAmt) as CGST, sum(SGSTAmt) as SGST, sum(SurchargeAmt) + sum(ACessAmt) as Cess, max(T.vchcode) as vchcode, max(T.VchType) as vchtype, max((Select seriescode From Tran1 Where vchcode = T.vchcode)) as seriescode From GSTSummary T Where T.VchType In (" & Types & ") And T.Dated >= ? And T.Dated <= ?" & NotCancelled & " Group By " & K & " Order By " & If(By = "V", "3, 1", "1"), 1, SDate, EDate)
         Dim Tot(5) As Double
         Do While Not rs.EOF
             Dim Cells As New List(Of String)
@@ -190,7 +190,7 @@ Partial Class frmReportLst
                 Cells.Add(Format(A, "0.00")) : Tot(i) += A : Sum += A
             Next
             Cells.Add(Format(Sum, "0.00")) : Tot(5) += Sum
-            MastList.Items.Add(New ListViewItem(Cells.ToArray()))
+            MastList.Items.Add(New ListViewItem(Cells.ToArray()) With {.Tag = If(By = "V", VchTag(rs), Nothing)})
             rs.MoveNext()
         Loop
         Dim T As New List(Of String) From {"Total"}

@@ -18,7 +18,7 @@ namespace GALRAZO
 
 		// The voucher's lines of one TranType (1 items, 2 consumed items) as Tran2 rows in the column layout
 		// Tran2ItemLayout names (only the columns the table has), replacing its earlier lines of that TranType;
-		// the voucher's stock rows (MasterBinItem) are then posted from its lines.
+		// the voucher's stock rows (MasterBinItem) are then posted from its lines, in the bins chosen for them.
 		private void SaveInvVoucherLines(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, int TranType, TranInvBodyDetails[] Lines, IProgress<int> Progress)
 		{
 			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = ?", 1, VchCode, TranType);
@@ -51,6 +51,7 @@ namespace GALRAZO
 				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
 				Progress?.Report((int)((n + 1) * 100L / Lines.Length));
 			}
+			SaveInvVoucherBins(vchData, InventryVchtype, VchCode, TranType, Lines);
 			new InventryVchRegenrate().Regenrate_MCBin(VchCode);
 		}
 		// **Purpose            :The voucher's consumed-item lines (Tran2, TranType 2) as

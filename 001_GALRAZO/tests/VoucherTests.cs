@@ -106,6 +106,27 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_PurchaseInChosenBins_PostsEachBin_CancelledPostsNoStock()
+		{
+			TestCompany.Open();
+			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
+			It.Name = "Bin Item"; It.MCName = 201;
+			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
+			long Item = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Bin Item'").Fields["Code"].Value);
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(0, 15);   // 10 into bin 9501, 5 into bin 9502
+			Vch.GridInfo[0].ItemCode = Item; Vch.GridInfo[0].MatCentCode = 201;
+			Vch.GridInfo[0].udtVchItemMCBinRef = new[] { new InventryVoucherUDT.udtVchItemMCBin { MCCode = 201, Bin = 9501, MainQty = 10 }, new InventryVoucherUDT.udtVchItemMCBin { MCCode = 201, Bin = 9502, MainQty = 5 } };
+			InventryVoucherUDT SaveData = new InventryVoucherUDT();
+			long VchCode = SaveData.SaveInvVoucher(Vch, GlobalConstant.PURCHASE, null, 0, "F2", DateTime.MinValue, false, false);
+			new InventryVchRegenrate().Regenrate_MCBin(VchCode);   // regenerating keeps the chosen bins
+			Assert.Equal(10.0, GlobalConstant.C_MS.GetBinStk_Balance(Item, 201, 9501, new DateTime(2024, 7, 1)).StkBalance);
+			Assert.Equal(5.0, GlobalConstant.C_MS.GetBinStk_Balance(Item, 201, 9502, new DateTime(2024, 7, 1)).StkBalance);
+			Vch.CancelVch = true;
+			SaveData.SaveInvVoucher(Vch, GlobalConstant.PURCHASE, null, VchCode, "F2", DateTime.MinValue, false, false);
+			Assert.Equal(0.0, GlobalConstant.C_MS.GetStk_Balance(Item, 201, new DateTime(2024, 7, 1)).StkBalance);
+		}
+
+		[Fact]
 		public void SaveInvVoucher_SaleWithGST_WritesItsGSTSummary()
 		{
 			TestCompany.Open();

@@ -167,7 +167,7 @@ er:
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = True
             KpGridW1.Grid.Columns(GrdTag_Bin).Width = 350
         Else
-            KpGridW1.Grid.Columns(GrdTag_AltQty).Width = 0
+            KpGridW1.Grid.Columns(GrdTag_AltQty).Width = KpGridW1.Grid.Columns(GrdTag_AltQty).MinimumWidth
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = False
             lblAltQty.Visible = False
         End If
@@ -177,7 +177,7 @@ er:
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = True
             KpGridW1.Grid.Columns(GrdTag_Bin).Width = 250
         Else
-            KpGridW1.Grid.Columns(GrdTag_SubQty).Width = 0
+            KpGridW1.Grid.Columns(GrdTag_SubQty).Width = KpGridW1.Grid.Columns(GrdTag_SubQty).MinimumWidth
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
             lblSubQty.Visible = False
         End If
@@ -186,7 +186,7 @@ er:
             KpGridW1.Grid.Columns(GrdTag_Amount).Width = 150
         Else    '// Now  Condition For Transfer Voucher.
             KpGridW1.Grid.Columns(GrdTag_Bin).Width = KpGridW1.Grid.Columns(GrdTag_Bin).Width + 150
-            KpGridW1.Grid.Columns(GrdTag_Amount).Width = 0
+            KpGridW1.Grid.Columns(GrdTag_Amount).Width = KpGridW1.Grid.Columns(GrdTag_Amount).MinimumWidth
             KpGridW1.Grid.Columns(GrdTag_Amount).Visible = False
         End If
 

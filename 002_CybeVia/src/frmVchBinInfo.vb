@@ -269,7 +269,7 @@ ErrPart:
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = True
             KpGridW1.Grid.Columns(GrdTag_Bin).Width = 350
         Else
-            KpGridW1.Grid.Columns(GrdTag_AltQty).Width = 0
+            KpGridW1.Grid.Columns(GrdTag_AltQty).Width = KpGridW1.Grid.Columns(GrdTag_AltQty).MinimumWidth
             KpGridW1.Grid.Columns(GrdTag_AltQty).Visible = False
             lblAltQty.Visible = False
         End If
@@ -278,7 +278,7 @@ ErrPart:
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = True
             KpGridW1.Grid.Columns(GrdTag_Bin).Width = 250
         Else
-            KpGridW1.Grid.Columns(GrdTag_SubQty).Width = 0
+            KpGridW1.Grid.Columns(GrdTag_SubQty).Width = KpGridW1.Grid.Columns(GrdTag_SubQty).MinimumWidth
             KpGridW1.Grid.Columns(GrdTag_SubQty).Visible = False
             lblSubQty.Visible = False
         End If

@@ -126,6 +126,7 @@ Partial Public Class FrmAccountingVch
         Vch.amount = GridColumnTotal(KpGridW1.Grid, GrdTag_Debit)
         Vch.Narr1 = txtNarration1.TextBox1.Text
         Vch.Narr2 = txtNarration2.TextBox1.Text
+        Vch.GstNature = txtGSTNature.TextBox1.Text
         Vch.CurrencyCode = GlobalConstant.tmpCurrencyCode
         Vch.T15 = GlobalConstant.VchRemark
         Vch.V15 = ExterNalVoucherCode

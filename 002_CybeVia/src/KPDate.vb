@@ -743,13 +743,14 @@ Public Class KPDate
                         RomanMonth = tmpStr(1)
                         RomanDay = tmpStr(2)
                     End If
-                    ' An impossible date such as 31-02-2024 makes New Date throw. The exception is
-                    ' swallowed, so TextDateBefore keeps its previous value and the lookup below
-                    ' runs on that value.
+                    ' An impossible date such as 31-02-2024 (or digits without separators) makes New
+                    ' Date throw. The entry is refused: TextDateBefore keeps its previous value, the box
+                    ' shows it again (as the other date boxes restore the last date) and the lookup
+                    ' below runs on it.
                     Try
                         TextDateBefore = New Date(RomanYear, RomanMonth, RomanDay)
                     Catch ex As Exception
-
+                        LoadDate()
                     End Try
                     rc = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where RomanDate = #" & Format(TextDateBefore, "dd-MMM-yyyy") & "# ", 1)
                     If rc.RecordCount > 0 Then

@@ -49,6 +49,7 @@ Partial Class frmBillByBillRefAct
                 End With
             Next
         End If
+        txtDateNepali.TextDateBefore = CrOpDate   ' a due date typed in part (or refused) takes the voucher date's parts
         RecalculateGrid()
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_Method)
     End Sub
@@ -121,7 +122,7 @@ Partial Class frmBillByBillRefAct
     Private Sub txtDateNepali_Text_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtDateNepali.Text_KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
         e.SuppressKeyPress = True
-        CellPicked(GrdTag_DueDate, txtDateNepali.TextBox1.Text, txtDateNepali)
+        CellPicked(GrdTag_DueDate, Format(txtDateNepali.TextDateBefore, "dd-MM-yyyy"), txtDateNepali)
     End Sub
 
     ' Reference group (master 115) of the row.

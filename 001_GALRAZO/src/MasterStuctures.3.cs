@@ -623,7 +623,9 @@ namespace GALRAZO
 				}
 				Lines.Add(Line);
 			}
-			UdtInfo.GridInfo = Lines.ToArray();
+			UdtInfo.GridInfo = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];
+			Lines.CopyTo(UdtInfo.GridInfo);
+			if (Lines.Count > 0) { TranSaleVchHeaderDetails Src = new InventryVoucherUDT().LoadInvVoucher(Lines[0].VchCode); UdtInfo.SalePurType = Src.SalePurType; UdtInfo.MatCent = Src.MatCent; }
 			return UdtInfo;
 		}
 	}

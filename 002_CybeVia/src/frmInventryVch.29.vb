@@ -659,9 +659,9 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(K).ItemMultiPriceLst = -10 Then
                     vchData.GridInfo(K).ItemMultiPriceLst = 0
                 End If
-                ' The stored index is applied only when it is not above the list count. Selecting
+                ' The stored index is applied only when it is below the list count. Selecting
                 ' it sets the list's text, which is then copied into the price-list name cell.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(K).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(K).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(K).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(K).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(K).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(K).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

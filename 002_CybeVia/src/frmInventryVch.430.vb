@@ -1,0 +1,49 @@
+Partial Public Class frmInventryVch
+    Inherits System.Windows.Forms.Form
+
+    ' Enter on the party of a sale or purchase made against orders or challans (txtType2) offers that party's pending
+    ' ones in the pickers txtType2_Text_Validate shows for the other voucher types: item-wise (frmFetchPendingOrderVch)
+    ' when the order/challan settings pick pending references item-wise, else voucher-wise (frmPendingVch). The picked
+    ' lines are loaded, and each adjusts its reference as a working row (method 2) of this voucher, which its save writes.
+    Private Sub PendingRef_PartyEntered(ByVal sender As Object, ByVal e As EventArgs) Handles txtParty.Text_Validate
+        Dim AgOrder As Boolean = txtType2.TextBox1.Text = "Against Order"
+        If (InventryVchtype <> 9 And InventryVchtype <> 2) Or Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) > 0 Or Not (AgOrder Or txtType2.TextBox1.Text = "Against Challan") Then Exit Sub
+        Dim Rt As ModeTypeRectype.udtRectypeID = ModeTypeRectype.GetVchRectypeID(InventryVchtype, txtMode.TextBox1.Text, txtType2.TextBox1.Text)
+        vchData.Rectype = Rt.newRectypeID : vchData.RectypeAdjustID = Rt.AdjRectypeID
+        vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
+        If Not If(AgOrder, CheckPendingOrder(vchData.Party, InventryVchtype, ModVchCode, vchData.VchDate, Rt.AdjRectypeID), CheckPendingChallan(vchData.Party, InventryVchtype, ModVchCode, 0, Rt.AdjRectypeID, vchData.VchDate)) Then Exit Sub
+        Dim Sale As Boolean = InventryVchtype = 9, Vch As String, Refs As String = "", ItemSrno As String = "", ParaSrno As String = ""
+        If If(AgOrder, If(Sale, ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder, ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder), If(Sale, ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan, ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan)) Then
+            With frmFetchPendingOrderVch
+                .tmpDate = vchData.VchDate : .tmpPartyGrp = Acc.UnderGrp : .openVchType = 3 : .tempvchtype = InventryVchtype
+                .temppartycode = vchData.Party : .temprectype = vchData.RectypeAdjustID : .FormID = FormID
+                .ShowDialog()
+                Vch = .txtVchcode.Text : Refs = .txtRefCode.Text : ItemSrno = .txtItemSrno.Text : ParaSrno = .txtParaSrno.Text
+            End With
+            frmFetchPendingOrderVch.Dispose()
+        Else
+            With frmPendingVch
+                .RectypeID = vchData.RectypeAdjustID : .tmpPartyGrp = Acc.UnderGrp : .openVchType = 3 : .Vchtype = InventryVchtype
+                .PartyCode = vchData.Party : .PickOrdQuatChallan = If(AgOrder, 4, 5) : .tmpDate = vchData.VchDate
+                .ShowDialog(Me)
+                Vch = .TextBox1.Text
+            End With
+            frmPendingVch.Dispose()
+        End If
+        If Vch = "" Or Vch = "-11" Then Exit Sub
+        Me.Enabled = False
+        LoadPendingVchData_Others(Vch, Refs, ItemSrno, ParaSrno)
+        ' The loader gives one line for each reference still open, in the order of Refs.
+        Dim N As Integer = 0
+        For Each Ref As String In Split(Refs, ",")
+            If Val(Ref) <= 0 Then Continue For
+            If Val(GlobalConstant.KP_Query("Select sum(MainQty) as mq From VchItemRef where refcode = ? and vchcode <> ?", 1, Val(Ref), ModVchCode).Fields("mq").Value & "") = 0 Then Continue For
+            With vchData.GridInfo(N)
+                GlobalConstant.KP_Query("Insert into VchItemRef (FormID, SrNo, ItemSrno, Method, refcode, rectype, AdjRecType, VchType, PartyCode, ItemCode, MCCode, BinCode, MainQty, AltQty, SubQty) values (?,?,?,2,?,?,?,?,?,?,?,?,?,?,?)", 2,
+                    FormID, N, N + 1, Val(Ref), vchData.RectypeAdjustID, vchData.RectypeAdjustID, InventryVchtype, vchData.Party, .ItemCode, .MatCentCode, C_MS.MasterMC2BinDefCode(.MatCentCode), .MainQty, .AltQty, .SubQty)
+            End With
+            N += 1
+        Next
+        AgainstInfoSetting()
+    End Sub
+End Class

@@ -1,10 +1,9 @@
 Partial Public Class frmInventryVch
-    Dim FirstActivated As Boolean
-
-    ' First activation: the voucher ModVchCode is read back for modifying, else a blank voucher on the date shown.
+    ' First activation: the voucher ModVchCode is read back for modifying, else a blank voucher on the date shown; from
+    ' then on oneTimeActivate lets the form's recalculation and header-change handlers run.
     Private Sub frmInventryVch_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
-        If FirstActivated Then Exit Sub
-        FirstActivated = True
+        If oneTimeActivate Then Exit Sub
+        oneTimeActivate = True
         If ModVchCode > 0 Then
             LoadModify_InvData()
         Else

@@ -54,7 +54,7 @@ Partial Public Class frmInventryVch
         txtMatCent.TextBox1.Text = vchData.MatCentName
         ' A two-location voucher (stock journal) keeps its target location as the voucher's party.
         If txtMatCent2.Visible Then txtMatCent2.TextBox1.Text = vchData.PartyName
-        txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(vchData.SalePurType)
+        txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(vchData.SalePurType) : STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
 
         Dim I As Integer
         If vchData.GridInfo Is Nothing Then ReDim vchData.GridInfo(0)

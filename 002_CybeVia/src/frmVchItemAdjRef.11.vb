@@ -98,7 +98,7 @@ Partial Public Class frmVchItemAdjRef
             ' Price and amount are reset to 0 with two decimals whenever a reference is picked.
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Price).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(0, 2)
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Date).Value = frmVchItemRef.DueDateText(X(13))
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Date).Value = GlobalConstant.SetDate_2_RomanNepali(X(13))
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItemCode).Value = X(1)
             ' This path numbers the row from its 1-based grid position. The search-box path takes
             ' the serial from the tag instead.

@@ -106,7 +106,7 @@ Partial Public Class frmVchItemAdjRef
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Param5).Value = C_MS.MasterParameterCode2Name(ProductionItemList.Fields("Para5").Value)
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = KPCurrencyFormat(ProductionItemList.Fields("Amount").Value, 2)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value = frmVchItemRef.DueDateText(ProductionItemList.Fields("DueDate").Value)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(ProductionItemList.Fields("DueDate").Value)
 
             i += 1
             ProductionItemList.MoveNext()

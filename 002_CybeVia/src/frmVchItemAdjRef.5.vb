@@ -147,7 +147,7 @@ Partial Public Class frmVchItemAdjRef
                 Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(CStr(AltQty - lblAltQty.Text), ConfInventoryVij.AltQtyDecimal)
                 Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(CStr(SubQty - lblSubQty.Text), ConfInventoryVij.SubUnitDecimal)
                 ' A new line defaults to the voucher date.
-                Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = frmVchItemRef.DueDateText(Dated)
+                Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(Dated)
             End If
 
             Application.DoEvents()

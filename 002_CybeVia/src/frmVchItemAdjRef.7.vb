@@ -80,7 +80,7 @@ Partial Public Class frmVchItemAdjRef
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(AltQty - lblAltQty.Text, ConfInventoryVij.AltQtyDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(SubQty - lblSubQty.Text, ConfInventoryVij.SubUnitDecimal)
                 ' Only this editor also stamps the voucher date when filling defaults.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = frmVchItemRef.DueDateText(Dated)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(Dated)
             End If
             ' Totals are refreshed before focus moves, so the labels are current for the next
             ' row's remainder.
@@ -190,7 +190,7 @@ Partial Public Class frmVchItemAdjRef
                     ' The first row takes the voucher date. Later rows copy the date of the row
                     ' above.
                     If KpGridW1.Grid.CurrentRow.Index = 0 Then
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = frmVchItemRef.DueDateText(Dated)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(Dated)
                     Else
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = Format(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_Date).Value, "dd-MM-yyyy")
                     End If

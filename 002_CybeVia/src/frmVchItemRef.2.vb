@@ -104,8 +104,8 @@ Partial Public Class frmVchItemRef
             ' example, Amount 1500 with MainQty "12.00" gives a price of "125.00".
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Price).Value = KPCurrencyFormat(RSMst.Fields("Amount").Value / KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value, 2)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Amount).Value = KPCurrencyFormat(RSMst.Fields("Amount").Value, 2)
-            ' The due date is shown as the date box shows it (DueDateText: Nepali or plain by the company's calendar).
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Date).Value = DueDateText(RSMst.Fields("DueDate").Value)
+            ' The due date is shown through SetDate_2_RomanNepali, not as the stored value.
+            KpGridW1.Grid.Rows(k).Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(RSMst.Fields("DueDate").Value)
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemCode).Value = RSMst.Fields("ItemCode").Value
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemName).Value = C_MS.MasterCode2Name(RSMst.Fields("ItemCode").Value)
             ' The five parameter names are joined with " ; ". Empty names still keep their

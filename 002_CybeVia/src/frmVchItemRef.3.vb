@@ -180,8 +180,8 @@ Partial Public Class frmVchItemRef
             GCnt.Add(New NewGlobalConstant.Galaxy("T5", NewGlobalConstant.KP_StringValue(JobCardNoTrack)))
 
             GCnt.Add(New NewGlobalConstant.Galaxy("Dated", "#" & Format(Dated, "dd-MMM-yyyy") & "#"))
-            GCnt.Add(New NewGlobalConstant.Galaxy("DueDate", "#" & Format(DueDateOf(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value), "dd-MMM-yyyy") & "#"))
-            GCnt.Add(New NewGlobalConstant.Galaxy("MfgDate", "#" & Format(DueDateOf(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value), "dd-MMM-yyyy") & "#"))
+            GCnt.Add(New NewGlobalConstant.Galaxy("DueDate", "#" & Format(SetDateString_2_RomanDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value), "dd-MMM-yyyy") & "#"))
+            GCnt.Add(New NewGlobalConstant.Galaxy("MfgDate", "#" & Format(SetDateString_2_RomanDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value), "dd-MMM-yyyy") & "#"))
             GCnt.Add(New NewGlobalConstant.Galaxy("NepaliDate", NewGlobalConstant.KP_StringValue(SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(i).Cells(GrdTag_Date).Value))))
             GCnt.Add(New NewGlobalConstant.Galaxy("NepaliFY", NewGlobalConstant.KP_StringValue(Year(CompanyInfoIxdatix.FYBegin) & "-" & Year(CompanyInfoIxdatix.FYBegin) + 1)))
 

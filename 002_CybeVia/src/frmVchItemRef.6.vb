@@ -97,7 +97,7 @@ Partial Public Class frmVchItemRef
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(SubQty - lblSubQty.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
 
                 ' A new line's due date starts at the voucher date, the earliest date allowed.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = DueDateText(Dated)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = GlobalConstant.SetDate_2_RomanNepali(Dated)
 
             End If
 
@@ -157,7 +157,7 @@ Partial Public Class frmVchItemRef
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
                 frmMsgOk.lblMsg.Text = "Due date can't be old than Voucher date. "
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = DueDateText(Dated)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = GlobalConstant.SetDate_2_RomanNepali(Dated)
 
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()

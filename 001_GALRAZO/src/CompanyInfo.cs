@@ -99,7 +99,7 @@ namespace GALRAZO
 			Func<string, double> N = (f) => Information.IsDBNull(rs.Fields[f].Value) ? 0 : Conversions.ToDouble(rs.Fields[f].Value);
 			CI.Name = S("Name"); CI.PrintName = S("PrintName"); CI.ShortName = S("ShortName"); CI.Country = S("Country"); CI.State = S("State");
 			CI.FYBegin = D("FYBegin"); CI.BooksFrom = D("BooksFrom");
-			CI.CompanyDateType = S("DateType"); CI.NepaliCompany = CI.CompanyDateType == "Nepali Date";
+			CI.CompanyDateType = S("DateType"); CI.NepaliCompany = CI.CompanyDateType == "Nepali Date"; GlobalConstant.NepaliCompanyDate = CI.NepaliCompany;
 			CI.CurrSymbol = S("CurrSymbol"); CI.CurrString = S("CurrString"); CI.CurrSubString = S("CurrSubString"); CI.CurrFont = S("CurrFont"); CI.CurrChar = S("CurrChar");
 			CI.Add1 = S("Add1"); CI.Add2 = S("Add2"); CI.Add3 = S("Add3"); CI.Add4 = S("Add4");
 			CI.CIN = S("CIN"); CI.PAN = S("PAN"); CI.TelNo = S("TelNo"); CI.Email = S("Email"); CI.Fax = S("Fax");

@@ -234,7 +234,11 @@ namespace GALRAZO
 
 		// **Purpose            :Nepali and Roman (AD) dates through the Nepalidate table of the Nepali
 		//                       date database. A Nepali date is written dd-MM-yyyy; a date that is not
-		//                       in the table gives "" (or DateTime.MinValue).
+		//                       in the table gives "" (or DateTime.MinValue). The RomanNepali pair
+		//                       (SetDate_2_RomanNepali, SetDateString_2_RomanDate) writes and reads a
+		//                       date in the open company's calendar: plain dd-MM-yyyy unless it keeps
+		//                       Nepali dates (NepaliCompanyDate, set as its CompanyInfo loads).
+		internal static bool NepaliCompanyDate;
 		private static ADODB.Recordset NepaliRow(DateTime RomanDate)
 		{
 			return KP_Query("SELECT * FROM Nepalidate where RomanDate = ?", -1, RomanDate.Date);
@@ -251,6 +255,7 @@ namespace GALRAZO
 		public static string SetDate_2_RomanNepali(object RomanDate)
 		{
 			if (Information.IsDBNull(RomanDate) || RomanDate == null || !Information.IsDate(RomanDate)) return "";
+			if (!NepaliCompanyDate) return Strings.Format(Conversions.ToDate(RomanDate), "dd-MM-yyyy");
 			return NepaliText(NepaliRow(Conversions.ToDate(RomanDate)));
 		}
 		// A Roman date (or one typed dd-MM-yyyy) as its Nepali date text.
@@ -262,6 +267,7 @@ namespace GALRAZO
 		// A Nepali date typed dd-MM-yyyy as its Roman date.
 		public static DateTime SetDateString_2_RomanDate(object NepaliDateString)
 		{
+			if (!NepaliCompanyDate) return SetDateString_2_DateDDMM(Conversions.ToString(NepaliDateString));
 			string[] Parts = Strings.Split(Strings.Replace(Strings.Replace(Strings.Trim(Conversions.ToString(NepaliDateString)), "/", "-"), ".", "-"), "-");
 			if (Parts.Length != 3 || !Information.IsNumeric(Parts[0]) || !Information.IsNumeric(Parts[1]) || !Information.IsNumeric(Parts[2])) return DateTime.MinValue;
 			ADODB.Recordset rs = KP_Query("SELECT RomanDate FROM Nepalidate where NepaliDay = ? and NepaliMonth = ? and NepaliYear = ?", -1, Conversions.ToInteger(Parts[0]), Conversions.ToInteger(Parts[1]), Conversions.ToInteger(Parts[2]));

@@ -12,8 +12,9 @@ namespace GALRAZO
         /// Rebuilds the GSTSummary rows of one voucher from its Tran1 header and Tran2 lines.
         /// STypes.TaxType picks the mode: 1 and 0 split the voucher's bill sundry tax over the item
         /// lines, and 2 copies each line's own tax columns. STypes.Region picks local (0, central
-        /// plus state) or interstate (1, integrated). A missing item, party or bill sundry account
-        /// ends the call after a prompt. Rows already inserted for this voucher stay in place.
+        /// plus state) or interstate (1, integrated). CompStateName, when not given, is the company's
+        /// state. A missing item, party or bill sundry account ends the call after a prompt. Rows
+        /// already inserted for this voucher stay in place.
         /// StopRegenarateProcess is set only when the user answers No or Esc.
         /// </summary>
         private void RegenrateGSTSummary(ref long Vchcode, ref InventryVoucherUDT.udtMasterSaleType STypes, string FormID = "", string CompStateName = "")
@@ -81,6 +82,9 @@ namespace GALRAZO
             int Trn7;
             int Trn8;
             int Trn9;
+            // With no state given, the company's own (CompanyInfo State), whose code the rows carry as the voucher form
+            // writes CompStateCode.
+            if (CompStateName == "") CompStateName = Convert.ToString(MasterRowIO.Column(GlobalConstant.KP_Query("Select State From CompanyInfo order by SrNo desc", 0), "State"));
             // The first step recomputes v61, v45 and v3 on the item lines (trantype 1). Every
             // later branch reads these columns, so it must run before any GSTSummary row is built.
             // v45 and v3 always become v11 minus the line's tax and cess parts (v49, v50, v51,

@@ -15,9 +15,11 @@ namespace GALRAZO
 		//                       regenerate engine takes v45 = v11 - taxes) to its sale/purchase account;
 		//                       an account left 0 on the line is the sale/purchase type's. A bill sundry
 		//                       that affects accounts posts its amount to its account, an additive one on
-		//                       the goods side and a subtractive one on the party side. The party takes
-		//                       the total on its side: Dr in a sale or purchase return, Cr in a purchase
-		//                       or sale return. Other voucher types post nothing.
+		//                       the goods side and a subtractive one on the party side; one not adjusted
+		//                       in the party amount posts it back on the other side to its party account.
+		//                       The party takes the total on its side: Dr in a sale or purchase return, Cr
+		//                       in a purchase or sale return. Other voucher types post nothing. Line
+		//                       discount/markup accounts and foreign-currency amounts are not posted.
 		private void SaveInvVoucherAccounts(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
 		{
 			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);
@@ -50,11 +52,19 @@ namespace GALRAZO
 				Post(L.AccPostTaxableNameCess, Types.TaxAccCess, L.CessIGSTAmt);
 				Post(L.AccPostTaxableNameACess, Types.TaxAccAddcess, L.ACessIGSTAmt);
 			}
+			bool SaleSide = InventryVchtype == GlobalConstant.SALE || InventryVchtype == GlobalConstant.SALE_RETURN;
 			foreach (TranInvBSundry B in vchData.GridBSInfo ?? new TranInvBSundry[0])
 			{
 				if (B.BSCode == 0 || B.BS_NonAffectiveNature == "0") continue;
-				double Sign = Conversion.Val(Conversions.ToString(B.BSType ?? "")) == GlobalConstant.BSType_Subtractive ? -1 : 1;
-				Post(B.AccountPost, 0, Sign * Math.Abs(B.Amount));
+				double Amt = (Conversion.Val(Conversions.ToString(B.BSType ?? "")) == GlobalConstant.BSType_Subtractive ? -1 : 1) * Math.Abs(B.Amount);
+				// Its accounts as the bill sundry form sets AccountPost / AccountPartyPost from the master: adjusted in the
+				// sale amount the goods account, else the master's account when specified there, else the voucher's; not
+				// adjusted in the party amount, it goes on the party's side to its party account instead of the party.
+				MasterConfig.udtMasterBillSundry M = MasterConfig.LoadBSundryMaster(B.BSCode);
+				if (SaleSide ? M.SaleAdjustInAmt : M.PurAdjustInAmt) Post(Types.GoodsAcc, 0, Amt);
+				else Post(SaleSide ? (M.SaleSpcAccHere ? M.SaleAccHeadPost : B.AccountPost) : (M.PurSpcAccHere ? M.PurAccHeadPost : B.AccountPost), 0, Amt);
+				if (SaleSide ? !M.SaleAdjustPartyAmt : !M.PurAdjustPartyAmt)
+					Post(SaleSide ? (M.SaleSpcPartyHere ? M.SalePartyHeadPost : B.AccountPartyPost) : (M.PurSpcPartyHere ? M.PurPartyHeadPost : B.AccountPartyPost), 0, -Amt);
 			}
 			double Total = 0;
 			foreach (long Code in Accounts) Total += Math.Round(Amounts[Code], 2);

@@ -73,6 +73,35 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_SundryNotAdjustedInPartyAmount_PostsToItsPartyAccount()
+		{
+			TestCompany.Open();
+			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
+			MD.Name = "Freight Recovered"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116;
+			long Freight = MasterStuctures.SaveAllMaster(MD, 2);
+			MD.Name = "Freight Payable"; MD.PrintName = MD.Name;
+			long Payable = MasterStuctures.SaveAllMaster(MD, 2);
+			MasterConfig.udtMasterBillSundry BS = default(MasterConfig.udtMasterBillSundry);
+			BS.Name = "Freight Out"; BS.PrintName = BS.Name; BS.AliasName = ""; BS.Type = GlobalConstant.BSType_Additive;
+			BS.SaleAffectAccounting = true; BS.SaleSpcPartyHere = true; BS.SalePartyHeadPost = Payable;   // not adjusted in the party amount
+			MasterConfig.SetBillSundryMaster(BS);
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(200, 2);
+			Vch.GridInfo[0].NetAmt = 200; Vch.GridInfo[0].AccPostName = "4";
+			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[2];
+			Vch.GridBSInfo[0].BSCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Freight Out'").Fields["Code"].Value);
+			Vch.GridBSInfo[0].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[0].BSType = 0; Vch.GridBSInfo[0].Amount = 50; Vch.GridBSInfo[0].AccountPost = Freight;
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			ADODB.Recordset rs = TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
+			// The party keeps the goods' 200; the freight's 50 is credited to its account and debited to the payable.
+			foreach (double[] Want in new[] { new double[] { 1083, 200 }, new double[] { 4, -200 }, new double[] { Freight, -50 }, new double[] { Payable, 50 } })
+			{
+				Assert.Equal(Want[0], Convert.ToDouble(rs.Fields["mastercode1"].Value));
+				Assert.Equal(Want[1], Convert.ToDouble(rs.Fields["Amount"].Value));
+				rs.MoveNext();
+			}
+		}
+
+		[Fact]
 		public void SaveInvVoucher_PostsStock_BalanceIsOpeningPlusPurchaseLessSale()
 		{
 			TestCompany.Open();
@@ -153,6 +182,7 @@ namespace GALRAZO.Tests
 			Assert.Equal(-200.0, Convert.ToDouble(rs.Fields["TaxAmt"].Value));   // a sale's amounts stored negative
 			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["CGSTAmt"].Value));
 			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["SGSTAmt"].Value));
+			Assert.Equal(GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref z), Convert.ToInt64(rs.Fields["CompStateCode"].Value));   // the company's state
 		}
 
 		[Fact]

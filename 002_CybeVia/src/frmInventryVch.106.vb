@@ -214,8 +214,10 @@ Partial Public Class frmInventryVch
     Private Async Sub txtSaleType_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSaleType.Text_Validate
 
         Try
-            ' The entered type is the voucher's (STypes): its tax type, region and tax-inclusive flag drive each line's tax.
-            loadChanges(HeaderSalePurType_ChangeIndex) : STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0) : stpt()
+            ' The entered type is the voucher's (STypes): its tax type, region and tax-inclusive flag drive each line's tax;
+            ' lines already entered are worked out again for it (ChangeTypeToGst) and shown from the working table (cvset).
+            loadChanges(HeaderSalePurType_ChangeIndex) : STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
+            Await ChangeTypeToGst(vchData.SalePurType) : cvset()
             If CompInfo.EnterKey_PerfomValidation = True Then GoTo CheckItemCode
             CompInfo.EnterKey_PerfomValidation = False
 

@@ -154,6 +154,11 @@ namespace ADODB
             code = code.Replace("/", "*1.0/");   // Jet's / always divides in floating point
             code = Regex.Replace(code, @"^(\s*delete)\s+\*", "$1", I);
             code = Regex.Replace(code, @"^(\s*update\s*)\(\s*([^()\s]+)\s*\)", "$1$2", I);
+            // Jet's "UPDATE a x, b y SET x.c = ... WHERE ..." is SQLite's "UPDATE a AS x SET c = ... FROM b AS y WHERE ...".
+            var multi = Regex.Match(code, @"^\s*update\s+(\w+)\s+(?:as\s+)?(\w+)\s*,\s*(\w+)\s+(?:as\s+)?(\w+)\s+set\s+(.*?)\s+where\s+(.*)$", I);
+            if (multi.Success)
+                code = $"UPDATE {multi.Groups[1].Value} AS {multi.Groups[2].Value} SET " + Regex.Replace(multi.Groups[5].Value, @"(^|,)\s*" + multi.Groups[2].Value + @"\.(\w+)\s*=", "$1 $2 =", I) +
+                       $" FROM {multi.Groups[3].Value} AS {multi.Groups[4].Value} WHERE {multi.Groups[6].Value}";
             Match top;
             while ((top = Regex.Match(code, @"\bselect\s+(distinct\s+)?(top\s+(\d+)\s+)", I)).Success)
             {

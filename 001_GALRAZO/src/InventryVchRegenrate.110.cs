@@ -12,14 +12,14 @@ namespace GALRAZO
         }
 
         // Sign of a voucher's stock rows: inward positive; outward (sale, purchase return, delivery note, challan
-        // out, stock transfer) and consumed lines (TranType 2) negative.
+        // out, stock transfer) and consumed lines (TranType 2: Tran2 TranType 1 rows from SrNo 1000 on) negative.
         internal static double MCBinSign(long VchType, double TranType)
         {
             return VchType == GlobalConstant.SALE || VchType == GlobalConstant.PURCHASE_RETURN || VchType == GlobalConstant.MATERIAL_ISSUE || VchType == 40 || VchType == GlobalConstant.STOCK_TRANSFER || TranType == 2 ? -1 : 1;
         }
 
         // **Purpose            :Rebuilds a saved voucher's stock-location rows (MasterBinItem) from its item
-        //                       lines (Tran2: TranType 1, and TranType 2 the consumed lines, MCSrNo 1000 on)
+        //                       lines (Tran2 TranType 1; from SrNo 1000 on the consumed lines, MCSrNo their SrNo)
         //                       where they disagree. A line keeps the bins its rows already hold at its
         //                       material centre (the bins chosen on the voucher's bin screen, which the save
         //                       posts first) when their main quantities add up to the line's main quantity
@@ -40,12 +40,12 @@ namespace GALRAZO
             List<double[]> Posted = new List<double[]>();
             ADODB.Recordset P = GlobalConstant.KP_Query("Select MCSrNo, MasterCode, MasterCode1, MasterCode2, TargetBin, V1 From MasterBinItem where vchcode = ? order by MCSrNo, SrNo", 1, VchCode);
             for (; !P.EOF; P.MoveNext()) Posted.Add(new double[] { RegenDbl(P, "MCSrNo"), RegenDbl(P, "MasterCode"), RegenDbl(P, "MasterCode1"), RegenDbl(P, "MasterCode2"), RegenDbl(P, "TargetBin"), RegenDbl(P, "V1") });
-            ADODB.Recordset L = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType in (1,2) and not exists (Select vchcode From Tran1 where vchcode = ? and Cancelled <> 0) order by TranType, SrNo", 1, VchCode, VchCode);
+            ADODB.Recordset L = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = 1 and not exists (Select vchcode From Tran1 where vchcode = ? and Cancelled <> 0) order by SrNo", 1, VchCode, VchCode);
             while (!L.EOF)
             {
                 long MC = (long)RegenDbl(L, "Mastercode2");
-                double Sign = MCBinSign(VchType, RegenDbl(L, "TranType"));
-                double MCSrNo = RegenDbl(L, "SrNo") + (RegenDbl(L, "TranType") == 2 ? 1000 : 0);
+                double MCSrNo = RegenDbl(L, "SrNo");
+                double Sign = MCBinSign(VchType, MCSrNo > 1000 ? 2 : 1);
                 double Amt = RegenDbl(L, "V11");
                 double[] Qty = { RegenDbl(L, "V1") + RegenDbl(L, "V66"), RegenDbl(L, "V5") + RegenDbl(L, "V69"), RegenDbl(L, "V8") + RegenDbl(L, "V72") };
                 List<double[]> Bins = Posted.FindAll(b => b[0] == MCSrNo && b[1] == RegenDbl(L, "Mastercode1") && b[2] == MC && b[3] != 0 && Sign * b[5] > 0);

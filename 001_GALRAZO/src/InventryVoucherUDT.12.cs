@@ -33,7 +33,7 @@ namespace GALRAZO
 			GridInfo = LoadInvVoucherLines(VchCode, 1);
 		}
 
-		// The voucher's Tran2 lines of one TranType (1 items, 2 consumed items), with their unit names.
+		// The voucher's Tran2 lines of one kind (1 items, 2 consumed items: TranType 1 from SrNo 1000 on), with their unit names.
 		private TranInvBodyDetails[] LoadInvVoucherLines(long VchCode, int TranType)
 		{
 			System.Text.StringBuilder Map = new System.Text.StringBuilder("VchCode=vchcode,TranType=TranType");
@@ -42,11 +42,12 @@ namespace GALRAZO
 				string[] Part = Pair.Split('=');
 				Map.Append(",").Append(Part[1]).Append("=").Append(Part[0]);
 			}
-			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = ? order by SrNo", 1, VchCode, TranType);
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and TranType = 1 and SrNo " + (TranType == 2 ? "> 1000" : "<= 1000") + " order by SrNo", 1, VchCode);
 			System.Collections.Generic.List<TranInvBodyDetails> Lines = new System.Collections.Generic.List<TranInvBodyDetails>();
 			while (!rs.EOF)
 			{
 				TranInvBodyDetails L = (TranInvBodyDetails)MasterRowIO.Fill(new TranInvBodyDetails(), rs, Map.ToString());
+				if (TranType == 2) { L.TranType = 2; L.SrNo -= 1000; }
 				L.ItemName = GlobalConstant.C_MS.MasterCode2Name(L.ItemCode);
 				L.MatCentName = GlobalConstant.C_MS.MasterCode2Name(L.MatCentCode);
 				L.MainUnitName = GlobalConstant.C_MS.MasterCode2Name(L.MainUnit); L.AltUnitName = GlobalConstant.C_MS.MasterCode2Name(L.AltUnit); L.SubUnitName = GlobalConstant.C_MS.MasterCode2Name(L.SubUnit); L.GrdTag_UnitName = GlobalConstant.C_MS.MasterCode2Name(L.GrdTag_Unit); L.PerUnitSelectionName = GlobalConstant.C_MS.MasterCode2Name(L.PerUnitSelection);

@@ -8,20 +8,20 @@ namespace GALRAZO
 	public partial class InventryVoucherUDT
 	{
 		// **Purpose            :Saves the consumed-item lines (vchData.GridInfoConsumed) of a voucher
-		//                       SaveInvVoucher has saved as its Tran2 rows with TranType 2, in the
-		//                       same column layout as the item lines; earlier consumed lines of the
-		//                       voucher are replaced
+		//                       SaveInvVoucher has saved as its Tran2 rows, TranType 1 as the item
+		//                       lines (TranType 2 holds the bill sundries) numbered from 1000 on (SrNo
+		//                       + 1000), in the same column layout; earlier consumed lines are replaced
 		public void SaveInvVoucherConsumed(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
 		{
 			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 2, vchData.GridInfoConsumed, null);
 		}
 
-		// The voucher's lines of one TranType (1 items, 2 consumed items) as Tran2 rows in the column layout
-		// Tran2ItemLayout names (only the columns the table has), replacing its earlier lines of that TranType;
+		// The voucher's lines of one kind (TranType 1 items, 2 consumed items: Tran2 TranType 1 rows, consumed from SrNo
+		// 1000 on) as Tran2 rows in the column layout Tran2ItemLayout names (only the columns the table has), replacing its earlier lines of that kind;
 		// the voucher's stock rows (MasterBinItem) are then posted from its lines, in the bins chosen for them.
 		private void SaveInvVoucherLines(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, int TranType, TranInvBodyDetails[] Lines, IProgress<int> Progress)
 		{
-			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = ?", 1, VchCode, TranType);
+			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 1 and SrNo " + (TranType == 2 ? "> 1000" : "<= 1000"), 1, VchCode);
 			string[] Layout = Strings.Split(Tran2ItemLayout, ",");
 			System.Collections.Generic.List<string> Tran2Columns = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From Tran2 where 1 = 0", 1));
 			Lines = Lines ?? new TranInvBodyDetails[0];
@@ -31,7 +31,7 @@ namespace GALRAZO
 				object Line = Lines[n];
 				string Columns = "vchcode,TranType";
 				string Marks = "?,?";
-				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, TranType };
+				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 1 };
 				foreach (string Pair in Layout)
 				{
 					string[] Part = Strings.Split(Pair, "=");
@@ -39,6 +39,7 @@ namespace GALRAZO
 					if (Fld == null || !Tran2Columns.Exists(c => string.Equals(c, Part[0], StringComparison.OrdinalIgnoreCase))) continue;
 					object Value = Fld.GetValue(Line);
 					if (Value is bool) Value = (bool)Value ? -1 : 0;
+					if (Part[0] == "SrNo" && TranType == 2) Value = Lines[n].SrNo + 1000;
 					if (Part[0] == "SeriesCode") Value = vchData.SeriesCode;
 					if (Part[0] == "VchType") Value = InventryVchtype;
 					if (Part[0] == "Dated") Value = vchData.VchDate;
@@ -54,7 +55,7 @@ namespace GALRAZO
 			SaveInvVoucherBins(vchData, InventryVchtype, VchCode, TranType, Lines);
 			new InventryVchRegenrate().Regenrate_MCBin(VchCode);
 		}
-		// **Purpose            :The voucher's consumed-item lines (Tran2, TranType 2) as
+		// **Purpose            :The voucher's consumed-item lines (Tran2 TranType 1 from SrNo 1000 on) as
 		//                       SaveInvVoucherConsumed writes them, in SrNo order, read as
 		//                       LoadInvVoucherLines reads the item lines
 		public void LoadInvVoucherLinesConsumed(long VchCode, ref TranInvBodyDetails[] GridInfoConsumed)

@@ -417,7 +417,7 @@ namespace GALRAZO
 			public object BSPerRs;
 			public object BSType;
 			public string BSundryName;
-			public bool Calculate;
+			public double Calculate;
 			public double Percentage;
 			public double RecIssStk_AdjustAmount;
 			public object RecIssStk_AdjustHeadPost;

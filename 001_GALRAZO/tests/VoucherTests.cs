@@ -24,7 +24,7 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
-		public void SaveInvVoucher_Modify_ReplacesTheHeaderAndItemLinesOnly()
+		public void SaveInvVoucher_Modify_ReplacesTheHeaderItemAndSundryLines()
 		{
 			TestCompany.Open();
 			InventryVoucherUDT SaveData = new InventryVoucherUDT();
@@ -39,7 +39,7 @@ namespace GALRAZO.Tests
 			rs = TestCompany.Rows("Select v1 from Tran2 where vchcode = " + VchCode + " and trantype = 1 order by srno");
 			Assert.Equal(1, rs.RecordCount);
 			Assert.Equal(8.0, Convert.ToDouble(rs.Fields["v1"].Value));
-			Assert.Equal(1, TestCompany.Rows("Select * from Tran2 where vchcode = " + VchCode + " and trantype = 2").RecordCount);
+			Assert.Equal(0, TestCompany.Rows("Select * from Tran2 where vchcode = " + VchCode + " and trantype = 2").RecordCount);   // the voucher's own sundries: none
 		}
 
 		[Fact]
@@ -99,6 +99,17 @@ namespace GALRAZO.Tests
 				Assert.Equal(Want[1], Convert.ToDouble(rs.Fields["Amount"].Value));
 				rs.MoveNext();
 			}
+			// The sundry is kept as its Tran2 line (TranType 2) and loads back for a modify, whose save keeps it.
+			InventryVoucherUDT.TranInvBSundry[] Back = null;
+			new InventryVoucherUDT().LoadInvVoucherBSundry(VchCode, ref Back);
+			Assert.Equal(Vch.GridBSInfo[0].BSCode, Back[0].BSCode);
+			Assert.Equal(50.0, Back[0].Amount);
+			Assert.Equal((double)Freight, Convert.ToDouble(Back[0].AccountPost));
+			Assert.Equal(0, Back[1].BSCode);
+			Vch.GridBSInfo = Back;
+			new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, VchCode, "F2", DateTime.MinValue, false, false);
+			Assert.Equal(1, TestCompany.Rows("Select * from Tran2 where vchcode = " + VchCode + " and trantype = 2").RecordCount);
+			Assert.Equal(4, TestCompany.Rows("Select * from Tran2 where vchcode = " + VchCode + " and trantype = 0").RecordCount);
 		}
 
 		[Fact]
@@ -260,7 +271,7 @@ namespace GALRAZO.Tests
 			Vch.OFld[1] = "blend 2";
 			Assert.Equal(VchCode, MasterStuctures.SaveInvTransaction2(Vch, 9, null, VchCode, "F2"));
 			Assert.Equal(1, TestCompany.Rows("Select * from Tran1 where vchcode = " + VchCode).RecordCount);
-			ADODB.Recordset rs = TestCompany.Rows("Select v1 from Tran2 where vchcode = " + VchCode + " and trantype = 2 order by srno");
+			ADODB.Recordset rs = TestCompany.Rows("Select v1 from Tran2 where vchcode = " + VchCode + " and trantype = 1 and srno > 1000 order by srno");
 			Assert.Equal(2, rs.RecordCount);
 			Assert.Equal(2.5, Convert.ToDouble(rs.Fields["v1"].Value));
 			rs = TestCompany.Rows("Select OP1, OP2 from VchOtherInfo where vchcode = " + VchCode);

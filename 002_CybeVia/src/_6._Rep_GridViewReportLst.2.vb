@@ -156,7 +156,7 @@ Partial Class frmGridViewReportLst
     ' Stock value at the end of day D: each item's quantity (master opening V2 and its stock lines, as the stock status
     ' counts them) at the weighted average cost of its opening value V3 and inward lines (V45, the value before tax).
     Private Function StockValue(ByVal D As Date) As Double
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.trantype = 2 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
             "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", 1, D, D, D)
         Dim Tot As Double
         Do While Not rs.EOF
@@ -167,7 +167,7 @@ Partial Class frmGridViewReportLst
         Return Math.Round(Tot, 2)
     End Function
 
-    Private Const StkCond As String = " And (T.trantype = 1 Or (T.trantype = 2 And V.vchtype In (5,6,8))) And T.dated <= ? And Not (V.Cancelled <> 0) And (V.vchtype In (5,8,6,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
+    Private Const StkCond As String = " And T.trantype = 1 And T.dated <= ? And Not (V.Cancelled <> 0) And (V.vchtype In (5,8,6,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
 
     ' Opening stock (the value before SDate) and closing stock (at EDate) of the run.
     Private Sub SetStock(ByVal SDate As Date, ByVal EDate As Date)

@@ -157,8 +157,8 @@ Partial Public Class frmInventryVch
     End Sub
 
     ' Save (cmdSave, run1 / run1_Consumed): the lines are read back from tran2 into vchData, the header is taken from
-    ' the form as loadChanges keeps it, the warnings run (CheckWarning_BeforeSave) and the voucher is saved through
-    ' SaveInvVoucher, with its consumed lines for the consumed-items save. A saved modification closes the form, a new
+    ' the form as loadChanges keeps it, the warnings run (CheckWarning_BeforeSave), the bill sundries are taken from
+    ' BSunInfo (BSunInfoToVchData) and the voucher is saved through SaveInvVoucher, with its consumed lines for the consumed-items save. A saved modification closes the form, a new
     ' entry starts a blank voucher.
     Private Sub EnterSaveNew()
         SaveInvVch(False)
@@ -186,6 +186,7 @@ Partial Public Class frmInventryVch
         If CheckWarning_BeforeSave() = False Then Exit Sub
         cmdSave.Enabled = False
         vchData.VchAmount = vchData.VchNetAmt
+        BSunInfoToVchData()
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         cmdSave.Enabled = True

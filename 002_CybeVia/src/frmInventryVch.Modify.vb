@@ -25,7 +25,7 @@ Partial Public Class frmInventryVch
             ModVchCode, InventryVchtype, vchData.VchDate, Line.ItemCode, Line.MatCentCode, C_MS.MasterMC2BinDefCode(Line.MatCentCode), FormID, GridRowIndex + 1)
     End Sub
     ' Loads the saved voucher ModVchCode into the form for modifying: its header (Tran1) into vchData and the header
-    ' controls, its item and consumed lines (Tran2) into vchData and the two grids, the serial numbers of each line
+    ' controls, its item and consumed lines (Tran2) into vchData and the two grids, its bill sundries into their grid, the serial numbers of each line
     ' into the working table, then the GST and totals worked out again, as the form's own row fill does.
     Private Sub LoadModify_InvData()
         Const VchTypeTexts As String = "Direct|Against Challan|Against Indent|Against Job Order|Against Job Work|Against Open Order|Against Open Quote|Against Order|Against Production Order|Against Quote|Against Requisition|Against RGP In|Against RGP Out||||Against Work Order|Against Job Work|Stock Transfer|Process Transfer|Against Stock Transfer|Against Process Transfer|Consumption|Against Open Work Order|Against Sales"
@@ -86,6 +86,7 @@ Partial Public Class frmInventryVch
                 UpdateRowSetting_Consumed(I, GrdTag_Qty)
             Next
         End If
+        LoadModify_BSundry()
         UpdateGSTTax(True)
         UpdateFormTotalLabel(True)
     End Sub

@@ -103,7 +103,7 @@ Partial Class frmReportLst
     ' (sales, purchase returns, delivery notes, challans out and consumed lines) take away; a stock transfer moves
     ' its lines between two locations (out of its own, into the target) and leaves the quantity as it was.
     Private Function StockLines(ByVal EDate As Date, ByVal ItemCode As Long) As ADODB.Recordset
-        Return GlobalConstant.KP_Query("Select T.mastercode1, T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, T.v1 * (Case When V.vchtype = 5 Then 0 When T.trantype = 2 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as Qty From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where (T.trantype = 1 Or (T.trantype = 2 And V.vchtype In (5,6,8))) And T.dated <= ?" & If(ItemCode <> 0, " And T.mastercode1 = " & ItemCode, "") & NotCancelled & StockVch & " Order By T.dated, T.vchcode, T.SrNo", 1, EDate)
+        Return GlobalConstant.KP_Query("Select T.mastercode1, T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, T.v1 * (Case When V.vchtype = 5 Then 0 When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as Qty From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 1 And T.dated <= ?" & If(ItemCode <> 0, " And T.mastercode1 = " & ItemCode, "") & NotCancelled & StockVch & " Order By T.dated, T.vchcode, T.SrNo", 1, EDate)
     End Function
 
     ' Stock status: each item's opening (master opening and earlier movement), inward, outward and closing quantity.

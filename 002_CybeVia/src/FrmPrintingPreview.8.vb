@@ -94,6 +94,8 @@ Partial Public Class FrmPrintingPreview
         Box.BringToFront()
         Text = If(D_PrinterTitle & "" = "", P_FormatName & "", D_PrinterTitle) & " - " & Pages.Count & " page(s)"
         FormBorderStyle = FormBorderStyle.Sizable : MaximizeBox = True
+        ' The whole screen, its size also given as the largest, so a window manager holding the small fixed dialog's size lets it grow.
+        MaximumSize = Screen.FromControl(Me).WorkingArea.Size : Bounds = Screen.FromControl(Me).WorkingArea
         WindowState = FormWindowState.Maximized
     End Sub
 

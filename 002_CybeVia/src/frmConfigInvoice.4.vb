@@ -329,6 +329,11 @@ Partial Public Class frmConfigInvoice
         SQLValue.Add(New NewGlobalConstant.Galaxy("v10", CStr(MasterStuctures.udtConfigPrintOpt.NumberCopies4)))
         SQLValue.Add(New NewGlobalConstant.Galaxy("v11", CStr(MasterStuctures.udtConfigPrintOpt.NumberCopies5)))
 
+        ' The list goes to the series' SeriesConfig2 row (ModifyVchcode, set by the voucher configuration), where
+        ' LoadVchSeries reads the print options back, as frmConfigEmail writes its own keys there.
+        GlobalConstant.KP_Query("UPDATE SeriesConfig2 SET " & String.Join(",", SQLValue.Select(Function(g) g.ColumnName & " = ?")) & " WHERE Code = ?", 1,
+            SQLValue.Select(Function(g) If(g.ColumnName.StartsWith("B"), CObj(CBool(g.ColumnValue)), CObj(Val(g.ColumnValue)))).Concat({CObj(ModifyVchcode)}).ToArray())
+
         ' The same values are copied field by field into the voucher series settings, so that the
         ' current series holds the new choices as well. These lines read from MasterStuctures, so
         ' they must stay after every conversion above. Moved earlier, they would copy the values

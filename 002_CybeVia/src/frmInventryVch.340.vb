@@ -1,8 +1,11 @@
 Partial Public Class frmInventryVch
-    ' A purchase return or order takes a purchase type (loadChanges reads it in the purchase type masters), as the
+    ' A purchase, purchase return or order takes a purchase type (loadChanges reads it in the purchase type masters), as the
     ' purchase challan modes set the field.
     Private Sub PurchaseReturn_PurcType() Handles MyBase.Load
-        If InventryVchtype = VchType.PURCHESE_RETURN Or InventryVchtype = VchType.PURCHESE_ORDER Then lblSalePurType.Text = "Purchase Type" : txtSaleType.ListLoadType = CybeVia.ListLoadType.Purc_Type
+        If InventryVchtype = VchType.PURCHESE_INVOICE Or InventryVchtype = VchType.PURCHESE_RETURN Or InventryVchtype = VchType.PURCHESE_ORDER Then
+            lblSalePurType.Text = "Purchase Type" : txtSaleType.ListLoadType = CybeVia.ListLoadType.Purc_Type
+            txtSaleType.Height = txtSaleType.TextBox1.Height + 2 ' the list stays shut until the field is entered, as the designer leaves it
+        End If
     End Sub
     ' A stock transfer keeps its target location as the voucher's party (Tran1 v1, where the stock regeneration
     ' puts the inward row), as production and stock journal keep theirs; a modified one shows it back there.

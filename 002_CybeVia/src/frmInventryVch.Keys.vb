@@ -278,6 +278,7 @@ Partial Public Class frmInventryVch
         vchData.SeriesCode = tmpSeriescode
         vchData.VchDate = VchDate
         vchData.VchDualDate = VchDate
+        SavedType_Text_Change(Nothing, Nothing) ' the mode and type shown stay the new voucher's
         ModVchCode = 0
         txtVchNo.TextBox1.Text = ""
         txtNarration1.TextBox1.Text = ""

@@ -210,6 +210,7 @@ Partial Public Class frmMC
         ' After a modification the saved name goes back through Master_AltM and the form closes.
         ' An F3 new master returns its name through Master_F3 and closes. A plain new master keeps
         ' the form open for the next entry.
+        Me.Enabled = True ' enabled again so that Close can end the dialog (a disabled form is not closed)
         If ModMasterCode > 0 Then
             Master_AltM = udt1.Name
             Me.Close()

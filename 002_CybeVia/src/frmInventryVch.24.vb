@@ -529,8 +529,9 @@ Partial Public Class frmInventryVch
             frmMsgOk.Dispose()
             Exit Sub
         ElseIf sender.text = "Alt. X - Activate" Then
-            ' Activate only unlocks the screen: the grids, tabs and save button. It also swaps the
-            ' caption so the same shortcut offers Cancel next time. Nothing else is written here.
+            ' Activate unlocks the screen: the grids, tabs and save button, and the voucher is no
+            ' longer flagged cancelled, so the next save stores it active. It also swaps the
+            ' caption so the same shortcut offers Cancel next time. Nothing is written here.
             YesNoClick = 0
             frmMsgYesNo.MsgImg.Image = My.Resources.delete
             frmMsgYesNo.lblTitle.Text = "Cancel Voucher ?"
@@ -541,6 +542,7 @@ Partial Public Class frmInventryVch
                 Exit Sub
             End If
             lblCancel.Visible = False
+            vchData.CancelVch = False
             KpGridW1.Enabled = True
             KpGridW2.Enabled = True
             TabControl1.Enabled = True

@@ -57,6 +57,7 @@ Partial Public Class frmInventryVch
         txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(vchData.SalePurType) : STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)
 
         Dim I As Integer
+        For I = 0 To 999 : ReDim tmpUdtVchInfo(I).ItemDesc(20) : Next ' lines added here start with blank descriptions, as NewBlankVchSetting gives them
         If vchData.GridInfo Is Nothing Then ReDim vchData.GridInfo(0)
         For I = 0 To UBound(vchData.GridInfo)
             If vchData.GridInfo(I).ItemCode = 0 Then Exit For
@@ -89,6 +90,7 @@ Partial Public Class frmInventryVch
         LoadModify_BSundry()
         UpdateGSTTax(True)
         UpdateFormTotalLabel(True)
+        ShowCancelledMark()
     End Sub
 
     ' One saved line into a grid row: the cells the form's own row fill sets from a voucher line.

@@ -11,7 +11,9 @@ namespace GALRAZO
 		//                       become the voucher's saved rows, replacing its earlier ones. A new reference
 		//                       (method 1, refcode 0) takes the next refcode; an adjustment against one
 		//                       (method 2) is kept with its quantities negative, so that the rows of a
-		//                       reference sum to what is still pending on it. A row with no party takes the voucher's;
+		//                       reference sum to what is still pending on it. A row with no item row (Row No.
+		//                       left -1) names the voucher's first line of its item, which the pending loaders read
+		//                       (Tran2 srno = ItemSrno). A row with no party takes the voucher's;
 		//                       its empty T1..T5 / V1..V6 are kept as "" / 0, as the adjusting forms read them back.
 		private void SaveInvVoucherItemRef(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, string FormID)
 		{
@@ -40,6 +42,10 @@ namespace GALRAZO
 						case "refcode":
 							if (Method == 1 && Conversion.Val(Conversions.ToString(Value ?? "")) == 0)
 								Value = Conversion.Val(Conversions.ToString(MasterRowIO.Column(GlobalConstant.KP_Query("Select max(refcode) as rc From VchItemRef", 1), "rc") ?? "")) + 1;
+							break;
+						case "itemsrno":
+							if (Conversion.Val(Conversions.ToString(Value ?? "")) < 1) foreach (TranInvBodyDetails L in vchData.GridInfo ?? new TranInvBodyDetails[0])
+									if (L.ItemCode != 0 && L.ItemCode == (long)Conversion.Val(Conversions.ToString(MasterRowIO.Column(rs, "ItemCode") ?? ""))) { Value = L.SrNo; break; }
 							break;
 						case "mainqty": case "altqty": case "subqty":
 							double Qty = Math.Abs(Conversion.Val(Conversions.ToString(Value ?? "")));

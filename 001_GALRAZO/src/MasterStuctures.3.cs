@@ -585,9 +585,9 @@ namespace GALRAZO
 
 		// **Purpose            :The quantities still pending on the references (PenRefCode, a comma
 		//                       list of refcodes) as item lines: each reference's item, material
-		//                       centre and voucher come from its opening (method 1) row, the units
-		//                       and list prices from that voucher's item line (Tran2), and the
-		//                       quantities are what its rows outside the current voucher leave open.
+		//                       centre and voucher come from its opening (method 1) row, the rest
+		//                       (units, prices, taxes) from the line of that voucher its ItemSrno
+		//                       names, and the quantities are what its rows outside the current voucher leave open.
 		public static TranSaleVchHeaderDetails LoadPendingSaleInvVch_ref_Others(string PencingVchCode, long Vchtype = 0, long CurrentVchcode = 0, long AgainstRefType = 5, string PenSrno = "", string PenRefCode = "", string ParaSrno = "", string FormID = "")
 		{
 			TranSaleVchHeaderDetails UdtInfo = new TranSaleVchHeaderDetails();
@@ -599,7 +599,9 @@ namespace GALRAZO
 				ADODB.Recordset rsRef = GlobalConstant.KP_Query("Select * From VchItemRef where refcode = ? and method = 1", 1, RefCode);
 				ADODB.Recordset rsQty = GlobalConstant.KP_Query("Select sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq From VchItemRef where refcode = ? and vchcode <> ?", 1, RefCode, CurrentVchcode);
 				if (rsRef.EOF || rsQty.EOF || Val(rsQty.Fields["mq"].Value) == 0) continue;
-				TranInvBodyDetails Line = new TranInvBodyDetails();
+				TranInvBodyDetails[] Src = null;
+				new InventryVoucherUDT().LoadInvVoucherLines((long)Val(rsRef.Fields["vchcode"].Value), ref Src);
+				TranInvBodyDetails Line = Array.Find(Src, l => l.ItemCode != 0 && l.SrNo == (long)Val(rsRef.Fields["ItemSrno"].Value));
 				Line.SrNo = Lines.Count + 1;
 				Line.ItemCode = (long)Val(rsRef.Fields["ItemCode"].Value);
 				Line.ItemName = GlobalConstant.C_MS.MasterCode2Name(Line.ItemCode);
@@ -610,17 +612,7 @@ namespace GALRAZO
 				Line.MainQty = Math.Abs(Val(rsQty.Fields["mq"].Value));
 				Line.AltQty = Math.Abs(Val(rsQty.Fields["aq"].Value));
 				Line.SubQty = Math.Abs(Val(rsQty.Fields["sq"].Value));
-				ADODB.Recordset rsLine = GlobalConstant.KP_Query("Select * From Tran2 where vchcode = ? and srno = ? and trantype = 1", 1, Line.VchCode, Val(rsRef.Fields["ItemSrno"].Value));
-				if (!rsLine.EOF)
-				{
-					Line.ListPriceMU = Val(rsLine.Fields["V2"].Value);
-					Line.MainUnit = (long)Val(rsLine.Fields["V4"].Value);
-					Line.ListPriceAU = Val(rsLine.Fields["V6"].Value);
-					Line.AltUnit = (long)Val(rsLine.Fields["V7"].Value);
-					Line.ListPriceSU = Val(rsLine.Fields["V9"].Value);
-					Line.SubUnit = (long)Val(rsLine.Fields["V10"].Value);
-					Line.VchDate = Conversions.ToDate(rsLine.Fields["Dated"].Value is DBNull ? DateTime.MinValue : rsLine.Fields["Dated"].Value);
-				}
+				Line.NetAmt = Line.AmtBeforeTax = Line.MainQty * Line.NetPriceMU; Line.TaxAmt = 0; // untaxed: the form works the taxes out again for the pending quantity
 				Lines.Add(Line);
 			}
 			UdtInfo.GridInfo = new TranInvBodyDetails[Math.Max(Lines.Count, 1000)];

@@ -211,6 +211,21 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_OrderReferenceLeftWithoutRowNo_NamesItsItemLine_PendingLoaderTakesThatLine()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Order = Sale(0, 5);
+			Order.GridInfo[0].ListPriceMU = 40; Order.GridInfo[0].NetPriceMU = 40;
+			// The reference dialog's working row with its Row No. left at -1.
+			GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemSrno, ItemCode, method, refcode, MainQty) values ('SR', 1, -1, 4, 1, 0, 5)", 2);
+			new InventryVoucherUDT().SaveInvVoucher(Order, 12, null, 0, "SR", DateTime.MinValue, false, false);
+			long RefCode = Convert.ToInt64(TestCompany.Rows("Select max(refcode) as rc from VchItemRef").Fields["rc"].Value);
+			Assert.Equal(1L, Convert.ToInt64(TestCompany.Rows("Select ItemSrno from VchItemRef where refcode = " + RefCode).Fields["ItemSrno"].Value));
+			InventryVoucherUDT.TranInvBodyDetails Line = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", 9, 0, 3, "", RefCode.ToString()).GridInfo[0];
+			Assert.Equal(new[] { 5.0, 40.0, 200.0 }, new[] { Line.MainQty, Line.ListPriceMU, Line.AmtBeforeTax });
+		}
+
+		[Fact]
 		public void SaveAccVoucher_Receipt_LoadsBackThroughLoadCopDupVch()
 		{
 			TestCompany.Open();

@@ -74,7 +74,7 @@ Partial Public Class frmInventryVch
             strquery1 = "Insert into  BSunInfo (FormID,Dated,SrNo,SeriesCode,VchType,Amount,BSNetAmount,TaxAmount,ZeroTax) VALUES "
             ' The same lblAmt total goes into all four amount columns. The date is written as a
             ' #dd-MMM-yyyy# literal.
-            strquery1 = strquery1 & " ( '" & FormID & "', #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , -1, " & vchData.SeriesCode & ", " & InventryVchtype & ", " & CDbl(lblAmt.Text) & ", " & CDbl(lblAmt.Text) & ", " & CDbl(lblAmt.Text) & ", " & CDbl(lblAmt.Text) & "  )"
+            strquery1 = strquery1 & " ( '" & FormID & "', #" & VB.Format(vchData.VchDate, "dd-MMM-yyyy") & "# , -1, " & vchData.SeriesCode & ", " & InventryVchtype & ", " & CDbl(lblAmt.Text) & ", " & CDbl(lblAmt.Text) & ", " & CDbl(lblAmt.Text) & ", " & CDbl(lblAmt.Text) & "  )"
             SqlRecord2 = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(strquery1, 1)
         End If
         ' If this row has no summary record yet, a bare one is inserted so the UPDATE at the end
@@ -93,7 +93,7 @@ Partial Public Class frmInventryVch
         ' values go in bare.
         lstvariable = New List(Of NewGlobalConstant.Galaxy)
         lstvariable.Add(New NewGlobalConstant.Galaxy("VchCode", vchData.VchCode))
-        lstvariable.Add(New NewGlobalConstant.Galaxy("Dated", "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#"))
+        lstvariable.Add(New NewGlobalConstant.Galaxy("Dated", "#" & VB.Format(vchData.VchDate, "dd-MMM-yyyy") & "#"))
         lstvariable.Add(New NewGlobalConstant.Galaxy("SeriesCode", KP_LongValue(vchData.SeriesCode)))
         lstvariable.Add(New NewGlobalConstant.Galaxy("VchType", InventryVchtype))
         lstvariable.Add(New NewGlobalConstant.Galaxy("RecType", vchData.Rectype))

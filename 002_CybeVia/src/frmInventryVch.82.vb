@@ -306,7 +306,7 @@ Partial Public Class frmInventryVch
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                     tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = (ItemMRP * MainQty) * IGSTPer/100 ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = (ItemMRP * MainQty) * CessIGSTPer/100 ,  ACessIGSTAmt = (ItemMRP * MainQty) * ACessIGSTPer/100 , TaxAmt = ((ItemMRP * MainQty) * IGSTPer/100) + ((ItemMRP * MainQty) * CessIGSTPer/100)  + ((ItemMRP * MainQty) * ACessIGSTPer/100)    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
-                    tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTIGST_AMT = IGSTAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 ElseIf STypes.Region = 0 Then
@@ -393,7 +393,7 @@ Partial Public Class frmInventryVch
                     ' so the base update must run first.
                     tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = AmtBeforeTax * IGSTPer/100 ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = AmtBeforeTax * CessIGSTPer/100 ,  ACessIGSTAmt = AmtBeforeTax * ACessIGSTPer/100 , TaxAmt = (AmtBeforeTax * IGSTPer/100) + (AmtBeforeTax * CessIGSTPer/100)  + (AmtBeforeTax * ACessIGSTPer/100)    where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
-                    tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET NetAmt = AmtBeforeTax +  TaxAmt , GSTIGST_AMT = IGSTAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt   " & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 ElseIf STypes.Region = 0 Then
                     If KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value Then

@@ -11,10 +11,12 @@ namespace GALRAZO
 		// The pre-defined voucher series (master type 21, V1 the voucher type): code, voucher type.
 		// "Main" for each voucher type, "Opening" for the pending-order vouchers.
 		private static readonly int[] KP_MainSeries = { 251, 2, 252, 3, 253, 4, 254, 5, 255, 6, 256, 7, 257, 8, 258, 9, 259, 10, 260, 11, 261, 12, 262, 13, 263, 14, 264, 15, 265, 16, 266, 17, 267, 18, 268, 19, 269, 26, 270, 27, 1285, 28, 1286, 29, 1287, 30, 1288, 31, 1292, 35, 1293, 36, 1444, 39, 1452, 40, 1453, 41, 1454, 42 };
+		// Each series' Alias (the series tag the configuration forms read), by voucher type.
+		private static readonly string[] KP_SeriesAlias = ",,PURC,SLRT,MRNT,STTF,PROD,UNAS,SJRL,SALE,PRRT,DLNT,SLOD,PUOD,RCPT,CNTR,JRNL,DRNT,CRNT,PYMT,,,,,,,SLQT,PRQT,GTIN,GTOT,WKOD,INDT,,,,PKLT,PHST,,,JWTR,ICIS,ICRT,JBCD".Split(',');
 		private static readonly int[] KP_OpeningSeries = { 1374, 4, 1291, 11, 1289, 12, 1290, 13, 1375, 26, 1485, 27, 1486, 28, 1487, 29, 1490, 30, 1488, 31, 1491, 40, 1489, 42 };
 
 		// Voucher captions read by loadData2 (MasterType 21, in SrNo order): voucher type, name.
-		private static readonly object[] KP_VchCaptions = { 26, "Sale Quotation", 9, "Open Sales Order", 9, "Sale Order", 11, "Delivery Note", 9, "Sales", 3, "Sale Return", 27, "Purchase Quotation", 2, "Open Purchase Order", 2, "Purchase Order", 4, "Material Receipt Note", 39, "Job Work Transfer", 2, "Purchase", 10, "Purchase Return", 32, "Purchase Requisition", 14, "Receipt", 19, "Payment", 16, "Journal", 15, "Contra", 17, "Debit Note", 18, "Credit Note", 5, "Stock Transfer", 8, "Stock Journal", 6, "Production", 7, "Unassemble", 36, "Physical Stock Tracking", 35, "Packing List", 28, "Gate Pass In", 29, "Gate Pass Out", 33, "QC Material In", 34, "QC Material Out", 31, "Indent", 30, "Work Order", 42, "Job Card", 40, "Internal Challan Issue", 41, "Internal Challan Receipt" };
+		private static readonly object[] KP_VchCaptions = { 26, "Sale Quotation", 12, "Open Sales Order", 12, "Sale Order", 11, "Delivery Note", 9, "Sales", 3, "Sale Return", 27, "Purchase Quotation", 13, "Open Purchase Order", 13, "Purchase Order", 4, "Material Receipt Note", 39, "Job Work Transfer", 2, "Purchase", 10, "Purchase Return", 32, "Purchase Requisition", 14, "Receipt", 19, "Payment", 16, "Journal", 15, "Contra", 17, "Debit Note", 18, "Credit Note", 5, "Stock Transfer", 8, "Stock Journal", 6, "Production", 7, "Unassemble", 36, "Physical Stock Tracking", 35, "Packing List", 28, "Gate Pass In", 29, "Gate Pass Out", 33, "QC Material In", 34, "QC Material Out", 31, "Indent", 30, "Work Order", 42, "Job Card", 40, "Internal Challan Issue", 41, "Internal Challan Receipt" };
 
 		// The item grid's columns as frmInventryVch reads them from GridSetting (GridID GrdTag_ + name).
 		private static readonly string[] KP_GridIDs = "ItmName,PriceCategory,ItemGRP,MC,ItemAddFld1,ItemAddFld2,ItemAddFld3,ItemMRP,Qty,FreeQty,FreeUnit,MainQty,Unit,FreeMU,ListPriceMU,AltQty,AltUnit,FreeAU,ConFAU,ConFTypeAU,ListPriceAU,SubQty,SubUnit,FreeSU,ConFSU,ConFTypeSU,ListPricesU,ListPriceAllUnit,RatePerUnit,ListPriceSU,BCN,ItemSrno,ItemMultiPriceLst,ItemMultiPriceName,Para1,Para2,Para3,Para4,Para5,Discount1,DisAmt1,Discount2,DisAmt2,Discount3,DisAmt3,Discount4,DisAmt4,Discount5,DisAmt5,TotalDis,AfterDiscount,Markup1,MarkAmt1,Markup2,MarkAmt2,Markup3,MarkAmt3,Markup4,MarkAmt4,Markup5,MarkAmt5,TotalMrk,NetPriceAllUnit,PerUnitSelection,TrackingID,NetPriceMU,NetPriceAU,NetPriceSU,AmtBeforTax,IGSTPer,IGSTAmt,CessIGSTPer,CessIGSTAmt,ACessIGSTPer,ACessIGSTAmt,SGSTPer,SGSTAmt,TaxPer,CGSTPer,CGSTAmt,TaxType,TaxAmt,NetAmt,NotionalPer,NotionalAmt,DisStructure,MarkStructure,MainUnit,HSNCode,AccountPost,Alias,ItemMasterAlias".Split(',');
@@ -85,11 +87,11 @@ namespace GALRAZO
 		{
 			for (int i = 0; i < KP_MainSeries.Length; i += 2)
 			{
-				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1]", KP_MainSeries[i], 21, "Main", "Main", KP_MainSeries[i + 1]);
+				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias]", KP_MainSeries[i], 21, "Main", "Main", KP_MainSeries[i + 1], KP_SeriesAlias[KP_MainSeries[i + 1]]);
 			}
 			for (int i = 0; i < KP_OpeningSeries.Length; i += 2)
 			{
-				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1]);
+				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1], KP_SeriesAlias[KP_OpeningSeries[i + 1]]);
 			}
 			for (int i = 0; i < KP_AccGroups.Length; i += 3) KP_Master((int) KP_AccGroups[i], GlobalConstant.ConstMasterAccGrp, KP_AccGroups[i + 1], "ParentGrp", KP_AccGroups[i + 2], "B5", (int) KP_AccGroups[i + 2] == 0);
 			for (int i = 0; i < KP_Accounts.Length; i += 3)
@@ -107,7 +109,10 @@ namespace GALRAZO
 				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1118, "V12", 1117, "V11", 1119, "V10", 1120, "V8", 1121, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1113, "V12", 1112, "V11", 1114, "V10", 1115, "V8", 1116, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 			}
-			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store");
+			// "General": the item group and location group the first commit's import form offers by default; Main Store sits in it.
+			KP_Master(130, GlobalConstant.ConstMasterItemGrp, "General", "B16", true);
+			KP_Master(202, GlobalConstant.ConstMasterMCGrp, "General", "B1", true);
+			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store", "ParentGrp", 202);
 			KP_Master(1149, GlobalConstant.ConstMasterUnit, "Pcs.");
 			KP_Master(1284, GlobalConstant.ConstDefF3City, "Default City");
 			KP_Master(403, GlobalConstant.ConstMasterTaxCategory, "Exempt");

@@ -82,7 +82,7 @@ namespace GALRAZO
         public string Item_HSN_Code(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "t.T24");
         public string Item_Qty_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V1");
         public string Item_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "@t.V4");
-        public string Item_Price(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V3");
+        public string Item_Price(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V2");
         public string Item_Amount_Before_Tax(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V45");
         public string Item_IGST_Amount(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V15");
         public string Item_CGST_Amount(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V16");

@@ -6,6 +6,11 @@ Partial Public Class KPGridW
         If e.KeyCode = Keys.Enter AndAlso RowColEnterEvent IsNot Nothing Then e.Handled = True
     End Sub
 
+    ' Under Mono an Alt+letter the form's KeyDown took as a shortcut still comes on as WM_SYSCHAR: the form may preview it, the grid never takes it.
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Return MyBase.ProcessKeyPreview(m) OrElse m.Msg = &H106
+    End Function
+
     Private Sub Grid_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         RaiseEvent RowColKeyPress(sender, e)
     End Sub

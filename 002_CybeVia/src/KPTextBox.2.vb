@@ -8,6 +8,11 @@ Partial Public Class KPTextBox
         ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
         If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
     End Sub
+    ' Under Mono an Alt+letter the form's KeyDown took as a shortcut still comes on as WM_SYSCHAR: the form may preview it, the box never takes it.
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Return MyBase.ProcessKeyPreview(m) OrElse m.Msg = &H106
+    End Function
+
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         RaiseEvent Text_LostFocus(sender, e)
     End Sub

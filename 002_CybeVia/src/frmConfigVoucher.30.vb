@@ -1,14 +1,14 @@
 Partial Public Class frmConfigVoucher
-    ' The voucher types OriginalPosition1 lays out, with their voucher type numbers (the series' V1).
-    Private Shared ReadOnly SeriesVchTypes() As Object = {"Sales Quotations", 26, "Sales Orders", 12, "Delivery Note", 11, "Sales", 9, "Sales Return", 3, "Purchase Quotations", 27, "Purchase Orders", 13, "Material Receipt Note", 4, "Job Work Transfer", 39, "Purchase Return", 10, "Purchase", 2, "Receipt", 14, "Payment", 19, "Journal", 16, "Contra", 15, "Debit Note (W/o Qty.)", 17, "Credit Note (W/o Qty.)", 18, "Stock Transfer", 5, "Stock Journal", 8, "Production Voucher", 6, "Un-Assemble Voucher", 7, "Physical Stock Taking", 36, "Packing List", 35, "Gate Pass IN", 28, "Gate Pass Out", 29, "Indent", 31, "Work Order", 30, "Job Card", 42, "Internal Challan Issue", 40, "Internal Challan Receipt", 41}
+    ' The voucher types OriginalPosition1 lays out, with their voucher type numbers (the series' V1) and series tags (its Alias).
+    Private Shared ReadOnly SeriesVchTypes() As Object = {"Sales Quotations", 26, "SLQT", "Sales Orders", 12, "SLOD", "Delivery Note", 11, "DLNT", "Sales", 9, "SALE", "Sales Return", 3, "SLRT", "Purchase Quotations", 27, "PRQT", "Purchase Orders", 13, "PUOD", "Material Receipt Note", 4, "MRNT", "Job Work Transfer", 39, "JWTR", "Purchase Return", 10, "PRRT", "Purchase", 2, "PURC", "Receipt", 14, "RCPT", "Payment", 19, "PYMT", "Journal", 16, "JRNL", "Contra", 15, "CNTR", "Debit Note (W/o Qty.)", 17, "DRNT", "Credit Note (W/o Qty.)", 18, "CRNT", "Stock Transfer", 5, "STTF", "Stock Journal", 8, "SJRL", "Production Voucher", 6, "PROD", "Un-Assemble Voucher", 7, "UNAS", "Physical Stock Taking", 36, "PHST", "Packing List", 35, "PKLT", "Gate Pass IN", 28, "GTIN", "Gate Pass Out", 29, "GTOT", "Indent", 31, "INDT", "Work Order", 30, "WKOD", "Job Card", 42, "JBCD", "Internal Challan Issue", 40, "ICIS", "Internal Challan Receipt", 41, "ICRT"}
 
-    ' The series tree: one node per voucher type (Tag its type number, which a new series keeps as its alias)
+    ' The series tree: one node per voucher type (Tag its series tag, which a new series keeps as its alias)
     ' holding its series (master type 21 of that type, Tag "alias-name" as MasterSeriesIDName2Code reads it).
     Private Sub LoadAllSeries()
         SeriesTV.Nodes.Clear()
-        For I As Integer = 0 To UBound(SeriesVchTypes) Step 2
+        For I As Integer = 0 To UBound(SeriesVchTypes) Step 3
             Dim Root As TreeNode = SeriesTV.Nodes.Add(CStr(SeriesVchTypes(I)))
-            Root.Tag = CStr(SeriesVchTypes(I + 1))
+            Root.Tag = CStr(SeriesVchTypes(I + 2))
             Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select Name, Alias From Master1 Where MasterType = 21 And (V1 = ? Or Alias = ?) Order By Code", 1, SeriesVchTypes(I + 1), Root.Tag)
             While Not Rs.EOF
                 Root.Nodes.Add(Rs.Fields("Name").Value & "").Tag = Rs.Fields("Alias").Value & "-" & Rs.Fields("Name").Value

@@ -51,7 +51,8 @@ Partial Public Class frmItmGrp
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
         ElseIf sender.text = "Esc - Quit" Then
-            Me.Close()
+            ' Mono validates a dialog's fields on Close (.NET does not): quitting leaves them unchecked.
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf sender.text = "F2/Alt S - Save" Then
             cmdSave_Click(sender, e)
         ElseIf sender.text = "F12- Copy/Duplicate" Then

@@ -311,7 +311,8 @@ Partial Public Class frmMC
 
 
         ElseIf sender.text = "Esc - Quit" Then
-            Me.Close()
+            ' Mono validates a dialog's fields on Close (.NET does not): quitting leaves them unchecked.
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf sender.text = "F2/Alt S - Save" Then
             cmdSave_Click(sender, e)
         ElseIf sender.text = "F12- Copy/Duplicate" Then

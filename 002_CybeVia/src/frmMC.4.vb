@@ -166,7 +166,7 @@ Partial Public Class frmMC
                 frmMsgYesNo.ShowDialog(Me)
                 frmMsgYesNo.Dispose()
                 ' Only an explicit Yes (1) closes the form.
-                If YesNoClick = 1 Then Me.Close()
+                If YesNoClick = 1 Then bValidateTextBox = False : Me.Close() : bValidateTextBox = True
 
             ElseIf (TabControl1.TabCount = 1 And e.KeyCode = Keys.F2) Or _
                 (e.KeyCode = Keys.S And e.Control) Or (e.KeyCode = Keys.S And e.Alt) _

@@ -135,8 +135,8 @@ Partial Public Class frmMCGrp
             frmMasterList.NewMasterType = 10
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
-        ElseIf sender.text = "Esc - Quit Then" Then
-            Me.Close()
+        ElseIf sender.text = "Esc - Quit" Then
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf sender.text = "F2/Alt S - Save" Then
             Call cmdSave_Click(sender, e)
         ElseIf sender.text = "F12- Copy/Duplicate" Then
@@ -338,7 +338,8 @@ MasterCode1_Lost_SecurityLevel:
                         frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
                         frmMsgYesNo.ShowDialog(Me)
                         frmMsgYesNo.Dispose()
-                        If YesNoClick = 1 Then Me.Close()
+                        ' Mono validates a dialog's fields on Close (.NET does not): quitting leaves them unchecked.
+                        If YesNoClick = 1 Then bValidateTextBox = False : Me.Close() : bValidateTextBox = True
                     Else
                         ' The test reads (Alt+S) or F2. cmdSave disabled by missing rights also
                         ' blocks the key.

@@ -87,7 +87,7 @@ Partial Public Class frmVchPrint
             C_CI.CurrentPrintCopyNumber(1)
             D_PrintID = P_Mode
             D_PrinterName = txtPrinterDriver.TextControl
-            D_PrinterTitle = C_MS.Vchtype2LongName(VchType) & " - " & VchNO
+            D_PrinterTitle = C_MS.Vchtype2LongName(VchType) & " - " & Trim(GlobalConstant.KP_Query("Select VchNo From Tran1 Where VchCode = ?", 1, VchCode).Fields("VchNo").Value & "")
             UdtSendEmail.SendEmail = P_Mail : UdtSendEmail.VchCode = VchCode
             UdtSendRALBETO.SendRALBETO = P_RALBETO : UdtSendRALBETO.VchCode = VchCode : UdtSendRALBETO.FormatCode = FmtCode
             Dim Frm As New FrmPrintingPreview

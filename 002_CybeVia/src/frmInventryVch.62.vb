@@ -47,8 +47,8 @@ Partial Public Class frmInventryVch
         p_Data4 = VchSer.udtMasterConfigAddFld.FormulaStringThrough
         ' A row with no item name is left untouched, including its currency and tax cells.
         If Len(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ItmName).Value) = 0 Then Exit Sub
-        ' The amount before tax starts from the net amount on every call. The closing tax block
-        ' later splits or extends this value.
+        ' The amount before tax starts from the net amount (re-seeded from price x quantity before the closing
+        ' tax block for edits other than the amount or the price). The closing tax block splits or extends it.
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value, 2)
         ' This branch is entered for edits other than the net amount, when the row already carries
         ' tax or tax rates are hidden. A net amount edit takes the ElseIf branch instead, which
@@ -1226,6 +1226,9 @@ Partial Public Class frmInventryVch
         End If
 763:
 
+        ' Any edit but the amount or the price starts the closing tax block from price x quantity, not from the
+        ' net amount the last call left, which on an exclusive sale type already holds the tax.
+        If ColNumber <> GrdTag_NetAmt And ColNumber <> GrdTag_NetPriceAllUnit Then KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace) : KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value, 2)
         ' Every recalculated row takes the currency code and rate held in tmpCurrencyCode and
         ' tmpCurrencyConRate at the time of the call.
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CurrencyCode).Value = tmpCurrencyCode

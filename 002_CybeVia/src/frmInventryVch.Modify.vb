@@ -137,5 +137,6 @@ Partial Public Class frmInventryVch
         R.Cells(GrdTag_ItemMultiPriceLst).Value = L.ItemMultiPriceLst
         R.Cells(GrdTag_ItemSrno).Value = L.ItemSerialNo
         R.Cells(GrdTag_TrackingID).Value = L.TrackID
+        FillModifyRowTax(G, L, I)
     End Sub
 End Class

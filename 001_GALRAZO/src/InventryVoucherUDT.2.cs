@@ -11,7 +11,7 @@ namespace GALRAZO
 		// read back (Mastercode1 the item, Mastercode2 the material centre, V1 the main quantity ...).
 		private const string Tran2ItemLayout =
 			"SeriesCode=SeriesCode,SrNo=SrNo,VchType=VchType,Dated=VchDate,Vchno=Vchno,Mastercode1=ItemCode,Mastercode2=MatCentCode," +
-			"V1=MainQty,V2=ListPriceMU,V3=NetPriceAllUnit,V4=MainUnit,V5=AltQty,V6=ListPriceAU,V7=AltUnit,V8=SubQty,V9=ListPriceSU,V10=SubUnit," +
+			"V1=MainQty,V2=ListPriceMU,V3=AmtBeforeTax,V4=MainUnit,V5=AltQty,V6=ListPriceAU,V7=AltUnit,V8=SubQty,V9=ListPriceSU,V10=SubUnit," +
 			"V11=NetAmt,V12=IGSTPer,V13=CGSTPer,V14=SGSTPer,V15=IGSTAmt,V16=CGSTAmt,V17=SGSTAmt,V20=AccPostName,V21=ListPriceAllUnit," +
 			"V22=Discount1,V23=Discount2,V24=Discount3,V25=Discount4,V26=Discount5,V27=Markup1,V28=Markup2,V29=Markup3,V30=Markup4,V31=Markup5," +
 			"V32=TotalMarkup,V33=DisAmt1,V34=DisAmt2,V35=DisAmt3,V36=DisAmt4,V37=DisAmt5,V38=Markamt1,V39=Markamt2,V40=Markamt3,V41=Markamt4," +

@@ -215,12 +215,13 @@ namespace GALRAZO.Tests
 		{
 			TestCompany.Open();
 			InventryVoucherUDT.TranSaleVchHeaderDetails Order = Sale(0, 5);
-			Order.GridInfo[0].ListPriceMU = 40; Order.GridInfo[0].NetPriceMU = 40;
+			Order.GridInfo[0].ListPriceMU = 40; Order.GridInfo[0].NetPriceMU = 40; Order.GridInfo[0].NetPriceAllUnit = 40; Order.GridInfo[0].AmtBeforeTax = 200;
 			// The reference dialog's working row with its Row No. left at -1.
 			GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemSrno, ItemCode, method, refcode, MainQty) values ('SR', 1, -1, 4, 1, 0, 5)", 2);
-			new InventryVoucherUDT().SaveInvVoucher(Order, 12, null, 0, "SR", DateTime.MinValue, false, false);
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Order, 12, null, 0, "SR", DateTime.MinValue, false, false);
 			long RefCode = Convert.ToInt64(TestCompany.Rows("Select max(refcode) as rc from VchItemRef").Fields["rc"].Value);
 			Assert.Equal(1L, Convert.ToInt64(TestCompany.Rows("Select ItemSrno from VchItemRef where refcode = " + RefCode).Fields["ItemSrno"].Value));
+			Assert.Equal(200.0, Convert.ToDouble(TestCompany.Rows("Select v3 from Tran2 where trantype = 1 and vchcode = " + VchCode).Fields["v3"].Value));   // v3 the taxable amount, as Regenerate sets it
 			InventryVoucherUDT.TranInvBodyDetails Line = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", 9, 0, 3, "", RefCode.ToString()).GridInfo[0];
 			Assert.Equal(new[] { 5.0, 40.0, 200.0 }, new[] { Line.MainQty, Line.ListPriceMU, Line.AmtBeforeTax });
 		}

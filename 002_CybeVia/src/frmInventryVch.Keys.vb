@@ -190,10 +190,12 @@ Partial Public Class frmInventryVch
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         cmdSave.Enabled = True
+        PrintAfterSave(VchCode)
         If ModVchCode > 0 Then
             Me.Close()
         Else
             NewBlankVchSetting()
+            SetAutoVchNo()
         End If
     End Sub
 

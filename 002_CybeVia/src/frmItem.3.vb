@@ -50,9 +50,9 @@ Partial Public Class frmItem
             frmListFilter.ShowDialog(Me)
             frmListFilter.Dispose()
         ElseIf sender.text = "Esc - Quit" Then
-            ' Tells the caller which master was open.
+            ' Tells the caller which master was open. Mono validates a dialog's fields on Close (.NET does not): quitting leaves them unchecked.
             ModMasterCode2 = ModMasterCode
-            Me.Close()
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf sender.text = "F2/Alt S - Save" Then
             If cmdSave.Enabled = False Then Exit Sub
             cmdSave_Click(sender, e)
@@ -136,7 +136,7 @@ Partial Public Class frmItem
             If cmdQuit.Enabled = False Then Exit Sub
             Master_F3 = "" : Master_AltM = ""
             ModMasterCode2 = ModMasterCode
-            Me.Close()
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf e.KeyCode = Keys.Escape And FirstTime_Keypress = True Then
             If cmdQuit.Enabled = False Then Exit Sub
             Master_F3 = "" : Master_AltM = ""
@@ -148,7 +148,7 @@ Partial Public Class frmItem
             frmMsgYesNo.Dispose()
             If YesNoClick = 1 Then
                 ModMasterCode2 = ModMasterCode
-                Me.Close()
+                bValidateTextBox = False : Me.Close() : bValidateTextBox = True
             End If
             Exit Sub
         End If

@@ -26,7 +26,7 @@ Partial Public Class frmItem
         ModMasterCode2 = ModMasterCode
         '' End - Prompt if the user wants to quit
 
-        Me.Close()
+        bValidateTextBox = False : Me.Close() : bValidateTextBox = True
     End Sub
 
     Private Sub txtConType_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtConType.Leave

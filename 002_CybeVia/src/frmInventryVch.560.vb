@@ -1,0 +1,36 @@
+Partial Public Class frmInventryVch
+    ' Automatic numbering (series number type 0) of a new voucher, as the accounting voucher gives it: the series'
+    ' next number for the voucher date fills the number box, which is then read-only, and goes with the voucher.
+    Private Sub SetAutoVchNo()
+        If ModVchCode <> 0 OrElse C_MS.GetVchNo_Type(tmpSeriescode) <> 0 Then Exit Sub
+        Dim VSet As MasterService.udtVchSetting = C_MS.GetVchNumber(tmpSeriescode, txtDateNepali.TextDateBefore.ToString("dd.MM.yyyy"), txtVchNo.TextBox1.Text, CompanyInfoIxdatix.BooksFrom_Roman)
+        txtVchNo.TextBox1.Text = VSet.VchNo
+        AutoVchNo = VSet.AutoVchNo
+        vchData.AutoVchNo = AutoVchNo
+        txtVchNo.Enabled = False
+    End Sub
+    Private Sub txtDateNepali_AutoVchNo(ByVal sender As Object, ByVal errString As String, ByVal InValidEntry As Boolean) Handles txtDateNepali.Text_Valid
+        SetAutoVchNo()
+    End Sub
+
+    ' After a save, each print format of the series set to print after saving opens the print dialog for the saved
+    ' voucher, as Alt+P does.
+    Private Sub PrintAfterSave(ByVal VchCode As Long)
+        Dim P As MasterStuctures.udtConfigPrintOption = LoadVchSeries(tmpSeriescode).udtConfigPrintOpt
+        Dim Prompt() As Boolean = {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}
+        Dim Fmt() As String = {P.FormatName1, P.FormatName2, P.FormatName3, P.FormatName4, P.FormatName5}
+        For K As Integer = 0 To Math.Min(Val(P.NoOfFormat), 5) - 1
+            If Not Prompt(K) Then Continue For
+            frmVchPrint.FormatNumber_Pos = K
+            frmVchPrint.lblTitle.Text = "Select Voucher to Print"
+            frmVchPrint.lblInvAcc.Visible = True
+            frmVchPrint.PrintTypeInvAcc = 3
+            frmVchPrint.VchType = InventryVchtype
+            frmVchPrint.SeriesCode = tmpSeriescode
+            frmVchPrint.VchCode = VchCode
+            frmVchPrint.FormatCode = Val(Fmt(K))
+            frmVchPrint.ShowDialog(Me)
+            frmVchPrint.Dispose()
+        Next
+    End Sub
+End Class

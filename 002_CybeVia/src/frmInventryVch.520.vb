@@ -26,7 +26,7 @@ Partial Public Class frmInventryVch
             If I >= KpGridW2.Grid.RowCount Then KpGridW2.Grid.Rows.Add()
             With KpGridW2.Grid.Rows(I)
                 .Cells(GrdTag_BSName).Value = vchData.GridBSInfo(I).BSundryName
-                .Cells(GrdTag_BSAtRate).Value = If(vchData.GridBSInfo(I).Percentage = 0, "", KPCurrencyFormat(vchData.GridBSInfo(I).Percentage, 2))
+                .Cells(GrdTag_BSAtRate).Value = If(vchData.GridBSInfo(I).Percentage = 0, Nothing, KPCurrencyFormat(vchData.GridBSInfo(I).Percentage, 2))
                 .Cells(GrdTag_BSAmount).Value = KPCurrencyFormat(vchData.GridBSInfo(I).Amount, ConfDefaultInfoVij.CurrencyDecimalPlace)
                 .Cells(GrdTag_BSAccountPost).Value = vchData.GridBSInfo(I).AccountPost
                 .Cells(GrdTag_AccountPartyPost).Value = vchData.GridBSInfo(I).AccountPartyPost

@@ -389,7 +389,7 @@ Partial Public Class frmVchPrint
     End Sub
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
-        Dispose()
+        Close() ' the callers dispose the dialog after ShowDialog; disposing it while shown left its owner disabled under Mono
     End Sub
 
     Private Sub txtFormat_LostFocus(sender As Object, e As EventArgs) Handles txtFormat.LostFocus

@@ -7,15 +7,15 @@ namespace GALRAZO.Tests
 {
 	// One company made as frmCreateCompany makes an Acc_Model company (FY from 01-04-2024, Gujarat,
 	// GST regular), shared by the tests; Open() makes it the open company again.
-	static class TestCompany
+	public static class TestCompany
 	{
 		static string Sys, Fy;
-		internal static string Path;
+		public static string Path;
 
-		internal static string Jet(string path) => "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=" + GlobalConstant.Acc_DB_Password + ";Data source = " + path;
+		public static string Jet(string path) => "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=" + GlobalConstant.Acc_DB_Password + ";Data source = " + path;
 
 		// A statement as the forms run it; the failure the service keeps in ErrorString fails the test.
-		internal static void Exec(string Sql, int QueryType = 1)
+		public static void Exec(string Sql, int QueryType = 1)
 		{
 			int Refresh = 0;
 			string Err = "";
@@ -23,13 +23,13 @@ namespace GALRAZO.Tests
 			Assert.True(Err == "", Err + " <- " + Sql);
 		}
 
-		internal static ADODB.Recordset Rows(string Sql)
+		public static ADODB.Recordset Rows(string Sql)
 		{
 			int Fy = 1;
 			return GlobalConstant.C_EQ.RunSqlQueryReturn(ref Sql, ref Fy);
 		}
 
-		internal static void Open()
+		public static void Open()
 		{
 			if (Sys == null) Create();
 			GlobalConstant.C_CI.ActiveDatase(Sys, Fy, "Acc_Model");

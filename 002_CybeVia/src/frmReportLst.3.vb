@@ -55,6 +55,9 @@ Partial Class frmReportLst
             Case "OutstandingBillsPayable" : LoadBillOutstanding("Bill Payable", "Sundry Creditors", -1, 0)
             Case "BillsPayableSummary" : LoadBillOutstanding("Bill Payable Summary", "Sundry Creditors", -1, 1)
             Case "AgeingPayable" : LoadBillOutstanding("Ageing (Payables)", "Sundry Creditors", -1, 2)
+            Case Else
+                ' The other lists and report families, each file of frmReportLst answering for the keys it builds.
+                If LoadListReport() OrElse LoadAccountReport() OrElse LoadInventoryReport() OrElse LoadAdvanceReport() OrElse LoadAnalysisReport() Then Exit Select
         End Select
     End Sub
 

@@ -11,15 +11,15 @@ namespace GALRAZO
 		private static readonly int[] KP_StdVchFormats = { 1344, 2, 1345, 3, 1346, 5, 1350, 10, 1351, 11, 1353, 4, 1355, 14, 1356, 15, 1357, 16, 1358, 17, 1359, 18, 1360, 19, 1372, 9, 1462, 40, 1463, 41 };
 
 		// Layout of an item voucher's Standard document, in the print format's sections (P1 header,
-		// P3 item line, P5 sub total, P7 bill sundry, P4 grand total, P9 footer; {field,width,align}
+		// P3 item line at its taxable value, P5 sub total, P7 bill sundry, P4 the GST totals and grand total, P9 footer; {field,width,align}
 		// calls the PrintFuntions field, {TEXT,text,width,align} prints text), as frmConfigInvFormat
 		// saves a format.
 		private static readonly string[] KP_StdItemLayout = {
 			"P1", "{BOLD_ON}{Company_Name,69,C}{BOLD_OFF}|{Company_Add_Line,69,C}|{TEXT,GSTIN :,9,L}{Company_GST_Number,30,L}|{HORIZ_LINE_FULL}|{TEXT,No.     :,9,L}{Voucher_Number,30,L}{TEXT,Date :,7,L}{Voucher_Date,12,L}|{TEXT,Party   :,9,L}{Party_Name,60,L}|{TEXT,Address :,9,L}{Party_Add_Line,60,L}|{TEXT,GSTIN   :,9,L}{Party_GSTNo,30,L}|{HORIZ_LINE_FULL}|{TEXT,S.N.,4,L}{TEXT,Description of Item,22,L}{TEXT,HSN,8,L}{TEXT,Qty.,9,R}{BLANK_SPACE,1}{TEXT,Unit,5,L}{TEXT,Rate,9,R}{TEXT,Amount,11,R}|{HORIZ_LINE_FULL}",
-			"P3", "{Item_SrNo,4,L}{Item_Name,22,L}{Item_HSN_Code,8,L}{Item_Qty_Main_Unit,9,R}{BLANK_SPACE,1}{Item_Main_Unit,5,L}{Item_Price,9,R}{Item_Amount,11,R}",
-			"P5", "{HORIZ_LINE_FULL}|{BLANK_SPACE,26}{TEXT,Total,8,L}{Quantity_Grand_Total_Main_Unit,9,R}{BLANK_SPACE,15}{Item_Grand_Total,11,R}",
+			"P3", "{Item_SrNo,4,L}{Item_Name,22,L}{Item_HSN_Code,8,L}{Item_Qty_Main_Unit,9,R}{BLANK_SPACE,1}{Item_Main_Unit,5,L}{Item_Price,9,R}{Item_Amount_Before_Tax,11,R}",
+			"P5", "{HORIZ_LINE_FULL}|{BLANK_SPACE,26}{TEXT,Total,8,L}{Quantity_Grand_Total_Main_Unit,9,R}{BLANK_SPACE,15}{Taxable_Value_Invoice,11,R}",
 			"P7", "{BLANK_SPACE,29}{BS_Name,20,L}{BS_Percentage,9,R}{BS_Amount,11,R}",
-			"P4", "{HORIZ_LINE_FULL}|{BLANK_SPACE,29}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,11,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}{Amount_Grand_Total_In_Words,52,L}|{HORIZ_LINE_FULL}",
+			"P4", "{BLANK_SPACE,29}{TEXT,CGST,29,L}{CGST_Value_Invoice,11,R}|{BLANK_SPACE,29}{TEXT,SGST/UTGST,29,L}{SGST_Value_Invoice,11,R}|{BLANK_SPACE,29}{TEXT,IGST,29,L}{IGST_Value_Invoice,11,R}|{HORIZ_LINE_FULL}|{BLANK_SPACE,29}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,11,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}|{Amount_Grand_Total_In_Words,69,L}|{HORIZ_LINE_FULL}",
 			"P9", "{TEXT,Narration :,12,L}{Narration1,57,L}||{BLANK_SPACE,41}{TEXT,For,4,L}{Company_Print_Name,24,L}||{BLANK_SPACE,45}{TEXT,Authorised Signatory,24,L}"
 		};
 

@@ -79,7 +79,8 @@ namespace GALRAZO
         public string Item_Name(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "i.Name");
         public string Item_Print_Name(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "i.PrintName");
         public string Item_Alias(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "i.Alias");
-        public string Item_HSN_Code(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "t.T24");
+        // The line's HSN code, else (a line that keeps none) its item's (Master1 T5, as the item master saves it).
+        public string Item_HSN_Code(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "iif(t.T24 is null or t.T24 = '' or t.T24 = '0', i.T5, t.T24)");
         public string Item_Qty_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V1");
         public string Item_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "@t.V4");
         public string Item_Price(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V2");

@@ -36,6 +36,7 @@ Partial Public Class FrmPrintingPreview
     ''' </summary>
     Private Sub FrmPrintingPreview_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         lblwait.Refresh()
+        If UdtSendEmail.SendEmail Then MailDocument() : DialogResult = DialogResult.Cancel : Exit Sub
         Select Case D_PrintID
             Case 2 : Button3_Click(sender, e)
             Case 3 : Button6_Click(sender, e)
@@ -107,6 +108,24 @@ Partial Public Class FrmPrintingPreview
             BuildPages(N)
             PrintDocument2.Print()
         Next
+    End Sub
+
+    ''' <summary>
+    ''' E-Mail (the voucher print's and Bulk Printing's E-Mail mark the voucher in UdtSendEmail): the document as a PDF,
+    ''' attached in the program's mail form, which addresses it to the voucher's party.
+    ''' </summary>
+    Private Sub MailDocument()
+        Dim Was As String = D_ExportPath
+        Dim Name As String = If(D_PrinterTitle & "" = "", P_FormatName & "", D_PrinterTitle)
+        For Each C As Char In IO.Path.GetInvalidFileNameChars() : Name = Replace(Name, C, "-") : Next
+        D_ExportPath = IO.Path.Combine(IO.Path.GetTempPath(), Trim(Name) & ".pdf")
+        Button6_Click(Me, EventArgs.Empty)
+        Using F As New FrmSendEmail
+            F.VchCode = UdtSendEmail.VchCode
+            F.txtAttchedFileName.TextBox1.Text = D_ExportPath
+            F.ShowDialog(Me)
+        End Using
+        D_ExportPath = Was
     End Sub
 
     ''' <summary>PDF: the pages as printed, one PDF page each, saved to D_ExportPath.</summary>

@@ -68,7 +68,7 @@ Partial Public Class FrmSendEmail
         UdtSendEmail.EmailStatus = Msg
         lblStatus.Text = Msg
         lblStatus.Visible = True
-        If Msg = "Mail Sent." Then YesNoClick = 1 : Me.Close()
+        If Msg = "Mail Sent." Then MsgBox(Msg & " (" & Trim(txtTo.TextBox1.Text) & ")", MsgBoxStyle.Information) : YesNoClick = 1 : Me.Close()
     End Sub
 
     ' Enter in the format list goes on to Send.

@@ -84,197 +84,197 @@ Partial Public Class KPListBox
                 ' Changing this key does not affect the list that the Country type loads.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "Country", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseFY
+            Case ListLoadType.PrintFormatPurchaseFY, ListLoadType.PrintFormatPurchase
                 ' Print format keys drop the trailing FY from the enum name, so PrintFormatSaleFY
                 ' passes "PrintFormatSale". Enum spellings carry into the key unchanged:
                 ' PrintFormatStaockJournalFY passes "PrintFormatStaockJournal" and
                 ' PrintFormatJOURNALFY passes "PrintFormatJOURNAL".
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchase", 0, 0)
 
-            Case ListLoadType.PrintFormatStockTransferFY
+            Case ListLoadType.PrintFormatStockTransferFY, ListLoadType.PrintFormatStockTransfer
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatStockTransfer", 0, 0)
 
-            Case ListLoadType.PrintFormatProductionFY
+            Case ListLoadType.PrintFormatProductionFY, ListLoadType.PrintFormatProduction
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatProduction", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleFY
+            Case ListLoadType.PrintFormatSaleFY, ListLoadType.PrintFormatSale
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSale", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseReturnFY
+            Case ListLoadType.PrintFormatPurchaseReturnFY, ListLoadType.PrintFormatPurchaseReturn
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseReturn", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleReturnFY
+            Case ListLoadType.PrintFormatSaleReturnFY, ListLoadType.PrintFormatSaleReturn
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleReturn", 0, 0)
 
-            Case ListLoadType.PrintFormatMaterialReceiptFY
+            Case ListLoadType.PrintFormatMaterialReceiptFY, ListLoadType.PrintFormatMaterialReceipt
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatMaterialReceipt", 0, 0)
 
-            Case ListLoadType.PrintFormatUnassembleFY
+            Case ListLoadType.PrintFormatUnassembleFY, ListLoadType.PrintFormatUnassemble
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatUnassemble", 0, 0)
 
-            Case ListLoadType.PrintFormatStaockJournalFY
+            Case ListLoadType.PrintFormatStaockJournalFY, ListLoadType.PrintFormatStaockJournal
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatStaockJournal", 0, 0)
 
-            Case ListLoadType.PrintFormatMaterialIssueFY
+            Case ListLoadType.PrintFormatMaterialIssueFY, ListLoadType.PrintFormatMaterialIssue
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatMaterialIssue", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleOrderFY
+            Case ListLoadType.PrintFormatSaleOrderFY, ListLoadType.PrintFormatSaleOrder
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleOrder", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseOrderFY
+            Case ListLoadType.PrintFormatPurchaseOrderFY, ListLoadType.PrintFormatPurchaseOrder
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseOrder", 0, 0)
 
-            Case ListLoadType.PrintFormatReceiptFY
+            Case ListLoadType.PrintFormatReceiptFY, ListLoadType.PrintFormatReceipt
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatReceipt", 0, 0)
 
-            Case ListLoadType.PrintFormatDrNoteFY
+            Case ListLoadType.PrintFormatDrNoteFY, ListLoadType.PrintFormatDrNote
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatDrNote", 0, 0)
 
-            Case ListLoadType.PrintFormatCrNoteFY
+            Case ListLoadType.PrintFormatCrNoteFY, ListLoadType.PrintFormatCrNote
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatCrNote", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseQuotationFY
+            Case ListLoadType.PrintFormatPurchaseQuotationFY, ListLoadType.PrintFormatPurchaseQuotation
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseQuotation", 0, 0)
 
-            Case ListLoadType.PrintFormatGatePassINFY
+            Case ListLoadType.PrintFormatGatePassINFY, ListLoadType.PrintFormatGatePassIN
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatGatePassIN", 0, 0)
 
-            Case ListLoadType.PrintFormatIndentFY
+            Case ListLoadType.PrintFormatIndentFY, ListLoadType.PrintFormatIndent
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatIndent", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseRequisitionFY
+            Case ListLoadType.PrintFormatPurchaseRequisitionFY, ListLoadType.PrintFormatPurchaseRequisition
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseRequisition", 0, 0)
 
-            Case ListLoadType.PrintFormatPackingListFY
+            Case ListLoadType.PrintFormatPackingListFY, ListLoadType.PrintFormatPackingList
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPackingList", 0, 0)
 
-            Case ListLoadType.PrintFormatPStk_VerificationFY
+            Case ListLoadType.PrintFormatPStk_VerificationFY, ListLoadType.PrintFormatPStk_Verification
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPStk_Verification", 0, 0)
 
-            Case ListLoadType.PrintFormatContraFY
+            Case ListLoadType.PrintFormatContraFY, ListLoadType.PrintFormatContra
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatContra", 0, 0)
 
-            Case ListLoadType.PrintFormatJOURNALFY
+            Case ListLoadType.PrintFormatJOURNALFY, ListLoadType.PrintFormatJOURNAL
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatJOURNAL", 0, 0)
 
-            Case ListLoadType.PrintFormatPaymentFY
+            Case ListLoadType.PrintFormatPaymentFY, ListLoadType.PrintFormatPayment
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPayment", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleQuotationFY
+            Case ListLoadType.PrintFormatSaleQuotationFY, ListLoadType.PrintFormatSaleQuotation
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleQuotation", 0, 0)
 
-            Case ListLoadType.PrintFormatGatePassOutFY
+            Case ListLoadType.PrintFormatGatePassOutFY, ListLoadType.PrintFormatGatePassOut
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatGatePassOut", 0, 0)
 
-            Case ListLoadType.PrintFormatWorkOrderFY
+            Case ListLoadType.PrintFormatWorkOrderFY, ListLoadType.PrintFormatWorkOrder
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatWorkOrder", 0, 0)
 
-            Case ListLoadType.PrintFormatQCMaterialInFY
+            Case ListLoadType.PrintFormatQCMaterialInFY, ListLoadType.PrintFormatQCMaterialIn
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatQCMaterialIn", 0, 0)
 
-            Case ListLoadType.PrintFormatQCMaterialOutFY
+            Case ListLoadType.PrintFormatQCMaterialOutFY, ListLoadType.PrintFormatQCMaterialOut
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatQCMaterialOut", 0, 0)
 
-            Case ListLoadType.PrintFormatOpenSalesOrderFY
+            Case ListLoadType.PrintFormatOpenSalesOrderFY, ListLoadType.PrintFormatOpenSalesOrder
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatOpenSalesOrder", 0, 0)
 
-            Case ListLoadType.PrintFormatOpenPurchaseOrderFY
+            Case ListLoadType.PrintFormatOpenPurchaseOrderFY, ListLoadType.PrintFormatOpenPurchaseOrder
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatOpenPurchaseOrder", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseAccFY
+            Case ListLoadType.PrintFormatPurchaseAccFY, ListLoadType.PrintFormatPurchaseAcc
                 ' The second set of print formats follows the same rule, with Acc kept before the
                 ' dropped FY, so PrintFormatSaleAccFY passes "PrintFormatSaleAcc". Every member of
                 ' the first set has a partner here with Acc inserted, and all of them pass 0, 0.
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatStockTransferAccFY
+            Case ListLoadType.PrintFormatStockTransferAccFY, ListLoadType.PrintFormatStockTransferAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatStockTransferAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatProductionAccFY
+            Case ListLoadType.PrintFormatProductionAccFY, ListLoadType.PrintFormatProductionAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatProductionAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleAccFY
+            Case ListLoadType.PrintFormatSaleAccFY, ListLoadType.PrintFormatSaleAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseReturnAccFY
+            Case ListLoadType.PrintFormatPurchaseReturnAccFY, ListLoadType.PrintFormatPurchaseReturnAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseReturnAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleReturnAccFY
+            Case ListLoadType.PrintFormatSaleReturnAccFY, ListLoadType.PrintFormatSaleReturnAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleReturnAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatMaterialReceiptAccFY
+            Case ListLoadType.PrintFormatMaterialReceiptAccFY, ListLoadType.PrintFormatMaterialReceiptAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatMaterialReceiptAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatUnassembleAccFY
+            Case ListLoadType.PrintFormatUnassembleAccFY, ListLoadType.PrintFormatUnassembleAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatUnassembleAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatStaockJournalAccFY
+            Case ListLoadType.PrintFormatStaockJournalAccFY, ListLoadType.PrintFormatStaockJournalAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatStaockJournalAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatMaterialIssueAccFY
+            Case ListLoadType.PrintFormatMaterialIssueAccFY, ListLoadType.PrintFormatMaterialIssueAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatMaterialIssueAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleOrderAccFY
+            Case ListLoadType.PrintFormatSaleOrderAccFY, ListLoadType.PrintFormatSaleOrderAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleOrderAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseOrderAccFY
+            Case ListLoadType.PrintFormatPurchaseOrderAccFY, ListLoadType.PrintFormatPurchaseOrderAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseOrderAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatReceiptAccFY
+            Case ListLoadType.PrintFormatReceiptAccFY, ListLoadType.PrintFormatReceiptAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatReceiptAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatDrNoteAccFY
+            Case ListLoadType.PrintFormatDrNoteAccFY, ListLoadType.PrintFormatDrNoteAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatDrNoteAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatCrNoteAccFY
+            Case ListLoadType.PrintFormatCrNoteAccFY, ListLoadType.PrintFormatCrNoteAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatCrNoteAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseQuotationAccFY
+            Case ListLoadType.PrintFormatPurchaseQuotationAccFY, ListLoadType.PrintFormatPurchaseQuotationAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseQuotationAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatGatePassINAccFY
+            Case ListLoadType.PrintFormatGatePassINAccFY, ListLoadType.PrintFormatGatePassINAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatGatePassINAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatIndentAccFY
+            Case ListLoadType.PrintFormatIndentAccFY, ListLoadType.PrintFormatIndentAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatIndentAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPurchaseRequisitionAccFY
+            Case ListLoadType.PrintFormatPurchaseRequisitionAccFY, ListLoadType.PrintFormatPurchaseRequisitionAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPurchaseRequisitionAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPackingListAccFY
+            Case ListLoadType.PrintFormatPackingListAccFY, ListLoadType.PrintFormatPackingListAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPackingListAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPStk_VerificationAccFY
+            Case ListLoadType.PrintFormatPStk_VerificationAccFY, ListLoadType.PrintFormatPStk_VerificationAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPStk_VerificationAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatContraAccFY
+            Case ListLoadType.PrintFormatContraAccFY, ListLoadType.PrintFormatContraAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatContraAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatJOURNALAccFY
+            Case ListLoadType.PrintFormatJOURNALAccFY, ListLoadType.PrintFormatJOURNALAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatJOURNALAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatPaymentAccFY
+            Case ListLoadType.PrintFormatPaymentAccFY, ListLoadType.PrintFormatPaymentAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatPaymentAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatSaleQuotationAccFY
+            Case ListLoadType.PrintFormatSaleQuotationAccFY, ListLoadType.PrintFormatSaleQuotationAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatSaleQuotationAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatGatePassOutAccFY
+            Case ListLoadType.PrintFormatGatePassOutAccFY, ListLoadType.PrintFormatGatePassOutAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatGatePassOutAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatWorkOrderAccFY
+            Case ListLoadType.PrintFormatWorkOrderAccFY, ListLoadType.PrintFormatWorkOrderAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatWorkOrderAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatQCMaterialInAccFY
+            Case ListLoadType.PrintFormatQCMaterialInAccFY, ListLoadType.PrintFormatQCMaterialInAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatQCMaterialInAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatQCMaterialOutAccFY
+            Case ListLoadType.PrintFormatQCMaterialOutAccFY, ListLoadType.PrintFormatQCMaterialOutAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatQCMaterialOutAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatOpenSalesOrderAccFY
+            Case ListLoadType.PrintFormatOpenSalesOrderAccFY, ListLoadType.PrintFormatOpenSalesOrderAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatOpenSalesOrderAcc", 0, 0)
 
-            Case ListLoadType.PrintFormatOpenPurchaseOrderAccFY
+            Case ListLoadType.PrintFormatOpenPurchaseOrderAccFY, ListLoadType.PrintFormatOpenPurchaseOrderAcc
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "PrintFormatOpenPurchaseOrderAcc", 0, 0)
 
             Case ListLoadType.Transport

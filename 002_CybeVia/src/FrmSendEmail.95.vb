@@ -8,6 +8,7 @@ Partial Public Class FrmSendEmail
             CnfgSenderOption = T(1) : CnfgSendReport = T(2) : CnfgSMTPServer = T(3) : CnfgUserName = T(4) : CnfgPassword = T(5)
             CnfgPort = Val(T(6)) : CnfgFrom = T(7) : CnfgReplyTo = T(8) : CnfgEmailHeader = T(9) : CnfgEmailFooter = T(10)
         End If
+        KpBackScreen1.lblTitle.Text = "Send E-Mail"
         txtHeader.Text = CnfgEmailHeader & ""
         txtFooter.Text = CnfgEmailFooter & ""
         Select Case CStr(CnfgSendReport & "")
@@ -19,7 +20,7 @@ Partial Public Class FrmSendEmail
         Rs = GlobalConstant.KP_Query("Select vchtype, VchNo, v1 From Tran1 where vchcode = ?", 1, VchCode)
         If Not Rs.EOF Then
             VchType = CInt(Val(Rs.Fields("vchtype").Value & ""))
-            VchNO = Rs.Fields("VchNo").Value & ""
+            VchNO = Trim(Rs.Fields("VchNo").Value & "")
             Dim Party As Long = CLng(Val(Rs.Fields("v1").Value & ""))
             If Party > 0 Then txtTo.TextBox1.Text = MasterStuctures.LoadAccMaster(Party, 0).EMAil & ""
             txtSubject.TextBox1.Text = "Voucher No. " & VchNO

@@ -2390,7 +2390,7 @@ Partial Module MainMenuModule
 
                 If ConfUserControl.ReportDetails.SalesPartyWiseStandardDateVoucherWise = True Then
 
-                    objNode1(0).Nodes.Add("SalesPartyGroupWiseStandardDateRange", "Party Wise Sales (Date Range)", 1, 1)
+                    objNode1(0).Nodes.Add("SalesPartyWiseStandardDateVoucherWise", "Party Wise Sales (Date Range)", 1, 1)
 
                 End If
 
@@ -2408,7 +2408,7 @@ Partial Module MainMenuModule
 
                 If ConfUserControl.ReportDetails.SalesPartyGroupWiseStandardDateRange = True Then
 
-                    objNode1(0).Nodes.Add("SalesPartyWiseStandardDateVoucherWise", "Party Group Wise Sales (Date Range)", 1, 1)
+                    objNode1(0).Nodes.Add("SalesPartyGroupWiseStandardDateRange", "Party Group Wise Sales (Date Range)", 1, 1)
 
                 End If
 

@@ -1,0 +1,42 @@
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' frmReportLst's sales / purchase analysis, audit and voucher numbering reports, loaded as the Reports menu opens them on the
+' shared test company's vouchers.
+Public Class AnalysisReportTests
+    ' The report of Key on the filters, as frmRepFilter opens it; each row's cells.
+    Private Shared Function Report(ByVal Key As String, ByVal ParamArray Filters() As String) As List(Of String())
+        Dim Rep As New CybeVia.frmReportLst With {.NewMasterType = Key, .ReportFilters = New ArrayList(Filters)}
+        Rep.Show()
+        Dim Rows As List(Of String()) = Rep.MastList.Items.Cast(Of Windows.Forms.ListViewItem)().Select(Function(r) r.SubItems.Cast(Of Windows.Forms.ListViewItem.ListViewSubItem)().Select(Function(c) c.Text).ToArray()).ToList()
+        Rep.Close() : Rep.Dispose()
+        Return Rows
+    End Function
+
+    Private Shared Function Vch(ByVal VchType As Long, ByVal Dated As Date, ByVal No As String, ByVal Item As Long, ByVal Qty As Double, ByVal Amt As Double) As Long
+        Dim V As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = Dated, .Vchno = No.PadLeft(20, " "c), .Party = 1083, .VchAmount = Amt}
+        V.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        V.GridInfo(0).ItemCode = Item : V.GridInfo(0).SrNo = 1 : V.GridInfo(0).MainQty = Qty : V.GridInfo(0).AmtBeforeTax = Amt : V.GridInfo(0).NetAmt = Amt
+        Return New InventryVoucherUDT().SaveInvVoucher(V, VchType, Nothing, 0, "F2", Date.MinValue, False, False)
+    End Function
+
+    <Fact>
+    Public Sub SalesAnalysis_SumsTheItemLinesByMonthAndParty_ReturnsTakenAway()
+        TestCompany.Open()
+        Dim It As New NewMasterService.udtMasterItem With {.Name = "AN Widget", .UnderGrp = 130}
+        MasterConfig.SetItemMaster(It, Nothing, Nothing)
+        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'AN Widget'").Fields("Code").Value)
+        Vch(9, New Date(2025, 1, 10), "AN1", Item, 2, 200)
+        Vch(9, New Date(2025, 2, 20), "AN2", Item, 3, 300)
+        Vch(3, New Date(2025, 2, 25), "AN3", Item, 1, 100)   ' a sales return
+        ' January 200; February 300 - 100; March nothing.
+        Dim Row As String() = Report("SalesItemWiseStandardMonthly", "01-01-2025", "31-03-2025").Find(Function(r) r(0) = "AN Widget")
+        Assert.Equal({"AN Widget", "200.00", "200.00", "0.00", "400.00"}, Row)
+        ' Item, then its parties: 2 + 3 - 1 = 4 pieces for 400, all to Cash.
+        Dim Rows As List(Of String()) = Report("SalesItemWisePartyWise", "01-01-2025", "31-03-2025")
+        Dim At As Integer = Rows.FindIndex(Function(r) r(0) = "AN Widget")
+        Assert.Equal({"AN Widget", "4.00", "400.00"}, Rows(At))
+        Assert.Equal({"   Cash", "4.00", "400.00"}, Rows(At + 1))
+    End Sub
+End Class

@@ -14,8 +14,8 @@ Public Class AnalysisReportTests
         Return Rows
     End Function
 
-    Private Shared Function Vch(ByVal VchType As Long, ByVal Dated As Date, ByVal No As String, ByVal Item As Long, ByVal Qty As Double, ByVal Amt As Double) As Long
-        Dim V As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = Dated, .Vchno = No.PadLeft(20, " "c), .Party = 1083, .VchAmount = Amt}
+    Private Shared Function Vch(ByVal VchType As Long, ByVal Dated As Date, ByVal No As String, ByVal Item As Long, ByVal Qty As Double, ByVal Amt As Double, Optional ByVal Series As Long = 258) As Long
+        Dim V As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = Series, .VchDate = Dated, .Vchno = No.PadLeft(20, " "c), .Party = 1083, .VchAmount = Amt}
         V.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
         V.GridInfo(0).ItemCode = Item : V.GridInfo(0).SrNo = 1 : V.GridInfo(0).MainQty = Qty : V.GridInfo(0).AmtBeforeTax = Amt : V.GridInfo(0).NetAmt = Amt
         Return New InventryVoucherUDT().SaveInvVoucher(V, VchType, Nothing, 0, "F2", Date.MinValue, False, False)
@@ -38,5 +38,20 @@ Public Class AnalysisReportTests
         Dim At As Integer = Rows.FindIndex(Function(r) r(0) = "AN Widget")
         Assert.Equal({"AN Widget", "4.00", "400.00"}, Rows(At))
         Assert.Equal({"   Cash", "4.00", "400.00"}, Rows(At + 1))
+    End Sub
+
+    <Fact>
+    Public Sub VoucherNumbering_FindsMissingUnsequencedAndDuplicateNumbersOfASeries()
+        TestCompany.Open()
+        ' Sales 1, 3, 2, 5, 5 dated one a day in a series of their own.
+        Dim i As Integer
+        For Each No In {"1", "3", "2", "5", "5"}
+            Vch(9, New Date(2025, 3, 1).AddDays(i), No, 1517, 1, 10, 9871) : i += 1
+        Next
+        Dim Mine As Predicate(Of String()) = Function(r) r(0) = "Sales" AndAlso r(1) = ""
+        Assert.Equal({"4"}, Report("MissingVoucherNos", "01-03-2025", "05-03-2025").FindAll(Mine).Select(Function(r) r(2)))
+        Mine = Function(r) r(1) = "Sales" AndAlso r(2) = ""
+        Assert.Equal({"2"}, Report("UnsequencedVoucherNos", "01-03-2025", "05-03-2025").FindAll(Mine).Select(Function(r) r(3)))
+        Assert.Equal({"5", "5"}, Report("DuplicateVoucherNos", "01-03-2025", "05-03-2025").FindAll(Mine).Select(Function(r) r(3)))
     End Sub
 End Class

@@ -58,6 +58,15 @@ Partial Class frmReportLst
             Case "MissingVoucherNos" : LoadVchNumbering("Missing Voucher Nos.", "M")
             Case "CancelledVoucherNos" : LoadVchNumbering("Cancelled Voucher Nos.", "C")
             Case "UnsequencedVoucherNos" : LoadVchNumbering("Unsequenced Voucher Nos.", "U")
+            Case "PurcColumner" : LoadColumnar("Purchase Columner", 2, "A")
+            Case "GDeliverynote" : LoadColumnar("Delivery Note Columner", 11, "I")
+            Case "GDeliverynote_Pending" : LoadColumnar("Pending Delivery Note Columner", 11, "P")
+            Case "StockJournalParm" : LoadItemGenerated("Item Generated (In house Report)", 8)
+            Case "StockJobCardParm" : LoadItemGenerated("Item Generated (Work Order)", 6)
+            Case "ProfitbilityReportBCNWise" : LoadBCNProfit()
+            ' No save keeps a party's loyalty points (earned or redeemed), so these show their columns only.
+            Case "PointLedger" : RepColumns("Point Ledger", "Party", "Date", "Vch No.", "Earned", "Redeemed", "Balance")
+            Case "PointSummary" : RepColumns("Point Summary", "Party", "Earned", "Redeemed", "Balance")
             Case Else : Return False
         End Select
         Return True

@@ -5,19 +5,20 @@ Imports Xunit
 ' frmReportLst's sales / purchase analysis, audit and voucher numbering reports, loaded as the Reports menu opens them on the
 ' shared test company's vouchers.
 Public Class AnalysisReportTests
-    ' The report of Key on the filters, as frmRepFilter opens it; each row's cells.
+    ' The report of Key on the filters, as frmRepFilter opens it; its column heads, then each row's cells.
     Private Shared Function Report(ByVal Key As String, ByVal ParamArray Filters() As String) As List(Of String())
         Dim Rep As New CybeVia.frmReportLst With {.NewMasterType = Key, .ReportFilters = New ArrayList(Filters)}
         Rep.Show()
-        Dim Rows As List(Of String()) = Rep.MastList.Items.Cast(Of Windows.Forms.ListViewItem)().Select(Function(r) r.SubItems.Cast(Of Windows.Forms.ListViewItem.ListViewSubItem)().Select(Function(c) c.Text).ToArray()).ToList()
+        Dim Rows As List(Of String()) = {Rep.MastList.Columns.Cast(Of Windows.Forms.ColumnHeader)().Select(Function(c) c.Text).ToArray()}.Concat(Rep.MastList.Items.Cast(Of Windows.Forms.ListViewItem)().Select(Function(r) r.SubItems.Cast(Of Windows.Forms.ListViewItem.ListViewSubItem)().Select(Function(c) c.Text).ToArray())).ToList()
         Rep.Close() : Rep.Dispose()
         Return Rows
     End Function
 
-    Private Shared Function Vch(ByVal VchType As Long, ByVal Dated As Date, ByVal No As String, ByVal Item As Long, ByVal Qty As Double, ByVal Amt As Double, Optional ByVal Series As Long = 258) As Long
-        Dim V As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = Series, .VchDate = Dated, .Vchno = No.PadLeft(20, " "c), .Party = 1083, .VchAmount = Amt}
+    Private Shared Function Vch(ByVal VchType As Long, ByVal Dated As Date, ByVal No As String, ByVal Item As Long, ByVal Qty As Double, ByVal Amt As Double, Optional ByVal Series As Long = 258, Optional ByVal Tax As Double = 0) As Long
+        Dim V As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = Series, .VchDate = Dated, .Vchno = No.PadLeft(20, " "c), .Party = 1083, .VchAmount = Amt + 2 * Tax}
         V.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
-        V.GridInfo(0).ItemCode = Item : V.GridInfo(0).SrNo = 1 : V.GridInfo(0).MainQty = Qty : V.GridInfo(0).AmtBeforeTax = Amt : V.GridInfo(0).NetAmt = Amt
+        V.GridInfo(0).ItemCode = Item : V.GridInfo(0).SrNo = 1 : V.GridInfo(0).MainQty = Qty : V.GridInfo(0).AmtBeforeTax = Amt : V.GridInfo(0).NetAmt = Amt + 2 * Tax
+        V.GridInfo(0).AccPostName = "4" : V.GridInfo(0).CGSTAmt = Tax : V.GridInfo(0).SGSTAmt = Tax : V.GridInfo(0).AccPostTax_CGST = 1118 : V.GridInfo(0).AccPostTax_SGST = 1117
         Return New InventryVoucherUDT().SaveInvVoucher(V, VchType, Nothing, 0, "F2", Date.MinValue, False, False)
     End Function
 
@@ -53,5 +54,17 @@ Public Class AnalysisReportTests
         Mine = Function(r) r(1) = "Sales" AndAlso r(2) = ""
         Assert.Equal({"2"}, Report("UnsequencedVoucherNos", "01-03-2025", "05-03-2025").FindAll(Mine).Select(Function(r) r(3)))
         Assert.Equal({"5", "5"}, Report("DuplicateVoucherNos", "01-03-2025", "05-03-2025").FindAll(Mine).Select(Function(r) r(3)))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseColumnar_PutsEachAccountOfAPurchaseInItsColumn()
+        TestCompany.Open()
+        Vch(2, New Date(2025, 3, 20), "PC1", 1517, 2, 200, 258, 18)   ' 200 + CGST 18 + SGST 18
+        Dim Rows As List(Of String()) = Report("PurcColumner", "20-03-2025", "20-03-2025")
+        Dim Row As String() = Rows.Find(Function(r) r(2) = "PC1")
+        Dim Sales As String = TestCompany.Rows("Select name from Master1 where code = 4").Fields("name").Value
+        Assert.Equal("Cash", Row(0))
+        Assert.Equal("200.00", Row(Array.IndexOf(Rows(0), Sales)))
+        Assert.Equal("236.00", Row(Row.Length - 1))
     End Sub
 End Class

@@ -26,7 +26,7 @@ Partial Class frmReportLst
             MastList.Items.Add(New ListViewItem(Cells.ToArray()))
             rs.MoveNext()
         Loop
-        MastList.Items.Add(New ListViewItem({"Total", CStr(MastList.Items.Count)}))
+        Lbl_Footer1.Text = "Masters : " & MastList.Items.Count
     End Sub
 
     ' Master statistics: how many masters of each type, and how many of them are deactivated or blocked.
@@ -73,11 +73,11 @@ Partial Class frmReportLst
     Private Sub LoadVchNumbering(ByVal Title As String, ByVal Kind As String)
         If Kind = "M" Then RepColumns(Title, "Voucher Type", "Series", "Missing Vch No.") Else RepColumns(Title, "Party", "Voucher Type", "Series", "Vch No.", "Date", "Amount")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.amount, T.Cancelled, (Select name From Master1 Where code = T.seriescode) as Series, (Select name From Master1 Where code = T.v1) as Party From Tran1 T Where T.vchtype <> 0 And T.dated >= ? And T.dated <= ? Order By T.vchtype, T.seriescode, T.dated, T.vchcode", 1, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.amount, (Case When T.Cancelled <> 0 Then 1 Else 0 End) as Can, (Select name From Master1 Where code = T.seriescode) as Series, (Select name From Master1 Where code = T.v1) as Party From Tran1 T Where T.vchtype <> 0 And T.dated >= ? And T.dated <= ? Order By T.vchtype, T.seriescode, T.dated, T.vchcode", 1, SDate, EDate)
         Dim Seen As New Dictionary(Of String, Integer), Rows As New List(Of Object()), Nos As New SortedDictionary(Of String, SortedSet(Of Long)), Top As New Dictionary(Of String, Long)
         Do While Not rs.EOF
             Dim Ser As String = VchName(Val(rs.Fields("vchtype").Value & "")) & vbTab & rs.Fields("Series").Value & "", No As String = Trim(rs.Fields("VchNo").Value & "")
-            Dim Show As Boolean = (Kind = "B" AndAlso No = "") OrElse (Kind = "C" AndAlso Val(rs.Fields("Cancelled").Value & "") <> 0)
+            Dim Show As Boolean = (Kind = "B" AndAlso No = "") OrElse (Kind = "C" AndAlso Val(rs.Fields("Can").Value & "") <> 0)
             If No <> "" AndAlso IsNumeric(No) Then
                 If Not Nos.ContainsKey(Ser) Then Nos(Ser) = New SortedSet(Of Long) : Top(Ser) = Long.MinValue
                 Nos(Ser).Add(CLng(No))

@@ -22,12 +22,16 @@ Public Class AnalysisReportTests
         Return New InventryVoucherUDT().SaveInvVoucher(V, VchType, Nothing, 0, "F2", Date.MinValue, False, False)
     End Function
 
+    ' A new item of the General group, saved as the item master saves it; its code.
+    Private Shared Function NewItem(ByVal Name As String) As Long
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = Name, .UnderGrp = 130}, Nothing, Nothing)
+        Return CLng(TestCompany.Rows("Select Code from Master1 where Name = '" & Name & "'").Fields("Code").Value)
+    End Function
+
     <Fact>
     Public Sub SalesAnalysis_SumsTheItemLinesByMonthAndParty_ReturnsTakenAway()
         TestCompany.Open()
-        Dim It As New NewMasterService.udtMasterItem With {.Name = "AN Widget", .UnderGrp = 130}
-        MasterConfig.SetItemMaster(It, Nothing, Nothing)
-        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'AN Widget'").Fields("Code").Value)
+        Dim Item As Long = NewItem("AN Widget")
         Vch(9, New Date(2025, 1, 10), "AN1", Item, 2, 200)
         Vch(9, New Date(2025, 2, 20), "AN2", Item, 3, 300)
         Vch(3, New Date(2025, 2, 25), "AN3", Item, 1, 100)   ' a sales return
@@ -45,9 +49,9 @@ Public Class AnalysisReportTests
     Public Sub VoucherNumbering_FindsMissingUnsequencedAndDuplicateNumbersOfASeries()
         TestCompany.Open()
         ' Sales 1, 3, 2, 5, 5 dated one a day in a series of their own.
-        Dim i As Integer
+        Dim i As Integer, Item As Long = NewItem("VN Widget")
         For Each No In {"1", "3", "2", "5", "5"}
-            Vch(9, New Date(2025, 3, 1).AddDays(i), No, 1517, 1, 10, 9871) : i += 1
+            Vch(9, New Date(2025, 3, 1).AddDays(i), No, Item, 1, 10, 9871) : i += 1
         Next
         Dim Mine As Predicate(Of String()) = Function(r) r(0) = "Sales" AndAlso r(1) = ""
         Assert.Equal({"4"}, Report("MissingVoucherNos", "01-03-2025", "05-03-2025").FindAll(Mine).Select(Function(r) r(2)))
@@ -59,12 +63,21 @@ Public Class AnalysisReportTests
     <Fact>
     Public Sub PurchaseColumnar_PutsEachAccountOfAPurchaseInItsColumn()
         TestCompany.Open()
-        Vch(2, New Date(2025, 3, 20), "PC1", 1517, 2, 200, 258, 18)   ' 200 + CGST 18 + SGST 18
+        Vch(2, New Date(2025, 3, 20), "PC1", NewItem("PC Widget"), 2, 200, 258, 18)   ' 200 + CGST 18 + SGST 18
         Dim Rows As List(Of String()) = Report("PurcColumner", "20-03-2025", "20-03-2025")
         Dim Row As String() = Rows.Find(Function(r) r(2) = "PC1")
         Dim Sales As String = TestCompany.Rows("Select name from Master1 where code = 4").Fields("name").Value
         Assert.Equal("Cash", Row(0))
         Assert.Equal("200.00", Row(Array.IndexOf(Rows(0), Sales)))
         Assert.Equal("236.00", Row(Row.Length - 1))
+    End Sub
+
+    <Fact>
+    Public Sub AuditTrail_GivesEachVoucherLineItsVoucherModificationTime()
+        TestCompany.Open()
+        Dim Code As Long = Vch(9, New Date(2025, 3, 25), "AT1", NewItem("AT Widget"), 3, 30)
+        Dim Saved As Object = TestCompany.Rows("Select ModificationTime from Tran1 where vchcode = " & Code).Fields("ModificationTime").Value
+        Dim Row As String() = Report("AuditTrailRepInv", "25-03-2025", "25-03-2025").Find(Function(r) r(3) = "AT1")
+        Assert.Equal({"Sales", "3.00", Format(Saved, "dd-MM-yyyy HH:mm")}, {Row(2), Row(6), Row(7)})
     End Sub
 End Class

@@ -14,7 +14,7 @@ Partial Class frmReportLst
         Return String.Join(",", AnalysisMasterTypes.Keys)
     End Function
 
-    ' The masters with their type and group, of the types AnalysisMasterTypes names, Where the condition on M given.
+    ' The masters of the types AnalysisMasterTypes names that meet the condition Where (on M), with their type and the columns Cols names.
     Private Sub LoadMasterList(ByVal Title As String, ByVal Where As String, ByVal ParamArray Cols() As String)
         RepColumns(Title, {"Master", "Type"}.Concat(Cols).ToArray())
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.name, M.mastertype, (Select name From Master1 Where code = M.parentgrp) as Grp, M.alias, M.t99, (Select max(BlockNotes) From MasterHelp Where mastercode = M.code) as BlockNotes, (Select max(BlockVchType) From MasterHelp Where mastercode = M.code) as BlockVchType From Master1 M Where M.mastertype In (" & AnalysisMasterTypeList() & ")" & Where & " Order By M.mastertype, M.name", 1)

@@ -45,7 +45,7 @@ Public Class frmRepFilter
         dtFrom.Value = If(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom > FY, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, FY)
         dtTo.Value = FY.AddYears(1).AddDays(-1)
         ' Ledgers ask the account (master type 2) or the item (master type 6) by name.
-        Dim MasterType As Integer = If(ReportID = "Rep5026" OrElse ReportID = "DailyBalances" OrElse ReportID = "Dailysummary1" OrElse ReportID = "Monthlysummary", 2, If(ReportID = "StockLedgerItemWise", 6, 0))
+        Dim MasterType As Integer = If(ReportID = "Rep5026" OrElse ReportID = "DailyBalances" OrElse ReportID = "Dailysummary1" OrElse ReportID = "Monthlysummary", 2, If(ReportID = "StockLedgerItemWise" OrElse ReportID = "ItemDailyBalances" OrElse ReportID = "DailySummary" OrElse ReportID = "InventorySummaryVertical", 6, 0))
         lblMaster.Visible = MasterType <> 0 : txtMaster.Visible = MasterType <> 0
         lblMaster.Text = If(MasterType = 2, "Account", "Item")
         If MasterType <> 0 Then

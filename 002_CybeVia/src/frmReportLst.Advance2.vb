@@ -20,10 +20,19 @@ Partial Class frmReportLst
             Case "ProfitabilityPartyWise" : LoadProfitability("Party Wise Profitability", "P")
             Case "ProfitabilityMCWise" : LoadProfitability("Location Wise Profitability", "M")
             Case "ProfitabilityItemWise" : LoadProfitability("Item Wise Profitability", "I")
+            Case "ProfitabilityParameterWise" : LoadProfitability("Parameter Wise Profitability", "T")
+            Case "ProfitabilityBatchWise" : LoadProfitability("Batch Wise Profitability", "H")
+            Case "ProfitabilityBCNWise" : LoadProfitability("BCN Wise Profitability", "C")
+            Case "ProfitabilitySerialWise" : LoadProfitability("Serial No. Wise Profitability", "S")
             Case "CriticalLevelBasedItemWise" : LoadPlanning("Purchase Planning (Critical Level Based)", "C")
             Case "MaketoStockItemWise" : LoadPlanning("Make to Stock (Item Based)", "C")
             Case "SaleOrderDPlann" : LoadPlanning("Make to Order", "O")
             Case "PurchasePlanning" : LoadPlanning("Purchase Planning", "P")
+            Case "CriticalLevelBasedParamWise" : LoadParamPlanning("Purchase Planning (Parameter Wise Critical Level)")
+            Case "MaketoStockParamWise" : LoadParamPlanning("Make to Stock (Parameter Based)")
+            Case "PartyAbstract" : LoadPartyAbstract()
+            Case "InventorySummaryVendorItemWiseStock" : LoadVendorItemStock()
+            Case "partydetails" : LoadPartyDates()
             Case "WorkOrderStatement" : LoadVchLines("Work Order Statement", "V.vchtype = 30", False)
             Case "OpenJobCardSatusReport" : LoadVchLines("Job Card Statement", "V.vchtype = 42", False)
             Case Else : Return False
@@ -167,25 +176,44 @@ Partial Class frmReportLst
         If Kind = "A" Then MastList.Items.Add(New ListViewItem({"Total", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00"), Format(Tot(3), "0.00"), Format(Tot(4), "0.00")}))
     End Sub
 
-    ' The period's sales less sales returns, each line at the program's item costing on its date (its own voucher left out): By bill ("B"), party
-    ' ("P"), location ("M") or item ("I") their quantity, value, cost and profit; "D" each item's discount instead.
+    ' The period's sales less sales returns, each line at the program's item costing on its date (its own voucher left out):
+    ' By bill ("B"), party ("P"), location ("M") or item ("I") their quantity, value, cost and profit; "D" each item's
+    ' discount instead. By parameters ("T"), batch ("H") or UBC ("C") the parameter rows of the sales (ItemParameterDetails)
+    ' at that parameter set's costing, by serial number ("S") the serial rows (ItemSerialNumer): their quantities are
+    ' stored signed, a sale's negative.
     Private Sub LoadProfitability(ByVal Title As String, ByVal By As String)
-        Dim Head As String = If(By = "B", "Bill", If(By = "P", "Party", If(By = "M", "Location", "Item")))
+        Dim Head As String = If(By = "B", "Bill", If(By = "P", "Party", If(By = "M", "Location", If(By = "T", "Item / Parameters", If(By = "H", "Item / Batch No.", If(By = "C", "UBC", If(By = "S", "Item / Serial No.", "Item")))))))
         If By = "D" Then RepColumns(Title, Head, "Quantity", "Discount", "Amount") Else RepColumns(Title, Head, "Quantity", "Sale Value", "Cost", "Profit", "Profit %")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.mastercode1, T.mastercode2, T.v1, T.v3, T.v62, (Select name From Master1 Where code = V.v1) as Party From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 1 And T.SrNo < 1000 And V.vchtype In (9, 3) And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By V.dated, T.vchcode, T.SrNo", 1, SDate, EDate)
+        Dim rs As ADODB.Recordset
+        If "THC".Contains(By) Then
+            rs = GlobalConstant.KP_Query("Select T.vchcode, T.ItemCode as mastercode1, T.Para1, T.Para2, T.Para3, T.Para4, T.Para5, T.BatchNo, T.BCN, T.VchDate as dated, -T.MainQty as Q, -T.MainQty * T.MainPrice as A, 0 as Dis From ItemParameterDetails T Where T.VchType In (9, 3) And T.VchDate >= ? And T.VchDate <= ?" & NotCancelled & " Order By T.VchDate, T.vchcode", 1, SDate, EDate)
+        ElseIf By = "S" Then
+            rs = GlobalConstant.KP_Query("Select T.vchcode, T.ItemCode as mastercode1, T.SerialNo, T.Dated as dated, -T.MainQty as Q, -T.MainQty * T.MainPrice as A, 0 as Dis From ItemSerialNumer T Where T.VchType In (9, 3) And T.Dated >= ? And T.Dated <= ?" & NotCancelled & " Order By T.Dated, T.vchcode", 1, SDate, EDate)
+        Else
+            rs = GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.mastercode1, T.mastercode2, T.v1 * (Case When V.vchtype = 3 Then -1 Else 1 End) as Q, T.v3 * (Case When V.vchtype = 3 Then -1 Else 1 End) as A, T.v62 * (Case When V.vchtype = 3 Then -1 Else 1 End) as Dis, (Select name From Master1 Where code = V.v1) as Party From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 1 And T.SrNo < 1000 And V.vchtype In (9, 3) And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By V.dated, T.vchcode, T.SrNo", 1, SDate, EDate)
+        End If
         Dim Rows As New Dictionary(Of String, Double()), Tags As New Dictionary(Of String, Object), Tot(3) As Double
         Do While Not rs.EOF
-            Dim Sign As Integer = If(Val(rs.Fields("vchtype").Value & "") = 3, -1, 1), Qty As Double = Sign * Val(rs.Fields("v1").Value & "")
-            Dim K As String
+            Dim Qty As Double = Val(rs.Fields("Q").Value & ""), Item As String = GlobalConstant.C_MS.MasterCode2Name(Val(rs.Fields("mastercode1").Value & "")), K As String, Cost As Double
+            Dim P() As String = If("THC".Contains(By), {rs.Fields("Para1").Value & "", rs.Fields("Para2").Value & "", rs.Fields("Para3").Value & "", rs.Fields("Para4").Value & "", rs.Fields("Para5").Value & "", rs.Fields("BatchNo").Value & "", rs.Fields("BCN").Value & ""}, Nothing)
             Select Case By
                 Case "B" : K = Format(rs.Fields("dated").Value, "dd-MM-yyyy") & "  " & Trim(rs.Fields("VchNo").Value & "") & "  " & rs.Fields("Party").Value
                 Case "P" : K = rs.Fields("Party").Value & ""
                 Case "M" : K = GlobalConstant.C_MS.MasterCode2Name(Val(rs.Fields("mastercode2").Value & ""))
-                Case Else : K = GlobalConstant.C_MS.MasterCode2Name(Val(rs.Fields("mastercode1").Value & ""))
+                Case "T" : K = Item & " / " & String.Join(" ", P.Take(5).Where(Function(x) x <> ""))
+                Case "H" : K = Item & " / " & P(5)
+                Case "C" : K = P(6)
+                Case "S" : K = Item & " / " & rs.Fields("SerialNo").Value
+                Case Else : K = Item
             End Select
+            If P IsNot Nothing Then
+                Cost = Qty * GlobalConstant.C_MS.ItemParamCosting(rs.Fields("mastercode1").Value, 0, rs.Fields("dated").Value, 1, P(0), P(1), P(2), P(3), P(4), rs.Fields("vchcode").Value, P(5), P(6))
+            ElseIf By <> "D" Then
+                Cost = Qty * GlobalConstant.C_MS.ItemCosting(rs.Fields("mastercode1").Value, 0, rs.Fields("dated").Value, Nothing, rs.Fields("vchcode").Value)
+            End If
             If Not Rows.ContainsKey(K) Then Rows(K) = New Double(2) {} : Tags(K) = If(By = "B", VchTag(rs), Nothing)
-            Dim V As Double() = {Qty, Sign * Val(rs.Fields("v3").Value & ""), If(By = "D", Sign * Val(rs.Fields("v62").Value & ""), Qty * GlobalConstant.C_MS.ItemCosting(rs.Fields("mastercode1").Value, 0, rs.Fields("dated").Value, Nothing, rs.Fields("vchcode").Value))}
+            Dim V As Double() = {Qty, Val(rs.Fields("A").Value & ""), If(By = "D", Val(rs.Fields("Dis").Value & ""), Cost)}
             For i As Integer = 0 To 2 : Rows(K)(i) += V(i) : Tot(i) += V(i) : Next
             rs.MoveNext()
         Loop

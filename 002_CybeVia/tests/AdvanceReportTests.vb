@@ -76,4 +76,18 @@ Public Class AdvanceReportTests
         ' 2 sold net for 200 at a cost of 120: 80 profit, 40 %.
         Assert.Equal({"AdvProf Item", "2.00", "200.00", "120.00", "80.00", "40.00"}, Cells(Report("ProfitabilityItemWise", "01-04-2024", "31-03-2025"), "AdvProf Item"))
     End Sub
+
+    <Fact>
+    Public Sub ComparePurchaseQuotations_ItemWise_ListTheLowestRateFirst()
+        Dim M As Long() = Masters("AdvQuo")
+        Dim MD As New GlobalConstant.MasterDetails With {.Name = "AdvQuo Party 2", .PrintName = "AdvQuo Party 2", .AliasName = "", .ParentGrp = 117}
+        Dim Other As Long() = {M(0), MasterStuctures.SaveAllMaster(MD, 2)}
+        Save(27, New Date(2024, 4, 3), M, 10, 500)
+        Save(27, New Date(2024, 4, 4), Other, 10, 450)
+        ' The item named on its first line, the cheaper quotation (45 a piece) first.
+        Dim L As ListView = Report("ItemWise", "01-04-2024", "31-03-2025")
+        Dim At As Integer = L.Items.IndexOf(L.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "AdvQuo Item"))
+        Assert.Equal({"AdvQuo Item", "AdvQuo Party 2", "04-04-2024", "A27", "10.00", "45.00", "450.00"}, L.Items(At).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray())
+        Assert.Equal({"", "AdvQuo Party", "03-04-2024", "A27", "10.00", "50.00", "500.00"}, L.Items(At + 1).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray())
+    End Sub
 End Class

@@ -1,0 +1,82 @@
+' frmReportLst's MIS reports on parties and suppliers (the party abstract from the parties' account lines, the vendor-item
+' purchases beside each item's stock, the parties' birthday and anniversary dates of the account master) and the
+' parameter-wise planning against the parameter critical levels frmConfigParameterCriticalLevel keeps.
+Partial Class frmReportLst
+    ' Each debtor's and creditor's opening, period movement by kind of voucher (sales and their returns, purchases and
+    ' theirs, receipts, payments, the rest; debit positive) and closing.
+    Private Sub LoadPartyAbstract()
+        RepColumns("Party Abstract", "Party", "Opening", "Sales", "Purchase", "Receipt", "Payment", "Others", "Closing")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.code, M.name, M.V1, M.V6, (Select sum(Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0 And T.dated < ?" & NotCancelled & ") as Bef From Master1 M Where M.mastertype = 2 And M.parentgrp In (" & getAccGrp("Sundry Debtors") & getAccGrp("Sundry Creditors") & "-1) Order By M.name", 1, SDate)
+        Dim Parties As New List(Of Object()), Tot(6) As Double
+        Do While Not rs.EOF
+            Parties.Add({CLng(rs.Fields("code").Value), rs.Fields("name").Value & "", Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1) + Val(rs.Fields("Bef").Value & "")})
+            rs.MoveNext()
+        Loop
+        For Each P In Parties
+            Dim V(6) As Double
+            V(0) = P(2)
+            rs = GlobalConstant.KP_Query("Select V.vchtype, sum(T.Amount) as Amt From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = ? And T.trantype = 0 And T.dated >= ? And T.dated <= ?" & NotCancelled & " Group By V.vchtype", 1, P(0), SDate, EDate)
+            Do While Not rs.EOF
+                Dim Amt As Double = Val(rs.Fields("Amt").Value & "")
+                Select Case Val(rs.Fields("vchtype").Value & "")
+                    Case 9, 3 : V(1) += Amt
+                    Case 2, 10 : V(2) += Amt
+                    Case 14 : V(3) += Amt
+                    Case 19 : V(4) += Amt
+                    Case Else : V(5) += Amt
+                End Select
+                rs.MoveNext()
+            Loop
+            V(6) = V(0) + V(1) + V(2) + V(3) + V(4) + V(5)
+            If Math.Round(Math.Abs(V(0)) + Math.Abs(V(6)) + Math.Abs(V(1)) + Math.Abs(V(2)) + Math.Abs(V(3)) + Math.Abs(V(4)) + Math.Abs(V(5)), 2) = 0 Then Continue For
+            For i As Integer = 0 To 6 : Tot(i) += V(i) : Next
+            MastList.Items.Add(New ListViewItem({P(1), BalText(V(0)), BalText(V(1)), BalText(V(2)), BalText(V(3)), BalText(V(4)), BalText(V(5)), BalText(V(6))}))
+        Next
+        MastList.Items.Add(New ListViewItem({"Total", BalText(Tot(0)), BalText(Tot(1)), BalText(Tot(2)), BalText(Tot(3)), BalText(Tot(4)), BalText(Tot(5)), BalText(Tot(6))}))
+    End Sub
+
+    ' Vendor-item wise stock: each supplier's purchases (purchases and material receipts) of the period by item, beside the
+    ' item's stock at the To date.
+    Private Sub LoadVendorItemStock()
+        RepColumns("Vendor-Item Wise Stock", "Vendor / Item", "Purchased", "Amount", "Closing Stock")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim Q As Dictionary(Of Long, Double()) = StockQty(EDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select (Select name From Master1 Where code = V.v1) as Party, T.mastercode1, (Select name From Master1 Where code = T.mastercode1) as Item, sum(T.v1) as Qty, sum(T.v3) as Amt From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 1 And T.SrNo < 1000 And V.vchtype In (2, 4) And V.dated >= ? And V.dated <= ?" & NotCancelled & " Group By V.v1, T.mastercode1 Order By 1, 3", 1, SDate, EDate)
+        Dim Last As String = Nothing
+        Do While Not rs.EOF
+            Dim K As Long = Val(rs.Fields("mastercode1").Value & ""), Cl As Double = If(Q.ContainsKey(K), Q(K)(0) + Q(K)(1) - Q(K)(2), 0)
+            If rs.Fields("Party").Value & "" <> Last Then MastList.Items.Add(New ListViewItem({rs.Fields("Party").Value & "", "", "", ""})) : Last = rs.Fields("Party").Value & ""
+            MastList.Items.Add(New ListViewItem({"   " & rs.Fields("Item").Value, Format(Val(rs.Fields("Qty").Value & ""), "0.00"), Format(Val(rs.Fields("Amt").Value & ""), "0.00"), Format(Cl, "0.00")}))
+            rs.MoveNext()
+        Loop
+    End Sub
+
+    ' The accounts with a date of birth or anniversary in their master (T90, T91), with their mobile number.
+    Private Sub LoadPartyDates()
+        RepColumns("Birthday/Anniversary Dates Report", "Party", "Date of Birth", "Date of Anniversary", "Mobile No.")
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select name, T90, T91, T18 From Master1 Where mastertype = 2 And (T90 <> '' Or T91 <> '') Order By name", 1)
+        Do While Not rs.EOF
+            MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", rs.Fields("T90").Value & "", rs.Fields("T91").Value & "", rs.Fields("T18").Value & ""}))
+            rs.MoveNext()
+        Loop
+    End Sub
+
+    ' Each parameter set with a critical level (ParamCriticalLevel) whose stock at the To date is at or below its reorder
+    ' (or minimum) level, with what brings it to its maximum.
+    Private Sub LoadParamPlanning(ByVal Title As String)
+        RepColumns(Title, "Item / Parameters", "Closing", "Minimum", "Reorder", "Maximum", "Required")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select C.itemcode, C.Param1, C.Param2, C.Param3, C.Param4, C.Param5, sum(C.MinLevel) as Mn, sum(C.ReOrderLevel) as Ro, sum(C.MaxLevel) as Mx, (Select sum(T.MainQty) From ItemParameterDetails T Where T.ItemCode = C.itemcode And T.Para1 = C.Param1 And T.Para2 = C.Param2 And T.Para3 = C.Param3 And T.Para4 = C.Param4 And T.Para5 = C.Param5 And T.VchDate <= ?" & NotCancelled & StockVch.Replace("V.vchtype", "T.VchType").Replace("V.vchcode", "T.vchcode") & ") as Cl From ParamCriticalLevel C Group By C.itemcode, C.Param1, C.Param2, C.Param3, C.Param4, C.Param5 Order By C.itemcode", 1, EDate)
+        Do While Not rs.EOF
+            Dim Cl As Double = Val(rs.Fields("Cl").Value & ""), Mn As Double = Val(rs.Fields("Mn").Value & ""), Ro As Double = Val(rs.Fields("Ro").Value & ""), Mx As Double = Val(rs.Fields("Mx").Value & "")
+            Dim Lvl As Double = If(Ro <> 0, Ro, Mn), P As New List(Of String)
+            For i As Integer = 1 To 5
+                If rs.Fields("Param" & i).Value & "" <> "" Then P.Add(rs.Fields("Param" & i).Value & "")
+            Next
+            If Lvl <> 0 AndAlso Cl <= Lvl Then MastList.Items.Add(New ListViewItem({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("itemcode").Value) & " / " & String.Join(" ", P), Format(Cl, "0.00"), Format(Mn, "0.00"), Format(Ro, "0.00"), Format(Mx, "0.00"), Format(Math.Max(If(Mx <> 0, Mx, Lvl) - Cl, 0), "0.00")}))
+            rs.MoveNext()
+        Loop
+    End Sub
+End Class

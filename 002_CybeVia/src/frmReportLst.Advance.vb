@@ -2,7 +2,7 @@
 ' The reference reports read VchItemRef as the pending loaders of frmPendingVch do: a quotation, order, challan, indent, job
 ' work or gate pass line opens a reference (method 1, its quantity positive) and each voucher made against it adjusts it
 ' (method 2, its quantity negative), so the rows of a reference sum to what is still pending on it. The voucher that opened
-' it tells the kind: its type and (for deliveries, receipts and the like) its Tran1 RecType, ModeTypeRectype's IDs.
+' it tells the kind: its type and (for deliveries, receipts and the like) its RecType, ModeTypeRectype's IDs.
 Partial Class frmReportLst
     Private Function LoadAdvanceReport() As Boolean
         Select Case NewMasterType
@@ -83,10 +83,11 @@ Partial Class frmReportLst
     End Function
 
     ' References opened by the vouchers of VchTypes (of Tran1 RecTypes where given). Mode "S": each reference of the period
-    ' with its quantity, what vouchers up to the To date adjusted and what is left pending; "P", "I", "M": the ones still
-    ' pending at the To date under each party, item or location, the group's pending total on its heading row.
+    ' with its quantity, what vouchers up to the To date adjusted and what is left pending; "P", "I", "M", "R": the ones
+    ' still pending at the To date under each party, item, location or process (a job card's V4), the group's pending
+    ' total on its heading row.
     Private Sub LoadRefReport(ByVal Title As String, ByVal VchTypes As String, ByVal RecTypes As String, ByVal Mode As String)
-        Dim Grp As String = If(Mode = "P", "Party", If(Mode = "I", "Item", "Location")), Det As String = If(Mode = "I", "Party", "Item")
+        Dim Grp As String = If(Mode = "P", "Party", If(Mode = "I", "Item", If(Mode = "R", "Process", "Location"))), Det As String = If(Mode = "I", "Party", "Item")
         If Mode = "S" Then RepColumns(Title, "Party", "Date", "Vch No.", "Item", "Quantity", "Adjusted", "Pending") Else RepColumns(Title, Grp & " / " & Det, "Date", "Vch No.", "Quantity", "Pending")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         If Mode <> "S" Then Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy") : SDate = New Date(1900, 1, 1)
@@ -117,10 +118,11 @@ Partial Class frmReportLst
         If Mode = "S" Then MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00")})) Else MastList.Items.Add(New ListViewItem({"Total", "", "", Format(Tot(0), "0.00"), Format(Tot(2), "0.00")}))
     End Sub
 
-    ' The references opened by the vouchers of VchTypes (of Tran1 RecTypes where given) dated SDate to EDate, each with its
-    ' item, party, location and what is pending on it at EDate (Pen), in the order OrderBy gives.
+    ' The references opened by the vouchers of VchTypes (of RecTypes where given: the voucher's, or the reference's own as a
+    ' work order's job cards carry) dated SDate to EDate, each with its
+    ' item, party, location, process and what is pending on it at EDate (Pen), in the order OrderBy gives.
     Private Function RefRows(ByVal VchTypes As String, ByVal RecTypes As String, ByVal SDate As Date, ByVal EDate As Date, ByVal OrderBy As String) As ADODB.Recordset
-        Return GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.ItemCode, T.MainQty, (Select name From Master1 Where code = T.PartyCode) as Party, (Select name From Master1 Where code = T.ItemCode) as Item, (Select name From Master1 Where code = T.MCCode) as Location, (Select sum(A.MainQty) From VchItemRef A Inner Join Tran1 B On B.vchcode = A.vchcode Where A.refcode = T.refcode And B.dated <= ? And Not (B.Cancelled <> 0)) as Pen From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.method = 1 And V.vchtype In (" & VchTypes & ")" & If(RecTypes = "", "", " And V.RecType In (" & RecTypes & ")") & " And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By " & OrderBy & ", T.Srno", 1, EDate, SDate, EDate)
+        Return GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.ItemCode, T.MainQty, (Select name From Master1 Where code = T.PartyCode) as Party, (Select name From Master1 Where code = T.ItemCode) as Item, (Select name From Master1 Where code = T.MCCode) as Location, (Select name From Master1 Where code = T.v4) as Process, (Select sum(A.MainQty) From VchItemRef A Inner Join Tran1 B On B.vchcode = A.vchcode Where A.refcode = T.refcode And B.dated <= ? And Not (B.Cancelled <> 0)) as Pen From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.method = 1 And V.vchtype In (" & VchTypes & ")" & If(RecTypes = "", "", " And (V.RecType In (" & RecTypes & ") Or T.rectype In (" & RecTypes & "))") & " And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By " & OrderBy & ", T.Srno", 1, EDate, SDate, EDate)
     End Function
 
     ' The item lines of the period's vouchers matching Where (on Tran1 V), by party (each party's lines by date) or ByItem

@@ -33,8 +33,13 @@ Partial Class frmReportLst
             Case "PartyAbstract" : LoadPartyAbstract()
             Case "InventorySummaryVendorItemWiseStock" : LoadVendorItemStock()
             Case "partydetails" : LoadPartyDates()
-            Case "WorkOrderStatement" : LoadVchLines("Work Order Statement", "V.vchtype = 30", False)
-            Case "OpenJobCardSatusReport" : LoadVchLines("Job Card Statement", "V.vchtype = 42", False)
+            Case "Budgetvariance" : LoadBudgetVariance("Budget Variance", 1)
+            Case "Targetvariance" : LoadBudgetVariance("Target Variance", 2)
+            ' Work orders (30) and the job cards they open (references of RecType 41, each of a process), as frmPendingVch reads them.
+            Case "WorkOrderStatement" : LoadRefReport("Work Order Statement", "30", "", "S")
+            Case "PendingStockTransferStatement" : LoadRefReport("Pending Items for Stock Transfer", "30", "", "I")
+            Case "OpenJobCardSatusReport" : LoadRefReport("Job Card Statement", "30", "41", "S")
+            Case "ProcessWisePendency", "Openingjobcardrefstatus" : LoadRefReport(If(NewMasterType = "ProcessWisePendency", "Process Wise Pendency", "Job Card Status (Process Wise)"), "30", "41", "R")
             Case Else : Return False
         End Select
         Return True

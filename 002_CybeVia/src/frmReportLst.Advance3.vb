@@ -1,6 +1,7 @@
 ' frmReportLst's MIS reports on parties and suppliers (the party abstract from the parties' account lines, the vendor-item
-' purchases beside each item's stock, the parties' birthday and anniversary dates of the account master) and the
-' parameter-wise planning against the parameter critical levels frmConfigParameterCriticalLevel keeps.
+' purchases beside each item's stock, the parties' birthday and anniversary dates of the account master), the budget and
+' target variances of AccBudgetTarget and the parameter-wise planning against the parameter critical levels
+' frmConfigParameterCriticalLevel keeps.
 Partial Class frmReportLst
     ' Each debtor's and creditor's opening, period movement by kind of voucher (sales and their returns, purchases and
     ' theirs, receipts, payments, the rest; debit positive) and closing.
@@ -78,5 +79,22 @@ Partial Class frmReportLst
             If Lvl <> 0 AndAlso Cl <= Lvl Then MastList.Items.Add(New ListViewItem({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("itemcode").Value) & " / " & String.Join(" ", P), Format(Cl, "0.00"), Format(Mn, "0.00"), Format(Ro, "0.00"), Format(Mx, "0.00"), Format(Math.Max(If(Mx <> 0, Mx, Lvl) - Cl, 0), "0.00")}))
             rs.MoveNext()
         Loop
+    End Sub
+
+    ' Budget (Type 1) or target (Type 2) variance: each account's yearly amount in AccBudgetTarget against its movement in
+    ' the period (debits less credits, unsigned) and the difference.
+    Private Sub LoadBudgetVariance(ByVal Title As String, ByVal Type As Integer)
+        RepColumns(Title, "Account", If(Type = 1, "Budget", "Target"), "Actual", "Variance")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select (Select name From Master1 Where code = B.Mastercode) as Acc, B.Amount, (Select sum(Amount) From Tran2 T Where T.mastercode1 = B.Mastercode And T.trantype = 0 And T.dated >= ? And T.dated <= ?" & NotCancelled & ") as Act From AccBudgetTarget B Where B.Type = ? Order By 1", 1, SDate, EDate, Type)
+        Dim Tot(2) As Double
+        Do While Not rs.EOF
+            Dim V As Double() = {Val(rs.Fields("Amount").Value & ""), Math.Abs(Val(rs.Fields("Act").Value & "")), 0}
+            V(2) = V(0) - V(1)
+            For i As Integer = 0 To 2 : Tot(i) += V(i) : Next
+            MastList.Items.Add(New ListViewItem({rs.Fields("Acc").Value & "", Format(V(0), "0.00"), Format(V(1), "0.00"), Format(V(2), "0.00")}))
+            rs.MoveNext()
+        Loop
+        MastList.Items.Add(New ListViewItem({"Total", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00")}))
     End Sub
 End Class

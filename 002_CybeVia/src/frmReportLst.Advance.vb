@@ -7,74 +7,74 @@ Partial Class frmReportLst
     Private Function LoadAdvanceReport() As Boolean
         Select Case NewMasterType
             ' Quotations (26 sale, 27 purchase), orders (12 sale, 13 purchase).
-            Case "SalesQuotation" : LoadRefReport("Sales Quotation Statement", "26", "", "S")
-            Case "SaleQuotationsPartyWise" : LoadRefReport("Pending Sales Quotations (Party Wise)", "26", "", "P")
-            Case "SaleQuotationsItemWise" : LoadRefReport("Pending Sales Quotations (Item Wise)", "26", "", "I")
-            Case "PurcQuotation" : LoadRefReport("Purchase Quotation Statement", "27", "", "S")
-            Case "PurcQuotationsPartyWise" : LoadRefReport("Pending Purchase Quotations (Party Wise)", "27", "", "P")
-            Case "PurcQuotationsItemWise" : LoadRefReport("Pending Purchase Quotations (Item Wise)", "27", "", "I")
+            Case "SalesQuotation" : LoadRefReport("Sales Quotation Statement", "V.vchtype = 26", "S")
+            Case "SaleQuotationsPartyWise" : LoadRefReport("Pending Sales Quotations (Party Wise)", "V.vchtype = 26", "P")
+            Case "SaleQuotationsItemWise" : LoadRefReport("Pending Sales Quotations (Item Wise)", "V.vchtype = 26", "I")
+            Case "PurcQuotation" : LoadRefReport("Purchase Quotation Statement", "V.vchtype = 27", "S")
+            Case "PurcQuotationsPartyWise" : LoadRefReport("Pending Purchase Quotations (Party Wise)", "V.vchtype = 27", "P")
+            Case "PurcQuotationsItemWise" : LoadRefReport("Pending Purchase Quotations (Item Wise)", "V.vchtype = 27", "I")
             Case "PartyWise" : LoadVchLines("Compare Purchase Quotations (Party Wise)", "V.vchtype = 27", False)
             Case "ItemWise" : LoadVchLines("Compare Purchase Quotations (Item Wise)", "V.vchtype = 27", True)
-            Case "SalesOrder" : LoadRefReport("Sales Order Statement", "12", "", "S")
-            Case "SaleOrdersPartyWise" : LoadRefReport("Pending Sales Orders (Party Wise)", "12", "", "P")
-            Case "SaleOrdersItemWise" : LoadRefReport("Pending Sales Orders (Item Wise)", "12", "", "I")
-            Case "PurcOrder" : LoadRefReport("Purchase Order Statement", "13", "", "S")
-            Case "PurcOrdersPartyWise" : LoadRefReport("Pending Purchase Orders (Party Wise)", "13", "", "P")
-            Case "PurcOrdersItemWise" : LoadRefReport("Pending Purchase Orders (Item Wise)", "13", "", "I")
+            Case "SalesOrder" : LoadRefReport("Sales Order Statement", "V.vchtype = 12", "S")
+            Case "SaleOrdersPartyWise" : LoadRefReport("Pending Sales Orders (Party Wise)", "V.vchtype = 12", "P")
+            Case "SaleOrdersItemWise" : LoadRefReport("Pending Sales Orders (Item Wise)", "V.vchtype = 12", "I")
+            Case "PurcOrder" : LoadRefReport("Purchase Order Statement", "V.vchtype = 13", "S")
+            Case "PurcOrdersPartyWise" : LoadRefReport("Pending Purchase Orders (Party Wise)", "V.vchtype = 13", "P")
+            Case "PurcOrdersItemWise" : LoadRefReport("Pending Purchase Orders (Item Wise)", "V.vchtype = 13", "I")
             ' Delivery notes (11): sales challans RecType 8, RGP 6, NRGP 7; material receipts (4): purchase challans 25, RGP 23, NRGP 24.
-            Case "SaleChallan" : LoadRefReport("Sales Challan Statement", "11", "8", "S")
-            Case "SaleChallanPartywise" : LoadRefReport("Pending Sales Challan (Party Wise)", "11", "8", "P")
-            Case "SaleChallanItemwise" : LoadRefReport("Pending Sales Challan (Item Wise)", "11", "8", "I")
-            Case "RGPstatement" : LoadRefReport("RGP Statement (Delivery)", "11", "6", "S")
-            Case "ReturnableMaterialIssue" : LoadRefReport("Pending RGP (Party Wise)", "11", "6", "P")
-            Case "PendingDeliveryNoteRep" : LoadRefReport("Pending RGP (Item Wise)", "11", "6", "I")
+            Case "SaleChallan" : LoadRefReport("Sales Challan Statement", "V.vchtype = 11 And V.RecType = 8", "S")
+            Case "SaleChallanPartywise" : LoadRefReport("Pending Sales Challan (Party Wise)", "V.vchtype = 11 And V.RecType = 8", "P")
+            Case "SaleChallanItemwise" : LoadRefReport("Pending Sales Challan (Item Wise)", "V.vchtype = 11 And V.RecType = 8", "I")
+            Case "RGPstatement" : LoadRefReport("RGP Statement (Delivery)", "V.vchtype = 11 And V.RecType = 6", "S")
+            Case "ReturnableMaterialIssue" : LoadRefReport("Pending RGP (Party Wise)", "V.vchtype = 11 And V.RecType = 6", "P")
+            Case "PendingDeliveryNoteRep" : LoadRefReport("Pending RGP (Item Wise)", "V.vchtype = 11 And V.RecType = 6", "I")
             Case "NonReturnableMaterialIssue" : LoadVchLines("NRGP (Delivery) Register", "V.vchtype = 11 And V.RecType = 7", False)
-            Case "PurcChallan" : LoadRefReport("Purchase Challan Statement", "4", "25", "S")
-            Case "PurcChallanPartywise" : LoadRefReport("Pending Purchase Challan (Party Wise)", "4", "25", "P")
-            Case "PurcChallanItemwise" : LoadRefReport("Pending Purchase Challan (Item Wise)", "4", "25", "I")
-            Case "MaterialReceiptNoteStatement" : LoadRefReport("RGP Statement (Receipt)", "4", "23", "S")
-            Case "ReturnableMaterialRcv" : LoadRefReport("Pending RGP (Party Wise)", "4", "23", "P")
-            Case "PendingMaterialReceiptNoteRep" : LoadRefReport("Pending RGP (Item Wise)", "4", "23", "I")
+            Case "PurcChallan" : LoadRefReport("Purchase Challan Statement", "V.vchtype = 4 And V.RecType = 25", "S")
+            Case "PurcChallanPartywise" : LoadRefReport("Pending Purchase Challan (Party Wise)", "V.vchtype = 4 And V.RecType = 25", "P")
+            Case "PurcChallanItemwise" : LoadRefReport("Pending Purchase Challan (Item Wise)", "V.vchtype = 4 And V.RecType = 25", "I")
+            Case "MaterialReceiptNoteStatement" : LoadRefReport("RGP Statement (Receipt)", "V.vchtype = 4 And V.RecType = 23", "S")
+            Case "ReturnableMaterialRcv" : LoadRefReport("Pending RGP (Party Wise)", "V.vchtype = 4 And V.RecType = 23", "P")
+            Case "PendingMaterialReceiptNoteRep" : LoadRefReport("Pending RGP (Item Wise)", "V.vchtype = 4 And V.RecType = 23", "I")
             Case "NonReturnableMaterialRcv" : LoadVchLines("NRGP (MRN) Register", "V.vchtype = 4 And V.RecType = 24", False)
             ' Internal challans out (40), the process ones RecType 45; indents (31): in-house 37, purchase requisitions 38, production orders 39.
-            Case "InternalChallanStatement" : LoadRefReport("Internal Challan Statement", "40", "", "S")
-            Case "PendingInternalChallanItemwise" : LoadRefReport("Pending Internal Challans", "40", "", "I")
-            Case "PendingInternalChallanMCwise" : LoadRefReport("Pending Internal Challans (MC Wise)", "40", "", "M")
-            Case "InternalChallanStatementProcess" : LoadRefReport("Internal Challan Process Statement", "40", "45", "S")
-            Case "PendingInternalChallanProcessItemwise" : LoadRefReport("Pending IC (Item Process Wise)", "40", "45", "I")
-            Case "PendingInternalChallanProcessMCwise" : LoadRefReport("Pending IC (MC Process Wise)", "40", "45", "M")
-            Case "IndentwiseStatementReport" : LoadRefReport("Indent Statement", "31", "", "S")
-            Case "PendingIndentReport" : LoadRefReport("Pending Indents (In-House)", "31", "37", "I")
-            Case "IndentwiseStatementReportPurReq" : LoadRefReport("Pending Indents (Purchase Requisitions)", "31", "38", "I")
-            Case "IndentwiseStatementReportPrdOrd" : LoadRefReport("Pending Indents (Production Order)", "31", "39", "I")
+            Case "InternalChallanStatement" : LoadRefReport("Internal Challan Statement", "V.vchtype = 40", "S")
+            Case "PendingInternalChallanItemwise" : LoadRefReport("Pending Internal Challans", "V.vchtype = 40", "I")
+            Case "PendingInternalChallanMCwise" : LoadRefReport("Pending Internal Challans (MC Wise)", "V.vchtype = 40", "M")
+            Case "InternalChallanStatementProcess" : LoadRefReport("Internal Challan Process Statement", "V.vchtype = 40 And V.RecType = 45", "S")
+            Case "PendingInternalChallanProcessItemwise" : LoadRefReport("Pending IC (Item Process Wise)", "V.vchtype = 40 And V.RecType = 45", "I")
+            Case "PendingInternalChallanProcessMCwise" : LoadRefReport("Pending IC (MC Process Wise)", "V.vchtype = 40 And V.RecType = 45", "M")
+            Case "IndentwiseStatementReport" : LoadRefReport("Indent Statement", "V.vchtype = 31", "S")
+            Case "PendingIndentReport" : LoadRefReport("Pending Indents (In-House)", "V.vchtype = 31 And V.RecType = 37", "I")
+            Case "IndentwiseStatementReportPurReq" : LoadRefReport("Pending Indents (Purchase Requisitions)", "V.vchtype = 31 And V.RecType = 38", "I")
+            Case "IndentwiseStatementReportPrdOrd" : LoadRefReport("Pending Indents (Production Order)", "V.vchtype = 31 And V.RecType = 39", "I")
             ' Job work in: material received for job work (receipt RecType 28), finished goods issued after it (delivery 12),
             ' job orders taken (sale order 4). Job work out: material issued for it (delivery 11), finished goods received
             ' after it (receipt 29), job orders given (purchase order 20).
-            Case "JobWorkInStatement" : LoadRefReport("Job Work Statement (In-House)", "4", "28", "S")
-            Case "PendingJobWorkInItemwise" : LoadRefReport("Pending Job Work In-house (Item Wise)", "4", "28", "I")
-            Case "PendingJobWorkInPartywise" : LoadRefReport("Pending Job Work In-house (Party Wise)", "4", "28", "P")
-            Case "Pending_job_charges_statement_sale" : LoadRefReport("Job Work In Statement (FG)", "11", "12", "S")
-            Case "PendingJobChargesChallansSale" : LoadRefReport("Pending Job Work Sales", "11", "12", "P")
-            Case "PendingfinishgoodsItemwise" : LoadRefReport("Pending FG IH (Item Wise)", "11", "12", "I")
-            Case "PendingfinishgoodsPartywise" : LoadRefReport("Pending FG IH (Party Wise)", "11", "12", "P")
-            Case "JobWorkInStatementOrder" : LoadRefReport("Job Work Order IH Statement", "12", "4", "S")
-            Case "PendingJobWorkInItemwiseOrder" : LoadRefReport("Pending JW Order IH (Item Wise)", "12", "4", "I")
-            Case "PendingJobWorkInPartywiseOrder" : LoadRefReport("Pending JW Order IH (Party Wise)", "12", "4", "P")
-            Case "JobWorkOutStatement" : LoadRefReport("Job Work Statement (Out Side)", "11", "11", "S")
-            Case "PendingJobWorkOutItemwise" : LoadRefReport("Pending Job Work Out Side (Item Wise)", "11", "11", "I")
-            Case "PendingJobWorkOutPartywise" : LoadRefReport("Pending Job Work Out Side (Party Wise)", "11", "11", "P")
-            Case "Pending_job_charges_statement" : LoadRefReport("Pending Job Charges Statement (Out)", "4", "29", "P")
-            Case "job_work_statementfg" : LoadRefReport("Job Work Statement (FG)", "4", "29", "S")
-            Case "PendingfinishgoodsoutItemwise" : LoadRefReport("Pending FG Out (Item Wise)", "4", "29", "I")
-            Case "PendingfinishgoodsOutPartywise" : LoadRefReport("Pending FG Out (Party Wise)", "4", "29", "P")
-            Case "JobWorkOutStatementOrder" : LoadRefReport("JW Order Out Statement", "13", "20", "S")
-            Case "PendingJobWorkOutItemwiseOrder" : LoadRefReport("Pending JW Order Out (Item Wise)", "13", "20", "I")
-            Case "PendingJobWorkOutPartywiseOrder" : LoadRefReport("Pending JW Order Out (Party Wise)", "13", "20", "P")
+            Case "JobWorkInStatement" : LoadRefReport("Job Work Statement (In-House)", "V.vchtype = 4 And V.RecType = 28", "S")
+            Case "PendingJobWorkInItemwise" : LoadRefReport("Pending Job Work In-house (Item Wise)", "V.vchtype = 4 And V.RecType = 28", "I")
+            Case "PendingJobWorkInPartywise" : LoadRefReport("Pending Job Work In-house (Party Wise)", "V.vchtype = 4 And V.RecType = 28", "P")
+            Case "Pending_job_charges_statement_sale" : LoadRefReport("Job Work In Statement (FG)", "V.vchtype = 11 And V.RecType = 12", "S")
+            Case "PendingJobChargesChallansSale" : LoadRefReport("Pending Job Work Sales", "V.vchtype = 11 And V.RecType = 12", "P")
+            Case "PendingfinishgoodsItemwise" : LoadRefReport("Pending FG IH (Item Wise)", "V.vchtype = 11 And V.RecType = 12", "I")
+            Case "PendingfinishgoodsPartywise" : LoadRefReport("Pending FG IH (Party Wise)", "V.vchtype = 11 And V.RecType = 12", "P")
+            Case "JobWorkInStatementOrder" : LoadRefReport("Job Work Order IH Statement", "V.vchtype = 12 And V.RecType = 4", "S")
+            Case "PendingJobWorkInItemwiseOrder" : LoadRefReport("Pending JW Order IH (Item Wise)", "V.vchtype = 12 And V.RecType = 4", "I")
+            Case "PendingJobWorkInPartywiseOrder" : LoadRefReport("Pending JW Order IH (Party Wise)", "V.vchtype = 12 And V.RecType = 4", "P")
+            Case "JobWorkOutStatement" : LoadRefReport("Job Work Statement (Out Side)", "V.vchtype = 11 And V.RecType = 11", "S")
+            Case "PendingJobWorkOutItemwise" : LoadRefReport("Pending Job Work Out Side (Item Wise)", "V.vchtype = 11 And V.RecType = 11", "I")
+            Case "PendingJobWorkOutPartywise" : LoadRefReport("Pending Job Work Out Side (Party Wise)", "V.vchtype = 11 And V.RecType = 11", "P")
+            Case "Pending_job_charges_statement" : LoadRefReport("Pending Job Charges Statement (Out)", "V.vchtype = 4 And V.RecType = 29", "P")
+            Case "job_work_statementfg" : LoadRefReport("Job Work Statement (FG)", "V.vchtype = 4 And V.RecType = 29", "S")
+            Case "PendingfinishgoodsoutItemwise" : LoadRefReport("Pending FG Out (Item Wise)", "V.vchtype = 4 And V.RecType = 29", "I")
+            Case "PendingfinishgoodsOutPartywise" : LoadRefReport("Pending FG Out (Party Wise)", "V.vchtype = 4 And V.RecType = 29", "P")
+            Case "JobWorkOutStatementOrder" : LoadRefReport("JW Order Out Statement", "V.vchtype = 13 And V.RecType = 20", "S")
+            Case "PendingJobWorkOutItemwiseOrder" : LoadRefReport("Pending JW Order Out (Item Wise)", "V.vchtype = 13 And V.RecType = 20", "I")
+            Case "PendingJobWorkOutPartywiseOrder" : LoadRefReport("Pending JW Order Out (Party Wise)", "V.vchtype = 13 And V.RecType = 20", "P")
             ' Packing lists (35), gate passes (28 in, 29 out), quality checks (vouchers of a QCType, made against ExternalVchCode).
             Case "VoucherWisePackingStatus" : LoadVchStatus("Packing Status Report", "V.vchtype = 35", "V.PackStatus", {"Pending", "Packed", "Semi Packed"})
             Case "VoucherWisePackingStatement" : LoadVchLines("Packing Statement", "V.vchtype = 35", False)
-            Case "PendingGatePassInlist" : LoadRefReport("Gate Pass In Statement", "28", "", "S")
-            Case "PendingGatePassOutlist" : LoadRefReport("Gate Pass Out Statement", "29", "", "S")
+            Case "PendingGatePassInlist" : LoadRefReport("Gate Pass In Statement", "V.vchtype = 28", "S")
+            Case "PendingGatePassOutlist" : LoadRefReport("Gate Pass Out Statement", "V.vchtype = 29", "S")
             Case "QualityCheckStatus" : LoadVchStatus("Quality Check Status Report", "V.QCType > 0", "V.QCType", {"", "Short", "Rejected"})
             Case "QualityCheckStatement" : LoadVchLines("Quality Check Statement", "V.QCType > 0", False)
             Case Else : Return LoadAdvanceReport2()
@@ -82,16 +82,16 @@ Partial Class frmReportLst
         Return True
     End Function
 
-    ' References opened by the vouchers of VchTypes (of Tran1 RecTypes where given). Mode "S": each reference of the period
+    ' References opened by the vouchers matching Where (on VchItemRef T, Tran1 V). Mode "S": each reference of the period
     ' with its quantity, what vouchers up to the To date adjusted and what is left pending; "P", "I", "M", "R": the ones
     ' still pending at the To date under each party, item, location or process (a job card's V4), the group's pending
     ' total on its heading row.
-    Private Sub LoadRefReport(ByVal Title As String, ByVal VchTypes As String, ByVal RecTypes As String, ByVal Mode As String)
+    Private Sub LoadRefReport(ByVal Title As String, ByVal Where As String, ByVal Mode As String)
         Dim Grp As String = If(Mode = "P", "Party", If(Mode = "I", "Item", If(Mode = "R", "Process", "Location"))), Det As String = If(Mode = "I", "Party", "Item")
         If Mode = "S" Then RepColumns(Title, "Party", "Date", "Vch No.", "Item", "Quantity", "Adjusted", "Pending") Else RepColumns(Title, Grp & " / " & Det, "Date", "Vch No.", "Quantity", "Pending")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         If Mode <> "S" Then Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy") : SDate = New Date(1900, 1, 1)
-        Dim rs As ADODB.Recordset = RefRows(VchTypes, RecTypes, SDate, EDate, If(Mode = "S", "V.dated, T.vchcode", Grp & ", V.dated, T.vchcode"))
+        Dim rs As ADODB.Recordset = RefRows(Where, SDate, EDate, If(Mode = "S", "V.dated, T.vchcode", Grp & ", V.dated, T.vchcode"))
         Dim Rows As New List(Of Object()), Tot(2) As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("MainQty").Value & ""), Pen As Double = Math.Round(Val(rs.Fields("Pen").Value & ""), 3)
@@ -118,11 +118,10 @@ Partial Class frmReportLst
         If Mode = "S" Then MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00")})) Else MastList.Items.Add(New ListViewItem({"Total", "", "", Format(Tot(0), "0.00"), Format(Tot(2), "0.00")}))
     End Sub
 
-    ' The references opened by the vouchers of VchTypes (of RecTypes where given: the voucher's, or the reference's own as a
-    ' work order's job cards carry) dated SDate to EDate, each with its
-    ' item, party, location, process and what is pending on it at EDate (Pen), in the order OrderBy gives.
-    Private Function RefRows(ByVal VchTypes As String, ByVal RecTypes As String, ByVal SDate As Date, ByVal EDate As Date, ByVal OrderBy As String) As ADODB.Recordset
-        Return GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.ItemCode, T.MainQty, (Select name From Master1 Where code = T.PartyCode) as Party, (Select name From Master1 Where code = T.ItemCode) as Item, (Select name From Master1 Where code = T.MCCode) as Location, (Select name From Master1 Where code = T.v4) as Process, (Select sum(A.MainQty) From VchItemRef A Inner Join Tran1 B On B.vchcode = A.vchcode Where A.refcode = T.refcode And B.dated <= ? And Not (B.Cancelled <> 0)) as Pen From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.method = 1 And V.vchtype In (" & VchTypes & ")" & If(RecTypes = "", "", " And (V.RecType In (" & RecTypes & ") Or T.rectype In (" & RecTypes & "))") & " And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By " & OrderBy & ", T.Srno", 1, EDate, SDate, EDate)
+    ' The references (T) opened by the vouchers (V) matching Where dated SDate to EDate, each with its item, party, location,
+    ' process and what is pending on it at EDate (Pen), in the order OrderBy gives.
+    Private Function RefRows(ByVal Where As String, ByVal SDate As Date, ByVal EDate As Date, ByVal OrderBy As String) As ADODB.Recordset
+        Return GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.ItemCode, T.MainQty, (Select name From Master1 Where code = T.PartyCode) as Party, (Select name From Master1 Where code = T.ItemCode) as Item, (Select name From Master1 Where code = T.MCCode) as Location, (Select name From Master1 Where code = T.v4) as Process, (Select sum(A.MainQty) From VchItemRef A Inner Join Tran1 B On B.vchcode = A.vchcode Where A.refcode = T.refcode And B.dated <= ? And Not (B.Cancelled <> 0)) as Pen From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.method = 1 And " & Where & " And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By " & OrderBy & ", T.Srno", 1, EDate, SDate, EDate)
     End Function
 
     ' The item lines of the period's vouchers matching Where (on Tran1 V), by party (each party's lines by date) or ByItem

@@ -36,10 +36,10 @@ Partial Class frmReportLst
             Case "Budgetvariance" : LoadBudgetVariance("Budget Variance", 1)
             Case "Targetvariance" : LoadBudgetVariance("Target Variance", 2)
             ' Work orders (30) and the job cards they open (references of RecType 41, each of a process), as frmPendingVch reads them.
-            Case "WorkOrderStatement" : LoadRefReport("Work Order Statement", "30", "", "S")
-            Case "PendingStockTransferStatement" : LoadRefReport("Pending Items for Stock Transfer", "30", "", "I")
-            Case "OpenJobCardSatusReport" : LoadRefReport("Job Card Statement", "30", "41", "S")
-            Case "ProcessWisePendency", "Openingjobcardrefstatus" : LoadRefReport(If(NewMasterType = "ProcessWisePendency", "Process Wise Pendency", "Job Card Status (Process Wise)"), "30", "41", "R")
+            Case "WorkOrderStatement" : LoadRefReport("Work Order Statement", "V.vchtype = 30", "S")
+            Case "PendingStockTransferStatement" : LoadRefReport("Pending Items for Stock Transfer", "V.vchtype = 30", "I")
+            Case "OpenJobCardSatusReport" : LoadRefReport("Job Card Statement", "V.vchtype = 30 And T.rectype = 41", "S")
+            Case "ProcessWisePendency", "Openingjobcardrefstatus" : LoadRefReport(If(NewMasterType = "ProcessWisePendency", "Process Wise Pendency", "Job Card Status (Process Wise)"), "V.vchtype = 30 And T.rectype = 41", "R")
             Case Else : Return False
         End Select
         Return True
@@ -246,7 +246,7 @@ Partial Class frmReportLst
         Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
         Dim Q As Dictionary(Of Long, Double()) = StockQty(EDate, EDate)
         Dim Pen As Func(Of String, Dictionary(Of Long, Double)) = Function(Types)
-                                                                     Dim P As New Dictionary(Of Long, Double), r As ADODB.Recordset = RefRows(Types, "", New Date(1900, 1, 1), EDate, "T.ItemCode")
+                                                                     Dim P As New Dictionary(Of Long, Double), r As ADODB.Recordset = RefRows("V.vchtype = " & Types, New Date(1900, 1, 1), EDate, "T.ItemCode")
                                                                      Do While Not r.EOF
                                                                          Dim K As Long = Val(r.Fields("ItemCode").Value & ""), N As Double = Val(r.Fields("Pen").Value & "")
                                                                          If N > 0 Then P(K) = If(P.ContainsKey(K), P(K), 0) + N

@@ -28,6 +28,7 @@ Partial Class frmReportLst
             Case "MaketoStockItemWise" : LoadPlanning("Make to Stock (Item Based)", "C")
             Case "SaleOrderDPlann" : LoadPlanning("Make to Order", "O")
             Case "PurchasePlanning" : LoadPlanning("Purchase Planning", "P")
+            Case "RawMaterialPlanningMRP" : LoadMaterialPlanning()
             Case "CriticalLevelBasedParamWise" : LoadParamPlanning("Purchase Planning (Parameter Wise Critical Level)")
             Case "MaketoStockParamWise" : LoadParamPlanning("Make to Stock (Parameter Based)")
             Case "PartyAbstract" : LoadPartyAbstract()
@@ -233,6 +234,17 @@ Partial Class frmReportLst
         MastList.Items.Add(Row("Total", Tot))
     End Sub
 
+    ' What the references opened by the vouchers of VchType leave pending at EDate, by item.
+    Private Function PendingByItem(ByVal VchType As Integer, ByVal EDate As Date) As Dictionary(Of Long, Double)
+        Dim P As New Dictionary(Of Long, Double), r As ADODB.Recordset = RefRows("V.vchtype = " & VchType, New Date(1900, 1, 1), EDate, "T.ItemCode")
+        Do While Not r.EOF
+            Dim K As Long = Val(r.Fields("ItemCode").Value & ""), N As Double = Val(r.Fields("Pen").Value & "")
+            If N > 0 Then P(K) = If(P.ContainsKey(K), P(K), 0) + N
+            r.MoveNext()
+        Loop
+        Return P
+    End Function
+
     ' Planning at the To date: Kind "C" the items at or below their reorder (or minimum) level with what brings them to
     ' their maximum, "O" the pending sale orders each item's stock does not cover, "P" what to buy: pending sale orders
     ' less stock and pending purchase orders.
@@ -245,16 +257,7 @@ Partial Class frmReportLst
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
         Dim Q As Dictionary(Of Long, Double()) = StockQty(EDate, EDate)
-        Dim Pen As Func(Of String, Dictionary(Of Long, Double)) = Function(Types)
-                                                                     Dim P As New Dictionary(Of Long, Double), r As ADODB.Recordset = RefRows("V.vchtype = " & Types, New Date(1900, 1, 1), EDate, "T.ItemCode")
-                                                                     Do While Not r.EOF
-                                                                         Dim K As Long = Val(r.Fields("ItemCode").Value & ""), N As Double = Val(r.Fields("Pen").Value & "")
-                                                                         If N > 0 Then P(K) = If(P.ContainsKey(K), P(K), 0) + N
-                                                                         r.MoveNext()
-                                                                     Loop
-                                                                     Return P
-                                                                 End Function
-        Dim SO As Dictionary(Of Long, Double) = If(Kind = "C", Nothing, Pen("12")), PO As Dictionary(Of Long, Double) = If(Kind = "P", Pen("13"), Nothing)
+        Dim SO As Dictionary(Of Long, Double) = If(Kind = "C", Nothing, PendingByItem(12, EDate)), PO As Dictionary(Of Long, Double) = If(Kind = "P", PendingByItem(13, EDate), Nothing)
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.code, M.name, (Select sum(minqty) From ItemCriticalLevel Where code = M.code) as Mn, (Select sum(ReOrdQty) From ItemCriticalLevel Where code = M.code) as Ro, (Select sum(MaxQty) From ItemCriticalLevel Where code = M.code) as Mx From Master1 M Where M.mastertype = 6 Order By M.name", 1)
         Do While Not rs.EOF
             Dim K As Long = CLng(rs.Fields("code").Value), Cl As Double = If(Q.ContainsKey(K), Q(K)(0) + Q(K)(1) - Q(K)(2), 0)

@@ -1,7 +1,7 @@
 ' frmReportLst's MIS reports on parties and suppliers (the party abstract from the parties' account lines, the vendor-item
 ' purchases beside each item's stock, the parties' birthday and anniversary dates of the account master), the budget and
-' target variances of AccBudgetTarget and the parameter-wise planning against the parameter critical levels
-' frmConfigParameterCriticalLevel keeps.
+' target variances of AccBudgetTarget, the parameter-wise planning against the parameter critical levels
+' frmConfigParameterCriticalLevel keeps and the material requisition planning through the bills of material.
 Partial Class frmReportLst
     ' Each debtor's and creditor's opening, period movement by kind of voucher (sales and their returns, purchases and
     ' theirs, receipts, payments, the rest; debit positive) and closing.
@@ -96,5 +96,33 @@ Partial Class frmReportLst
             rs.MoveNext()
         Loop
         MastList.Items.Add(New ListViewItem({"Total", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00")}))
+    End Sub
+
+    ' Material requisition planning (BOM based): the pending sale orders each finished item's stock does not cover, made
+    ' through its bill of material (Master1 type 15: V8 the item it produces, T2 how many; BomMaster Type 1 its raw
+    ' materials per that many), each raw material's need beside its stock and pending purchase orders.
+    Private Sub LoadMaterialPlanning()
+        RepColumns("Material Requisition Planning (BOM Based)", "Raw Material", "Required", "Closing", "Pending Purchase Orders", "To Purchase")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
+        Dim Q As Dictionary(Of Long, Double()) = StockQty(EDate, EDate), SO As Dictionary(Of Long, Double) = PendingByItem(12, EDate), PO As Dictionary(Of Long, Double) = PendingByItem(13, EDate)
+        Dim Cl As Func(Of Long, Double) = Function(K) If(Q.ContainsKey(K), Q(K)(0) + Q(K)(1) - Q(K)(2), 0)
+        Dim Need As New SortedDictionary(Of String, Object())
+        For Each FG In SO.Keys
+            Dim Lack As Double = SO(FG) - Math.Max(Cl(FG), 0)
+            If Lack <= 0 Then Continue For
+            Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select B.ItemCode, B.Qty, M.T2 From BomMaster B Inner Join Master1 M On M.code = B.MasterCode Where M.mastertype = 15 And M.V8 = ? And B.Type = 1 And M.code = (Select min(code) From Master1 Where mastertype = 15 And V8 = ?)", 1, FG, FG)
+            Do While Not rs.EOF
+                Dim K As Long = Val(rs.Fields("ItemCode").Value & ""), Per As Double = Val(rs.Fields("T2").Value & "")
+                Dim Nm As String = GlobalConstant.C_MS.MasterCode2Name(K)
+                If Not Need.ContainsKey(Nm) Then Need(Nm) = {K, 0.0}
+                Need(Nm)(1) += Lack * Val(rs.Fields("Qty").Value & "") / If(Per = 0, 1, Per)
+                rs.MoveNext()
+            Loop
+        Next
+        For Each Nm In Need.Keys
+            Dim K As Long = Need(Nm)(0), R As Double = Need(Nm)(1), P As Double = If(PO.ContainsKey(K), PO(K), 0)
+            MastList.Items.Add(New ListViewItem({Nm, Format(R, "0.00"), Format(Cl(K), "0.00"), Format(P, "0.00"), Format(Math.Max(R - Math.Max(Cl(K), 0) - P, 0), "0.00")}))
+        Next
     End Sub
 End Class

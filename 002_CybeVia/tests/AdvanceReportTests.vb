@@ -90,4 +90,17 @@ Public Class AdvanceReportTests
         Assert.Equal({"AdvQuo Item", "AdvQuo Party 2", "04-04-2024", "A27", "10.00", "45.00", "450.00"}, L.Items(At).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray())
         Assert.Equal({"", "AdvQuo Party", "03-04-2024", "A27", "10.00", "50.00", "500.00"}, L.Items(At + 1).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub MaterialPlanning_MakesTheUncoveredOrderThroughTheBillOfMaterial()
+        Dim M As Long() = Masters("AdvMrp")
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "AdvMrp Raw", .MCName = 201}, Nothing, Nothing)
+        Dim Raw As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'AdvMrp Raw'").Fields("Code").Value)
+        ' The bill of material makes 2 of the item from 3 of the raw material.
+        MasterConfig.SetBomMaster(New MasterConfig.udtMasterBOM With {.Name = "AdvMrp BOM", .ItemProduce = M(0), .Qty = "2", .udtMasterBOMRawConsumedDetails = {New MasterConfig.udtMasterBOMRawConsumedDetailsRow With {.MasterCode = Raw, .Qty = 3, .Type = 1}}})
+        GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemSrno, ItemCode, method, refcode, MainQty) values ('ADVMRP', 1, 1, ?, 1, 0, 4)", 2, M(0))
+        Save(12, New Date(2024, 4, 6), M, 4, 400, "ADVMRP")
+        ' 4 ordered, none in stock: 4 to make, so 6 of the raw material to buy.
+        Assert.Equal({"AdvMrp Raw", "6.00", "0.00", "0.00", "6.00"}, Cells(Report("RawMaterialPlanningMRP", "01-04-2024", "31-03-2025"), "AdvMrp Raw"))
+    End Sub
 End Class

@@ -83,29 +83,38 @@ Partial Class frmReportLst
     End Function
 
     ' References opened by the vouchers matching Where (on VchItemRef T, Tran1 V). Mode "S": each reference of the period
-    ' with its quantity, what vouchers up to the To date adjusted and what is left pending; "P", "I", "M", "R": the ones
+    ' with its quantity, what vouchers up to the To date adjusted and what is left pending ("H" each adjusting voucher
+    ' under it with what it left pending); "P", "I", "M", "R": the ones
     ' still pending at the To date under each party, item, location or process (a job card's V4), the group's pending
     ' total on its heading row.
     Private Sub LoadRefReport(ByVal Title As String, ByVal Where As String, ByVal Mode As String)
         Dim Grp As String = If(Mode = "P", "Party", If(Mode = "I", "Item", If(Mode = "R", "Process", "Location"))), Det As String = If(Mode = "I", "Party", "Item")
-        If Mode = "S" Then RepColumns(Title, "Party", "Date", "Vch No.", "Item", "Quantity", "Adjusted", "Pending") Else RepColumns(Title, Grp & " / " & Det, "Date", "Vch No.", "Quantity", "Pending")
+        Dim Stmt As Boolean = Mode = "S" OrElse Mode = "H"
+        If Stmt Then RepColumns(Title, "Party", "Date", "Vch No.", "Item", "Quantity", "Adjusted", "Pending") Else RepColumns(Title, Grp & " / " & Det, "Date", "Vch No.", "Quantity", "Pending")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        If Mode <> "S" Then Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy") : SDate = New Date(1900, 1, 1)
-        Dim rs As ADODB.Recordset = RefRows(Where, SDate, EDate, If(Mode = "S", "V.dated, T.vchcode", Grp & ", V.dated, T.vchcode"))
+        If Not Stmt Then Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy") : SDate = New Date(1900, 1, 1)
+        Dim rs As ADODB.Recordset = RefRows(Where, SDate, EDate, If(Stmt, "V.dated, T.vchcode", Grp & ", V.dated, T.vchcode"))
         Dim Rows As New List(Of Object()), Tot(2) As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("MainQty").Value & ""), Pen As Double = Math.Round(Val(rs.Fields("Pen").Value & ""), 3)
-            If Mode = "S" OrElse Pen > 0 Then
+            If Stmt OrElse Pen > 0 Then
                 Dim Party As String = rs.Fields("Party").Value & ""
-                Rows.Add({rs.Fields(Grp).Value & "", rs.Fields(Det).Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), Q, Pen, VchTag(rs), If(Party = "", rs.Fields("Location").Value & "", Party), rs.Fields("Item").Value & ""})
+                Rows.Add({rs.Fields(Grp).Value & "", rs.Fields(Det).Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), Q, Pen, VchTag(rs), If(Party = "", rs.Fields("Location").Value & "", Party), rs.Fields("Item").Value & "", rs.Fields("refcode").Value})
                 Tot(0) += Q : Tot(1) += Q - Pen : Tot(2) += Pen
             End If
             rs.MoveNext()
         Loop
         For i As Integer = 0 To Rows.Count - 1
             Dim R As Object() = Rows(i)
-            If Mode = "S" Then
+            If Stmt Then
                 MastList.Items.Add(New ListViewItem({R(7), R(2), R(3), R(8), Format(R(4), "0.00"), Format(R(4) - R(5), "0.00"), Format(R(5), "0.00")}) With {.Tag = R(6)})
+                If Mode = "S" Then Continue For
+                Dim Left As Double = R(4), A As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.MainQty From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.refcode = ? And T.method = 2 And V.dated <= ?" & NotCancelled & " Order By V.dated, T.vchcode", 1, R(9), EDate)
+                Do While Not A.EOF
+                    Left += Val(A.Fields("MainQty").Value & "")
+                    MastList.Items.Add(New ListViewItem({"   " & VchName(Val(A.Fields("vchtype").Value & "")), Format(A.Fields("dated").Value, "dd-MM-yyyy"), Trim(A.Fields("VchNo").Value & ""), "", "", Format(-Val(A.Fields("MainQty").Value & ""), "0.00"), Format(Left, "0.00")}) With {.Tag = VchTag(A)})
+                    A.MoveNext()
+                Loop
                 Continue For
             End If
             If i = 0 OrElse Rows(i - 1)(0) <> R(0) Then
@@ -115,13 +124,13 @@ Partial Class frmReportLst
             End If
             MastList.Items.Add(New ListViewItem({"   " & R(1), R(2), R(3), Format(R(4), "0.00"), Format(R(5), "0.00")}) With {.Tag = R(6)})
         Next
-        If Mode = "S" Then MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00")})) Else MastList.Items.Add(New ListViewItem({"Total", "", "", Format(Tot(0), "0.00"), Format(Tot(2), "0.00")}))
+        If Stmt Then MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot(0), "0.00"), Format(Tot(1), "0.00"), Format(Tot(2), "0.00")})) Else MastList.Items.Add(New ListViewItem({"Total", "", "", Format(Tot(0), "0.00"), Format(Tot(2), "0.00")}))
     End Sub
 
     ' The references (T) opened by the vouchers (V) matching Where dated SDate to EDate, each with its item, party, location,
     ' process and what is pending on it at EDate (Pen), in the order OrderBy gives.
     Private Function RefRows(ByVal Where As String, ByVal SDate As Date, ByVal EDate As Date, ByVal OrderBy As String) As ADODB.Recordset
-        Return GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.ItemCode, T.MainQty, (Select name From Master1 Where code = T.PartyCode) as Party, (Select name From Master1 Where code = T.ItemCode) as Item, (Select name From Master1 Where code = T.MCCode) as Location, (Select name From Master1 Where code = T.v4) as Process, (Select sum(A.MainQty) From VchItemRef A Inner Join Tran1 B On B.vchcode = A.vchcode Where A.refcode = T.refcode And B.dated <= ? And Not (B.Cancelled <> 0)) as Pen From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.method = 1 And " & Where & " And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By " & OrderBy & ", T.Srno", 1, EDate, SDate, EDate)
+        Return GlobalConstant.KP_Query("Select T.vchcode, V.vchtype, V.seriescode, V.dated, V.VchNo, T.refcode, T.ItemCode, T.MainQty, (Select name From Master1 Where code = T.PartyCode) as Party, (Select name From Master1 Where code = T.ItemCode) as Item, (Select name From Master1 Where code = T.MCCode) as Location, (Select name From Master1 Where code = T.v4) as Process, (Select sum(A.MainQty) From VchItemRef A Inner Join Tran1 B On B.vchcode = A.vchcode Where A.refcode = T.refcode And B.dated <= ? And Not (B.Cancelled <> 0)) as Pen From VchItemRef T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.method = 1 And " & Where & " And V.dated >= ? And V.dated <= ?" & NotCancelled & " Order By " & OrderBy & ", T.Srno", 1, EDate, SDate, EDate)
     End Function
 
     ' The item lines of the period's vouchers matching Where (on Tran1 V), by party (each party's lines by date) or ByItem

@@ -39,6 +39,8 @@ Partial Class frmReportLst
             ' Work orders (30) and the job cards they open (references of RecType 41, each of a process), as frmPendingVch reads them.
             Case "WorkOrderStatement" : LoadRefReport("Work Order Statement", "V.vchtype = 30", "S")
             Case "PendingStockTransferStatement" : LoadRefReport("Pending Items for Stock Transfer", "V.vchtype = 30", "I")
+            Case "WorkOrderNoWiseStatement" : LoadRefReport("Work Order No. History", "V.vchtype = 30", "H")
+            Case "OpenJobCardDetailed" : LoadRefReport("Job Card Wise History", "V.vchtype = 30 And T.rectype = 41", "H")
             Case "OpenJobCardSatusReport" : LoadRefReport("Job Card Statement", "V.vchtype = 30 And T.rectype = 41", "S")
             Case "ProcessWisePendency", "Openingjobcardrefstatus" : LoadRefReport(If(NewMasterType = "ProcessWisePendency", "Process Wise Pendency", "Job Card Status (Process Wise)"), "V.vchtype = 30 And T.rectype = 41", "R")
             Case Else : Return False

@@ -103,4 +103,15 @@ Public Class AdvanceReportTests
         ' 4 ordered, none in stock: 4 to make, so 6 of the raw material to buy.
         Assert.Equal({"AdvMrp Raw", "6.00", "0.00", "0.00", "6.00"}, Cells(Report("RawMaterialPlanningMRP", "01-04-2024", "31-03-2025"), "AdvMrp Raw"))
     End Sub
+
+    <Fact>
+    Public Sub MonthlySummary_GivesEachMonthsMovementAndBalance()
+        Dim M As Long() = Masters("AdvMon")
+        Save(2, New Date(2024, 4, 1), M, 10, 500)
+        Save(2, New Date(2024, 6, 15), M, 5, 250)
+        Save(9, New Date(2024, 6, 20), M, 7, 700)
+        Dim L As ListView = Report("InventorySummaryVertical", "AdvMon Item", "01-04-2024", "30-06-2024")
+        Assert.Equal({"April 2024", "10.00", "0.00", "10.00"}, Cells(L, "April 2024"))
+        Assert.Equal({"June 2024", "5.00", "7.00", "8.00"}, Cells(L, "June 2024"))
+    End Sub
 End Class

@@ -1,9 +1,9 @@
 ' frmReportLst's inventory reports: True where NewMasterType is one of them. Most are one family (LoadInvFamily): the
 ' stock movements of the items (MasterBinItem: the item's opening and each stock line's rows by location and bin, V1 the
 ' signed main quantity; with the line's Tran2 row for its MRP V56, barcode T26 and parameters T27-T31), of their
-' batches and lots (ItemParameterDetails) or serial numbers (ItemSerialNumer), keyed by one of those and shown as
-' stock, ledger, ageing, expiry ...; the stock registers, bill sundry ledger, free quantity, critical level and
-' physical stock reports have loaders of their own (frmReportLst.Inventory2.vb).
+' batches (BatchDetails), parameter batches and lots (ItemParameterDetails) or serial numbers (ItemSerialNumer), keyed
+' by one of those and shown as stock, ledger, ageing, expiry ...; the stock registers, bill sundry ledger, free
+' quantity, critical level and physical stock reports have loaders of their own (frmReportLst.Inventory2.vb).
 Partial Class frmReportLst
     Private Const InvSupplier As String = "(Select name From Master1 Where code = T.Supplier)"
     Private Const InvParams As String = "L.T27, L.T28, L.T29, L.T30, L.T31"
@@ -15,7 +15,7 @@ Partial Class frmReportLst
             Case "BinWiseItemWise" : LoadInvFamily("Stock Status (Bin Item Wise)", "B", "(Select name From Master1 Where code = T.MasterCode2)", "Bin", "KI", "Bal")
             Case "StockStatusHSNCode_Wise" : LoadInvFamily("Stock Status (HSN Wise)", "B", "(Select T5 From Master1 Where code = T.MasterCode)", "HSN Code", "KI", "Det")
             Case "BundlingItems" : LoadInvFamily("Stock Status (Location Wise Combined)", "B", "(Select name From Master1 Where code = T.MasterCode1)", "Location", "KI", "Bal")
-            Case "ClosingStockSupplierwise" : LoadInvFamily("Stock Status (Supplier Wise)", "B", "(Select name From Master1 Where code = (Select top 1 P.v1 From Tran1 P Inner Join Tran2 Q On Q.vchcode = P.vchcode Where P.vchtype = 2 And Q.trantype = 1 And Q.mastercode1 = T.MasterCode And P.Cancelled = 0 Order By P.dated Desc))", "Supplier", "KI", "Bal")
+            Case "ClosingStockSupplierwise" : LoadInvFamily("Stock Status (Supplier Wise)", "B", "(Select name From Master1 Where code = (Select top 1 P.v1 From Tran1 P Inner Join Tran2 Q On Q.vchcode = P.vchcode Where P.vchtype = 2 And Q.trantype = 1 And Q.mastercode1 = T.MasterCode And P.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0) Order By P.dated Desc))", "Supplier", "KI", "Bal")
             Case "ClosingStockAlphabeticalwithImage" : LoadInvFamily("Closing Stock with Image", "B", "''", "", "I", "Bal") : InvImages()
             ' Stock reports
             Case "StockLedgerItemWiseBin" : LoadInvFamily("Item Ledger (Bin Wise)", "B", "(Select name From Master1 Where code = T.MasterCode2)", "Bin", "IK", "Ledger")
@@ -24,13 +24,16 @@ Partial Class frmReportLst
             Case "ItemDayBook" : LoadInvFamily("Item Day Book", "B", "''", "", "I", "Ledger")
             Case "ItemMCLedger" : LoadInvFamily("Item Location Ledger", "B", "(Select name From Master1 Where code = T.MasterCode1)", "Location", "IK", "Ledger")
             Case "BillSundryLedger" : LoadBillSundryLedger()
-            ' Batches (the parameter batch group is the same reports)
-            Case "BatchRefDtl", "ParameterBatchRefDtl" : LoadInvFamily("Batch Wise Ledger", "P", "T.BatchNo", "Batch No.", "IK", "Ledger")
-            Case "BatchExp", "ParameterBatchExp" : LoadInvFamily("Batch Expiry", "P", "T.BatchNo", "Batch No.", "IK", "Exp")
-            Case "BatchAgeing", "ParameterBatchAgeing" : LoadInvFamily("Batch Wise Ageing", "P", "T.BatchNo", "Batch No.", "IK", "Age")
+            ' Batches (BatchDetails), and the batches of parameterized items (ItemParameterDetails)
+            Case "BatchRefDtl" : LoadInvFamily("Batch Wise Ledger", "T", "T.BatchNo", "Batch No.", "IK", "Ledger")
+            Case "BatchExp" : LoadInvFamily("Batch Expiry", "T", "T.BatchNo", "Batch No.", "IK", "Exp")
+            Case "BatchAgeing" : LoadInvFamily("Batch Wise Ageing", "T", "T.BatchNo", "Batch No.", "IK", "Age")
+            Case "OnAccBatchEntry" : LoadInvFamily("On Account Batch Entries", "T", "T.BatchNo", "Batch No.", "IK", "OnAcc")
+            Case "SupplierBatchNoStk" : LoadInvFamily("Supplier Batch No. Stock", "T", "(Select name From Master1 Where code = T.SupplierName), T.BatchNo", "Supplier / Batch No.", "KI", "Bal")
+            Case "ParameterBatchRefDtl" : LoadInvFamily("Batch Reference Details", "P", "T.BatchNo", "Batch No.", "IK", "Ledger")
+            Case "ParameterBatchExp" : LoadInvFamily("Batch Expiry", "P", "T.BatchNo", "Batch No.", "IK", "Exp")
+            Case "ParameterBatchAgeing" : LoadInvFamily("Batch Wise Ageing", "P", "T.BatchNo", "Batch No.", "IK", "Age")
             Case "ParameterBatchNoWise" : LoadInvFamily("Batch No. Wise Stock", "P", "T.BatchNo", "Batch No.", "KI", "Det")
-            Case "OnAccBatchEntry" : LoadInvFamily("On Account Batch Entries", "P", "T.BatchNo", "Batch No.", "IK", "OnAcc")
-            Case "SupplierBatchNoStk" : LoadInvFamily("Supplier Batch No. Stock", "P", InvSupplier & ", T.BatchNo", "Supplier / Batch No.", "KI", "Bal")
             ' Parameters and lots
             Case "ClDetailed" : LoadInvFamily("Parameterized Stock (Detailed)", "B", InvParams, "Parameters", "IK", "Det")
             Case "ClAutoconfigured" : LoadInvFamily("Parameterized Stock (Columnar)", "B", InvParams, "Parameters", "IK", "Col")
@@ -92,12 +95,14 @@ Partial Class frmReportLst
 
     ' The stock movements up to EDate, oldest first: item I, date D, signed main quantity Q, batch expiry X, the voucher
     ' (none for an item's opening) and its party, then the key columns Keys. Src "B" reads MasterBinItem (T) with the
-    ' line's Tran2 row (L), "P" ItemParameterDetails (T), "S" ItemSerialNumer (T); stock vouchers only, as StockLines.
+    ' line's Tran2 row (L), "P" ItemParameterDetails (T), "T" BatchDetails (T, MasterCode2 the item), "S" ItemSerialNumer
+    ' (T); the items' openings (vchcode 0) and stock vouchers, as StockLines.
     Private Function InvMoves(ByVal Src As String, ByVal Keys As String, ByVal EDate As Date) As ADODB.Recordset
         Dim Cols As String, From As String
         Select Case Src
             Case "B" : Cols = "T.MasterCode as I, T.Dated as D, T.V1 as Q, '' as X" : From = "MasterBinItem T Left Join Tran2 L On L.vchcode = T.vchcode And L.trantype = 1 And L.SrNo = T.MCSrNo"
             Case "P" : Cols = "T.ItemCode as I, T.Dated as D, T.MainQty as Q, T.ExpDated as X" : From = "ItemParameterDetails T"
+            Case "T" : Cols = "T.MasterCode2 as I, T.Dated as D, T.MainQty as Q, T.ExpDated as X" : From = "BatchDetails T"
             Case Else : Cols = "T.ItemCode as I, T.Dated as D, T.MainQty as Q, '' as X" : From = "ItemSerialNumer T"
         End Select
         Return GlobalConstant.KP_Query("Select " & Cols & ", T.vchcode, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, " & Keys & " From " & From & " Left Join Tran1 V On V.vchcode = T.vchcode Where T.Dated <= ?" & NotCancelled & " And (T.vchcode = 0 Or (1 = 1" & StockVch & ")) Order By T.Dated, T.vchcode", 1, EDate)

@@ -90,4 +90,26 @@ Public Class InventoryReportTests
         ' Counted 15 against the books' 16 (the count itself moves no stock).
         Assert.Equal({"InvRep Widget", "15.00", "16.00", "-1.00"}, Rows_Of(Report("PSTSummaryWithStock", "31-03-2025"), "InvRep Widget"))
     End Sub
+    <Fact>
+    Public Sub BatchExpiry_GivesTheBatchStockAndTheDaysToItsExpiry()
+        Setup()
+        ' An opening batch as the item's batch screen saves it (BatchDetails, MasterCode2 the item).
+        GALRAZO.Tests.TestCompany.Exec("Delete From BatchDetails Where MasterCode2 = " & Item)
+        GALRAZO.Tests.TestCompany.Exec("Insert Into BatchDetails (vchcode, Vchtype, Method, Dated, ExpDated, BatchNo, MasterCode1, MasterCode2, MainQty) Values (0, 0, 'New Batch', #01-Apr-2024#, #31-Jul-2024#, 'B1', 201, " & Item & ", 6)")
+        ' As on 15-06-2024: 6 of B1, 46 days before 31-07-2024.
+        Assert.Equal({"InvRep Widget", "B1", "31-07-2024", "46", "6.00"}, Rows_Of(Report("BatchExp", "15-06-2024"), "InvRep Widget"))
+    End Sub
+    <Fact>
+    Public Sub BillSundryLedger_GivesEachSundryItsVoucherAmounts()
+        Setup()
+        Dim BS As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select min(code) as c From Master1 Where mastertype = 9").Fields("c").Value)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails
+        Vch.SeriesCode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 9) : Vch.VchDate = New Date(2024, 6, 20) : Vch.Vchno = "IRS1".PadLeft(20, " "c) : Vch.Party = 1083
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+        Vch.GridBSInfo = {New InventryVoucherUDT.TranInvBSundry With {.BSCode = BS, .Amount = 25, .BSType = ""}}
+        If GALRAZO.Tests.TestCompany.Rows("Select vchcode From Tran1 Where VchNo Like '%IRS1'").EOF Then Call New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
+        Dim Rows As List(Of String()) = Report("BillSundryLedger", "31-03-2025"), At As Integer = Rows.FindIndex(Function(r) r(3) = "IRS1")
+        Assert.Equal({"20-06-2024", "Sales", "IRS1", "25.00"}, Rows(At).Skip(1).ToArray())
+        Assert.Equal(GlobalConstant.C_MS.MasterCode2Name(BS), Rows.Take(At).Last(Function(r) Not r(0).StartsWith(" "))(0))
+    End Sub
 End Class

@@ -155,11 +155,11 @@ Partial Class frmReportLst
         End Select
     End Sub
 
-    ' Opening (before SDate), inward and outward of the movements M.
+    ' Opening (before SDate, and the items' openings), inward and outward of the movements M.
     Private Shared Function InvSums(ByVal M As List(Of Object()), ByVal SDate As Date) As Double()
         Dim V(2) As Double
         For Each R In M
-            If CDate(R(2)) < SDate Then V(0) += R(3) Else If R(3) > 0 Then V(1) += R(3) Else V(2) -= R(3)
+            If CDate(R(2)) < SDate OrElse R(6) = "Opening" Then V(0) += R(3) Else If R(3) > 0 Then V(1) += R(3) Else V(2) -= R(3)
         Next
         Return V
     End Function
@@ -228,7 +228,7 @@ Partial Class frmReportLst
         End If
         For Each P In Pairs
             Dim Bal As Double = InvSums(P.Value, SDate)(0), Name As String = P.Value(0)(0) & If(P.Value(0)(1) <> "", " - " & P.Value(0)(1), "")
-            Dim Period As List(Of Object()) = P.Value.FindAll(Function(x) CDate(x(2)) >= SDate)
+            Dim Period As List(Of Object()) = P.Value.FindAll(Function(x) CDate(x(2)) >= SDate AndAlso x(6) <> "Opening")
             If Period.Count = 0 AndAlso (Mode <> "Ledger" OrElse Math.Round(Bal, 3) = 0) Then Continue For
             If Mode = "Ledger" Then MastList.Items.Add(New ListViewItem({Name, Format(SDate, "dd-MM-yyyy"), "Opening", "", "", "", Format(Bal, "0.00")}))
             For Each R In Period

@@ -52,6 +52,8 @@ Public Class InventoryReportTests
         Assert.Equal({"   100", "0.00", "10.00", "4.00", "6.00"}, Under(Report("MRPDetailed", "15-06-2024"), "InvRep Widget"))
         ' Main Store: opening 10 + 10 - 3 - 1 free = 16.
         Assert.Equal({"   InvRep Widget", "16.00"}, Rows_Of(Report("BundlingItems", "15-06-2024"), "   InvRep Widget"))
+        ' The item's opening of 10 opens its day book, not as an inward line of the period.
+        Assert.Equal({"InvRep Widget", "01-04-2024", "Opening", "", "", "", "10.00"}, Rows_Of(Report("ItemDayBook", "15-06-2024"), "InvRep Widget"))
         ' As on 15-06: the sale of 4 takes the April 5 first, leaving 1 of 75 days (61-90) and June's 5 of 14 days.
         Assert.Equal({"   UBC1", "5.00", "0.00", "1.00", "0.00", "6.00"}, Under(Report("BarcodeWiseAgeing", "15-06-2024"), "InvRep Widget"))
     End Sub

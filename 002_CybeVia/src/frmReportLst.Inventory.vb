@@ -150,7 +150,7 @@ Partial Class frmReportLst
         Loop
         Select Case Mode
             Case "Ledger", "Trans", "OnAcc", "Dup" : InvMovementRows(Pairs, Mode, SDate)
-            Case "Col" : InvColumnar(Pairs, Title, Head)
+            Case "Col" : InvColumnar(Pairs, Title)
             Case Else : InvStockRows(Pairs, Mode, SDate, EDate, Levels.Length = 2)
         End Select
     End Sub
@@ -246,7 +246,7 @@ Partial Class frmReportLst
     End Sub
 
     ' Each item's closing stock with a column per key.
-    Private Sub InvColumnar(ByVal Pairs As SortedDictionary(Of String, List(Of Object())), ByVal Title As String, ByVal Head As String)
+    Private Sub InvColumnar(ByVal Pairs As SortedDictionary(Of String, List(Of Object())), ByVal Title As String)
         Dim Cl As New Dictionary(Of String, Double)
         For Each P In Pairs
             Dim V As Double() = InvSums(P.Value, Date.MaxValue)

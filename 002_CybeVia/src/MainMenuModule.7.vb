@@ -167,6 +167,7 @@ Partial Module MainMenuModule
             Case "WorkOrder" : VchTypeNo = 30
             Case "PackingList" : VchTypeNo = 35
             Case "PStkVerification" : VchTypeNo = 36
+            Case "OpeningInfo" : If Node.Name = "ListOpenInfoRef" Then MenuEnterClick(Node.Name) ' the opening references' list
         End Select
         If VchTypeNo = 0 Then Exit Sub
         If Node.Name.EndsWith("List") Then

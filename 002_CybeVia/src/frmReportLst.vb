@@ -151,10 +151,10 @@ Partial Public Class frmReportLst
     Private prg As Integer
     Public SelectedMaster() As String
     ''' <summary>
-    ''' This list is Nothing until created. Being an untyped ArrayList, its items come back as
-    ''' Object and need a cast on read.
+    ''' Starts empty, so a caller can Add its filters (the history buttons add the code). Being an
+    ''' untyped ArrayList, its items come back as Object and need a cast on read.
     ''' </summary>
-    Public ReportFilters As System.Collections.ArrayList
+    Public ReportFilters As New System.Collections.ArrayList
     Public tempvar121 As Boolean
     Public tempcode As Integer
     Public NewMasterType As String

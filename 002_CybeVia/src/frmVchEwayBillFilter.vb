@@ -104,6 +104,8 @@ Public Class frmVchEwayBillFilter
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim tmpfrmReportLst As New frmReportLst
         tmpfrmReportLst.tmpvchcode = Vchcode
+        ' A bulk run (types 3 and 4) checks the vouchers of its list.
+        If EwayBillType > 2 Then tmpfrmReportLst.ReportFilters.AddRange(Split(TempVchcode, "Æ"))
         tmpfrmReportLst.NewMasterType = "EwayBillError"
 
         tmpfrmReportLst.ShowDialog()

@@ -79,13 +79,12 @@ Partial Class frmReportLst
         MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(Tot, "0.00")}))
     End Sub
 
-    ' The opening references entered under Opening Information: VchItemRef rows of no voucher (vchcode 0); the schema keeps
-    ' their Dated as a number column, so the date comes back as text.
+    ' The opening references entered under Opening Information: VchItemRef rows of no voucher (vchcode 0).
     Private Sub LoadOpenInfoRefList()
         RepColumns("Opening Information List", "Party", "Vch Type", "Ref No.", "Item", "Date", "Due Date", "Quantity", "Amount")
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select R.VchType, R.RefNo, R.Dated, R.DueDate, R.MainQty, R.Amount, (Select name From Master1 Where code = R.PartyCode) as Party, (Select name From Master1 Where code = R.ItemCode) as Item From VchItemRef R Where R.vchcode <= 0 Order By 7, R.Dated, R.RefCode", 1)
         Do While Not rs.EOF
-            MastList.Items.Add(New ListViewItem({rs.Fields("Party").Value & "", ListVchCaption(Val(rs.Fields("VchType").Value & "")), rs.Fields("RefNo").Value & "", rs.Fields("Item").Value & "", Format(CDate(rs.Fields("Dated").Value), "dd-MM-yyyy"), Format(rs.Fields("DueDate").Value, "dd-MM-yyyy"), Format(Val(rs.Fields("MainQty").Value & ""), "0.00"), Format(Val(rs.Fields("Amount").Value & ""), "0.00")}))
+            MastList.Items.Add(New ListViewItem({rs.Fields("Party").Value & "", ListVchCaption(Val(rs.Fields("VchType").Value & "")), rs.Fields("RefNo").Value & "", rs.Fields("Item").Value & "", Format(rs.Fields("Dated").Value, "dd-MM-yyyy"), Format(rs.Fields("DueDate").Value, "dd-MM-yyyy"), Format(Val(rs.Fields("MainQty").Value & ""), "0.00"), Format(Val(rs.Fields("Amount").Value & ""), "0.00")}))
             rs.MoveNext()
         Loop
     End Sub

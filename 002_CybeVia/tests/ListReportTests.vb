@@ -75,4 +75,16 @@ Public Class ListReportTests
         Assert.Contains("Vehicle No. or Transporter ID not given", Errs)
         Assert.All(F.MastList.Items.Cast(Of ListViewItem), Sub(r) Assert.Equal(Code, CType(r.Tag, Long())(0)))
     End Sub
+
+    <Fact>
+    Public Sub ListOpenInfoRef_ListsTheOpeningReferencesWithTheirDates_NotAVouchersReference()
+        TestCompany.Open()
+        ' As frmOpenInforSOPOSQPQ saves a pending sale order of Cash (1083) for item 4, and a voucher's own reference.
+        For Each R In {"0, 'LSTOPN'", "99, 'LSTVCH'"}
+            TestCompany.Exec("Insert into VchItemRef (RefCode, ItemSrNo, RecType, AdjRecType, Method, VchType, PartyCode, ItemCode, SrNo, Dated, DueDate, MainQty, Amount, VchCode, RefNo) values (900, 1, 0, 12, 1, 12, 1083, 4, 1, #20-Mar-2024#, #20-Apr-2024#, 4, 320, " & R & ")")
+        Next
+        Dim Got As List(Of String()) = Rows(Load("ListOpenInfoRef", "01-04-2024", "31-03-2025"))
+        Assert.Contains({"Cash", "Sale Order", "LSTOPN", GlobalConstant.C_MS.MasterCode2Name(4), "20-03-2024", "20-04-2024", "4.00", "320.00"}, Got)
+        Assert.DoesNotContain(Got, Function(r) r(2) = "LSTVCH")
+    End Sub
 End Class

@@ -35,15 +35,15 @@ Public Class FrmApplyFormula
             Exit Sub
         End If
         P_Method = Formula
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub txtOperator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtOperator.Load

@@ -58,6 +58,6 @@ Partial Public Class FrmBCodingStruct
         ' The saved structure goes back to the designer that opened this dialog.
         P_BarCdeCodingStruct = Trim(KpListBox1.TextBox1.Text)
         MsgBox("Barcode Coding Saved ...", MsgBoxStyle.Information)
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

@@ -21,12 +21,12 @@ Public Class FrmBCodingStruct
 
 
     Private Sub CmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdQuit.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 
     Private Sub lblClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub KpListBox1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpListBox1.Load

@@ -161,6 +161,7 @@ Partial Public Class FrmBarCodeDesigner
     Private Sub cmdbarcodecoding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbarcodecoding.Click, CmdClearbarcode.Click
         P_BarCdeCodingStruct = lblCoding.Text
         FrmBCodingStruct.ShowDialog(Me)
+        FrmBCodingStruct.Dispose()
         lblCoding.Text = P_BarCdeCodingStruct
         Call SetBarCodelabel()
     End Sub

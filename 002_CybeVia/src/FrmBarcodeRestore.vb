@@ -42,6 +42,7 @@ Public Class FrmBarcodeRestore
                 .lblMessage.Text = "Select A Valid File Path"
                 .TopMost = True
                 .ShowDialog(Me)
+                .Dispose()
             End With
             TextBox1.Focus()
             Exit Sub
@@ -179,6 +180,7 @@ Public Class FrmBarcodeRestore
                 .lblTitle.Text = "Restore Format"
                 .lblMessage.Text = "Format Restore Successfully !!!!"
                 .ShowDialog(Me)
+                .Dispose()
             End With
             Me.Close() : Me.Dispose()
         End If

@@ -49,7 +49,7 @@ Public Class FrmComposite
         Me.Dispose()
     End Sub
     Private Sub CmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdQuit.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     ''' <summary>
     ''' KeyPreview is on, so F2 (save) and Escape (close) reach the form before the focused control
@@ -434,7 +434,7 @@ Public Class FrmComposite
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub txtWidth_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtWidth.Load
 

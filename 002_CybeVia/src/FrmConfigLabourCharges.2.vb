@@ -16,8 +16,8 @@ Partial Public Class FrmConfigLabourCharges
         frmMsgYesNo.Dispose()
 
         If YesNoClick = 1 Then
-            ' Disposing a shown form also closes it. Any answer other than 1 leaves the form open.
-            Me.Dispose()
+            ' The caller disposes the form after ShowDialog. Any answer other than 1 leaves the form open.
+            Me.Close()
         End If
     End Sub
     ''' <summary>
@@ -48,7 +48,7 @@ Partial Public Class FrmConfigLabourCharges
             frmMsgYesNo.Dispose()
 
             If YesNoClick = 1 Then
-                Me.Dispose()
+                Me.Close()
             End If
         ElseIf e.KeyCode = Keys.Escape And FirstTime_Keypress = True Then
             YesNoClick = 0
@@ -59,7 +59,7 @@ Partial Public Class FrmConfigLabourCharges
             frmMsgYesNo.Dispose()
 
             If YesNoClick = 1 Then
-                Me.Dispose()
+                Me.Close()
             End If
         Else
 

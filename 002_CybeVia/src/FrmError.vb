@@ -1,9 +1,9 @@
 Public Class FrmError
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub LabelC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelC.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 

@@ -70,6 +70,7 @@ Partial Public Class FrmMainBarCode
             .lblTitle.Text = "Backup Format"
             .lblMessage.Text = "Format Backup Successfully !!!!"
             .ShowDialog(Me)
+            .Dispose()
         End With
     End Sub
 

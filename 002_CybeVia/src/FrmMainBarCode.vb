@@ -47,6 +47,7 @@ Public Class FrmMainBarCode
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         My.Forms.FrmPrintFromExcel.ShowDialog(Me)
+        My.Forms.FrmPrintFromExcel.Dispose()
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click

@@ -389,12 +389,11 @@ Lbl_Exit:
     End Function
 
     Private Sub CmdQuit_Click(sender As Object, e As EventArgs) Handles CmdQuit.Click
-        ' Disposing closes the form. There is no separate Close call.
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub lblClose_Click(sender As Object, e As EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub PickBackColor_Click(sender As Object, e As EventArgs) Handles PickBackColor.Click

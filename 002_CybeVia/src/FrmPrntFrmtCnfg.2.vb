@@ -42,6 +42,6 @@ Partial Public Class FrmPrntFrmtCnfg
             End If
         Next
         InvPrinterConfiguration = String.Join("|", Array.ConvertAll(Fields(), Function(C) FieldBox(C).Text.Replace("|", "")))
-        Dispose()
+        Close()
     End Sub
 End Class

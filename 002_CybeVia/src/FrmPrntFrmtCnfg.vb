@@ -12,10 +12,10 @@ Public Class FrmPrntFrmtCnfg
     ''' The form is borderless, so this "X" label takes the place of a title-bar close box.
     ''' </summary>
     Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
-        Dispose()
+        Close()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dispose()
+        Close()
     End Sub
 End Class

@@ -111,7 +111,7 @@ Partial Public Class frmAccItemList
     End Sub
 
     Private Sub frmAccItemList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.Escape Then Me.Dispose()
+        If e.KeyCode = Keys.Escape Then Me.Close()
         ' And binds tighter than Or, so this reads as (Alt and E) or (Ctrl and E).
         If e.Alt And e.KeyCode = Keys.E Or e.Control And e.KeyCode = Keys.E Then
             ' The date uses dashes, not slashes, because a slash cannot appear in a file name.

@@ -6,21 +6,21 @@ Partial Public Class frmBulkItemFeature
     End Sub
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ' Label4 is the title bar's "X": it ends the screen as Button2 does.
     Private Sub Label4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label4.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
-    ''' Escape ends the screen the same way Button2 does, by disposing the form rather than hiding
-    ''' it. Any values entered on the screen are gone afterwards.
+    ''' Escape ends the screen the same way Button2 does; the caller disposes the form, so any
+    ''' values entered on the screen are gone afterwards.
     ''' </summary>
     Private Sub frmBulkItemFeature_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 

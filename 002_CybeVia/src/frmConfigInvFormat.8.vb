@@ -733,5 +733,6 @@ Partial Public Class frmConfigInvFormat
         FrmPrntFrmtCnfg.FormatName = C_MS.MasterCode2Name(ModMasterCode)
         FrmPrntFrmtCnfg.ShowDialog()
         InvPrinterConfiguration = FrmPrntFrmtCnfg.InvPrinterConfiguration
+        FrmPrntFrmtCnfg.Dispose()
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Public Class frmHSNUpdateUtility
 
     Private Sub frmHSNUpdateUtility_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Escape Then Me.Dispose()
+        If e.KeyCode = Keys.Escape Then Me.Close()
         If e.KeyCode = Keys.F2 And cmdSave.Enabled = True Then cmdSave_Click(sender, e)
     End Sub
 

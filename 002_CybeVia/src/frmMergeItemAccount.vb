@@ -689,12 +689,12 @@ Public Class frmMergeItemAccount
 #End Region
 
     ''' <summary>
-    ''' Escape disposes the form directly, without going through Close. Alt+S and F2 run the same
+    ''' Escape closes the form. Alt+S and F2 run the same
     ''' checks as the OK button.
     ''' </summary>
     Private Sub frmMergeItemAccount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose()
+            Me.Close()
         ElseIf (e.KeyCode = Keys.S And e.Alt) Or e.KeyCode = Keys.F2 Then
             Button1_Click(sender, e)
         Else

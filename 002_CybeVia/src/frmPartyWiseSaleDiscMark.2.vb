@@ -27,7 +27,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' Only an answer of 1 closes the screen; any other value, including the 0 set before the
         ' prompt, keeps it open.
         If CompInfo.YesNoClick = 1 Then
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 

@@ -366,7 +366,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             ' fresh instance.
             My.Forms.frmMsgYesNo.Dispose()
             If YesNoClick = 1 Then
-                Me.Dispose()
+                Me.Close()
             End If
 
         ElseIf e.KeyCode = Keys.Escape And Me.FirstTime_Keypress = True Then
@@ -377,7 +377,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             My.Forms.frmMsgYesNo.ShowDialog(Me)
             My.Forms.frmMsgYesNo.Dispose()
             If YesNoClick = 1 Then
-                Me.Dispose()
+                Me.Close()
             End If
 
         ElseIf (e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2 And TabControl1.TabCount = TabControl1.SelectedIndex + 1) Then

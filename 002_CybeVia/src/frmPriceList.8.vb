@@ -237,8 +237,7 @@ Partial Public Class frmPriceList
     Private Sub CmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdQuit.Click
 
 
-        ' Dispose does not raise FormClosing or FormClosed, so close handlers do not run on Quit.
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -49,11 +49,14 @@ Public Class frmSetReportSizeFont
         txtFontSize.TextBox1.Text = 10
         txtFontSize.ListBox1.Text = 10
 
-        ' The saved values replace the Verdana/10 defaults set just above.
-        txtFontname.TextBox1.Text = ConfReportFontSizeVij.Font
-        txtFontname.ListBox1.Text = ConfReportFontSizeVij.Font
-        txtFontSize.TextBox1.Text = ConfReportFontSizeVij.Size
-        txtFontSize.ListBox1.Text = ConfReportFontSizeVij.Size
+        ' The saved values replace the Verdana/10 defaults set just above; a company that has
+        ' saved none keeps the defaults.
+        If ConfReportFontSizeVij.Font <> "" Then
+            txtFontname.TextBox1.Text = ConfReportFontSizeVij.Font
+            txtFontname.ListBox1.Text = ConfReportFontSizeVij.Font
+            txtFontSize.TextBox1.Text = ConfReportFontSizeVij.Size
+            txtFontSize.ListBox1.Text = ConfReportFontSizeVij.Size
+        End If
         ModifyLoadreferencelist(txtFontname.TextBox1.Text, Val(txtFontSize.TextBox1.Text))
     End Sub
 

@@ -644,11 +644,11 @@ Public Class frmStdNarration
         C_MConfig.SetStandardNarrMaster(StdNarr, CurrentUser) 'It will save Narration in Default Narration Master
 
         ' When opened to create a master, the caller gets the voucher type name in Master_F3 and
-        ' the form is disposed.
+        ' the form closes.
         If F3CreateMaster Then
             Master_F3 = StdNarr.Name
             Master_F3New = False
-            Me.Dispose()
+            Me.Close()
         End If
         ' A modified entry closes the form after saving. A new entry keeps it open for further
         ' entries.

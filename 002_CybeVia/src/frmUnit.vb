@@ -15,7 +15,7 @@ Public Class frmUnit
     Private Enum ChecklistHistoryType : DataMaster = 1 : End Enum
     Private Enum CheckListMethod : Added = 1 : Modified = 2 : End Enum
     ''' <summary>
-    ''' When set, a successful save returns the name through Master_F3 and disposes the form.
+    ''' When set, a successful save returns the name through Master_F3 and closes the form.
     ''' </summary>
     Public F3CreateMaster As Boolean
     ''' <summary>
@@ -256,11 +256,11 @@ Public Class frmUnit
             txtName.Focus()
 
             ' When opened to create a unit from another screen, the new name goes back through
-            ' Master_F3 and the form is disposed.
+            ' Master_F3 and the form closes.
             If F3CreateMaster Then
                 GlobalConstant.Master_F3 = .Name
                 Master_F3New = False
-                Me.Dispose()
+                Me.Close()
             End If
 
             ' In modify mode the saved name goes back through Master_AltM and the form closes. In

@@ -411,7 +411,7 @@ Public Class frmUpdateDailyMessage
 
     ''' <summary>
     ''' Dispatch is by the clicked label text, resolved late-bound. F1 and F2 return without action
-    ''' here, and Esc disposes the form without the confirmation used by the Quit button.
+    ''' here, and Esc closes the form without the confirmation used by the Quit button.
     ''' </summary>
     Private Sub KpBackScreen1_ShortCutId(sender As Object, e As System.EventArgs) Handles KpBackScreen1.ShortCutId
         Dim VchoucherType As Long
@@ -421,7 +421,7 @@ Public Class frmUpdateDailyMessage
         End If
 
         If sender.text = "Esc. - Quit" Then
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 

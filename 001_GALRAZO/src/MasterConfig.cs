@@ -1391,7 +1391,16 @@ namespace GALRAZO
 			return (T)MasterRowIO.FillFirst(Master, GlobalConstant.C_EQ.RunSqlQueryReturn(ref Sql, ref QType), Map);
 		}
 
-		// Writes the master: a new row (next free Code) when MasterCode is 0 or not stored yet,
+		// The code of a new master a user makes: the next free code above 5000, where the first commit puts the
+		// user's masters (the merge deletes, and the import from an older company takes as the user's, only the
+		// masters above 5000); the predefined masters a new company gets lie below.
+		public static long NewMasterCode()
+		{
+			object Max = MasterRowIO.Column(GlobalConstant.KP_Query("SELECT Max(Code) as MaxCode FROM Master1", 1), "MaxCode");
+			return System.Math.Max(Max == null ? 0 : Conversions.ToLong(Max), 5000) + 1;
+		}
+
+		// Writes the master: a new row (NewMasterCode) when MasterCode is 0 or not stored yet,
 		// otherwise the mapped columns of the stored row.
 		private static long SaveMaster(object Master, int MasterType, string Map, long MasterCode)
 		{
@@ -1411,13 +1420,7 @@ namespace GALRAZO
 			}
 			else
 			{
-				if (MasterCode == 0)
-				{
-					Sql = "SELECT Max(Code) as MaxCode FROM Master1";
-					rs = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Sql, ref QType);
-					object Max = (rs == null || rs.EOF) ? null : MasterRowIO.Column(rs, "MaxCode");
-					MasterCode = (Max == null ? 0 : Conversions.ToLong(Max)) + 1;
-				}
+				if (MasterCode == 0) MasterCode = NewMasterCode();
 				string Names = "Code,MasterType", Vals = Conversions.ToString(MasterCode) + "," + Conversions.ToString(MasterType);
 				foreach (string[] V in Values)
 				{

@@ -16,11 +16,8 @@ Public Class FrmAddNew
         Me.Close() : Me.Dispose()
     End Sub
     Private Function GetMaxCode() As Long
-        Dim MRs As ADODB.Recordset
-        MRs = New ADODB.Recordset
-        MRs.Open("Select Max(Code) as m1  from Master1 ", KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
-        ' On an empty table Max is null, which becomes 0 here, so the first code is 1.
-        GetMaxCode = Val(MRs.Fields("m1").Value.ToString) + 1
+        ' A new master's code: the next free code above 5000 (MasterConfig.NewMasterCode).
+        GetMaxCode = MasterConfig.NewMasterCode()
     End Function
 
     Private Sub FrmAddNew_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

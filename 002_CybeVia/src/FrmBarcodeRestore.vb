@@ -186,12 +186,10 @@ Public Class FrmBarcodeRestore
         End If
     End Sub
     ''' <summary>
-    ''' Returns the highest Code plus one, for example 57 gives 58. An empty table gives 1.
+    ''' Returns the code of a new master (the next free code above 5000, MasterConfig.NewMasterCode).
     ''' </summary>
     Private Function GetMaxCode() As Long
-        Dim MRs As New ADODB.Recordset
-        MRs.Open("Select Max(Code) as m1  from Master1 ", CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
-        GetMaxCode = Val(MRs.Fields("m1").Value.ToString) + 1
+        GetMaxCode = MasterConfig.NewMasterCode()
     End Function
 
     ''' <summary>

@@ -60,6 +60,7 @@ Public Class frmMultipleMaster
                 Cols.Add("[" & Tg & "]") : Vals.Add(V)
             Next
             If Code = 0 Then
+                Cols.Add("code") : Vals.Add(MasterConfig.NewMasterCode())
                 Cols.Add("mastertype") : Vals.Add(Mastertype)
                 If Not Tags.Contains("PrintName", StringComparer.OrdinalIgnoreCase) Then Cols.Add("PrintName") : Vals.Add(Nm)
                 GlobalConstant.KP_Query("Insert into Master1 (" & String.Join(",", Cols) & ") values (" & String.Join(",", Cols.Select(Function(c) "?")) & ")", 1, Vals.ToArray())

@@ -85,37 +85,9 @@ namespace GALRAZO
             // With no state given, the company's own (CompanyInfo State), whose code the rows carry as the voucher form
             // writes CompStateCode.
             if (CompStateName == "") CompStateName = Convert.ToString(MasterRowIO.Column(GlobalConstant.KP_Query("Select State From CompanyInfo order by SrNo desc", 0), "State"));
-            // The first step recomputes v61, v45 and v3 on the item lines (trantype 1). Every
-            // later branch reads these columns, so it must run before any GSTSummary row is built.
-            // v45 and v3 always become v11 minus the line's tax and cess parts (v49, v50, v51,
-            // v58, v60). In tax-inclusive line mode, v61 gets that same net value. In every other
-            // case v61 holds the tax total itself. Example with v11 = 118 and taxes 9 + 9:
-            // inclusive gives v61 = 100, otherwise v61 = 18, and v45 = 100 either way.
-            if (STypes.TaxType == 2 && STypes.TaxInclu) {
-                ExecuteQuery QN = GlobalConstant.C_EQ;
-                QryString = "update tran2 set v61 = v11-(v49+v50+v51+v58+v60),v45 = v11-(v49+v50+v51+v58+v60),v3 = v11-(v49+v50+v51+v58+v60) where   trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
-
-                j = 1;
-                i = 0;
-                Value3 = "";
-                QN.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
-            }
-            else if (STypes.TaxType == 2 && !STypes.TaxInclu) {
-                ExecuteQuery QN = GlobalConstant.C_EQ;
-                Value3 = "update tran2 set v61 = v49+v50+v51+v58+v60,v45 = v11-(v49+v50+v51+v58+v60),v3 = v11-(v49+v50+v51+v58+v60) where   trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
-                j = 1;
-                i = 0;
-                QryString = "";
-                QN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
-            }
-            else {
-                ExecuteQuery QN = GlobalConstant.C_EQ;
-                Value3 = "update tran2 set v61 = v49+v50+v51+v58+v60,v45 = v11-(v49+v50+v51+v58+v60),v3 = v11-(v49+v50+v51+v58+v60) where   trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
-                j = 1;
-                i = 0;
-                QryString = "";
-                QN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
-            }
+            // The first step recomputes the item lines' tax amounts (RegenrateItemTaxAmt). Every later branch reads
+            // them, so it must run before any GSTSummary row is built.
+            RegenrateItemTaxAmt(Vchcode, STypes);
 
             i = 0;
             QryString = "";

@@ -18,7 +18,15 @@ namespace GALRAZO
             RegenrateByType(VchCode, FormID);
         }
 
-        private void RegenrateByType(long VchCode, string FormID)
+        // **Purpose            :Recalculates a saved sale/purchase voucher's item tax amounts (Tran2 v61, with v45 and
+        //                       v3) from its lines' tax and cess amounts, by the voucher's type, as the first step of
+        //                       its GST-summary rebuild does; its GSTSummary rows stay as they are.
+        public void Regenrate_ItemTaxAmt(long VchCode)
+        {
+            RegenrateByType(VchCode, "", true);
+        }
+
+        private void RegenrateByType(long VchCode, string FormID, bool ItemTaxOnly = false)
         {
             ADODB.Recordset rs = GlobalConstant.KP_Query("Select v3 From Tran1 where vchcode = ?", 1, VchCode);
             // RegenrateGSTSummary reads the voucher's first stock line (a line with its material centre), so a
@@ -27,7 +35,37 @@ namespace GALRAZO
             long TypeCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["v3"].Value is System.DBNull ? 0 : rs.Fields["v3"].Value));
             InventryVoucherUDT.udtMasterSaleType STypes = (InventryVoucherUDT.udtMasterSaleType)MasterRowIO.CopyByName(MasterConfig.LoadSaleTypeMaster(TypeCode), typeof(InventryVoucherUDT.udtMasterSaleType));
             StopRegenarateProcess = false;
-            RegenrateGSTSummary(ref VchCode, ref STypes, FormID);
+            if (ItemTaxOnly) RegenrateItemTaxAmt(VchCode, STypes);
+            else RegenrateGSTSummary(ref VchCode, ref STypes, FormID);
+        }
+
+        // Recomputes v61, v45 and v3 on the item lines (trantype 1), the first step of RegenrateGSTSummary.
+        // Every later branch of the rebuild reads these columns.
+        // v45 and v3 always become v11 minus the line's tax and cess parts (v49, v50, v51,
+        // v58, v60). In tax-inclusive line mode, v61 gets that same net value. In every other
+        // case v61 holds the tax total itself. Example with v11 = 118 and taxes 9 + 9:
+        // inclusive gives v61 = 100, otherwise v61 = 18, and v45 = 100 either way.
+        private void RegenrateItemTaxAmt(long Vchcode, InventryVoucherUDT.udtMasterSaleType STypes)
+        {
+            int i, j;
+            string Value3, QryString;
+            if (STypes.TaxType == 2 && STypes.TaxInclu) {
+                ExecuteQuery QN = GlobalConstant.C_EQ;
+                QryString = "update tran2 set v61 = v11-(v49+v50+v51+v58+v60),v45 = v11-(v49+v50+v51+v58+v60),v3 = v11-(v49+v50+v51+v58+v60) where   trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
+
+                j = 1;
+                i = 0;
+                Value3 = "";
+                QN.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
+            }
+            else {
+                ExecuteQuery QN = GlobalConstant.C_EQ;
+                Value3 = "update tran2 set v61 = v49+v50+v51+v58+v60,v45 = v11-(v49+v50+v51+v58+v60),v3 = v11-(v49+v50+v51+v58+v60) where   trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
+                j = 1;
+                i = 0;
+                QryString = "";
+                QN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            }
         }
     }
 }

@@ -588,8 +588,9 @@ Partial Module MainMenuModule
                 End If
 
 
-            Case "RegenerateDualVch"
-                ' Same backup prompt and answer handling as the re-index entry.
+            Case "RegenerateDualVch", "UpdateVchGstSummary", "RecalItemTaxAmt"
+                ' Same backup prompt and answer handling as the re-index entry. The voucher GST summary
+                ' update is the same rebuild; the item tax recalculation runs only its first step.
                 YesNoClick = 0
                 frmMsgYesNo.tmpYesNo = True
                 frmMsgYesNo.tmpfocusNo = True
@@ -602,6 +603,8 @@ Partial Module MainMenuModule
                 Else
                     frmMsgYesNo.Dispose()
                     Dim frms As New frmRegenrate
+                    frms.ItemTaxOnly = NodeText = "RecalItemTaxAmt"
+                    If NodeText <> "RegenerateDualVch" Then frms.lblTitle.Text = If(frms.ItemTaxOnly, "Recalculate Item Tax Amount", "Update Voucher Gst Summary")
                     frms.ShowDialog()
                     frms.Dispose()
                 End If

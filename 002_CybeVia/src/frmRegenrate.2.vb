@@ -1,6 +1,6 @@
 ' Regenerate voucher: the chosen sale/purchase-side vouchers in the date range (all kinds, or the ticked ones, each
 ' with its series or all; with Apply Filter Y only those of the sale or purchase type chosen) are rebuilt one by
-' one through InventryVchRegenrate with the progress bar. Esc / X stop a run (as does No on a rebuild prompt),
+' one through InventryVchRegenrate with the progress bar (with ItemTaxOnly only their item tax amounts). Esc / X stop a run (as does No on a rebuild prompt),
 ' otherwise close; F2 / OK run.
 Partial Class frmRegenrate
     Private Function Choices() As Object()()
@@ -74,7 +74,9 @@ Partial Class frmRegenrate
         tmpQuitProcess = False
         ProgBar.Maximum = Math.Max(Vchs.Count, 1) : ProgBar.Value = 0 : ProgBar.Visible = True : lblTotalVch.Visible = True
         For i As Integer = 0 To Vchs.Count - 1
-            If Vchs(i)(1) = 9 Or Vchs(i)(1) = 3 Or Vchs(i)(1) = 11 Then
+            If ItemTaxOnly Then
+                Regenrate.Regenrate_ItemTaxAmt(Vchs(i)(0))
+            ElseIf Vchs(i)(1) = 9 Or Vchs(i)(1) = 3 Or Vchs(i)(1) = 11 Then
                 Regenrate.Regenrate_SaleType(Vchs(i)(0), Vchs(i)(2), False, ProgBar, FormID, True)
             Else
                 Regenrate.Regenrate_PurchType(Vchs(i)(0), Vchs(i)(2), False, ProgBar, FormID, True)

@@ -6,6 +6,8 @@ Public Class frmRegenrate
     Private Regenrate As GALRAZO.InventryVchRegenrate
     Private FormID As String
     Private tmpQuitProcess As Boolean
+    ' Set by House Keeping's Recalculate Item Tax Amount: only the lines' tax amounts are recalculated.
+    Public ItemTaxOnly As Boolean
 #End Region
 
 End Class

@@ -51,21 +51,27 @@ Partial Class frmRegenrateMCBin
         Do While Not Rs.EOF
             Codes.Add(CLng(Rs.Fields("vchcode").Value)) : Rs.MoveNext()
         Loop
-        Dim Regen As New GALRAZO.InventryVchRegenrate, Done As Integer = 0
         tmpQuitProcess = False
-        ProgBar.Maximum = Math.Max(Codes.Count, 1) : ProgBar.Value = 0 : ProgBar.Visible = True : lblTotalVch.Visible = True
+        RegenrateMCBinVchs(Me, Codes, ProgBar, lblTotalVch, Function() tmpQuitProcess)
+        Me.Close()
+    End Sub
+
+    ' Rebuilds the MC/Bin rows of the vouchers of Codes one by one, counting them on ProgBar and Total, until
+    ' Quit gives True (Esc / X of the screen Owner); then tells how many were rebuilt.
+    Friend Shared Sub RegenrateMCBinVchs(Owner As Form, Codes As List(Of Long), ProgBar As ProgressBar, Total As Label, Quit As Func(Of Boolean))
+        Dim Regen As New GALRAZO.InventryVchRegenrate, Done As Integer = 0
+        ProgBar.Maximum = Math.Max(Codes.Count, 1) : ProgBar.Value = 0 : ProgBar.Visible = True : Total.Visible = True
         For i As Integer = 0 To Codes.Count - 1
             If Regen.Regenrate_MCBin(Codes(i)) Then Done += 1
-            ProgBar.Value = i + 1 : lblTotalVch.Text = (i + 1) & "/" & Codes.Count
+            ProgBar.Value = i + 1 : Total.Text = (i + 1) & "/" & Codes.Count
             Application.DoEvents()
-            If tmpQuitProcess Then Exit For
+            If Quit() Then Exit For
         Next
         ProgBar.Visible = False
         frmMsgOk.MsgImg.Image = My.Resources.smile
         frmMsgOk.lblTitle.Text = "Regenrate Vch. !"
-        frmMsgOk.lblMsg.Text = Done & " of " & Codes.Count & " Voucher(s) MC/Bin Regenerated" & If(tmpQuitProcess, " (Stopped)", "")
-        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.lblMsg.Text = Done & " of " & Codes.Count & " Voucher(s) MC/Bin Regenerated" & If(Quit(), " (Stopped)", "")
+        frmMsgOk.ShowDialog(Owner)
         frmMsgOk.Dispose()
-        Me.Close()
     End Sub
 End Class

@@ -1,0 +1,72 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Administration's House Keeping jobs on GALRAZO's test company, each run through the handler its button runs.
+Public Class AdministrationTests
+
+    ' Runs a form's handler as its button does; the message box it then shows is answered (closed) at once.
+    Private Shared Sub Click(F As Form, Handler As String)
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If Open.Modal Then Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            F.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        End Using
+    End Sub
+
+    ' A sale on 17-04-2024 (a date no other test's voucher has) of 2 at 100 with CGST and SGST at 9% each at the main material centre; its code.
+    Private Shared Function SaleWithGST(ItemName As String) As Long
+        Dim It As NewMasterService.udtMasterItem = Nothing
+        It.Name = ItemName : It.MCName = 201
+        MasterConfig.SetItemMaster(It, Nothing, Nothing)
+        Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = Nothing
+        Vch.SeriesCode = 258 : Vch.VchDate = New Date(2024, 4, 17) : Vch.Vchno = "71".PadLeft(20, " "c) : Vch.Party = 1083 : Vch.VchAmount = 236
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}   ' the grid's last row is empty
+        With Vch.GridInfo(0)
+            .SrNo = 1 : .ItemCode = CLng(TestCompany.Rows("Select Code from Master1 where Name = '" & ItemName & "'").Fields("Code").Value)
+            .MatCentCode = 201 : .MainQty = 2 : .ListPriceMU = 100 : .NetAmt = 236 : .AccPostName = "4"
+            .CGSTPer = 9 : .SGSTPer = 9 : .CGSTAmt = 18 : .SGSTAmt = 18 : .GSTCGST_AMT = 18 : .GSTSGST_AMT = 18
+        End With
+        Return New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
+    End Function
+
+    ' House Keeping > Recalculate Item Tax Amount: a line's tax amount (v61) becomes its CGST + SGST again,
+    ' 18 + 18 = 36, and its taxable amount (v45) 236 - 36 = 200.
+    <Fact>
+    Public Sub RecalItemTaxAmt_OK_GivesEachLineItsTaxAmountAgain()
+        TestCompany.Open()
+        Dim VchCode As Long = SaleWithGST("Tax Recalc Item")
+        TestCompany.Exec("Update Tran2 set v61 = 0, v45 = 0 where vchcode = " & VchCode & " and TranType = 1")
+        Using F As New CybeVia.frmRegenrate
+            F.ItemTaxOnly = True
+            F.Show()   ' its Load makes its regenerate engine
+            F.txtStartDate2.TextDateBefore = New Date(2024, 4, 17) : F.txtEndDate2.TextDateBefore = New Date(2024, 4, 17)
+            F.SelectAllVch.Checked = True
+            Click(F, "cmdSave_Click")
+        End Using
+        Dim Rs As ADODB.Recordset = TestCompany.Rows("Select v61, v45 from Tran2 where vchcode = " & VchCode & " and TranType = 1")
+        Assert.Equal(36.0, CDbl(Rs.Fields("v61").Value))
+        Assert.Equal(200.0, CDbl(Rs.Fields("v45").Value))
+    End Sub
+
+    ' House Keeping > Regenerate Master Files (Item): a sale of 2 whose stock rows were lost gets them back,
+    ' 2 out of the main material centre.
+    <Fact>
+    Public Sub RegenerateItemStock_OK_RebuildsTheVouchersStockRows()
+        TestCompany.Open()
+        Dim VchCode As Long = SaleWithGST("Stock Regen Item")
+        TestCompany.Exec("Delete from MasterBinItem where vchcode = " & VchCode)
+        Using F As New CybeVia.RegenerateItemStock
+            Click(F, "cmdSave_Click")
+        End Using
+        Dim Rs As ADODB.Recordset = TestCompany.Rows("Select sum(V1) as Qty, min(MasterCode1) as MC from MasterBinItem where vchcode = " & VchCode)
+        Assert.Equal(-2.0, CDbl(Rs.Fields("Qty").Value))
+        Assert.Equal(201.0, CDbl(Rs.Fields("MC").Value))
+    End Sub
+End Class

@@ -4,7 +4,8 @@ Imports GALRAZO
 Imports GALRAZO.Tests
 Imports Xunit
 
-' Administration's House Keeping jobs on GALRAZO's test company, each run through the handler its button runs.
+' Administration's House Keeping jobs on GALRAZO's test company, and the License Manager's Validate Key
+' against the licence server's stand-in, each run through the handler its button runs.
 Public Class AdministrationTests
 
     ' Runs a form's handler as its button does; the message box it then shows is answered (closed) at once.
@@ -68,5 +69,21 @@ Public Class AdministrationTests
         Dim Rs As ADODB.Recordset = TestCompany.Rows("Select sum(V1) as Qty, min(MasterCode1) as MC from MasterBinItem where vchcode = " & VchCode)
         Assert.Equal(-2.0, CDbl(Rs.Fields("Qty").Value))
         Assert.Equal(201.0, CDbl(Rs.Fields("MC").Value))
+    End Sub
+
+    ' License Manager > Validate Key: the licence server's stand-in refuses every serial and key, and the
+    ' program says so in its own message.
+    <Fact>
+    Public Sub ValidateKey_AnySerialAndKey_IsRefusedWithTheProgramsInvalidKeyMessage()
+        Using F As New CybeVia.frmLicManagement
+            F.txtSerialNo.TextBox1.Text = "SN12345"
+            For Each K As CybeVia.KPTextBox In {F.txtRegkey1, F.txtRegkey2, F.txtRegkey3, F.txtRegkey4, F.txtRegkey5, F.txtRegkey6}
+                K.TextBox1.Text = "AB12"
+            Next
+            CybeVia.My.MyProject.Forms.frmMsgOk.lblTitle.Text = ""
+            Click(F, "Button1_Click")
+        End Using
+        Assert.Equal("Invalid Key", CybeVia.My.MyProject.Forms.frmMsgOk.lblTitle.Text)
+        CybeVia.My.MyProject.Forms.frmMsgOk.Dispose()
     End Sub
 End Class

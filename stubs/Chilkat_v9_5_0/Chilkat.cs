@@ -1,10 +1,9 @@
 // Stand-in for the Chilkat ActiveX objects the program uses: ChilkatJsonObject (parsing by
-// Newtonsoft.Json), ChilkatXml (building a document), ChilkatHttp/ChilkatHttpResponse (a real POST
-// through System.Net) and ChilkatGlobal. Methods that report success return 1 or 0, as the ActiveX does.
+// Newtonsoft.Json), ChilkatXml (building a document), ChilkatGlobal, and ChilkatHttp/ChilkatHttpResponse,
+// which the program uses only to post to its licence web service: they stand in for that service, which
+// refuses every call. Methods that report success return 1 or 0, as the ActiveX does.
 using System;
 using System.Collections.Generic;
-using System.IO;
-using System.Net;
 using System.Security;
 using System.Text;
 using Newtonsoft.Json.Linq;
@@ -76,16 +75,13 @@ namespace Chilkat_v9_5_0
         }
     }
 
-    // The unlock code the program passes is a placeholder, not a purchased Chilkat code: unlocking is refused.
+    // The stand-in has nothing to unlock: UnlockBundle lets the program go on to its licence web service, whose
+    // stand-in (ChilkatHttp.PostXml) refuses it.
     public class ChilkatGlobal
     {
         public string LastErrorText { get; private set; } = "";
 
-        public int UnlockBundle(string unlockCode)
-        {
-            LastErrorText = "UnlockBundle:\r\n  unlockCode: " + unlockCode + "\r\n  The unlock code is not valid for this component.\r\n  Failed.\r\n";
-            return 0;
-        }
+        public int UnlockBundle(string unlockCode) => 1;
     }
 
     public class ChilkatHttpResponse
@@ -101,39 +97,23 @@ namespace Chilkat_v9_5_0
 
         public void SetRequestHeader(string name, string value) { headers[name] = value; }
 
-        // POSTs the XML to the URL; Nothing (and LastMethodSuccess 0) when no response comes back.
+        // Stands in for the licence web service, the one service the program posts to: nothing is sent, and
+        // the call is answered as that service answers a serial, key or request it refuses, a SOAP reply whose
+        // result (the operation named by the SOAPAction header, in its namespace) is false.
         public ChilkatHttpResponse PostXml(string url, string xmlContent, string charset)
         {
-            LastMethodSuccess = 0;
-            try
+            string action;
+            headers.TryGetValue("SOAPAction", out action);
+            action = action ?? "";
+            int At = action.LastIndexOf('/');
+            string ns = At < 0 ? "" : action.Substring(0, At), op = action.Substring(At + 1);
+            LastMethodSuccess = 1;
+            LastErrorText = "";
+            return new ChilkatHttpResponse
             {
-                var req = (HttpWebRequest)WebRequest.Create(url);
-                req.Method = "POST";
-                foreach (var h in headers)
-                {
-                    if (h.Key.Equals("Content-Type", StringComparison.OrdinalIgnoreCase)) req.ContentType = h.Value + "; charset=" + charset;
-                    else req.Headers[h.Key] = h.Value;
-                }
-                if (req.ContentType == null) req.ContentType = "application/xml; charset=" + charset;
-                byte[] body = Encoding.GetEncoding(charset).GetBytes(xmlContent);
-                using (Stream s = req.GetRequestStream()) s.Write(body, 0, body.Length);
-                HttpWebResponse resp;
-                try { resp = (HttpWebResponse)req.GetResponse(); }
-                catch (WebException we) when (we.Response is HttpWebResponse r) { resp = r; }
-                using (resp)
-                using (var rd = new StreamReader(resp.GetResponseStream()))
-                {
-                    var result = new ChilkatHttpResponse { BodyStr = rd.ReadToEnd() };
-                    LastMethodSuccess = 1;
-                    LastErrorText = "";
-                    return result;
-                }
-            }
-            catch (Exception ex)
-            {
-                LastErrorText = "PostXml:\r\n  url: " + url + "\r\n  " + ex.Message + "\r\n  Failed.\r\n";
-                return null;
-            }
+                BodyStr = "<?xml version=\"1.0\" encoding=\"utf-8\"?><soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><"
+                    + op + "Response xmlns=\"" + SecurityElement.Escape(ns) + "\"><" + op + "Result>false</" + op + "Result></" + op + "Response></soap:Body></soap:Envelope>"
+            };
         }
     }
 }

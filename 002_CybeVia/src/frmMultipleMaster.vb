@@ -60,14 +60,17 @@ Public Class frmMultipleMaster
                 Cols.Add("[" & Tg & "]") : Vals.Add(V)
             Next
             If Code = 0 Then
-                Cols.Add("code") : Vals.Add(MasterConfig.NewMasterCode())
-                Cols.Add("mastertype") : Vals.Add(Mastertype)
-                If Not Tags.Contains("PrintName", StringComparer.OrdinalIgnoreCase) Then Cols.Add("PrintName") : Vals.Add(Nm)
-                GlobalConstant.KP_Query("Insert into Master1 (" & String.Join(",", Cols) & ") values (" & String.Join(",", Cols.Select(Function(c) "?")) & ")", 1, Vals.ToArray())
-            Else
-                Vals.Add(Code)
-                GlobalConstant.KP_Query("Update Master1 set " & String.Join(",", Cols.Select(Function(c) c & " = ?")) & " Where code = ?", 1, Vals.ToArray())
+                ' A new master is made by the master save first, so it carries every value (balances, flags) the
+                ' account and item masters give one; the grid's columns are then written to it.
+                Code = MasterConfig.NewMasterCode()
+                If Mastertype = 2 Then
+                    MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.MasterCode = Code, .Name = Nm, .PrintName = Nm})
+                Else
+                    MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.MasterCode = Code, .Name = Nm, .PrintName = Nm}, Nothing, Nothing)
+                End If
             End If
+            Vals.Add(Code)
+            GlobalConstant.KP_Query("Update Master1 set " & String.Join(",", Cols.Select(Function(c) c & " = ?")) & " Where code = ?", 1, Vals.ToArray())
             N += 1
         Next
         MsgBox(N & " master(s) saved.", MsgBoxStyle.Information)

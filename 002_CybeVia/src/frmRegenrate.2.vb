@@ -1,7 +1,7 @@
 ' Regenerate voucher: the chosen sale/purchase-side vouchers in the date range (all kinds, or the ticked ones, each
 ' with its series or all; with Apply Filter Y only those of the sale or purchase type chosen) are rebuilt one by
-' one through InventryVchRegenrate with the progress bar (with ItemTaxOnly only their item tax amounts). Esc / X stop a run (as does No on a rebuild prompt),
-' otherwise close; F2 / OK run.
+' one through InventryVchRegenrate with the progress bar (with ItemTaxOnly only their item tax amounts). Esc / X stop
+' a run (as does No on a rebuild prompt), otherwise close; F2 / OK run.
 Partial Class frmRegenrate
     Private Function Choices() As Object()()
         Return New Object()() {New Object() {CheckSale, txtSeries_Sale, 9}, New Object() {CheckPurchase, txtSeries_Purchase, 2}, New Object() {CheckSaleRet, txtSeries_SaleRet, 3},

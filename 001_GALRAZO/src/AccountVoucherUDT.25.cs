@@ -23,7 +23,8 @@ namespace GALRAZO
 			Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, VchCode));
 			ADODB.Recordset rs = new ADODB.Recordset();
 			rs.Open(Cmd, null, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic);
-			if (rs.EOF) rs.AddNew();
+			bool Added = rs.EOF;
+			if (Added) rs.AddNew();
 			rs.Fields["vchtype"].Value = AccVchType;
 			rs.Fields["ModificationTime"].Value = DateAndTime.Now;
 			object Head = vchData;
@@ -35,6 +36,7 @@ namespace GALRAZO
 			}
 			rs.Update();
 			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));
+			GlobalConstant.KP_CheckList(VchCode, Added ? 1 : 2, 2, vchData.UserName);
 			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);
 			int SrNo = 0;
 			foreach (TranAccBodyDetails Line in vchData.GridInfo ?? new System.Collections.Generic.List<TranAccBodyDetails>())

@@ -76,6 +76,16 @@ namespace GALRAZO
 			return Cmd.Execute();
 		}
 
+		// With the data audit trail on (EnableDataCheckList), records that UserName added (Method 1) or modified (2) the
+		// master (Type 1) or voucher (Type 2) of Code: the CheckList row the forms' "Added By / Modify By" line and the
+		// history list read.
+		internal static void KP_CheckList(long Code, int Method, int Type, string UserName)
+		{
+			if (!ConfGeneralVij.EnableDataCheckList) return;
+			DateTime Now = DateAndTime.Now;
+			KP_Query("Insert into CheckList (vchcode, entrydate, entrydate1, method, type, username) values (?,?,?,?,?,?)", 1, Code, Now, Now, Method, Type, UserName ?? "");
+		}
+
 		// The Master1 type of a list kind, 0 when the kind is not a Master1 list.
 		private static int ListKind2MasterType(string ListKind, out string PrintVch)
 		{

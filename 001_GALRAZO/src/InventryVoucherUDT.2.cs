@@ -52,7 +52,8 @@ namespace GALRAZO
 			Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, VchCode));
 			ADODB.Recordset rs = new ADODB.Recordset();
 			rs.Open(Cmd, null, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic);
-			if (rs.EOF) rs.AddNew();
+			bool Added = rs.EOF;
+			if (Added) rs.AddNew();
 			object[,] Header =
 			{
 				{"vchtype", InventryVchtype}, {"seriescode", vchData.SeriesCode}, {"dated", vchData.VchDate}, {"VchNo", vchData.Vchno ?? ""},
@@ -68,6 +69,7 @@ namespace GALRAZO
 			}
 			rs.Update();
 			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));
+			GlobalConstant.KP_CheckList(VchCode, Added ? 1 : 2, 2, vchData.UserName);
 			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 1, vchData.GridInfo, Progress);
 			GlobalConstant.KP_Query("Update Tran2 set v80 = ? where vchcode = ? and TranType = 1", 1, vchData.Party, VchCode);
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);

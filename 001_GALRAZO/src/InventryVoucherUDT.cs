@@ -1155,6 +1155,8 @@ namespace GALRAZO
 			internal GlobalConstant.udtGstPaymentDetails GstPayment;
 			public string[] OFld;
 			public double V15;
+			// The user saving the voucher, recorded in its CheckList row (as TranSaleVchHeaderDetails.UserName).
+			public string UserName;
 		}
 		public struct TranAccBodyDetails
 		{

@@ -24,8 +24,8 @@ namespace GALRAZO
 
 		// **Purpose            :Saves a master (its fields named as the Master1 columns, AliasName
 		//                       for Alias) under MasterType: a new row when Code is 0, else the row
-		//                       of that code. Gives the master's code.
-		public static long SaveAllMaster(object Master, long MasterType)
+		//                       of that code, recorded as CurrentUser's (KP_CheckList). Gives the master's code.
+		public static long SaveAllMaster(object Master, long MasterType, string CurrentUser = "")
 		{
 			long Code = GlobalConstant.KP_LongValue(Conversions.ToString(FieldValue(Master, "Code")));
 			ADODB.Command Cmd = new ADODB.Command();
@@ -35,7 +35,8 @@ namespace GALRAZO
 			Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, Code));
 			ADODB.Recordset rs = new ADODB.Recordset();
 			rs.Open(Cmd, null, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic);
-			if (rs.EOF) rs.AddNew();
+			bool Added = rs.EOF;
+			if (Added) rs.AddNew();
 			rs.Fields["MasterType"].Value = MasterType;
 			foreach (FieldInfo Fld in Master.GetType().GetFields(BindingFlags.Public | BindingFlags.Instance))
 			{
@@ -48,6 +49,7 @@ namespace GALRAZO
 			}
 			rs.Update();
 			Code = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["Code"].Value));
+			GlobalConstant.KP_CheckList(Code, Added ? 1 : 2, 1, CurrentUser);
 			// MC1 (the modules list a master belongs to) is kept in its MasterHelp row.
 			object MC1 = FieldValue(Master, "MC1");
 			if (MC1 != null)

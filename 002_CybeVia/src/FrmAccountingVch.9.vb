@@ -131,6 +131,7 @@ Partial Public Class FrmAccountingVch
         Vch.T15 = GlobalConstant.VchRemark
         Vch.V15 = ExterNalVoucherCode
         cmdSave.Enabled = False
+        Vch.UserName = CurrentUser
         C_AccVchUdt.SaveAccVoucher(Vch, Vchtype, ModVchCode)
         cmdSave.Enabled = True
         If ModVchCode > 0 Then Me.Close() : Exit Sub

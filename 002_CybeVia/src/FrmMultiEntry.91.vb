@@ -48,6 +48,7 @@ Module MultiEntryVoucher
         Vch.Narr1 = If(Len(R.Cells(9).Value & "") > 0, R.Cells(9).Value & "", Narr1)
         Vch.Narr2 = If(Len(R.Cells(10).Value & "") > 0, R.Cells(10).Value & "", Narr2)
         Vch.CurrencyCode = GlobalConstant.tmpCurrencyCode
+        Vch.UserName = CurrentUser
         Return C_AccVchUdt.SaveAccVoucher(Vch, VchType, ModVchCode)
     End Function
 

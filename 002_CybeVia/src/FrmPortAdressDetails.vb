@@ -79,7 +79,7 @@ Public Class FrmPortAdressDetails
                 .MC1 = ls_Module
             End With
 
-            MasterStuctures.SaveAllMaster(udtNew, 212)
+            MasterStuctures.SaveAllMaster(udtNew, 212, CurrentUser)
             ' Modify mode hands the saved name back through Master_AltM, F3-new mode through
             ' Master_F3; every path closes the form.
             If ModMasterCode > 0 Then

@@ -312,7 +312,7 @@ Public Class frmAddFormat
         udtMasterDetails1.B8 = True  'Group Key
         udtMasterDetails1.B17 = True  'Specific Series 
         ' 205 is the same master type the edit path updates.
-        Call SaveAllMaster(udtMasterDetails1, 205)
+        Call SaveAllMaster(udtMasterDetails1, 205, CurrentUser)
         If ModMasterCode > 0 Then
             Master_AltM = udtMasterDetails1.Name
             Me.Close()

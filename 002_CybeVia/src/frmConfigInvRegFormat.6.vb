@@ -126,7 +126,7 @@ Partial Public Class frmConfigInvRegFormat
         objMaster.P9 = Replace(txtFooterSetting.Text, "'", "''")
         objMaster.P10 = ""
 
-        MasterStuctures.SaveAllMaster(objMaster, 205)
+        MasterStuctures.SaveAllMaster(objMaster, 205, CurrentUser)
 
         cmdSave.Enabled = True
         cmdQuit.Enabled = True

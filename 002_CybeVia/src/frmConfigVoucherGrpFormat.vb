@@ -25,7 +25,7 @@ Public Class FrmConfigVoucherGrpFormat
             .Name = txtFormatName.TextBox1.Text,
             .PrintName = txtFormatName.TextBox1.Text,
             .ParentGrp = 0
-                            }, 51)
+                            }, 51, CurrentUser)
         Me.Close()
 
     End Sub

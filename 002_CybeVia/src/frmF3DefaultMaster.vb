@@ -328,7 +328,7 @@ Public Class frmF3DefaultMaster
                 mP.Code = ModMasterCode
                 mP.Name = txtName.TextBox1.Text
                 mP.V3 = Vchtype   ' the voucher type the import formats' list selects by
-                MasterStuctures.SaveAllMaster(mP, CreateF3MasterCode)
+                MasterStuctures.SaveAllMaster(mP, CreateF3MasterCode, CurrentUser)
                 GlobalConstant.Master_AltM = rstTemp.Name
                 If Master_F3New = True Then
                     GlobalConstant.Master_F3 = rstTemp.Name

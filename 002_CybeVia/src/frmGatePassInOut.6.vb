@@ -435,6 +435,7 @@ Partial Public Class frmGatePassInOut
         vchData.Narr1 = txtNarration1.TextBox1.Text
         vchData.Narr2 = txtNarration2.TextBox1.Text
         vchData.T1 = txtDocNo.TextBox1.Text
+        vchData.UserName = CurrentUser
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         GlobalConstant.KP_Query("Update Tran1 set StkUpdateDated = ? where vchcode = ?", 1, vchData.VchDualDate, VchCode)
         GlobalConstant.KP_Query("Delete from Tran2 where vchcode = ?", 1, VchCode)

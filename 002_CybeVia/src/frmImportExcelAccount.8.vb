@@ -55,7 +55,7 @@ Partial Public Class frmImportExcelAccount
         theMasterDetails.T93 = theMasterDetails.T90
 
         theMasterDetails.G2 = 1
-        SaveAllMaster(theMasterDetails, 2)
+        SaveAllMaster(theMasterDetails, 2, CurrentUser)
     End Sub
     Private Sub CreateItemMaster(ItemName As String, ItemGrp As String, MU As String, AU As String, SU As String, Main_Qty As Double, Alt_Qty As Double, Sub_Qty As Double)
         ' Blank names are skipped, so empty spreadsheet rows create nothing.
@@ -110,7 +110,7 @@ Partial Public Class frmImportExcelAccount
         theMasterDetails.B6 = 0.0
         theMasterDetails.B18 = -1
         theMasterDetails.G2 = 1
-        SaveAllMaster(theMasterDetails, 6)
+        SaveAllMaster(theMasterDetails, 6, CurrentUser)
     End Sub
     Private Sub CreateProcessMaster(ProcessName As String)
         If Len(Trim(ProcessName)) = 0 Then Exit Sub
@@ -122,7 +122,7 @@ Partial Public Class frmImportExcelAccount
         theMasterDetails.V1 = 1
         theMasterDetails.V3 = 201
         theMasterDetails.V4 = 1451
-        SaveAllMaster(theMasterDetails, 206)
+        SaveAllMaster(theMasterDetails, 206, CurrentUser)
     End Sub
     Private Function GetMaxRefcode() As Long
         Dim sSql As String

@@ -93,7 +93,7 @@ Partial Public Class frmImportVchFromExcel
             Dim M As New GlobalConstant.MasterDetails
             M.Name = PartyName : M.PrintName = PartyName : M.AliasName = "" : M.V6 = 1 : M.V8 = 1
             M.ParentGrp = C_MS.MasterName2Code(txtAccGrp.TextBox1.Text, 1)
-            MasterStuctures.SaveAllMaster(M, 2)
+            MasterStuctures.SaveAllMaster(M, 2, CurrentUser)
         End If
         vchData.Party = C_MS.MasterName2Code(PartyName, 2)
         If vchData.Party = 0 Then

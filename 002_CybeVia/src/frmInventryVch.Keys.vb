@@ -187,6 +187,7 @@ Partial Public Class frmInventryVch
         cmdSave.Enabled = False
         vchData.VchAmount = vchData.VchNetAmt
         BSunInfoToVchData()
+        vchData.UserName = CurrentUser
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         cmdSave.Enabled = True

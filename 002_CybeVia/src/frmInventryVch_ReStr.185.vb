@@ -192,6 +192,7 @@ Partial Public Class frmInventryVch_ReStr
         If CheckWarning_BeforeSave() = False Then Exit Sub
         cmdSave.Enabled = False
         vchData.VchAmount = vchData.VchNetAmt
+        vchData.UserName = CurrentUser
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         cmdSave.Enabled = True

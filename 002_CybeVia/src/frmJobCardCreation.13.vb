@@ -307,6 +307,7 @@ Partial Public Class frmJobCardCreation
     ''' </summary>
     Private Async Sub SaveTranInventry()
 
+        vchData.UserName = CurrentUser
         Dim progree As New Progress(Of Integer)(Sub(x) KpBackScreen1.ProgBar.Value = x)
 
 

@@ -131,6 +131,7 @@ Partial Public Class frmPhysicalStkTaking
         vchData.MatCent = C_MS.MasterName2Code(txtMC.TextBox1.Text, 11, 0)
         vchData.Narr1 = txtNarration1.TextBox1.Text
         vchData.Narr2 = txtNarration2.TextBox1.Text
+        vchData.UserName = CurrentUser
         SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         cmdSave.Enabled = True
         If ModVchCode > 0 Then

@@ -314,7 +314,7 @@ Public Class frmUnitConver
             End If
             strMCode = strMCode & "-10"
             MasterDetails.MC1 = strMCode
-            MasterStuctures.SaveAllMaster(MasterDetails, 16)
+            MasterStuctures.SaveAllMaster(MasterDetails, 16, CurrentUser)
             CmdSave.Enabled = True
             cmdQuit.Enabled = True
             ' A new record, including a duplicate, keeps the form open for another entry, while an

@@ -214,6 +214,7 @@ Partial Public Class frmVchPackingList2
         vchData.Narr2 = txtNarration2.TextBox1.Text
         vchData.ExternalVchCode = PenVchcode
         vchData.PackStatus = frmVchPackStatus.PackingStatus
+        vchData.UserName = CurrentUser
         Dim Saver As New el With {.frv = Me, .fru = New Progress(Of Integer)(Sub(x) KpBackScreen1.ProgBar.Value = x)}
         Await Task.Run(AddressOf Saver.frw)
         cmdSave.Enabled = True

@@ -91,6 +91,15 @@ Partial Public Class frmInventryVch
         UpdateGSTTax(True)
         UpdateFormTotalLabel(True)
         ShowCancelledMark()
+        ' With user details shown over the data audit trail, the voucher's CheckList rows as the other forms show them:
+        ' who added it and who modified it last; a click on the line lists its history.
+        LblCheckListDetail.Visible = ConfGeneralVij.EnableUserDetailVchMaster And ConfGeneralVij.EnableDataCheckList
+        If LblCheckListDetail.Visible Then
+            Dim Added As ADODB.Recordset = GlobalConstant.KP_Query("Select username, entrydate From CheckList Where type = 2 And method = 1 And vchcode = ?", 1, ModVchCode)
+            Dim Modified As ADODB.Recordset = GlobalConstant.KP_Query("Select top 1 username, entrydate From CheckList Where type = 2 And method = 2 And vchcode = ? Order By entrydate1 desc", 1, ModVchCode)
+            LblCheckListDetail.Text = "(" & If(Added.EOF, "", "Added By : " & Added.Fields("username").Value & "  " & Added.Fields("entrydate").Value & "  ;  ") &
+                If(Modified.EOF, "", " Modified By : " & Modified.Fields("username").Value & "  " & Modified.Fields("entrydate").Value) & ")"
+        End If
     End Sub
 
     ' One saved line into a grid row: the cells the form's own row fill sets from a voucher line.

@@ -128,6 +128,11 @@ Partial Public Class FrmBarCodeDesigner
         Button11.Visible = KpTextBox11.TextBox1.Text = "Y"
     End Sub
 
+    ''' <summary>Enter on the selected label's top, left, height or width redraws it there at that size.</summary>
+    Private Sub TxtTop_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtTop.Text_KeyDown, txtLeft.Text_KeyDown, TxtHeigt.Text_KeyDown, txtWidth.Text_KeyDown
+        If e.KeyCode = Keys.Enter Then SetBarCodelabel()
+    End Sub
+
     ''' <summary>
     ''' The data field (or spreadsheet column for Excel designs) picked for the selected label.
     ''' </summary>
@@ -340,6 +345,11 @@ Partial Public Class FrmBarCodeDesigner
 
     Private Sub KpTextBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpTextBox1.Load
 
+    End Sub
+
+    ''' <summary>Set Printer Configuration "Y" offers the printer list (saved as the format's printer).</summary>
+    Private Sub KpTextBox1_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpTextBox1.Text_Change
+        Label13.Enabled = KpTextBox1.TextControl = "Y" : KpListDefault3.Visible = Label13.Enabled
     End Sub
 
     Private Sub CmdNext1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdNext1.Click

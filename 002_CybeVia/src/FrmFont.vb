@@ -23,8 +23,8 @@ Public Class FrmFont
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' Dispose closes the form but leaves the Shared values unchanged.
-        Me.Dispose()
+        ' Closing leaves the Shared values unchanged (closed before disposing: disposing it while shown left its owner disabled under Mono).
+        Me.Close() : Me.Dispose()
     End Sub
 
     ' Lists the installed fonts, sizes 7 to 22 and the styles as frmFontStyle does, and shows the shared values.
@@ -54,7 +54,7 @@ Public Class FrmFont
         P_StrikeOut = Trim(txtStrikeOut.TextBox1.Text)
         P_BackColor = CmdBackColor.BackColor
         P_ForColor = cmdColors.BackColor
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub PickBackColor_Click(sender As Object, e As EventArgs) Handles PickBackColor.Click

@@ -76,9 +76,10 @@ namespace GALRAZO
         public string Company_PAN(long TMPVCHCODE, long TMPSRNO) => Company("c.PAN");
 
         public string Item_SrNo(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "t.SrNo");
-        public string Item_Name(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "i.Name");
-        public string Item_Print_Name(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "i.PrintName");
-        public string Item_Alias(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "i.Alias");
+        // A label printed from the item master (item row -1) names the item itself, as ItemFirst reads it.
+        public string Item_Name(long TMPVCHCODE, long TMPSRNO) => TMPSRNO == -1 ? ItemFirst(TMPVCHCODE, TMPSRNO, "name") : Line(TMPVCHCODE, TMPSRNO, "i.Name");
+        public string Item_Print_Name(long TMPVCHCODE, long TMPSRNO) => TMPSRNO == -1 ? ItemFirst(TMPVCHCODE, TMPSRNO, "printname") : Line(TMPVCHCODE, TMPSRNO, "i.PrintName");
+        public string Item_Alias(long TMPVCHCODE, long TMPSRNO) => TMPSRNO == -1 ? ItemFirst(TMPVCHCODE, TMPSRNO, "alias") : Line(TMPVCHCODE, TMPSRNO, "i.Alias");
         // The line's HSN code, else (a line that keeps none) its item's (Master1 T5, as the item master saves it).
         public string Item_HSN_Code(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "iif(t.T24 is null or t.T24 = '' or t.T24 = '0', i.T5, t.T24)");
         public string Item_Qty_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V1");

@@ -2,7 +2,7 @@ Partial Public Class FrmPrintInvBarcode
 
     ''' <summary>
     ''' Reads the label format P_DocName (atBarcodeDesign, as FrmPrintFromExcel reads it), works out
-    ''' the sheet in pixels and prints (P_Type 1) or previews the P_TotalCount queued labels.
+    ''' the sheet in pixels and prints (P_Type 1) or previews the P_TotalCount queued labels; its Preview button previews.
     ''' </summary>
     Private Sub CmdConfigure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select * from atBarcodeDesign Where FCode=" & MasterName2Code(P_DocName, 1101), 1)
@@ -29,7 +29,7 @@ Partial Public Class FrmPrintInvBarcode
         P_StartRow = 1
         If PrinterName <> "" Then PrintDocument1.PrinterSettings.PrinterName = PrinterName
         CmdConfigure.Enabled = False
-        If Val(P_Type) = 1 Then
+        If Val(P_Type) = 1 And sender IsNot CmdConfigure Then
             PrintDocument1.Print()
         Else
             Dim Pv As New PrintPreviewDialog

@@ -136,6 +136,7 @@ Public Class FrmPrintMasterLabel
                 FrmPrintInvBarcode.P_TotalCount = R
                 FrmPrintInvBarcode.P_VchCode = 0
                 FrmPrintInvBarcode.P_DocName = KpListDefault1.TextControl
+                FrmPrintInvBarcode.P_Type = 1
                 FrmPrintInvBarcode.ShowDialog(Me)
             End If
         End If

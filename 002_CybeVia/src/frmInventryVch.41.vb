@@ -395,8 +395,9 @@ Partial Public Class frmInventryVch
 
 1413:       vchData.GridInfo(rowStart).NetPriceAllUnit = TmpRs.Fields("NetPriceAllUnit").Value
 1416:       vchData.GridInfo(rowStart).NetPriceMU = KP_DoubleValue(TmpRs.Fields("NetPriceMU").Value)
-1417:       vchData.GridInfo(rowStart).NetPriceAU = KP_DoubleValue(TmpRs.Fields("NetPriceAU").Value)
-1418:       vchData.GridInfo(rowStart).NetPriceSU = KP_DoubleValue(TmpRs.Fields("NetPriceSU").Value)
+       ' A line of quantity 0 leaves its prices per alternate and sub unit NULL in the working table (a price / 0): they read as 0.
+1417:       vchData.GridInfo(rowStart).NetPriceAU = KP_DoubleValue(TmpRs.Fields("NetPriceAU").Value & "")
+1418:       vchData.GridInfo(rowStart).NetPriceSU = KP_DoubleValue(TmpRs.Fields("NetPriceSU").Value & "")
 1420:       vchData.GridInfo(rowStart).AmtBeforeTax = KP_DoubleValue(TmpRs.Fields("AmtBeforeTax").Value, 2)
 
 1424:       vchData.GridInfo(rowStart).GSTIGST = KP_DoubleValue(TmpRs.Fields("GSTIGST").Value, 2)

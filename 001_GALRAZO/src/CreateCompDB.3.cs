@@ -173,8 +173,13 @@ namespace GALRAZO
 			foreach (int[] Series in new int[][] { KP_MainSeries, KP_OpeningSeries })
 			{
 				for (int i = 0; i < Series.Length; i += 2) KP_InsertRow("SeriesConfig", "[Code],[V30],[V31],[V32]", Series[i], 10, 5, 23);
-				// the print and e-mail format rows that the series' print settings update
-				for (int i = 0; i < Series.Length; i += 2) KP_InsertRow("SeriesConfig2", "[Code]", Series[i]);
+				// the print and e-mail format rows that the series' print settings update; a series starts
+				// with one print format (v1), its voucher type's Standard document format (v2)
+				for (int i = 0; i < Series.Length; i += 2)
+				{
+					int At = Array.IndexOf(KP_StdDocFormats, Series[i + 1]);
+					KP_InsertRow("SeriesConfig2", "[Code],[v1],[v2]", Series[i], At < 0 ? 0 : 1, At < 0 ? 0 : KP_StdDocFormats[At - 1]);
+				}
 			}
 		}
 

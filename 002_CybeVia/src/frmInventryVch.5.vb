@@ -51,7 +51,8 @@ err_Renamed:
         If (e.Alt And e.KeyCode = Keys.D Or e.KeyCode = Keys.F8) And ModVchCode > 0 Then Caption = "Alt. D - Delete"
         If e.Alt And e.KeyCode = Keys.X And ModVchCode > 0 Then Caption = KpBackScreen1.lbl_Short26.Text
         If Caption = "" Then Exit Sub
-        e.Handled = True
+        ' The key's character goes no further (Alt+P's "p" into the print dialog's first box).
+        e.SuppressKeyPress = True
         KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
     End Sub
 

@@ -37,7 +37,7 @@ namespace GALRAZO
 		// **Purpose            :Saves an inventory voucher: its Tran1 header (v1 party, v2 material
 		//                       centre, v3 sale/purchase type, v23 currency, v25 price list, v38 second
 		//                       party, v39 job card process) and its item lines as Tran2 rows
-		//                       (TranType 1, v80 the party) and its bill sundries (SaveInvVoucherBSundry), and posts it to its accounts (SaveInvVoucherAccounts); a sale or purchase or their return gets its GSTSummary rows as House Keeping > Regenerate builds them. VchCode 0 makes a new voucher; otherwise the voucher's
+		//                       (TranType 1, v80 the party) and its bill sundries (SaveInvVoucherBSundry), and posts it to its accounts (SaveInvVoucherAccounts); a sale or purchase or their return gets its GSTSummary rows as House Keeping > Regenerate builds them, and where that stops (a question of it answered No) nothing is kept and 0 is given. VchCode 0 makes a new voucher; otherwise the voucher's
 		//                       lines are replaced. Progress goes from 0 to 100. Gives the voucher code.
 		//                       BooksFromRoman, and the two flags both callers pass as False, do not
 		//                       change the save.
@@ -46,6 +46,25 @@ namespace GALRAZO
 			ADODB.Connection Conn = GlobalConntion.KP_DBFY_Conn;
 			if (Conn.State == 0) Conn.Open();
 			Progress?.Report(0);
+			Conn.BeginTrans();
+			try
+			{
+				VchCode = SaveInvVoucherRows(vchData, InventryVchtype, Progress, VchCode, FormID, Conn);
+			}
+			catch
+			{
+				Conn.RollbackTrans();
+				throw;
+			}
+			if (VchCode == 0) Conn.RollbackTrans();
+			else Conn.CommitTrans();
+			Progress?.Report(100);
+			return VchCode;
+		}
+
+		// SaveInvVoucher's rows, written in its transaction: the voucher code, 0 where the regenerate stopped.
+		private long SaveInvVoucherRows(TranSaleVchHeaderDetails vchData, long InventryVchtype, IProgress<int> Progress, long VchCode, string FormID, ADODB.Connection Conn)
+		{
 			ADODB.Command Cmd = new ADODB.Command();
 			Cmd.ActiveConnection = Conn;
 			Cmd.CommandText = "Select * From Tran1 where vchcode = ?";
@@ -73,9 +92,9 @@ namespace GALRAZO
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherBSundry(vchData, InventryVchtype, VchCode);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
-			if (Array.IndexOf(new long[] { 2, 3, 9, 10 }, InventryVchtype) >= 0) new InventryVchRegenrate().Regenrate_SaleType(VchCode, vchData.SeriesCode, false, null, FormID, true);
-			Progress?.Report(100);
-			return VchCode;
+			InventryVchRegenrate Regenrate = new InventryVchRegenrate();
+			if (Array.IndexOf(new long[] { 2, 3, 9, 10 }, InventryVchtype) >= 0) Regenrate.Regenrate_SaleType(VchCode, vchData.SeriesCode, false, null, FormID, true);
+			return Regenrate.StopRegenarateProcess ? 0 : VchCode;
 		}
 	}
 }

@@ -188,8 +188,10 @@ Partial Public Class frmInventryVch
         vchData.VchAmount = vchData.VchNetAmt
         BSunInfoToVchData()
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
-        If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         cmdSave.Enabled = True
+        ' 0: a question of the save was answered No, and the voucher stays in the form unsaved.
+        If VchCode = 0 Then Exit Sub
+        If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         PrintAfterSave(VchCode)
         If ModVchCode > 0 Then
             Me.Close()

@@ -37,6 +37,17 @@ namespace ADODB
             Db.Dispose(); Db = null;
         }
 
+        // ADO's transaction on the connection: SQLite's own, over every statement the connection runs.
+        public int BeginTrans() { Run("BEGIN"); return 1; }
+        public void CommitTrans() => Run("COMMIT");
+        public void RollbackTrans() => Run("ROLLBACK");
+
+        private void Run(string Sql)
+        {
+            if (Db == null) throw JetSql.Error("Operation is not allowed when the object is closed.", 3704);
+            using (var Cmd = new SqliteCommand(Sql, Db)) Cmd.ExecuteNonQuery();
+        }
+
         public Recordset Execute(string CommandText) => Execute(CommandText, out _);
 
         public Recordset Execute(string CommandText, out object RecordsAffected, int Options = -1)

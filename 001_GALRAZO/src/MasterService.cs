@@ -246,6 +246,15 @@ namespace GALRAZO
 			return Lng(First("Select Code From Master1 where " + TypeCond + " and (Name = " + Key + " or Alias = " + Key + ")"));
 		}
 
+		// **Purpose            :As above, the voucher forms' form: P_MastType (0 for either kind) comes back as the
+		//                       BOM's master type (15 a BOM, 208 a process BOM), 0 when none has the name
+		public long MasterBOMName2Code(string P_BOMName, ref long P_MastType)
+		{
+			long Code = MasterBOMName2Code(P_BOMName, checked((int)P_MastType));
+			P_MastType = Code == 0 ? 0 : Lng(Value("Select MasterType From Master1 where Code = ?", Code));
+			return Code;
+		}
+
 		// **Purpose            :A blend master header (BlendMaster Type 0) by name or alias
 		public long BlendMasterName2Code(string P_Name)
 		{

@@ -1,5 +1,5 @@
 // Tests of voucher jobs whose work is GALRAZO's: a new company's print formats per series, the save of
-// a sale return whose party is missing.
+// a sale return whose party is missing, the BOM a production voucher picks.
 using System;
 using System.Windows.Forms;
 using Xunit;
@@ -42,6 +42,20 @@ namespace GALRAZO.Tests
 			finally { Answer.Stop(); }
 			Assert.Equal(0, VchCode);
 			Assert.True(TestCompany.Rows("Select vchcode from Tran1 where VchNo = '" + Vch.Vchno + "'").EOF);
+		}
+
+		[Fact]
+		public void MasterBOMName2Code_GivesTheBOMsTypeToTheProductionVoucher()
+		{
+			TestCompany.Open();
+			MasterConfig.udtMasterBOM Bom = default(MasterConfig.udtMasterBOM);
+			Bom.Name = "Issue Widget BOM"; Bom.AliasName = ""; Bom.Qty = "1"; Bom.ItemProduce = 4;
+			MasterConfig.SetBomMaster(Bom);
+			// the voucher fills its consumed grid only for a BOM of type 15 (txtBomQty_Validated)
+			long Type = 0;
+			long Code = GlobalConstant.C_MS.MasterBOMName2Code("Issue Widget BOM", ref Type);
+			Assert.True(Code > 0);
+			Assert.Equal(15, Type);
 		}
 	}
 }

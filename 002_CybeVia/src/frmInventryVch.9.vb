@@ -111,6 +111,9 @@ Partial Public Class frmInventryVch
                 ' the row at 60 the BOM list, job process, BOM quantity and BOM unit follow in
                 ' that order. Each is placed after the right edge of the control before it.
                 If InventryVchtype = 6 Then
+                    lblBom.Visible = True : txtBomList.Visible = True
+                    lblBomQty.Visible = True : txtBomQty.Visible = True
+                    lblBomUnit.Visible = True : txtBomUnit.Visible = True
                     lblType2.Top = lblVchno.Top
                     txtType2.Top = lblVchno.Top
                     txtType2.Width = 350

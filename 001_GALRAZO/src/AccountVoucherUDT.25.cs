@@ -31,7 +31,7 @@ namespace GALRAZO
 			{
 				string[] Part = Strings.Split(Pair, "=");
 				object Value = typeof(TranHeaderDetails).GetField(Part[0], BindingFlags.Public | BindingFlags.Instance).GetValue(Head);
-				rs.Fields[Part[1]].Value = Value ?? (Part[0] == "amount" ? (object)0.0 : "");
+				rs.Fields[Part[1]].Value = Value ?? (Part[0] == "amount" || Part[0] == "PDCType" ? (object)0.0 : "");
 			}
 			rs.Update();
 			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));

@@ -32,6 +32,7 @@ Partial Public Class FrmAccountingVch
         Label5.Visible = txtGSTNature.Visible
         If Not ConfGSTVij.EnableGST Then txtGSTNature.Text = "Not Applicable"
         txtTranType.TextBox1.Text = "Regular"
+        txtTranType.ListBox1.Items.AddRange(New Object() {"Regular", "PDC"})
         lblType.Visible = ConfAcctVij.PostDated : txtTranType.Visible = ConfAcctVij.PostDated
         lblPdcDate.Visible = False : txtPDCDate.Visible = False
         Select Case If(ModVchCode > 0, Vchtype, 0L)
@@ -130,6 +131,9 @@ Partial Public Class FrmAccountingVch
         Vch.CurrencyCode = GlobalConstant.tmpCurrencyCode
         Vch.T15 = GlobalConstant.VchRemark
         Vch.V15 = ExterNalVoucherCode
+        ' A post-dated voucher (type PDC) keeps its cheque's date, as the Modify side reads it back.
+        Vch.PDCType = If(txtTranType.TextBox1.Text = "PDC", 1, 0)
+        Vch.PDCDate = If(txtTranType.TextBox1.Text = "PDC", Date.ParseExact(txtPDCDate.TextBox1.Text, "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture), Vch.VchDate)
         cmdSave.Enabled = False
         C_AccVchUdt.SaveAccVoucher(Vch, Vchtype, ModVchCode)
         cmdSave.Enabled = True
@@ -145,6 +149,13 @@ Partial Public Class FrmAccountingVch
         NewVchNumber()
         ReCalculate()
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_DC)
+    End Sub
+    ' The voucher's type taken with Enter: PDC shows the PDC date (the voucher date to begin with), Regular hides it.
+    Private Sub txtTranType_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTranType.Text_KeyDown
+        If e.KeyCode <> Keys.Return Then Exit Sub
+        Dim Pdc As Boolean = txtTranType.TextBox1.Text = "PDC"
+        If Pdc And Not txtPDCDate.Visible Then txtPDCDate.TextBox1.Text = txtDateNepali.TextBox1.Text
+        lblPdcDate.Visible = Pdc : lblPdcDate.Enabled = Pdc : txtPDCDate.Visible = Pdc
     End Sub
     ' Quit closes the voucher, as the inventory voucher's Quit does.
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click

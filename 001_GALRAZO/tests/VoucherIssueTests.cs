@@ -1,5 +1,5 @@
 // Tests of voucher jobs whose work is GALRAZO's: a new company's print formats per series, the save of
-// a sale return whose party is missing, the BOM a production voucher picks, a post-dated cheque.
+// a sale return whose party is missing, the BOM a production voucher picks.
 using System;
 using System.Windows.Forms;
 using Xunit;
@@ -56,28 +56,6 @@ namespace GALRAZO.Tests
 			long Code = GlobalConstant.C_MS.MasterBOMName2Code("Issue Widget BOM", ref Type);
 			Assert.True(Code > 0);
 			Assert.Equal(15, Type);
-		}
-
-		[Fact]
-		public void SaveAccVoucher_PostDatedReceipt_LoadsBackItsPDCDate()
-		{
-			TestCompany.Open();
-			AccountingVoucherUDT Acc = new AccountingVoucherUDT();
-			AccountingVoucherUDT.TranHeaderDetails Vch = default(AccountingVoucherUDT.TranHeaderDetails);
-			Vch.SeriesCode = 260;
-			Vch.VchDate = new DateTime(2024, 6, 3);
-			Vch.Vchno = "PDC1";
-			Vch.amount = 500.0;
-			Vch.PDCType = 1;
-			Vch.PDCDate = new DateTime(2024, 7, 15);
-			Vch.GridInfo = new System.Collections.Generic.List<AccountingVoucherUDT.TranAccBodyDetails>
-			{
-				new AccountingVoucherUDT.TranAccBodyDetails { DC_Nature = 1, Mastercode1 = 1010, DebitAmt = 500 },
-				new AccountingVoucherUDT.TranAccBodyDetails { DC_Nature = 2, Mastercode1 = 1083, CreditAmt = 500 }
-			};
-			AccountingVoucherUDT.TranHeaderDetails Back = Acc.LoadCopDupVch(Acc.SaveAccVoucher(Vch, 14, 0));
-			Assert.Equal(1.0, Convert.ToDouble(Back.PDCType));
-			Assert.Equal(new DateTime(2024, 7, 15), Back.PDCDate);
 		}
 	}
 }

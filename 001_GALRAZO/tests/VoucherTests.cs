@@ -237,6 +237,8 @@ namespace GALRAZO.Tests
 			Vch.Vchno = "R1";
 			Vch.amount = 750.0;
 			Vch.Narr1 = "Cash received";
+			Vch.PDCType = 1;   // a post-dated cheque
+			Vch.PDCDate = new DateTime(2024, 7, 15);
 			Vch.GridInfo = new System.Collections.Generic.List<AccountingVoucherUDT.TranAccBodyDetails>
 			{
 				new AccountingVoucherUDT.TranAccBodyDetails { DC_Nature = 1, Mastercode1 = 1010, DebitAmt = 750, Narration = "cash" },
@@ -258,6 +260,8 @@ namespace GALRAZO.Tests
 			Assert.Equal(750.0, Convert.ToDouble(Back.amount));
 			Assert.Equal("Cash received", Back.Narr1);
 			Assert.Equal("modified", Back.Narr2);
+			Assert.Equal(1.0, Convert.ToDouble(Back.PDCType));
+			Assert.Equal(new DateTime(2024, 7, 15), Back.PDCDate);
 			Assert.Equal(0, Back.GridInfo[2].DC_Nature);   // the rest are empty rows
 			Assert.Equal(1, Back.GridInfo[0].DC_Nature);
 			Assert.Equal(1010, Back.GridInfo[0].Mastercode1);

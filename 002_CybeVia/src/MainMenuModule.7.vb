@@ -136,6 +136,13 @@ Partial Module MainMenuModule
     Public Sub TransEnterClick(ByVal Node As TreeNode)
         Dim VchTypeNo As Integer = 0
         If Node.Parent Is Nothing Then Exit Sub
+        If Node.Name = "MultiPaymentReceEntry" Then
+            ' Miscellaneous Data Entry > Multi Payment Receipt Entry: receipts and payments in one grid.
+            Dim frmMulti As New frmPaymentReceipt
+            frmMulti.ShowDialog()
+            frmMulti.Dispose()
+            Exit Sub
+        End If
         Select Case Node.Parent.Name
             Case "SaleQuotation" : VchTypeNo = 26
             Case "SaleOrder" : VchTypeNo = 12

@@ -230,9 +230,9 @@ Partial Public Class frmPaymentReceipt
         End If
 
         ' Hides the spare columns past the nine named ones. Columns(25) must exist, so tmpGrdIndex
-        ' has to be at least 26 or this loop throws.
+        ' has to be at least 26 or this loop throws. (A width of 0, below a column's minimum width,
+        ' is refused, so hiding them is all.)
         For iColCnt = 9 To 25
-            Me.KpGridW1.Grid.Columns(iColCnt).Width = 0
             Me.KpGridW1.Grid.Columns(iColCnt).Visible = False
         Next
 

@@ -51,7 +51,8 @@ err_Renamed:
         If (e.Alt And e.KeyCode = Keys.D Or e.KeyCode = Keys.F8) And ModVchCode > 0 Then Caption = "Alt. D - Delete"
         If e.Alt And e.KeyCode = Keys.X And ModVchCode > 0 Then Caption = KpBackScreen1.lbl_Short26.Text
         If Caption = "" Then Exit Sub
-        e.Handled = True
+        ' The key's character goes no further (Alt+P's "p" into the print dialog's first box).
+        e.SuppressKeyPress = True
         KpBackScreen1_ShortCutId(New Label With {.Text = Caption}, e)
     End Sub
 
@@ -72,7 +73,7 @@ err_Renamed:
     ''' Lays the form out like the other voucher screens and builds it from its pieces:
     ''' FormLoad_TaskA loads VchSer and the header lists, the two grids get their tmpGrdIndex and
     ''' tmpBSGrdIndex columns before gridcon, SetGrid and SetGrid2 place them, and a stock journal
-    ''' (type 8) also gets its consumed-item grid.
+    ''' (type 8) and a production (type 6) also get their consumed-item grid.
     ''' </summary>
     Private Sub frmInventryVch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         FormID = FormUniqueID()
@@ -96,7 +97,7 @@ err_Renamed:
         gridcon()
         SetGrid()
         SetGrid2()
-        If InventryVchtype = 8 Then
+        If InventryVchtype = 8 Or InventryVchtype = 6 Then
             gridcon3StkJrnl()
             SetGrid3StkJrnl()
         End If

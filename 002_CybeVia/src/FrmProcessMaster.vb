@@ -451,8 +451,8 @@ Public Class FrmProcessMaster
         RsTmp = C_EQ.RunSqlQueryReturn("SELECT max(v1) as  m1 FROM Master1 where mastertype=" & 206 & " ", 1)
         If RsTmp.RecordCount > 0 Then
             ' The suggestion is the highest stored v1 plus one. For example, a maximum of 7 gives
-            ' 8.
-            txtProcessSeq.TextBox1.Text = CDbl(RsTmp.Fields("m1").Value) + 1
+            ' 8; the first process (no maximum) gets 1.
+            txtProcessSeq.TextBox1.Text = Val(RsTmp.Fields("m1").Value & "") + 1
         End If
     End Sub
     Private Sub txtAlias_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlias.Validated

@@ -133,7 +133,7 @@ Public Class frmDisMarkupStructure
         For Each CalOn As String In New String() {"Item Price", "Item MRP", "Item List Price"}
             ItemCalOn.ListBox1.Items.Add(CalOn)
         Next
-        For Each YesNo As Object In New Object() {ListYesNo, ListYesNo2}
+        For Each YesNo As KPListDefault In New KPListDefault() {ListYesNo, ListYesNo2}
             YesNo.ListBox1.Items.Clear()
             YesNo.ListBox1.Items.Add("Y")
             YesNo.ListBox1.Items.Add("N")

@@ -36,13 +36,13 @@ Partial Public Class KPListBox
         End If
         ' refreshTest is cleared only on the unlocked path; a locked box leaves it as it was.
         refreshTest = False
-        TextBox1.SelectionStart = 0
+        ' Taken from the keyboard, the box is typed over, as a Windows text box is.
+        TextBox1.SelectAll()
         ' Silver marks an editable box that has focus, in contrast to the red used for a locked
         ' one. Both paths set BackColor, so no earlier colour survives a focus.
         TextBox1.BackColor = Color.Silver
-        ' The list is loaded only when the box is empty. A box that already holds a value hands it
-        ' to ListBox1 and leaves at once. Refocusing a filled box therefore runs no query, skips
-        ' MasterListSetting and does not reach the caret reset at the end.
+        ' The list is shown only when the box is empty. A box that already holds a value hands it
+        ' to ListBox1 and loads the list hidden, so that typing over the value opens it.
         If Len(TextBox1.Text) = 0 Then
             ' The two search-key types still load in the Select below. This method neither shows
             ' ListBox1 nor runs MasterListSetting for them, so their list visibility stays as it
@@ -57,16 +57,12 @@ Partial Public Class KPListBox
                 End If
             End If
         Else
-            ' The current value is passed to ListBox1 instead of refilling it, so the list keeps
-            ' whatever items it last loaded for this box.
             ListBox1.Text = TextBox1.Text
-            Exit Sub
         End If
 
         ' Each load type picks one fetch routine and one key string. The second argument is
-        ' TextBox1.Text, which was empty at the length test above, and nothing in this method
-        ' changes it in between. A plain master kind shares the Case of its FY twin (City with
-        ' CityFY). A load type with no Case here loads nothing and leaves the list as it was.
+        ' TextBox1.Text, whose entry the loaded list highlights. A plain master kind shares the
+        ' Case of its FY twin (City with CityFY). A load type with no Case here loads nothing and leaves the list as it was.
         ' Key strings are not checked by the compiler, so each must match exactly what its
         ' routine accepts.
         Select Case myListLoadType
@@ -3080,10 +3076,9 @@ Partial Public Class KPListBox
         End Select
 
 
-        ' This runs only on the empty-box path, after whichever case matched, including a load
-        ' type that matched none. The caret therefore ends at the start whatever the fetch did;
-        ' the same reset at the top ran before the load.
-        TextBox1.SelectionStart = 0
+        ' This runs after whichever case matched, including a load type that matched none, so
+        ' the text is selected whatever the fetch did.
+        TextBox1.SelectAll()
 
 
     End Sub

@@ -5,8 +5,8 @@ Partial Public Class KPListBoxText
     ''' <summary>
     ''' Focus handler for the inner text box. It places the drop-down pieces LBI and LBA under this
     ''' control on the active form, resets the entry flags and raises Text_GotFocus. It fills
-    ''' LBI.ListBox1 for the current myListLoadType only when the box is unlocked and empty. A
-    ''' locked box, or one that already holds text, gets no list load here.
+    ''' LBI.ListBox1 for the current myListLoadType when the box is unlocked, and shows it when the
+    ''' box is empty. A locked box gets no list load here.
     ''' </summary>
     Private Sub TextBox1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.GotFocus
         ' If this control already contains a child whose name holds "ListBoxInfo" or
@@ -87,10 +87,11 @@ Partial Public Class KPListBoxText
         Else
             ' This flag is cleared only on the unlocked path.
             CompInfo.refreshTest = False
-            TextBox1.SelectionStart = 0
+            ' Taken from the keyboard, the box is typed over, as a Windows text box is.
+            TextBox1.SelectAll()
             ' A silver background marks an editable box that has focus.
             TextBox1.BackColor = Color.Silver
-            ' The list is loaded only for an empty box. Len returns 0 for Nothing as well as for a
+            ' The list is shown only for an empty box. Len returns 0 for Nothing as well as for a
             ' zero-length string.
             If Len(TextBox1.Text) = 0 Then
                 ' For AccountSearchKey and ContactSearchKey, an empty box does not show LBI or
@@ -107,16 +108,14 @@ Partial Public Class KPListBoxText
                 End If
 
             Else
-                ' The box already has text, so the typed value is copied into the list's text and
-                ' the handler returns before the Select. No list is loaded, and the caret reset at
-                ' the end is skipped; the caret was already put at the start above.
+                ' The box already has text: the list is loaded hidden, with that entry highlighted,
+                ' so that typing over the value opens it.
                 LBI.ListBox1.Text = TextBox1.Text
-                Exit Sub
             End If
 
 
-            ' This is reached only when the box is unlocked and empty, so the TextBox1.Text passed
-            ' to every fetch below is always empty. A kind with no Case loads nothing, although
+            ' This is reached only when the box is unlocked; the TextBox1.Text passed to every
+            ' fetch below is the entry to highlight. A kind with no Case loads nothing, although
             ' LBI may already be visible from the branch above. Each key string is passed exactly
             ' as written and has to match what the fetch routine expects; most keys equal the enum
             ' member name.
@@ -2302,9 +2301,8 @@ Partial Public Class KPListBoxText
                     End If
             End Select
 
-            ' Puts the caret back at the start after the list has been filled. Only the unlocked,
-            ' empty-text path reaches this line.
-            TextBox1.SelectionStart = 0
+            ' Selects the text again after the list has been filled.
+            TextBox1.SelectAll()
 
 
         End If

@@ -146,10 +146,17 @@ Partial Public Class KPListBoxText
             ValidTextbox = True
             RaiseEvent Text_Validate(sender, e)
             If StopValidListAfterEnter Then StopValidListAfterEnter = False Else SendKeys.Send("{TAB}")
-        ElseIf Not Char.IsControl(e.KeyChar) Then
-            ' Typing moves the list to the first entry starting with the text typed so far.
-            Dim I As Integer = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar)
-            If I >= 0 Then LBI.Visible = True : LBI.ListBox1.SelectedIndex = I
+        ElseIf Not Char.IsControl(e.KeyChar) Or e.KeyChar = ChrW(8) Then
+            ' Typing moves the list to the first entry starting with the text typed so far. Save in a
+            ' search key (free text), typing opens the list and a key that no entry follows is
+            ' refused, so Enter takes an entry and the box keeps no fragment (as KPListBox).
+            Dim PickOnly As Boolean = myListLoadType <> ListLoadType.AccountSearchKey And myListLoadType <> ListLoadType.ContactSearchKey
+            Dim I As Integer = -1
+            If e.KeyChar <> ChrW(8) Then
+                I = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar)
+                If I >= 0 Then LBI.ListBox1.SelectedIndex = I Else e.Handled = PickOnly And LBI.ListBox1.Items.Count > 0
+            End If
+            If (PickOnly Or I >= 0) And Not LBI.Visible Then LBI.Visible = True : bbbb()
         End If
     End Sub
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus

@@ -76,7 +76,8 @@ Public Class KPListDefault
                     Me.Height = ListHeight
                 End If
             End If
-            Me.TextBox1.SelectionStart = 0
+            ' Taken from the keyboard, the box is typed over, as a Windows text box is.
+            Me.TextBox1.SelectAll()
         End If
     End Sub
 

@@ -213,7 +213,8 @@ Partial Public Class KPText
         ' Enter.
         FirsttimeKeypress = False
         EnterKey_NotValid = False
-        TextBox1.SelectionStart = 0
+        ' Taken from the keyboard, the box is typed over, as a Windows text box is.
+        TextBox1.SelectAll()
 
         TextBox1.BackColor = System.Drawing.Color.Silver
         ' Locked boxes keep their casing setting and only turn red.
@@ -601,6 +602,9 @@ Partial Public Class KPText
         If e.KeyCode = Keys.Enter Then
             WaitEnterResponse = False
         End If
+        ' Selected text (a box entered to be typed over, where the key that moved on is released)
+        ' is left as it is: replacing Text clears the selection under Mono.
+        If TextBox1.SelectionLength > 0 Then Exit Sub
         ' Recasing by reassigning Text resets the caret, so the old caret offset is saved and
         ' restored.
         Dim idx = TextBox1.SelectionStart - TextBox1.GetFirstCharIndexOfCurrentLine()

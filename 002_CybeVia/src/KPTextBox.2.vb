@@ -2,6 +2,8 @@
 Partial Public Class KPTextBox
     Private Sub TextBox1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         RaiseEvent Text_GotFocus(sender, e)
+        ' Taken from the keyboard, the box is typed over, as a Windows text box is.
+        TextBox1.SelectAll()
     End Sub
 
     Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown

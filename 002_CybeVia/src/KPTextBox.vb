@@ -617,6 +617,9 @@ Public Class KPTextBox
         ' Releasing Enter ends the guard set in KeyPress.
         If e.KeyCode = Keys.Enter Then WaitEnterResponse = False
         If Not refreshTest Then Exit Sub
+        ' Selected text (a box entered to be typed over, where the key that moved on is released)
+        ' is left as it is: replacing Text clears the selection under Mono.
+        If TextBox1.SelectionLength > 0 Then Exit Sub
 
         ' Replacing Text moves the caret to 0, so the offset within the line is restored after the
         ' case change. In this single-line box that offset equals SelectionStart.

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 
 ' Master forms as the Master menu opens them, on GALRAZO's shared test company.
@@ -19,5 +20,25 @@ Public Class MasterFormTests
         Dim P As New GALRAZO.MasterConfig.udtMasterProcess With {.Name = "Form Cutting", .AliasName = "", .ProcessSquence = 7, .DefaultMC = 201}
         GALRAZO.MasterConfig.SetProcessMaster(P)
         Assert.Equal("8", NextSequence())
+    End Sub
+
+    ' A pick-list box keeps only its entries: typing into a filled box opens the list at the entry
+    ' typed, a key no entry follows is refused, and Enter takes the entry.
+    <Fact>
+    Public Sub KPListBox_TypingOverAValue_OpensTheList_RefusesAFragment_EnterTakesTheEntry()
+        Using c As New KPListBox
+            c.ListBox1.Items.AddRange({"Chandigarh", "Punjab", "Rajasthan"})
+            c.TextBox1.Text = "Chandigarh" : c.TextBox1.SelectAll()   ' as the box takes the focus
+            Dim Typed As New List(Of Boolean)
+            For Each ch As Char In "Pux" & ChrW(13)
+                Dim e As New KeyPressEventArgs(ch)
+                c.TextBox1.GetType().GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, {e})
+                If Not e.Handled Then c.TextBox1.SelectedText = ch
+                Typed.Add(Not e.Handled)
+                If ch = "P"c Then Assert.True(c.ListBox1.Visible)
+            Next
+            Assert.Equal({True, True, False, False}, Typed)
+            Assert.Equal("Punjab", c.TextBox1.Text)
+        End Using
     End Sub
 End Class

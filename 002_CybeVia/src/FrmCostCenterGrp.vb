@@ -51,6 +51,9 @@ Public Class FrmCostCenterGrp
             ' Both values are cleared on every exit path, as in cmdQuit_Click.
             GlobalConstant.Master_F3 = ""
             GlobalConstant.Master_AltM = ""
+            ' Quitting checks no name: Mono validates the boxes on Close, and an Enter pressed
+            ' before would report a blank name.
+            CompInfo.refreshTest = False
             Me.Close()
         ElseIf e.KeyCode = Windows.Forms.Keys.Escape And FirstTime_Keypress = True Then
             If cmdQuit.Enabled = False Then Exit Sub
@@ -63,6 +66,7 @@ Public Class FrmCostCenterGrp
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If CompInfo.YesNoClick = 1 Then
+                CompInfo.refreshTest = False
                 Me.Close()
             End If
             Exit Sub

@@ -247,8 +247,11 @@ Partial Public Class frmSaleType2
                         frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
                         frmMsgYesNo.ShowDialog(Me)
                         frmMsgYesNo.Dispose()
-                        ' Only an explicit Yes closes the form.
+                        ' Only an explicit Yes closes the form. Quitting checks no name: Mono
+                        ' validates the boxes on Close, and an Enter pressed before would report a
+                        ' blank name.
                         If YesNoClick = 1 Then
+                            refreshTest = False
                             Me.Close()
                         End If
 

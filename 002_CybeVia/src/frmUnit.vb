@@ -267,6 +267,7 @@ Public Class frmUnit
             ' add mode it stays open for the next unit.
             If ModMasterCode > 0 Then
                 GlobalConstant.Master_AltM = .Name
+                refreshTest = False
                 Me.Close()
             End If
 
@@ -569,6 +570,9 @@ Public Class frmUnit
                     If Not cmdQuit.Enabled Then Exit Sub
                     GlobalConstant.Master_F3 = ""
                     GlobalConstant.Master_AltM = ""
+                    ' Quitting checks no name: Mono validates the boxes on Close, and an Enter
+                    ' pressed before would report a blank name.
+                    refreshTest = False
                     Me.Close()
 
                 ElseIf e.KeyCode = Keys.Escape Then

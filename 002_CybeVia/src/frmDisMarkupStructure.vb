@@ -373,6 +373,9 @@ Public Class frmDisMarkupStructure
             frmMasterList.Dispose()
 
         ElseIf sender.text = "Esc - Quit" Then
+            ' Quitting checks no name: Mono validates the boxes on Close, and an Enter pressed
+            ' before would report a blank name.
+            CompInfo.refreshTest = False
             Me.Close()
         ElseIf (sender.text = "F2/Alt S - Save") Then
             cmdSave_Click(sender, e)

@@ -194,7 +194,8 @@ namespace GALRAZO
 			return Str(First("Select Alias From Master1 where Code = " + Conversions.ToString(Lng(P_MastCode))));
 		}
 
-		// **Purpose            :Name of the master that already carries this alias in the type
+		// **Purpose            :Name of the master that already carries this alias in the type, its
+		//                       own or one of its multiple aliases (an item's barcodes, MasterMultiAlias)
 		public string MasterAlias2Name(string P_Alias, int P_MastType, long SubType = 0)
 		{
 			string MQry = "Select Name From Master1 where Alias = " + "'" + P_Alias + "'" + " and MasterType = " + Conversions.ToString(P_MastType);
@@ -202,7 +203,10 @@ namespace GALRAZO
 			{
 				MQry += " and V1 = " + Conversions.ToString(SubType);
 			}
-			return Str(First(MQry));
+			string Name = Str(First(MQry));
+			if (Name.Length > 0) return Name;
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select m.Name From MasterMultiAlias a inner join Master1 m on m.Code = a.MasterCode where a.Name = ? and m.MasterType = ?", 1, P_Alias.Replace("''", "'"), P_MastType);
+			return rs.EOF ? "" : Str(rs.Fields["Name"].Value);
 		}
 
 		public long MasterCode2ParGrpCode(object P_MastCode)

@@ -406,6 +406,17 @@ Partial Public Class frmItem
         GetItemSrnoDetails(udtSrNo)
         GetItemBatchDetails(udtBatch)
         C_MConfig.SetItemMaster(udtItem, udtSrNo, udtBatch, CurrentUser)
+        ' The Multiple Alias grid's rows, up to the first without an alias, are the item's other
+        ' aliases (barcodes) in MasterMultiAlias: alias, quantity, unit, sale and purchase price, MRP
+        ' and minimum sale price, numbered from 1. An added item's rows are cleared for the next one.
+        Dim ItemCode As Long = C_MS.MasterName2Code(udtItem.Name.Replace("'", "''"), 6, 0)
+        GlobalConstant.KP_Query("Delete From MasterMultiAlias where MasterCode = ?", 1, ItemCode)
+        For Each R As DataGridViewRow In KpGridMultiAlias.Grid.Rows
+            If Len(R.Cells(0).Value & "") = 0 Then Exit For
+            Dim Amt = Function(Col As Integer) Val(Replace(R.Cells(Col).Value & "", ",", ""))
+            GlobalConstant.KP_Query("Insert into MasterMultiAlias (MasterCode,AliasCode,Name,v1,v2,v3,v4,v5,v6) values (?,?,?,?,?,?,?,?,?)", 1, ItemCode, R.Index + 1, CStr(R.Cells(0).Value), Amt(1), C_MS.MasterName2Code(R.Cells(2).Value & "", GlobalConstant.ConstMasterUnit, 0), Amt(3), Amt(4), Amt(5), Amt(6))
+            If ModMasterCode = 0 Then R.SetValues(New Object(6) {})
+        Next
 
         If ModMasterCode > 0 Then
             Master_AltM = udtItem.Name

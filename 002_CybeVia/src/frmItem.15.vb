@@ -51,5 +51,12 @@ Partial Public Class frmItem
         txtSpCalConfig.TextBox1.Text = YN(I.EnableSPCalConfig)
         txtEnableTagProcessBom.TextBox1.Text = YN(I.EnableTagBomProcessBOM) : txtTagProccessBom.TextBox1.Text = Nm(I.TagBomProcessBOM)
         txtSpcSalesman.TextBox1.Text = YN(I.EnableSalemanCommision)
+        ' The item's other aliases (MasterMultiAlias) fill the Multiple Alias grid in their order.
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select * From MasterMultiAlias where MasterCode = ? order by AliasCode", 1, ModMasterCode)
+        Dim Row As Integer = 0
+        Do While Not Rs.EOF And Row < KpGridMultiAlias.Grid.RowCount
+            KpGridMultiAlias.Grid.Rows(Row).SetValues(Rs.Fields("Name").Value, Rs.Fields("v1").Value, Nm(Val(Rs.Fields("v2").Value & "")), Rs.Fields("v3").Value, Rs.Fields("v4").Value, Rs.Fields("v5").Value, Rs.Fields("v6").Value)
+            Row += 1 : Rs.MoveNext()
+        Loop
     End Sub
 End Class

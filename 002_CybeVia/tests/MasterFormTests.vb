@@ -1,0 +1,44 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+' Master forms as the Master menu opens them, on GALRAZO's shared test company.
+Public Class MasterFormTests
+
+    Private Shared Function NextSequence() As String
+        Using f As New FrmProcessMaster
+            f.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+            Return f.txtProcessSeq.TextBox1.Text
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ProcessMaster_FirstProcessGetsSequence1_TheNextOneMore()
+        GALRAZO.Tests.TestCompany.Open()
+        If GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 206").RecordCount = 0 Then Assert.Equal("1", NextSequence())
+        ' A process saved as the form saves it, with sequence 7: the next one is offered 8.
+        Dim P As New GALRAZO.MasterConfig.udtMasterProcess With {.Name = "Form Cutting", .AliasName = "", .ProcessSquence = 7, .DefaultMC = 201}
+        GALRAZO.MasterConfig.SetProcessMaster(P)
+        Assert.Equal("8", NextSequence())
+    End Sub
+
+    ' A pick-list box keeps only its entries: typing into a filled box opens the list at the entry
+    ' typed, a key no entry follows is refused, and Enter takes the entry.
+    <Fact>
+    Public Sub KPListBox_TypingOverAValue_OpensTheList_RefusesAFragment_EnterTakesTheEntry()
+        Using c As New KPListBox
+            c.ListBox1.Items.AddRange({"Chandigarh", "Punjab", "Rajasthan"})
+            c.TextBox1.Text = "Chandigarh" : c.TextBox1.SelectAll()   ' as the box takes the focus
+            Dim Typed As New List(Of Boolean)
+            For Each ch As Char In "Pux" & ChrW(13)
+                Dim e As New KeyPressEventArgs(ch)
+                c.TextBox1.GetType().GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, {e})
+                If Not e.Handled Then c.TextBox1.SelectedText = ch
+                Typed.Add(Not e.Handled)
+                If ch = "P"c Then Assert.True(c.ListBox1.Visible)
+            Next
+            Assert.Equal({True, True, False, False}, Typed)
+            Assert.Equal("Punjab", c.TextBox1.Text)
+        End Using
+    End Sub
+End Class

@@ -88,6 +88,12 @@ Partial Class frmReportLst
             Case "InternalChallanIssueProcessRegister" : LoadInvRegister("Internal Challan Issue Register", 40)
             Case "InternalChallanReceivedProcessregister" : LoadInvRegister("Internal Challan Receipt Register", 41)
             Case "PSTRegister" : LoadInvRegister("Physical Stock Register", 36)
+            ' Stock value reconciliation (House Keeping)
+            Case "ItemVsParameter" : LoadInvReconcile("Item v/s Parameter", "P", "Parameter Stock", "", "", "")
+            Case "ItemVsParameterVsBin" : LoadInvReconcile("Item v/s Parameter v/s Bin", "P", "Parameter Stock", "(Select name From Master1 Where code = T.MasterCode2)", "(Select name From Master1 Where code = T.BinCode)", "Bin")
+            Case "ItemVsParameter2" : LoadInvReconcile("Item v/s Parameter (Voucher Wise)", "P", "Parameter Stock", "T.vchcode", "T.vchcode", "Voucher")
+            Case "ItemVsSerialNo" : LoadInvReconcile("Item v/s Serial No.", "S", "Serial No. Stock", "", "", "")
+            Case "ItemVsBatch" : LoadInvReconcile("Item v/s Batch", "T", "Batch Stock", "", "", "")
             Case Else : Return False
         End Select
         Return True
@@ -153,6 +159,31 @@ Partial Class frmReportLst
             Case "Col" : InvColumnar(Pairs, Title)
             Case Else : InvStockRows(Pairs, Mode, SDate, EDate, Levels.Length = 2)
         End Select
+    End Sub
+
+    ' Stock value reconciliation: the closing stock of each item (by bin or voucher where KeyHead names one) in its stock
+    ' rows (InvMoves "B", keyed by KeyB) beside that in the detail rows of Src (keyed by KeyX) and their difference, for the
+    ' items that have detail rows.
+    Private Sub LoadInvReconcile(ByVal Title As String, ByVal Src As String, ByVal SrcHead As String, ByVal KeyB As String, ByVal KeyX As String, ByVal KeyHead As String)
+        RepColumns(Title, If(KeyHead = "", "Item", "Item / " & KeyHead), "Item Stock", SrcHead, "Difference")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
+        Dim Cl As New SortedDictionary(Of String, Double()), Items As New HashSet(Of String)
+        For i As Integer = 0 To 1
+            Dim rs As ADODB.Recordset = InvMoves(If(i = 0, "B", Src), If(KeyHead = "", "''", If(i = 0, KeyB, KeyX)), EDate)
+            Do While Not rs.EOF
+                Dim Item As String = GlobalConstant.C_MS.MasterCode2Name(rs.Fields("I").Value), K As String = Trim(rs.Fields(9).Value & "")
+                If KeyHead = "Voucher" Then K = If(IsDBNull(rs.Fields("vchtype").Value), "Opening", VchName(Val(rs.Fields("vchtype").Value & "")) & " " & Trim(rs.Fields("VchNo").Value & ""))
+                K = Item & If(K = "", "", " / " & K)
+                If Not Cl.ContainsKey(K) Then Cl(K) = New Double(1) {}
+                Cl(K)(i) += Val(rs.Fields("Q").Value & "")
+                If i = 1 Then Items.Add(Item)
+                rs.MoveNext()
+            Loop
+        Next
+        For Each P In Cl
+            If Items.Contains(Split(P.Key, " / ")(0)) Then MastList.Items.Add(New ListViewItem({P.Key, Format(P.Value(0), "0.00"), Format(P.Value(1), "0.00"), Format(P.Value(0) - P.Value(1), "0.00")}))
+        Next
     End Sub
 
     ' Opening (before SDate, and the items' openings), inward and outward of the movements M.

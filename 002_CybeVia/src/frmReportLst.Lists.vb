@@ -1,6 +1,6 @@
 ' frmReportLst's lists: the period's vouchers of one type (Transactions > a voucher type > List / QC List), the opening
-' references of Opening Information, a master's or voucher's history, the users, the bills of material and the e-way bill
-' errors of a voucher. True where NewMasterType is one of them.
+' references of Opening Information, a master's or voucher's history, the users, the party-item price structures, the
+' bills of material and the e-way bill errors of a voucher. True where NewMasterType is one of them.
 Partial Class frmReportLst
     Private Function LoadListReport() As Boolean
         Select Case NewMasterType
@@ -47,6 +47,7 @@ Partial Class frmReportLst
             Case "UserList" : LoadUserList()
             Case "BOMList" : LoadBOMList()
             Case "EwayBillError" : LoadEwayBillError()
+            Case "PartyItemList" : LoadPartyItemList()
             Case Else : Return False
         End Select
         Return True
@@ -108,6 +109,18 @@ Partial Class frmReportLst
         Do While Not rs.EOF
             Dim UT As String = rs.Fields("UT").Value & ""
             MastList.Items.Add(New ListViewItem({rs.Fields("Name").Value & "", rs.Fields("PersonName").Value & "", If(UT = "0", "Manager", If(UT = "1", "User", "Admin")), rs.Fields("UnderUser").Value & ""}))
+            rs.MoveNext()
+        Loop
+    End Sub
+
+    ' Administration's List Of Price Structure: every party-item price structure row (PartyPriceStracture, kept by
+    ' frmPartyWiseSaleDiscMark: VchType 9 sales, 2 purchase; a party or party group, an item, item group or parameter
+    ' group) with its date and prices, as that form's grid shows them.
+    Private Sub LoadPartyItemList()
+        RepColumns("List Of Price Structure", "Sales / Purchase", "Party", "Item", "Date", "MRP", "Price", "Alt Price", "Sub Price", "Discount", "Markup")
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select * From PartyPriceStracture Order By VchType Desc, Dated, Type", 0)
+        Do While Not rs.EOF
+            MastList.Items.Add(New ListViewItem({If(Val(rs.Fields("VchType").Value & "") = 9, "Sales", "Purchase"), GlobalConstant.C_MS.MasterCode2Name(If(Val(rs.Fields("PartyCode").Value & "") <> 0, rs.Fields("PartyCode").Value, rs.Fields("PartyGrp").Value)), GlobalConstant.C_MS.MasterCode2Name(If(Val(rs.Fields("ItemCode").Value & "") <> 0, rs.Fields("ItemCode").Value, rs.Fields("ItemGrp").Value)), Format(rs.Fields("Dated").Value, "dd-MM-yyyy"), Format(Val(rs.Fields("MRP").Value & ""), "0.00"), Format(Val(rs.Fields("SalePrice").Value & ""), "0.00"), Format(Val(rs.Fields("AltPrice").Value & ""), "0.00"), Format(Val(rs.Fields("SubPrice").Value & ""), "0.00"), rs.Fields("CompDiscount").Value & "", rs.Fields("CompMarkup").Value & ""}))
             rs.MoveNext()
         Loop
     End Sub

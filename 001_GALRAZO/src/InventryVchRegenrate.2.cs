@@ -228,16 +228,16 @@ namespace GALRAZO
                 // each line's share is line v11 / TotalAmt of the tax figures. TotalMQty is the
                 // divisor for spreading additional cess by quantity. Example: TotalAmt = 1000 and
                 // line v11 = 250 gives the line a quarter of each sundry amount.
-                Value3 = "Select sum(v11) as TotalAmt, sum(v1) as TotalMQty from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and MasterCode2 > 0  ";
+                Value3 = "Select sum(v11) as TotalAmt, sum(v1) as TotalMQty from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1  ";
                 j = 1;
                 rs5 = US.RunSqlQueryReturn(ref Value3, ref j);
 
                 ExecuteQuery UN = GlobalConstant.C_EQ;
                 // partyState is the v10 of the party master named by v80. It is null when that
-                // master row is missing, and that null is what the party check below tests. Lines
-                // with MasterCode2 = 0 are left out, so they never get a summary row. Tran2 has no
+                // master row is missing, and that null is what the party check below tests. Every
+                // item line gets its row, whatever its location (MasterCode2). Tran2 has no
                 // RecType, so the lines carry their voucher's (Tran1) for the summary rows.
-                Value3 = "Select *,(select v10 from master1 where code = tran2.v80 ) as partyState,(select RecType from Tran1 where vchcode = tran2.vchcode) as RecType from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and MasterCode2 > 0 order by srno ";
+                Value3 = "Select *,(select v10 from master1 where code = tran2.v80 ) as partyState,(select RecType from Tran1 where vchcode = tran2.vchcode) as RecType from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1 order by srno ";
                 j = 1;
                 rs3 = UN.RunSqlQueryReturn(ref Value3, ref j);
                 // Each mode first deletes the voucher's existing summary rows, so running this
@@ -263,7 +263,7 @@ namespace GALRAZO
                             // proportional TaxAmt below is taken against lines of the same rate
                             // v12. The later rate pass overwrites the same columns with figures
                             // based on rs.totalamt, also per rate.
-                            Value3 = Conversions.ToString(Operators.ConcatenateObject("Select sum(v11) as TotalAmt from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and MasterCode2 > 0   and v12 =  ", rs3.Fields["v12"].Value));
+                            Value3 = Conversions.ToString(Operators.ConcatenateObject("Select sum(v11) as TotalAmt from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1   and v12 =  ", rs3.Fields["v12"].Value));
                             j = 1;
                             rs5 = GUN.RunSqlQueryReturn(ref Value3, ref j);
 
@@ -640,7 +640,7 @@ namespace GALRAZO
                             // line v11. Example: CGST 45 over a total of 500, line 200, gives 18.
                             // Surcharge is Surcharge% of ActualAmt, and additional cess is rate ×
                             // main quantity. A zero rate total gives a non-finite share.
-                            Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("Select *,(select v10 from master1 where code = tran2.v80 ) as partyState from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and MasterCode2 > 0 and v12 = ", rs.Fields["v12"].Value), " order by srno "));
+                            Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("Select *,(select v10 from master1 where code = tran2.v80 ) as partyState from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1 and v12 = ", rs.Fields["v12"].Value), " order by srno "));
                             j = 1;
                             rs6 = BRN.RunSqlQueryReturn(ref Value3, ref j);
                             while (!rs6.EOF)

@@ -21,9 +21,9 @@ namespace GALRAZO
         private void RegenrateByType(long VchCode, string FormID)
         {
             ADODB.Recordset rs = GlobalConstant.KP_Query("Select v3 From Tran1 where vchcode = ?", 1, VchCode);
-            // RegenrateGSTSummary reads the voucher's first item line, so a voucher with none (no GST summary rows
-            // to make) is left as it is.
-            if (rs.EOF || GlobalConstant.KP_Query("Select vchcode From Tran2 where vchcode = ? and TranType = 1", 1, VchCode).EOF) return;
+            // RegenrateGSTSummary reads the voucher's first item line, so a voucher with no line of an item master
+            // (no GST summary rows to make) is left as it is.
+            if (rs.EOF || GlobalConstant.KP_Query("Select vchcode From Tran2 where vchcode = ? and TranType = 1 and MasterCode1 In (Select Code From Master1 where MasterType = 6)", 1, VchCode).EOF) return;
             long TypeCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["v3"].Value is System.DBNull ? 0 : rs.Fields["v3"].Value));
             InventryVoucherUDT.udtMasterSaleType STypes = (InventryVoucherUDT.udtMasterSaleType)MasterRowIO.CopyByName(MasterConfig.LoadSaleTypeMaster(TypeCode), typeof(InventryVoucherUDT.udtMasterSaleType));
             StopRegenarateProcess = false;

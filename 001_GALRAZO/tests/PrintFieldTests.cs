@@ -13,18 +13,20 @@ namespace GALRAZO.Tests
 			GlobalConstant.MasterDetails Item = default(GlobalConstant.MasterDetails);
 			Item.AliasName = ""; Item.Name = "Print Widget"; Item.PrintName = "Print Widget";
 			Item.V1 = 1149; Item.V4 = 1149; Item.V8 = 1149; Item.V5 = 1; Item.V9 = 1; Item.T5 = "84713010"; Item.T6 = "0.00";
+			Item.V40 = Convert.ToDouble(TestCompany.Rows("Select code from Master1 where Name = 'GST 18%'").Fields["code"].Value);
 			long ItemCode = MasterStuctures.SaveAllMaster(Item, 6);
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = default(InventryVoucherUDT.TranSaleVchHeaderDetails);
 			Vch.SeriesCode = 258;
 			Vch.VchDate = new DateTime(2024, 4, 12);
 			Vch.Vchno = "41".PadLeft(20, ' ');
 			Vch.Party = 1083;
+			Vch.SalePurType = Convert.ToString(TestCompany.Rows("Select code from Master1 where Name = 'L/GST-ItemWise'").Fields["code"].Value);
 			Vch.VchAmount = 1593;
 			Vch.GridInfo = new InventryVoucherUDT.TranInvBodyDetails[2];
 			Vch.GridInfo[0].ItemCode = ItemCode; Vch.GridInfo[0].SrNo = 1; Vch.GridInfo[0].MainQty = 5; Vch.GridInfo[0].ListPriceMU = 120;
-			Vch.GridInfo[0].AmtBeforeTax = 600; Vch.GridInfo[0].CGSTAmt = 54; Vch.GridInfo[0].SGSTAmt = 54; Vch.GridInfo[0].NetAmt = 708;
+			Vch.GridInfo[0].AmtBeforeTax = 600; Vch.GridInfo[0].CGSTAmt = 54; Vch.GridInfo[0].SGSTAmt = 54; Vch.GridInfo[0].GSTCGST_AMT = 54; Vch.GridInfo[0].GSTSGST_AMT = 54; Vch.GridInfo[0].NetAmt = 708;
 			Vch.GridInfo[1].ItemCode = ItemCode; Vch.GridInfo[1].SrNo = 2; Vch.GridInfo[1].MainQty = 3; Vch.GridInfo[1].ListPriceMU = 250;
-			Vch.GridInfo[1].AmtBeforeTax = 750; Vch.GridInfo[1].CGSTAmt = 67.5; Vch.GridInfo[1].SGSTAmt = 67.5; Vch.GridInfo[1].NetAmt = 885; Vch.GridInfo[1].HSNCode = "0";
+			Vch.GridInfo[1].AmtBeforeTax = 750; Vch.GridInfo[1].CGSTAmt = 67.5; Vch.GridInfo[1].SGSTAmt = 67.5; Vch.GridInfo[1].GSTCGST_AMT = 67.5; Vch.GridInfo[1].GSTSGST_AMT = 67.5; Vch.GridInfo[1].NetAmt = 885; Vch.GridInfo[1].HSNCode = "0";
 			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
 
 			PrintFuntions P = new PrintFuntions();

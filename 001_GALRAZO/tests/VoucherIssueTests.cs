@@ -31,8 +31,11 @@ namespace GALRAZO.Tests
 			Vch.Vchno = "SR-NOPARTY".PadLeft(20, ' ');
 			Vch.SalePurType = "1183";
 			Vch.VchAmount = 118;
+			GlobalConstant.MasterDetails Master = default(GlobalConstant.MasterDetails);
+			Master.AliasName = ""; Master.Name = "Return Widget"; Master.PrintName = "Return Widget"; Master.V1 = 1149; Master.V4 = 1149; Master.V8 = 1149; Master.T6 = "0.00";
+			long Item = MasterStuctures.SaveAllMaster(Master, 6);
 			Vch.GridInfo = new InventryVoucherUDT.TranInvBodyDetails[2];
-			Vch.GridInfo[0].ItemCode = 4; Vch.GridInfo[0].SrNo = 1; Vch.GridInfo[0].MatCentCode = 201; Vch.GridInfo[0].MainQty = 1; Vch.GridInfo[0].NetAmt = 118;
+			Vch.GridInfo[0].ItemCode = Item; Vch.GridInfo[0].SrNo = 1; Vch.GridInfo[0].MatCentCode = 201; Vch.GridInfo[0].MainQty = 1; Vch.GridInfo[0].NetAmt = 118;
 			// "Party Account Missing ... Do you want to Continue ?" is answered Cancel (closed unanswered)
 			Timer Answer = new Timer { Interval = 300 };
 			Answer.Tick += (o, e) => { foreach (Form F in Application.OpenForms) if (F is frmMsgYesNo) { F.Close(); break; } };

@@ -871,6 +871,7 @@ namespace GALRAZO
 			public double BudgetTargetNovAmount;
 			public double BudgetTargetOctAmount;
 			public double BudgetTargetSepAmount;
+			public double BudgetTargetType;
 		}
 		public struct udtAccSPCalConfigDetailsInfo
 		{
@@ -1557,12 +1558,22 @@ namespace GALRAZO
 		// Accounts (type 2): the columns the account import reads and frmAccContactCreate writes an
 		// account in; TDS/TCS category V45 and TDS/TCS applicable B30 are this class' own.
 		private const string Map_udtMasterAcc = NewMasterService.MapAcc + ",BillByBill=B1,ContactPerson=T6,CountryName=V2,CSTNo=T7,EMAil=T8,Fax=T9,FreezePurType=B2,FreezeSaleType=B3,GSTIN=T10,IECode=T11,ITPan=T12,OpnBal=V1,OpnBalDRCR=V6,PrvBal=V7,PrvBalDRCR=V8,SpcDefPurType=B4,SpcDefSaleType=B5,StateName=V10,Station=T13,TelNo=T14,TIN=T15,Transport=T16,TypeDealer=V11,Ward=T17,MobileNo=T18,MobileNoAlt=T19,Website=T21,AddAlt1=T24,AddAlt2=T25,AddAlt3=T26,AddAlt4=T27,TelNoAlt=T28,ContactPersonAlt=T29,EMAilAlt=T30,SkypeAlt=T31,WebsiteAlt=T32,MultiCurrency=B6,MultiOpDefCurr=V16,MultiDefCurr=V17,City=V18,MaxCrLmt=V24,TaxType=V25,HalfDepRate=V27,BalanceCompAct=V28,TDSApplicable=B9,TCSApplicable=B10,PinCode=T71,PartyPayee=V36,DateofBirth=T90,DateOfAnniversary=T91,SpcDateofBirth=B12,SpcDateOfAnniversry=B13,TDSTCSAccount=V45,TDSTCSApplicable=B30,CityAlt=V21,StateNameAlt=V22,CountryNameAlt=V23";
-		public static udtMasterAcc LoadAccMaster(long MasterCode, long Mode = 0) => LoadMaster(new udtMasterAcc(), MasterCode, Map_udtMasterAcc);
+		// The budget or target (frmConfigBudgetTarget; Type 1 a budget, 2 a target) is the account's AccBudgetTarget row.
+		private const string Map_AccBudgetTarget = "BudgetTargetType=Type,BudgetTargetAmount=Amount,BudgetTargetAprAmount=Apr,BudgetTargetMayAmount=May,BudgetTargetJuneAmount=June,BudgetTargetJulyAmount=July,BudgetTargetAugAmount=Aug,BudgetTargetSepAmount=Sept,BudgetTargetOctAmount=Oct,BudgetTargetNovAmount=Nov,BudgetTargetDecAmount=Dec,BudgetTargetJanAmount=Jan,BudgetTargetFebAmount=Feb,BudgetTargetMarchAmount=March";
+		public static udtMasterAcc LoadAccMaster(long MasterCode, long Mode = 0)
+		{
+			udtMasterAcc Acc = LoadMaster(new udtMasterAcc(), MasterCode, Map_udtMasterAcc);
+			Acc.udtAccBudgetTarget = (udtAccBudgetTargetInfo)MasterRowIO.FillFirst(Acc.udtAccBudgetTarget, GlobalConstant.KP_Query("Select * From AccBudgetTarget where Mastercode = ?", 1, MasterCode), Map_AccBudgetTarget);
+			Acc.EnableBudget = Acc.udtAccBudgetTarget.BudgetTargetType == 1;
+			Acc.EnableTarget = Acc.udtAccBudgetTarget.BudgetTargetType == 2;
+			return Acc;
+		}
 		// The opening and previous balances are also kept signed (V12, V13; Dr negative), as the
 		// balance lookups add them up.
 		public static void SetAccountMaster(udtMasterAcc Master, string CurrentUser = "")
 		{
 			long Code = SaveMaster(Master, 2, Map_udtMasterAcc, Master.MasterCode);
+			MasterRowIO.SaveRows("AccBudgetTarget", "Mastercode", Code, Master.EnableBudget || Master.EnableTarget ? new[] { Master.udtAccBudgetTarget } : null, Map_AccBudgetTarget);
 			GlobalConstant.KP_Query("UPDATE Master1 SET V12 = ?, V13 = ? where Code = ?", 1, Master.OpnBalDRCR == 1 ? -Master.OpnBal : Master.OpnBal, Master.PrvBalDRCR == 1 ? -Master.PrvBal : Master.PrvBal, Code);
 		}
 		// Items (type 6), in the columns NewMasterService reads the item master from. The serial-number

@@ -177,7 +177,10 @@ namespace GALRAZO
 		}
 		public static udtMasterAcc LoadAccMaster(long MasterCode, long ModVchCode = 0)
 		{
-			return (udtMasterAcc)CopyByName(MasterConfig.LoadAccMaster(MasterCode, ModVchCode), typeof(udtMasterAcc));
+			MasterConfig.udtMasterAcc Acc = MasterConfig.LoadAccMaster(MasterCode, ModVchCode);
+			udtMasterAcc Master = (udtMasterAcc)CopyByName(Acc, typeof(udtMasterAcc));
+			Master.udtAccBudgetTarget = (udtAccBudgetTarget)CopyByName(Acc.udtAccBudgetTarget, typeof(udtAccBudgetTarget));
+			return Master;
 		}
 		public static udtMasterAcc LoadContactMaster(long MasterCode, long ModVchCode = 0)
 		{

@@ -566,6 +566,7 @@ Partial Public Class frmAccount
             MasterStuctures.udtAccBudgetTargetDetails.BudgetTargetJanAmount = udtAccount.udtAccBudgetTarget.BudgetTargetJanAmount
             MasterStuctures.udtAccBudgetTargetDetails.BudgetTargetFebAmount = udtAccount.udtAccBudgetTarget.BudgetTargetFebAmount
             MasterStuctures.udtAccBudgetTargetDetails.BudgetTargetMarchAmount = udtAccount.udtAccBudgetTarget.BudgetTargetMarchAmount
+            MasterStuctures.udtAccBudgetTargetDetails.BudgetTargetType = udtAccount.udtAccBudgetTarget.BudgetTargetType
 
             txtPinCode.TextBox1.Text = udtAccount.PinCode
             txtDistance.TextBox1.Text = udtAccount.Distance

@@ -486,7 +486,7 @@ Partial Public Class frmAccount
             udtAccount.udtAccBudgetTarget.BudgetTargetJuneAmount = .BudgetTargetJuneAmount : udtAccount.udtAccBudgetTarget.BudgetTargetJulyAmount = .BudgetTargetJulyAmount : udtAccount.udtAccBudgetTarget.BudgetTargetAugAmount = .BudgetTargetAugAmount
             udtAccount.udtAccBudgetTarget.BudgetTargetSepAmount = .BudgetTargetSepAmount : udtAccount.udtAccBudgetTarget.BudgetTargetOctAmount = .BudgetTargetOctAmount : udtAccount.udtAccBudgetTarget.BudgetTargetNovAmount = .BudgetTargetNovAmount
             udtAccount.udtAccBudgetTarget.BudgetTargetDecAmount = .BudgetTargetDecAmount : udtAccount.udtAccBudgetTarget.BudgetTargetJanAmount = .BudgetTargetJanAmount : udtAccount.udtAccBudgetTarget.BudgetTargetFebAmount = .BudgetTargetFebAmount
-            udtAccount.udtAccBudgetTarget.BudgetTargetMarchAmount = .BudgetTargetMarchAmount
+            udtAccount.udtAccBudgetTarget.BudgetTargetMarchAmount = .BudgetTargetMarchAmount : udtAccount.udtAccBudgetTarget.BudgetTargetType = .BudgetTargetType
         End With
         ' Contact and category grids: one entry per filled row, ended by a 0 code as the load
         ' expects (the extra last slot stays 0).

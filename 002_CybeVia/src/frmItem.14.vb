@@ -406,6 +406,8 @@ Partial Public Class frmItem
         GetItemSrnoDetails(udtSrNo)
         GetItemBatchDetails(udtBatch)
         C_MConfig.SetItemMaster(udtItem, udtSrNo, udtBatch, CurrentUser)
+        ' The levels frmCriticalLevel set, one ItemCriticalLevel row a material centre (none when the item sets no critical levels).
+        MasterRowIO.SaveRows("ItemCriticalLevel", "Code", C_MS.MasterName2Code(udtItem.Name.Replace("'", "''"), 6, 0), If(udtItem.SetCritical, Array.FindAll(udtMasterItemCriticalDetails, Function(C) C.MCCode <> 0), Nothing), CriticalLevelMap)
 
         If ModMasterCode > 0 Then
             Master_AltM = udtItem.Name

@@ -1,5 +1,7 @@
 Partial Public Class frmItem
     Inherits System.Windows.Forms.Form
+    ' ItemCriticalLevel's columns for the fields of udtMasterItemCriticalDetails.
+    Private Const CriticalLevelMap As String = "SrNo=SNo,MCCode=mccode,MinQty=minqty,MaxQty=MaxQty,ReOrdQty=ReOrdQty"
     ' Fills the form from the stored item ModMasterCode: the inverse of cmdSave_Click (same fields,
     ' names for the codes, "Y"/"N" for the flags, list positions for the list boxes).
     Private Sub ModifyMaster_Load()
@@ -34,6 +36,8 @@ Partial Public Class frmItem
         txtOp16.TextBox1.Text = I.OptFld16 : txtOp17.TextBox1.Text = I.OptFld17 : txtOp18.TextBox1.Text = I.OptFld18 : txtOp19.TextBox1.Text = I.OptFld19 : txtOp20.TextBox1.Text = I.OptFld20
         txtMaintainStk.TextBox1.Text = YN(I.MaintainStk) : Lst(txtTypeOfItem, I.TypeOfItem)
         txtSetCritical.TextBox1.Text = YN(I.SetCritical) : txtMRPWise.TextBox1.Text = YN(I.MRPWise)
+        udtMasterItemCriticalDetails = MasterRowIO.LoadRows(Of ItemCriticalInfo)("ItemCriticalLevel", "Code", ModMasterCode, CriticalLevelMap, "SNo")
+        ReDim Preserve udtMasterItemCriticalDetails(999)
         txtParameter.TextBox1.Text = YN(I.ParameterDet) : txtSerialWise.TextBox1.Text = YN(I.SerialNoWise)
         txtBatchDayExpiry.TextBox1.Text = I.ExpiryDays
         txtSpcSaleAcc.TextBox1.Text = YN(I.SpcSalesAcc) : txtSaleAcc.TextBox1.Text = Nm(Val(I.SalesAccName))

@@ -417,6 +417,8 @@ Partial Public Class frmItem
             GlobalConstant.KP_Query("Insert into MasterMultiAlias (MasterCode,AliasCode,Name,v1,v2,v3,v4,v5,v6) values (?,?,?,?,?,?,?,?,?)", 1, ItemCode, R.Index + 1, CStr(R.Cells(0).Value), Amt(1), C_MS.MasterName2Code(R.Cells(2).Value & "", GlobalConstant.ConstMasterUnit, 0), Amt(3), Amt(4), Amt(5), Amt(6))
             If ModMasterCode = 0 Then R.SetValues(New Object(6) {})
         Next
+        ' The levels frmCriticalLevel set, one ItemCriticalLevel row a material centre (none when the item sets no critical levels).
+        MasterRowIO.SaveRows("ItemCriticalLevel", "Code", ItemCode, If(udtItem.SetCritical, Array.FindAll(udtMasterItemCriticalDetails, Function(C) C.MCCode <> 0), Nothing), CriticalLevelMap)
 
         If ModMasterCode > 0 Then
             Master_AltM = udtItem.Name

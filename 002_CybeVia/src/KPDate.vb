@@ -30,6 +30,7 @@ Public Class KPDate
     Private tmpGotFocusValue As String
     Private tmpFirstTimeKeyPress As Boolean
     Private EnterOkForLostFocus As Boolean
+    Private LastTakenDate As Date
 
     ''' <summary>
     ''' These defaults apply until HandleCreated or the host sets the properties. The demo limit
@@ -947,7 +948,9 @@ Public Class KPDate
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 TextBox1.Focus()
-                LoadDate()
+                ' The refused date gives way to the last one this box took (before any, the books'
+                ' start), so it is never kept and the next validation lets the form be left.
+                TextDateBefore = If(LastTakenDate = Nothing, TextDateStart, LastTakenDate)
                 Exit Sub
             End If
             ' The financial-year range applies only to LockFalse fields. Listeners of Text_Valid
@@ -961,10 +964,11 @@ Public Class KPDate
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 TextBox1.Focus()
-                LoadDate()
+                TextDateBefore = If(LastTakenDate = Nothing, TextDateStart, LastTakenDate)
                 Exit Sub
             End If
             CompInfo.LastCheckDate = CStr(MyTextDateBefore)
+            LastTakenDate = MyTextDateBefore
             LoadDate()
         End If
 

@@ -166,7 +166,7 @@ Partial Public Class frmInventryVch
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             Dim d1 As Double = vchData.GridInfo(GridRowIndex).NetPriceAllUnit
-            If STypes.TaxType = 0 Or STypes.TaxType = 1 Then 'IF TAX IS NONE OR AMoUNT IS NONE
+            If STypes.TaxType = 0 Or STypes.TaxType = 1 Or STypes.TaxType = 3 Or STypes.TaxType = 4 Or STypes.TaxType = 7 Then 'IF TAX IS NONE OR AMoUNT IS NONE (voucher-wise, exempt, non-GST, nil rated: no tax in the line)
                 If Not d1 = 0 Then 'set other values except lakh and total taxes
 
                     If KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value Then

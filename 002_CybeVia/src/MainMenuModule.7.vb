@@ -174,7 +174,14 @@ Partial Module MainMenuModule
             Case "WorkOrder" : VchTypeNo = 30
             Case "PackingList" : VchTypeNo = 35
             Case "PStkVerification" : VchTypeNo = 36
-            Case "OpeningInfo" : If Node.Name = "ListOpenInfoRef" Then MenuEnterClick(Node.Name) ' the opening references' list
+            Case "OpeningInfo"
+                If Node.Name = "ListOpenInfoRef" Then MenuEnterClick(Node.Name) : Exit Sub ' the opening references' list
+                ' Add and Modify pick the voucher type in frmOpenPendingRefPop: Add (Type 0) opens that voucher in its Opening
+                ' series, Modify (Type 1) the list of its opening vouchers.
+                Dim Pop As New frmOpenPendingRefPop
+                Pop.Type = If(Node.Name = "AddOpenInfoRef", 0, 1)
+                Pop.ShowDialog()
+                Pop.Dispose()
         End Select
         If VchTypeNo = 0 Then Exit Sub
         If Node.Name.EndsWith("List") Then

@@ -2,7 +2,15 @@
 ' references of Opening Information, a master's or voucher's history, the users, the party-item price structures, the
 ' bills of material and the e-way bill errors of a voucher. True where NewMasterType is one of them.
 Partial Class frmReportLst
+    ' Opening Information > Modify (frmOpenPendingRefPop): a voucher type's list key with "Open" after it lists that
+    ' type's vouchers of its Opening series.
+    Private OpeningSeriesOnly As Boolean
+
     Private Function LoadListReport() As Boolean
+        If NewMasterType.EndsWith("ListOpen") Then
+            OpeningSeriesOnly = True : NewMasterType = NewMasterType.Substring(0, NewMasterType.Length - 4)
+            Try : Return LoadListReport() : Finally : OpeningSeriesOnly = False : NewMasterType &= "Open" : End Try
+        End If
         Select Case NewMasterType
             Case "SaleQuotationList" : LoadVchList(26)
             Case "SaleOrderList" : LoadVchList(12)
@@ -68,7 +76,7 @@ Partial Class frmReportLst
         If QC Then Cols.Add("QC")
         RepColumns(ListVchCaption(VchType) & If(QC, " QC List", " List"), Cols.ToArray())
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc, (Select name From Master1 Where code = T.v2) as MC, (Select count(*) From VchQCItems Where vchcode = T.vchcode) as QC From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc, (Select name From Master1 Where code = T.v2) as MC, (Select count(*) From VchQCItems Where vchcode = T.vchcode) as QC From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & If(OpeningSeriesOnly, " And T.seriescode In (Select code From Master1 Where MasterType = 21 And Name = 'Opening')", "") & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Cells As New List(Of String) From {If(rs.Fields("Party").Value & "" <> "", rs.Fields("Party").Value & "", If(rs.Fields("Acc").Value & "" <> "", rs.Fields("Acc").Value & "", rs.Fields("MC").Value & "")), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Narration1").Value & "", Format(Val(rs.Fields("amount").Value & ""), "0.00")}

@@ -19,12 +19,12 @@ Public Class ListReportTests
     End Function
 
     ' A sale to Cash (1083) of two of item 4, saved as the sales voucher saves it.
-    Private Shared Function SaveSale(ByVal Dated As Date, ByVal VchNo As String, ByVal Amount As Double) As Long
+    Private Shared Function SaveSale(ByVal Dated As Date, ByVal VchNo As String, ByVal Amount As Double, Optional ByVal VchType As Integer = 9, Optional ByVal Series As Long = 258) As Long
         Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = Nothing
-        Vch.SeriesCode = 258 : Vch.VchDate = Dated : Vch.Vchno = VchNo.PadLeft(20) : Vch.Party = 1083 : Vch.VchAmount = Amount : Vch.Narr1 = "list test"
+        Vch.SeriesCode = Series : Vch.VchDate = Dated : Vch.Vchno = VchNo.PadLeft(20) : Vch.Party = 1083 : Vch.VchAmount = Amount : Vch.Narr1 = "list test"
         Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
         Vch.GridInfo(0).ItemCode = 4 : Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 2
-        Return New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
+        Return New InventryVoucherUDT().SaveInvVoucher(Vch, VchType, Nothing, 0, "F2", Date.MinValue, False, False)
     End Function
 
     <Fact>
@@ -36,6 +36,18 @@ Public Class ListReportTests
         Assert.Equal({"Cash", "17-09-2024", "LST1", "list test", "1180.00"}, Row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray())
         Assert.Equal(New Long() {Code, 9, 258}, CType(Row.Tag, Long()))
         Assert.DoesNotContain(Load("PurcList", "17-09-2024", "17-09-2024").MastList.Items.Cast(Of ListViewItem), Function(r) r.Tag IsNot Nothing AndAlso CType(r.Tag, Long())(0) = Code)
+    End Sub
+
+    ' Opening Information > Modify lists a type's vouchers of its Opening series only.
+    <Fact>
+    Public Sub SaleOrderListOpen_ListsOnlyTheOrdersOfTheOpeningSeries()
+        TestCompany.Open()
+        Dim Series = Function(Name As String) CLng(TestCompany.Rows("Select code From Master1 Where MasterType = 21 And V1 = 12 And Name = '" & Name & "'").Fields("code").Value)
+        Dim Opening As Long = SaveSale(New Date(2024, 9, 18), "OPN1", 100, 12, Series("Opening"))
+        Dim Main As Long = SaveSale(New Date(2024, 9, 18), "OPN2", 200, 12, Series("Main"))
+        Dim Listed = Load("SaleOrderListOpen", "18-09-2024", "18-09-2024").MastList.Items.Cast(Of ListViewItem).Where(Function(r) r.Tag IsNot Nothing).Select(Function(r) CType(r.Tag, Long())(0)).ToList()
+        Assert.Contains(Opening, Listed)
+        Assert.DoesNotContain(Main, Listed)
     End Sub
 
     <Fact>

@@ -1,7 +1,7 @@
 ' frmReportLst's accounting, TDS, TCS, VAT and GST reports: True where NewMasterType is one of them. The accounting
 ' ones here read the account lines (Tran2 trantype 0), the bill references (MasterOpening) and the account masters; the
 ' GST and VAT ones, in frmReportLst.Accounts2, read GSTSummary. Reports whose data no form of the program saves (cost
-' centre allocations, TDS/TCS deductions, interest rates, post-dated cheques, foreign currency amounts, settlements)
+' centre allocations, TDS/TCS deductions, interest rates, foreign currency amounts, settlements)
 ' show their columns with no rows.
 Partial Class frmReportLst
     Private Function LoadAccountReport() As Boolean
@@ -21,7 +21,7 @@ Partial Class frmReportLst
             Case "PartyWiseCreditLimit" : AccCreditLimit()
             Case "DepreciationReport" : AccDepreciation("Depreciation Chart")
             Case "DepreciationReportCompAct" : AccDepreciation("Depreciation Chart as per Company Act")
-            Case "PDCReport" : AccNoData("Pending PDC", "Account", "Date", "Vch No.", "Cheque No.", "Cheque Date", "Amount")
+            Case "PDCReport" : AccPendingPDC()
             Case "MutliCurrencyLedger" : AccNoData("Multi Currency Ledger", "Particulars", "Date", "Vch No.", "Currency", "Debit", "Credit", "Balance")
             Case "SattelmentDetails" : AccNoData("Settlement Details", "Party", "Date", "Vch No.", "Cash", "Cheque", "Card", "Party")
             Case "SattelmentSummary" : AccNoData("Settlement Summary", "Mode", "Amount")
@@ -185,6 +185,22 @@ Partial Class frmReportLst
             rs.MoveNext()
         Loop
         MastList.Items.Add(New ListViewItem({"Total", "", "", "", Format(TDr, "0.00"), Format(TCr, "0.00")}))
+    End Sub
+
+    ' Pending PDC: the post-dated vouchers (Tran1 v16 = 1) whose cheque date (StkUpdateDated) falls in the period, by that
+    ' date: the voucher's party (its first line not on a bank account), its date, the bank line's cheque number and the amount.
+    Private Sub AccPendingPDC()
+        RepColumns("Pending PDC", "Account", "Date", "Vch Type", "Vch No.", "Cheque No.", "PDC Date", "Amount")
+        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
+        Dim Bank As String = " And O.mastercode1 In (Select code From Master1 Where mastertype = 2 And parentgrp In (" & AccBankList() & "))"
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.StkUpdateDated, T.amount, (Select name From Master1 Where code = (Select top 1 O.mastercode1 From Tran2 O Where O.vchcode = T.vchcode And O.trantype = 0 And Not (1 = 1" & Bank & ") Order By O.SrNo)) as Acc, (Select max(O.t2) From Tran2 O Where O.vchcode = T.vchcode And O.trantype = 0" & Bank & ") as Chq From Tran1 T Where T.v16 = 1 And T.StkUpdateDated >= ? And T.StkUpdateDated <= ?" & NotCancelled & " Order By T.StkUpdateDated, T.vchcode", 1, SDate, EDate)
+        Dim Tot As Double
+        Do While Not rs.EOF
+            Tot += Val(rs.Fields("amount").Value & "")
+            MastList.Items.Add(New ListViewItem({rs.Fields("Acc").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Chq").Value & "", Format(rs.Fields("StkUpdateDated").Value, "dd-MM-yyyy"), Format(Val(rs.Fields("amount").Value & ""), "0.00")}) With {.Tag = VchTag(rs)})
+            rs.MoveNext()
+        Loop
+        MastList.Items.Add(New ListViewItem({"Total", "", "", "", "", "", Format(Tot, "0.00")}))
     End Sub
 
     ' Party wise credit limit: each debtor with a credit limit (Master1 V24), its balance on the To date and the excess.

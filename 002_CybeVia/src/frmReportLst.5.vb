@@ -182,7 +182,7 @@ Partial Class frmReportLst
             If By = "V" Then
                 Cells.AddRange({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("P").Value), Format(rs.Fields("D").Value, "dd-MM-yyyy"), Trim(rs.Fields("N").Value & "")})
             Else
-                Cells.AddRange({If(By = "I", GlobalConstant.C_MS.MasterCode2Name(rs.Fields("K").Value), rs.Fields("K").Value & ""), Format(Val(rs.Fields("Q").Value & "") * Sign, "0.00")})
+                Cells.AddRange({If(By = "I", GlobalConstant.C_MS.MasterCode2Name(rs.Fields("K").Value), rs.Fields("K").Value & ""), Format(Val(rs.Fields("Q").Value & ""), "0.00")})
             End If
             Dim Sum As Double
             For i As Integer = 0 To 4

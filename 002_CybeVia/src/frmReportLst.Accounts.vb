@@ -1,7 +1,7 @@
 ' frmReportLst's accounting, TDS, TCS, VAT and GST reports: True where NewMasterType is one of them. The accounting
 ' ones here read the account lines (Tran2 trantype 0), the bill references (MasterOpening) and the account masters; the
 ' GST and VAT ones, in frmReportLst.Accounts2, read GSTSummary. Reports whose data no form of the program saves (cost
-' centre allocations, TDS/TCS deductions, interest rates, foreign currency amounts, settlements)
+' centre allocations, interest rates, foreign currency amounts, settlements)
 ' show their columns with no rows.
 Partial Class frmReportLst
     Private Function LoadAccountReport() As Boolean
@@ -35,15 +35,15 @@ Partial Class frmReportLst
             Case "costcentrevch" : AccNoData("Voucher Type - CC Summary", "Vch Type / Cost Centre", "Debit", "Credit")
             Case "InterestLedger" : AccNoData("Interest Ledger", "Particulars", "Date", "Amount", "Balance", "Days", "Rate", "Interest")
             Case "InterestSummary" : AccNoData("Interest Summary", "Account", "Interest Dr", "Interest Cr")
-            Case "Form26Q" : AccNoData("Form 26Q", "Section", "Deductee", "PAN", "Date", "Amount Paid", "TDS", "Surcharge", "Cess")
-            Case "Form26QAnnexure" : AccNoData("Form 26Q Annexure", "Deductee", "PAN", "Date", "Amount Paid", "TDS Rate", "TDS")
-            Case "TDSDeductionNS" : AccNoData("TDS Deduction Details (Non-Salary)", "Party", "Date", "Vch No.", "Amount", "TDS Rate", "TDS")
-            Case "AuditReport" : AccNoData("Audit Report", "Section", "Amount Paid", "TDS Deducted", "TDS Deposited")
-            Case "Form27EQ" : AccNoData("Form 27EQ", "Collection Code", "Collectee", "PAN", "Date", "Amount", "TCS")
-            Case "Form27EQAnnexure" : AccNoData("Form 27EQ Annexure", "Collectee", "PAN", "Date", "Amount", "TCS Rate", "TCS")
-            Case "TCSCollectionDetails" : AccNoData("TCS Collection Details", "Party", "Date", "Vch No.", "Amount", "TCS Rate", "TCS")
-            Case "RecieptsEligibleForTCS" : AccNoData("Reciepts Eligible For TCS", "Party", "Date", "Vch No.", "Amount")
-            Case "ReconcileAccountsAndTCS" : AccNoData("Reconcile Accounts And TCS", "Party", "TCS in Accounts", "TCS Collected", "Difference")
+            Case "Form26Q" : TaxEntries("Form 26Q", True, "S")
+            Case "Form26QAnnexure" : TaxEntries("Form 26Q Annexure", True, "P")
+            Case "TDSDeductionNS" : TaxEntries("TDS Deduction Details (Non-Salary)", True, "D")
+            Case "AuditReport" : TDSAudit()
+            Case "Form27EQ" : TaxEntries("Form 27EQ", False, "D")
+            Case "Form27EQAnnexure" : TaxEntries("Form 27EQ Annexure", False, "P")
+            Case "TCSCollectionDetails" : TaxEntries("TCS Collection Details", False, "P")
+            Case "RecieptsEligibleForTCS" : TCSReceipts()
+            Case "ReconcileAccountsAndTCS" : TCSReconcile()
             Case Else : Return LoadGSTReport()
         End Select
         Return True

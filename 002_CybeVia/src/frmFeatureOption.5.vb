@@ -713,6 +713,8 @@ Partial Public Class frmFeatureOption
         ' GSTIN is written to every CompanyInfo row (there is no WHERE) before the GST record is
         ' saved at 631.
         C_EQ.RunSqlQueryExecute("update CompanyInfo set GSTIN='" & GlobalConstant.ConfGSTVij.GSTIN.Replace("'", "''") & "'", 0, 0)
+        ' So is the GST / VAT type, which the menus, masters and vouchers read from the company (CompanyInfo.GSTType).
+        GlobalConstant.KP_Query("Update CompanyInfo Set GSTType = ?", 0, If(GlobalConstant.ConfGSTVij.GSTType = GSTv, "GST", "VAT"))
 
         C_Config.SaveConfiguration(upconfig4)
 

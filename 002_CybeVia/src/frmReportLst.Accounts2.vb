@@ -19,7 +19,7 @@ Partial Class frmReportLst
             Case "SaleTypeSummary" : GSTBy("Sales Type Summary", "Sale Type", "N", "T.STPTCode", Outward)
             Case "PurchaseTypeSummary" : GSTBy("Purchase Type Summary", "Purchase Type", "N", "T.STPTCode", Inward)
             Case "TaxRateWiseOutputTax" : GSTBy("Tax Rate Wise Output Tax", "Tax Rate", "R", "T.TaxRate", Outward)
-            Case "VATReports_VAT_Return" : GSTBy("VAT Return", "Tax Rate", "R", "T.TaxRate", Outward, Inward)
+            Case "VATReports_VAT_Return" : GSTBy("VAT Return", "Tax Rate", "R", "T.TaxRate", Outward, Inward) : VATPayable()
             Case "HSNWiseSummary" : GSTBy("HSN Wise Summary", "HSN Code", "T", "T.HSNCode", Outward, Inward)
             Case "IFF" : LoadGSTRegister("IFF (Invoice Furnishing Facility)", "9,3", -1, "V")
             Case "GSTR1eReturn" : LoadGSTRegister("GSTR-1 E-Return", "9,3", -1, "V")

@@ -4,8 +4,15 @@
 ' deductee is the voucher's party (an account of a bill-by-bill group), the amount paid the voucher's other debits and
 ' the section that of the TDS category (V45, a master of type 201 whose T1 is the section) of an expense account in it.
 ' TCS collected is a sale's bill sundry of TCS nature (Tran2 trantype 2: V3 the TCS, V6 the amount it is worked on, V7
-' its rate; a sales return's taken off), the collectee the voucher's party (Tran1 v1).
+' its rate; a sales return's taken off), the collectee the voucher's party (Tran1 v1). The VAT return's tax payable
+' is its output tax less its input tax.
 Partial Class frmReportLst
+    ' The row of tax payable under the VAT return's outward (output) and inward (input) totals: output less input.
+    Private Sub VATPayable()
+        Dim Tot As Func(Of String, ListViewItem) = Function(T) MastList.Items.Cast(Of ListViewItem).Last(Function(x) x.Text = "Total " & T & " Supplies")
+        MastList.Items.Add(New ListViewItem(New String() {"Tax Payable (Output less Input)", ""}.Concat(Enumerable.Range(2, 4).Select(Function(i) Format(Val(Tot("Outward").SubItems(i).Text) - Val(Tot("Inward").SubItems(i).Text), "0.00"))).ToArray()))
+    End Sub
+
     ' The period's vouchers with a line on a tax account of TaxTypes (cess on CessTypes), each as {section, party code,
     ' date, vch no., amount paid, rate, tax, cess, tag}; the tax is what they credit to those accounts (less: deposited).
     Private Function TaxLedgerRows(ByVal TaxTypes As String, ByVal CessTypes As String, ByVal SDate As Date, ByVal EDate As Date) As List(Of Object())

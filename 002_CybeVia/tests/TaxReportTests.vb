@@ -6,10 +6,11 @@ Imports Xunit
 
 ' The TDS and TCS reports of frmReportLst on GALRAZO's test company: TDS from vouchers saved through the accounting
 ' voucher's save with a line on a TDS account (tax type TDS Non Salary under Duties & Taxes), TCS from a sale saved
-' through the inventory voucher's save with the TCS bill sundry.
+' through the inventory voucher's save with the TCS bill sundry, the VAT return from a sale and a purchase.
 Public Class TaxReportTests
-    Private Shared Function Report(ByVal Key As String) As List(Of String())
-        Using F As New frmReportLst With {.NewMasterType = Key, .ReportFilters = New ArrayList From {"01-04-2024", "31-03-2025"}}
+    ' The report's rows (cell texts) for the menu key Key from From (the year's start) to To (its end).
+    Private Shared Function Report(ByVal Key As String, Optional ByVal From As String = "01-04-2024", Optional ByVal [To] As String = "31-03-2025") As List(Of String())
+        Using F As New frmReportLst With {.NewMasterType = Key, .ReportFilters = New ArrayList From {From, [To]}}
             GetType(frmReportLst).GetMethod("frmReportLst_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
             Return F.MastList.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToList()
         End Using
@@ -50,20 +51,33 @@ Public Class TaxReportTests
         Assert.Equal({"Total", "80000.00", "5600.00", "5600.00"}, Report("AuditReport").Last())
     End Sub
 
+    ' A sale (9) or purchase (2) of Qty x 100 of the test item at CGST 9% + SGST 9%, with the bill sundries BS.
+    Private Shared Sub InvVch(ByVal VchType As Long, ByVal No As String, ByVal Dated As Date, ByVal Party As Long, ByVal Qty As Double, ByVal ParamArray BS As InventryVoucherUDT.TranInvBSundry())
+        If GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'TR Item'").EOF Then MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "TR Item", .MCName = 201}, Nothing, Nothing)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", VchType), .VchDate = Dated, .Vchno = No, .Party = Party, .MatCent = 201, .SalePurType = If(VchType = 9, "1183", "1205"), .VchAmount = Qty * 118 + BS.Sum(Function(b) b.Amount), .GridBSInfo = BS}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        With Vch.GridInfo(0)
+            .ItemCode = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'TR Item'").Fields("Code").Value) : .SrNo = 1 : .MainQty = Qty : .ListPriceMU = 100 : .AmtBeforeTax = Qty * 100 : .NetAmt = Qty * 118
+            .CGSTPer = 9 : .SGSTPer = 9 : .CGSTAmt = Qty * 9 : .SGSTAmt = Qty * 9 : .TaxAmt = Qty * 18 : .GSTCGST_AMT = Qty * 9 : .GSTSGST_AMT = Qty * 9
+        End With
+        Call New InventryVoucherUDT().SaveInvVoucher(Vch, VchType, Nothing, 0, "F2", DateTime.MinValue, False, False)
+    End Sub
+
     <Fact>
     Public Sub Form27EQ_GivesTheSale_sTCSBillSundry()
         GALRAZO.Tests.TestCompany.Open()
         Dim Buyer As Long = Account("TR Buyer", "Sundry Debtors", "T12 = 'BBBPL5678D'")
-        If GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'TR Item'").EOF Then MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "TR Item", .MCName = 201}, Nothing, Nothing)
-        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 25), .Vchno = "TR4", .Party = Buyer, .MatCent = 201, .SalePurType = "1183", .VchAmount = 5959}
-        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
-        With Vch.GridInfo(0)
-            .ItemCode = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'TR Item'").Fields("Code").Value) : .SrNo = 1 : .MainQty = 50 : .ListPriceMU = 100 : .AmtBeforeTax = 5000 : .NetAmt = 5900
-            .CGSTPer = 9 : .SGSTPer = 9 : .CGSTAmt = 450 : .SGSTAmt = 450 : .TaxAmt = 900 : .GSTCGST_AMT = 450 : .GSTSGST_AMT = 450
-        End With
         ' The TCS bill sundry (nature TCS) at 1% of the bill's 5900: 59.
-        Vch.GridBSInfo = {New InventryVoucherUDT.TranInvBSundry With {.BSCode = 1408, .Amount = 59, .Calculate = 5900, .Percentage = 1, .BSType = ""}}
-        Call New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", DateTime.MinValue, False, False)
+        InvVch(9, "TR4", New Date(2024, 4, 25), Buyer, 50, New InventryVoucherUDT.TranInvBSundry With {.BSCode = 1408, .Amount = 59, .Calculate = 5900, .Percentage = 1, .BSType = ""})
         Assert.Contains({"TR Buyer", "BBBPL5678D", "25-04-2024", "TR4", "5900.00", "1.00", "59.00"}, Report("Form27EQ"))
+    End Sub
+
+    <Fact>
+    Public Sub VATReturn_GivesTheOutputTaxLessTheInputTax()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Party As Long = Account("TR VAT Party", "Sundry Debtors", "T12 = ''")
+        ' Sold 10 x 100 (CGST and SGST 90 each), bought 4 x 100 (36 each): 54 each payable.
+        InvVch(9, "TR5", New Date(2025, 3, 17), Party, 10) : InvVch(2, "TR6", New Date(2025, 3, 17), Party, 4)
+        Assert.Equal({"Tax Payable (Output less Input)", "", "0.00", "54.00", "54.00", "0.00"}, Report("VATReports_VAT_Return", "17-03-2025", "17-03-2025").Last())
     End Sub
 End Class

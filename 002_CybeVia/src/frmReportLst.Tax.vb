@@ -65,7 +65,7 @@ Partial Class frmReportLst
         Dim Line As Func(Of String, Object(), ListViewItem) = Function(Head, R) New ListViewItem(New String() {Head, GlobalConstant.C_MS.CheckAccITPAN(R(1)), Format(R(2), "dd-MM-yyyy"), CStr(R(3)), Format(R(4), "0.00"), Format(R(5), "0.00"), Format(R(6), "0.00"), Format(R(7), "0.00")}.Take(If(TDS, 8, 7)).ToArray()) With {.Tag = R(8)}
         Dim Total As Func(Of String, IEnumerable(Of Object()), ListViewItem) = Function(Head, G) New ListViewItem(New String() {Head, "", "", "", Format(G.Sum(Function(x) CDbl(x(4))), "0.00"), "", Format(G.Sum(Function(x) CDbl(x(6))), "0.00"), Format(G.Sum(Function(x) CDbl(x(7))), "0.00")}.Take(If(TDS, 8, 7)).ToArray())
         If By = "D" Then
-            For Each R In Rows : MastList.Items.Add(Line(If(TDS, R(0) & " / ", "") & GlobalConstant.C_MS.MasterCode2Name(R(1)), R)) : Next
+            For Each R In Rows : MastList.Items.Add(Line(If(CStr(R(0)) = "", "", R(0) & " / ") & GlobalConstant.C_MS.MasterCode2Name(R(1)), R)) : Next
         Else
             For Each G In Rows.GroupBy(Function(x) If(By = "S", CStr(x(0)), GlobalConstant.C_MS.MasterCode2Name(x(1)))).OrderBy(Function(x) x.Key)
                 MastList.Items.Add(New ListViewItem(If(G.Key = "", "(No Section)", G.Key)))

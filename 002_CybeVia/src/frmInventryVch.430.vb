@@ -46,4 +46,16 @@ Partial Public Class frmInventryVch
         Next
         AgainstInfoSetting()
     End Sub
+
+    ' Save of a sale order with Auto Create / Adjust Order References on: each item whose quantity its References step
+    ' left unreferenced (checkAutoCreate_Ref) gets its order references (AutoCreateVchRef, numbered after the voucher) as
+    ' working rows of this voucher, which its save writes, so the order stays pending for the sales against it.
+    Private Sub OrderRef_AutoCreate()
+        If InventryVchtype <> 12 Or Not ConfInventoryVij.udtInvSaleOrderDet.AutoCreateAdjOrdReference Then Exit Sub
+        Dim Rt As ModeTypeRectype.udtRectypeID = ModeTypeRectype.GetVchRectypeID(InventryVchtype, txtMode.TextBox1.Text, txtType2.TextBox1.Text)
+        For Each L As TranInvBodyDetails In vchData.GridInfo
+            If L.ItemCode <> 0 AndAlso checkAutoCreate_Ref(InventryVchtype, L.ItemCode) Then AutoCreateVchRef(vchData.Party, vchData.MatCent, C_MS.MasterMC2BinDefCode(vchData.MatCent), L.ItemCode,
+                C_MS.MasterCode2ParGrpCode(L.ItemCode), Rt.newRectypeID, Rt.AdjRectypeID, vchData.Vchno, ModVchCode, InventryVchtype, vchData.VchDate, FormID)
+        Next
+    End Sub
 End Class

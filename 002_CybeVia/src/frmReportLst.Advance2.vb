@@ -43,6 +43,13 @@ Partial Class frmReportLst
             Case "OpenJobCardDetailed" : LoadRefReport("Job Card Wise History", "V.vchtype = 30 And T.rectype = 41", "H")
             Case "OpenJobCardSatusReport" : LoadRefReport("Job Card Statement", "V.vchtype = 30 And T.rectype = 41", "S")
             Case "ProcessWisePendency", "Openingjobcardrefstatus" : LoadRefReport(If(NewMasterType = "ProcessWisePendency", "Process Wise Pendency", "Job Card Status (Process Wise)"), "V.vchtype = 30 And T.rectype = 41", "R")
+            Case "ProcessWisePendencyInOut" : LoadProdPendency("Process Wise Pendency In/Out", False)
+            Case "WorkOrderReport" : LoadProdPendency("Process Wise Pendency (Columner)", True)
+            Case "LabourChargesReport" : LoadProdLabour("Worker Wise Process Wise Report", "W")
+            Case "VoucherLabourChargesReport" : LoadProdLabour("Voucher Wise Worker & Process Wise Report", "V")
+            Case "CostSheet" : LoadProdLabour("Cost Sheet", "C")
+            Case "TrackingnowiseStatement" : LoadProdTracking("Tracking No. Wise Statement", False)
+            Case "TrackingnoParameterwiseStatement" : LoadProdTracking("Tracking No. Parameter wise Statement", True)
             Case Else : Return False
         End Select
         Return True

@@ -101,10 +101,8 @@ Partial Public Class FrmWorkOrder
 
         Dim tmp As String = ListMaster.TextBox1.Text
 
-        Dim tsk As New Task(Sub()
-                                Exit Sub
-                            End Sub)
-        tsk.RunSynchronously()
+        ' The picked item fills the row from its master before its process details are asked.
+        LoadNewItemSetting_Task_vij()
 
         tmptestEnter_ProcessComplete = True
 
@@ -123,8 +121,7 @@ Partial Public Class FrmWorkOrder
         ProcessBom_BIN = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Bin).Value)
         ProcessBom_Worker = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Worker).Value)
         ProcessBom_Machine = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Machine).Value)
-        ' CDbl of a Nothing value gives 0.
-        ProcessBom_Labourcharges = CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value)
+        Process_LabourCharges = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value)
         Process_Name = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ProcessName).Value)
         Process_WorkArea = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WorkArea).Value)
         Process_Type = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ModeType).Value)
@@ -142,7 +139,7 @@ Partial Public Class FrmWorkOrder
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ProcessName).Value = Process_Name
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WorkArea).Value = Process_WorkArea
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ModeType).Value = Process_Type
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value = ProcessBom_Labourcharges
+        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value = Process_LabourCharges
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PrintWO).Value = ProcessBom_PrintWO
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_remarks1).Value = ProcessBom_Remark
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_remarks2).Value = ProcessBom_Remark1

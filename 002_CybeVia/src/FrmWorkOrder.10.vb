@@ -39,7 +39,7 @@ Partial Public Class FrmWorkOrder
 
             ' Single-row mode writes into slot rowIndex and leaves all other slots unchanged.
             If rowIndex < 1000 Then
-                Rs1 = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  WorkorderVch  where Srno = " & rowIndex)
+                Rs1 = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  WorkorderVch  where FormID='" & Replace(FormID, "'", "''") & "' and Srno = " & rowIndex)
                 Rs2 = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  AddFldInfo  where GridRowIndex = " & rowIndex)
                 cntIndex = rowIndex
             Else
@@ -48,7 +48,7 @@ Partial Public Class FrmWorkOrder
                 Erase vchData.GridInfoWorkOrder
                 ReDim Preserve vchData.GridInfoWorkOrder(0 To 999)
                 cntIndex = 0
-                Rs1 = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  WorkorderVch  where SrNo < 1000 order by SrNo")
+                Rs1 = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  WorkorderVch  where FormID='" & Replace(FormID, "'", "''") & "' and SrNo < 1000 order by SrNo")
 
             End If
             DataLoop = 1

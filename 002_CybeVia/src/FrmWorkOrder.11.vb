@@ -100,7 +100,7 @@ Partial Public Class FrmWorkOrder
             If J > 0 Then SQLStr += ","
             SQLStr += L(J).ColumnName & " = " & L(J).ColumnValue
         Next
-        SQLStr += " where SrNo = " & GridRowIndex & " "
+        SQLStr += " where FormID='" & FormID & "' and SrNo = " & GridRowIndex & " "
         C_EQ.RunTmpSqlQueryExecute(SQLStr, 1)
 
 

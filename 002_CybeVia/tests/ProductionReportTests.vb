@@ -91,6 +91,8 @@ Public Class ProductionReportTests
         F.Close() : F.Dispose()
         Assert.Equal(RefCode, CLng(TestCompany.Rows("Select refcode from VchItemRef where vchcode = " & Vch & " and rectype = 41").Fields("refcode").Value))
         Assert.Equal(1, CInt(TestCompany.Rows("Select count(*) as n from VchItemRef where vchcode = " & Vch).Fields("n").Value))
+        ' Only this form's lines: the working table holds the first form's too.
+        Assert.Equal(1, CInt(TestCompany.Rows("Select count(*) as n from Tran2 where vchcode = " & Vch).Fields("n").Value))
     End Sub
 
     <Fact>

@@ -11,4 +11,28 @@ Public Class frmClearDate
     Public tempString As String
     Dim tmpvalue As Integer
 
+    ' Feed Clearing Date of a bank line (tmpvchcode, tmpmastercode the bank, tmpsrno the line's Tran2 SrNo, tempString
+    ' its date): the line's BankRCOpn row, which the bank entry list and the reconciliation statement read.
+    Private Sub frmClearDate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ClearDate From BankRCOpn Where Vchcode = ? And SrNo = ?", 1, tmpvchcode, tmpsrno)
+        txtUnderLine.TextBox1.Text = "Y"
+        KpTextBox2.TextBox1.Text = If(rs.EOF, tempString, Format(rs.Fields("ClearDate").Value, "dd-MM-yyyy"))
+    End Sub
+
+    Private Sub frmClearDate_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then Close()
+        If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
+    End Sub
+
+    ' Clear Entry Y keeps the Clearing Date for the line, N takes it away; Clear Full Voucher Y does so for every line
+    ' of the voucher on the same bank.
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select SrNo From Tran2 Where trantype = 0 And vchcode = ? And mastercode1 = ? And (? = 'Y' Or SrNo = ?)", 1, tmpvchcode, tmpmastercode, KpTextBox1.TextBox1.Text, tmpsrno)
+        Do While Not rs.EOF
+            GlobalConstant.KP_Query("Delete From BankRCOpn Where Vchcode = ? And SrNo = ?", 1, tmpvchcode, rs.Fields("SrNo").Value)
+            If txtUnderLine.TextBox1.Text = "Y" Then GlobalConstant.KP_Query("Insert Into BankRCOpn (SrNo, Vchcode, ClearDate, EntryDate, MasterCode1) Values (?, ?, ?, ?, ?)", 1, rs.Fields("SrNo").Value, tmpvchcode, GlobalConstant.SetDateString_2_DateDDMM(KpTextBox2.TextBox1.Text), Now, tmpmastercode)
+            rs.MoveNext()
+        Loop
+        Close()
+    End Sub
 End Class

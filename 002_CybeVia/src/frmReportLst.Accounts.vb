@@ -19,8 +19,8 @@ Partial Class frmReportLst
             Case "PaymentFollowup" : LoadBillOutstanding("Payment Followup", "Sundry Debtors", 1, 0)
             Case "OnAccountEntries" : AccOnAccount()
             Case "PartyWiseCreditLimit" : AccCreditLimit()
-            Case "DepreciationReport" : AccDepreciation("Depreciation Chart")
-            Case "DepreciationReportCompAct" : AccDepreciation("Depreciation Chart as per Company Act")
+            Case "DepreciationReport" : AccDepreciation("Depreciation Chart", False)
+            Case "DepreciationReportCompAct" : AccDepreciation("Depreciation Chart as per Company Act", True)
             Case "PDCReport" : AccPendingPDC()
             Case "MutliCurrencyLedger" : AccNoData("Multi Currency Ledger", "Particulars", "Date", "Vch No.", "Currency", "Debit", "Credit", "Balance")
             Case "SattelmentDetails" : AccNoData("Settlement Details", "Party", "Date", "Vch No.", "Cash", "Cheque", "Card", "Party")
@@ -76,28 +76,40 @@ Partial Class frmReportLst
     End Function
 
     ' Bank entry list: each line of the period on a bank account with its instrument and the date the bank cleared it
-    ' (BankRCOpn), if any.
+    ' (BankRCOpn, which Alt+C on the line feeds through frmClearDate), if any.
     Private Sub AccBankEntries()
         RepColumns("Bank Entry List", "Bank", "Date", "Vch Type", "Vch No.", "Particulars", "Inst. No.", "Debit", "Credit", "Clear Date")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, T.t2, T.Amount, (Select name From Master1 Where code = T.mastercode1) as Bank, (Select name From Master1 Where code = (Select top 1 O.mastercode1 From Tran2 O Where O.vchcode = T.vchcode And O.trantype = 0 And O.Amount * T.Amount < 0 Order By O.SrNo)) as Acc, (Select max(ClearDate) From BankRCOpn Where Vchcode = T.vchcode) as Cl From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 0 And T.dated >= ? And T.dated <= ? And T.mastercode1 In (Select code From Master1 Where mastertype = 2 And parentgrp In (" & AccBankList() & "))" & NotCancelled & " Order By 8, T.dated, T.vchcode", 1, SDate, EDate)
+        Lbl_Footer1.Text = "Alt+C : Feed Clearing Date"
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.SrNo, T.mastercode1, T.dated, V.vchtype, V.seriescode, V.VchNo, T.t2, T.Amount, (Select name From Master1 Where code = T.mastercode1) as Bank, (Select name From Master1 Where code = (Select top 1 O.mastercode1 From Tran2 O Where O.vchcode = T.vchcode And O.trantype = 0 And O.Amount * T.Amount < 0 Order By O.SrNo)) as Acc, (Select max(ClearDate) From BankRCOpn Where Vchcode = T.vchcode And SrNo = T.SrNo) as Cl From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 0 And T.dated >= ? And T.dated <= ? And T.mastercode1 In (Select code From Master1 Where mastertype = 2 And parentgrp In (" & AccBankList() & "))" & NotCancelled & " Order By 8, T.dated, T.vchcode", 1, SDate, EDate)
         Dim TDr, TCr As Double
         Do While Not rs.EOF
             Dim Amt As Double = Val(rs.Fields("Amount").Value & ""), A() As String = DrCr(Amt)
             If Amt > 0 Then TDr += Amt Else TCr -= Amt
-            MastList.Items.Add(New ListViewItem({rs.Fields("Bank").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Acc").Value & "", rs.Fields("t2").Value & "", A(0), A(1), If(IsDate(rs.Fields("Cl").Value), Format(rs.Fields("Cl").Value, "dd-MM-yyyy"), "")}) With {.Tag = VchTag(rs)})
+            MastList.Items.Add(New ListViewItem({rs.Fields("Bank").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Acc").Value & "", rs.Fields("t2").Value & "", A(0), A(1), If(IsDate(rs.Fields("Cl").Value), Format(rs.Fields("Cl").Value, "dd-MM-yyyy"), "")}) With {.Tag = CType(VchTag(rs), Long()).Concat({CLng(rs.Fields("mastercode1").Value), CLng(rs.Fields("SrNo").Value)}).ToArray()})
             rs.MoveNext()
         Loop
         MastList.Items.Add(New ListViewItem({"Total", "", "", "", "", "", Format(TDr, "0.00"), Format(TCr, "0.00"), ""}))
     End Sub
 
+    ' Alt+C on a line of the bank entry list (its Tag: the voucher, then the bank and the line's SrNo) opens the
+    ' program's Feed Clearing Date form for it, and the list is loaded again to show the date kept.
+    Private Sub AccBankClear(sender As Object, e As KeyEventArgs) Handles MastList.KeyDown
+        If NewMasterType <> "BankAllEntries" OrElse Not e.Alt OrElse e.KeyCode <> Keys.C OrElse MastList.FocusedItem Is Nothing OrElse MastList.FocusedItem.Tag Is Nothing Then Exit Sub
+        Dim V As Long() = MastList.FocusedItem.Tag
+        Using F As New frmClearDate With {.tmpvchcode = V(0), .tmpmastercode = V(3), .tmpsrno = CInt(V(4)), .tempString = MastList.FocusedItem.SubItems(1).Text}
+            F.ShowDialog(Me)
+        End Using
+        frmReportLst_Load(Me, EventArgs.Empty)
+    End Sub
+
     ' Reconciliation statement of each bank account as on the To date: the balance as per books, the deposits and the
-    ' payments the bank has not cleared by then (no BankRCOpn clear date up to it), and the balance as per bank.
+    ' payments the bank has not cleared by then (no BankRCOpn clear date of the line up to it), and the balance as per bank.
     Private Sub AccBankReco()
         RepColumns("Reconciliation Statement", "Bank", "Balance as per Books", "Deposits not Cleared", "Payments not Cleared", "Balance as per Bank")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
-        Dim Uncl As String = "(Select sum(T.Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0 And T.dated <= ?" & NotCancelled & " And T.vchcode Not In (Select Vchcode From BankRCOpn Where ClearDate <= ?)"
+        Dim Uncl As String = "(Select sum(T.Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0 And T.dated <= ?" & NotCancelled & " And T.vchcode Not In (Select Vchcode From BankRCOpn Where SrNo = T.SrNo And ClearDate <= ?)"
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.name, M.V1, M.V6, (Select sum(T.Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0 And T.dated <= ?" & NotCancelled & ") as Amt, " & Uncl & " And T.Amount > 0) as Dep, " & Uncl & " And T.Amount < 0) as Pay From Master1 M Where M.mastertype = 2 And M.parentgrp In (" & AccBankList() & ") Order By M.name", 1, EDate, EDate, EDate, EDate, EDate)
         Do While Not rs.EOF
             Dim Bal As Double = Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1) + Val(rs.Fields("Amt").Value & "")
@@ -217,16 +229,17 @@ Partial Class frmReportLst
     End Sub
 
     ' Depreciation chart of the accounts under Fixed Assets: the opening, the additions up to the half year (at the
-    ' annual rate, Master1 V26) and after it (at the half year rate, V27), the sales, the depreciation and the closing.
-    Private Sub AccDepreciation(ByVal Title As String)
+    ' annual rate, Master1 V26) and after it (at the half year rate, V27), the sales, the depreciation and the closing;
+    ' CompAct opens from the asset's opening balance as per Company Act (V28) instead of its books opening (V1, V6).
+    Private Sub AccDepreciation(ByVal Title As String, ByVal CompAct As Boolean)
         RepColumns(Title, "Asset", "Rate %", "Opening", "Additions (First Half)", "Additions (Second Half)", "Deductions", "Depreciation", "Closing")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Dim Half As Date = SDate.AddMonths(6)
         Dim Sub1 As String = "(Select sum(Amount) From Tran2 T Where T.mastercode1 = M.code And T.trantype = 0" & NotCancelled
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.name, M.V1, M.V6, M.V26, M.V27, " & Sub1 & " And T.dated < ?) as Bef, " & Sub1 & " And T.Amount > 0 And T.dated >= ? And T.dated < ?) as Add1, " & Sub1 & " And T.Amount > 0 And T.dated >= ? And T.dated <= ?) as Add2, " & Sub1 & " And T.Amount < 0 And T.dated >= ? And T.dated <= ?) as Ded From Master1 M Where M.mastertype = 2 And M.parentgrp In (" & getAccGrp("Fixed Assets") & "-1) Order By M.name", 1, SDate, SDate, Half, Half, EDate, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.name, M.V1, M.V6, M.V26, M.V27, M.V28, " & Sub1 & " And T.dated < ?) as Bef, " & Sub1 & " And T.Amount > 0 And T.dated >= ? And T.dated < ?) as Add1, " & Sub1 & " And T.Amount > 0 And T.dated >= ? And T.dated <= ?) as Add2, " & Sub1 & " And T.Amount < 0 And T.dated >= ? And T.dated <= ?) as Ded From Master1 M Where M.mastertype = 2 And M.parentgrp In (" & getAccGrp("Fixed Assets") & "-1) Order By M.name", 1, SDate, SDate, Half, Half, EDate, SDate, EDate)
         Dim T(5) As Double
         Do While Not rs.EOF
-            Dim V As Double() = {Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1) + Val(rs.Fields("Bef").Value & ""), Val(rs.Fields("Add1").Value & ""), Val(rs.Fields("Add2").Value & ""), -Val(rs.Fields("Ded").Value & ""), 0, 0}
+            Dim V As Double() = {If(CompAct, Val(rs.Fields("V28").Value & ""), Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1)) + Val(rs.Fields("Bef").Value & ""), Val(rs.Fields("Add1").Value & ""), Val(rs.Fields("Add2").Value & ""), -Val(rs.Fields("Ded").Value & ""), 0, 0}
             Dim Rate As Double = Val(rs.Fields("V26").Value & ""), HRate As Double = Val(rs.Fields("V27").Value & "")
             If HRate = 0 Then HRate = Rate / 2
             V(4) = Math.Round((V(0) + V(1) - V(3)) * Rate / 100 + V(2) * HRate / 100, 2)

@@ -98,6 +98,8 @@ Partial Class frmReportLst
         If NewMasterType <> "BankAllEntries" OrElse Not e.Alt OrElse e.KeyCode <> Keys.C OrElse MastList.FocusedItem Is Nothing OrElse MastList.FocusedItem.Tag Is Nothing Then Exit Sub
         Dim V As Long() = MastList.FocusedItem.Tag
         Using F As New frmClearDate With {.tmpvchcode = V(0), .tmpmastercode = V(3), .tmpsrno = CInt(V(4)), .tempString = MastList.FocusedItem.SubItems(1).Text}
+            ' The form is opened by Alt+C, not by an Enter its first box should swallow.
+            CompInfo.EnterKey_NotValid = False
             F.ShowDialog(Me)
         End Using
         frmReportLst_Load(Me, EventArgs.Empty)

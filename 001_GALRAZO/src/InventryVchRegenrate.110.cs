@@ -12,9 +12,11 @@ namespace GALRAZO
         }
 
         // Sign of a voucher's stock rows: inward positive; outward (sale, purchase return, delivery note, challan
-        // out, stock transfer) and consumed lines (TranType 2: Tran2 TranType 1 rows from SrNo 1000 on) negative.
+        // out, stock transfer) and consumed lines (TranType 2: Tran2 TranType 1 rows from SrNo 1000 on) negative;
+        // an unassemble, production the other way round, takes its item lines out and its consumed-grid lines in.
         internal static double MCBinSign(long VchType, double TranType)
         {
+            if (VchType == GlobalConstant.UNASSEMBLE) return TranType == 2 ? 1 : -1;
             return VchType == GlobalConstant.SALE || VchType == GlobalConstant.PURCHASE_RETURN || VchType == GlobalConstant.MATERIAL_ISSUE || VchType == 40 || VchType == GlobalConstant.STOCK_TRANSFER || TranType == 2 ? -1 : 1;
         }
 

@@ -125,7 +125,7 @@ Partial Public Class frmInventryVch
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("FreeSU", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeSU).Value * (-1)), 0)))
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("FreeQty", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeQty).Value * (-1)), 0)))
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("Amount", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_NetAmt).Value * (-1)), 0)))
-        ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
+        ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 7 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
             ' Positive branch: quantities and Amount are stored as entered. Types 40, 41, 5 and 31
             ' also appear in this list, but the first test already catches them, so for them this
             ' branch never runs.
@@ -406,7 +406,7 @@ Partial Public Class frmInventryVch
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("QCMainQty", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_QC_MainQty).Value), 0)))
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("QCAltQty", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_QC_AltQty).Value), 0)))
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("QCSubQty", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_QC_SubQty).Value), 0)))
-        ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
+        ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 7 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("MainQtyPlusFreeQty", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_MainQty).Value), 0) + KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeMU).Value), 0)))
 
             arrGalaxy2.Add(New NewGlobalConstant.Galaxy("AltQtyPlusFreeQty", KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_AltQty).Value), 0) + KP_DoubleValue(CStr(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeAU).Value), 0)))

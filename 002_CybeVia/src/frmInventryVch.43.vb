@@ -155,7 +155,7 @@ Partial Public Class frmInventryVch
                         Call GetBundleDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     End If
 
-                ElseIf (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Or InventryVchtype = 6) Then
+                ElseIf (InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Or InventryVchtype = 6 Or InventryVchtype = 7) Then
                     vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).SrNo = TsqlR2.Fields("SrNo").Value
                     vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).GridSrNo = TsqlR2.Fields("GridSrNo").Value
                     vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).MCCode = TsqlR2.Fields("MasterCode1").Value

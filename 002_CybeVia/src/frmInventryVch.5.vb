@@ -73,7 +73,7 @@ err_Renamed:
     ''' Lays the form out like the other voucher screens and builds it from its pieces:
     ''' FormLoad_TaskA loads VchSer and the header lists, the two grids get their tmpGrdIndex and
     ''' tmpBSGrdIndex columns before gridcon, SetGrid and SetGrid2 place them, and a stock journal
-    ''' (type 8) and a production (type 6) also get their consumed-item grid.
+    ''' (type 8), a production (type 6) and an unassemble (type 7) also get their consumed-item grid.
     ''' </summary>
     Private Sub frmInventryVch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         FormID = FormUniqueID()
@@ -97,7 +97,7 @@ err_Renamed:
         gridcon()
         SetGrid()
         SetGrid2()
-        If InventryVchtype = 8 Or InventryVchtype = 6 Then
+        If InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 7 Then
             gridcon3StkJrnl()
             SetGrid3StkJrnl()
         End If

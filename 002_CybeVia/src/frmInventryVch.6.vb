@@ -956,7 +956,7 @@ Partial Public Class frmInventryVch
                 lblJobProcess.Left = txtType2.Left + txtType2.Width + 10
                 txtJobProcess.Left = lblJobProcess.Left + lblJobProcess.Width + 5
 
-            Case VchType.PRODUCTION
+            Case VchType.PRODUCTION, GlobalConstant.UNASSEMBLE
                 ' Both locations start with the same name, taken from master code 201, so
                 ' production and consumption default to one location.
                 txtMatCent.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(201)

@@ -63,7 +63,7 @@ Partial Public Class frmInventryVch
         End If
 
         ' The non-POS branch lays out every voucher type. POS series get a layout only for
-        ' types 6 and 8, in the block further down. Any other POS type gets no repositioning
+        ' types 6, 7 and 8, in the block further down. Any other POS type gets no repositioning
         ' in this method.
         If VchSer.EnablePOS = False Then
 
@@ -84,10 +84,10 @@ Partial Public Class frmInventryVch
             lblRemark2.Top = lblRemark1.Top + lblRemark1.Height + 10
             txtNarration2.Top = txtNarration1.Top + lblRemark1.Height + 10
 
-            ' For types 6 and 8 the two narration rows are merged into one. txtNarration1 and
+            ' For types 6, 7 and 8 the two narration rows are merged into one. txtNarration1 and
             ' lblRemark1 both move to the second row's top, and the second narration box and
             ' its label are hidden.
-            If InventryVchtype = 6 Or InventryVchtype = 8 Then
+            If InventryVchtype = 6 Or InventryVchtype = 7 Or InventryVchtype = 8 Then
                 txtNarration1.Top = lblRemark2.Top
                 lblRemark1.Top = txtNarration2.Top
                 ' The MatCent controls are chained left to right, each 20 after the previous
@@ -107,10 +107,10 @@ Partial Public Class frmInventryVch
                 lblType3.Left = txtMatCent.Left + txtMatCent.Width + 20
                 txtMatCent2.Left = lblType3.Left + lblType3.Width + 20
 
-                ' Type 6 adds a BOM header. txtType2 goes beside the voucher number, and on
+                ' Types 6 and 7 add a BOM header. txtType2 goes beside the voucher number, and on
                 ' the row at 60 the BOM list, job process, BOM quantity and BOM unit follow in
                 ' that order. Each is placed after the right edge of the control before it.
-                If InventryVchtype = 6 Then
+                If InventryVchtype = 6 Or InventryVchtype = 7 Then
                     lblBom.Visible = True : txtBomList.Visible = True
                     lblBomQty.Visible = True : txtBomQty.Visible = True
                     lblBomUnit.Visible = True : txtBomUnit.Visible = True
@@ -181,7 +181,7 @@ Partial Public Class frmInventryVch
                     txtNarration1.Top = 112
                     txtNarration1.TabIndex = txtMatCent2.TabIndex + 1
 
-                    ' The later step that puts the grid 20 under lblItmConsumed skips type 6,
+                    ' The later step that puts the grid 20 under lblItmConsumed skips types 6 and 7,
                     ' so this 140 is kept.
                     KpGridConsumed.Top = 140
 
@@ -199,11 +199,11 @@ Partial Public Class frmInventryVch
 
 
             ' lblItmConsumed is hidden, but its Top still anchors the grid: 90 + 20 puts the
-            ' grid at 110 for every non-POS type except 6.
+            ' grid at 110 for every non-POS type except 6 and 7.
             lblItmConsumed.Visible = False
             lblItmConsumed.Top = 90
 
-            If InventryVchtype <> 6 Then
+            If InventryVchtype <> 6 And InventryVchtype <> 7 Then
                 KpGridConsumed.Top = lblItmConsumed.Top + 20
             End If
 
@@ -261,9 +261,9 @@ Partial Public Class frmInventryVch
         End If
 
 
-        ' The POS layout for types 6 and 8 uses fixed positions instead of stacking on grid
+        ' The POS layout for types 6, 7 and 8 uses fixed positions instead of stacking on grid
         ' heights. The totals are at 245 and KpGridW1 at 285.
-        If (VchSer.EnablePOS = True And (InventryVchtype = 6 Or InventryVchtype = 8)) Then
+        If (VchSer.EnablePOS = True And (InventryVchtype = 6 Or InventryVchtype = 7 Or InventryVchtype = 8)) Then
 
             KpGroup1.Visible = True
             KpGroup1.Top = 260
@@ -278,7 +278,7 @@ Partial Public Class frmInventryVch
             txtNarration2.Top = txtNarration1.Top + lblRemark1.Height + 10
 
 
-            If InventryVchtype = 6 Or InventryVchtype = 8 Then
+            If InventryVchtype = 6 Or InventryVchtype = 7 Or InventryVchtype = 8 Then
                 txtNarration1.Top = lblRemark2.Top
                 lblRemark1.Top = txtNarration2.Top
                 lblMC.Left = lblRemark1.Left
@@ -298,10 +298,10 @@ Partial Public Class frmInventryVch
             lblItmConsumed.Visible = False
             lblItmConsumed.Top = 90
             KpGridConsumed.Top = lblItmConsumed.Top + 20
-            ' In the POS layout type 6 puts the grid at 130, not the 140 used without POS. The
-            ' BOM header controls that the non-POS branch moves for type 6 are not
+            ' In the POS layout types 6 and 7 put the grid at 130, not the 140 used without POS. The
+            ' BOM header controls that the non-POS branch moves for them are not
             ' repositioned here.
-            If InventryVchtype = 6 Then KpGridConsumed.Top = 130
+            If InventryVchtype = 6 Or InventryVchtype = 7 Then KpGridConsumed.Top = 130
             KpGridConsumed.TabIndex = 11
             KpGridW1.TabIndex = 12
 

@@ -164,9 +164,8 @@ Public Class frmModifyVch
             tmpTesting = 39
 
 
-        ElseIf MasterVchType = 7 Then 'Direct Sale Pur
-            txtSeries.ListTextSeriesType = TextSeriesType.SalesSeries 'Direct Sales
-            MasterVchType = 9
+        ElseIf MasterVchType = 7 Then 'Unassemble
+            txtSeries.ListTextSeriesType = TextSeriesType.UnAssembleSeries
             tmpTesting = 7
         ElseIf MasterVchType = 700 Then
             txtSeries.ListTextSeriesType = TextSeriesType.PurchaseSeries
@@ -257,12 +256,12 @@ Public Class frmModifyVch
                 Exit Sub
             End If
 
-            ' tmpTesting must be tested before MasterVchType here. Load turns 7 into 9 and 700
-            ' into 2, so a direct sale or purchase reaches this point with MasterVchType 9 or 2
-            ' and is recognised only by tmpTesting.
-            If tmpTesting = 7 Then
+            ' tmpTesting must be tested before MasterVchType here. Load turns 700 into 2, so a
+            ' direct purchase reaches this point with MasterVchType 2 and is recognised only by
+            ' tmpTesting.
+            If tmpTesting = 7 Then 'Unassemble
                 Dim tmpFrmSale As New frmInventryVch
-                tmpFrmSale.InventryVchtype = 9
+                tmpFrmSale.InventryVchtype = 7
                 tmpFrmSale.tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType)
                 tmpFrmSale.ModVchCode = Val(DataK_Vch)
                 tmpFrmSale.ShowDialog(Me)

@@ -216,7 +216,7 @@ Err:
                 ' Types 40, 41, 5 and 31 also appear in the first list, so that branch always
                 ' handles them. Types in neither list keep the zero quantity labels, but their
                 ' amounts are still filled in.
-                If InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or _
+                If InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 6 Or InventryVchtype = 7 Or _
                     InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or _
                     InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or _
                     InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then

@@ -4,8 +4,8 @@
 ' journal's consumed lines are trantype 2) and the GST summaries from GSTSummary (sales and purchase returns stored negative, TaxAmt the taxable value).
 Partial Class frmReportLst
     Private Const NotCancelled As String = " And T.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0)"
-    ' Stock vouchers, as the stock balances count them: purchase, sale and returns unless adjusted (AdjRecType 25 or 8).
-    Private Const StockVch As String = " And (V.vchtype In (5,8,6,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
+    ' Stock vouchers, as the stock balances count them (an unassemble, 7, as a production): purchase, sale and returns unless adjusted (AdjRecType 25 or 8).
+    Private Const StockVch As String = " And (V.vchtype In (5,8,6,7,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
 
     Private Sub RepPeriod(ByRef SDate As Date, ByRef EDate As Date, ByVal At As Integer)
         SDate = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(At)) : EDate = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(At + 1))
@@ -101,9 +101,10 @@ Partial Class frmReportLst
 
     ' Signed quantity of each stock line up to EDate of item ItemCode (0 = all items): inward lines add, outward
     ' (sales, purchase returns, delivery notes, challans out and consumed lines) take away; a stock transfer moves
-    ' its lines between two locations (out of its own, into the target) and leaves the quantity as it was.
+    ' its lines between two locations (out of its own, into the target) and leaves the quantity as it was; an
+    ' unassemble takes its item lines out and puts its consumed-grid lines (the raw materials) back in.
     Private Function StockLines(ByVal EDate As Date, ByVal ItemCode As Long) As ADODB.Recordset
-        Return GlobalConstant.KP_Query("Select T.mastercode1, T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, T.v1 * (Case When V.vchtype = 5 Then 0 When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as Qty From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 1 And T.dated <= ?" & If(ItemCode <> 0, " And T.mastercode1 = " & ItemCode, "") & NotCancelled & StockVch & " Order By T.dated, T.vchcode, T.SrNo", 1, EDate)
+        Return GlobalConstant.KP_Query("Select T.mastercode1, T.vchcode, T.dated, V.vchtype, V.seriescode, V.VchNo, (Select name From Master1 Where code = V.v1) as Party, T.v1 * (Case When V.vchtype = 5 Then 0 When V.vchtype = 7 And T.SrNo > 1000 Then 1 When T.SrNo > 1000 Or V.vchtype In (7,9,10,11,40) Then -1 Else 1 End) as Qty From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 1 And T.dated <= ?" & If(ItemCode <> 0, " And T.mastercode1 = " & ItemCode, "") & NotCancelled & StockVch & " Order By T.dated, T.vchcode, T.SrNo", 1, EDate)
     End Function
 
     ' Stock status: each item's opening (master opening and earlier movement), inward, outward and closing quantity.

@@ -9,7 +9,8 @@ namespace GALRAZO
 	public partial class CreateCompDB
 	{
 		// The pre-defined voucher series (master type 21, V1 the voucher type): code, voucher type.
-		// "Main" for each voucher type, "Opening" for the pending-order vouchers.
+		// "Main" for each voucher type, "Opening" for the pending-order vouchers. Each numbers its
+		// vouchers yearly (V6 = 2), the voucher configuration screen's default.
 		private static readonly int[] KP_MainSeries = { 251, 2, 252, 3, 253, 4, 254, 5, 255, 6, 256, 7, 257, 8, 258, 9, 259, 10, 260, 11, 261, 12, 262, 13, 263, 14, 264, 15, 265, 16, 266, 17, 267, 18, 268, 19, 269, 26, 270, 27, 1285, 28, 1286, 29, 1287, 30, 1288, 31, 1292, 35, 1293, 36, 1444, 39, 1452, 40, 1453, 41, 1454, 42 };
 		// Each series' Alias (the series tag the configuration forms read), by voucher type.
 		private static readonly string[] KP_SeriesAlias = ",,PURC,SLRT,MRNT,STTF,PROD,UNAS,SJRL,SALE,PRRT,DLNT,SLOD,PUOD,RCPT,CNTR,JRNL,DRNT,CRNT,PYMT,,,,,,,SLQT,PRQT,GTIN,GTOT,WKOD,INDT,,,,PKLT,PHST,,,JWTR,ICIS,ICRT,JBCD".Split(',');
@@ -87,11 +88,11 @@ namespace GALRAZO
 		{
 			for (int i = 0; i < KP_MainSeries.Length; i += 2)
 			{
-				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias]", KP_MainSeries[i], 21, "Main", "Main", KP_MainSeries[i + 1], KP_SeriesAlias[KP_MainSeries[i + 1]]);
+				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_MainSeries[i], 21, "Main", "Main", KP_MainSeries[i + 1], KP_SeriesAlias[KP_MainSeries[i + 1]], 2);
 			}
 			for (int i = 0; i < KP_OpeningSeries.Length; i += 2)
 			{
-				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1], KP_SeriesAlias[KP_OpeningSeries[i + 1]]);
+				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1], KP_SeriesAlias[KP_OpeningSeries[i + 1]], 2);
 			}
 			for (int i = 0; i < KP_AccGroups.Length; i += 3) KP_Master((int) KP_AccGroups[i], GlobalConstant.ConstMasterAccGrp, KP_AccGroups[i + 1], "ParentGrp", KP_AccGroups[i + 2], "B5", (int) KP_AccGroups[i + 2] == 0);
 			for (int i = 0; i < KP_Accounts.Length; i += 3)

@@ -5,7 +5,7 @@ namespace GALRAZO.Tests
 {
 	public class VoucherTests
 	{
-		static InventryVoucherUDT.TranSaleVchHeaderDetails Sale(double Amount, params double[] Qty)
+		internal static InventryVoucherUDT.TranSaleVchHeaderDetails Sale(double Amount, params double[] Qty)
 		{
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = default(InventryVoucherUDT.TranSaleVchHeaderDetails);
 			Vch.SeriesCode = 258;

@@ -288,6 +288,7 @@ Partial Public Class frmAccount
     Private Sub frmAccount_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' The form is made fully opaque only once it has been shown.
         Opacity = 1
+        If ModMasterCode = 0 Then NewAccountBoxes_Walk(Me, False)
     End Sub
 
     Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click
@@ -516,6 +517,9 @@ Partial Public Class frmAccount
             Me.Close()
             Exit Sub
         End If
+        NewAccountBoxes_Walk(Me, True)
+        BlankAccountInfo()
+        BlankGrid()
         txtName.TextBox1.Text = ""
         txtAlias.TextBox1.Text = ""
         txtPrintName.TextBox1.Text = ""

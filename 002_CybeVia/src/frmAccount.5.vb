@@ -20,35 +20,9 @@ Partial Public Class frmAccount
         Dim R As DataGridViewRow
         Dim R1 As DataGridViewRow
 
-        ' Every opening-balance array is reset on each open, so rows from an account shown before
-        ' do not carry over. ReDim to 100 gives 101 elements, 0 to 100.
-        udtRefresh.udtRefreshMasterMultiCurrOp = Nothing
-
-        GlobalConstant.udtMasterOpning = Nothing
-        ReDim GlobalConstant.udtMasterOpning(100)
-
-        udtMasterMultiCurrOpning = Nothing
-        ReDim udtMasterMultiCurrOpning(100)
-        tmp_UdtAccMaster.OpnMultiCurr = Nothing
-        AccChequeDepositeOpn = Nothing
-        AccChequeIssuedOpn = Nothing
-        ReDim AccChequeDepositeOpn(100)
-        ReDim AccChequeIssuedOpn(100)
-
-        ReDim udtMasterOpning(100)
         ' Upper bound 20 covers the 20 optional fields, which are indexed 0 to 19.
         ReDim ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(20)
-
-        ' The TDS/TCS settings are reset so a previous account's values are not reused. For an
-        ' existing account, any stored values are expected to be applied by the load further down.
-        Account_TDSApplicable = False
-        Account_TCSApplicable = False
-        Account_TDSCategory = 0
-        Account_PartyPayee = 0
-        Account_ZeroTDSRef = False
-        Account_ITRNotFiled = False
-        Account_TDS194Q = 0
-        Account_TCS206C = 0
+        BlankAccountInfo()
 
         ' A blank caption falls back to "TDS". For example, a caption of "   " produces "TDS/TCS
         ' Applicable".
@@ -1004,5 +978,58 @@ Partial Public Class frmAccount
         DRCRDiffBal()
         DisableGSTOnVAT()
         DisableOptWOGST()
+    End Sub
+
+    ''' <summary>
+    ''' Blanks what the dialogs keep for the account being entered (opening references, cheques and
+    ''' currencies, TDS/TCS settings): on each open, and after a new account is saved for the next.
+    ''' </summary>
+    Private Sub BlankAccountInfo()
+        ' Every opening-balance array is reset on each open, so rows from an account shown before
+        ' do not carry over. ReDim to 100 gives 101 elements, 0 to 100.
+        udtRefresh.udtRefreshMasterMultiCurrOp = Nothing
+
+        GlobalConstant.udtMasterOpning = Nothing
+        ReDim GlobalConstant.udtMasterOpning(100)
+
+        udtMasterMultiCurrOpning = Nothing
+        ReDim udtMasterMultiCurrOpning(100)
+        tmp_UdtAccMaster.OpnMultiCurr = Nothing
+        AccChequeDepositeOpn = Nothing
+        AccChequeIssuedOpn = Nothing
+        ReDim AccChequeDepositeOpn(100)
+        ReDim AccChequeIssuedOpn(100)
+
+        ReDim udtMasterOpning(100)
+
+        ' The TDS/TCS settings are reset so a previous account's values are not reused. For an
+        ' existing account, any stored values are expected to be applied by the load further down.
+        Account_TDSApplicable = False
+        Account_TCSApplicable = False
+        Account_TDSCategory = 0
+        Account_PartyPayee = 0
+        Account_ZeroTDSRef = False
+        Account_ITRNotFiled = False
+        Account_TDS194Q = 0
+        Account_TCS206C = 0
+    End Sub
+
+    ' The boxes as a new account starts them, taken when the Add form is first shown; saving a new
+    ' account puts them back, so the next starts from the same defaults and not from the last one's
+    ' values (those of boxes its group hides too).
+    Private NewAccountBoxes As New Dictionary(Of Control, String)
+    Private Sub NewAccountBoxes_Walk(ByVal Parent As Control, ByVal Restore As Boolean)
+        For Each C As Control In Parent.Controls
+            If TypeOf C Is KPTextBox OrElse TypeOf C Is KPListBox OrElse TypeOf C Is KPListDefault Then
+                If Not Restore Then
+                    NewAccountBoxes(C) = C.Controls("TextBox1").Text
+                ElseIf NewAccountBoxes.ContainsKey(C) Then
+                    If TypeOf C Is KPListDefault Then CType(C, KPListDefault).ListBox1.Text = NewAccountBoxes(C)
+                    C.Controls("TextBox1").Text = NewAccountBoxes(C)
+                End If
+            Else
+                NewAccountBoxes_Walk(C, Restore)
+            End If
+        Next
     End Sub
 End Class

@@ -155,7 +155,7 @@ Partial Class frmGridViewReportLst
 
     ' Stock value at the end of day D: each item's quantity (master opening V2 and its stock lines, as the stock status
     ' counts them) at the weighted average cost of its opening value V3 and inward lines (V45, the value before tax).
-    Private Function StockValue(ByVal D As Date) As Double
+    Friend Shared Function StockValue(ByVal D As Date) As Double
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
             "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", 1, D, D, D)
         Dim Tot As Double

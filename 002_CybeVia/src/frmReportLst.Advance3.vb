@@ -53,12 +53,14 @@ Partial Class frmReportLst
         Loop
     End Sub
 
-    ' The accounts with a date of birth or anniversary in their master (T90, T91), with their mobile number.
+    ' The accounts whose master specifies a date of birth (B12, the date in T90) or of anniversary (B13, in T91), with
+    ' their mobile number; every account save keeps some date in T90 and T91, so only the specified ones are shown.
     Private Sub LoadPartyDates()
         RepColumns("Birthday/Anniversary Dates Report", "Party", "Date of Birth", "Date of Anniversary", "Mobile No.")
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select name, T90, T91, T18 From Master1 Where mastertype = 2 And (T90 <> '' Or T91 <> '') Order By name", 1)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select name, T90, T91, T18, B12, B13 From Master1 Where mastertype = 2 And (B12 <> 0 Or B13 <> 0) Order By name", 1)
+        Dim Dt As Func(Of String, String, String) = Function(F, B) If(Not IsDBNull(rs.Fields(B).Value) AndAlso CBool(rs.Fields(B).Value) AndAlso IsDate(rs.Fields(F).Value), Format(CDate(rs.Fields(F).Value), "dd-MM-yyyy"), "")
         Do While Not rs.EOF
-            MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", rs.Fields("T90").Value & "", rs.Fields("T91").Value & "", rs.Fields("T18").Value & ""}))
+            MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", Dt("T90", "B12"), Dt("T91", "B13"), rs.Fields("T18").Value & ""}))
             rs.MoveNext()
         Loop
     End Sub

@@ -7,7 +7,7 @@ Imports Xunit
 ' Load with NewMasterType and the period), on vouchers saved through the program's own save on the shared test company.
 Public Class AdvanceReportTests
     ' An item and a party of the test's own, their codes.
-    Private Shared Function Masters(ByVal Tag As String) As Long()
+    Friend Shared Function Masters(ByVal Tag As String) As Long()
         TestCompany.Open()
         Dim It As New NewMasterService.udtMasterItem With {.Name = Tag & " Item", .MCName = 201}
         MasterConfig.SetItemMaster(It, Nothing, Nothing)
@@ -25,7 +25,7 @@ Public Class AdvanceReportTests
         Return New InventryVoucherUDT().SaveInvVoucher(Vch, VchType, Nothing, 0, FormID, Date.MinValue, False, False)
     End Function
 
-    Private Shared Function Report(ByVal Key As String, ByVal ParamArray Filters() As String) As ListView
+    Friend Shared Function Report(ByVal Key As String, ByVal ParamArray Filters() As String) As ListView
         Dim F As New CybeVia.frmReportLst With {.NewMasterType = Key, .ReportFilters = New ArrayList(Filters)}
         F.Show()
         Dim L As ListView = F.MastList
@@ -33,7 +33,7 @@ Public Class AdvanceReportTests
         Return L
     End Function
 
-    Private Shared Function Cells(ByVal L As ListView, ByVal First As String) As String()
+    Friend Shared Function Cells(ByVal L As ListView, ByVal First As String) As String()
         For Each It As ListViewItem In L.Items
             If It.Text = First Then Return It.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()
         Next

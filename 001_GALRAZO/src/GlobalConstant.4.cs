@@ -64,7 +64,12 @@ namespace GALRAZO
 		// gives a closed recordset.
 		internal static ADODB.Recordset KP_Query(string SqlQuery, int QueryType, params object[] Values)
 		{
-			ADODB.Connection Conn = QueryType == 0 ? GlobalConntion.KP_Conn : QueryType == -1 ? GlobalConntion.KP_Nepali_Conn : QueryType == 2 ? GlobalConntion.KP_Tmp_Conn : GlobalConntion.KP_DBFY_Conn;
+			return KP_Query(QueryType == 0 ? GlobalConntion.KP_Conn : QueryType == -1 ? GlobalConntion.KP_Nepali_Conn : QueryType == 2 ? GlobalConntion.KP_Tmp_Conn : GlobalConntion.KP_DBFY_Conn, SqlQuery, Values);
+		}
+
+		// The same on a connection of the caller's (another company's year database, opened by GlobalConntion.KP_OpenConn).
+		internal static ADODB.Recordset KP_Query(ADODB.Connection Conn, string SqlQuery, params object[] Values)
+		{
 			if (Conn.State == 0) Conn.Open();
 			ADODB.Command Cmd = new ADODB.Command();
 			Cmd.ActiveConnection = Conn;

@@ -4,6 +4,8 @@ Partial Class frmGridViewReportLst
     Private Grps As Dictionary(Of Long, Object())
     Private Accs As Dictionary(Of Long, Object())
     Private OpStk, ClStk As Double
+    ' The year database the statements read: the open company's (Nothing), or another company's for Results.
+    Private YearConn As ADODB.Connection
 
     Public Sub New()
         ReportFilters = New ArrayList
@@ -63,7 +65,7 @@ Partial Class frmGridViewReportLst
 
     Private Sub LoadMasters()
         Grps = New Dictionary(Of Long, Object()) : Accs = New Dictionary(Of Long, Object())
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select code, mastertype, name, parentgrp, V1, V6 From Master1 Where mastertype In (1, 2) Order By name", 1)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(YearConn, GlobalConntion.KP_DBFY_Conn), "Select code, mastertype, name, parentgrp, V1, V6 From Master1 Where mastertype In (1, 2) Order By name")
         Do While Not rs.EOF
             Dim Row As Object() = {rs.Fields("name").Value & "", Val(rs.Fields("parentgrp").Value & ""), Val(rs.Fields("V1").Value & "") * If(Val(rs.Fields("V6").Value & "") = 2, -1, 1)}
             If Val(rs.Fields("mastertype").Value & "") = 1 Then Grps(CLng(rs.Fields("code").Value)) = Row Else Accs(CLng(rs.Fields("code").Value)) = Row
@@ -90,7 +92,7 @@ Partial Class frmGridViewReportLst
                 If CDbl(Accs(K)(2)) <> 0 Then B(K) = CDbl(Accs(K)(2))
             Next
         End If
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select mastercode1, sum(Amount) as Amt From Tran2 Where trantype = 0 And dated >= ? And dated <= ? And vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0) Group By mastercode1", 1, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(YearConn, GlobalConntion.KP_DBFY_Conn), "Select mastercode1, sum(Amount) as Amt From Tran2 Where trantype = 0 And dated >= ? And dated <= ? And vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0) Group By mastercode1", SDate, EDate)
         Do While Not rs.EOF
             Dim K As Long = Val(rs.Fields("mastercode1").Value & "")
             B(K) = If(B.ContainsKey(K), B(K), 0) + Val(rs.Fields("Amt").Value & "")
@@ -155,9 +157,9 @@ Partial Class frmGridViewReportLst
 
     ' Stock value at the end of day D: each item's quantity (master opening V2 and its stock lines, as the stock status
     ' counts them) at the weighted average cost of its opening value V3 and inward lines (V45, the value before tax).
-    Friend Shared Function StockValue(ByVal D As Date) As Double
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
-            "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", 1, D, D, D)
+    Friend Shared Function StockValue(ByVal D As Date, Optional ByVal Conn As ADODB.Connection = Nothing) As Double
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(Conn, GlobalConntion.KP_DBFY_Conn), "Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
+            "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", D, D, D)
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("Q").Value & ""), InQ As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("InQ").Value & "")
@@ -171,7 +173,7 @@ Partial Class frmGridViewReportLst
 
     ' Opening stock (the value before SDate) and closing stock (at EDate) of the run.
     Private Sub SetStock(ByVal SDate As Date, ByVal EDate As Date)
-        OpStk = StockValue(SDate.AddDays(-1)) : ClStk = StockValue(EDate)
+        OpStk = StockValue(SDate.AddDays(-1), YearConn) : ClStk = StockValue(EDate, YearConn)
     End Sub
 
     ' Gross profit (+) or loss (-) of the period: sales, direct income and closing stock less opening stock, purchases and direct expenses.
@@ -181,6 +183,14 @@ Partial Class frmGridViewReportLst
 
     Private Function NetProfit(B As Dictionary(Of Long, Double)) As Double
         Return GrossProfit(B) + GrpTotal(B, 125, -1) - GrpTotal(B, 123, 1)
+    End Function
+
+    ' Sales, purchases, gross and net profit of SDate..EDate, as the Trading and Profit & Loss Accounts work them out, on
+    ' the year database Conn (Multi Company Results reads each company's this way).
+    Friend Function Results(ByVal Conn As ADODB.Connection, ByVal SDate As Date, ByVal EDate As Date) As Double()
+        YearConn = Conn : LoadMasters()
+        Dim B = AccBalances(SDate, EDate, False) : SetStock(SDate, EDate)
+        Return {GrpTotal(B, 127, -1), GrpTotal(B, 126, 1), GrossProfit(B), NetProfit(B)}
     End Function
 
     ' Mode is the reload reason the caller passes (1 first load or return from a group, 3 return

@@ -37,6 +37,7 @@ Partial Class frmReportLst
             Case "Budgetvariance" : LoadBudgetVariance("Budget Variance", 1)
             Case "Targetvariance" : LoadBudgetVariance("Target Variance", 2)
             Case "FundsFlow" : LoadFundsFlow()
+            Case "MultiCompanyResults" : LoadMultiCompany()
             ' Work orders (30) and the job cards they open (references of RecType 41, each of a process), as frmPendingVch reads them.
             Case "WorkOrderStatement" : LoadRefReport("Work Order Statement", "V.vchtype = 30", "S")
             Case "PendingStockTransferStatement" : LoadRefReport("Pending Items for Stock Transfer", "V.vchtype = 30", "I")

@@ -118,6 +118,8 @@ namespace GALRAZO
 			KP_Master(403, GlobalConstant.ConstMasterTaxCategory, "Exempt");
 			KP_Master(501, GlobalConstant.ConstDisStructure, "Default Discount");
 			KP_Master(526, GlobalConstant.ConstMarkupStructure, "Default Markup");
+			// The salesman types (types 117-119, one a salesman slot) whose codes the voucher salesman dialogs require of a slot's salesman (1387-1389).
+			for (int i = 0; i < 3; i++) KP_Master(1387 + i, 117 + i, "Salesman " + (i + 1));
 			if (GSTType == "VAT")
 			{
 				KP_Master(1467, GlobalConstant.ConstMasterBSundry, "VAT", "V9", GlobalConstant.BSNature_VAT);

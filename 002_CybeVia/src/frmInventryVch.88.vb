@@ -16,6 +16,23 @@ Partial Public Class frmInventryVch
 
         On Error GoTo Err_Handler
 LbL_Err_Handler:
+        ' On a sale-side voucher with salesmen on (Company Features), the line's salesmen: the item salesman dialog, as the
+        ' consumed grid's net amount opens it, its choice into the line's salesman cells that UpdateRowSetting writes to tran2.
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) Then
+            Dim Row As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
+            frmVchItemSalesMan.tmpPartyCode = Module_Variables.MasterName2Code(txtParty.TextBox1.Text, 2)
+            frmVchItemSalesMan.tmpVchMainQty = Val(Row.Cells(GrdTag_MainQty).Value & "") : frmVchItemSalesMan.tmpVchAltQty = Val(Row.Cells(GrdTag_AltQty).Value & "") : frmVchItemSalesMan.tmpVchSubQty = Val(Row.Cells(GrdTag_SubQty).Value & "")
+            frmVchItemSalesMan.tmpVchNetAmt = Val(Row.Cells(GrdTag_NetAmt).Value & "") : frmVchItemSalesMan.tmpVchTaxableAmt = Val(Row.Cells(GrdTag_AmtBeforTax).Value & "")
+            frmVchItemSalesMan.lblTitle.Text = "Salesman Details (Item : " & Row.Cells(GrdTag_ItmName).Value & ")"
+            frmVchItemSalesMan.ShowDialog(Me)
+            frmVchItemSalesMan.Dispose()
+            With udtVchItemSalemanDetail
+                Row.Cells(GrdTag_Saleman1).Value = .SalesmanName1 : Row.Cells(GrdTag_SalemanMode1).Value = .Mode1 : Row.Cells(GrdTag_SalemanPer1).Value = .Commission1 : Row.Cells(GrdTag_SalemanAmt1).Value = .CommissionAmt1 : Row.Cells(GrdTag_SalemanApplied1).Value = .SpecifySalesman1
+                Row.Cells(GrdTag_Saleman2).Value = .SalesmanName2 : Row.Cells(GrdTag_SalemanMode2).Value = .Mode2 : Row.Cells(GrdTag_SalemanPer2).Value = .Commission2 : Row.Cells(GrdTag_SalemanAmt2).Value = .CommissionAmt2 : Row.Cells(GrdTag_SalemanApplied2).Value = .SpecifySalesman2
+                Row.Cells(GrdTag_Saleman3).Value = .SalesmanName3 : Row.Cells(GrdTag_SalemanMode3).Value = .Mode3 : Row.Cells(GrdTag_SalemanPer3).Value = .Commission3 : Row.Cells(GrdTag_SalemanAmt3).Value = .CommissionAmt3 : Row.Cells(GrdTag_SalemanApplied3).Value = .SpecifySalesman3
+            End With
+            UpdateRowSetting(GridRowIndex, GridColIndex, 0)
+        End If
 
         GoTo End_Proc
 

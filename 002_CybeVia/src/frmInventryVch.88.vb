@@ -16,9 +16,11 @@ Partial Public Class frmInventryVch
 
         On Error GoTo Err_Handler
 LbL_Err_Handler:
-        ' On a sale-side voucher with salesmen on (Company Features), the line's salesmen: the item salesman dialog, as the
-        ' consumed grid's net amount opens it, its choice into the line's salesman cells that UpdateRowSetting writes to tran2.
-        If GlobalConstant.ConfAcctVij.SalesManBroker = True And GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) Then
+        ' On a sale-side voucher with salesmen on (Company Features) and a salesman slot's commission at item level, the line's
+        ' salesmen: the item salesman dialog, as the consumed grid's net amount opens it, its choice into the line's salesman
+        ' cells that UpdateRowSetting writes to tran2.
+        Dim SM = GlobalConstant.ConfAcctVij.udtAccountSalesManConfigDet
+        If GlobalConstant.ConfAcctVij.SalesManBroker = True And SM.SMSale = True And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3) And (SM.CommissionApp1 <> "Voucher Level" Or (SM.NumberOfSaleman >= 2 And SM.CommissionApp2 <> "Voucher Level") Or (SM.NumberOfSaleman = 3 And SM.CommissionApp3 <> "Voucher Level")) Then
             Dim Row As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
             frmVchItemSalesMan.tmpPartyCode = Module_Variables.MasterName2Code(txtParty.TextBox1.Text, 2)
             frmVchItemSalesMan.tmpVchMainQty = Val(Row.Cells(GrdTag_MainQty).Value & "") : frmVchItemSalesMan.tmpVchAltQty = Val(Row.Cells(GrdTag_AltQty).Value & "") : frmVchItemSalesMan.tmpVchSubQty = Val(Row.Cells(GrdTag_SubQty).Value & "")

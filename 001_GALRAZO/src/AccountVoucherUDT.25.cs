@@ -12,7 +12,7 @@ namespace GALRAZO
 		//                       its account lines as Tran2 rows of TranType 0 in grid order, a debit
 		//                       as a positive Amount and a credit as a negative one; earlier account
 		//                       lines of the voucher are replaced, and so are its bill references
-		//                       (OpnInfo, into MasterOpening). Returns the voucher's code.
+		//                       (OpnInfo, by SaveVchBillRefs). Returns the voucher's code.
 		public long SaveAccVoucher(TranHeaderDetails vchData, long AccVchType, long VchCode)
 		{
 			ADODB.Connection Conn = GlobalConntion.KP_DBFY_Conn;
@@ -60,17 +60,24 @@ namespace GALRAZO
 				}
 				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
 			}
-			// The lines' bill references, as the bill-by-bill lists read them: MasterOpening rows of the voucher,
-			// dated with it, Amount signed (Dr positive, Cr negative); earlier ones of the voucher are replaced.
+			SaveVchBillRefs(VchCode, vchData.VchDate, vchData.OpnInfo);
+			return VchCode;
+		}
+
+		// **Purpose            :A voucher's bill references (an accounting voucher's lines', a sale's or
+		//                       purchase's party's), as the bill-by-bill lists read them: MasterOpening
+		//                       rows of the voucher, dated with it, Amount signed (Dr positive, Cr
+		//                       negative); earlier ones of the voucher are replaced.
+		public static void SaveVchBillRefs(long VchCode, DateTime VchDate, udtMasterOpn[] OpnInfo)
+		{
 			GlobalConstant.KP_Query("Delete From MasterOpening where Vchcode = ?", 1, VchCode);
-			foreach (udtMasterOpn Ref in vchData.OpnInfo ?? new udtMasterOpn[0])
+			foreach (udtMasterOpn Ref in OpnInfo ?? new udtMasterOpn[0])
 			{
 				if (Ref.MasterCode == 0 || Strings.Len(Strings.Trim(Ref.RefNo)) == 0) continue;
 				GlobalConstant.KP_Query("Insert into MasterOpening (Vchcode,MasterCode,SrNo,refno,Amount,dc,Dated,duedate,method,Narration,OrginalBillAmt,refgrp,multiamount,currcode) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
-					VchCode, Ref.MasterCode, Ref.SrNo, Strings.Trim(Ref.RefNo), Ref.Amount, GlobalConstant.MasterCode2DrCr(Ref.DC_Nature), vchData.VchDate, Ref.DueDate == default(DateTime) ? (object)DBNull.Value : Ref.DueDate,
+					VchCode, Ref.MasterCode, Ref.SrNo, Strings.Trim(Ref.RefNo), Ref.Amount, GlobalConstant.MasterCode2DrCr(Ref.DC_Nature), VchDate, Ref.DueDate == default(DateTime) ? (object)DBNull.Value : Ref.DueDate,
 					Ref.Method ?? "", Ref.Narration ?? "", Ref.OrgnalBillAmt, Ref.RefGrp, Ref.MiltiCurrAmt, Conversions.ToLong(Ref.MultiCur ?? 0L));
 			}
-			return VchCode;
 		}
 	}
 }

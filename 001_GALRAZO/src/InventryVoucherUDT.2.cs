@@ -37,7 +37,7 @@ namespace GALRAZO
 		// **Purpose            :Saves an inventory voucher: its Tran1 header (v1 party, v2 material
 		//                       centre, v3 sale/purchase type, v23 currency, v25 price list, v38 second
 		//                       party, v39 job card process) and its item lines as Tran2 rows
-		//                       (TranType 1, v80 the party) and its bill sundries (SaveInvVoucherBSundry), and posts it to its accounts (SaveInvVoucherAccounts); a sale or purchase or their return gets its GSTSummary rows as House Keeping > Regenerate builds them, and where that stops (a question of it answered No) nothing is kept and 0 is given. VchCode 0 makes a new voucher; otherwise the voucher's
+		//                       (TranType 1, v80 the party) and its bill sundries (SaveInvVoucherBSundry) and party's bill references (OpnInfo), and posts it to its accounts (SaveInvVoucherAccounts); a sale or purchase or their return gets its GSTSummary rows as House Keeping > Regenerate builds them, and where that stops (a question of it answered No) nothing is kept and 0 is given. VchCode 0 makes a new voucher; otherwise the voucher's
 		//                       lines are replaced. Progress goes from 0 to 100. Gives the voucher code.
 		//                       BooksFromRoman, and the two flags both callers pass as False, do not
 		//                       change the save.
@@ -94,6 +94,7 @@ namespace GALRAZO
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherBSundry(vchData, InventryVchtype, VchCode);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
+			AccountingVoucherUDT.SaveVchBillRefs(VchCode, vchData.VchDate, vchData.OpnInfo);
 			InventryVchRegenrate Regenrate = new InventryVchRegenrate();
 			if (Array.IndexOf(new long[] { 2, 3, 9, 10 }, InventryVchtype) >= 0) Regenrate.Regenrate_SaleType(VchCode, vchData.SeriesCode, false, null, FormID, true);
 			return Regenrate.StopRegenarateProcess ? 0 : VchCode;

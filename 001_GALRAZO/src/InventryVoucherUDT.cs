@@ -107,6 +107,8 @@ namespace GALRAZO
 			public string NepaliDate;
 			public string NepaliFY;
 			public string[] OFld;
+			// The party's bill references of the voucher (a sale's or purchase's New Ref.), as TranHeaderDetails.OpnInfo.
+			public udtMasterOpn[] OpnInfo;
 			public double ParameterPriceLst;
 			public long Party;
 			public long Party2;

@@ -189,6 +189,7 @@ Partial Public Class frmInventryVch
         BSunInfoToVchData()
         vchData.UserName = CurrentUser
         OrderRef_AutoCreate()
+        BillRef_AutoCreate()
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         cmdSave.Enabled = True
         ' 0: a question of the save was answered No, and the voucher stays in the form unsaved.

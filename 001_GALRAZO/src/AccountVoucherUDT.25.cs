@@ -12,7 +12,8 @@ namespace GALRAZO
 		//                       its account lines as Tran2 rows of TranType 0 in grid order, a debit
 		//                       as a positive Amount and a credit as a negative one; earlier account
 		//                       lines of the voucher are replaced, and so are its bill references
-		//                       (OpnInfo, into MasterOpening). Returns the voucher's code.
+		//                       (OpnInfo, into MasterOpening) and cost centre allocations (each line's
+		//                       CCInfo, into TranCostCenter by line SrNo). Returns the voucher's code.
 		public long SaveAccVoucher(TranHeaderDetails vchData, long AccVchType, long VchCode)
 		{
 			ADODB.Connection Conn = GlobalConntion.KP_DBFY_Conn;
@@ -38,6 +39,7 @@ namespace GALRAZO
 			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));
 			GlobalConstant.KP_CheckList(VchCode, Added ? 1 : 2, 2, vchData.UserName);
 			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);
+			GlobalConstant.KP_Query("Delete From TranCostCenter where vchcode = ?", 1, VchCode);
 			int SrNo = 0;
 			foreach (TranAccBodyDetails Line in vchData.GridInfo ?? new System.Collections.Generic.List<TranAccBodyDetails>())
 			{
@@ -59,6 +61,10 @@ namespace GALRAZO
 					Values.Add(Value ?? "");
 				}
 				GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
+				foreach (udtCostCentreAlloc CC in Line.CCInfo ?? new udtCostCentreAlloc[0])
+				{
+					if (CC.CostCentre != 0) GlobalConstant.KP_Query("Insert into TranCostCenter (vchcode,SrNo,MasterCode1,MasterCode2,Amount) values (?,?,?,?,?)", 1, VchCode, SrNo, Line.Mastercode1, CC.CostCentre, CC.Amount);
+				}
 			}
 			// The lines' bill references, as the bill-by-bill lists read them: MasterOpening rows of the voucher,
 			// dated with it, Amount signed (Dr positive, Cr negative); earlier ones of the voucher are replaced.

@@ -19,7 +19,7 @@ namespace GALRAZO
 		//                       its Tran1 header, its account lines (Tran2 rows of TranType 0; a
 		//                       positive Amount is a debit, a negative one a credit), the bill
 		//                       references of each line (MasterOpening, AccountRow the 1-based line of
-		//                       its account) and the optional fields (VchOtherInfo OP1 to OP20).
+		//                       its account), each line's cost centre allocations (TranCostCenter) and the optional fields (VchOtherInfo OP1 to OP20).
 		public TranHeaderDetails LoadCopDupVch(long VchCode)
 		{
 			TranHeaderDetails Vch = (TranHeaderDetails)MasterRowIO.FillFirst(new TranHeaderDetails(), GlobalConstant.KP_Query("Select * From Tran1 where vchcode = ?", 1, VchCode), MapAccHeader);
@@ -31,6 +31,10 @@ namespace GALRAZO
 				double Amount = GlobalConstant.KP_DoubleValue(Conversions.ToString(MasterRowIO.Column(rs, "Amount")));
 				Line.DC_Nature = Amount < 0 ? 2 : 1;
 				if (Amount < 0) Line.CreditAmt = -Amount; else Line.DebitAmt = Amount;
+				List<udtCostCentreAlloc> CCs = new List<udtCostCentreAlloc>();
+				ADODB.Recordset cc = GlobalConstant.KP_Query("Select MasterCode2, Amount From TranCostCenter where vchcode = ? and SrNo = ?", 1, VchCode, MasterRowIO.Column(rs, "SrNo"));
+				for (; !cc.EOF; cc.MoveNext()) CCs.Add(new udtCostCentreAlloc { CostCentre = GlobalConstant.KP_LongValue(Conversions.ToString(cc.Fields["MasterCode2"].Value)), Amount = GlobalConstant.KP_DoubleValue(Conversions.ToString(cc.Fields["Amount"].Value)) });
+				Line.CCInfo = CCs.ToArray();
 				Vch.GridInfo.Add(Line);
 				rs.MoveNext();
 			}

@@ -1183,6 +1183,14 @@ namespace GALRAZO
 			public string T2;
 			public double V4;
 			public long V9;
+			// The line's cost centre allocations (TranCostCenter rows), as the allocation dialog gives them.
+			public udtCostCentreAlloc[] CCInfo;
+		}
+		// One cost centre's share of an account line: Amount is Dr positive, Cr negative.
+		public struct udtCostCentreAlloc
+		{
+			public long CostCentre;
+			public double Amount;
 		}
 		/// <summary>
 		/// Returns an empty voucher for the next entry. Only the voucher number already taken for the

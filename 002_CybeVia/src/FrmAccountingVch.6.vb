@@ -410,6 +410,7 @@ Partial Public Class FrmAccountingVch
             KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_ShortNarr).Value = udtVoucher.GridInfo(Ctr).Narration
             KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_InstType).Value = GetInstString(udtVoucher.GridInfo(Ctr).V4)
             KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_InstNO).Value = udtVoucher.GridInfo(Ctr).T2
+            KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_CostCentre).Value = udtVoucher.GridInfo(Ctr).CCInfo
 
             ' Only one amount column is filled per line. Any code that does not map to "D" is
             ' written to the credit column.

@@ -9,7 +9,7 @@ Partial Public Class FrmAccountingVch
         GrdTag_SalemanMode1 = 10 : GrdTag_SalemanMode2 = 11 : GrdTag_SalemanMode3 = 12
         GrdTag_SalemanPer1 = 13 : GrdTag_SalemanPer2 = 14 : GrdTag_SalemanPer3 = 15
         GrdTag_SalemanAmt1 = 16 : GrdTag_SalemanAmt2 = 17 : GrdTag_SalemanAmt3 = 18
-        GrdTag_SalemanApplied1 = 19 : GrdTag_SalemanApplied2 = 20 : GrdTag_SalemanApplied3 = 21
+        GrdTag_SalemanApplied1 = 19 : GrdTag_SalemanApplied2 = 20 : GrdTag_SalemanApplied3 = 21 : GrdTag_CostCentre = 22
         tmpGrdIndex = 23
         ' Laid out like the other voucher screens; the pick lists get their fixed entries.
         KpBackScreen1.frm = Me
@@ -97,6 +97,7 @@ Partial Public Class FrmAccountingVch
                 L.SalemanPer1 = Val(.Cells(GrdTag_SalemanPer1).Value & "") : L.SalemanPer2 = Val(.Cells(GrdTag_SalemanPer2).Value & "") : L.SalemanPer3 = Val(.Cells(GrdTag_SalemanPer3).Value & "")
                 L.SalemanAmt1 = Val(.Cells(GrdTag_SalemanAmt1).Value & "") : L.SalemanAmt2 = Val(.Cells(GrdTag_SalemanAmt2).Value & "") : L.SalemanAmt3 = Val(.Cells(GrdTag_SalemanAmt3).Value & "")
                 L.SpcSalemanApplied1 = .Cells(GrdTag_SalemanApplied1).Value = True : L.SpcSalemanApplied2 = .Cells(GrdTag_SalemanApplied2).Value = True : L.SpcSalemanApplied3 = .Cells(GrdTag_SalemanApplied3).Value = True
+                L.CCInfo = .Cells(GrdTag_CostCentre).Value
                 Vch.GridInfo.Add(L)
             End With
         Next

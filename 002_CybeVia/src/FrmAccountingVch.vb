@@ -131,6 +131,8 @@ Partial Public Class FrmAccountingVch
     Private GrdTag_SalemanApplied1 As Integer
     Private GrdTag_SalemanApplied2 As Integer
     Private GrdTag_SalemanApplied3 As Integer
+    ' Hidden column holding the line's cost centre allocations (an array of InventryVoucherUDT.udtCostCentreAlloc).
+    Private GrdTag_CostCentre As Integer
 
     Private tmpGrdIndex As Integer
     ''' <summary>

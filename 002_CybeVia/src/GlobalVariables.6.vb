@@ -248,7 +248,7 @@ Partial Module GlobalVariables
                 DeleteInvTransaction(L, True)
             Next
         End If
-        For Each T As String In {"Tran1", "Tran2", "Settlement", "BillSettlement", "MultiVchOtherInfo", "MasterOpening", "VchTransport", "VchOtherInfo", "GSTSummary", "MasterBinItem", "ItemSerialNumer", "ItemParameterDetails", "gstinfo", "batchdetails", "ItemMRPWiseDetails", "VchItemRef", "VchJobDetails", "LabourCharges", "TrackFinishGoods", "VchGatePassRef", "JobCard"}
+        For Each T As String In {"Tran1", "Tran2", "Settlement", "BillSettlement", "MultiVchOtherInfo", "MasterOpening", "VchTransport", "VchOtherInfo", "GSTSummary", "MasterBinItem", "ItemSerialNumer", "ItemParameterDetails", "gstinfo", "batchdetails", "ItemMRPWiseDetails", "VchItemRef", "VchJobDetails", "LabourCharges", "TrackFinishGoods", "VchGatePassRef", "JobCard", "TranCostCenter"}
             KP_Query("Delete from " & T & " where Vchcode = ?", 1, VchCode)
         Next
     End Sub

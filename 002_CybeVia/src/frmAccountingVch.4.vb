@@ -121,6 +121,19 @@ Partial Public Class FrmAccountingVch
                         ReCalculate()
                     End If
                 End If
+                ' An account that allocates its amounts to cost centres takes the line's shares in
+                ' frmCostCenterDetail; they stay in the hidden column GrdTag_CostCentre until the save.
+                If GlobalConstant.ConfAcctVij.CostCentres And tmpAccRef.EnableCostCenterAmt Then
+                    With KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index)
+                        frmCostCenterDetail.CCAccName = .Cells(GrdTag_Account).Value & ""
+                        frmCostCenterDetail.CCDC = .Cells(GrdTag_DC).Value & ""
+                        frmCostCenterDetail.CCAmt = KP_DoubleValue(.Cells(If(frmCostCenterDetail.CCDC = "C", GrdTag_Credit, GrdTag_Debit)).Value & "")
+                        frmCostCenterDetail.CCInfo = .Cells(GrdTag_CostCentre).Value
+                        frmCostCenterDetail.ShowDialog(Me)
+                        .Cells(GrdTag_CostCentre).Value = frmCostCenterDetail.CCInfo
+                        frmCostCenterDetail.Dispose()
+                    End With
+                End If
             End If
 
             ' Runs only for voucher type 19 with SMPayment on, and only for accounts whose primary

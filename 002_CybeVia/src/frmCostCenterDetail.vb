@@ -13,6 +13,8 @@ Public Class frmCostCenterDetail
     Public CCVchDate As String
     Public ModifyVchCode As Long
     Public CCVchNo As String
+    ''' <summary>The line's allocations: given to the dialog (Nothing for none yet) and, after OK, the grid's rows.</summary>
+    Public CCInfo As InventryVoucherUDT.udtCostCentreAlloc()
     ''' <summary>
     ''' Signed remainder still to allocate. Above zero it is filled in as a debit, below zero as a
     ''' credit of its absolute value, and at zero Enter at the row end moves to the OK button.
@@ -24,7 +26,7 @@ Public Class frmCostCenterDetail
     ''' below fills the current row from the list. Enter on an empty cell instead opens the matching
     ''' editor over that cell.
     ''' </summary>
-    Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         Dim ColIndex As Integer
         Dim StrValue As Integer
         Dim K As Integer
@@ -162,6 +164,15 @@ Public Class frmCostCenterDetail
             RecalculateGrid()
             Exit Sub
         End If
+        TakeCostCentre()
+    End Sub
+
+    ' The cost centre selected in GridAcc goes into the current row, with the amount still to allocate (D for a
+    ' remainder above zero, C below), and the cursor moves on.
+    Private Sub TakeCostCentre()
+        Dim ColIndex As Integer
+        Dim StrValue As Integer
+        Dim movecolumn As Integer
         ColIndex = KpGridW1.Grid.CurrentCell.ColumnIndex
         StrValue = ColIndex
         movecolumn = 0
@@ -219,12 +230,101 @@ Public Class frmCostCenterDetail
     Private Sub RecalculateGrid()
         Dim Net As Double = 0
         For Each R As DataGridViewRow In KpGridW1.Grid.Rows
-            If Not R.IsNewRow AndAlso CStr(R.Cells(1).Value & "") <> "" Then
-                Dim A As Double = Val(Replace(CStr(R.Cells(2).Value & ""), ",", ""))
-                If CStr(R.Cells(1).Value) = "C" Then Net -= A Else Net += A
-            End If
+            If Not R.IsNewRow AndAlso CStr(R.Cells(1).Value & "") <> "" Then Net += RowAmount(R)
         Next
         lblExpAmt.Text = KPCurrencyFormat(Math.Abs(Net), 2)
         UnAdjAmt = Math.Round(If(Strings.Left(CCDC & "", 1) = "C", -CCAmt, CCAmt) - Net, 2)
+    End Sub
+
+    ' A row's amount, Dr positive and Cr negative.
+    Private Shared Function RowAmount(ByVal R As DataGridViewRow) As Double
+        Dim A As Double = Val(Replace(CStr(R.Cells(2).Value & ""), ",", ""))
+        Return If(CStr(R.Cells(1).Value & "") = "C", -A, A)
+    End Function
+
+    ' The grid (cost centre, D/C, amount), its pick lists, the account line being allocated, and the rows of its
+    ' earlier allocation.
+    Private Sub frmCostCenterDetail_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.KeyPreview = True
+        KpGridW1.Grid.ColumnCount = 3
+        KpGridW1.Grid.Columns(0).Name = "Cost Centre"
+        KpGridW1.Grid.Columns(1).Name = "D/C"
+        KpGridW1.Grid.Columns(2).Name = "Amount"
+        KpGridW1.Grid.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        KpGridW1.Grid.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        KpGridW1.Grid.Columns(0).Width = 450
+        KpGridW1.Grid.Columns(1).Width = 60
+        KpGridW1.Grid.Columns(2).Width = 150
+        KpGridW1.Grid.RowCount = 100
+        GridAcc.ListLoadType = ListLoadType.CostCenter
+        lstDC.ListBox1.Items.AddRange(New Object() {"D", "C"})
+        Label2.Text = CCAccName & " : " & KPCurrencyFormat(CCAmt, 2) & " " & CCDC
+        Label1.Text = "Amount Allocated"
+        If CCInfo IsNot Nothing Then
+            For i As Integer = 0 To UBound(CCInfo)
+                KpGridW1.Grid.Rows(i).Cells(0).Value = C_MS.MasterCode2Name(CCInfo(i).CostCentre)
+                KpGridW1.Grid.Rows(i).Cells(1).Value = If(CCInfo(i).Amount < 0, "C", "D")
+                KpGridW1.Grid.Rows(i).Cells(2).Value = KPCurrencyFormat(Math.Abs(CCInfo(i).Amount), 2)
+            Next
+        End If
+        RecalculateGrid()
+    End Sub
+
+    ' A key typed on a cell clears it and opens its editor, as Enter on an empty cell does, with that key.
+    Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
+        If Asc(e.KeyChar) < 32 Then Exit Sub
+        KpGridW1.Grid.CurrentCell.Value = ""
+        KpGridW1_RowColEnter(KpGridW1, New KeyEventArgs(Keys.Enter))
+        SendKeys.Send(e.KeyChar)
+    End Sub
+
+    ' Enter on the cost centre list takes the selected one into the row.
+    Private Sub GridAcc_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridAcc.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        e.SuppressKeyPress = True
+        EnterKey_NotValid = True
+        TakeCostCentre()
+    End Sub
+
+    ' Enter on the D/C list or the amount box puts its value in the cell, and the cursor moves on as Enter on a
+    ' filled cell does.
+    Private Sub GridEditor_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstDC.Text_KeyDown, GridOpnBal.Text_KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        e.Handled = True : e.SuppressKeyPress = True
+        EnterKey_NotValid = True
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 Then
+            KpGridW1.Grid.CurrentCell.Value = lstDC.ListBox1.Text
+        Else
+            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(Val(Replace(GridOpnBal.TextBox1.Text, ",", "")), 2)
+        End If
+        lstDC.Visible = False : GridOpnBal.Visible = False
+        RecalculateGrid()
+        KpGridW1.Focus()
+        KpGridW1_RowColEnter(KpGridW1, e)
+    End Sub
+
+    ' OK: the rows with a cost centre become CCInfo and the dialog closes.
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        Dim L As New List(Of InventryVoucherUDT.udtCostCentreAlloc)
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Len(Trim(R.Cells(0).Value & "")) = 0 Then Continue For
+            Dim A As New InventryVoucherUDT.udtCostCentreAlloc
+            A.CostCentre = C_MS.MasterName2Code(R.Cells(0).Value & "", 4, 0)
+            A.Amount = RowAmount(R)
+            L.Add(A)
+        Next
+        CCInfo = L.ToArray()
+        Me.Close()
+    End Sub
+
+    ' F2 is OK, Escape leaves the allocation as it was.
+    Private Sub frmCostCenterDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F2 Then
+            e.Handled = True : e.SuppressKeyPress = True
+            cmdSave_Click(sender, e)
+        ElseIf e.KeyCode = Keys.Escape Then
+            e.Handled = True : e.SuppressKeyPress = True
+            Me.Close()
+        End If
     End Sub
 End Class

@@ -44,10 +44,10 @@ Public Class frmRepFilter
         Dim FY As Date = NewGlobalConstant.CompanyInfoIxdatix.FYBegin
         dtFrom.Value = If(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom > FY, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, FY)
         dtTo.Value = FY.AddYears(1).AddDays(-1)
-        ' Ledgers ask the account (master type 2) or the item (master type 6) by name.
-        Dim MasterType As Integer = If(ReportID = "Rep5026" OrElse ReportID = "DailyBalances" OrElse ReportID = "Dailysummary1" OrElse ReportID = "Monthlysummary", 2, If(ReportID = "StockLedgerItemWise" OrElse ReportID = "ItemDailyBalances" OrElse ReportID = "DailySummary" OrElse ReportID = "InventorySummaryVertical", 6, 0))
+        ' Ledgers ask the account (master type 2), the item (master type 6) or the cost centre (master type 4) by name.
+        Dim MasterType As Integer = If(ReportID = "Rep5026" OrElse ReportID = "DailyBalances" OrElse ReportID = "Dailysummary1" OrElse ReportID = "Monthlysummary", 2, If(ReportID = "StockLedgerItemWise" OrElse ReportID = "ItemDailyBalances" OrElse ReportID = "DailySummary" OrElse ReportID = "InventorySummaryVertical", 6, If(ReportID = "costcentreledger", 4, 0)))
         lblMaster.Visible = MasterType <> 0 : txtMaster.Visible = MasterType <> 0
-        lblMaster.Text = If(MasterType = 2, "Account", "Item")
+        lblMaster.Text = If(MasterType = 2, "Account", If(MasterType = 4, "Cost Centre", "Item"))
         If MasterType <> 0 Then
             Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("select Name from Master1 where MasterType = " & MasterType & " order by Name", 1)
             Do While Not Rs.EOF

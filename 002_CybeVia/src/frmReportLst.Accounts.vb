@@ -1,7 +1,7 @@
 ' frmReportLst's accounting, TDS, TCS, VAT and GST reports: True where NewMasterType is one of them. The accounting
 ' ones here read the account lines (Tran2 trantype 0), the bill references (MasterOpening) and the account masters; the
-' GST and VAT ones, in frmReportLst.Accounts2, read GSTSummary. Reports whose data no form of the program saves (cost
-' centre allocations, interest rates, foreign currency amounts, settlements)
+' GST and VAT ones, in frmReportLst.Accounts2, read GSTSummary; the cost centre ones, in frmReportLst.CostCentre, read
+' TranCostCenter. Reports whose data no form of the program saves (interest rates, foreign currency amounts, settlements)
 ' show their columns with no rows.
 Partial Class frmReportLst
     Private Function LoadAccountReport() As Boolean
@@ -26,13 +26,13 @@ Partial Class frmReportLst
             Case "SattelmentDetails" : AccNoData("Settlement Details", "Party", "Date", "Vch No.", "Cash", "Cheque", "Card", "Party")
             Case "SattelmentSummary" : AccNoData("Settlement Summary", "Mode", "Amount")
             Case "PTfile" : AccNoData("PT File", "Account", "Amount")
-            Case "costcentreledger" : AccNoData("CC Ledger", "Particulars", "Date", "Vch No.", "Debit", "Credit", "Balance")
-            Case "costcentretrialalpha" : AccNoData("CC Trial Balance (Normal)", "Cost Centre", "Debit", "Credit")
-            Case "costcentretrialdet" : AccNoData("CC Trial Balance (Detailed)", "Cost Centre", "Opening", "Debit", "Credit", "Closing")
-            Case "costcentreaccsumry" : AccNoData("CC - Account Summary", "Cost Centre / Account", "Debit", "Credit")
-            Case "costcentrevchsumry" : AccNoData("CC - Voucher Type Summary", "Cost Centre / Vch Type", "Debit", "Credit")
-            Case "costcentreacc" : AccNoData("Account - CC Summary", "Account / Cost Centre", "Debit", "Credit")
-            Case "costcentrevch" : AccNoData("Voucher Type - CC Summary", "Vch Type / Cost Centre", "Debit", "Credit")
+            Case "costcentreledger" : AccCostCentreLedger()
+            Case "costcentretrialalpha" : AccCostCentre("CC Trial Balance (Normal)", "Cost Centre", "T.MasterCode2", "")
+            Case "costcentretrialdet" : AccCostCentre("CC Trial Balance (Detailed)", "Cost Centre", "T.MasterCode2", "", True)
+            Case "costcentreaccsumry" : AccCostCentre("CC - Account Summary", "Cost Centre / Account", "T.MasterCode2", "T.MasterCode1")
+            Case "costcentrevchsumry" : AccCostCentre("CC - Voucher Type Summary", "Cost Centre / Vch Type", "T.MasterCode2", "V.vchtype")
+            Case "costcentreacc" : AccCostCentre("Account - CC Summary", "Account / Cost Centre", "T.MasterCode1", "T.MasterCode2")
+            Case "costcentrevch" : AccCostCentre("Voucher Type - CC Summary", "Vch Type / Cost Centre", "V.vchtype", "T.MasterCode2")
             Case "InterestLedger" : AccNoData("Interest Ledger", "Particulars", "Date", "Amount", "Balance", "Days", "Rate", "Interest")
             Case "InterestSummary" : AccNoData("Interest Summary", "Account", "Interest Dr", "Interest Cr")
             Case "Form26Q" : TaxEntries("Form 26Q", True, "S")

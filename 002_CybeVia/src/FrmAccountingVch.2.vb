@@ -505,6 +505,7 @@ Partial Public Class FrmAccountingVch
                                                 ReCalculate()
                                             End If
                                         End If
+                                        AllocateCostCentres(udtBbB)
 
                                         ' Salesman allocation runs for voucher type 14 when
                                         ' receipt allocation is enabled, and for type 19 when

@@ -121,19 +121,7 @@ Partial Public Class FrmAccountingVch
                         ReCalculate()
                     End If
                 End If
-                ' An account that allocates its amounts to cost centres takes the line's shares in
-                ' frmCostCenterDetail; they stay in the hidden column GrdTag_CostCentre until the save.
-                If GlobalConstant.ConfAcctVij.CostCentres And tmpAccRef.EnableCostCenterAmt Then
-                    With KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index)
-                        frmCostCenterDetail.CCAccName = .Cells(GrdTag_Account).Value & ""
-                        frmCostCenterDetail.CCDC = .Cells(GrdTag_DC).Value & ""
-                        frmCostCenterDetail.CCAmt = KP_DoubleValue(.Cells(If(frmCostCenterDetail.CCDC = "C", GrdTag_Credit, GrdTag_Debit)).Value & "")
-                        frmCostCenterDetail.CCInfo = .Cells(GrdTag_CostCentre).Value
-                        frmCostCenterDetail.ShowDialog(Me)
-                        .Cells(GrdTag_CostCentre).Value = frmCostCenterDetail.CCInfo
-                        frmCostCenterDetail.Dispose()
-                    End With
-                End If
+                AllocateCostCentres(tmpAccRef)
             End If
 
             ' Runs only for voucher type 19 with SMPayment on, and only for accounts whose primary
@@ -369,4 +357,19 @@ Partial Public Class FrmAccountingVch
     End Sub
 #End Region
 
+
+    ' An account that allocates its amounts to cost centres takes the current line's shares in frmCostCenterDetail
+    ' after its short narration; they stay in the hidden column GrdTag_CostCentre until the save.
+    Private Sub AllocateCostCentres(ByVal Acc As MasterStuctures.udtMasterAcc)
+        If Not (GlobalConstant.ConfAcctVij.CostCentres And Acc.EnableCostCenterAmt) Then Exit Sub
+        With KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index)
+            frmCostCenterDetail.CCAccName = .Cells(GrdTag_Account).Value & ""
+            frmCostCenterDetail.CCDC = .Cells(GrdTag_DC).Value & ""
+            frmCostCenterDetail.CCAmt = KP_DoubleValue(.Cells(If(frmCostCenterDetail.CCDC = "C", GrdTag_Credit, GrdTag_Debit)).Value & "")
+            frmCostCenterDetail.CCInfo = .Cells(GrdTag_CostCentre).Value
+            frmCostCenterDetail.ShowDialog(Me)
+            .Cells(GrdTag_CostCentre).Value = frmCostCenterDetail.CCInfo
+            frmCostCenterDetail.Dispose()
+        End With
+    End Sub
 End Class

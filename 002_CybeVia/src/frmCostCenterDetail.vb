@@ -99,10 +99,8 @@ Public Class frmCostCenterDetail
             GridAcc.Focus()
             GridAcc.TextBox1.Text = ""
             GridAcc.TextBox1.SelectionStart = 1
-            ' Typing and erasing a space runs the list's text-change handling while leaving its
-            ' text empty.
-            SendKeys.Send(" ")
-            SendKeys.Send("{backspace}")
+            ' No space and backspace are sent into the empty box: the list would take that
+            ' backspace as one on an empty box, which clears the list and leaves it.
             EnterKey_NotValid = True
             Exit Sub
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 1 And e.KeyCode = Keys.Enter And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
@@ -115,8 +113,6 @@ Public Class frmCostCenterDetail
             lstDC.Focus()
             lstDC.TextBox1.Text = ""
             lstDC.TextBox1.SelectionStart = 1
-            SendKeys.Send(" ")
-            SendKeys.Send("{backspace}")
             EnterKey_NotValid = True
             Exit Sub
 

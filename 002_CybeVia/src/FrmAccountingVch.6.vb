@@ -35,6 +35,10 @@ Partial Public Class FrmAccountingVch
         ' Re-dimensioning clears every earlier entry, so the grid starts empty for each load. Both
         ' indexes run 0 to 100, so AccountRow and SrNo must each stay between 1 and 101.
         ReDim GlobalConstant.udtAccountRefArray(100, 100)
+        ' Each line's cost centre allocations go back into the grid's hidden column, where the save reads them.
+        For i As Integer = 0 To Math.Min(vchPay.GridInfo.Count, KpGridW1.Grid.RowCount) - 1
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_CostCentre).Value = vchPay.GridInfo(i).CCInfo
+        Next
 
         Dim friI As Integer
         Dim friJ As Integer
@@ -410,7 +414,6 @@ Partial Public Class FrmAccountingVch
             KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_ShortNarr).Value = udtVoucher.GridInfo(Ctr).Narration
             KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_InstType).Value = GetInstString(udtVoucher.GridInfo(Ctr).V4)
             KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_InstNO).Value = udtVoucher.GridInfo(Ctr).T2
-            KpGridW1.Grid.Rows(Ctr).Cells(GrdTag_CostCentre).Value = udtVoucher.GridInfo(Ctr).CCInfo
 
             ' Only one amount column is filled per line. Any code that does not map to "D" is
             ' written to the credit column.

@@ -1,8 +1,14 @@
 Partial Public Class frmVchItemRef
-    ' The item's references still pending (VchItemRef, method 1, whose quantities less what other vouchers
-    ' adjusted are not nil) of the party, other than this voucher's and those already in the grid.
+    ' The Row No. a new reference (this dialog's method 1) belongs to: the voucher's own lines of the item (its working
+    ' Tran2 rows, numbered from 1 as the auto-created references and the reference schedules number them).
     Private Function LoadMIRECRef(ByVal List_obj As ListBox, ByVal Master_Code As Long) As Boolean
-        Return PendingRefs(List_obj, Master_Code, 0)
+        List_obj.Items.Clear()
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select SrNo From Tran2 where FormID = ? and ItemCode = ? and SrNo < 1000 order by SrNo", 2, FormID, Master_Code)
+        Do While Not Rs.EOF
+            List_obj.Items.Add(CStr(Val(Rs.Fields("SrNo").Value & "") + 1))
+            Rs.MoveNext()
+        Loop
+        Return List_obj.Items.Count > 0
     End Function
 
     ' Job work references (RecTypeID 12, 29, 59): the party's pending references of this record type, whatever
@@ -16,7 +22,9 @@ Partial Public Class frmVchItemRef
         Return PendingRefs(List_obj, 0, RecTypeID)
     End Function
 
-    ' One line each (ref. no., date, main, alt and sub qty); ItemCode 0 any item, RecType 0 any record type.
+    ' The party's references still pending (VchItemRef, method 1, whose quantities less what other vouchers adjusted
+    ' are not nil), other than this voucher's and those already in the grid, one line each (ref. no., date, main, alt
+    ' and sub qty); ItemCode 0 any item, RecType 0 any record type.
     Private Function PendingRefs(ByVal List_obj As ListBox, ByVal ItemCode As Long, ByVal RecType As Long) As Boolean
         List_obj.Items.Clear()
         Dim Taken As New List(Of String)

@@ -1,0 +1,27 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' An order's references entered by hand (the Order References dialog, frmVchItemRef): a new reference's Row No. is one
+' of the voucher's own lines of the item, numbered from 1.
+Public Class OrderRefTests
+    <Fact>
+    Public Sub NewReferenceRowNo_OffersTheVouchersLinesOfTheItem()
+        TestCompany.Open()
+        ' The order's working lines: the item on its first and third line, another item on its second.
+        For Each L As Object() In New Object()() {New Object() {0, 9101}, New Object() {1, 9102}, New Object() {2, 9101}}
+            GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, MainQty) values ('ORTSO', ?, ?, 5)", 2, L(0), L(1))
+        Next
+        Dim F As New CybeVia.frmVchItemRef With {.FormID = "ORTSO"}
+        Dim Rows As New ListBox()
+        Try
+            Assert.True(CBool(GetType(CybeVia.frmVchItemRef).GetMethod("LoadMIRECRef", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, New Object() {Rows, 9101L})))
+            Assert.Equal(New String() {"1", "3"}, Rows.Items.Cast(Of String)().ToArray())
+        Finally
+            F.Dispose()
+            GlobalConstant.KP_Query("Delete from Tran2 where FormID = 'ORTSO'", 2)
+        End Try
+    End Sub
+End Class

@@ -196,9 +196,22 @@ namespace GALRAZO
 		{
 			return (udtMasterProcess)CopyByName(MasterConfig.LoadProcessMaster(MasterCode), typeof(udtMasterProcess));
 		}
+		// The process BOM with its kept rows as the work order reads them (udtMasterProcessBOMGridDetails): each row
+		// of the BOM's master code, its quantity as the main quantity, its mode as a code (1 output, 2 input goods), and
+		// an empty row after the last, where the readers stop.
 		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string FormID)
 		{
-			return (udtMasterProcessBOM)CopyByName(MasterConfig.LoadProcessBOMMaster(MasterCode, FormID), typeof(udtMasterProcessBOM));
+			MasterConfig.udtMasterProcessBOM Bom = MasterConfig.LoadProcessBOMMaster(MasterCode, FormID);
+			udtMasterProcessBOM Master = (udtMasterProcessBOM)CopyByName(Bom, typeof(udtMasterProcessBOM));
+			Master.udtMasterProcessBOMGridDetails = new udtMasterProcessBOMGrid[Bom.udtGridDetails.Length + 1];
+			for (int i = 0; i < Bom.udtGridDetails.Length; i++)
+			{
+				udtMasterProcessBOMGrid Row = (udtMasterProcessBOMGrid)CopyByName(Bom.udtGridDetails[i], typeof(udtMasterProcessBOMGrid));
+				Row.MasterCode = MasterCode; Row.MainQty = Bom.udtGridDetails[i].Qty; Row.MC = (long)Conversion.Val(Bom.udtGridDetails[i].MC);
+				Row.ModeTypeCode = Array.IndexOf(new string[] { "Output Goods", "Input Goods" }, Bom.udtGridDetails[i].ModeType) + 1;
+				Master.udtMasterProcessBOMGridDetails[i] = Row;
+			}
+			return Master;
 		}
 		// The item as the item service loads it (its name, with rates for the party, voucher type
 		// and date, price list); the one-argument form loads it for a sale (voucher type 9).

@@ -1,7 +1,8 @@
 ' FrmWorkOrder's start (working tables, line grid, lists, date and number, or the work order it modifies) and its save:
 ' the lines the grid keeps in WorkorderVch (read back by LoadDataFromInsertGrid) go through the inventory voucher save as
 ' the voucher's item lines, each with its job card, a reference of RecType 41 in frmWorkOrderRef's layout (V1 wastage,
-' V2 worker, V3 machine, V4 process, V5 working area, V6 mode, T1 tracking no., T2 labour charges, T4 wastage type).
+' V2 worker, V3 machine, V4 process, V5 working area, V6 mode, T1 tracking no., T2 labour charges, T4 wastage type);
+' the header keeps the process BOM (v3), its quantity (amount) and the Single / Multi Item choice (t1).
 Partial Public Class FrmWorkOrder
     Private SaveData As New GALRAZO.InventryVoucherUDT
 
@@ -30,7 +31,7 @@ Partial Public Class FrmWorkOrder
         vchData.VchDate = txtDateNepali.TextDateBefore
         If ModVchCode > 0 Then
             vchData = SaveData.LoadInvVoucher(ModVchCode)
-            vchData.BOMCode = Val(vchData.SalePurType) : vchData.BOMQty = vchData.VchAmount
+            vchData.BOMCode = Val(vchData.SalePurType) : vchData.BOMQty = vchData.VchAmount : vchData.udtSalesman.SpecifySalesman1 = vchData.T1 = "Multi Item"
             vchData.BomUnitCode = LoadProcessBOMMaster(vchData.BOMCode, "").Unit
             vchData.GridInfoWorkOrder = WorkOrderLines(ModVchCode)
             SaveData.LoadInvVoucherItemRef(ModVchCode, FormID)
@@ -101,7 +102,7 @@ Partial Public Class FrmWorkOrder
         vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
         vchData.SalePurType = C_MS.MasterName2Code(txtProcessBom.TextBox1.Text, 208, 0) : vchData.VchAmount = Val(txtBomQty.TextBox1.Text)
         vchData.Type = Math.Max(0, txtWType.ListBox1.SelectedIndex) : vchData.MatIssRecType = If(txtMode.TextControl = "Open", 1, 0)
-        vchData.udtSalesman.SpecifySalesman1 = txtType.TextControl = "Multi Item"
+        vchData.T1 = txtType.TextControl
         vchData.UserName = CurrentUser
         vchData.GridInfo = vchData.GridInfoWorkOrder
         Dim n As Integer = 0

@@ -1,0 +1,53 @@
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports System.Reflection
+Imports Xunit
+
+' A Single Item work order filled from a process BOM and its quantity through FrmWorkOrder's own handlers, on the shared
+' test company.
+Public Class WorkOrderBomTests
+    Private Shared Function Run(ByVal F As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Return F.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Args)
+    End Function
+
+    Private Shared Function Lines(ByVal F As CybeVia.FrmWorkOrder) As String()
+        Return Enumerable.Range(0, 3).Select(Function(i) CStr(F.KpGridW1.Grid.Rows(i).Cells(0).Value & "/" & F.KpGridW1.Grid.Rows(i).Cells(2).Value & "/" & F.KpGridW1.Grid.Rows(i).Cells(4).Value & "/" & F.KpGridW1.Grid.Rows(i).Cells(8).Value)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SingleItem_TheBomLinesForTheQuantity_KeptOnReopen()
+        TestCompany.Open()
+        ' Shirt, per 1: Cutting takes 2 of cloth in, Stitching gives the shirt out; for 10 shirts 20 of cloth and 10 shirts.
+        Dim Unit As Double = CDbl(TestCompany.Rows("Select min(code) as c From Master1 Where mastertype = 8").Fields("c").Value)
+        For Each N As String In {"WOB Shirt", "WOB Cloth"}
+            MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = N, .MCName = 201, .MainUnit = Unit}, Nothing, Nothing)
+        Next
+        For Each P As String In {"WOB Cutting", "WOB Stitching"}
+            MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = P, .PrintName = P, .AliasName = ""}, 206)
+        Next
+        Dim C As Func(Of String, Integer, Long) = Function(N, T) GlobalConstant.C_MS.MasterName2Code(N, T, 0)
+        Dim Bom As New MasterConfig.udtMasterProcessBOM With {.Name = "WOB Shirt BOM", .AliasName = "", .ItemProduce = C("WOB Shirt", 6), .Qty = "1", .Unit = Unit}
+        Bom.udtGridDetails = {New MasterConfig.udtGridDetailsRow With {.SrNo = 1, .ProcessCode = C("WOB Cutting", 206), .ModeType = "Input Goods", .ItemCode = C("WOB Cloth", 6), .Qty = 2},
+                              New MasterConfig.udtGridDetailsRow With {.SrNo = 2, .ProcessCode = C("WOB Stitching", 206), .ModeType = "Output Goods", .ItemCode = C("WOB Shirt", 6), .Qty = 1}}
+        MasterConfig.SetProcessBOMMaster(Bom)
+        Dim Series As Long = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 30)
+        Dim F As New CybeVia.FrmWorkOrder With {.InventryVchtype = 30, .tmpSeriescode = Series}
+        F.Show()
+        F.txtDateNepali.TextDateBefore = New Date(2024, 4, 6)
+        F.txtVchNo.TextBox1.Text = "WOB1"
+        F.txtProcessBom.TextBox1.Text = "WOB Shirt BOM" : F.txtBomQty.TextBox1.Text = "10"
+        Run(F, "txtBomQty_Text_Validate", F.txtBomQty)
+        Dim Expected As String() = {"WOB Cloth/WOB Cutting/Input Goods/20", "WOB Shirt/WOB Stitching/Output Goods/10", "///"}
+        Assert.Equal(Expected, Lines(F))
+        Run(F, "LoadDataFromInsertGrid", 1000)
+        Dim Vch As Long = Run(F, "SaveWorkOrder")
+        F.Close() : F.Dispose()
+        ' Reopened: Single Item (the choice the header keeps), the same BOM and lines.
+        Assert.Equal("Single Item", CStr(TestCompany.Rows("Select t1 from Tran1 where vchcode = " & Vch).Fields("t1").Value))
+        F = New CybeVia.FrmWorkOrder With {.InventryVchtype = 30, .tmpSeriescode = Series, .ModVchCode = Vch}
+        F.Show()
+        Assert.Equal({"Single Item", "WOB Shirt BOM"}, {F.txtType.TextControl, F.txtProcessBom.TextBox1.Text})
+        Assert.Equal(Expected, Lines(F))
+        F.Close() : F.Dispose()
+    End Sub
+End Class

@@ -444,7 +444,7 @@ namespace GALRAZO
 			public double Unit;
 			public double Wastage;
 			public double WastageType;
-			public double WorkArea;
+			public string WorkArea;
 			public double Worker;
 		}
 		public struct udtParamDetailsRow
@@ -494,7 +494,7 @@ namespace GALRAZO
 			public double ItemProduce;
 			public long MasterCode;
 			public string Name;
-			public double ProcessBOMCreationDate;
+			public string ProcessBOMCreationDate;
 			public string ProcessBOMParam1;
 			public string ProcessBOMParam2;
 			public string ProcessBOMParam3;

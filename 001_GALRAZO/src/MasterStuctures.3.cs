@@ -196,21 +196,24 @@ namespace GALRAZO
 		{
 			return (udtMasterProcess)CopyByName(MasterConfig.LoadProcessMaster(MasterCode), typeof(udtMasterProcess));
 		}
-		// The process BOM with its kept rows as the work order reads them (udtMasterProcessBOMGridDetails): each row
-		// of the BOM's master code, its quantity as the main quantity, its mode as a code (1 output, 2 input goods), and
-		// an empty row after the last, where the readers stop.
+		// The process BOM with its kept rows that name an item as the work order reads them (udtMasterProcessBOMGridDetails):
+		// each row of the BOM's master code, its quantity as the main quantity, its mode as a code (1 output, 2 input goods),
+		// and an empty row after the last, where the readers stop.
 		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string FormID)
 		{
 			MasterConfig.udtMasterProcessBOM Bom = MasterConfig.LoadProcessBOMMaster(MasterCode, FormID);
 			udtMasterProcessBOM Master = (udtMasterProcessBOM)CopyByName(Bom, typeof(udtMasterProcessBOM));
-			Master.udtMasterProcessBOMGridDetails = new udtMasterProcessBOMGrid[Bom.udtGridDetails.Length + 1];
-			for (int i = 0; i < Bom.udtGridDetails.Length; i++)
+			System.Collections.Generic.List<udtMasterProcessBOMGrid> Rows = new System.Collections.Generic.List<udtMasterProcessBOMGrid>();
+			foreach (MasterConfig.udtGridDetailsRow R in Bom.udtGridDetails)
 			{
-				udtMasterProcessBOMGrid Row = (udtMasterProcessBOMGrid)CopyByName(Bom.udtGridDetails[i], typeof(udtMasterProcessBOMGrid));
-				Row.MasterCode = MasterCode; Row.MainQty = Bom.udtGridDetails[i].Qty; Row.MC = (long)Conversion.Val(Bom.udtGridDetails[i].MC);
-				Row.ModeTypeCode = Array.IndexOf(new string[] { "Output Goods", "Input Goods" }, Bom.udtGridDetails[i].ModeType) + 1;
-				Master.udtMasterProcessBOMGridDetails[i] = Row;
+				if (R.ItemCode == 0) continue;
+				udtMasterProcessBOMGrid Row = (udtMasterProcessBOMGrid)CopyByName(R, typeof(udtMasterProcessBOMGrid));
+				Row.MasterCode = MasterCode; Row.MainQty = R.Qty; Row.MC = (long)Conversion.Val(R.MC);
+				Row.ModeTypeCode = Array.IndexOf(new string[] { "Output Goods", "Input Goods" }, R.ModeType) + 1;
+				Rows.Add(Row);
 			}
+			Rows.Add(new udtMasterProcessBOMGrid());
+			Master.udtMasterProcessBOMGridDetails = Rows.ToArray();
 			return Master;
 		}
 		// The item as the item service loads it (its name, with rates for the party, voucher type

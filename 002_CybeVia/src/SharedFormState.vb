@@ -42,6 +42,22 @@ Public Module SharedFormState
         If St Is Nothing Then Return Nothing
         Return System.Drawing.Image.FromStream(St)
     End Function
+    ' A master's Add form takes its boxes (below Parent) into NewAccountBoxes when first shown and,
+    ' with Restore, puts them back after saving a new master, so the next starts from the same defaults.
+    Public Sub NewAccountBoxes_Walk(ByVal Parent As Control, ByVal Restore As Boolean, ByVal NewAccountBoxes As Dictionary(Of Control, String))
+        For Each C As Control In Parent.Controls
+            If TypeOf C Is KPTextBox OrElse TypeOf C Is KPListBox OrElse TypeOf C Is KPListDefault Then
+                If Not Restore Then
+                    NewAccountBoxes(C) = C.Controls("TextBox1").Text
+                ElseIf NewAccountBoxes.ContainsKey(C) Then
+                    If TypeOf C Is KPListDefault Then CType(C, KPListDefault).ListBox1.Text = NewAccountBoxes(C)
+                    C.Controls("TextBox1").Text = NewAccountBoxes(C)
+                End If
+            Else
+                NewAccountBoxes_Walk(C, Restore, NewAccountBoxes)
+            End If
+        Next
+    End Sub
 End Module
 
 ' List helper the configuration screens call as IUD_SIS.LstCntrl.ListAdd(list, text): adds one entry.

@@ -288,7 +288,7 @@ Partial Public Class frmAccount
     Private Sub frmAccount_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' The form is made fully opaque only once it has been shown.
         Opacity = 1
-        If ModMasterCode = 0 Then NewAccountBoxes_Walk(Me, False)
+        If ModMasterCode = 0 Then NewAccountBoxes_Walk(Me, False, NewAccountBoxes)
     End Sub
 
     Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click
@@ -517,7 +517,7 @@ Partial Public Class frmAccount
             Me.Close()
             Exit Sub
         End If
-        NewAccountBoxes_Walk(Me, True)
+        NewAccountBoxes_Walk(Me, True, NewAccountBoxes)
         BlankAccountInfo()
         BlankGrid()
         txtName.TextBox1.Text = ""

@@ -1018,18 +1018,4 @@ Partial Public Class frmAccount
     ' account puts them back, so the next starts from the same defaults and not from the last one's
     ' values (those of boxes its group hides too).
     Private NewAccountBoxes As New Dictionary(Of Control, String)
-    Private Sub NewAccountBoxes_Walk(ByVal Parent As Control, ByVal Restore As Boolean)
-        For Each C As Control In Parent.Controls
-            If TypeOf C Is KPTextBox OrElse TypeOf C Is KPListBox OrElse TypeOf C Is KPListDefault Then
-                If Not Restore Then
-                    NewAccountBoxes(C) = C.Controls("TextBox1").Text
-                ElseIf NewAccountBoxes.ContainsKey(C) Then
-                    If TypeOf C Is KPListDefault Then CType(C, KPListDefault).ListBox1.Text = NewAccountBoxes(C)
-                    C.Controls("TextBox1").Text = NewAccountBoxes(C)
-                End If
-            Else
-                NewAccountBoxes_Walk(C, Restore)
-            End If
-        Next
-    End Sub
 End Class

@@ -111,6 +111,7 @@ Partial Public Class frmItem
         ' Pending window messages are processed before the form starts accepting input.
         Application.DoEvents()
         Me.Enabled = True
+        If ModMasterCode = 0 Then NewAccountBoxes_Walk(Me, False, NewItemBoxes)
     End Sub
     Private Sub txtEnableTagProcessBom_Load(sender As Object, e As EventArgs) Handles txtEnableTagProcessBom.Load
 
@@ -432,6 +433,8 @@ Partial Public Class frmItem
             Me.Close()
             Exit Sub
         End If
+        NewAccountBoxes_Walk(Me, True, NewItemBoxes)
+        BlankItemInfo()
         txtName.TextBox1.Text = ""
         txtAlias.TextBox1.Text = ""
         txtPrintName.TextBox1.Text = ""

@@ -31,21 +31,12 @@ Partial Public Class frmItem
         ConfigMisc3 = LoadConfigMiscInfo3(7)
         ConfInv = LoadConfigInventry(1)
 
-        'Setting for ItmCriticalWarning
-        Erase udtMasterItemCriticalDetails
-        ' Erase followed by ReDim without Preserve leaves 1000 empty entries, indices 0 to 999.
-        ReDim udtMasterItemCriticalDetails(999)
-
         C_rs = New ADODB.Recordset
         ' Every open empties the whole MasterBinItem table, not just rows for this item.
         C_Str = "Delete from  MasterBinItem  "
         C_rs = C_EQ.RunTmpSqlQueryExecute(C_Str)
 
-
-        BlankTable_ForNewMaster()
-
-        ' 101 empty entries, indices 0 to 100.
-        ReDim udtItemMCRef(100)
+        BlankItemInfo()
 
         'Escape From General Tab
         TB = {txtOp1, txtOp2, txtOp3, txtOp4, txtOp5, txtOp6, txtOp7, txtOp8, txtOp9, txtOp10, txtOp11, txtOp12, txtOp13, txtOp14, txtOp15, txtOp16, txtOp17, txtOp18, txtOp19, txtOp20}
@@ -423,21 +414,6 @@ Partial Public Class frmItem
             txtFrzMC.Visible = False
             txtFrzMC.TextBox1.Text = "N"
         End If
-
-        ' Salesman details are reset before any existing item is loaded, so a new item starts with
-        ' no salesman, mode or commission.
-        udtItemSalemanDetail.SpecifySalesman1 = False
-        udtItemSalemanDetail.SalesmanName1 = 0
-        udtItemSalemanDetail.Mode1 = 0
-        udtItemSalemanDetail.Commission1 = 0
-        udtItemSalemanDetail.SpecifySalesman2 = False
-        udtItemSalemanDetail.SalesmanName2 = 0
-        udtItemSalemanDetail.Mode2 = 0
-        udtItemSalemanDetail.Commission2 = 0
-        udtItemSalemanDetail.SpecifySalesman3 = False
-        udtItemSalemanDetail.SalesmanName3 = 0
-        udtItemSalemanDetail.Mode3 = 0
-        udtItemSalemanDetail.Commission3 = 0
 
         If Not GlobalConstant.ConfAcctVij.SalesManBroker Then
             lblSpcSalesMan.Enabled = False
@@ -984,5 +960,39 @@ Partial Public Class frmItem
 
     End Sub
 
+    ''' <summary>
+    ''' Blanks what the dialogs keep for the item being entered (critical levels, opening per
+    ''' material centre, the working tables, salesman details): on each open, and after a new item
+    ''' is saved for the next.
+    ''' </summary>
+    Private Sub BlankItemInfo()
+        'Setting for ItmCriticalWarning
+        Erase udtMasterItemCriticalDetails
+        ' Erase followed by ReDim without Preserve leaves 1000 empty entries, indices 0 to 999.
+        ReDim udtMasterItemCriticalDetails(999)
 
+        BlankTable_ForNewMaster()
+
+        ' 101 empty entries, indices 0 to 100.
+        ReDim udtItemMCRef(100)
+
+        ' Salesman details are reset before any existing item is loaded, so a new item starts with
+        ' no salesman, mode or commission.
+        udtItemSalemanDetail.SpecifySalesman1 = False
+        udtItemSalemanDetail.SalesmanName1 = 0
+        udtItemSalemanDetail.Mode1 = 0
+        udtItemSalemanDetail.Commission1 = 0
+        udtItemSalemanDetail.SpecifySalesman2 = False
+        udtItemSalemanDetail.SalesmanName2 = 0
+        udtItemSalemanDetail.Mode2 = 0
+        udtItemSalemanDetail.Commission2 = 0
+        udtItemSalemanDetail.SpecifySalesman3 = False
+        udtItemSalemanDetail.SalesmanName3 = 0
+        udtItemSalemanDetail.Mode3 = 0
+        udtItemSalemanDetail.Commission3 = 0
+    End Sub
+
+    ' The boxes as a new item starts them, taken when the Add form is first shown; saving a new
+    ' item puts them back, so the next starts from the same defaults and not from the last one's.
+    Private NewItemBoxes As New Dictionary(Of Control, String)
 End Class

@@ -1438,12 +1438,15 @@ namespace GALRAZO
 		private const string MapProcessBOMRow = "SrNo=Srno,AltQty=AltQty,Bin=bin,ItemCode=ItemCode,MC=MC,ModeType=ModeType,ProcessCode=processCode,Qty=Qty,Remark=remark,SubQty=SubQty,Remark1=remark1";
 		private const string MapProcessBOMParam = "GridSrNo=GridSrNo,ProcessCode=ProcessCode,ItemCode=ItemCode,MCCode=MCCode,BinCode=BinCode,SrNo=Srno,P1=P1,P2=P2,P3=P3,P4=P4,P5=P5,V1=V1";
 
-		// A process BOM with its process/item rows (ProcessBomMaster) and their parameters
-		// (ProcessBomParameter).
+		// A process BOM with its process/item rows (ProcessBomMaster), each carrying the BOM's code, and an
+		// empty row after the last (the BOM form reads rows up to it), and their parameters (ProcessBomParameter).
 		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string BOMName = "")
 		{
 			udtMasterProcessBOM Master = LoadMaster(new udtMasterProcessBOM(), MasterCode, Map_udtMasterProcessBOM);
-			Master.udtGridDetails = MasterRowIO.LoadRows<udtGridDetailsRow>("ProcessBomMaster", "MasterCode", MasterCode, MapProcessBOMRow, "Srno");
+			udtGridDetailsRow[] Rows = MasterRowIO.LoadRows<udtGridDetailsRow>("ProcessBomMaster", "MasterCode", MasterCode, MapProcessBOMRow, "Srno", " and processCode <> 0");
+			for (int i = 0; i < Rows.Length; i++) Rows[i].MasterCode = MasterCode;
+			Array.Resize(ref Rows, Rows.Length + 1);
+			Master.udtGridDetails = Rows;
 			Master.udtParamDetails = MasterRowIO.LoadRows<udtParamDetailsRow>("ProcessBomParameter", "Mastercode", MasterCode, MapProcessBOMParam, "GridSrNo, Srno");
 			return Master;
 		}

@@ -432,7 +432,7 @@ namespace GALRAZO
 			public double MainQty;
 			public long MasterCode;
 			public string ModeType;
-			public string ParamYesNo;
+			public bool ParamYesNo;
 			public double Price;
 			public double ProcessCode;
 			public double ProcessMC;
@@ -1371,7 +1371,7 @@ namespace GALRAZO
 		private const string Map_udtMasterMCGrp = "AliasName=Alias,BillRefGrpName=T1,CreditPur=T2,CreditSale=T3,MasterCode=Code,Name=Name,OptionalFldOption=V1,PrimaryGrp=B1,SpcBillRefGrp=B2,UnderGrp=ParentGrp";
 		private const string Map_udtMasterMachine = "AliasName=Alias,Location=V1,MasterCode=Code,Name=Name,PurchaseDate=T1,Remarks=T2";
 		private const string Map_udtMasterProcess = "AliasName=Alias,DefaultAccount=V4,DefaultMC=V3,EnableMatchQty=B1,MasterCode=Code,Name=Name,ParentCategory=ParentGrp,ProcessSquence=V1,ProcessWorkArea=V2";
-		private const string Map_udtMasterProcessBOM = "AliasName=Alias,Apliedon=T1,EnableParameter=B1,ItemProduce=V1,MasterCode=Code,Name=Name,ProcessBOMCreationDate=V2,ProcessBOMParam1=T2,ProcessBOMParam2=T3,ProcessBOMParam3=T4,ProcessBOMParam4=T5,ProcessBOMParam5=T6,Qty=T7,Unit=V3";
+		private const string Map_udtMasterProcessBOM = "AliasName=Alias,Apliedon=T1,EnableParameter=B1,ItemProduce=V1,MasterCode=Code,Name=Name,ProcessBOMCreationDate=T8,ProcessBOMParam1=T2,ProcessBOMParam2=T3,ProcessBOMParam3=T4,ProcessBOMParam4=T5,ProcessBOMParam5=T6,Qty=T7,Unit=V3";
 		private const string Map_udtMasterProcessCategory = "AliasName=Alias,MasterCode=Code,Name=Name,PrimaryYN=B1,UnderCategory=V1";
 		private const string Map_udtMasterSalePurchaseType = "AccInfo=V1,AdCess=T1,AdjTaxInSale=B1,CGST=T2,CalMRP=B2,CalTaxOn=V2,Cess=T3,EnableCapitalPurchase=B3,EnableTaxInvoice=B4,GoodsAcc=V3,HideTaxRate=B5,IGST=T4,InvDescription=T8,InvHeading=T9,MasterCode=Code,Name=Name,PortalName=T5,Region=V5,SGST=T6,SaleECom=B6,ServiceAcc=V7,SkipGST=B7,TaxAccAddcess=V8,TaxAccCGST=V9,TaxAccCess=V10,TaxAccIGST=V11,TaxAccSGST=V12,TaxInclu=B8,TaxMRPMode=V13,TaxRate=T7,TaxType=V4,TypeTrans=V15";
 		private const string Map_udtMasterSalesMan = "Add1=T1,Add2=T2,Add3=T3,Add4=T4,AliasName=Alias,CommFrz=B1,CommMode=V1,Commision=V2,Email=T5,MasterCode=Code,MobNo=T6,Name=Name,PrintName=PrintName,SalesManAppliedOn=V3,SalesManType=V4,CommDetails=B2,Telno=T7,SalesManCreditAcc=V5,SalesManDebitPurAcc=V6,SalesManDebitPurAmt=V7,SalesManDebitSaleAcc=V8,SalesManDebitSaleAmt=V9,SalesManDebitReceiptMode=V10,SalesManDebitReceiptAcc=V11,SalesManDebitPaymentMode=V12,SalesManDebitPaymentAcc=V13";

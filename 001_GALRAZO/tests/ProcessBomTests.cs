@@ -25,6 +25,7 @@ namespace GALRAZO.Tests
 			Assert.Equal(2.0, Loaded.udtGridDetails[0].Qty);
 			Assert.Equal("Output Goods", Loaded.udtGridDetails[1].ModeType);
 			Assert.Equal(0, Loaded.udtGridDetails[2].MasterCode);
+			Assert.Equal("01-04-2024", Loaded.ProcessBOMCreationDate);
 
 			Loaded.MasterCode = Code;
 			MasterConfig.SetProcessBOMMaster(Loaded);

@@ -45,6 +45,8 @@ Partial Public Class frmInventryVch
             N += 1
         Next
         AgainstInfoSetting()
+        ' The form is taken again as the type's own picker does after its load, so the picked lines can be edited (a part taken).
+        Me.Enabled = True
     End Sub
 
     ' Save of a sale order with Auto Create / Adjust Order References on: each item whose quantity its References step

@@ -82,11 +82,12 @@ Partial Class KPListBox
         ElseIf Not Char.IsControl(e.KeyChar) Or e.KeyChar = ChrW(8) Then
             ' Typing moves the list to the first entry starting with the text typed so far. Save in a
             ' search key (free text), typing opens the list and a key that no entry follows is
-            ' refused, so Enter takes an entry and the box keeps no fragment.
+            ' refused, so Enter takes an entry and the box keeps no fragment; a space passes, as the
+            ' forms seed a box with the key typed and send a space and a backspace to open its list.
             Dim PickOnly As Boolean = myListLoadType <> ListLoadType.AccountSearchKey And myListLoadType <> ListLoadType.ContactSearchKey
             If e.KeyChar <> ChrW(8) Then
                 Dim I As Integer = ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar)
-                If I >= 0 Then ListBox1.SelectedIndex = I Else e.Handled = PickOnly And ListBox1.Items.Count > 0
+                If I >= 0 Then ListBox1.SelectedIndex = I Else e.Handled = PickOnly And ListBox1.Items.Count > 0 And e.KeyChar <> " "c
             End If
             If PickOnly And Not ListBox1.Visible Then
                 ListBox1.Visible = True

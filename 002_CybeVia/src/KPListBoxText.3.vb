@@ -149,12 +149,13 @@ Partial Public Class KPListBoxText
         ElseIf Not Char.IsControl(e.KeyChar) Or e.KeyChar = ChrW(8) Then
             ' Typing moves the list to the first entry starting with the text typed so far. Save in a
             ' search key (free text), typing opens the list and a key that no entry follows is
-            ' refused, so Enter takes an entry and the box keeps no fragment (as KPListBox).
+            ' refused, so Enter takes an entry and the box keeps no fragment (as KPListBox); a space passes,
+            ' as the forms seed a box with the key typed and send a space and a backspace to open its list.
             Dim PickOnly As Boolean = myListLoadType <> ListLoadType.AccountSearchKey And myListLoadType <> ListLoadType.ContactSearchKey
             Dim I As Integer = -1
             If e.KeyChar <> ChrW(8) Then
                 I = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar)
-                If I >= 0 Then LBI.ListBox1.SelectedIndex = I Else e.Handled = PickOnly And LBI.ListBox1.Items.Count > 0
+                If I >= 0 Then LBI.ListBox1.SelectedIndex = I Else e.Handled = PickOnly And LBI.ListBox1.Items.Count > 0 And e.KeyChar <> " "c
             End If
             If (PickOnly Or I >= 0) And Not LBI.Visible Then LBI.Visible = True : bbbb()
         End If

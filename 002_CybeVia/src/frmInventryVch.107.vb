@@ -151,9 +151,12 @@ Partial Public Class frmInventryVch
             ListMasters.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ListMasters.Visible = True
             ListMasters.Focus()
-            ' The typed key is sent again to the focused list, whose own key handling seeds the box
-            ' and moves the list to the entry it starts (a pick-list refuses a space no entry follows).
-            SendKeys.Send(e.KeyChar)
+            ListMasters.TextBox1.Text = e.KeyChar
+            ListMasters.TextBox1.SelectionStart = 1
+            ' A space followed by a backspace leaves the typed text unchanged but sends real key
+            ' events to the focused list.
+            SendKeys.Send(" ")
+            SendKeys.Send("{backspace}")
             Exit Sub
         End If
 

@@ -99,9 +99,12 @@ Partial Public Class frmInventryVch
                 ListMastersConsumed.Width = KpGridConsumed.Grid.GetCellDisplayRectangle(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentCell.RowIndex, False).Width
                 ListMastersConsumed.Visible = True
                 ListMastersConsumed.Focus()
-                ' The typed key is sent again to the focused list, whose own key handling seeds the
-                ' box and moves the list to the entry it starts (as the item grid's list).
-                SendKeys.Send(e.KeyChar)
+                ListMastersConsumed.TextBox1.Text = e.KeyChar
+                ListMastersConsumed.TextBox1.SelectionStart = 1
+                ' The space-then-backspace pair sends real keystrokes to the focused list so it
+                ' runs its typed-text handling. The text ends up as just the seed character.
+                SendKeys.Send(" ")
+                SendKeys.Send("{backspace}")
                 Exit Sub
             End If
 

@@ -41,6 +41,11 @@ Partial Class frmReportLst
         Return Rows
     End Function
 
+    ' The period's TDS deductions and deposits (TDS and TDS Non Salary accounts, their cess on the two TDS cess accounts).
+    Private Function TDSRows(ByVal SDate As Date, ByVal EDate As Date) As List(Of Object())
+        Return TaxLedgerRows(TaxType_TDS & "," & TaxType_TDS_Non_Salary, TaxType_Edu_Cess_on_TDS & "," & TaxType_SHE_Cess_on_TDS, SDate, EDate)
+    End Function
+
     ' The period's TCS bill sundries of sales (less sales returns), in the rows of TaxLedgerRows.
     Private Function TCSRows(ByVal SDate As Date, ByVal EDate As Date) As List(Of Object())
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, V.seriescode, T.dated, T.Vchno, V.v1, T.V3, T.V6, T.V7 From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.trantype = 2 And T.vchtype In (9,3) And T.mastercode1 In (Select code From Master1 Where mastertype = 9 And V9 = ?) And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode, T.SrNo", 1, GlobalConstant.BSNature_TCS, SDate, EDate)
@@ -61,7 +66,7 @@ Partial Class frmReportLst
     Private Sub TaxEntries(ByVal Title As String, ByVal TDS As Boolean, ByVal By As String)
         If TDS Then RepColumns(Title, "Section / Deductee", "PAN", "Date", "Vch No.", "Amount Paid", "TDS Rate", "TDS", "Cess") Else RepColumns(Title, "Collectee", "PAN", "Date", "Vch No.", "Amount", "TCS Rate", "TCS")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim Rows As List(Of Object()) = If(TDS, TaxLedgerRows(TaxType_TDS & "," & TaxType_TDS_Non_Salary, TaxType_Edu_Cess_on_TDS & "," & TaxType_SHE_Cess_on_TDS, SDate, EDate).Where(Function(x) CDbl(x(6)) > 0).ToList(), TCSRows(SDate, EDate))
+        Dim Rows As List(Of Object()) = If(TDS, TDSRows(SDate, EDate).Where(Function(x) CDbl(x(6)) > 0).ToList(), TCSRows(SDate, EDate))
         Dim Line As Func(Of String, Object(), ListViewItem) = Function(Head, R) New ListViewItem(New String() {Head, GlobalConstant.C_MS.CheckAccITPAN(R(1)), Format(R(2), "dd-MM-yyyy"), CStr(R(3)), Format(R(4), "0.00"), Format(R(5), "0.00"), Format(R(6), "0.00"), Format(R(7), "0.00")}.Take(If(TDS, 8, 7)).ToArray()) With {.Tag = R(8)}
         Dim Total As Func(Of String, IEnumerable(Of Object()), ListViewItem) = Function(Head, G) New ListViewItem(New String() {Head, "", "", "", Format(G.Sum(Function(x) CDbl(x(4))), "0.00"), "", Format(G.Sum(Function(x) CDbl(x(6))), "0.00"), Format(G.Sum(Function(x) CDbl(x(7))), "0.00")}.Take(If(TDS, 8, 7)).ToArray())
         If By = "D" Then
@@ -81,7 +86,7 @@ Partial Class frmReportLst
     Private Sub TDSAudit()
         RepColumns("Audit Report", "Section", "Amount Paid", "TDS Deducted", "TDS Deposited")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim Rows As List(Of Object()) = TaxLedgerRows(TaxType_TDS & "," & TaxType_TDS_Non_Salary, TaxType_Edu_Cess_on_TDS & "," & TaxType_SHE_Cess_on_TDS, SDate, EDate)
+        Dim Rows As List(Of Object()) = TDSRows(SDate, EDate)
         Dim Ded As Func(Of IEnumerable(Of Object()), Double) = Function(G) G.Where(Function(x) CDbl(x(6)) > 0).Sum(Function(x) CDbl(x(6)))
         Dim Paid As Func(Of IEnumerable(Of Object()), Double) = Function(G) G.Where(Function(x) CDbl(x(6)) > 0).Sum(Function(x) CDbl(x(4)))
         Dim Dep As Func(Of IEnumerable(Of Object()), Double) = Function(G) -G.Where(Function(x) CDbl(x(6)) < 0).Sum(Function(x) CDbl(x(6)))

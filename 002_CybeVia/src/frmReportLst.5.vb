@@ -184,7 +184,7 @@ Partial Class frmReportLst
             Else
                 Cells.AddRange({If(By = "I", GlobalConstant.C_MS.MasterCode2Name(rs.Fields("K").Value), rs.Fields("K").Value & ""), Format(Val(rs.Fields("Q").Value & ""), "0.00")})
             End If
-            Dim Sum As Double
+            Dim Sum As Double = 0
             For i As Integer = 0 To 4
                 Dim A As Double = Val(rs.Fields(5 + i).Value & "") * Sign
                 Cells.Add(Format(A, "0.00")) : Tot(i) += A : Sum += A

@@ -111,14 +111,15 @@ Partial Class frmReportLst
     End Sub
 
     ' Each voucher of Types in the period: its amount in the accounts (Tran1 amount) against its GST rows' taxable value,
-    ' taxes and cess, and the difference.
+    ' taxes and cess, and the difference; a return's (3, 10) counted against the sales or purchases.
     Private Sub GSTReconcile(ByVal Title As String, ByVal Types As String)
         RepColumns(Title, "Party", "Date", "Vch Type", "Vch No.", "As per Accounts", "As per GST", "Difference")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select sum(G.TaxAmt + G.IGSTAmt + G.CGSTAmt + G.SGSTAmt + G.SurchargeAmt + G.ACessAmt) From GSTSummary G Where G.vchcode = T.vchcode) as GST From Tran1 T Where T.vchtype In (" & Types & ") And T.dated >= ? And T.dated <= ?" & NotCancelled & " Order By T.dated, T.vchcode", 1, SDate, EDate)
         Dim TA, TG As Double
         Do While Not rs.EOF
-            Dim A As Double = Math.Abs(Val(rs.Fields("amount").Value & "")), G As Double = Math.Abs(Val(rs.Fields("GST").Value & ""))
+            Dim S As Integer = If(Val(rs.Fields("vchtype").Value & "") = 3 OrElse Val(rs.Fields("vchtype").Value & "") = 10, -1, 1)
+            Dim A As Double = Math.Abs(Val(rs.Fields("amount").Value & "")) * S, G As Double = Math.Abs(Val(rs.Fields("GST").Value & "")) * S
             TA += A : TG += G
             MastList.Items.Add(New ListViewItem({rs.Fields("Party").Value & "", Format(rs.Fields("dated").Value, "dd-MM-yyyy"), VchName(Val(rs.Fields("vchtype").Value & "")), Trim(rs.Fields("VchNo").Value & ""), Format(A, "0.00"), Format(G, "0.00"), Format(A - G, "0.00")}) With {.Tag = VchTag(rs)})
             rs.MoveNext()

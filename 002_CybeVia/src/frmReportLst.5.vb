@@ -170,13 +170,13 @@ Partial Class frmReportLst
 
     ' GST register of the vouchers of Types from GSTSummary, By voucher ("V"), item ("I") or HSN code ("H"); Sign turns
     ' the outward ones (stored negative) positive. The quantities, kept positive, take the amounts' sign (sales and purchase
-    ' returns negative), so a return's counts against the sales.
-    Private Sub LoadGSTRegister(ByVal Title As String, ByVal Types As String, ByVal Sign As Integer, ByVal By As String)
+    ' returns negative), so a return's counts against the sales. Registered: only the parties with a GSTIN (Master1 T10).
+    Private Sub LoadGSTRegister(ByVal Title As String, ByVal Types As String, ByVal Sign As Integer, ByVal By As String, Optional ByVal Registered As Boolean = False)
         Dim Heads As String() = If(By = "V", {"Party", "Date", "Vch No."}, If(By = "I", {"Item", "Quantity"}, {"HSN Code", "Quantity"}))
         RepColumns(Title, Heads.Concat({"Taxable", "IGST", "CGST", "SGST", "Cess", "Total"}).ToArray())
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Dim K As String = If(By = "V", "T.vchcode", If(By = "I", "T.ItemCode", "T.HSNCode"))
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select " & K & " as K, max(T.PartyCode) as P, max(T.Dated) as D, max(T.VchNo) as N, sum(Case When T.VchType In (9, 10) Then -ItmMainQty Else ItmMainQty End) as Q, sum(TaxAmt) as Taxable, sum(IGSTAmt) as IGST, sum(CGSTAmt) as CGST, sum(SGSTAmt) as SGST, sum(SurchargeAmt) + sum(ACessAmt) as Cess, max(T.vchcode) as vchcode, max(T.VchType) as vchtype, max((Select seriescode From Tran1 Where vchcode = T.vchcode)) as seriescode From GSTSummary T Where T.VchType In (" & Types & ") And T.Dated >= ? And T.Dated <= ?" & NotCancelled & " Group By " & K & " Order By " & If(By = "V", "3, 1", "1"), 1, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select " & K & " as K, max(T.PartyCode) as P, max(T.Dated) as D, max(T.VchNo) as N, sum(Case When T.VchType In (9, 10) Then -ItmMainQty Else ItmMainQty End) as Q, sum(TaxAmt) as Taxable, sum(IGSTAmt) as IGST, sum(CGSTAmt) as CGST, sum(SGSTAmt) as SGST, sum(SurchargeAmt) + sum(ACessAmt) as Cess, max(T.vchcode) as vchcode, max(T.VchType) as vchtype, max((Select seriescode From Tran1 Where vchcode = T.vchcode)) as seriescode From GSTSummary T Where T.VchType In (" & Types & ") And T.Dated >= ? And T.Dated <= ?" & NotCancelled & If(Registered, " And (Select T10 From Master1 Where code = T.PartyCode) <> ''", "") & " Group By " & K & " Order By " & If(By = "V", "3, 1", "1"), 1, SDate, EDate)
         Dim Tot(5) As Double
         Do While Not rs.EOF
             Dim Cells As New List(Of String)

@@ -21,7 +21,7 @@ Partial Class frmReportLst
             Case "TaxRateWiseOutputTax" : GSTBy("Tax Rate Wise Output Tax", "Tax Rate", "R", "T.TaxRate", Outward)
             Case "VATReports_VAT_Return" : GSTBy("VAT Return", "Tax Rate", "R", "T.TaxRate", Outward, Inward) : VATPayable()
             Case "HSNWiseSummary" : GSTBy("HSN Wise Summary", "HSN Code", "T", "T.HSNCode", Outward, Inward)
-            Case "IFF" : LoadGSTRegister("IFF (Invoice Furnishing Facility)", "9,3", -1, "V")
+            Case "IFF" : LoadGSTRegister("IFF (Invoice Furnishing Facility)", "9", -1, "V", True)
             Case "GSTR1eReturn" : LoadGSTRegister("GSTR-1 E-Return", "9,3", -1, "V")
             Case "GSTR2" : LoadGSTRegister("GSTR-2", "2,10", 1, "V")
             Case "VATRegister_SaleBillWise" : LoadGSTRegister("VAT Sale Register", "9", -1, "V")

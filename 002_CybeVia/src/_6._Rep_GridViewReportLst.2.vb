@@ -286,7 +286,7 @@ Partial Class frmGridViewReportLst
         Dim Sides(1) As List(Of Object())
         For s As Integer = 0 To 1
             Sides(s) = New List(Of Object())
-            Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, (Select name From Master1 Where code = T.v1) as Party, T.amount, (Select sum(AmtBeforeTax) From Tran2 Where vchcode = T.vchcode And trantype = 1) as Taxable, (Select sum(TaxAmt) From Tran2 Where vchcode = T.vchcode And trantype = 1) as Tax From Tran1 T Where T.vchtype In (?, ?) And T.dated >= ? And T.dated <= ? And T.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0) Order By T.dated, T.vchcode", 1, If(s = 0, 2, 9), If(s = 0, 10, 3), SDate, EDate)
+            Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, (Select name From Master1 Where code = T.v1) as Party, T.amount, (Select sum(v3) From Tran2 Where vchcode = T.vchcode And trantype = 1) as Taxable, (Select sum(v61) From Tran2 Where vchcode = T.vchcode And trantype = 1) as Tax From Tran1 T Where T.vchtype In (?, ?) And T.dated >= ? And T.dated <= ? And T.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0) Order By T.dated, T.vchcode", 1, If(s = 0, 2, 9), If(s = 0, 10, 3), SDate, EDate)
             Do While Not rs.EOF
                 Sides(s).Add({rs.Fields("vchcode").Value, rs.Fields("vchtype").Value, rs.Fields("seriescode").Value, Format(rs.Fields("dated").Value, "dd-MM-yyyy"), rs.Fields("VchNo").Value & "", rs.Fields("Party").Value & "", Format(Val(rs.Fields("Taxable").Value & ""), "0.00"), Format(Val(rs.Fields("Tax").Value & ""), "0.00"), Format(Val(rs.Fields("amount").Value & ""), "0.00")})
                 rs.MoveNext()

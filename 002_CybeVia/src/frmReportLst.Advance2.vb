@@ -151,7 +151,7 @@ Partial Class frmReportLst
         Loop
         Dim ByType As New SortedDictionary(Of Integer, Double()), Seen As New HashSet(Of String), Tot(4) As Double
         For Each Itm In Items.Keys
-            Dim L As List(Of Object()) = Items(Itm), Bal As Double, Moved As Boolean, Lo As Object() = Nothing, Hi As Object() = Nothing
+            Dim L As List(Of Object()) = Items(Itm), Bal As Double, Moved As Boolean = False, Lo As Object() = Nothing, Hi As Object() = Nothing
             Bal = 0
             For Each R In L
                 Dim Dt As Date = R(0), N As Double = R(1)

@@ -53,6 +53,7 @@ namespace GALRAZO
 				Progress?.Report((int)((n + 1) * 100L / Lines.Length));
 			}
 			SaveInvVoucherBins(vchData, InventryVchtype, VchCode, TranType, Lines);
+			SaveInvVoucherBatches(vchData, InventryVchtype, VchCode, TranType, Lines);
 			new InventryVchRegenrate().Regenrate_MCBin(VchCode);
 		}
 		// **Purpose            :The voucher's consumed-item lines (Tran2 TranType 1 from SrNo 1000 on) as

@@ -1,6 +1,6 @@
 Partial Module BatchParamSrNoList
-    ' Batches of an item still in stock at its material centre and bin up to Dated (ItemParameterDetails of
-    ' other vouchers, as LoadParamStockList counts it), one line per batch and MRP, less what this voucher's
+    ' Batches of an item still in stock at its material centre and bin up to Dated (BatchDetails of
+    ' other vouchers, as the Batch Wise Stock report counts it), one line per batch and MRP, less what this voucher's
     ' other item lines (VchBatchDetails of FormID) already take; the pairs of Collection_Batch/Collection_MRP
     ' (the grid's other rows) are left out. Tag: BatchNo;MainQty;AltQty;SubQty;MfgDated;ExpDated;ListPrice;MRP;SalePrice.
     Public Function LoadBatchPendingList2(ByVal List As ListView, ByVal ItemCode As Long, ByVal MCCode As Long, ByVal BinCode As Long, ByVal VchCode As Long, ByVal Dated As Date, ByVal Collection_Batch As String, ByVal Collection_MRP As String, ByVal VchSalePriceOption As Integer, ByVal ItemGridSrno As Integer, ByVal FormID As String) As Boolean
@@ -20,10 +20,10 @@ Partial Module BatchParamSrNoList
             Other(Rs.Fields("BatchNo").Value & "|" & Val(Rs.Fields("MRP").Value & "")) = New Double() {Val(Rs.Fields("mq").Value & ""), Val(Rs.Fields("aq").Value & ""), Val(Rs.Fields("sq").Value & "")}
             Rs.MoveNext()
         Loop
-        Rs = GlobalConstant.KP_Query("Select BatchNo, MRP, sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq, max(MfgDated) as mfg, max(ExpDated) as expd, max(ListPrice) as lp, max(SalePrice1) as s1, max(SalePrice2) as s2, max(SalePrice3) as s3 From ItemParameterDetails " &
-            "where ItemCode = ? and MasterCode1 = ? and BinCode = ? and VchCode <> ? and VchDate <= " & GlobalConstant.C_MS.getLongDate(Dated) &
+        Rs = GlobalConstant.KP_Query("Select BatchNo, MRP, sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq, max(MfgDated) as mfg, max(ExpDated) as expd, max(ListPrice) as lp, max(SalePrice1) as s1, max(SalePrice2) as s2, max(SalePrice3) as s3 From BatchDetails " &
+            "where MasterCode2 = ? and MasterCode1 = ? and BinCode = ? and VchCode <> ? and Dated <= ?" &
             " and BatchNo is not null and BatchNo <> '' and (VchType in (5,8,6,11,4,0,40,41) or (VchType in (2,10,9,3) and VchCode not in (Select VchCode From Tran1 where AdjRecType in (25,8)))) " &
-            "group by BatchNo, MRP having sum(MainQty) > 0 order by BatchNo", 1, ItemCode, MCCode, BinCode, VchCode)
+            "group by BatchNo, MRP having sum(MainQty) > 0 order by BatchNo", 1, ItemCode, MCCode, BinCode, VchCode, Dated)
         Do While Not Rs.EOF
             Dim Key As String = Rs.Fields("BatchNo").Value & "|" & Val(Rs.Fields("MRP").Value & "")
             Dim Q() As Double = {Val(Rs.Fields("mq").Value & ""), Val(Rs.Fields("aq").Value & ""), Val(Rs.Fields("sq").Value & "")}

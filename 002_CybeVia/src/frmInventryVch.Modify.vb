@@ -87,6 +87,7 @@ Partial Public Class frmInventryVch
                 UpdateRowSetting_Consumed(I, GrdTag_Qty)
             Next
         End If
+        LoadModifyBatches()
         LoadModify_BSundry()
         UpdateGSTTax(True)
         UpdateFormTotalLabel(True)

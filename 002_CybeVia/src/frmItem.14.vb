@@ -370,6 +370,7 @@ Partial Public Class frmItem
         udtItem.MRPWise = MasterYesNo2TrueFalse(txtMRPWise.TextBox1.Text)
         udtItem.ParameterDet = MasterYesNo2TrueFalse(txtParameter.TextBox1.Text)
         udtItem.SerialNoWise = MasterYesNo2TrueFalse(txtSerialWise.TextBox1.Text)
+        udtItem.BatchWise = MasterYesNo2TrueFalse(txtBatchDetails.TextBox1.Text)
         udtItem.ExpiryDays = Val(txtBatchDayExpiry.TextBox1.Text)
         udtItem.SpcSalesAcc = MasterYesNo2TrueFalse(txtSpcSaleAcc.TextBox1.Text)
         udtItem.SalesAccName = C_MS.MasterName2Code(txtSaleAcc.TextBox1.Text.Replace("'", "''"), 2, 0)

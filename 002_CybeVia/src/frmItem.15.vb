@@ -39,6 +39,7 @@ Partial Public Class frmItem
         udtMasterItemCriticalDetails = MasterRowIO.LoadRows(Of ItemCriticalInfo)("ItemCriticalLevel", "Code", ModMasterCode, CriticalLevelMap, "SNo")
         ReDim Preserve udtMasterItemCriticalDetails(999)
         txtParameter.TextBox1.Text = YN(I.ParameterDet) : txtSerialWise.TextBox1.Text = YN(I.SerialNoWise)
+        txtBatchDetails.TextBox1.Text = YN(I.BatchWise)
         txtBatchDayExpiry.TextBox1.Text = I.ExpiryDays
         txtSpcSaleAcc.TextBox1.Text = YN(I.SpcSalesAcc) : txtSaleAcc.TextBox1.Text = Nm(Val(I.SalesAccName))
         txtSpcPurAcc.TextBox1.Text = YN(I.SpcPurcAcc) : txtPurAccount.TextBox1.Text = Nm(Val(I.PurAccName))

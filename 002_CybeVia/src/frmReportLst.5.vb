@@ -1,6 +1,6 @@
 ' The second batch of the reports frmRepFilter opens, on the layout frmReportLst.3/.4 read: an account's daily and
 ' monthly summaries, the columnar cash and bank book, grouped and tree stock status, batch, serial and parameter stock
-' (posted rows of ItemParameterDetails and ItemSerialNumer, quantities signed), the GST registers from GSTSummary and
+' (posted rows of ItemParameterDetails, BatchDetails and ItemSerialNumer, quantities signed), the GST registers from GSTSummary and
 ' the bill-wise outstanding and ageing (bill references in MasterOpening: a reference's pending amount is the sum of
 ' its rows, Dr positive).
 Partial Class frmReportLst
@@ -139,15 +139,17 @@ Partial Class frmReportLst
     Private Sub LoadParamStock(ByVal Kind As String)
         Dim SDate, EDate As Date
         Select Case Kind
-            Case "B" : RepColumns("Batch Wise Stock", "Item", "Batch No.", "Expiry", "Quantity")
+            Case "B", "T" : RepColumns("Batch Wise Stock", "Item", "Batch No.", "Expiry", "Quantity")
             Case "P" : RepColumns("Parameterized Stock", "Item", "Parameter 1", "Parameter 2", "Parameter 3", "Parameter 4", "Parameter 5", "Quantity")
             Case Else : RepColumns("Serial No. Wise Stock", "Item", "Serial No.", "Quantity")
         End Select
         RepPeriod(SDate, EDate, 0) : Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
-        Dim By As String = If(Kind = "B", "BatchNo", If(Kind = "P", "Para1, Para2, Para3, Para4, Para5", "SerialNo"))
+        Dim By As String = If(Kind = "B" Or Kind = "T", "BatchNo", If(Kind = "P", "Para1, Para2, Para3, Para4, Para5", "SerialNo"))
         Dim rs As ADODB.Recordset
         If Kind = "S" Then
             rs = GlobalConstant.KP_Query("Select ItemCode, SerialNo, sum(MainQty) as Q From ItemSerialNumer T Where T.Dated <= ?" & NotCancelled & " Group By ItemCode, SerialNo Order By ItemCode, SerialNo", 1, EDate)
+        ElseIf Kind = "T" Then
+            rs = GlobalConstant.KP_Query("Select MasterCode2 as ItemCode, BatchNo, max(ExpDated) as Ex, sum(MainQty) as Q From BatchDetails T Where T.Dated <= ? And BatchNo <> ''" & NotCancelled & " Group By MasterCode2, BatchNo Order By MasterCode2, BatchNo", 1, EDate)
         Else
             rs = GlobalConstant.KP_Query("Select ItemCode, " & By & ", max(ExpDated) as Ex, sum(MainQty) as Q From ItemParameterDetails T Where T.VchDate <= ?" & If(Kind = "B", " And BatchNo <> ''", "") & NotCancelled & " And (T.VchType In (5,8,6,11,4,0,40,41) Or (T.VchType In (2,10,9,3) And T.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8)))) Group By ItemCode, " & By & " Order By ItemCode, " & By, 1, EDate)
         End If
@@ -157,7 +159,7 @@ Partial Class frmReportLst
             If Math.Round(N, 3) <> 0 AndAlso (Kind <> "S" OrElse N > 0) Then
                 Dim Cells As New List(Of String) From {GlobalConstant.C_MS.MasterCode2Name(rs.Fields("ItemCode").Value)}
                 For Each F In Split(By, ", ") : Cells.Add(rs.Fields(F).Value & "") : Next
-                If Kind = "B" Then Cells.Add(If(IsDate(rs.Fields("Ex").Value), Format(rs.Fields("Ex").Value, "dd-MM-yyyy"), ""))
+                If Kind = "B" Or Kind = "T" Then Cells.Add(If(IsDate(rs.Fields("Ex").Value), Format(rs.Fields("Ex").Value, "dd-MM-yyyy"), ""))
                 Cells.Add(Format(N, "0.00")) : Tot += N
                 MastList.Items.Add(New ListViewItem(Cells.ToArray()))
             End If

@@ -1,5 +1,6 @@
 using System;
 using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
 
 namespace GALRAZO
 {
@@ -29,6 +30,35 @@ namespace GALRAZO
 							Sign * Math.Abs(B.MainQty), B.MainPrice, Sign * Math.Abs(B.AltQty), B.AltPrice, Sign * Math.Abs(B.SubQty), B.SubPrice, B.MRP, B.Narration ?? "",
 							Conversion.Val(B.ManufactureName), Conversion.Val(B.SupplierName), B.ListPrice, B.Discount, B.Markup, B.GrdPrice, B.GrdAmount, B.AutoNumber,
 							L.MatCentCode, L.ItemCode, B.SalePrice1, B.SalePrice2, B.SalePrice3, B.V1, B.V2, B.V3, B.V4, B.V5);
+					}
+				}
+			}
+		}
+
+		// The serial numbers of each line (udtItemSRNoRef of the line's bins, as the form gathers them from
+		// VchItemSerialNumer) kept as the line's ItemSerialNumer rows (VchItemSN the line's SrNo, 1000 on for consumed
+		// lines), a unit each unless the row gives its quantity, signed as the line's stock rows (MCBinSign), replacing
+		// its earlier rows of that kind; the serial reports and the sale's pending serials read them.
+		private void SaveInvVoucherSerials(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, int TranType, TranInvBodyDetails[] Lines)
+		{
+			double Sign = InventryVchRegenrate.MCBinSign(InventryVchtype, TranType);
+			GlobalConstant.KP_Query("Delete From ItemSerialNumer where vchcode = ? and VchItemSN " + (TranType == 2 ? "> 1000" : "<= 1000"), 1, VchCode);
+			foreach (TranInvBodyDetails L in Lines)
+			{
+				if (L.ItemCode == 0 || L.udtVchItemMCBinRef == null) continue;
+				int GridSN = 0;
+				foreach (udtVchItemMCBin Bin in L.udtVchItemMCBinRef)
+				{
+					if (Bin.udtItemSRNoRef == null) continue;
+					foreach (udtItemSRNo S in Bin.udtItemSRNoRef)
+					{
+						string SerialNo = Conversions.ToString(S.SerialNum ?? "");
+						if (SerialNo == "") continue;
+						GridSN = GridSN + 1;
+						GlobalConstant.KP_Query("Insert into ItemSerialNumer (vchcode,VchType,VchNo,VchItemSN,Dated,ItemCode,MCCode,BinCode,GridSN,SerialNo,AutoSrNo,MonthVal,MainQty,AltQty,SubQty,MRP,Supplier,SalePrice1,SalePrice2,SalePrice3,V1,V2,V3,V4,V5,Des1,Des2,Des3,Des4,Des5,Des6,Des7,Des8,Des9,Des10,Des11,Des12,Des13,Des14,Des15,Des16,Des17,Des18,Des19,Des20) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
+							VchCode, InventryVchtype, vchData.Vchno ?? "", L.SrNo + (TranType == 2 ? 1000 : 0), vchData.VchDate, L.ItemCode, L.MatCentCode, S.BINCode, GridSN, SerialNo, S.AutoSrNo, DateAndTime.Month(vchData.VchDate),
+							Sign * (S.MainUnit == 0 ? 1 : Math.Abs(S.MainUnit)), Sign * Math.Abs(S.AltUnit), Sign * Math.Abs(S.SubUnit), S.MRP, S.Supplier, S.SalePrice1, S.SalePrice2, S.SalePrice3, S.MainAmount, S.v2, S.v3, S.v4, S.v5,
+							S.Desc1 ?? "", S.Desc2 ?? "", S.Desc3 ?? "", S.Desc4 ?? "", S.Desc5 ?? "", S.Desc6 ?? "", S.Desc7 ?? "", S.Desc8 ?? "", S.Desc9 ?? "", S.Desc10 ?? "", S.Desc11 ?? "", S.Desc12 ?? "", S.Desc13 ?? "", S.Desc14 ?? "", S.Desc15 ?? "", S.Desc16 ?? "", S.Desc17 ?? "", S.Desc18 ?? "", S.Desc19 ?? "", S.Desc20 ?? "");
 					}
 				}
 			}

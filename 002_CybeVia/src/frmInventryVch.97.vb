@@ -137,7 +137,7 @@ GoToNextRow:
             If c <> GrdTag_RatePerUnit Then Update_GridValues(r, q, True, True, True, False)
         End If
         If c = GrdTag_Qty Then WaitAsyncEnterResponse = True : EnterKeyGrdTag_Qty(r, c)
-        If c = GrdTag_Qty Then OpenItemBatch(r)
+        If c = GrdTag_Qty Then OpenItemBatch(r) : OpenItemSerial(r)
         If c = GrdTag_AltQty Then EnterKeyGrdTag_AltQty(r, c)
         If c = GrdTag_SubQty Then EnterKeyGrdTag_SubQty(r, c)
         If c = GrdTag_MC Then EnterKeyGrdTag_MC(r, c)

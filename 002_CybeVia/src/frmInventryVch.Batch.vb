@@ -47,6 +47,48 @@ Partial Public Class frmInventryVch
         End If
     End Sub
 
+    ' Likewise Enter on the quantity of a serial-numbered item's line (Serial No. Wise Details on in the company's
+    ' features, the item's Serial No. Wise Details Y) opens the serial screen of the voucher's side: the purchase one,
+    ' which takes the line's serial numbers, or the sale one, which offers the serials in stock. Both keep them in
+    ' VchItemSerialNumer under the line (VchItemSN the row number, the line's bin), where the save gathers them
+    ' (GetSerialNumberDetails).
+    Private Sub OpenItemSerial(ByVal GridRowIndex As Integer)
+        If Not ConfInventoryVij.SerialNoWiseDetails OrElse vchData.GridInfo Is Nothing OrElse GridRowIndex > UBound(vchData.GridInfo) Then Exit Sub
+        Dim R As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
+        Dim Line As InventryVoucherUDT.TranInvBodyDetails = vchData.GridInfo(GridRowIndex)
+        If Line.ItemCode = 0 OrElse Val(R.Cells(GrdTag_MainQty).Value & "") = 0 Then Exit Sub
+        Dim Item As MasterStuctures.udtMasterItem = MasterStuctures.LoadItemMaster(Line.ItemCode)
+        If Not Item.SerialNoWise Then Exit Sub
+        Dim Caption As String = "Item : " & R.Cells(GrdTag_ItmName).Value & " ; Material Centre : " & C_MS.MasterCode2Name(Line.MatCentCode)
+        Dim Qty As String = "Qty : " & KPQuantityFormat(R.Cells(GrdTag_MainQty).Value, ConfInventoryVij.QtyDecimal) & " " & R.Cells(GrdTag_MainUnit).Value
+        YesNoClick = 0
+        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 Then
+            Dim F As New frmVchSerialNoSalesDetails
+            F.lblItem.Text = Caption : F.lblOpnStk.Text = Qty
+            F.FormID = FormID : F.ItemGridSrno = GridRowIndex + 1 : F.ItemCode = Line.ItemCode : F.MCCode = Line.MatCentCode
+            F.BINCode = C_MS.MasterMC2BinDefCode(Line.MatCentCode) : F.tmpVchCode = ModVchCode : F.VchType = InventryVchtype : F.Dated = vchData.VchDate : F.PartyCode = vchData.Party
+            F.MainQty = Val(R.Cells(GrdTag_MainQty).Value & "") : F.AltQty = Val(R.Cells(GrdTag_AltQty).Value & "") : F.SubQty = Val(R.Cells(GrdTag_SubQty).Value & "") : F.ItemOpnValue = F.MainQty
+            F.MainUnit = R.Cells(GrdTag_MainUnit).Value & "" : F.AltUnit = R.Cells(GrdTag_AltUnit).Value & "" : F.SubUnit = R.Cells(GrdTag_SubUnit).Value & ""
+            F.tmpConFAU = Val(R.Cells(GrdTag_ConFAU).Value & "") : F.tmpConFSU = Val(R.Cells(GrdTag_ConFSU).Value & "")
+            F.tmpAltContype = R.Cells(GrdTag_ConFTypeAU).Value & "" : F.tmpSubContype = R.Cells(GrdTag_ConFTypeSU).Value & ""
+            F.tmpMasterSalePrice = Item.MainSalePrice : F.tmpMasterMrp = Item.MainMRPPrice : F.SrNoAvgPrice = Item.MainSalePrice
+            F.ShowDialog(Me)
+            F.Dispose()
+        Else
+            Dim F As New frmVchSerialNoDetails
+            F.lblItem.Text = Caption : F.lblOpnStk.Text = Qty
+            F.FormID = FormID : F.ItemGridSrno = GridRowIndex + 1 : F.ItemCode = Line.ItemCode : F.MCCode = Line.MatCentCode
+            F.BINCode = C_MS.MasterMC2BinDefCode(Line.MatCentCode) : F.tmpVchCode = ModVchCode : F.VchType = InventryVchtype : F.Dated = vchData.VchDate : F.PartyCode = vchData.Party
+            F.MainQty = Val(R.Cells(GrdTag_MainQty).Value & "") : F.AltQty = Val(R.Cells(GrdTag_AltQty).Value & "") : F.SubQty = Val(R.Cells(GrdTag_SubQty).Value & "") : F.ItemOpnValue = F.MainQty
+            F.MainUnit = R.Cells(GrdTag_MainUnit).Value & "" : F.AltUnit = R.Cells(GrdTag_AltUnit).Value & "" : F.SubUnit = R.Cells(GrdTag_SubUnit).Value & ""
+            F.tmpConFAU = Val(R.Cells(GrdTag_ConFAU).Value & "") : F.tmpConFSU = Val(R.Cells(GrdTag_ConFSU).Value & "")
+            F.tmpAltContype = R.Cells(GrdTag_ConFTypeAU).Value & "" : F.tmpSubContype = R.Cells(GrdTag_ConFTypeSU).Value & ""
+            F.tmpMasterSalePrice = Item.MainSalePrice : F.tmpMasterMrp = Item.MainMRPPrice
+            F.ShowDialog(Me)
+            F.Dispose()
+        End If
+    End Sub
+
     ' Modify: the batches the voucher keeps (BatchDetails, ItemSrno its line's SrNo) back into the working table under
     ' the lines' rows, with their quantities as the batch screens give them (unsigned), so the screens show them again
     ' and a save keeps them.

@@ -55,8 +55,8 @@ namespace GALRAZO
 						string SerialNo = Conversions.ToString(S.SerialNum ?? "");
 						if (SerialNo == "") continue;
 						GridSN = GridSN + 1;
-						GlobalConstant.KP_Query("Insert into ItemSerialNumer (vchcode,VchType,VchNo,VchItemSN,Dated,ItemCode,MCCode,BinCode,GridSN,SerialNo,AutoSrNo,MonthVal,MainQty,AltQty,SubQty,MRP,Supplier,SalePrice1,SalePrice2,SalePrice3,V1,V2,V3,V4,V5,Des1,Des2,Des3,Des4,Des5,Des6,Des7,Des8,Des9,Des10,Des11,Des12,Des13,Des14,Des15,Des16,Des17,Des18,Des19,Des20) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
-							VchCode, InventryVchtype, vchData.Vchno ?? "", L.SrNo + (TranType == 2 ? 1000 : 0), vchData.VchDate, L.ItemCode, L.MatCentCode, S.BINCode, GridSN, SerialNo, S.AutoSrNo, DateAndTime.Month(vchData.VchDate),
+						GlobalConstant.KP_Query("Insert into ItemSerialNumer (vchcode,VchType,VchNo,VchItemSN,Dated,ItemCode,MCCode,BinCode,GridSN,SerialNo,AutoSrNo,MonthVal,WarrantyMonth,MainQty,AltQty,SubQty,MRP,Supplier,SalePrice1,SalePrice2,SalePrice3,V1,V2,V3,V4,V5,Des1,Des2,Des3,Des4,Des5,Des6,Des7,Des8,Des9,Des10,Des11,Des12,Des13,Des14,Des15,Des16,Des17,Des18,Des19,Des20) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
+							VchCode, InventryVchtype, vchData.Vchno ?? "", L.SrNo + (TranType == 2 ? 1000 : 0), vchData.VchDate, L.ItemCode, L.MatCentCode, S.BINCode, GridSN, SerialNo, S.AutoSrNo, DateAndTime.Month(vchData.VchDate), S.WarrantyMonth,
 							Sign * (S.MainUnit == 0 ? 1 : Math.Abs(S.MainUnit)), Sign * Math.Abs(S.AltUnit), Sign * Math.Abs(S.SubUnit), S.MRP, S.Supplier, S.SalePrice1, S.SalePrice2, S.SalePrice3, S.MainAmount, S.v2, S.v3, S.v4, S.v5,
 							S.Desc1 ?? "", S.Desc2 ?? "", S.Desc3 ?? "", S.Desc4 ?? "", S.Desc5 ?? "", S.Desc6 ?? "", S.Desc7 ?? "", S.Desc8 ?? "", S.Desc9 ?? "", S.Desc10 ?? "", S.Desc11 ?? "", S.Desc12 ?? "", S.Desc13 ?? "", S.Desc14 ?? "", S.Desc15 ?? "", S.Desc16 ?? "", S.Desc17 ?? "", S.Desc18 ?? "", S.Desc19 ?? "", S.Desc20 ?? "");
 					}

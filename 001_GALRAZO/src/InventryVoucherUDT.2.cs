@@ -92,6 +92,7 @@ namespace GALRAZO
 			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 1, vchData.GridInfo, Progress);
 			GlobalConstant.KP_Query("Update Tran2 set v80 = ? where vchcode = ? and TranType = 1", 1, vchData.Party, VchCode);
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);
+			SaveInvVoucherTransport(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherBSundry(vchData, InventryVchtype, VchCode);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
 			AccountingVoucherUDT.SaveVchBillRefs(VchCode, vchData.VchDate, vchData.OpnInfo);

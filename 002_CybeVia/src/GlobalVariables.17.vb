@@ -1,5 +1,6 @@
 ' The voucher data the e-invoice and e-way bill JSON are written from: Tran1 header, party master,
-' Tran2 item lines (trantype 1), VchTransport; read for frmVchEInvoiceBillFilter/frmVchEwayBillFilter.
+' Tran2 item lines (trantype 1, in the columns the voucher save writes: V1 quantity, V3 taxable amount, V12-V17 GST
+' rates and amounts, V57-V58 cess, V4 unit, T24 HSN), VchTransport; read for frmVchEInvoiceBillFilter/frmVchEwayBillFilter.
 Partial Module GlobalVariables
     Public Function GstJsonRow(ByVal Sql As String, ParamArray Values() As Object) As Dictionary(Of String, Object)
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(Sql, 1, Values)
@@ -47,7 +48,7 @@ Partial Module GlobalVariables
     ' Item lines with names by ItemBasis (Name, Alias, PrintName, Description = Desc1, Additional =
     ' AddFld1), unit names and the HSN of the item master or, with HsnFromVoucher, of the line.
     Public Function GstJsonItems(ByVal VchCode As Long, ByVal ItemBasis As String, ByVal HsnFromVoucher As Boolean) As List(Of Dictionary(Of String, Object))
-        Dim L = GstJsonRows("Select T.*, M.name as IName, M.alias as IAlias, M.printname as IPrint, M.T5 as IHsn, (Select name From Master1 Where code = T.MainUnit) as UnitName From Tran2 T Left Join Master1 M On M.code = T.mastercode1 Where T.vchcode = ? And T.trantype = 1 Order By T.SrNo", VchCode)
+        Dim L = GstJsonRows("Select T.V1 as MainQty, T.V3 as AmtBeforeTax, T.V12 as IGSTPer, T.V13 as CGSTPer, T.V14 as SGSTPer, T.V15 as IGSTAmt, T.V16 as CGSTAmt, T.V17 as SGSTAmt, T.V57 as CessIGSTPer, T.V58 as CessIGSTAmt, T.T1 as Desc1, T.T21 as AddFld1, T.T24 as HSNCode, M.name as IName, M.alias as IAlias, M.printname as IPrint, M.T5 as IHsn, (Select name From Master1 Where code = T.V4) as UnitName From Tran2 T Left Join Master1 M On M.code = T.mastercode1 Where T.vchcode = ? And T.trantype = 1 And T.SrNo < 1000 Order By T.SrNo", VchCode)
         For Each D In L
             Dim Nm As String = GstS(D, "IName")
             Select Case ItemBasis

@@ -117,7 +117,7 @@ Partial Public Class frmInventryVch
             Application.DoEvents()
             KpGridW1.Focus()
         End If
-        If VchSer.EnableTransport = True And VchSer.EnableTransport = False Then
+        If VchSer.EnableTransport = True Then
             EnterKey_NotValid = True
             udtTransport.EnableTransport = True
             frmTransport.STypes_TypeTrans = STypes.TypeTrans

@@ -196,6 +196,7 @@ Partial Public Class frmInventryVch
         If VchCode = 0 Then Exit Sub
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         PrintAfterSave(VchCode)
+        EWayEInvAfterSave(VchCode)
         If ModVchCode > 0 Then
             Me.Close()
         Else

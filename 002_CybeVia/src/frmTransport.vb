@@ -118,7 +118,7 @@ Public Class frmTransport
         clsColl.Add(New Galaxy("Station", KP_StringValue(MasterStuctures.udtTransport.Transportstation)))
         ' The month-name format plus # delimiters forms an unambiguous date literal. For example,
         ' 5 Feb 2021 becomes #05-Feb-2021#.
-        clsColl.Add(New Galaxy("Dated", "#" & Format(MasterStuctures.udtTransport.Dated, "dd-MMM-yyyy") & "#"))
+        clsColl.Add(New Galaxy("Dated", "#" & MasterStuctures.udtTransport.Dated & "#"))
         clsColl.Add(New Galaxy("Vechile", KP_StringValue(MasterStuctures.udtTransport.Vechile)))
         clsColl.Add(New Galaxy("PinNo", KP_StringValue(MasterStuctures.udtTransport.PinNo)))
         clsColl.Add(New Galaxy("EwayRequire", MasterStuctures.udtTransport.EwayRequire))
@@ -126,7 +126,7 @@ Public Class frmTransport
         clsColl.Add(New Galaxy("GenEWayEInv", MasterStuctures.udtTransport.GenEWayEInv))
 
         clsColl.Add(New Galaxy("ModeTransport", KP_StringValue(MasterStuctures.udtTransport.ModeTransport)))
-        clsColl.Add(New Galaxy("DisInKm", MasterStuctures.udtTransport.DisInKM))
+        clsColl.Add(New Galaxy("DisInKm", Val(MasterStuctures.udtTransport.DisInKM)))
         clsColl.Add(New Galaxy("SubWayType", MasterStuctures.udtTransport.SubWayType))
         clsColl.Add(New Galaxy("TransactionType", MasterStuctures.udtTransport.TransactionType))
         clsColl.Add(New Galaxy("DispatchReq", MasterStuctures.udtTransport.DispatchReq))

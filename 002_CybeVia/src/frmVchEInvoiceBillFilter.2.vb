@@ -30,7 +30,7 @@ Partial Public Class frmVchEInvoiceBillFilter
             {"SellerDtls", New Newtonsoft.Json.Linq.JObject From {{"Gstin", Co.GSTIN}, {"LglNm", Co.Name}, {"TrdNm", If(Co.PrintName <> "", Co.PrintName, Co.Name)}, {"Addr1", Trim(Co.Add1 & " " & Co.Add2)},
                 {"Addr2", Co.Add3}, {"Loc", If(Co.Add4 <> "", Co.Add4, Co.State)}, {"Pin", GstPin(Co.Add1 & " " & Co.Add2 & " " & Co.Add3 & " " & Co.Add4)}, {"Stcd", CStr(CoState)}, {"Ph", Co.TelNo}, {"Em", Co.Email}}},
             {"BuyerDtls", New Newtonsoft.Json.Linq.JObject From {{"Gstin", GstS(P, "T10")}, {"LglNm", GstS(P, "PartyName")}, {"TrdNm", GstS(P, "PartyName")}, {"Pos", CStr(P("StateCode"))},
-                {"Addr1", Trim(GstS(P, "T2") & " " & GstS(P, "T3"))}, {"Addr2", GstS(P, "T4")}, {"Loc", If(GstS(P, "T5") <> "", GstS(P, "T5"), GstS(P, "T4"))}, {"Pin", P("Pin")}, {"Stcd", CStr(P("StateCode"))}}},
+                {"Addr1", Trim(GstS(P, "T2") & " " & GstS(P, "T3"))}, {"Addr2", GstS(P, "T4")}, {"Loc", If(GstS(P, "T5") <> "", GstS(P, "T5"), GstS(P, "T4"))}, {"Pin", CInt(P("Pin"))}, {"Stcd", CStr(P("StateCode"))}}},
             {"ItemList", Lst},
             {"ValDtls", New Newtonsoft.Json.Linq.JObject From {{"AssVal", Math.Round(Tot(0), 2)}, {"CgstVal", Math.Round(Tot(1), 2)}, {"SgstVal", Math.Round(Tot(2), 2)}, {"IgstVal", Math.Round(Tot(3), 2)},
                 {"CesVal", Math.Round(Tot(4), 2)}, {"Discount", 0}, {"OthChrg", Math.Round(Amt - TaxTot, 2)}, {"RndOffAmt", 0}, {"TotInvVal", Amt}}}}

@@ -1,0 +1,13 @@
+' A series opened for configuring shows its saved Input Transport Details and Create E-Invoice / E-Way Bill After Saving,
+' as its save writes them and the voucher forms read them (LoadVoucherSeriesConfig).
+Partial Public Class frmConfigVoucher
+    Private Sub EWayEInvSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
+        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
+        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
+        If Code = 0 Then Exit Sub
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        txtInputTransport.TextBox1.Text = IIf(Ser.EnableTransport, "Y", "N")
+        txtEnableEInvoice.TextBox1.Text = IIf(Ser.EnableEInvoice <> 0, "Y", "N")
+        txtEnableEWayBill.TextBox1.Text = IIf(Ser.EnableEWayBill <> 0, "Y", "N")
+    End Sub
+End Class

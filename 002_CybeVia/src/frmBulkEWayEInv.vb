@@ -19,6 +19,8 @@ Partial Public Class frmBulkEWayEInv
     ''' </summary>
     Private Sub frmBulkEWayEInv_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         KpBackScreen1.frm = Me
+        ' The screen's size, as the voucher's e-way bill and e-invoice filters take it, so the shortcut column shows.
+        Me.Width = CompInfo.ScreenWidth : Me.Height = CompInfo.ScreenHeight - 112 : Me.Left = 0 : Me.Top = 22
         KpBackScreen1.lblTitle.Text = "Bulk " & ReportFilters(2)
         Lbl_Header2.Text = NewGlobalConstant.CompanyInfoIxdatix.Name
         Lbl_Header3.Text = ReportFilters(2)

@@ -149,6 +149,7 @@ Partial Class frmReportLst
     ' HSN code, a vehicle number or transporter ID.
     Private Sub LoadEwayBillError()
         RepColumns("E-Way Bill Errors", "Vch No.", "Date", "Error")
+        MastList.Columns(2).Width = 600 : MastList.Columns(2).TextAlign = HorizontalAlignment.Left
         Dim Codes As New List(Of Long) From {tmpvchcode}
         For Each C In ReportFilters
             If Val(C & "") > 0 Then Codes.Add(Val(C & ""))

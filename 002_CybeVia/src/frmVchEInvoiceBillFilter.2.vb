@@ -26,7 +26,7 @@ Partial Public Class frmVchEInvoiceBillFilter
         Dim J As New Newtonsoft.Json.Linq.JObject From {
             {"Version", "1.1"},
             {"TranDtls", New Newtonsoft.Json.Linq.JObject From {{"TaxSch", "GST"}, {"SupTyp", "B2B"}, {"RegRev", "N"}, {"IgstOnIntra", "N"}}},
-            {"DocDtls", New Newtonsoft.Json.Linq.JObject From {{"Typ", If(VT = 3, "CRN", If(VT = 10, "DBN", "INV"))}, {"No", vchno}, {"Dt", Format(H("dated"), "dd/MM/yyyy")}}},
+            {"DocDtls", New Newtonsoft.Json.Linq.JObject From {{"Typ", If(VT = 3, "CRN", If(VT = 10, "DBN", "INV"))}, {"No", vchno}, {"Dt", Format(H("dated"), "dd\/MM\/yyyy")}}},
             {"SellerDtls", New Newtonsoft.Json.Linq.JObject From {{"Gstin", Co.GSTIN}, {"LglNm", Co.Name}, {"TrdNm", If(Co.PrintName <> "", Co.PrintName, Co.Name)}, {"Addr1", Trim(Co.Add1 & " " & Co.Add2)},
                 {"Addr2", Co.Add3}, {"Loc", If(Co.Add4 <> "", Co.Add4, Co.State)}, {"Pin", GstPin(Co.Add1 & " " & Co.Add2 & " " & Co.Add3 & " " & Co.Add4)}, {"Stcd", CStr(CoState)}, {"Ph", Co.TelNo}, {"Em", Co.Email}}},
             {"BuyerDtls", New Newtonsoft.Json.Linq.JObject From {{"Gstin", GstS(P, "T10")}, {"LglNm", GstS(P, "PartyName")}, {"TrdNm", GstS(P, "PartyName")}, {"Pos", CStr(P("StateCode"))},

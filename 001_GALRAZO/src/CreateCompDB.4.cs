@@ -110,6 +110,7 @@ namespace GALRAZO
 				bool Head = !Sundry && !ItemLine && !Total;
 				KP_InsertRow("PrintCategory", "[Title],[FieldName],[Header],[SubHeader],[ItemDetails],[SubTotal],[GrandTotal],[CarryOver],[BroughtDown],[BillSundry],[Footer]", Title, Field, Head, Head, ItemLine, Total, Total, Total, Total, Sundry, Head || Total);
 			}
+			foreach (string Field in KP_ChequeFields.Split(',')) KP_InsertRow("PrintCategory", "[Title],[FieldName]", "Cheque_Printing", Field);
 		}
 
 		// The TDS/TCS categories (master type 201) the party TDS/TCS screen names, u/s 194Q and

@@ -14,7 +14,7 @@ namespace GALRAZO
 		internal static readonly Dictionary<string, int> ListKindType = new Dictionary<string, int>(StringComparer.OrdinalIgnoreCase)
 		{
 			{"Account", ConstMasterAcc}, {"ModAccount", ConstMasterAcc}, {"AccountGrp", ConstMasterAccGrp}, {"Item", ConstMasterItem}, {"ModItem", ConstMasterItem},
-			{"ItemGrp", ConstMasterItemGrp}, {"Unit", ConstMasterUnit}, {"UnitCover", 16}, {"BSundry", ConstMasterBSundry}, {"MC", ConstMasterMC}, {"MCGrp", ConstMasterMCGrp},
+			{"ItemGrp", ConstMasterItemGrp}, {"ChequeFormatName", 1106}, {"Unit", ConstMasterUnit}, {"UnitCover", 16}, {"BSundry", ConstMasterBSundry}, {"MC", ConstMasterMC}, {"MCGrp", ConstMasterMCGrp},
 			{"CostCenter", ConstMasterCostCenter}, {"CostCenterGrp", ConstMasterCostCenterGrp}, {"Currency", ConstMasterCurrency}, {"Sale_Type", ConstMasterSale_Type},
 			{"Sale_Type_All", ConstMasterSale_Type}, {"Purc_Type", ConstMasterPurc_Type}, {"Purc_Type_All", ConstMasterPurc_Type}, {"TaxCategory", ConstMasterTaxCategory},
 			{"AccCategory", ConstMasterAccCategory}, {"ItemCategoryBoth", ConstMasterItemCategoryBoth}, {"ItemGrpCategory", 102}, {"AccGrpCategory", 113}, {"SalesMan", ConstMasterSaleMan},

@@ -53,7 +53,7 @@ Partial Class FrmChequeConfigure
         GlobalConstant.KP_Query("Delete From atBarcodeDesign Where FCode = ?", 1, FCode)
         GlobalConstant.KP_Query("Insert into atBarcodeDesign (FCode, M1, C1, C2, C3, D2, D3, D4, D5, D6) values (?,?,?,?,?,?,?,?,?,?)", 1, FCode, M1, KpListDefault2.TextControl & "", KpListDefault1.TextControl & "",
             KpListBox4.TextControl & "", If(KpTextBox1.TextControl = "Y", 1, 0), Val(KpTextBox4.TextControl & ""), Val(KpTextBox5.TextControl & ""), Val(KpTextBox6.TextControl & ""), Val(KpTextBox7.TextControl & ""))
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     ' "Set Printer Configuration": Y shows the printer list to pick the cheque printer from.

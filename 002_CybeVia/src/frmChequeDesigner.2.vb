@@ -78,9 +78,12 @@ Partial Public Class frmChequeDesigner
         End With
     End Sub
 
-    ''' <summary>Shows the properties that apply to a label of this type.</summary>
+    ''' <summary>
+    ''' Shows the properties that apply to a label of this type, and outside the form's load gives it to the selected
+    ''' label (while loading, SelectedButn is still the label loaded before).
+    ''' </summary>
     Private Sub SetLabels(ByVal P_Type As String)
-        If SelectedButn > 0 Then P_BarLabels(SelectedButn).Labeltype = P_Type
+        If SelectedButn > 0 And Not P_First Then P_BarLabels(SelectedButn).Labeltype = P_Type
         Dim IsImage As Boolean = (P_Type = "Image")
         txtValue.Visible = (P_Type = "Plain Text")
         KpListBox2.Visible = (P_Type = "Data Field")

@@ -128,7 +128,7 @@ Partial Public Class frmChequeDesigner
 
     Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
         P_FormSave = False
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
    
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -315,11 +315,11 @@ Partial Public Class frmChequeDesigner
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' P_FormSave tells the caller whether to keep the layout once the form is disposed.
         P_FormSave = True
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         P_FormSave = False
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
     Private Sub frmChequeDesigner_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview is on, so F2 and Escape reach the form even while a child control has focus.

@@ -747,7 +747,7 @@ Partial Public Class KPListBox
             Case ListLoadType.ContactGrpFY, ListLoadType.ContactGrp
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ContactGrp", 0, 0)
 
-            Case ListLoadType.ChequeFormatNameFY
+            Case ListLoadType.ChequeFormatNameFY, ListLoadType.ChequeFormatName
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ChequeFormatName", 0, 0)
 
             Case ListLoadType.DiscountStructFY, ListLoadType.DiscountStruct

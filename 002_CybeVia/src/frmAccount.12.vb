@@ -271,6 +271,7 @@ Partial Public Class frmAccount
             txtContact.TextBox1.Text = C_MS.MasterCode2Name(udtAccount.Contact)
             ''Supplier Cheque Print
             txtChequePrint.TextBox1.Text = C_MS.MasterCode2Name(udtAccount.ChequeFormatName)
+            txtEnableCheque.TextBox1.Text = If(txtChequePrint.TextBox1.Text = "", "N", "Y")
             'Tax Type
             If udtAccount.TaxType = TaxType_IGST Then txtTaxType.TextBox1.Text = "IGST"
             If udtAccount.TaxType = TaxType_CGST Then txtTaxType.TextBox1.Text = "CGST"

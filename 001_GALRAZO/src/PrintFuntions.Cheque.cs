@@ -37,7 +37,7 @@ namespace GALRAZO
         }
 
         // The amount in words, the first line up to ChequeWordsLine1 characters, broken at a space.
-        private const int ChequeWordsLine1 = 45;
+        private const int ChequeWordsLine1 = 35;
 
         private static int ChequeWordsBreak(string Words)
         {

@@ -137,7 +137,7 @@ Partial Public Class FrmAccountingVch
         Vch.PDCDate = If(txtTranType.TextBox1.Text = "PDC", Date.ParseExact(txtPDCDate.TextBox1.Text, "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture), Vch.VchDate)
         cmdSave.Enabled = False
         Vch.UserName = CurrentUser
-        C_AccVchUdt.SaveAccVoucher(Vch, Vchtype, ModVchCode)
+        PrintVchCheque(C_AccVchUdt.SaveAccVoucher(Vch, Vchtype, ModVchCode))
         cmdSave.Enabled = True
         If ModVchCode > 0 Then Me.Close() : Exit Sub
         For Each dr As DataGridViewRow In KpGridW1.Grid.Rows

@@ -149,10 +149,13 @@ ErrGetData1:
                 pv.Document.PrinterSettings.PrinterName = MPrint
             End If
 
-            pv.ShowDialog(Me)
+            ' With the format's printer set, the cheques go to it (a preview's own print button does nothing under Mono);
+            ' otherwise, and from the Preview button, they are previewed.
+            If Len(MPrint) > 0 And sender IsNot CmdConfigure Then PrintDocument1.Print() Else pv.ShowDialog(Me)
 
-            ' Closes this form as soon as the preview dialog is closed.
-            Dispose()
+            ' Ends this dialog once the cheques are printed or the preview is closed (its caller disposes it; a Close while it
+            ' loads is lost under Mono).
+            DialogResult = DialogResult.OK
 
         End If
 
@@ -173,7 +176,7 @@ ErrGetData1:
     End Function
 
     Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -244,7 +247,8 @@ ErrGetData1:
                     Dim rt As Rectangle
                     rt = New Rectangle(K_StrArray(8), K_StrArray(7), K_StrArray(10), K_StrArray(9))
                     Dim sf1 As StringFormat
-                    sf1 = New StringFormat
+                    ' Unclipped: a printer's page under Mono clips the text to its box in the wrong units and prints none of it.
+                    sf1 = New StringFormat(StringFormatFlags.NoClip)
                     sf1.LineAlignment = StringAlignment.Near
 
                     If K_StrArray(11) = "Left" Then
@@ -295,9 +299,9 @@ ErrGetData1:
                     e.Graphics.FillRectangle(sb, rt)
 
                     If K_StrArray(2) = "Plain Text" Then
-                        e.Graphics.DrawString(dataval, mFt, sb1, rt, sf1)
+                        e.Graphics.DrawString(dataval, mFt, sb1, TextBox(e.Graphics, rt), sf1)
                     Else
-                        e.Graphics.DrawString(K_StrArray(5) & dataval, mFt, sb1, rt, sf1)
+                        e.Graphics.DrawString(K_StrArray(5) & dataval, mFt, sb1, TextBox(e.Graphics, rt), sf1)
                     End If
                 ElseIf K_StrArray(2) = "Image" Then
                     Dim bm As System.Drawing.Bitmap

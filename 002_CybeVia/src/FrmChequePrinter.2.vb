@@ -2,13 +2,15 @@ Partial Public Class FrmChequePrinter
 
     ''' <summary>Lists the cheque formats (masters of type 1106) and the voucher's cheques.</summary>
     Private Sub FrmChequePrinter_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The frame, the form's last control, is drawn over all the others under Mono (it only outlines the form).
+        KpGroup1.Visible = False
         Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select Name From Master1 Where MasterType=1106 Order By Name", 1)
         KpListDefault1.ListBox1.Items.Clear()
         While Not Rs.EOF
             KpListDefault1.ListBox1.Items.Add(Rs.Fields("Name").Value & "")
             Rs.MoveNext()
         End While
-        If KpListDefault1.ListBox1.Items.Count > 0 Then KpListDefault1.TextControl = KpListDefault1.ListBox1.Items(0)
+        If KpListDefault1.ListBox1.Items.Count > 0 And KpListDefault1.TextControl = "" Then KpListDefault1.TextControl = KpListDefault1.ListBox1.Items(0)
         If KpListDefault2.TextControl = "" Then KpListDefault2.TextControl = "with Account Amount"
         ShowCheques()
     End Sub
@@ -31,12 +33,12 @@ Partial Public Class FrmChequePrinter
         Dim Dated As String = Format(CDate(Hdr.Fields("dated").Value), "dd-MM-yyyy")
         Dim Cleared As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select ClearDate From BankRCOpn Where VchCode=" & VchCode & " And ClearDate Is Not Null", 1)
         Dim Status As String = If(Cleared.EOF, "Pending", "Cleared on " & Format(CDate(Cleared.Fields("ClearDate").Value), "dd-MM-yyyy"))
-        Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select T.Amount, T.t1, M.Name, M.PrintName From Tran2 T Left Join Master1 M On M.Code=T.MasterCode1 Where T.VchCode=" & VchCode & " And T.TranType=0 Order By T.SrNo", 1)
+        Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select T.Amount, T.t1, M.Name, M.PrintName, M.T35 From Tran2 T Left Join Master1 M On M.Code=T.MasterCode1 Where T.VchCode=" & VchCode & " And T.TranType=0 Order By T.SrNo", 1)
         While Not Rs.EOF
             Dim Amt As Double = Val(Rs.Fields("Amount").Value & "")
             Dim Take As Boolean = IsChequeLine(Amt)
             If Take Then
-                Dim PrintName As String = If((Rs.Fields("PrintName").Value & "") <> "", Rs.Fields("PrintName").Value & "", Rs.Fields("Name").Value & "")
+                Dim PrintName As String = If((Rs.Fields("T35").Value & "") <> "", Rs.Fields("T35").Value & "", If((Rs.Fields("PrintName").Value & "") <> "", Rs.Fields("PrintName").Value & "", Rs.Fields("Name").Value & ""))
                 If KpListDefault2.TextControl = "with Voucher Amount" Then Amt = Val(Hdr.Fields("amount").Value & "")
                 Dim Row As ListViewItem = ListView1.Items.Add(Dated)
                 Row.SubItems.Add(PrintName)

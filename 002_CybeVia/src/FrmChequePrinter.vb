@@ -20,11 +20,11 @@ Partial Public Class FrmChequePrinter
         KpListDefault2.ListBox1.Items.Add("for individual Amount")
     End Sub
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Me.Dispose()
+        Me.Close() : Me.Dispose()
     End Sub
 
     Private Sub KpListDefault2_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpListDefault2.Text_Change
@@ -83,6 +83,7 @@ Partial Public Class FrmChequePrinter
         FrmChequePrintPrev.P_VchCode = VchCode
         FrmChequePrintPrev.P_DocName = KpListDefault1.TextControl
         FrmChequePrintPrev.ShowDialog(Me)
+        FrmChequePrintPrev.Dispose()
     End Sub
 
     Private Sub CmdSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSelectAll.Click

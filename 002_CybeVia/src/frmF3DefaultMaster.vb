@@ -166,6 +166,7 @@ Public Class frmF3DefaultMaster
                 Dim UDT2 As GALRAZO.MasterConfig.udtStateMaster
                 UDT2 = GlobalConstant.C_MConfig.LoadStateMaster(ModMasterCode)
                 Me.txtName.TextBox1.Text = UDT2.Name
+                Me.StCode.TextBox1.Text = Format(UDT2.StateCode, "00")
 
             End If
 
@@ -269,8 +270,8 @@ Public Class frmF3DefaultMaster
                 ' Val gives 0 for empty or non-numeric text.
                 rstTempSt.StateCode = Val(StCode.TextBox1.Text)
                 ' A result longer than 2 characters is taken to mean a state already uses this
-                ' code.
-                If MasterStuctures.MasterStateCode2State(CompInfo.DatabaseFullPath, CInt(Val(StCode.TextBox1.Text))).Length > 2 Then
+                ' code; the state being modified may keep its own.
+                If MasterStuctures.MasterStateCode2State(CompInfo.DatabaseFullPath, CInt(Val(StCode.TextBox1.Text))).Length > 2 And GlobalConstant.C_MS.MasterName2Code(MasterStuctures.MasterStateCode2State(CompInfo.DatabaseFullPath, CInt(Val(StCode.TextBox1.Text))), CreateF3MasterCode, 0) <> ModMasterCode Then
 
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -412,7 +413,7 @@ Public Class frmF3DefaultMaster
             Call frmMsgOk.Dispose()
             Me.StCode.Focus()
         End If
-        If MasterStuctures.MasterStateCode2State(CompInfo.DatabaseFullPath, CInt(Val(StCode.TextBox1.Text))).Length > 2 Then
+        If MasterStuctures.MasterStateCode2State(CompInfo.DatabaseFullPath, CInt(Val(StCode.TextBox1.Text))).Length > 2 And GlobalConstant.C_MS.MasterName2Code(MasterStuctures.MasterStateCode2State(CompInfo.DatabaseFullPath, CInt(Val(StCode.TextBox1.Text))), CreateF3MasterCode, 0) <> ModMasterCode Then
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"

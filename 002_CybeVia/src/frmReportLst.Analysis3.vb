@@ -28,7 +28,7 @@ Partial Class frmReportLst
         Lbl_Header3.Text = Format(SDate, "dd-MM-yyyy") & " to " & Format(EDate, "dd-MM-yyyy")
         Dim Tot(Cols.Count) As Double
         For Each V In Vchs
-            Dim Cells As New List(Of String) From {V(1), V(2), V(3)}, i As Integer, Sum As Double
+            Dim Cells As New List(Of String) From {V(1), V(2), V(3)}, i As Integer = 0, Sum As Double = 0
             For Each C In Cols
                 Dim A As Double = If(Amt.ContainsKey(V(0) & vbTab & C), Amt(V(0) & vbTab & C), 0)
                 Cells.Add(If(A = 0, "", Format(A, "0.00"))) : Tot(i) += A : Sum += A : i += 1

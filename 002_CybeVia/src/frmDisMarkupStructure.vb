@@ -117,6 +117,9 @@ Public Class frmDisMarkupStructure
         Me.Top = 22
         KpBackScreen1.Left = 0
         KpBackScreen1.Top = 0
+        ' Label1 holds no text (zero width); shown, it put the grid, the group box and the back screen
+        ' over the name, the count and the buttons.
+        Label1.Visible = False
 
         KpGridW1.Grid.ColumnCount = 6
         KpGridW1.Grid.Columns(GrdTag_Markup_Caption).Name = If(Discount, "Discount Caption", "Markup Caption")

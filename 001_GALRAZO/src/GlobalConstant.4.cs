@@ -21,7 +21,7 @@ namespace GALRAZO
 			{"SalesMan1", ConstMasterSaleMan}, {"SalesMan2", ConstMasterSaleMan}, {"SalesMan3", ConstMasterSaleMan}, {"TDS_TCS", ConstMasterTDSTCS}, {"Contact", ConstMasterContact},
 			{"ContactGrp", ConstMasterContactGrp}, {"BOM", ConstMasterBOM}, {"ProcessMaster", ConstMasterProcessMaster}, {"ProcessCategory", ConstMasterProcessCategory},
 			{"ProcessBOM", ConstMasterProcessBOM}, {"Worker", ConstMasterWorker}, {"WorkerGroup", ConstMasterWorkerGroup}, {"Machine", ConstMasterMachine},
-			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
+			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"ItemDiscount", ConstDisStructure}, {"ItemMarkup", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
 			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
 			{"AccountSundryDrCr", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},

@@ -49,6 +49,8 @@ Partial Class frmReportLst
             Case "WorkOrderList" : LoadVchList(30)
             Case "PackingListList" : LoadVchList(35)
             Case "PStkVerificationList" : LoadVchList(36)
+            Case "BlendProdList" : LoadVchList(8, False, "Blend")
+            Case "MismatchAccVch" : LoadMismatchAccVch()
             Case "ListOpenInfoRef" : LoadOpenInfoRefList()
             Case "Mastercodehistory" : LoadCodeHistory(1)
             Case "Vchodehistory" : LoadCodeHistory(2)
@@ -70,13 +72,14 @@ Partial Class frmReportLst
     End Function
 
     ' The period's vouchers of one type with their party (else the first account line, else the location), narration and
-    ' amount; a QC list adds whether the voucher's quality check is saved (VchQCItems rows).
-    Private Sub LoadVchList(ByVal VchType As Integer, Optional ByVal QC As Boolean = False)
+    ' amount; a QC list adds whether the voucher's quality check is saved (VchQCItems rows). A Series name lists only
+    ' that series' vouchers (the Blend series' stock journals are the blend productions).
+    Private Sub LoadVchList(ByVal VchType As Integer, Optional ByVal QC As Boolean = False, Optional ByVal Series As String = "")
         Dim Cols As New List(Of String) From {"Particulars", "Date", "Vch No.", "Narration", "Amount"}
         If QC Then Cols.Add("QC")
-        RepColumns(ListVchCaption(VchType) & If(QC, " QC List", " List"), Cols.ToArray())
+        RepColumns(If(Series = "", ListVchCaption(VchType), Series & " Production") & If(QC, " QC List", " List"), Cols.ToArray())
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc, (Select name From Master1 Where code = T.v2) as MC, (Select count(*) From VchQCItems Where vchcode = T.vchcode) as QC From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & If(OpeningSeriesOnly, " And T.seriescode In (Select code From Master1 Where MasterType = 21 And Name = 'Opening')", "") & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select T.vchcode, T.vchtype, T.seriescode, T.dated, T.VchNo, T.Narration1, T.amount, (Select name From Master1 Where code = T.v1) as Party, (Select name From Master1 Where code = (Select mastercode1 From Tran2 Where vchcode = T.vchcode And trantype = 0 And SrNo = 1)) as Acc, (Select name From Master1 Where code = T.v2) as MC, (Select count(*) From VchQCItems Where vchcode = T.vchcode) as QC From Tran1 T Where T.vchtype = ? And T.dated >= ? And T.dated <= ?" & NotCancelled & If(OpeningSeriesOnly, " And T.seriescode In (Select code From Master1 Where MasterType = 21 And Name = 'Opening')", "") & If(Series = "", "", " And T.seriescode = " & GlobalConstant.C_MS.MasterSeriesName2Code(Series, VchType)) & " Order By T.dated, T.vchcode", 1, VchType, SDate, EDate)
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Cells As New List(Of String) From {If(rs.Fields("Party").Value & "" <> "", rs.Fields("Party").Value & "", If(rs.Fields("Acc").Value & "" <> "", rs.Fields("Acc").Value & "", rs.Fields("MC").Value & "")), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), Trim(rs.Fields("VchNo").Value & ""), rs.Fields("Narration1").Value & "", Format(Val(rs.Fields("amount").Value & ""), "0.00")}

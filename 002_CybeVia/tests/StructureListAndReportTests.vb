@@ -41,4 +41,19 @@ Public Class StructureListAndReportTests
         Assert.Equal("200.00", Rows.Find(Function(r) r(2) = "PCT200").Last())
         Assert.Equal("300.00", Rows.Last().Last())
     End Sub
+    ' A journal whose credit falls short of its debit is listed; a balanced one is not.
+    <Fact>
+    Public Sub MismatchAccountingVouchers_ListsAJournalWhoseDebitAndCreditDiffer()
+        TestCompany.Open()
+        For Each Cr As Double In {150, 200}
+            Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2025, 3, 23), .Vchno = "MM" & Cr, .amount = 200}
+            Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
+                New AccountingVoucherUDT.TranAccBodyDetails With {.Mastercode1 = 1083, .DC_Nature = 1, .DebitAmt = 200},
+                New AccountingVoucherUDT.TranAccBodyDetails With {.Mastercode1 = 4, .DC_Nature = 2, .CreditAmt = Cr}}
+            Call New AccountingVoucherUDT().SaveAccVoucher(Vch, 16, 0)
+        Next
+        Dim Rows As List(Of String()) = Report("MismatchAccVch", "23-03-2025", "23-03-2025")
+        Assert.Equal({"200.00", "150.00", "200.00"}, Rows.Find(Function(r) r(2) = "MM150").Skip(3))
+        Assert.DoesNotContain(Rows, Function(r) r(2) = "MM200")
+    End Sub
 End Class

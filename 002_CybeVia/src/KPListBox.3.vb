@@ -13,6 +13,8 @@ Partial Public Class KPListBox
         ' therefore see a fresh focus state rather than values left over from the last visit. They
         ' are set even when the box turns out to be locked, since the lock test comes later.
         ValidGotFocus = True
+        ' Taken by a click, whose caret would undo the selection below (TextBox1_MouseDown selects again).
+        ClickFocus = Control.MouseButtons <> MouseButtons.None
         ValidTextbox = False
         EnterkeyForDllProcess = False
         EnterKey_GridList = False

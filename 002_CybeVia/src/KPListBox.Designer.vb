@@ -110,6 +110,8 @@ Partial Class KPListBox
     Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
         ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
         If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
+        ' The click that gave the focus placed the caret: the box is typed over, as one reached by Enter.
+        If ClickFocus Then ClickFocus = False : TextBox1.SelectAll()
     End Sub
     Private Sub HideList()
         ListBox1.Visible = False : lblMasterInfo.Visible = False

@@ -9,6 +9,8 @@ Partial Public Class KPListBoxText
     ''' box is empty. A locked box gets no list load here.
     ''' </summary>
     Private Sub TextBox1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.GotFocus
+        ' Taken by a click, whose caret would undo the selection below (TextBox1_MouseDown selects again).
+        ClickFocus = Control.MouseButtons <> MouseButtons.None
         ' If this control already contains a child whose name holds "ListBoxInfo" or
         ' "ListBoxAddress", the loop stops at the first match and the whole handler is skipped.
         ' Nothing is moved, no flags are reset, Text_GotFocus is not raised and the colours stay

@@ -100,6 +100,7 @@ Partial Public Class KPListBoxText
     End Property
 
     Dim ValidTextbox As Boolean
+    Dim ClickFocus As Boolean
     Public NoChangeList As Boolean
     Public StopValidListAfterEnter As Boolean
     ''' <summary>

@@ -430,8 +430,8 @@ Partial Public Class frmItem
         ' Tax category and HSN code are copied from the group only for a new item and only with
         ' GST enabled. Changing the group of an existing item keeps its stored values.
         If ModMasterCode = 0 And CompanyInfoIxdatix.EnableGST = True Then
-            txtTaxCategory.ListBox1.Text = C_MS.MasterItmGrpCateory(txtGrpName.TextBox1.Text, 5)
-            txtTaxCategory.TextBox1.Text = txtTaxCategory.ListBox1.Text
+            txtTaxCategory.TextBox1.Text = C_MS.MasterItmGrpCateory(txtGrpName.TextBox1.Text, 5)
+            txtTaxCategory.ListBox1.Text = txtTaxCategory.TextBox1.Text
             txtHSNCode.TextBox1.Text = C_MS.MasterItmGrpHSNCode(txtGrpName.TextBox1.Text, 5)
         End If
 

@@ -77,6 +77,20 @@ Partial Public Class KPListBox
             Case ListLoadType.State
                 fetchListLoad(Me.ListBox1, Me.TextBox1.Text, "State", 0)
 
+            Case ListLoadType.CountryCompany, ListLoadType.StateCompany
+                ' The company's own country and state (Create / Edit Company and the registration forms):
+                ' Format.dds' countries (DefaultSetting type 1) and states (type 2), the names Create Company accepts.
+                Dim Fmt As New ADODB.Connection
+                Fmt.Open("Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data source = " & My.Application.Info.DirectoryPath & "\Format.dds")
+                Dim Rs As ADODB.Recordset = Fmt.Execute(If(myListLoadType = ListLoadType.StateCompany, "SELECT distinct DefaultName FROM DefaultSetting where mastertype = 2 order by DefaultName asc", "SELECT distinct DefaultName FROM DefaultSetting where mastertype = 1 order by DefaultName asc"))
+                Me.ListBox1.Items.Clear()
+                Do While Not Rs.EOF
+                    Me.ListBox1.Items.Add(Rs.Fields("DefaultName").Value & "")
+                    Rs.MoveNext()
+                Loop
+                Fmt.Close()
+                Me.ListBox1.SelectedIndex = Me.ListBox1.FindString(Me.TextBox1.Text)
+
             Case ListLoadType.CountryFY
                 ' This passes the same key as the Country case above, but through fetchListFY.
                 ' Changing this key does not affect the list that the Country type loads.

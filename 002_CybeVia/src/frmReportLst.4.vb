@@ -24,6 +24,7 @@ Partial Class frmReportLst
             Case 4 : Return "Material Receipt"
             Case 5 : Return "Stock Transfer"
             Case 6 : Return "Production"
+            Case 7 : Return "Unassemble"
             Case 8 : Return "Stock Journal"
             Case 9 : Return "Sales"
             Case 10 : Return "Purchase Return"

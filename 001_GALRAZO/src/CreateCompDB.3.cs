@@ -121,6 +121,14 @@ namespace GALRAZO
 			KP_Master(526, GlobalConstant.ConstMarkupStructure, "Default Markup");
 			// The salesman types (types 117-119, one a salesman slot) whose codes the voucher salesman dialogs require of a slot's salesman (1387-1389).
 			for (int i = 0; i < 3; i++) KP_Master(1387 + i, 117 + i, "Salesman " + (i + 1));
+			// The manufacturing masters the forms fill in by code: the process 1443 a BOM and a job card start with, worker group 1447
+			// and labour account 1450 (a new worker's group and default account), the default worker 1448 and machine 1449 (the
+			// process BOM's and work order's rows).
+			KP_Master(1443, GlobalConstant.ConstMasterProcessMaster, "Default Process", "V3", 201);
+			KP_Master(1447, GlobalConstant.ConstMasterWorkerGroup, "General", "B1", true);
+			KP_Master(1450, GlobalConstant.ConstMasterAcc, "Labour Charges", "ParentGrp", 122, "V10", 0);
+			KP_Master(1448, GlobalConstant.ConstMasterWorker, "Default Worker", "V1", 1450, "V2", 1447);
+			KP_Master(1449, GlobalConstant.ConstMasterMachine, "Default Machine", "V1", 201);
 			if (GSTType == "VAT")
 			{
 				KP_Master(1467, GlobalConstant.ConstMasterBSundry, "VAT", "V9", GlobalConstant.BSNature_VAT);

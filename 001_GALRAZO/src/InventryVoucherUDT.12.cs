@@ -21,6 +21,7 @@ namespace GALRAZO
 			H.SeriesName = GlobalConstant.C_MS.MasterCode2Name(H.SeriesCode);
 			H.PartyName = GlobalConstant.C_MS.MasterCode2Name(H.Party);
 			H.MatCentName = GlobalConstant.C_MS.MasterCode2Name(H.MatCent);
+			LoadJobCardHeader(ref H);
 			return H;
 		}
 

@@ -91,6 +91,7 @@ namespace GALRAZO
 			GlobalConstant.KP_CheckList(VchCode, Added ? 1 : 2, 2, vchData.UserName);
 			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 1, vchData.GridInfo, Progress);
 			GlobalConstant.KP_Query("Update Tran2 set v80 = ? where vchcode = ? and TranType = 1", 1, vchData.Party, VchCode);
+			SaveJobCardHeader(vchData, InventryVchtype, VchCode);
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherBSundry(vchData, InventryVchtype, VchCode);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);

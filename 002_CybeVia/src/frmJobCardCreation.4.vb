@@ -183,6 +183,7 @@ Partial Public Class frmJobCardCreation
 
         ' All twenty OFld_Vch slots are blanked first, so a voucher with no VchOtherInfo row shows
         ' nothing left over from an earlier load.
+        ReDim OFld_Vch(20)
         For InvOtherInfoCnt = 0 To 19
             OFld_Vch(InvOtherInfoCnt) = ""
         Next

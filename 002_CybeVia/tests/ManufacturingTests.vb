@@ -1,0 +1,79 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Manufacturing masters and vouchers made through their forms on GALRAZO's shared test company; the forms' questions
+' (frmMsgYesNo) are answered Ok, their messages closed.
+Public Class ManufacturingTests
+    Private Shared Sub Run(F As Form, Handler As String)
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgYesNo Then
+                                           Open.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                       ElseIf Open.Modal Then
+                                           Open.Close()
+                                       End If
+                                   Next
+                               End Sub
+            T.Start()
+            F.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        End Using
+    End Sub
+
+    Private Shared Sub Load(F As Form)
+        F.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+    End Sub
+
+    ' A form whose grids lay themselves out on their own Load: shown, as the menu shows it.
+    Private Shared Sub Open(F As Form)
+        F.Show()
+        Application.DoEvents()
+    End Sub
+
+    ' Master > Worker > Add on a new company: the form starts with the predefined worker group and labour account, so a
+    ' worker saves with only its name typed (the account box hidden without labour accounting).
+    <Fact>
+    Public Sub WorkerAdd_NameOnly_SavesUnderThePredefinedGroupAndAccount()
+        TestCompany.Open()
+        Using F As New CybeVia.frmWorker
+            Load(F)
+            F.txtName.TextBox1.Text = "Ravi Kumar"
+            Run(F, "cmdSave_Click")
+        End Using
+        Dim Rs As ADODB.Recordset = TestCompany.Rows("Select V1, V2 from Master1 where MasterType = 210 and Name = 'Ravi Kumar'")
+        Assert.Equal(1, Rs.RecordCount)
+        Assert.Equal(1450.0, CDbl(Rs.Fields("V1").Value))
+        Assert.Equal(1447.0, CDbl(Rs.Fields("V2").Value))
+    End Sub
+
+    ' Transactions > Job Card > Add (Shirt, 10) and its Modify: the job card keeps its item and quantity and its default
+    ' process line, and Modify shows them again.
+    <Fact>
+    Public Sub JobCardAdd_KeepsItemQuantityAndProcess_ModifyShowsThem()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "JC Shirt", .MCName = 201, .MainUnit = 1149}, Nothing, Nothing)
+        Using F As New CybeVia.frmJobCardCreation With {.InventryVchtype = 42, .tmpSeriescode = 1454}
+            Open(F)
+            F.txtVchNo.TextBox1.Text = "JC-T1"
+            F.txtItemToProduce.TextBox1.Text = "JC Shirt"
+            F.txtMainQty.TextBox1.Text = "10"
+            Run(F, "cmdSave_Click")
+        End Using
+        Dim Code As Long = 0
+        For i As Integer = 1 To 100
+            Dim Rs As ADODB.Recordset = TestCompany.Rows("Select vchcode from Tran1 where vchtype = 42 and ltrim(VchNo) = 'JC-T1'")
+            If Not Rs.EOF Then Code = CLng(Rs.Fields("vchcode").Value) : Exit For
+            Threading.Thread.Sleep(100) : Application.DoEvents()
+        Next
+        Assert.NotEqual(0L, Code)
+        Assert.Equal(1443.0, CDbl(TestCompany.Rows("Select mastercode1 from Tran2 where vchcode = " & Code & " and TranType = 1").Fields("mastercode1").Value))
+        Using F As New CybeVia.frmJobCardCreation With {.InventryVchtype = 42, .tmpSeriescode = 1454, .ModVchCode = Code}
+            Open(F)
+            Assert.Equal("JC Shirt", F.txtItemToProduce.TextBox1.Text)
+            Assert.Equal(10.0, Val(F.txtMainQty.TextBox1.Text))
+        End Using
+    End Sub
+End Class

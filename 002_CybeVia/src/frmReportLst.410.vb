@@ -14,7 +14,7 @@ Partial Class frmReportLst
     Private Sub MastList_DoubleClick(sender As Object, e As EventArgs) Handles MastList.DoubleClick
         If MastList.FocusedItem Is Nothing OrElse MastList.FocusedItem.Tag Is Nothing Then Exit Sub
         Dim V As Long() = MastList.FocusedItem.Tag, At As Integer = MastList.FocusedItem.Index
-        OpenVch(V(0), V(1), V(2))
+        If Not OpenVchQC(V) Then OpenVch(V(0), V(1), V(2))
         ' The report is loaded again to show the voucher as saved, unless "Don't Refresh Report After Data Modification" is ticked.
         If checkRefreshed.Checked Then Exit Sub
         frmReportLst_Load(Me, EventArgs.Empty)

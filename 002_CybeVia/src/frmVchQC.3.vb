@@ -21,7 +21,7 @@ Partial Public Class frmVchQC
         For i As Integer = 0 To KpGridW1.Grid.RowCount - 1
             ' Totalling stops at the first row whose item cell is empty. Filled rows below a blank
             ' row are left out of the totals.
-            If Len(KpGridW1.Grid.Rows(i).Cells.Item(GrdTag_Item).Value) = 0 Then Exit For
+            If Len(KpGridW1.Grid.Rows(i).Cells.Item(GrdTag_Item).Value & "") = 0 Then Exit For
             MainQty += KpGridW1.Grid.Rows(i).Cells.Item(GrdTag_MainQty).Value
             MainShort += KpGridW1.Grid.Rows(i).Cells.Item(GrdTag_MainShort).Value
             MainRejected += KpGridW1.Grid.Rows(i).Cells.Item(GrdTag_MainRejected).Value

@@ -28,6 +28,8 @@ Partial Public Class frmVchQC
         End If
         KpGridW1.Grid.ColumnHeadersHeight = 46
         Call Modify_vch()
+        ' The QC is dated as its voucher to begin with (the save refuses an earlier date).
+        txtDate.TextDateBefore = Dated
     End Sub
 
     ' Enter moves to the next visible cell of the row, then to the next row's first short cell, and from the last row to Save.

@@ -76,4 +76,25 @@ Public Class ManufacturingTests
             Assert.Equal(10.0, Val(F.txtMainQty.TextBox1.Text))
         End Using
     End Sub
+
+    ' Transactions > Purchase > QC List: a purchase's row opens its quality check (frmVchQC), whose save keeps the QC
+    ' (VchQCItems), which the list reads as Done.
+    <Fact>
+    Public Sub PurchaseQC_OpenedAndSaved_KeepsTheQualityCheck()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "QC Cloth", .MCName = 201, .MainUnit = 1149}, Nothing, Nothing)
+        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'QC Cloth'").Fields("Code").Value)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 251, .VchDate = New Date(2024, 4, 11), .Vchno = "QC1", .Party = 1083, .MatCent = 201}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 50 : Vch.GridInfo(0).MainUnit = 1149 : Vch.GridInfo(0).MatCentCode = 201
+        Dim Code As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 2, Nothing, 0, "QCT", Date.MinValue, False, False)
+        Using F As New CybeVia.frmVchQC With {.ModVchCode = Code, .InventryVchtype = 2, .tmpSeriescode = 251}
+            Open(F)
+            Assert.Equal("QC Cloth", F.KpGridW1.Grid.Rows(0).Cells(0).Value & "")
+            Run(F, "cmdSave_Click")
+        End Using
+        Dim Rs As ADODB.Recordset = TestCompany.Rows("Select ItemCode, v1 from VchQCItems where vchcode = " & Code & " and Srno = 1")
+        Assert.Equal(CDbl(Item), CDbl(Rs.Fields("ItemCode").Value))
+        Assert.Equal(50.0, CDbl(Rs.Fields("v1").Value))
+    End Sub
 End Class

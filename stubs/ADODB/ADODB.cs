@@ -140,7 +140,9 @@ namespace ADODB
         {
             get
             {
-                int i = Index is string s ? rs.Names.FindIndex(n => string.Equals(n, s, StringComparison.OrdinalIgnoreCase))
+                // A name given twice (a table's column by "*" and a computed column named as it) is the computed one, as Jet
+                // names the table's column after its table there.
+                int i = Index is string s ? rs.Names.FindLastIndex(n => string.Equals(n, s, StringComparison.OrdinalIgnoreCase))
                                           : Convert.ToInt32(Index, CultureInfo.InvariantCulture);
                 if (i < 0 || i >= rs.Names.Count)
                     throw JetSql.Error("Item cannot be found in the collection corresponding to the requested name or ordinal.", 3265);

@@ -92,7 +92,7 @@ namespace GALRAZO
 			"1 PhysicalStkTrack(SrNo LONG,AltQty DOUBLE,AltUnit,ConFAU,ConFSU,ConFTypeAU,ConFTypeSU,FormID,ItemCode LONG,ItemName,MainQty DOUBLE,MainUnit,MCCode LONG,MRP DOUBLE,ParaBCN,SerialNo LONG,SeriesCode LONG,SubQty DOUBLE,SubUnit,TranType LONG,AddFld1..3,Desc1..20,Para1..5)",
 			"2 PreDefineParameter(MasterCode LONG,Alias,AltConFac,FormID,HSNCode LONG,ItemGrpCode LONG,Name,ParameterSrno LONG,SpcAltConFac,SpcSubConFac,SubConFac)",
 			"1 PrintCategory(BillSundry YESNO,BroughtDown YESNO,CarryOver YESNO,FieldName,Footer YESNO,GrandTotal YESNO,Header YESNO,ItemDetails YESNO,SubHeader YESNO,SubTotal YESNO,Title)",
-			"1 ProcessBomMaster(MasterCode LONG,Srno LONG,AltQty DOUBLE,bin,ItemCode LONG,MC,ModeType,processCode LONG,Qty DOUBLE,remark MEMO,SubQty DOUBLE,remark1)",
+			"1 ProcessBomMaster(MasterCode LONG,Srno LONG,AltQty DOUBLE,bin,ItemCode LONG,MC,ModeType,processCode LONG,Qty DOUBLE,remark MEMO,SubQty DOUBLE,remark1,Unit DOUBLE,WorkArea,Price DOUBLE,Amount DOUBLE,MainQty DOUBLE,ParamYesNo YESNO,Worker DOUBLE,Machine DOUBLE,LabourCharges DOUBLE,Wastage DOUBLE,ProcessMC DOUBLE,ItemType DOUBLE,WastageType DOUBLE,BaseItem DOUBLE,CostCal DOUBLE)",
 			"1 ProcessBomParameter(FormID,Mastercode LONG,GridSrNo LONG,ProcessCode LONG,ItemCode LONG,MCCode LONG,BinCode LONG,Srno LONG,P1..5,V1..2 DOUBLE)",
 			"1 QCINOUT(FormID,SrNo LONG)",
 			"1 RCMGSTPost(SrNo LONG,RCMNature,PartyName,AccName,VchNo,VchDate,HSNCode,ITCElibility,TaxRate DOUBLE,TaxableAmt DOUBLE,IGSTPer DOUBLE,IGSTAmt DOUBLE,CGSTPer DOUBLE,CGSTAmt DOUBLE,SGSTPer DOUBLE,SGSTAmt DOUBLE,CessPer DOUBLE,CessAmt DOUBLE,AcessPer DOUBLE,AcessAmt DOUBLE,StateCode LONG,UnitCode LONG)",

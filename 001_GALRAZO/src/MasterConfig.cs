@@ -1435,7 +1435,7 @@ namespace GALRAZO
 			return MasterCode;
 		}
 
-		private const string MapProcessBOMRow = "SrNo=Srno,AltQty=AltQty,Bin=bin,ItemCode=ItemCode,MC=MC,ModeType=ModeType,ProcessCode=processCode,Qty=Qty,Remark=remark,SubQty=SubQty,Remark1=remark1";
+		private const string MapProcessBOMRow = "SrNo=Srno,AltQty=AltQty,Bin=bin,ItemCode=ItemCode,MC=MC,ModeType=ModeType,ProcessCode=processCode,Qty=Qty,Remark=remark,SubQty=SubQty,Remark1=remark1,Unit=Unit,WorkArea=WorkArea,Price=Price,Amount=Amount,MainQty=MainQty,ParamYesNo=ParamYesNo,Worker=Worker,Machine=Machine,LabourCharges=LabourCharges,Wastage=Wastage,ProcessMC=ProcessMC,ItemType=ItemType,WastageType=WastageType,BaseItem=BaseItem,CostCal=CostCal";
 		private const string MapProcessBOMParam = "GridSrNo=GridSrNo,ProcessCode=ProcessCode,ItemCode=ItemCode,MCCode=MCCode,BinCode=BinCode,SrNo=Srno,P1=P1,P2=P2,P3=P3,P4=P4,P5=P5,V1=V1";
 
 		// A process BOM with its process/item rows (ProcessBomMaster), each carrying the BOM's code, and an

@@ -197,7 +197,7 @@ namespace GALRAZO
 			return (udtMasterProcess)CopyByName(MasterConfig.LoadProcessMaster(MasterCode), typeof(udtMasterProcess));
 		}
 		// The process BOM with its kept rows that name an item as the work order reads them (udtMasterProcessBOMGridDetails):
-		// each row of the BOM's master code, its quantity as the main quantity, its mode as a code (1 output, 2 input goods),
+		// each row of the BOM's master code, its quantity as the main quantity, its mode as a code (1 output, 2 input goods), its working area as a code (1 in-house, 2 outside job work, 3 open area),
 		// and an empty row after the last, where the readers stop.
 		public static udtMasterProcessBOM LoadProcessBOMMaster(long MasterCode, string FormID)
 		{
@@ -210,6 +210,7 @@ namespace GALRAZO
 				udtMasterProcessBOMGrid Row = (udtMasterProcessBOMGrid)CopyByName(R, typeof(udtMasterProcessBOMGrid));
 				Row.MasterCode = MasterCode; Row.MainQty = R.Qty; Row.MC = (long)Conversion.Val(R.MC);
 				Row.ModeTypeCode = Array.IndexOf(new string[] { "Output Goods", "Input Goods" }, R.ModeType) + 1;
+				Row.WorkAreaCode = Array.IndexOf(new string[] { "In-house", "OS.Job Work", "Open Area" }, R.WorkArea) + 1;
 				Rows.Add(Row);
 			}
 			Rows.Add(new udtMasterProcessBOMGrid());

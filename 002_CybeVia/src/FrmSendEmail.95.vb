@@ -45,7 +45,7 @@ Partial Public Class FrmSendEmail
         If Msg = "" Then
             Try
                 Using Mail As New Net.Mail.MailMessage()
-                    Mail.From = New Net.Mail.MailAddress(CStr(If(Len(Trim(CnfgFrom & "")) > 0, CnfgFrom, CnfgUserName)))
+                    Mail.From = New Net.Mail.MailAddress(CStr(CnfgUserName & ""), Trim(CnfgFrom & ""))
                     If Len(Trim(CnfgReplyTo & "")) > 0 Then Mail.ReplyToList.Add(CStr(CnfgReplyTo))
                     For Each Pair In New Object()() {New Object() {txtTo, Mail.To}, New Object() {txtCC, Mail.CC}, New Object() {txtBcc, Mail.Bcc}}
                         For Each A As String In Split(Replace(CType(Pair(0), KPTextBox).TextBox1.Text, ";", ","), ",")

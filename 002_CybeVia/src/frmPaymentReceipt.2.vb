@@ -127,6 +127,8 @@ Partial Public Class frmPaymentReceipt
         InstruMentEnable = False
 
         Setgrid()
+        ' The voucher arrays (bill references of each row and the rest) start empty, as after a save.
+        RefreshFormCntrl()
 
     End Sub
     ''' <summary>

@@ -177,7 +177,8 @@ Partial Public Class frmPaymentReceipt
         ' Val gives 0 for blank or non-numeric text, so a blank amount is blocked too. Val("") is
         ' 0 and Val("12abc") is 12. Exiting here leaves the cursor in the amount cell until a
         ' non-zero value is entered.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Credit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "C" Then
+        ' Only Enter is checked: a digit typed there opens the amount box.
+        If e.KeyCode = Keys.Enter And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Credit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "C" Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -187,7 +188,7 @@ Partial Public Class frmPaymentReceipt
             frmMsgOk.Dispose()
             Exit Sub
 
-        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Debit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "D" Then
+        ElseIf e.KeyCode = Keys.Enter And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Debit And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) = 0 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = "D" Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -206,10 +207,8 @@ Partial Public Class frmPaymentReceipt
             ListMaster.Focus()
             ListMaster.TextBox1.Text = ""
             ListMaster.TextBox1.SelectionStart = 1
-            SendKeys.Send(" ")
-            ' Space followed by backspace sends the account list a text change while leaving its
-            ' search text empty.
-            SendKeys.Send("{backspace}")
+            ' No space and backspace are sent into the empty box: the list would take that
+            ' backspace as one on an empty box, which clears the list and leaves it.
             EnterKey_NotValid = True
             Exit Sub
 

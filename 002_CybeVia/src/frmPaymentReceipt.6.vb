@@ -169,9 +169,9 @@ Partial Public Class frmPaymentReceipt
         Dim j, tmpVchRow, tmpAddVchRow As Integer, tmpVchnarration As String
         Dim tmpDrCrOption As Integer
         For SalesRow = 0 To KpGridW1.Grid.RowCount - 1
-            ' Validation stops at the first row with an empty D/C, so rows after it are not
-            ' checked.
-            If Len(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_DC).Value) = 0 Then Exit For
+            ' Validation stops at the first row with an empty D/C, or with only the D/C that Enter
+            ' on the last narration carries to the next row, so rows after it are not checked.
+            If Len(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_DC).Value) = 0 Or (Len(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_Account).Value) = 0 And Len(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_Debit).Value) = 0 And Len(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_Credit).Value) = 0) Then Exit For
             If UCase(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_DC).Value) = "D" And Len(KpGridW1.Grid.Rows(SalesRow).Cells(GrdTag_Debit).Value) = 0 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo

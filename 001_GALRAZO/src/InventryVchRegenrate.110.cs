@@ -31,7 +31,8 @@ namespace GALRAZO
         //                       free quantity, signed by MCBinSign; amounts are the line's net amount. A stock
         //                       transfer line also gets its inward rows at the voucher's target centre (Tran1
         //                       v1), in each row's target bin (else that centre's default bin). A cancelled
-        //                       voucher (Tran1 Cancelled) posts no rows. Gives True when the rows were rebuilt.
+        //                       voucher (Tran1 Cancelled) posts no rows. Rows dated other than the voucher (a
+        //                       modified date) are rebuilt too. Gives True when the rows were rebuilt.
         public bool Regenrate_MCBin(long VchCode)
         {
             ADODB.Recordset H = GlobalConstant.KP_Query("Select vchtype, VchNo, dated, v1 From Tran1 where vchcode = ?", 1, VchCode);
@@ -70,15 +71,17 @@ namespace GALRAZO
                 L.MoveNext();
             }
             string[] Cols = { "MasterCode", "MCSrNo", "SrNo", "MasterCode1", "MasterCode2", "TargetBin", "V1", "V2", "V3", "V4", "V5", "V6" };
-            ADODB.Recordset B = GlobalConstant.KP_Query("Select " + string.Join(",", Cols) + " From MasterBinItem where vchcode = ? order by MCSrNo, SrNo", 1, VchCode);
+            ADODB.Recordset B = GlobalConstant.KP_Query("Select Dated, " + string.Join(",", Cols) + " From MasterBinItem where vchcode = ? order by MCSrNo, SrNo", 1, VchCode);
             System.Text.StringBuilder Have = new System.Text.StringBuilder(), Want = new System.Text.StringBuilder();
             while (!B.EOF)
             {
+                Have.Append(Conversions.ToString(B.Fields["Dated"].Value)).Append(';');
                 foreach (string c in Cols) Have.Append(System.Math.Round(RegenDbl(B, c), 4)).Append(';');
                 B.MoveNext();
             }
             foreach (object[] R in Rows)
             {
+                Want.Append(Conversions.ToString(H.Fields["dated"].Value)).Append(';');
                 foreach (object v in R) Want.Append(System.Math.Round((double)v, 4)).Append(';');
             }
             if (Have.ToString() == Want.ToString()) return false;

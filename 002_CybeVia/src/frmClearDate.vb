@@ -27,6 +27,16 @@ Public Class frmClearDate
     ' Clear Entry Y keeps the Clearing Date for the line, N takes it away; Clear Full Voucher Y does so for every line
     ' of the voucher on the same bank.
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        ' The Clearing Date is read as the date box reads it on Enter (ChkDate, parts left out taken from the last
+        ' date); a blank or text that is no date is refused rather than kept as 01-01-0001.
+        If txtUnderLine.TextBox1.Text = "Y" Then
+            If Len(Trim(KpTextBox2.TextBox1.Text)) = 0 OrElse Not ChkDate(KpTextBox2.TextBox1.Text, True) Then
+                YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo : frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "Invalid Clearing Date." : frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose()
+                KpTextBox2.Focus()
+                Exit Sub
+            End If
+            KpTextBox2.TextBox1.Text = LastCheckDate
+        End If
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select SrNo From Tran2 Where trantype = 0 And vchcode = ? And mastercode1 = ? And (? = 'Y' Or SrNo = ?)", 1, tmpvchcode, tmpmastercode, KpTextBox1.TextBox1.Text, tmpsrno)
         Do While Not rs.EOF
             GlobalConstant.KP_Query("Delete From BankRCOpn Where Vchcode = ? And SrNo = ?", 1, tmpvchcode, rs.Fields("SrNo").Value)

@@ -93,6 +93,7 @@ namespace GALRAZO
 			GlobalConstant.KP_Query("Update Tran2 set v80 = ? where vchcode = ? and TranType = 1", 1, vchData.Party, VchCode);
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherBSundry(vchData, InventryVchtype, VchCode);
+			SaveInvVoucherSettlement(vchData, VchCode);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
 			AccountingVoucherUDT.SaveVchBillRefs(VchCode, vchData.VchDate, vchData.OpnInfo);
 			InventryVchRegenrate Regenrate = new InventryVchRegenrate();

@@ -183,6 +183,7 @@ Partial Public Class frmInventryVch
         Next
         If txtParty.Visible Then loadChanges(HeaderParty_ChangeIndex)
         If txtMatCent.Visible Then loadChanges(HeaderMatCentre_ChangeIndex)
+        If Not SettleVoucher() Then Exit Sub
         If CheckWarning_BeforeSave() = False Then Exit Sub
         cmdSave.Enabled = False
         vchData.VchAmount = vchData.VchNetAmt

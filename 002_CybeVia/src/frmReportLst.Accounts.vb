@@ -1,8 +1,8 @@
 ' frmReportLst's accounting, TDS, TCS, VAT and GST reports: True where NewMasterType is one of them. The accounting
 ' ones here read the account lines (Tran2 trantype 0), the bill references (MasterOpening) and the account masters; the
 ' GST and VAT ones, in frmReportLst.Accounts2, read GSTSummary; the cost centre ones, in frmReportLst.CostCentre, read
-' TranCostCenter. Reports whose data no form of the program saves (interest rates, foreign currency amounts, settlements)
-' show their columns with no rows.
+' TranCostCenter; the settlement ones, in frmReportLst.Settlement, read Settlement. Reports whose data no form of the
+' program saves (interest rates, foreign currency amounts) show their columns with no rows.
 Partial Class frmReportLst
     Private Function LoadAccountReport() As Boolean
         Select Case NewMasterType
@@ -23,8 +23,8 @@ Partial Class frmReportLst
             Case "DepreciationReportCompAct" : AccDepreciation("Depreciation Chart as per Company Act", True)
             Case "PDCReport" : AccPendingPDC()
             Case "MutliCurrencyLedger" : AccNoData("Multi Currency Ledger", "Particulars", "Date", "Vch No.", "Currency", "Debit", "Credit", "Balance")
-            Case "SattelmentDetails" : AccNoData("Settlement Details", "Party", "Date", "Vch No.", "Cash", "Cheque", "Card", "Party")
-            Case "SattelmentSummary" : AccNoData("Settlement Summary", "Mode", "Amount")
+            Case "SattelmentDetails" : AccSettlementDetails()
+            Case "SattelmentSummary" : AccSettlementSummary()
             Case "PTfile" : AccNoData("PT File", "Account", "Amount")
             Case "costcentreledger" : AccCostCentreLedger()
             Case "costcentretrialalpha" : AccCostCentre("CC Trial Balance (Normal)", "Cost Centre", "T.MasterCode2", "")

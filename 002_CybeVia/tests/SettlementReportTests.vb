@@ -1,0 +1,30 @@
+Imports System.Reflection
+Imports System.Linq
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports Xunit
+
+' A sale settled in cash and on the party's account: its save keeps the settlement, which Settlement Details and
+' Settlement Summary show.
+Public Class SettlementReportTests
+    Private Shared Function Report(ByVal Key As String) As List(Of String())
+        Using F As New frmReportLst With {.NewMasterType = Key, .ReportFilters = New ArrayList From {"01-04-2024", "30-04-2024"}}
+            GetType(frmReportLst).GetMethod("frmReportLst_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+            Return F.MastList.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToList()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SettledSale_IsKept_AndBothReportsShowIt()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "SET Party", .PrintName = "SET Party", .AliasName = "", .ParentGrp = 116}, 2)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 11), .Vchno = "SET1", .Party = Party, .VchAmount = 500, .VchNetAmt = 500}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        Vch.GridInfo(0).ItemCode = 4 : Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 1 : Vch.GridInfo(0).NetAmt = 500
+        Vch.udtVchSettlementDet = New InventryVoucherUDT.udtVchSettlement With {.AccountCash = "1083", .AmtCash = 300, .AccountParty = CStr(Party), .AmtParty = 200}
+        Call New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "SETSA", Date.MinValue, False, False)
+        Assert.Equal({"SET Party", "11-04-2024", "SET1", "300.00", "0.00", "0.00", "200.00"}, Report("SattelmentDetails").First(Function(r) r(2) = "SET1"))
+        Dim Summary As List(Of String()) = Report("SattelmentSummary")
+        Assert.Equal("200.00", Summary.First(Function(r) r(0) = "Party")(1))
+    End Sub
+End Class

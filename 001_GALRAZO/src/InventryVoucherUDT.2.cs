@@ -95,6 +95,7 @@ namespace GALRAZO
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherTransport(vchData, InventryVchtype, VchCode, FormID);
 			SaveInvVoucherBSundry(vchData, InventryVchtype, VchCode);
+			SaveInvVoucherSettlement(vchData, VchCode);
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
 			AccountingVoucherUDT.SaveVchBillRefs(VchCode, vchData.VchDate, vchData.OpnInfo);
 			InventryVchRegenrate Regenrate = new InventryVchRegenrate();

@@ -64,7 +64,7 @@ Public Class ManufacturingTests
         End Using
         Dim Code As Long = 0
         For i As Integer = 1 To 100
-            Dim Rs As ADODB.Recordset = TestCompany.Rows("Select vchcode from Tran1 where vchtype = 42 and ltrim(VchNo) = 'JC-T1'")
+            Dim Rs As ADODB.Recordset = TestCompany.Rows("Select vchcode from Tran2 where TranType = 1 and vchcode In (Select vchcode from Tran1 where vchtype = 42 and ltrim(VchNo) = 'JC-T1')")
             If Not Rs.EOF Then Code = CLng(Rs.Fields("vchcode").Value) : Exit For
             Threading.Thread.Sleep(100) : Application.DoEvents()
         Next

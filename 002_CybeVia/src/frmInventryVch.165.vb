@@ -152,8 +152,8 @@ Partial Public Class frmInventryVch
     Private Function checkAutoCreate_Ref(ByRef VchType As Long, ByRef ItemCode As Long) As Boolean
         checkAutoCreate_Ref = False
         Dim TmpRS As New ADODB.Recordset
-        ' Only voucher type 12 is checked; every other type returns False.
-        If InventryVchtype = 12 Then
+        ' Only the voucher types that make their own references (AutoRefOption) are checked; every other type returns False.
+        If AutoRefOption() Then
             ' Quantity entered (MainQty plus FreeMU) minus quantity already referenced, for this
             ' form and item. For example, 10 plus 2 free against 12 referenced gives 0.
             TmpRS = C_EQ.RunTmpSqlQueryReturn("select sum(a.MainQty+a.FreeMU) - sum(b.MainQty) as mytotal from [tran2]  as a left join [Vchitemref] as b on a.itemcode=b.itemcode where a.FormID = '" & Replace(FormID, "'", "''") & "' and b.FormID = '" & Replace(FormID, "'", "''") & "' and a.ItemCode = " & ItemCode & " and b.ItemCode = " & ItemCode & "", 1)

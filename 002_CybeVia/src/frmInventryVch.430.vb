@@ -49,15 +49,31 @@ Partial Public Class frmInventryVch
         Me.Enabled = True
     End Sub
 
-    ' Save of a sale order with Auto Create / Adjust Order References on: each item whose quantity its References step
-    ' left unreferenced (checkAutoCreate_Ref) gets its order references (AutoCreateVchRef, numbered after the voucher) as
-    ' working rows of this voucher, which its save writes, so the order stays pending for the sales against it.
+    ' Save of an order, challan or indent with its type's Auto Create / Adjust References option on (AutoRefOption): each
+    ' item whose quantity its References step left unreferenced (checkAutoCreate_Ref) gets its references (AutoCreateVchRef,
+    ' numbered after the voucher, of the RecType its mode and type give) as working rows of this voucher, which its save
+    ' writes, so it stays pending for the vouchers made against it.
     Private Sub OrderRef_AutoCreate()
-        If InventryVchtype <> 12 Or Not ConfInventoryVij.udtInvSaleOrderDet.AutoCreateAdjOrdReference Then Exit Sub
+        If Not AutoRefOption() Then Exit Sub
         Dim Rt As ModeTypeRectype.udtRectypeID = ModeTypeRectype.GetVchRectypeID(InventryVchtype, txtMode.TextBox1.Text, txtType2.TextBox1.Text)
         For Each L As TranInvBodyDetails In vchData.GridInfo
             If L.ItemCode <> 0 AndAlso checkAutoCreate_Ref(InventryVchtype, L.ItemCode) Then AutoCreateVchRef(vchData.Party, vchData.MatCent, C_MS.MasterMC2BinDefCode(vchData.MatCent), L.ItemCode,
                 C_MS.MasterCode2ParGrpCode(L.ItemCode), Rt.newRectypeID, Rt.AdjRectypeID, vchData.Vchno, ModVchCode, InventryVchtype, vchData.VchDate, FormID)
         Next
     End Sub
+
+    ' The Auto Create / Adjust References option of this voucher type: sale (12) and purchase (13) orders, delivery notes (11)
+    ' and material receipt notes (4) as sale and purchase challans, indents (31).
+    Private Function AutoRefOption() As Boolean
+        With ConfInventoryVij
+            Select Case InventryVchtype
+                Case 12 : Return .udtInvSaleOrderDet.AutoCreateAdjOrdReference
+                Case 13 : Return .udtInvPurchaseOrderDet.POAutoCreateAdjOrdReference
+                Case 11 : Return .udtInvSaleChalanDet.AutoCreateAdjChallanRef
+                Case 4 : Return .udtInvPurchaseChalanDet.PCAutoCreateAdjChallanRef
+                Case 31 : Return .udtInvIndentDet.AutoCreateAdjIndentRef
+            End Select
+        End With
+        Return False
+    End Function
 End Class

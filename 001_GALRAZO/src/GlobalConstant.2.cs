@@ -581,7 +581,7 @@ namespace GALRAZO
 			GoodsReciept = 141,
 			WASTAGE = 142,
 			JOB_WORK_RECEIPT = 143,
-			STOCK_TRANSFER_OUT_SITE = 144,
+			STOCK_TRANSFER_OUT_SITE = JobWorkTransfer,
 			MATERIAL_REQUISITION = 145,
 			Deliveryreturns = 146,
 			DamageEntry = 147,

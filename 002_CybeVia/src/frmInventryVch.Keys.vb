@@ -190,10 +190,12 @@ Partial Public Class frmInventryVch
         vchData.UserName = CurrentUser
         OrderRef_AutoCreate()
         BillRef_AutoCreate()
+        JobWorkTransfer_Details()
         Dim VchCode As Long = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         cmdSave.Enabled = True
         ' 0: a question of the save was answered No, and the voucher stays in the form unsaved.
         If VchCode = 0 Then Exit Sub
+        JobWorkTransfer_Save(VchCode)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         PrintAfterSave(VchCode)
         If ModVchCode > 0 Then

@@ -22,6 +22,9 @@ namespace GALRAZO
 		// The item grid's columns as frmInventryVch reads them from GridSetting (GridID GrdTag_ + name).
 		private static readonly string[] KP_GridIDs = "ItmName,PriceCategory,ItemGRP,MC,ItemAddFld1,ItemAddFld2,ItemAddFld3,ItemMRP,Qty,FreeQty,FreeUnit,MainQty,Unit,FreeMU,ListPriceMU,AltQty,AltUnit,FreeAU,ConFAU,ConFTypeAU,ListPriceAU,SubQty,SubUnit,FreeSU,ConFSU,ConFTypeSU,ListPricesU,ListPriceAllUnit,RatePerUnit,ListPriceSU,BCN,ItemSrno,ItemMultiPriceLst,ItemMultiPriceName,Para1,Para2,Para3,Para4,Para5,Discount1,DisAmt1,Discount2,DisAmt2,Discount3,DisAmt3,Discount4,DisAmt4,Discount5,DisAmt5,TotalDis,AfterDiscount,Markup1,MarkAmt1,Markup2,MarkAmt2,Markup3,MarkAmt3,Markup4,MarkAmt4,Markup5,MarkAmt5,TotalMrk,NetPriceAllUnit,PerUnitSelection,TrackingID,NetPriceMU,NetPriceAU,NetPriceSU,AmtBeforTax,IGSTPer,IGSTAmt,CessIGSTPer,CessIGSTAmt,ACessIGSTPer,ACessIGSTAmt,SGSTPer,SGSTAmt,TaxPer,CGSTPer,CGSTAmt,TaxType,TaxAmt,NetAmt,NotionalPer,NotionalAmt,DisStructure,MarkStructure,MainUnit,HSNCode,AccountPost,Alias,ItemMasterAlias".Split(',');
 
+		// The packing list's grid columns (GridID GrdTag_ + name), in FrmPackLstGridConfig's order.
+		private static readonly string[] KP_PackGridIDs = "ItemName,Qty,Unit,PackingNo,Marka,PackedQty,PackedUnit,AltQty,AltUnit,AltConUnit,AltConFactor,SubQty,SubUnit,SubConUnit,SubConFactor,GrossWeight,Value,Remarks,Desc1,Desc2,Desc3,Desc4,Desc5,Desc6,Desc7,Desc8,Desc9,Desc10,Desc11,Desc12,Desc13,Desc14,Desc15,Desc16,Desc17,Desc18,Desc19,Desc20".Split(',');
+
 		// The item list's fields (frmAccItemList.LoadItemMaster); Name is shown, the others are offered.
 		private const string KP_ItemListFields = "Name,Alias,Print_Name,Under_Group,Alternate_Unit,Applied_On_Sub_Price,Category1,Category2,Conversion_Factor_Alternate,Conversion_Type_Alternate,Converstion_Factor_Packing,Converstion_Factor_Sub,Converstion_Type_Sub,Description1,Description10,Description2,Description3,Description4,Description5,Description6,Description7,Description8,Description9,Expiry_Days,Freeze_MC,HSN_GST_Code,Main_Unit,MC_Name,Minimum_Aliternate_Price,Minimum_Main_Price,Minimum_Sub_Price,MRP_Alternate,MRP_Main,MRP_Sub,Note1,Note2,Opening_Balance_Alternate,Opening_Balance_Main,Opening_Balance_Sub,Opening_Stock_Value_Main,Option_Field1,Option_Field10,Option_Field11,Option_Field12,Option_Field13,Option_Field14,Option_Field15,Option_Field16,Option_Field17,Option_Field18,Option_Field19,Option_Field2,Option_Field20,Option_Field3,Option_Field4,Option_Field5,Option_Field6,Option_Field7,Option_Field8,Option_Field9,Packing_Unit,Pick_Item_Info,Purchase_Account_Name,Purchase_Applied_On_Price,Purchase_Compound_Discount,Purchase_Compound_Markup,Purchase_Default_Unit,Purchase_Discount,Purchase_Markup,Purchase_Notional_Value,Purchase_Price_Allternate,Purchase_Price_Main,Purchase_Price_Packing,Purchase_Price_Sub,Purchase_Specify_Discount,Purchase_Specify_Markup,Sale_Account_Name,Sale_Applied_On_Price,Sale_Compound_Discount,Sale_Compound_Markup,Sale_Default_Unit,Sale_Discount,Sale_Markup,Sale_Notional_Value,Sale_Price_Alternate,Sale_Price_Main,Sale_Price_Packing,Sale_Price_Sub,Sale_Specify_Discount,Sale_Specify_Markup,SaleMan_Applied_On1,SaleMan_Applied_On2,SaleMan_Applied_On3,SaleMan_Commission,Saleman_Commission1,Saleman_Commission2,Saleman_Commission3,SaleMan_Mode,SaleMan_Mode1,SaleMan_Mode2,SaleMan_Mode3,SaleMan_Name1,SaleMan_Name2,SaleMan_Name3,Self_Price_Alternate,Self_Price_Main,Self_Price_Sub,Stock_Valuation,Sub_Unit,Tax_Category,Tax_Type_Name,Type_Of_Item,Vendor_Name";
 
@@ -227,13 +230,16 @@ namespace GALRAZO
 		// The item grid layout of series SeriesCode (voucher type VchType): every column in order,
 		// captioned by its name in words ("ListPriceMU" gives "List Price MU"); item name, quantity,
 		// unit, price and amount shown, with FldType 1 (typed, Enter stops there); the others 0 (not typed).
+		// A packing list's series (VchType 35) gets the packing list's own columns (frmVchPackingList.gridcon,
+		// FrmPackLstGridConfig): the packing material, its quantity and unit, and the goods packed.
 		public void InsertDefaultMaster_GridSetting(int SeriesCode, int VchType)
 		{
-			string Shown = ",ItmName,Qty,Unit,ListPriceAllUnit,NetAmt,";
-			for (int i = 0; i < KP_GridIDs.Length; i++)
+			string[] GridIDs = VchType == 35 ? KP_PackGridIDs : KP_GridIDs;
+			string Shown = VchType == 35 ? ",ItemName,Qty,Unit,PackedQty,PackedUnit," : ",ItmName,Qty,Unit,ListPriceAllUnit,NetAmt,";
+			for (int i = 0; i < GridIDs.Length; i++)
 			{
-				int Width = KP_GridIDs[i] == "ItmName" ? 300 : 100;
-				KP_InsertRow("GridSetting", "[SeriesCode],[SrNo],[GridID],[Caption],[width],[Visible],[Defwidth],[DefSeq],[FldType]", SeriesCode, i, "GrdTag_" + KP_GridIDs[i], System.Text.RegularExpressions.Regex.Replace(KP_GridIDs[i], "(?<=[a-z0-9])(?=[A-Z])", " "), Width, Shown.Contains("," + KP_GridIDs[i] + ","), Width, i, Shown.Contains("," + KP_GridIDs[i] + ",") ? 1 : 0);
+				int Width = GridIDs[i] == "ItmName" || GridIDs[i] == "ItemName" ? 300 : 100;
+				KP_InsertRow("GridSetting", "[SeriesCode],[SrNo],[GridID],[Caption],[width],[Visible],[Defwidth],[DefSeq],[FldType]", SeriesCode, i, "GrdTag_" + GridIDs[i], System.Text.RegularExpressions.Regex.Replace(GridIDs[i], "(?<=[a-z0-9])(?=[A-Z])", " "), Width, Shown.Contains("," + GridIDs[i] + ","), Width, i, Shown.Contains("," + GridIDs[i] + ",") ? 1 : 0);
 			}
 		}
 

@@ -25,7 +25,7 @@ namespace GALRAZO
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
 			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
 			{"AccountSundryDrCr", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
-			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}
+			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}
 		};
 		// Account lists limited to the accounts under these groups (and their sub-groups): cash and
 		// bank, revenue accounts, duties & taxes, sundry debtors and creditors.
@@ -150,6 +150,10 @@ namespace GALRAZO
 				{
 					Sql += " and ParentGrp in (" + C_MS.getAllUnderGrp(Groups) + ")";
 				}
+				// Packing materials: the items of Type of Items Packing Material, which the item form keeps as its place
+				// in that list (after General and, with bundles on, Bundle); ItemWithoutPacking the other items.
+				if (string.Equals(ListKind, "ItemPacking", StringComparison.OrdinalIgnoreCase)) { Sql += " and V45 = ?"; Values.Add(ConfInventoryVij.EnableBundle ? 2 : 1); }
+				if (string.Equals(ListKind, "ItemWithoutPacking", StringComparison.OrdinalIgnoreCase)) { Sql += " and (V45 is null or V45 <> ?)"; Values.Add(ConfInventoryVij.EnableBundle ? 2 : 1); }
 				rs = KP_Query(Sql + " order by Name", 1, Values.ToArray());
 			}
 			while (!rs.EOF)

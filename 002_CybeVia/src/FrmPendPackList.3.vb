@@ -57,11 +57,12 @@ Partial Public Class FrmPendPackList
     End Sub
 
     ' The lines of pending voucher Vchcode not yet on another row: each parameter line (Sr1 its item line,
-    ' Sr2 its SrNo), or the item line itself (Sr2 0) when it has none.
+    ' Sr2 its SrNo), or the item line itself (Sr2 0) when it has none. Its item lines are read in the columns the
+    ' voucher's save writes them to (item mastercode1, quantities V1/V5/V8, price V2).
     Private Sub loadPendingItemData(ByVal List As ListView, ByVal PenVchCode As Long, ByVal Used1 As String, ByVal Used2 As String, ByVal ItemSrno As Long, ByVal LotSrno As Long, ByVal FID As String)
         StartList(List)
         Dim U1() As String = Split(Used1, ","), U2() As String = Split(Used2, ",")
-        Dim Lines As ADODB.Recordset = GlobalConstant.KP_Query("Select SrNo, ItemCode, MainQty, AltQty, SubQty, ListPriceMU From Tran2 where VchCode = ? and ItemCode > 0 order by SrNo", 1, PenVchCode)
+        Dim Lines As ADODB.Recordset = GlobalConstant.KP_Query("Select SrNo, mastercode1 as ItemCode, V1 as MainQty, V5 as AltQty, V8 as SubQty, V2 as ListPriceMU From Tran2 where VchCode = ? and TranType = 1 and mastercode1 > 0 order by SrNo", 1, PenVchCode)
         Do Until Lines.EOF
             Dim Sr1 As String = Lines.Fields("SrNo").Value & ""
             Dim Pr As String = Val(Lines.Fields("ListPriceMU").Value & "")
@@ -130,7 +131,8 @@ Partial Public Class FrmPendPackList
     End Sub
 
     ' A grid row into its working tran2Pack row (FormID, item line ItemGridSrno, SrNo = row + 1) in the
-    ' columns LoadGridModify reads back.
+    ' columns LoadGridModify reads back; its other text and number columns empty, as the packing list's
+    ' line loader (CPackItem_LoadDataFromInsertGrid) reads them all.
     Private Sub UpdateRowSetting(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, ByVal ItemTaxCat As Long)
         Dim R As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
         C_EQ.RunTmpSqlQueryExecute("Delete from tran2Pack where FormID = '" & Replace(FormID, "'", "''") & "' and ItemGridSrno = " & ItemGridSrno & " and SrNo = " & (GridRowIndex + 1), 1)
@@ -142,9 +144,10 @@ Partial Public Class FrmPendPackList
         If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
         Dim Cmd As New ADODB.Command
         Cmd.ActiveConnection = GlobalConntion.KP_Tmp_Conn
-        Cmd.CommandText = "Insert into tran2Pack (FormID, ItemGridSrno, SrNo, ItemCode, ItemName, MainQty, AltQty, SubQty, MainUnit, AltUnit, SubUnit, ConFAU, ConFSU, ConFTypeAU, ConFTypeSU, Para1, Para2, Para3, Para4, Para5, ListPriceMU, Amount, DisAmt1, DisAmt2, DisAmt3, DisAmt4) Values (?, " &
+        Cmd.CommandText = "Insert into tran2Pack (FormID, ItemGridSrno, SrNo, ItemCode, ItemName, MainQty, AltQty, SubQty, MainUnit, AltUnit, SubUnit, ConFAU, ConFSU, ConFTypeAU, ConFTypeSU, Para1, Para2, Para3, Para4, Para5, ListPriceMU, Amount, DisAmt1, DisAmt2, DisAmt3, DisAmt4, ItemMRP, ItemPriceCategory, BCN, TrackID, AddFld1, AddFld2, " &
+            "Desc1, Desc2, Desc3, Desc4, Desc5, Desc6, Desc7, Desc8, Desc9, Desc10, Desc11, Desc12, Desc13, Desc14, Desc15, Desc16, Desc17, Desc18, Desc19, Desc20) Values (?, " &
             ItemGridSrno & ", " & (GridRowIndex + 1) & ", " & Val(T(GrdTag_ItemCode)) & ", ?, " & N(GrdTag_ItemMQty) & ", " & N(GrdTag_ItemAQty) & ", " & N(GrdTag_ItemSQty) & ", " & Val(T(GrdTag_ItemMCode)) & ", " & Val(T(GrdTag_ItemACode)) & ", " & Val(T(GrdTag_ItemSCode)) & ", " &
-            N(GrdTag_ConFAU) & ", " & N(GrdTag_ConFSU) & ", " & TypeAU & ", " & TypeSU & ", ?, ?, ?, ?, ?, " & N(GrdTag_Price) & ", " & N(GrdTag_Amount) & ", " & N(GrdTag_Sr1) & ", " & N(GrdTag_Sr2) & ", " & N(GrdTag_Supplier) & ", " & N(GrdTag_RefCode) & ")"
+            N(GrdTag_ConFAU) & ", " & N(GrdTag_ConFSU) & ", " & TypeAU & ", " & TypeSU & ", ?, ?, ?, ?, ?, " & N(GrdTag_Price) & ", " & N(GrdTag_Amount) & ", " & N(GrdTag_Sr1) & ", " & N(GrdTag_Sr2) & ", " & N(GrdTag_Supplier) & ", " & N(GrdTag_RefCode) & ", 0, 0" & Replace(Space(24), " ", ", ''") & ")"
         For Each V As String In {FormID, T(GrdTag_ItemName), T(GrdTag_Param1Code), T(GrdTag_Param2Code), T(GrdTag_Param3Code), T(GrdTag_Param4Code), T(GrdTag_Param5Code)}
             Cmd.Parameters.Append(Cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 0, V))
         Next

@@ -101,8 +101,7 @@ Partial Public Class frmVchPackingList
     End Sub
 
     Private Sub UpdateRowSetting(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, Optional ByVal ItemTaxCat As Long = 0)
-
-
+        UpdateRowSetting_FromGrid(GridRowIndex, GridColIndex, ItemTaxCat)
     End Sub
 
 #Region "Form Controls Event"

@@ -582,7 +582,7 @@ namespace GALRAZO
 			WASTAGE = 142,
 			JOB_WORK_RECEIPT = 143,
 			STOCK_TRANSFER_OUT_SITE = JobWorkTransfer,
-			MATERIAL_REQUISITION = 145,
+			MATERIAL_REQUISITION = Indent,
 			Deliveryreturns = 146,
 			DamageEntry = 147,
 			PurchaseScrap = 148,

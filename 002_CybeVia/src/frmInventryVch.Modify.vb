@@ -52,6 +52,7 @@ Partial Public Class frmInventryVch
         txtParty.TextControl = vchData.PartyName
         txtParty.TextListBefore = vchData.PartyName
         txtMatCent.TextBox1.Text = vchData.MatCentName
+        If txtParty2.Visible Then txtParty2.TextBox1.Text = C_MS.MasterCode2Name(vchData.Party2) ' the job work transfer's target job worker
         ' A two-location voucher (stock journal) keeps its target location as the voucher's party.
         If txtMatCent2.Visible Then txtMatCent2.TextBox1.Text = vchData.PartyName
         txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(vchData.SalePurType) : STypes = C_MConfig.LoadSaleTypeMaster(vchData.SalePurType, 0)

@@ -9,4 +9,9 @@ Partial Public Class frmVchPackingList
         txtType2.ListBox1.Items.AddRange(New Object() {"Against Sales", "Against Challan"})
         If txtType2.TextBox1.Text = "" Then txtType2.TextBox1.Text = "Against Sales" : txtType2.ListBox1.Text = "Against Sales"
     End Sub
+
+    ' The voucher's Type as LoadModify_InvData reads it back into the box (1 Against Challan, 24 Against Sales).
+    Private Function PackTypeCode() As Long
+        Return If(txtType2.TextBox1.Text = "Against Challan", 1, If(txtType2.TextBox1.Text = "Against Sales", 24, 0))
+    End Function
 End Class

@@ -363,6 +363,7 @@ Partial Public Class frmVchPackingList
         vchData.Narr1 = txtNarration1.TextBox1.Text
         vchData.Narr2 = txtNarration2.TextBox1.Text
         vchData.ExternalVchCode = PenVchcode
+        vchData.Type = PackTypeCode()
         vchData.UserName = CurrentUser
         SaveAfterVchcode = SaveData.SaveInvVoucher(vchData, InventryVchtype, Nothing, ModVchCode, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
         C_EQ.RunSqlQueryExecute("UPDATE tran1 SET  PackStatus = " & frmVchPackStatus.PackingStatus & " where vchcode = " & PenVchcode, 1, 0, "")

@@ -107,7 +107,8 @@ Public Class FrmPrintInvBarcode
                 If NewRow(2) = "Plain Text" Or NewRow(2) = "Data Field" Or (NewRow(2) = "Bar-Code" And DF_YN = "Y") Then
                     ' Fields are read as X, Y, width, height: 12, 11, 14, 13.
                     Dim Rect As Rectangle = New Rectangle(NewRow(12), NewRow(11), NewRow(14), NewRow(13))
-                    Dim StringFormat1 As New StringFormat
+                    ' Unclipped: a printer's page under Mono clips the text to its box in the wrong units and prints none of it.
+                    Dim StringFormat1 As New StringFormat(StringFormatFlags.NoClip)
                     StringFormat1.LineAlignment = StringAlignment.Near
 
                     If NewRow(16) = "Left" Then
@@ -163,11 +164,11 @@ Public Class FrmPrintInvBarcode
                     End If
                     If NewRow(2) = "Plain Text" Then
 
-                        e.Graphics.DrawString(GetVerticalAlignText(fieldval1, NewRow(15)), LblFont, FR_CLR, Rect, StringFormat1)
+                        e.Graphics.DrawString(GetVerticalAlignText(fieldval1, NewRow(15)), LblFont, FR_CLR, TextBox(e.Graphics, Rect), StringFormat1)
                     Else
 
                         ' Field 5 is printed as a prefix before the value.
-                        e.Graphics.DrawString(NewRow(5) & fieldval1, LblFont, FR_CLR, Rect, StringFormat1)
+                        e.Graphics.DrawString(NewRow(5) & fieldval1, LblFont, FR_CLR, TextBox(e.Graphics, Rect), StringFormat1)
                     End If
 
                 ElseIf NewRow(2) = "Image" Then

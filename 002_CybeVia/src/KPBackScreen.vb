@@ -1,8 +1,8 @@
 Imports System.Threading
 
 ''' <summary>
-''' Frame control placed on each screen. The host must assign frm before the title bar can drag or
-''' close anything, or those handlers throw a NullReferenceException.
+''' Frame control placed on each screen. The host assigns frm, the form the title bar drags and closes;
+''' a host that doesn't gets the form the control is on.
 ''' </summary>
 Public Class KPBackScreen
 
@@ -51,6 +51,7 @@ Public Class KPBackScreen
             txtMovePosWidth.Visible = True
         End If
         Me.TabStop = False
+        If frm Is Nothing Then frm = FindForm()
         ' Widths below 1280 are raised to 1280. This writes back to the shared CompInfo, so later
         ' screens see the raised value.
         If CompInfo.ScreenWidth <= 1280 Then

@@ -60,6 +60,9 @@ Public Class FrmEWayEInvUpdateTrans
 
     Private Sub FrmEWayEInvUpdateTrans_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim rs As Recordset
+        ' An empty GSTIN left this label zero-wide, which under Mono put the back picture over the
+        ' boxes and their captions; a fixed width up to the boxes' right edge keeps them shown.
+        lblUin.AutoSize = False : lblUin.Width = 136
         txtMode.ListBox1.Items.Add("Air")
         txtMode.ListBox1.Items.Add("Rail")
         txtMode.ListBox1.Items.Add("Road")

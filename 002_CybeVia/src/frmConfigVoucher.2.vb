@@ -102,7 +102,7 @@ Partial Public Class frmConfigVoucher
         Me.txtEmbYear.ListBox1.Items.Add("As Prefix")
         Me.txtEmbYear.ListBox1.Items.Add("As Suffix")
         Me.txtEmbYear.ListBox1.SelectedIndex = 0
-        Me.txtEmbYear.TextBox1.Text = "As Prefix"
+        Me.txtEmbYear.TextBox1.Text = "Not Required"
 
         Me.txtDefVchDate.ListBox1.Items.Add("Last Vch. Date")
         Me.txtDefVchDate.ListBox1.Items.Add("System Date")

@@ -188,13 +188,13 @@ Partial Public Class frmConfigVoucher
             ' "&&" shows as a single "&" because a Windows Forms label treats one "&" as a
             ' mnemonic marker. Daily and Monthly default the embed option to "As Prefix", while
             ' Yearly defaults it to "Not Required". Any other text leaves the labels unchanged.
-            lblEmbYr.Text = "Embed Date in Vch. no." : txtEmbYear.TextBox1.Text = "As Prefix" : lblYrSep.Text = "Daily && Vch. No Separator"
+            lblEmbYr.Text = "Embed Date in Vch. no." : txtEmbYear.ListBox1.Text = "As Prefix" : txtEmbYear.TextBox1.Text = "As Prefix" : lblYrSep.Text = "Daily && Vch. No Separator"
         Else
             If txtRenumFreq.TextBox1.Text = "Monthly" Then
-                lblEmbYr.Text = "Embed Month in Vch. No." : txtEmbYear.TextBox1.Text = "As Prefix" : lblYrSep.Text = "Month && Vch. No Separator"
+                lblEmbYr.Text = "Embed Month in Vch. No." : txtEmbYear.ListBox1.Text = "As Prefix" : txtEmbYear.TextBox1.Text = "As Prefix" : lblYrSep.Text = "Month && Vch. No Separator"
             Else
                 If txtRenumFreq.TextBox1.Text = "Yearly" Then
-                    lblEmbYr.Text = "Embed Year in Vch. No." : txtEmbYear.TextBox1.Text = "Not Required" : lblYrSep.Text = "Year && Vch. No Separator"
+                    lblEmbYr.Text = "Embed Year in Vch. No." : txtEmbYear.ListBox1.Text = "Not Required" : txtEmbYear.TextBox1.Text = "Not Required" : lblYrSep.Text = "Year && Vch. No Separator"
                 End If
             End If
         End If

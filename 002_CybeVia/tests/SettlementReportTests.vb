@@ -27,4 +27,18 @@ Public Class SettlementReportTests
         Dim Summary As List(Of String()) = Report("SattelmentSummary")
         Assert.Equal("200.00", Summary.First(Function(r) r(0) = "Party")(1))
     End Sub
+
+    ' Series Configuration's save keeps the series' settlement switch and cash account where the sale reads them.
+    <Fact>
+    Public Sub SeriesSettlement_IsWhatTheSaleReads()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(258, "")
+        Ser.EnableSettlement = True : Ser.udtConfigEnaSettle.EnableCash = True : Ser.udtConfigEnaSettle.AccountCash = "1083"
+        GlobalConstant.C_Config.SaveSeriesSettlement(258, Ser)
+        Dim Sale As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(258, "")
+        Ser.EnableSettlement = False
+        GlobalConstant.C_Config.SaveSeriesSettlement(258, Ser)
+        Assert.True(Sale.EnableSettlement And Sale.udtConfigEnaSettle.EnableCash)
+        Assert.Equal("1083", Sale.udtConfigEnaSettle.AccountCash)
+    End Sub
 End Class

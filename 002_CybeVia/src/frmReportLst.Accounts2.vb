@@ -1,7 +1,7 @@
 ' frmReportLst's GST and VAT reports (LoadAccountReport hands them on): sums, returns and checks of the tax rows the
 ' sale/purchase saves write to GSTSummary (sales and purchase returns stored negative, TaxAmt the taxable value), and of
-' the GST nature an accounting voucher keeps (Tran1 t2). GSTR-6 (input service distribution) and GSTR-ITC-04 (goods sent
-' to job workers) read what no form of the program saves: their columns with no rows.
+' the GST nature an accounting voucher keeps (Tran1 t2). GSTR-6 (input service distribution) reads what no form of the
+' program saves: its columns with no rows.
 Partial Class frmReportLst
     Private Function LoadGSTReport() As Boolean
         Dim Outward As Object() = {"Outward Supplies", "9,3", -1}, Inward As Object() = {"Inward Supplies", "2,10", 1}
@@ -31,7 +31,7 @@ Partial Class frmReportLst
             Case "GSTR3BeReturn" : LoadGSTR3B()
             Case "GSTR9" : GSTR9()
             Case "GSTR6" : AccNoData("GSTR-6", "GSTIN of Recipient", "Invoice No.", "Date", "Taxable", "IGST", "CGST", "SGST", "Cess")
-            Case "GSTRITC04" : AccNoData("GSTR-ITC-04", "Job Worker", "Challan No.", "Date", "Item", "Quantity", "Taxable")
+            Case "GSTRITC04" : GSTRITC04()
             Case "InvalidTaxRatesInVoucher" : GSTInvalidRate("Invalid Tax Rate in Vouchers", "9,3,2,10")
             Case "VATReports_InvalidTaxRateSale" : GSTInvalidRate("Invalid Tax Rate in Sale", "9,3")
             Case "VATReports_InvalidTaxRatePurchase" : GSTInvalidRate("Invalid Tax Rate in Purchase", "2,10")

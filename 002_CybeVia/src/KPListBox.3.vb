@@ -433,7 +433,7 @@ Partial Public Class KPListBox
             Case ListLoadType.ContactSearchKey
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ContactSearchKey", 0, 0)
 
-            Case ListLoadType.AccountSalePurchaseFY
+            Case ListLoadType.AccountSalePurchaseFY, ListLoadType.AccountSalePurchase
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccountSalePurchase", 0, 0)
 
 

@@ -56,7 +56,7 @@ Partial Class frmReportLst
             Case "Vchodehistory" : LoadCodeHistory(2)
             Case "UserList" : LoadUserList()
             Case "BOMList" : LoadBOMList()
-            Case "EwayBillError" : LoadEwayBillError()
+            Case "EwayBillError", "EInvoiceError" : LoadEwayBillError()
             Case "PartyItemList" : LoadPartyItemList()
             Case Else : Return False
         End Select
@@ -149,9 +149,10 @@ Partial Class frmReportLst
 
     ' What the e-way bill JSON (frmVchEwayBillFilter) of voucher tmpvchcode, and of each voucher of a bulk run handed on in
     ' ReportFilters, lacks: a sale/purchase or return, the company's GSTIN and PIN, the party's PIN and state, each item's
-    ' HSN code, a vehicle number or transporter ID.
+    ' HSN code, a vehicle number or transporter ID. For the e-invoice JSON (frmVchEInvoiceBillFilter, "EInvoiceError") the
+    ' buyer's GSTIN in place of the transport.
     Private Sub LoadEwayBillError()
-        RepColumns("E-Way Bill Errors", "Vch No.", "Date", "Error")
+        RepColumns(If(NewMasterType = "EInvoiceError", "E-Invoice Errors", "E-Way Bill Errors"), "Vch No.", "Date", "Error")
         MastList.Columns(2).Width = 600 : MastList.Columns(2).TextAlign = HorizontalAlignment.Left
         Dim Codes As New List(Of Long) From {tmpvchcode}
         For Each C In ReportFilters
@@ -168,11 +169,12 @@ Partial Class frmReportLst
             Dim P = GstJsonParty(CLng(Val(rs.Fields("v1").Value & "")), "Name")
             If CInt(P("Pin")) = 0 Then Errs.Add("PIN code of party " & GstS(P, "PartyName") & " not given")
             If CInt(P("StateCode")) = 0 Then Errs.Add("State of party " & GstS(P, "PartyName") & " not given")
+            If NewMasterType = "EInvoiceError" AndAlso GstS(P, "T10") = "" Then Errs.Add("GSTIN of party " & GstS(P, "PartyName") & " not given")
             For Each D In GstJsonItems(Code, "Name", False)
                 If Val(GstS(D, "Hsn")) = 0 Then Errs.Add("HSN code of item " & GstS(D, "ProductName") & " not given")
             Next
             Dim Tr = GstJsonRow("Select * From VchTransport Where vchcode = ?", Code)
-            If GstS(Tr, "Vechile") = "" AndAlso GstS(Tr, "TransportID") = "" Then Errs.Add("Vehicle No. or Transporter ID not given")
+            If NewMasterType = "EwayBillError" AndAlso GstS(Tr, "Vechile") = "" AndAlso GstS(Tr, "TransportID") = "" Then Errs.Add("Vehicle No. or Transporter ID not given")
             If Errs.Count = 0 Then Errs.Add("No errors")
             For Each E As String In Errs
                 MastList.Items.Add(New ListViewItem({Trim(rs.Fields("VchNo").Value & ""), Format(rs.Fields("dated").Value, "dd-MM-yyyy"), E}) With {.Tag = VchTag(rs)})

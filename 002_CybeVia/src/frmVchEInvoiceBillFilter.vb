@@ -118,6 +118,17 @@ Public Class frmVchEInvoiceBillFilter
 
     End Sub
 
+    ' Check Error lists what the e-invoice JSON of the voucher, or of each voucher of a bulk run, lacks.
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim tmpfrmReportLst As New frmReportLst
+        tmpfrmReportLst.tmpvchcode = Vchcode
+        If EwayBillType > 2 Then tmpfrmReportLst.ReportFilters.AddRange(Split(TempVchcode, "Æ"))
+        tmpfrmReportLst.NewMasterType = "EInvoiceError"
+        tmpfrmReportLst.ShowDialog()
+        tmpfrmReportLst.Dispose()
+        Me.Close()
+    End Sub
+
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim oFolderBrowser As New FolderBrowserDialog
         oFolderBrowser.RootFolder = Environment.SpecialFolder.Desktop

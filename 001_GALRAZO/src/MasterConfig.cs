@@ -509,8 +509,8 @@ namespace GALRAZO
 		public struct udtMasterCurrency
 		{
 			public double CurrencyMode;
-			public double CurrencyString;
-			public double CurrencySubString;
+			public string CurrencyString;
+			public string CurrencySubString;
 			public long MasterCode;
 			public string Name;
 		}
@@ -1363,7 +1363,7 @@ namespace GALRAZO
 		private const string Map_udtMasterContactGrp = "AliasName=Alias,DefaultMasterName=T1,MasterCode=Code,Name=Name,OptionalFldOption=V1,PrimaryGrp=B1,UnderGrp=ParentGrp";
 		private const string Map_udtMasterCostCenter = "AliasName=Alias,DrCr=V1,MasterCode=Code,Name=Name,OpnBal=T1,UnderGrp=ParentGrp";
 		private const string Map_udtMasterCostCenterGrp = "AliasName=Alias,MasterCode=Code,Name=Name,PrimaryGrp=B1,UnderGrp=ParentGrp";
-		private const string Map_udtMasterCurrency = "CurrencyMode=V1,CurrencyString=V2,CurrencySubString=V3,MasterCode=Code,Name=Name";
+		private const string Map_udtMasterCurrency = "CurrencyMode=V1,CurrencyString=PrintName,CurrencySubString=T1,MasterCode=Code,Name=Name";
 		private const string Map_udtMasterDisStruc = "MasterCode=Code,MaxNo=T1,Name=Name";
 		private const string Map_udtMasterItemCategory = "MasterCode=Code,Name=Name,SelectCatagory=V1,UnderGrp=ParentGrp";
 		private const string Map_udtMasterItemGrp = "AliasName=Alias,BillRefGrpName=T1,CalcuationType=V1,CreditPur=V2,CreditSale=V3,EnableAppAllSubGrp=B1,EnableAutoAlias=B2,EnableBCN=B3,EnableHSNP1=B4,EnableHSNP2=B5,EnableHSNP3=B6,EnableHSNP4=B7,EnableHSNP5=B8,EnableImage1=B9,EnableImage2=B10,EnableImage3=B11,EnableImage4=B12,EnableImage5=B13,EnableSPCalConfig=B14,FixLength=B15,Formula1=T11,Formula2=T12,Formula3=T13,HSNCode=T4,MaintainParaGridSetting=V8,MaintainUBCBatch=V9,MasterCode=Code,Name=Name,OptionalFldOption=V10,PaddingChr=T5,ParameterCaption1=T6,ParameterCaption2=T7,ParameterCaption3=T8,ParameterCaption4=T9,ParameterCaption5=T10,ParameterChrWidth1=V17,ParameterChrWidth2=V18,ParameterChrWidth3=V19,ParameterChrWidth4=V20,ParameterChrWidth5=V21,ParameterConfigType=V22,ParameterEntryType1=V23,ParameterEntryType2=V24,ParameterEntryType3=V25,ParameterEntryType4=V26,ParameterEntryType5=V27,ParameterNoOf=V28,ParameterPredifine1=V29,ParameterPredifine2=V30,ParameterPredifine3=V31,ParameterPredifine4=V32,ParameterPredifine5=V33,Prefix=T2,PrimaryGrp=B16,ProfitBasis=V34,PurAcc=V35,PurchasePriceBasis=V36,RoundOff=V37,RoundOffNear=V38,SaleAcc=V39,SpcBillRefGrp=B17,SpcHSNCode=B18,SpcTaxCate=B19,StartNumber=V40,StkAcc=V41,Suffix=T3,TaxCate=V42,TotalLength=V43,UnderGrp=ParentGrp,Values=V44,Values1=V45,Values2=V46";

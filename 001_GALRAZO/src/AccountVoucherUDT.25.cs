@@ -80,9 +80,9 @@ namespace GALRAZO
 			foreach (udtMasterOpn Ref in OpnInfo ?? new udtMasterOpn[0])
 			{
 				if (Ref.MasterCode == 0 || Strings.Len(Strings.Trim(Ref.RefNo)) == 0) continue;
-				GlobalConstant.KP_Query("Insert into MasterOpening (Vchcode,MasterCode,SrNo,refno,Amount,dc,Dated,duedate,method,Narration,OrginalBillAmt,refgrp,multiamount,currcode) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
+				GlobalConstant.KP_Query("Insert into MasterOpening (Vchcode,MasterCode,SrNo,refno,Amount,dc,Dated,duedate,method,Narration,OrginalBillAmt,refgrp,multiamount,currcode,CurrRate,DefCurrAmt) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
 					VchCode, Ref.MasterCode, Ref.SrNo, Strings.Trim(Ref.RefNo), Ref.Amount, GlobalConstant.MasterCode2DrCr(Ref.DC_Nature), VchDate, Ref.DueDate == default(DateTime) ? (object)DBNull.Value : Ref.DueDate,
-					Ref.Method ?? "", Ref.Narration ?? "", Ref.OrgnalBillAmt, Ref.RefGrp, Ref.MiltiCurrAmt, Conversions.ToLong(Ref.MultiCur ?? 0L));
+					Ref.Method ?? "", Ref.Narration ?? "", Ref.OrgnalBillAmt, Ref.RefGrp, Ref.MiltiCurrAmt, Conversions.ToLong(Ref.MultiCur ?? 0L), Ref.CurrencyRate, Ref.DefCurrencyAmt);
 			}
 		}
 	}

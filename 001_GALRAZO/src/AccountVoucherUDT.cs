@@ -13,7 +13,7 @@ namespace GALRAZO
 		private const string MapAccHeader = "SeriesCode=seriescode,VchDate=dated,Vchno=VchNo,AutoVchNo=AutoVchNo,amount=amount,Narr1=Narration1,Narr2=Narration2,CurrencyCode=v23,T15=t15,V15=v15,GstNature=t2,PDCType=v16,PDCDate=StkUpdateDated";
 		private const string MapAccLine = "Mastercode1=mastercode1,Narration=t1,T2=t2,V4=v4,V9=v9,Saleman1=Saleman1,Saleman2=Saleman2,Saleman3=Saleman3,SalemanMode1=SalemanMode1,SalemanMode2=SalemanMode2,SalemanMode3=SalemanMode3," +
 			"SalemanPer1=SalemanPer1,SalemanPer2=SalemanPer2,SalemanPer3=SalemanPer3,SalemanAmt1=SalemanAmt1,SalemanAmt2=SalemanAmt2,SalemanAmt3=SalemanAmt3,SpcSalemanApplied1=SpcSalemanApplied1,SpcSalemanApplied2=SpcSalemanApplied2,SpcSalemanApplied3=SpcSalemanApplied3";
-		private const string MapAccRef = "MasterCode=MasterCode,SrNo=SrNo,RefNo=refno,Amount=Amount,Dated=Dated,DueDate=duedate,Method=method,Narration=Narration,OrgnalBillAmt=OrginalBillAmt,RefGrp=refgrp,MiltiCurrAmt=multiamount";
+		private const string MapAccRef = "MasterCode=MasterCode,SrNo=SrNo,RefNo=refno,Amount=Amount,Dated=Dated,DueDate=duedate,Method=method,Narration=Narration,OrgnalBillAmt=OrginalBillAmt,RefGrp=refgrp,MiltiCurrAmt=multiamount,MultiCur=currcode,CurrencyCode=currcode,CurrencyRate=CurrRate,DefCurrencyAmt=DefCurrAmt";
 
 		// **Purpose            :A saved accounting voucher, for copying or duplicating it on the form:
 		//                       its Tran1 header, its account lines (Tran2 rows of TranType 0; a

@@ -1107,8 +1107,8 @@ Partial Public Class FrmAccountingVch
         ' Doubling quotes keeps a name containing an apostrophe inside the SQL literal. Type 2
         ' matches the master type used by MasterName2Code on this screen.
         rs = C_EQ.RunSqlQueryReturn("SELECT B6 FROM Master1 where MasterType=2 and Name='" & Replace(Master_Name, "'", "''") & "'  ", 1)
-        ' The name must match an existing account. With no row, the recordset is at EOF and
-        ' reading the field raises an ADO error.
+        ' A name that matches no account (an empty second line) is not a multi currency account.
+        If rs.EOF Then Return False
         Return rs.Fields("B6").Value
     End Function
     Private Function IsDrFirstRow(ByVal P_Row As Integer) As Boolean

@@ -28,6 +28,8 @@ Partial Public Class FrmAccountingVch
         txtConRate.TextBox1.Text = FormatNumber(1, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
         txtConRate.TextLocked = TextLocked.LockTrue
         lblConRate.Enabled = False
+        lblCurrency.Visible = ConfAcctVij.MultiCurrency : txtCurrency.Visible = ConfAcctVij.MultiCurrency
+        lblConRate.Visible = ConfAcctVij.MultiCurrency : txtConRate.Visible = ConfAcctVij.MultiCurrency
         txtGSTNature.Visible = ConfGSTVij.EnableGST And CompanyInfoIxdatix.GSTType <> "VAT"
         Label5.Visible = txtGSTNature.Visible
         If Not ConfGSTVij.EnableGST Then txtGSTNature.Text = "Not Applicable"

@@ -650,6 +650,12 @@ Public Class frmBillByBillRefAct
                 R.MultiCur = C_MS.MasterName2Code(Row.Cells(GrdTag_MultiCurr).Value, 7, 0)
                 R.MiltiCurrAmt = Row.Cells(GrdTag_MultiCurrAmt).Value
             End If
+            ' A voucher in a foreign currency (MultiCurrCode, MultiCurrRate as the voucher hands them): the reference
+            ' keeps its currency and rate, its amount as the foreign amount and that amount in rupees at the rate.
+            If MultiCurrCode <> 0 And MultiCurrSymbol <> CompanyInfoIxdatix.CurrSymbol Then
+                R.CurrencyCode = MultiCurrCode : R.MultiCur = MultiCurrCode : R.CurrencyRate = MultiCurrRate
+                R.MiltiCurrAmt = R.Amount : R.DefaultAmtRS = R.Amount * MultiCurrRate : R.DefCurrencyAmt = R.DefaultAmtRS
+            End If
             If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableBillRefNarration Then R.Narration = Row.Cells(GrdTag_Narration).Value
             If GlobalConstant.ConfAcctVij.udtAccountBillByBillConfigDet.EnableGrpRef Then R.RefGrp = C_MS.MasterName2Code(Row.Cells(GrdTag_Group).Value, 115, 0)
             GlobalConstant.udtAccountRefArray(AccountRow, i) = R

@@ -2,7 +2,7 @@
 ' ones here read the account lines (Tran2 trantype 0), the bill references (MasterOpening) and the account masters; the
 ' GST and VAT ones, in frmReportLst.Accounts2, read GSTSummary; the cost centre ones, in frmReportLst.CostCentre, read
 ' TranCostCenter; the settlement ones, in frmReportLst.Settlement, read Settlement. Reports whose data no form of the
-' program saves (interest rates, foreign currency amounts) show their columns with no rows.
+' program saves (interest rates) show their columns with no rows.
 Partial Class frmReportLst
     Private Function LoadAccountReport() As Boolean
         Select Case NewMasterType
@@ -22,7 +22,7 @@ Partial Class frmReportLst
             Case "DepreciationReport" : AccDepreciation("Depreciation Chart", False)
             Case "DepreciationReportCompAct" : AccDepreciation("Depreciation Chart as per Company Act", True)
             Case "PDCReport" : AccPendingPDC()
-            Case "MutliCurrencyLedger" : AccNoData("Multi Currency Ledger", "Particulars", "Date", "Vch No.", "Currency", "Debit", "Credit", "Balance")
+            Case "MutliCurrencyLedger" : AccMultiCurrencyLedger()
             Case "SattelmentDetails" : AccSettlementDetails()
             Case "SattelmentSummary" : AccSettlementSummary()
             Case "PTfile" : AccNoData("PT File", "Account", "Amount")

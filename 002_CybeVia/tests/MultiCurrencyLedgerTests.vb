@@ -1,0 +1,40 @@
+Imports System.Reflection
+Imports System.Linq
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports Xunit
+
+' A receipt in US dollars at 83.50 against a party's bill: the bill dialog keeps the voucher's currency and rate on the
+' reference, the voucher's save keeps them in MasterOpening, and the Multi Currency Ledger shows USD 100 at 83.50, 8350.00.
+Public Class MultiCurrencyLedgerTests
+    <Fact>
+    Public Sub ForeignCurrencyReceipt_KeepsCurrencyRateAndAmount_AndTheLedgerShowsThem()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetCurrencyMaster(New MasterConfig.udtMasterCurrency With {.Name = "MCL USD", .CurrencyString = "Dollar", .CurrencySubString = "Cent"})
+        Dim Usd As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 7 and Name = 'MCL USD'").Fields("Code").Value)
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "MCL Party", .PrintName = "MCL Party", .AliasName = "", .ParentGrp = 116}, 2)
+        ReDim GlobalConstant.udtAccountRefArray(100, 100)
+        ' The receipt's party line hands the dialog its currency and rate, as FrmAccountingVch does with the boxes shown.
+        Using F As New frmBillByBillRefAct With {.MultiCurrCode = Usd, .MultiCurrRate = 83.5, .MultiCurrSymbol = "MCL USD", .AccountName = "MCL Party",
+                                                 .AccountAmount = 100, .AccountDC_Nataure = "C", .AccountRow = 0, .CrOpDate = New Date(2024, 4, 12)}
+            GetType(frmBillByBillRefAct).GetMethod("frmBillByBillRefAct_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+            With F.KpGridW1.Grid.Rows(0)
+                .Cells(0).Value = "New Ref." : .Cells(1).Value = "MCL1" : .Cells(2).Value = "100.00" : .Cells(3).Value = "100.00" : .Cells(4).Value = "C" : .Cells(5).Value = "12-04-2024"
+            End With
+            GetType(frmBillByBillRefAct).GetMethod("cmdSave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+        End Using
+        Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 0, .VchDate = New Date(2024, 4, 12), .Vchno = "MCL1", .CurrencyCode = Usd}
+        Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
+            New AccountingVoucherUDT.TranAccBodyDetails With {.Mastercode1 = Party, .DC_Nature = 2, .CreditAmt = 100},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.Mastercode1 = 1083, .DC_Nature = 1, .DebitAmt = 100}}
+        Dim R As InventryVoucherUDT.udtMasterOpn = GlobalConstant.udtAccountRefArray(0, 0)
+        R.MasterCode = Party
+        Vch.OpnInfo = {R}
+        Call New AccountingVoucherUDT().SaveAccVoucher(Vch, 14, 0)
+        Using F As New frmReportLst With {.NewMasterType = "MutliCurrencyLedger", .ReportFilters = New ArrayList From {"01-04-2024", "30-04-2024"}}
+            GetType(frmReportLst).GetMethod("frmReportLst_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+            Dim Row As String() = F.MastList.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).First(Function(x) x(0).Trim() = "MCL1")
+            Assert.Equal({"   MCL1", "12-04-2024", "MCL1", "MCL USD", "100.00 Cr", "83.50", "", "8350.00", "8350.00 Cr"}, Row)
+        End Using
+    End Sub
+End Class

@@ -286,6 +286,8 @@ Partial Public Class frmFeatureOption
         EnterKey_NotValid = True
         frmMultiCurrencyConfig.ShowDialog(Me)
         frmMultiCurrencyConfig.Dispose()
+        ' The save copies these fields back into the configuration: they take what the dialog set.
+        tmpCurrDecimal = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal : tmpCurrConversionFactor = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyConversionFactor : tmpImpExpCode = GlobalConstant.ConfAcctVij.udtAccountMultiCurConfigDet.ImpExportCode
         Me.txtEnableAccCurrBalance.Focus()
     End Sub
     ''' <summary>

@@ -97,6 +97,8 @@ Partial Public Class FrmAccountingVch
                 GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).DC_Nature = vchPay.OpnInfo(Ocnt).DC_Nature
                 GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).DueDate = vchPay.OpnInfo(Ocnt).DueDate
                 GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).MultiCur = vchPay.OpnInfo(Ocnt).MultiCur
+                GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).MiltiCurrAmt = vchPay.OpnInfo(Ocnt).MiltiCurrAmt : GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).CurrencyCode = vchPay.OpnInfo(Ocnt).CurrencyCode
+                GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).CurrencyRate = vchPay.OpnInfo(Ocnt).CurrencyRate : GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).DefCurrencyAmt = vchPay.OpnInfo(Ocnt).DefCurrencyAmt
                 GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).Narration = vchPay.OpnInfo(Ocnt).Narration
                 GlobalConstant.udtAccountRefArray(Acc_Row, Opn_Row).RefGrp = vchPay.OpnInfo(Ocnt).RefGrp
 

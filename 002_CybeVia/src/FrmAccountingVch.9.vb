@@ -56,6 +56,7 @@ Partial Public Class FrmAccountingVch
             txtVchNo.TextBox1.Text = Trim(Saved.Vchno) : AutoVchNo = Saved.AutoVchNo
             ReDim MasterStuctures.OFld_Vch(20)
             LoadUdtData(Saved)
+            ShowVchCurrency(Saved)
             KpBackScreen1.lblTitle.Text = Replace(KpBackScreen1.lblTitle.Text, "Add ", "Modify ")
         End If
         ReCalculate()

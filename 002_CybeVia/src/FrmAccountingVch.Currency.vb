@@ -8,10 +8,23 @@ Partial Public Class FrmAccountingVch
         If Code <= 0 Then Exit Sub
         GlobalConstant.tmpCurrencyCode = Code
         Dim Own As Boolean = txtCurrency.TextBox1.Text = CompanyInfoIxdatix.CurrSymbol
-        GlobalConstant.tmpCurrencyConRate = If(Own, 1, C_MS.GetCurrencyConverRate(Code, txtDateNepali.TextDateBefore))
-        txtConRate.TextBox1.Text = FormatNumber(GlobalConstant.tmpCurrencyConRate, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
+        Dim Rate As Double = If(Own, 1, C_MS.GetCurrencyConverRate(Code, txtDateNepali.TextDateBefore))
+        txtConRate.TextBox1.Text = FormatNumber(Rate, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
+        GlobalConstant.tmpCurrencyConRate = Rate
         txtConRate.TextLocked = If(Own, TextLocked.LockTrue, TextLocked.LockFalse)
         lblConRate.Enabled = Not Own
+    End Sub
+
+    ' A voucher taken up for modifying shows its currency, and its rate as its bill references keep it.
+    Private Sub ShowVchCurrency(ByVal Saved As AccountingVoucherUDT.TranHeaderDetails)
+        If Saved.CurrencyCode <= 0 Then Exit Sub
+        txtCurrency.TextBox1.Text = C_MS.MasterCode2Name(Saved.CurrencyCode)
+        For Each R As InventryVoucherUDT.udtMasterOpn In If(Saved.OpnInfo, New InventryVoucherUDT.udtMasterOpn() {})
+            If R.CurrencyRate <= 0 Then Continue For
+            txtConRate.TextBox1.Text = FormatNumber(R.CurrencyRate, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
+            GlobalConstant.tmpCurrencyConRate = R.CurrencyRate
+            Exit For
+        Next
     End Sub
 
     ' A rate typed in is the voucher's rate.

@@ -28,6 +28,8 @@ Partial Public Class FrmAccountingVch
         txtConRate.TextBox1.Text = FormatNumber(1, ConfAcctVij.udtAccountMultiCurConfigDet.CurrecyDecimal)
         txtConRate.TextLocked = TextLocked.LockTrue
         lblConRate.Enabled = False
+        lblCurrency.Visible = ConfAcctVij.MultiCurrency : txtCurrency.Visible = ConfAcctVij.MultiCurrency
+        lblConRate.Visible = ConfAcctVij.MultiCurrency : txtConRate.Visible = ConfAcctVij.MultiCurrency
         txtGSTNature.Visible = ConfGSTVij.EnableGST And CompanyInfoIxdatix.GSTType <> "VAT"
         Label5.Visible = txtGSTNature.Visible
         If Not ConfGSTVij.EnableGST Then txtGSTNature.Text = "Not Applicable"
@@ -54,6 +56,7 @@ Partial Public Class FrmAccountingVch
             txtVchNo.TextBox1.Text = Trim(Saved.Vchno) : AutoVchNo = Saved.AutoVchNo
             ReDim MasterStuctures.OFld_Vch(20)
             LoadUdtData(Saved)
+            ShowVchCurrency(Saved)
             KpBackScreen1.lblTitle.Text = Replace(KpBackScreen1.lblTitle.Text, "Add ", "Modify ")
         End If
         ReCalculate()

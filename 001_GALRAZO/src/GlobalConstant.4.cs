@@ -260,6 +260,7 @@ namespace GALRAZO
 		internal static bool NepaliCompanyDate;
 		private static ADODB.Recordset NepaliRow(DateTime RomanDate)
 		{
+			if (string.IsNullOrEmpty(GlobalConntion.KP_Nepali_Conn.ConnectionString)) C_DB.NepaliDatabase();
 			return KP_Query("SELECT * FROM Nepalidate where RomanDate = ?", -1, RomanDate.Date);
 		}
 		private static string NepaliText(ADODB.Recordset rs)

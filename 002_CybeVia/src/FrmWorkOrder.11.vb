@@ -105,7 +105,7 @@ Partial Public Class FrmWorkOrder
 
 
         If InventryVchtype = InventryVchtype Then
-
+            If GridColIndex = GrdTag_Qty Then OpenLineReferences(GridRowIndex)
         End If
         rsTmp = C_EQ.RunTmpSqlQueryReturn("Select count(RefCode) as cRef  from VchItemRef where   FormID='" & FormID & "' and ( T3<>'1' Or T3 Is Null)  and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Item).Value, 6, 0), 1)
         If rsTmp.Fields("cRef").Value = 1 Then

@@ -253,6 +253,7 @@ Partial Public Class frmWorkOrderRef
         ' the saved rows.
         If RsSearch.RecordCount = 0 Then
             LoadMIRECRef(RefList, ItemMasterCode)
+            KpGridW1.Grid.Rows(0).Cells(GrdTag_ItemSrno).Value = ItemGridSrno
         Else
             LoadGridBinModify()
         End If

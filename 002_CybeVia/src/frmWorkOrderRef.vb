@@ -200,7 +200,8 @@ Partial Public Class frmWorkOrderRef
 
     ' Totals of the grid columns shown under the grid.
     Private Sub RecalculateGrid()
-        lblMainQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty), ConfInventoryVij.QtyDecimal)
+        tmpItemMainQty = GridColumnTotal(KpGridW1.Grid, GrdTag_MainQty)
+        lblMainQty.Text = KPQuantityFormat(tmpItemMainQty, ConfInventoryVij.QtyDecimal)
         lblAltQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_AltQty), ConfInventoryVij.AltQtyDecimal)
         lblSubQty.Text = KPQuantityFormat(GridColumnTotal(KpGridW1.Grid, GrdTag_SubQty), ConfInventoryVij.SubUnitDecimal)
     End Sub

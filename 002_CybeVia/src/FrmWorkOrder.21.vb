@@ -111,11 +111,11 @@ Partial Public Class FrmWorkOrder
             n = L.SrNo
             Dim Where As String = " where FormID = ? and rectype = 41 and method = 1 and ItemSrNo = ?"
             If GlobalConstant.KP_Query("Select * From VchItemRef" & Where, 2, FormID, L.SrNo).EOF Then GlobalConstant.KP_Query("Insert into VchItemRef (FormID, SrNo, ItemSrNo, rectype, method, refcode) values (?, 1, ?, 41, 1, 0)", 2, FormID, L.SrNo)
-            ' The line's own fields go to each of its references; a line split by frmWorkOrderRef keeps each reference's
-            ' number, due date, quantity, wastage, worker, machine and tracking no.; a line of one reference takes the line's
-            ' (keeping a number and due date it already has).
-            GlobalConstant.KP_Query("Update VchItemRef set ItemCode = ?, PartyCode = ?, MCCode = ?, BinCode = ?, V4 = ?, V5 = ?, V6 = ?, T2 = ?, T3 = '', T4 = ?" & Where, 2,
-                L.ItemCode, L.StkMCCode, L.MCCode, L.BINCode, L.ProcessCode, L.WorkingArea, L.ModeType, CStr(L.LabourCharges), CStr(L.WastageType), FormID, L.SrNo)
+            ' The line's own fields go to each of its references (its worker and machine where a reference names none); a
+            ' line split by frmWorkOrderRef keeps each reference's number, due date, quantity, wastage, worker, machine and
+            ' tracking no.; a line of one reference takes the line's (keeping a number and due date it already has).
+            GlobalConstant.KP_Query("Update VchItemRef set ItemCode = ?, PartyCode = ?, MCCode = ?, BinCode = ?, V2 = iif(V2 > 0, V2, ?), V3 = iif(V3 > 0, V3, ?), V4 = ?, V5 = ?, V6 = ?, T2 = ?, T3 = '', T4 = ?" & Where, 2,
+                L.ItemCode, L.StkMCCode, L.MCCode, L.BINCode, L.Worker, L.Machine, L.ProcessCode, L.WorkingArea, L.ModeType, CStr(L.LabourCharges), CStr(L.WastageType), FormID, L.SrNo)
             If GlobalConstant.KP_Query("Select count(*) as n From VchItemRef" & Where, 2, FormID, L.SrNo).Fields("n").Value = 1 Then
                 GlobalConstant.KP_Query("Update VchItemRef set RefNo = iif(len(RefNo) > 0, RefNo, ?), DueDate = iif(DueDate Is Null, ?, DueDate), MainQty = ?, AltQty = ?, SubQty = ?, V1 = ?, V2 = ?, V3 = ?, T1 = ?" & Where, 2,
                     Trim(vchData.Vchno) & "/" & L.SrNo, vchData.VchDate, L.MainQty, L.AltQty, L.SubQty, L.WastageMainQty, L.Worker, L.Machine,

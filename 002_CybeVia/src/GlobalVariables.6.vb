@@ -356,11 +356,17 @@ Partial Module NewGlobalConstant
         If M <> "" And Not IsNumeric(M) Then M = Array.FindIndex(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.AbbreviatedMonthNames, Function(N) N <> "" AndAlso M.StartsWith(N, StringComparison.OrdinalIgnoreCase)) + 1
         Return New Integer() {If(D = "", DefD, CInt(D)), If(M = "", DefM, CInt(M)), If(Y = "", DefY, CInt(Y) + If(Y.Length = 2, 2000, 0)), If(Y = "", 0, 1)}
     End Function
+    ' The date the parts name; parts that name no date (a date typed without separators reads as one
+    ' large day) give Date.MinValue, which the date boxes refuse as out of range.
+    Private Function DateOfParts(ByVal R() As Integer) As Date
+        If R(2) < 1 OrElse R(2) > 9999 OrElse R(1) < 1 OrElse R(1) > 12 OrElse R(0) < 1 OrElse R(0) > Date.DaysInMonth(R(2), R(1)) Then Return Date.MinValue
+        Return New Date(R(2), R(1), R(0))
+    End Function
     ' A Roman date typed in an any-year date box; PrevDate (dd.MM.yyyy) is the date the box held.
     Public Function SetDateString_2_DateAnyYear(ByVal DateText As String, ByVal PrevDate As String, ByVal DateFormat As Integer) As Date
         Dim Prev As Date = Date.ParseExact(PrevDate, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim R() As Integer = DateBoxParts(DateText, DateFormat, Prev.Day, Prev.Month, Prev.Year)
-        Return New Date(R(2), R(1), R(0))
+        Return DateOfParts(R)
     End Function
     ' A Roman date typed in a financial-year date box: a year left out is the one that puts the month
     ' in the open financial year (months before the year's first month fall in its second calendar year).
@@ -368,7 +374,7 @@ Partial Module NewGlobalConstant
         Dim Prev As Date = Date.ParseExact(PrevDate, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim R() As Integer = DateBoxParts(DateText, DateFormat, Prev.Day, Prev.Month, Prev.Year)
         If R(3) = 0 Then R(2) = CompanyInfoIxdatix.FYBegin.Year + If(R(1) < CompanyInfoIxdatix.FYBegin.Month, 1, 0)
-        Return New Date(R(2), R(1), R(0))
+        Return DateOfParts(R)
     End Function
     ' A Nepali date typed in a date box as its Roman date (Nepalidate table); parts left out come from
     ' the Nepali date of PrevDate (dd-MMM-yyyy, Roman). A Nepali date not in the table gives Date.MinValue.

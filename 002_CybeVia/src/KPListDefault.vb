@@ -7,6 +7,7 @@ Public Class KPListDefault
     Public Event Text_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
     Public Event Text_Validate(ByVal sender As System.Object, ByVal e As System.EventArgs)
     Public LoadListOnly As Boolean = True
+    Private ClickFocus As Boolean
     Enum TextListDefLock
         LockFalse
         LockTrue
@@ -78,6 +79,8 @@ Public Class KPListDefault
             End If
             ' Taken from the keyboard, the box is typed over, as a Windows text box is.
             Me.TextBox1.SelectAll()
+            ' Taken by a click, whose caret would undo that selection (TextBox1_MouseDown selects again).
+            ClickFocus = Control.MouseButtons <> MouseButtons.None
         End If
     End Sub
 
@@ -144,6 +147,8 @@ Public Class KPListDefault
     Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
         ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
         If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
+        ' The click that gave the focus placed the caret: the box is typed over, as one reached by Enter.
+        If ClickFocus Then ClickFocus = False : TextBox1.SelectAll()
     End Sub
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         RaiseEvent Text_Change(sender, e)

@@ -1,4 +1,4 @@
-' A series opened for configuring shows its saved Input Transport Details and Create E-Invoice / E-Way Bill After Saving,
+' A series opened for configuring shows its saved Enable Job Card Tracking, Input Transport Details and Create E-Invoice / E-Way Bill After Saving,
 ' as its save writes them and the voucher forms read them (LoadVoucherSeriesConfig).
 Partial Public Class frmConfigVoucher
     Private Sub EWayEInvSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
@@ -6,6 +6,7 @@ Partial Public Class frmConfigVoucher
         Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
         If Code = 0 Then Exit Sub
         Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        txtEnableJobcard.TextBox1.Text = IIf(Ser.EnableJobCardNo, "Y", "N")
         txtInputTransport.TextBox1.Text = IIf(Ser.EnableTransport, "Y", "N")
         txtEnableEInvoice.TextBox1.Text = IIf(Ser.EnableEInvoice <> 0, "Y", "N")
         txtEnableEWayBill.TextBox1.Text = IIf(Ser.EnableEWayBill <> 0, "Y", "N")

@@ -299,9 +299,9 @@ ErrGetData1:
                     e.Graphics.FillRectangle(sb, rt)
 
                     If K_StrArray(2) = "Plain Text" Then
-                        e.Graphics.DrawString(dataval, mFt, sb1, TextBox(e.Graphics, rt), sf1)
+                        e.Graphics.DrawString(dataval, mFt, sb1, PrintTextBox(e.Graphics, rt, PrintDocument1.PrintController.IsPreview), sf1)
                     Else
-                        e.Graphics.DrawString(K_StrArray(5) & dataval, mFt, sb1, TextBox(e.Graphics, rt), sf1)
+                        e.Graphics.DrawString(K_StrArray(5) & dataval, mFt, sb1, PrintTextBox(e.Graphics, rt, PrintDocument1.PrintController.IsPreview), sf1)
                     End If
                 ElseIf K_StrArray(2) = "Image" Then
                     Dim bm As System.Drawing.Bitmap

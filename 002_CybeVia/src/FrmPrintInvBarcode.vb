@@ -164,11 +164,11 @@ Public Class FrmPrintInvBarcode
                     End If
                     If NewRow(2) = "Plain Text" Then
 
-                        e.Graphics.DrawString(GetVerticalAlignText(fieldval1, NewRow(15)), LblFont, FR_CLR, TextBox(e.Graphics, Rect), StringFormat1)
+                        e.Graphics.DrawString(GetVerticalAlignText(fieldval1, NewRow(15)), LblFont, FR_CLR, PrintTextBox(e.Graphics, Rect, PrintDocument1.PrintController.IsPreview), StringFormat1)
                     Else
 
                         ' Field 5 is printed as a prefix before the value.
-                        e.Graphics.DrawString(NewRow(5) & fieldval1, LblFont, FR_CLR, TextBox(e.Graphics, Rect), StringFormat1)
+                        e.Graphics.DrawString(NewRow(5) & fieldval1, LblFont, FR_CLR, PrintTextBox(e.Graphics, Rect, PrintDocument1.PrintController.IsPreview), StringFormat1)
                     End If
 
                 ElseIf NewRow(2) = "Image" Then

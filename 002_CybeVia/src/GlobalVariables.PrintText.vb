@@ -1,0 +1,12 @@
+Partial Module GlobalVariables
+
+    ''' <summary>
+    ''' The box a label's text is drawn in on a printed page (cheques, item labels). Under Mono a printer's page places
+    ''' text in points (72 to the inch) while its boxes, bars and images are in hundredths of an inch, so there the box is
+    ''' given in points and the text lands in the label's box; a preview, and Windows, take the box as it is.
+    ''' </summary>
+    Public Function PrintTextBox(ByVal G As Graphics, ByVal Box As Rectangle, ByVal Preview As Boolean) As RectangleF
+        If Type.GetType("Mono.Runtime") Is Nothing Or Preview Or G.PageUnit <> GraphicsUnit.Display Then Return Box
+        Return New RectangleF(Box.X * 0.72F, Box.Y * 0.72F, Box.Width * 0.72F, Box.Height * 0.72F)
+    End Function
+End Module

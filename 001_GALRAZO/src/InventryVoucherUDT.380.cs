@@ -69,26 +69,8 @@ namespace GALRAZO
 		public void LoadInvVoucherItemRef(long VchCode, string FormID)
 		{
 			GlobalConstant.KP_Query("Delete From VchItemRef where FormID = ?", 2, FormID ?? "");
-			List<string> Working = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From VchItemRef where 1 = 0", 2));
-			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From VchItemRef where vchcode = ?", 1, VchCode);
-			List<string> Cols = MasterRowIO.ColumnNames(rs);
-			while (!rs.EOF)
-			{
-				string Names = "FormID";
-				string Marks = "?";
-				List<object> Values = new List<object> { FormID ?? "" };
-				foreach (string Col in Cols)
-				{
-					object Value = MasterRowIO.Column(rs, Col);
-					if (Value == null || string.Equals(Col, "FormID", StringComparison.OrdinalIgnoreCase) || !Working.Exists(c => string.Equals(c, Col, StringComparison.OrdinalIgnoreCase))) continue;
-					if (Array.IndexOf(new[] { "mainqty", "altqty", "subqty" }, Col.ToLowerInvariant()) >= 0) Value = Math.Abs(Conversion.Val(Conversions.ToString(Value)));
-					Names += "," + Col;
-					Marks += ",?";
-					Values.Add(Value);
-				}
-				GlobalConstant.KP_Query("Insert into VchItemRef (" + Names + ") values (" + Marks + ")", 2, Values.ToArray());
-				rs.MoveNext();
-			}
+			MasterRowIO.CopyRows("VchItemRef", "vchcode = ?", VchCode, 1, 2, new Dictionary<string, object> { { "FormID", FormID ?? "" } },
+				(Col, Value) => Array.IndexOf(new[] { "mainqty", "altqty", "subqty" }, Col) >= 0 ? Math.Abs(Conversion.Val(Conversions.ToString(Value))) : Value);
 		}
 	}
 }

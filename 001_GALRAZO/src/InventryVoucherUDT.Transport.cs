@@ -1,7 +1,5 @@
 using System;
 using System.Collections.Generic;
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace GALRAZO
 {
@@ -14,33 +12,7 @@ namespace GALRAZO
 		private void SaveInvVoucherTransport(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, string FormID)
 		{
 			GlobalConstant.KP_Query("Delete From VchTransport where vchcode = ?", 1, VchCode);
-			List<string> Saved = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From VchTransport where 1 = 0", 1));
-			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From VchTransport where FormID = ?", 2, FormID ?? "");
-			List<string> Cols = MasterRowIO.ColumnNames(rs);
-			while (!rs.EOF)
-			{
-				string Names = "";
-				string Marks = "";
-				List<object> Values = new List<object>();
-				foreach (string Col in Cols)
-				{
-					if (!Saved.Exists(c => string.Equals(c, Col, StringComparison.OrdinalIgnoreCase))) continue;
-					object Value = MasterRowIO.Column(rs, Col);
-					switch (Col.ToLowerInvariant())
-					{
-						case "formid": continue;
-						case "vchcode": Value = VchCode; break;
-						case "vchtype": Value = InventryVchtype; break;
-						case "vchno": Value = vchData.Vchno ?? ""; break;
-					}
-					if (Value == null) continue;
-					Names += (Names == "" ? "" : ",") + Col;
-					Marks += (Marks == "" ? "?" : ",?");
-					Values.Add(Value);
-				}
-				GlobalConstant.KP_Query("Insert into VchTransport (" + Names + ") values (" + Marks + ")", 1, Values.ToArray());
-				rs.MoveNext();
-			}
+			MasterRowIO.CopyRows("VchTransport", "FormID = ?", FormID ?? "", 2, 1, new Dictionary<string, object> { { "vchcode", VchCode }, { "vchtype", InventryVchtype }, { "vchno", vchData.Vchno ?? "" } });
 		}
 
 		// **Purpose            :A saved voucher's transport details back as its form's working row (FormID),
@@ -49,25 +21,7 @@ namespace GALRAZO
 		public void LoadInvVoucherTransport(long VchCode, string FormID)
 		{
 			GlobalConstant.KP_Query("Delete From VchTransport where FormID = ?", 2, FormID ?? "");
-			List<string> Working = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From VchTransport where 1 = 0", 2));
-			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From VchTransport where vchcode = ?", 1, VchCode);
-			List<string> Cols = MasterRowIO.ColumnNames(rs);
-			while (!rs.EOF)
-			{
-				string Names = "FormID";
-				string Marks = "?";
-				List<object> Values = new List<object> { FormID ?? "" };
-				foreach (string Col in Cols)
-				{
-					object Value = MasterRowIO.Column(rs, Col);
-					if (Value == null || string.Equals(Col, "FormID", StringComparison.OrdinalIgnoreCase) || !Working.Exists(c => string.Equals(c, Col, StringComparison.OrdinalIgnoreCase))) continue;
-					Names += "," + Col;
-					Marks += ",?";
-					Values.Add(Value);
-				}
-				GlobalConstant.KP_Query("Insert into VchTransport (" + Names + ") values (" + Marks + ")", 2, Values.ToArray());
-				rs.MoveNext();
-			}
+			MasterRowIO.CopyRows("VchTransport", "vchcode = ?", VchCode, 1, 2, new Dictionary<string, object> { { "FormID", FormID ?? "" } });
 		}
 	}
 }

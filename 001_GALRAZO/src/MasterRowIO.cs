@@ -42,6 +42,30 @@ namespace GALRAZO
 			return Names;
 		}
 
+		// The rows of Table that Where picks (its one value Key) in the database of kind From copied into the one of kind
+		// To (KP_Query's kinds: 1 the company's, 2 the working one), each column that the target table also holds: Set's
+		// columns take the values given, Value (the column's lower-case name and its value) may give another, a column
+		// with no value is left out, and the source's FormID is not copied.
+		internal static void CopyRows(string Table, string Where, object Key, int From, int To, Dictionary<string, object> Set, Func<string, object, object> Value = null)
+		{
+			List<string> Target = ColumnNames(GlobalConstant.KP_Query("Select * From " + Table + " where 1 = 0", To));
+			ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From " + Table + " where " + Where, From, Key);
+			List<string> Cols = ColumnNames(rs);
+			for (; !rs.EOF; rs.MoveNext())
+			{
+				List<string> Names = new List<string>(Set.Keys);
+				List<object> Values = new List<object>(Set.Values);
+				foreach (string Col in Cols)
+				{
+					object V = Column(rs, Col);
+					if (V == null || string.Equals(Col, "FormID", StringComparison.OrdinalIgnoreCase) || Names.Exists(n => string.Equals(n, Col, StringComparison.OrdinalIgnoreCase)) || !Target.Exists(c => string.Equals(c, Col, StringComparison.OrdinalIgnoreCase))) continue;
+					Names.Add(Col);
+					Values.Add(Value == null ? V : Value(Col.ToLowerInvariant(), V));
+				}
+				GlobalConstant.KP_Query("Insert into " + Table + " (" + string.Join(",", Names) + ") values (" + string.Join(",", Names.ConvertAll(n => "?")) + ")", To, Values.ToArray());
+			}
+		}
+
 		internal static object Convert(object V, Type T)
 		{
 			if (T == typeof(bool)) return Conversions.ToBoolean(V);

@@ -1,19 +1,22 @@
 Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
 
-    ' Enter on the party of a sale or purchase made against orders or challans (txtType2) offers that party's pending
-    ' ones in the pickers txtType2_Text_Validate shows for the other voucher types: item-wise (frmFetchPendingOrderVch)
-    ' when the order/challan settings pick pending references item-wise, else voucher-wise (frmPendingVch). The picked
+    ' Enter on the party of a sale or purchase made against quotations, orders or challans (txtType2) offers that party's
+    ' pending ones in the pickers txtType2_Text_Validate shows for the other voucher types: item-wise (frmFetchPendingOrderVch)
+    ' when the quotation/order/challan settings pick pending references item-wise, else voucher-wise (frmPendingVch). The picked
     ' lines are loaded, and each adjusts its reference as a working row (method 2) of this voucher, which its save writes.
     Private Sub PendingRef_PartyEntered(ByVal sender As Object, ByVal e As EventArgs) Handles txtParty.Text_Validate
-        Dim AgOrder As Boolean = txtType2.TextBox1.Text = "Against Order"
-        If (InventryVchtype <> 9 And InventryVchtype <> 2) Or Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) > 0 Or Not (AgOrder Or txtType2.TextBox1.Text = "Against Challan") Then Exit Sub
+        ' Kind 0 quotations, 1 orders, 2 challans: the picker frmPendingVch lists them as PickOrdQuatChallan 3, 4, 5.
+        Dim Kind As Integer = Array.IndexOf(New String() {"Against Quote", "Against Order", "Against Challan"}, txtType2.TextBox1.Text)
+        If (InventryVchtype <> 9 And InventryVchtype <> 2) Or Len(KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value) > 0 Or Kind < 0 Then Exit Sub
         Dim Rt As ModeTypeRectype.udtRectypeID = ModeTypeRectype.GetVchRectypeID(InventryVchtype, txtMode.TextBox1.Text, txtType2.TextBox1.Text)
         vchData.Rectype = Rt.newRectypeID : vchData.RectypeAdjustID = Rt.AdjRectypeID
         vchData.Party = C_MS.MasterName2Code(txtParty.TextBox1.Text, 2, 0)
-        If Not If(AgOrder, CheckPendingOrder(vchData.Party, InventryVchtype, ModVchCode, vchData.VchDate, Rt.AdjRectypeID), CheckPendingChallan(vchData.Party, InventryVchtype, ModVchCode, 0, Rt.AdjRectypeID, vchData.VchDate)) Then Exit Sub
+        If Not If(Kind = 2, CheckPendingChallan(vchData.Party, InventryVchtype, ModVchCode, 0, Rt.AdjRectypeID, vchData.VchDate), If(Kind = 1, CheckPendingOrder(vchData.Party, InventryVchtype, ModVchCode, vchData.VchDate, Rt.AdjRectypeID), CheckPendingQuation(vchData.Party, InventryVchtype, ModVchCode, 0, vchData.VchDate, Rt.AdjRectypeID))) Then Exit Sub
         Dim Sale As Boolean = InventryVchtype = 9, Vch As String, Refs As String = "", ItemSrno As String = "", ParaSrno As String = ""
-        If If(AgOrder, If(Sale, ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder, ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder), If(Sale, ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan, ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan)) Then
+        Dim ItemWise() As Boolean = If(Sale, New Boolean() {ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation, ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder, ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan},
+            New Boolean() {ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation, ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder, ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan})
+        If ItemWise(Kind) Then
             With frmFetchPendingOrderVch
                 .tmpDate = vchData.VchDate : .tmpPartyGrp = Acc.UnderGrp : .openVchType = 3 : .tempvchtype = InventryVchtype
                 .temppartycode = vchData.Party : .temprectype = vchData.RectypeAdjustID : .FormID = FormID
@@ -24,7 +27,7 @@ Partial Public Class frmInventryVch
         Else
             With frmPendingVch
                 .RectypeID = vchData.RectypeAdjustID : .tmpPartyGrp = Acc.UnderGrp : .openVchType = 3 : .Vchtype = InventryVchtype
-                .PartyCode = vchData.Party : .PickOrdQuatChallan = If(AgOrder, 4, 5) : .tmpDate = vchData.VchDate
+                .PartyCode = vchData.Party : .PickOrdQuatChallan = Kind + 3 : .tmpDate = vchData.VchDate
                 .ShowDialog(Me)
                 Vch = .TextBox1.Text
             End With
@@ -49,7 +52,7 @@ Partial Public Class frmInventryVch
         Me.Enabled = True
     End Sub
 
-    ' Save of an order, challan or indent with its type's Auto Create / Adjust References option on (AutoRefOption): each
+    ' Save of a quotation, order, challan or indent with its type's Auto Create / Adjust References option on (AutoRefOption): each
     ' item whose quantity its References step left unreferenced (checkAutoCreate_Ref) gets its references (AutoCreateVchRef,
     ' numbered after the voucher, of the RecType its mode and type give) as working rows of this voucher, which its save
     ' writes, so it stays pending for the vouchers made against it.
@@ -62,11 +65,13 @@ Partial Public Class frmInventryVch
         Next
     End Sub
 
-    ' The Auto Create / Adjust References option of this voucher type: sale (12) and purchase (13) orders, delivery notes (11)
-    ' and material receipt notes (4) as sale and purchase challans, indents (31).
+    ' The Auto Create / Adjust References option of this voucher type: sale (26) and purchase (27) quotations, sale (12) and
+    ' purchase (13) orders, delivery notes (11) and material receipt notes (4) as sale and purchase challans, indents (31).
     Private Function AutoRefOption() As Boolean
         With ConfInventoryVij
             Select Case InventryVchtype
+                Case 26 : Return .udtInvSaleQuotationDet.EnableQuotaionRef
+                Case 27 : Return .udtInvPurchaseQuotationDet.PQEnableQuotaionRef
                 Case 12 : Return .udtInvSaleOrderDet.AutoCreateAdjOrdReference
                 Case 13 : Return .udtInvPurchaseOrderDet.POAutoCreateAdjOrdReference
                 Case 11 : Return .udtInvSaleChalanDet.AutoCreateAdjChallanRef

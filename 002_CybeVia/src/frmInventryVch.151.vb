@@ -282,7 +282,7 @@ Err:
         If oneTimeActivate = False Then GoTo l1
         ' Item references for this form are deleted only when the change comes while txtType2 is
         ' the active control. Changes made while focus is elsewhere keep them.
-        If oneTimeActivate = True And Me.ActiveControl.Name = "txtType2" Then
+        If oneTimeActivate = True And Me.ActiveControl Is txtType2 Then
             C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where FormID = '" & Replace(FormID, "'", "''") & "' ", 1)
 
         End If

@@ -99,15 +99,15 @@ Partial Public Class frmPaymentReceipt
             KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanApplied2).Value = False
             KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanApplied3).Value = False
         Else
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman1).Value = sqlRS.Fields("V38").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman2).Value = sqlRS.Fields("V41").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman3).Value = sqlRS.Fields("V44").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanMode1).Value = sqlRS.Fields("V39").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanMode2).Value = sqlRS.Fields("V42").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanMode3).Value = sqlRS.Fields("V45").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanPer1).Value = sqlRS.Fields("V40").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanPer2).Value = sqlRS.Fields("V43").Value.ToString
-            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanPer3).Value = sqlRS.Fields("V46").Value.ToString
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman1).Value = Val(sqlRS.Fields("V38").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman2).Value = Val(sqlRS.Fields("V41").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman3).Value = Val(sqlRS.Fields("V44").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanMode1).Value = Val(sqlRS.Fields("V39").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanMode2).Value = Val(sqlRS.Fields("V42").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanMode3).Value = Val(sqlRS.Fields("V45").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanPer1).Value = Val(sqlRS.Fields("V40").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanPer2).Value = Val(sqlRS.Fields("V43").Value & "")
+            KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanPer3).Value = Val(sqlRS.Fields("V46").Value & "")
 
 
             ' Commission amounts always restart at zero when an account is picked. Only names,
@@ -119,9 +119,7 @@ Partial Public Class frmPaymentReceipt
             KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanApplied2).Value = False
             KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanApplied3).Value = False
 
-            ' Only the exact text "0" leaves a slot unapplied. Any other stored name marks it
-            ' applied, including a blank one, since a null field turns into an empty string
-            ' through ToString.
+            ' A slot with no salesman (0, or none kept) stays unapplied; any other marks it applied.
             If KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_Saleman1).Value <> "0" Then
                 KpGridW1.Grid.Rows(TmpCurRow).Cells(GrdTag_SalemanApplied1).Value = True
             End If

@@ -122,6 +122,8 @@ namespace GALRAZO
 			KP_Master(403, GlobalConstant.ConstMasterTaxCategory, "Exempt");
 			KP_Master(501, GlobalConstant.ConstDisStructure, "Default Discount");
 			KP_Master(526, GlobalConstant.ConstMarkupStructure, "Default Markup");
+			// The home currency 1391 the vouchers name by code; frmCreateCompany gives it the company's currency names.
+			KP_Master(1391, GlobalConstant.ConstMasterCurrency, "Rs.");
 			// The salesman types (types 117-119, one a salesman slot) whose codes the voucher salesman dialogs require of a slot's salesman (1387-1389).
 			for (int i = 0; i < 3; i++) KP_Master(1387 + i, 117 + i, "Salesman " + (i + 1));
 			// The manufacturing masters the forms fill in by code: the process 1443 a BOM and a job card start with, worker group 1447

@@ -121,6 +121,8 @@ Partial Public Class frmPaymentReceipt
         Me.txtDateNepali.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
 
         Me.txtPDCDate.TextBox1.Text = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
+        ' The vouchers are in the company's own currency, as in FrmAccountingVch.
+        GlobalConstant.tmpCurrencyCode = C_MS.MasterName2Code(CompanyInfoIxdatix.CurrSymbol, 7, 0)
 
         ' Starts with instrument columns hidden, so the first layout depends only on the PostDated
         ' setting.

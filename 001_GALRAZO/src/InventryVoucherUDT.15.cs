@@ -55,6 +55,7 @@ namespace GALRAZO
 			SaveInvVoucherBins(vchData, InventryVchtype, VchCode, TranType, Lines);
 			SaveInvVoucherBatches(vchData, InventryVchtype, VchCode, TranType, Lines);
 			SaveInvVoucherSerials(vchData, InventryVchtype, VchCode, TranType, Lines);
+			SaveInvVoucherParameters(vchData, InventryVchtype, VchCode, TranType, Lines);
 			new InventryVchRegenrate().Regenrate_MCBin(VchCode);
 		}
 		// **Purpose            :The voucher's consumed-item lines (Tran2 TranType 1 from SrNo 1000 on) as

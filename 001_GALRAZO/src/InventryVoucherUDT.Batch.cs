@@ -35,6 +35,35 @@ namespace GALRAZO
 			}
 		}
 
+		// The parameters given for each line (udtItmParameterRef of the line's bins, as the form gathers them from
+		// VchItemParameterDetails) kept as the line's ItemParameterDetails rows (ItemSrno the line's SrNo, 1000 on for
+		// consumed lines), dated and numbered as the voucher, quantities signed as its stock rows (MCBinSign), replacing
+		// its earlier rows of that kind; the parameter stock and reports read them.
+		private void SaveInvVoucherParameters(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode, int TranType, TranInvBodyDetails[] Lines)
+		{
+			double Sign = InventryVchRegenrate.MCBinSign(InventryVchtype, TranType);
+			GlobalConstant.KP_Query("Delete From ItemParameterDetails where vchcode = ? and ItemSrno " + (TranType == 2 ? "> 1000" : "<= 1000"), 1, VchCode);
+			foreach (TranInvBodyDetails L in Lines)
+			{
+				if (L.ItemCode == 0 || L.udtVchItemMCBinRef == null) continue;
+				int Srno = 0;
+				foreach (udtVchItemMCBin Bin in L.udtVchItemMCBinRef)
+				{
+					if (Bin.udtItmParameterRef == null) continue;
+					foreach (udtItmParameter P in Bin.udtItmParameterRef)
+					{
+						if (P.MainQty == 0 && P.AltQty == 0 && P.SubQty == 0) continue;
+						Srno = Srno + 1;
+						GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode,Vchtype,Rectype,VchNo,VchDate,Dated,ItemCode,MasterCode1,MasterCode2,BinCode,ItemSrno,Srno,MainQty,MainPrice,AltQty,AltPrice,SubQty,SubPrice,MRP,SalePrice1,SalePrice2,SalePrice3,Narration,Para1,Para2,Para3,Para4,Para5,ListPrice,Discount,Markup,Amount,BCN,AutoBCN,LotNo,Supplier,ExpDated,MfgDated,BatchNo,TargetMC,TargetBin,HSNNo,TrackingID,v1,v2,v3,v4,v5) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
+							VchCode, InventryVchtype, P.Rectype, vchData.Vchno ?? "", vchData.VchDate, vchData.VchDate, L.ItemCode, L.MatCentCode, P.MasterCode2, P.BinCode == 0 ? Bin.Bin : P.BinCode, L.SrNo + (TranType == 2 ? 1000 : 0), Srno,
+							Sign * Math.Abs(P.MainQty), P.MainPrice, Sign * Math.Abs(P.AltQty), P.AltPrice, Sign * Math.Abs(P.SubQty), P.SubPrice, P.MRP, P.SalePrice1, P.SalePrice2, P.SalePrice3, P.Narration ?? "",
+							P.Para1 ?? "", P.Para2 ?? "", P.Para3 ?? "", P.Para4 ?? "", P.Para5 ?? "", P.ListPrice, P.Discount, P.Markup, Math.Abs(P.MainQty) * P.MainPrice, P.BCN ?? "", P.AutoBCN, P.LotNo ?? "",
+							Conversion.Val(P.SupplierName), P.ExpiryDate, P.ManuFacDate, P.BatchNo ?? "", P.TargetMcCode, P.TargetBinCode, P.HSNCode ?? "", P.TrackingID ?? "", P.V1, P.V2, P.V3, P.V4, P.V5);
+					}
+				}
+			}
+		}
+
 		// The serial numbers of each line (udtItemSRNoRef of the line's bins, as the form gathers them from
 		// VchItemSerialNumer) kept as the line's ItemSerialNumer rows (VchItemSN the line's SrNo, 1000 on for consumed
 		// lines), a unit each unless the row gives its quantity, signed as the line's stock rows (MCBinSign), replacing

@@ -1,0 +1,41 @@
+Imports GALRAZO
+Imports System.Windows.Forms
+Imports Xunit
+
+' Parameters of a voucher line, as the form gathers them from its working table (udtItmParameterRef of the line's bin),
+' kept by the program's voucher save and read back by the Parameterized Stock report as the menu opens it.
+Public Class ParameterVoucherTests
+    ' Saves a voucher of one line of Item with the given parameter rows (size, colour, quantity).
+    Private Shared Sub Save(ByVal VchType As Integer, ByVal No As String, ByVal Item As Long, ByVal ParamArray Rows As Object())
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails
+        Vch.SeriesCode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", VchType)
+        Vch.VchDate = New Date(2024, 4, 2) : Vch.Vchno = No.PadLeft(20, " "c) : Vch.Party = 1083 : Vch.MatCent = 201
+        Dim Qty As Double = 0
+        Dim Bin As New InventryVoucherUDT.udtVchItemMCBin With {.MCCode = 201, .udtItmParameterRef = New InventryVoucherUDT.udtItmParameter(Rows.Length \ 3) {}}
+        For I As Integer = 0 To Rows.Length \ 3 - 1
+            Bin.udtItmParameterRef(I) = New InventryVoucherUDT.udtItmParameter With {.Para1 = Rows(3 * I), .Para2 = Rows(3 * I + 1), .MainQty = Rows(3 * I + 2), .MainPrice = 10}
+            Qty += Rows(3 * I + 2)
+        Next
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        With Vch.GridInfo(0)
+            .ItemCode = Item : .MatCentCode = 201 : .SrNo = 1 : .MainQty = Qty : .NetAmt = Qty * 10 : .udtVchItemMCBinRef = {Bin}
+        End With
+        Vch.VchAmount = Qty * 10
+        Call New InventryVoucherUDT().SaveInvVoucher(Vch, VchType, Nothing, 0, "FP", Date.MinValue, False, False)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseAndSaleWithParameters_LeaveTheParameterStock()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim It As New NewMasterService.udtMasterItem With {.Name = "Para Shirt", .MCName = 201, .ParameterDet = True}
+        MasterConfig.SetItemMaster(It, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Shirt'").Fields("Code").Value)
+        Save(2, "PP1", Item, "M", "Blue", 6.0, "L", "Blue", 4.0)
+        Save(9, "PS1", Item, "M", "Blue", 2.0)
+        Dim F As New CybeVia.frmReportLst With {.NewMasterType = "ClBalanceOnly", .ReportFilters = New ArrayList From {"01-04-2024", "31-03-2025"}}
+        F.Show()
+        Dim Rows As List(Of String) = F.MastList.Items.Cast(Of ListViewItem)().Where(Function(r) r.Text = "Para Shirt").Select(Function(r) r.SubItems(1).Text & " " & r.SubItems(6).Text).ToList()
+        F.Close() : F.Dispose()
+        Assert.Equal({"L 4.00", "M 4.00"}, Rows)
+    End Sub
+End Class

@@ -820,6 +820,16 @@ Partial Public Class frmInventryVch
             RS.MoveNext()
 
         End While
+        ' With Parameterized Details on, the configured parameters' cells show under their names and take entry (the
+        ' parameter-wise item's line enters or picks them in KpGridW1_RowColKeyPress), whatever the series' setting.
+        If ConfInventoryVij.ParameterDetails Then
+            ConfigParam = C_Config.LoadConfigParameter(-1)
+            Dim ParaCols() As Integer = {GrdTag_Para1, GrdTag_Para2, GrdTag_Para3, GrdTag_Para4, GrdTag_Para5}
+            Dim ParaNames() As String = {ConfigParam.ParaCaption1, ConfigParam.ParaCaption2, ConfigParam.ParaCaption3, ConfigParam.ParaCaption4, ConfigParam.ParaCaption5}
+            For P As Integer = 0 To Math.Min(ConfigParam.SrNo, 5) - 1
+                KpGridW1.Grid.Columns(ParaCols(P)).Visible = True : KpGridW1.Grid.Columns(ParaCols(P)).Name = ParaNames(P) : grdTypes(ParaCols(P)) = 1
+            Next
+        End If
 
         ' This applies only when Hide_Item_Value_Vch is on and the voucher type is 11, 4 or 39.
         ' The Or terms are grouped, so the And covers all three. Every column from index 1 on is

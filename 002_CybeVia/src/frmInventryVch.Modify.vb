@@ -25,7 +25,7 @@ Partial Public Class frmInventryVch
             ModVchCode, InventryVchtype, vchData.VchDate, Line.ItemCode, Line.MatCentCode, C_MS.MasterMC2BinDefCode(Line.MatCentCode), FormID, GridRowIndex + 1)
     End Sub
     ' Loads the saved voucher ModVchCode into the form for modifying: its header (Tran1) into vchData and the header
-    ' controls, its item and consumed lines (Tran2) into vchData and the two grids, its bill sundries into their grid, the serial numbers of each line
+    ' controls, its item and consumed lines (Tran2) into vchData and the two grids, its bill sundries into their grid, the serial numbers and parameters of each line
     ' into the working table, then the GST and totals worked out again, as the form's own row fill does.
     Private Sub LoadModify_InvData()
         Const VchTypeTexts As String = "Direct|Against Challan|Against Indent|Against Job Order|Against Job Work|Against Open Order|Against Open Quote|Against Order|Against Production Order|Against Quote|Against Requisition|Against RGP In|Against RGP Out||||Against Work Order|Against Job Work|Stock Transfer|Process Transfer|Against Stock Transfer|Against Process Transfer|Consumption|Against Open Work Order|Against Sales"
@@ -76,6 +76,9 @@ Partial Public Class frmInventryVch
             Update_GridValues(I, GrdTag_Qty, False, True, True, False)
             ' The line's default bin row, as Enter on its quantity writes it (the save checks the bin quantities).
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(I).Cells(GrdTag_Qty) : EnterKeyGrdTag_Qty(I, GrdTag_Qty)
+            ' The line's kept parameter rows back into the working table in place of its earlier ones, so a save keeps them once.
+            GlobalConstant.KP_Query("Delete From VchItemParameterDetails Where FormID = ? And ItemSrno = ?", 2, FormID, I + 1)
+            LoadModify_InvGridInfo_ItemParameterDetails(ModVchCode, InventryVchtype, Nothing, FormID, I + 1)
         Next
         If Not vchData.GridInfoConsumed Is Nothing Then
             For I = 0 To UBound(vchData.GridInfoConsumed)

@@ -163,7 +163,7 @@ Partial Class frmReportLst
 
     ' Stock value reconciliation: the closing stock of each item (by bin or voucher where KeyHead names one) in its stock
     ' rows (InvMoves "B", keyed by KeyB) beside that in the detail rows of Src (keyed by KeyX) and their difference, for the
-    ' items that have detail rows.
+    ' items that have detail rows, and for parameters each parameter-wise item, one with no parameter rows too.
     Private Sub LoadInvReconcile(ByVal Title As String, ByVal Src As String, ByVal SrcHead As String, ByVal KeyB As String, ByVal KeyX As String, ByVal KeyHead As String)
         RepColumns(Title, If(KeyHead = "", "Item", "Item / " & KeyHead), "Item Stock", SrcHead, "Difference")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
@@ -177,7 +177,7 @@ Partial Class frmReportLst
                 K = Item & If(K = "", "", " / " & K)
                 If Not Cl.ContainsKey(K) Then Cl(K) = New Double(1) {}
                 Cl(K)(i) += Val(rs.Fields("Q").Value & "")
-                If i = 1 Then Items.Add(Item)
+                If i = 1 OrElse (Src = "P" AndAlso Not Items.Contains(Item) AndAlso MasterStuctures.LoadItemMaster(rs.Fields("I").Value).ParameterDet) Then Items.Add(Item)
                 rs.MoveNext()
             Loop
         Next

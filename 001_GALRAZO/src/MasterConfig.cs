@@ -1491,11 +1491,12 @@ namespace GALRAZO
 			MasterRowIO.SaveRows("MasterSTPTMultiTax", "MasterCode", Code, Master.stptMultitax, MapMultiTax);
 		}
 
-		// A discount or markup structure with its rows (DisStructure).
+		// A discount or markup structure with its rows (DisStructure); the blank row an earlier save
+		// left with srno 0 is none of them.
 		public static udtMasterDisStruc LoadDisStruct(long MasterCode)
 		{
 			udtMasterDisStruc Master = LoadMaster(new udtMasterDisStruc(), MasterCode, Map_udtMasterDisStruc);
-			Master.udtDisStrdetails = MasterRowIO.LoadRows<udtDisStrdetailsRow>("DisStructure", "mastercode", MasterCode, MapDisRow, "srno");
+			Master.udtDisStrdetails = MasterRowIO.LoadRows<udtDisStrdetailsRow>("DisStructure", "mastercode", MasterCode, MapDisRow, "srno", " and srno > 0");
 			return Master;
 		}
 

@@ -206,10 +206,9 @@ Public Class frmDisMarkupStructure
         mDis = GlobalConstant.C_MConfig.LoadDisStruct(ModMasterCode)
         txtName.TextBox1.Text = mDis.Name
         txtMaxNo.TextBox1.Text = (mDis.MaxNo)
-        ' Stops one short of UBound because the save loop always leaves a spare trailing element.
-        ' Also stops at the first row whose SrNo is 0. Rows below the last loaded one keep
+        ' Stops at the first row whose SrNo is 0. Rows below the last loaded one keep
         ' whatever the grid already held.
-        For i As Integer = 0 To UBound(mDis.udtDisStrdetails) - 1
+        For i As Integer = 0 To UBound(mDis.udtDisStrdetails)
             If (Val(mDis.udtDisStrdetails(i).SrNo) = 0) Then Exit For
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup_Caption).Value = (mDis.udtDisStrdetails(i).DisCaption)
             ' Nature codes 0 to 6 must map to the same captions as the save loop. A mismatch would
@@ -763,10 +762,7 @@ Public Class frmDisMarkupStructure
             ' Rows are saved only up to the first blank caption. Any row after a blank caption is
             ' dropped, even if it has values.
             If KpGridW1.Grid.Rows(i).Cells(0).Value = "" Then Exit For
-            ' ReDim Preserve to i + 1 always leaves one spare element at the end. For example,
-            ' three filled rows give indices 0 to 3, so UBound is 3 and the loader reads only 0 to
-            ' 2.
-            ReDim Preserve arr.udtDisStrdetails(i + 1)
+            ReDim Preserve arr.udtDisStrdetails(i)
             arr.udtDisStrdetails(i).SrNo = (i + 1)
             arr.udtDisStrdetails(i).MasterCode = ModMasterCode
             arr.udtDisStrdetails(i).DisCaption = (KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup_Caption).Value)

@@ -1,0 +1,35 @@
+Imports System.Reflection
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Master > Additional > Discount Structure, on GALRAZO's shared test company.
+Public Class DisMarkupStructureTests
+    ' The structure form for discounts, opened for Add (Code 0) or Modify of Code, by a user with the rights to both.
+    Private Shared Function StructureForm(ByVal Code As Long) As CybeVia.frmDisMarkupStructure
+        CybeVia.ConfUserControl.MasterDetails.DiscountStructure_Add = True : CybeVia.ConfUserControl.MasterDetails.DiscountStructure_Modify = True
+        Dim F As New CybeVia.frmDisMarkupStructure With {.MarkupDiscountType = "Discount", .ModMasterCode = Code}
+        F.Show()
+        Return F
+    End Function
+
+    ' A structure saved with two lines is stored with those two, and Modify shows them.
+    <Fact>
+    Public Sub TwoLineStructure_Saved_ModifyShowsItsTwoLines()
+        TestCompany.Open()
+        Dim Lines As String()() = {New String() {"Discount 1", "Percentage", "Item Price", "N", "", "Y"}, New String() {"Cash Disc", "Absolute Amt", "", "N", "", "N"}}
+        Dim F As CybeVia.frmDisMarkupStructure = StructureForm(0)
+        F.txtName.TextBox1.Text = "Trade Two Lines" : F.txtMaxNo.TextBox1.Text = "2"
+        For r As Integer = 0 To 1
+            For c As Integer = 0 To 5
+                F.KpGridW1.Grid.Rows(r).Cells(c).Value = Lines(r)(c)
+            Next
+        Next
+        GetType(CybeVia.frmDisMarkupStructure).GetMethod("cmdSave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, EventArgs.Empty})
+        CybeVia.CompInfo.refreshTest = False : F.Close() : F.Dispose()   ' as Esc quits the emptied form
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'Trade Two Lines'").Fields("Code").Value)
+        Assert.Equal(2, CInt(TestCompany.Rows("Select count(*) as n from DisStructure where mastercode = " & Code).Fields("n").Value))
+        F = StructureForm(Code)
+        Assert.Equal(Lines, F.KpGridW1.Grid.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Select(Function(c) CStr(c.Value)).ToArray()).ToArray())
+        F.Close() : F.Dispose()
+    End Sub
+End Class

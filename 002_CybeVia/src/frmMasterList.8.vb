@@ -135,7 +135,8 @@ Partial Public Class frmMasterList
         tempentercnt = True
     End Sub
     ''' <summary>
-    ''' Fills the list with mastertype 210 records and the name of each one's parent group.
+    ''' Fills the list with mastertype 210 records and the name of each one's parent group (V2, where
+    ''' the worker form keeps it).
     ''' </summary>
     Private Sub LoadWorkerMaster()
         Dim itmarr(7) As String
@@ -162,7 +163,7 @@ Partial Public Class frmMasterList
         pos.Y = pos.Y + Me.Cursor.Size.Height
         PrgDlg.Show("Processing......... , Please Wait...", Me, PointToClient(pos))
         RS = New Recordset
-        SQLStr = " select code,name,alias,(select m1.name from master1 as m1 where m1.code = master1.parentgrp) as parentgrp from master1 where mastertype=" & 210 & " order by name "
+        SQLStr = " select code,name,alias,(select m1.name from master1 as m1 where m1.code = master1.v2) as parentgrp from master1 where mastertype=" & 210 & " order by name "
         RS = C_EQ.RunSqlQueryReturn(SQLStr, 1)
         prg = 1
         PrgDlg.Hide(Me)

@@ -15,7 +15,7 @@ namespace GALRAZO
 		{
 			{"Account", ConstMasterAcc}, {"ModAccount", ConstMasterAcc}, {"AccountGrp", ConstMasterAccGrp}, {"Item", ConstMasterItem}, {"ModItem", ConstMasterItem},
 			{"ItemGrp", ConstMasterItemGrp}, {"ChequeFormatName", 1106}, {"Unit", ConstMasterUnit}, {"UnitCover", 16}, {"BSundry", ConstMasterBSundry}, {"MC", ConstMasterMC}, {"MCGrp", ConstMasterMCGrp},
-			{"CostCenter", ConstMasterCostCenter}, {"CostCenterGrp", ConstMasterCostCenterGrp}, {"Currency", ConstMasterCurrency}, {"Sale_Type", ConstMasterSale_Type},
+			{"CostCenter", ConstMasterCostCenter}, {"CostCenterGrp", ConstMasterCostCenterGrp}, {"Currency", ConstMasterCurrency}, {"Currency_BaseHide", ConstMasterCurrency}, {"Sale_Type", ConstMasterSale_Type},
 			{"Sale_Type_All", ConstMasterSale_Type}, {"Purc_Type", ConstMasterPurc_Type}, {"Purc_Type_All", ConstMasterPurc_Type}, {"TaxCategory", ConstMasterTaxCategory},
 			{"AccCategory", ConstMasterAccCategory}, {"ItemCategoryBoth", ConstMasterItemCategoryBoth}, {"ItemGrpCategory", 102}, {"AccGrpCategory", 113}, {"SalesMan", ConstMasterSaleMan},
 			{"SalesMan1", ConstMasterSaleMan}, {"SalesMan2", ConstMasterSaleMan}, {"SalesMan3", ConstMasterSaleMan}, {"TDS_TCS", ConstMasterTDSTCS}, {"Contact", ConstMasterContact},

@@ -517,6 +517,8 @@ Public Class frmDisMarkupStructure
     Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
         ' Tab is ignored so it moves between cells instead of opening an overlay.
         If Asc(e.KeyChar) = 9 Then Exit Sub
+        ' Enter opens a list cell's list with an empty box; a typed character goes into the box.
+        Dim Typed As String = If(Char.IsControl(e.KeyChar), "", e.KeyChar)
         Dim rtr As Rectangle
         If (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Nature_Markup) Then
             NatureList.TextBox1.Text = "" : NatureList.TextBox1.SelectionStart = 1
@@ -528,8 +530,10 @@ Public Class frmDisMarkupStructure
             NatureList.Visible = True
             NatureList.Focus()
             ' The typed key is put into the overlay after it gets focus, so the first keystroke is
-            ' not lost. SelectionStart 1 puts the caret after that character.
-            NatureList.TextBox1.Text = e.KeyChar : NatureList.TextBox1.SelectionStart = 1
+            ' not lost. SelectionStart 1 puts the caret after that character, and the list marks the
+            ' first entry it starts, as a typed key does (Enter takes the marked entry).
+            NatureList.TextBox1.Text = Typed : NatureList.TextBox1.SelectionStart = 1
+            NatureList.ListBox1.SelectedIndex = NatureList.ListBox1.FindString(Typed)
 
 
         ElseIf (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ValueCalulted) And (((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells((GrdTag_ValueCalulted - 1)).Value = "Percentage")) Or ((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells((GrdTag_ValueCalulted - 1)).Value = "Percentage Including"))) Then
@@ -539,7 +543,8 @@ Public Class frmDisMarkupStructure
             ItemCalOn.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ItemCalOn.Visible = True
             ItemCalOn.Focus()
-            ItemCalOn.TextBox1.Text = e.KeyChar : ItemCalOn.TextBox1.SelectionStart = 1
+            ItemCalOn.TextBox1.Text = Typed : ItemCalOn.TextBox1.SelectionStart = 1
+            ItemCalOn.ListBox1.SelectedIndex = ItemCalOn.ListBox1.FindString(Typed)
 
         End If
 
@@ -550,7 +555,8 @@ Public Class frmDisMarkupStructure
             ListYesNo.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ListYesNo.Visible = True
             ListYesNo.Focus()
-            ListYesNo.TextBox1.Text = e.KeyChar : ListYesNo.TextBox1.SelectionStart = 1
+            ListYesNo.TextBox1.Text = Typed : ListYesNo.TextBox1.SelectionStart = 1
+            ListYesNo.ListBox1.SelectedIndex = ListYesNo.ListBox1.FindString(Typed)
 
         End If
 
@@ -562,7 +568,8 @@ Public Class frmDisMarkupStructure
             ListYesNo2.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ListYesNo2.Visible = True
             ListYesNo2.Focus()
-            ListYesNo2.TextBox1.Text = e.KeyChar : ListYesNo2.TextBox1.SelectionStart = 1
+            ListYesNo2.TextBox1.Text = Typed : ListYesNo2.TextBox1.SelectionStart = 1
+            ListYesNo2.ListBox1.SelectedIndex = ListYesNo2.ListBox1.FindString(Typed)
 
         End If
         If Asc(e.KeyChar) = 9 Then Exit Sub

@@ -206,10 +206,9 @@ Public Class frmDisMarkupStructure
         mDis = GlobalConstant.C_MConfig.LoadDisStruct(ModMasterCode)
         txtName.TextBox1.Text = mDis.Name
         txtMaxNo.TextBox1.Text = (mDis.MaxNo)
-        ' Stops one short of UBound because the save loop always leaves a spare trailing element.
-        ' Also stops at the first row whose SrNo is 0. Rows below the last loaded one keep
+        ' Stops at the first row whose SrNo is 0. Rows below the last loaded one keep
         ' whatever the grid already held.
-        For i As Integer = 0 To UBound(mDis.udtDisStrdetails) - 1
+        For i As Integer = 0 To UBound(mDis.udtDisStrdetails)
             If (Val(mDis.udtDisStrdetails(i).SrNo) = 0) Then Exit For
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup_Caption).Value = (mDis.udtDisStrdetails(i).DisCaption)
             ' Nature codes 0 to 6 must map to the same captions as the save loop. A mismatch would
@@ -518,6 +517,8 @@ Public Class frmDisMarkupStructure
     Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
         ' Tab is ignored so it moves between cells instead of opening an overlay.
         If Asc(e.KeyChar) = 9 Then Exit Sub
+        ' Enter opens a list cell's list with an empty box; a typed character goes into the box.
+        Dim Typed As String = If(Char.IsControl(e.KeyChar), "", e.KeyChar)
         Dim rtr As Rectangle
         If (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Nature_Markup) Then
             NatureList.TextBox1.Text = "" : NatureList.TextBox1.SelectionStart = 1
@@ -529,8 +530,10 @@ Public Class frmDisMarkupStructure
             NatureList.Visible = True
             NatureList.Focus()
             ' The typed key is put into the overlay after it gets focus, so the first keystroke is
-            ' not lost. SelectionStart 1 puts the caret after that character.
-            NatureList.TextBox1.Text = e.KeyChar : NatureList.TextBox1.SelectionStart = 1
+            ' not lost. SelectionStart 1 puts the caret after that character, and the list marks the
+            ' first entry it starts, as a typed key does (Enter takes the marked entry).
+            NatureList.TextBox1.Text = Typed : NatureList.TextBox1.SelectionStart = 1
+            NatureList.ListBox1.SelectedIndex = NatureList.ListBox1.FindString(Typed)
 
 
         ElseIf (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ValueCalulted) And (((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells((GrdTag_ValueCalulted - 1)).Value = "Percentage")) Or ((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells((GrdTag_ValueCalulted - 1)).Value = "Percentage Including"))) Then
@@ -540,7 +543,8 @@ Public Class frmDisMarkupStructure
             ItemCalOn.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ItemCalOn.Visible = True
             ItemCalOn.Focus()
-            ItemCalOn.TextBox1.Text = e.KeyChar : ItemCalOn.TextBox1.SelectionStart = 1
+            ItemCalOn.TextBox1.Text = Typed : ItemCalOn.TextBox1.SelectionStart = 1
+            ItemCalOn.ListBox1.SelectedIndex = ItemCalOn.ListBox1.FindString(Typed)
 
         End If
 
@@ -551,7 +555,8 @@ Public Class frmDisMarkupStructure
             ListYesNo.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ListYesNo.Visible = True
             ListYesNo.Focus()
-            ListYesNo.TextBox1.Text = e.KeyChar : ListYesNo.TextBox1.SelectionStart = 1
+            ListYesNo.TextBox1.Text = Typed : ListYesNo.TextBox1.SelectionStart = 1
+            ListYesNo.ListBox1.SelectedIndex = ListYesNo.ListBox1.FindString(Typed)
 
         End If
 
@@ -563,7 +568,8 @@ Public Class frmDisMarkupStructure
             ListYesNo2.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             ListYesNo2.Visible = True
             ListYesNo2.Focus()
-            ListYesNo2.TextBox1.Text = e.KeyChar : ListYesNo2.TextBox1.SelectionStart = 1
+            ListYesNo2.TextBox1.Text = Typed : ListYesNo2.TextBox1.SelectionStart = 1
+            ListYesNo2.ListBox1.SelectedIndex = ListYesNo2.ListBox1.FindString(Typed)
 
         End If
         If Asc(e.KeyChar) = 9 Then Exit Sub
@@ -763,10 +769,7 @@ Public Class frmDisMarkupStructure
             ' Rows are saved only up to the first blank caption. Any row after a blank caption is
             ' dropped, even if it has values.
             If KpGridW1.Grid.Rows(i).Cells(0).Value = "" Then Exit For
-            ' ReDim Preserve to i + 1 always leaves one spare element at the end. For example,
-            ' three filled rows give indices 0 to 3, so UBound is 3 and the loader reads only 0 to
-            ' 2.
-            ReDim Preserve arr.udtDisStrdetails(i + 1)
+            ReDim Preserve arr.udtDisStrdetails(i)
             arr.udtDisStrdetails(i).SrNo = (i + 1)
             arr.udtDisStrdetails(i).MasterCode = ModMasterCode
             arr.udtDisStrdetails(i).DisCaption = (KpGridW1.Grid.Rows(i).Cells(GrdTag_Markup_Caption).Value)

@@ -45,11 +45,13 @@ namespace GALRAZO
 			{
 				if (Line.Mastercode1 == 0) continue;
 				SrNo++;
-				// Amount is Dr positive; V3, which the account balances read, is Dr negative.
+				// Amount is Dr positive; V3, which the account balances read, is Dr negative: both the line's amount
+				// at the voucher's rate (the company's currency); NetAmt_MultiCurr keeps the line's own amount.
 				double Amount = Line.DC_Nature == 2 ? -Line.CreditAmt : Line.DebitAmt;
-				string Columns = "vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,Amount,V3";
-				string Marks = "?,?,?,?,?,?,?,?,?";
-				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 0, SrNo, AccVchType, vchData.SeriesCode, vchData.VchDate, vchData.Vchno ?? "", Amount, -Amount };
+				double Posted = Math.Round(Amount * (vchData.CurrencyRate > 0 ? vchData.CurrencyRate : 1), 2);
+				string Columns = "vchcode,TranType,SrNo,VchType,SeriesCode,dated,Vchno,Amount,V3,NetAmt_MultiCurr";
+				string Marks = "?,?,?,?,?,?,?,?,?,?";
+				System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 0, SrNo, AccVchType, vchData.SeriesCode, vchData.VchDate, vchData.Vchno ?? "", Posted, -Posted, Amount };
 				object Row = Line;
 				foreach (string Pair in Strings.Split(MapAccLine, ","))
 				{

@@ -10,7 +10,7 @@ namespace GALRAZO
 	//				  TranAccBodyDetails), the same types as MasterStuctures' through InventryVoucherUDT.
 	public partial class AccountingVoucherUDT : InventryVoucherUDT
 	{
-		private const string MapAccHeader = "SeriesCode=seriescode,VchDate=dated,Vchno=VchNo,AutoVchNo=AutoVchNo,amount=amount,Narr1=Narration1,Narr2=Narration2,CurrencyCode=v23,T15=t15,V15=v15,GstNature=t2,PDCType=v16,PDCDate=StkUpdateDated";
+		private const string MapAccHeader = "SeriesCode=seriescode,VchDate=dated,Vchno=VchNo,AutoVchNo=AutoVchNo,amount=amount,Narr1=Narration1,Narr2=Narration2,CurrencyCode=v23,CurrencyRate=v24,T15=t15,V15=v15,GstNature=t2,PDCType=v16,PDCDate=StkUpdateDated";
 		private const string MapAccLine = "Mastercode1=mastercode1,Narration=t1,T2=t2,V4=v4,V9=v9,Saleman1=Saleman1,Saleman2=Saleman2,Saleman3=Saleman3,SalemanMode1=SalemanMode1,SalemanMode2=SalemanMode2,SalemanMode3=SalemanMode3," +
 			"SalemanPer1=SalemanPer1,SalemanPer2=SalemanPer2,SalemanPer3=SalemanPer3,SalemanAmt1=SalemanAmt1,SalemanAmt2=SalemanAmt2,SalemanAmt3=SalemanAmt3,SpcSalemanApplied1=SpcSalemanApplied1,SpcSalemanApplied2=SpcSalemanApplied2,SpcSalemanApplied3=SpcSalemanApplied3";
 		private const string MapAccRef = "MasterCode=MasterCode,SrNo=SrNo,RefNo=refno,Amount=Amount,Dated=Dated,DueDate=duedate,Method=method,Narration=Narration,OrgnalBillAmt=OrginalBillAmt,RefGrp=refgrp,MiltiCurrAmt=multiamount,MultiCur=currcode,CurrencyCode=currcode,CurrencyRate=CurrRate,DefCurrencyAmt=DefCurrAmt";
@@ -28,7 +28,9 @@ namespace GALRAZO
 			while (!rs.EOF)
 			{
 				TranAccBodyDetails Line = (TranAccBodyDetails)MasterRowIO.Fill(new TranAccBodyDetails(), rs, MapAccLine);
-				double Amount = GlobalConstant.KP_DoubleValue(Conversions.ToString(MasterRowIO.Column(rs, "Amount")));
+				// A line in a foreign currency shows its own amount (NetAmt_MultiCurr), not the rupee value posted.
+				double Amount = GlobalConstant.KP_DoubleValue(Conversions.ToString(MasterRowIO.Column(rs, "NetAmt_MultiCurr")));
+				if (Amount == 0) Amount = GlobalConstant.KP_DoubleValue(Conversions.ToString(MasterRowIO.Column(rs, "Amount")));
 				Line.DC_Nature = Amount < 0 ? 2 : 1;
 				if (Amount < 0) Line.CreditAmt = -Amount; else Line.DebitAmt = Amount;
 				List<udtCostCentreAlloc> CCs = new List<udtCostCentreAlloc>();

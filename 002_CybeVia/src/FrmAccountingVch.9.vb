@@ -133,6 +133,7 @@ Partial Public Class FrmAccountingVch
         Vch.Narr2 = txtNarration2.TextBox1.Text
         Vch.GstNature = txtGSTNature.TextBox1.Text
         Vch.CurrencyCode = GlobalConstant.tmpCurrencyCode
+        Vch.CurrencyRate = GlobalConstant.tmpCurrencyConRate
         Vch.T15 = GlobalConstant.VchRemark
         Vch.V15 = ExterNalVoucherCode
         ' A post-dated voucher (type PDC) keeps its cheque's date, as the Modify side reads it back.

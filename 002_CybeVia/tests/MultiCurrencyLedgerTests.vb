@@ -37,4 +37,21 @@ Public Class MultiCurrencyLedgerTests
             Assert.Equal({"   MCL1", "12-04-2024", "MCL1", "MCL USD", "100.00 Cr", "83.50", "", "8350.00", "8350.00 Cr"}, Row)
         End Using
     End Sub
+
+    ' A journal of USD 100 at 83.50 to a party: the ledger carries the rupee value (8350 Dr), the voucher keeps USD 100 at 83.50.
+    <Fact>
+    Public Sub UsdJournal_LedgerAmountIsTheRupeeValue()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetCurrencyMaster(New MasterConfig.udtMasterCurrency With {.Name = "MCJ USD", .CurrencyString = "Dollar", .CurrencySubString = "Cent"})
+        Dim Usd As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 7 and Name = 'MCJ USD'").Fields("Code").Value)
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "MCJ Party", .PrintName = "MCJ Party", .AliasName = "", .ParentGrp = 116}, 2)
+        Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 0, .VchDate = New Date(2024, 4, 12), .Vchno = "MCJ1", .CurrencyCode = Usd, .CurrencyRate = 83.5}
+        Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
+            New AccountingVoucherUDT.TranAccBodyDetails With {.Mastercode1 = Party, .DC_Nature = 1, .DebitAmt = 100},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.Mastercode1 = 1083, .DC_Nature = 2, .CreditAmt = 100}}
+        Dim Code As Long = New AccountingVoucherUDT().SaveAccVoucher(Vch, 16, 0)
+        Assert.Equal(-8350.0, GlobalConstant.C_MS.GetAccountBal(Party, New Date(2024, 4, 30)).AccountBalance)
+        Dim Saved As AccountingVoucherUDT.TranHeaderDetails = New AccountingVoucherUDT().LoadCopDupVch(Code)
+        Assert.Equal({100.0, 83.5}, {Saved.GridInfo(0).DebitAmt, Saved.CurrencyRate})
+    End Sub
 End Class

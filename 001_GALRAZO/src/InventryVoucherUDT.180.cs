@@ -20,6 +20,16 @@ namespace GALRAZO
 		//                       The party takes the total on its side: Dr in a sale or purchase return, Cr
 		//                       in a purchase or sale return. Other voucher types post nothing. Line
 		//                       discount/markup accounts and foreign-currency amounts are not posted.
+		// **Purpose            :House Keeping > Regenerate Dual Voucher: a saved voucher's account postings made again,
+		//                       as its save posts them, from its header (its sale / purchase type), item lines and bill sundries.
+		public void RegenrateVchAccounts(long VchCode)
+		{
+			TranSaleVchHeaderDetails Vch = LoadInvVoucher(VchCode);
+			LoadInvVoucherLines(VchCode, ref Vch.GridInfo);
+			LoadInvVoucherBSundry(VchCode, ref Vch.GridBSInfo);
+			SaveInvVoucherAccounts(Vch, Vch.VchType, VchCode);
+		}
+
 		private void SaveInvVoucherAccounts(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
 		{
 			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);

@@ -590,7 +590,8 @@ Partial Module MainMenuModule
 
             Case "RegenerateDualVch", "UpdateVchGstSummary", "RecalItemTaxAmt"
                 ' Same backup prompt and answer handling as the re-index entry. The voucher GST summary
-                ' update is the same rebuild; the item tax recalculation runs only its first step.
+                ' update is the same rebuild without the account postings Regenerate Dual Voucher makes
+                ' again; the item tax recalculation runs only its first step.
                 YesNoClick = 0
                 frmMsgYesNo.tmpYesNo = True
                 frmMsgYesNo.tmpfocusNo = True
@@ -604,6 +605,7 @@ Partial Module MainMenuModule
                     frmMsgYesNo.Dispose()
                     Dim frms As New frmRegenrate
                     frms.ItemTaxOnly = NodeText = "RecalItemTaxAmt"
+                    frms.DualVch = NodeText = "RegenerateDualVch"
                     If NodeText <> "RegenerateDualVch" Then frms.lblTitle.Text = If(frms.ItemTaxOnly, "Recalculate Item Tax Amount", "Update Voucher Gst Summary")
                     frms.ShowDialog()
                     frms.Dispose()

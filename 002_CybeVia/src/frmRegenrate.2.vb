@@ -1,6 +1,7 @@
 ' Regenerate voucher: the chosen sale/purchase-side vouchers in the date range (all kinds, or the ticked ones, each
 ' with its series or all; with Apply Filter Y only those of the sale or purchase type chosen) are rebuilt one by
-' one through InventryVchRegenrate with the progress bar (with ItemTaxOnly only their item tax amounts). Esc / X stop
+' one through InventryVchRegenrate with the progress bar (with ItemTaxOnly only their item tax amounts; with DualVch their
+' account postings as well). Esc / X stop
 ' a run (as does No on a rebuild prompt), otherwise close; F2 / OK run.
 Partial Class frmRegenrate
     Private Function Choices() As Object()()
@@ -81,6 +82,7 @@ Partial Class frmRegenrate
             Else
                 Regenrate.Regenrate_PurchType(Vchs(i)(0), Vchs(i)(2), False, ProgBar, FormID, True)
             End If
+            If DualVch Then Regenrate.RegenrateVchAccounts(Vchs(i)(0))
             ProgBar.Value = i + 1 : lblTotalVch.Text = (i + 1) & "/" & Vchs.Count
             Application.DoEvents()
             If tmpQuitProcess Or Regenrate.StopRegenarateProcess Then Exit For

@@ -37,21 +37,20 @@ Partial Public Class frmVchSettlement
         ' The party account has an amount but no narration. Only cash, the ten cards and cheque
         ' carry narrations.
         udtVchSettlementDetail_DLL.AccountParty = C_MS.MasterName2Code(lblAccParty.Text, 2, 0)
-        ' CDbl throws on empty or non-numeric text, so every amount box must hold a number before
-        ' saving, including unused cards. "0" works; blank does not.
-        udtVchSettlementDetail_DLL.AmtCash = CDbl(txtCashAmt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard1 = CDbl(txtCardAmt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard2 = CDbl(txtCard2Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard3 = CDbl(txtCard3Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard4 = CDbl(txtCard4Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard5 = CDbl(txtCard5Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard6 = CDbl(txtCard6Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard7 = CDbl(txtCard7Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard8 = CDbl(txtCard8Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard9 = CDbl(txtCard9Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCard10 = CDbl(txtCard10Amt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtCheque = CDbl(txtChequeAmt.TextBox1.Text)
-        udtVchSettlementDetail_DLL.AmtParty = CDbl(txtPartyAmt.TextBox1.Text)
+        ' A blank amount box is saved as 0.
+        udtVchSettlementDetail_DLL.AmtCash = KP_DoubleValue(txtCashAmt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard1 = KP_DoubleValue(txtCardAmt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard2 = KP_DoubleValue(txtCard2Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard3 = KP_DoubleValue(txtCard3Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard4 = KP_DoubleValue(txtCard4Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard5 = KP_DoubleValue(txtCard5Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard6 = KP_DoubleValue(txtCard6Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard7 = KP_DoubleValue(txtCard7Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard8 = KP_DoubleValue(txtCard8Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard9 = KP_DoubleValue(txtCard9Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCard10 = KP_DoubleValue(txtCard10Amt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtCheque = KP_DoubleValue(txtChequeAmt.TextBox1.Text)
+        udtVchSettlementDetail_DLL.AmtParty = KP_DoubleValue(txtPartyAmt.TextBox1.Text)
         udtVchSettlementDetail_DLL.NarrCash = txtNarrCash.TextBox1.Text
         udtVchSettlementDetail_DLL.NarrCard1 = txtNarrCard1.TextBox1.Text
         udtVchSettlementDetail_DLL.NarrCard2 = txtNarrCard2.TextBox1.Text

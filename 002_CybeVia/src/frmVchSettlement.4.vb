@@ -10,10 +10,10 @@ Partial Public Class frmVchSettlement
         tmpBalance = 0
         tmpAdjAmt = 0
 
-        ' Each amount box must hold numeric text, because CDbl throws on empty or non-numeric
-        ' strings. For example, invoice 1000 with cash 600 and card 250 gives a balance of 150; a
+        ' A blank amount box counts as 0 (KP_DoubleValue): a box emptied and left must not end the
+        ' dialog with an error the sale's save never reports. For example, invoice 1000 with cash 600 and card 250 gives a balance of 150; a
         ' negative balance means the modes exceed the invoice.
-        tmpBalance = tmpVchAmt - (CDbl(txtCashAmt.TextBox1.Text) + CDbl(txtCardAmt.TextBox1.Text) + CDbl(txtCard2Amt.TextBox1.Text) + CDbl(txtCard3Amt.TextBox1.Text) + CDbl(txtCard4Amt.TextBox1.Text) + CDbl(txtCard5Amt.TextBox1.Text) + CDbl(txtCard6Amt.TextBox1.Text) + CDbl(txtCard7Amt.TextBox1.Text) + CDbl(txtCard8Amt.TextBox1.Text) + CDbl(txtCard9Amt.TextBox1.Text) + CDbl(txtCard10Amt.TextBox1.Text) + CDbl(txtChequeAmt.TextBox1.Text) + CDbl(txtPartyAmt.TextBox1.Text))
+        tmpBalance = tmpVchAmt - (KP_DoubleValue(txtCashAmt.TextBox1.Text) + KP_DoubleValue(txtCardAmt.TextBox1.Text) + KP_DoubleValue(txtCard2Amt.TextBox1.Text) + KP_DoubleValue(txtCard3Amt.TextBox1.Text) + KP_DoubleValue(txtCard4Amt.TextBox1.Text) + KP_DoubleValue(txtCard5Amt.TextBox1.Text) + KP_DoubleValue(txtCard6Amt.TextBox1.Text) + KP_DoubleValue(txtCard7Amt.TextBox1.Text) + KP_DoubleValue(txtCard8Amt.TextBox1.Text) + KP_DoubleValue(txtCard9Amt.TextBox1.Text) + KP_DoubleValue(txtCard10Amt.TextBox1.Text) + KP_DoubleValue(txtChequeAmt.TextBox1.Text) + KP_DoubleValue(txtPartyAmt.TextBox1.Text))
         ' This always equals the sum of all modes (850 in the example above). It is computed from
         ' the balance so both figures come from the same sum.
         tmpAdjAmt = tmpVchAmt - tmpBalance
@@ -68,9 +68,9 @@ Partial Public Class frmVchSettlement
     End Sub
 
     Private Sub txtCashAmt_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtCashAmt.Text_GotFocus
-        ' The text is converted to a number for this comparison, so "0.00" counts as zero. A typed
-        ' amount is never overwritten. Text that cannot be converted throws here.
-        If txtCashAmt.TextBox1.Text = 0 Then
+        ' The text is converted to a number for this comparison, so "0.00" and a blank box count as
+        ' zero. A typed amount is never overwritten.
+        If KP_DoubleValue(txtCashAmt.TextBox1.Text) = 0 Then
             ' Fills the box with whatever is still unpaid. For example, invoice 1000 with cash 600
             ' leaves 400.00 here.
             txtCashAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
@@ -112,7 +112,7 @@ Partial Public Class frmVchSettlement
     End Sub
 
     Private Sub txtCardAmt_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtCardAmt.Text_GotFocus
-        If txtCardAmt.TextBox1.Text = 0 Then
+        If KP_DoubleValue(txtCardAmt.TextBox1.Text) = 0 Then
             txtCardAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         End If
         recalculate()
@@ -149,7 +149,7 @@ Partial Public Class frmVchSettlement
     End Sub
 
     Private Sub txtCard2Amt_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtCard2Amt.Text_GotFocus
-        If txtCard2Amt.TextBox1.Text = 0 Then
+        If KP_DoubleValue(txtCard2Amt.TextBox1.Text) = 0 Then
             txtCard2Amt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         End If
         recalculate()
@@ -184,7 +184,7 @@ Partial Public Class frmVchSettlement
     End Sub
 
     Private Sub txtCard3Amt_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtCard3Amt.Text_GotFocus
-        If txtCard3Amt.TextBox1.Text = 0 Then
+        If KP_DoubleValue(txtCard3Amt.TextBox1.Text) = 0 Then
             txtCard3Amt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         End If
         recalculate()
@@ -214,7 +214,7 @@ Partial Public Class frmVchSettlement
     ''' The same zero-then-prefill rule as cash.
     ''' </summary>
     Private Sub txtChequeAmt_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtChequeAmt.Text_GotFocus
-        If txtChequeAmt.TextBox1.Text = 0 Then
+        If KP_DoubleValue(txtChequeAmt.TextBox1.Text) = 0 Then
             txtChequeAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         End If
         recalculate()
@@ -231,7 +231,7 @@ Partial Public Class frmVchSettlement
     ''' Party is the last mode, so the prefill here takes up whatever balance the other modes left.
     ''' </summary>
     Private Sub txtPartyAmt_Text_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtPartyAmt.Text_GotFocus
-        If txtPartyAmt.TextBox1.Text = 0 Then
+        If KP_DoubleValue(txtPartyAmt.TextBox1.Text) = 0 Then
             txtPartyAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         End If
         recalculate()

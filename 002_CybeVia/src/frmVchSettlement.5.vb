@@ -56,34 +56,34 @@ Partial Public Class frmVchSettlement
     ''' <summary>
     ''' A field that reads zero is prefilled with the unpaid balance on focus. With a 1000 voucher
     ''' and 600 in cash, the next field gets 400.00. The comparison converts the text to a number,
-    ''' so the field must hold numeric text.
+    ''' a blank field reading zero.
     ''' </summary>
     Private Sub txtCard4Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard4Amt.Text_GotFocus
-        If txtCard4Amt.TextBox1.Text = 0 Then txtCard4Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard4Amt.TextBox1.Text) = 0 Then txtCard4Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
     Private Sub txtCard5Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard5Amt.Text_GotFocus
-        If txtCard5Amt.TextBox1.Text = 0 Then txtCard5Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard5Amt.TextBox1.Text) = 0 Then txtCard5Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
     Private Sub txtCard6Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard6Amt.Text_GotFocus
-        If txtCard6Amt.TextBox1.Text = 0 Then txtCard6Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard6Amt.TextBox1.Text) = 0 Then txtCard6Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
     Private Sub txtCard7Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard7Amt.Text_GotFocus
-        If txtCard7Amt.TextBox1.Text = 0 Then txtCard7Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard7Amt.TextBox1.Text) = 0 Then txtCard7Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
     Private Sub txtCard8Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard8Amt.Text_GotFocus
-        If txtCard8Amt.TextBox1.Text = 0 Then txtCard8Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard8Amt.TextBox1.Text) = 0 Then txtCard8Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
     Private Sub txtCard9Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard9Amt.Text_GotFocus
-        If txtCard9Amt.TextBox1.Text = 0 Then txtCard9Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard9Amt.TextBox1.Text) = 0 Then txtCard9Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
     Private Sub txtCard10Amt_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCard10Amt.Text_GotFocus
-        If txtCard10Amt.TextBox1.Text = 0 Then txtCard10Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard10Amt.TextBox1.Text) = 0 Then txtCard10Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         recalculate()
     End Sub
 
@@ -91,10 +91,9 @@ Partial Public Class frmVchSettlement
     End Sub
 
     Private Sub txtChequeAmt_Text_Validate(ByVal sender As Object) Handles txtChequeAmt.Text_Validate
-        ' Every amount field must hold numeric text, because CDbl raises an InvalidCastException
-        ' on blank or non-numeric text. Party is the only field after cheque, so it alone is
+        ' A blank amount field counts as 0. Party is the only field after cheque, so it alone is
         ' reset.
-        tmpBalance = tmpVchAmt - (CDbl(txtCashAmt.TextBox1.Text) + CDbl(txtCardAmt.TextBox1.Text) + CDbl(txtCard2Amt.TextBox1.Text) + CDbl(txtCard3Amt.TextBox1.Text) + CDbl(txtCard4Amt.TextBox1.Text) + CDbl(txtCard5Amt.TextBox1.Text) + CDbl(txtCard6Amt.TextBox1.Text) + CDbl(txtCard7Amt.TextBox1.Text) + CDbl(txtCard8Amt.TextBox1.Text) + CDbl(txtCard9Amt.TextBox1.Text) + CDbl(txtCard10Amt.TextBox1.Text) + CDbl(txtChequeAmt.TextBox1.Text) + CDbl(txtPartyAmt.TextBox1.Text))
+        tmpBalance = tmpVchAmt - (KP_DoubleValue(txtCashAmt.TextBox1.Text) + KP_DoubleValue(txtCardAmt.TextBox1.Text) + KP_DoubleValue(txtCard2Amt.TextBox1.Text) + KP_DoubleValue(txtCard3Amt.TextBox1.Text) + KP_DoubleValue(txtCard4Amt.TextBox1.Text) + KP_DoubleValue(txtCard5Amt.TextBox1.Text) + KP_DoubleValue(txtCard6Amt.TextBox1.Text) + KP_DoubleValue(txtCard7Amt.TextBox1.Text) + KP_DoubleValue(txtCard8Amt.TextBox1.Text) + KP_DoubleValue(txtCard9Amt.TextBox1.Text) + KP_DoubleValue(txtCard10Amt.TextBox1.Text) + KP_DoubleValue(txtChequeAmt.TextBox1.Text) + KP_DoubleValue(txtPartyAmt.TextBox1.Text))
         If tmpBalance <> 0 Then
             txtPartyAmt.TextBox1.Text = "0.00"
         End If
@@ -109,7 +108,7 @@ Partial Public Class frmVchSettlement
     ''' fields that follow card 10.
     ''' </summary>
     Private Sub txtCard10Amt_Text_Validate(ByVal sender As Object) Handles txtCard10Amt.Text_Validate
-        tmpBalance = tmpVchAmt - (CDbl(txtCashAmt.TextBox1.Text) + CDbl(txtCardAmt.TextBox1.Text) + CDbl(txtCard2Amt.TextBox1.Text) + CDbl(txtCard3Amt.TextBox1.Text) + CDbl(txtCard4Amt.TextBox1.Text) + CDbl(txtCard5Amt.TextBox1.Text) + CDbl(txtCard6Amt.TextBox1.Text) + CDbl(txtCard7Amt.TextBox1.Text) + CDbl(txtCard8Amt.TextBox1.Text) + CDbl(txtCard9Amt.TextBox1.Text) + CDbl(txtCard10Amt.TextBox1.Text) + CDbl(txtChequeAmt.TextBox1.Text) + CDbl(txtPartyAmt.TextBox1.Text))
+        tmpBalance = tmpVchAmt - (KP_DoubleValue(txtCashAmt.TextBox1.Text) + KP_DoubleValue(txtCardAmt.TextBox1.Text) + KP_DoubleValue(txtCard2Amt.TextBox1.Text) + KP_DoubleValue(txtCard3Amt.TextBox1.Text) + KP_DoubleValue(txtCard4Amt.TextBox1.Text) + KP_DoubleValue(txtCard5Amt.TextBox1.Text) + KP_DoubleValue(txtCard6Amt.TextBox1.Text) + KP_DoubleValue(txtCard7Amt.TextBox1.Text) + KP_DoubleValue(txtCard8Amt.TextBox1.Text) + KP_DoubleValue(txtCard9Amt.TextBox1.Text) + KP_DoubleValue(txtCard10Amt.TextBox1.Text) + KP_DoubleValue(txtChequeAmt.TextBox1.Text) + KP_DoubleValue(txtPartyAmt.TextBox1.Text))
         If tmpBalance <> 0 Then
             txtChequeAmt.TextBox1.Text = "0.00"
             txtPartyAmt.TextBox1.Text = "0.00"

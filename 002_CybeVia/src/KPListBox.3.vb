@@ -358,13 +358,13 @@ Partial Public Class KPListBox
             Case ListLoadType.ItemMarkup
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemMarkup", 0, 0)
 
-            Case ListLoadType.ItemBundleFY
+            Case ListLoadType.ItemBundleFY, ListLoadType.ItemBundle
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemBundle", 0, 0)
 
-            Case ListLoadType.ItemPackingFY
+            Case ListLoadType.ItemPackingFY, ListLoadType.ItemPacking
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemPacking", 0, 0)
 
-            Case ListLoadType.ItemWithoutPackingFY
+            Case ListLoadType.ItemWithoutPackingFY, ListLoadType.ItemWithoutPacking
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "ItemWithoutPacking", 0, 0)
 
             Case ListLoadType.CurrencyFY, ListLoadType.Currency

@@ -30,6 +30,7 @@ Partial Public Class frmConfigGridSetting4
     Private Sub frmConfigGridSetting4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ListPriceOn.ListBox1.Items.Clear()
         ListPriceOn.ListBox1.Items.AddRange(New Object() {"Fixed", "Variable", "Semi-Variable"})
+        ConfVoucherSeries = C_Config.LoadVoucherSeriesConfig(tmpSeriesCode, "")
         txtShowRowInGrid.TextBox1.Text = ConfVoucherSeries.RowsShowItem
         txtShowRowBSunGrid.TextBox1.Text = ConfVoucherSeries.RowsShowBSun
         txtColHeaderHeight.TextBox1.Text = ConfVoucherSeries.ColHeight
@@ -149,7 +150,7 @@ Partial Public Class frmConfigGridSetting4
     End Sub
 
     Private Sub KpGridV2_RowColKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridV2.RowColKeyDown
-
+        If KpGridV2.Grid.CurrentCell Is Nothing Then Exit Sub
         If KpGridV2.Grid.CurrentCell.ColumnIndex = 5 And e.KeyCode = Keys.Enter And Len(KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5).Value) = 0 Then
             ' The cell rectangle is relative to the grid, so the grid's offset is added; this
             ' lines up only while the list shares the grid's container.

@@ -26,10 +26,6 @@ Partial Public Class frmParameter
         Dim targetRec As Recordset
         targetRec = New Recordset
 
-        ' Removes the saved settings row for group -1. The INSERT at the end writes it back with
-        ' the same group code, so only one such row exists after a completed save.
-        targetRec = C_EQ.RunSqlQueryExecute("Delete from  ParameterConfig where ItemGrpCode = -1 ", 1, 0, "")
-
         ' Hidden parameter boxes are skipped, so only visible slots must have a caption. The first
         ' failed check shows its message, moves focus and exits before any configuration value is
         ' changed.
@@ -332,6 +328,9 @@ Partial Public Class frmParameter
 
         ' The last five columns are always written as 0 by this dialog.
         RepLipi = RepLipi & " ,0,0,0,0,0)"
+        ' Removes the saved settings row for group -1 only now that the checks have passed. The INSERT
+        ' writes it back with the same group code, so only one such row exists after a completed save.
+        targetRec = C_EQ.RunSqlQueryExecute("Delete from  ParameterConfig where ItemGrpCode = -1 ", 1, 0, "")
         C_EQ.RunSqlQueryExecute(RepLipi, 1, 0, "")
 
         Me.Close()

@@ -186,6 +186,9 @@ Public Class KPTextBox
     ''' Text_KeyDown.
     ''' </summary>
     Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
+        ' Under Mono a click just past the last character can leave the caret beyond the text, where the
+        ' next Backspace or character ends the program: the caret is put back at the text's end first.
+        If TextBox1.SelectionStart > TextBox1.TextLength Then TextBox1.SelectionStart = TextBox1.TextLength
         If WaitEnterResponse = True Then Exit Sub
         ' In a grid, Enter is swallowed here, so the KeyPress Enter handling (Tab, date checks)
         ' does not run for it. The host still receives the key through Text_KeyDown below, unless

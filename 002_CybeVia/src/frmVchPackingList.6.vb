@@ -259,7 +259,7 @@ Partial Public Class frmVchPackingList
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainUnit And e.KeyCode = Keys.Enter And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value) > 0 Then
                 Dim tmpItemHelp2 As GALRAZO.NewMasterService.udtMasterItem
                 tmpR1 = KpGridW1.Grid.CurrentRow.Index
-                tmpItemHelp2 = GALRAZO.NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(tmpR1).ItemCode, "", True, vchData.Party, vchData.VchType, vchData.VchDate)
+                tmpItemHelp2 = GALRAZO.NewMasterService.LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItemName).Value, 6), "", True, vchData.Party, vchData.VchType, vchData.VchDate)
                 callAltSubQty(tmpItemHelp2)
             End If
 

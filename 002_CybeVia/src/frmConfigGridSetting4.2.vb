@@ -30,10 +30,11 @@ Partial Public Class frmConfigGridSetting4
     Private Sub frmConfigGridSetting4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ListPriceOn.ListBox1.Items.Clear()
         ListPriceOn.ListBox1.Items.AddRange(New Object() {"Fixed", "Variable", "Semi-Variable"})
-        ConfVoucherSeries = C_Config.LoadVoucherSeriesConfig(tmpSeriesCode, "")
-        txtShowRowInGrid.TextBox1.Text = ConfVoucherSeries.RowsShowItem
-        txtShowRowBSunGrid.TextBox1.Text = ConfVoucherSeries.RowsShowBSun
-        txtColHeaderHeight.TextBox1.Text = ConfVoucherSeries.ColHeight
+        With C_Config.LoadVoucherSeriesConfig(tmpSeriesCode, "")
+            txtShowRowInGrid.TextBox1.Text = .RowsShowItem
+            txtShowRowBSunGrid.TextBox1.Text = .RowsShowBSun
+            txtColHeaderHeight.TextBox1.Text = .ColHeight
+        End With
         ShowGridSetting("SrNo")
         SetupGrid_Trans()
     End Sub

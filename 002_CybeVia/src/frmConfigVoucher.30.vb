@@ -27,7 +27,7 @@ Partial Public Class frmConfigVoucher
         GlobalConstant.KP_Query("Update Master1 Set V3 = ?, V4 = ?, V5 = ?, V6 = ?, V7 = ?, T1 = ?, T2 = ?, T3 = ?, T4 = ?, T40 = ?, V9 = ?, V10 = ?, V11 = ?, V12 = ?, V13 = ? Where Code = ?", 1,
             txtNumberType.ListBox1.SelectedIndex, txtDuplicateVch.ListBox1.SelectedIndex, txtBlankVchNum.ListBox1.SelectedIndex, txtRenumFreq.ListBox1.SelectedIndex, txtEmbYear.ListBox1.SelectedIndex,
             txtYearSeparator.TextBox1.Text, txtPrefix.TextBox1.Text, txtSuffix.TextBox1.Text, txtWarningMsg.TextBox1.Text, txtPaddChr.TextBox1.Text,
-            CLng(Val(txtStartingNo.TextBox1.Text)), CLng(Val(txtEndNo.TextBox1.Text)), CLng(Val(txtWarningLeft.TextBox1.Text)), CLng(Val(txtBookSize.TextBox1.Text)), CLng(Val(txtTotalLen.TextBox1.Text)), ModMasterCode)
+            CLng(Val(txtStartingNo.TextBox1.Text)), IIf(txtSpcEnding.TextBox1.Text = "N", 0, CLng(Val(txtEndNo.TextBox1.Text))), CLng(Val(txtWarningLeft.TextBox1.Text)), IIf(txtMaintainBook.TextBox1.Text = "Y", CLng(Val(txtBookSize.TextBox1.Text)), 0), IIf(txtFixLength.TextBox1.Text = "Y", CLng(Val(txtTotalLen.TextBox1.Text)), 0), ModMasterCode)
         If GlobalConstant.KP_Query("Select Code From SeriesConfig Where Code = ?", 1, ModMasterCode).EOF Then GlobalConstant.KP_Query("Insert Into SeriesConfig (Code) Values (?)", 1, ModMasterCode)
         GlobalConstant.KP_Query("Update SeriesConfig Set B89 = ? Where Code = ?", 1, IIf(txtEnableJobcard.TextBox1.Text = "Y", -1, 0), ModMasterCode)
         GlobalConstant.KP_Query("Update SeriesConfig Set B82 = ?, V33 = ?, V34 = ? Where Code = ?", 1, IIf(txtInputTransport.TextBox1.Text = "Y", -1, 0), IIf(txtEnableEInvoice.TextBox1.Text = "Y", 1, 0), IIf(txtEnableEWayBill.TextBox1.Text = "Y", 1, 0), ModMasterCode)

@@ -15,6 +15,10 @@ Partial Public Class frmConfigVoucher
         txtStartingNo.TextBox1.Text = Math.Max(CLng(Val(Rs.Fields("V9").Value & "")), 1)
         txtEndNo.TextBox1.Text = CLng(Val(Rs.Fields("V10").Value & "")) : txtWarningLeft.TextBox1.Text = CLng(Val(Rs.Fields("V11").Value & ""))
         txtBookSize.TextBox1.Text = CLng(Val(Rs.Fields("V12").Value & "")) : txtTotalLen.TextBox1.Text = CLng(Val(Rs.Fields("V13").Value & ""))
+        ' Specify Ending No., Maintain Book No. and Fix Len. show as on when the series keeps the ending number, book size and
+        ' total length they ask for (the save keeps each only with its switch on).
+        txtSpcEnding.TextBox1.Text = IIf(Val(Rs.Fields("V10").Value & "") > 0, "Y", "N") : txtMaintainBook.TextBox1.Text = IIf(Val(Rs.Fields("V12").Value & "") > 0, "Y", "N")
+        txtFixLength.TextBox1.Text = IIf(Val(Rs.Fields("V13").Value & "") > 0, "Y", "N")
     End Sub
 
     Private Sub SeriesListEntry(ByVal Lst As KPListDefault, ByVal Index As Object)

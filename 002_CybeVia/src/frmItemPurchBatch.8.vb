@@ -39,6 +39,8 @@ Partial Public Class frmItemPurchBatch
                     If LoadAppendBatch(RefList, ItemCode, tmpVchCode, "Pcs.") Then
                         ListMethod.ListBox1.Items.Add("Append Batch")
                     End If
+                    ' A new line's method list opens on its first entry, which Enter takes.
+                    ListMethod.ListBox1.SelectedIndex = 0
                     Application.DoEvents()
                     Application.DoEvents()
                     ListMethod.Focus()

@@ -35,6 +35,8 @@ Partial Public Class frmItemSalesBatch
                     End If
 
                     ListMethod.ListBox1.Items.Add("New Batch")
+                    ' A new line's method list opens on its first entry, which Enter takes.
+                    ListMethod.ListBox1.SelectedIndex = 0
 
                     Application.DoEvents()
                     Application.DoEvents()

@@ -1,0 +1,36 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Series Configuration keeps Specify Ending No. and Maintain Book No.: a series opens with each switch as its kept ending
+' number and book size show, and the save keeps those only with the switch on.
+Public Class SeriesSwitchesTests
+    <Fact>
+    Public Sub OpenedSeries_ShowsItsSwitches_AndTheSaveKeepsThem()
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'PRRT' And Name = 'Main'").Fields("Code").Value)
+        TestCompany.Exec("Update Master1 Set V3 = 0, V10 = 300, V12 = 0, V13 = 0 Where Code = " & Code)
+        Using F As New CybeVia.frmConfigVoucher
+            F.Show()
+            Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "PRRT-Main")
+            GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+            Assert.Equal("Y", F.txtSpcEnding.TextBox1.Text)
+            Assert.Equal("N", F.txtMaintainBook.TextBox1.Text)
+            F.txtSpcEnding.TextBox1.Text = "N" : F.txtMaintainBook.TextBox1.Text = "Y" : F.txtBookSize.TextBox1.Text = "25"
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If Open.Modal Then Open.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                GetType(CybeVia.frmConfigVoucher).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            End Using
+        End Using
+        Dim After As ADODB.Recordset = TestCompany.Rows("Select V10, V12 From Master1 Where Code = " & Code)
+        Assert.Equal(0.0, CDbl(After.Fields("V10").Value))
+        Assert.Equal(25.0, CDbl(After.Fields("V12").Value))
+    End Sub
+End Class

@@ -36,6 +36,8 @@ namespace GALRAZO
         private static string Cols(string Columns) => string.Join(",", Columns.Split('|').Select(c => c.TrimStart('#', '@', '%')));
 
         private static string Head(long VchCode, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran1 as h left join master1 as p on p.code = h.v1 where h.vchcode = ?", 1, VchCode), 1, Columns);
+        // The party of a voucher, or (row -1, a label printed from the account master) the account of that code itself.
+        private static string Party(long Code, long SrNo, string Columns) => SrNo != -1 ? Head(Code, Columns) : PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from master1 as p where p.code = ?", 1, Code), 1, Columns);
         private static string Line(long VchCode, long SrNo, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t left join master1 as i on i.code = t.mastercode1 where t.vchcode = ? and t.trantype = 1 and t.srno = ?", 1, VchCode, SrNo), 1, Columns);
         private static string Lines(long VchCode, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t where t.vchcode = ? and t.trantype = 1", 1, VchCode), 1, Columns);
         private static string Sundry(long VchCode, long RecNo, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t left join master1 as s on s.code = t.mastercode1 where t.vchcode = ? and t.trantype = 2 order by t.srno", 1, VchCode), (int)RecNo, Columns);
@@ -53,18 +55,18 @@ namespace GALRAZO
         public string Amount_Grand_Total(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "#h.amount");
         public string Amount_Grand_Total_In_Words(long TMPVCHCODE, long TMPSRNO) => Amount_In_Words(TMPVCHCODE, TMPSRNO);
 
-        public string Party_Name(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.Name");
-        public string Party_Print_Name(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.PrintName");
-        public string Party_Alias(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.Alias");
-        public string Party_Add_Line(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T2|p.T3|p.T4|p.T5");
-        public string Party_City(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "@p.V18");
-        public string Party_State(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "@p.V10");
-        public string Party_PIN_Code(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T71");
-        public string Party_GSTNo(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T10");
-        public string Party_IT_PAN(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T12");
-        public string Party_Email(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T8");
-        public string Party_Tel_Number(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T14");
-        public string Party_Mobile_Number(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "p.T18");
+        public string Party_Name(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.Name");
+        public string Party_Print_Name(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.PrintName");
+        public string Party_Alias(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.Alias");
+        public string Party_Add_Line(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T2|p.T3|p.T4|p.T5");
+        public string Party_City(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "@p.V18");
+        public string Party_State(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "@p.V10");
+        public string Party_PIN_Code(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T71");
+        public string Party_GSTNo(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T10");
+        public string Party_IT_PAN(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T12");
+        public string Party_Email(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T8");
+        public string Party_Tel_Number(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T14");
+        public string Party_Mobile_Number(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T18");
 
         public string Company_Name(long TMPVCHCODE, long TMPSRNO) => Company("c.Name");
         public string Company_Print_Name(long TMPVCHCODE, long TMPSRNO) => Company("c.PrintName");

@@ -130,12 +130,10 @@ Public Class FrmEWayEInvUpdateTrans
 
     Private Sub txtTransport_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTransport.Text_Change
         Dim lngRecordCode As Long = C_MS.MasterName2Code(txtTransport.TextBox1.Text, 70, 0)
-        Dim ud As MasterStuctures.udtMasterAcc
         ' A code of 0 or less means no matching master, so the GSTIN is cleared instead of loaded.
         If lngRecordCode > 0 Then
-            ud = MasterStuctures.LoadAccMaster(lngRecordCode, 0)
             lblGSTTin.Text = "GSTIN / UIN : "
-            lblUin.Text = ud.GSTIN
+            lblUin.Text = C_MConfig.LoadTransportMaster(lngRecordCode).GSTTIN
         Else
             lblGSTTin.Text = "GSTIN / UIN : "
             lblUin.Text = ""

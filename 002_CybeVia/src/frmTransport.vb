@@ -34,7 +34,7 @@ Public Class frmTransport
         ' Each text-to-code mapping below must stay the exact inverse of the one in
         ' frmTransport_Load, or a saved value reloads as a different choice.
         MasterStuctures.udtTransport.TransportName = txtTransport.TextBox1.Text
-        ' lblUin holds the transporter's GSTIN, from the account master or from the saved row, and
+        ' lblUin holds the transporter's GSTIN, from the transport master or from the saved row, and
         ' is stored as TransportID.
         MasterStuctures.udtTransport.TransportID = lblUin.Text()
         ' 70 must match the CreateF3MasterCode given to frmF3Transport, so names added there
@@ -358,14 +358,12 @@ Public Class frmTransport
     End Sub
 
     Private Sub txtTransport_Text_Change(sender As Object, e As EventArgs) Handles txtTransport.Text_Change
-        Dim accMaster As MasterStuctures.udtMasterAcc
         Dim MasterCode As Long
         MasterCode = GlobalConstant.C_MS.MasterName2Code(txtTransport.TextBox1.Text, 70, 0)
         ' Zero or below means no transport master matched, so the GSTIN label is cleared.
         If MasterCode > 0 Then
-            accMaster = MasterStuctures.LoadAccMaster(MasterCode, 0)
             lblGSTTin.Text = "GSTIN / UIN : "
-            lblUin.Text = accMaster.GSTIN
+            lblUin.Text = C_MConfig.LoadTransportMaster(MasterCode).GSTTIN
         Else
             lblGSTTin.Text = "GSTIN / UIN : "
             lblUin.Text = ""

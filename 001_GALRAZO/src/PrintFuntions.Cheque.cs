@@ -5,9 +5,13 @@ namespace GALRAZO
 {
     // The cheque fields (PrintCategory title Cheque_Printing) that a cheque format's Data Field labels
     // name; FrmChequePrintPrev calls them by name with the voucher's code and the cheque's row
-    // (1 for the first cheque FrmChequePrinter lists).
+    // (1 for the first cheque FrmChequePrinter lists), giving the payee and amount that row lists.
     public partial class PrintFuntions
     {
+        // The payee and amount (as listed, "3,345.00") of the cheque printed; where none is given, the voucher's
+        // TMPSRNO-th debit line's.
+        public string ListedPayee, ListedAmount;
+
         // The account line the cheque of row TMPSRNO pays: the voucher's TMPSRNO-th debit account line
         // (Tran2 TranType 0, a positive Amount) in line order, with its account's columns.
         private static ADODB.Recordset ChequeLine(long TMPVCHCODE, long TMPSRNO)
@@ -23,15 +27,16 @@ namespace GALRAZO
             return (Rs.EOF || Rs.Fields[Column].Value == DBNull.Value) ? "" : Convert.ToString(Rs.Fields[Column].Value);
         }
 
-        private static decimal ChequeAmount(long TMPVCHCODE, long TMPSRNO)
+        private decimal ChequeAmount(long TMPVCHCODE, long TMPSRNO)
         {
+            if (ListedAmount != null) return Convert.ToDecimal(Conversion.Val(ListedAmount.Replace(",", "")));
             return Convert.ToDecimal(Conversion.Val(ChequeColumn(TMPVCHCODE, TMPSRNO, "Amount")));
         }
 
         // The cheque's date (the voucher's), ddMMyyyy, one character per box of the cheque's date.
         private static string ChequeDateChar(long TMPVCHCODE, long TMPSRNO, int Position)
         {
-            ADODB.Recordset Rs = ChequeLine(TMPVCHCODE, TMPSRNO);
+            ADODB.Recordset Rs = ChequeLine(TMPVCHCODE, 1);
             if (Rs.EOF || Rs.Fields["Dated"].Value == DBNull.Value) return "";
             return Strings.Mid(Strings.Format(Microsoft.VisualBasic.CompilerServices.Conversions.ToDate(Rs.Fields["Dated"].Value), "ddMMyyyy"), Position, 1);
         }
@@ -49,6 +54,7 @@ namespace GALRAZO
         // The payee: the account's Cheque Print Name (account master), else its print name, else its name.
         public string CHEQUE_PRINT_NAME(long TMPVCHCODE, long TMPSRNO)
         {
+            if (ListedPayee != null) return ListedPayee;
             ADODB.Recordset Rs = ChequeLine(TMPVCHCODE, TMPSRNO);
             if (Rs.EOF) return "";
             foreach (string Column in new[] { "T35", "PrintName", "Name" })
@@ -59,7 +65,7 @@ namespace GALRAZO
             return "";
         }
 
-        public string Party_PrintName_Payment_Voucher(long TMPVCHCODE, long TMPSRNO) => ChequeColumn(TMPVCHCODE, TMPSRNO, "PrintName");
+        public string Party_PrintName_Payment_Voucher(long TMPVCHCODE, long TMPSRNO) => ListedPayee ?? ChequeColumn(TMPVCHCODE, TMPSRNO, "PrintName");
 
         // The amount in figures, grouped, with no padding: 12500 gives "12,500.00".
         public string TOTAL_AMOUNT_TRIMMED(long TMPVCHCODE, long TMPSRNO) => NumToWords.KPCurrencyFormat((double)ChequeAmount(TMPVCHCODE, TMPSRNO), 2).Trim();

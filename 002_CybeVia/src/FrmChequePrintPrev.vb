@@ -30,7 +30,7 @@ Public Class FrmChequePrintPrev
     Private P_OneMM
 
 
-    Private Function GetDataFromSQLQuery(ByVal P_SQLQueryName As String, ByVal KP_VchCode As Long, ByVal KP_SrNo As Long) As String
+    Private Function GetDataFromSQLQuery(ByVal P_SQLQueryName As String, ByVal KP_VchCode As Long, ByVal KP_SrNo As Long, ByVal KP_Payee As String, ByVal KP_Amount As String) As String
 
         On Error GoTo ErrGetData1
 
@@ -41,7 +41,8 @@ Public Class FrmChequePrintPrev
         mRetStr = ""
 
         mSqlStr = P_SQLQueryName
-        PF = New PrintFuntions
+        ' The payee and amount the cheque printer lists for this cheque.
+        PF = New PrintFuntions With {.ListedPayee = KP_Payee, .ListedAmount = KP_Amount}
 
         ' Runs the PrintFuntions method whose name is stored in the layout, passing the voucher
         ' code and serial number.
@@ -235,7 +236,7 @@ ErrGetData1:
                     Dim tmpval As String
                     tmpval = K_StrArray(3).ToString
                     ' udtBarCodeToPrint must hold an entry for every index from 1 to P_TotalCount.
-                    dataval = GetDataFromSQLQuery(tmpval, udtBarCodeToPrint(F_1).MasterCode, udtBarCodeToPrint(F_1).ItemRow)
+                    dataval = GetDataFromSQLQuery(tmpval, udtBarCodeToPrint(F_1).MasterCode, udtBarCodeToPrint(F_1).ItemRow, udtBarCodeToPrint(F_1).ItemName, udtBarCodeToPrint(F_1).Amount)
                 End If
                 ' Plain Text always prints column 4, replacing any value the query in column 3
                 ' returned.

@@ -63,6 +63,7 @@ Partial Public Class FrmChequePrinter
 
                 udtBarCodeToPrint(IntCntr).MasterCode = VchCode
                 udtBarCodeToPrint(IntCntr).ItemName = ListView1.Items(IndexCount).SubItems(1).Text
+                udtBarCodeToPrint(IntCntr).Amount = ListView1.Items(IndexCount).SubItems(2).Text
                 ' ItemRow is the 1-based list row of the cheque; for example, the third row is
                 ' stored as 3.
                 udtBarCodeToPrint(IntCntr).ItemRow = IndexCount + 1

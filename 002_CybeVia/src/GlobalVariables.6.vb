@@ -87,6 +87,7 @@ Partial Module GlobalVariables
         Dim ParamRow As Long
         Dim BarCode As String
         Dim TotalPrint As Long
+        Dim Amount As String
     End Structure
     Public udtBarCodeToPrint(9999) As udtBarCodeToPrintInfo
 

@@ -1,5 +1,6 @@
 Imports System.Reflection
 Imports System.Linq
+Imports System.Windows.Forms
 Imports GALRAZO
 Imports Xunit
 
@@ -24,7 +25,7 @@ Public Class ChequePrintTests
             Dim Rs As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select FieldName From PrintCategory Where Title = 'Cheque_Printing'")
             While Not Rs.EOF
                 Dim Name As String = Rs.Fields("FieldName").Value & ""
-                Fields(Name) = CStr(GetData.Invoke(F, New Object() {Name, Code, 1L}))
+                Fields(Name) = CStr(GetData.Invoke(F, New Object() {Name, Code, 1L, Nothing, Nothing}))
                 Rs.MoveNext()
             End While
         End Using
@@ -32,5 +33,39 @@ Public Class ChequePrintTests
         Assert.Equal("12,500.00", Fields("TOTAL_AMOUNT_TRIMMED"))
         Assert.Equal("Rupees Twelve Thousand Five Hundred|Only", Fields("AMOUNT_IN_WORDS_BASE_CUR_LINE1") & "|" & Fields("AMOUNT_IN_WORDS_BASE_CUR_LINE2"))
         Assert.Equal("05042024", String.Concat({"D1", "D2", "M1", "M2", "Y1", "Y2", "Y3", "Y4"}.Select(Function(k) Fields(k))))
+    End Sub
+
+    ' A payment from one bank to two parties: the cheque printer lists a cheque each; the second, renamed and printed
+    ' alone, gives the payee and amount its row lists to the fields the print reads for it.
+    <Fact>
+    Public Sub ChequePrinter_SecondListedCheque_PrintsItsListedPayeeAndAmount()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim z As Long
+        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT2 Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, z)})
+        For Each Party As String In {"CPT2 Ravi", "CPT2 Meena"}
+            MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = Party, .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, z)})
+        Next
+        Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 260, .VchDate = New Date(2024, 4, 6), .Vchno = "CPT2", .amount = 3345}
+        Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Ravi", 2, z), .DebitAmt = 1000},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Meena", 2, z), .DebitAmt = 2345},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Bank", 2, z), .CreditAmt = 3345}}
+        Dim Code As Long = New AccountingVoucherUDT().SaveAccVoucher(Vch, 19, 0)
+        Using P As New CybeVia.FrmChequePrinter With {.VchCode = Code}
+            P.Show()
+            ' As the rename (double-click) leaves the row; only the second cheque is checked, and Ok queues it (its preview closed at once).
+            P.ListView1.Items(1).SubItems(1).Text = "Meena Devi Proprietor"
+            P.ListView1.Items(1).Checked = True
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+                T.Start()
+                P.Button2.PerformClick()
+            End Using
+        End Using
+        Dim Q As CybeVia.GlobalVariables.udtBarCodeToPrintInfo = CybeVia.udtBarCodeToPrint(1)
+        Dim GetData As MethodInfo = GetType(CybeVia.FrmChequePrintPrev).GetMethod("GetDataFromSQLQuery", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Using F As New CybeVia.FrmChequePrintPrev
+            Assert.Equal("Meena Devi Proprietor 2,345.00", GetData.Invoke(F, {"CHEQUE_PRINT_NAME", Q.MasterCode, Q.ItemRow, Q.ItemName, Q.Amount}) & " " & GetData.Invoke(F, {"TOTAL_AMOUNT_TRIMMED", Q.MasterCode, Q.ItemRow, Q.ItemName, Q.Amount}))
+        End Using
     End Sub
 End Class

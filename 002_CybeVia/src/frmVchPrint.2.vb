@@ -101,7 +101,6 @@ Partial Public Class frmVchPrint
             Frm.MasterFormatCode = FmtCode
             Frm.MastType = MastType
             Frm.P_ProcessCode = P_ProcessCode
-            Frm.P_Preview = (P_Mode = 1)
             Frm.ShowDialog(Me)
             Frm.Dispose()
             UdtSendEmail.SendEmail = False

@@ -188,8 +188,8 @@ Partial Public Class frmMasterList
         tempentercnt = True
     End Sub
     ''' <summary>
-    ''' Fills the list with mastertype 209 records and the name of each one's parent group, using
-    ''' the same layout as the worker list.
+    ''' Fills the list with mastertype 209 records and the name of each one's parent group (V1, where
+    ''' the worker group form keeps it), using the same layout as the worker list.
     ''' </summary>
     Private Sub LoadWorkerGroup()
         Dim itmarr(7) As String
@@ -216,7 +216,7 @@ Partial Public Class frmMasterList
         pos.Y = pos.Y + Me.Cursor.Size.Height
         PrgDlg.Show("Processing......... , Please Wait...", Me, PointToClient(pos))
         RS = New Recordset
-        SQLStr = " select code,name,alias,(select m1.name from master1 as m1 where m1.code = master1.parentgrp) as parentgrp from master1 where mastertype=" & 209 & " order by name "
+        SQLStr = " select code,name,alias,(select m1.name from master1 as m1 where m1.code = master1.v1) as parentgrp from master1 where mastertype=" & 209 & " order by name "
         RS = C_EQ.RunSqlQueryReturn(SQLStr, 1)
         prg = 1
         PrgDlg.Hide(Me)

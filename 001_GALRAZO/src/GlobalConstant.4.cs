@@ -228,7 +228,8 @@ namespace GALRAZO
 			return Conversions.ToString(rs.Fields["nm"].Value);
 		}
 
-		// **Purpose            :Why a master can not be deleted: the masters under it, the items and
+		// **Purpose            :Why a master can not be deleted: the masters under it (a worker group's
+		//                       workers keep it in V2, its groups in V1), the items and
 		//                       accounts whose fields hold it (units, tax category, accounts, MC,
 		//                       structures, categories; state, city, country, sale/purchase type),
 		//                       the vouchers and voucher lines that use it; "" when it is used nowhere
@@ -237,6 +238,7 @@ namespace GALRAZO
 			string[,] Checks =
 			{
 				{"Select count(*) as n From Master1 where (ParentGrp = ? and Code <> ?)", "masters under it"},
+				{"Select count(*) as n From Master1 where (MasterType = 210 and V2 = ?) or (MasterType = 209 and V1 = ?)", "workers and groups under it"},
 				{"Select count(*) as n From Master1 where MasterType = 6 and (V1 = ? or V4 = ? or V8 = ? or V34 = ? or V35 = ? or V36 = ? or V40 = ? or V41 = ? or V42 = ? or V43 = ? or V44 = ? or V46 = ? or V47 = ?)", "items"},
 				{"Select count(*) as n From Master1 where MasterType = 2 and (V2 = ? or V5 = ? or V9 = ? or V10 = ? or V18 = ? or V21 = ? or V22 = ? or V23 = ? or V45 = ?)", "accounts"},
 				{"Select count(*) as n From Tran1 where (v1 = ? or v2 = ? or v3 = ? or v23 = ? or v38 = ? or v39 = ? or SeriesCode = ?)", "vouchers"},

@@ -22,5 +22,17 @@ namespace GALRAZO.Tests
 			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
 			Assert.Equal("Can't Delete. Master is in use (1 items).", GlobalConstant.GetMasterExistInMaster(Box));
 		}
+
+		[Fact]
+		public void WorkerGroupWithAWorker_IsInUse()
+		{
+			TestCompany.Open();
+			MasterConfig.SetWorkerGrpMaster(new MasterConfig.udtMasterWorkerGroup { Name = "Del Tailors", AliasName = "" });
+			long Grp = Code("Del Tailors");
+			Assert.Equal("", GlobalConstant.GetMasterExistInMaster(Grp));
+			// A worker saved as the worker form saves it, in Del Tailors (kept in V2).
+			MasterConfig.SetWorkerMaster(new MasterConfig.udtMasterWorker { Name = "Del Ramesh", AliasName = "", ParentWorker = Grp });
+			Assert.Equal("Can't Delete. Master is in use (1 workers and groups under it).", GlobalConstant.GetMasterExistInMaster(Grp));
+		}
 	}
 }

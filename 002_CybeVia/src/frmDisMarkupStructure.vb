@@ -596,7 +596,8 @@ Public Class frmDisMarkupStructure
             txtCaption.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
             txtCaption.Visible = True
             txtCaption.Focus()
-            txtCaption.TextBox1.Text = e.KeyChar : txtCaption.TextBox1.SelectionStart = 1
+            ' Reached by Enter the box holds the cell's caption, so Enter keeps it; the caret goes to its end.
+            txtCaption.TextBox1.Text = If(Typed = "", KpGridW1.Grid.CurrentCell.Value & "", Typed) : txtCaption.TextBox1.SelectionStart = Len(txtCaption.TextBox1.Text)
 
         End If
     End Sub

@@ -4,6 +4,7 @@ Partial Public Class KPListBox
     Private ValidGotFocus As Boolean
     Private ValidTextbox As Boolean
     Private ClickFocus As Boolean
+    Private SpaceDown As Boolean
     Public StopValidListAfterEnter As Boolean
     Private mySeries As TextSeriesType
     Private myCategory As TextCategoryType

@@ -70,6 +70,7 @@ Partial Class KPListBox
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         RaiseEvent Text_KeyPress(sender, e)
+        SpaceDown = False
         If TextListLocked = TextListLocked.LockTrue Then e.Handled = True : Exit Sub
         If e.KeyChar = ChrW(13) Then
             ' Enter takes the highlighted list entry, closes the list and validates the box (as KPListBoxText does).

@@ -18,6 +18,10 @@ Partial Public Class KPListBox
     ''' </summary>
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
+        ' A form opens an empty box's list by sending a space and a backspace; Mono delivers both keys down before
+        ' their characters, so a backspace while the space is still to come is that step's, not a step back.
+        If e.KeyCode = Keys.Space Then SpaceDown = True
+
         ' Any key other than Enter clears the Enter flag, so the guard below can only block an
         ' Enter press. CompInfo.EnterKey_GridList is reset together with it, and the two must stay
         ' in step.
@@ -60,7 +64,7 @@ Partial Public Class KPListBox
             ListBox1.Visible = False
             e.Handled = True
             Exit Sub
-        ElseIf e.KeyCode = Keys.Back And TextBox1.Text = "" Then
+        ElseIf e.KeyCode = Keys.Back And TextBox1.Text = "" And Not SpaceDown Then
             ' The items are cleared before the focus moves, so no old page stays in the list when
             ' the box is reached again.
             ListBox1.Items.Clear()

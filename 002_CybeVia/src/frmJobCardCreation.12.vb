@@ -228,8 +228,8 @@ Partial Public Class frmJobCardCreation
 
     Private Sub txtMainQty_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMainQty.Text_GotFocus
         ' The value on entry is kept so that validation can skip all work when the quantity is
-        ' unchanged. The box must hold numeric text, because CDbl throws on an empty string.
-        tmpQty_beforeChange = CDbl(txtMainQty.TextBox1.Text)
+        ' unchanged. An emptied box counts as 0.
+        tmpQty_beforeChange = KP_DoubleValue(txtMainQty.TextBox1.Text)
     End Sub
 
     Private Sub txtMainQty_Text_Validate(ByVal sender As Object) Handles txtMainQty.Text_Validate

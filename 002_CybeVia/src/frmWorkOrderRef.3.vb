@@ -10,9 +10,9 @@ Partial Public Class frmWorkOrderRef
 
 #End Region
     ''' <summary>
-    ''' Reloads the saved reference lines for this item and form into KpGridW1, one grid row per
+    ''' Reloads the saved reference lines of this line (ItemGridSrno) into KpGridW1, one grid row per
     ''' VchItemRef row in SrNo order. No rows are added here, so the grid must already hold at least
-    ''' as many rows as the query returns.
+    ''' as many rows as the line has references.
     ''' </summary>
     Private Sub LoadGridBinModify()
         Dim i As Int32
@@ -62,6 +62,8 @@ Partial Public Class frmWorkOrderRef
         ' Grid row i follows the i-th record, so the row order follows the SrNo ordering of the
         ' query.
         Do While RSSTAX.EOF <> True
+            ' Another line of the same item keeps its own references.
+            If Val(RSSTAX("ItemSrno").Value & "") <> ItemGridSrno Then RSSTAX.MoveNext() : Continue Do
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefCode).Value = RSSTAX("RefCode").Value
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemSrno).Value = RSSTAX("ItemSrno").Value
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefNo).Value = RSSTAX("RefNo").Value

@@ -28,7 +28,9 @@ Partial Public Class frmVchQC
         End If
         KpGridW1.Grid.ColumnHeadersHeight = 46
         Call Modify_vch()
-        ' The QC is dated as its voucher to begin with (the save refuses an earlier date).
+        ' The QC is dated as its voucher to begin with (the save refuses an earlier date), in the configured date
+        ' format (a financial-year box otherwise takes month first once its handle is made).
+        txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtDate.TextDateBefore = Dated
     End Sub
 

@@ -402,6 +402,9 @@ Partial Public Class frmAccount
                 ' The multi-currency dialog receives this account's code, so it edits the settings
                 ' of the account being edited.
                 frmMultiCurrency.ModMasterCode = ModMasterCode
+                ' The Enter itself still reaches the box while the dialog loads (its Load pumps messages): it sends
+                ' no Tab, which the box would take as a typed key and refuse with "Only Y OR N"; focus is set below.
+                EnterKey_NotValid = True
                 frmMultiCurrency.ShowDialog(Me)
                 frmMultiCurrency.Dispose()
 

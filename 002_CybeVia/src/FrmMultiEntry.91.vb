@@ -20,7 +20,8 @@ Module MultiEntryVoucher
             Party.SalemanMode1 = Val(R.Cells(14).Value & "") : Party.SalemanMode2 = Val(R.Cells(15).Value & "") : Party.SalemanMode3 = Val(R.Cells(16).Value & "")
             Party.SalemanPer1 = Val(R.Cells(17).Value & "") : Party.SalemanPer2 = Val(R.Cells(18).Value & "") : Party.SalemanPer3 = Val(R.Cells(19).Value & "")
             Party.SalemanAmt1 = Val(R.Cells(20).Value & "") : Party.SalemanAmt2 = Val(R.Cells(21).Value & "") : Party.SalemanAmt3 = Val(R.Cells(22).Value & "")
-            Party.SpcSalemanApplied1 = R.Cells(23).Value = True : Party.SpcSalemanApplied2 = R.Cells(24).Value = True : Party.SpcSalemanApplied3 = R.Cells(25).Value = True
+            ' A blanked grid (after a save) holds "" there, which is no Boolean to compare with True.
+            Party.SpcSalemanApplied1 = R.Cells(23).Value & "" = CStr(True) : Party.SpcSalemanApplied2 = R.Cells(24).Value & "" = CStr(True) : Party.SpcSalemanApplied3 = R.Cells(25).Value & "" = CStr(True)
         End If
         Dim Mode As New AccountingVoucherUDT.TranAccBodyDetails
         Mode.Mastercode1 = C_MS.MasterName2Code(ModeAcc, 2, 0)

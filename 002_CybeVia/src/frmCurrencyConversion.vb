@@ -398,6 +398,9 @@ Public Class frmCurrencyConversion
             ' Choosing a currency resets all three rate cells of the row to zero, even if they
             ' already held values. The last saved rates then show in the panel below.
             e.Handled = True
+            ' The list sends no Tab for this Enter: its key press (taken by the DoEvents below) would
+            ' move the grid on from the Standard Rate into the next row's currency.
+            txtListMaster.StopValidListAfterEnter = True
             txtListMaster.TextBox1.Text = txtListMaster.ListBox1.Text
             GlobalConstant.tmpCurrencyConRate = GlobalConstant.C_MS.GetCurrencyConverRate(GlobalConstant.C_MS.MasterName2Code(txtListMaster.TextBox1.Text, 7, 0), Nothing)
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0)
@@ -451,7 +454,8 @@ Public Class frmCurrencyConversion
             txtListMaster.TextBox1.SelectionStart = 1
             SendKeys.Send(" ")
             EnterKey_NotValid = True
-        Else
+        ElseIf e.KeyCode = Keys.Enter Then
+            ' Only Enter moves on: a key typed in a rate cell opens its editor there, Tab is the grid's.
             ' Enter on a filled currency cell refreshes the panel of last saved rates before
             ' moving right.
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And e.KeyCode = Keys.Enter Then

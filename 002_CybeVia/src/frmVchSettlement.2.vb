@@ -5,7 +5,9 @@ Partial Public Class frmVchSettlement
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         ' Saving is refused unless tmpBalance is exactly 0. YesNoClick stays 0 and the form stays
-        ' open, so the caller sees no save.
+        ' open, so the caller sees no save. The balance is worked again first, so an amount typed
+        ' in a box not yet left (F2 or Alt+S) counts.
+        recalculate()
         If tmpBalance <> 0 Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.cry

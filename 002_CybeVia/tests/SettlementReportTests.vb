@@ -41,4 +41,19 @@ Public Class SettlementReportTests
         Assert.True(Sale.EnableSettlement And Sale.udtConfigEnaSettle.EnableCash)
         Assert.Equal("1083", Sale.udtConfigEnaSettle.AccountCash)
     End Sub
+
+    ' The dialog of an 1180 sale last worked out balanced (cash 1180); 500 typed in the cash box and F2 pressed there:
+    ' the save works the balance again and refuses the split (its message box is closed at once).
+    <Fact>
+    Public Sub CashTypedAndNotLeft_SaveRefusesTheUnbalancedSplit()
+        GALRAZO.Tests.TestCompany.Open()
+        Using F As New frmVchSettlement With {.VchSeriCode = 258, .tmpVchAmt = 1180, .tmpBalance = 0}, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.Close())
+            T.Start()
+            F.txtCashAmt.TextBox1.Text = "500"
+            CybeVia.CompInfo.YesNoClick = 1
+            GetType(frmVchSettlement).GetMethod("cmdSave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+        End Using
+        Assert.Equal(0, CybeVia.CompInfo.YesNoClick)
+    End Sub
 End Class

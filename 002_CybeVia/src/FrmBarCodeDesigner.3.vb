@@ -134,13 +134,15 @@ Partial Public Class FrmBarCodeDesigner
     End Sub
 
     ''' <summary>
-    ''' The data field (or spreadsheet column for Excel designs) picked for the selected label.
+    ''' The data field (or spreadsheet column for Excel designs) picked for the selected label. A data
+    ''' field or bar-code label keeps its field in ExcelColumn too (as SetBarCodelabel), which the label print reads.
     ''' </summary>
     Private Sub KpListBox2_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpListBox2.Text_Change
         If P_PickBrCde = "Excel Sheet" Then
             P_BarLabels(SelectedButn).ExcelColumn = KpListBox2.TextBox1.Text
         Else
             P_BarLabels(SelectedButn).Value = KpListBox2.TextBox1.Text
+            If P_BarLabels(SelectedButn).Labeltype = "Data Field" Or P_BarLabels(SelectedButn).Labeltype = "Bar-Code" Then P_BarLabels(SelectedButn).ExcelColumn = KpListBox2.TextBox1.Text
         End If
     End Sub
 

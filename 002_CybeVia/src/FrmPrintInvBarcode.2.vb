@@ -33,9 +33,12 @@ Partial Public Class FrmPrintInvBarcode
             PrintDocument1.Print()
         Else
             Dim Pv As New PrintPreviewDialog
+            Dim Ctl As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
             Pv.Document = PrintDocument1
             Pv.WindowState = FormWindowState.Maximized
             Pv.ShowDialog(Me)
+            ' Under Mono the preview leaves its own controller on the document, and a later Print of this form would only preview.
+            PrintDocument1.PrintController = Ctl
         End If
         CmdConfigure.Enabled = True
     End Sub

@@ -178,6 +178,10 @@ Public Class frmTransport
     ''' switches, then the saved row. Each later step overwrites the earlier ones.
     ''' </summary>
     Private Sub frmTransport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Under Mono an empty auto-sized label has no width and its window stays unmapped; the
+        ' z-order Mono sets when the dialog shows then breaks at lblUin and leaves every box before
+        ' it under PictureBox1. One pixel keeps it mapped, so the boxes show.
+        lblUin.MinimumSize = New Size(1, 1)
         txtDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtEWayBillDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtEWayInvAckDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat

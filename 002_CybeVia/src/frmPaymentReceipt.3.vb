@@ -382,20 +382,18 @@ Partial Public Class frmPaymentReceipt
 
             If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) >= 0 Then
                 If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 Then
-                    ' A zero credit passes tmpCurrencyCode as the fourth argument. A non-zero
-                    ' credit passes the amount and 0 instead.
+                    ' The balance is read without the row's amount, which AccountBalance adds from
+                    ' the grid.
                     getBal = C_MS.GetAccountBal(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, tmpCurrencyCode, 0, Date.MinValue, "FY1")
                 Else
-                    getBal = C_MS.GetAccountBal(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value), 0, 0, Date.MinValue, "FY1")
+                    getBal = C_MS.GetAccountBal(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, tmpCurrencyCode, 0, Date.MinValue, "FY1")
                 End If
                 tmpAcctOpBal = (getBal.AccountBalance)
             ElseIf Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) > 0 Then
                 If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) = 0 Then
                     getBal = C_MS.GetAccountBal(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, tmpCurrencyCode, 0, Date.MinValue, "FY1")
                 Else
-                    ' The debit amount is passed negated and credit amounts are passed as they
-                    ' stand. A debit of 500 goes in as -500.
-                    getBal = C_MS.GetAccountBal(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value * -1, 0, 0, Date.MinValue, "FY1")
+                    getBal = C_MS.GetAccountBal(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), txtDateNepali.TextBox1.Text, 0, tmpCurrencyCode, 0, Date.MinValue, "FY1")
                 End If
                 tmpAcctOpBal = (getBal.AccountBalance)
             End If

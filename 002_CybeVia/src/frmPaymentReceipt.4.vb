@@ -19,6 +19,7 @@ Partial Public Class frmPaymentReceipt
             lstDC.Visible = True
             lstDC.Focus()
             lstDC.TextBox1.Text = e.KeyChar
+            lstDC.ListBox1.SelectedIndex = lstDC.ListBox1.FindString(e.KeyChar)
             lstDC.TextBox1.SelectionStart = 1
             ' This flag is set for the DC, amount, narration, instrument-number and PDC-date
             ' editors. It is not set for the account, instrument-type or transaction-type lists.

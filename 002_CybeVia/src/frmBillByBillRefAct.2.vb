@@ -67,7 +67,7 @@ Partial Class frmBillByBillRefAct
 
     ' Enter takes the method. An adjusting or appending row gets RefList filled with the references it may take
     ' (those of the other rows left out); a new or advance row without an amount takes what is still on account, on
-    ' the account's own side. A changed method drops the row's reference and closes the reference list the old method
+    ' the account's own side. A changed method drops the row's reference (and its original amount) and closes the reference list the old method
     ' left open over it (Enter there would take a line of that list into the row, or end the program on an empty one).
     Private Sub ListMethod_Text_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles ListMethod.Text_KeyDown
         If e.KeyCode <> Keys.Enter Then Exit Sub
@@ -76,7 +76,7 @@ Partial Class frmBillByBillRefAct
         Dim Method As String = ListPick(ListMethod)
         If Method = "" Then Exit Sub
         Dim Row As DataGridViewRow = KpGridW1.Grid.CurrentRow
-        If Row.Cells(GrdTag_Method).Value & "" <> Method Then Row.Cells(GrdTag_Ref).Value = Nothing : txtRefList.Visible = False : RefList.Visible = False
+        If Row.Cells(GrdTag_Method).Value & "" <> Method Then Row.Cells(GrdTag_Ref).Value = Nothing : Row.Cells(GrdTag_OrigAmt).Value = Nothing : txtRefList.Visible = False : RefList.Visible = False
         Dim Others As String = "-99999,-99999"
         For Each R As DataGridViewRow In KpGridW1.Grid.Rows
             If R.Cells(GrdTag_Amount).Value = Nothing Then Exit For

@@ -149,13 +149,16 @@ Public Class frmBillByBillRefAct
             End If
 
             ' An adjusting row takes the side opposite to the pending reference. "Cr" or "C" in
-            ' the side field gives "D", and anything else gives "C".
+            ' the side field gives "D", and anything else gives "C". An appending row takes the
+            ' account's own side, the side of the references it may append to.
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value = "Adj. Ref." Then
                 If Trim(Mid(RefList.Text, 64, 2)) = "Cr" Or Trim(Mid(RefList.Text, 65, 2)) = "C" Or Trim(Mid(RefList.Text, 64, 2)) = "C" Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_DC).Value = "D"
                 Else
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_DC).Value = "C"
                 End If
+            ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value = "Append Ref." Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_DC).Value = AccountDC_Nataure
             End If
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Ref).Value = txtRefList.Text

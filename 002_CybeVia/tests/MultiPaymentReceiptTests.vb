@@ -47,4 +47,40 @@ Public Class MultiPaymentReceiptTests
         Dim Rs As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select sum(t.amount) as s From Tran1 t, Tran2 b where b.vchcode = t.vchcode and b.mastercode1 = " & Party)
         Assert.Equal(300.0, CDbl(Rs.Fields("s").Value))
     End Sub
+    ' A first line of 500 received from a party with no balance shows the party's balance as 500 Cr, the line counted once.
+    <Fact>
+    Public Sub CurBal_CountsTheLinesAmountOnce()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "MPR3 Party", .PrintName = "MPR3 Party", .AliasName = "", .ParentGrp = 116}, 2)
+        Using F As New frmPaymentReceipt
+            F.Show()
+            Dim G As DataGridView = F.KpGridW1.Grid
+            G.Rows(0).Cells(0).Value = "C" : G.Rows(0).Cells(1).Value = "MPR3 Party" : G.Rows(0).Cells(3).Value = "500.00"
+            G.CurrentCell = G.Rows(0).Cells(3)
+            GetType(frmPaymentReceipt).GetMethod("KpGridW1_RowColEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {G, New KeyEventArgs(Keys.Down)})
+            Assert.Equal("(Cur Bal : Rs. 500 Cr )", F.lblCurBalance.Text)
+        End Using
+    End Sub
+
+    ' In the bill window a C line's Append Ref. row picked from the party's pending advance takes the line's side (C), so
+    ' the line's amount is fully allocated.
+    <Fact>
+    Public Sub AppendRefRow_TakesTheLinesSide()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "MPR4 Party", .PrintName = "MPR4 Party", .AliasName = "", .ParentGrp = 116}, 2)
+        GALRAZO.Tests.TestCompany.Exec("Insert into MasterOpening (MasterCode, Vchcode, Amount, method, refno, OrginalBillAmt) values (" & Party & ", 0, -300, 'Advance', 'MPR4A', 300)")
+        ReDim GlobalConstant.udtAccountRefArray(100, 100)
+        Using F As New frmBillByBillRefAct With {.MultiCurrSymbol = GlobalConstant.C_MS.MasterCode2Name(1391), .AccountName = "MPR4 Party", .AccountAmount = 100, .OnAccountAmount = 100,
+                                                 .AccountDC_Nataure = "C", .AccountRow = 0, .CrOpDate = New Date(2024, 4, 12)}
+            GetType(frmBillByBillRefAct).GetMethod("frmBillByBillRefAct_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+            F.Show()
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+            F.ListMethod.ListBox1.Items.Add("Append Ref.") : F.ListMethod.TextBox1.Text = "Append Ref."
+            GetType(frmBillByBillRefAct).GetMethod("ListMethod_Text_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, New KeyEventArgs(Keys.Enter)})
+            GetType(frmBillByBillRefAct).GetMethod("txtRefList_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("MPR4A", F.KpGridW1.Grid.Rows(0).Cells(1).Value)
+            Assert.Equal("C", F.KpGridW1.Grid.Rows(0).Cells(4).Value)
+            Assert.False(F.lblOnAccount.Visible)
+        End Using
+    End Sub
 End Class

@@ -296,6 +296,10 @@ ErrGTR:
                 FrmPendPackVchList.ShowDialog(Me)
                 PenVchcode = FrmPendPackVchList.tempvchcode
                 FrmPendPackVchList.Dispose()
+                ' The picked voucher leads on to the next box: the Tab that Enter sends after this check is lost
+                ' once the picker has closed, which left the party box to open the picker again.
+                txtParty.StopValidListAfterEnter = True
+                txtNarration1.Focus()
             Else
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo

@@ -265,6 +265,10 @@ err:
                 ' The chosen code is read before Dispose, because it cannot be read afterwards.
                 PenVchcode = FrmPendPackVchList.tempvchcode
                 FrmPendPackVchList.Dispose()
+                ' The picked voucher leads on to the next box: the Tab that Enter sends after this check is lost
+                ' once the picker has closed, which left the party box to open the picker again.
+                txtParty.StopValidListAfterEnter = True
+                txtNarration1.Focus()
             Else
                 ' YesNoClick is reset first, so a dialog closed without a choice counts as 0 and
                 ' returns focus to the party box.

@@ -25,7 +25,7 @@ namespace GALRAZO
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
 			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
 			{"AccountSundryDrCr", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
-			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}
+			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}, {"ItemBundle", ConstMasterItem}
 		};
 		// Account lists limited to the accounts under these groups (and their sub-groups): cash and
 		// bank, revenue accounts, duties & taxes, sundry debtors and creditors.
@@ -151,9 +151,11 @@ namespace GALRAZO
 					Sql += " and ParentGrp in (" + C_MS.getAllUnderGrp(Groups) + ")";
 				}
 				// Packing materials: the items of Type of Items Packing Material, which the item form keeps as its place
-				// in that list (after General and, with bundles on, Bundle); ItemWithoutPacking the other items.
+				// in that list (after General and, with bundles on, Bundle); ItemWithoutPacking the other items; ItemBundle the
+				// items of Type Bundle (second in the list, offered only with bundles on).
 				if (string.Equals(ListKind, "ItemPacking", StringComparison.OrdinalIgnoreCase)) { Sql += " and V45 = ?"; Values.Add(ConfInventoryVij.EnableBundle ? 2 : 1); }
 				if (string.Equals(ListKind, "ItemWithoutPacking", StringComparison.OrdinalIgnoreCase)) { Sql += " and (V45 is null or V45 <> ?)"; Values.Add(ConfInventoryVij.EnableBundle ? 2 : 1); }
+				if (string.Equals(ListKind, "ItemBundle", StringComparison.OrdinalIgnoreCase)) { Sql += " and V45 = ?"; Values.Add(ConfInventoryVij.EnableBundle ? 1 : -1); }
 				rs = KP_Query(Sql + " order by Name", 1, Values.ToArray());
 			}
 			while (!rs.EOF)

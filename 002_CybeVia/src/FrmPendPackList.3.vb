@@ -118,6 +118,12 @@ Partial Public Class FrmPendPackList
             If Val(U1(k)) = Val(Sr1) And Val(U2(k)) = Val(Sr2) And U1(k) <> "-99999" Then Exit Sub
         Next
         Dim M As String = Val(Q.Fields("MainQty").Value & ""), A As String = Val(Q.Fields("AltQty").Value & ""), S As String = Val(Q.Fields("SubQty").Value & "")
+        ' What the packing list's other lines already pack of a voucher line (their working rows) is no longer pending.
+        If Ref = "0" Then
+            Dim Pk As ADODB.Recordset = GlobalConstant.KP_Query("Select sum(MainQty) as M, sum(AltQty) as A, sum(SubQty) as S From tran2Pack where FormID = ? and ItemGridSrno <> ? and DisAmt1 = ? and DisAmt2 = ?", 2, FormID, ItemGridSrno, Val(Sr1), Val(Sr2))
+            M = Val(M) - Val(Pk.Fields("M").Value & "") : A = Val(A) - Val(Pk.Fields("A").Value & "") : S = Val(S) - Val(Pk.Fields("S").Value & "")
+            If Val(M) <= 0 Then Exit Sub
+        End If
         Dim Cells As New List(Of String) From {C_MS.MasterCode2Name(ItemCode)}
         For Each V As String In P
             Cells.Add(C_MS.MasterParameterCode2Name(V))

@@ -16,6 +16,44 @@ namespace GALRAZO
 			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 2, vchData.GridInfoConsumed, null);
 		}
 
+		// **Purpose            :Keeps the voucher lines each packing list line packs (its udtPackListRef, read from the
+		//                       working tran2Pack rows) as Tran2 rows of TranType 8 in the item lines' layout, with V19 the
+		//                       amount and v153 the packing line (1-based), every column given a value, as Modify
+		//                       (LoadModify_InvVch_GridInfo_Pack) reads them back; earlier ones are replaced.
+		private void SaveInvVoucherPackRefs(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
+		{
+			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 8", 1, VchCode);
+			string[] Layout = Strings.Split(Tran2ItemLayout + ",V19=Amount,TrackID=TrackID,v153=BillMainQty", ",");
+			System.Collections.Generic.List<string> Tran2Columns = MasterRowIO.ColumnNames(GlobalConstant.KP_Query("Select * From Tran2 where 1 = 0", 1));
+			foreach (TranInvBodyDetails Line in vchData.GridInfo ?? new TranInvBodyDetails[0])
+			{
+				if (Line.ItemCode == 0 || Line.udtPackListRef == null) continue;
+				foreach (object Ref in Line.udtPackListRef)
+				{
+					if (!(Ref is udtVchPackListInvBodyDetails) || ((udtVchPackListInvBodyDetails)Ref).ItemCode == 0) continue;
+					string Columns = "vchcode,TranType", Marks = "?,?";
+					System.Collections.Generic.List<object> Values = new System.Collections.Generic.List<object> { VchCode, 8 };
+					foreach (string Pair in Layout)
+					{
+						string[] Part = Strings.Split(Pair, "=");
+						FieldInfo Fld = typeof(TranInvBodyDetails).GetField(Part[1], BindingFlags.Public | BindingFlags.Instance);
+						if (Fld == null || !Tran2Columns.Exists(c => string.Equals(c, Part[0], StringComparison.OrdinalIgnoreCase))) continue;
+						FieldInfo RefFld = typeof(udtVchPackListInvBodyDetails).GetField(Part[1], BindingFlags.Public | BindingFlags.Instance);
+						object Value = RefFld == null ? null : RefFld.GetValue(Ref);
+						if (Part[0] == "VchType") Value = InventryVchtype;
+						if (Part[0] == "Dated") Value = vchData.VchDate;
+						if (Part[0] == "Vchno") Value = vchData.Vchno;
+						if (Value == null) Value = Fld.FieldType == typeof(string) ? (object)"" : Fld.FieldType == typeof(DateTime) ? (object)vchData.VchDate : 0;
+						if (Value is bool) Value = (bool)Value ? -1 : 0;
+						Columns += "," + Part[0];
+						Marks += ",?";
+						Values.Add(Value);
+					}
+					GlobalConstant.KP_Query("Insert into Tran2 (" + Columns + ") values (" + Marks + ")", 1, Values.ToArray());
+				}
+			}
+		}
+
 		// The voucher's lines of one kind (TranType 1 items, 2 consumed items: Tran2 TranType 1 rows, consumed from SrNo
 		// 1000 on) as Tran2 rows in the column layout Tran2ItemLayout names (only the columns the table has), replacing its earlier lines of that kind;
 		// the voucher's stock rows (MasterBinItem) are then posted from its lines, in the bins chosen for them.

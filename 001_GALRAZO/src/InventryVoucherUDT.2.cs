@@ -90,6 +90,7 @@ namespace GALRAZO
 			VchCode = GlobalConstant.KP_LongValue(Conversions.ToString(rs.Fields["vchcode"].Value));
 			GlobalConstant.KP_CheckList(VchCode, Added ? 1 : 2, 2, vchData.UserName);
 			SaveInvVoucherLines(vchData, InventryVchtype, VchCode, 1, vchData.GridInfo, Progress);
+			if (InventryVchtype == GlobalConstant.PACKING_LIST) SaveInvVoucherPackRefs(vchData, InventryVchtype, VchCode);
 			GlobalConstant.KP_Query("Update Tran2 set v80 = ? where vchcode = ? and TranType = 1", 1, vchData.Party, VchCode);
 			SaveJobCardHeader(vchData, InventryVchtype, VchCode);
 			SaveInvVoucherItemRef(vchData, InventryVchtype, VchCode, FormID);

@@ -22,9 +22,9 @@ Partial Module InventryModify
 
                 ReDim Preserve udtAddFieldMultiple_Details(G).Info(1)
 
-                udtAddFieldMultiple_Details(G).Info(ss).AddfldNumber1 = ""
-                udtAddFieldMultiple_Details(G).Info(ss).AddfldNumber2 = ""
-                udtAddFieldMultiple_Details(G).Info(ss).AddfldNumber3 = ""
+                udtAddFieldMultiple_Details(G).Info(ss).AddfldNumber1 = 0
+                udtAddFieldMultiple_Details(G).Info(ss).AddfldNumber2 = 0
+                udtAddFieldMultiple_Details(G).Info(ss).AddfldNumber3 = 0
                 udtAddFieldMultiple_Details(G).Info(ss).CopyToResult = 0
 
                 gridinfo(i).SeriesCode = SrMBRs.Fields.Item("SeriesCode").Value

@@ -1,0 +1,25 @@
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' A packing list keeps what each of its lines packs: the save writes a line's packed items and Modify reads them back
+' into the working rows (tran2Pack) the line's packing picker shows.
+Public Class PackingListPackRefTests
+    <Fact>
+    Public Sub PackingListSave_KeepsWhatEachLinePacks_AndModifyReadsItBack()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLR Carton", .MCName = 201}, Nothing, Nothing)
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLR Widget", .MCName = 201}, Nothing, Nothing)
+        Dim Carton As Long = GlobalConstant.C_MS.MasterName2Code("PLR Carton", 6), Widget As Long = GlobalConstant.C_MS.MasterName2Code("PLR Widget", 6)
+        Dim Unit As Long = Val(TestCompany.Rows("Select min(Code) as C From Master1 where MasterType = 8").Fields("C").Value & "")
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.VchDate = New Date(2024, 4, 11), .Vchno = "PLR1", .MatCent = 201}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+        Vch.GridInfo(0).ItemCode = Carton : Vch.GridInfo(0).MainQty = 2 : Vch.GridInfo(0).SrNo = 1
+        Vch.GridInfo(0).udtPackListRef = New Object() {New InventryVoucherUDT.udtVchPackListInvBodyDetails With {.SrNo = 2, .BillMainQty = 1, .ItemCode = Widget, .MainQty = 10, .MainUnit = Unit, .AltUnit = Unit, .SubUnit = Unit, .DisAmt1 = 1}, Nothing}
+        Dim Code As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 35, Nothing, 0, "PLRSAVE", Date.MinValue, False, False)
+        CybeVia.InventryModify.LoadModify_InvVch_GridInfo_Pack(Code, 35, Nothing, "PLRMOD")
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ItemGridSrno, SrNo, ItemCode, MainQty, DisAmt1 From tran2Pack where FormID = ?", 2, "PLRMOD")
+        Assert.False(Rs.EOF)
+        Assert.Equal({1.0, 1.0, CDbl(Widget), 10.0, 1.0}, {Val(Rs.Fields("ItemGridSrno").Value), Val(Rs.Fields("SrNo").Value), Val(Rs.Fields("ItemCode").Value), Val(Rs.Fields("MainQty").Value), Val(Rs.Fields("DisAmt1").Value)})
+    End Sub
+End Class

@@ -285,7 +285,7 @@ Partial Public Class frmJobCardCreation
     End Sub
 
     Private Sub txtAltQty_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAltQty.Text_GotFocus
-        tmpQty_beforeChange = CDbl(txtAltQty.TextBox1.Text)
+        tmpQty_beforeChange = KP_DoubleValue(txtAltQty.TextBox1.Text)
     End Sub
 
     ''' <summary>

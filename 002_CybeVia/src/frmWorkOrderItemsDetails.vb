@@ -95,10 +95,12 @@ Partial Public Class frmWorkOrderItemsDetails
         txtProcessType.ListBox1.Items.Add("Input Goods")
         txtProcessType.ListBox1.Items.Add("Issued")
         txtProcessType.ListBox1.Items.Add("Received")
+        txtProcessType.ListBox1.SelectedIndex = 0
         txtWorkingArea.ListBox1.Items.Clear()
         txtWorkingArea.ListBox1.Items.Add("In-house")
         txtWorkingArea.ListBox1.Items.Add("OS.Job Work")
         txtWorkingArea.ListBox1.Items.Add("Open Area")
+        txtWorkingArea.ListBox1.SelectedIndex = 0
         txtItemType.ListBox1.Items.Clear()
         txtItemType.ListBox1.Items.Add("Raw Material")
         txtItemType.ListBox1.Items.Add("Semi FG (Previous Process)")

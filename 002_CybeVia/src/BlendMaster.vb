@@ -905,6 +905,7 @@ Public Class BlendMaster
             Exit Sub
         End If
 
+        txtItem.StopValidListAfterEnter = True
         If Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> curIndex And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or curIndex > 85 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
             KpGridW1.Focus()
@@ -987,6 +988,8 @@ Public Class BlendMaster
             Exit Sub
         End If
 
+        ' The list box's own Enter (its key press, run by the DoEvents below) sends no Tab past the next cell.
+        txtProcess.StopValidListAfterEnter = True
         If Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> curIndex And Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or curIndex > 85 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
             KpGridW1.Focus()

@@ -234,7 +234,7 @@ Public Class frmTransport
 
         txtTransport.TextBox1.Text = MasterStuctures.udtTransport.TransportName
         txtGRRRNo.TextBox1.Text = MasterStuctures.udtTransport.GrNo
-        txtDateT.TextBox1.Text = Format(MasterStuctures.udtTransport.Dated, "dd-MM-yyyy")
+        txtDateT.TextBox1.Text = Format(txtDateT.TextDateBefore, "dd-MM-yyyy")
         txtVechileNo.TextBox1.Text = MasterStuctures.udtTransport.Vechile
         txtStation.TextBox1.Text = MasterStuctures.udtTransport.Transportstation
 

@@ -17,6 +17,7 @@ Partial Public Class frmInventryVch
         If WaitAsyncEnterResponse = True Then Exit Sub
         ' Tab (9), Enter (13) and Escape (27) are left to the grid's own handling.
         If Asc(e.KeyChar) = 9 Or Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 27 Then Exit Sub
+        SetParaCellTypes(KpGridW1.Grid.CurrentRow.Index)
         ' Columns whose grdTypes entry is 0 ignore typing, except the three QC quantity columns.
         If grdTypes(KpGridW1.Grid.CurrentCell.ColumnIndex) = 0 And Not KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_QC_MainQty And Not KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_QC_AltQty And Not KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_QC_SubQty Then Exit Sub
         ' Main quantity cannot be typed while this row's serial-number cell is visible.

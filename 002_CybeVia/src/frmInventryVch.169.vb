@@ -25,5 +25,12 @@ Partial Public Class frmInventryVch
             End If
         End If
     End Function
+    ' The configured parameters' cells (shown with Parameterized Details on) take entry, and so stop Enter, only on a
+    ' line whose item is parameter-wise (the item's Enable Parameter Wise Details).
+    Private Sub SetParaCellTypes(r As Integer)
+        If Not ConfInventoryVij.ParameterDetails Then Exit Sub
+        Dim ParaWise As Boolean = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(r).ItemCode).ParameterDet
+        For P As Integer = 0 To Math.Min(ConfigParam.SrNo, 5) - 1 : grdTypes(GrdTag_Para1 + P) = If(ParaWise, 1, 0) : Next
+    End Sub
 
 End Class

@@ -53,6 +53,9 @@ namespace GALRAZO
 					foreach (udtItmParameter P in Bin.udtItmParameterRef)
 					{
 						if (P.MainQty == 0 && P.AltQty == 0 && P.SubQty == 0) continue;
+						// A row with its first parameter blank (a predefined one not picked: code 0) gives no parameters: the item's
+						// opening parameter rows stop at such a row and the sale's parameter list ends at it.
+						if ((P.Para1 ?? "") == "" || P.Para1 == "@#@#@#0") continue;
 						Srno = Srno + 1;
 						GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode,Vchtype,Rectype,VchNo,VchDate,Dated,ItemCode,MasterCode1,MasterCode2,BinCode,ItemSrno,Srno,MainQty,MainPrice,AltQty,AltPrice,SubQty,SubPrice,MRP,SalePrice1,SalePrice2,SalePrice3,Narration,Para1,Para2,Para3,Para4,Para5,ListPrice,Discount,Markup,Amount,BCN,AutoBCN,LotNo,Supplier,ExpDated,MfgDated,BatchNo,TargetMC,TargetBin,HSNNo,TrackingID,v1,v2,v3,v4,v5) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", 1,
 							VchCode, InventryVchtype, P.Rectype, vchData.Vchno ?? "", vchData.VchDate, vchData.VchDate, L.ItemCode, L.MatCentCode, P.MasterCode2, P.BinCode == 0 ? Bin.Bin : P.BinCode, L.SrNo + (TranType == 2 ? 1000 : 0), Srno,

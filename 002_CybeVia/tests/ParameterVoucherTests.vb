@@ -38,4 +38,15 @@ Public Class ParameterVoucherTests
         F.Close() : F.Dispose()
         Assert.Equal({"L 4.00", "M 4.00"}, Rows)
     End Sub
+
+    <Fact>
+    Public Sub ParameterRowLeftBlank_KeepsNoParameterRow()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Cap", .MCName = 201, .ParameterDet = True}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Cap'").Fields("Code").Value)
+        Save(2, "PP2", Item, "", "", 3.0, "@#@#@#0", "Blue", 1.0, "S", "Blue", 2.0)
+        Dim Rs = GALRAZO.Tests.TestCompany.Rows("Select Para1, MainQty from ItemParameterDetails where ItemCode = " & Item)
+        Assert.Equal({"S", "2"}, {CStr(Rs.Fields("Para1").Value), CStr(Rs.Fields("MainQty").Value)})
+        Rs.MoveNext() : Assert.True(Rs.EOF)
+    End Sub
 End Class

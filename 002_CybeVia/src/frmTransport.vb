@@ -182,6 +182,8 @@ Public Class frmTransport
         ' z-order Mono sets when the dialog shows then breaks at lblUin and leaves every box before
         ' it under PictureBox1. One pixel keeps it mapped, so the boxes show.
         lblUin.MinimumSize = New Size(1, 1)
+        ' Empty until a transport name or a saved row fills it; save would store the designer dashes.
+        lblUin.Text = ""
         txtDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtEWayBillDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
         txtEWayInvAckDateT.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat

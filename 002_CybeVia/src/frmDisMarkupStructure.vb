@@ -156,7 +156,10 @@ Public Class frmDisMarkupStructure
     ' to the previous / next structure.
     Private Sub GMarkupStructure_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Dim Caption As String = ""
-        If e.KeyCode = Keys.Escape Then
+        ' The first Escape only closes an open grid list or box, as the other grid lists do.
+        If e.KeyCode = Keys.Escape And (NatureList.Visible Or ItemCalOn.Visible Or ListYesNo.Visible Or ListYesNo2.Visible Or ListMaster.Visible Or txtCaption.Visible) Then
+            KpGridW1_Grid_CellGotFocus(sender, e) : KpGridW1.Focus()
+        ElseIf e.KeyCode = Keys.Escape Then
             Caption = "Esc - Quit"
         ElseIf e.KeyCode = Keys.F2 Or (e.Alt And e.KeyCode = Keys.S) Then
             If cmdSave.Enabled = False Then Exit Sub

@@ -1713,6 +1713,8 @@ namespace GALRAZO
 		// A series' settlement: its switch and the settlement screen's modes, narrations, change options and accounts
 		// (card 10 takes the cash-credit account, as that screen keeps it).
 		private const string MapSeriesSettle = "EnableSettlement=B40,udtConfigEnaSettle.EnableCash=B41,udtConfigEnaSettle.EnableCard1=B42,udtConfigEnaSettle.EnableCard2=B43,udtConfigEnaSettle.EnableCard3=B44,udtConfigEnaSettle.EnableCard4=B45,udtConfigEnaSettle.EnableCard5=B46,udtConfigEnaSettle.EnableCard6=B47,udtConfigEnaSettle.EnableCard7=B48,udtConfigEnaSettle.EnableCard8=B49,udtConfigEnaSettle.EnableCard9=B50,udtConfigEnaSettle.EnableCard10=B51,udtConfigEnaSettle.EnableCheque=B52,udtConfigEnaSettle.EnableCashCredit=B53,udtConfigEnaSettle.EnableNarrCash=B54,udtConfigEnaSettle.EnableNarrCard1=B55,udtConfigEnaSettle.EnableNarrCard2=B56,udtConfigEnaSettle.EnableNarrCard3=B57,udtConfigEnaSettle.EnableNarrCard4=B58,udtConfigEnaSettle.EnableNarrCard5=B59,udtConfigEnaSettle.EnableNarrCard6=B60,udtConfigEnaSettle.EnableNarrCard7=B61,udtConfigEnaSettle.EnableNarrCard8=B62,udtConfigEnaSettle.EnableNarrCard9=B63,udtConfigEnaSettle.EnableNarrCard10=B64,udtConfigEnaSettle.EnableNarrCheque=B65,udtConfigEnaSettle.ChangeInVchCash=B66,udtConfigEnaSettle.ChangeInVchCard1=B67,udtConfigEnaSettle.ChangeInVchCard2=B68,udtConfigEnaSettle.ChangeInVchCard3=B69,udtConfigEnaSettle.ChangeInVchCard4=B70,udtConfigEnaSettle.ChangeInVchCard5=B71,udtConfigEnaSettle.ChangeInVchCard6=B72,udtConfigEnaSettle.ChangeInVchCard7=B73,udtConfigEnaSettle.ChangeInVchCard8=B74,udtConfigEnaSettle.ChangeInVchCard9=B75,udtConfigEnaSettle.ChangeInVchCard10=B76,udtConfigEnaSettle.ChangeInVchCheque=B77,udtConfigEnaSettle.EnableSettlementPartyAccount=B78,udtConfigEnaSettle.EnableShowCashSettlement=B79,udtConfigEnaSettle.EnableShowCreditSettlement=B80,udtConfigEnaSettle.AccountCash=V18,udtConfigEnaSettle.AccountCard1=V19,udtConfigEnaSettle.AccountCard2=V20,udtConfigEnaSettle.AccountCard3=V21,udtConfigEnaSettle.AccountCard4=V22,udtConfigEnaSettle.AccountCard5=V23,udtConfigEnaSettle.AccountCard6=V24,udtConfigEnaSettle.AccountCard7=V25,udtConfigEnaSettle.AccountCard8=V26,udtConfigEnaSettle.AccountCard9=V27,udtConfigEnaSettle.AccountCheque=V28,udtConfigEnaSettle.AccountCashCredit=V29";
+		// The settlement screen's captions, which SeriesConfig has no text columns for, in the series' own Master1 row.
+		private const string MapSeriesSettleCaptions = "udtConfigEnaSettle.CaptionCash=T50,udtConfigEnaSettle.CaptionCard1=T51,udtConfigEnaSettle.CaptionCard2=T52,udtConfigEnaSettle.CaptionCard3=T53,udtConfigEnaSettle.CaptionCard4=T54,udtConfigEnaSettle.CaptionCard5=T55,udtConfigEnaSettle.CaptionCard6=T56,udtConfigEnaSettle.CaptionCard7=T57,udtConfigEnaSettle.CaptionCard8=T58,udtConfigEnaSettle.CaptionCard9=T59,udtConfigEnaSettle.CaptionCard10=T60,udtConfigEnaSettle.CaptionCheque=T61";
 		private const string MapSeries2 = "udtConfigPrtEMail.NoOfFormat=v12,udtConfigPrtEMail.FormatName1=v13,udtConfigPrtEMail.FormatName2=v14,udtConfigPrtEMail.FormatName3=v15,udtConfigPrtEMail.FormatName4=v16,udtConfigPrtEMail.FormatName5=v17,udtConfigPrtEMail.NumberCopies1=v18,udtConfigPrtEMail.NumberCopies2=v19,udtConfigPrtEMail.NumberCopies3=v20,udtConfigPrtEMail.NumberCopies4=v21,udtConfigPrtEMail.NumberCopies5=v22,udtConfigPrtEMail.PromptAftSave1=b21,udtConfigPrtEMail.PromptAftSave2=b22,udtConfigPrtEMail.PromptAftSave3=b23,udtConfigPrtEMail.PromptAftSave4=b24,udtConfigPrtEMail.PromptAftSave5=b25,udtConfigPrtEMail.ShowPrintOption1=b26,udtConfigPrtEMail.ShowPrintOption2=b27,udtConfigPrtEMail.ShowPrintOption3=b28,udtConfigPrtEMail.ShowPrintOption4=b29,udtConfigPrtEMail.ShowPrintOption5=b30,udtConfigPrtEMail.SpcDefNoofCopies1=b31,udtConfigPrtEMail.SpcDefNoofCopies2=b32,udtConfigPrtEMail.SpcDefNoofCopies3=b33,udtConfigPrtEMail.SpcDefNoofCopies4=b34,udtConfigPrtEMail.SpcDefNoofCopies5=b35,udtConfigPrtEMail.CanChangeCopies1=b36,udtConfigPrtEMail.CanChangeCopies2=b37,udtConfigPrtEMail.CanChangeCopies3=b38,udtConfigPrtEMail.CanChangeCopies4=b39,udtConfigPrtEMail.CanChangeCopies5=b40";
 
 		private static ADODB.Recordset SeriesRow(string Table, long Code)
@@ -1729,7 +1731,7 @@ namespace GALRAZO
 			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig", Code), MapSeries);
 			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig", Code), MapSeriesSettle);
 			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig2", Code), MapSeries2);
-			Box = MasterRowIO.FillFirst(Box, SeriesRow("Master1", Code), "udtConfigNotationalDetails.NotionalCaption=T35");
+			Box = MasterRowIO.FillFirst(Box, SeriesRow("Master1", Code), "udtConfigNotationalDetails.NotionalCaption=T35," + MapSeriesSettleCaptions);
 			udtVoucherSeriesConfig Conf = (udtVoucherSeriesConfig)Box;
 			Conf.udtConfigNotationalDetails.NotionalEnable = GlobalConstant.ConfInventoryVij.EnableNotional && Strings.Len(Conf.udtConfigNotationalDetails.NotionalCaption) > 0;
 			Conf.udtConfigEnaSettle.AccountCard10 = Conf.udtConfigEnaSettle.AccountCashCredit;
@@ -1745,7 +1747,7 @@ namespace GALRAZO
 			return Conf;
 		}
 
-		// Keeps a series' settlement settings (MapSeriesSettle) in its SeriesConfig row, which the series' save has made.
+		// Keeps a series' settlement settings (MapSeriesSettle) in its SeriesConfig row, which the series' save has made, and their captions in its Master1 row.
 		public void SaveSeriesSettlement(long Code, udtVoucherSeriesConfig Conf)
 		{
 			string Sets = "";
@@ -1758,6 +1760,15 @@ namespace GALRAZO
 			}
 			Vals.Add(Code);
 			GlobalConstant.KP_Query("UPDATE SeriesConfig SET " + Sets + " where Code = ?", 1, Vals.ToArray());
+			Sets = "";
+			Vals.Clear();
+			foreach (string[] P in MasterRowIO.Pairs(MapSeriesSettleCaptions))
+			{
+				Sets += (Sets.Length > 0 ? ", " : "") + P[1] + " = ?";
+				Vals.Add(Conversions.ToString(MasterRowIO.GetPath(Conf, P[0], out Type T)));
+			}
+			Vals.Add(Code);
+			GlobalConstant.KP_Query("UPDATE Master1 SET " + Sets + " where Code = ?", 1, Vals.ToArray());
 		}
 
 		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);

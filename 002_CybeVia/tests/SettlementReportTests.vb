@@ -28,18 +28,19 @@ Public Class SettlementReportTests
         Assert.Equal("200.00", Summary.First(Function(r) r(0) = "Party")(1))
     End Sub
 
-    ' Series Configuration's save keeps the series' settlement switch and cash account where the sale reads them.
+    ' Series Configuration's save keeps the series' settlement switch, cash account and caption where the sale reads them.
     <Fact>
     Public Sub SeriesSettlement_IsWhatTheSaleReads()
         GALRAZO.Tests.TestCompany.Open()
         Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(258, "")
-        Ser.EnableSettlement = True : Ser.udtConfigEnaSettle.EnableCash = True : Ser.udtConfigEnaSettle.AccountCash = "1083"
+        Ser.EnableSettlement = True : Ser.udtConfigEnaSettle.EnableCash = True : Ser.udtConfigEnaSettle.AccountCash = "1083" : Ser.udtConfigEnaSettle.CaptionCash = "Ready Money"
         GlobalConstant.C_Config.SaveSeriesSettlement(258, Ser)
         Dim Sale As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(258, "")
         Ser.EnableSettlement = False
         GlobalConstant.C_Config.SaveSeriesSettlement(258, Ser)
         Assert.True(Sale.EnableSettlement And Sale.udtConfigEnaSettle.EnableCash)
         Assert.Equal("1083", Sale.udtConfigEnaSettle.AccountCash)
+        Assert.Equal("Ready Money", Sale.udtConfigEnaSettle.CaptionCash)
     End Sub
 
     ' The dialog of an 1180 sale last worked out balanced (cash 1180); 500 typed in the cash box and F2 pressed there:

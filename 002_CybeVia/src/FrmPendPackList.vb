@@ -553,14 +553,14 @@ Partial Public Class FrmPendPackList
                 End If
             End If
         End If
-        ' OK hands the packed totals to the packing list's row; both OK and Quit copy the units of the
-        ' first grid row into the shared fields before closing.
+        ' OK hands the packed totals to the packing list's row (only OK closes with DialogResult OK); both OK
+        ' and Quit copy the units of the first grid row into the shared fields before closing.
         tmpItemMainQty = Val(Replace(lblMainQty.Text, ",", "")) : tmpItemAltQty = Val(Replace(lblAltQty.Text, ",", ""))
         tmpItemSubQty = Val(Replace(lblSubQty.Text, ",", "")) : tmpItemGrdAmt = Val(Replace(lblAmount.Text, ",", ""))
         tmpItemMainUnit = KpGridW1.Grid.Rows(0).Cells(GrdTag_ItemMUnit).Value
         tmpItemAltUnit = KpGridW1.Grid.Rows(0).Cells(GrdTag_ItemAUnit).Value
         tmpItemSubUnit = KpGridW1.Grid.Rows(0).Cells(GrdTag_ItemSUnit).Value
-        Close()
+        DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     ''' <summary>

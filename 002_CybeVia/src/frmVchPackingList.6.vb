@@ -280,8 +280,8 @@ Partial Public Class frmVchPackingList
                 FrmPendPackList.temVchType = PenVchtype
                 FrmPendPackList.temRefCode = PenRefCode
 
-                FrmPendPackList.ShowDialog(Me)
-
+                ' Only the picker's OK hands back its totals; Esc or Quit leaves the line as it was.
+                If FrmPendPackList.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 ' All three quantities are written back even when nothing was picked, each rounded
                 ' to its configured decimals.
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedQty).Value = GlobalConstant.KPQuantityFormat(FrmPendPackList.tmpItemMainQty, ConfInventoryVij.QtyDecimal)
@@ -294,6 +294,7 @@ Partial Public Class frmVchPackingList
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedAltUnit).Value = FrmPendPackList.tmpItemAltUnit
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedSubUnit).Value = FrmPendPackList.tmpItemSubUnit
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Value).Value = GlobalConstant.KPCurrencyFormat(FrmPendPackList.tmpItemGrdAmt, 2)
+                End If
                 End If
                 FrmPendPackList.Dispose()
                 UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, GrdTag_ItemName, 0)

@@ -259,10 +259,10 @@ Partial Public Class frmVchPackingList2
                 ' The party code comes from txtParty2.
                 FrmPendPackList.PartyCode = GlobalConstant.C_MS.MasterName2Code(txtParty2.TextBox1.Text, 2, 0)
 
-                FrmPendPackList.ShowDialog(Me)
-
-                ' The quantities are always rewritten with the configured decimals, even if
-                ' nothing was picked.
+                ' Only the picker's OK hands back its totals; Esc or Quit leaves the line as it was.
+                If FrmPendPackList.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ' The quantities are rewritten with the configured decimals, even if nothing was
+                ' picked.
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemMainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedAltQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemAltQty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedSubQty).Value = KPQuantityFormat(FrmPendPackList.tmpItemSubQty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
@@ -274,6 +274,7 @@ Partial Public Class frmVchPackingList2
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedAltUnit).Value = FrmPendPackList.tmpItemAltUnit
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PackedSubUnit).Value = FrmPendPackList.tmpItemSubUnit
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Value).Value = GlobalConstant.KPCurrencyFormat(FrmPendPackList.tmpItemGrdAmt, 2)
+                End If
                 End If
 
                 ' The picker's results are read before it is disposed.

@@ -118,9 +118,12 @@ Partial Public Class FrmPendPackList
             If Val(U1(k)) = Val(Sr1) And Val(U2(k)) = Val(Sr2) And U1(k) <> "-99999" Then Exit Sub
         Next
         Dim M As String = Val(Q.Fields("MainQty").Value & ""), A As String = Val(Q.Fields("AltQty").Value & ""), S As String = Val(Q.Fields("SubQty").Value & "")
-        ' What the packing list's other lines already pack of a voucher line (their working rows) is no longer pending.
+        ' What the packing list's other lines already pack of a voucher line (their working rows), and what the other
+        ' saved packing lists against the voucher pack of it (their TranType 8 rows, V33/V34 the line), is no longer pending.
         If Ref = "0" Then
             Dim Pk As ADODB.Recordset = GlobalConstant.KP_Query("Select sum(MainQty) as M, sum(AltQty) as A, sum(SubQty) as S From tran2Pack where FormID = ? and ItemGridSrno <> ? and DisAmt1 = ? and DisAmt2 = ?", 2, FormID, ItemGridSrno, Val(Sr1), Val(Sr2))
+            M = Val(M) - Val(Pk.Fields("M").Value & "") : A = Val(A) - Val(Pk.Fields("A").Value & "") : S = Val(S) - Val(Pk.Fields("S").Value & "")
+            Pk = GlobalConstant.KP_Query("Select sum(V1) as M, sum(V5) as A, sum(V8) as S From Tran2 where TranType = 8 and V33 = ? and V34 = ? and vchcode <> ? and vchcode in (Select vchcode From Tran1 where vchtype = ? and ExternalVchCode = ?)", 1, Val(Sr1), Val(Sr2), ModVchCode, Vchtype, Vchcode)
             M = Val(M) - Val(Pk.Fields("M").Value & "") : A = Val(A) - Val(Pk.Fields("A").Value & "") : S = Val(S) - Val(Pk.Fields("S").Value & "")
             If Val(M) <= 0 Then Exit Sub
         End If

@@ -30,7 +30,12 @@ Partial Public Class FrmPrintInvBarcode
         If PrinterName <> "" Then PrintDocument1.PrinterSettings.PrinterName = PrinterName
         CmdConfigure.Enabled = False
         If Val(P_Type) = 1 And sender IsNot CmdConfigure Then
-            PrintDocument1.Print()
+            ' An error from a label (a barcode too long for its width) is told here, not left to escape the form's Load.
+            Try
+                PrintDocument1.Print()
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
         Else
             Dim Pv As New PrintPreviewDialog
             Dim Ctl As System.Drawing.Printing.PrintController = PrintDocument1.PrintController

@@ -290,7 +290,7 @@ namespace GALRAZO
 			public double ItemPriceCategory;
 			public string ItemSerialNo;
 			public double LabourCharges;
-			public long ListPriceAllUnit;
+			public double ListPriceAllUnit;
 			public double ListPriceAU;
 			public double ListPriceMU;
 			public double ListPriceSU;
@@ -325,7 +325,7 @@ namespace GALRAZO
 			public object ModeType;
 			public double NetAmt;
 			public double NetAmt_MultiCurr;
-			public long NetPriceAllUnit;
+			public double NetPriceAllUnit;
 			public double NetPriceAU;
 			public double NetPriceMU;
 			public double NetPriceSU;
@@ -344,7 +344,7 @@ namespace GALRAZO
 			public double QCAltQty;
 			public double QCMainQty;
 			public double QCSubQty;
-			public long RatePerUnit;
+			public double RatePerUnit;
 			public long RecType;
 			public long Saleman1;
 			public long Saleman2;

@@ -43,6 +43,17 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_PurchaseLineAtPaise_KeepsItsPrice()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(301, 2);
+			Vch.GridInfo[0].NetPriceAllUnit = 150.5; Vch.GridInfo[0].ListPriceAllUnit = 150.5; Vch.GridInfo[0].RatePerUnit = 150.5; Vch.GridInfo[0].NetAmt = 301;
+			InventryVoucherUDT.TranInvBodyDetails[] Back = null;
+			new InventryVoucherUDT().LoadInvVoucherLines(new InventryVoucherUDT().SaveInvVoucher(Vch, 2, null, 0, "F2", DateTime.MinValue, false, false), ref Back);
+			Assert.Equal(new[] { 150.5, 150.5, 150.5 }, new[] { Back[0].NetPriceAllUnit, Back[0].ListPriceAllUnit, Back[0].RatePerUnit });
+		}
+
+		[Fact]
 		public void SaveInvVoucher_SaleWithGST_PostsPartySalesAndTaxes()
 		{
 			TestCompany.Open();

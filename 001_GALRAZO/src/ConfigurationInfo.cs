@@ -1750,25 +1750,22 @@ namespace GALRAZO
 		// Keeps a series' settlement settings (MapSeriesSettle) in its SeriesConfig row, which the series' save has made, and their captions in its Master1 row.
 		public void SaveSeriesSettlement(long Code, udtVoucherSeriesConfig Conf)
 		{
-			string Sets = "";
-			List<object> Vals = new List<object>();
-			foreach (string[] P in MasterRowIO.Pairs(MapSeriesSettle))
+			// Each field of Map, as Value gives it, set in the series' row of Table.
+			void Update(string Table, string Map, Func<object, Type, object> Value)
 			{
-				object V = MasterRowIO.GetPath(Conf, P[0], out Type T);
-				Sets += (Sets.Length > 0 ? ", " : "") + P[1] + " = ?";
-				Vals.Add(T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V)));
+				string Sets = "";
+				List<object> Vals = new List<object>();
+				foreach (string[] P in MasterRowIO.Pairs(Map))
+				{
+					object V = MasterRowIO.GetPath(Conf, P[0], out Type T);
+					Sets += (Sets.Length > 0 ? ", " : "") + P[1] + " = ?";
+					Vals.Add(Value(V, T));
+				}
+				Vals.Add(Code);
+				GlobalConstant.KP_Query("UPDATE " + Table + " SET " + Sets + " where Code = ?", 1, Vals.ToArray());
 			}
-			Vals.Add(Code);
-			GlobalConstant.KP_Query("UPDATE SeriesConfig SET " + Sets + " where Code = ?", 1, Vals.ToArray());
-			Sets = "";
-			Vals.Clear();
-			foreach (string[] P in MasterRowIO.Pairs(MapSeriesSettleCaptions))
-			{
-				Sets += (Sets.Length > 0 ? ", " : "") + P[1] + " = ?";
-				Vals.Add(Conversions.ToString(MasterRowIO.GetPath(Conf, P[0], out Type T)));
-			}
-			Vals.Add(Code);
-			GlobalConstant.KP_Query("UPDATE Master1 SET " + Sets + " where Code = ?", 1, Vals.ToArray());
+			Update("SeriesConfig", MapSeriesSettle, (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V)));
+			Update("Master1", MapSeriesSettleCaptions, (V, T) => Conversions.ToString(V));
 		}
 
 		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);

@@ -589,7 +589,7 @@ Public Class frmModifyVch
             e.Cancel = True
             Exit Sub
         End If
-        txtDateNepali.TextBox1.Text = result
+        txtDateNepali.TextDateBefore = result   ' the date the OK and date-box lookups use; it shows it in the box too
     End Sub
 
     Private Sub txtDateNepali_Load(sender As Object, e As EventArgs) Handles txtDateNepali.Load

@@ -42,7 +42,7 @@ Module MultiEntryVoucher
         Vch.VchDate = Dated
         If C_MS.GetVchNo_Type(Vch.SeriesCode) = 0 Then
             Dim Setting As MasterService.udtVchSetting = C_MS.GetVchNumber(Vch.SeriesCode, Dated.ToString("dd.MM.yyyy"), "", CompanyInfoIxdatix.BooksFrom_Roman)
-            Vch.Vchno = Setting.VchNo
+            Vch.Vchno = Trim(Setting.VchNo).PadLeft(20, " "c)   ' stored right-aligned in 20, as the other vouchers
             Vch.AutoVchNo = Setting.AutoVchNo
         End If
         Vch.amount = Amt

@@ -10,9 +10,10 @@ namespace GALRAZO
 		// **Purpose            :Posts a saved sale, purchase or return voucher to its accounts as Tran2
 		//                       rows of TranType 0 (Amount Dr positive, V3 Dr negative, as SaveAccVoucher
 		//                       writes them), replacing the voucher's earlier account lines. Each item
-		//                       line posts its taxes (IGST/CGST/SGST, cess, additional cess) to its tax
-		//                       accounts and the rest of its net amount (NetAmt holds the taxes, as the
-		//                       regenerate engine takes v45 = v11 - taxes) to its sale/purchase account;
+		//                       line posts its taxes (IGST/CGST/SGST, cess, additional cess), each rounded to the
+		//                       paisa as the bill shows it, to its tax accounts and the rest of its net amount
+		//                       (NetAmt holds the rounded taxes, as the regenerate engine takes v45 = v11 - taxes)
+		//                       to its sale/purchase account;
 		//                       an account left 0 on the line is the sale/purchase type's. A bill sundry
 		//                       that affects accounts posts its amount to its account, an additive one on
 		//                       the goods side and a subtractive one on the party side; one not adjusted
@@ -54,13 +55,14 @@ namespace GALRAZO
 			{
 				if (L.ItemCode == 0) continue;
 				double Rate = L.IGSTPer != 0 ? L.IGSTPer : L.CGSTPer + L.SGSTPer;
-				double Goods = L.NetAmt - (L.IGSTAmt + L.CGSTAmt + L.SGSTAmt + L.CessIGSTAmt + L.ACessIGSTAmt);
+				double[] Tax = Array.ConvertAll(new[] { L.IGSTAmt, L.CGSTAmt, L.SGSTAmt, L.CessIGSTAmt, L.ACessIGSTAmt }, A => Math.Round(A, 2, MidpointRounding.AwayFromZero));
+				double Goods = L.NetAmt - (Tax[0] + Tax[1] + Tax[2] + Tax[3] + Tax[4]);
 				Post(L.AccPostName, Conversion.Val(L.AccPostName ?? "") == 0 && Goods != 0 ? MasterConfig.LoadSaleTypeItmVchMaster(SType, Rate).GoodsAcc : 0, Goods);
-				Post(L.AccPostTax_IGST, Types.TaxAccIGST, L.IGSTAmt);
-				Post(L.AccPostTax_CGST, Types.TaxAccCGST, L.CGSTAmt);
-				Post(L.AccPostTax_SGST, Types.TaxAccSGST, L.SGSTAmt);
-				Post(L.AccPostTaxableNameCess, Types.TaxAccCess, L.CessIGSTAmt);
-				Post(L.AccPostTaxableNameACess, Types.TaxAccAddcess, L.ACessIGSTAmt);
+				Post(L.AccPostTax_IGST, Types.TaxAccIGST, Tax[0]);
+				Post(L.AccPostTax_CGST, Types.TaxAccCGST, Tax[1]);
+				Post(L.AccPostTax_SGST, Types.TaxAccSGST, Tax[2]);
+				Post(L.AccPostTaxableNameCess, Types.TaxAccCess, Tax[3]);
+				Post(L.AccPostTaxableNameACess, Types.TaxAccAddcess, Tax[4]);
 			}
 			bool SaleSide = InventryVchtype == GlobalConstant.SALE || InventryVchtype == GlobalConstant.SALE_RETURN;
 			foreach (TranInvBSundry B in vchData.GridBSInfo ?? new TranInvBSundry[0])

@@ -54,6 +54,19 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_PurchaseAtPaise_PostsItsBillTotalToTheParty()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(1197.8, 2, 10);   // 2 x 150.50 at GST 18%, 10 x 80.25 at 5%
+			Vch.SalePurType = "1205";
+			Vch.GridInfo[0].NetAmt = 355.18; Vch.GridInfo[0].CGSTPer = 9; Vch.GridInfo[0].CGSTAmt = 27.09; Vch.GridInfo[0].SGSTAmt = 27.09;
+			Vch.GridInfo[1].NetAmt = 842.62; Vch.GridInfo[1].CGSTPer = 2.5; Vch.GridInfo[1].CGSTAmt = 20.0625; Vch.GridInfo[1].SGSTAmt = 20.0625;   // unrounded, as at Add
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, GlobalConstant.PURCHASE, null, 0, "F2", DateTime.MinValue, false, false);
+			ADODB.Recordset rs = TestCompany.Rows("Select Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
+			Assert.Equal(-1197.8, Convert.ToDouble(rs.Fields["Amount"].Value));   // the party, credited its bill total
+		}
+
+		[Fact]
 		public void SaveInvVoucher_SaleWithGST_PostsPartySalesAndTaxes()
 		{
 			TestCompany.Open();

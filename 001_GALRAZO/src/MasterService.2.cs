@@ -87,7 +87,7 @@ namespace GALRAZO
 		}
 
 		// The voucher number text for an automatic number, e.g. prefix "S/", number 7, suffix
-		// "/24" and total length 8 with padding "0" give "S/0007/24".
+		// "/24" and numeric part length 4 with padding "0" give "S/0007/24".
 		private static string VchNoText(ADODB.Recordset Series, long AutoVchNo, DateTime Dated)
 		{
 			string Prefix = Str(Series.Fields["T2"].Value);
@@ -107,9 +107,9 @@ namespace GALRAZO
 			string Number = Conversions.ToString(AutoVchNo);
 			string PadChr = Str(Series.Fields["T40"].Value);
 			int TotalLen = checked((int)Lng(Series.Fields["V13"].Value));
-			if (PadChr.Length > 0 && TotalLen > Prefix.Length + Suffix.Length + Number.Length)
+			if (PadChr.Length > 0 && TotalLen > Number.Length)
 			{
-				Number = Number.PadLeft(TotalLen - Prefix.Length - Suffix.Length, PadChr[0]);
+				Number = Number.PadLeft(TotalLen, PadChr[0]);
 			}
 			return Prefix + Number + Suffix;
 		}

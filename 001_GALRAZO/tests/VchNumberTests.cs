@@ -20,5 +20,15 @@ namespace GALRAZO.Tests
 			Assert.Equal(501, Next.AutoVchNo);
 			Assert.Equal("501", Next.VchNo);
 		}
+
+		[Fact]
+		public void GetVchNumber_FixLength_PadsTheNumericPartToItsLength()
+		{
+			TestCompany.Open();
+			// Prefix "SI/", Fix Len. with Total Len of Num Part 4 and padding "0": the series' first number is SI/0001.
+			long Series = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 26);
+			TestCompany.Exec("Update Master1 set T2 = 'SI/', T40 = '0', V13 = 4 where Code = " + Series);
+			Assert.Equal("SI/0001", GlobalConstant.C_MS.GetVchNumber(Series, "10.04.2024", "", new DateTime(2024, 4, 1)).VchNo);
+		}
 	}
 }

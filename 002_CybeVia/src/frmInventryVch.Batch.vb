@@ -3,7 +3,8 @@ Partial Public Class frmInventryVch
 
     ' Enter on the quantity of a batch-wise item's line (Batch on in the company's features, the item's Batch Details
     ' Y) opens the batch screen of the voucher's side: the purchase one where the voucher brings stock in, which takes
-    ' the line's batches, and the sale one where it takes stock out, which offers the batches in stock. Both keep the
+    ' the line's batches, and the sale one where it takes stock out or a sale order or quotation names what it will,
+    ' which offers the batches in stock. Both keep the
     ' rows in VchBatchDetails under the line (ItemSrno the row number, its material centre's default bin, as its
     ' VchBinItem row), where the save gathers them (GetBatchDetails).
     Private Sub OpenItemBatch(ByVal GridRowIndex As Integer)
@@ -16,7 +17,7 @@ Partial Public Class frmInventryVch
         Dim Caption As String = "Item : " & R.Cells(GrdTag_ItmName).Value & " ; Material Centre : " & C_MS.MasterCode2Name(Line.MatCentCode)
         Dim Qty As String = "Qty : " & KPQuantityFormat(R.Cells(GrdTag_MainQty).Value, ConfInventoryVij.QtyDecimal) & " " & R.Cells(GrdTag_MainUnit).Value
         YesNoClick = 0
-        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 Then
+        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 OrElse InventryVchtype = GlobalConstant.SALE_ORDER OrElse InventryVchtype = GlobalConstant.SALE_QUOTATION Then
             Dim F As New frmItemSalesBatch
             F.lblItem.Text = Caption : F.lblOpnStk.Text = Qty
             F.FormID = FormID : F.ItemGridSrno = GridRowIndex + 1 : F.ItemCode = Line.ItemCode : F.MCCode = Line.MatCentCode

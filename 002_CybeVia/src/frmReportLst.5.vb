@@ -135,7 +135,8 @@ Partial Class frmReportLst
     End Sub
 
     ' Batch (Kind "B"), parameter ("P") or serial number ("S") stock up to the To date: the quantity of each item and
-    ' batch / parameter set / serial number still in stock.
+    ' batch / parameter set / serial number still in stock (batches and parameters of the stock vouchers only, as the stock
+    ' balances count them: an order or quotation adds none).
     Private Sub LoadParamStock(ByVal Kind As String)
         Dim SDate, EDate As Date
         Select Case Kind
@@ -149,7 +150,7 @@ Partial Class frmReportLst
         If Kind = "S" Then
             rs = GlobalConstant.KP_Query("Select ItemCode, SerialNo, sum(MainQty) as Q From ItemSerialNumer T Where T.Dated <= ?" & NotCancelled & " Group By ItemCode, SerialNo Order By ItemCode, SerialNo", 1, EDate)
         ElseIf Kind = "T" Then
-            rs = GlobalConstant.KP_Query("Select MasterCode2 as ItemCode, BatchNo, max(ExpDated) as Ex, sum(MainQty) as Q From BatchDetails T Where T.Dated <= ? And BatchNo <> ''" & NotCancelled & " Group By MasterCode2, BatchNo Order By MasterCode2, BatchNo", 1, EDate)
+            rs = GlobalConstant.KP_Query("Select MasterCode2 as ItemCode, BatchNo, max(ExpDated) as Ex, sum(MainQty) as Q From BatchDetails T Where T.Dated <= ? And BatchNo <> ''" & NotCancelled & Replace(StockVch, "V.", "T.") & " Group By MasterCode2, BatchNo Order By MasterCode2, BatchNo", 1, EDate)
         Else
             rs = GlobalConstant.KP_Query("Select ItemCode, " & By & ", max(ExpDated) as Ex, sum(MainQty) as Q From ItemParameterDetails T Where T.VchDate <= ?" & If(Kind = "B", " And BatchNo <> ''", "") & NotCancelled & " And (T.VchType In (5,8,6,11,4,0,40,41) Or (T.VchType In (2,10,9,3) And T.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8)))) Group By ItemCode, " & By & " Order By ItemCode, " & By, 1, EDate)
         End If

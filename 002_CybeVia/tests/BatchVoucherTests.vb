@@ -25,13 +25,14 @@ Public Class BatchVoucherTests
     End Sub
 
     <Fact>
-    Public Sub PurchaseAndSaleWithBatches_LeaveTheBatchStock()
+    Public Sub PurchaseSaleAndOrderWithBatches_LeaveTheBatchStock()
         GALRAZO.Tests.TestCompany.Open()
         Dim It As New NewMasterService.udtMasterItem With {.Name = "Batch Med", .MCName = 201, .BatchWise = True}
         MasterConfig.SetItemMaster(It, Nothing, Nothing)
         Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Batch Med'").Fields("Code").Value)
         Save(2, "BP1", Item, "BT1", 12.0, "BT2", 8.0)
         Save(9, "BS1", Item, "BT1", 5.0)
+        Save(12, "SO1", Item, "BT1", 2.0, "ORD1", 2.0)
         Dim F As New CybeVia.frmReportLst With {.NewMasterType = "ItemBatchNoStk", .ReportFilters = New ArrayList From {"01-04-2024", "31-03-2025"}}
         F.Show()
         Dim Rows As List(Of String) = F.MastList.Items.Cast(Of ListViewItem)().Where(Function(r) r.Text = "Batch Med").Select(Function(r) r.SubItems(1).Text & " " & r.SubItems(3).Text).ToList()

@@ -107,15 +107,17 @@ Public Class ControlEventTests
     End Sub
 
     <Fact>
-    Public Sub KPGridW_EnterGoesToTheHostsRowColEnter_AndTheGridStaysOnItsRow()
+    Public Sub KPGridW_EnterGoesToTheHostsRowColEnter_NotAsACharacter_AndTheGridStaysOnItsRow()
         Using f As New Form, c As New KPGridW
             f.Controls.Add(c) : f.CreateControl()
             c.Grid.ColumnCount = 2 : c.Grid.RowCount = 3
             c.Grid.CurrentCell = c.Grid(1, 0)
             Dim seen As New List(Of Keys)
             AddHandler c.RowColEnter, Sub(s, e) seen.Add(e.KeyCode)
-            Raise(c.Grid, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Dim enter As New KeyEventArgs(Keys.Enter)
+            Raise(c.Grid, "OnKeyDown", enter)
             Assert.Equal(Keys.Enter, Assert.Single(seen))
+            Assert.True(enter.SuppressKeyPress)   ' no Chr(13) for the host's RowColKeyPress to open its editor or list with
             Assert.Equal(0, c.Grid.CurrentCell.RowIndex)
         End Using
     End Sub

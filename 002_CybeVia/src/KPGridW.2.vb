@@ -2,9 +2,8 @@
 Partial Public Class KPGridW
     Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         RaiseEvent RowColEnter(sender, e)
-        ' A host that takes Enter in RowColEnter moves on itself, so the grid's own Enter move (a row down) is left out,
-        ' and so is its character: RowColKeyPress opens the host's editor or list with a character that was typed.
-        If e.KeyCode = Keys.Enter AndAlso RowColEnterEvent IsNot Nothing Then e.SuppressKeyPress = True
+        ' A host that takes Enter in RowColEnter moves on itself, so the grid's own Enter move (a row down) is left out.
+        If e.KeyCode = Keys.Enter AndAlso RowColEnterEvent IsNot Nothing Then e.Handled = True
     End Sub
 
     ' Under Mono an Alt+letter the form's KeyDown took as a shortcut still comes on as WM_SYSCHAR: the form may preview it, the grid never takes it.
@@ -13,6 +12,9 @@ Partial Public Class KPGridW
     End Function
 
     Private Sub Grid_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        ' An Enter the host takes in RowColEnter only moves on: its character (delivered even during RowColEnter when the
+        ' host calls DoEvents there) is not a typed one for RowColKeyPress to open the host's editor or list with.
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso RowColEnterEvent IsNot Nothing Then Exit Sub
         RaiseEvent RowColKeyPress(sender, e)
     End Sub
 

@@ -114,10 +114,13 @@ Public Class ControlEventTests
             c.Grid.CurrentCell = c.Grid(1, 0)
             Dim seen As New List(Of Keys)
             AddHandler c.RowColEnter, Sub(s, e) seen.Add(e.KeyCode)
-            Dim enter As New KeyEventArgs(Keys.Enter)
-            Raise(c.Grid, "OnKeyDown", enter)
+            Dim typed As New List(Of Char)
+            AddHandler c.RowColKeyPress, Sub(s, e) typed.Add(e.KeyChar)
+            Raise(c.Grid, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Raise(c.Grid, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            Raise(c.Grid, "OnKeyPress", New KeyPressEventArgs("C"c))
             Assert.Equal(Keys.Enter, Assert.Single(seen))
-            Assert.True(enter.SuppressKeyPress)   ' no Chr(13) for the host's RowColKeyPress to open its editor or list with
+            Assert.Equal("C"c, Assert.Single(typed))   ' no Chr(13) for the host's RowColKeyPress to open its editor or list with
             Assert.Equal(0, c.Grid.CurrentCell.RowIndex)
         End Using
     End Sub

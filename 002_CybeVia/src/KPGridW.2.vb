@@ -12,6 +12,9 @@ Partial Public Class KPGridW
     End Function
 
     Private Sub Grid_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        ' An Enter the host takes in RowColEnter only moves on: its character (delivered even during RowColEnter when the
+        ' host calls DoEvents there) is not a typed one for RowColKeyPress to open the host's editor or list with.
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso RowColEnterEvent IsNot Nothing Then Exit Sub
         RaiseEvent RowColKeyPress(sender, e)
     End Sub
 

@@ -144,6 +144,16 @@ Partial Public Class frmInventryVch
             KpGridW1.Focus()
             Return Rtn
         End If
+        ' Beside it, each parameter-wise line's parameter rows (missing, refused or asked as EnforceFullQty says, their
+        ' quantity and negative parameter stock) and each serial-wise line's serial numbers.
+        For i As Integer = 0 To UBound(vchData.GridInfo)
+            If vchData.GridInfo(i).ItemCode = 0 Then Continue For
+            Dim LineItem As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i).ItemCode)
+            If (ConfInventoryVij.ParameterDetails AndAlso LineItem.ParameterDet AndAlso GetMismatchWarning(vchData.GridInfo(i).ItemCode, i)) OrElse (ConfInventoryVij.SerialNoWiseDetails AndAlso LineItem.SerialNoWise AndAlso GetMismatchWarning_SerialNo(vchData.GridInfo(i).ItemCode, i)) Then
+                KpGridW1.Focus()
+                Return False
+            End If
+        Next
 
         ' The negative stock check runs only when ItemVchLevelNegStk is above 0.
         If GlobalConstant.ConfWarningVij.ItemVchLevelNegStk > 0 Then

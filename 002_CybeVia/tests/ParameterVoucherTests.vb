@@ -49,4 +49,37 @@ Public Class ParameterVoucherTests
         Assert.Equal({"S", "2"}, {CStr(Rs.Fields("Para1").Value), CStr(Rs.Fields("MainQty").Value)})
         Rs.MoveNext() : Assert.True(Rs.EOF)
     End Sub
+
+    ' A sale's line of a parameter-wise item without parameter rows in the form (its Size left blank) is stopped by the
+    ' checks the save runs (CheckWarning_BeforeSave), with EnforceFullQty on by the program's "Parameter's Qty. Missing.".
+    <Fact>
+    Public Sub SaleLineWithoutParameterRows_IsStoppedByTheSavesCheck()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Tee", .MCName = 201, .ParameterDet = True}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Tee'").Fields("Code").Value)
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        F.GetType().GetField("FormID", Flags).SetValue(F, "PVT1")
+        F.GetType().GetField("vchData", Flags).SetValue(F, New InventryVoucherUDT.TranSaleVchHeaderDetails With {.VchDate = New Date(2024, 4, 2),
+            .GridInfo = {New InventryVoucherUDT.TranInvBodyDetails With {.ItemCode = Item, .MatCentCode = 201, .MainQty = 6}}})
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        GlobalConstant.ConfInventoryVij.ParameterDetails = True : GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty = True
+        Dim Msg As String = "", Saves As Boolean
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgOk Then Msg = CType(Open, CybeVia.frmMsgOk).lblMsg.Text
+                                       Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            Try
+                Saves = CBool(F.GetType().GetMethod("CheckWarning_BeforeSave", Flags).Invoke(F, Nothing))
+            Finally
+                GlobalConstant.ConfInventoryVij = Conf : F.Dispose()
+            End Try
+        End Using
+        Assert.False(Saves)
+        Assert.Equal("Parameter's Qty. Missing.", Msg)
+    End Sub
 End Class

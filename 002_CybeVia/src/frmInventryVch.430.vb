@@ -48,8 +48,11 @@ Partial Public Class frmInventryVch
             N += 1
         Next
         AgainstInfoSetting()
-        ' The form is taken again as the type's own picker does after its load, so the picked lines can be edited (a part taken).
+        ' The form is taken again as the type's own picker does after its load, so the picked lines can be edited (a part taken),
+        ' and the next box takes the focus as Enter on the party gives it (the form kept none); the Tab that Enter sends is dropped.
         Me.Enabled = True
+        txtParty.StopValidListAfterEnter = True
+        If txtSaleType.Visible Then txtSaleType.Focus() Else txtNarration1.Focus()
     End Sub
 
     ' Save of a quotation, order, challan or indent with its type's Auto Create / Adjust References option on (AutoRefOption): each

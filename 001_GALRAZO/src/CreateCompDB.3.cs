@@ -28,7 +28,7 @@ namespace GALRAZO
 		// The item list's fields (frmAccItemList.LoadItemMaster); Name is shown, the others are offered.
 		private const string KP_ItemListFields = "Name,Alias,Print_Name,Under_Group,Alternate_Unit,Applied_On_Sub_Price,Category1,Category2,Conversion_Factor_Alternate,Conversion_Type_Alternate,Converstion_Factor_Packing,Converstion_Factor_Sub,Converstion_Type_Sub,Description1,Description10,Description2,Description3,Description4,Description5,Description6,Description7,Description8,Description9,Expiry_Days,Freeze_MC,HSN_GST_Code,Main_Unit,MC_Name,Minimum_Aliternate_Price,Minimum_Main_Price,Minimum_Sub_Price,MRP_Alternate,MRP_Main,MRP_Sub,Note1,Note2,Opening_Balance_Alternate,Opening_Balance_Main,Opening_Balance_Sub,Opening_Stock_Value_Main,Option_Field1,Option_Field10,Option_Field11,Option_Field12,Option_Field13,Option_Field14,Option_Field15,Option_Field16,Option_Field17,Option_Field18,Option_Field19,Option_Field2,Option_Field20,Option_Field3,Option_Field4,Option_Field5,Option_Field6,Option_Field7,Option_Field8,Option_Field9,Packing_Unit,Pick_Item_Info,Purchase_Account_Name,Purchase_Applied_On_Price,Purchase_Compound_Discount,Purchase_Compound_Markup,Purchase_Default_Unit,Purchase_Discount,Purchase_Markup,Purchase_Notional_Value,Purchase_Price_Allternate,Purchase_Price_Main,Purchase_Price_Packing,Purchase_Price_Sub,Purchase_Specify_Discount,Purchase_Specify_Markup,Sale_Account_Name,Sale_Applied_On_Price,Sale_Compound_Discount,Sale_Compound_Markup,Sale_Default_Unit,Sale_Discount,Sale_Markup,Sale_Notional_Value,Sale_Price_Alternate,Sale_Price_Main,Sale_Price_Packing,Sale_Price_Sub,Sale_Specify_Discount,Sale_Specify_Markup,SaleMan_Applied_On1,SaleMan_Applied_On2,SaleMan_Applied_On3,SaleMan_Commission,Saleman_Commission1,Saleman_Commission2,Saleman_Commission3,SaleMan_Mode,SaleMan_Mode1,SaleMan_Mode2,SaleMan_Mode3,SaleMan_Name1,SaleMan_Name2,SaleMan_Name3,Self_Price_Alternate,Self_Price_Main,Self_Price_Sub,Stock_Valuation,Sub_Unit,Tax_Category,Tax_Type_Name,Type_Of_Item,Vendor_Name";
 
-		// The account groups (type 1): code, name, parent (0 primary, B5 set). The code reads 111 cash-in-hand,
+		// The account groups (type 1): code, name, parent (0 primary, B5 set); credit limit (T2) 0, as the group form saves it. The code reads 111 cash-in-hand,
 		// 112 bank, 115 stock-in-hand, 116 sundry debtors, 117 sundry creditors, 118 duties & taxes,
 		// 122/123 expenses, 124/125 income, 126 purchase, 127 sale, 128 bank O/D by code.
 		private static readonly object[] KP_AccGroups = {
@@ -97,7 +97,7 @@ namespace GALRAZO
 			{
 				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1], KP_SeriesAlias[KP_OpeningSeries[i + 1]], 2);
 			}
-			for (int i = 0; i < KP_AccGroups.Length; i += 3) KP_Master((int) KP_AccGroups[i], GlobalConstant.ConstMasterAccGrp, KP_AccGroups[i + 1], "ParentGrp", KP_AccGroups[i + 2], "B5", (int) KP_AccGroups[i + 2] == 0);
+			for (int i = 0; i < KP_AccGroups.Length; i += 3) KP_Master((int) KP_AccGroups[i], GlobalConstant.ConstMasterAccGrp, KP_AccGroups[i + 1], "ParentGrp", KP_AccGroups[i + 2], "B5", (int) KP_AccGroups[i + 2] == 0, "T2", "0");
 			for (int i = 0; i < KP_Accounts.Length; i += 3)
 			{
 				string Name = (string) KP_Accounts[i + 1];

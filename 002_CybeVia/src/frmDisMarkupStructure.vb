@@ -1040,6 +1040,9 @@ Public Class frmDisMarkupStructure
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                         KpGridW1.Focus()
 
+                    ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                        ' After the last column of the last row (the grid has as many rows as steps), Enter goes to Save.
+                        cmdSave.Focus()
                     Else
                         ' After the last column, Enter moves to the first column of the next row.
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

@@ -317,6 +317,8 @@ Public Class frmCurrencyConversion
             txtListMaster.Focus()
             txtListMaster.TextBox1.Text = e.KeyChar
             txtListMaster.TextBox1.SelectionStart = 1
+            ' The list marks the first entry the key starts, as a typed key does (Enter takes the marked entry).
+            txtListMaster.ListBox1.SelectedIndex = txtListMaster.ListBox1.FindString(e.KeyChar)
         End If
         ' Columns 1 to 3 open the numeric editor the same way, seeded with the typed character.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = 2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
@@ -452,7 +454,9 @@ Public Class frmCurrencyConversion
             txtListMaster.Focus()
             txtListMaster.TextBox1.Text = ""
             txtListMaster.TextBox1.SelectionStart = 1
+            ' A space and a backspace open the list and leave the box empty for the key typed next.
             SendKeys.Send(" ")
+            SendKeys.Send("{backspace}")
             EnterKey_NotValid = True
         ElseIf e.KeyCode = Keys.Enter Then
             ' Only Enter moves on: a key typed in a rate cell opens its editor there, Tab is the grid's.

@@ -12,7 +12,7 @@ Public Class DisMarkupStructureTests
         Return F
     End Function
 
-    ' A structure saved with two lines is stored with those two, and Modify shows them.
+    ' A structure saved with two lines (Enter on its last cell first) is stored with those two, and Modify shows them.
     <Fact>
     Public Sub TwoLineStructure_Saved_ModifyShowsItsTwoLines()
         TestCompany.Open()
@@ -24,6 +24,9 @@ Public Class DisMarkupStructureTests
                 F.KpGridW1.Grid.Rows(r).Cells(c).Value = Lines(r)(c)
             Next
         Next
+        ' Enter on the last cell of the last row stays within the form.
+        F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(1).Cells(5)
+        GetType(CybeVia.frmDisMarkupStructure).GetMethod("KpGridW1_RowColEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter)})
         GetType(CybeVia.frmDisMarkupStructure).GetMethod("cmdSave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, EventArgs.Empty})
         CybeVia.CompInfo.refreshTest = False : F.Close() : F.Dispose()   ' as Esc quits the emptied form
         Dim Code As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'Trade Two Lines'").Fields("Code").Value)

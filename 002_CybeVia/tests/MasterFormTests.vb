@@ -41,4 +41,34 @@ Public Class MasterFormTests
             Assert.Equal("Punjab", c.TextBox1.Text)
         End Using
     End Sub
+
+    ' A group a new company is seeded with opens in Account Group Modify with its credit limit, and its save keeps it.
+    <Fact>
+    Public Sub AccountGroupModify_SeededGroup_OpensAndReSaves()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.AccountGroup_Modify = True
+        Using F As New frmAccGrp With {.ModMasterCode = 112}
+            F.Show()   ' runs the form's Load, whose error Show does not pass on here, so the group is loaded again to see it
+            GetType(frmAccGrp).GetMethod("ModifyMaster_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, Nothing)
+            Assert.Equal("0.00", F.txtMaxCr.TextBox1.Text)
+            F.txtAlias.TextBox1.Text = "Banks"
+            GetType(frmAccGrp).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Dim R As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select Alias, T2 from Master1 where Code = 112")
+        Assert.Equal({"Banks", "0"}, {CStr(R.Fields("Alias").Value), CStr(R.Fields("T2").Value)})
+    End Sub
+
+    ' Currency Conversion: a letter typed on the currency cell marks the currency it starts, and Enter takes that one.
+    <Fact>
+    Public Sub CurrencyConversion_TypedLetterAndEnter_TakeTheCurrencyItStarts()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.MasterConfig.SetCurrencyMaster(New GALRAZO.MasterConfig.udtMasterCurrency With {.Name = "Zloty", .CurrencyString = "Zloty", .CurrencySubString = "Grosz"})
+        Using F As New frmCurrencyConversion
+            F.Show()
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+            GetType(frmCurrencyConversion).GetMethod("KpGridW1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, New KeyPressEventArgs("Z"c)})
+            GetType(frmCurrencyConversion).GetMethod("txtListMaster_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Zloty", F.KpGridW1.Grid.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
 End Class

@@ -173,7 +173,8 @@ Partial Public Class frmConfigGridSetting4
 
     Private Sub KpGridV2_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridV2.RowColKeyPress
         ' Keys.Tab and Keys.Enter equal the character codes 9 and 13, so tab and carriage return
-        ' are ignored here.
+        ' are ignored here, as is any key while the grid has no current cell.
+        If KpGridV2.Grid.CurrentCell Is Nothing Then Exit Sub
         If Asc(e.KeyChar) = Keys.Tab Then
         ElseIf Asc(e.KeyChar) = Keys.Tab Or Asc(e.KeyChar) = Keys.Enter Then
             Exit Sub

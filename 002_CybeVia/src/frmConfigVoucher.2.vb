@@ -211,6 +211,8 @@ Partial Public Class frmConfigVoucher
         SelectTreeID = Me.SeriesTV.SelectedNode.Index
         ' The tag is handed over before ShowDialog so the dialog already has it while it loads.
         frmVchSeries.SeriesTag = CStr(Me.SeriesTV.SelectedNode.Tag)
+        ' and the voucher type that the tag stands for in SeriesVchTypes (none for a series' node)
+        If Array.IndexOf(SeriesVchTypes, frmVchSeries.SeriesTag) > 0 Then frmVchSeries.MasterType = SeriesVchTypes(Array.IndexOf(SeriesVchTypes, frmVchSeries.SeriesTag) - 1)
 
         frmVchSeries.ShowDialog(Me)
         ' ShowDialog does not dispose the form when it closes, so it is released here after the

@@ -8,7 +8,7 @@ Public Class frmVchSeries
     Public Master_F3New As Boolean
     Public ModMasterCode As Long = CLng(0)
     Public SeriesTag As String
-    Public MasterType As Long  'It is not in use coz VchSeies Form  created for new Master Type setup
+    Public MasterType As Long  'the voucher type of a new series (its V1), as the series tree's node gives it
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         Me.Close()
     End Sub

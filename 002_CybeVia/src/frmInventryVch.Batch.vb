@@ -50,7 +50,8 @@ Partial Public Class frmInventryVch
 
     ' Likewise Enter on the quantity of a serial-numbered item's line (Serial No. Wise Details on in the company's
     ' features, the item's Serial No. Wise Details Y) opens the serial screen of the voucher's side: the purchase one,
-    ' which takes the line's serial numbers, or the sale one, which offers the serials in stock. Both keep them in
+    ' which takes the line's serial numbers, or the sale one (also for a sale order or quotation), which offers the
+    ' serials in stock. Both keep them in
     ' VchItemSerialNumer under the line (VchItemSN the row number, the line's bin), where the save gathers them
     ' (GetSerialNumberDetails).
     Private Sub OpenItemSerial(ByVal GridRowIndex As Integer)
@@ -63,7 +64,7 @@ Partial Public Class frmInventryVch
         Dim Caption As String = "Item : " & R.Cells(GrdTag_ItmName).Value & " ; Material Centre : " & C_MS.MasterCode2Name(Line.MatCentCode)
         Dim Qty As String = "Qty : " & KPQuantityFormat(R.Cells(GrdTag_MainQty).Value, ConfInventoryVij.QtyDecimal) & " " & R.Cells(GrdTag_MainUnit).Value
         YesNoClick = 0
-        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 Then
+        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 OrElse InventryVchtype = GlobalConstant.SALE_ORDER OrElse InventryVchtype = GlobalConstant.SALE_QUOTATION Then
             Dim F As New frmVchSerialNoSalesDetails
             F.lblItem.Text = Caption : F.lblOpnStk.Text = Qty
             F.FormID = FormID : F.ItemGridSrno = GridRowIndex + 1 : F.ItemCode = Line.ItemCode : F.MCCode = Line.MatCentCode

@@ -135,7 +135,7 @@ Partial Class frmReportLst
     End Sub
 
     ' Batch (Kind "B"), parameter ("P") or serial number ("S") stock up to the To date: the quantity of each item and
-    ' batch / parameter set / serial number still in stock (batches and parameters of the stock vouchers only, as the stock
+    ' batch / parameter set / serial number still in stock (those of the stock vouchers only, as the stock
     ' balances count them: an order or quotation adds none).
     Private Sub LoadParamStock(ByVal Kind As String)
         Dim SDate, EDate As Date
@@ -148,7 +148,7 @@ Partial Class frmReportLst
         Dim By As String = If(Kind = "B" Or Kind = "T", "BatchNo", If(Kind = "P", "Para1, Para2, Para3, Para4, Para5", "SerialNo"))
         Dim rs As ADODB.Recordset
         If Kind = "S" Then
-            rs = GlobalConstant.KP_Query("Select ItemCode, SerialNo, sum(MainQty) as Q From ItemSerialNumer T Where T.Dated <= ?" & NotCancelled & " Group By ItemCode, SerialNo Order By ItemCode, SerialNo", 1, EDate)
+            rs = GlobalConstant.KP_Query("Select ItemCode, SerialNo, sum(MainQty) as Q From ItemSerialNumer T Where T.Dated <= ?" & NotCancelled & Replace(StockVch, "V.", "T.") & " Group By ItemCode, SerialNo Order By ItemCode, SerialNo", 1, EDate)
         ElseIf Kind = "T" Then
             rs = GlobalConstant.KP_Query("Select MasterCode2 as ItemCode, BatchNo, max(ExpDated) as Ex, sum(MainQty) as Q From BatchDetails T Where T.Dated <= ? And BatchNo <> ''" & NotCancelled & Replace(StockVch, "V.", "T.") & " Group By MasterCode2, BatchNo Order By MasterCode2, BatchNo", 1, EDate)
         Else

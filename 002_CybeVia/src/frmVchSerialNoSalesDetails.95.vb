@@ -2,7 +2,7 @@ Partial Public Class frmVchSerialNoSalesDetails
     Inherits System.Windows.Forms.Form
 
     ' Serials of the item still in stock at its material centre and bin up to Dated (ItemSerialNumer of other
-    ' vouchers netting to a positive main quantity), less the grid's other rows (Collection_Reference) and the
+    ' stock vouchers netting to a positive main quantity), less the grid's other rows (Collection_Reference) and the
     ' serials this voucher's other item lines hold (VchItemSerialNumer of FormID). Tag: SerialNo;Dated;MRP;SalePrice;Warranty;Supplier.
     ' A serial with no sale price of its own shows SrNoAvgPrice.
     Private Sub LoadSerialNoPendingList(ByVal List As ListView, ByVal ItemCode As Long, ByVal MCCode As Long, ByVal BinCode As Long, ByVal VchCode As Long, ByVal Dated As Date, ByVal Collection_Reference As String, ByVal SrNoAvgPrice As Double, ByVal ItemGridSrno As Integer, ByVal FormID As String)
@@ -20,7 +20,7 @@ Partial Public Class frmVchSerialNoSalesDetails
             Taken.Add(Rs.Fields("SerialNo").Value & "")
             Rs.MoveNext()
         Loop
-        Rs = GlobalConstant.KP_Query("Select SerialNo, min(Dated) as dt, max(MRP) as mrp, max(SalePrice1) as sp, max(WarrantyMonth) as wm, max(Supplier) as sup From ItemSerialNumer where ItemCode = ? and MCCode = ? and BinCode = ? and vchcode <> ? and Dated <= " & C_MS.getLongDate(Dated) &
+        Rs = GlobalConstant.KP_Query("Select SerialNo, min(Dated) as dt, max(MRP) as mrp, max(SalePrice1) as sp, max(WarrantyMonth) as wm, max(Supplier) as sup From ItemSerialNumer where ItemCode = ? and MCCode = ? and BinCode = ? and vchcode <> ? and Dated <= " & C_MS.getLongDate(Dated) & " and (VchType In (5,8,6,7,11,4,0,40,41) Or (VchType In (2,10,9,3) And vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))" &
             " group by SerialNo having sum(MainQty) > 0 order by SerialNo", 1, ItemCode, MCCode, BinCode, VchCode)
         Do While Not Rs.EOF
             Dim Sr As String = Rs.Fields("SerialNo").Value & ""

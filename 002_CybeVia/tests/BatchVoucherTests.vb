@@ -2,8 +2,9 @@ Imports GALRAZO
 Imports System.Windows.Forms
 Imports Xunit
 
-' Batches of a voucher line, as the batch screens leave them on the line (udtItemBatchRef of its bin), kept by the
-' program's voucher save and read back by the Batch Wise Stock report as the menu opens it.
+' Batches of a voucher line, as the batch screens leave them on the line (udtItemBatchRef of its bin, and the same
+' numbers as its serials), kept by the program's voucher save and read back by the Batch Wise and Serial No. Wise Stock
+' reports as the menu opens them.
 Public Class BatchVoucherTests
     ' Saves a voucher of one line of Item with the given batches (number, quantity).
     Private Shared Sub Save(ByVal VchType As Integer, ByVal No As String, ByVal Item As Long, ByVal ParamArray Batches As Object())
@@ -11,9 +12,10 @@ Public Class BatchVoucherTests
         Vch.SeriesCode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", VchType)
         Vch.VchDate = New Date(2024, 4, 2) : Vch.Vchno = No.PadLeft(20, " "c) : Vch.Party = 1083 : Vch.MatCent = 201
         Dim Qty As Double = 0
-        Dim Bin As New InventryVoucherUDT.udtVchItemMCBin With {.MCCode = 201, .udtItemBatchRef = New InventryVoucherUDT.udtItemBatch(Batches.Length \ 2) {}}
+        Dim Bin As New InventryVoucherUDT.udtVchItemMCBin With {.MCCode = 201, .udtItemBatchRef = New InventryVoucherUDT.udtItemBatch(Batches.Length \ 2) {}, .udtItemSRNoRef = New InventryVoucherUDT.udtItemSRNo(Batches.Length \ 2) {}}
         For I As Integer = 0 To Batches.Length \ 2 - 1
             Bin.udtItemBatchRef(I) = New InventryVoucherUDT.udtItemBatch With {.BatchNo = Batches(2 * I), .MainQty = Batches(2 * I + 1), .ExpDated = New Date(2025, 12, 31), .Method = "New Batch"}
+            Bin.udtItemSRNoRef(I) = New InventryVoucherUDT.udtItemSRNo With {.SerialNum = Batches(2 * I), .MainUnit = Batches(2 * I + 1)}
             Qty += Batches(2 * I + 1)
         Next
         Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
@@ -25,7 +27,7 @@ Public Class BatchVoucherTests
     End Sub
 
     <Fact>
-    Public Sub PurchaseSaleAndOrderWithBatches_LeaveTheBatchStock()
+    Public Sub PurchaseSaleAndOrderWithBatchesAndSerials_LeaveTheBatchAndSerialStock()
         GALRAZO.Tests.TestCompany.Open()
         Dim It As New NewMasterService.udtMasterItem With {.Name = "Batch Med", .MCName = 201, .BatchWise = True}
         MasterConfig.SetItemMaster(It, Nothing, Nothing)
@@ -33,10 +35,12 @@ Public Class BatchVoucherTests
         Save(2, "BP1", Item, "BT1", 12.0, "BT2", 8.0)
         Save(9, "BS1", Item, "BT1", 5.0)
         Save(12, "SO1", Item, "BT1", 2.0, "ORD1", 2.0)
-        Dim F As New CybeVia.frmReportLst With {.NewMasterType = "ItemBatchNoStk", .ReportFilters = New ArrayList From {"01-04-2024", "31-03-2025"}}
-        F.Show()
-        Dim Rows As List(Of String) = F.MastList.Items.Cast(Of ListViewItem)().Where(Function(r) r.Text = "Batch Med").Select(Function(r) r.SubItems(1).Text & " " & r.SubItems(3).Text).ToList()
-        F.Close() : F.Dispose()
-        Assert.Equal({"BT1 7.00", "BT2 8.00"}, Rows)
+        For Each Rep As String In {"ItemBatchNoStk", "ItemSerialNoStk"}
+            Dim F As New CybeVia.frmReportLst With {.NewMasterType = Rep, .ReportFilters = New ArrayList From {"01-04-2024", "31-03-2025"}}
+            F.Show()
+            Dim Rows As List(Of String) = F.MastList.Items.Cast(Of ListViewItem)().Where(Function(r) r.Text = "Batch Med").Select(Function(r) r.SubItems(1).Text & " " & r.SubItems(r.SubItems.Count - 1).Text).ToList()
+            F.Close() : F.Dispose()
+            Assert.Equal({"BT1 7.00", "BT2 8.00"}, Rows)
+        Next
     End Sub
 End Class

@@ -19,12 +19,11 @@ Partial Public Class frmInventryVch
         If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty Then
             ' Quotes in FormID are doubled so they cannot end the SQL string literal. The other
             ' values are numbers and go in as they are.
-            StrTmp = "Select * from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " and Para1 not in ('', '@#@#@#0') "
+            StrTmp = "Select * from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " "
             rsTmp1 = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrTmp)
 
             ' With EnforceFullQty set, a row with no parameter lines is a hard stop. Without it,
-            ' the user may choose to continue. A line whose first parameter is blank (the grid's row
-            ' of a cell left empty) counts as none: the save keeps no such line.
+            ' the user may choose to continue.
             If rsTmp1.RecordCount <= 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Warning !"
@@ -35,7 +34,7 @@ Partial Public Class frmInventryVch
                 Exit Function
             End If
         Else
-            StrTmp = "Select * from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " and Para1 not in ('', '@#@#@#0') "
+            StrTmp = "Select * from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and ItemCode =" & ItemMasterCode & " and itemsrno=" & srno + 1 & " "
             rsTmp1 = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrTmp)
 
             If rsTmp1.RecordCount <= 0 Then
@@ -60,8 +59,8 @@ Partial Public Class frmInventryVch
         ' Only items flagged for parameter details must have their parameter totals agree with the
         ' row quantities.
         If udtItem.ParameterDet Then
-            ' These sums cover every parameter line of this row number in the form that the save keeps.
-            StrTmp = "Select sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and itemsrno=" & srno + 1 & " and Para1 not in ('', '@#@#@#0') "
+            ' These sums cover every parameter line of this row number in the form.
+            StrTmp = "Select sum(MainQty) as mq, sum(AltQty) as aq, sum(SubQty) as sq from VchItemParameterDetails as ip where  FormID = '" & Replace(FormID, "'", "''") & "' and itemsrno=" & srno + 1 & " "
             rsTmp1 = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(StrTmp)
 
             If rsTmp1.RecordCount > 0 Then

@@ -149,6 +149,9 @@ Partial Public Class frmInventryVch
         For i As Integer = 0 To UBound(vchData.GridInfo)
             If vchData.GridInfo(i).ItemCode = 0 Then Continue For
             Dim LineItem As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i).ItemCode)
+            ' The line's working row of a parameter cell left blank (first parameter empty, or a predefined one not picked:
+            ' code 0) is no parameter row: the save keeps none such, and the cell's next entry writes the line's row anew.
+            If ConfInventoryVij.ParameterDetails AndAlso LineItem.ParameterDet Then GlobalConstant.KP_Query("Delete from VchItemParameterDetails where FormID = ? and ItemSrno = ? and (Para1 is null or Para1 in ('', '@#@#@#0'))", 2, FormID, i + 1)
             If (ConfInventoryVij.ParameterDetails AndAlso LineItem.ParameterDet AndAlso GetMismatchWarning(vchData.GridInfo(i).ItemCode, i)) OrElse (ConfInventoryVij.SerialNoWiseDetails AndAlso LineItem.SerialNoWise AndAlso GetMismatchWarning_SerialNo(vchData.GridInfo(i).ItemCode, i)) Then
                 KpGridW1.Focus()
                 Return False

@@ -62,6 +62,8 @@ Public Class ParameterVoucherTests
         F.GetType().GetField("FormID", Flags).SetValue(F, "PVT1")
         F.GetType().GetField("vchData", Flags).SetValue(F, New InventryVoucherUDT.TranSaleVchHeaderDetails With {.VchDate = New Date(2024, 4, 2),
             .GridInfo = {New InventryVoucherUDT.TranInvBodyDetails With {.ItemCode = Item, .MatCentCode = 201, .MainQty = 6}}})
+        ' The working row Enter on the line's Size cell left blank writes (first parameter empty): the save keeps none such.
+        GlobalConstant.KP_Query("Insert into VchItemParameterDetails (FormID, ItemCode, ItemSrno, Srno, Para1, MainQty, AltQty, SubQty) values (?,?,?,?,?,?,0,0)", 2, "PVT1", Item, 1, 1, "", 6)
         Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
         GlobalConstant.ConfInventoryVij.ParameterDetails = True : GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnforceFullQty = True
         Dim Msg As String = "", Saves As Boolean

@@ -48,6 +48,7 @@ Module MultiEntryVoucher
         Vch.amount = Amt
         Vch.Narr1 = If(Len(R.Cells(9).Value & "") > 0, R.Cells(9).Value & "", Narr1)
         Vch.Narr2 = If(Len(R.Cells(10).Value & "") > 0, R.Cells(10).Value & "", Narr2)
+        Vch.GstNature = If(VchType = Vch_Payment, "Not Applicable/Non-GST", "Not Applicable")   ' the GST Nature the screen shows, stored as the accounting voucher stores its box's
         Vch.CurrencyCode = GlobalConstant.tmpCurrencyCode
         Vch.UserName = CurrentUser
         Return C_AccVchUdt.SaveAccVoucher(Vch, VchType, ModVchCode)

@@ -23,11 +23,16 @@ Public Class MultiPaymentReceiptTests
             G.Rows(0).Cells(1).Value = "MPR Party" : G.Rows(0).Cells(3).Value = "750.00"
             GetType(frmPaymentReceipt).GetMethod("SaveMultiEntryVch", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {0, 14})
         End Using
-        Dim Rs As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select t.vchtype, t.amount, t.seriescode, t.vchno From Tran1 t, Tran2 b where b.vchcode = t.vchcode and b.mastercode1 = " & Bank)
+        Dim Rs As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select t.vchcode, t.vchtype, t.amount, t.seriescode, t.vchno From Tran1 t, Tran2 b where b.vchcode = t.vchcode and b.mastercode1 = " & Bank)
         Assert.Equal(14.0, CDbl(Rs.Fields("vchtype").Value))
         Assert.Equal(750.0, CDbl(Rs.Fields("amount").Value))
         ' Receipt > Modify finds it by the number as typed.
         Assert.NotEqual("NOVchFound", GlobalConstant.C_MS.GetLastDate_Series(14, Rs.Fields("seriescode").Value, Trim(Rs.Fields("vchno").Value)))
+        ' and shows its GST Nature as the screen had it.
+        Using M As New FrmAccountingVch With {.Vchtype = 14, .ModVchCode = CLng(Rs.Fields("vchcode").Value)}
+            M.Show()
+            Assert.Equal("Not Applicable", M.txtGSTNature.TextBox1.Text)
+        End Using
     End Sub
 
     ' After a save the form blanks its grid (every cell ""), and the next line saves as well.

@@ -30,7 +30,8 @@ Public Module GridSettings
     ' One entry per grid column, filled by the screen before UpdateGridConfig.
     Public udtudtGridSets() As GridSetInfo
 
-    ' Writes udtudtGridSets back to the series' GridSetting rows, matched on GridID: place (SrNo), caption,
+    ' Writes udtudtGridSets back to the series' GridSetting rows, matched on GridID as written (a binary StrComp: Jet's =
+    ' ignores case, and GrdTag_ListPricesU and GrdTag_ListPriceSU are two columns): place (SrNo), caption,
     ' width, visibility (-1/0 as Access stores True/False) and field type. Entries with no GridID are left out.
     Public Sub UpdateGridConfig(ByVal SeriesCode As Long)
         If udtudtGridSets Is Nothing Then Exit Sub
@@ -38,7 +39,7 @@ Public Module GridSettings
             If Len(G.GrdTagNameID) = 0 Then Continue For
             GlobalConstant.C_EQ.RunSqlQueryExecute("update GridSetting set SrNo = " & G.Srno & ", Caption = '" & Replace(G.Caption & "", "'", "''") _
                 & "', Width = " & Str(G.Width) & ", Visible = " & If(G.Visible, -1, 0) & ", FldType = " & CInt(G.FieldType) _
-                & " where SeriesCode = " & SeriesCode & " and GridID = '" & Replace(G.GrdTagNameID, "'", "''") & "'", 1, 0, "")
+                & " where SeriesCode = " & SeriesCode & " and StrComp(GridID, '" & Replace(G.GrdTagNameID, "'", "''") & "', 0) = 0", 1, 0, "")
         Next
         ' the grid's rows and header height, kept with the series where LoadVoucherSeriesConfig reads them
         GlobalConstant.KP_Query("update SeriesConfig set V30 = ?, V31 = ?, V32 = ? where Code = ?", 1, ConfVoucherSeries.RowsShowItem, ConfVoucherSeries.RowsShowBSun, ConfVoucherSeries.ColHeight, SeriesCode)

@@ -150,6 +150,8 @@ namespace ADODB
             code = Regex.Replace(code, @"\btrue\b", "-1", I);
             code = Regex.Replace(code, @"\bfalse\b", "0", I);
             code = Regex.Replace(code, @"\blen\s*\(", "length(", I);
+            // Jet's StrComp(a, b, 0): a binary (case-sensitive) comparison giving -1, 0 or 1
+            code = Regex.Replace(code, @"\bstrcomp\s*\(\s*([^,()]+?)\s*,\s*([^,()]+?)\s*,\s*0\s*\)", "(($1 > $2 COLLATE BINARY) - ($1 < $2 COLLATE BINARY))", I);
             code = Regex.Replace(code, @"@\w+", "?");   // OleDb names its parameters, Jet binds them by position
             code = code.Replace("/", "*1.0/");   // Jet's / always divides in floating point
             code = Regex.Replace(code, @"^(\s*delete)\s+\*", "$1", I);

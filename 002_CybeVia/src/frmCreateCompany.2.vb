@@ -328,12 +328,12 @@ Partial Public Class frmCreateCompany
             System.Threading.Thread.Sleep(100)
 
             C_DB.InsertDefaultMaster_GridSetting(1245 + 40, 28)
-            C_DB.InsertDefaultMaster_GridSetting(1445 + 40, 28)
+            C_DB.InsertDefaultMaster_GridSetting(1446 + 40, 28)
             KpBackScreen1.ProgBar.Value = 76
             System.Threading.Thread.Sleep(100)
 
             C_DB.InsertDefaultMaster_GridSetting(1246 + 40, 29)
-            C_DB.InsertDefaultMaster_GridSetting(1446 + 40, 29)
+            C_DB.InsertDefaultMaster_GridSetting(1447 + 40, 29)
             KpBackScreen1.ProgBar.Value = 78
             System.Threading.Thread.Sleep(100)
 
@@ -680,12 +680,12 @@ Partial Public Class frmCreateCompany
             Label29.Text = KpBackScreen1.ProgBar.Value
             Application.DoEvents()
             C_DB.InsertDefaultMaster_GridSetting(1245 + 40, 28)
-            C_DB.InsertDefaultMaster_GridSetting(1445 + 40, 28)
+            C_DB.InsertDefaultMaster_GridSetting(1446 + 40, 28)
             KpBackScreen1.ProgBar.Value = 76
             Label29.Text = KpBackScreen1.ProgBar.Value
             Application.DoEvents()
             C_DB.InsertDefaultMaster_GridSetting(1246 + 40, 29)
-            C_DB.InsertDefaultMaster_GridSetting(1446 + 40, 29)
+            C_DB.InsertDefaultMaster_GridSetting(1447 + 40, 29)
             KpBackScreen1.ProgBar.Value = 78
             Label29.Text = KpBackScreen1.ProgBar.Value
             Application.DoEvents()

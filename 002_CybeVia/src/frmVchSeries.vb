@@ -32,7 +32,6 @@ Public Class frmVchSeries
             Master_F3New = False
             Me.Close()
         End If
-        txtSeriesName.TextBox1.Text = ""
         txtSeriesName.Focus()
         cmdSave.Enabled = True : cmdQuit.Enabled = True
         Me.Close()

@@ -205,6 +205,7 @@ Partial Public Class frmInventryVch
         Else
             NewBlankVchSetting()
             SetAutoVchNo()
+            txtDateNepali.Focus() ' the next voucher's header is walked from its date, as the first one's (sale type)
         End If
     End Sub
 
@@ -281,6 +282,7 @@ Partial Public Class frmInventryVch
         Next
         BlankGrid()
         Dim VchDate As Date = vchData.VchDate
+        Dim Shown As InventryVoucherUDT.TranSaleVchHeaderDetails = vchData
         vchData = New InventryVoucherUDT.TranSaleVchHeaderDetails
         ReDim vchData.GridInfo(999)
         ReDim vchData.GridInfoWorkOrder(999)
@@ -289,6 +291,8 @@ Partial Public Class frmInventryVch
         vchData.SeriesCode = tmpSeriescode
         vchData.VchDate = VchDate
         vchData.VchDualDate = VchDate
+        ' the location and party still shown stay the new voucher's, as their entry set them (line locations, posting)
+        vchData.MatCent = Shown.MatCent : vchData.Party = Shown.Party : vchData.Rectype = Shown.Rectype : vchData.RectypeAdjustID = Shown.RectypeAdjustID
         SavedType_Text_Change(Nothing, Nothing) ' the mode and type shown stay the new voucher's
         ModVchCode = 0
         txtVchNo.TextBox1.Text = ""

@@ -560,6 +560,16 @@ Public Class frmModifyVch
         txtVchNo.TextBox1.Text = Trim(txtVchNo.TextBox1.Text)
     End Sub
 
+    ''' <summary>
+    ''' Enter on a series with no vouchers keeps the focus in the box: the list then sends no Tab,
+    ''' whose cancelled move into the number box showed the message again, and another series can be picked.
+    ''' </summary>
+    Private Sub txtSeries_Text_Validate(sender As Object, e As EventArgs) Handles txtSeries.Text_Validate
+        Dim Stay As New CancelEventArgs
+        Call txtSeries_Validating(sender, Stay)
+        txtSeries.StopValidListAfterEnter = Stay.Cancel
+    End Sub
+
     Private Sub txtVchNo_Load(sender As Object, e As EventArgs) Handles txtVchNo.Load
 
     End Sub

@@ -602,6 +602,15 @@ Public Class frmModifyVch
         txtDateNepali.TextDateBefore = result   ' the date the OK and date-box lookups use; it shows it in the box too
     End Sub
 
+    ''' <summary>
+    ''' Enter on a number the series does not have keeps the focus in the number box, as the series box does.
+    ''' </summary>
+    Private Sub txtVchNo_Text_Validate(sender As Object) Handles txtVchNo.Text_Validate
+        Dim Stay As New CancelEventArgs
+        Call txtVchNo_Validating(sender, Stay)
+        CompInfo.EnterKey_NotValid = Stay.Cancel
+    End Sub
+
     Private Sub txtDateNepali_Load(sender As Object, e As EventArgs) Handles txtDateNepali.Load
 
     End Sub

@@ -4,8 +4,8 @@ Imports GALRAZO
 Imports GALRAZO.Tests
 Imports Xunit
 
-' Delivery Note > Modify: Enter on a series without vouchers says so once and keeps the series box (the list sends
-' no Tab into the number box), and Enter on the series that has one then fills its number.
+' Delivery Note > Modify: Enter on a series without vouchers, or on a number the series lacks, says so once and keeps
+' the box (no Tab is sent on), and Enter on the series that has one then fills its number.
 Public Class ModifyVchTests
     <Fact>
     Public Sub EnterOnASeriesWithoutVouchers_SaysSoOnce_ThenTheOtherSeriesFillsItsNumber()
@@ -15,9 +15,9 @@ Public Class ModifyVchTests
         Call New InventryVoucherUDT().SaveInvVoucher(Vch, 11, Nothing, 0, "MVDN", Date.MinValue, False, False)
         Dim F As New CybeVia.frmModifyVch With {.MasterVchType = 11}
         Dim Msgs As New List(Of String)
-        Dim Enter = Sub(Series As String)
-                        F.txtSeries.TextBox1.Text = Series
-                        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.txtSeries.TextBox1, {New KeyPressEventArgs(ChrW(13))})
+        Dim Enter = Sub(Box As TextBox, Text As String)
+                        Box.Text = Text
+                        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Box, {New KeyPressEventArgs(ChrW(13))})
                     End Sub
         Using T As New Timer With {.Interval = 200}
             AddHandler T.Tick, Sub()
@@ -27,12 +27,14 @@ Public Class ModifyVchTests
                                End Sub
             T.Start()
             Try
-                Enter("Opening")
+                Enter(F.txtSeries.TextBox1, "Opening")
                 Assert.Equal({"No Vch. Found."}, Msgs)
                 Assert.Equal("", F.txtVchNo.TextBox1.Text)
-                Enter("Main")
+                Enter(F.txtSeries.TextBox1, "Main")
                 Assert.Single(Msgs)
                 Assert.NotEqual("", F.txtVchNo.TextBox1.Text)
+                Enter(F.txtVchNo.TextBox1, "MV0")
+                Assert.Equal(2, Msgs.Count)
             Finally
                 F.Dispose()
             End Try

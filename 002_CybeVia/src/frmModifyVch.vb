@@ -560,6 +560,16 @@ Public Class frmModifyVch
         txtVchNo.TextBox1.Text = Trim(txtVchNo.TextBox1.Text)
     End Sub
 
+    ''' <summary>
+    ''' Enter on a series with no vouchers keeps the focus in the box: the list then sends no Tab,
+    ''' whose cancelled move into the number box showed the message again, and another series can be picked.
+    ''' </summary>
+    Private Sub txtSeries_Text_Validate(sender As Object, e As EventArgs) Handles txtSeries.Text_Validate
+        Dim Stay As New CancelEventArgs
+        Call txtSeries_Validating(sender, Stay)
+        txtSeries.StopValidListAfterEnter = Stay.Cancel
+    End Sub
+
     Private Sub txtVchNo_Load(sender As Object, e As EventArgs) Handles txtVchNo.Load
 
     End Sub
@@ -590,6 +600,15 @@ Public Class frmModifyVch
             Exit Sub
         End If
         txtDateNepali.TextDateBefore = result   ' the date the OK and date-box lookups use; it shows it in the box too
+    End Sub
+
+    ''' <summary>
+    ''' Enter on a number the series does not have keeps the focus in the number box, as the series box does.
+    ''' </summary>
+    Private Sub txtVchNo_Text_Validate(sender As Object) Handles txtVchNo.Text_Validate
+        Dim Stay As New CancelEventArgs
+        Call txtVchNo_Validating(sender, Stay)
+        CompInfo.EnterKey_NotValid = Stay.Cancel
     End Sub
 
     Private Sub txtDateNepali_Load(sender As Object, e As EventArgs) Handles txtDateNepali.Load

@@ -298,6 +298,7 @@ Partial Public Class frmInventryVch
         txtVchNo.TextBox1.Text = ""
         txtNarration1.TextBox1.Text = ""
         txtNarration2.TextBox1.Text = ""
+        MasterStuctures.udtTransport = Nothing ' the transport dialog starts empty, as for the window's first voucher
         If txtSaleType.Visible Then txtSaleType.TextListBefore = "" : txtSaleType.TextBox1.Text = "" : txtSaleType.ListBox1.Text = ""
         LoadListGstDetails()
         UpdateFormTotalLabel(True)

@@ -21,4 +21,26 @@ Public Class NextVoucherTests
         Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = CType(Data.GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails)
         Assert.Equal({201.0, 1083, 14, 14, 0}, {CDbl(Vch.MatCent), Vch.Party, Vch.Rectype, Val(Vch.RectypeAdjustID), Val(Vch.SalePurType)})
     End Sub
+    ' The next voucher's transport dialog starts empty, as the window's first one did: the sale saved before had its
+    ' transporter and vehicle taken in the dialog.
+    <Fact>
+    Public Sub BlankVoucherAfterSave_TransportDialogStartsEmpty()
+        TestCompany.Open()
+        Dim Dialog = Function()
+                         Dim T As New CybeVia.frmTransport With {.FormID = "NVT2", .VchDate = New Date(2024, 4, 10), .tmpVchDate = "10-04-2024"}
+                         T.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(T, {EventArgs.Empty})
+                         Return T
+                     End Function
+        Dim First As CybeVia.frmTransport = Dialog()
+        First.txtTransport.TextBox1.Text = "NVT Cargo" : First.txtVechileNo.TextBox1.Text = "CH01AA1111"
+        First.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(First, {Nothing, EventArgs.Empty})
+        First.Dispose()
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        GetType(CybeVia.frmInventryVch).GetField("FormID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(F, "NVT2")
+        GetType(CybeVia.frmInventryVch).GetMethod("NewBlankVchSetting", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+        F.Dispose()
+        Dim Second As CybeVia.frmTransport = Dialog()
+        Assert.Equal({"", ""}, {Second.txtTransport.TextBox1.Text, Second.txtVechileNo.TextBox1.Text})
+        Second.Dispose()
+    End Sub
 End Class

@@ -287,7 +287,7 @@ Partial Public Class frmInventryVch
         End If
 
         ' This branch opens the batch/parameter picker. It builds a filter that drops every stock
-        ' combination already entered in a grid row. For each row it appends "And (Para1 not in
+        ' combination already entered in another grid row. For each row it appends "And (Para1 not in
         ' (p1,'') or Para2 not in (p2,'') ... )". Example: a row with Para1 Red and Para2 XL, the
         ' rest empty, excludes a Red/XL record. A Red/L record still passes. An empty value in a
         ' record matches the '' entry, so it counts as equal.
@@ -316,6 +316,7 @@ Partial Public Class frmInventryVch
                     ' The scan stops at the first row whose Para1 is empty or unset. Rows after
                     ' that gap add nothing to the exclusion filter.
                     If KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para1).Value = Nothing Then Exit For
+                    If dr.Index = KpGridW1.Grid.CurrentCell.RowIndex Then Continue For
 
                     tmpFndCndtn1 = "(Para1 not in (" & "''"
                     tmpFndCndtn2 = " or Para2 not in (" & "''"
@@ -438,6 +439,7 @@ Partial Public Class frmInventryVch
 
                     For Each dr As DataGridViewRow In KpGridW1.Grid.Rows
                         If KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_Para1).Value = Nothing Then Exit For
+                        If dr.Index = KpGridW1.Grid.CurrentCell.RowIndex Then Continue For
 
                         tmpFndCndtn1 = "(Para1 not in (" & "''"
                         tmpFndCndtn2 = " or Para2 not in (" & "''"

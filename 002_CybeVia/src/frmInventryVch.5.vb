@@ -45,6 +45,8 @@ err_Renamed:
     ''' </summary>
     Private Sub frmInventryVch_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim Caption As String = ""
+        ' Escape on the open parameter stock list closes the list and its editor only.
+        If e.KeyCode = Keys.Escape And RefListParaAdjust.Visible Then RefListParaAdjust.Visible = False : txtParaAdjust.Visible = False : KpGridW1.Focus() : e.SuppressKeyPress = True : Exit Sub
         If e.KeyCode = Keys.Escape Then Caption = "Esc. - Quit"
         If e.KeyCode = Keys.F2 Then Caption = "F2 - Save"
         If e.Alt And e.KeyCode = Keys.P And ModVchCode > 0 Then Caption = "Alt. P - Print"

@@ -84,4 +84,35 @@ Public Class ParameterVoucherTests
         Assert.False(Saves)
         Assert.Equal("Parameter's Qty. Missing.", Msg)
     End Sub
+
+    ' Typing again on the Colour cell of a sale's line picked M/Blue from the parameter stock list lists that combination:
+    ' the list leaves out the other rows' combinations only, so it does not open empty.
+    <Fact>
+    Public Sub ParameterListOfAPickedLine_KeepsItsOwnCombination()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Polo", .MCName = 201, .ParameterDet = True}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Polo'").Fields("Code").Value)
+        Save(2, "PP3", Item, "M", "Blue", 5.0)
+        GlobalConstant.KP_Query("Insert into ParameterConfig (ItemGrpCode, numberofparameter, P1, P2, v1, v2, v6, v7) values (-1, 2, ?, ?, 10, 10, 0, 0)", 1, "Size", "Colour")
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        GlobalConstant.ConfInventoryVij.ParameterDetails = True : GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Try
+            F.Show()
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+            Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = F.GetType().GetField("vchData", Flags).GetValue(F)
+            Vch.VchDate = New Date(2024, 4, 2) : Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).MatCentCode = 201
+            Vch.GridInfo(0).udtVchItemMCBinRef = {New InventryVoucherUDT.udtVchItemMCBin With {.MCCode = 201}}
+            F.GetType().GetField("vchData", Flags).SetValue(F, Vch)
+            Dim G As DataGridView = F.KpGridW1.Grid
+            G.Rows(0).Cells(Tag("GrdTag_ItmName")).Value = "Para Polo" : G.Rows(0).Cells(Tag("GrdTag_Para1")).Value = "M" : G.Rows(0).Cells(Tag("GrdTag_Para2")).Value = "Blue"
+            G.CurrentCell = G.Rows(0).Cells(Tag("GrdTag_Para2"))
+            F.GetType().GetMethod("KpGridW1_RowColKeyPress", Flags).Invoke(F, {F.KpGridW1, New KeyPressEventArgs("B"c)})
+            Assert.Equal(1, F.RefListParaAdjust.Items.Count)
+        Finally
+            GlobalConstant.ConfInventoryVij = Conf : F.Close() : F.Dispose()
+            GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
+        End Try
+    End Sub
 End Class

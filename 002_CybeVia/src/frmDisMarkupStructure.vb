@@ -892,8 +892,9 @@ Public Class frmDisMarkupStructure
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountHeadPost).Value = ""
             End If
             ListMaster.Visible = False
-            ' After the account, focus moves to the cost-of-goods column next to it.
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountHeadPost + 1)
+            ' After the account, focus moves to the cost-of-goods column next to it, and stays there: the list's own
+            ' Tab after Enter is left out (it moved on past that column).
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccountHeadPost + 1) : ListMaster.StopValidListAfterEnter = True
             KpGridW1.Focus()
             Application.DoEvents()
         End If
@@ -1035,7 +1036,8 @@ Public Class frmDisMarkupStructure
                     ListMaster.Width = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Width
                     ListMaster.Visible = True
                     ListMaster.Focus()
-                ElseIf e.KeyCode = Keys.Enter Then
+                ElseIf e.KeyCode = Keys.Enter And Not (ItemCalOn.Visible Or ListYesNo.Visible Or ListYesNo2.Visible) Then
+                    ' An empty list cell's list, opened above by this Enter, stays open for a choice: Enter moves on otherwise.
                     If KpGridW1.Grid.CurrentCell.ColumnIndex <> 5 Then
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                         KpGridW1.Focus()

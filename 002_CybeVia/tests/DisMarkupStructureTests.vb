@@ -35,4 +35,17 @@ Public Class DisMarkupStructureTests
         Assert.Equal(Lines, F.KpGridW1.Grid.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Select(Function(c) CStr(c.Value)).ToArray()).ToArray())
         F.Close() : F.Dispose()
     End Sub
+
+    ' Enter on an empty list cell (row 2's Account Posting) opens its list there for a choice instead of moving on.
+    <Fact>
+    Public Sub EnterOnEmptyListCell_OpensItsListThere()
+        TestCompany.Open()
+        Dim F As CybeVia.frmDisMarkupStructure = StructureForm(0)
+        F.txtName.TextBox1.Text = "Trade Enter Lists" : F.txtMaxNo.TextBox1.Text = "2"
+        F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(1).Cells(3)
+        GetType(CybeVia.frmDisMarkupStructure).GetMethod("KpGridW1_RowColEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter)})
+        Assert.True(F.ListYesNo.Visible)
+        Assert.Equal(3, F.KpGridW1.Grid.CurrentCell.ColumnIndex)
+        CybeVia.CompInfo.refreshTest = False : F.Close() : F.Dispose()
+    End Sub
 End Class

@@ -6,7 +6,8 @@ Imports Xunit
 
 ' A series added in Series Configuration gets the grid rows and row counts of the company's first series, so its grid
 ' setting opens with them; the add closes without a message; a letter typed on that setup grid with no current cell
-' leaves the screen as it was; its save keeps List Prices U and List Price SU, names that differ only in case, apart.
+' leaves the screen as it was; its save keeps a List Prices U row (a spelling gridcon also reads) and List Price SU, names
+' that differ only in case, apart.
 Public Class SeriesGridSettingTests
     <Fact>
     Public Sub AddedSeries_GridSettingOpensWithItsRows_AndALetterWithNoCurrentCellIsLeft()
@@ -34,10 +35,11 @@ Public Class SeriesGridSettingTests
         End Using
         Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And V1 = 9 And Name = 'Retail'").Fields("Code").Value)
         Try
+            TestCompany.Exec("Insert Into GridSetting (SeriesCode, SrNo, GridID, Caption, width, Visible, Defwidth, DefSeq, FldType) Values (" & Code & ", 90, 'GrdTag_ListPricesU', 'List Prices U', 100, 0, 100, 90, 0)")
             Using G As New CybeVia.frmConfigGridSetting4
                 G.tmpSeriesCode = Code
                 G.Show()
-                Assert.Equal(TestCompany.Rows("Select SeriesCode From GridSetting Where SeriesCode = 258").RecordCount, G.KpGridV2.Grid.RowCount)
+                Assert.Equal(TestCompany.Rows("Select SeriesCode From GridSetting Where SeriesCode = 258").RecordCount + 1, G.KpGridV2.Grid.RowCount)
                 Assert.Equal("10", G.txtShowRowInGrid.TextBox1.Text)
                 G.KpGridV2.Grid.CurrentCell = Nothing
                 GetType(CybeVia.KPGridV).GetMethod("DataGridView1_KeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(G.KpGridV2, {G.KpGridV2.Grid, New KeyPressEventArgs("a"c)})

@@ -19,10 +19,10 @@ namespace GALRAZO
 		//                       the goods side and a subtractive one on the party side; one not adjusted
 		//                       in the party amount posts it back on the other side to its party account.
 		//                       The party takes the total on its side: Dr in a sale or purchase return, Cr
-		//                       in a purchase or sale return. Other voucher types post nothing. Line
+		//                       in a purchase or sale return, less what its settlement posts off it. Other voucher types post nothing. Line
 		//                       discount/markup accounts and foreign-currency amounts are not posted.
 		// **Purpose            :House Keeping > Regenerate Dual Voucher: a saved voucher's account postings made again,
-		//                       as its save posts them, from its header (its sale / purchase type), item lines and bill sundries.
+		//                       as its save posts them, from its header (its sale / purchase type), item lines, bill sundries and settlement.
 		public void RegenrateVchAccounts(long VchCode)
 		{
 			TranSaleVchHeaderDetails Vch = LoadInvVoucher(VchCode);
@@ -94,6 +94,17 @@ namespace GALRAZO
 			{
 				double Amount = Math.Round(Amounts[Code], 2);
 				if (Amount != 0) Line(Code, -PartySide * Amount);
+			}
+			// Each amount the voucher's Settlement row settles (cash, cards, cheque, another party's account) comes off the
+			// party onto its account: a sale's party is credited it and the settlement account debited.
+			ADODB.Recordset St = GlobalConstant.KP_Query("Select * From Settlement where Vchcode = ?", 1, VchCode);
+			if (!St.EOF) foreach (string C in new[] { "Cash", "Card1", "Card2", "Card3", "Card4", "Card5", "Card6", "Card7", "Card8", "Card9", "Card10", "Cheque", "Party" })
+			{
+				long Code = (long)Conversion.Val(Conversions.ToString(St.Fields[C + "Acc"].Value));
+				double Amt = Math.Round(Conversion.Val(Conversions.ToString(St.Fields[C + "Amt"].Value)), 2);
+				if (Code == 0 || Code == vchData.Party || Amt == 0) continue;
+				Line(vchData.Party, -PartySide * Amt);
+				Line(Code, PartySide * Amt);
 			}
 		}
 	}

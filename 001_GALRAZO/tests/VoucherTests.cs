@@ -97,6 +97,29 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_SaleWithCashSettlement_PostsTheCashOffTheParty()
+		{
+			TestCompany.Open();
+			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
+			MD.Name = "Settled Party"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116;
+			long Party = MasterStuctures.SaveAllMaster(MD, 2);
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(1000, 10);
+			Vch.Party = Party; Vch.GridInfo[0].NetAmt = 1000; Vch.GridInfo[0].AccPostName = "4";
+			Vch.udtVchSettlementDet.AccountCash = "1083"; Vch.udtVchSettlementDet.AmtCash = 500;
+			Vch.udtVchSettlementDet.AccountParty = Party.ToString(); Vch.udtVchSettlementDet.AmtParty = 500;
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			new InventryVoucherUDT().RegenrateVchAccounts(VchCode);   // Regenerate Dual Voucher posts it again from the saved row
+			ADODB.Recordset rs = TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
+			foreach (double[] Want in new[] { new double[] { Party, 1000 }, new double[] { 4, -1000 }, new double[] { Party, -500 }, new double[] { 1083, 500 } })
+			{
+				Assert.Equal(Want[0], Convert.ToDouble(rs.Fields["mastercode1"].Value));
+				Assert.Equal(Want[1], Convert.ToDouble(rs.Fields["Amount"].Value));
+				rs.MoveNext();
+			}
+			Assert.True(rs.EOF);
+		}
+
+		[Fact]
 		public void SaveInvVoucher_SundryNotAdjustedInPartyAmount_PostsToItsPartyAccount()
 		{
 			TestCompany.Open();

@@ -106,7 +106,6 @@ Partial Public Class frmSettlementUpdate2
         Else
             Regenrate.Regenrate_PurchType(Me.ModVchCode, Me.VchSeriCode, False, Nothing, "", True)
         End If
-        Regenrate.RegenrateVchAccounts(Me.ModVchCode)
 
 
         ' YesNoClick becomes 1 only after a completed save. Every refusal above and Escape leave

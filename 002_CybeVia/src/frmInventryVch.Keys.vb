@@ -157,7 +157,7 @@ Partial Public Class frmInventryVch
     End Sub
 
     ' Save (cmdSave, run1 / run1_Consumed): the lines are read back from tran2 into vchData, the header is taken from
-    ' the form as loadChanges keeps it, the warnings run (CheckWarning_BeforeSave), the bill sundries are taken from
+    ' the form as loadChanges keeps it (the sale / purchase type as its box shows it, also one picked there with the mouse, without its Enter), the warnings run (CheckWarning_BeforeSave), the bill sundries are taken from
     ' BSunInfo (BSunInfoToVchData) and the voucher is saved through SaveInvVoucher, with its consumed lines for the consumed-items save. A saved modification closes the form, a new
     ' entry starts a blank voucher.
     Private Sub EnterSaveNew()
@@ -178,7 +178,7 @@ Partial Public Class frmInventryVch
             frmMsgOk.Dispose()
             Exit Sub
         End If
-        For Each HeaderIndex As Integer In New Integer() {HeaderSeries_ChangeIndex, HeaderDate_ChangeIndex, HeaderVchNo_ChangeIndex, HeaderNarration1_ChangeIndex, HeaderNarration2_ChangeIndex, HeaderVchAmount_ChangeIndex, HeaderVchNetAmount_ChangeIndex}
+        For Each HeaderIndex As Integer In New Integer() {HeaderSeries_ChangeIndex, HeaderDate_ChangeIndex, HeaderVchNo_ChangeIndex, HeaderNarration1_ChangeIndex, HeaderNarration2_ChangeIndex, HeaderVchAmount_ChangeIndex, HeaderVchNetAmount_ChangeIndex, HeaderSalePurType_ChangeIndex}
             loadChanges(HeaderIndex)
         Next
         If txtParty.Visible Then loadChanges(HeaderParty_ChangeIndex)

@@ -47,6 +47,8 @@ err_Renamed:
         Dim Caption As String = ""
         ' Escape on the open parameter stock list closes the list and its editor only.
         If e.KeyCode = Keys.Escape And RefListParaAdjust.Visible Then RefListParaAdjust.Visible = False : txtParaAdjust.Visible = False : KpGridW1.Focus() : e.SuppressKeyPress = True : Exit Sub
+        ' Escape on another list or editor opened over a grid's cell goes on to that box's own Escape handling.
+        If e.KeyCode = Keys.Escape AndAlso ActiveControl IsNot Nothing AndAlso Array.Exists({KpGridW1, KpGridW2, KpGridConsumed}, Function(G) G.Visible And G IsNot ActiveControl And G.Bounds.Contains(ActiveControl.Location)) Then Exit Sub
         If e.KeyCode = Keys.Escape Then Caption = "Esc. - Quit"
         If e.KeyCode = Keys.F2 Then Caption = "F2 - Save"
         If e.Alt And e.KeyCode = Keys.P And ModVchCode > 0 Then Caption = "Alt. P - Print"

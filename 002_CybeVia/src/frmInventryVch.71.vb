@@ -147,12 +147,13 @@ Partial Public Class frmInventryVch
         ' Beside it, each parameter-wise line's parameter rows (missing, refused or asked as EnforceFullQty says, their
         ' quantity and negative parameter stock) and each serial-wise line's serial numbers.
         For i As Integer = 0 To UBound(vchData.GridInfo)
-            If vchData.GridInfo(i).ItemCode = 0 Then Continue For
+            If vchData.GridInfo(i).ItemCode = 0 OrElse Not (ConfInventoryVij.ParameterDetails OrElse ConfInventoryVij.SerialNoWiseDetails) Then Continue For
             Dim LineItem As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i).ItemCode)
+            Dim ParaWise As Boolean = ConfInventoryVij.ParameterDetails AndAlso LineItem.ParameterDet
             ' The line's working row of a parameter cell left blank (first parameter empty, or a predefined one not picked:
             ' code 0) is no parameter row: the save keeps none such, and the cell's next entry writes the line's row anew.
-            If ConfInventoryVij.ParameterDetails AndAlso LineItem.ParameterDet Then GlobalConstant.KP_Query("Delete from VchItemParameterDetails where FormID = ? and ItemSrno = ? and (Para1 is null or Para1 in ('', '@#@#@#0'))", 2, FormID, i + 1)
-            If (ConfInventoryVij.ParameterDetails AndAlso LineItem.ParameterDet AndAlso GetMismatchWarning(vchData.GridInfo(i).ItemCode, i)) OrElse (ConfInventoryVij.SerialNoWiseDetails AndAlso LineItem.SerialNoWise AndAlso GetMismatchWarning_SerialNo(vchData.GridInfo(i).ItemCode, i)) Then
+            If ParaWise Then GlobalConstant.KP_Query("Delete from VchItemParameterDetails where FormID = ? and ItemSrno = ? and (Para1 is null or Para1 in ('', '@#@#@#0'))", 2, FormID, i + 1)
+            If (ParaWise AndAlso GetMismatchWarning(vchData.GridInfo(i).ItemCode, i)) OrElse (ConfInventoryVij.SerialNoWiseDetails AndAlso LineItem.SerialNoWise AndAlso GetMismatchWarning_SerialNo(vchData.GridInfo(i).ItemCode, i)) Then
                 KpGridW1.Focus()
                 Return False
             End If

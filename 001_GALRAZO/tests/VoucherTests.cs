@@ -23,6 +23,17 @@ namespace GALRAZO.Tests
 			return Vch;
 		}
 
+		// The voucher's posting rows, in order: each account (mastercode1) and its amount.
+		static void AssertPostings(ADODB.Recordset rs, params double[][] Want)
+		{
+			foreach (double[] W in Want)
+			{
+				Assert.Equal(W[0], Convert.ToDouble(rs.Fields["mastercode1"].Value));
+				Assert.Equal(W[1], Convert.ToDouble(rs.Fields["Amount"].Value));
+				rs.MoveNext();
+			}
+		}
+
 		[Fact]
 		public void SaveInvVoucher_Modify_ReplacesTheHeaderItemAndSundryLines()
 		{
@@ -80,12 +91,7 @@ namespace GALRAZO.Tests
 			Assert.Equal(VchCode, SaveData.SaveInvVoucher(Vch, 9, null, VchCode, "F2", DateTime.MinValue, false, false));   // a modify replaces the lines
 			ADODB.Recordset rs = TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
 			Assert.Equal(4, rs.RecordCount);
-			foreach (double[] Want in new[] { new double[] { 1083, 236 }, new double[] { 4, -200 }, new double[] { 1118, -18 }, new double[] { 1117, -18 } })
-			{
-				Assert.Equal(Want[0], Convert.ToDouble(rs.Fields["mastercode1"].Value));
-				Assert.Equal(Want[1], Convert.ToDouble(rs.Fields["Amount"].Value));
-				rs.MoveNext();
-			}
+			AssertPostings(rs, new double[] { 1083, 236 }, new double[] { 4, -200 }, new double[] { 1118, -18 }, new double[] { 1117, -18 });
 			Assert.Equal(Before - 236, GlobalConstant.C_MS.GetAccountBalance(1083, "01-07-2024", 0, true, false));   // debited
 
 			// Lines without their own accounts post to the default sale type's (L/GST-ItemWise) sales and GST accounts.
@@ -110,12 +116,7 @@ namespace GALRAZO.Tests
 			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
 			new InventryVoucherUDT().RegenrateVchAccounts(VchCode);   // Regenerate Dual Voucher posts it again from the saved row
 			ADODB.Recordset rs = TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno");
-			foreach (double[] Want in new[] { new double[] { Party, 1000 }, new double[] { 4, -1000 }, new double[] { Party, -500 }, new double[] { 1083, 500 } })
-			{
-				Assert.Equal(Want[0], Convert.ToDouble(rs.Fields["mastercode1"].Value));
-				Assert.Equal(Want[1], Convert.ToDouble(rs.Fields["Amount"].Value));
-				rs.MoveNext();
-			}
+			AssertPostings(rs, new double[] { Party, 1000 }, new double[] { 4, -1000 }, new double[] { Party, -500 }, new double[] { 1083, 500 });
 			Assert.True(rs.EOF);
 		}
 

@@ -5,7 +5,7 @@
 Partial Class frmReportLst
     Private Const NotCancelled As String = " And T.vchcode Not In (Select vchcode From Tran1 Where Cancelled <> 0)"
     ' Stock vouchers, as the stock balances count them (an unassemble, 7, as a production): purchase, sale and returns unless adjusted (AdjRecType 25 or 8).
-    Private Const StockVch As String = " And (V.vchtype In (5,8,6,7,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
+    Friend Const StockVch As String = " And (V.vchtype In (5,8,6,7,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"
 
     Private Sub RepPeriod(ByRef SDate As Date, ByRef EDate As Date, ByVal At As Integer)
         SDate = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(At)) : EDate = GlobalConstant.SetDateString_2_DateDDMM(ReportFilters(At + 1))

@@ -20,7 +20,7 @@ Partial Public Class frmVchSerialNoSalesDetails
             Taken.Add(Rs.Fields("SerialNo").Value & "")
             Rs.MoveNext()
         Loop
-        Rs = GlobalConstant.KP_Query("Select SerialNo, min(Dated) as dt, max(MRP) as mrp, max(SalePrice1) as sp, max(WarrantyMonth) as wm, max(Supplier) as sup From ItemSerialNumer where ItemCode = ? and MCCode = ? and BinCode = ? and vchcode <> ? and Dated <= " & C_MS.getLongDate(Dated) & " and (VchType In (5,8,6,7,11,4,0,40,41) Or (VchType In (2,10,9,3) And vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))" &
+        Rs = GlobalConstant.KP_Query("Select SerialNo, min(Dated) as dt, max(MRP) as mrp, max(SalePrice1) as sp, max(WarrantyMonth) as wm, max(Supplier) as sup From ItemSerialNumer V where ItemCode = ? and MCCode = ? and BinCode = ? and vchcode <> ? and Dated <= " & C_MS.getLongDate(Dated) & frmReportLst.StockVch &
             " group by SerialNo having sum(MainQty) > 0 order by SerialNo", 1, ItemCode, MCCode, BinCode, VchCode)
         Do While Not Rs.EOF
             Dim Sr As String = Rs.Fields("SerialNo").Value & ""

@@ -1,6 +1,11 @@
 Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
 
+    ' The sale side's screens serve a voucher that takes stock out, and a sale order or quotation.
+    Private Function SaleSideScreen() As Boolean
+        Return InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 OrElse InventryVchtype = GlobalConstant.SALE_ORDER OrElse InventryVchtype = GlobalConstant.SALE_QUOTATION
+    End Function
+
     ' Enter on the quantity of a batch-wise item's line (Batch on in the company's features, the item's Batch Details
     ' Y) opens the batch screen of the voucher's side: the purchase one where the voucher brings stock in, which takes
     ' the line's batches, and the sale one where it takes stock out or a sale order or quotation names what it will,
@@ -17,7 +22,7 @@ Partial Public Class frmInventryVch
         Dim Caption As String = "Item : " & R.Cells(GrdTag_ItmName).Value & " ; Material Centre : " & C_MS.MasterCode2Name(Line.MatCentCode)
         Dim Qty As String = "Qty : " & KPQuantityFormat(R.Cells(GrdTag_MainQty).Value, ConfInventoryVij.QtyDecimal) & " " & R.Cells(GrdTag_MainUnit).Value
         YesNoClick = 0
-        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 OrElse InventryVchtype = GlobalConstant.SALE_ORDER OrElse InventryVchtype = GlobalConstant.SALE_QUOTATION Then
+        If SaleSideScreen() Then
             Dim F As New frmItemSalesBatch
             F.lblItem.Text = Caption : F.lblOpnStk.Text = Qty
             F.FormID = FormID : F.ItemGridSrno = GridRowIndex + 1 : F.ItemCode = Line.ItemCode : F.MCCode = Line.MatCentCode
@@ -64,7 +69,7 @@ Partial Public Class frmInventryVch
         Dim Caption As String = "Item : " & R.Cells(GrdTag_ItmName).Value & " ; Material Centre : " & C_MS.MasterCode2Name(Line.MatCentCode)
         Dim Qty As String = "Qty : " & KPQuantityFormat(R.Cells(GrdTag_MainQty).Value, ConfInventoryVij.QtyDecimal) & " " & R.Cells(GrdTag_MainUnit).Value
         YesNoClick = 0
-        If InventryVchRegenrate.MCBinSign(InventryVchtype, 1) < 0 OrElse InventryVchtype = GlobalConstant.SALE_ORDER OrElse InventryVchtype = GlobalConstant.SALE_QUOTATION Then
+        If SaleSideScreen() Then
             Dim F As New frmVchSerialNoSalesDetails
             F.lblItem.Text = Caption : F.lblOpnStk.Text = Qty
             F.FormID = FormID : F.ItemGridSrno = GridRowIndex + 1 : F.ItemCode = Line.ItemCode : F.MCCode = Line.MatCentCode

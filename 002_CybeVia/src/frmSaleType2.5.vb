@@ -417,7 +417,7 @@ Partial Public Class frmSaleType2
         tmpMasterData.InvHeading = txtInvHeading.TextBox1.Text
         tmpMasterData.InvDescription = txtInvDescr.TextBox1.Text
         tmpMasterData.AccInfo = Math.Max(Array.IndexOf(New String() {"Fixed Account", "Specify in Voucher", "Tax % Wise"}, txtAccInfo.TextBox1.Text), 0)
-        tmpMasterData.TypeTrans = MasterString2Constant(txtTypeTrans.TextBox1.Text)
+        tmpMasterData.TypeTrans = MasterString2ConstantSTPTTypeTrans(txtTypeTrans.TextBox1.Text)
         ' One multi-tax entry per grid row up to the first row without a tax type; the extra
         ' last slot stays 0, which ends the list when it is read back.
         Dim n As Integer = 0

@@ -71,4 +71,22 @@ Public Class MasterFormTests
             Assert.Equal("Zloty", F.KpGridW1.Grid.Rows(0).Cells(0).Value)
         End Using
     End Sub
+
+    ' A sale type saved with Type of Transaction "Others" stores that kind (1), and Modify shows "Others" again.
+    <Fact>
+    Public Sub SaleType_SavedWithTypeOfTransactionOthers_StoresOthers_ModifyShowsIt()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.SaleType_Add = True : ConfUserControl.MasterDetails.SaleType_Modify = True
+        Using F As New frmSaleType2 With {.tmpSTPTType_Load = "SaleType"}
+            F.Show()
+            F.txtSaleTypeName.TextBox1.Text = "Local 18 Fixed" : F.txtTypeTrans.TextBox1.Text = "Others"
+            GetType(frmSaleType2).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Dim R As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select Code, V15 from Master1 where MasterType = 13 and Name = 'Local 18 Fixed'")
+        Assert.Equal(STPTTypeTrans_Others, CInt(R.Fields("V15").Value))
+        Using F As New frmSaleType2 With {.tmpSTPTType_Load = "SaleType", .ModMasterCode = CLng(R.Fields("Code").Value)}
+            F.Show()
+            Assert.Equal("Others", F.txtTypeTrans.TextBox1.Text)
+        End Using
+    End Sub
 End Class

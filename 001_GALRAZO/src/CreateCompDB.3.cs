@@ -41,12 +41,13 @@ namespace GALRAZO
 			128, "Bank O/D Account", 106, 129, "Unsecured Loans", 106 };
 
 		// The accounts (type 2) the code names by code: 4 and 5 the sale and purchase types' and
-		// items' default accounts, 1083 the one frmCreateCompany addresses apart, the GST input and
+		// items' default accounts, 3 the stock account (under stock-in-hand) the location and item group
+		// forms default to by name, 1083 the one frmCreateCompany addresses apart, the GST input and
 		// output accounts the VAT set-up renames or deletes (1112-1121) and the RCM accounts of
 		// frmRCMPayableVch (1122-1129, captions from its labels). "SGST" reads "UTGST" in a Union
 		// Territory. None names a state (V10 0, as the account form saves a blank state).
 		private static readonly object[] KP_Accounts = {
-			4, "Sales", 127, 5, "Purchase", 126, 1083, "Cash", 111,
+			3, "Stock", 115, 4, "Sales", 127, 5, "Purchase", 126, 1083, "Cash", 111,
 			1112, "SGST Input", 118, 1113, "CGST Input", 118, 1114, "IGST Input", 118, 1115, "Cess on GST Input", 118, 1116, "Add. Cess on GST Input", 118,
 			1117, "SGST Output", 118, 1118, "CGST Output", 118, 1119, "IGST Output", 118, 1120, "Cess on GST Output", 118, 1121, "Add. Cess on GST Output", 118,
 			1122, "SGST Payable (RCM)", 118, 1123, "CGST Payable (RCM)", 118, 1124, "IGST Payable (RCM)", 118, 1125, "Cess Payable (RCM)", 118,
@@ -113,10 +114,11 @@ namespace GALRAZO
 				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1118, "V12", 1117, "V11", 1119, "V10", 1120, "V8", 1121, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1113, "V12", 1112, "V11", 1114, "V10", 1115, "V8", 1116, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 			}
-			// "General": the item group and location group the first commit's import form offers by default; Main Store sits in it.
+			// "General": the item group and location group the first commit's import form offers by default; Main Store sits in it,
+			// with the Stock account as its stock account (V8), as the location form saves a new one.
 			KP_Master(130, GlobalConstant.ConstMasterItemGrp, "General", "B16", true);
 			KP_Master(202, GlobalConstant.ConstMasterMCGrp, "General", "B1", true);
-			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store", "ParentGrp", 202);
+			KP_Master(201, GlobalConstant.ConstMasterMC, "Main Store", "ParentGrp", 202, "V8", 3);
 			KP_Master(1149, GlobalConstant.ConstMasterUnit, "Pcs.");
 			KP_Master(1284, GlobalConstant.ConstDefF3City, "Default City");
 			KP_Master(403, GlobalConstant.ConstMasterTaxCategory, "Exempt");

@@ -24,15 +24,15 @@ namespace GALRAZO
 			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"ItemDiscount", ConstDisStructure}, {"ItemMarkup", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
 			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
-			{"AccountSundryDrCr", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
+			{"AccountSundryDrCr", ConstMasterAcc}, {"AccUdrStkGrp", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
 			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}, {"ItemBundle", ConstMasterItem}
 		};
 		// Account lists limited to the accounts under these groups (and their sub-groups): cash and
-		// bank, revenue accounts, duties & taxes, sundry debtors and creditors.
+		// bank, revenue accounts, duties & taxes, sundry debtors and creditors, stock-in-hand.
 		private static readonly Dictionary<string, string> ListKindGroups = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
 		{
 			{"BankCashAcc", "111,112,128"}, {"BankCashVchAcc", "111,112,128"}, {"RevenueGrpAcc", "109"},
-			{"TDSDutiesTaxesAccount", "118"}, {"AccountSundryDrCr", "116,117"}
+			{"TDSDutiesTaxesAccount", "118"}, {"AccountSundryDrCr", "116,117"}, {"AccUdrStkGrp", "115"}
 		};
 		// First code of each block of 20 optional-field masters (the voucher optional field form's
 		// table: Sale_OF1 is 1001, Acc_OF1 1121, ...); the n-th field is that code + n - 1.

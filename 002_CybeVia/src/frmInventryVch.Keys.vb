@@ -291,8 +291,9 @@ Partial Public Class frmInventryVch
         vchData.SeriesCode = tmpSeriescode
         vchData.VchDate = VchDate
         vchData.VchDualDate = VchDate
-        ' the location and party still shown stay the new voucher's, as their entry set them (line locations, posting)
+        ' the location and party still shown stay the new voucher's, as their entry set them (line locations, posting, the party's price-list choices)
         vchData.MatCent = Shown.MatCent : vchData.Party = Shown.Party : vchData.Rectype = Shown.Rectype : vchData.RectypeAdjustID = Shown.RectypeAdjustID
+        vchData.ItemSrnoPriceLst = Shown.ItemSrnoPriceLst : vchData.BatchPriceLst = Shown.BatchPriceLst : vchData.ParameterPriceLst = Shown.ParameterPriceLst : vchData.ItemMultiPriceLst = Shown.ItemMultiPriceLst : vchData.MRPWisePriceLst = Shown.MRPWisePriceLst
         SavedType_Text_Change(Nothing, Nothing) ' the mode and type shown stay the new voucher's
         ModVchCode = 0
         txtVchNo.TextBox1.Text = ""

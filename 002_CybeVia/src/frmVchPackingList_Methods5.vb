@@ -300,7 +300,8 @@ Partial Public Class frmVchPackingList
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_Value).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).Markamt3, 2)
 
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_Remarks).Value = vchData.GridInfo(i).ItemAlias
-
+            ' The loaded line is the form's working line (tran2), which the save reads.
+            UpdateRowSetting(i, 0, 0)
         Next
     End Sub
 

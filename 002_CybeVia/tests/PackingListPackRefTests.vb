@@ -22,4 +22,23 @@ Public Class PackingListPackRefTests
         Assert.False(Rs.EOF)
         Assert.Equal({1.0, 1.0, CDbl(Widget), 10.0, 1.0}, {Val(Rs.Fields("ItemGridSrno").Value), Val(Rs.Fields("SrNo").Value), Val(Rs.Fields("ItemCode").Value), Val(Rs.Fields("MainQty").Value), Val(Rs.Fields("DisAmt1").Value)})
     End Sub
+
+    ' Modify: the loaded lines are the form's working lines, so an unchanged packing list saves its lines with their Packed Qty.
+    <Fact>
+    Public Sub ModifyLoad_GivesTheSaveTheLinesWithTheirPackedQty()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLM Carton", .MCName = 201}, Nothing, Nothing)
+        Dim Carton As Long = GlobalConstant.C_MS.MasterName2Code("PLM Carton", 6)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.VchDate = New Date(2024, 4, 11), .Vchno = "PLM1", .MatCent = 201}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+        Vch.GridInfo(0).ItemCode = Carton : Vch.GridInfo(0).MainQty = 2 : Vch.GridInfo(0).DisAmt1 = 10 : Vch.GridInfo(0).SrNo = 1
+        Dim Code As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 35, Nothing, 0, "PLMSAVE", Date.MinValue, False, False)
+        Using F As New CybeVia.frmVchPackingList With {.InventryVchtype = 35, .ModVchCode = Code}
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(CybeVia.frmVchPackingList).GetMethod("frmVchPackingList_Load", Flags).Invoke(F, {F, EventArgs.Empty})
+            GetType(CybeVia.frmVchPackingList).GetMethod("CvsetLoadDataFromInsertGrid", Flags).Invoke(F, {1000})
+            Dim Line As InventryVoucherUDT.TranInvBodyDetails = CType(GetType(CybeVia.frmVchPackingList).GetField("vchData", Flags).GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails).GridInfo(0)
+            Assert.Equal({CDbl(Carton), 2.0, 10.0}, {CDbl(Line.ItemCode), Line.MainQty, Line.DisAmt1})
+        End Using
+    End Sub
 End Class

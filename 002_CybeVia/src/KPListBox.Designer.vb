@@ -63,6 +63,7 @@ Partial Class KPListBox
     Public Event Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
     Public Event Text_KeyPress(ByVal sender As Object, ByVal e As System.EventArgs)
     Public Event Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Event TextLostFocus_Validate(ByVal sender As Object, ByVal e As System.EventArgs)
 
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         RaiseEvent Text_Change(sender, e)
@@ -99,6 +100,8 @@ Partial Class KPListBox
 
     Private Sub KPListBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Leave
         HideList()
+        ' Leaving without Enter (a pick with the mouse, a click elsewhere) still lets the host check what the box holds, as KPListBoxText does.
+        If Not ValidTextbox Then RaiseEvent TextLostFocus_Validate(sender, e)
         TextBox1.BackColor = Color.White
     End Sub
 

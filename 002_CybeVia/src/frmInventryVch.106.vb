@@ -211,7 +211,7 @@ Partial Public Class frmInventryVch
     End Sub
 
 
-    Private Async Sub txtSaleType_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSaleType.Text_Validate
+    Private Async Sub txtSaleType_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSaleType.Text_Validate, txtSaleType.TextLostFocus_Validate
 
         Try
             ' The entered type is the voucher's (STypes): its tax type, region and tax-inclusive flag drive each line's tax;

@@ -107,6 +107,20 @@ Public Class ControlEventTests
     End Sub
 
     <Fact>
+    Public Sub KPListBox_LeftWithoutEnter_ValidatesOnLeaving_LeftAfterEnter_NotAgain()
+        Using c As New KPListBox
+            Dim log As New EventLog(c.TextBox1)
+            AddHandler c.Text_Validate, AddressOf log.Validate
+            AddHandler c.TextLostFocus_Validate, AddressOf log.Validate
+            c.TextBox1.Text = "Debit"   ' as a click in its list picks it
+            Raise(c, "OnLeave", EventArgs.Empty)
+            Key(c.TextBox1, Keys.Enter, ChrW(13))
+            Raise(c, "OnLeave", EventArgs.Empty)
+            Assert.Equal({"Validate Debit", "Validate Debit"}, log)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KPGridW_EnterGoesToTheHostsRowColEnter_NotAsACharacter_AndTheGridStaysOnItsRow()
         Using f As New Form, c As New KPGridW
             f.Controls.Add(c) : f.CreateControl()

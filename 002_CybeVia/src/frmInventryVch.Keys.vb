@@ -167,6 +167,7 @@ Partial Public Class frmInventryVch
         SaveInvVch(True)
     End Sub
     Private Sub SaveInvVch(ByVal WithConsumed As Boolean)
+        If txtSaleType.ContainsFocus Then txtSaleType_Text_Validate(txtSaleType, EventArgs.Empty) ' a type picked in its list and saved from its box (F2) taxes the lines, as leaving the box does
         CvsetLoadDataFromInsertGrid(1000)
         If WithConsumed Then CvsetLoadDataFromInsertGrid_Consumed(1000)
         If vchData.GridInfo Is Nothing OrElse vchData.GridInfo(0).ItemCode = 0 Then

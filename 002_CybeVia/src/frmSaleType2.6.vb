@@ -908,8 +908,8 @@ Partial Public Class frmSaleType2
         If CompanyInfoIxdatix.GSTType = "VAT" Then
             txtTypeTrans.ListBox1.Items.Clear()
             txtTypeTrans.ListBox1.Items.Add("Others")
-            ' SelectedIndex is reset to 0 on every call, so a previously chosen transaction type
-            ' is replaced by the first item. Setting it after Clear changes the index from -1, so
+            ' SelectedIndex is reset to 0 on every call, so the list highlights the first item (the
+            ' box keeps the type it shows). Setting it after Clear changes the index from -1, so
             ' SelectedIndexChanged handlers on the list run.
             txtTypeTrans.ListBox1.SelectedIndex = 0
         Else
@@ -920,8 +920,8 @@ Partial Public Class frmSaleType2
                 txtTypeTrans.ListBox1.Items.Add("Stock Transfer")
                 txtTypeTrans.ListBox1.Items.Add("Others")
                 txtTypeTrans.ListBox1.Items.Add("Deemed Export")
-                ' Stock Transfer is item 0, so it becomes the selected type on every call outside
-                ' VAT.
+                ' Stock Transfer is item 0, so the list highlights it on every call outside VAT; the
+                ' box keeps the type it shows.
                 txtTypeTrans.ListBox1.SelectedIndex = 0
             Else
                 txtTypeTrans.ListBox1.Items.Clear()

@@ -78,6 +78,7 @@ Public Class ControlEventTests
             AddHandler c.Text_Change, AddressOf log.Change
             AddHandler c.Text_KeyDown, AddressOf log.KeyDown
             AddHandler c.Text_Validate, AddressOf log.Validate
+            Raise(c.TextBox1, "OnGotFocus", EventArgs.Empty)   ' the empty box opens its list
             Key(c.TextBox1, Keys.C, "c"c)
             Key(c.TextBox1, Keys.Down) : Key(c.TextBox1, Keys.Down) : Key(c.TextBox1, Keys.Up)
             Key(c.TextBox1, Keys.Enter, ChrW(13))

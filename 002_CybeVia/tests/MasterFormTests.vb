@@ -72,7 +72,7 @@ Public Class MasterFormTests
         End Using
     End Sub
 
-    ' A sale type saved with Type of Transaction "Others" stores that kind (1), and Modify shows "Others" again.
+    ' A sale type saved with Type of Transaction "Others", Enter passing through the box, stores that kind (1), and Modify shows "Others" again.
     <Fact>
     Public Sub SaleType_SavedWithTypeOfTransactionOthers_StoresOthers_ModifyShowsIt()
         GALRAZO.Tests.TestCompany.Open()
@@ -80,6 +80,7 @@ Public Class MasterFormTests
         Using F As New frmSaleType2 With {.tmpSTPTType_Load = "SaleType"}
             F.Show()
             F.txtSaleTypeName.TextBox1.Text = "Local 18 Fixed" : F.txtTypeTrans.TextBox1.Text = "Others"
+            GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.txtTypeTrans.TextBox1, {New KeyEventArgs(Keys.Enter)})   ' Enter walks through the box
             GetType(frmSaleType2).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
         End Using
         Dim R As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select Code, V15 from Master1 where MasterType = 13 and Name = 'Local 18 Fixed'")

@@ -40,4 +40,28 @@ Public Class ModifyVchTests
             End Try
         End Using
     End Sub
+    ' Sales > Modify, Enter on the sale's unchanged Sale Type (L/GST-ItemWise): the line the type taxes again (ChangeTypeToGst)
+    ' keeps the taxes its entry rounded, 6 x 189.95 at 2.5% CGST and 2.5% SGST: 28.49 each, net 1196.68.
+    <Fact>
+    Public Sub LineRetaxedBySaleType_KeepsItsRoundedTaxesAndNetAmount()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        F.GetType().GetField("FormID", Flags).SetValue(F, "MVRT")
+        F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1183, 0))
+        ' The line's working row with the item's own rates.
+        GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, ListPriceMU, NetPriceAllUnit, CurrencyRate, ItemOrginalTaxCategory_IGST, ItemOrginalTaxCategory_CGST, ItemOrginalTaxCategory_SGST) values ('MVRT', 0, 6, 189.95, 189.95, 1, 5, 2.5, 2.5)", 2)
+        Using T As New Timer With {.Interval = 200}
+            ' The screen's reload of a row this bare reports the first column it lacks; that message is closed.
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                CType(F.GetType().GetMethod("ChangeTypeToGst", Flags).Invoke(F, {1183L}), System.Threading.Tasks.Task).Wait()
+            Finally
+                F.Dispose()
+            End Try
+        End Using
+        Dim Line As ADODB.Recordset = GlobalConstant.KP_Query("Select CGSTAmt, SGSTAmt, TaxAmt, NetAmt from Tran2 where FormID = 'MVRT'", 2)
+        Assert.Equal({28.49, 28.49, 56.98, 1196.68}, {"CGSTAmt", "SGSTAmt", "TaxAmt", "NetAmt"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
+    End Sub
 End Class

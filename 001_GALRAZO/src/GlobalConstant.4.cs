@@ -24,7 +24,7 @@ namespace GALRAZO
 			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"ItemDiscount", ConstDisStructure}, {"ItemMarkup", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
 			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
 			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
-			{"AccountSundryDrCr", ConstMasterAcc}, {"AccUdrStkGrp", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
+			{"AccountSundryDrCr", ConstMasterAcc}, {"AccUdrStkGrp", ConstMasterAcc}, {"AccWOStkGrp", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
 			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}, {"ItemBundle", ConstMasterItem}
 		};
 		// Account lists limited to the accounts under these groups (and their sub-groups): cash and
@@ -150,6 +150,8 @@ namespace GALRAZO
 				{
 					Sql += " and ParentGrp in (" + C_MS.getAllUnderGrp(Groups) + ")";
 				}
+				// AccWOStkGrp (a location's account for inventory voucher postings): the accounts outside Stock-in-hand.
+				if (string.Equals(ListKind, "AccWOStkGrp", StringComparison.OrdinalIgnoreCase)) foreach (string Grp in C_MS.getAllUnderGrp(ListKindGroups["AccUdrStkGrp"]).Split(',')) { Sql += " and ParentGrp <> ?"; Values.Add(Conversions.ToLong(Grp)); }
 				// Packing materials: the items of Type of Items Packing Material, which the item form keeps as its place
 				// in that list (after General and, with bundles on, Bundle); ItemWithoutPacking the other items; ItemBundle the
 				// items of Type Bundle (second in the list, offered only with bundles on).

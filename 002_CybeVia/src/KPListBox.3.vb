@@ -386,7 +386,7 @@ Partial Public Class KPListBox
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccUdrStkGrp", 0, 0)
 
 
-            Case ListLoadType.accountWorkOrderStockGroup
+            Case ListLoadType.accountWorkOrderStockGroup, ListLoadType.AccWOStkGrp
                 fetchListFY(Me.ListBox1, Me.TextBox1.Text, "AccWOStkGrp", 0, 0)
 
             Case ListLoadType.TaxCategory

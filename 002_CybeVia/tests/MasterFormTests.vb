@@ -90,4 +90,17 @@ Public Class MasterFormTests
             Assert.Equal("Others", F.txtTypeTrans.TextBox1.Text)
         End Using
     End Sub
+
+    ' A location's account for inventory voucher postings (the box accounting in pure inventory vouchers shows) offers the
+    ' accounts outside Stock-in-hand, not the Stock account kept under it.
+    <Fact>
+    Public Sub Location_InventoryVoucherPostingAccount_ListsTheAccountsOutsideStockInHand()
+        GALRAZO.Tests.TestCompany.Open()
+        Using F As New frmMC
+            F.txtStkTransfer.TextBox1.GetType().GetMethod("OnGotFocus", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.txtStkTransfer.TextBox1, {EventArgs.Empty})
+            Dim Names As List(Of String) = F.txtStkTransfer.ListBox1.Items.Cast(Of Object).Select(Function(x) x.ToString()).ToList()
+            Assert.Contains("Cash", Names)
+            Assert.DoesNotContain("Stock", Names)
+        End Using
+    End Sub
 End Class

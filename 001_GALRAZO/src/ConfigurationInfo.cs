@@ -1709,7 +1709,11 @@ namespace GALRAZO
 
 		// Columns of a voucher series' settings as the series screens write them: SeriesConfig (notional
 		// field, job card numbering, grid rows and header height, transport details, e-invoice and e-way bill after saving, settlement), SeriesConfig2 (e-mail formats) and the series' own Master1 row.
-		private const string MapSeries = "udtConfigNotationalDetails.NotionalCalOn=V36,udtConfigNotationalDetails.NotionalNature=V37,udtConfigNotationalDetails.EffectOfCostInVch=B81,EnableJobCardNo=B89,RowsShowItem=V30,RowsShowBSun=V31,ColHeight=V32,EnableTransport=B82,EnableEInvoice=V33,EnableEWayBill=V34";
+		private const string MapSeries = "udtConfigNotationalDetails.NotionalCalOn=V36,udtConfigNotationalDetails.NotionalNature=V37,udtConfigNotationalDetails.EffectOfCostInVch=B81,EnableJobCardNo=B89,RowsShowItem=V30,RowsShowBSun=V31,ColHeight=V32,EnableTransport=B82,EnableEInvoice=V33,EnableEWayBill=V34,ItmDescription=B83";
+		// A series' item-wise description setup (frmConfigVchDesc2): its counts, switches and formulas in the series' Master1 row,
+		// its lines as GridSetting rows (GridID ItemDesc) under MasterCode, as the voucher grids read that table's rows by SeriesCode.
+		private const string MapSeriesDesc = "NoofAddFld=T62,SpcFormula=T63,ShowInItmMaster=T64,BlankDefValue=T65,NoofFormula=T66,FormulaString=T67,FormulaStringThrough=T68,FormulaString2=T69,FormulaStringThrough2=T70,FormulaString3=T71,FormulaStringThrough3=T72";
+		private const string MapSeriesDescLine = "SrNo=SrNo,Caption=Caption,CharSize=Width,PickItemInfo=Visible";
 		// A series' settlement: its switch and the settlement screen's modes, narrations, change options and accounts
 		// (card 10 takes the cash-credit account, as that screen keeps it).
 		private const string MapSeriesSettle = "EnableSettlement=B40,udtConfigEnaSettle.EnableCash=B41,udtConfigEnaSettle.EnableCard1=B42,udtConfigEnaSettle.EnableCard2=B43,udtConfigEnaSettle.EnableCard3=B44,udtConfigEnaSettle.EnableCard4=B45,udtConfigEnaSettle.EnableCard5=B46,udtConfigEnaSettle.EnableCard6=B47,udtConfigEnaSettle.EnableCard7=B48,udtConfigEnaSettle.EnableCard8=B49,udtConfigEnaSettle.EnableCard9=B50,udtConfigEnaSettle.EnableCard10=B51,udtConfigEnaSettle.EnableCheque=B52,udtConfigEnaSettle.EnableCashCredit=B53,udtConfigEnaSettle.EnableNarrCash=B54,udtConfigEnaSettle.EnableNarrCard1=B55,udtConfigEnaSettle.EnableNarrCard2=B56,udtConfigEnaSettle.EnableNarrCard3=B57,udtConfigEnaSettle.EnableNarrCard4=B58,udtConfigEnaSettle.EnableNarrCard5=B59,udtConfigEnaSettle.EnableNarrCard6=B60,udtConfigEnaSettle.EnableNarrCard7=B61,udtConfigEnaSettle.EnableNarrCard8=B62,udtConfigEnaSettle.EnableNarrCard9=B63,udtConfigEnaSettle.EnableNarrCard10=B64,udtConfigEnaSettle.EnableNarrCheque=B65,udtConfigEnaSettle.ChangeInVchCash=B66,udtConfigEnaSettle.ChangeInVchCard1=B67,udtConfigEnaSettle.ChangeInVchCard2=B68,udtConfigEnaSettle.ChangeInVchCard3=B69,udtConfigEnaSettle.ChangeInVchCard4=B70,udtConfigEnaSettle.ChangeInVchCard5=B71,udtConfigEnaSettle.ChangeInVchCard6=B72,udtConfigEnaSettle.ChangeInVchCard7=B73,udtConfigEnaSettle.ChangeInVchCard8=B74,udtConfigEnaSettle.ChangeInVchCard9=B75,udtConfigEnaSettle.ChangeInVchCard10=B76,udtConfigEnaSettle.ChangeInVchCheque=B77,udtConfigEnaSettle.EnableSettlementPartyAccount=B78,udtConfigEnaSettle.EnableShowCashSettlement=B79,udtConfigEnaSettle.EnableShowCreditSettlement=B80,udtConfigEnaSettle.AccountCash=V18,udtConfigEnaSettle.AccountCard1=V19,udtConfigEnaSettle.AccountCard2=V20,udtConfigEnaSettle.AccountCard3=V21,udtConfigEnaSettle.AccountCard4=V22,udtConfigEnaSettle.AccountCard5=V23,udtConfigEnaSettle.AccountCard6=V24,udtConfigEnaSettle.AccountCard7=V25,udtConfigEnaSettle.AccountCard8=V26,udtConfigEnaSettle.AccountCard9=V27,udtConfigEnaSettle.AccountCheque=V28,udtConfigEnaSettle.AccountCashCredit=V29";
@@ -1733,6 +1737,7 @@ namespace GALRAZO
 			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig2", Code), MapSeries2);
 			Box = MasterRowIO.FillFirst(Box, SeriesRow("Master1", Code), "udtConfigNotationalDetails.NotionalCaption=T35," + MapSeriesSettleCaptions);
 			udtVoucherSeriesConfig Conf = (udtVoucherSeriesConfig)Box;
+			Conf.udtMasterConfigDesFld = (GlobalConstant.udtMConfigDesFld)MasterRowIO.FillFirst(Conf.udtMasterConfigDesFld, SeriesRow("Master1", Code), MapSeriesDesc);
 			Conf.udtConfigNotationalDetails.NotionalEnable = GlobalConstant.ConfInventoryVij.EnableNotional && Strings.Len(Conf.udtConfigNotationalDetails.NotionalCaption) > 0;
 			Conf.udtConfigEnaSettle.AccountCard10 = Conf.udtConfigEnaSettle.AccountCashCredit;
 			Conf.udtMasterConfigAddFld.MasterCode = Code;
@@ -1740,32 +1745,48 @@ namespace GALRAZO
 			Conf.udtMConfigAccCreationFld.MasterCode = Code;
 			// The row arrays end one element past the last row, as the settings screens fill them.
 			Conf.udtMasterConfigAddFld.AFields = new udtMConfigAddFldRowSet[1];
-			Conf.udtMasterConfigDesFld.AFields = new udtMConfigAddFldRowSet[1];
+			List<udtMConfigAddFldRowSet> Lines = new List<udtMConfigAddFldRowSet>();
+			for (ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From GridSetting Where GridID = ? And MasterCode = ? Order By SrNo", 1, "ItemDesc", Code); !rs.EOF; rs.MoveNext())
+				Lines.Add((udtMConfigAddFldRowSet)MasterRowIO.Fill(new udtMConfigAddFldRowSet(), rs, MapSeriesDescLine));
+			Lines.Add(new udtMConfigAddFldRowSet());
+			Conf.udtMasterConfigDesFld.AFields = Lines.ToArray();
+			Conf.ItemDesFldChar = Lines[0].CharSize;
 			Conf.udtMConfigAccCreationFld.AccCreationFields = new GlobalConstant.udtMConfigAccCreationRow[1];
 			Conf.udtPOSSetting.udtBSundry = new udtPOSBSundryRow[1];
 			Conf.udtMasterOptionalFld = new udtVchOptFldRow[1];
 			return Conf;
 		}
 
+		// Each field of Map, as Value gives it from Box, set in series Code's row of Table.
+		private static void UpdateSeriesRow(string Table, long Code, object Box, string Map, Func<object, Type, object> Value)
+		{
+			string Sets = "";
+			List<object> Vals = new List<object>();
+			foreach (string[] P in MasterRowIO.Pairs(Map))
+			{
+				object V = MasterRowIO.GetPath(Box, P[0], out Type T);
+				Sets += (Sets.Length > 0 ? ", " : "") + P[1] + " = ?";
+				Vals.Add(Value(V, T));
+			}
+			Vals.Add(Code);
+			GlobalConstant.KP_Query("UPDATE " + Table + " SET " + Sets + " where Code = ?", 1, Vals.ToArray());
+		}
+
 		// Keeps a series' settlement settings (MapSeriesSettle) in its SeriesConfig row, which the series' save has made, and their captions in its Master1 row.
 		public void SaveSeriesSettlement(long Code, udtVoucherSeriesConfig Conf)
 		{
-			// Each field of Map, as Value gives it, set in the series' row of Table.
-			void Update(string Table, string Map, Func<object, Type, object> Value)
-			{
-				string Sets = "";
-				List<object> Vals = new List<object>();
-				foreach (string[] P in MasterRowIO.Pairs(Map))
-				{
-					object V = MasterRowIO.GetPath(Conf, P[0], out Type T);
-					Sets += (Sets.Length > 0 ? ", " : "") + P[1] + " = ?";
-					Vals.Add(Value(V, T));
-				}
-				Vals.Add(Code);
-				GlobalConstant.KP_Query("UPDATE " + Table + " SET " + Sets + " where Code = ?", 1, Vals.ToArray());
-			}
-			Update("SeriesConfig", MapSeriesSettle, (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V)));
-			Update("Master1", MapSeriesSettleCaptions, (V, T) => Conversions.ToString(V));
+			UpdateSeriesRow("SeriesConfig", Code, Conf, MapSeriesSettle, (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V)));
+			UpdateSeriesRow("Master1", Code, Conf, MapSeriesSettleCaptions, (V, T) => Conversions.ToString(V));
+		}
+
+		// Keeps a series' item-wise description setup (MapSeriesDesc) and its lines with a caption (MapSeriesDescLine), as LoadVoucherSeriesConfig reads them.
+		public void SaveSeriesItemDesc(long Code, udtVoucherSeriesConfig Conf)
+		{
+			UpdateSeriesRow("Master1", Code, Conf.udtMasterConfigDesFld, MapSeriesDesc, (V, T) => Conversions.ToString(V));
+			GlobalConstant.KP_Query("Delete From GridSetting Where GridID = ? And MasterCode = ?", 1, "ItemDesc", Code);
+			foreach (udtMConfigAddFldRowSet Row in Conf.udtMasterConfigDesFld.AFields ?? new udtMConfigAddFldRowSet[0])
+				if (!string.IsNullOrEmpty(Row.Caption))
+					GlobalConstant.KP_Query("Insert Into GridSetting (GridID, MasterCode, SrNo, Caption, Width, Visible) Values (?, ?, ?, ?, ?, ?)", 1, "ItemDesc", Code, Row.SrNo, Row.Caption, Row.CharSize, Row.PickItemInfo ? -1 : 0);
 		}
 
 		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);

@@ -5,7 +5,7 @@ Imports GALRAZO.Tests
 Imports Xunit
 
 ' Series Configuration keeps Specify Ending No. and Maintain Book No.: a series opens with each switch as its kept ending
-' number and book size show, and the save keeps those only with the switch on.
+' number and book size show, and the save keeps those only with the switch on; it keeps Item-wise Description and its lines too.
 Public Class SeriesSwitchesTests
     <Fact>
     Public Sub OpenedSeries_ShowsItsSwitches_AndTheSaveKeepsThem()
@@ -19,6 +19,10 @@ Public Class SeriesSwitchesTests
             Assert.Equal("Y", F.txtSpcEnding.TextBox1.Text)
             Assert.Equal("N", F.txtMaintainBook.TextBox1.Text)
             F.txtSpcEnding.TextBox1.Text = "N" : F.txtMaintainBook.TextBox1.Text = "Y" : F.txtBookSize.TextBox1.Text = "25"
+            ' Item-wise Description with one line, as its setup dialog leaves it in memory.
+            F.txtItmDesc.TextBox1.Text = "Y"
+            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigDesFld.NoofAddFld = "1"
+            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigDesFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 1, .Caption = "Shade"}, Nothing}
             Using T As New Timer With {.Interval = 200}
                 AddHandler T.Tick, Sub()
                                        For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -32,5 +36,9 @@ Public Class SeriesSwitchesTests
         Dim After As ADODB.Recordset = TestCompany.Rows("Select V10, V12 From Master1 Where Code = " & Code)
         Assert.Equal(0.0, CDbl(After.Fields("V10").Value))
         Assert.Equal(25.0, CDbl(After.Fields("V12").Value))
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Assert.True(Ser.ItmDescription)
+        Assert.Equal("1", Ser.udtMasterConfigDesFld.NoofAddFld)
+        Assert.Equal("Shade", Ser.udtMasterConfigDesFld.AFields(0).Caption)
     End Sub
 End Class

@@ -59,6 +59,8 @@ Partial Public Class frmVchPackingList
         Dim vchData1 As New InventryVoucherUDT
         ' ClearForNew_InventryVch receives the current vchData, including the AutoVchNo set above.
         vchData = vchData1.ClearForNew_InventryVch(vchData)
+        ' The lines' slots (0 to 999, as the voucher's load gives them), which a line's description box fills.
+        ReDim vchData.GridInfo(1000 - 1)
         ' Each working table is cleared only for this form's FormID, so other open forms keep
         ' their rows. FormID is placed in the SQL text as a quoted string.
         C_EQ.RunTmpSqlQueryExecute("delete from ExportBilling where  FormID = '" & FormID & "' ", 1)

@@ -19,7 +19,10 @@ namespace GALRAZO
 		//                       the goods side and a subtractive one on the party side; one not adjusted
 		//                       in the party amount posts it back on the other side to its party account.
 		//                       The party takes the total on its side: Dr in a sale or purchase return, Cr
-		//                       in a purchase or sale return, less what its settlement posts off it. Other voucher types post nothing. Line
+		//                       in a purchase or sale return, less what its settlement posts off it. With Accounting in
+		//                       Pure Inventory Vouchers on for it, a material issue to a party posts as a sale (party Dr) and a
+		//                       material receipt as a purchase (party Cr), their lines to the stock accounts the voucher gives them
+		//                       (MC_Setting). Other voucher types post nothing. Line
 		//                       discount/markup accounts and foreign-currency amounts are not posted.
 		// **Purpose            :House Keeping > Regenerate Dual Voucher: a saved voucher's account postings made again,
 		//                       as its save posts them, from its header (its sale / purchase type), item lines, bill sundries and settlement.
@@ -35,8 +38,9 @@ namespace GALRAZO
 		{
 			GlobalConstant.KP_Query("Delete From Tran2 where vchcode = ? and TranType = 0", 1, VchCode);
 			double PartySide;
-			if (InventryVchtype == GlobalConstant.SALE || InventryVchtype == GlobalConstant.PURCHASE_RETURN) PartySide = 1;
-			else if (InventryVchtype == GlobalConstant.PURCHASE || InventryVchtype == GlobalConstant.SALE_RETURN) PartySide = -1;
+			ConfigurationInfo.udtInventoryConfiguration Inv = GlobalConstant.ConfInventoryVij;
+			if (InventryVchtype == GlobalConstant.SALE || InventryVchtype == GlobalConstant.PURCHASE_RETURN || (InventryVchtype == GlobalConstant.MATERIAL_ISSUE && Inv.AccountingPureInventoryVch && Inv.udtInvPureInventoryDet.EnablePureInvMatIssue)) PartySide = 1;
+			else if (InventryVchtype == GlobalConstant.PURCHASE || InventryVchtype == GlobalConstant.SALE_RETURN || ((InventryVchtype == GlobalConstant.MATERIAL_RECEIPT || InventryVchtype == 39) && Inv.AccountingPureInventoryVch && Inv.udtInvPureInventoryDet.EnablePureInvMatRece)) PartySide = -1;
 			else return;
 			long SType = (long)Conversion.Val(vchData.SalePurType ?? "");
 			MasterConfig.udtMasterSalePurchaseType Types = MasterConfig.LoadSaleTypeMaster(SType);

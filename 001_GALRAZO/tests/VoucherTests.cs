@@ -121,6 +121,23 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_PureInventoryAccountingOn_MaterialIssuePostsPartyAndStock()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(300, 3);
+			Vch.GridInfo[0].NetAmt = 300; Vch.GridInfo[0].AccPostName = "3";   // the location's stock account, as MC_Setting gives it
+			ConfigurationInfo.udtInventoryConfiguration Was = GlobalConstant.ConfInventoryVij;
+			GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch = true;
+			GlobalConstant.ConfInventoryVij.udtInvPureInventoryDet.EnablePureInvMatIssue = true;
+			try
+			{
+				long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, GlobalConstant.MATERIAL_ISSUE, null, 0, "F2", DateTime.MinValue, false, false);
+				AssertPostings(TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno"), new double[] { 1083, 300 }, new double[] { 3, -300 });
+			}
+			finally { GlobalConstant.ConfInventoryVij = Was; }
+		}
+
+		[Fact]
 		public void SaveInvVoucher_SundryNotAdjustedInPartyAmount_PostsToItsPartyAccount()
 		{
 			TestCompany.Open();

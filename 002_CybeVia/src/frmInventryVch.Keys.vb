@@ -168,7 +168,7 @@ Partial Public Class frmInventryVch
     End Sub
     Private Sub SaveInvVch(ByVal WithConsumed As Boolean)
         If txtSaleType.ContainsFocus Then txtSaleType_Text_Validate(txtSaleType, EventArgs.Empty) ' a type picked in its list and saved from its box (F2) taxes the lines, as leaving the box does
-        If InventryVchtype = 11 Or InventryVchtype = 4 Or InventryVchtype = 39 Then MC_Setting() ' each line's stock account, for Accounting in Pure Inventory Vouchers
+        If GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch And (InventryVchtype = 11 Or InventryVchtype = 4 Or InventryVchtype = 39) Then MC_Setting() ' each line's stock account, for Accounting in Pure Inventory Vouchers
         CvsetLoadDataFromInsertGrid(1000)
         If WithConsumed Then CvsetLoadDataFromInsertGrid_Consumed(1000)
         If vchData.GridInfo Is Nothing OrElse vchData.GridInfo(0).ItemCode = 0 Then

@@ -206,17 +206,16 @@ Partial Public Class frmInventryVch
                                     UpdateFormTotalLabel(True)
                                 Else
                                     ' Tax-exclusive pricing with IGST. The tax is added on top of
-                                    ' ListPriceMU times MainQty, so 1000 at 18% gives IGST 180 and
-                                    ' NetAmt 1180. AmtBeforeTax comes from NetPriceAllUnit, not
-                                    ' ListPriceMU.
+                                    ' AmtBeforeTax, NetPriceAllUnit times MainQty, so 1000 at 18%
+                                    ' gives IGST 180 and NetAmt 1180.
                                     If (STypes.TaxInclu = False And STypes.TaxType = 2 And STypes.Region = 1) Then
                                         strSqlQueBatch = ""
                                         strSqlQueBatch = "UPDATE tran2 set IGSTPer = ItemOrginalTaxCategory_IGST , CGSTPer = 0, SGSTPer = 0  , IGSTAmt = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 )  , CGSTAmt =0 , SGSTAmt = 0 , GSTIGST_AMT = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 ), GSTCGST_AMT = 0 , GSTSGST_AMT = 0 , IGSTAmt_MultiCurr = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 ) * CurrencyRate , CGSTAmt_MultiCurr = 0 , SGSTAmt_MultiCurr = 0 , GSTIGST = ItemOrginalTaxCategory_IGST , GSTCGST = ItemOrginalTaxCategory_CGST, GSTSGST = ItemOrginalTaxCategory_SGST "
                                         strSqlQueBatch = strSqlQueBatch & " , AmtBeforeTax = NetPriceAllUnit * MainQty, Amount = 0 , NetAmt = (ListPriceMU * MainQty ) +  (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 ) , TaxAmt = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 ) , AmtBeforTax_MultiCurr = (NetPriceAllUnit * MainQty) * CurrencyRate , TaxAmt_MultiCurr   = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 )  * CurrencyRate where  FormID = '" & FormID & "'"
                                         GlobalConstant.C_EQ.RunTmpSqlQueryExecute(strSqlQueBatch, 1)
-                                        ' The line entry rounds the tax to 2 places, so the tax columns are rounded and NetAmt is
-                                        ' built again from the rounded tax.
-                                        GlobalConstant.KP_Query("UPDATE tran2 set IGSTAmt = Round(IGSTAmt, 2), GSTIGST_AMT = Round(GSTIGST_AMT, 2), IGSTAmt_MultiCurr = Round(IGSTAmt_MultiCurr, 2), TaxAmt = Round(TaxAmt, 2), TaxAmt_MultiCurr = Round(TaxAmt_MultiCurr, 2), NetAmt = ListPriceMU * MainQty + Round(TaxAmt, 2) where FormID = ?", 2, FormID)
+                                        ' The line entry taxes the amount before tax (after the line's discount) and rounds the tax
+                                        ' to 2 places, so the tax columns are worked again on it and NetAmt is built from them.
+                                        GlobalConstant.KP_Query("UPDATE tran2 set IGSTAmt = Round(AmtBeforeTax * ItemOrginalTaxCategory_IGST/100, 2), GSTIGST_AMT = Round(AmtBeforeTax * ItemOrginalTaxCategory_IGST/100, 2), IGSTAmt_MultiCurr = Round(AmtBeforeTax * ItemOrginalTaxCategory_IGST/100 * CurrencyRate, 2), TaxAmt = Round(AmtBeforeTax * ItemOrginalTaxCategory_IGST/100, 2), TaxAmt_MultiCurr = Round(AmtBeforeTax * ItemOrginalTaxCategory_IGST/100 * CurrencyRate, 2), NetAmt = AmtBeforeTax + Round(AmtBeforeTax * ItemOrginalTaxCategory_IGST/100, 2) where FormID = ?", 2, FormID)
                                         ' Summary TaxAmt here is NetAmt less IGST and cess, so
                                         ' 1180 - 180 = 1000.
                                         strSqlQueBatch = "UPDATE   GSTSummary g, " _
@@ -237,9 +236,9 @@ Partial Public Class frmInventryVch
                                             ' values do not survive.
                                             strSqlQueBatch = strSqlQueBatch & " , AmtBeforeTax = NetPriceAllUnit * MainQty, Amount = 0  , TaxAmt = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 ) , AmtBeforTax_MultiCurr = (NetPriceAllUnit * MainQty) * CurrencyRate , TaxAmt_MultiCurr   = (ListPriceMU * MainQty * ItemOrginalTaxCategory_IGST/100 )  * CurrencyRate where  FormID = '" & FormID & "'"
                                             GlobalConstant.C_EQ.RunTmpSqlQueryExecute(strSqlQueBatch, 1)
-                                            ' The line entry rounds each tax to 2 places, so TaxAmt and NetAmt below are built from
-                                            ' the rounded taxes.
-                                            GlobalConstant.KP_Query("UPDATE tran2 set CGSTAmt = Round(CGSTAmt, 2), SGSTAmt = Round(SGSTAmt, 2), GSTCGST_AMT = Round(GSTCGST_AMT, 2), GSTSGST_AMT = Round(GSTSGST_AMT, 2), CGSTAmt_MultiCurr = Round(CGSTAmt_MultiCurr, 2), SGSTAmt_MultiCurr = Round(SGSTAmt_MultiCurr, 2) where FormID = ?", 2, FormID)
+                                            ' The line entry taxes the amount before tax (after the line's discount) and rounds each
+                                            ' tax to 2 places, so TaxAmt and NetAmt below are built from those taxes.
+                                            GlobalConstant.KP_Query("UPDATE tran2 set CGSTAmt = Round(AmtBeforeTax * ItemOrginalTaxCategory_CGST/100, 2), SGSTAmt = Round(AmtBeforeTax * ItemOrginalTaxCategory_SGST/100, 2), GSTCGST_AMT = Round(AmtBeforeTax * ItemOrginalTaxCategory_CGST/100, 2), GSTSGST_AMT = Round(AmtBeforeTax * ItemOrginalTaxCategory_SGST/100, 2), CGSTAmt_MultiCurr = Round(AmtBeforeTax * ItemOrginalTaxCategory_CGST/100 * CurrencyRate, 2), SGSTAmt_MultiCurr = Round(AmtBeforeTax * ItemOrginalTaxCategory_SGST/100 * CurrencyRate, 2) where FormID = ?", 2, FormID)
                                             ' This reads CGSTAmt and SGSTAmt from the statement
                                             ' above, so it must follow it. 90 + 90 gives TaxAmt
                                             ' 180, and NetAmt = AmtBeforeTax + 180.

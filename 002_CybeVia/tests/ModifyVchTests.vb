@@ -41,7 +41,8 @@ Public Class ModifyVchTests
         End Using
     End Sub
     ' Sales > Modify, Enter on the sale's unchanged Sale Type (L/GST-ItemWise): the line the type taxes again (ChangeTypeToGst)
-    ' keeps the taxes its entry rounded, 6 x 189.95 at 2.5% CGST and 2.5% SGST: 28.49 each, net 1196.68.
+    ' keeps the taxes its entry rounded, 6 x 189.95 at 2.5% CGST and 2.5% SGST: 28.49 each, net 1196.68; a line of 10 x 100
+    ' with a 10% discount is taxed on its 900 before tax: 22.50 each, net 945.
     <Fact>
     Public Sub LineRetaxedBySaleType_KeepsItsRoundedTaxesAndNetAmount()
         TestCompany.Open()
@@ -51,6 +52,7 @@ Public Class ModifyVchTests
         F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1183, 0))
         ' The line's working row with the item's own rates.
         GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, ListPriceMU, NetPriceAllUnit, CurrencyRate, ItemOrginalTaxCategory_IGST, ItemOrginalTaxCategory_CGST, ItemOrginalTaxCategory_SGST) values ('MVRT', 0, 6, 189.95, 189.95, 1, 5, 2.5, 2.5)", 2)
+        GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, ListPriceMU, NetPriceAllUnit, CurrencyRate, ItemOrginalTaxCategory_IGST, ItemOrginalTaxCategory_CGST, ItemOrginalTaxCategory_SGST) values ('MVRT', 1, 10, 100, 90, 1, 5, 2.5, 2.5)", 2)
         Using T As New Timer With {.Interval = 200}
             ' The screen's reload of a row this bare reports the first column it lacks; that message is closed.
             AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
@@ -61,7 +63,9 @@ Public Class ModifyVchTests
                 F.Dispose()
             End Try
         End Using
-        Dim Line As ADODB.Recordset = GlobalConstant.KP_Query("Select CGSTAmt, SGSTAmt, TaxAmt, NetAmt from Tran2 where FormID = 'MVRT'", 2)
+        Dim Line As ADODB.Recordset = GlobalConstant.KP_Query("Select CGSTAmt, SGSTAmt, TaxAmt, NetAmt from Tran2 where FormID = 'MVRT' order by SrNo", 2)
         Assert.Equal({28.49, 28.49, 56.98, 1196.68}, {"CGSTAmt", "SGSTAmt", "TaxAmt", "NetAmt"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
+        Line.MoveNext()
+        Assert.Equal({22.5, 22.5, 45, 945}, {"CGSTAmt", "SGSTAmt", "TaxAmt", "NetAmt"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
     End Sub
 End Class

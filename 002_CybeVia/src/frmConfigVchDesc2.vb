@@ -692,6 +692,7 @@ Public Class frmConfigVchDesc2
     Private Sub txtNoAddFld_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
         If KpGridV1.Grid.ColumnCount = 0 Then KpGridV1.Grid.ColumnCount = 2
         KpGridV1.Grid.RowCount = Math.Max(0, CInt(Val(txtNoAddFld.TextBox1.Text)))
+        tmpNoAddFld = KpGridV1.Grid.RowCount
         For Each r As DataGridViewRow In KpGridV1.Grid.Rows
             r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
         Next
@@ -854,7 +855,6 @@ Public Class frmConfigVchDesc2
     Private Sub ListYesNo_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListYesNo.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             EnterKey_GridList = True
-            EnterKey_NotValid = True
 
             ListYesNo.TextBox1.Text = ListYesNo.ListBox1.Text
             KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(1)

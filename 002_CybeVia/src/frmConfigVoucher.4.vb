@@ -23,6 +23,7 @@ Partial Public Class frmConfigVoucher
     Private Sub txtItmDesc_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItmDesc.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             If txtItmDesc.TextBox1.Text = "Y" Then
+                CompInfo.EnterKey_NotValid = True
                 cmdConfigDesc.Visible = True
                 cmdConfigDesc_Click(sender, e)
             Else

@@ -41,4 +41,21 @@ Public Class SeriesSwitchesTests
         Assert.Equal("1", Ser.udtMasterConfigDesFld.NoofAddFld)
         Assert.Equal("Shade", Ser.udtMasterConfigDesFld.AFields(0).Caption)
     End Sub
+
+    ' The description setup by keyboard: Enter on the second line's caption keeps it, and Enter on a Y/N cell leaves
+    ' the next caption's Enter free to move on to its Y/N cell.
+    <Fact>
+    Public Sub DescriptionSetup_EnterKeepsTheSecondCaption_AndTheYNEnterLeavesTheNextEnterFree()
+        CompInfo.EnterKey_NotValid = False
+        Using F As New CybeVia.frmConfigVchDesc2
+            F.txtNoAddFld.TextBox1.Text = "2"
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(1).Cells(0)
+            F.txtDescription.TextBox1.Text = "Size"
+            GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.txtDescription.TextBox1, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Size", CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigDesFld.AFields(1).Caption)
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(1).Cells(1)
+            GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.ListYesNo.TextBox1, {New KeyEventArgs(Keys.Enter)})
+            Assert.False(CompInfo.EnterKey_NotValid)
+        End Using
+    End Sub
 End Class

@@ -1291,6 +1291,8 @@ Partial Public Class frmInventryVch
         ElseIf STypes.Region = 1 And STypes.TaxType = 2 And STypes.TaxInclu = False Then
             ' For tax-exclusive and Region 1, the tax is added on top: 1000 x 18 / 100 = 180. The
             ' net amount becomes 1000 + 180 = 1180.
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = 0
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = 0
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTPer).Value) / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTPer).Value) / 100, 2)
@@ -1299,6 +1301,7 @@ Partial Public Class frmInventryVch
         ElseIf STypes.Region = 0 And STypes.TaxType = 2 And STypes.TaxInclu = False Then
             ' For tax-exclusive and Region 0, CGST and SGST are each 1000 x 9 / 100 = 90. The net
             ' amount becomes 1180.
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value = 0
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value) / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)

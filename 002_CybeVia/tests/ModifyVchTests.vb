@@ -68,4 +68,31 @@ Public Class ModifyVchTests
         Line.MoveNext()
         Assert.Equal({22.5, 22.5, 45, 945}, {"CGSTAmt", "SGSTAmt", "TaxAmt", "NetAmt"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
     End Sub
+    ' Sales > Add on L/GST-ItemWise, a line of 10 of an item at 5% GST whose Net Amt is typed as 850 (GridCellEditCalculate,
+    ' its tax dialog closed): CGST and SGST 21.25 each on the 850, tax 42.50, and no IGST on the local line.
+    <Fact>
+    Public Sub NetAmtTypedOnALocalLine_GivesCGSTAndSGSTWithoutIGST()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Net Towel", .MCName = 201}, Nothing, Nothing)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1183, 0))
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                For Each C In {"ItmName", "Qty", "MainQty", "NetPriceAllUnit", "NetAmt", "TaxAmt", "IGSTPer", "CGSTPer", "SGSTPer"}.Zip(New Object() {"Net Towel", 10, 10, 90, 850, 0, 5, 2.5, 2.5}, Function(N, V) New With {N, V})
+                    Row.Cells(Tag("GrdTag_" & C.N)).Value = C.V
+                Next
+                F.KpGridW1.Grid.CurrentCell = Row.Cells(Tag("GrdTag_NetAmt"))
+                F.GetType().GetMethod("GridCellEditCalculate", Flags).Invoke(F, {Tag("GrdTag_NetAmt"), 0, True})
+                Assert.Equal({0, 21.25, 21.25, 42.5}, {"IGSTAmt", "CGSTAmt", "SGSTAmt", "TaxAmt"}.Select(Function(C) CDbl(Row.Cells(Tag("GrdTag_" & C)).Value)))
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -812,6 +812,7 @@ Line_Err:
     Private Sub txtNoAddFld_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs)
         If KpGridV1.Grid.ColumnCount = 0 Then KpGridV1.Grid.ColumnCount = 3
         KpGridV1.Grid.RowCount = Math.Max(0, CInt(Val(txtNoAddFld.TextBox1.Text)))
+        tmpNoAddFld = KpGridV1.Grid.RowCount
         For Each r As DataGridViewRow In KpGridV1.Grid.Rows
             r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
         Next

@@ -58,4 +58,16 @@ Public Class SeriesSwitchesTests
             Assert.False(CompInfo.EnterKey_NotValid)
         End Using
     End Sub
+
+    ' The additional field setup by keyboard: Enter on the second field's caption keeps it.
+    <Fact>
+    Public Sub AddFieldSetup_EnterKeepsTheSecondCaption()
+        Using F As New CybeVia.frmAddFldConfig
+            F.txtNoAddFld.TextBox1.Text = "2"
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(1).Cells(0)
+            F.txtDescription.TextBox1.Text = "Driver"
+            GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.txtDescription.TextBox1, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Driver", CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.AFields(1).Caption)
+        End Using
+    End Sub
 End Class

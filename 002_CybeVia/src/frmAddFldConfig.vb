@@ -546,7 +546,7 @@ Line_Err:
 
         txtNoAddFld.TextBox1.Text = NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.NoofAddFld
         ' A saved count of 0 is shown as 1, so the dialog always offers at least one field.
-        If txtNoAddFld.TextBox1.Text = 0 Then txtNoAddFld.TextBox1.Text = 1
+        If Val(txtNoAddFld.TextBox1.Text) = 0 Then txtNoAddFld.TextBox1.Text = 1
         txtChar.TextBox1.Text = 15
         txtSpcFormula.TextBox1.Text = MasterTrueFalse2YesNo(NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.SpcFormula)
         txtFormula.TextBox1.Text = NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.FormulaString

@@ -59,10 +59,13 @@ Public Class SeriesSwitchesTests
         End Using
     End Sub
 
-    ' The additional field setup by keyboard: Enter on the second field's caption keeps it.
+    ' The additional field setup by keyboard: it opens on a series without fields, and Enter on the second field's caption keeps it.
     <Fact>
     Public Sub AddFieldSetup_EnterKeepsTheSecondCaption()
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.NoofAddFld = Nothing
         Using F As New CybeVia.frmAddFldConfig
+            F.Show()
+            Assert.Equal("1", F.txtNoAddFld.TextBox1.Text)
             F.txtNoAddFld.TextBox1.Text = "2"
             F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(1).Cells(0)
             F.txtDescription.TextBox1.Text = "Driver"

@@ -189,13 +189,13 @@ namespace GALRAZO
 		{
 			public udtMConfigAddFldRow[] AFields;
 			public double BlankDefValue;
-			public double DefOperatorValue;
+			public string DefOperatorValue;
 			public bool EnableMultiline;
 			public string FormulaString;
 			public string FormulaStringThrough;
 			public long MasterCode;
 			public string NoofAddFld;
-			public long SetCountSrNo;
+			public string SetCountSrNo;
 			public bool ShowInItmMasterAddField;
 			public bool SpcFormula;
 		}

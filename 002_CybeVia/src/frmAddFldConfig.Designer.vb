@@ -499,7 +499,6 @@ Partial Class frmAddFldConfig
         Me.KpGridV1.Name = "KpGridV1"
         Me.KpGridV1.Size = New System.Drawing.Size(760, 113)
         Me.KpGridV1.TabIndex = 2
-        Me.KpGridV1.Visible = False
         '
         'frmAddFldConfig
         '

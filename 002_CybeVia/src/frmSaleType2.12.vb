@@ -12,12 +12,9 @@ Partial Public Class frmSaleType2
     End Function
     ' A txtTypeTrans list text as the transaction kind it names, as MasterConstant2StringSTPTTypeTrans reads it back; any other text is Stock Transfer.
     Private Function MasterString2ConstantSTPTTypeTrans(ByVal TypeTrans As String) As Long
-        Select Case TypeTrans
-            Case "Others" : Return STPTTypeTrans_Others
-            Case "Export (Normal)", "Import (Normal)" : Return STPTTypeTrans_ExportNormal
-            Case "Deemed Export" : Return STPTTypeTrans_DeemedExport
-            Case "Sez Unit" : Return STPTTypeTrans_SezUnit
-        End Select
+        For Kind As Long = STPTTypeTrans_Others To STPTTypeTrans_SezUnit
+            If MasterConstant2StringSTPTTypeTrans(Kind) = TypeTrans Then Return Kind
+        Next
         Return STPTTypeTrans_StockTransfer
     End Function
 End Class

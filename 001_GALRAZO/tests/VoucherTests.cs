@@ -23,6 +23,14 @@ namespace GALRAZO.Tests
 			return Vch;
 		}
 
+		// A new account of that name under Sundry Debtors (116).
+		static long Debtor(string Name)
+		{
+			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
+			MD.Name = Name; MD.PrintName = Name; MD.AliasName = ""; MD.ParentGrp = 116;
+			return MasterStuctures.SaveAllMaster(MD, 2);
+		}
+
 		// The voucher's posting rows, in order: each account (mastercode1) and its amount.
 		static void AssertPostings(ADODB.Recordset rs, params double[][] Want)
 		{
@@ -106,9 +114,7 @@ namespace GALRAZO.Tests
 		public void SaveInvVoucher_SaleWithCashSettlement_PostsTheCashOffTheParty()
 		{
 			TestCompany.Open();
-			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
-			MD.Name = "Settled Party"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116;
-			long Party = MasterStuctures.SaveAllMaster(MD, 2);
+			long Party = Debtor("Settled Party");
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(1000, 10);
 			Vch.Party = Party; Vch.GridInfo[0].NetAmt = 1000; Vch.GridInfo[0].AccPostName = "4";
 			Vch.udtVchSettlementDet.AccountCash = "1083"; Vch.udtVchSettlementDet.AmtCash = 500;
@@ -141,11 +147,8 @@ namespace GALRAZO.Tests
 		public void SaveInvVoucher_SundryNotAdjustedInPartyAmount_PostsToItsPartyAccount()
 		{
 			TestCompany.Open();
-			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
-			MD.Name = "Freight Recovered"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116;
-			long Freight = MasterStuctures.SaveAllMaster(MD, 2);
-			MD.Name = "Freight Payable"; MD.PrintName = MD.Name;
-			long Payable = MasterStuctures.SaveAllMaster(MD, 2);
+			long Freight = Debtor("Freight Recovered");
+			long Payable = Debtor("Freight Payable");
 			MasterConfig.udtMasterBillSundry BS = default(MasterConfig.udtMasterBillSundry);
 			BS.Name = "Freight Out"; BS.PrintName = BS.Name; BS.AliasName = ""; BS.Type = GlobalConstant.BSType_Additive;
 			BS.SaleAffectAccounting = true; BS.SaleSpcPartyHere = true; BS.SalePartyHeadPost = Payable;   // not adjusted in the party amount

@@ -156,17 +156,37 @@ Partial Class frmGridViewReportLst
     End Function
 
     ' Stock value at the end of day D: each item's quantity (master opening V2 and its stock lines, as the stock status
-    ' counts them) at the weighted average cost of its opening value V3 and inward lines (V45, the value before tax).
+    ' counts them) by the company's Stock Valuation Method (the item's own, V56, with Separate Stock Valuation Method for
+    ' Items): Weighted Average at the average cost of its opening value V3 and inward lines (V45, the value before tax),
+    ' the others as ValueByMethod gives.
     Friend Shared Function StockValue(ByVal D As Date, Optional ByVal Conn As ADODB.Connection = Nothing) As Double
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(Conn, GlobalConntion.KP_DBFY_Conn), "Select M.V2, M.V3, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(Conn, GlobalConntion.KP_DBFY_Conn), "Select M.code, M.V2, M.V3, M.V31, M.V56, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
             "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", D, D, D)
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("Q").Value & ""), InQ As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("InQ").Value & "")
-            If Q <> 0 AndAlso InQ <> 0 Then Tot += Q * (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ
+            Dim Mth As Integer = If(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems, Val(rs.Fields("V56").Value & ""), GlobalConstant.ConfInventoryVij.StkValueMethod)
+            If Q <> 0 AndAlso InQ <> 0 Then Tot += If(Mth = StkValuation_Weighted_Average, Q * (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ, ValueByMethod(If(Conn, GlobalConntion.KP_DBFY_Conn), rs, D, Mth, Q, (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ))
             rs.MoveNext()
         Loop
         Return Math.Round(Tot, 2)
+    End Function
+
+    ' Value of Q of the item of row M at the end of day D by method Mth, from its stock lines latest first (price: V45 by
+    ' quantity): FIFO the latest inward lines that make up Q, the rest at the master opening's price (V3 / V2); Last
+    ' Purchase, Last Sale and Last Qty. In all of Q at the price of the last purchase, sale or inward line; Self
+    ' Evaluation at the item's self valuation price V31. Where no such line is, at the average cost Avg.
+    Private Shared Function ValueByMethod(ByVal Conn As ADODB.Connection, ByVal M As ADODB.Recordset, ByVal D As Date, ByVal Mth As Integer, ByVal Q As Double, ByVal Avg As Double) As Double
+        If Mth = StkValuation_Self_Evaluation Then Return Q * Val(M.Fields("V31").Value & "")
+        Dim L As ADODB.Recordset = GlobalConstant.KP_Query(Conn, "Select T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as N, T.V45, V.vchtype From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = ?" & StkCond & " Order By T.dated Desc, T.vchcode Desc, T.SrNo Desc", M.Fields("code").Value, D)
+        Dim Left As Double = Q, V As Double = 0
+        Do While Not L.EOF AndAlso Left > 0
+            Dim N As Double = Val(L.Fields("N").Value & ""), T As Integer = Val(L.Fields("vchtype").Value & ""), P As Double = If(N = 0, 0, Val(L.Fields("V45").Value & "") / Math.Abs(N))
+            If (Mth = StkValuation_Last_Purchase AndAlso T = GlobalConstant.PURCHASE) OrElse (Mth = StkValuation_Last_Sale AndAlso T = GlobalConstant.SALE) OrElse (Mth = StkValuation_Last_Qty_In AndAlso N > 0) Then Return Q * P
+            If Mth = StkValuation_FIFO AndAlso N > 0 Then V += Math.Min(Left, N) * P : Left -= Math.Min(Left, N)
+            L.MoveNext()
+        Loop
+        Return V + Left * If(Mth = StkValuation_FIFO AndAlso Val(M.Fields("V2").Value & "") <> 0, Val(M.Fields("V3").Value & "") / Val(M.Fields("V2").Value & ""), Avg)
     End Function
 
     Private Const StkCond As String = " And T.trantype = 1 And T.dated <= ? And Not (V.Cancelled <> 0) And (V.vchtype In (5,8,6,11,4,0,40,41) Or (V.vchtype In (2,10,9,3) And V.vchcode Not In (Select vchcode From Tran1 Where AdjRecType In (25, 8))))"

@@ -165,8 +165,8 @@ Partial Class frmGridViewReportLst
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("Q").Value & ""), InQ As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("InQ").Value & "")
-            Dim Mth As Integer = If(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems, Val(rs.Fields("V56").Value & ""), GlobalConstant.ConfInventoryVij.StkValueMethod)
-            If Q <> 0 AndAlso InQ <> 0 Then Tot += If(Mth = StkValuation_Weighted_Average, Q * (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ, ValueByMethod(If(Conn, GlobalConntion.KP_DBFY_Conn), rs, D, Mth, Q, (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ))
+            Dim Avg As Double = (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ, Mth As Integer = If(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems, Val(rs.Fields("V56").Value & ""), GlobalConstant.ConfInventoryVij.StkValueMethod)
+            If Q <> 0 AndAlso InQ <> 0 Then Tot += If(Mth = StkValuation_Weighted_Average, Q * Avg, ValueByMethod(If(Conn, GlobalConntion.KP_DBFY_Conn), rs, D, Mth, Q, Avg))
             rs.MoveNext()
         Loop
         Return Math.Round(Tot, 2)

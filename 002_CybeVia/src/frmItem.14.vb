@@ -372,7 +372,7 @@ Partial Public Class frmItem
         udtItem.SerialNoWise = MasterYesNo2TrueFalse(txtSerialWise.TextBox1.Text)
         udtItem.BatchWise = MasterYesNo2TrueFalse(txtBatchDetails.TextBox1.Text)
         udtItem.ExpiryDays = Val(txtBatchDayExpiry.TextBox1.Text)
-        udtItem.StkValueMethod = Math.Max(txtStkValuation.ListBox1.SelectedIndex, 0)
+        udtItem.StkValueMethod = Math.Max(txtStkValuation.ListBox1.SelectedIndex, 0) : udtItem.SpcStkValueMethod = MasterYesNo2TrueFalse(txtStkValMethod.TextBox1.Text)
         udtItem.SpcSalesAcc = MasterYesNo2TrueFalse(txtSpcSaleAcc.TextBox1.Text)
         udtItem.SalesAccName = C_MS.MasterName2Code(txtSaleAcc.TextBox1.Text.Replace("'", "''"), 2, 0)
         udtItem.SpcPurcAcc = MasterYesNo2TrueFalse(txtSpcPurAcc.TextBox1.Text)

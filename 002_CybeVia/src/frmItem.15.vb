@@ -40,7 +40,7 @@ Partial Public Class frmItem
         ReDim Preserve udtMasterItemCriticalDetails(999)
         txtParameter.TextBox1.Text = YN(I.ParameterDet) : txtSerialWise.TextBox1.Text = YN(I.SerialNoWise)
         txtBatchDetails.TextBox1.Text = YN(I.BatchWise)
-        txtBatchDayExpiry.TextBox1.Text = I.ExpiryDays : Lst(txtStkValuation, I.StkValueMethod)
+        txtBatchDayExpiry.TextBox1.Text = I.ExpiryDays : Lst(txtStkValuation, I.StkValueMethod) : txtStkValMethod.TextBox1.Text = YN(I.SpcStkValueMethod)
         txtSpcSaleAcc.TextBox1.Text = YN(I.SpcSalesAcc) : txtSaleAcc.TextBox1.Text = Nm(Val(I.SalesAccName))
         txtSpcPurAcc.TextBox1.Text = YN(I.SpcPurcAcc) : txtPurAccount.TextBox1.Text = Nm(Val(I.PurAccName))
         txtSaleAccYesNo.TextBox1.Text = YN(I.SpcSalesAccYesNo) : txtPurAccYesNo.TextBox1.Text = YN(I.SpcPurcAccYesNo)

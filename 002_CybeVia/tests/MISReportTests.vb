@@ -31,15 +31,16 @@ Public Class MISReportTests
     End Sub
 
     ' The closing stock (as the Balance Sheet and P&L take it on 30-04-2024) that the two items of Tag add, with the company's
-    ' Stock Valuation Method Company, or the items' own (Green, Kettle) where ItemWise: a Green Tea Pack of 40 opening at
-    ' 6000, 20 bought at 148.75 and 12 sold; a Tea Kettle of 10 opening at 4000, 6 bought at 415.50 and 5 sold.
-    Private Shared Function TeaStock(ByVal Tag As String, ByVal Company As Integer, ByVal ItemWise As Boolean, Optional ByVal Green As Integer = 0, Optional ByVal Kettle As Integer = 0) As Double
+    ' Stock Valuation Method Company, or the items' own (Green, Kettle) where ItemWise and the item's switch (the Green's
+    ' always, the Kettle's KettleOwn) is on: a Green Tea Pack of 40 opening at 6000, 20 bought at 148.75 and 12 sold; a
+    ' Tea Kettle of 10 opening at 4000, 6 bought at 415.50 and 5 sold.
+    Private Shared Function TeaStock(ByVal Tag As String, ByVal Company As Integer, ByVal ItemWise As Boolean, Optional ByVal Green As Integer = 0, Optional ByVal Kettle As Integer = 0, Optional ByVal KettleOwn As Boolean = True) As Double
         Dim Party As Long = AdvanceReportTests.Masters(Tag)(1), Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
         GlobalConstant.ConfInventoryVij.StkValueMethod = Company : GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems = ItemWise
         Try
             Dim Was As Double = frmGridViewReportLst.StockValue(New Date(2024, 4, 30))
-            For Each I In {New Object() {" Green Tea Pack", 40, 6000, 20, 2975, 12, Green}, New Object() {" Tea Kettle", 10, 4000, 6, 2493, 5, Kettle}}
-                MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = Tag & I(0), .MCName = 201, .MainOpnBal = I(1), .MainOpnStkValue = I(2), .StkValueMethod = I(6)}, Nothing, Nothing)
+            For Each I In {New Object() {" Green Tea Pack", 40, 6000, 20, 2975, 12, Green, True}, New Object() {" Tea Kettle", 10, 4000, 6, 2493, 5, Kettle, KettleOwn}}
+                MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = Tag & I(0), .MCName = 201, .MainOpnBal = I(1), .MainOpnStkValue = I(2), .StkValueMethod = I(6), .SpcStkValueMethod = I(7)}, Nothing, Nothing)
                 Dim M As Long() = {CLng(TestCompany.Rows("Select Code from Master1 where Name = '" & Tag & I(0) & "'").Fields("Code").Value), Party}
                 Save(2, New Date(2024, 4, 10), M, I(3), I(4)) : Save(9, New Date(2024, 4, 20), M, I(5), I(5) * 500)
             Next
@@ -57,8 +58,9 @@ Public Class MISReportTests
 
     <Fact>
     Public Sub ClosingStock_ItemWise_EachItemTakesItsOwnMethod()
-        ' The company's Weighted Average gives way to the items' own: 48 x 148.75 (Last Purchase) + 4493 (FIFO).
-        Assert.Equal(11633.0, TeaStock("StkItem", 3, True, 1, 0))
+        ' The company's FIFO gives way to the Green's own Last Purchase (48 x 148.75); the Kettle, its switch N, keeps the
+        ' company's FIFO (4493), not its own Weighted Average (4463.94).
+        Assert.Equal(11633.0, TeaStock("StkItem", 0, True, 1, 3, False))
     End Sub
 
     <Fact>

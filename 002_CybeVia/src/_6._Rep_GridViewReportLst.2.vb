@@ -160,12 +160,12 @@ Partial Class frmGridViewReportLst
     ' Items and the item's own switch B19 on): Weighted Average at the average cost of its opening value V3 and inward
     ' lines (V45, the value before tax), the others as ValueByMethod gives.
     Friend Shared Function StockValue(ByVal D As Date, Optional ByVal Conn As ADODB.Connection = Nothing) As Double
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(Conn, GlobalConntion.KP_DBFY_Conn), "Select M.code, M.V2, M.V3, M.V31, M.V56, M.B19, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(Conn, GlobalConntion.KP_DBFY_Conn), "Select M.code, M.V2, M.V3, M.V31, M.V56, (M.B19 <> 0) as Own, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
             "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", D, D, D)
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("Q").Value & ""), InQ As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("InQ").Value & "")
-            Dim Avg As Double = (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ, Mth As Integer = If(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems AndAlso rs.Fields("B19").Value, Val(rs.Fields("V56").Value & ""), GlobalConstant.ConfInventoryVij.StkValueMethod)
+            Dim Avg As Double = (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ, Mth As Integer = If(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems AndAlso Val(rs.Fields("Own").Value & "") <> 0, Val(rs.Fields("V56").Value & ""), GlobalConstant.ConfInventoryVij.StkValueMethod)
             If Q <> 0 AndAlso InQ <> 0 Then Tot += If(Mth = StkValuation_Weighted_Average, Q * Avg, ValueByMethod(If(Conn, GlobalConntion.KP_DBFY_Conn), rs, D, Mth, Q, Avg))
             rs.MoveNext()
         Loop

@@ -29,15 +29,13 @@ Partial Public Class frmConfigVoucher
         SeriesListEntry(txtListItemSorting, Ser.ListItemSorting)
         txtSpcItmDis.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(Ser.ItmDiscMaster)
         txtSpcItmMarkup.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(Ser.ItmMarkMaster)
-        ' Each switch that is on offers its setup's button, as when it is set on.
-        cmdConfigRndOff.Visible = txtAutoRound.Visible And Ser.AutoRoundOff
-        cmdZeroValidation.Visible = txtZeroValidation.Visible And Ser.ConfigZeroValidation
-        cmdEnableImage.Visible = txtEnableImage.Visible And Ser.EnableImage
-        cmdPrintInvASave.Visible = txtPrintSalesInv.Visible And Ser.PrintSalesInv
-        cmdPrintAccounts.Visible = txtPrintAccount.Visible And Ser.PrintAccount
-        cmdPrintInventory.Visible = txtPrintInvent.Visible And Ser.PrintInvent
-        cmdSendRALBETO.Visible = txtSendRALBETO.Visible And Ser.SendRALBETO
-        cmdSendEMail.Visible = txtSendEMail.Visible And Ser.SendEMail
+        ' Each switch that is on offers its setup's button or list, as when it is set on (the layout has shown the rows, though
+        ' they are not yet on screen).
+        cmdConfigRndOff.Visible = Ser.AutoRoundOff : cmdZeroValidation.Visible = Ser.ConfigZeroValidation : cmdEnableImage.Visible = Ser.EnableImage
+        cmdPrintInvASave.Visible = Ser.PrintSalesInv : cmdPrintAccounts.Visible = Ser.PrintAccount : cmdPrintInventory.Visible = Ser.PrintInvent
+        cmdSendRALBETO.Visible = Ser.SendRALBETO : cmdSendEMail.Visible = Ser.SendEMail
+        txtSpcItmDis.Visible = Ser.ItmDiscount And GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount
+        txtSpcItmMarkup.Visible = Ser.ItmMarkup And GlobalConstant.ConfInventoryVij.EnableItemWiseMarkup
     End Sub
 
     ' The screen's switches, with the setups their dialogs left in NewGlobalConstant.ConfVoucherSeries, kept with the series.

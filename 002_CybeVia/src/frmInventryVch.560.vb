@@ -13,9 +13,10 @@ Partial Public Class frmInventryVch
         SetAutoVchNo()
     End Sub
 
-    ' After a save, each print format of the series set to print after saving opens the print dialog for the saved
+    ' After a save, with the series' Print ... After Saving on, each print format of the series set to print after saving opens the print dialog for the saved
     ' voucher, as Alt+P does.
     Private Sub PrintAfterSave(ByVal VchCode As Long)
+        If Not VchSer.PrintSalesInv Then Exit Sub
         Dim P As MasterStuctures.udtConfigPrintOption = LoadVchSeries(tmpSeriescode).udtConfigPrintOpt
         Dim Prompt() As Boolean = {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}
         Dim Fmt() As String = {P.FormatName1, P.FormatName2, P.FormatName3, P.FormatName4, P.FormatName5}

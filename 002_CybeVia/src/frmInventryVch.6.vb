@@ -26,6 +26,7 @@ Partial Public Class frmInventryVch
         ' VchSer.EnableJobCardNo, together with the global flag, to offer job-card modes and
         ' Against Open Work Order. tmpSeriescode must already be set.
         VchSer = GlobalConstant.C_Config.LoadVoucherSeriesConfig(tmpSeriescode, "")
+        SeriesVchImages()
 
         ' Only the cash/credit list is cleared first. The price and reverse-charge lists are
         ' appended to, so running this again on the same form would repeat their entries.

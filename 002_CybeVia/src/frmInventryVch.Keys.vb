@@ -157,7 +157,7 @@ Partial Public Class frmInventryVch
     End Sub
 
     ' Save (cmdSave, run1 / run1_Consumed): the lines are read back from tran2 into vchData, the header is taken from
-    ' the form as loadChanges keeps it (the sale / purchase type as its box shows it, also one picked there with the mouse, without its Enter), the warnings run (CheckWarning_BeforeSave), the bill sundries are taken from
+    ' the form as loadChanges keeps it (the sale / purchase type as its box shows it, also one picked there with the mouse, without its Enter), the series' auto round off is added, the warnings run (CheckWarning_BeforeSave) and the series' prompt before saving asks, the bill sundries are taken from
     ' BSunInfo (BSunInfoToVchData) and the voucher is saved through SaveInvVoucher, with its consumed lines for the consumed-items save. A saved modification closes the form, a new
     ' entry starts a blank voucher.
     Private Sub EnterSaveNew()
@@ -169,6 +169,7 @@ Partial Public Class frmInventryVch
     Private Sub SaveInvVch(ByVal WithConsumed As Boolean)
         If txtSaleType.ContainsFocus Then txtSaleType_Text_Validate(txtSaleType, EventArgs.Empty) ' a type picked in its list and saved from its box (F2) taxes the lines, as leaving the box does
         If GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch And (InventryVchtype = 11 Or InventryVchtype = 4 Or InventryVchtype = 39) Then MC_Setting() ' each line's stock account, for Accounting in Pure Inventory Vouchers
+        SeriesAutoRoundOff()
         CvsetLoadDataFromInsertGrid(1000)
         If WithConsumed Then CvsetLoadDataFromInsertGrid_Consumed(1000)
         If vchData.GridInfo Is Nothing OrElse vchData.GridInfo(0).ItemCode = 0 Then
@@ -187,6 +188,7 @@ Partial Public Class frmInventryVch
         If txtMatCent.Visible Then loadChanges(HeaderMatCentre_ChangeIndex)
         If Not SettleVoucher() Then Exit Sub
         If CheckWarning_BeforeSave() = False Then Exit Sub
+        If Not SeriesAskSave() Then Exit Sub
         cmdSave.Enabled = False
         vchData.VchAmount = vchData.VchNetAmt
         BSunInfoToVchData()

@@ -128,6 +128,7 @@ GoToNextRow:
         Dim r As Integer = KpGridW1.Grid.CurrentRow.Index, c As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
         If Len(KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName).Value) = 0 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(r).Cells(GrdTag_ItmName) : Exit Sub
         SetParaCellTypes(r)
+        If SeriesZeroValue(c, Val(If(sender Is txtNumber, txtNumber.TextBox1.Text, KpGridW1.Grid.CurrentCell.Value & ""))) Then Exit Sub
         If (c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit) And sender IsNot txtNumber Then txtNumber.TextBox1.Text = KpGridW1.Grid.CurrentCell.Value
         If c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit Then Update_NetPriceAllUnit(r, c, False, Val(txtNumber.TextBox1.Text)) : Exit Sub
         If sender Is txtNumber Then

@@ -40,6 +40,27 @@ Partial Public Class frmInventryVch
         End With
     End Sub
 
+    ' Zero Value Validation of the series: a line's quantity, price or amount entered as zero, where its setup forbids it,
+    ' is refused with the item grid's message and the cell stays for another entry.
+    Private Function SeriesZeroValue(ByVal c As Integer, ByVal Entered As Double) As Boolean
+        If Not VchSer.ConfigZeroValidation Or Entered <> 0 Then Return False
+        Dim Msg As String = ""
+        With VchSer.udtConfigZeroValid
+            If .ZeroItemMainQty And (c = GrdTag_Qty Or c = GrdTag_MainQty Or c = GrdTag_AltQty Or c = GrdTag_SubQty) Then Msg = "Qty Should Not Be Zero "
+            If .ZeroItemMainPrice And (c = GrdTag_NetPriceAllUnit Or c = GrdTag_ListPriceAllUnit Or c = GrdTag_ListPriceMU) Then Msg = "Price Should Not Be Zero "
+            If .ZeroItemMainAmount And c = GrdTag_NetAmt Then Msg = "Amount Should Not Be Zero "
+        End With
+        If Msg = "" Then Return False
+        YesNoClick = 0
+        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+        frmMsgOk.lblTitle.Text = "Invalid Data !"
+        frmMsgOk.lblMsg.Text = Msg
+        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.Dispose()
+        KpGridW1.Focus()
+        Return True
+    End Function
+
     ' Prompt before saving the voucher of the series: the save goes on only when it is answered Yes.
     Private Function SeriesAskSave() As Boolean
         If Not VchSer.AskSaveVch Then Return True

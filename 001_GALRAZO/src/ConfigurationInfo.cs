@@ -1742,6 +1742,8 @@ namespace GALRAZO
 			Conf.udtConfigEnaSettle.AccountCard10 = Conf.udtConfigEnaSettle.AccountCashCredit;
 			Conf.udtMasterConfigAddFld.MasterCode = Code;
 			Conf.udtMasterConfigDesFld.MasterCode = Code;
+			// A series without a saved description setup has '' there: read with Val, as frmConfigVchDesc2 reads it, it has no description lines.
+			Conf.udtMasterConfigDesFld.NoofAddFld = Conversions.ToString(Conversion.Val(Conf.udtMasterConfigDesFld.NoofAddFld));
 			Conf.udtMConfigAccCreationFld.MasterCode = Code;
 			// The row arrays end one element past the last row, as the settings screens fill them.
 			Conf.udtMasterConfigAddFld.AFields = new udtMConfigAddFldRowSet[1];

@@ -272,6 +272,8 @@ Partial Public Class frmVchPackingList
                     End If
 
                     frmVchItemDesc.VchSer = VchSer
+                    ' The Tab that the list sends after this Enter would reach the dialog and move it off its first line to Ok.
+                    ListPackMaterial.StopValidListAfterEnter = True
                     frmVchItemDesc.ShowDialog(Me)
                     tmptestEnter_ProcessComplete = False
                     frmVchItemDesc.Dispose()

@@ -129,6 +129,10 @@ Public Class KPListDefault
             End If
         End If
     End Sub
+    ' As KPTextBox: an Alt+letter is the form's command (Mono sends it on as WM_SYSCHAR), never an entry typed.
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Return MyBase.ProcessKeyPreview(m) OrElse m.Msg = &H106
+    End Function
 
     Private Sub TextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyUp
         ' Emptying the box opens the list again, as on focus.

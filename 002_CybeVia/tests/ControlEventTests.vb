@@ -88,6 +88,18 @@ Public Class ControlEventTests
     End Sub
 
     <Fact>
+    Public Sub KPListDefault_AltLetterIsTheFormsShortcut_TheBoxKeepsItsValue()
+        Using c As New KPListDefault
+            c.ListBox1.Items.AddRange({"FIFO", "Self Evaluation"})
+            c.TextBox1.Text = "FIFO"
+            ' Alt+S as Mono hands it on after the form's KeyDown took it as Save
+            Dim args As Object() = {Message.Create(IntPtr.Zero, &H106, New IntPtr(AscW("s"c)), IntPtr.Zero)}
+            c.TextBox1.GetType().GetMethod("ProcessKeyMessage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, args)
+            Assert.Equal("FIFO", c.TextBox1.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KPListBox_TypingMovesHighlight_EnterTakesItAndValidates_LockedPassesNothing()
         Using c As New KPListBox
             c.ListBox1.Items.AddRange({"Cash", "Credit", "Debit"})

@@ -98,6 +98,11 @@ Partial Class KPListBox
         End If
     End Sub
 
+    ' As KPTextBox: an Alt+letter is the form's command (Mono sends it on as WM_SYSCHAR), never an entry typed.
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Return MyBase.ProcessKeyPreview(m) OrElse m.Msg = &H106
+    End Function
+
     Private Sub KPListBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Leave
         HideList()
         ' Leaving without Enter (a pick with the mouse, a click elsewhere) still lets the host check what the box holds, as KPListBoxText does.

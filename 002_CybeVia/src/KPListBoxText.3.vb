@@ -160,6 +160,10 @@ Partial Public Class KPListBoxText
             If (PickOnly Or I >= 0) And Not LBI.Visible Then LBI.Visible = True : bbbb()
         End If
     End Sub
+    ' As KPTextBox: an Alt+letter is the form's command (Mono sends it on as WM_SYSCHAR), never an entry typed.
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Return MyBase.ProcessKeyPreview(m) OrElse m.Msg = &H106
+    End Function
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
         LBI.Visible = False : LBA.Visible = False
         ' Leaving without Enter still lets the host check what was typed.

@@ -88,14 +88,17 @@ Public Class ControlEventTests
     End Sub
 
     <Fact>
-    Public Sub KPListDefault_AltLetterIsTheFormsShortcut_TheBoxKeepsItsValue()
-        Using c As New KPListDefault
-            c.ListBox1.Items.AddRange({"FIFO", "Self Evaluation"})
-            c.TextBox1.Text = "FIFO"
-            ' Alt+S as Mono hands it on after the form's KeyDown took it as Save
-            Dim args As Object() = {Message.Create(IntPtr.Zero, &H106, New IntPtr(AscW("s"c)), IntPtr.Zero)}
-            c.TextBox1.GetType().GetMethod("ProcessKeyMessage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, args)
+    Public Sub PickListBoxes_AltLetterIsTheFormsShortcut_TheBoxKeepsItsValue()
+        Using c As New KPListDefault, l As New KPListBox
+            c.ListBox1.Items.AddRange({"FIFO", "Self Evaluation"}) : c.TextBox1.Text = "FIFO"
+            l.ListBox1.Items.AddRange({"Punjab", "Sikkim"}) : l.TextBox1.Text = "Punjab" : l.ListBox1.SelectedIndex = 0
+            For Each box As TextBox In {c.TextBox1, l.TextBox1}
+                ' Alt+S as Mono hands it on after the form's KeyDown took it as Save
+                Dim args As Object() = {Message.Create(IntPtr.Zero, &H106, New IntPtr(AscW("s"c)), IntPtr.Zero)}
+                box.GetType().GetMethod("ProcessKeyMessage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, args)
+            Next
             Assert.Equal("FIFO", c.TextBox1.Text)
+            Assert.Equal("Punjab", l.ListBox1.Text)   ' the entry Enter would take
         End Using
     End Sub
 

@@ -54,6 +54,8 @@ Public Class frmRepFilter
                 txtMaster.AutoCompleteCustomSource.Add(Rs.Fields(0).Value & "")
                 Rs.MoveNext()
             Loop
+            ' The name is typed first (with no box taking it, the C of Cash was the Cancel button's key).
+            Me.ActiveControl = txtMaster
         End If
         lblKind.Visible = ReportID = "GeneratePrintEInvEway" : cboKind.Visible = lblKind.Visible
     End Sub

@@ -74,4 +74,14 @@ Public Class AccountReportTests
         ' 10% of the opening 1000, and 5% of the 200 bought in November: 110; closing 1000 + 200 - 110.
         Assert.Equal({"AR Machine", "10.00", "1000.00", "0.00", "200.00", "0.00", "110.00", "1090.00"}, Report("DepreciationReport").First(Function(r) r(0) = "AR Machine"))
     End Sub
+
+    <Fact>
+    Public Sub LedgerFilter_OpensWithTheCursorInTheAccountBox_SoTheAccountTypedGoesThere()
+        GALRAZO.Tests.TestCompany.Open()
+        NewGlobalConstant.CompanyInfoIxdatix.FYBegin = New Date(2024, 4, 1) : NewGlobalConstant.CompanyInfoIxdatix.BooksFrom = New Date(2024, 4, 1)
+        Using F As New frmRepFilter With {.ReportID = "Ledger"}
+            GetType(frmRepFilter).GetMethod("frmRepFilter_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+            Assert.Same(F.txtMaster, F.ActiveControl)   ' elsewhere the C of Cash was the Cancel button's key
+        End Using
+    End Sub
 End Class

@@ -66,7 +66,7 @@ namespace GALRAZO
 		{
 			public object ApplicableFor;
 			public string GSTReportBasis;
-			public bool SpecifyKeyFeild;
+			public double SpecifyKeyFeild;
 		}
 		public struct udtConfigEnableSettlementSet
 		{
@@ -1719,6 +1719,14 @@ namespace GALRAZO
 		private const string MapSeriesSettle = "EnableSettlement=B40,udtConfigEnaSettle.EnableCash=B41,udtConfigEnaSettle.EnableCard1=B42,udtConfigEnaSettle.EnableCard2=B43,udtConfigEnaSettle.EnableCard3=B44,udtConfigEnaSettle.EnableCard4=B45,udtConfigEnaSettle.EnableCard5=B46,udtConfigEnaSettle.EnableCard6=B47,udtConfigEnaSettle.EnableCard7=B48,udtConfigEnaSettle.EnableCard8=B49,udtConfigEnaSettle.EnableCard9=B50,udtConfigEnaSettle.EnableCard10=B51,udtConfigEnaSettle.EnableCheque=B52,udtConfigEnaSettle.EnableCashCredit=B53,udtConfigEnaSettle.EnableNarrCash=B54,udtConfigEnaSettle.EnableNarrCard1=B55,udtConfigEnaSettle.EnableNarrCard2=B56,udtConfigEnaSettle.EnableNarrCard3=B57,udtConfigEnaSettle.EnableNarrCard4=B58,udtConfigEnaSettle.EnableNarrCard5=B59,udtConfigEnaSettle.EnableNarrCard6=B60,udtConfigEnaSettle.EnableNarrCard7=B61,udtConfigEnaSettle.EnableNarrCard8=B62,udtConfigEnaSettle.EnableNarrCard9=B63,udtConfigEnaSettle.EnableNarrCard10=B64,udtConfigEnaSettle.EnableNarrCheque=B65,udtConfigEnaSettle.ChangeInVchCash=B66,udtConfigEnaSettle.ChangeInVchCard1=B67,udtConfigEnaSettle.ChangeInVchCard2=B68,udtConfigEnaSettle.ChangeInVchCard3=B69,udtConfigEnaSettle.ChangeInVchCard4=B70,udtConfigEnaSettle.ChangeInVchCard5=B71,udtConfigEnaSettle.ChangeInVchCard6=B72,udtConfigEnaSettle.ChangeInVchCard7=B73,udtConfigEnaSettle.ChangeInVchCard8=B74,udtConfigEnaSettle.ChangeInVchCard9=B75,udtConfigEnaSettle.ChangeInVchCard10=B76,udtConfigEnaSettle.ChangeInVchCheque=B77,udtConfigEnaSettle.EnableSettlementPartyAccount=B78,udtConfigEnaSettle.EnableShowCashSettlement=B79,udtConfigEnaSettle.EnableShowCreditSettlement=B80,udtConfigEnaSettle.AccountCash=V18,udtConfigEnaSettle.AccountCard1=V19,udtConfigEnaSettle.AccountCard2=V20,udtConfigEnaSettle.AccountCard3=V21,udtConfigEnaSettle.AccountCard4=V22,udtConfigEnaSettle.AccountCard5=V23,udtConfigEnaSettle.AccountCard6=V24,udtConfigEnaSettle.AccountCard7=V25,udtConfigEnaSettle.AccountCard8=V26,udtConfigEnaSettle.AccountCard9=V27,udtConfigEnaSettle.AccountCheque=V28,udtConfigEnaSettle.AccountCashCredit=V29";
 		// The settlement screen's captions, which SeriesConfig has no text columns for, in the series' own Master1 row.
 		private const string MapSeriesSettleCaptions = "udtConfigEnaSettle.CaptionCash=T50,udtConfigEnaSettle.CaptionCard1=T51,udtConfigEnaSettle.CaptionCard2=T52,udtConfigEnaSettle.CaptionCard3=T53,udtConfigEnaSettle.CaptionCard4=T54,udtConfigEnaSettle.CaptionCard5=T55,udtConfigEnaSettle.CaptionCard6=T56,udtConfigEnaSettle.CaptionCard7=T57,udtConfigEnaSettle.CaptionCard8=T58,udtConfigEnaSettle.CaptionCard9=T59,udtConfigEnaSettle.CaptionCard10=T60,udtConfigEnaSettle.CaptionCheque=T61";
+		// The setups of a series' switches that open their own dialog, in the series' Master1 row: Enable Advanced POS Data Entry
+		// with its setup (frmConfigAdvancePOS), QC (frmConfigQCVch), packing gross weight (frmPackingGrossWeight), the open job card's
+		// allocation (FrmOpnJobCardVch), separate billing (frmConfigSeprateBilling) and the account creation shortcut (frmAccCreationConfig);
+		// the POS bill sundries and the account creation fields are the GridSetting rows those dialogs write under SeriesCode.
+		private const string MapSeriesSetups = "EnablePOS=b2,udtPOSSetting.AutoInsertBSun=b5,udtPOSSetting.ConsolidateItem=b6,udtPOSSetting.DisableBillSundry=b7,udtPOSSetting.NarrationRequire=b8,udtPOSSetting.NarrationRequire2=b9,udtPOSSetting.PickBarcode=b10,udtPOSSetting.PickBatch=b11,udtPOSSetting.PickParameter=b12,udtPOSSetting.PickSalesMan=b13,udtPOSSetting.PickSerial=b14,udtPOSSetting.DateDefType=V31,udtPOSSetting.CashDefType=V32,udtPOSSetting.CashFldType=V33,udtPOSSetting.DateFldType=V34,udtPOSSetting.DefaultQty=V35,udtPOSSetting.MCDefType=V40,udtPOSSetting.MCFldType=V41,udtPOSSetting.NarrationFldType=V45,udtPOSSetting.NarrationFldType2=V46,udtPOSSetting.PartyDefType=V47,udtPOSSetting.PartyFldType=V48,udtPOSSetting.Priority1=V49,udtPOSSetting.Priority2=V50,udtPOSSetting.Priority3=V51,udtPOSSetting.Priority4=V52,udtPOSSetting.Priority5=V53,udtPOSSetting.ProcessDefType=V54,udtPOSSetting.ProcessFldType=V55,udtPOSSetting.QtyFldType=V56,udtPOSSetting.SaleDefType=V57,udtPOSSetting.SaleFldType=V58,udtPOSSetting.SalesManDefType1=V59,udtPOSSetting.SalesManDefType2=V61,udtPOSSetting.SalesManDefType3=V62,udtPOSSetting.SalesManFldType1=V63,udtPOSSetting.SalesManFldType2=V64,udtPOSSetting.SalesManFldType3=V65,udtPOSSetting.TargetMCDefType=V66,udtPOSSetting.TargetMCType=V67,udtPOSSetting.TranDefType=V68,udtPOSSetting.TranFldType=V69,udtPOSSetting.VchModeDefType=T5,udtPOSSetting.VchModeFldType=T6,udtConfigVchQCDet.ActionForAcceptedMaterial=T7,udtConfigVchQCDet.ActionForReWork=T8,udtConfigVchQCDet.ActionForRejected=T9,udtConfigVchQCDet.ActionForShorted=T10,udtConfigVchQCDet.MCForAcceptedMaterial=T11,udtConfigVchQCDet.MCForReWork=T12,udtConfigVchQCDet.MCForRejected=T13,udtConfigVchQCDet.MCForShorted=T14,udtConfigVchQCDet.SeriesForAcceptedMaterial=T15,udtConfigVchQCDet.SeriesForReWork=T16,udtConfigVchQCDet.SeriesForRejected=T17,udtConfigVchQCDet.SeriesForShorted=T18,udtConfigVchQCDet.EnableQCRemark=b18,udtPackGrossWeightDet.GrossOperator=T19,udtPackGrossWeightDet.PackMaterialUnit=T20,udtPackGrossWeightDet.PackQtyUnit=T21,udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterial=T22,udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterialSeries=T23,udtConfigSepBills.ApplicableFor=T24,udtConfigSepBills.GSTReportBasis=T25,udtConfigSepBills.SpecifyKeyFeild=T26";
+		private const string MapSeriesAccCreation = "FormCreation=T27,KeyField=T28,MasterCreated=T29,MasterGroup=T30,NumberOtherFields=T31,AliasFormulaString=T32,FormulaString=T33,PrintFormulaString=T34,Seprater=T91,EnableCopyAliasMob=b15,EnableSettlementInfo=b16";
+		private const string MapSeriesPOSBSundry = "SrNo=SrNo,BSType=Caption,BSCode=T1,BSAppliedOn=T2";
+		private const string MapSeriesAccCreationLine = "SrNo=SrNo,Caption=Caption,NatureValue=T1,MapWith=T2,MasterType=Width";
 		private const string MapSeries2 = "udtConfigPrtEMail.NoOfFormat=v12,udtConfigPrtEMail.FormatName1=v13,udtConfigPrtEMail.FormatName2=v14,udtConfigPrtEMail.FormatName3=v15,udtConfigPrtEMail.FormatName4=v16,udtConfigPrtEMail.FormatName5=v17,udtConfigPrtEMail.NumberCopies1=v18,udtConfigPrtEMail.NumberCopies2=v19,udtConfigPrtEMail.NumberCopies3=v20,udtConfigPrtEMail.NumberCopies4=v21,udtConfigPrtEMail.NumberCopies5=v22,udtConfigPrtEMail.PromptAftSave1=b21,udtConfigPrtEMail.PromptAftSave2=b22,udtConfigPrtEMail.PromptAftSave3=b23,udtConfigPrtEMail.PromptAftSave4=b24,udtConfigPrtEMail.PromptAftSave5=b25,udtConfigPrtEMail.ShowPrintOption1=b26,udtConfigPrtEMail.ShowPrintOption2=b27,udtConfigPrtEMail.ShowPrintOption3=b28,udtConfigPrtEMail.ShowPrintOption4=b29,udtConfigPrtEMail.ShowPrintOption5=b30,udtConfigPrtEMail.SpcDefNoofCopies1=b31,udtConfigPrtEMail.SpcDefNoofCopies2=b32,udtConfigPrtEMail.SpcDefNoofCopies3=b33,udtConfigPrtEMail.SpcDefNoofCopies4=b34,udtConfigPrtEMail.SpcDefNoofCopies5=b35,udtConfigPrtEMail.CanChangeCopies1=b36,udtConfigPrtEMail.CanChangeCopies2=b37,udtConfigPrtEMail.CanChangeCopies3=b38,udtConfigPrtEMail.CanChangeCopies4=b39,udtConfigPrtEMail.CanChangeCopies5=b40";
 
 		private static ADODB.Recordset SeriesRow(string Table, long Code)
@@ -1751,8 +1759,10 @@ namespace GALRAZO
 			Lines.Add(new udtMConfigAddFldRowSet());
 			Conf.udtMasterConfigDesFld.AFields = Lines.ToArray();
 			Conf.ItemDesFldChar = Lines[0].CharSize;
-			Conf.udtMConfigAccCreationFld.AccCreationFields = new GlobalConstant.udtMConfigAccCreationRow[1];
-			Conf.udtPOSSetting.udtBSundry = new udtPOSBSundryRow[1];
+			Conf = (udtVoucherSeriesConfig)MasterRowIO.FillFirst(Conf, SeriesRow("Master1", Code), MapSeriesSetups);
+			Conf.udtMConfigAccCreationFld = (GlobalConstant.udtMConfigAccCreation)MasterRowIO.FillFirst(Conf.udtMConfigAccCreationFld, SeriesRow("Master1", Code), MapSeriesAccCreation);
+			Conf.udtMConfigAccCreationFld.AccCreationFields = SeriesGridRows<GlobalConstant.udtMConfigAccCreationRow>("AccCreation", Code, MapSeriesAccCreationLine);
+			Conf.udtPOSSetting.udtBSundry = SeriesGridRows<udtPOSBSundryRow>("POSBSundry", Code, MapSeriesPOSBSundry);
 			Conf.udtMasterOptionalFld = new udtVchOptFldRow[1];
 			return Conf;
 		}
@@ -1787,6 +1797,24 @@ namespace GALRAZO
 			foreach (udtMConfigAddFldRowSet Row in Conf.udtMasterConfigDesFld.AFields ?? new udtMConfigAddFldRowSet[0])
 				if (!string.IsNullOrEmpty(Row.Caption))
 					GlobalConstant.KP_Query("Insert Into GridSetting (GridID, MasterCode, SrNo, Caption, Width, Visible) Values (?, ?, ?, ?, ?, ?)", 1, "ItemDesc", Code, Row.SrNo, Row.Caption, Row.CharSize, Row.PickItemInfo ? -1 : 0);
+		}
+
+		// The GridSetting rows a series' dialog writes (GridID, under SeriesCode) in SrNo order, and one empty row after the last.
+		private static T[] SeriesGridRows<T>(string GridID, long Code, string Map) where T : new()
+		{
+			List<T> Rows = new List<T>();
+			for (ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From GridSetting Where GridID = ? And SeriesCode = ? Order By SrNo", 1, GridID, Code); !rs.EOF; rs.MoveNext())
+				Rows.Add((T)MasterRowIO.Fill(new T(), rs, Map));
+			Rows.Add(new T());
+			return Rows.ToArray();
+		}
+
+		// Keeps the setups of MapSeriesSetups and MapSeriesAccCreation in the series' Master1 row, as LoadVoucherSeriesConfig reads them.
+		public void SaveSeriesSetups(long Code, udtVoucherSeriesConfig Conf)
+		{
+			Func<object, Type, object> Value = (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : (T == typeof(double) ? (object)Conversion.Val(Conversions.ToString(V)) : Conversions.ToString(V));
+			UpdateSeriesRow("Master1", Code, Conf, MapSeriesSetups, Value);
+			UpdateSeriesRow("Master1", Code, Conf.udtMConfigAccCreationFld, MapSeriesAccCreation, Value);
 		}
 
 		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);

@@ -703,7 +703,7 @@ namespace GALRAZO
 		{
 			public object ApplicableFor;
 			public string GSTReportBasis;
-			public bool SpecifyKeyFeild;
+			public double SpecifyKeyFeild;
 		}
 		public struct udtConfigEnableSettlement
 		{

@@ -35,6 +35,7 @@ Partial Public Class frmConfigVoucher
         GlobalConstant.KP_Query("Update SeriesConfig Set B83 = ? Where Code = ?", 1, IIf(txtItmDesc.TextBox1.Text = "Y", -1, 0), ModMasterCode)
         GlobalConstant.C_Config.SaveSeriesItemDesc(ModMasterCode, NewGlobalConstant.ConfVoucherSeries)
         SaveSettlement()
+        SaveSetups()
         YesNoClick = 0
         frmMsgOk.MsgImg.Image = My.Resources.smile
         frmMsgOk.lblTitle.Text = "Saved !"

@@ -1,0 +1,59 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Series Configuration keeps the switches that open a setup dialog with their setups (advanced POS data entry with its
+' bill sundries, QC, separate billing, account creation shortcut with its fields): the sale's series reads them back, and
+' the series opens again with its switches as saved.
+Public Class SeriesSetupsTests
+    <Fact>
+    Public Sub SavedSeries_ReadsItsSetupsBack()
+        TestCompany.Open()
+        Using F As New CybeVia.frmConfigVoucher
+            F.Show()
+            Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+            Dim Click As MethodInfo = GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+            Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code("SALE-Main", 21)
+            ' The switches and their setups as the dialogs leave them (the POS and account creation dialogs write their rows themselves).
+            F.txtPOSData.TextBox1.Text = "Y" : F.txtSepBillDetails.TextBox1.Text = "Y" : F.txtEnableAccCreation.TextBox1.Text = "Y"
+            With CybeVia.NewGlobalConstant.ConfVoucherSeries
+                .udtPOSSetting.DisableBillSundry = True : .udtPOSSetting.DefaultQty = 2 : .udtPOSSetting.VchModeFldType = 1
+                .udtPOSSetting.udtBSundry = {New ConfigurationInfo.udtPOSBSundryRow With {.SrNo = 1, .BSType = "Additive", .BSCode = 1, .BSAppliedOn = "Net"}, Nothing}
+                .udtConfigVchQCDet.SeriesForRejected = 260
+                .udtConfigSepBills.SpecifyKeyFeild = 2
+                .udtMConfigAccCreationFld.KeyField = 1 : .udtMConfigAccCreationFld.FormulaString = "K"
+            End With
+            CybeVia.GlobalVariables.SaveVchPosBSundry_fld(New GlobalConstant.MasterDetails With {.Code = Code})
+            MasterStuctures.SaveVchAccCreationMaster_fld(New GlobalConstant.MasterDetails With {.Code = Code, .AccCreFlds = {New GlobalConstant.udtMConfigAccCreationRow With {.SrNo = 1, .Caption = "Mobile", .NatureValue = "Text", .MapWith = "Mobile No."}}})
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If Open.Modal Then Open.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                GetType(CybeVia.frmConfigVoucher).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            End Using
+            Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+            Assert.True(Ser.EnablePOS)
+            Assert.True(Ser.udtPOSSetting.DisableBillSundry)
+            Assert.Equal(2.0, Ser.udtPOSSetting.DefaultQty)
+            Assert.Equal(1.0, Ser.udtPOSSetting.VchModeFldType)
+            Assert.Equal("Additive", Ser.udtPOSSetting.udtBSundry(0).BSType)
+            Assert.Equal(260.0, Ser.udtConfigVchQCDet.SeriesForRejected)
+            Assert.Equal(2.0, Ser.udtConfigSepBills.SpecifyKeyFeild)
+            Assert.Equal(1.0, Ser.udtMConfigAccCreationFld.KeyField)
+            Assert.Equal("K", Ser.udtMConfigAccCreationFld.FormulaString)
+            Assert.Equal("Mobile No.", Ser.udtMConfigAccCreationFld.AccCreationFields(0).MapWith)
+            F.txtPOSData.TextBox1.Text = "N" : F.txtSepBillDetails.TextBox1.Text = "N" : F.txtEnableAccCreation.TextBox1.Text = "N"
+            F.KpGroup2.Visible = False
+            Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+            Assert.Equal("Y", F.txtPOSData.TextBox1.Text)
+            Assert.Equal("Y", F.txtSepBillDetails.TextBox1.Text)
+            Assert.Equal("Y", F.txtEnableAccCreation.TextBox1.Text)
+        End Using
+    End Sub
+End Class

@@ -6,8 +6,9 @@ Partial Public Class frmAccCreationConfig
         Dim MapWith() As String = {"Master Name", "Master Alias", "Master Group", "Opt Field1", "Opt Field2", "Opt Field3", "Opt Field4", "Opt Field5", "Opt Field6", "Opt Field7", "Opt Field8", "Opt Field9", "Opt Field10", "Address1", "Address2", "Address3", "Address4", "Station", "State", "Mobile No.", "Telephone No.", "Email ID", "Contact Person", "GSTTIN", "Aadhar No.", "PAN No.", "Date of Birth", "Date of Anniversary"}
         Dim Lists() As Object = {txtMasterCreated, New String() {"Account", "Contact"}, ListType, New String() {"Text", "Numeric", "Date", "Y/N", "List"}, txtCreationForm, New String() {"Party Selection", "Voucher Saving"}, ListMapWith, MapWith, txtCreateAlias, MapWith, txtCreatePrintName, MapWith}
         For I As Integer = 0 To UBound(Lists) Step 2
-            Lists(I).ListBox1.Items.Clear()
-            Lists(I).ListBox1.Items.AddRange(Lists(I + 1))
+            Dim Box As ListBox = CType(Lists(I), Control).Controls("ListBox1")
+            Box.Items.Clear()
+            Box.Items.AddRange(Lists(I + 1))
         Next
         txtCreateAlias.ListBox1.Items.Insert(0, "Not Required")
         txtCreatePrintName.ListBox1.Items.Insert(0, "Not Required")

@@ -5,7 +5,7 @@ Imports GALRAZO.Tests
 Imports Xunit
 
 ' Series Configuration keeps the switches that open a setup dialog with their setups (advanced POS data entry with its
-' bill sundries, QC, separate billing, account creation shortcut with its fields): the sale's series reads them back, and
+' bill sundries, QC, separate billing, account creation shortcut with its fields): the series' settings read them back, and
 ' the series opens again with its switches as saved.
 Public Class SeriesSetupsTests
     <Fact>
@@ -13,10 +13,10 @@ Public Class SeriesSetupsTests
         TestCompany.Open()
         Using F As New CybeVia.frmConfigVoucher
             F.Show()
-            Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+            Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SLRT-Main")
             Dim Click As MethodInfo = GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
             Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
-            Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code("SALE-Main", 21)
+            Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code("SLRT-Main", 21)
             ' The switches and their setups as the dialogs leave them (the POS and account creation dialogs write their rows themselves).
             F.txtPOSData.TextBox1.Text = "Y" : F.txtSepBillDetails.TextBox1.Text = "Y" : F.txtEnableAccCreation.TextBox1.Text = "Y"
             With CybeVia.NewGlobalConstant.ConfVoucherSeries
@@ -54,6 +54,8 @@ Public Class SeriesSetupsTests
             Assert.Equal("Y", F.txtPOSData.TextBox1.Text)
             Assert.Equal("Y", F.txtSepBillDetails.TextBox1.Text)
             Assert.Equal("Y", F.txtEnableAccCreation.TextBox1.Text)
+            TestCompany.Exec("Delete From GridSetting Where GridID In ('POSBSundry', 'AccCreation') And SeriesCode = " & Code)
+            TestCompany.Exec("Update Master1 Set b1 = 0, b2 = 0, b3 = 0, b7 = 0 Where Code = " & Code)
         End Using
     End Sub
 End Class

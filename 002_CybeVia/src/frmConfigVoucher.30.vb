@@ -36,6 +36,7 @@ Partial Public Class frmConfigVoucher
         GlobalConstant.C_Config.SaveSeriesItemDesc(ModMasterCode, NewGlobalConstant.ConfVoucherSeries)
         SaveSettlement()
         SavePlain()
+        SaveSetups()
         YesNoClick = 0
         frmMsgOk.MsgImg.Image = My.Resources.smile
         frmMsgOk.lblTitle.Text = "Saved !"

@@ -2,8 +2,9 @@
 Partial Public Class KPGridW
     Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         RaiseEvent RowColEnter(sender, e)
-        ' A host that takes Enter in RowColEnter moves on itself, so the grid's own Enter move (a row down) is left out.
-        If e.KeyCode = Keys.Enter AndAlso RowColEnterEvent IsNot Nothing Then e.Handled = True
+        ' A host that takes Enter in RowColEnter moves on itself, so the grid's own Enter move (a row down) is left out; so is
+        ' its End move, which under Mono goes to the last column even when that one is hidden and so leaves no current cell.
+        If (e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.End) AndAlso RowColEnterEvent IsNot Nothing Then e.Handled = True
     End Sub
 
     ' Under Mono an Alt+letter the form's KeyDown took as a shortcut still comes on as WM_SYSCHAR: the form may preview it, the grid never takes it.

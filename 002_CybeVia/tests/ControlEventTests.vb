@@ -139,4 +139,21 @@ Public Class ControlEventTests
             Assert.Equal(0, c.Grid.CurrentCell.RowIndex)
         End Using
     End Sub
+
+    ' Payment > Add, End on a line's Credit, then BackSpace: the grid's last columns are hidden; End is left to the host as
+    ' Enter is, so the line keeps its current cell for the next key's RowColEnter to read.
+    <Fact>
+    Public Sub KPGridW_EndIsLeftToTheHost_TheCurrentCellStaysForTheNextKey()
+        Using f As New Form, c As New KPGridW
+            f.Controls.Add(c) : f.CreateControl()
+            c.Grid.ColumnCount = 4 : c.Grid.RowCount = 3
+            c.Grid.Columns(3).Visible = False
+            c.Grid.CurrentCell = c.Grid(1, 1)
+            Dim seen As New List(Of Integer)
+            AddHandler c.RowColEnter, Sub(s, e) seen.Add(c.Grid.CurrentCell.ColumnIndex)
+            Raise(c.Grid, "OnKeyDown", New KeyEventArgs(Keys.End))
+            Raise(c.Grid, "OnKeyDown", New KeyEventArgs(Keys.Back))
+            Assert.Equal({1, 1}, seen)
+        End Using
+    End Sub
 End Class

@@ -55,8 +55,8 @@ namespace GALRAZO
 		}
 		public struct RegionsInfo
 		{
-			public double Abroad;
-			public double India;
+			public const double Abroad = 0;
+			public const double India = 1;
 		}
 		public struct udtMasterSalePurchaseType
 		{

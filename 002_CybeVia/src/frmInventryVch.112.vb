@@ -56,9 +56,11 @@ Partial Public Class frmInventryVch
             ' AppliedOn 3 row (minSrNo 1000) it goes at row M + 1; with no rows at all, at row 0.
             If i < minSrNo Then
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1164)
+                KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.IGST, 2)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
             Else
                 KpGridW2.Grid.Rows(minSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1164)
+                KpGridW2.Grid.Rows(minSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.IGST, 2)
                 UpdateBSunRowSetting(minSrNo, GrdTag_BSName, True)
             End If
             If i < minSrNo Then
@@ -235,14 +237,22 @@ Partial Public Class frmInventryVch
                 minSrNo = GSTTaxRS.Fields("TSrno").Value
             End If
             If i < minSrNo Then
-                ' Same layout as the branch above, with master 1162 in place of 1467; i again
-                ' becomes M + 3.
+                ' Same layout as the branch above, with master 1162 in place of 1467 and its pair
+                ' 1163 in the row after it, each at the type's rate; i again becomes M + 3.
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1162)
+                KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.CGST, 2)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
+                KpGridW2.Grid.Rows(i + 1).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1163)
+                KpGridW2.Grid.Rows(i + 1).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.SGST, 2)
+                UpdateBSunRowSetting(i + 1, GrdTag_BSName, True)
                 i = i + 2
             Else
                 KpGridW2.Grid.Rows(minSrNo).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1162)
+                KpGridW2.Grid.Rows(minSrNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.CGST, 2)
                 UpdateBSunRowSetting(minSrNo, GrdTag_BSName, True)
+                KpGridW2.Grid.Rows(minSrNo + 1).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1163)
+                KpGridW2.Grid.Rows(minSrNo + 1).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.SGST, 2)
+                UpdateBSunRowSetting(minSrNo + 1, GrdTag_BSName, True)
                 i = i + 2
             End If
             J = i

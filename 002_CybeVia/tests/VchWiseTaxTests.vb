@@ -1,0 +1,32 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Sales > Add on a Single Tax Voucher Wise local type (CGST 6, SGST 6), Apply Tax (F4): the bill sundry grid gets the
+' CGST row and its SGST row after it, each at the type's rate.
+Public Class VchWiseTaxTests
+    <Fact>
+    Public Sub LocalVchWiseType_TaxRowsCarryItsCGSTAndSGSTRates()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 0, .Region = 0, .CGST = "6", .SGST = "6"})
+                F.cmdTaxF4.Visible = True   ' the type's entry shows Apply Tax for a voucher-wise type
+                F.KpGridW2.Height = 120   ' the small test display lays the grid out a row short
+                F.GetType().GetMethod("CallCmdTaxF4click", Flags).Invoke(F, Nothing)
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim Rows = F.KpGridW2.Grid.Rows
+                Assert.Equal({"CGST", "6.00", "SGST", "6.00"}, {Rows(0).Cells(Tag("GrdTag_BSName")).Value, Rows(0).Cells(Tag("GrdTag_BSAtRate")).Value, Rows(1).Cells(Tag("GrdTag_BSName")).Value, Rows(1).Cells(Tag("GrdTag_BSAtRate")).Value}.Select(Function(V) CStr(V)))
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+End Class

@@ -29,4 +29,31 @@ Public Class VchWiseTaxTests
             End Try
         End Using
     End Sub
+    ' F2 on a local type's voucher with a CGST row: the local region is RegionsInfo's Abroad, so the save asks nothing of
+    ' a wrong tax type (CGST/SGST is asked of only on an inter-state, India, type).
+    <Fact>
+    Public Sub LocalTypeWithCGSTRow_SaveAsksNoWrongTaxType()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Dim Titles As New List(Of String)
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgYesNo Then Titles.Add(CType(Open, CybeVia.frmMsgYesNo).lblTitle.Text)
+                                       Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            Try
+                F.Show()
+                F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 0, .Region = 0, .CGST = "6", .SGST = "6"})
+                GlobalConstant.KP_Query("Insert into BSunInfo (FormID, SrNo, BSCode, Nature) values (?, 0, 1162, ?)", 2, F.GetType().GetField("FormID", Flags).GetValue(F), GlobalConstant.BSNature_CGST)
+                F.GetType().GetMethod("CheckWarning_BeforeSave", Flags).Invoke(F, Nothing)
+                Assert.DoesNotContain("Wrong Tax Type !", Titles)
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

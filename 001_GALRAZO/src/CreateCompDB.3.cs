@@ -107,7 +107,10 @@ namespace GALRAZO
 			for (int i = 0; i < KP_BSundries.Length; i += 3)
 			{
 				string Name = (string) KP_BSundries[i + 1];
-				KP_Master((int) KP_BSundries[i], GlobalConstant.ConstMasterBSundry, UTState && Name == "SGST" ? "UTGST" : Name, "V9", KP_BSundries[i + 2]);
+				// The GST and cess ones are fed as a percentage of the taxable amount and affect the accounts of sales and
+				// purchases, adjusted in the party's amount (its account is the type's for that tax).
+				bool Tax = (int) KP_BSundries[i + 2] != GlobalConstant.BSNature_TCS;
+				KP_Master((int) KP_BSundries[i], GlobalConstant.ConstMasterBSundry, UTState && Name == "SGST" ? "UTGST" : Name, "V9", KP_BSundries[i + 2], "V6", Tax ? GlobalConstant.BSFedAs_Percentage : 0, "V7", Tax ? GlobalConstant.BSPerAppOn_TaxableAmount : 0, "B34", Tax, "B35", Tax, "B41", Tax, "B42", Tax);
 			}
 			for (int i = 0; i < KP_STPTs.Length; i += 4)
 			{

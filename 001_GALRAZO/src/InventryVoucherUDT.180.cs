@@ -78,7 +78,8 @@ namespace GALRAZO
 				// adjusted in the party amount, it goes on the party's side to its party account instead of the party.
 				MasterConfig.udtMasterBillSundry M = MasterConfig.LoadBSundryMaster(B.BSCode);
 				if (SaleSide ? M.SaleAdjustInAmt : M.PurAdjustInAmt) Post(Types.GoodsAcc, 0, Amt);
-				else Post(SaleSide ? (M.SaleSpcAccHere ? M.SaleAccHeadPost : B.AccountPost) : (M.PurSpcAccHere ? M.PurAccHeadPost : B.AccountPost), 0, Amt);
+				// A GST or cess one left without an account goes to the sale / purchase type's account for that tax.
+				else Post(SaleSide ? (M.SaleSpcAccHere ? M.SaleAccHeadPost : B.AccountPost) : (M.PurSpcAccHere ? M.PurAccHeadPost : B.AccountPost), M.Nature >= GlobalConstant.BSNature_CGST && M.Nature <= GlobalConstant.BSNature_AddCessonGST ? new[] { Types.TaxAccCGST, Types.TaxAccSGST, Types.TaxAccIGST, Types.TaxAccCess, Types.TaxAccAddcess }[(int) M.Nature - GlobalConstant.BSNature_CGST] : 0, Amt);
 				if (SaleSide ? !M.SaleAdjustPartyAmt : !M.PurAdjustPartyAmt)
 					Post(SaleSide ? (M.SaleSpcPartyHere ? M.SalePartyHeadPost : B.AccountPartyPost) : (M.PurSpcPartyHere ? M.PurPartyHeadPost : B.AccountPartyPost), 0, -Amt);
 			}

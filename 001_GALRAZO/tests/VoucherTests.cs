@@ -181,6 +181,20 @@ namespace GALRAZO.Tests
 		}
 
 		[Fact]
+		public void SaveInvVoucher_VoucherWiseCGSTAndSGSTRows_PostToTheTypesTaxAccounts()
+		{
+			TestCompany.Open();
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(336, 2);   // 2 x 150 on L/GST-MultiRate, its CGST and SGST rows 18 each
+			Vch.SalePurType = "1187";
+			Vch.GridInfo[0].NetAmt = 300;
+			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[3];
+			for (int i = 0; i < 2; i++) { Vch.GridBSInfo[i].BSCode = 1162 + i; Vch.GridBSInfo[i].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[i].BSType = 0; Vch.GridBSInfo[i].Amount = 18; }
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			AssertPostings(TestCompany.Rows("Select mastercode1, Amount from Tran2 where vchcode = " + VchCode + " and trantype = 0 order by srno"),
+				new double[] { 1083, 336 }, new double[] { 4, -300 }, new double[] { 1118, -18 }, new double[] { 1117, -18 });
+		}
+
+		[Fact]
 		public void SaveInvVoucher_PostsStock_BalanceIsOpeningPlusPurchaseLessSale()
 		{
 			TestCompany.Open();

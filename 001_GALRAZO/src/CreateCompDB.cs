@@ -68,14 +68,14 @@ namespace GALRAZO
 		// Jet type names as SQL Server declares them.
 		private static string KP_SqlType(string JetType)
 		{
-			switch (Regex.Replace(JetType, "\\(.*", "").ToUpper())
+			switch (Regex.Replace(JetType, "[( ].*", "").ToUpper())
 			{
 				case "TEXT": return "NVARCHAR" + JetType.Substring(4);
 				case "MEMO": return "NVARCHAR(MAX)";
 				case "LONG": case "INTEGER": return "INT";
 				case "SHORT": return "SMALLINT";
 				case "BYTE": return "TINYINT";
-				case "DOUBLE": return "FLOAT";
+				case "DOUBLE": return "FLOAT" + JetType.Substring(6);
 				case "SINGLE": return "REAL";
 				case "CURRENCY": return "MONEY";
 				case "YESNO": return "BIT";

@@ -81,6 +81,8 @@ err_Renamed:
     ''' </summary>
     Private Sub frmInventryVch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         FormID = FormUniqueID()
+        ' A new voucher is in the home currency (rate 1), whatever rate an earlier voucher left; a reopened one keeps it.
+        If ModVchCode = 0 Then GlobalConstant.tmpCurrencyConRate = 1
         KpBackScreen1.frm = Me
         Me.Height = ScreenHeight - 112
         Me.Width = ScreenWidth

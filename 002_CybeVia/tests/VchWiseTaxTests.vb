@@ -29,6 +29,40 @@ Public Class VchWiseTaxTests
             End Try
         End Using
     End Sub
+    ' Sales > Add on the seeded L/GST-MultiRate, lines of 300 at 12% and 400 at 5%, Apply Tax (F4): CGST and SGST rows at 6%
+    ' and at 2.5%, 18.00 each on the 300 and 10.00 each on the 400.
+    <Fact>
+    Public Sub LocalMultiRateType_TaxRowsTaxEachRate()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1187, 0))
+                F.GetType().GetField("oneTimeActivate", Flags).SetValue(F, True)   ' as the form's first activation sets it
+                For Each L In {({0, 300, 12, 6}), ({1, 400, 5, 2.5})}
+                    GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, NotionalAmt, NetAmt) values (?, ?, 1, 0, ?)", 2, ID, L(0), L(1))
+                    GlobalConstant.KP_Query("Insert into GSTSummary (FormID, SrNo, VchCode, ItemIGSTPer, ItemCGSTPer, ItemSGSTPer, ActualAmt, CM2, TaxAmt) values (?, ?, 0, ?, ?, ?, ?, ?, ?)", 2, ID, L(0), L(2), L(3), L(3), L(1), L(1), L(1))
+                Next
+                F.GetType().GetMethod("recbillsun", Flags).Invoke(F, {0, 0})   ' the lines' entry works the bill's base row
+                F.cmdTaxF4.Visible = True
+                F.KpGridW2.Height = 120
+                F.GetType().GetMethod("CallCmdTaxF4click", Flags).Invoke(F, Nothing)
+                Dim Rows As ADODB.Recordset = GlobalConstant.KP_Query("Select Percentage, Amount from BSunInfo where FormID = ? and SrNo >= 0 order by SrNo", 2, ID)
+                Dim Got As New List(Of Double)
+                While Not Rows.EOF
+                    Got.Add(CDbl(Rows.Fields("Percentage").Value)) : Got.Add(CDbl(Rows.Fields("Amount").Value)) : Rows.MoveNext()
+                End While
+                Assert.Equal({6, 18, 6, 18, 2.5, 10, 2.5, 10}, Got)
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
     ' F2 on a local type's voucher with a CGST row: the local region is RegionsInfo's Abroad, so the save asks nothing of
     ' a wrong tax type (CGST/SGST is asked of only on an inter-state, India, type).
     <Fact>

@@ -1,0 +1,93 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Sales > Add on a Single Tax Voucher Wise local type (CGST 6, SGST 6), Apply Tax (F4): the bill sundry grid gets the
+' CGST row and its SGST row after it, each at the type's rate.
+Public Class VchWiseTaxTests
+    <Fact>
+    Public Sub LocalVchWiseType_TaxRowsCarryItsCGSTAndSGSTRates()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 0, .Region = 0, .CGST = "6", .SGST = "6"})
+                F.cmdTaxF4.Visible = True   ' the type's entry shows Apply Tax for a voucher-wise type
+                F.KpGridW2.Height = 120   ' the small test display lays the grid out a row short
+                F.GetType().GetMethod("CallCmdTaxF4click", Flags).Invoke(F, Nothing)
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim Rows = F.KpGridW2.Grid.Rows
+                Assert.Equal({"CGST", "6.00", "SGST", "6.00"}, {Rows(0).Cells(Tag("GrdTag_BSName")).Value, Rows(0).Cells(Tag("GrdTag_BSAtRate")).Value, Rows(1).Cells(Tag("GrdTag_BSName")).Value, Rows(1).Cells(Tag("GrdTag_BSAtRate")).Value}.Select(Function(V) CStr(V)))
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+    ' Sales > Add on the seeded L/GST-MultiRate, lines of 300 at 12% and 400 at 5%, Apply Tax (F4): CGST and SGST rows at 6%
+    ' and at 2.5%, 18.00 each on the 300 and 10.00 each on the 400.
+    <Fact>
+    Public Sub LocalMultiRateType_TaxRowsTaxEachRate()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1187, 0))
+                F.GetType().GetField("oneTimeActivate", Flags).SetValue(F, True)   ' as the form's first activation sets it
+                For Each L In {({0, 300, 12, 6}), ({1, 400, 5, 2.5})}
+                    GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, NotionalAmt, NetAmt) values (?, ?, 1, 0, ?)", 2, ID, L(0), L(1))
+                    GlobalConstant.KP_Query("Insert into GSTSummary (FormID, SrNo, VchCode, ItemIGSTPer, ItemCGSTPer, ItemSGSTPer, ActualAmt, CM2, TaxAmt) values (?, ?, 0, ?, ?, ?, ?, ?, ?)", 2, ID, L(0), L(2), L(3), L(3), L(1), L(1), L(1))
+                Next
+                F.GetType().GetMethod("recbillsun", Flags).Invoke(F, {0, 0})   ' the lines' entry works the bill's base row
+                F.cmdTaxF4.Visible = True
+                F.KpGridW2.Height = 120
+                F.GetType().GetMethod("CallCmdTaxF4click", Flags).Invoke(F, Nothing)
+                Dim Rows As ADODB.Recordset = GlobalConstant.KP_Query("Select Percentage, Amount from BSunInfo where FormID = ? and SrNo >= 0 order by SrNo", 2, ID)
+                Dim Got As New List(Of Double)
+                While Not Rows.EOF
+                    Got.Add(CDbl(Rows.Fields("Percentage").Value)) : Got.Add(CDbl(Rows.Fields("Amount").Value)) : Rows.MoveNext()
+                End While
+                Assert.Equal({6, 18, 6, 18, 2.5, 10, 2.5, 10}, Got)
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+    ' F2 on a local type's voucher with a CGST row: the local region is RegionsInfo's Abroad, so the save asks nothing of
+    ' a wrong tax type (CGST/SGST is asked of only on an inter-state, India, type).
+    <Fact>
+    Public Sub LocalTypeWithCGSTRow_SaveAsksNoWrongTaxType()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Dim Titles As New List(Of String)
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgYesNo Then Titles.Add(CType(Open, CybeVia.frmMsgYesNo).lblTitle.Text)
+                                       Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            Try
+                F.Show()
+                F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 0, .Region = 0, .CGST = "6", .SGST = "6"})
+                GlobalConstant.KP_Query("Insert into BSunInfo (FormID, SrNo, BSCode, Nature) values (?, 0, 1162, ?)", 2, F.GetType().GetField("FormID", Flags).GetValue(F), GlobalConstant.BSNature_CGST)
+                F.GetType().GetMethod("CheckWarning_BeforeSave", Flags).Invoke(F, Nothing)
+                Assert.DoesNotContain("Wrong Tax Type !", Titles)
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+End Class

@@ -1721,6 +1721,23 @@ namespace GALRAZO
 		private const string MapSeriesSettleCaptions = "udtConfigEnaSettle.CaptionCash=T50,udtConfigEnaSettle.CaptionCard1=T51,udtConfigEnaSettle.CaptionCard2=T52,udtConfigEnaSettle.CaptionCard3=T53,udtConfigEnaSettle.CaptionCard4=T54,udtConfigEnaSettle.CaptionCard5=T55,udtConfigEnaSettle.CaptionCard6=T56,udtConfigEnaSettle.CaptionCard7=T57,udtConfigEnaSettle.CaptionCard8=T58,udtConfigEnaSettle.CaptionCard9=T59,udtConfigEnaSettle.CaptionCard10=T60,udtConfigEnaSettle.CaptionCheque=T61";
 		private const string MapSeries2 = "udtConfigPrtEMail.NoOfFormat=v12,udtConfigPrtEMail.FormatName1=v13,udtConfigPrtEMail.FormatName2=v14,udtConfigPrtEMail.FormatName3=v15,udtConfigPrtEMail.FormatName4=v16,udtConfigPrtEMail.FormatName5=v17,udtConfigPrtEMail.NumberCopies1=v18,udtConfigPrtEMail.NumberCopies2=v19,udtConfigPrtEMail.NumberCopies3=v20,udtConfigPrtEMail.NumberCopies4=v21,udtConfigPrtEMail.NumberCopies5=v22,udtConfigPrtEMail.PromptAftSave1=b21,udtConfigPrtEMail.PromptAftSave2=b22,udtConfigPrtEMail.PromptAftSave3=b23,udtConfigPrtEMail.PromptAftSave4=b24,udtConfigPrtEMail.PromptAftSave5=b25,udtConfigPrtEMail.ShowPrintOption1=b26,udtConfigPrtEMail.ShowPrintOption2=b27,udtConfigPrtEMail.ShowPrintOption3=b28,udtConfigPrtEMail.ShowPrintOption4=b29,udtConfigPrtEMail.ShowPrintOption5=b30,udtConfigPrtEMail.SpcDefNoofCopies1=b31,udtConfigPrtEMail.SpcDefNoofCopies2=b32,udtConfigPrtEMail.SpcDefNoofCopies3=b33,udtConfigPrtEMail.SpcDefNoofCopies4=b34,udtConfigPrtEMail.SpcDefNoofCopies5=b35,udtConfigPrtEMail.CanChangeCopies1=b36,udtConfigPrtEMail.CanChangeCopies2=b37,udtConfigPrtEMail.CanChangeCopies3=b38,udtConfigPrtEMail.CanChangeCopies4=b39,udtConfigPrtEMail.CanChangeCopies5=b40";
 
+		// A series' Additional Field with item (SeriesConfig2 b1) and No. Of Optional Fields (its Master1 V14), the additional
+		// field setup (frmAddFldConfig) in its Master1 row, the additional fields and the optional fields (frmConfigVoucherOF)
+		// as GridSetting rows (GridID ItemAddFld and VchOptFld) under MasterCode, as the description lines are kept.
+		private const string MapSeriesAddFld = "NoofAddFld=T81,SpcFormula=T82,FormulaString=T83,FormulaStringThrough=T84,BlankDefValue=T85,EnableMultiline=T86,DefOperatorValue=T87,SetCountSrNo=T88,ShowInItmMaster=T89,ShowInItmMasterAddField=T90";
+		private const string MapSeriesAddFldLine = "SrNo=SrNo,Caption=Caption,CharSize=Width,PickItemInfo=Visible,ValueThrough=T1";
+		private const string MapSeriesOptFldLine = "SrNo=SrNo,Caption=Caption,Type=FldType,Decimals=T1,MaintainDatabase=Visible,MasterTypecode=MasterType";
+
+		// The GridSetting rows GridID of series Code, with the empty element after the last one that the screens' loops expect.
+		private static T[] SeriesLines<T>(string GridID, long Code, string Map) where T : struct
+		{
+			List<T> Lines = new List<T>();
+			for (ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From GridSetting Where GridID = ? And MasterCode = ? Order By SrNo", 1, GridID, Code); !rs.EOF; rs.MoveNext())
+				Lines.Add((T)MasterRowIO.Fill(new T(), rs, Map));
+			Lines.Add(new T());
+			return Lines.ToArray();
+		}
+
 		private static ADODB.Recordset SeriesRow(string Table, long Code)
 		{
 			return GlobalConstant.KP_Query("SELECT * FROM " + Table + " where Code = ?", 1, Code);
@@ -1744,7 +1761,9 @@ namespace GALRAZO
 			Conf.udtMasterConfigDesFld.MasterCode = Code;
 			Conf.udtMConfigAccCreationFld.MasterCode = Code;
 			// The row arrays end one element past the last row, as the settings screens fill them.
-			Conf.udtMasterConfigAddFld.AFields = new udtMConfigAddFldRowSet[1];
+			Conf = (udtVoucherSeriesConfig)MasterRowIO.FillFirst(MasterRowIO.FillFirst(Conf, SeriesRow("SeriesConfig2", Code), "AddFld=b1"), SeriesRow("Master1", Code), "OptFld=V14");
+			Conf.udtMasterConfigAddFld = (udtMConfigAddFldSet)MasterRowIO.FillFirst(Conf.udtMasterConfigAddFld, SeriesRow("Master1", Code), MapSeriesAddFld);
+			Conf.udtMasterConfigAddFld.AFields = SeriesLines<udtMConfigAddFldRowSet>("ItemAddFld", Code, MapSeriesAddFldLine);
 			List<udtMConfigAddFldRowSet> Lines = new List<udtMConfigAddFldRowSet>();
 			for (ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From GridSetting Where GridID = ? And MasterCode = ? Order By SrNo", 1, "ItemDesc", Code); !rs.EOF; rs.MoveNext())
 				Lines.Add((udtMConfigAddFldRowSet)MasterRowIO.Fill(new udtMConfigAddFldRowSet(), rs, MapSeriesDescLine));
@@ -1753,7 +1772,7 @@ namespace GALRAZO
 			Conf.ItemDesFldChar = Lines[0].CharSize;
 			Conf.udtMConfigAccCreationFld.AccCreationFields = new GlobalConstant.udtMConfigAccCreationRow[1];
 			Conf.udtPOSSetting.udtBSundry = new udtPOSBSundryRow[1];
-			Conf.udtMasterOptionalFld = new udtVchOptFldRow[1];
+			Conf.udtMasterOptionalFld = SeriesLines<udtVchOptFldRow>("VchOptFld", Code, MapSeriesOptFldLine);
 			return Conf;
 		}
 
@@ -1787,6 +1806,25 @@ namespace GALRAZO
 			foreach (udtMConfigAddFldRowSet Row in Conf.udtMasterConfigDesFld.AFields ?? new udtMConfigAddFldRowSet[0])
 				if (!string.IsNullOrEmpty(Row.Caption))
 					GlobalConstant.KP_Query("Insert Into GridSetting (GridID, MasterCode, SrNo, Caption, Width, Visible) Values (?, ?, ?, ?, ?, ?)", 1, "ItemDesc", Code, Row.SrNo, Row.Caption, Row.CharSize, Row.PickItemInfo ? -1 : 0);
+		}
+
+		// Keeps a series' Additional Field with item and No. Of Optional Fields with their setups (MapSeriesAddFld, the first
+		// NoofAddFld additional fields and the first OptFld optional fields), as LoadVoucherSeriesConfig reads them.
+		public void SaveSeriesAddOptFld(long Code, udtVoucherSeriesConfig Conf)
+		{
+			if (GlobalConstant.KP_Query("Select Code From SeriesConfig2 Where Code = ?", 1, Code).EOF) GlobalConstant.KP_Query("Insert Into SeriesConfig2 (Code) Values (?)", 1, Code);
+			UpdateSeriesRow("SeriesConfig2", Code, Conf, "AddFld=b1", (V, T) => Conversions.ToBoolean(V) ? -1 : 0);
+			UpdateSeriesRow("Master1", Code, Conf, "OptFld=V14", (V, T) => Conversions.ToDouble(V));
+			UpdateSeriesRow("Master1", Code, Conf.udtMasterConfigAddFld, MapSeriesAddFld, (V, T) => Conversions.ToString(V));
+			GlobalConstant.KP_Query("Delete From GridSetting Where GridID In (?, ?) And MasterCode = ?", 1, "ItemAddFld", "VchOptFld", Code);
+			udtMConfigAddFldRowSet[] Fields = Conf.udtMasterConfigAddFld.AFields ?? new udtMConfigAddFldRowSet[0];
+			for (int i = 0; i < Math.Min(Fields.Length, (int)Conversion.Val(Conf.udtMasterConfigAddFld.NoofAddFld)); i++)
+				if (!string.IsNullOrEmpty(Fields[i].Caption))
+					GlobalConstant.KP_Query("Insert Into GridSetting (GridID, MasterCode, SrNo, Caption, Width, Visible, T1) Values (?, ?, ?, ?, ?, ?, ?)", 1, "ItemAddFld", Code, i + 1, Fields[i].Caption, Fields[i].CharSize, Fields[i].PickItemInfo ? -1 : 0, Conversions.ToString(Fields[i].ValueThrough));
+			udtVchOptFldRow[] Opt = Conf.udtMasterOptionalFld ?? new udtVchOptFldRow[0];
+			for (int i = 0; i < Math.Min(Opt.Length, (int)Conf.OptFld); i++)
+				if (!string.IsNullOrEmpty(Opt[i].Caption))
+					GlobalConstant.KP_Query("Insert Into GridSetting (GridID, MasterCode, SrNo, Caption, FldType, T1, Visible, MasterType) Values (?, ?, ?, ?, ?, ?, ?, ?)", 1, "VchOptFld", Code, i + 1, Opt[i].Caption, Opt[i].Type, Opt[i].Decimals ?? "", Opt[i].MaintainDatabase ? -1 : 0, Opt[i].MasterTypecode);
 		}
 
 		public udtAccountConfiguration LoadConfigAccount() => LoadRow(new udtAccountConfiguration(), 1, GlobalConstant.TypeConfigAcc, MapAcc);

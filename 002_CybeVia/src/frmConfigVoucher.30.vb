@@ -20,7 +20,7 @@ Partial Public Class frmConfigVoucher
     ' Save: the series' numbering (its Master1 row, the columns renumbering writes and LoadVchSeries' series row
     ' carries), its job card numbering (SeriesConfig B89, as the series settings read it) and its Input Transport Details and
     ' Create E-Invoice / E-Way Bill After Saving (B82, V33, V34), its Item-wise Description (B83) with the description setup
-    ' (frmConfigVchDesc2) and its settlement; then back to the tree.
+    ' (frmConfigVchDesc2), its settlement and its optional and additional fields (SaveAddOptFld); then back to the tree.
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
         ModMasterCode = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
@@ -35,6 +35,7 @@ Partial Public Class frmConfigVoucher
         GlobalConstant.KP_Query("Update SeriesConfig Set B83 = ? Where Code = ?", 1, IIf(txtItmDesc.TextBox1.Text = "Y", -1, 0), ModMasterCode)
         GlobalConstant.C_Config.SaveSeriesItemDesc(ModMasterCode, NewGlobalConstant.ConfVoucherSeries)
         SaveSettlement()
+        SaveAddOptFld()
         YesNoClick = 0
         frmMsgOk.MsgImg.Image = My.Resources.smile
         frmMsgOk.lblTitle.Text = "Saved !"

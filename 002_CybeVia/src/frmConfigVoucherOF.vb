@@ -173,6 +173,8 @@ Public Class frmConfigVoucherOF
                 Exit Sub
             End If
         Next
+        ' The series' fields as loaded end after the last saved one: one entry for each row and the empty one after them.
+        ReDim Preserve ConfVoucherSeries.udtMasterOptionalFld(KpGridW1.Grid.RowCount)
         For GR1 As Integer = 0 To KpGridW1.Grid.RowCount - 1
             ' Only rows that already held a field are checked. A new field in an empty slot, or a
             ' changed name alone, brings no prompt.

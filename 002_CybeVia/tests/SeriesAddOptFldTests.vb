@@ -1,0 +1,56 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Series Configuration keeps Additional Field with item and No. Of Optional Fields with their setups: the series' save
+' keeps them, LoadVoucherSeriesConfig reads them back as the vouchers read them, and the series opens on them again.
+Public Class SeriesAddOptFldTests
+    <Fact>
+    Public Sub SavedSeries_ReadsBackItsAdditionalAndOptionalFields()
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'PURC' And Name = 'Main'").Fields("Code").Value)
+        Try
+            Using F As New CybeVia.frmConfigVoucher
+                F.Show()
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "PURC-Main")
+                Dim OpenSeries As MethodInfo = GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+                OpenSeries.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                ' Both switches with two fields each, as their setup dialogs leave them in memory.
+                F.txtAddFld.TextBox1.Text = "Y" : F.txtNoOptFld.TextBox1.Text = "2"
+                With CybeVia.NewGlobalConstant.ConfVoucherSeries
+                    .udtMasterConfigAddFld.NoofAddFld = "2" : .udtMasterConfigAddFld.SetCountSrNo = "No Where" : .udtMasterConfigAddFld.DefOperatorValue = "+"
+                    .udtMasterConfigAddFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 1, .Caption = "Driver", .CharSize = 15, .ValueThrough = "No Where"},
+                                                      New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 2, .Caption = "Bags", .CharSize = 15, .PickItemInfo = True, .ValueThrough = "Main Qty"}, Nothing}
+                    .udtMasterOptionalFld = {New ConfigurationInfo.udtVchOptFldRow With {.SrNo = 1, .Caption = "Lorry No", .Type = 1, .MasterTypecode = 1021},
+                                             New ConfigurationInfo.udtVchOptFldRow With {.SrNo = 2, .Caption = "Gate", .Type = 2, .Decimals = "2", .MasterTypecode = 1022}, Nothing}
+                End With
+                Using T As New Timer With {.Interval = 200}
+                    AddHandler T.Tick, Sub()
+                                           For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                               If Open.Modal Then Open.Close()
+                                           Next
+                                       End Sub
+                    T.Start()
+                    GetType(CybeVia.frmConfigVoucher).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                End Using
+                OpenSeries.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                Assert.Equal({"Y", "2"}, {F.txtAddFld.TextBox1.Text, F.txtNoOptFld.TextBox1.Text})
+            End Using
+            Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+            Assert.True(Ser.AddFld)
+            Assert.Equal({"2", "No Where", "+"}, {Ser.udtMasterConfigAddFld.NoofAddFld, Ser.udtMasterConfigAddFld.SetCountSrNo, Ser.udtMasterConfigAddFld.DefOperatorValue})
+            Assert.Equal({"Driver", "Bags"}, Ser.udtMasterConfigAddFld.AFields.Take(2).Select(Function(R) R.Caption))
+            Assert.Equal("Main Qty", CStr(Ser.udtMasterConfigAddFld.AFields(1).ValueThrough))
+            Assert.True(Ser.udtMasterConfigAddFld.AFields(1).PickItemInfo)
+            Assert.Equal(2.0, Ser.OptFld)
+            Assert.Equal({"Lorry No", "Gate"}, Ser.udtMasterOptionalFld.Take(2).Select(Function(R) R.Caption))
+            Assert.Equal({2.0, 1022.0, 2.0}, {Ser.udtMasterOptionalFld(1).Type, CDbl(Ser.udtMasterOptionalFld(1).MasterTypecode), Val(Ser.udtMasterOptionalFld(1).Decimals)})
+        Finally
+            TestCompany.Exec("Update SeriesConfig2 Set b1 = 0 Where Code = " & Code)
+            TestCompany.Exec("Update Master1 Set V14 = 0 Where Code = " & Code)
+            TestCompany.Exec("Delete From GridSetting Where GridID In ('ItemAddFld', 'VchOptFld') And MasterCode = " & Code)
+        End Try
+    End Sub
+End Class

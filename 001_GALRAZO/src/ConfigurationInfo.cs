@@ -1760,9 +1760,12 @@ namespace GALRAZO
 			Conf.udtMasterConfigAddFld.MasterCode = Code;
 			Conf.udtMasterConfigDesFld.MasterCode = Code;
 			Conf.udtMConfigAccCreationFld.MasterCode = Code;
-			// The row arrays end one element past the last row, as the settings screens fill them.
+			// Additional Field with item and No. Of Optional Fields with their setups; a series without additional fields has
+			// 0 of them, as the voucher forms compare the count as a number.
 			Conf = (udtVoucherSeriesConfig)MasterRowIO.FillFirst(MasterRowIO.FillFirst(Conf, SeriesRow("SeriesConfig2", Code), "AddFld=b1"), SeriesRow("Master1", Code), "OptFld=V14");
 			Conf.udtMasterConfigAddFld = (udtMConfigAddFldSet)MasterRowIO.FillFirst(Conf.udtMasterConfigAddFld, SeriesRow("Master1", Code), MapSeriesAddFld);
+			Conf.udtMasterConfigAddFld.NoofAddFld = Conversions.ToString(Conversion.Val(Conf.udtMasterConfigAddFld.NoofAddFld));
+			// The row arrays end one element past the last row, as the settings screens fill them.
 			Conf.udtMasterConfigAddFld.AFields = SeriesLines<udtMConfigAddFldRowSet>("ItemAddFld", Code, MapSeriesAddFldLine);
 			List<udtMConfigAddFldRowSet> Lines = new List<udtMConfigAddFldRowSet>();
 			for (ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From GridSetting Where GridID = ? And MasterCode = ? Order By SrNo", 1, "ItemDesc", Code); !rs.EOF; rs.MoveNext())

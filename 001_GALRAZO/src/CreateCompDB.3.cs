@@ -240,7 +240,8 @@ namespace GALRAZO
 		}
 
 		// The item grid layout of series SeriesCode (voucher type VchType): every column in order,
-		// captioned by its name in words ("ListPriceMU" gives "List Price MU"); item name, quantity,
+		// captioned by its name in words ("ListPriceMU" gives "List Price MU"; the additional fields "Item AdFld1" to
+		// "Item AdFld3", the captions the grid setting screens offer them by, under the series' field names); item name, quantity,
 		// unit, price and amount shown, with FldType 1 (typed, Enter stops there); the others 0 (not typed).
 		// A packing list's series (VchType 35) gets the packing list's own columns (frmVchPackingList.gridcon,
 		// FrmPackLstGridConfig): the packing material, its quantity and unit, and the goods packed.
@@ -251,7 +252,7 @@ namespace GALRAZO
 			for (int i = 0; i < GridIDs.Length; i++)
 			{
 				int Width = GridIDs[i] == "ItmName" || GridIDs[i] == "ItemName" ? 300 : 100;
-				KP_InsertRow("GridSetting", "[SeriesCode],[SrNo],[GridID],[Caption],[width],[Visible],[Defwidth],[DefSeq],[FldType]", SeriesCode, i, "GrdTag_" + GridIDs[i], System.Text.RegularExpressions.Regex.Replace(GridIDs[i], "(?<=[a-z0-9])(?=[A-Z])", " "), Width, Shown.Contains("," + GridIDs[i] + ","), Width, i, Shown.Contains("," + GridIDs[i] + ",") ? 1 : 0);
+				KP_InsertRow("GridSetting", "[SeriesCode],[SrNo],[GridID],[Caption],[width],[Visible],[Defwidth],[DefSeq],[FldType]", SeriesCode, i, "GrdTag_" + GridIDs[i], GridIDs[i].StartsWith("ItemAddFld") ? "Item AdFld" + GridIDs[i].Substring(10) : System.Text.RegularExpressions.Regex.Replace(GridIDs[i], "(?<=[a-z0-9])(?=[A-Z])", " "), Width, Shown.Contains("," + GridIDs[i] + ","), Width, i, Shown.Contains("," + GridIDs[i] + ",") ? 1 : 0);
 			}
 		}
 

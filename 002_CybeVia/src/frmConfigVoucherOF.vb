@@ -22,6 +22,11 @@ Public Class frmConfigVoucherOF
     Public ModSeriesCode As Int64
     Dim tmpMasterTypecode As Int64
     Public vchseries As String
+    ''' <summary>
+    ''' The field types as the type list offers them; a field's Type is its place here from 1, as the voucher's optional
+    ''' field screen (frmVchOptFld) reads it: 1 Text, 2 Numeric, 3 Date, 4 Y/N.
+    ''' </summary>
+    Dim OptFldTypes() As String = {"Text", "Numeric", "Date", "Y/N"}
 
     Public Sub New()
         InitializeComponent()
@@ -130,7 +135,7 @@ Public Class frmConfigVoucherOF
         For i = 0 To NoOfOFLD - 1
             If ConfVoucherSeries.udtMasterOptionalFld(i).Caption = Nothing Then Exit Sub
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Name).Value = ConfVoucherSeries.udtMasterOptionalFld(i).Caption
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value = MasterConstant2String(ConfVoucherSeries.udtMasterOptionalFld(i).Type)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Type).Value = Choose(ConfVoucherSeries.udtMasterOptionalFld(i).Type, OptFldTypes)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Decimal).Value = ConfVoucherSeries.udtMasterOptionalFld(i).Decimals
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MainDatabase).Value = MasterTrueFalse2YesNo(ConfVoucherSeries.udtMasterOptionalFld(i).MaintainDatabase)
 
@@ -182,7 +187,7 @@ Public Class frmConfigVoucherOF
                 ' The ElseIf chain shows at most one prompt per row. YesNoClick is reset to 0
                 ' first, so closing the prompt without a Yes leaves it 0 and aborts the whole
                 ' save.
-                If ConfVoucherSeries.udtMasterOptionalFld(GR1).Type <> MasterString2Constant(KpGridW1.Grid.Rows(GR1).Cells(GrdTag_Type).Value) Then
+                If ConfVoucherSeries.udtMasterOptionalFld(GR1).Type <> Array.IndexOf(OptFldTypes, KpGridW1.Grid.Rows(GR1).Cells(GrdTag_Type).Value) + 1 Then
                     YesNoClick = 0
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
                     frmMsgYesNo.tmpfocusNo = True
@@ -217,7 +222,7 @@ Public Class frmConfigVoucherOF
         For GR1 As Integer = 0 To KpGridW1.Grid.RowCount - 1
             ConfVoucherSeries.udtMasterOptionalFld(GR1).SrNo = GR1 + 1
             ConfVoucherSeries.udtMasterOptionalFld(GR1).Caption = KpGridW1.Grid.Rows(GR1).Cells(GrdTag_Name).Value
-            ConfVoucherSeries.udtMasterOptionalFld(GR1).Type = MasterString2Constant(KpGridW1.Grid.Rows(GR1).Cells(GrdTag_Type).Value)
+            ConfVoucherSeries.udtMasterOptionalFld(GR1).Type = Array.IndexOf(OptFldTypes, KpGridW1.Grid.Rows(GR1).Cells(GrdTag_Type).Value) + 1
             ConfVoucherSeries.udtMasterOptionalFld(GR1).Decimals = KpGridW1.Grid.Rows(GR1).Cells(GrdTag_Decimal).Value
             ConfVoucherSeries.udtMasterOptionalFld(GR1).MaintainDatabase = MasterYesNo2TrueFalse(KpGridW1.Grid.Rows(GR1).Cells(GrdTag_MainDatabase).Value)
             ConfVoucherSeries.udtMasterOptionalFld(GR1).MasterTypecode = tmpMasterTypecode + GR1

@@ -158,7 +158,7 @@ Partial Public Class frmInventryVch
 
     ' Save (cmdSave, run1 / run1_Consumed): the lines are read back from tran2 into vchData, the header is taken from
     ' the form as loadChanges keeps it (the sale / purchase type as its box shows it, also one picked there with the mouse, without its Enter), the warnings run (CheckWarning_BeforeSave), the bill sundries are taken from
-    ' BSunInfo (BSunInfoToVchData) and the voucher is saved through SaveInvVoucher, with its consumed lines for the consumed-items save. A saved modification closes the form, a new
+    ' BSunInfo (BSunInfoToVchData) and the voucher is saved through SaveInvVoucher, with its consumed lines for the consumed-items save and its optional fields (SaveOptFld). A saved modification closes the form, a new
     ' entry starts a blank voucher.
     Private Sub EnterSaveNew()
         SaveInvVch(False)
@@ -199,6 +199,7 @@ Partial Public Class frmInventryVch
         ' 0: a question of the save was answered No, and the voucher stays in the form unsaved.
         If VchCode = 0 Then Exit Sub
         JobWorkTransfer_Save(VchCode)
+        SaveOptFld(VchCode)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         PrintAfterSave(VchCode)
         EWayEInvAfterSave(VchCode)

@@ -5,7 +5,8 @@ Imports GALRAZO.Tests
 Imports Xunit
 
 ' Series Configuration keeps Additional Field with item and No. Of Optional Fields with their setups: the series' save
-' keeps them, LoadVoucherSeriesConfig reads them back as the vouchers read them, and the series opens on them again.
+' keeps them, LoadVoucherSeriesConfig reads them back as the vouchers read them, and the series opens on them again,
+' also when opened over another open series.
 Public Class SeriesAddOptFldTests
     <Fact>
     Public Sub SavedSeries_ReadsBackItsAdditionalAndOptionalFields()
@@ -35,6 +36,9 @@ Public Class SeriesAddOptFldTests
                     T.Start()
                     GetType(CybeVia.frmConfigVoucher).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
                 End Using
+                ' Opened again over another open series, it shows its own switches.
+                Dim Other As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SLRT-Main")
+                OpenSeries.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Other, MouseButtons.Left, 1, 0, 0)})
                 OpenSeries.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
                 Assert.Equal({"Y", "2"}, {F.txtAddFld.TextBox1.Text, F.txtNoOptFld.TextBox1.Text})
             End Using

@@ -1,0 +1,39 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' A sale of a series with optional fields (No. Of Optional Fields) keeps the values its optional field screen
+' leaves (OFld_Vch) with the voucher, in its VchOtherInfo row.
+Public Class SaleOptFldTests
+    <Fact>
+    Public Sub SaleSaved_KeepsItsOptionalFields()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Opt Pen", .MCName = 201}, Nothing, Nothing)
+        Dim Series As Long = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 9)
+        TestCompany.Exec("Update Master1 Set V14 = 2 Where Code = " & Series)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = Series}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim FormID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                Dim ItemCode As Long = GlobalConstant.C_MS.MasterName2Code("Opt Pen", 6, 0)
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, ItemName, MainQty, ListPriceMU, NetPriceAllUnit, NetAmt, CurrencyRate) values (?, 0, ?, 'Opt Pen', 2, 10, 10, 20, 1)", 2, FormID, ItemCode)
+                ' The values the optional field screen (frmVchOptFld) leaves for the voucher.
+                MasterStuctures.OFld_Vch = New String(20) {}
+                MasterStuctures.OFld_Vch(0) = "Gj01" : MasterStuctures.OFld_Vch(1) = "7"
+                F.GetType().GetMethod("SaveInvVch", Flags).Invoke(F, {False})
+            Finally
+                F.Close() : F.Dispose()
+                TestCompany.Exec("Update Master1 Set V14 = 0 Where Code = " & Series)
+            End Try
+        End Using
+        Dim Kept As ADODB.Recordset = TestCompany.Rows("Select OP1, OP2 From VchOtherInfo Where vchcode = (Select Max(vchcode) From Tran1 Where VchType = 9 And SeriesCode = " & Series & ")")
+        Assert.False(Kept.EOF)
+        Assert.Equal({"Gj01", "7"}, {CStr(Kept.Fields("OP1").Value), CStr(Kept.Fields("OP2").Value)})
+    End Sub
+End Class

@@ -42,6 +42,8 @@ Public Class SeriesAddOptFldTests
                 OpenSeries.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
                 Assert.Equal({"Y", "2"}, {F.txtAddFld.TextBox1.Text, F.txtNoOptFld.TextBox1.Text})
             End Using
+            ' A series never given additional fields has 0 of them, as the sale compares the count.
+            Assert.Equal("0", GlobalConstant.C_Config.LoadVoucherSeriesConfig(CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SLRT' And Name = 'Main'").Fields("Code").Value), "").udtMasterConfigAddFld.NoofAddFld)
             Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
             Assert.True(Ser.AddFld)
             Assert.Equal({"2", "No Where", "+"}, {Ser.udtMasterConfigAddFld.NoofAddFld, Ser.udtMasterConfigAddFld.SetCountSrNo, Ser.udtMasterConfigAddFld.DefOperatorValue})
@@ -55,6 +57,46 @@ Public Class SeriesAddOptFldTests
             TestCompany.Exec("Update SeriesConfig2 Set b1 = 0 Where Code = " & Code)
             TestCompany.Exec("Update Master1 Set V14 = 0 Where Code = " & Code)
             TestCompany.Exec("Delete From GridSetting Where GridID In ('ItemAddFld', 'VchOptFld') And MasterCode = " & Code)
+        End Try
+    End Sub
+
+    ' The optional field setup keeps each field's type as the voucher's optional field screen reads it (1 Text, 2 Numeric,
+    ' 3 Date, 4 Y/N) and shows it again by its name.
+    <Fact>
+    Public Sub OptionalFieldSetup_KeepsEachFieldsType()
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterOptionalFld = New ConfigurationInfo.udtVchOptFldRow(0) {}
+        Using F As New CybeVia.frmConfigVoucherOF With {.NoOfOFLD = 2, .vchseries = "SALE"}
+            F.Show()
+            For Each R In {New Object() {0, "Lorry", "Text", "", "N"}, New Object() {1, "Gate", "Numeric", "2", ""}}
+                For C As Integer = 0 To 3
+                    F.KpGridW1.Grid.Rows(CInt(R(0))).Cells(C).Value = R(C + 1)
+                Next
+            Next
+            GetType(CybeVia.frmConfigVoucherOF).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        End Using
+        Assert.Equal({1.0, 2.0}, CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterOptionalFld.Take(2).Select(Function(R) R.Type))
+        Using F As New CybeVia.frmConfigVoucherOF With {.NoOfOFLD = 2, .vchseries = "SALE"}
+            F.Show()
+            Assert.Equal({"Text", "Numeric"}, {F.KpGridW1.Grid.Rows(0).Cells(1).Value, F.KpGridW1.Grid.Rows(1).Cells(1).Value})
+        End Using
+    End Sub
+
+    ' A new company's Voucher Grid Setting offers a series' additional field columns under the field names its additional
+    ' field setup gave them.
+    <Fact>
+    Public Sub GridSetting_OffersTheAdditionalFieldsByTheirNames()
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
+        GlobalConstant.udtMasterConfigAddFld.NoofAddFld = "2"
+        GlobalConstant.udtMasterConfigAddFld.AFields = {New GlobalConstant.udtMConfigAddFldRow With {.Caption = "Driver"}, New GlobalConstant.udtMConfigAddFldRow With {.Caption = "Bags"}, Nothing}
+        Try
+            Using F As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = Code, .tmpItemAddFld = True}
+                F.Show()
+                Assert.Contains("Driver", F.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+                Assert.Contains("Bags", F.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+            End Using
+        Finally
+            GlobalConstant.udtMasterConfigAddFld = Nothing
         End Try
     End Sub
 End Class

@@ -150,6 +150,9 @@ Partial Public Class frmInventryVch
         R.Cells(GrdTag_HSNCode).Value = L.HSNCode
         R.Cells(GrdTag_ItemMultiPriceLst).Value = L.ItemMultiPriceLst
         R.Cells(GrdTag_ItemSrno).Value = L.ItemSerialNo
+        R.Cells(GrdTag_ItemAddFld1).Value = L.AddFld1
+        R.Cells(GrdTag_ItemAddFld2).Value = L.AddFld2
+        R.Cells(GrdTag_ItemAddFld3).Value = L.AddFld3
         R.Cells(GrdTag_TrackingID).Value = L.TrackID
         FillModifyRowTax(G, L, I)
     End Sub

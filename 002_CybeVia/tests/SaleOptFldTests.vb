@@ -5,7 +5,7 @@ Imports GALRAZO.Tests
 Imports Xunit
 
 ' A sale of a series with optional fields (No. Of Optional Fields) keeps the values its optional field screen
-' leaves (OFld_Vch) with the voucher, in its VchOtherInfo row.
+' leaves (OFld_Vch) with the voucher, in its VchOtherInfo row; a sale opened for modifying shows its lines' additional fields.
 Public Class SaleOptFldTests
     <Fact>
     Public Sub SaleSaved_KeepsItsOptionalFields()
@@ -35,5 +35,32 @@ Public Class SaleOptFldTests
         Dim Kept As ADODB.Recordset = TestCompany.Rows("Select OP1, OP2 From VchOtherInfo Where vchcode = (Select Max(vchcode) From Tran1 Where VchType = 9 And SeriesCode = " & Series & ")")
         Assert.False(Kept.EOF)
         Assert.Equal({"Gj01", "7"}, {CStr(Kept.Fields("OP1").Value), CStr(Kept.Fields("OP2").Value)})
+    End Sub
+
+    ' A sale opened for modifying shows each line's additional field values in their columns, where its save reads them
+    ' again, so the modified sale keeps them.
+    <Fact>
+    Public Sub SaleOpenedForModifying_ShowsItsLinesAdditionalFields()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Add Pen", .MCName = 201}, Nothing, Nothing)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 10), .Vchno = "ADF1", .Party = 1083, .MatCent = 201, .SalePurType = "1183"}
+        Vch.GridInfo = {New InventryVoucherUDT.TranInvBodyDetails With {.ItemCode = GlobalConstant.C_MS.MasterName2Code("Add Pen", 6, 0), .MatCentCode = 201, .MainQty = 2, .ListPriceMU = 10, .NetAmt = 20, .AddFld1 = "Ram", .AddFld2 = "B5"}}
+        Dim VchCode As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "ADFSA", Date.MinValue, False, False)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258, .ModVchCode = VchCode}
+        Dim Company As CybeVia.NewGlobalConstant.udtCompanyInfo = CybeVia.NewGlobalConstant.CompanyInfoIxdatix
+        CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim Col = Function(N As String) CInt(F.GetType().GetField("GrdTag_" & N, Flags).GetValue(F))
+                Assert.Equal({"Ram", "B5"}, {CStr(F.KpGridW1.Grid.Rows(0).Cells(Col("ItemAddFld1")).Value), CStr(F.KpGridW1.Grid.Rows(0).Cells(Col("ItemAddFld2")).Value)})
+            Finally
+                F.Close() : F.Dispose()
+                CybeVia.NewGlobalConstant.CompanyInfoIxdatix = Company
+            End Try
+        End Using
     End Sub
 End Class

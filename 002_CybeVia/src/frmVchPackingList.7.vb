@@ -58,6 +58,8 @@ Partial Public Class frmVchPackingList
         ElseIf e.KeyCode = Keys.Enter Then
             Dim clm As Integer
             Dim tempColumn As Integer
+            ' The form moves the cell on itself (and may open the line's dialogs): the Tab the list sends after this Enter would move it further.
+            ListPackMaterial.StopValidListAfterEnter = True
 
             ' Clears the whole current row before the pick.
             For clm = 0 To KpGridW1.Grid.ColumnCount - 1
@@ -272,8 +274,6 @@ Partial Public Class frmVchPackingList
                     End If
 
                     frmVchItemDesc.VchSer = VchSer
-                    ' The Tab that the list sends after this Enter would reach the dialog and move it off its first line to Ok.
-                    ListPackMaterial.StopValidListAfterEnter = True
                     frmVchItemDesc.ShowDialog(Me)
                     tmptestEnter_ProcessComplete = False
                     frmVchItemDesc.Dispose()

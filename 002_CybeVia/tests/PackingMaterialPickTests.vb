@@ -1,0 +1,27 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Packing List > Add on a series whose item description setup was never saved: Enter on a packing material picked from
+' the list moves the line on to its Qty and keeps the list from sending its Tab after the Enter, which moved it on to Unit.
+Public Class PackingMaterialPickTests
+    <Fact>
+    Public Sub SeriesWithoutDescriptionSetup_EnterOnThePickedMaterialStaysOnQty()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PMP Carton", .MCName = 201}, Nothing, Nothing)
+        Dim Series As Long = Val(TestCompany.Rows("Select min(Code) as C From Master1 where MasterType = 21 and V1 = 35").Fields("C").Value & "")
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Using F As New CybeVia.frmVchPackingList With {.InventryVchtype = 35, .tmpSeriescode = Series}
+            F.Show()
+            Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItemName"))
+            F.ListPackMaterial.Visible = True
+            F.ListPackMaterial.ListBox1.Items.Add("PMP Carton") : F.ListPackMaterial.ListBox1.SelectedIndex = 0
+            ' The Enter's key down as the list box takes it; its character follows and sends the Tab unless told not to.
+            GetType(CybeVia.KPListBox).GetMethod("TextBox1_KeyDown", Flags).Invoke(F.ListPackMaterial, {F.ListPackMaterial.TextBox1, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({"PMP Carton", Tag("GrdTag_MainQty").ToString(), "True"}, {CStr(F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItemName")).Value), F.KpGridW1.Grid.CurrentCell.ColumnIndex.ToString(), F.ListPackMaterial.StopValidListAfterEnter.ToString()})
+        End Using
+    End Sub
+End Class

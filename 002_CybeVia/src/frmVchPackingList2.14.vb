@@ -5,13 +5,14 @@ Partial Public Class frmVchPackingList2
 
     ' A grid line into its working tran2 row (SrNo = grid index), in the fields the load reads back
     ' (frmVchPackingList2.4/.9): packed quantities/units in DisAmt1-5 and Markamt1, gross weight and value
-    ' in Markamt2/3, packing no. in HSNCode, marka in ItemPriceCategory, remarks in ItemAlias.
+    ' in Markamt2/3, packing no. in HSNCode, marka in ItemPriceCategory, remarks in ItemAlias; its descriptions (Desc1-20) as its description box or the voucher's load left them.
     Private Sub UpdateRowSetting_FromGrid(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, ByVal ItemTaxCat As Long)
         Dim R As DataGridViewRow = KpGridW1.Grid.Rows(GridRowIndex)
         If Len(R.Cells(GrdTag_ItemName).Value) = 0 Then Exit Sub
         Dim U As Func(Of Integer, Long) = Function(c) C_MS.MasterName2Code(R.Cells(c).Value & "", 8, 0)
         Dim N As Func(Of Integer, Double) = Function(c) Val(Replace(R.Cells(c).Value & "", ",", ""))
         Dim T As Func(Of Integer, String) = Function(c) R.Cells(c).Value & ""
+        Dim D As Func(Of Integer, String) = Function(k) tmpUdtVchInfo(GridRowIndex).ItemDesc(k).DesciptionValue & ""
         Dim Main As String = T(GrdTag_MainUnit), Alt As String = T(GrdTag_AltUnit), Subu As String = T(GrdTag_SubUnit)
         Dim TypeAU As Integer = If(T(GrdTag_ConFTypeAU) = Main & "/" & Alt, 1, 0)
         Dim TypeSU As Integer = Array.IndexOf(New String() {Subu & "/" & Alt, Alt & "/" & Subu, Subu & "/" & Main, Main & "/" & Subu}, T(GrdTag_ConFTypeSU))
@@ -24,8 +25,7 @@ Partial Public Class frmVchPackingList2
             "Markamt2 = " & N(GrdTag_GrossWeight) & ", Markamt3 = " & N(GrdTag_Value) & ", ItemAlias = ?, Desc1 = ?, Desc2 = ?, Desc3 = ?, Desc4 = ?, Desc5 = ?, Desc6 = ?, Desc7 = ?, Desc8 = ?, Desc9 = ?, Desc10 = ?, " &
             "Desc11 = ?, Desc12 = ?, Desc13 = ?, Desc14 = ?, Desc15 = ?, Desc16 = ?, Desc17 = ?, Desc18 = ?, Desc19 = ?, Desc20 = ? where FormID = ? and SrNo = " & GridRowIndex,
             T(GrdTag_ItemName), vchData.Vchno & "", T(GrdTag_PackingNo), T(GrdTag_Marka), T(GrdTag_Remarks),
-            T(GrdTag_Desc1), T(GrdTag_Desc2), T(GrdTag_Desc3), T(GrdTag_Desc4), T(GrdTag_Desc5), T(GrdTag_Desc6), T(GrdTag_Desc7), T(GrdTag_Desc8), T(GrdTag_Desc9), T(GrdTag_Desc10),
-            T(GrdTag_Desc11), T(GrdTag_Desc12), T(GrdTag_Desc13), T(GrdTag_Desc14), T(GrdTag_Desc15), T(GrdTag_Desc16), T(GrdTag_Desc17), T(GrdTag_Desc18), T(GrdTag_Desc19), T(GrdTag_Desc20), FormID)
+            D(0), D(1), D(2), D(3), D(4), D(5), D(6), D(7), D(8), D(9), D(10), D(11), D(12), D(13), D(14), D(15), D(16), D(17), D(18), D(19), FormID)
     End Sub
 
     ' The job cards of the chosen process still open for packing (the references callJob reads: process v4,

@@ -136,6 +136,8 @@ Partial Public Class frmVchPackingList2
         VoucherUdt = New InventryVoucherUDT
         ' The cleared result is assigned back, so later steps work on the cleared header.
         Me.vchData = VoucherUdt.ClearForNew_InventryVch(Me.vchData)
+        ' The lines' slots (0 to 999, as the voucher's load gives them), which a line's description box fills.
+        ReDim vchData.GridInfo(999)
         ' Each working table is emptied for this FormID only. A new voucher then starts without
         ' rows left by the previous one on this form, while rows kept for other forms stay.
         C_EQ.RunTmpSqlQueryExecute("delete from ExportBilling where  FormID = '" & FormID & "' ", 1)

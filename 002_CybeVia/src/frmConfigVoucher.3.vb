@@ -26,6 +26,8 @@ Partial Public Class frmConfigVoucher
         ModMasterCode = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(e.Node.Tag), 21)
         tmpselectedNode = e.Node.Parent.Text
         lblVchSeries.Text = e.Node.Parent.Text & " --> " & e.Node.Text
+        ' A series picked while another is open opens as from the tree, so its own saved settings show (KpGroup2.VisibleChanged).
+        KpGroup2.Visible = False
         OriginalPosition1(e.Node.Parent.Text)
     End Sub
 

@@ -43,4 +43,23 @@ Public Class SeriesPlainSwitchesTests
             Assert.Equal("System Date", F.txtDefVchDate.TextBox1.Text)
         End Using
     End Sub
+
+    ' A series picked in the tree while another series is open shows its own saved switches, not the open one's.
+    <Fact>
+    Public Sub SeriesPickedWhileAnotherIsOpen_ShowsItsOwnSwitches()
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
+        Dim Conf As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Conf.SkipItmQty = True
+        GlobalConstant.C_Config.SaveSeriesPlain(Code, Conf)
+        Dim Click As MethodInfo = GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Using F As New CybeVia.frmConfigVoucher
+            F.Show()
+            Dim Series = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)())
+            Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Series.First(Function(N) CStr(N.Tag) = "SALE-Main"), MouseButtons.Left, 1, 0, 0)})
+            Assert.Equal("Y", F.txtSkipItem.TextBox1.Text)
+            Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Series.First(Function(N) CStr(N.Tag) = "PURC-Main"), MouseButtons.Left, 1, 0, 0)})
+            Assert.Equal("N", F.txtSkipItem.TextBox1.Text)
+        End Using
+    End Sub
 End Class

@@ -122,8 +122,9 @@ namespace GALRAZO
 			KP_Master(1149, GlobalConstant.ConstMasterUnit, "Pcs.");
 			KP_Master(1284, GlobalConstant.ConstDefF3City, "Default City");
 			KP_Master(403, GlobalConstant.ConstMasterTaxCategory, "Exempt");
-			KP_Master(501, GlobalConstant.ConstDisStructure, "Default Discount");
-			KP_Master(526, GlobalConstant.ConstMarkupStructure, "Default Markup");
+			// Their one step (DisStructure) is their count of steps (MaxNo, T1), as the structure master keeps it.
+			KP_Master(501, GlobalConstant.ConstDisStructure, "Default Discount", "T1", "1");
+			KP_Master(526, GlobalConstant.ConstMarkupStructure, "Default Markup", "T1", "1");
 			// The home currency 1391 the vouchers name by code; frmCreateCompany gives it the company's currency names.
 			KP_Master(1391, GlobalConstant.ConstMasterCurrency, "Rs.");
 			// The salesman types (types 117-119, one a salesman slot) whose codes the voucher salesman dialogs require of a slot's salesman (1387-1389).

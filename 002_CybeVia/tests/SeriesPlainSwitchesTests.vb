@@ -62,4 +62,16 @@ Public Class SeriesPlainSwitchesTests
             Assert.Equal("N", F.txtSkipItem.TextBox1.Text)
         End Using
     End Sub
+
+    ' The grid setting of a series with Item-wise Discount on the company's default discount structure offers its step.
+    <Fact>
+    Public Sub GridSetting_WithItemDiscountOnTheDefaultStructure_OffersItsStep()
+        TestCompany.Open()
+        Using G As New CybeVia.frmConfigGridSetting4
+            G.tmpSeriesCode = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
+            G.tmpItemDisc = True : G.tmpItemDis_Acc = 501
+            G.Show()
+            Assert.Contains("GrdTag_Discount1", G.ListBox2.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+        End Using
+    End Sub
 End Class

@@ -12,36 +12,42 @@ Public Class SeriesPlainSwitchesTests
         TestCompany.Open()
         Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
         Dim Click As MethodInfo = GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Using F As New CybeVia.frmConfigVoucher
-            F.Show()
-            Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
-            Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
-            F.txtSkipItem.TextBox1.Text = "Y" : F.txtAskSaveVch.TextBox1.Text = "Y" : F.txtItmDiscount.TextBox1.Text = "Y" : F.txtPrintSalesInv.TextBox1.Text = "N"
-            F.txtDefVchDate.TextBox1.Text = "System Date"
-            ' Auto Round off and Zero Value Validation with their setups, as their dialogs leave them in memory.
-            F.txtAutoRound.TextBox1.Text = "Y" : F.txtZeroValidation.TextBox1.Text = "Y"
-            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtVchudtVchRoundOffDetail.RoundedNearest = 5
-            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtConfigZeroValid.ZeroItemMainPrice = True
-            Using T As New Timer With {.Interval = 200}
-                AddHandler T.Tick, Sub()
-                                       For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                           If Open.Modal Then Open.Close()
-                                       Next
-                                   End Sub
-                T.Start()
-                GetType(CybeVia.frmConfigVoucher).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        ' The other tests' sales on this series run on its switches as they were.
+        Dim Before As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Try
+            Using F As New CybeVia.frmConfigVoucher
+                F.Show()
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+                Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                F.txtSkipItem.TextBox1.Text = "Y" : F.txtAskSaveVch.TextBox1.Text = "Y" : F.txtItmDiscount.TextBox1.Text = "Y" : F.txtPrintSalesInv.TextBox1.Text = "N"
+                F.txtDefVchDate.TextBox1.Text = "System Date"
+                ' Auto Round off and Zero Value Validation with their setups, as their dialogs leave them in memory.
+                F.txtAutoRound.TextBox1.Text = "Y" : F.txtZeroValidation.TextBox1.Text = "Y"
+                CybeVia.NewGlobalConstant.ConfVoucherSeries.udtVchudtVchRoundOffDetail.RoundedNearest = 5
+                CybeVia.NewGlobalConstant.ConfVoucherSeries.udtConfigZeroValid.ZeroItemMainPrice = True
+                Using T As New Timer With {.Interval = 200}
+                    AddHandler T.Tick, Sub()
+                                           For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                               If Open.Modal Then Open.Close()
+                                           Next
+                                       End Sub
+                    T.Start()
+                    GetType(CybeVia.frmConfigVoucher).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                End Using
+                Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+                Assert.True(Ser.SkipItmQty And Ser.AskSaveVch And Ser.ItmDiscount And Ser.AutoRoundOff And Ser.ConfigZeroValidation)
+                Assert.False(Ser.PrintSalesInv)
+                Assert.Equal(1.0, Ser.VchDateSetting)
+                Assert.Equal(5.0, Ser.udtVchudtVchRoundOffDetail.RoundedNearest)
+                Assert.True(Ser.udtConfigZeroValid.ZeroItemMainPrice)
+                Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                Assert.Equal("Y", F.txtSkipItem.TextBox1.Text)
+                Assert.Equal("N", F.txtPrintSalesInv.TextBox1.Text)
+                Assert.Equal("System Date", F.txtDefVchDate.TextBox1.Text)
             End Using
-            Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
-            Assert.True(Ser.SkipItmQty And Ser.AskSaveVch And Ser.ItmDiscount And Ser.AutoRoundOff And Ser.ConfigZeroValidation)
-            Assert.False(Ser.PrintSalesInv)
-            Assert.Equal(1.0, Ser.VchDateSetting)
-            Assert.Equal(5.0, Ser.udtVchudtVchRoundOffDetail.RoundedNearest)
-            Assert.True(Ser.udtConfigZeroValid.ZeroItemMainPrice)
-            Click.Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
-            Assert.Equal("Y", F.txtSkipItem.TextBox1.Text)
-            Assert.Equal("N", F.txtPrintSalesInv.TextBox1.Text)
-            Assert.Equal("System Date", F.txtDefVchDate.TextBox1.Text)
-        End Using
+        Finally
+            GlobalConstant.C_Config.SaveSeriesPlain(Code, Before)
+        End Try
     End Sub
 
     ' The grid setting of a series with Item-wise Discount on the company's default discount structure offers its step.

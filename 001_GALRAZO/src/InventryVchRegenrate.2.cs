@@ -557,10 +557,10 @@ namespace GALRAZO
                         {
                             ExecuteQuery DSN = GlobalConstant.C_EQ;
                             // Tax sundry lines are tied to a rate through v7 equal to the item
-                            // lines' v12.
+                            // lines' v12; a local type's CGST and SGST lines through half of it.
                             Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("Select * from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 2 and v7 = ", rs.Fields["v12"].Value), " order by srno"));
                             j = 1;
-                            rs4 = DSN.RunSqlQueryReturn(ref Value3, ref j);
+                            rs4 = STypes.Region == 0 ? GlobalConstant.KP_Query("Select * from Tran2 where vchcode = ? and trantype = 2 and v7 = ? order by srno", 1, Vchcode, GlobalConstant.KP_DoubleValue(Conversions.ToString(rs.Fields["v12"].Value), 0) / 2) : DSN.RunSqlQueryReturn(ref Value3, ref j);
                             while (!rs4.EOF)
                             {
                                 // A bill sundry line with no master ends the whole call. Summary

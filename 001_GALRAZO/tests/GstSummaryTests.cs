@@ -26,5 +26,34 @@ namespace GALRAZO.Tests
 			Assert.Equal(500.0, Convert.ToDouble(rs.Fields["TaxAmt"].Value));   // 590 less CGST 45 and SGST 45
 			Assert.Equal(45.0, Convert.ToDouble(rs.Fields["CGSTAmt"].Value));
 		}
+
+		[Fact]
+		public void SaveInvVoucher_LocalMultiRateSale_SummarizesEachRatesCGSTAndSGST()
+		{
+			TestCompany.Open();
+			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
+			It.Name = "Multi Rate Item";
+			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(756, 2, 4);   // L/GST-MultiRate: 300 at 12%, 400 at 5%
+			Vch.SalePurType = "1187";
+			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[5];   // CGST and SGST rows of each rate, at half of it
+			double[][] Lines = { new double[] { 300, 12 }, new double[] { 400, 5 } };
+			for (int i = 0; i < 2; i++)
+			{
+				Vch.GridInfo[i].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Multi Rate Item'").Fields["Code"].Value);
+				Vch.GridInfo[i].NetAmt = Lines[i][0]; Vch.GridInfo[i].AmtBeforeTax = Lines[i][0];
+				Vch.GridInfo[i].IGSTPer = Lines[i][1]; Vch.GridInfo[i].CGSTPer = Lines[i][1] / 2; Vch.GridInfo[i].SGSTPer = Lines[i][1] / 2;
+				for (int k = 0; k < 2; k++)
+				{
+					Vch.GridBSInfo[2 * i + k].BSCode = 1162 + k; Vch.GridBSInfo[2 * i + k].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[2 * i + k].BSType = 0;
+					Vch.GridBSInfo[2 * i + k].Percentage = Lines[i][1] / 2; Vch.GridBSInfo[2 * i + k].Calculate = Lines[i][0]; Vch.GridBSInfo[2 * i + k].Amount = Lines[i][0] * Lines[i][1] / 200;
+				}
+			}
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			ADODB.Recordset rs = TestCompany.Rows("Select CGSTAmt, SGSTAmt from GSTSummary where vchcode = " + VchCode + " order by SrNo");
+			System.Collections.Generic.List<double> Got = new System.Collections.Generic.List<double>();
+			for (; !rs.EOF; rs.MoveNext()) { Got.Add(Convert.ToDouble(rs.Fields["CGSTAmt"].Value)); Got.Add(Convert.ToDouble(rs.Fields["SGSTAmt"].Value)); }
+			Assert.Equal(new double[] { -18, -18, -10, -10 }, Got);   // a sale's summary amounts are kept negative
+		}
 	}
 }

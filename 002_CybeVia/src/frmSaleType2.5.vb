@@ -395,6 +395,9 @@ Partial Public Class frmSaleType2
         tmpMasterData.Region = IIf(txtRegion.TextBox1.Text = "Local", 0, 1)
         tmpMasterData.CGST = Val(txtCGST.TextBox1.Text) : tmpMasterData.SGST = Val(txtSGST.TextBox1.Text) : tmpMasterData.IGST = Val(txtIGST.TextBox1.Text)
         tmpMasterData.Cess = Val(txtCess.TextBox1.Text) : tmpMasterData.AdCess = Val(txtADDCess.TextBox1.Text)
+        ' The form has no box of its own for the type's TaxRate: it is saved as 0, as the seeded types hold it (the
+        ' voucher's GST summary writes it into its SQL as a number).
+        tmpMasterData.TaxRate = 0
         tmpMasterData.TaxAccCGST = Code(txtTaxCGST.TextBox1.Text) : tmpMasterData.TaxAccSGST = Code(txtTaxSGST.TextBox1.Text) : tmpMasterData.TaxAccIGST = Code(txtTaxIGST.TextBox1.Text)
         tmpMasterData.TaxAccCess = Code(txtTaxcess.TextBox1.Text) : tmpMasterData.TaxAccAddcess = Code(txtTaxAcess.TextBox1.Text)
         ' Under VAT a local type shows its single rate and account in the IGST boxes; they are

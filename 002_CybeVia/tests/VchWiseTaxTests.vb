@@ -90,4 +90,42 @@ Public Class VchWiseTaxTests
             End Try
         End Using
     End Sub
+    ' Sales > Add on a Single Tax Voucher Wise local type saved through Master > Sale Type (CGST 6, SGST 6), lines of 300 and
+    ' 400, Apply Tax (F4): the Tax Summary's GST rows carry the CGST 42.00 and SGST 42.00 of the bill sundry rows.
+    <Fact>
+    Public Sub UserMadeVchWiseType_TaxSummaryShowsItsCGSTAndSGST()
+        TestCompany.Open()
+        ConfUserControl.MasterDetails.SaleType_Add = True
+        Using T As New CybeVia.frmSaleType2 With {.tmpSTPTType_Load = "SaleType"}
+            T.Show()
+            T.txtSaleTypeName.TextBox1.Text = "Local 12 Fixed" : T.txtTaxation.TextBox1.Text = "Single Tax Voucher Wise" : T.txtRegion.TextBox1.Text = "Local"
+            T.txtCGST.TextBox1.Text = "6" : T.txtSGST.TextBox1.Text = "6"
+            GetType(CybeVia.frmSaleType2).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(T, {Nothing, EventArgs.Empty})
+        End Using
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                Dim Code As Long = CLng(TestCompany.Rows("Select Code from Master1 where MasterType = 13 and Name = 'Local 12 Fixed'").Fields("Code").Value)
+                F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(Code, 0))
+                F.GetType().GetField("oneTimeActivate", Flags).SetValue(F, True)
+                For Each L In {({0, 300, 12, 6}), ({1, 400, 5, 2.5})}
+                    GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, NotionalAmt, NetAmt) values (?, ?, 1, 0, ?)", 2, ID, L(0), L(1))
+                    GlobalConstant.KP_Query("Insert into GSTSummary (FormID, SrNo, VchCode, ItemIGSTPer, ItemCGSTPer, ItemSGSTPer, ActualAmt, CM2, TaxAmt) values (?, ?, 0, ?, ?, ?, ?, ?, ?)", 2, ID, L(0), L(2), L(3), L(3), L(1), L(1), L(1))
+                Next
+                F.GetType().GetMethod("recbillsun", Flags).Invoke(F, {0, 0})
+                F.cmdTaxF4.Visible = True
+                F.KpGridW2.Height = 120
+                F.GetType().GetMethod("CallCmdTaxF4click", Flags).Invoke(F, Nothing)
+                Dim Sums As ADODB.Recordset = GlobalConstant.KP_Query("Select sum(CGSTAmt) as C, sum(SGSTAmt) as S from GSTSummary where FormID = ?", 2, ID)
+                Assert.Equal({42.0, 42.0}, {Math.Round(CDbl(Sums.Fields("C").Value), 2), Math.Round(CDbl(Sums.Fields("S").Value), 2)})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

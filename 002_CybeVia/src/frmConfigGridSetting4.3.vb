@@ -33,6 +33,8 @@ Partial Public Class frmConfigGridSetting4
 
         Dim udtDisSummatyDetails As MasterConfig.udtMasterDisStruc
         Dim udtMarkSummatyDetails As MasterConfig.udtMasterDisStruc
+        ' The series' additional fields, as the series screen opened them (or its setup dialog left them).
+        Dim udtMasterConfigAddFld As ConfigurationInfo.udtMConfigAddFldSet = ConfVoucherSeries.udtMasterConfigAddFld
 
         ' These structures supply MaxNo, which limits how many discount and markup levels are
         ' offered, and the captions shown for the percent columns.

@@ -27,18 +27,20 @@ Partial Public Class frmConfigGridSetting4
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(GrdTag_MC).Cells(0)
             Case "GrdTag_ItemAddFld1"
                 KpGridV2.Grid.Rows(GrdTag_ItemAddFld1).Visible = True
-                ' The extra item fields also get their tag written into the name cell, because the
-                ' loop below copies cell 0 into the preview column's Name. For example, showing
-                ' GrdTag_ItemAddFld2 names that preview column "GrdTag_ItemAddFld2".
-                KpGridV2.Grid.Rows(GrdTag_ItemAddFld1).Cells(0).Value = "GrdTag_ItemAddFld1"
+                ' The extra item fields are captioned by the field's name as listed, and typed in the
+                ' voucher (Semi-Variable: Enter stops there), as the field is there to take a value.
+                KpGridV2.Grid.Rows(GrdTag_ItemAddFld1).Cells(0).Value = ListBox1.Text
+                KpGridV2.Grid.Rows(GrdTag_ItemAddFld1).Cells(5).Value = "Semi-Variable"
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(GrdTag_ItemAddFld1).Cells(0)
             Case "GrdTag_ItemAddFld2"
                 KpGridV2.Grid.Rows(GrdTag_ItemAddFld2).Visible = True
-                KpGridV2.Grid.Rows(GrdTag_ItemAddFld2).Cells(0).Value = "GrdTag_ItemAddFld2"
+                KpGridV2.Grid.Rows(GrdTag_ItemAddFld2).Cells(0).Value = ListBox1.Text
+                KpGridV2.Grid.Rows(GrdTag_ItemAddFld2).Cells(5).Value = "Semi-Variable"
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(GrdTag_ItemAddFld2).Cells(0)
             Case "GrdTag_ItemAddFld3"
                 KpGridV2.Grid.Rows(GrdTag_ItemAddFld3).Visible = True
-                KpGridV2.Grid.Rows(GrdTag_ItemAddFld3).Cells(0).Value = "GrdTag_ItemAddFld3"
+                KpGridV2.Grid.Rows(GrdTag_ItemAddFld3).Cells(0).Value = ListBox1.Text
+                KpGridV2.Grid.Rows(GrdTag_ItemAddFld3).Cells(5).Value = "Semi-Variable"
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(GrdTag_ItemAddFld3).Cells(0)
             Case "GrdTag_ItemMRP"
                 KpGridV2.Grid.Rows(GrdTag_ItemMRP).Visible = True

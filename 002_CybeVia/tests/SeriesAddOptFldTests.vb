@@ -81,22 +81,37 @@ Public Class SeriesAddOptFldTests
         End Using
     End Sub
 
-    ' A new company's Voucher Grid Setting offers a series' additional field columns under the field names its additional
-    ' field setup gave them.
+    ' Voucher Grid Setting offers a series' saved additional field columns under the field names, as the series screen opens
+    ' the series after a restart (the setup dialog not opened), and a column added is captioned by its field's name and
+    ' typed in the voucher (Semi-Variable).
     <Fact>
     Public Sub GridSetting_OffersTheAdditionalFieldsByTheirNames()
         TestCompany.Open()
         Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
-        GlobalConstant.udtMasterConfigAddFld.NoofAddFld = "2"
-        GlobalConstant.udtMasterConfigAddFld.AFields = {New GlobalConstant.udtMConfigAddFldRow With {.Caption = "Driver"}, New GlobalConstant.udtMConfigAddFldRow With {.Caption = "Bags"}, Nothing}
+        Dim Saved As New ConfigurationInfo.udtVoucherSeriesConfig With {.AddFld = True}
+        Saved.udtMasterConfigAddFld.NoofAddFld = "2"
+        Saved.udtMasterConfigAddFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 1, .Caption = "Driver", .CharSize = 15},
+                                               New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 2, .Caption = "Bags", .CharSize = 15}}
+        GlobalConstant.C_Config.SaveSeriesAddOptFld(Code, Saved)
+        ' A fresh session: nothing of the setup in memory.
+        GlobalConstant.udtMasterConfigAddFld = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
         Try
-            Using F As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = Code, .tmpItemAddFld = True}
+            Using F As New CybeVia.frmConfigVoucher
                 F.Show()
-                Assert.Contains("Driver", F.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
-                Assert.Contains("Bags", F.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+                GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                Using G As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = Code, .tmpItemAddFld = True}
+                    G.Show()
+                    Assert.Contains("Bags", G.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+                    G.ListBox1.SelectedItem = "Driver"
+                    G.Button3.PerformClick()
+                    Dim Row As DataGridViewRow = G.KpGridV2.Grid.Rows.Cast(Of DataGridViewRow)().First(Function(R) CStr(R.Tag) = "GrdTag_ItemAddFld1")
+                    Assert.Equal({"Driver", "Semi-Variable"}, {CStr(Row.Cells(0).Value), CStr(Row.Cells(5).Value)})
+                End Using
             End Using
         Finally
-            GlobalConstant.udtMasterConfigAddFld = Nothing
+            GlobalConstant.C_Config.SaveSeriesAddOptFld(Code, New ConfigurationInfo.udtVoucherSeriesConfig)
         End Try
     End Sub
 End Class

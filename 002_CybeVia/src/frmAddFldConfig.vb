@@ -721,6 +721,7 @@ Line_Err:
             Me.ListYesNo.Visible = True
             Me.ListYesNo.Focus()
             Me.ListYesNo.TextBox1.Text = e.KeyChar
+            Me.ListYesNo.ListBox1.SelectedIndex = Me.ListYesNo.ListBox1.FindString(e.KeyChar)
             Me.ListYesNo.TextBox1.SelectionStart = 1
         End If
 

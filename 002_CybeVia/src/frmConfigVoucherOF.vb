@@ -397,6 +397,7 @@ err_List:
             ListType.Visible = True
             ListType.Focus()
             ListType.TextBox1.Text = CStr(e.KeyChar)
+            ListType.ListBox1.SelectedIndex = ListType.ListBox1.FindString(e.KeyChar)
             ListType.TextBox1.SelectionStart = 1
             Exit Sub
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 2 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = "Numeric" Then
@@ -423,6 +424,7 @@ err_List:
             ListYesNo.Visible = True
             ListYesNo.Focus()
             ListYesNo.TextBox1.Text = CStr(e.KeyChar)
+            ListYesNo.ListBox1.SelectedIndex = ListYesNo.ListBox1.FindString(e.KeyChar)
             ListYesNo.TextBox1.SelectionStart = 1
             Exit Sub
         Else

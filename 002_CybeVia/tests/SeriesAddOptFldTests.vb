@@ -114,4 +114,26 @@ Public Class SeriesAddOptFldTests
             GlobalConstant.C_Config.SaveSeriesAddOptFld(Code, New ConfigurationInfo.udtVoucherSeriesConfig)
         End Try
     End Sub
+    ' A letter typed on a list cell of the setup grids picks its entry, which Enter stores: "d" on an optional field's type
+    ' gives Date, "n" on an additional field's pick-item cell gives N.
+    <Fact>
+    Public Sub SetupGrids_ATypedLetterPicksItsEntry()
+        Dim Enter As MethodInfo = GetType(CybeVia.KPListDefault).GetMethod("TextBox1_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterOptionalFld = New ConfigurationInfo.udtVchOptFldRow(0) {}
+        Using F As New CybeVia.frmConfigVoucherOF With {.NoOfOFLD = 1, .vchseries = "SALE"}
+            F.Show()
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(1)
+            GetType(CybeVia.frmConfigVoucherOF).GetMethod("KpGridW1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridW1, New KeyPressEventArgs("d"c)})
+            Enter.Invoke(F.ListType, {F.ListType.TextBox1, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Date", CStr(F.KpGridW1.Grid.Rows(0).Cells(1).Value))
+        End Using
+        Using F As New CybeVia.frmAddFldConfig
+            F.Show()
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(1)
+            GetType(CybeVia.frmAddFldConfig).GetMethod("KpGridV1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridV1, New KeyPressEventArgs("n"c)})
+            Enter.Invoke(F.ListYesNo, {F.ListYesNo.TextBox1, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("N", CStr(F.KpGridV1.Grid.Rows(0).Cells(1).Value))
+        End Using
+    End Sub
 End Class

@@ -616,6 +616,8 @@ Line_Err:
     End Sub
 
     Private Sub KpGridV1_RowColKeyDown(sender As Object, e As KeyEventArgs) Handles KpGridV1.RowColKeyDown
+        ' Enter on the last column goes on to the next field's caption: the grid's own Enter then moves a row down from the first column.
+        If e.KeyCode = Keys.Enter And KpGridV1.Grid.CurrentCell.ColumnIndex = KpGridV1.Grid.ColumnCount - 1 Then KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(0)
     End Sub
 
     Private Sub txtDescription_Load(sender As Object, e As EventArgs) Handles txtDescription.Load

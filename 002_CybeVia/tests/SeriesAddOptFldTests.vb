@@ -136,4 +136,18 @@ Public Class SeriesAddOptFldTests
             Assert.Equal("N", CStr(F.KpGridV1.Grid.Rows(0).Cells(1).Value))
         End Using
     End Sub
+    ' In the additional field setup, Enter on a field's last column goes on to the next field's caption.
+    <Fact>
+    Public Sub AddFldSetup_EnterOnTheLastColumnGoesToTheNextCaption()
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.NoofAddFld = "2"
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Driver", .ValueThrough = "No Where"},
+                                                                                   New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Bags", .ValueThrough = "No Where"}}
+        Using F As New CybeVia.frmAddFldConfig
+            F.Show()
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(2)
+            GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.KpGridV1.Grid, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({1, 0}, {F.KpGridV1.Grid.CurrentCell.RowIndex, F.KpGridV1.Grid.CurrentCell.ColumnIndex})
+        End Using
+    End Sub
 End Class

@@ -111,7 +111,9 @@ Public Class SeriesAddOptFldTests
                 End Using
             End Using
         Finally
-            GlobalConstant.C_Config.SaveSeriesAddOptFld(Code, New ConfigurationInfo.udtVoucherSeriesConfig)
+            TestCompany.Exec("Update SeriesConfig2 Set b1 = 0 Where Code = " & Code)
+            TestCompany.Exec("Update Master1 Set T81 = Null, T82 = Null, T83 = Null, T84 = Null, T85 = Null, T86 = Null, T87 = Null, T88 = Null, T89 = Null, T90 = Null Where Code = " & Code)
+            TestCompany.Exec("Delete From GridSetting Where GridID = 'ItemAddFld' And MasterCode = " & Code)
         End Try
     End Sub
     ' A letter typed on a list cell of the setup grids picks its entry, which Enter stores: "d" on an optional field's type

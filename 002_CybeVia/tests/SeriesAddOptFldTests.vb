@@ -81,22 +81,75 @@ Public Class SeriesAddOptFldTests
         End Using
     End Sub
 
-    ' A new company's Voucher Grid Setting offers a series' additional field columns under the field names its additional
-    ' field setup gave them.
+    ' Voucher Grid Setting offers a series' saved additional field columns under the field names, as the series screen opens
+    ' the series after a restart (the setup dialog not opened), and a column added is captioned by its field's name and
+    ' typed in the voucher (Semi-Variable).
     <Fact>
     Public Sub GridSetting_OffersTheAdditionalFieldsByTheirNames()
         TestCompany.Open()
         Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
-        GlobalConstant.udtMasterConfigAddFld.NoofAddFld = "2"
-        GlobalConstant.udtMasterConfigAddFld.AFields = {New GlobalConstant.udtMConfigAddFldRow With {.Caption = "Driver"}, New GlobalConstant.udtMConfigAddFldRow With {.Caption = "Bags"}, Nothing}
+        Dim Saved As New ConfigurationInfo.udtVoucherSeriesConfig With {.AddFld = True}
+        Saved.udtMasterConfigAddFld.NoofAddFld = "2"
+        Saved.udtMasterConfigAddFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 1, .Caption = "Driver", .CharSize = 15},
+                                               New ConfigurationInfo.udtMConfigAddFldRowSet With {.SrNo = 2, .Caption = "Bags", .CharSize = 15}}
+        GlobalConstant.C_Config.SaveSeriesAddOptFld(Code, Saved)
+        ' A fresh session: nothing of the setup in memory.
+        GlobalConstant.udtMasterConfigAddFld = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
         Try
-            Using F As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = Code, .tmpItemAddFld = True}
+            Using F As New CybeVia.frmConfigVoucher
                 F.Show()
-                Assert.Contains("Driver", F.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
-                Assert.Contains("Bags", F.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+                GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                Using G As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = Code, .tmpItemAddFld = True}
+                    G.Show()
+                    Assert.Contains("Bags", G.ListBox1.Items.Cast(Of Object).Select(Function(I) CStr(I)))
+                    G.ListBox1.SelectedItem = "Driver"
+                    G.Button3.PerformClick()
+                    Dim Row As DataGridViewRow = G.KpGridV2.Grid.Rows.Cast(Of DataGridViewRow)().First(Function(R) CStr(R.Tag) = "GrdTag_ItemAddFld1")
+                    Assert.Equal({"Driver", "Semi-Variable"}, {CStr(Row.Cells(0).Value), CStr(Row.Cells(5).Value)})
+                End Using
             End Using
         Finally
-            GlobalConstant.udtMasterConfigAddFld = Nothing
+            TestCompany.Exec("Update SeriesConfig2 Set b1 = 0 Where Code = " & Code)
+            TestCompany.Exec("Update Master1 Set T81 = Null, T82 = Null, T83 = Null, T84 = Null, T85 = Null, T86 = Null, T87 = Null, T88 = Null, T89 = Null, T90 = Null Where Code = " & Code)
+            TestCompany.Exec("Delete From GridSetting Where GridID = 'ItemAddFld' And MasterCode = " & Code)
         End Try
+    End Sub
+    ' A letter typed on a list cell of the setup grids picks its entry, which Enter stores: "d" on an optional field's type
+    ' gives Date, "n" on an additional field's pick-item cell gives N.
+    <Fact>
+    Public Sub SetupGrids_ATypedLetterPicksItsEntry()
+        Dim Enter As MethodInfo = GetType(CybeVia.KPListDefault).GetMethod("TextBox1_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterOptionalFld = New ConfigurationInfo.udtVchOptFldRow(0) {}
+        Using F As New CybeVia.frmConfigVoucherOF With {.NoOfOFLD = 1, .vchseries = "SALE"}
+            F.Show()
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(1)
+            GetType(CybeVia.frmConfigVoucherOF).GetMethod("KpGridW1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridW1, New KeyPressEventArgs("d"c)})
+            Enter.Invoke(F.ListType, {F.ListType.TextBox1, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Date", CStr(F.KpGridW1.Grid.Rows(0).Cells(1).Value))
+        End Using
+        Using F As New CybeVia.frmAddFldConfig
+            F.Show()
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(1)
+            GetType(CybeVia.frmAddFldConfig).GetMethod("KpGridV1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridV1, New KeyPressEventArgs("n"c)})
+            Enter.Invoke(F.ListYesNo, {F.ListYesNo.TextBox1, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("N", CStr(F.KpGridV1.Grid.Rows(0).Cells(1).Value))
+        End Using
+    End Sub
+    ' In the additional field setup, Enter on a field's last column goes on to the next field's caption.
+    <Fact>
+    Public Sub AddFldSetup_EnterOnTheLastColumnGoesToTheNextCaption()
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.NoofAddFld = "2"
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Driver", .ValueThrough = "No Where"},
+                                                                                   New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Bags", .ValueThrough = "No Where"}}
+        Using F As New CybeVia.frmAddFldConfig
+            F.Show()
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(2)
+            GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.KpGridV1.Grid, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({1, 0}, {F.KpGridV1.Grid.CurrentCell.RowIndex, F.KpGridV1.Grid.CurrentCell.ColumnIndex})
+        End Using
     End Sub
 End Class

@@ -80,14 +80,14 @@ Partial Public Class frmInventryVch
 23:
             ' With automatic quantity on, a net amount edit changes the quantity rather than the
             ' price. For example, 1180 / 118 gives 10 units. Qty is rounded to two places and
-            ' MainQty to QtyDecimal.
+            ' MainQty to QtyDecimal. Otherwise the price is the amount over the quantity, when a line has one.
             If VchSer.AutoCalculateQty Then
 24:
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value, 2)
 25:
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value = KPQuantityFormat(CStr(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value), GlobalConstant.ConfInventoryVij.QtyDecimal)
 26:
-            Else
+            ElseIf Val(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value) <> 0 Then
 27:
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Qty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 28:

@@ -132,6 +132,7 @@ Partial Public Class frmConfigGridSetting4
 
             Case "GrdTag_Discount1"
                 KpGridV2.Grid.Rows(GrdTag_Discount1).Visible = True
+                KpGridV2.Grid.Rows(GrdTag_Discount1).Cells(5).Value = "Semi-Variable"
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(GrdTag_Discount1).Cells(0)
             Case "GrdTag_DisAmt1"
                 KpGridV2.Grid.Rows(GrdTag_DisAmt1).Visible = True

@@ -136,6 +136,7 @@ GoToNextRow:
             ' A quantity typed in Qty is also the quantity of the row's own unit (main, alt or sub), which the row works from.
             Dim u As Object = KpGridW1.Grid.Rows(r).Cells(GrdTag_Unit).Value, q As Integer = c
             If c = GrdTag_Qty Then q = If(u = KpGridW1.Grid.Rows(r).Cells(GrdTag_MainUnit).Value, GrdTag_MainQty, If(u = KpGridW1.Grid.Rows(r).Cells(GrdTag_AltUnit).Value, GrdTag_AltQty, GrdTag_SubQty)) : KpGridW1.Grid.Rows(r).Cells(q).Value = KpGridW1.Grid.CurrentCell.Value
+            If c = GrdTag_Discount1 Or c = GrdTag_Discount2 Or c = GrdTag_Discount3 Or c = GrdTag_Discount4 Or c = GrdTag_Discount5 Then KpGridW1.Grid.Rows(r).Cells(GrdTag_DisStructure).Value = If(KpGridW1.Grid.Rows(r).Cells(GrdTag_DisStructure).Value = Nothing, VchSer.ItmDiscMaster, KpGridW1.Grid.Rows(r).Cells(GrdTag_DisStructure).Value) : Update_DiscountValues(r, c)
             If c <> GrdTag_RatePerUnit Then Update_GridValues(r, q, True, True, True, False)
         End If
         If c = GrdTag_Qty Then WaitAsyncEnterResponse = True : EnterKeyGrdTag_Qty(r, c)

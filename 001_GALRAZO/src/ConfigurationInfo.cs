@@ -1753,14 +1753,15 @@ namespace GALRAZO
 		public udtVoucherSeriesConfig LoadVoucherSeriesConfig(object SeriesCode, string Window = "")
 		{
 			long Code = Conversions.ToLong(SeriesCode);
+			// The series' row of each table, read once: each fill below takes its columns from the row.
+			ADODB.Recordset Series = SeriesRow("SeriesConfig", Code), Series2 = SeriesRow("SeriesConfig2", Code), Master = SeriesRow("Master1", Code);
 			object Box = new udtVoucherSeriesConfig();
-			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig", Code), MapSeries);
-			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig", Code), MapSeriesSettle);
-			Box = MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig2", Code), MapSeries2);
-			Box = MasterRowIO.FillFirst(Box, SeriesRow("Master1", Code), "udtConfigNotationalDetails.NotionalCaption=T35," + MapSeriesSettleCaptions);
-			Box = MasterRowIO.FillFirst(MasterRowIO.FillFirst(Box, SeriesRow("SeriesConfig", Code), MapSeriesPlain), SeriesRow("Master1", Code), MapSeriesPlainMaster + ",udtConfigImageInfo.VchImage=D2,udtConfigImageInfo.Image1=T46,udtConfigImageInfo.Image2=T47,udtConfigImageInfo.Image3=T48");
+			Box = MasterRowIO.FillFirst(Box, Series, MapSeries + "," + MapSeriesSettle + "," + MapSeriesPlain);
+			// Additional Field with item (SeriesConfig2 b1) and No. Of Optional Fields (Master1 V14).
+			Box = MasterRowIO.FillFirst(Box, Series2, MapSeries2 + ",AddFld=b1");
+			Box = MasterRowIO.FillFirst(Box, Master, "udtConfigNotationalDetails.NotionalCaption=T35," + MapSeriesSettleCaptions + "," + MapSeriesPlainMaster + ",udtConfigImageInfo.VchImage=D2,udtConfigImageInfo.Image1=T46,udtConfigImageInfo.Image2=T47,udtConfigImageInfo.Image3=T48,OptFld=V14," + MapSeriesSetups);
 			udtVoucherSeriesConfig Conf = (udtVoucherSeriesConfig)Box;
-			Conf.udtMasterConfigDesFld = (GlobalConstant.udtMConfigDesFld)MasterRowIO.FillFirst(Conf.udtMasterConfigDesFld, SeriesRow("Master1", Code), MapSeriesDesc);
+			Conf.udtMasterConfigDesFld = (GlobalConstant.udtMConfigDesFld)MasterRowIO.FillFirst(Conf.udtMasterConfigDesFld, Master, MapSeriesDesc);
 			Conf.udtConfigNotationalDetails.NotionalEnable = GlobalConstant.ConfInventoryVij.EnableNotional && Strings.Len(Conf.udtConfigNotationalDetails.NotionalCaption) > 0;
 			Conf.udtConfigEnaSettle.AccountCard10 = Conf.udtConfigEnaSettle.AccountCashCredit;
 			Conf.udtMasterConfigAddFld.MasterCode = Code;
@@ -1768,26 +1769,22 @@ namespace GALRAZO
 			// A series without a saved description setup has '' there: read with Val, as frmConfigVchDesc2 reads it, it has no description lines.
 			Conf.udtMasterConfigDesFld.NoofAddFld = Conversions.ToString(Conversion.Val(Conf.udtMasterConfigDesFld.NoofAddFld));
 			Conf.udtMConfigAccCreationFld.MasterCode = Code;
-			// Additional Field with item and No. Of Optional Fields with their setups; a series without additional fields has
-			// 0 of them, as the voucher forms compare the count as a number.
-			Conf = (udtVoucherSeriesConfig)MasterRowIO.FillFirst(MasterRowIO.FillFirst(Conf, SeriesRow("SeriesConfig2", Code), "AddFld=b1"), SeriesRow("Master1", Code), "OptFld=V14");
-			Conf.udtMasterConfigAddFld = (udtMConfigAddFldSet)MasterRowIO.FillFirst(Conf.udtMasterConfigAddFld, SeriesRow("Master1", Code), MapSeriesAddFld);
+			// The additional field setup; a series without additional fields has 0 of them, as the voucher forms compare the count as a number.
+			Conf.udtMasterConfigAddFld = (udtMConfigAddFldSet)MasterRowIO.FillFirst(Conf.udtMasterConfigAddFld, Master, MapSeriesAddFld);
 			Conf.udtMasterConfigAddFld.NoofAddFld = Conversions.ToString(Conversion.Val(Conf.udtMasterConfigAddFld.NoofAddFld));
 			// The row arrays end one element past the last row, as the settings screens fill them.
 			Conf.udtMasterConfigAddFld.AFields = SeriesGridRows<udtMConfigAddFldRowSet>("ItemAddFld", Code, MapSeriesAddFldLine, "MasterCode");
-			List<udtMConfigAddFldRowSet> Lines = new List<udtMConfigAddFldRowSet>();
-			for (ADODB.Recordset rs = GlobalConstant.KP_Query("Select * From GridSetting Where GridID = ? And MasterCode = ? Order By SrNo", 1, "ItemDesc", Code); !rs.EOF; rs.MoveNext())
-				Lines.Add((udtMConfigAddFldRowSet)MasterRowIO.Fill(new udtMConfigAddFldRowSet(), rs, MapSeriesDescLine));
-			Lines.Add(new udtMConfigAddFldRowSet());
-			Conf.udtMasterConfigDesFld.AFields = Lines.ToArray();
-			Conf.ItemDesFldChar = Lines[0].CharSize;
-			Conf = (udtVoucherSeriesConfig)MasterRowIO.FillFirst(Conf, SeriesRow("Master1", Code), MapSeriesSetups);
-			Conf.udtMConfigAccCreationFld = (GlobalConstant.udtMConfigAccCreation)MasterRowIO.FillFirst(Conf.udtMConfigAccCreationFld, SeriesRow("Master1", Code), MapSeriesAccCreation);
+			Conf.udtMasterConfigDesFld.AFields = SeriesGridRows<udtMConfigAddFldRowSet>("ItemDesc", Code, MapSeriesDescLine, "MasterCode");
+			Conf.ItemDesFldChar = Conf.udtMasterConfigDesFld.AFields[0].CharSize;
+			Conf.udtMConfigAccCreationFld = (GlobalConstant.udtMConfigAccCreation)MasterRowIO.FillFirst(Conf.udtMConfigAccCreationFld, Master, MapSeriesAccCreation);
 			Conf.udtMConfigAccCreationFld.AccCreationFields = SeriesGridRows<GlobalConstant.udtMConfigAccCreationRow>("AccCreation", Code, MapSeriesAccCreationLine);
 			Conf.udtPOSSetting.udtBSundry = SeriesGridRows<udtPOSBSundryRow>("POSBSundry", Code, MapSeriesPOSBSundry);
 			Conf.udtMasterOptionalFld = SeriesGridRows<udtVchOptFldRow>("VchOptFld", Code, MapSeriesOptFldLine, "MasterCode");
 			return Conf;
 		}
+
+		// A SeriesConfig value as its Yes/No and number columns take it: a flag as -1/0, anything else as a number.
+		private static readonly Func<object, Type, object> FlagOrNumber = (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V));
 
 		// Each field of Map, as Value gives it from Box, set in series Code's row of Table.
 		private static void UpdateSeriesRow(string Table, long Code, object Box, string Map, Func<object, Type, object> Value)
@@ -1807,14 +1804,14 @@ namespace GALRAZO
 		// Keeps a series' settlement settings (MapSeriesSettle) in its SeriesConfig row, which the series' save has made, and their captions in its Master1 row.
 		public void SaveSeriesSettlement(long Code, udtVoucherSeriesConfig Conf)
 		{
-			UpdateSeriesRow("SeriesConfig", Code, Conf, MapSeriesSettle, (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V)));
+			UpdateSeriesRow("SeriesConfig", Code, Conf, MapSeriesSettle, FlagOrNumber);
 			UpdateSeriesRow("Master1", Code, Conf, MapSeriesSettleCaptions, (V, T) => Conversions.ToString(V));
 		}
 
 		// Keeps a series' plain switches and small setups (MapSeriesPlain) in its SeriesConfig row, which the series' save has made, and its discount and markup structures in its Master1 row.
 		public void SaveSeriesPlain(long Code, udtVoucherSeriesConfig Conf)
 		{
-			UpdateSeriesRow("SeriesConfig", Code, Conf, MapSeriesPlain, (V, T) => T == typeof(bool) ? (Conversions.ToBoolean(V) ? -1 : 0) : Conversion.Val(Conversions.ToString(V)));
+			UpdateSeriesRow("SeriesConfig", Code, Conf, MapSeriesPlain, FlagOrNumber);
 			UpdateSeriesRow("Master1", Code, Conf, MapSeriesPlainMaster, (V, T) => Conversion.Val(Conversions.ToString(V)));
 		}
 

@@ -31,6 +31,18 @@ Partial Public Class frmConfigVoucher
         OriginalPosition1(e.Node.Parent.Text)
     End Sub
 
+    ' The series open in the panel, loaded once for all the handlers that show its saved settings as the panel shows
+    ' (KpGroup2.VisibleChanged); hiding the panel forgets it, so the next opening reads the series as saved.
+    Private OpenedCode As Long, OpenedSer As ConfigurationInfo.udtVoucherSeriesConfig
+    Private Function OpenedSeries(ByRef Ser As ConfigurationInfo.udtVoucherSeriesConfig) As Boolean
+        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then OpenedCode = 0 : Return False
+        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
+        If Code = 0 Then Return False
+        If Code <> OpenedCode Then OpenedSer = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "") : OpenedCode = Code
+        Ser = OpenedSer
+        Return True
+    End Function
+
     Private Sub SeriesTV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SeriesTV.KeyDown
         ' Enter on a series does what a click does.
         If e.KeyCode = Keys.Enter And Not SeriesTV.SelectedNode Is Nothing Then

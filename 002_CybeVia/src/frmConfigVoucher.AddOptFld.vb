@@ -2,10 +2,8 @@
 ' (frmConfigVoucherOF, frmAddFldConfig) start from the saved fields; the series' save keeps them, as the vouchers read them (LoadVoucherSeriesConfig).
 Partial Public Class frmConfigVoucher
     Private Sub AddOptFldSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
-        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
-        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
-        If Code = 0 Then Exit Sub
-        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig
+        If Not OpenedSeries(Ser) Then Exit Sub
         NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld = Ser.udtMasterConfigAddFld
         NewGlobalConstant.ConfVoucherSeries.udtMasterOptionalFld = Ser.udtMasterOptionalFld
         txtNoOptFld.TextBox1.Text = CStr(Ser.OptFld)

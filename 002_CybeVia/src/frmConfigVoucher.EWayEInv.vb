@@ -3,10 +3,8 @@
 ' as its save writes them and the voucher forms read them (LoadVoucherSeriesConfig).
 Partial Public Class frmConfigVoucher
     Private Sub EWayEInvSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
-        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
-        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
-        If Code = 0 Then Exit Sub
-        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig
+        If Not OpenedSeries(Ser) Then Exit Sub
         txtEnableJobcard.TextBox1.Text = IIf(Ser.EnableJobCardNo, "Y", "N")
         txtInputTransport.TextBox1.Text = IIf(Ser.EnableTransport, "Y", "N")
         txtEnableEInvoice.TextBox1.Text = IIf(Ser.EnableEInvoice <> 0, "Y", "N")

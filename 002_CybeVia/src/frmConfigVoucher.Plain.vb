@@ -5,10 +5,8 @@
 ' as the voucher forms read them (LoadVoucherSeriesConfig).
 Partial Public Class frmConfigVoucher
     Private Sub PlainSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
-        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
-        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
-        If Code = 0 Then Exit Sub
-        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig
+        If Not OpenedSeries(Ser) Then Exit Sub
         NewGlobalConstant.ConfVoucherSeries.udtVchudtVchRoundOffDetail = Ser.udtVchudtVchRoundOffDetail
         NewGlobalConstant.ConfVoucherSeries.udtConfigZeroValid = Ser.udtConfigZeroValid
         NewGlobalConstant.ConfVoucherSeries.udtConfigImageInfo = Ser.udtConfigImageInfo

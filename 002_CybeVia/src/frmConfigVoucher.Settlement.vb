@@ -2,10 +2,8 @@
 ' from the saved modes and accounts; the series' save keeps both, as the sale's settlement reads them (LoadVoucherSeriesConfig).
 Partial Public Class frmConfigVoucher
     Private Sub SettlementSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
-        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
-        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
-        If Code = 0 Then Exit Sub
-        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig
+        If Not OpenedSeries(Ser) Then Exit Sub
         NewGlobalConstant.ConfVoucherSeries.udtConfigEnaSettle = Ser.udtConfigEnaSettle
         If txtEnableSettle.Enabled Then txtEnableSettle.TextBox1.Text = IIf(Ser.EnableSettlement, "Y", "N")
     End Sub

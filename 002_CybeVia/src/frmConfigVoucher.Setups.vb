@@ -5,10 +5,8 @@
 ' field switched off by blanking the caption its dialog keeps (T35), as the series' notional field counts as on when it is named.
 Partial Public Class frmConfigVoucher
     Private Sub SetupsSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
-        If Not KpGroup2.Visible Or SeriesTV.SelectedNode Is Nothing Then Exit Sub
-        Dim Code As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 21)
-        If Code = 0 Then Exit Sub
-        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Code, "")
+        Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig
+        If Not OpenedSeries(Ser) Then Exit Sub
         With NewGlobalConstant.ConfVoucherSeries
             .udtPOSSetting = Ser.udtPOSSetting
             .udtConfigVchQCDet = Ser.udtConfigVchQCDet
@@ -20,7 +18,7 @@ Partial Public Class frmConfigVoucher
         End With
         txtNotionalField.TextBox1.Text = IIf(Ser.udtConfigNotationalDetails.NotionalEnable, "Y", "N")
         txtPOSData.TextBox1.Text = IIf(Ser.EnablePOS, "Y", "N")
-        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select b1, b3, b4, b19 From Master1 Where Code = ?", 1, Code)
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select b1, b3, b4, b19 From Master1 Where Code = ?", 1, OpenedCode)
         txtSepBillDetails.TextBox1.Text = IIf(CBool(If(MasterRowIO.Column(Rs, "b1"), False)), "Y", "N")
         txtEnableAccCreation.TextBox1.Text = IIf(CBool(If(MasterRowIO.Column(Rs, "b3"), False)), "Y", "N")
         txtEnableQC.TextBox1.Text = IIf(CBool(If(MasterRowIO.Column(Rs, "b4"), False)), "Y", "N")

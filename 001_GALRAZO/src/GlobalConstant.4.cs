@@ -243,7 +243,7 @@ namespace GALRAZO
 			{
 				{"Select count(*) as n From Master1 where (ParentGrp = ? and Code <> ?)", "masters under it"},
 				{"Select count(*) as n From Master1 where (MasterType = 210 and V2 = ?) or (MasterType = 209 and V1 = ?)", "workers and groups under it"},
-				{"Select count(*) as n From Master1 where MasterType = 6 and (V1 = ? or V4 = ? or V8 = ? or V34 = ? or V35 = ? or V36 = ? or V40 = ? or V41 = ? or V42 = ? or V43 = ? or V44 = ? or V46 = ? or V47 = ?)", "items"},
+				{"Select count(*) as n From Master1 where MasterType = 6 and (V1 = ? or V4 = ? or V8 = ? or V34 = ? or V35 = ? or V36 = ? or V37 = ? or V40 = ? or V49 = ? or V50 = ? or V51 = ? or V52 = ? or V46 = ? or V47 = ?)", "items"},
 				{"Select count(*) as n From Master1 where MasterType = 2 and (V2 = ? or V5 = ? or V9 = ? or V10 = ? or V18 = ? or V21 = ? or V22 = ? or V23 = ? or V45 = ?)", "accounts"},
 				{"Select count(*) as n From Tran1 where (v1 = ? or v2 = ? or v3 = ? or v23 = ? or v38 = ? or v39 = ? or SeriesCode = ?)", "vouchers"},
 				{"Select count(*) as n From Tran2 where (ItemCode = ? or MatCentCode = ? or mastercode1 = ? or mastercode2 = ? or V4 = ? or V7 = ? or V10 = ? or V20 = ?)", "voucher entries"}

@@ -41,15 +41,17 @@ Partial Public Class frmItem
         txtParameter.TextBox1.Text = YN(I.ParameterDet) : txtSerialWise.TextBox1.Text = YN(I.SerialNoWise)
         txtBatchDetails.TextBox1.Text = YN(I.BatchWise)
         txtBatchDayExpiry.TextBox1.Text = I.ExpiryDays : Lst(txtStkValuation, I.StkValueMethod) : txtStkValMethod.TextBox1.Text = YN(I.SpcStkValueMethod)
+        ' Bulk Item Feature sets only the Here flag, which implies Specify; a change of the Specify box
+        ' sets the Here box, so Specify is filled first.
+        txtSaleAccYesNo.TextBox1.Text = YN(I.SpcSalesAccYesNo Or I.SpcSalesAcc) : txtPurAccYesNo.TextBox1.Text = YN(I.SpcPurcAccYesNo Or I.SpcPurcAcc)
         txtSpcSaleAcc.TextBox1.Text = YN(I.SpcSalesAcc) : txtSaleAcc.TextBox1.Text = Nm(Val(I.SalesAccName))
         txtSpcPurAcc.TextBox1.Text = YN(I.SpcPurcAcc) : txtPurAccount.TextBox1.Text = Nm(Val(I.PurAccName))
-        txtSaleAccYesNo.TextBox1.Text = YN(I.SpcSalesAccYesNo) : txtPurAccYesNo.TextBox1.Text = YN(I.SpcPurcAccYesNo)
         txtSpcMC.TextBox1.Text = YN(I.SpcDefMC) : txtMC.TextBox1.Text = Nm(I.MCName) : txtFrzMC.TextBox1.Text = YN(I.FreezeMC)
-        txtDefVender.TextBox1.Text = YN(I.SpcDefVender)
-        txtSaleDisStructure.TextBox1.Text = YN(I.SpcSalesDisStru) : txtSaleSpcDiscount.TextBox1.Text = Nm(I.SaleDisount) : txtSaleDisComp.TextBox1.Text = I.SaleCompDis
-        txtSaleStrucMarkUp.TextBox1.Text = YN(I.SpcSalesMarkStru) : txtSaleSpcMarkup.TextBox1.Text = Nm(I.SaleMarkup) : txtSaleCompMarkUp.TextBox1.Text = I.SaleCompMarkup
-        txtPurDisStructure.TextBox1.Text = YN(I.SpcPurDisStru) : txtPurSpcDiscount.TextBox1.Text = Nm(I.PurDiscount) : txtPurDisComp.TextBox1.Text = I.PurCompDis
-        txtPurStrucMarkUp.TextBox1.Text = YN(I.SpcPurMarkStru) : txtPurSpcMarkup.TextBox1.Text = Nm(I.PurMarkup) : txtPurCompMarkUp.TextBox1.Text = I.PurCompMarkup
+        txtVenderAccYesNo.TextBox1.Text = YN(I.SpcDefVender) : txtVender.TextBox1.Text = Nm(I.DefVender)
+        txtSaleDisStructure.TextBox1.Text = YN(I.SpcSalesDisStru) : txtSaleSpcDiscount.TextBox1.Text = Nm(I.SaleSpcDiscount) : txtSaleDisComp.TextBox1.Text = I.SaleCompDis
+        txtSaleStrucMarkUp.TextBox1.Text = YN(I.SpcSalesMarkStru) : txtSaleSpcMarkup.TextBox1.Text = Nm(I.SaleSpcMarkup) : txtSaleCompMarkUp.TextBox1.Text = I.SaleCompMarkup
+        txtPurDisStructure.TextBox1.Text = YN(I.SpcPurDisStru) : txtPurSpcDiscount.TextBox1.Text = Nm(I.PurSpcDiscount) : txtPurDisComp.TextBox1.Text = I.PurCompDis
+        txtPurStrucMarkUp.TextBox1.Text = YN(I.SpcPurMarkStru) : txtPurSpcMarkup.TextBox1.Text = Nm(I.PurSpcMarkup) : txtPurCompMarkUp.TextBox1.Text = I.PurCompMarkup
         txtSaleNotionalValue.TextBox1.Text = Num(I.SaleNotionalValue) : txtPurNotionalValue.TextBox1.Text = Num(I.PurNotionalValue)
         txtMultiPriceSale.TextBox1.Text = YN(I.EnableDefaultSaleMultiPriceList) : Lst(txtDefaultSalePrice, I.DefaultSaleMultiPriceList)
         txtMultiPricePur.TextBox1.Text = YN(I.EnableDefaultPurchaseMultiPriceList) : Lst(txtDefaultPurchasePrice, I.DefaultPurchaseMultiPriceList)

@@ -50,6 +50,37 @@ Public Class SeriesPlainSwitchesTests
         End Try
     End Sub
 
+    ' The print after saving setup (frmConfigInvoice) of a series opened after a restart shows as saved, and its save keeps it.
+    <Fact>
+    Public Sub PrintAfterSavingSetup_ShowsAgainAfterARestart_AndItsSaveKeepsIt()
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
+        Dim Row As String = "Select v1, v2, v7, B7, B17 From SeriesConfig2 Where Code = " & Code
+        Dim Before As Object() = Enumerable.Range(0, 5).Select(Function(I) TestCompany.Rows(Row).Fields(I).Value).ToArray()
+        ' One format (the seeded one), 2 copies by default, prompt after saving, as the dialog saved them; nothing of it in memory.
+        TestCompany.Exec("Update SeriesConfig2 Set v7 = 2, B7 = -1, B17 = -1 Where Code = " & Code)
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        Try
+            Using F As New CybeVia.frmConfigVoucher
+                F.Show()
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+                GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                Using D As New CybeVia.frmConfigInvoice With {.ModifyVchcode = Code, .vchseries = "SALE"}
+                    D.Show()
+                    Assert.Equal({"1", "Y", "Y", "2"}, {D.txtNoofFormat.TextBox1.Text, D.txtPrintAfterSave1.TextBox1.Text, D.txtDefCopies1.TextBox1.Text, D.txtNumCopies1.TextBox1.Text})
+                    Assert.NotEqual("", D.txtFormat1.TextBox1.Text)
+                    D.cmdSave.PerformClick()
+                End Using
+            End Using
+            Dim Kept As ADODB.Recordset = TestCompany.Rows(Row)
+            Assert.Equal({1.0, CDbl(Before(1)), 2.0}, {CDbl(Kept.Fields(0).Value), CDbl(Kept.Fields(1).Value), CDbl(Kept.Fields(2).Value)})
+            Assert.True(CBool(Kept.Fields(3).Value) And CBool(Kept.Fields(4).Value))
+        Finally
+            Dim SqlOf As Func(Of Object, String) = Function(V) If(V Is Nothing OrElse IsDBNull(V), "Null", CStr(CDbl(V)))
+            TestCompany.Exec("Update SeriesConfig2 Set v1 = " & SqlOf(Before(0)) & ", v2 = " & SqlOf(Before(1)) & ", v7 = " & SqlOf(Before(2)) & ", B7 = " & SqlOf(Before(3)) & ", B17 = " & SqlOf(Before(4)) & " Where Code = " & Code)
+        End Try
+    End Sub
+
     ' The grid setting of a series with Item-wise Discount on the company's default discount structure offers its step.
     <Fact>
     Public Sub GridSetting_WithItemDiscountOnTheDefaultStructure_OffersItsStep()

@@ -999,12 +999,13 @@ namespace GALRAZO
                             Value3 = "";
                             LKN.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
                             // The update right after the insert replaces the rates with the sales
-                            // type's settings. TaxRate takes STypes.IGST even for local. Central
-                            // and state become shares of the voucher totals in rs5.
+                            // type's settings. TaxRate of a local type is its CGST + SGST (the
+                            // inter-state branch below takes IGST). Central and state become shares
+                            // of the voucher totals in rs5.
                             if (STypes.TaxType == 0 & STypes.Region == 0)
                             {
                                 ExecuteQuery PLN = GlobalConstant.C_EQ;
-                                Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set TaxRate = " + Conversions.ToString(STypes.IGST) + " , CGSTPer = " + Conversions.ToString(STypes.CGST) + " , SGSTPer = " + Conversions.ToString(STypes.SGST) + " , CGSTAmt = ", Operators.MultiplyObject(Operators.DivideObject(CGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , SGSTAmt = "), Operators.MultiplyObject(Operators.DivideObject(SGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , TaxAmt = "), Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), "   where vchcode = "), Vchcode), " and SrNo = "), rs3.Fields["SrNo"].Value));
+                                Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set TaxRate = " + Conversions.ToString(STypes.CGST + STypes.SGST) + " , CGSTPer = " + Conversions.ToString(STypes.CGST) + " , SGSTPer = " + Conversions.ToString(STypes.SGST) + " , CGSTAmt = ", Operators.MultiplyObject(Operators.DivideObject(CGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , SGSTAmt = "), Operators.MultiplyObject(Operators.DivideObject(SGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , TaxAmt = "), Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), "   where vchcode = "), Vchcode), " and SrNo = "), rs3.Fields["SrNo"].Value));
                                 j = 1;
                                 i = 0;
                                 BS = "";

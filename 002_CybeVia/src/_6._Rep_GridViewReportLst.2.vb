@@ -175,9 +175,10 @@ Partial Class frmGridViewReportLst
     ' Value of Q of the item of row M at the end of day D by method Mth, from its stock lines latest first (price: V45 by
     ' quantity): FIFO the latest inward lines that make up Q, the rest at the master opening's price (V3 / V2); Last
     ' Purchase, Last Sale and Last Qty. In all of Q at the price of the last purchase, sale or inward line; Self
-    ' Evaluation at the item's self valuation price V31. Where no such line is, at the average cost Avg.
+    ' Evaluation at the item's self valuation price V31 from the books' first day (before it, the opening as entered).
+    ' Where no such line is, at the average cost Avg.
     Private Shared Function ValueByMethod(ByVal Conn As ADODB.Connection, ByVal M As ADODB.Recordset, ByVal D As Date, ByVal Mth As Integer, ByVal Q As Double, ByVal Avg As Double) As Double
-        If Mth = StkValuation_Self_Evaluation Then Return Q * Val(M.Fields("V31").Value & "")
+        If Mth = StkValuation_Self_Evaluation AndAlso D >= CDate(CompanyInfoIxdatix.FYBegin) AndAlso D >= CDate(CompanyInfoIxdatix.BooksFrom) Then Return Q * Val(M.Fields("V31").Value & "")
         Dim L As ADODB.Recordset = GlobalConstant.KP_Query(Conn, "Select T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End) as N, T.V45, V.vchtype From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = ?" & StkCond & " Order By T.dated Desc, T.vchcode Desc, T.SrNo Desc", M.Fields("code").Value, D)
         Dim Left As Double = Q, V As Double = 0
         Do While Not L.EOF AndAlso Left > 0

@@ -64,6 +64,22 @@ Public Class MISReportTests
     End Sub
 
     <Fact>
+    Public Sub OpeningStock_SelfEvaluation_IsTheItemsEnteredOpeningValue()
+        TestCompany.Open()
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij, Company As NewGlobalConstant.udtCompanyInfo = NewGlobalConstant.CompanyInfoIxdatix
+        GlobalConstant.ConfInventoryVij.StkValueMethod = StkValuation_Self_Evaluation : GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems = False
+        NewGlobalConstant.CompanyInfoIxdatix.FYBegin = New Date(2024, 4, 1) : NewGlobalConstant.CompanyInfoIxdatix.BooksFrom = New Date(2024, 4, 1)
+        Try
+            Dim Was As Double = frmGridViewReportLst.StockValue(New Date(2024, 3, 31))
+            MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Self Eval Item", .MCName = 201, .MainOpnBal = 30, .MainOpnStkValue = 4500, .MainSelfPrice = 160}, Nothing, Nothing)
+            ' The opening stock the Trading Account takes (the day before the year) is the 4500 entered, not 30 x 160.
+            Assert.Equal(4500.0, Math.Round(frmGridViewReportLst.StockValue(New Date(2024, 3, 31)) - Was, 2))
+        Finally
+            GlobalConstant.ConfInventoryVij = Conf : NewGlobalConstant.CompanyInfoIxdatix = Company
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MultiCompanyResults_ReadsTheCompanyOfTheDataFolderFromItsOwnFiles()
         Dim M As Long() = AdvanceReportTests.Masters("MisMulti")
         Save(2, New Date(2025, 3, 28), M, 5, 200) : Save(9, New Date(2025, 3, 28), M, 2, 100)

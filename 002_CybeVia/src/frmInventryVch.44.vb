@@ -28,8 +28,10 @@ Partial Public Class frmInventryVch
                 ' other events run part-way through the loop.
                 Application.DoEvents()
 
-                If ItemRateInfo.SpcSalesAcc Then
-                    .Cells(GrdTag_AccountPost).Value = ItemRateInfo.SalesAccountName
+                ' A purchase takes the item's own purchase account as a sale takes its sales account.
+                Dim Pur As Boolean = Array.IndexOf(New Long() {2, 32, 8, 6, 4, 39, 13, 27, 10}, InventryVchtype) >= 0
+                If If(Pur, ItemRateInfo.SpcPurcAcc, ItemRateInfo.SpcSalesAcc) Then
+                    .Cells(GrdTag_AccountPost).Value = If(Pur, ItemRateInfo.PurAccountName, ItemRateInfo.SalesAccountName)
                 ElseIf ItemRateInfo.SpcSalesAccYesNo And ItemRateInfo.SpcSalesAcc = False Then
                     ' The flags are turned off only around the write to the cell below.
                     ' EnterkeyForDllProcess is restored to True afterwards, while

@@ -168,6 +168,7 @@ Partial Public Class frmInventryVch
     End Sub
     Private Sub SaveInvVch(ByVal WithConsumed As Boolean)
         If txtSaleType.ContainsFocus Then txtSaleType_Text_Validate(txtSaleType, EventArgs.Empty) ' a type picked in its list and saved from its box (F2) taxes the lines, as leaving the box does
+        cvsetSTPT() ' each line's posting account: the item's own sales / purchase account specified in its master, else the type's
         If GlobalConstant.ConfInventoryVij.AccountingPureInventoryVch And (InventryVchtype = 11 Or InventryVchtype = 4 Or InventryVchtype = 39) Then MC_Setting() ' each line's stock account, for Accounting in Pure Inventory Vouchers
         SeriesAutoRoundOff()
         CvsetLoadDataFromInsertGrid(1000)

@@ -590,16 +590,35 @@ Public Class frmModifyVch
         tmpVchCode = tmpVchCode.PadLeft(20, " ")
         result = GlobalConstant.C_MS.GetLastDate_Series(MasterVchType, GlobalConstant.C_MS.MasterSeriesName2Code(txtSeries.TextBox1.Text, MasterVchType), tmpVchCode, GlobalConstant.ConfDefaultInfoVij.DateFormat, GlobalConstant.ConfDefaultInfoVij.DateSeparator, NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany, NewGlobalConstant.CompanyInfoIxdatix.CompanyDateType, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
         If result = "NOVchFound" Then
-            CompInfo.YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Vch. Found."
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-            e.Cancel = True
+            ' By Enter (Text_Validate) the box keeps the focus. Left by a click or Tab, the focus moves on and is given back
+            ' with the message: a message shown on the way out came back with each OK clicked, and a move into a KP box
+            ' (the date) refused here left that box pointing at this one, which ended the program at its next focus.
+            If sender IsNot txtVchNo Then SayNoVchFound() : e.Cancel = True : Exit Sub
+            BeginInvoke(New MethodInvoker(AddressOf BackToVchNo))
             Exit Sub
         End If
         txtDateNepali.TextDateBefore = result   ' the date the OK and date-box lookups use; it shows it in the box too
+    End Sub
+
+    Private Sub SayNoVchFound()
+        CompInfo.YesNoClick = 0
+        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+        frmMsgOk.lblTitle.Text = "Invalid Data !"
+        frmMsgOk.lblMsg.Text = "No Vch. Found."
+        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' OK clicked says it itself (cmdOk_Click). Any other box the number was left for gives the focus back unchecked.
+    ''' </summary>
+    Private Sub BackToVchNo()
+        If cmdOk.Focused Or Not cmdOk.Enabled Then Exit Sub
+        SayNoVchFound()
+        Dim LeftFor As Control = ActiveControl
+        LeftFor.CausesValidation = False
+        txtVchNo.Focus()
+        LeftFor.CausesValidation = True
     End Sub
 
     ''' <summary>

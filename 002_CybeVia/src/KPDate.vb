@@ -809,6 +809,11 @@ Public Class KPDate
         RaiseEvent Text_KeyDown(sender, e)
     End Sub
 
+    ' As KPTextBox: an Alt+letter is the form's command (Mono sends it on as WM_SYSCHAR), never a character typed in the date.
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Return MyBase.ProcessKeyPreview(m) OrElse m.Msg = &H106
+    End Function
+
     Private Sub TextBox1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If WaitEnterResponse Then Exit Sub
         tmpFirstTimeKeyPress = True

@@ -103,6 +103,25 @@ Public Class ControlEventTests
     End Sub
 
     <Fact>
+    Public Sub KPDate_AltLetterIsTheFormsShortcut_NoDigitsOnlyMessage()
+        Using c As New KPDate, T As New Timer With {.Interval = 200}
+            Dim Msgs As New List(Of String)
+            AddHandler T.Tick, Sub()
+                                   For Each Open As frmMsgOk In Application.OpenForms.OfType(Of frmMsgOk)().ToList()
+                                       Msgs.Add(Open.lblMsg.Text) : Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            c.TextBox1.Text = "12-04-2026"
+            ' Alt+P as Mono hands it on after the voucher form's KeyDown took it as Print
+            Dim args As Object() = {Message.Create(IntPtr.Zero, &H106, New IntPtr(AscW("p"c)), IntPtr.Zero)}
+            c.TextBox1.GetType().GetMethod("ProcessKeyMessage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, args)
+            Assert.Empty(Msgs)
+            Assert.Equal("12-04-2026", c.TextBox1.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KPListBox_TypingMovesHighlight_EnterTakesItAndValidates_LockedPassesNothing()
         Using c As New KPListBox
             c.ListBox1.Items.AddRange({"Cash", "Credit", "Debit"})

@@ -173,8 +173,9 @@ Partial Public Class KPListBoxText
         ' A click whose button came up while the focus handlers pumped messages keeps no mouse
         ' capture (as on Windows); Mono would hand the next click to this box.
         If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
-        ' The click that gave the focus placed the caret: the box is typed over, as one reached by Enter.
-        If ClickFocus Then ClickFocus = False : TextBox1.SelectAll()
+        ' The click that gave the focus placed the caret: the box is typed over, as one reached by Enter. A button already
+        ' up came up while the box left ran DoEvents (Bill By Bill's Leave), before GotFocus could see the click.
+        If ClickFocus Or Control.MouseButtons = MouseButtons.None Then ClickFocus = False : TextBox1.SelectAll()
     End Sub
     Private Function CallConfigSetting(ByVal P_String As String)
         Dim PrintF As New GALRAZO.PrintFuntions()

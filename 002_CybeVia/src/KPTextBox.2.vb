@@ -12,8 +12,9 @@ Partial Public Class KPTextBox
     Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
         ' As KPListBoxText: no mouse capture is kept for a click whose button came up during the focus handlers.
         If Control.MouseButtons = MouseButtons.None Then TextBox1.Capture = False
-        ' The click that gave the focus placed the caret: the box is typed over, as one reached by Enter.
-        If ClickFocus Then ClickFocus = False : TextBox1.SelectAll()
+        ' The click that gave the focus placed the caret: the box is typed over, as one reached by Enter. A button already
+        ' up came up while the box left ran DoEvents (Bill By Bill's Leave), before GotFocus could see the click.
+        If ClickFocus Or Control.MouseButtons = MouseButtons.None Then ClickFocus = False : TextBox1.SelectAll()
     End Sub
     ' Under Mono an Alt+letter the form's KeyDown took as a shortcut still comes on as WM_SYSCHAR: the form may preview it, the box never takes it.
     Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean

@@ -480,7 +480,7 @@ Partial Module MainMenuModule
             Case "ListPartyWiseIntrestRate"
 
             Case "BulkUpdation"
-                Dim frms As New frmBulkItemFeature
+                Dim frms As New frmBulkItemFeatureUpdate
                 frms.ShowDialog()
                 frms.Dispose()
             Case "ItemWisePriceList"

@@ -11,13 +11,12 @@ Public Class frmBulkItemFeatureUpdate
     Friend WithEvents txtOneItem As New KPListBox With {.Location = New Point(150, 92), .Size = New Size(300, 27), .ListLoadType = ListLoadType.Item, .Visible = False}
     Friend WithEvents Label3 As New Label With {.Text = "Item Group", .Location = New Point(40, 130), .AutoSize = True, .BackColor = Color.Transparent, .Enabled = False}
     Friend WithEvents txtItemGrp As New KPListBox With {.Location = New Point(150, 127), .Size = New Size(300, 27), .ListLoadType = ListLoadType.ItemGrp, .Visible = False}
-    Friend WithEvents cmdOk As New Button With {.Text = "&Ok", .Location = New Point(150, 175), .Width = 80}
-    Friend WithEvents cmdCancel As New Button With {.Text = "&Cancel", .Location = New Point(240, 175), .Width = 80}
+    Friend WithEvents cmdOk As New Button With {.Text = "&Ok", .Location = New Point(150, 265), .Width = 80}
+    Friend WithEvents cmdCancel As New Button With {.Text = "&Cancel", .Location = New Point(240, 265), .Width = 80}
 
     Public Sub New()
         Me.FormBorderStyle = FormBorderStyle.None
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.Size = New Size(520, 240)
+        Me.StartPosition = FormStartPosition.Manual
         Me.KeyPreview = True
         Me.Controls.Add(KpBackScreen1)
         For Each c As Control In New Control() {Label1, txtItemRange, Label2, txtOneItem, Label3, txtItemGrp, cmdOk, cmdCancel}
@@ -27,7 +26,14 @@ Public Class frmBulkItemFeatureUpdate
 
     Private Sub frmBulkItemFeatureUpdate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         KpBackScreen1.frm = Me
+        ' A full screen below the menu bar, as the list filter's, so the frame shows its title and keys.
+        Me.Height = CompInfo.ScreenHeight - 112
+        Me.Width = CompInfo.ScreenWidth
+        Me.Left = 0
+        Me.Top = 22
         KpBackScreen1.lblTitle.Text = "Master Bulk Updation"
+        KpBackScreen1.lbl_Short2.Text = "Esc. - Quit" : KpBackScreen1.lbl_Short2.Visible = True
+        KpBackScreen1.lbl_Short3.Text = "F2 - OK" : KpBackScreen1.lbl_Short3.Visible = True
         txtItemRange.ListBox1.Items.Add("ALL")
         txtItemRange.ListBox1.Items.Add("ONE")
         txtItemRange.ListBox1.Items.Add("GROUP")

@@ -33,10 +33,11 @@ Public Class frmSelectMaster
     ''' Lists every master of the type, or with the group chosen only those directly under it.
     ''' </summary>
     Private Sub CmdShowList_Click(sender As Object, e As EventArgs) Handles CmdShowList.Click
-        Dim SQL1 As String = "select name from master1 where mastertype=" & tmpmastercode
-        If RadioButton2.Checked = True Then SQL1 = SQL1 & " and parentgrp = " & C_MS.MasterName2Code(txtGrpName.TextBox1.Text, tmpmastercode - 1, 0)
+        Dim SQL1 As String = "select name from master1 where mastertype = ?"
+        Dim Args As New List(Of Object) From {tmpmastercode}
+        If RadioButton2.Checked = True Then SQL1 = SQL1 & " and parentgrp = ?" : Args.Add(C_MS.MasterName2Code(txtGrpName.TextBox1.Text, tmpmastercode - 1, 0))
         CheckedListBox1.Items.Clear()
-        Dim rsd As ADODB.Recordset = C_EQ.RunSqlQueryReturn(SQL1 & " order by name", 1)
+        Dim rsd As ADODB.Recordset = GlobalConstant.KP_Query(SQL1 & " order by name", 1, Args.ToArray())
         While rsd.EOF = False
             CheckedListBox1.Items.Add(rsd.Fields("name").Value)
             rsd.MoveNext()

@@ -64,8 +64,7 @@ Partial Public Class frmInventryVch
             If Val(CStr(txtNumberConsumed.TextBox1.Text)) = 0 Then txtNumberConsumed.TextBox1.Text = "0.00"
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
                 ' The third argument is True when the number typed equals the value already in the
-                ' cell. Qty is also left out of the GridCellEditCalculate_Consumed call below and
-                ' of UpdateRowSetting_Consumed at the end.
+                ' cell. Qty is also left out of the GridCellEditCalculate_Consumed call below.
                 Update_TagQty_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, CDbl(KpGridConsumed.Grid.CurrentCell.Value) = CDbl(CStr(txtNumberConsumed.TextBox1.Text)))
             ElseIf KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
                 ' Alternate and sub quantities keep their own decimal settings. The Else below
@@ -731,9 +730,10 @@ Partial Public Class frmInventryVch
 
                 Exit Sub
             End If
-            ' Qty is left out here; its value went through Update_TagQty_Consumed when it was
-            ' written.
-            If KpGridConsumed.Grid.CurrentCell.ColumnIndex <> GrdTag_Qty Then UpdateRowSetting_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, 0)
+            ' A quantity changes the row's amount (CalculateDis_Consumed above), so the row's amount before tax follows it as
+            ' Enter on Net Amt sets it, and the row is saved to its working row and the totals.
+            If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And STypes.TaxType = 0 And STypes.TaxInclu = False Then KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value
+            UpdateRowSetting_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, 0)
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex <> EnterColumnindex And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 85 Or EnterColumnindex > 85 Then
                 KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i)
                 KpGridConsumed.Focus()

@@ -345,4 +345,7 @@ Partial Public Class frmProductionPlanning
 
     End Sub
 
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+    End Sub
+
 End Class

@@ -1,6 +1,6 @@
 ' frmReportLst's inventory summaries (an item's daily and monthly movement, each item's balances, ageing and movement by
 ' voucher type, read from the stock lines frmReportLst.4's StockLines gives), the profitability reports (sales lines at the
-' program's own item costing) and the planning reports (stock against the critical levels and the pending orders).
+' program's own item costing) and purchase planning (the pending sale orders against stock and the pending purchase orders).
 Partial Class frmReportLst
     Private Function LoadAdvanceReport2() As Boolean
         Select Case NewMasterType
@@ -24,13 +24,8 @@ Partial Class frmReportLst
             Case "ProfitabilityBatchWise" : LoadProfitability("Batch Wise Profitability", "H")
             Case "ProfitabilityBCNWise" : LoadProfitability("BCN Wise Profitability", "C")
             Case "ProfitabilitySerialWise" : LoadProfitability("Serial No. Wise Profitability", "S")
-            Case "CriticalLevelBasedItemWise" : LoadPlanning("Purchase Planning (Critical Level Based)", "C")
-            Case "MaketoStockItemWise" : LoadPlanning("Make to Stock (Item Based)", "C")
-            Case "SaleOrderDPlann" : LoadPlanning("Make to Order", "O")
-            Case "PurchasePlanning" : LoadPlanning("Purchase Planning", "P")
+            Case "PurchasePlanning" : LoadPlanning("Purchase Planning")
             Case "RawMaterialPlanningMRP" : LoadMaterialPlanning()
-            Case "CriticalLevelBasedParamWise" : LoadParamPlanning("Purchase Planning (Parameter Wise Critical Level)")
-            Case "MaketoStockParamWise" : LoadParamPlanning("Make to Stock (Parameter Based)")
             Case "PartyAbstract" : LoadPartyAbstract()
             Case "InventorySummaryVendorItemWiseStock" : LoadVendorItemStock()
             Case "partydetails" : LoadPartyDates()
@@ -256,33 +251,18 @@ Partial Class frmReportLst
         Return P
     End Function
 
-    ' Planning at the To date: Kind "C" the items at or below their reorder (or minimum) level with what brings them to
-    ' their maximum, "O" the pending sale orders each item's stock does not cover, "P" what to buy: pending sale orders
-    ' less stock and pending purchase orders.
-    Private Sub LoadPlanning(ByVal Title As String, ByVal Kind As String)
-        Select Case Kind
-            Case "C" : RepColumns(Title, "Item", "Closing", "Minimum", "Reorder", "Maximum", "Required")
-            Case "O" : RepColumns(Title, "Item", "Pending Orders", "Closing", "Required")
-            Case Else : RepColumns(Title, "Item", "Pending Sale Orders", "Closing", "Pending Purchase Orders", "Required")
-        End Select
+    ' Purchase planning at the To date: what to buy, pending sale orders less stock and pending purchase orders.
+    Private Sub LoadPlanning(ByVal Title As String)
+        RepColumns(Title, "Item", "Pending Sale Orders", "Closing", "Pending Purchase Orders", "Required")
         Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
         Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
         Dim Q As Dictionary(Of Long, Double()) = StockQty(EDate, EDate)
-        Dim SO As Dictionary(Of Long, Double) = If(Kind = "C", Nothing, PendingByItem(12, EDate)), PO As Dictionary(Of Long, Double) = If(Kind = "P", PendingByItem(13, EDate), Nothing)
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.code, M.name, (Select sum(minqty) From ItemCriticalLevel Where code = M.code) as Mn, (Select sum(ReOrdQty) From ItemCriticalLevel Where code = M.code) as Ro, (Select sum(MaxQty) From ItemCriticalLevel Where code = M.code) as Mx From Master1 M Where M.mastertype = 6 Order By M.name", 1)
+        Dim SO As Dictionary(Of Long, Double) = PendingByItem(12, EDate), PO As Dictionary(Of Long, Double) = PendingByItem(13, EDate)
+        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select M.code, M.name From Master1 M Where M.mastertype = 6 Order By M.name", 1)
         Do While Not rs.EOF
             Dim K As Long = CLng(rs.Fields("code").Value), Cl As Double = If(Q.ContainsKey(K), Q(K)(0) + Q(K)(1) - Q(K)(2), 0)
-            Select Case Kind
-                Case "C"
-                    Dim Mn As Double = Val(rs.Fields("Mn").Value & ""), Ro As Double = Val(rs.Fields("Ro").Value & ""), Mx As Double = Val(rs.Fields("Mx").Value & "")
-                    Dim Lvl As Double = If(Ro <> 0, Ro, Mn)
-                    If Lvl <> 0 AndAlso Cl <= Lvl Then MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", Format(Cl, "0.00"), Format(Mn, "0.00"), Format(Ro, "0.00"), Format(Mx, "0.00"), Format(Math.Max(If(Mx <> 0, Mx, Lvl) - Cl, 0), "0.00")}))
-                Case "O"
-                    If SO.ContainsKey(K) AndAlso SO(K) > Cl Then MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", Format(SO(K), "0.00"), Format(Cl, "0.00"), Format(SO(K) - Math.Max(Cl, 0), "0.00")}))
-                Case Else
-                    Dim S As Double = If(SO.ContainsKey(K), SO(K), 0), P As Double = If(PO.ContainsKey(K), PO(K), 0)
-                    If S > Math.Max(Cl, 0) + P Then MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", Format(S, "0.00"), Format(Cl, "0.00"), Format(P, "0.00"), Format(S - Math.Max(Cl, 0) - P, "0.00")}))
-            End Select
+            Dim S As Double = If(SO.ContainsKey(K), SO(K), 0), P As Double = If(PO.ContainsKey(K), PO(K), 0)
+            If S > Math.Max(Cl, 0) + P Then MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", Format(S, "0.00"), Format(Cl, "0.00"), Format(P, "0.00"), Format(S - Math.Max(Cl, 0) - P, "0.00")}))
             rs.MoveNext()
         Loop
     End Sub

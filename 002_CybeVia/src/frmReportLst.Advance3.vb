@@ -1,7 +1,6 @@
 ' frmReportLst's MIS reports on parties and suppliers (the party abstract from the parties' account lines, the vendor-item
 ' purchases beside each item's stock, the parties' birthday and anniversary dates of the account master), the budget and
-' target variances of AccBudgetTarget, the parameter-wise planning against the parameter critical levels
-' frmConfigParameterCriticalLevel keeps and the material requisition planning through the bills of material.
+' target variances of AccBudgetTarget and the material requisition planning through the bills of material.
 Partial Class frmReportLst
     ' Each debtor's and creditor's opening, period movement by kind of voucher (sales and their returns, purchases and
     ' theirs, receipts, payments, the rest; debit positive) and closing.
@@ -61,24 +60,6 @@ Partial Class frmReportLst
         Dim Dt As Func(Of String, String, String) = Function(F, B) If(Not IsDBNull(rs.Fields(B).Value) AndAlso CBool(rs.Fields(B).Value) AndAlso IsDate(rs.Fields(F).Value), Format(CDate(rs.Fields(F).Value), "dd-MM-yyyy"), "")
         Do While Not rs.EOF
             MastList.Items.Add(New ListViewItem({rs.Fields("name").Value & "", Dt("T90", "B12"), Dt("T91", "B13"), rs.Fields("T18").Value & ""}))
-            rs.MoveNext()
-        Loop
-    End Sub
-
-    ' Each parameter set with a critical level (ParamCriticalLevel) whose stock at the To date is at or below its reorder
-    ' (or minimum) level, with what brings it to its maximum.
-    Private Sub LoadParamPlanning(ByVal Title As String)
-        RepColumns(Title, "Item / Parameters", "Closing", "Minimum", "Reorder", "Maximum", "Required")
-        Dim SDate, EDate As Date : RepPeriod(SDate, EDate, 0)
-        Lbl_Header3.Text = "As on " & Format(EDate, "dd-MM-yyyy")
-        Dim rs As ADODB.Recordset = GlobalConstant.KP_Query("Select C.itemcode, C.Param1, C.Param2, C.Param3, C.Param4, C.Param5, sum(C.MinLevel) as Mn, sum(C.ReOrderLevel) as Ro, sum(C.MaxLevel) as Mx, (Select sum(T.MainQty) From ItemParameterDetails T Where T.ItemCode = C.itemcode And T.Para1 = C.Param1 And T.Para2 = C.Param2 And T.Para3 = C.Param3 And T.Para4 = C.Param4 And T.Para5 = C.Param5 And T.VchDate <= ?" & NotCancelled & StockVch.Replace("V.vchtype", "T.VchType").Replace("V.vchcode", "T.vchcode") & ") as Cl From ParamCriticalLevel C Group By C.itemcode, C.Param1, C.Param2, C.Param3, C.Param4, C.Param5 Order By C.itemcode", 1, EDate)
-        Do While Not rs.EOF
-            Dim Cl As Double = Val(rs.Fields("Cl").Value & ""), Mn As Double = Val(rs.Fields("Mn").Value & ""), Ro As Double = Val(rs.Fields("Ro").Value & ""), Mx As Double = Val(rs.Fields("Mx").Value & "")
-            Dim Lvl As Double = If(Ro <> 0, Ro, Mn), P As New List(Of String)
-            For i As Integer = 1 To 5
-                If rs.Fields("Param" & i).Value & "" <> "" Then P.Add(rs.Fields("Param" & i).Value & "")
-            Next
-            If Lvl <> 0 AndAlso Cl <= Lvl Then MastList.Items.Add(New ListViewItem({GlobalConstant.C_MS.MasterCode2Name(rs.Fields("itemcode").Value) & " / " & String.Join(" ", P), Format(Cl, "0.00"), Format(Mn, "0.00"), Format(Ro, "0.00"), Format(Mx, "0.00"), Format(Math.Max(If(Mx <> 0, Mx, Lvl) - Cl, 0), "0.00")}))
             rs.MoveNext()
         Loop
     End Sub

@@ -52,8 +52,6 @@ Public Class AdvanceReportTests
         Dim L As ListView = Report("SaleOrdersPartyWise", "01-04-2024", "31-03-2025")
         Assert.Equal({"AdvOrd Party", "", "", "10.00", "6.00"}, Cells(L, "AdvOrd Party"))
         Assert.Equal({"   AdvOrd Item", "05-04-2024", "A12", "10.00", "6.00"}, Cells(L, "   AdvOrd Item"))
-        ' Make to order: the 6 pending, none in stock (the sale took 4 out), all 6 to make.
-        Assert.Equal({"AdvOrd Item", "6.00", "-4.00", "6.00"}, Cells(Report("SaleOrderDPlann", "01-04-2024", "31-03-2025"), "AdvOrd Item"))
     End Sub
 
     <Fact>

@@ -345,7 +345,75 @@ Partial Public Class frmProductionPlanning
 
     End Sub
 
+    ''' <summary>
+    ''' F4 - Create: for each row with a planned quantity (General), one voucher of the kind ReportFilters(11) names (a
+    ''' work order with the row's job card, an indent as in-house requisition, purchase requisition or production order,
+    ''' or a purchase order to the row's party) in its type's Main series at the sheet's date, through the inventory
+    ''' voucher save, each line opening its pending reference; the sheet is then loaded again.
+    ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        Dim VchType As Long = GlobalConstant.INDENT, Mode As String = ""
+        Select Case ReportFilters(11)
+            Case "Work Order" : VchType = GlobalConstant.WORK_ORDER
+            Case "Production Order" : Mode = "Production Order"
+            Case "Indent" : Mode = "In-House Requisitions"
+            Case "Purchase Requisition" : Mode = "Purchase Requisitions"
+            Case "Purchase Order" : VchType = GlobalConstant.PURCHASE_ORDER : Mode = "Fixed Mode"
+        End Select
+        Dim Rows As New List(Of DataGridViewRow)
+        For Each R As DataGridViewRow In KpGridW1.Grid.Rows
+            If Val(R.Cells(GrdTag_ItemCode).Value & "") > 0 AndAlso Val(Replace(R.Cells(GrdTag_General).Value & "", ",", "")) > 0 Then Rows.Add(R)
+        Next
+        If Rows.Count = 0 Then
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No row has a quantity to create."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+        YesNoClick = 0
+        frmMsgYesNo.MsgImg.Image = My.Resources.save
+        frmMsgYesNo.lblTitle.Text = "Create ?"
+        frmMsgYesNo.lblMsg.Text = "Do you want to create " & ReportFilters(11) & " for " & Rows.Count & " item(s) ?"
+        frmMsgYesNo.ShowDialog(Me)
+        frmMsgYesNo.Dispose()
+        If YesNoClick = 0 Then Exit Sub
+        cmdSave.Enabled = False
+        Dim Rt As ModeTypeRectype.udtRectypeID = ModeTypeRectype.GetVchRectypeID(VchType, Mode, "Direct")
+        Dim Dated As Date = Date.ParseExact(ReportFilters(If(ReportId = "SaleOrderDPlann", 10, 6)), "dd-MM-yyyy", Nothing)
+        Dim SaveData As New GALRAZO.InventryVoucherUDT, FormID As String = GlobalConstant.FormUniqueID()
+        For n As Integer = 0 To Rows.Count - 1
+            lblStatus.Text = "Generating " & ReportFilters(11) & " " & n + 1 & " Out Of " & Rows.Count : lblStatus.Visible = True
+            Application.DoEvents()
+            Dim R As DataGridViewRow = Rows(n), Item As Long = Val(R.Cells(GrdTag_ItemCode).Value & "")
+            Dim Qty As Double = Val(Replace(R.Cells(GrdTag_General).Value & "", ",", ""))
+            Dim Im As ADODB.Recordset = GlobalConstant.KP_Query("Select V1, V36 From Master1 Where code = ?", 1, Item)
+            Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails
+            Vch.VchType = VchType : Vch.Rectype = Rt.newRectypeID : Vch.RectypeAdjustID = Rt.AdjRectypeID
+            Vch.SeriesCode = C_MS.MasterSeriesName2Code("Main", VchType) : Vch.VchDate = Dated : Vch.UserName = CurrentUser
+            Dim VchSet As MasterService.udtVchSetting = C_MS.GetVchNumber(Vch.SeriesCode, Dated, "", CompanyInfoIxdatix.BooksFrom_Roman)
+            Vch.Vchno = VchSet.VchNo : Vch.AutoVchNo = VchSet.AutoVchNo
+            Vch.Party = Val(R.Cells(GrdTag_PartyCode).Value & "")
+            ' A row of all locations (code 0) goes to the item's own location.
+            Vch.MatCent = Val(R.Cells(GrdTag_MCCode).Value & "")
+            If Vch.MatCent = 0 Then Vch.MatCent = Val(Im.Fields("V36").Value & "")
+            If VchType = GlobalConstant.WORK_ORDER Then Vch.T1 = "Single Item"
+            ReDim Vch.GridInfo(1)
+            Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).MatCentCode = Vch.MatCent
+            Vch.GridInfo(0).MainUnit = Val(Im.Fields("V1").Value & "") : Vch.GridInfo(0).MainQty = Qty
+            ' The line's reference, new (method 1) of the voucher's kind (a work order's is its job card, 41), is what the
+            ' pending columns read.
+            GlobalConstant.KP_Query("Insert into VchItemRef (FormID, SrNo, ItemSrNo, RefNo, rectype, AdjRecType, method, refcode, ItemCode, MCCode, MainQty, DueDate, Para1, Para2, Para3, Para4, Para5) values (?, 1, 1, ?, ?, ?, 1, 0, ?, ?, ?, ?, ?, ?, ?, ?, ?)", 2,
+                FormID, Trim(Vch.Vchno) & "/1", If(VchType = GlobalConstant.WORK_ORDER, 41, Rt.newRectypeID), Rt.AdjRectypeID, Item, Vch.MatCent, Qty, Dated,
+                R.Cells(GrdTag_P1).Value & "", R.Cells(GrdTag_P2).Value & "", R.Cells(GrdTag_P3).Value & "", R.Cells(GrdTag_P4).Value & "", R.Cells(GrdTag_P5).Value & "")
+            SaveData.SaveInvVoucher(Vch, VchType, Nothing, 0, FormID, CompanyInfoIxdatix.BooksFrom_Roman, False, False)
+            GlobalConstant.KP_Query("Delete From VchItemRef where FormID = ?", 2, FormID)
+        Next
+        lblStatus.Visible = False
+        firstactive = False
+        frmProductionPlanning_Activated(Me, EventArgs.Empty)
+        cmdSave.Enabled = True
     End Sub
 
 End Class

@@ -87,7 +87,7 @@ Public Class frmRepFilter
         If ReportID.StartsWith("CriticalLevel") Then
             If Inv.EnableIndent Then cboCreate.Items.Add("Indent")
             If Inv.EnableIndent And Inv.udtInvIndentDet.EnablepurcRequition Then cboCreate.Items.Add("Purchase Requisition")
-            If Inv.EnableSalePurOrder Then cboCreate.Items.Add("Purchase Order")
+            If Inv.EnablePurcOrder Then cboCreate.Items.Add("Purchase Order")
         Else
             If Inv.EnableWorkOrder Then cboCreate.Items.Add("Work Order")
             If Inv.EnableIndent And Inv.udtInvIndentDet.EnableProductionOrder Then cboCreate.Items.Add("Production Order")
@@ -170,7 +170,7 @@ Public Class frmRepFilter
                 Rep.ShowDialog(Me.Owner) : Rep.Dispose()
             Case "SaleOrderDPlann", "MaketoStockItemWise", "MaketoStockParamWise", "CriticalLevelBasedItemWise", "CriticalLevelBasedParamWise"
                 ' The sheet's filters: items 0-2 (scope, group, item or category name; Make to Order: parties 0-2, all, and
-                ' items 3-5), location 3-5 (scope, group, name), 6 the date, 7 location wise, 8 every row (N: those short),
+                ' items 3-5), location 3-5 (scope, group, name), 6 the date, 7 location wise, 8 every row (and in location-wise rows the pending orders),
                 ' 9 the pending orders, 10 the level, 11 what F4 creates, 12 the booked stock column.
                 If cboItemBy.Text = "Selected" Then TempSelectedItem = Join(Names, ",")
                 Dim ItemBy As String = UCase(cboItemBy.Text), ItemGrp As String = If(ItemBy = "GROUP", txtMaster.Text, ""), ItemName As String = If(ItemBy = "ONE" Or ItemBy = "CATEGORY", txtMaster.Text, "")
@@ -180,7 +180,7 @@ Public Class frmRepFilter
                     Rep.ReportFilters = New ArrayList From {"ALL", "", "", ItemBy, ItemGrp, ItemName, "", "", "", FromDate, ToDate, cboCreate.Text, "Y"}
                 Else
                     Dim MCBy As String = UCase(cboMCBy.Text)
-                    Rep.ReportFilters = New ArrayList From {ItemBy, ItemGrp, ItemName, MCBy, If(MCBy = "GROUP", txtMC.Text, ""), If(MCBy = "ONE", txtMC.Text, ""), ToDate, "N", "N", "Y", cboLevel.Text, cboCreate.Text, "N"}
+                    Rep.ReportFilters = New ArrayList From {ItemBy, ItemGrp, ItemName, MCBy, If(MCBy = "GROUP", txtMC.Text, ""), If(MCBy = "ONE", txtMC.Text, ""), ToDate, "N", "Y", "Y", cboLevel.Text, cboCreate.Text, "N"}
                 End If
                 Rep.ShowDialog(Me.Owner) : Rep.Dispose()
             Case Else

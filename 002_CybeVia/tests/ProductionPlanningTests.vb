@@ -33,6 +33,10 @@ Public Class ProductionPlanningTests
             ' Loaded again: the work order is pending, 3 still to make.
             Assert.Equal({"5.00", "3.00"}, {Grid.Rows(0).Cells(14).Value, Grid.Rows(0).Cells(22).Value})
         Finally
+            ' The work order leaves the shared series as it was.
+            For Each T As String In {"Tran1", "Tran2", "VchItemRef"}
+                TestCompany.Exec("Delete From " & T & " Where vchcode In (Select vchcode From VchItemRef Where ItemCode = " & M(0) & ")")
+            Next
             GlobalConstant.ConfInventoryVij.EnableWorkOrder = WorkOrders
             F.Close() : F.Dispose()
         End Try

@@ -393,7 +393,7 @@ Partial Public Class frmProductionPlanning
             Vch.VchType = VchType : Vch.Rectype = Rt.newRectypeID : Vch.RectypeAdjustID = Rt.AdjRectypeID
             Vch.SeriesCode = C_MS.MasterSeriesName2Code("Main", VchType) : Vch.VchDate = Dated : Vch.UserName = CurrentUser
             Dim VchSet As MasterService.udtVchSetting = C_MS.GetVchNumber(Vch.SeriesCode, Dated, "", CompanyInfoIxdatix.BooksFrom_Roman)
-            Vch.Vchno = VchSet.VchNo : Vch.AutoVchNo = VchSet.AutoVchNo
+            Vch.Vchno = VchSet.VchNo.PadLeft(20, " ") : Vch.AutoVchNo = VchSet.AutoVchNo
             Vch.Party = Val(R.Cells(GrdTag_PartyCode).Value & "")
             ' A row of all locations (code 0) goes to the item's own location.
             Vch.MatCent = Val(R.Cells(GrdTag_MCCode).Value & "")

@@ -18,7 +18,7 @@ Public Class frmRepFilter
     Friend WithEvents dtTo As New DateTimePicker With {.Location = New Point(150, 127), .Width = 130, .Format = DateTimePickerFormat.Custom, .CustomFormat = "dd-MM-yyyy"}
     Friend WithEvents lblKind As New Label With {.Text = "Generate", .Location = New Point(40, 165), .AutoSize = True, .BackColor = Color.Transparent}
     Friend WithEvents cboKind As New ComboBox With {.Location = New Point(150, 162), .Width = 130, .DropDownStyle = ComboBoxStyle.DropDownList}
-    Friend WithEvents cboItemBy As New ComboBox With {.Location = New Point(40, 57), .Width = 100, .DropDownStyle = ComboBoxStyle.DropDownList}
+    Friend WithEvents cboItemBy As New ComboBox With {.Location = New Point(150, 57), .Width = 100, .DropDownStyle = ComboBoxStyle.DropDownList}
     Friend WithEvents lblMC As New Label With {.Text = "Location", .Location = New Point(40, 165), .AutoSize = True, .BackColor = Color.Transparent}
     Friend WithEvents cboMCBy As New ComboBox With {.Location = New Point(150, 162), .Width = 100, .DropDownStyle = ComboBoxStyle.DropDownList}
     Friend WithEvents txtMC As New TextBox With {.Location = New Point(260, 162), .Width = 170, .AutoCompleteMode = AutoCompleteMode.SuggestAppend, .AutoCompleteSource = AutoCompleteSource.CustomSource}
@@ -78,7 +78,7 @@ Public Class frmRepFilter
         lblLevel.Visible = ReportID <> "SaleOrderDPlann" : cboLevel.Visible = lblLevel.Visible
         lblMC.Visible = ReportID <> "SaleOrderDPlann" : cboMCBy.Visible = lblMC.Visible : txtMC.Visible = lblMC.Visible
         Me.Height = 320 : cmdOk.Top = 272 : cmdCancel.Top = 272
-        txtMaster.Left = 150 : txtMaster.Width = 280 : lblMaster.Visible = False
+        txtMaster.Left = 260 : txtMaster.Width = 170 : lblMaster.Text = "Items" : lblMaster.Visible = True
         cboItemBy.Items.AddRange(If(ReportID = "SaleOrderDPlann", New Object() {"All", "One", "Group", "Selected"}, New Object() {"All", "One", "Group", "Selected", "Category"}))
         cboItemBy.SelectedIndex = 0
         cboMCBy.Items.AddRange(New Object() {"All", "One", "Group"}) : cboMCBy.SelectedIndex = 0
@@ -170,8 +170,9 @@ Public Class frmRepFilter
                 Rep.ShowDialog(Me.Owner) : Rep.Dispose()
             Case "SaleOrderDPlann", "MaketoStockItemWise", "MaketoStockParamWise", "CriticalLevelBasedItemWise", "CriticalLevelBasedParamWise"
                 ' The sheet's filters: items 0-2 (scope, group, item or category name; Make to Order: parties 0-2, all, and
-                ' items 3-5), location 3-5 (scope, group, name), 6 the date, 7 location wise, 8 every row (and in location-wise rows the pending orders),
-                ' 9 the pending orders, 10 the level, 11 what F4 creates, 12 the booked stock column.
+                ' items 3-5, 9-10 the period), location 3-5 (scope, group, name), 6 the date, 7 location wise, 8 every row
+                ' (and the pending orders of location-wise rows), 9 the pending orders, 10 the level, 11 what F4 creates, 12
+                ' the booked stock column.
                 If cboItemBy.Text = "Selected" Then TempSelectedItem = Join(Names, ",")
                 Dim ItemBy As String = UCase(cboItemBy.Text), ItemGrp As String = If(ItemBy = "GROUP", txtMaster.Text, ""), ItemName As String = If(ItemBy = "ONE" Or ItemBy = "CATEGORY", txtMaster.Text, "")
                 Dim Rep As New frmProductionPlanning

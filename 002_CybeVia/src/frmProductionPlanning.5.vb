@@ -62,7 +62,7 @@ Partial Public Class frmProductionPlanning
             If RecSet!mqty > 0 Then
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_RefNo).Value = RecSet!refno
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_VchNo).Value = Trim(RecSet!vchno)
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Date).Value = Format(RecSet!Dated, "dd-MM-yyyy")
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Date).Value = Format(RecSet.Fields("Dated").Value, "dd-MM-yyyy")
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Party).Value = RecSet!pname
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Item).Value = RecSet!Iname
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Param1).Value = C_MS.MasterParameterCode2Name(RecSet!para1)

@@ -164,9 +164,8 @@ namespace ADODB
 
         public Recordset() { Fields = new Fields(this); }
         public Fields Fields { get; }
-        // rs!Name / rs("Name") is the field's value, as ADO's default Collect gives it (a grid cell or list keeps the value,
-        // not a field that reads the recordset after it moved on or closed).
-        public object this[object Index] => Fields[Index].Value;
+        // Object, so that Visual Basic converts rs!Name / rs("Name") to the value at run time (through Field's IConvertible).
+        public object this[object Index] => Fields[Index];
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
         public int State => open ? 1 : 0;
         public int RecordCount => Need().rows.Count;

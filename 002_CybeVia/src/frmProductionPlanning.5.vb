@@ -60,11 +60,11 @@ Partial Public Class frmProductionPlanning
             ' Only records with a positive total are written, and Row advances only for them, so
             ' kept rows are packed from the top.
             If RecSet!mqty > 0 Then
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_RefNo).Value = RecSet!refno
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_RefNo).Value = RecSet.Fields("refno").Value
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_VchNo).Value = Trim(RecSet!vchno)
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Date).Value = Format(RecSet.Fields("Dated").Value, "dd-MM-yyyy")
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Party).Value = RecSet!pname
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Item).Value = RecSet!Iname
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Party).Value = RecSet.Fields("pname").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Item).Value = RecSet.Fields("Iname").Value
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Param1).Value = C_MS.MasterParameterCode2Name(RecSet!para1)
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Param2).Value = C_MS.MasterParameterCode2Name(RecSet!para2)
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Param3).Value = C_MS.MasterParameterCode2Name(RecSet!para3)
@@ -77,21 +77,21 @@ Partial Public Class frmProductionPlanning
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_BookStock).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_Defficiency).Value = KPCurrencyFormat(0, 2)
                 KpGridW1.Grid.Rows(Row).Cells(GrdTag_General).Value = KPCurrencyFormat(0, 2)
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_ItemCode).Value = RecSet!itemcode
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_PartyCode).Value = RecSet!partycode
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_MCCode).Value = RecSet!mccode
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P1).Value = RecSet!para1
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P2).Value = RecSet!para2
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P3).Value = RecSet!para3
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P4).Value = RecSet!para4
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P5).Value = RecSet!para5
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_RefCode).Value = RecSet!refcode
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Vchcode).Value = RecSet!vchcode
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_ItemSrNo).Value = RecSet!ItemSrNo
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_ParamSrNo).Value = RecSet!ParaItemSrno
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_PartyCode1).Value = RecSet!PartyCode1
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Parentgrp).Value = RecSet!ParentGrpCode
-                KpGridW1.Grid.Rows(Row).Cells(GrdTag_BinCode).Value = RecSet!BinCode
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_ItemCode).Value = RecSet.Fields("itemcode").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_PartyCode).Value = RecSet.Fields("partycode").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_MCCode).Value = RecSet.Fields("mccode").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P1).Value = RecSet.Fields("para1").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P2).Value = RecSet.Fields("para2").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P3).Value = RecSet.Fields("para3").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P4).Value = RecSet.Fields("para4").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_P5).Value = RecSet.Fields("para5").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_RefCode).Value = RecSet.Fields("refcode").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Vchcode).Value = RecSet.Fields("vchcode").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_ItemSrNo).Value = RecSet.Fields("ItemSrNo").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_ParamSrNo).Value = RecSet.Fields("ParaItemSrno").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_PartyCode1).Value = RecSet.Fields("PartyCode1").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_Parentgrp).Value = RecSet.Fields("ParentGrpCode").Value
+                KpGridW1.Grid.Rows(Row).Cells(GrdTag_BinCode).Value = RecSet.Fields("BinCode").Value
 
                 ' Mqty is reused here for stock, looked up by item, mccode and all five parameter
                 ' codes.

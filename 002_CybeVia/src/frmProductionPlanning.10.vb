@@ -402,6 +402,7 @@ Partial Public Class frmProductionPlanning
             ReDim Vch.GridInfo(1)
             Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).MatCentCode = Vch.MatCent
             Vch.GridInfo(0).MainUnit = Val(Im.Fields("V1").Value & "") : Vch.GridInfo(0).MainQty = Qty
+            Vch.GridInfo(0).GrdTag_Unit = Vch.GridInfo(0).MainUnit : Vch.GridInfo(0).PerUnitSelection = Vch.GridInfo(0).MainUnit
             ' The line's reference, new (method 1) of the voucher's kind (a work order's is its job card, 41), is what the
             ' pending columns read.
             GlobalConstant.KP_Query("Insert into VchItemRef (FormID, SrNo, ItemSrNo, RefNo, rectype, AdjRecType, method, refcode, ItemCode, MCCode, MainQty, DueDate, Para1, Para2, Para3, Para4, Para5) values (?, 1, 1, ?, ?, ?, 1, 0, ?, ?, ?, ?, ?, ?, ?, ?, ?)", 2,

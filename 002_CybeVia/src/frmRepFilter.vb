@@ -1,7 +1,7 @@
 ' Report filter: each report menu entry sets ReportID and opens it. It asks the period (and the account or item of a ledger or
 ' account summary, or the kind for bulk e-way bills / e-invoices) and opens the report form with NewMasterType = ReportID and the
 ' positional ReportFilters those forms read. The five planning sheets (frmProductionPlanning) ask the items (all, one, a
-' group, a comma list of selected items or a category), the location, the critical level and what their F4 creates.
+' group, items ticked in the item picker or a category), the location, the critical level and what their F4 creates.
 Public Class frmRepFilter
     Inherits System.Windows.Forms.Form
 
@@ -101,7 +101,7 @@ Public Class frmRepFilter
     ' The names the items box takes for the scope picked (items, item groups, categories), and the location's (locations,
     ' location groups).
     Private Sub cboItemBy_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboItemBy.SelectedIndexChanged
-        txtMaster.Visible = cboItemBy.SelectedIndex > 0
+        txtMaster.Visible = cboItemBy.SelectedIndex > 0 And cboItemBy.Text <> "Selected"
         FillNames(txtMaster, If(cboItemBy.Text = "Group", 5, If(cboItemBy.Text = "Category", 121, 6)))
     End Sub
 
@@ -129,13 +129,11 @@ Public Class frmRepFilter
 
     Private Sub cmdOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOk.Click
         Dim Planning As Boolean = Array.IndexOf(PlanningIds, ReportID) >= 0
-        Dim Names As String() = Split(txtMaster.Text, ",")
         If Planning AndAlso cboItemBy.Text = "Selected" Then
-            ' Selected items: a comma list of item names, as their codes (TempSelectedItem) the loaders read.
-            For i As Integer = 0 To UBound(Names)
-                Names(i) = GlobalConstant.C_MS.MasterName2Code(Trim(Names(i)), 6, 0)
-                If Names(i) = "0" Then MsgBox("Invalid Item", MsgBoxStyle.Exclamation) : txtMaster.Focus() : Exit Sub
-            Next
+            ' Selected items: ticked in the item picker, which keeps their codes (TempSelectedItem) as the loaders read them.
+            TempSelectedItem = "-1,-10" : frmSelectMaster.tmpmastercode = 6
+            frmSelectMaster.ShowDialog(Me)
+            frmSelectMaster.Dispose()
         ElseIf txtMaster.Visible AndAlso Not txtMaster.AutoCompleteCustomSource.Contains(txtMaster.Text) Then
             MsgBox("Invalid " & lblMaster.Text, MsgBoxStyle.Exclamation) : txtMaster.Focus() : Exit Sub
         End If
@@ -173,7 +171,6 @@ Public Class frmRepFilter
                 ' items 3-5, 9-10 the period), location 3-5 (scope, group, name), 6 the date, 7 location wise, 8 every row
                 ' (and the pending orders of location-wise rows), 9 the pending orders, 10 the level, 11 what F4 creates, 12
                 ' the booked stock column.
-                If cboItemBy.Text = "Selected" Then TempSelectedItem = Join(Names, ",")
                 Dim ItemBy As String = UCase(cboItemBy.Text), ItemGrp As String = If(ItemBy = "GROUP", txtMaster.Text, ""), ItemName As String = If(ItemBy = "ONE" Or ItemBy = "CATEGORY", txtMaster.Text, "")
                 Dim Rep As New frmProductionPlanning
                 Rep.ReportId = ReportID

@@ -4,6 +4,11 @@ Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
 
 
+    ' A purchase takes the item's own purchase account (and asks it on entry) as a sale takes its sales account.
+    Private Function Pur() As Boolean
+        Return Array.IndexOf(New Long() {2, 32, 8, 6, 4, 39, 13, 27, 10}, InventryVchtype) >= 0
+    End Function
+
     ''' <summary>
     ''' Sets the posting account, the tax accounts and the cess accounts on each item row, from the
     ''' first row down. Later steps overwrite earlier ones, so their order decides which account a
@@ -28,11 +33,9 @@ Partial Public Class frmInventryVch
                 ' other events run part-way through the loop.
                 Application.DoEvents()
 
-                ' A purchase takes the item's own purchase account as a sale takes its sales account.
-                Dim Pur As Boolean = Array.IndexOf(New Long() {2, 32, 8, 6, 4, 39, 13, 27, 10}, InventryVchtype) >= 0
                 If If(Pur, ItemRateInfo.SpcPurcAcc, ItemRateInfo.SpcSalesAcc) Then
                     .Cells(GrdTag_AccountPost).Value = If(Pur, ItemRateInfo.PurAccountName, ItemRateInfo.SalesAccountName)
-                ElseIf ItemRateInfo.SpcSalesAccYesNo And ItemRateInfo.SpcSalesAcc = False Then
+                ElseIf If(Pur, ItemRateInfo.SpcPurcAccYesNo, ItemRateInfo.SpcSalesAccYesNo) Then
                     ' The flags are turned off only around the write to the cell below.
                     ' EnterkeyForDllProcess is restored to True afterwards, while
                     ' EnterKey_NotValid stays False.

@@ -307,7 +307,7 @@ If tmpC1 = GrdTag_ItmName And Len(KpGridW1.Grid.Rows.Item(tmpR1).Cells(GrdTag_It
     If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NotionalAmt).Value = Nothing Then KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NotionalAmt).Value = 0
 
     'AccPosting
-    If ItemInfo.SpcSalesAccYesNo = True And ItemInfo.SpcSalesAcc = False Then
+    If If(Pur, ItemInfo.SpcPurcAccYesNo And ItemInfo.SpcPurcAcc = False, ItemInfo.SpcSalesAccYesNo = True And ItemInfo.SpcSalesAcc = False) Then
         ' Enter-key handling for the external process is off while the dialog is open and turned
         ' back on after it.
         EnterkeyForDllProcess = False

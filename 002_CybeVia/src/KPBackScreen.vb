@@ -287,7 +287,8 @@ Public Class KPBackScreen
     End Sub
 
     Private Sub lblClose_Click(sender As System.Object, e As System.EventArgs) Handles lblClose.Click
-        frm.Close()
+        ' Mono validates a dialog's fields on Close (.NET does not): quitting leaves them unchecked.
+        bValidateTextBox = False : frm.Close() : bValidateTextBox = True
     End Sub
 
     Private Sub lblMinimize_Click(sender As System.Object, e As System.EventArgs) Handles lblMinimize.Click

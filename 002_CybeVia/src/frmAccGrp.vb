@@ -113,7 +113,7 @@ Public Class frmAccGrp
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
         ElseIf sender.text = "Esc - Quit" Then
-            Me.Close()
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf sender.text = "F2/Alt S - Save" Then
             If cmdSave.Enabled = False Then Exit Sub
             cmdSave_Click(sender, e)
@@ -308,7 +308,7 @@ Public Class frmAccGrp
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If YesNoClick = 1 Then
-                Me.Close()
+                bValidateTextBox = False : Me.Close() : bValidateTextBox = True
             End If
         End If
         ' cmdSave is disabled when the user lacks rights and during a save, so this check blocks a

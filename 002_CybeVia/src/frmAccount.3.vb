@@ -37,7 +37,7 @@ Partial Public Class frmAccount
             ' carry over to the next form.
             GlobalConstant.Master_F3 = ""
             GlobalConstant.Master_AltM = ""
-            Me.Close()
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
         ElseIf e.KeyCode = Keys.Escape And FirstTime_Keypress = True Then
             If cmdQuit.Enabled = False Then Exit Sub
             GlobalConstant.Master_F3 = ""
@@ -49,7 +49,7 @@ Partial Public Class frmAccount
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If YesNoClick = 1 Then
-                Me.Close()
+                bValidateTextBox = False : Me.Close() : bValidateTextBox = True
             End If
             Exit Sub
         End If

@@ -14,7 +14,7 @@ Partial Public Class frmAccount
             frmMsgOk.Dispose()
 
         ElseIf sender.text = "Esc - Quit" Then
-            Me.Close()
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
 
         ElseIf sender.text = "F2/Alt S - Save" Then
             ' Honours a disabled Save button, so the shortcut cannot save when the button could

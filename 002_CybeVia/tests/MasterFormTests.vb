@@ -58,6 +58,28 @@ Public Class MasterFormTests
         Assert.Equal({"Banks", "0"}, {CStr(R.Fields("Alias").Value), CStr(R.Fields("T2").Value)})
     End Sub
 
+    ' Closing an empty Account Group Add with its X shows no message (Mono validates the fields on Close), while its save still says the name is blank.
+    <Fact>
+    Public Sub AccountGroupAdd_Empty_ClosesWithoutMessage_SaveSaysNameIsBlank()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Msgs As New List(Of String)
+        Using F As New frmAccGrp, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As frmMsgOk In Application.OpenForms.OfType(Of frmMsgOk)().ToList()
+                                       Msgs.Add(Open.lblMsg.Text) : Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            F.Show()
+            refreshTest = True : bValidateTextBox = True
+            GetType(frmAccGrp).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+            Assert.Equal({"Master Name is Blank. "}, Msgs)
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.KpBackScreen1.lblClose, {EventArgs.Empty})
+            Assert.Equal({"Master Name is Blank. "}, Msgs)
+            Assert.True(F.IsDisposed)
+        End Using
+    End Sub
+
     ' Currency Conversion: a letter typed on the currency cell marks the currency it starts, and Enter takes that one.
     <Fact>
     Public Sub CurrencyConversion_TypedLetterAndEnter_TakeTheCurrencyItStarts()

@@ -2,8 +2,8 @@
 ' Prompt before saving, Auto Round off, Zero Value Validation, Item-wise Discount / Markup, Enable Image, Show Item Group,
 ' Auto Calculate Qty., Input Item MRP, Items Sorting, printing, copying, e-mail and RALBETO after saving ...) and its round off,
 ' zero value, image and voucher printing setups start from the saved ones; the series' save keeps them (SaveSeriesPlain),
-' as the voucher forms read them (LoadVoucherSeriesConfig); the print after saving setup (frmConfigInvoice, which keeps it itself)
-' starts from the saved one too.
+' as the voucher forms read them (LoadVoucherSeriesConfig); the print and e-mail after saving setups (frmConfigInvoice,
+' frmConfigEmail, which keep them themselves) start from the saved ones too.
 Partial Public Class frmConfigVoucher
     Private Sub PlainSeries_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles KpGroup2.VisibleChanged
         Dim Ser As ConfigurationInfo.udtVoucherSeriesConfig
@@ -14,6 +14,7 @@ Partial Public Class frmConfigVoucher
         NewGlobalConstant.ConfVoucherSeries.udtConfigPrtInv = Ser.udtConfigPrtInv
         NewGlobalConstant.ConfVoucherSeries.udtConfigPrtAcc = Ser.udtConfigPrtAcc
         NewGlobalConstant.ConfVoucherSeries.udtConfigPrintOpt = Ser.udtConfigPrintOpt
+        NewGlobalConstant.ConfVoucherSeries.udtConfigPrtEMail = Ser.udtConfigPrtEMail
         ' The boxes whose Text_Change opens a setup or moves the focus once the screen is up are filled as on its first showing.
         FirstTimeActive = False
         Dim Boxes() As Object = {txtSkipItem, Ser.SkipItmQty, txtAskSaveVch, Ser.AskSaveVch, txtAutoRound, Ser.AutoRoundOff, txtZeroValidation, Ser.ConfigZeroValidation, txtItmDiscount, Ser.ItmDiscount,

@@ -81,6 +81,33 @@ Public Class SeriesPlainSwitchesTests
         End Try
     End Sub
 
+    ' The e-mail after saving setup (frmConfigEmail) of a series opened after a restart shows as saved.
+    <Fact>
+    Public Sub EMailAfterSavingSetup_ShowsAgainAfterARestart()
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
+        Dim Row As String = "Select v12, v13, b21 From SeriesConfig2 Where Code = " & Code
+        Dim Before As Object() = Enumerable.Range(0, 3).Select(Function(I) TestCompany.Rows(Row).Fields(I).Value).ToArray()
+        ' One format (the seeded print format), prompt after saving, as the dialog saved them; nothing of it in memory.
+        TestCompany.Exec("Update SeriesConfig2 Set v12 = 1, v13 = v2, b21 = -1 Where Code = " & Code)
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        Try
+            Using F As New CybeVia.frmConfigVoucher
+                F.Show()
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SALE-Main")
+                GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                Using D As New CybeVia.frmConfigEmail With {.ModifyVchcode = Code, .vchseries = "SALE"}
+                    D.Show()
+                    Assert.Equal({"1", "Y"}, {D.txtNoofFormat.TextBox1.Text, D.txtPromtEMail1.TextBox1.Text})
+                    Assert.NotEqual("", D.txtFormat1.TextBox1.Text)
+                End Using
+            End Using
+        Finally
+            Dim SqlOf As Func(Of Object, String) = Function(V) If(V Is Nothing OrElse IsDBNull(V), "Null", CStr(CDbl(V)))
+            TestCompany.Exec("Update SeriesConfig2 Set v12 = " & SqlOf(Before(0)) & ", v13 = " & SqlOf(Before(1)) & ", b21 = " & SqlOf(Before(2)) & " Where Code = " & Code)
+        End Try
+    End Sub
+
     ' The grid setting of a series with Item-wise Discount on the company's default discount structure offers its step.
     <Fact>
     Public Sub GridSetting_WithItemDiscountOnTheDefaultStructure_OffersItsStep()

@@ -63,7 +63,7 @@ Partial Public Class frmTaxCategory
             End If
 
         ElseIf sender.text = "Esc - Quit" Then
-            Me.Close()
+            bValidateTextBox = False : Me.Close() : bValidateTextBox = True
 
         ElseIf sender.text = "F2/Alt S - Save" Then
             If cmdSave.Enabled = False Then Exit Sub
@@ -253,7 +253,7 @@ Partial Public Class frmTaxCategory
             frmMsgYesNo.Dispose()
 
             ' Only 1 closes the form.
-            If YesNoClick = 1 Then Me.Close()
+            If YesNoClick = 1 Then bValidateTextBox = False : Me.Close() : bValidateTextBox = True
 
             Exit Sub
         End If

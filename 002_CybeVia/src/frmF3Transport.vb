@@ -40,7 +40,7 @@ Public Class frmF3Transport
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If YesNoClick = 1 Then
-                Me.Close()
+                bValidateTextBox = False : Me.Close() : bValidateTextBox = True
             End If
             Exit Sub
 

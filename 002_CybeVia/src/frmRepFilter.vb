@@ -58,11 +58,7 @@ Public Class frmRepFilter
         lblMaster.Visible = MasterType <> 0 : txtMaster.Visible = MasterType <> 0
         lblMaster.Text = If(MasterType = 2, "Account", If(MasterType = 4, "Cost Centre", "Item"))
         If MasterType <> 0 Then
-            Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("select Name from Master1 where MasterType = " & MasterType & " order by Name", 1)
-            Do While Not Rs.EOF
-                txtMaster.AutoCompleteCustomSource.Add(Rs.Fields(0).Value & "")
-                Rs.MoveNext()
-            Loop
+            FillNames(txtMaster, MasterType)
             ' The name is typed first (with no box taking it, the C of Cash was the Cancel button's key).
             Me.ActiveControl = txtMaster
         End If

@@ -19,6 +19,8 @@ Public Class PackingMaterialPickTests
             F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItemName"))
             F.ListPackMaterial.Visible = True
             F.ListPackMaterial.ListBox1.Items.Add("PMP Carton") : F.ListPackMaterial.ListBox1.SelectedIndex = 0
+            ' The name typed to reach the list clears the flag that a list's Enter elsewhere leaves set, as any key but Enter does.
+            GlobalConstant.EnterkeyForDllProcess = False
             ' The Enter's key down as the list box takes it; its character follows and sends the Tab unless told not to.
             GetType(CybeVia.KPListBox).GetMethod("TextBox1_KeyDown", Flags).Invoke(F.ListPackMaterial, {F.ListPackMaterial.TextBox1, New KeyEventArgs(Keys.Enter)})
             Assert.Equal({"PMP Carton", Tag("GrdTag_MainQty").ToString(), "True"}, {CStr(F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItemName")).Value), F.KpGridW1.Grid.CurrentCell.ColumnIndex.ToString(), F.ListPackMaterial.StopValidListAfterEnter.ToString()})

@@ -62,7 +62,7 @@ Public Class FrmCostCenter
             If cmdQuit.Enabled = False then exit sub
             GlobalConstant.Master_F3 = ""
             GlobalConstant.Master_AltM= ""
-            Me.Close()
+            CompInfo.bValidateTextBox = False : Me.Close() : CompInfo.bValidateTextBox = True
         ElseIf e.KeyCode = Keys.Escape And FirstTime_Keypress = True Then
             If cmdQuit.Enabled = False then exit sub
             GlobalConstant.Master_F3 = ""
@@ -73,7 +73,7 @@ Public Class FrmCostCenter
             frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
-            If CompInfo.YesNoClick = 1 Then Me.Close()
+            If CompInfo.YesNoClick = 1 Then CompInfo.bValidateTextBox = False : Me.Close() : CompInfo.bValidateTextBox = True
             Exit Sub
         ElseIf (e.KeyCode = Keys.S And e.Control = True) Or (e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2 ) Then
             If cmdSave.Enabled = False then exit sub
@@ -283,7 +283,7 @@ Public Class FrmCostCenter
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
         ElseIf sender.text = "Esc - Quit" Then
-            Me.Close()
+            CompInfo.bValidateTextBox = False : Me.Close() : CompInfo.bValidateTextBox = True
         ElseIf sender.text = "F2/Alt S - Save" Then
             If cmdSave.Enabled = False then exit sub
             cmdSave_Click(sender, e)

@@ -38,7 +38,7 @@ Public Class frmF3DefaultMaster
                 ' On Escape only a reply of 1 closes the form, while cmdQuit_Click closes on any
                 ' reply other than 0.
                 If CompInfo.YesNoClick = 1 Then
-                    Me.Close()
+                    CompInfo.bValidateTextBox = False : Me.Close() : CompInfo.bValidateTextBox = True
                 End If
             ElseIf e.KeyCode = Keys.F8 Or e.KeyCode = Keys.D And e.Alt = True Then
 

@@ -125,4 +125,29 @@ Public Class MasterFormTests
             Assert.DoesNotContain("Stock", Names)
         End Using
     End Sub
+
+    ' An empty City Add (the State / City / Country form) and Cost Centre Add close with Esc without the blank-name
+    ' message (Mono validates the fields on Close); the City save still says the name is blank.
+    <Fact>
+    Public Sub CityAndCostCentreAdd_Empty_EscClosesWithoutMessage()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Msgs As New List(Of String)
+        Using City As New frmF3DefaultMaster With {.CreateF3MasterCode = 114}, CostCentre As New FrmCostCenter, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf Open Is frmMsgYesNo Then Open.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                       If TypeOf Open Is frmMsgOk Then Msgs.Add(CType(Open, frmMsgOk).lblMsg.Text) : Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            For Each F As Form In {City, CostCentre}
+                F.Show() : Application.DoEvents()
+                refreshTest = True : bValidateTextBox = True
+                If F Is City Then GetType(frmF3DefaultMaster).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+                F.GetType().GetMethod(F.GetType().Name & "_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.Escape)})
+                Assert.True(F.IsDisposed)
+            Next
+            Assert.Equal({"Master Name is Blank. "}, Msgs)
+        End Using
+    End Sub
 End Class

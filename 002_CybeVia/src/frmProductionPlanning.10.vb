@@ -399,6 +399,8 @@ Partial Public Class frmProductionPlanning
             Vch.MatCent = Val(R.Cells(GrdTag_MCCode).Value & "")
             If Vch.MatCent = 0 Then Vch.MatCent = Val(Im.Fields("V36").Value & "")
             If VchType = GlobalConstant.WORK_ORDER Then Vch.T1 = "Single Item"
+            ' The mode's place in the voucher form's list, as its Modify reads it back (a work order's or purchase order's is 0).
+            Vch.MatIssRecType = Math.Max(0, Array.IndexOf(Split(frmInventryVch.SavedModeTexts, "|"), Mode))
             ReDim Vch.GridInfo(1)
             Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).MatCentCode = Vch.MatCent
             Vch.GridInfo(0).MainUnit = Val(Im.Fields("V1").Value & "") : Vch.GridInfo(0).MainQty = Qty

@@ -41,4 +41,29 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub MakeToStock_Create_ProductionOrder_OpensInModifyAsAProductionOrder()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanPO")
+        TestCompany.Exec("Update Master1 set B15 = -1 where code = " & M(0))
+        TestCompany.Exec("Insert Into ItemCriticalLevel (code, mccode, minqty, ReOrdQty, MaxQty) Values (" & M(0) & ", 201, 5, 8, 20)")
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "MaketoStockItemWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanPO Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Production Order", "N"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub() Application.OpenForms.OfType(Of CybeVia.frmMsgYesNo)().ToList().ForEach(Sub(Q) Q.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Q, {Q, EventArgs.Empty}))
+                T.Start()
+                F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            End Using
+            ' The indent's Modify shows the mode kept in MatIssRecType: Production Order, not Fixed Mode.
+            Dim Vch As ADODB.Recordset = TestCompany.Rows("Select T.MatIssRecType From Tran1 T Inner Join VchItemRef I On I.vchcode = T.vchcode Where I.ItemCode = " & M(0) & " And I.rectype = 39")
+            Assert.Equal("Production Order", Split(CybeVia.frmInventryVch.SavedModeTexts, "|")(CInt(Vch.Fields("MatIssRecType").Value)))
+        Finally
+            For Each T As String In {"Tran1", "Tran2", "VchItemRef"}
+                TestCompany.Exec("Delete From " & T & " Where vchcode In (Select vchcode From VchItemRef Where ItemCode = " & M(0) & ")")
+            Next
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

@@ -201,9 +201,8 @@ Partial Public Class frmProductionPlanning
                 End If
                 totBalance = 0
                 Dim MSt As String
-                ' The MC list is rebuilt for every item row. Balances are then read for every MC
-                ' and every mastertype 130 code, so GetParameterStk_Balance runs items × MCs ×
-                ' type-130 codes times.
+                ' The MC list is rebuilt for every item row. Balances are then read for every MC,
+                ' over all its bins (bin 0), so GetParameterStk_Balance runs items × MCs times.
                 MSt = " Select code from master1 where mastertype=11 "
                 If ReportFilters(7) = "Y" Then
                     MSt = MSt & " and code = " & rsItem.Fields("MCCode").Value & " "
@@ -224,21 +223,12 @@ Partial Public Class frmProductionPlanning
                 rsMC = C_EQ.RunSqlQueryReturn(MSt)
                 If rsMC.RecordCount > 0 Then
                     Do While Not rsMC.EOF
-                        Dim stSt As String
-                        stSt = " Select code from master1 where mastertype=130 order by name"
-                        Dim rss As New ADODB.Recordset
-                        rss = C_EQ.RunSqlQueryReturn(stSt)
-                        If rss.RecordCount > 0 Then
-                            Do While Not rss.EOF
-                                Dim strkBal As udtParameterStkBalance
-                                ' The balance is taken as of the report date and limited to this
-                                ' row's five parameters. The MainStkBalance values from all MC and
-                                ' type-130 combinations are added together.
-                                strkBal = C_MS.GetParameterStk_Balance(rsItem.Fields("itemcode").Value, rsMC.Fields("Code").Value, rss.Fields("Code").Value, CDate(ReportFilters(6)), rsItem.Fields("param1").Value, rsItem.Fields("param2").Value, rsItem.Fields("param3").Value, rsItem.Fields("param4").Value, rsItem.Fields("param5").Value, "", "", 0, "")
-                                totBalance = totBalance + strkBal.MainStkBalance
-                                rss.MoveNext()
-                            Loop
-                        End If
+                        Dim strkBal As udtParameterStkBalance
+                        ' The balance is taken as of the report date and limited to this row's five
+                        ' parameters, in every bin of the MC (stock kept without bins has bin 0). The
+                        ' MainStkBalance values of all MCs are added together.
+                        strkBal = C_MS.GetParameterStk_Balance(rsItem.Fields("itemcode").Value, rsMC.Fields("Code").Value, 0, CDate(ReportFilters(6)), rsItem.Fields("param1").Value, rsItem.Fields("param2").Value, rsItem.Fields("param3").Value, rsItem.Fields("param4").Value, rsItem.Fields("param5").Value, "", "", 0, "")
+                        totBalance = totBalance + strkBal.MainStkBalance
                         rsMC.MoveNext()
                     Loop
                 End If

@@ -44,8 +44,7 @@ Partial Public Class frmProductionPlanning
         Dim getrs, getrs1 As ADODB.Recordset
         Dim rowIndex As Integer
         Dim additem As String
-        Dim cl As String
-        Dim tmpRs5, tmpRs6 As ADODB.Recordset
+        Dim tmpRs5 As ADODB.Recordset
         Dim mClQty As Double
         Dim mWorkQty As Double
         Dim mOrderQty As Double
@@ -288,8 +287,8 @@ Partial Public Class frmProductionPlanning
                 End If
 
                 ' Actual stock sums MainStkBalance as of the report date over every mastertype 11
-                ' code the MCCode filter allows, times every mastertype 130 code. With 2 MCCodes
-                ' and 3 mastertype 130 codes that is 6 balance calls per criteria row.
+                ' code the MCCode filter allows, each over all its bins (bin 0): one balance call per
+                ' MCCode and criteria row.
                 ActStock = 0
                 'ActualStock: it will get actual organization stock by case on last pressed b.s. date
                 additem = " Select code from master1 where mastertype=11"
@@ -313,24 +312,12 @@ Partial Public Class frmProductionPlanning
 
                 If tmpRs5.RecordCount > 0 Then
                     Do Until tmpRs5.EOF = True
-                        ' This list does not depend on the outer row, so every pass of the outer
-                        ' loop reads the same codes.
-                        cl = " Select code from master1 where mastertype=130 order by name"
-                        tmpRs6 = New ADODB.Recordset
-                        tmpRs6 = C_EQ.RunSqlQueryReturn(cl, 1)
-
-                        If tmpRs6.RecordCount > 0 Then
-                            Do Until tmpRs6.EOF = True
-                                Dim stkSummary As GALRAZO.MasterService.udtParameterStkBalance
-                                ' Here the report date goes through CDate, which reads it by the
-                                ' current culture rather than the fixed dd-MM-yyyy pattern used in
-                                ' the voucher queries.
-                                stkSummary = C_MS.GetParameterStk_Balance(itemRs.Fields("itemcode").Value, tmpRs5.Fields("Code").Value, tmpRs6.Fields("Code").Value, CDate(ReportFilters(6)), itemRs.Fields("param1").Value, itemRs.Fields("param2").Value, itemRs.Fields("param3").Value, itemRs.Fields("param4").Value, itemRs.Fields("param5").Value, "", "", 0, "")
-                                ActStock = ActStock + stkSummary.MainStkBalance
-
-                                tmpRs6.MoveNext()
-                            Loop
-                        End If
+                        Dim stkSummary As GALRAZO.MasterService.udtParameterStkBalance
+                        ' Here the report date goes through CDate, which reads it by the current
+                        ' culture rather than the fixed dd-MM-yyyy pattern used in the voucher
+                        ' queries. Bin 0 takes every bin of the MC (stock kept without bins has bin 0).
+                        stkSummary = C_MS.GetParameterStk_Balance(itemRs.Fields("itemcode").Value, tmpRs5.Fields("Code").Value, 0, CDate(ReportFilters(6)), itemRs.Fields("param1").Value, itemRs.Fields("param2").Value, itemRs.Fields("param3").Value, itemRs.Fields("param4").Value, itemRs.Fields("param5").Value, "", "", 0, "")
+                        ActStock = ActStock + stkSummary.MainStkBalance
                         tmpRs5.MoveNext()
                     Loop
                 End If

@@ -41,4 +41,27 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' Both parameter sheets count the stock of the row's parameters kept without bins (bin 0): 3 Red against a reorder
+    ' level of 10 leaves 7.
+    <Fact>
+    Public Sub ParameterSheets_CountTheParameterStock_KeptWithoutBins()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanPar")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Red', '', '', '', '', 5, 10, 20)")
+        TestCompany.Exec("Insert Into ItemParameterDetails (vchcode, Vchtype, ItemCode, MasterCode1, BinCode, VchDate, MainQty, Para1) Values (0, 0, " & M(0) & ", 201, 0, #01-Apr-2024#, 3, 'Red')")
+        ' The stock is read at the sheet's date as the program's day-first culture reads it.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Try
+            For Each Id As String In {"MaketoStockParamWise", "CriticalLevelBasedParamWise"}
+                Dim F As New CybeVia.frmProductionPlanning With {.ReportId = Id, .ReportFilters = New ArrayList From {"ONE", "", "PlanPar Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Indent", "N"}}
+                F.Show()
+                F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                Assert.Equal({"Red", "3.00", "7.00"}, {F.KpGridW1.Grid.Rows(0).Cells(2).Value, F.KpGridW1.Grid.Rows(0).Cells(12).Value, F.KpGridW1.Grid.Rows(0).Cells(22).Value})
+                F.Close() : F.Dispose()
+            Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
 End Class

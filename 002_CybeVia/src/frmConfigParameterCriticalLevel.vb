@@ -771,7 +771,7 @@ Public Class frmConfigParameterCriticalLevel
         Button1.Location = New System.Drawing.Point(1020, 31)
         '------------------------------
 
-        ItemGrpCode = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType))
+        ItemGrpCode = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6))
         ' When the group's ParameterConfigType is ParamConfig_ConfigtoItem, -1 is used instead of
         ' the group code. That applies both to loading parameter settings and to the
         ' predefined-value list.
@@ -786,10 +786,10 @@ Public Class frmConfigParameterCriticalLevel
         Dim cmdString As String
         ' Saved levels for the item come first, in srno order. Each row carries parameter codes,
         ' an MC code and the three levels.
-        cmdString = "select MCCode,Param1,Param2,Param3,Param4,Param5,MinLevel,ReOrderLevel,MaxLevel from ParamCriticalLevel where ItemCode=" & C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType) & " order by srno"
+        cmdString = "select MCCode,Param1,Param2,Param3,Param4,Param5,MinLevel,ReOrderLevel,MaxLevel from ParamCriticalLevel where ItemCode=" & C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6) & " order by srno"
         Dim RsReport As New ADODB.Recordset
         Dim RsReport2 As New ADODB.Recordset
-        RsReport = C_EQ.RunSqlQueryReturn(cmdString, False)
+        RsReport = C_EQ.RunSqlQueryReturn(cmdString, 1)
 
         Dim idxRow As Integer = 0
 
@@ -817,8 +817,8 @@ Public Class frmConfigParameterCriticalLevel
         Else
             ' With no saved levels, rows are seeded from the item's parameter combinations for
             ' vchtype 0 and 2, with levels at zero. The MC cells stay empty.
-            cmdString = "select para1,para2,para3,para4,para5 from itemparameterdetails where itemcode=" & C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType) & " and vchtype in (0,2) order by para1,para2,para3,para4,para5"
-            RsReport2 = C_EQ.RunSqlQueryReturn(cmdString, False)
+            cmdString = "select para1,para2,para3,para4,para5 from itemparameterdetails where itemcode=" & C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6) & " and vchtype in (0,2) order by para1,para2,para3,para4,para5"
+            RsReport2 = C_EQ.RunSqlQueryReturn(cmdString, 1)
 
             If RsReport2.RecordCount > 0 Then
                 cmdTab1Down.Visible = False
@@ -861,7 +861,7 @@ Public Class frmConfigParameterCriticalLevel
     ' Replaces the item's ParamCriticalLevel rows with the grid rows that carry a value in any
     ' column, in grid order (the columns cmdTab1Down_Click loads, names turned back into codes).
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim ItemCode As Long = C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType)
+        Dim ItemCode As Long = C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6)
         If ItemCode = 0 Or KpGridW1.Grid.RowCount = 0 Then Exit Sub
         YesNoClick = 0
         frmMsgYesNo.MsgImg.Image = My.Resources.save
@@ -1210,7 +1210,7 @@ Public Class frmConfigParameterCriticalLevel
 
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
             ' The modify dialog gets the code of the name currently typed in the picker.
-            frmItem.ModMasterCode = C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType)
+            frmItem.ModMasterCode = C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6)
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
             If Master_AltM = "" Then
@@ -1238,7 +1238,7 @@ Public Class frmConfigParameterCriticalLevel
         KpGridW1.Grid.Columns(GrdTag_Param5).Visible = False
 
         Dim itmMasterTable As NewMasterService.udtMasterItem
-        itmMasterTable = C_NMS.LoadItemMaster(C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType))
+        itmMasterTable = C_NMS.LoadItemMaster(C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6))
         ' Items without parameter details cannot be used here. After the message, a YesNoClick of
         ' 0 or 27 returns focus to the picker and stops the list from accepting the entry.
         If itmMasterTable.ParameterDet = False Then
@@ -1256,7 +1256,7 @@ Public Class frmConfigParameterCriticalLevel
                 EnterKey_NotValid = True
             End If
         Else
-            ItemGrpCode = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(txtItemName.TextBox1.Text, txtItemName.ListLoadType))
+            ItemGrpCode = C_MS.MasterCode2ParGrpCode(C_MS.MasterName2Code(txtItemName.TextBox1.Text, 6))
             ' The same group-to-configuration rule as cmdTab1Down_Click, tested here against 0.
             If LoadItemGrpMaster(ItemGrpCode).ParameterConfigType = 0 Then
                 ItemGrpCode = -1

@@ -64,4 +64,21 @@ Public Class ProductionPlanningTests
             Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try
     End Sub
+
+    ' Administration > Parameter Wise Critical Level loads the item's saved levels (the sheets' ParamCriticalLevel rows).
+    <Fact>
+    Public Sub ParameterCriticalLevel_LoadsTheItemsSavedLevels()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanLvl")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Blue', '', '', '', '', 2, 6, 12)")
+        Dim F As New CybeVia.frmConfigParameterCriticalLevel
+        Try
+            F.Show()
+            F.txtItemName.TextBox1.Text = "PlanLvl Item"
+            F.GetType().GetMethod("cmdTab1Down_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Dim Row As String = String.Join(" ", F.KpGridW1.Grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(C) C.Value & "").Where(Function(V) V <> ""))
+            Assert.Equal("Blue 2.00 6.00 12.00", Row)
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

@@ -297,6 +297,8 @@ Partial Public Class frmProductionPlanning
     End Sub
 
     Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
+        ' Esc never opens the editor; it is left to the form, whose Esc asks to quit.
+        If Asc(e.KeyChar) = 27 Then Exit Sub
         ' Booked stock is editable only for SaleOrderDPlann, while General is editable for every
         ' report.
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_BookStock And ReportId = "SaleOrderDPlann" Then

@@ -81,4 +81,22 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' Esc on the sheet's grid opens no quantity editor (it opened one with the Esc character, whose formatting threw, and
+    ' the program lost its main window before the sheet's Quit could ask).
+    <Fact>
+    Public Sub Sheet_Esc_OpensNoEditor()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanEsc")
+        TestCompany.Exec("Update Master1 set B15 = -1 where code = " & M(0))
+        TestCompany.Exec("Insert Into ItemCriticalLevel (code, mccode, minqty, ReOrdQty, MaxQty) Values (" & M(0) & ", 201, 5, 8, 20)")
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "MaketoStockItemWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanEsc Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Work Order", "N"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            F.GetType().GetMethod("KpGridW1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyPressEventArgs(ChrW(27))})
+            Assert.False(F.txtNumber.Visible)
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

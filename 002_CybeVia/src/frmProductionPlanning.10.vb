@@ -405,6 +405,10 @@ Partial Public Class frmProductionPlanning
             Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).MatCentCode = Vch.MatCent
             Vch.GridInfo(0).MainUnit = Val(Im.Fields("V1").Value & "") : Vch.GridInfo(0).MainQty = Qty
             Vch.GridInfo(0).GrdTag_Unit = Vch.GridInfo(0).MainUnit : Vch.GridInfo(0).PerUnitSelection = Vch.GridInfo(0).MainUnit
+            ' A parameter sheet's row gives the line its parameters, in its own columns (which its Modify shows) and as its
+            ' parameter row, as the voucher form keeps them.
+            Vch.GridInfo(0).Para1 = R.Cells(GrdTag_P1).Value & "" : Vch.GridInfo(0).Para2 = R.Cells(GrdTag_P2).Value & "" : Vch.GridInfo(0).Para3 = R.Cells(GrdTag_P3).Value & "" : Vch.GridInfo(0).Para4 = R.Cells(GrdTag_P4).Value & "" : Vch.GridInfo(0).Para5 = R.Cells(GrdTag_P5).Value & ""
+            If Vch.GridInfo(0).Para1 <> "" Then Vch.GridInfo(0).udtVchItemMCBinRef = {New InventryVoucherUDT.udtVchItemMCBin With {.MCCode = Vch.MatCent, .MainQty = Qty, .udtItmParameterRef = {New InventryVoucherUDT.udtItmParameter With {.MainQty = Qty, .Para1 = Vch.GridInfo(0).Para1, .Para2 = Vch.GridInfo(0).Para2, .Para3 = Vch.GridInfo(0).Para3, .Para4 = Vch.GridInfo(0).Para4, .Para5 = Vch.GridInfo(0).Para5}}}}
             ' The line's reference, new (method 1) of the voucher's kind (a work order's is its job card, 41), is what the
             ' pending columns read.
             GlobalConstant.KP_Query("Insert into VchItemRef (FormID, SrNo, ItemSrNo, RefNo, rectype, AdjRecType, method, refcode, ItemCode, MCCode, MainQty, DueDate, Para1, Para2, Para3, Para4, Para5) values (?, 1, 1, ?, ?, ?, 1, 0, ?, ?, ?, ?, ?, ?, ?, ?, ?)", 2,

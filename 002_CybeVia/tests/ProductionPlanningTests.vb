@@ -99,4 +99,36 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' F4 on a parameter sheet gives the voucher's line the row's parameters (Modify showed none).
+    <Fact>
+    Public Sub ParameterSheet_Create_KeepsTheRowsParameterOnTheLine()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanPWO")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Red', '', '', '', '', 5, 10, 20)")
+        Dim WorkOrders As Boolean = GlobalConstant.ConfInventoryVij.EnableWorkOrder
+        GlobalConstant.ConfInventoryVij.EnableWorkOrder = True
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "MaketoStockParamWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanPWO Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Work Order", "N"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            F.KpGridW1.Grid.Rows(0).Cells(22).Value = "4.00"
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub() Application.OpenForms.OfType(Of CybeVia.frmMsgYesNo)().ToList().ForEach(Sub(Q) Q.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Q, {Q, EventArgs.Empty}))
+                T.Start()
+                F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            End Using
+            Dim P As ADODB.Recordset = TestCompany.Rows("Select P.Vchtype, P.Para1, P.MainQty, L.T27 From ItemParameterDetails P Inner Join Tran2 L On L.vchcode = P.vchcode Where P.ItemCode = " & M(0))
+            Assert.Equal("30 Red 4 Red", P.Fields("Vchtype").Value & " " & P.Fields("Para1").Value & " " & P.Fields("MainQty").Value & " " & P.Fields("T27").Value)
+        Finally
+            ' The work order leaves the shared series as it was.
+            For Each T As String In {"Tran1", "Tran2", "ItemParameterDetails", "VchItemRef"}
+                TestCompany.Exec("Delete From " & T & " Where vchcode In (Select vchcode From VchItemRef Where ItemCode = " & M(0) & ")")
+            Next
+            GlobalConstant.ConfInventoryVij.EnableWorkOrder = WorkOrders
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

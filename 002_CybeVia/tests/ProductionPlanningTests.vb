@@ -66,4 +66,94 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' Both parameter sheets count the stock of the row's parameters kept without bins (bin 0): 3 Red against a reorder
+    ' level of 10 leaves 7.
+    <Fact>
+    Public Sub ParameterSheets_CountTheParameterStock_KeptWithoutBins()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanPar")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Red', '', '', '', '', 5, 10, 20)")
+        TestCompany.Exec("Insert Into ItemParameterDetails (vchcode, Vchtype, ItemCode, MasterCode1, BinCode, VchDate, MainQty, Para1) Values (0, 0, " & M(0) & ", 201, 0, #01-Apr-2024#, 3, 'Red')")
+        ' The stock is read at the sheet's date as the program's day-first culture reads it.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Try
+            For Each Id As String In {"MaketoStockParamWise", "CriticalLevelBasedParamWise"}
+                Dim F As New CybeVia.frmProductionPlanning With {.ReportId = Id, .ReportFilters = New ArrayList From {"ONE", "", "PlanPar Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Indent", "N"}}
+                F.Show()
+                F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                Assert.Equal({"Red", "3.00", "7.00"}, {F.KpGridW1.Grid.Rows(0).Cells(2).Value, F.KpGridW1.Grid.Rows(0).Cells(12).Value, F.KpGridW1.Grid.Rows(0).Cells(22).Value})
+                F.Close() : F.Dispose()
+            Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
+    ' Administration > Parameter Wise Critical Level loads the item's saved levels (the sheets' ParamCriticalLevel rows).
+    <Fact>
+    Public Sub ParameterCriticalLevel_LoadsTheItemsSavedLevels()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanLvl")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Blue', '', '', '', '', 2, 6, 12)")
+        Dim F As New CybeVia.frmConfigParameterCriticalLevel
+        Try
+            F.Show()
+            F.txtItemName.TextBox1.Text = "PlanLvl Item"
+            F.GetType().GetMethod("cmdTab1Down_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Dim Row As String = String.Join(" ", F.KpGridW1.Grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(C) C.Value & "").Where(Function(V) V <> ""))
+            Assert.Equal("Blue 2.00 6.00 12.00", Row)
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
+
+    ' Esc on the sheet's grid opens no quantity editor (it opened one with the Esc character, whose formatting threw, and
+    ' the program lost its main window before the sheet's Quit could ask).
+    <Fact>
+    Public Sub Sheet_Esc_OpensNoEditor()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanEsc")
+        TestCompany.Exec("Update Master1 set B15 = -1 where code = " & M(0))
+        TestCompany.Exec("Insert Into ItemCriticalLevel (code, mccode, minqty, ReOrdQty, MaxQty) Values (" & M(0) & ", 201, 5, 8, 20)")
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "MaketoStockItemWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanEsc Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Work Order", "N"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            F.GetType().GetMethod("KpGridW1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyPressEventArgs(ChrW(27))})
+            Assert.False(F.txtNumber.Visible)
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
+
+    ' F4 on a parameter sheet gives the voucher's line the row's parameters (Modify showed none).
+    <Fact>
+    Public Sub ParameterSheet_Create_KeepsTheRowsParameterOnTheLine()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanPWO")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Red', '', '', '', '', 5, 10, 20)")
+        Dim WorkOrders As Boolean = GlobalConstant.ConfInventoryVij.EnableWorkOrder
+        GlobalConstant.ConfInventoryVij.EnableWorkOrder = True
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "MaketoStockParamWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanPWO Item", "ALL", "", "", "30-04-2024", "N", "Y", "Y", "Reorder", "Work Order", "N"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            F.KpGridW1.Grid.Rows(0).Cells(22).Value = "4.00"
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub() Application.OpenForms.OfType(Of CybeVia.frmMsgYesNo)().ToList().ForEach(Sub(Q) Q.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Q, {Q, EventArgs.Empty}))
+                T.Start()
+                F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            End Using
+            Dim P As ADODB.Recordset = TestCompany.Rows("Select P.Vchtype, P.Para1, P.MainQty, L.T27 From ItemParameterDetails P Inner Join Tran2 L On L.vchcode = P.vchcode Where P.ItemCode = " & M(0))
+            Assert.Equal("30 Red 4 Red", P.Fields("Vchtype").Value & " " & P.Fields("Para1").Value & " " & P.Fields("MainQty").Value & " " & P.Fields("T27").Value)
+        Finally
+            ' The work order leaves the shared series as it was.
+            For Each T As String In {"Tran1", "Tran2", "ItemParameterDetails", "VchItemRef"}
+                TestCompany.Exec("Delete From " & T & " Where vchcode In (Select vchcode From VchItemRef Where ItemCode = " & M(0) & ")")
+            Next
+            GlobalConstant.ConfInventoryVij.EnableWorkOrder = WorkOrders
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

@@ -48,7 +48,7 @@ Partial Public Class frmProductionPlanning
         End If
         ' Both dates must parse exactly as dd-MM-yyyy or ParseExact throws. Both bounds are
         ' inclusive.
-        tstr = tstr & "and dated>=" & C_MS.getLongDate(CStr(Date.ParseExact(ReportFilters(9), "dd-MM-yyyy", Nothing))) & " and dated<=" & C_MS.getLongDate(CStr(Date.ParseExact(ReportFilters(10), "dd-MM-yyyy", Nothing))) & " " & " "
+        tstr = tstr & " and dated>=" & C_MS.getLongDate(CStr(Date.ParseExact(ReportFilters(9), "dd-MM-yyyy", Nothing))) & " and dated<=" & C_MS.getLongDate(CStr(Date.ParseExact(ReportFilters(10), "dd-MM-yyyy", Nothing))) & " " & " "
 
         tstr += " order by dated,vchcode,ItemSrNo,srno"
 

@@ -17,8 +17,6 @@ Partial Public Class frmProductionPlanning
         Dim Rsmc As ADODB.Recordset
         Rsmc = New ADODB.Recordset
         Dim SqlStr As String
-        Dim Rsp As ADODB.Recordset
-        Dim SqlPara As String
         Dim pCode As Integer
 
         GetMcValue = 0
@@ -95,21 +93,10 @@ Partial Public Class frmProductionPlanning
                 Do While Rsmc.EOF = False
 
 
-                    ' The parameter list is queried again for every machine. The balance adds up
-                    ' over every machine and parameter-code pair.
-                    SqlPara = " Select code from master1 where mastertype=130 order by name"
-                    Rsp = New ADODB.Recordset
-                    Rsp = C_EQ.RunSqlQueryReturn(SqlPara, 1)
-
-                    If Rsp.RecordCount > 0 Then
-                        Do While Rsp.EOF = False
-
-
-                            getBalParmeter = C_MS.GetParameterStk_Balance(itemcode, Rsmc.Fields("Code").Value, Rsp.Fields("Code").Value, Format(Now, "dd-MM-yyyy"), P1, P2, P3, P4, P5, "", "", 0, "")
-                            GetMcValue = GetMcValue + getBalParmeter.MainStkBalance
-                            Rsp.MoveNext()
-                        Loop
-                    End If
+                    ' The balance adds up over every machine, in all its bins (bin 0; stock kept
+                    ' without bins has bin 0).
+                    getBalParmeter = C_MS.GetParameterStk_Balance(itemcode, Rsmc.Fields("Code").Value, 0, Format(Now, "dd-MM-yyyy"), P1, P2, P3, P4, P5, "", "", 0, "")
+                    GetMcValue = GetMcValue + getBalParmeter.MainStkBalance
                     Rsmc.MoveNext()
                 Loop
             End If

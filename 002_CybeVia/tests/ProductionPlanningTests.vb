@@ -90,6 +90,26 @@ Public Class ProductionPlanningTests
         End Try
     End Sub
 
+    ' Make to Order counts the stock of the sale order line's parameters kept without bins (bin 0): 3 Red of 5 ordered.
+    <Fact>
+    Public Sub MakeToOrder_CountsTheLinesParameterStock_KeptWithoutBins()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanMTO")
+        TestCompany.Exec("Insert Into VchItemRef (vchcode, VchType, method, rectype, refcode, ItemCode, MCCode, BinCode, PartyCode, Dated, MainQty, vchno, Para1, Para2, Para3, Para4, Para5) Values (0, 12, 1, 1, " & -M(0) & ", " & M(0) & ", 201, 0, " & M(1) & ", #10-Apr-2024#, 5, 'SO1', 'Red', '', '', '', '')")
+        TestCompany.Exec("Insert Into ItemParameterDetails (vchcode, Vchtype, ItemCode, MasterCode1, BinCode, VchDate, MainQty, Para1, Para2, Para3, Para4, Para5) Values (0, 0, " & M(0) & ", 201, 0, #01-Apr-2024#, 3, 'Red', '', '', '', '')")
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "SaleOrderDPlann", .ReportFilters = New ArrayList From {"ALL", "", "", "ONE", "", "PlanMTO Item", "", "", "", "01-04-2024", "30-04-2024", "Work Order", "Y"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal({"3.00", "2.00"}, {F.KpGridW1.Grid.Rows(0).Cells(12).Value, F.KpGridW1.Grid.Rows(0).Cells(22).Value})
+        Finally
+            TestCompany.Exec("Delete From VchItemRef Where ItemCode = " & M(0))
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
+
     ' Administration > Parameter Wise Critical Level loads the item's saved levels (the sheets' ParamCriticalLevel rows).
     <Fact>
     Public Sub ParameterCriticalLevel_LoadsTheItemsSavedLevels()

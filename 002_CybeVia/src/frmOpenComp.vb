@@ -186,6 +186,7 @@ Public Class frmOpenComp
         If HasUser = False Then
             CurrentCompOpen = True
             SecurityPassword = True
+            C_DB.CompanyDatabase_path = DatabaseFullPath
             frmSuperUser.lblTitle.Text = "( Company - " & CurrentName & " )"
             frmSuperUser.ShowDialog(Me)
             frmSuperUser.Dispose()

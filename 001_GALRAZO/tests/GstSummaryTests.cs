@@ -37,11 +37,8 @@ namespace GALRAZO.Tests
 			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
 			It.Name = "Voucher Wise Item"; It.MCName = 201;
 			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
-			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
-			long z = 0;
-			MD.Name = "Voucher Wise Party"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116; MD.V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref z);
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(1187.2, 10);   // 10 x 106 + CGST 63.60 + SGST 63.60
-			Vch.Party = MasterStuctures.SaveAllMaster(MD, 2); Vch.MatCent = 201;
+			Vch.Party = VoucherTests.Debtor("Voucher Wise Party", "Gujarat"); Vch.MatCent = 201;
 			Vch.SalePurType = Convert.ToString(TestCompany.Rows("Select code from Master1 where Name = 'Local 12 Voucher Wise'").Fields["code"].Value);
 			Vch.GridInfo[0].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Voucher Wise Item'").Fields["Code"].Value);
 			Vch.GridInfo[0].MatCentCode = 201; Vch.GridInfo[0].ListPriceMU = 106; Vch.GridInfo[0].NetAmt = 1060; Vch.GridInfo[0].AmtBeforeTax = 1060;

@@ -23,11 +23,13 @@ namespace GALRAZO.Tests
 			return Vch;
 		}
 
-		// A new account of that name under Sundry Debtors (116).
-		static long Debtor(string Name)
+		// A new account of that name under Sundry Debtors (116), in the given state if one is named.
+		internal static long Debtor(string Name, string State = null)
 		{
 			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
 			MD.Name = Name; MD.PrintName = Name; MD.AliasName = ""; MD.ParentGrp = 116;
+			long z = 0;
+			if (State != null) MD.V10 = GlobalConstant.C_MS.MasterName2Code(State, 56, ref z);
 			return MasterStuctures.SaveAllMaster(MD, 2);
 		}
 
@@ -256,10 +258,7 @@ namespace GALRAZO.Tests
 			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
 			It.Name = "GST Item"; It.MCName = 201;
 			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
-			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
-			long z = 0;
-			MD.Name = "GST Party"; MD.PrintName = MD.Name; MD.AliasName = ""; MD.ParentGrp = 116; MD.V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref z);
-			long Party = MasterStuctures.SaveAllMaster(MD, 2);
+			long Party = Debtor("GST Party", "Gujarat");
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = Sale(236, 2);
 			Vch.Party = Party; Vch.MatCent = 201; Vch.SalePurType = "1183";
 			Vch.GridInfo[0].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'GST Item'").Fields["Code"].Value);
@@ -275,6 +274,7 @@ namespace GALRAZO.Tests
 			Assert.Equal(-200.0, Convert.ToDouble(rs.Fields["TaxAmt"].Value));   // a sale's amounts stored negative
 			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["CGSTAmt"].Value));
 			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["SGSTAmt"].Value));
+			long z = 0;
 			Assert.Equal(GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref z), Convert.ToInt64(rs.Fields["CompStateCode"].Value));   // the company's state
 		}
 

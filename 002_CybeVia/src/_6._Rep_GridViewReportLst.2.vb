@@ -158,15 +158,19 @@ Partial Class frmGridViewReportLst
     ' Stock value at the end of day D: each item's quantity (master opening V2 and its stock lines, as the stock status
     ' counts them) by the company's Stock Valuation Method (the item's own, V56, with Separate Stock Valuation Method for
     ' Items and the item's own switch B19 on): Weighted Average at the average cost of its opening value V3 and inward
-    ' lines (V45, the value before tax), the others as ValueByMethod gives.
-    Friend Shared Function StockValue(ByVal D As Date, Optional ByVal Conn As ADODB.Connection = Nothing) As Double
+    ' lines (V45, the value before tax), the others as ValueByMethod gives. Items, where given, takes each item's value.
+    Friend Shared Function StockValue(ByVal D As Date, Optional ByVal Conn As ADODB.Connection = Nothing, Optional ByVal Items As Dictionary(Of Long, Double) = Nothing) As Double
         Dim rs As ADODB.Recordset = GlobalConstant.KP_Query(If(Conn, GlobalConntion.KP_DBFY_Conn), "Select M.code, M.V2, M.V3, M.V31, M.V56, (M.B19 <> 0) as Own, (Select sum(T.v1 * (Case When T.SrNo > 1000 Or V.vchtype In (9,10,11,40) Then -1 Else 1 End)) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code" & StkCond & ") as Q, " &
             "(Select sum(T.v1) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InQ, (Select sum(T.V45) From Tran2 T Inner Join Tran1 V On V.vchcode = T.vchcode Where T.mastercode1 = M.code And T.trantype = 1 And V.vchtype Not In (9,10,11,40)" & StkCond & ") as InV From Master1 M Where M.mastertype = 6", D, D, D)
         Dim Tot As Double
         Do While Not rs.EOF
             Dim Q As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("Q").Value & ""), InQ As Double = Val(rs.Fields("V2").Value & "") + Val(rs.Fields("InQ").Value & "")
             Dim Avg As Double = (Val(rs.Fields("V3").Value & "") + Val(rs.Fields("InV").Value & "")) / InQ, Mth As Integer = If(GlobalConstant.ConfInventoryVij.SeparateStkValuationMethodForItems AndAlso Val(rs.Fields("Own").Value & "") <> 0, Val(rs.Fields("V56").Value & ""), GlobalConstant.ConfInventoryVij.StkValueMethod)
-            If Q <> 0 AndAlso InQ <> 0 Then Tot += If(Mth = StkValuation_Weighted_Average, Q * Avg, ValueByMethod(If(Conn, GlobalConntion.KP_DBFY_Conn), rs, D, Mth, Q, Avg))
+            If Q <> 0 AndAlso InQ <> 0 Then
+                Dim V As Double = If(Mth = StkValuation_Weighted_Average, Q * Avg, ValueByMethod(If(Conn, GlobalConntion.KP_DBFY_Conn), rs, D, Mth, Q, Avg))
+                Tot += V
+                If Items IsNot Nothing Then Items(CLng(rs.Fields("code").Value)) = V
+            End If
             rs.MoveNext()
         Loop
         Return Math.Round(Tot, 2)
@@ -212,6 +216,24 @@ Partial Class frmGridViewReportLst
         YearConn = Conn : LoadMasters()
         Dim B = AccBalances(SDate, EDate, False) : SetStock(SDate, EDate)
         Return {GrpTotal(B, 127, -1), GrpTotal(B, 126, 1), GrossProfit(B), NetProfit(B)}
+    End Function
+
+    ' The rows of group Grp as the statements work out its row: each sub-group directly under it with its total and each
+    ' account directly under it with its balance, non-zero ones, on the sign of the statement's side (-1 for the
+    ' liabilities and income); a revenue group (under Revenue Accounts, 109) for SDate..EDate, the others from the books'
+    ' start with the openings, as the Balance Sheet takes them.
+    Friend Function GroupRows(ByVal Grp As Long, ByVal SDate As Date, ByVal EDate As Date) As List(Of Object())
+        LoadMasters()
+        Dim B = If(InGroup(Grp, 109), AccBalances(SDate, EDate, False), AccBalances(CDate(CompanyInfoIxdatix.BooksFrom), EDate, True))
+        Dim Sign As Integer = If(Array.Exists({101L, 106L, 103L, 110L, 108L, 127L, 124L, 125L}, Function(P) InGroup(Grp, P)), -1, 1)
+        Dim L As New List(Of Object())
+        For Each G In Grps.Keys
+            If CLng(Grps(G)(1)) = Grp AndAlso GrpTotal(B, G, Sign) <> 0 Then L.Add({Grps(G)(0), GrpTotal(B, G, Sign)})
+        Next
+        For Each K In Accs.Keys
+            If CLng(Accs(K)(1)) = Grp AndAlso B.ContainsKey(K) AndAlso B(K) <> 0 Then L.Add({Accs(K)(0), B(K) * Sign})
+        Next
+        Return L
     End Function
 
     ' Mode is the reload reason the caller passes (1 first load or return from a group, 3 return

@@ -7,6 +7,7 @@ Partial Class frmReportLst
             Case "BalancesOnly" : LoadTrialBalance(False)
             Case "ClosingTrialGrpBalance" : LoadTrialBalance(True)
             Case "Rep5026" : LoadAccLedger()
+            Case "OnenterGrpTradingProfitLossbal" : LoadFinalAccGroup()
             Case "DayBook" : LoadDayBook()
             Case "ClosingTrialAlphabetical" : LoadTrialDetailed(False)
             Case "ClosingTrialDetailed" : LoadTrialDetailed(True)
@@ -139,5 +140,29 @@ Partial Class frmReportLst
             rs.MoveNext()
         Loop
         MastList.Items.Add(New ListViewItem({"Total", "", "", Format(TDr, "0.00"), Format(TCr, "0.00"), Format(Math.Abs(Bal), "0.00") & If(Bal < 0, " Cr", " Dr")}))
+    End Sub
+
+    ' Enter on a group or stock row of the final accounts: ReportFilters the group's name and the period's start and end.
+    ' The group's sub-groups and accounts with their amounts as the statement works them out; for the Stock-in-hand group
+    ' (115) each item's stock value as the statement values it, opening (tempcode 13, the day before the start) or closing.
+    Private Sub LoadFinalAccGroup()
+        Dim SDate, EDate As Date, Grp As Long = GlobalConstant.C_MS.MasterName2Code(ReportFilters(0), 1), Rows As New List(Of Object())
+        RepColumns(If(Grp = 115, If(tempcode = 13, "Opening Stock", "Closing Stock"), "Group Summary - " & ReportFilters(0)), If(Grp = 115, "Item", "Particulars"), "Amount")
+        RepPeriod(SDate, EDate, 1)
+        If Grp = 115 Then
+            Dim Items As New Dictionary(Of Long, Double)
+            frmGridViewReportLst.StockValue(If(tempcode = 13, SDate.AddDays(-1), EDate), Nothing, Items)
+            For Each K In Items.Keys : Rows.Add({GlobalConstant.C_MS.MasterCode2Name(K), Items(K)}) : Next
+        Else
+            Using F As New frmGridViewReportLst
+                Rows = F.GroupRows(Grp, SDate, EDate)
+            End Using
+        End If
+        Dim Tot As Double = 0
+        For Each R In Rows
+            MastList.Items.Add(New ListViewItem({CStr(R(0)), Format(CDbl(R(1)), "0.00")}))
+            Tot += CDbl(R(1))
+        Next
+        MastList.Items.Add(New ListViewItem({"Total", Format(Tot, "0.00")}))
     End Sub
 End Class

@@ -624,17 +624,21 @@ Public Class frmGridViewReportLst
                     ' must supply at least eleven entries. Profit and loss reads up to index 6 and
                     ' trading up to index 5.
                     If True Then
-                        If C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value), 1) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
+                        ' The closing stock row drills as master 115; account rows carry a mark and a space before the name.
+                        If Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value) = "Closing Stock" And KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
+                            rwmastercode = 115
+                            CtrlFlag = 1
+                        ElseIf C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value), 1) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
                             rwmastercode = C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value), 1)
                             CtrlFlag = 1
                         ElseIf C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value), 1) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
                             rwmastercode = C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value), 1)
                             CtrlFlag = 1
 
-                        ElseIf C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value), 2) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
+                        ElseIf C_MS.MasterName2Code(Trim(Mid(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value), 2)), 2) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
                             rwmastercode = C_MS.MasterName2Code((Trim(Mid(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value), 2))), 2)
                             CtrlFlag = 2
-                        ElseIf C_MS.MasterName2Code(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value), 2) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
+                        ElseIf C_MS.MasterName2Code(Trim(Mid(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value), 2)), 2) <> 0 And KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
                             rwmastercode = C_MS.MasterName2Code((Trim(Mid(Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value), 2))), 2)
                             CtrlFlag = 2
                         End If

@@ -146,10 +146,10 @@ Public Class frmRepFilter
         Me.Hide()
         Select Case ReportID
             Case "TradingAccount", "ProfitAndLoss", "BalanceSheet", "RatioAnalysis", "VATReports_VATAccount"
-                ' Date-wise run: index 2 and 4 hold the dates, 1 and 3 the month names of a month-wise run; 5 to 9 are the option flags.
+                ' Date-wise run: index 2 and 4 hold the dates, 1 and 3 the month names of a month-wise run; 5 to 10 are the option flags.
                 Dim Rep As New frmGridViewReportLst
                 Rep.NewMasterType = ReportID
-                Rep.ReportFilters = New ArrayList From {"Date-Wise", "", FromDate, "", ToDate, "N", "N", "N", "N", "N"}
+                Rep.ReportFilters = New ArrayList From {"Date-Wise", "", FromDate, "", ToDate, "N", "N", "N", "N", "N", "N"}
                 Rep.ShowDialog(Me.Owner) : Rep.Dispose()
             Case "CashFlow"
                 ' The cash flow statement is the grid's month run: the month of the From date.

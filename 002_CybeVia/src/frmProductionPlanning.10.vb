@@ -361,6 +361,16 @@ Partial Public Class frmProductionPlanning
             frmMsgOk.Dispose()
             Exit Sub
         End If
+        Dim Dated As Date = Date.ParseExact(ReportFilters(If(ReportId = "SaleOrderDPlann", 10, 6)), "dd-MM-yyyy", Nothing)
+        ' In demo mode a date from the books' start plus 30 days on is refused, as the voucher forms' date boxes refuse it.
+        If GlobalConstant.Lic_Demo And Dated >= DateAdd("d", -1, DateAdd("d", 31, CompanyInfoIxdatix.BooksFrom_Roman)) Then
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "You are using Demo copy and can feed data for 30 days only."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
         YesNoClick = 0
         frmMsgYesNo.MsgImg.Image = My.Resources.save
         frmMsgYesNo.lblTitle.Text = "Create ?"
@@ -370,7 +380,6 @@ Partial Public Class frmProductionPlanning
         If YesNoClick = 0 Then Exit Sub
         cmdSave.Enabled = False
         Dim Rt As ModeTypeRectype.udtRectypeID = ModeTypeRectype.GetVchRectypeID(VchType, Mode, "Direct")
-        Dim Dated As Date = Date.ParseExact(ReportFilters(If(ReportId = "SaleOrderDPlann", 10, 6)), "dd-MM-yyyy", Nothing)
         Dim SaveData As New GALRAZO.InventryVoucherUDT, FormID As String = GlobalConstant.FormUniqueID()
         For n As Integer = 0 To Rows.Count - 1
             lblStatus.Text = "Generating " & ReportFilters(11) & " " & n + 1 & " Out Of " & Rows.Count : lblStatus.Visible = True

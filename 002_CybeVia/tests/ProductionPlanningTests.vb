@@ -176,4 +176,43 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' In demo mode F4 at a date from the books' start plus 30 days on creates nothing and gives the date boxes' demo
+    ' message; the period's last day creates the work order as before.
+    <Fact>
+    Public Sub MakeToStock_Create_InDemoMode_CreatesNothingPastTheDemoPeriod()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanDemo")
+        TestCompany.Exec("Update Master1 set B15 = -1 where code = " & M(0))
+        TestCompany.Exec("Insert Into ItemCriticalLevel (code, mccode, minqty, ReOrdQty, MaxQty) Values (" & M(0) & ", 201, 5, 8, 20)")
+        ' Books from 01-04-2024, as a company opened in the program: the period ends on 30-04-2024.
+        Dim Demo As Boolean = GlobalConstant.Lic_Demo, Books As Date = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman
+        GlobalConstant.Lic_Demo = True : NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman = New Date(2024, 4, 1)
+        Dim Msgs As New List(Of String), Made As New List(Of Integer)
+        Try
+            For Each Dated As String In {"01-05-2024", "30-04-2024"}
+                Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "MaketoStockItemWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanDemo Item", "ALL", "", "", Dated, "N", "Y", "Y", "Reorder", "Work Order", "N"}}
+                F.Show()
+                F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                Using T As New Timer With {.Interval = 200}
+                    AddHandler T.Tick, Sub()
+                                           For Each Q As CybeVia.frmMsgOk In Application.OpenForms.OfType(Of CybeVia.frmMsgOk)().ToList()
+                                               Msgs.Add(Q.lblMsg.Text) : Q.Close()
+                                           Next
+                                           Application.OpenForms.OfType(Of CybeVia.frmMsgYesNo)().ToList().ForEach(Sub(Q) Q.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Q, {Q, EventArgs.Empty}))
+                                       End Sub
+                    T.Start()
+                    F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                End Using
+                Made.Add(CInt(TestCompany.Rows("Select Count(*) As N From Tran1 T Inner Join VchItemRef I On I.vchcode = T.vchcode Where I.ItemCode = " & M(0)).Fields("N").Value))
+                F.Close() : F.Dispose()
+            Next
+            Assert.Equal({"You are using Demo copy and can feed data for 30 days only."}, Msgs)
+            Assert.Equal({0, 1}, Made)
+        Finally
+            For Each T As String In {"Tran1", "Tran2", "VchItemRef"}
+                TestCompany.Exec("Delete From " & T & " Where vchcode In (Select vchcode From VchItemRef Where ItemCode = " & M(0) & ")")
+            Next
+            GlobalConstant.Lic_Demo = Demo : NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman = Books
+        End Try
+    End Sub
 End Class

@@ -45,10 +45,8 @@ Partial Public Class frmFeatureOption
         Else
             cmdBillByBill.Visible = False
         End If
-        If txtEnableBillByBill.TextBox1.Text = "Y" Then
-            frmConfigBillByBill.ShowDialog(Me)
-            frmConfigBillByBill.Dispose()
-        End If
+        ' Y only shows Configure: Enter (Text_KeyDown) or Configure opens the setup, so a typed Y opens no dialog that
+        ' takes this form's keys (Alt+S).
     End Sub
     ''' <summary>
     ''' Each setup dialog is a default form instance. Disposing it after ShowDialog means the next

@@ -65,10 +65,11 @@ Partial Public Class frmStandardPrintDesign
     Private Sub ShowPrintFields(ByVal Rs As ADODB.Recordset, ByVal Pairs() As Object)
         For I As Integer = 0 To UBound(Pairs) Step 2
             Dim V As Object = Rs.Fields(Pairs(I)).Value
+            Dim Box As TextBox = If(TypeOf Pairs(I + 1) Is KPListDefault, CType(Pairs(I + 1), KPListDefault).TextBox1, CType(Pairs(I + 1), KPTextBox).TextBox1)
             Select Case UCase(Mid(Pairs(I), 1, 1))
-                Case "B" : Pairs(I + 1).TextBox1.Text = MasterTrueFalse2YesNo(Val(V & "") <> 0 Or UCase(V & "") = "TRUE")
-                Case "T" : Pairs(I + 1).TextBox1.Text = V & ""
-                Case "V" : Pairs(I + 1).TextBox1.Text = Val(V & "")
+                Case "B" : Box.Text = MasterTrueFalse2YesNo(Val(V & "") <> 0 Or UCase(V & "") = "TRUE")
+                Case "T" : Box.Text = V & ""
+                Case "V" : Box.Text = Val(V & "")
             End Select
         Next
     End Sub

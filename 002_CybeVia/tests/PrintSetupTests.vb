@@ -1,0 +1,86 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Administration > Configuration > Printing Configuration on GALRAZO's shared test company: the Standard Document
+' Setting of Sales (frmStandardPrintDesign, format 1321) and Receipt, and the layout designer frmConfigInvFormat on a
+' stored format. The forms' questions (frmMsgYesNo) are answered Ok, their messages (frmMsgOk) kept and closed.
+Public Class PrintSetupTests
+    Private Shared Msgs As New List(Of String)
+
+    ' Runs a form's handler as its button does, while its dialogs are answered; a designer it opens takes Layout.
+    Private Shared Sub Run(F As Form, Handler As String, Optional Layout As Action(Of CybeVia.frmConfigInvFormat) = Nothing)
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgYesNo Then
+                                           Open.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                       ElseIf TypeOf Open Is CybeVia.frmMsgOk Then
+                                           Msgs.Add(CType(Open, CybeVia.frmMsgOk).lblMsg.Text) : Open.Close()
+                                       ElseIf TypeOf Open Is CybeVia.frmConfigInvFormat AndAlso Layout IsNot Nothing Then
+                                           Layout(CType(Open, CybeVia.frmConfigInvFormat))
+                                           Open.GetType().GetMethod("cmdSaveQuit_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                       End If
+                                   Next
+                               End Sub
+            T.Start()
+            F.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        End Using
+    End Sub
+
+    ' Standard Document Setting > Sales, as frmConfigStandardPrint opens it.
+    Private Shared Function SalesDesign() As CybeVia.frmStandardPrintDesign
+        Dim F As New CybeVia.frmStandardPrintDesign With {.tmpVchType = 9, .ModMasterCode = 1321, .MasterType = 105, .PrintingTypeInvAccount = 1}
+        F.Show()
+        Application.DoEvents()
+        Return F
+    End Function
+
+    ' Enter on Sales shows the stored setting (its S.N. caption, T62); a switch turned (Print Page Number, B43) and saved
+    ' is shown so when the setting is opened again.
+    <Fact>
+    Public Sub StandardDocumentSetting_Sales_ShowsItsSettingAndKeepsASavedSwitch()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("create table PST_Keep as select * from StandardPrintSetting where [code] = 1321", 1)
+        Try
+            Dim Turned As String
+            Using F As CybeVia.frmStandardPrintDesign = SalesDesign()
+                Assert.Equal("S.N.", F.txtSrnoCaption.TextBox1.Text)
+                Turned = If(F.txtPageNumber.TextBox1.Text = "Y", "N", "Y")
+                F.txtPageNumber.TextBox1.Text = Turned
+                Run(F, "cmdSave_Click")
+            End Using
+            Using F As CybeVia.frmStandardPrintDesign = SalesDesign()
+                Assert.Equal(Turned, F.txtPageNumber.TextBox1.Text)
+            End Using
+        Finally
+            GlobalConstant.KP_Query("delete from StandardPrintSetting where [code] = 1321", 1)
+            GlobalConstant.KP_Query("insert into StandardPrintSetting select * from PST_Keep", 1)
+            GlobalConstant.KP_Query("drop table PST_Keep", 1)
+        End Try
+    End Sub
+
+    ' Standard Document Setting > Receipt (frmAccStdPrintDesign, format 1326) shows its stored setting: T63 in Terms 3.
+    <Fact>
+    Public Sub StandardDocumentSetting_Receipt_ShowsItsStoredSetting()
+        TestCompany.Open()
+        Using F As New CybeVia.frmAccStdPrintDesign With {.tmpVchType = 14, .ModMasterCode = 1326, .MasterType = 105, .PrintingTypeInvAccount = 1}
+            F.Show()
+            Assert.Equal("Description of Item", F.txtFooterTerms3.TextBox1.Text)
+        End Using
+    End Sub
+
+    ' The layout designer opened on the Standard sale format shows its stored line counts, frame and item line.
+    <Fact>
+    Public Sub LayoutDesigner_OnTheStandardSaleFormat_ShowsItsStoredLayout()
+        TestCompany.Open()
+        Using F As New CybeVia.frmConfigInvFormat With {.ModMasterCode = 1321, .PrintingTypeInvAccount = 1}
+            F.Show()
+            Assert.Equal("20", F.txtLineBody.TextBox1.Text)
+            Assert.Equal("Y", F.txtOuterBox.TextBox1.Text)
+            Assert.StartsWith("{Item_SrNo,4,L}", F.txtItemDetails.Text)
+        End Using
+    End Sub
+End Class

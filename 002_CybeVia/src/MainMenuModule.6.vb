@@ -38,13 +38,13 @@ Partial Module MainMenuModule
                 frms.ShowDialog()
                 frms.Dispose()
             Case "StandardAccVchPrintConfig"
-                Dim frms As New frmConfigInvFormat
+                Dim frms As New frmConfigPrint
                 frms.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
                 frms.PrintingTypeInvAccount = 1
                 frms.ShowDialog()
                 frms.Dispose()
             Case "AccVchPrintConfig"
-                Dim frms As New frmConfigInvFormat
+                Dim frms As New frmConfigPrint
                 frms.KpBackScreen1.lblTitle.Text = "Accounting Voucher Printing Configuration"
                 frms.PrintingTypeInvAccount = 2   '' 1 For Inventory Voucher 2 For Accounting Voucher
                 frms.ShowDialog()

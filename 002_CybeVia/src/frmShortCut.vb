@@ -86,14 +86,14 @@ Public Class frmShortCut
                 Exit Sub
             End If
             If AdminTV.SelectedNode.Text = "Advanced Printing Settings" Then
-                ' frmConfigInvFormat has two modes: PrintingTypeInvAccount 1 for invoice and document
+                ' frmConfigPrint has two modes: PrintingTypeInvAccount 1 for invoice and document
                 ' printing, 2 for accounting vouchers. Title and mode are set before ShowDialog.
-                frmConfigInvFormat.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-                frmConfigInvFormat.PrintingTypeInvAccount = 1
-                frmConfigInvFormat.ShowDialog(Me)
+                frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
+                frmConfigPrint.PrintingTypeInvAccount = 1
+                frmConfigPrint.ShowDialog(Me)
                 ' Disposing the default instance after the modal close means the next access
                 ' creates a new form.
-                frmConfigInvFormat.Dispose()
+                frmConfigPrint.Dispose()
             End If
             If AdminTV.SelectedNode.Text = "Standard Printing Settings" Then
                 frmConfigStandardPrint.MasterType = 105
@@ -110,16 +110,16 @@ Public Class frmShortCut
                 frmConfigVoucher.Dispose()
             End If
             If AdminTV.SelectedNode.Text = "Accounting Voucher Printing" Then
-                frmConfigInvFormat.KpBackScreen1.lblTitle.Text = "Accounting Voucher Printing Configuration"
-                frmConfigInvFormat.PrintingTypeInvAccount = 2
-                frmConfigInvFormat.ShowDialog(Me)
-                frmConfigInvFormat.Dispose()
+                frmConfigPrint.KpBackScreen1.lblTitle.Text = "Accounting Voucher Printing Configuration"
+                frmConfigPrint.PrintingTypeInvAccount = 2
+                frmConfigPrint.ShowDialog(Me)
+                frmConfigPrint.Dispose()
             End If
             If AdminTV.SelectedNode.Text = "Masters Configuration" Then
-                frmConfigInvFormat.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-                frmConfigInvFormat.PrintingTypeInvAccount = 1
-                frmConfigInvFormat.ShowDialog(Me)
-                frmConfigInvFormat.Dispose()
+                frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
+                frmConfigPrint.PrintingTypeInvAccount = 1
+                frmConfigPrint.ShowDialog(Me)
+                frmConfigPrint.Dispose()
             End If
             If AdminTV.SelectedNode.Text = "Hardware Configuration" Then
                 frmConfigHardware.ShowDialog(Me)
@@ -141,10 +141,10 @@ Public Class frmShortCut
             Exit Sub
         End If
         If AdminTV.SelectedNode.Text = "Advanced Printing Settings" Then
-            frmConfigInvFormat.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-            frmConfigInvFormat.PrintingTypeInvAccount = 1
-            frmConfigInvFormat.ShowDialog(Me)
-            frmConfigInvFormat.Dispose()
+            frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
+            frmConfigPrint.PrintingTypeInvAccount = 1
+            frmConfigPrint.ShowDialog(Me)
+            frmConfigPrint.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Standard Printing Settings" Then
             frmConfigStandardPrint.ShowDialog(Me)
@@ -160,16 +160,16 @@ Public Class frmShortCut
             frmConfigVoucher.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Accounting Voucher Printing" Then
-            frmConfigInvFormat.KpBackScreen1.lblTitle.Text = "Accounting Voucher Printing Configuration"
-            frmConfigInvFormat.PrintingTypeInvAccount = 2
-            frmConfigInvFormat.ShowDialog(Me)
-            frmConfigInvFormat.Dispose()
+            frmConfigPrint.KpBackScreen1.lblTitle.Text = "Accounting Voucher Printing Configuration"
+            frmConfigPrint.PrintingTypeInvAccount = 2
+            frmConfigPrint.ShowDialog(Me)
+            frmConfigPrint.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Masters Configuration" Then
-            frmConfigInvFormat.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-            frmConfigInvFormat.PrintingTypeInvAccount = 1
-            frmConfigInvFormat.ShowDialog(Me)
-            frmConfigInvFormat.Dispose()
+            frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
+            frmConfigPrint.PrintingTypeInvAccount = 1
+            frmConfigPrint.ShowDialog(Me)
+            frmConfigPrint.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Hardware Configuration" Then
             frmConfigHardware.ShowDialog(Me)

@@ -5,8 +5,9 @@ Imports GALRAZO.Tests
 Imports Xunit
 
 ' Administration > Configuration > Printing Configuration on GALRAZO's shared test company: the Standard Document
-' Setting of Sales (frmStandardPrintDesign, format 1321) and Receipt, and the layout designer frmConfigInvFormat on a
-' stored format. The forms' questions (frmMsgYesNo) are answered Ok, their messages (frmMsgOk) kept and closed.
+' Setting of Sales (frmStandardPrintDesign, format 1321), the layout designer frmConfigInvFormat on a stored format,
+' and Advanced Document Setting (frmConfigPrint) making a format and handing it to the designer. The forms'
+' questions (frmMsgYesNo) are answered Ok, their messages (frmMsgOk) kept and closed.
 Public Class PrintSetupTests
     Private Shared Msgs As New List(Of String)
 
@@ -82,5 +83,41 @@ Public Class PrintSetupTests
             Assert.Equal("Y", F.txtOuterBox.TextBox1.Text)
             Assert.StartsWith("{Item_SrNo,4,L}", F.txtItemDetails.Text)
         End Using
+    End Sub
+
+    ' Advanced Document Setting: a format named under Sales is made (type 105, V1 9) and selected; the same name again
+    ' and a blank one are refused; the designer opened on it saves its layout to it, under its name, where the print
+    ' dialog finds it by name.
+    <Fact>
+    Public Sub AdvancedDocumentSetting_NewSalesFormat_IsMadeAndTheDesignerSavesItsLayout()
+        TestCompany.Open()
+        Msgs.Clear()
+        Try
+            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
+                F.Show()
+                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
+                Assert.Equal("Sales", F.FormatTV.SelectedNode.Text)
+                F.txtFormatName.TextBox1.Text = "PST Bill"
+                Run(F, "cmdAdd_Click")
+                Assert.Equal("PST Bill", F.FormatTV.SelectedNode.Text)
+                Dim Code As Long = F.FormatTV.SelectedNode.Tag
+                Dim Row As ADODB.Recordset = GlobalConstant.KP_Query("select MasterType, V1 from Master1 where Code = ?", 1, Code)
+                Assert.Equal("105 9", Val(Row.Fields("MasterType").Value & "") & " " & Val(Row.Fields("V1").Value & ""))
+                F.txtFormatName.TextBox1.Text = "PST Bill"
+                Run(F, "cmdAdd_Click")
+                F.txtFormatName.TextBox1.Text = " "
+                Run(F, "cmdAdd_Click")
+                Assert.Equal({"Format Name Already Exists.", "Format Name is Blank. "}, Msgs.ToArray())
+                Run(F, "cmdFormat_Click", Sub(D)
+                                               D.txtLineBody.TextBox1.Text = "12"
+                                               D.txtItemDetails.Text = "{Item_Name,22,L}"
+                                           End Sub)
+                Row = GlobalConstant.KP_Query("select Name, MasterType, V1, V3, P3 from Master1 where Code = ?", 1, Code)
+                Assert.Equal("PST Bill 105 9 12 {Item_Name,22,L}", Row.Fields("Name").Value & " " & Val(Row.Fields("MasterType").Value & "") & " " & Val(Row.Fields("V1").Value & "") & " " & Val(Row.Fields("V3").Value & "") & " " & Row.Fields("P3").Value)
+                Assert.Equal(Code, GlobalConstant.C_MS.MasterName2Code("PST Bill", 105, 9))
+            End Using
+        Finally
+            GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Bill'", 1)
+        End Try
     End Sub
 End Class

@@ -320,7 +320,7 @@ Partial Class frmVchPrint
         Me.txtInvAcc.TextControl = ""
         Me.txtInvAcc.TextListDefLocke = CybeVia.KPListDefault.TextListDefLock.LockFalse
         Me.txtInvAcc.TextListHeight = 114
-        Me.txtInvAcc.Visible = False
+        Me.txtInvAcc.Visible = True
         '
         'txtFormat
         '

@@ -120,4 +120,18 @@ Public Class PrintSetupTests
             GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Bill'", 1)
         End Try
     End Sub
+
+    ' A sale's print dialog, as Alt+P opens it, offers the Invoice / Accounts choice; Accounts Vch. lists the sale's
+    ' type-106 formats (the Standard one, 1372).
+    <Fact>
+    Public Sub SalePrintDialog_AccountsVch_ListsTheSalesVoucherFormats()
+        TestCompany.Open()
+        Using F As New CybeVia.frmVchPrint With {.PrintTypeInvAcc = 3, .VchType = 9, .SeriesCode = 258, .FormatCode = 1321}
+            F.lblInvAcc.Visible = True
+            F.Show()
+            Assert.True(F.txtInvAcc.Visible)
+            F.txtInvAcc.TextControl = "Accounts Vch."
+            Assert.Equal(1372L, GlobalConstant.C_MS.MasterName2Code(F.txtFormat.TextControl, 106, 9))
+        End Using
+    End Sub
 End Class

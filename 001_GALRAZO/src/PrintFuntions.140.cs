@@ -120,12 +120,12 @@ namespace GALRAZO
             for (ADODB.Recordset Rs = GlobalConstant.KP_Query("select refno from MasterOpening where Vchcode = ? and method = ? order by SrNo", 1, VchCode, Method); !Rs.EOF; Rs.MoveNext()) Parts.Add(Convert.ToString(Rs.Fields[0].Value).Trim());
             return string.Join(", ", Parts);
         }
-        // When the voucher was made: its entry in the check list (kept with Data Check List on), else its save time.
-        private const string Created = "(select min(c.entrydate) from CheckList as c where c.vchcode = h.vchcode and c.type = 2 and c.method = 1)";
+        // The voucher's creation entry in the check list (kept with Data Check List on): when and by whom it was made.
+        private const string Created = " from CheckList as c where c.vchcode = h.vchcode and c.type = 2 and c.method = 1)";
 
-        public string Creation_Date(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "%iif(" + Created + " is null, h.ModificationTime, " + Created + ")");
-        public string Creation_Time(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "!iif(" + Created + " is null, h.ModificationTime, " + Created + ")");
-        public string User_Name_Vch_Created(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "(select min(c.username) from CheckList as c where c.vchcode = h.vchcode and c.type = 2 and c.method = 1)");
+        public string Creation_Date(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "%(select min(c.entrydate)" + Created);
+        public string Creation_Time(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "!(select min(c.entrydate)" + Created);
+        public string User_Name_Vch_Created(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "(select min(c.username)" + Created);
         // The due date of the party's bill reference, else the voucher date plus the party's credit days (purchase or sale).
         public string Due_Date(long TMPVCHCODE, long TMPSRNO)
         {

@@ -85,7 +85,13 @@ namespace GALRAZO.Tests
 			Vch.GridBSInfo[1].BSCode = 1163; Vch.GridBSInfo[1].BSType = GlobalConstant.BSType_Subtractive; Vch.GridBSInfo[1].Amount = 20;
 			// The party's bill reference, as a sale with Auto Create Party References makes it.
 			Vch.OpnInfo = new[] { new InventryVoucherUDT.udtMasterOpn { MasterCode = Vch.Party, SrNo = 1, Method = "New Ref.", RefNo = "73", Amount = 1380, DC_Nature = 1, DueDate = new DateTime(2024, 5, 15) } };
-			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2PF", DateTime.MinValue, false, false);
+			// Saved with the data check list on, which keeps who made the voucher and when.
+			Vch.UserName = "MEERA";
+			bool Was = GlobalConstant.ConfGeneralVij.EnableDataCheckList;
+			GlobalConstant.ConfGeneralVij.EnableDataCheckList = true;
+			long VchCode;
+			try { VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2PF", DateTime.MinValue, false, false); }
+			finally { GlobalConstant.ConfGeneralVij.EnableDataCheckList = Was; }
 			// The series' optional fields, which the voucher form keeps after the save.
 			GlobalConstant.KP_Query("Insert Into VchOtherInfo (vchcode,OP1) Values (?,?)", 1, VchCode, "Order 5521");
 
@@ -118,6 +124,8 @@ namespace GALRAZO.Tests
 			Assert.Equal("L/GST-ItemWise", P.Sale_Purchase_Type(VchCode, 0));
 			Assert.Equal("73", P.Bill_Refernces_Continuous_New(VchCode, 0));
 			Assert.Equal(DateTime.Now.ToString("dd-MM-yyyy"), P.Printing_Date(VchCode, 0));
+			Assert.Equal(DateTime.Now.ToString("dd-MM-yyyy"), P.Creation_Date(VchCode, 0));
+			Assert.Equal("MEERA", P.User_Name_Vch_Created(VchCode, 0));
 			// Totals, the bill sundries (row 1 and 2) and the first item line.
 			Assert.Equal("3.00", P.Quantity_Grand_Total_Alt_Unit(VchCode, 0));
 			Assert.Equal("1", P.Total_No_of_Unique_Items(VchCode, 0));

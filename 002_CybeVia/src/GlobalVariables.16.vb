@@ -55,8 +55,7 @@ Partial Module GlobalVariables
                     End Select
                 Case "Party_Balance"
                     If Party = 0 Then Return ""
-                    Dim Bal As Double = C_MS.GetAccountBal(Party, VchDate, 0, 0, VchCode).AccountBalance
-                    Return KPCurrencyFormat(Math.Abs(Bal), 2) & If(Bal < 0, " Dr", " Cr")
+                    Return PrintFuntions.PartyBalance(Party, VchDate, VchCode)
                 Case "Party_Name", "Party_Print_Name", "Party_Alias", "Party_GSTNo", "Party_Mobile_Number", "Party_Tel_Number", "Party_Email", "Party_IT_PAN", "Party_Contact_Person", "Party_Transport", "Party_PIN_Code", "Party_Credit_Limit"
                     If Party = 0 Then Return ""
                     Dim Col As String = Split("Name PrintName Alias T10 T18 T14 T8 T12 T6 T16 T71 V24")(Array.IndexOf(Split("Party_Name Party_Print_Name Party_Alias Party_GSTNo Party_Mobile_Number Party_Tel_Number Party_Email Party_IT_PAN Party_Contact_Person Party_Transport Party_PIN_Code Party_Credit_Limit"), Particular))

@@ -57,6 +57,9 @@ namespace GALRAZO
             string File = GlobalConstant.ConfAcctVij.ImgAccFolder + "\\" + Key + ".jpg";
             return Key != "" && System.IO.File.Exists(File) ? File : "";
         }
+        // The account's n-th optional field (T50+n); a list-type one keeps the code of a master of its
+        // list (type 1121 + n - 1, as frmAccount saves it), printed as that master's name.
+        private static string PartyOptField(long VchCode, long SrNo, int n) => Party(VchCode, SrNo, "coalesce((select o.Name from master1 as o where o.code = p.T" + (50 + n) + " and o.mastertype = " + (1120 + n) + "), p.T" + (50 + n) + ")");
         // frmSaleMan's commission modes, the alternate and sub unit ones only when the company keeps them.
         private static string[] CommissionModes() => new[] { "Percentage", "Lumpsum Amt", "Per Main Qty." }.Concat(GlobalConstant.ConfInventoryVij.AltUnit ? new[] { "Per Alt Qty." } : new string[0]).Concat(GlobalConstant.ConfInventoryVij.SubUnit ? new[] { "Per Sub Qty." } : new string[0]).ToArray();
 
@@ -125,26 +128,26 @@ namespace GALRAZO
         public string Party_Note8(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T47");
         public string Party_Note9(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T48");
         public string Party_Note10(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T49");
-        public string Party_Optional_Field1(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T51");
-        public string Party_Optional_Field2(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T52");
-        public string Party_Optional_Field3(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T53");
-        public string Party_Optional_Field4(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T54");
-        public string Party_Optional_Field5(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T55");
-        public string Party_Optional_Field6(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T56");
-        public string Party_Optional_Field7(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T57");
-        public string Party_Optional_Field8(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T58");
-        public string Party_Optional_Field9(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T59");
-        public string Party_Optional_Field10(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T60");
-        public string Party_Optional_Field11(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T61");
-        public string Party_Optional_Field12(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T62");
-        public string Party_Optional_Field13(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T63");
-        public string Party_Optional_Field14(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T64");
-        public string Party_Optional_Field15(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T65");
-        public string Party_Optional_Field16(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T66");
-        public string Party_Optional_Field17(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T67");
-        public string Party_Optional_Field18(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T68");
-        public string Party_Optional_Field19(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T69");
-        public string Party_Optional_Field20(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T70");
+        public string Party_Optional_Field1(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 1);
+        public string Party_Optional_Field2(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 2);
+        public string Party_Optional_Field3(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 3);
+        public string Party_Optional_Field4(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 4);
+        public string Party_Optional_Field5(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 5);
+        public string Party_Optional_Field6(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 6);
+        public string Party_Optional_Field7(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 7);
+        public string Party_Optional_Field8(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 8);
+        public string Party_Optional_Field9(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 9);
+        public string Party_Optional_Field10(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 10);
+        public string Party_Optional_Field11(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 11);
+        public string Party_Optional_Field12(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 12);
+        public string Party_Optional_Field13(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 13);
+        public string Party_Optional_Field14(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 14);
+        public string Party_Optional_Field15(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 15);
+        public string Party_Optional_Field16(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 16);
+        public string Party_Optional_Field17(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 17);
+        public string Party_Optional_Field18(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 18);
+        public string Party_Optional_Field19(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 19);
+        public string Party_Optional_Field20(long TMPVCHCODE, long TMPSRNO) => PartyOptField(TMPVCHCODE, TMPSRNO, 20);
         public string Party_Payee_Catogery(long TMPVCHCODE, long TMPSRNO) => ListName(PayeeCategories, Party(TMPVCHCODE, TMPSRNO, "p.V36"));
         public string Party_Shipping_Add_Line(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "p.T24|p.T25|p.T26|p.T27");
         public string Party_Shipping_City(long TMPVCHCODE, long TMPSRNO) => Party(TMPVCHCODE, TMPSRNO, "@p.V21");

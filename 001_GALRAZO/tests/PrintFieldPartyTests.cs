@@ -17,11 +17,13 @@ namespace GALRAZO.Tests
 			MasterConfig.udtMasterSalesMan SM = default(MasterConfig.udtMasterSalesMan);
 			SM.Name = "PF Salesman"; SM.PrintName = "PF Salesman"; SM.AliasName = ""; SM.Email = "pf@example.com"; SM.MobNo = "9876500001"; SM.CommMode = 0; SM.Commision = 2.5;
 			MasterConfig.SetSaleManMaster(SM);
+			// A list-type optional field 2 keeps the code of a master of its list (type 1122).
+			long Zone = MasterStuctures.SaveAllMaster(new GlobalConstant.MasterDetails { Name = "PF North Zone", PrintName = "PF North Zone", AliasName = "" }, 1122);
 			MasterConfig.udtMasterAcc Acc = default(MasterConfig.udtMasterAcc);
 			Acc.Name = "PF Party"; Acc.PrintName = "PF Party"; Acc.AliasName = ""; Acc.UnderGrp = 116;
 			Acc.StateName = GlobalConstant.C_MS.MasterName2Code("Delhi", 56, ref z).ToString();
 			Acc.OpnBal = 5000; Acc.OpnBalDRCR = 1; Acc.MaxCrLmt = "20000"; Acc.CreditDaySale = 30;
-			Acc.OptFld1 = "Route 9"; Acc.Notes1 = "Call before delivery"; Acc.IFSCCode = "PUNB0123400"; Acc.AddAlt1 = "Shed 4"; Acc.AddAlt2 = "Ludhiana"; Acc.TypeDealer = 1;
+			Acc.OptFld1 = "Route 9"; Acc.OptFld2 = Zone.ToString(); Acc.Notes1 = "Call before delivery"; Acc.IFSCCode = "PUNB0123400"; Acc.AddAlt1 = "Shed 4"; Acc.AddAlt2 = "Ludhiana"; Acc.TypeDealer = 1;
 			MasterConfig.SetAccountMaster(Acc);
 			long Party = GlobalConstant.C_MS.MasterName2Code("PF Party", 2, ref z);
 
@@ -46,6 +48,7 @@ namespace GALRAZO.Tests
 				Assert.Equal("14,000.00", P.Party_Credit_Balance_Available(VchCode, 0));
 				Assert.Equal("30", P.Party_Credit_Days_Sale(VchCode, 0));
 				Assert.Equal("Route 9", P.Party_Optional_Field1(VchCode, 0));
+				Assert.Equal("PF North Zone", P.Party_Optional_Field2(VchCode, 0));
 				Assert.Equal("Call before delivery", P.Party_Note1(VchCode, 0));
 				Assert.Equal("PUNB0123400", P.Party_Bank_IFSC_Code(VchCode, 0));
 				Assert.Equal("Shed 4, Ludhiana", P.Party_Shipping_Add_Line(VchCode, 0));
@@ -61,7 +64,7 @@ namespace GALRAZO.Tests
 			{
 				TestCompany.Exec("Delete from Tran2 where vchcode = " + VchCode);
 				TestCompany.Exec("Delete from Tran1 where vchcode = " + VchCode);
-				TestCompany.Exec("Delete from Master1 where code in (" + Party + "," + Vch.MatCent + "," + Vch.GridInfo[0].Saleman1 + ")");
+				TestCompany.Exec("Delete from Master1 where code in (" + Party + "," + Zone + "," + Vch.MatCent + "," + Vch.GridInfo[0].Saleman1 + ")");
 			}
 		}
 

@@ -34,4 +34,27 @@ Partial Public Class frmInventryVch
             frmVchPrint.Dispose()
         Next
     End Sub
+
+    ' After a save, with the series' Send E-Mail After Saving on, each e-mail format of the series set to prompt after saving opens
+    ' the e-mail dialog for the saved voucher, as Alt+E does.
+    Private Sub EMailAfterSave(ByVal VchCode As Long)
+        If Not VchSer.SendEMail Then Exit Sub
+        Dim P As ConfigurationInfo.udtConfigPrtEMailInfo = VchSer.udtConfigPrtEMail
+        Dim Prompt() As Boolean = {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}
+        Dim Fmt() As Double = {P.FormatName1, P.FormatName2, P.FormatName3, P.FormatName4, P.FormatName5}
+        For K As Integer = 0 To Math.Min(P.NoOfFormat, 5) - 1
+            If Not Prompt(K) Then Continue For
+            frmVchPrint.SendMailOnly = True
+            frmVchPrint.FormatNumber_Pos = K
+            frmVchPrint.lblTitle.Text = "Select Voucher to Email"
+            frmVchPrint.lblInvAcc.Visible = True
+            frmVchPrint.PrintTypeInvAcc = 3
+            frmVchPrint.VchType = InventryVchtype
+            frmVchPrint.SeriesCode = tmpSeriescode
+            frmVchPrint.VchCode = VchCode
+            frmVchPrint.FormatCode = Fmt(K)
+            frmVchPrint.ShowDialog(Me)
+            frmVchPrint.Dispose()
+        Next
+    End Sub
 End Class

@@ -205,6 +205,7 @@ Partial Public Class frmInventryVch
         SaveOptFld(VchCode)
         If WithConsumed Then SaveData.SaveInvVoucherConsumed(vchData, InventryVchtype, VchCode)
         PrintAfterSave(VchCode)
+        EMailAfterSave(VchCode)
         EWayEInvAfterSave(VchCode)
         If ModVchCode > 0 Then
             Me.Close()

@@ -145,15 +145,16 @@ Partial Public Class frmConfigInvFormat
         MasterDetails.B19 = GlobalConstant.MasterYesNo2TrueFalse(txtEnableSubHeader.TextBox1.Text)
         MasterDetails.B21 = GlobalConstant.MasterYesNo2TrueFalse(txtAutoMatic.Text)
         'print Title
-        MasterDetails.P1 = txtHeaderSetting.Text
-        MasterDetails.P2 = txtSubHeader.Text
-        MasterDetails.P3 = txtItemDetails.Text
-        MasterDetails.P4 = txtGrandTotal.Text
-        MasterDetails.P5 = txtSubTotal.Text
-        MasterDetails.P6 = txtCarryOver.Text
-        MasterDetails.P7 = txtBillSundry.Text
-        MasterDetails.P8 = txtBroughtDown.Text
-        MasterDetails.P9 = txtFooterSetting.Text
+        ' Each section keeps its lines ended by vbCrLf, as the print engine splits them (a box's Text may end them with vbLf).
+        MasterDetails.P1 = Join(txtHeaderSetting.Lines, vbCrLf)
+        MasterDetails.P2 = Join(txtSubHeader.Lines, vbCrLf)
+        MasterDetails.P3 = Join(txtItemDetails.Lines, vbCrLf)
+        MasterDetails.P4 = Join(txtGrandTotal.Lines, vbCrLf)
+        MasterDetails.P5 = Join(txtSubTotal.Lines, vbCrLf)
+        MasterDetails.P6 = Join(txtCarryOver.Lines, vbCrLf)
+        MasterDetails.P7 = Join(txtBillSundry.Lines, vbCrLf)
+        MasterDetails.P8 = Join(txtBroughtDown.Lines, vbCrLf)
+        MasterDetails.P9 = Join(txtFooterSetting.Lines, vbCrLf)
         ' P10 comes from the form-level field, not from a control on this screen.
         MasterDetails.P10 = InvPrinterConfiguration
         ' Only a value of 1 saves under 105. Any other value saves under 106, including 0 when the

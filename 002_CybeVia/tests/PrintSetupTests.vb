@@ -121,6 +121,32 @@ Public Class PrintSetupTests
         End Try
     End Sub
 
+    ' A header typed on two lines in the designer (here the box ends a typed line with vbLf) is saved as the two lines
+    ' the print engine splits it into (vbCrLf).
+    <Fact>
+    Public Sub LayoutDesigner_HeaderOfTwoLines_IsSavedAsTwoPrintLines()
+        TestCompany.Open()
+        Try
+            Dim Code As Long
+            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
+                F.Show()
+                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
+                F.txtFormatName.TextBox1.Text = "PST Lines"
+                Run(F, "cmdAdd_Click")
+                Code = F.FormatTV.SelectedNode.Tag
+            End Using
+            Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
+                D.Show()
+                D.txtHeaderSetting.Text = "{Party_Name,25,L}" & vbLf & "{Voucher_Number,10,L}"
+                Run(D, "cmdSave_Click")
+            End Using
+            Dim P1 As String = GlobalConstant.KP_Query("select P1 from Master1 where Code = ?", 1, Code).Fields("P1").Value & ""
+            Assert.Equal({"{Party_Name,25,L}", "{Voucher_Number,10,L}"}, Split(P1, vbCrLf))
+        Finally
+            GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Lines'", 1)
+        End Try
+    End Sub
+
     ' A sale's print dialog, as Alt+P opens it, offers the Invoice / Accounts choice; Accounts Vch. lists the sale's
     ' type-106 formats (the Standard one, 1372).
     <Fact>

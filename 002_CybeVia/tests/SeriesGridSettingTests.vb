@@ -54,6 +54,7 @@ Public Class SeriesGridSettingTests
         Finally
             TestCompany.Exec("Delete From GridSetting Where SeriesCode = " & Code)
             TestCompany.Exec("Delete From SeriesConfig Where Code = " & Code)
+            TestCompany.Exec("Delete From SeriesConfig2 Where Code = " & Code)
             TestCompany.Exec("Delete From Master1 Where Code = " & Code)
         End Try
     End Sub

@@ -1850,6 +1850,7 @@ Partial Class frmConfigInvRegFormat
         Me.Controls.Add(Me.cmdSave)
         Me.Controls.Add(Me.cmdPrev)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
         Me.Name = "frmConfigInvRegFormat"
         Me.Text = "frmConfigInvRegFormat"
         Me.TabSubHeader.ResumeLayout(False)

@@ -38,11 +38,11 @@ Partial Public Class frmConfigInvRegFormat
         Dim IsOn As Func(Of Object, Boolean) = Function(v) Val(v & "") <> 0 Or UCase(v & "") = "TRUE"
         Dim Nums() As Object = {"V2", txtLineHeader, "V3", txtLineBody, "V4", txtLineFooter, "V6", txtNoOfDoc, "V7", txtMaximumEntries, "V8", txtLineSkipTop, "V14", txtLineSubHeader}
         For I As Integer = 0 To UBound(Nums) Step 2
-            Nums(I + 1).TextBox1.Text = Val(Rs.Fields(Nums(I)).Value & "")
+            CType(Nums(I + 1), KPTextBox).TextBox1.Text = Val(Rs.Fields(Nums(I)).Value & "")
         Next
         Dim Flags() As Object = {"B1", txtFullBodySpc, "B2", txtEjectInvoice, "B4", txtSetPrintConfig, "B5", txtDoubleBody, "B6", txtOuterBox, "B7", txtFooterLastPage, "B8", txtZeroAmtBS, "B9", txtPrintNonBS, "B10", txtItmGrpBody, "B14", txtResetEachGrp, "B16", txtLandScape, "B17", txtZeroAmtLine, "B18", txtSubHMultiPage, "B19", txtEnableSubHeader}
         For I As Integer = 0 To UBound(Flags) Step 2
-            Flags(I + 1).TextBox1.Text = MasterTrueFalse2YesNo(IsOn(Rs.Fields(Flags(I)).Value))
+            CType(Flags(I + 1), KPTextBox).TextBox1.Text = MasterTrueFalse2YesNo(IsOn(Rs.Fields(Flags(I)).Value))
         Next
         txtAutoMatic.Text = MasterTrueFalse2YesNo(IsOn(Rs.Fields("B21").Value))
         Dim Layouts() As Control = {txtHeaderSetting, txtSubHeader, txtItemDetails, txtGrandTotal, txtSubTotal, txtCarryOver, txtBillSundry, txtBroughtDown, txtFooterSetting}

@@ -40,7 +40,7 @@ Partial Public Class frmConfigInvRegFormat
         gfx.DrawRectangle(pen, 10, 10, Width - 20, Height - 20)
         DEFAULT_RIGHT = Width - 10
 
-        Dim Templines() As String = Split(txtHeaderSetting.Text, vbNewLine)
+        Dim Templines() As String = txtHeaderSetting.Lines
 
         txtPageCoding.Text = ""
 
@@ -63,7 +63,7 @@ Partial Public Class frmConfigInvRegFormat
         End If
         Templines = Nothing
 
-        Templines = Split(txtItemDetails.Text, vbNewLine)
+        Templines = txtItemDetails.Lines
 
         If txtItemDetails.Lines.Count > Val(txtLineBody.TextBox1.Text) Then
 
@@ -83,11 +83,11 @@ Partial Public Class frmConfigInvRegFormat
             Next
 
         End If
-        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & txtGrandTotal.Text
-        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & txtSubTotal.Text
-        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & txtBillSundry.Text
+        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtGrandTotal.Lines, vbNewLine)
+        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtSubTotal.Lines, vbNewLine)
+        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtBillSundry.Lines, vbNewLine)
         Templines = Nothing
-        Templines = Split(txtFooterSetting.Text, vbNewLine)
+        Templines = txtFooterSetting.Lines
 
 
         If txtFooterSetting.Lines.Count > Val(txtLineFooter.TextBox1.Text) Then

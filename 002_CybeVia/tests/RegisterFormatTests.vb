@@ -52,4 +52,26 @@ Public Class RegisterFormatTests
             DropFormat()
         End Try
     End Sub
+
+    ' A header typed on two lines (here the box ends a typed line with vbLf): Save And Preview stores it as the two lines
+    ' the print engine splits it into (vbCrLf), and the preview prints it on two rows.
+    <Fact>
+    Public Sub RegisterDesigner_HeaderOfTwoLines_IsSavedAndPrintedAsTwoLines()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        Try
+            Dim Code As Long = NewFormat()
+            Using D As New CybeVia.frmConfigInvRegFormat With {.ModMasterCode = Code}
+                D.Show()
+                D.txtHeaderSetting.Text = "{TEXT,FIRSTLINE,12,L}" & vbLf & "{TEXT,SECONDLINE,12,L}"
+                D.GetType().GetMethod("cmdSavePrev_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(D, {D, EventArgs.Empty})
+                Assert.Equal({"{TEXT,FIRSTLINE,12,L}", "{TEXT,SECONDLINE,12,L}"}, Split(D.txtPageCoding.Text, vbNewLine).Take(2).ToArray())
+            End Using
+            Dim P1 As String = GlobalConstant.KP_Query("select P1 from Master1 where Code = ?", 1, Code).Fields("P1").Value & ""
+            Assert.Equal({"{TEXT,FIRSTLINE,12,L}", "{TEXT,SECONDLINE,12,L}"}, Split(P1, vbCrLf))
+        Finally
+            DropFormat()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "KPG.pdf"))   ' the preview's page
+        End Try
+    End Sub
 End Class

@@ -115,7 +115,8 @@ Public Class KPListDefault
             e.Handled = True
             ListBox1.Visible = False : Me.Height = TextBox1.Height + 2
             RaiseEvent Text_Validate(sender, e)
-            SendKeys.Send("{TAB}")
+            ' Enter goes on to the next box, unless the host's Text_KeyDown or Text_Validate has moved the cursor on itself.
+            If TextBox1.Focused Then SendKeys.Send("{TAB}")
         ElseIf TextListDefLocke = TextListDefLock.LockTrue Then
             e.Handled = True
         ElseIf LoadListOnly And Not Char.IsControl(e.KeyChar) Then

@@ -18,21 +18,7 @@ Partial Public Class frmInventryVch
     Private Sub PrintAfterSave(ByVal VchCode As Long)
         If Not VchSer.PrintSalesInv Then Exit Sub
         Dim P As MasterStuctures.udtConfigPrintOption = LoadVchSeries(tmpSeriescode).udtConfigPrintOpt
-        Dim Prompt() As Boolean = {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}
-        Dim Fmt() As String = {P.FormatName1, P.FormatName2, P.FormatName3, P.FormatName4, P.FormatName5}
-        For K As Integer = 0 To Math.Min(Val(P.NoOfFormat), 5) - 1
-            If Not Prompt(K) Then Continue For
-            frmVchPrint.FormatNumber_Pos = K
-            frmVchPrint.lblTitle.Text = "Select Voucher to Print"
-            frmVchPrint.lblInvAcc.Visible = True
-            frmVchPrint.PrintTypeInvAcc = 3
-            frmVchPrint.VchType = InventryVchtype
-            frmVchPrint.SeriesCode = tmpSeriescode
-            frmVchPrint.VchCode = VchCode
-            frmVchPrint.FormatCode = Val(Fmt(K))
-            frmVchPrint.ShowDialog(Me)
-            frmVchPrint.Dispose()
-        Next
+        VchPrintAfterSave(VchCode, False, Val(P.NoOfFormat), {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}, {Val(P.FormatName1), Val(P.FormatName2), Val(P.FormatName3), Val(P.FormatName4), Val(P.FormatName5)})
     End Sub
 
     ' After a save, with the series' Send E-Mail After Saving on, each e-mail format of the series set to prompt after saving opens
@@ -40,13 +26,16 @@ Partial Public Class frmInventryVch
     Private Sub EMailAfterSave(ByVal VchCode As Long)
         If Not VchSer.SendEMail Then Exit Sub
         Dim P As ConfigurationInfo.udtConfigPrtEMailInfo = VchSer.udtConfigPrtEMail
-        Dim Prompt() As Boolean = {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}
-        Dim Fmt() As Double = {P.FormatName1, P.FormatName2, P.FormatName3, P.FormatName4, P.FormatName5}
-        For K As Integer = 0 To Math.Min(P.NoOfFormat, 5) - 1
+        VchPrintAfterSave(VchCode, True, P.NoOfFormat, {P.PromptAftSave1, P.PromptAftSave2, P.PromptAftSave3, P.PromptAftSave4, P.PromptAftSave5}, {P.FormatName1, P.FormatName2, P.FormatName3, P.FormatName4, P.FormatName5})
+    End Sub
+
+    ' The voucher print dialog (MailOnly: its e-mail) for the saved voucher, once for each of the first NoOfFormat formats whose prompt is on.
+    Private Sub VchPrintAfterSave(ByVal VchCode As Long, ByVal MailOnly As Boolean, ByVal NoOfFormat As Integer, ByVal Prompt() As Boolean, ByVal Fmt() As Double)
+        For K As Integer = 0 To Math.Min(NoOfFormat, 5) - 1
             If Not Prompt(K) Then Continue For
-            frmVchPrint.SendMailOnly = True
+            frmVchPrint.SendMailOnly = MailOnly
             frmVchPrint.FormatNumber_Pos = K
-            frmVchPrint.lblTitle.Text = "Select Voucher to Email"
+            frmVchPrint.lblTitle.Text = If(MailOnly, "Select Voucher to Email", "Select Voucher to Print")
             frmVchPrint.lblInvAcc.Visible = True
             frmVchPrint.PrintTypeInvAcc = 3
             frmVchPrint.VchType = InventryVchtype

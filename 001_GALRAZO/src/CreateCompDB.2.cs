@@ -106,7 +106,7 @@ namespace GALRAZO
 			"1 SeriesSideWays(code LONG,srno LONG,caption,particular,sidewaytype LONG)",
 			"1 Setting(SrNo LONG,EditionType LONG,Name,NodeID LONG,TagName)",
 			"1 Settlement(Vchcode LONG,Card10Acc DOUBLE,Card10Amt DOUBLE,Card1Acc DOUBLE,CARD1AMT DOUBLE,Card2Acc DOUBLE,CARD2AMT DOUBLE,Card3Acc DOUBLE,CARD3AMT DOUBLE,Card4Acc DOUBLE,Card4Amt DOUBLE,Card5Acc DOUBLE,Card5Amt DOUBLE,Card6Acc DOUBLE,Card6Amt DOUBLE,Card7Acc DOUBLE,Card7Amt DOUBLE,Card8Acc DOUBLE,Card8Amt DOUBLE,Card9Acc DOUBLE,Card9Amt DOUBLE,CashAcc DOUBLE,CASHAMT DOUBLE,ChequeAcc DOUBLE,CHEQUEAMT DOUBLE,PartyAcc DOUBLE,PARTYAMT DOUBLE)",
-			"1 StandardPrintSetting(code LONG,Type LONG,B1..79 YESNO,t1..80,V1..77 DOUBLE)",
+			"1 StandardPrintSetting(code LONG,Type LONG,Vchtype LONG,B1..79 YESNO,t1..80,V1..77 DOUBLE)",
 			"1 Stock_Purchaseorder_Details(LengthPcs DOUBLE,OrderQty DOUBLE,Reed_Mtrs DOUBLE)",
 			"1 TCS(RefCode LONG,srno LONG,VchCode LONG,VchType LONG,BSRCode LONG,CategoryCode LONG,ChallanNo LONG,ChequeDate DATETIME,ChequeNo LONG,DateOfCredit DATETIME,EntryDate DATETIME,FormID,Interest,LowerRate DOUBLE,Method,OtherAmt DOUBLE,Quarter,Reason,RecType LONG,RefNo LONG,SubCategoryCode LONG,SurchargeAmt DOUBLE,SurchargeRate DOUBLE,TCSAmt DOUBLE,TCSRate DOUBLE,VchAmt DOUBLE,MasterCode1..2 DOUBLE)",
 			"1 TDS(vchcode LONG,FormID,Mastercode1..2 DOUBLE)",

@@ -160,4 +160,29 @@ Public Class PrintSetupTests
             Assert.Equal(1372L, GlobalConstant.C_MS.MasterName2Code(F.txtFormat.TextControl, 106, 9))
         End Using
     End Sub
+
+    ' Standard Voucher Setting > Sales (frmAccStdPrintDesign, format 1372): Print Narration (B34) turned and saved is
+    ' shown so when the setting is opened again.
+    <Fact>
+    Public Sub StandardVoucherSetting_Sales_KeepsASavedSwitch()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("create table PST_KeepVch as select * from StandardPrintSetting where [code] = 1372", 1)
+        Try
+            Dim Turned As String
+            Using F As New CybeVia.frmAccStdPrintDesign With {.tmpVchType = 9, .ModMasterCode = 1372, .MasterType = 106, .PrintingTypeInvAccount = 1}
+                F.Show()
+                Turned = If(F.KpTextBox1.TextBox1.Text = "Y", "N", "Y")
+                F.KpTextBox1.TextBox1.Text = Turned
+                Run(F, "CmdSave_Click")
+            End Using
+            Using F As New CybeVia.frmAccStdPrintDesign With {.tmpVchType = 9, .ModMasterCode = 1372, .MasterType = 106, .PrintingTypeInvAccount = 1}
+                F.Show()
+                Assert.Equal(Turned, F.KpTextBox1.TextBox1.Text)
+            End Using
+        Finally
+            GlobalConstant.KP_Query("delete from StandardPrintSetting where [code] = 1372", 1)
+            GlobalConstant.KP_Query("insert into StandardPrintSetting select * from PST_KeepVch", 1)
+            GlobalConstant.KP_Query("drop table PST_KeepVch", 1)
+        End Try
+    End Sub
 End Class

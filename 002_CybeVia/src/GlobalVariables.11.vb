@@ -78,8 +78,9 @@ Partial Module GlobalVariables
     End Sub
 
     ''' <summary>
-    ''' Print preview of format P_Code (master type P_MastType, voucher type P_VchType) with sample
-    ''' values in place of a voucher's, through FrmPrintingPreview.
+    ''' Print preview of format P_Code (master type P_MastType, voucher type P_VchType) on the latest
+    ''' saved voucher of that type, as its print looks, through FrmPrintingPreview; with none yet, the
+    ''' format's sample values.
     ''' </summary>
     Public Sub PreviewPrintFormat(ByVal Owner As Form, ByVal P_Code As Long, ByVal P_MastType As Integer, ByVal P_VchType As Integer)
         C_CI.SetPrintFormatCode(P_Code, "1")
@@ -90,10 +91,9 @@ Partial Module GlobalVariables
         Frm.P_FormatName = C_MS.MasterCode2Name(P_Code)
         Frm.MastType = P_MastType
         Frm.VchType = P_VchType
-        Frm.VchCode = 0
+        Frm.VchCode = Val(GlobalConstant.KP_Query("Select Max(VchCode) From Tran1 Where VchType = ?", 1, P_VchType).Fields(0).Value & "")
         Frm.Copies = 1
         Frm.PrintCopyTitle = 1
-        Frm.P_Preview = True
         Frm.ShowDialog(Owner)
         Frm.Dispose()
     End Sub

@@ -1,0 +1,50 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Standard Document Setting > Sales > Preview (frmStandardPrintDesign, format 1321) previews the Standard format on the
+' latest saved sale, each of its lines as its print has them; on a type with no voucher yet (Gate Pass In, format 1334)
+' it previews the format alone.
+Public Class StandardPreviewTests
+    ' Preview on the designer of format Code for voucher type VchType: the voucher and the page text it was shown with.
+    Private Shared Function Preview(Code As Long, VchType As Integer) As Tuple(Of Long, String)
+        Dim Shown As Tuple(Of Long, String) = Nothing
+        Using F As New CybeVia.frmStandardPrintDesign With {.tmpVchType = VchType, .ModMasterCode = Code, .MasterType = 105, .PrintingTypeInvAccount = 1}, T As New Timer With {.Interval = 200}
+            F.Show()
+            AddHandler T.Tick, Sub()
+                                   For Each P As CybeVia.FrmPrintingPreview In Application.OpenForms.OfType(Of CybeVia.FrmPrintingPreview)()
+                                       Shown = Tuple.Create(P.VchCode, CStr(GetType(CybeVia.FrmPrintingPreview).GetField("txtFinalPrinting", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(P)))
+                                   Next
+                                   Application.OpenForms.Cast(Of Form).LastOrDefault(Function(o) o.Modal)?.Close()
+                               End Sub
+            T.Start()
+            GetType(CybeVia.frmStandardPrintDesign).GetMethod("cmdPreview_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        End Using
+        Return Shown
+    End Function
+
+    <Fact>
+    Public Sub StandardDocumentSetting_Preview_ShowsTheLatestVoucherOfItsType()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Preview Pen", .MCName = 201}, Nothing, Nothing)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 12), .Vchno = "PV1", .Party = 1083, .MatCent = 201, .SalePurType = "1183"}
+        Vch.GridInfo = {1, 2}.Select(Function(N) New InventryVoucherUDT.TranInvBodyDetails With {.ItemCode = GlobalConstant.C_MS.MasterName2Code("Preview Pen", 6, 0), .SrNo = N, .MatCentCode = 201, .MainQty = N, .ListPriceMU = 10, .NetAmt = N * 10}).ToArray()
+        Dim Sale As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "PVSA", Date.MinValue, False, False)
+        ' Preview stores the setting on screen first; the stored settings are put back after.
+        GlobalConstant.KP_Query("create table SPV_Keep as select * from StandardPrintSetting where [code] in (1321, 1334)", 1)
+        Try
+            Dim Shown As Tuple(Of Long, String) = Preview(1321, 9)
+            Assert.Equal(Sale, Shown.Item1)
+            Assert.Contains("{NewCreate_SrNo,2}", Shown.Item2)
+            Assert.Equal(0, Preview(1334, 28).Item1)
+        Finally
+            CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
+            GlobalConstant.KP_Query("delete from StandardPrintSetting where [code] in (1321, 1334)", 1)
+            GlobalConstant.KP_Query("insert into StandardPrintSetting select * from SPV_Keep", 1)
+            GlobalConstant.KP_Query("drop table SPV_Keep", 1)
+        End Try
+    End Sub
+End Class

@@ -109,5 +109,6 @@ Partial Public Class frmVchPrint
         PictureBox1.Enabled = True
         CmdPreviewDotNet.Enabled = True
         CmdPrint.Enabled = True
+        If FmtCode <> 0 Then CmdPrint.Focus() ' under Mono no control has the keys once the print window closes
     End Sub
 End Class

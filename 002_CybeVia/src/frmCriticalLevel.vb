@@ -287,7 +287,8 @@ Public Class frmCriticalLevel
         If e.KeyCode = Keys.Enter Then
             EnterKey_NotValid = True
             EnterKey_GridList = True
-            ' Stops the Enter from also reaching the list's text box.
+            ' Stops the Enter from also reaching the list's text box, whose Enter sends a Tab on (a second move, to Max); no
+            ' DoEvents in this handler, which would hand the box that Enter's character before the suppression holds.
             e.SuppressKeyPress = True
             ListMC.TextBox1.Text = ListMC.ListBox1.Text
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(0)
@@ -306,7 +307,6 @@ Public Class frmCriticalLevel
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             End If
-            Application.DoEvents()
         End If
     End Sub
 

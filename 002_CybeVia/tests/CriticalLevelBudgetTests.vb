@@ -65,4 +65,30 @@ Public Class CriticalLevelBudgetTests
         ' Budget 1200 against the 500 moved: 700 left.
         Assert.Equal({"Budget Acc", "1200.00", "500.00", "700.00"}, Report("Budgetvariance").Find(Function(r) r(0) = "Budget Acc"))
     End Sub
+
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XSetInputFocus(Display As IntPtr, Window As IntPtr, RevertTo As Integer, Time As IntPtr) As Integer
+    End Function
+
+    ' In the levels grid a store typed as M and taken with Enter from the store list leaves the cursor on its Min level.
+    <Fact>
+    Public Sub StorePickedWithEnter_CursorLandsOnTheMinimumLevel()
+        TestCompany.Open()
+        Dim Kept As CybeVia.ItemCriticalInfo() = CybeVia.udtMasterItemCriticalDetails
+        CybeVia.udtMasterItemCriticalDetails = New CybeVia.ItemCriticalInfo(999) {}
+        Dim Pump As Action = Sub()
+                                 For I As Integer = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                             End Sub
+        Using F As New CybeVia.frmCriticalLevel
+            F.Show()
+            ' Keys go to the active window, which under Xvfb no window manager sets.
+            Dim X11 As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
+            XSetInputFocus(CType(X11.GetField("DisplayHandle", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), IntPtr), F.Handle, 2, IntPtr.Zero)
+            F.KpGridW1.Grid.Focus() : Pump()
+            SendKeys.SendWait("M") : Pump()
+            SendKeys.SendWait("{ENTER}") : Pump()
+            Assert.Equal({"Main Store", "1"}, {CStr(F.KpGridW1.Grid.Rows(0).Cells(0).Value), F.KpGridW1.Grid.CurrentCell.ColumnIndex.ToString()})
+        End Using
+        CybeVia.udtMasterItemCriticalDetails = Kept
+    End Sub
 End Class

@@ -198,6 +198,7 @@ Public Class frmCriticalLevel
             ListMC.Visible = True
             ListMC.Focus()
             ListMC.TextBox1.Text = e.KeyChar
+            ListMC.ListBox1.SelectedIndex = ListMC.ListBox1.FindString(e.KeyChar)
             ListMC.TextBox1.SelectionStart = 1
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = 2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
             ' Level cells only open the number editor once the row has a center.

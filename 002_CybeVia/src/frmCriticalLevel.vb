@@ -198,6 +198,7 @@ Public Class frmCriticalLevel
             ListMC.Visible = True
             ListMC.Focus()
             ListMC.TextBox1.Text = e.KeyChar
+            ListMC.ListBox1.SelectedIndex = ListMC.ListBox1.FindString(e.KeyChar)
             ListMC.TextBox1.SelectionStart = 1
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = 2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
             ' Level cells only open the number editor once the row has a center.
@@ -287,7 +288,8 @@ Public Class frmCriticalLevel
         If e.KeyCode = Keys.Enter Then
             EnterKey_NotValid = True
             EnterKey_GridList = True
-            ' Stops the Enter from also reaching the list's text box.
+            ' Stops the Enter from also reaching the list's text box, whose Enter sends a Tab on (a second move, to Max); no
+            ' DoEvents in this handler, which would hand the box that Enter's character before the suppression holds.
             e.SuppressKeyPress = True
             ListMC.TextBox1.Text = ListMC.ListBox1.Text
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(0)
@@ -306,7 +308,6 @@ Public Class frmCriticalLevel
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             End If
-            Application.DoEvents()
         End If
     End Sub
 

@@ -1,6 +1,102 @@
 Partial Public Class frmConfigInvFormat
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The header: the company, the voucher's number and date and the party, 96 wide like the
+    ''' amount in words, then one caption row over the item row of BtnItems. The print engine does
+    ''' not split the header by tax variant, so the captions take the first variant's widths,
+    ''' 4+49+9+21+8+22+23 = 136, or the type-30 row's, 4+27+8+8+7+13+13+13 = 93.
+    ''' </summary>
+    Private Sub BtnDefHdr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDefHdr.Click
+        Dim tempText As String = ""
+        tempText = "{FONT_ON,Tahoma,12}" & _
+                    "{BOLD_ON}" & _
+                    "{Company_Name,96,C}" & _
+                    "{BOLD_OFF}" & _
+                    "{FONT_OFF}" & vbCrLf
+        tempText = tempText & _
+                    "{FONT_ON,Tahoma,9}" & _
+                    "{Company_Add_Line,96,C}" & vbCrLf
+        tempText = tempText & _
+                    "{FONT_ON,Tahoma,9}" & _
+                    "{TEXT,GSTIN :,48,R}" & _
+                    "{BLANK_SPACE,1}" & _
+                    "{Company_GST_Number,47,L}" & _
+                    "{HORIZ_LINE_FULL}" & vbCrLf
+        tempText = tempText & _
+                    "{FONT_ON,Tahoma,9}" & _
+                    "{TEXT,No. :,10,L}" & _
+                    "{BOLD_ON}" & _
+                    "{Voucher_Number,38,L}" & _
+                    "{BOLD_OFF}" & _
+                    "{TEXT,Date :,10,L}" & _
+                    "{BOLD_ON}" & _
+                    "{Voucher_Date,38,L}" & _
+                    "{BOLD_OFF}" & vbCrLf
+        tempText = tempText & _
+                    "{FONT_ON,Tahoma,9}" & _
+                    "{TEXT,Party :,10,L}" & _
+                    "{BOLD_ON}" & _
+                    "{Party_Name,86,L}" & _
+                    "{BOLD_OFF}" & vbCrLf
+        tempText = tempText & _
+                    "{FONT_ON,Tahoma,9}" & _
+                    "{TEXT,Address :,10,L}" & _
+                    "{Party_Add_Line,86,L}" & vbCrLf
+        tempText = tempText & _
+                    "{FONT_ON,Tahoma,9}" & _
+                    "{TEXT,GSTIN :,10,L}" & _
+                    "{Party_GSTNo,86,L}" & _
+                    "{HORIZ_LINE_FULL}" & vbCrLf
+        If tmpVchType = 30 Then
+            tempText = tempText & _
+                        "{FONT_ON,Tahoma,10}" & _
+                        "{BOLD_ON}" & _
+                        "{TEXT,S.N.,4,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Description of Item,27,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Qty.,8,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Unit,8,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Wastage,7,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Working Area,13,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Worker,13,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Machine,13,L}" & _
+                        "{HORIZ_LINE_FULL}" & _
+                        "{BOLD_OFF}" & _
+                        "{FONT_OFF}" & vbCrLf
+        Else
+            tempText = tempText & _
+                        "{FONT_ON,Tahoma,7}" & _
+                        "{BOLD_ON}" & _
+                        "{TEXT,S.N.,4,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Description of Item,49,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,HSN,9,C}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Qty.,21,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Unit,8,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Price,22,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Amount,23,R}" & _
+                        "{HORIZ_LINE_FULL}" & _
+                        "{BOLD_OFF}" & _
+                        "{FONT_OFF}" & vbCrLf
+        End If
+        txtHeaderSetting.Text = tempText
+        ' A new format prints no header lines until Page Setting gives it some; the default's
+        ' lines are made to print.
+        If Val(txtLineHeader.TextBox1.Text) < txtHeaderSetting.Lines.Count Then txtLineHeader.TextBox1.Text = txtHeaderSetting.Lines.Count
+    End Sub
+
     Private Sub BtnItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnItems.Click
         Dim tempText As String = ""
         If tmpVchType = 30 Then

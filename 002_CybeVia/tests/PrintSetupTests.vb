@@ -160,4 +160,48 @@ Public Class PrintSetupTests
             Assert.Equal(1372L, GlobalConstant.C_MS.MasterName2Code(F.txtFormat.TextControl, 106, 9))
         End Using
     End Sub
+
+    ' Header > Load Default in the designer fills the header box; saved, the print engine's page of a sale in that format
+    ' heads it with the company, the sale's number and date and its party (its fields filled as the engine fills them),
+    ' and the item captions at the widths of the item row Load Default gives the body.
+    <Fact>
+    Public Sub LayoutDesigner_HeaderLoadDefault_PrintsTheCompanyTheSaleAndItsParty()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic, Sale As Long = 0
+        Try
+            Dim Code As Long
+            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
+                F.Show()
+                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
+                F.txtFormatName.TextBox1.Text = "PST Header"
+                Run(F, "cmdAdd_Click")
+                Code = F.FormatTV.SelectedNode.Tag
+            End Using
+            Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
+                D.Show()
+                D.TabControl1.SelectedTab = D.TabHeader
+                D.BtnDefHdr.PerformClick()
+                Run(D, "BtnItems_Click")
+                Dim Widths = Function(Row As String) String.Join(" ", Text.RegularExpressions.Regex.Matches(Row, ",(\d+),[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Groups(1).Value))
+                Assert.Equal(Widths(D.txtItemDetails.Lines(0)), Widths(D.txtHeaderSetting.Lines.Last(Function(L) L <> "")))
+                Run(D, "cmdSave_Click")
+            End Using
+            Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = Nothing
+            Vch.SeriesCode = 258 : Vch.VchDate = New Date(2024, 4, 19) : Vch.Vchno = "79".PadLeft(20, " "c) : Vch.Party = 1083 : Vch.VchAmount = 0
+            Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+            Sale = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
+            Using P As New CybeVia.FrmPrintingPreview With {.VchCode = Sale, .VchType = 9, .MasterFormatCode = Code, .MastType = 105}
+                P.GetType().GetMethod("RenderPages", Flags).Invoke(P, Nothing)
+                Dim Page As String = P.GetType().GetField("txtFinalPrinting", Flags).GetValue(P)
+                Dim Head As String = Text.RegularExpressions.Regex.Replace(Page.Substring(0, Page.IndexOf("{TEXT,Amount,")), "\{(\w+),\d+,[LRC]\}", Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 0L)))
+                For Each Shown As String In {GlobalConstant.KP_Query("Select Name From CompanyInfo", 0).Fields(0).Value & "", "79", "19-04-2024", "Cash", "{TEXT,S.N.,4,L}"}
+                    Assert.Contains(Shown, Head)
+                Next
+            End Using
+        Finally
+            If Sale > 0 Then CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
+            GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Header'", 1)
+        End Try
+    End Sub
 End Class

@@ -26,7 +26,7 @@ namespace GALRAZO
 
 		private long PrintFormatCode;
 		private string PrintTitleNo;
-		private int PrintCopyNumber, PrintPageNumber, PrintTotalPages, PageNumber;
+		internal int PrintCopyNumber, PrintPageNumber, PrintTotalPages, PageNumber;
 
 		// SysConnString is the company database (db.dds), CompConnString the financial year database,
 		// Model "Acc_Model" or "SQL_Model". Both connections are (re)opened on the strings given.

@@ -92,10 +92,17 @@ namespace GALRAZO
         public string Item_IGST_Amount(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V15");
         public string Item_CGST_Amount(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V16");
         public string Item_SGST_Amount(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V17");
+        public string IGST_Perc(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V12");
+        public string CGST_Perc(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V13");
+        public string SGST_UTGST_Perc(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V14");
+        // The line's price per main unit after its discounts and markups (NetPriceMU).
+        public string Nett_Price_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V52");
         public string Item_Amount(long TMPVCHCODE, long TMPSRNO) => Line(TMPVCHCODE, TMPSRNO, "#t.V11");
 
         public string Item_Grand_Total(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V11)");
         public string Quantity_Grand_Total_Main_Unit(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V1)");
+        // The main unit of the quantity total: the lines' unit where they share one.
+        public string Unit_Total_Main(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "@iif(min(t.V4) = max(t.V4), min(t.V4), null)");
         public string Total_No_of_Items(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "count(*)");
         public string Taxable_Value_Invoice(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V45)");
         public string IGST_Value_Invoice(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V15)");
@@ -108,6 +115,11 @@ namespace GALRAZO
         public string BS_Alias(long TMPVCHCODE, long TMPSRNO) => Sundry(TMPVCHCODE, TMPSRNO, "s.Alias");
         public string BS_Percentage(long TMPVCHCODE, long TMPSRNO) => Sundry(TMPVCHCODE, TMPSRNO, "#t.V7");
         public string BS_Amount(long TMPVCHCODE, long TMPSRNO) => Sundry(TMPVCHCODE, TMPSRNO, "#abs(t.V3)");
+        // "@" before the rate of a sundry fed at one.
+        public string At_The_Rate(long TMPVCHCODE, long TMPSRNO) => Sundry(TMPVCHCODE, TMPSRNO, "iif(t.V7 = 0, null, '@')");
+        // The page a carried total goes on to and the one a brought total comes from (the page being printed, CurrentPrintPageNumber).
+        public string Next_Page_No(long TMPVCHCODE, long TMPSRNO) => (GlobalConstant.C_CI.PrintPageNumber + 1).ToString();
+        public string Previous_Page_No(long TMPVCHCODE, long TMPSRNO) => (GlobalConstant.C_CI.PrintPageNumber - 1).ToString();
 
         // The voucher's transport and e-way bill row r (VchTransport, as the transport dialog keeps it with the voucher).
         private static string TransportRow(long VchCode, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from VchTransport as r where r.vchcode = ?", 1, VchCode), 1, Columns);
@@ -179,6 +191,11 @@ namespace GALRAZO
         public string Vch_Notes10(long TMPVCHCODE, long TMPSRNO) => "";
         public string Org_Purchase_BillNo(long TMPVCHCODE, long TMPSRNO) => "";
         public string Org_Purchase_BillDate(long TMPVCHCODE, long TMPSRNO) => "";
+        // Nor a work order line's wastage, working area, worker or machine.
+        public string Voucher_Item_Wastage(long TMPVCHCODE, long TMPSRNO) => "";
+        public string Voucher_Item_WorkingArea(long TMPVCHCODE, long TMPSRNO) => "";
+        public string Voucher_Item_Worker(long TMPVCHCODE, long TMPSRNO) => "";
+        public string Voucher_Item_Machine(long TMPVCHCODE, long TMPSRNO) => "";
 
         public string Amount_Grand_Total_In_Words_Line1(long TMPVCHCODE, long TMPSRNO, long TempChar = 300) => Amount_In_Words_Line1(TMPVCHCODE, TMPSRNO, TempChar);
         public string Cess_Value_Invoice(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V58)");

@@ -47,18 +47,32 @@ Partial Public Class FrmPrintingPreview
         If Rs.EOF Then Return False
         PageHeader_Format = Rs.Fields("P1").Value & "" : PageHeader_Lines = Val(Rs.Fields("V2").Value & "")
         PageSubHeader_Lines = Split(Rs.Fields("P2").Value & "", vbCrLf).Length
-        PageBodyItems_Format = Rs.Fields("P3").Value & "" : PageBody_Lines = Val(Rs.Fields("V3").Value & "")
+        PageBodyItems_Format = TaxVariant(Rs.Fields("P3").Value & "") : PageBody_Lines = Val(Rs.Fields("V3").Value & "")
         PageSkipTopLines = Val(Rs.Fields("V8").Value & "")
-        PageBodyGrandT_Format = Rs.Fields("P4").Value & "" : PageBodyGrandT_Lines = Split(PageBodyGrandT_Format, vbCrLf).Length
-        PageBodySubTotal_Format = Rs.Fields("P5").Value & "" : PageBodySubTotal_Lines = Split(PageBodySubTotal_Format, vbCrLf).Length
-        PageBodyCarryF_Format = Rs.Fields("P6").Value & "" : PageBodyCarryF_Lines = Split(PageBodyCarryF_Format, vbCrLf).Length
-        PageBodyBSun_Format = Rs.Fields("P7").Value & "" : PageBodyBSun_Lines = Split(PageBodyBSun_Format, vbCrLf).Length
-        PageBodyBroughtD_Format = Rs.Fields("P8").Value & "" : PageBodyBroughtD_Lines = Split(PageBodyBroughtD_Format, vbCrLf).Length
+        PageBodyGrandT_Format = TaxVariant(Rs.Fields("P4").Value & "") : PageBodyGrandT_Lines = Split(PageBodyGrandT_Format, vbCrLf).Length
+        PageBodySubTotal_Format = TaxVariant(Rs.Fields("P5").Value & "") : PageBodySubTotal_Lines = Split(PageBodySubTotal_Format, vbCrLf).Length
+        PageBodyCarryF_Format = TaxVariant(Rs.Fields("P6").Value & "") : PageBodyCarryF_Lines = Split(PageBodyCarryF_Format, vbCrLf).Length
+        PageBodyBSun_Format = TaxVariant(Rs.Fields("P7").Value & "") : PageBodyBSun_Lines = Split(PageBodyBSun_Format, vbCrLf).Length
+        PageBodyBroughtD_Format = TaxVariant(Rs.Fields("P8").Value & "") : PageBodyBroughtD_Lines = Split(PageBodyBroughtD_Format, vbCrLf).Length
         PageFooter_Format = Rs.Fields("P9").Value & "" : PageFooter_Lines = Val(Rs.Fields("V4").Value & "")
         PageBlankFullUse = IsOn(Rs.Fields("B1").Value)
         PageLandscape = IsOn(Rs.Fields("B16").Value)
         PrintOuter = IsOn(Rs.Fields("B6").Value)
         Return True
+    End Function
+
+    ''' <summary>
+    ''' A section laid out per tax, each variant ended by {SPLIT_TAX_ARRAY} (no tax, CGST + SGST/UTGST, IGST),
+    ''' keeps the voucher's one, as its sale / purchase type (Tran1 V3) gives the GST summary its tax: a taxed
+    ''' type (V4 1 or 2) local (V5 0) or central (V5 1); any other type none.
+    ''' </summary>
+    Private Function TaxVariant(ByVal P_Section As String) As String
+        Dim Parts() As String = Split(P_Section, "{SPLIT_TAX_ARRAY}")
+        If UBound(Parts) = 0 Then Return P_Section
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select st.V4, st.V5 From Tran1 As h, Master1 As st Where h.VchCode = ? And st.Code = h.V3", 1, VchCode)
+        Dim Kind As Integer = If(Not Rs.EOF AndAlso (Val(Rs.Fields(0).Value & "") = 1 Or Val(Rs.Fields(0).Value & "") = 2), Val(Rs.Fields(1).Value & "") + 1, 0)
+        Dim Part As String = Parts(Math.Min(Kind, UBound(Parts) - 1))
+        Return If(Part.StartsWith(vbCrLf), Part.Substring(2), Part)
     End Function
 
     Private Shared Function IsOn(ByVal P_Value As Object) As Boolean

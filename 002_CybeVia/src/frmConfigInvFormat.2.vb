@@ -145,6 +145,7 @@ Partial Public Class frmConfigInvFormat
         mCmd.Parameters.Append(mCmd.CreateParameter("Code", Value:=ModMasterCode))
         Dim Rs As ADODB.Recordset = mCmd.Execute()
         If Rs.EOF Then Exit Sub
+        tmpVchType = Val(Rs.Fields("V1").Value & "")
         Dim IsOn As Func(Of Object, Boolean) = Function(v) Val(v & "") <> 0 Or UCase(v & "") = "TRUE"
         Dim Nums() As Object = {"V2", txtLineHeader, "V3", txtLineBody, "V4", txtLineFooter, "V6", txtNoOfDoc, "V7", txtMaximumEntries, "V8", txtLineSkipTop, "V14", txtLineSubHeader}
         For I As Integer = 0 To UBound(Nums) Step 2

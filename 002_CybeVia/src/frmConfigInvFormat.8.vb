@@ -105,11 +105,11 @@ Partial Public Class frmConfigInvFormat
             ' carried and brought forward rows reuse these widths.
             tempText = "{FONT_ON,Tahoma,10}" & _
                         "{WRAP_INSERT_ROW_ON}" & _
-                        "{Sr_No,4,L}" & _
+                        "{Item_SrNo,4,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Print_Name,27,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Quantity_Main_Unit,8,R}" & _
+                        "{Item_Qty_Main_Unit,8,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Main_Unit,8,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
@@ -130,19 +130,19 @@ Partial Public Class frmConfigInvFormat
             ' columns stop lining up.
             tempText = "{FONT_ON,Tahoma,7}" & _
                         "{WRAP_INSERT_ROW_ON}" & _
-                        "{Sr_No,4,L}" & _
+                        "{Item_SrNo,4,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Print_Name,49,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Item_HSN,9,C}" & _
+                        "{Item_HSN_Code,9,C}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Quantity_Main_Unit,21,R}" & _
+                        "{Item_Qty_Main_Unit,21,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Main_Unit,8,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Nett_Price_Main_Unit,22,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Amount,23,R}" & _
+                        "{Item_Amount,23,R}" & _
                         "{WRAP_INSERT_ROW_OFF}" & _
                         "{SPLIT_TAX_ARRAY}" & vbCrLf
             ' This is the second variant, with CGST and SGST/UTGST columns:
@@ -151,13 +151,13 @@ Partial Public Class frmConfigInvFormat
             tempText = tempText & _
                         "{FONT_ON,Tahoma,7}" & _
                         "{WRAP_INSERT_ROW_ON}" & _
-                        "{Sr_No,4,L}" & _
+                        "{Item_SrNo,4,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Print_Name,40,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Item_HSN,9,C}" & _
+                        "{Item_HSN_Code,9,C}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Quantity_Main_Unit,12,R}" & _
+                        "{Item_Qty_Main_Unit,12,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Main_Unit,8,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
@@ -165,26 +165,26 @@ Partial Public Class frmConfigInvFormat
                         "{VERTICAL_LINE_FULL}" & _
                         "{CGST_Perc,8,C}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{CGST_Amount,10,R}" & _
+                        "{Item_CGST_Amount,10,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{SGST_UTGST_Perc,8,C}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{SGST_UTGST_Amount,10,R}" & _
+                        "{Item_SGST_Amount,10,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Amount,14,R}" & _
+                        "{Item_Amount,14,R}" & _
                         "{WRAP_INSERT_ROW_OFF}" & _
                         "{SPLIT_TAX_ARRAY}" & vbCrLf
             ' This is the third variant, with IGST: 4+46+9+16+8+17+8+10+18 = 136.
             tempText = tempText & _
                         "{FONT_ON,Tahoma,7}" & _
                         "{WRAP_INSERT_ROW_ON}" & _
-                        "{Sr_No,4,L}" & _
+                        "{Item_SrNo,4,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Print_Name,46,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Item_HSN,9,C}" & _
+                        "{Item_HSN_Code,9,C}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Quantity_Main_Unit,16,R}" & _
+                        "{Item_Qty_Main_Unit,16,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Item_Main_Unit,8,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
@@ -192,9 +192,9 @@ Partial Public Class frmConfigInvFormat
                         "{VERTICAL_LINE_FULL}" & _
                         "{IGST_Perc,8,C}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{IGST_Amount,10,R}" & _
+                        "{Item_IGST_Amount,10,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Amount,18,R}" & _
+                        "{Item_Amount,18,R}" & _
                         "{WRAP_INSERT_ROW_OFF}" & _
                         "{SPLIT_TAX_ARRAY}" & vbCrLf
         End If
@@ -224,13 +224,13 @@ Partial Public Class frmConfigInvFormat
                     "{VERTICAL_LINE_FULL}" & _
                     "{BLANK_SPACE,9}" & _
                     "{VERTICAL_LINE_FULL}" & _
-                    "{Quantity_Sub_Total_Main_Unit,21,R}" & _
+                    "{Quantity_Grand_Total_Main_Unit,21,R}" & _
                     "{VERTICAL_LINE_FULL}" & _
                     "{Unit_Total_Main,8,L}" & _
                     "{VERTICAL_LINE_FULL}" & _
                     "{BLANK_SPACE,22}" & _
                     "{VERTICAL_LINE_FULL}" & _
-                    "{Amount_Sub_Total,23,R}" & _
+                    "{Item_Grand_Total,23,R}" & _
                     "{HORIZ_LINE_FULL}" & _
                     "{BOLD_OFF}" & _
                     "{SPLIT_TAX_ARRAY}" & vbCrLf
@@ -244,7 +244,7 @@ Partial Public Class frmConfigInvFormat
                     "{VERTICAL_LINE_FULL}" & _
                     "{BLANK_SPACE,9}" & _
                     "{VERTICAL_LINE_FULL}" & _
-                    "{Quantity_Sub_Total_Main_Unit,12,R}" & _
+                    "{Quantity_Grand_Total_Main_Unit,12,R}" & _
                     "{VERTICAL_LINE_FULL}" & _
                     "{Unit_Total_Main,8,L}" & _
                     "{VERTICAL_LINE_FULL}" & _
@@ -258,7 +258,7 @@ Partial Public Class frmConfigInvFormat
                     "{VERTICAL_LINE_FULL}" & _
                     "{BLANK_SPACE,10}" & _
                     "{VERTICAL_LINE_FULL}" & _
-                    "{Amount_Sub_Total,14,R}" & _
+                    "{Item_Grand_Total,14,R}" & _
                     "{HORIZ_LINE_FULL}" & _
                     "{BOLD_OFF}" & _
                     "{SPLIT_TAX_ARRAY}" & vbCrLf
@@ -272,7 +272,7 @@ Partial Public Class frmConfigInvFormat
                     "{VERTICAL_LINE_FULL}" & _
                     "{BLANK_SPACE,9}" & _
                     "{VERTICAL_LINE_FULL}" & _
-                    "{Quantity_Sub_Total_Main_Unit,16,R}" & _
+                    "{Quantity_Grand_Total_Main_Unit,16,R}" & _
                     "{VERTICAL_LINE_FULL}" & _
                     "{Unit_Total_Main,8,L}" & _
                     "{VERTICAL_LINE_FULL}" & _
@@ -282,7 +282,7 @@ Partial Public Class frmConfigInvFormat
                     "{VERTICAL_LINE_FULL}" & _
                     "{BLANK_SPACE,10}" & _
                     "{VERTICAL_LINE_FULL}" & _
-                    "{Amount_Sub_Total,18,R}" & _
+                    "{Item_Grand_Total,18,R}" & _
                     "{HORIZ_LINE_FULL}" & _
                     "{BOLD_OFF}" & _
                     "{SPLIT_TAX_ARRAY}" & vbCrLf
@@ -372,7 +372,7 @@ Partial Public Class frmConfigInvFormat
 
     ''' <summary>
     ''' The grand-total template is the one place the amount in words appears. The taxed branch
-    ''' builds one words row per variant, so all three variants print it.
+    ''' builds one words row per variant, so the variant printed carries it.
     ''' </summary>
     Private Sub BtnGrandTotal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGrandTotal.Click
         Dim tempText As String = ""
@@ -386,7 +386,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{TEXT,GRAND TOTAL,27,C}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Grand_Total,8,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,8,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -416,7 +416,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Grand_Total,21,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,21,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -443,7 +443,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Grand_Total,12,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,12,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -478,7 +478,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Grand_Total,16,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,16,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -505,8 +505,8 @@ Partial Public Class frmConfigInvFormat
     End Sub
 
     ''' <summary>
-    ''' The carried-forward row totals Quantity_Main_Total and Amount_Total, not the grand-total
-    ''' fields. It takes its page number from Next_Page_No.
+    ''' The carried-forward row totals the items' quantity and amount. It takes its page number
+    ''' from Next_Page_No.
     ''' </summary>
     Private Sub BtnCarry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCarry.Click
         Dim tempText As String = ""
@@ -522,7 +522,7 @@ Partial Public Class frmConfigInvFormat
                         "{{WRAP_INSERT_ROW_ON}{TEXT,Balance Carry Forward To Next Page No.:,17,R}{Next_Page_No,10,c}" & _
                         "{WRAP_INSERT_ROW_OFF}}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Quantity_Main_Total,8,R}" & _
+                        "{Quantity_Grand_Total_Main_Unit,8,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Unit_Total_Main,8,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
@@ -550,13 +550,13 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Main_Total,21,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,21,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,22}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Amount_Total,23,R}" & _
+                            "{Item_Grand_Total,23,R}" & _
                             "{BOLD_OFF}{FONT_OFF}" & _
                             "{SPLIT_TAX_ARRAY}" & vbCrLf
             tempText = tempText & "{HORIZ_LINE_FULL}" & vbCrLf
@@ -570,7 +570,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Main_Total,12,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,12,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -584,7 +584,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,10}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Amount_Total,14,R}" & _
+                            "{Item_Grand_Total,14,R}" & _
                             "{BOLD_OFF}{FONT_OFF}" & _
                             "{SPLIT_TAX_ARRAY}" & vbCrLf
             tempText = tempText & "{HORIZ_LINE_FULL}" & vbCrLf
@@ -598,7 +598,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Main_Total,16,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,16,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -608,7 +608,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,10}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Amount_Total,18,R}" & _
+                            "{Item_Grand_Total,18,R}" & _
                             "{BOLD_OFF}{FONT_OFF}" & _
                             "{SPLIT_TAX_ARRAY}" & vbCrLf
         End If
@@ -631,7 +631,7 @@ Partial Public Class frmConfigInvFormat
                         "{WRAP_FIXED_ON}{TEXT,Balance Brought Forward From Page No.:,17,C}{Previous_Page_No,10,L}" & _
                         "{WRAP_FIXED_OFF}}" & _
                         "{VERTICAL_LINE_FULL}" & _
-                        "{Quantity_Main_Total,8,R}" & _
+                        "{Quantity_Grand_Total_Main_Unit,8,R}" & _
                         "{VERTICAL_LINE_FULL}" & _
                         "{Unit_Total_Main,8,L}" & _
                         "{VERTICAL_LINE_FULL}" & _
@@ -659,13 +659,13 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Main_Total,21,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,21,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,22}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Amount_Total,23,R}" & _
+                            "{Item_Grand_Total,23,R}" & _
                             "{HORIZ_LINE_FULL}" & _
                             "{BOLD_OFF}" & _
                             "{SPLIT_TAX_ARRAY}" & vbCrLf
@@ -680,7 +680,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Main_Total,12,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,12,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -694,7 +694,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,10}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Amount_Total,14,R}" & _
+                            "{Item_Grand_Total,14,R}" & _
                             "{HORIZ_LINE_FULL}" & _
                             "{BOLD_OFF}" & _
                             "{SPLIT_TAX_ARRAY}" & vbCrLf
@@ -709,7 +709,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,9}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Quantity_Main_Total,16,R}" & _
+                            "{Quantity_Grand_Total_Main_Unit,16,R}" & _
                             "{VERTICAL_LINE_FULL}" & _
                             "{Unit_Total_Main,8,L}" & _
                             "{VERTICAL_LINE_FULL}" & _
@@ -719,7 +719,7 @@ Partial Public Class frmConfigInvFormat
                             "{VERTICAL_LINE_FULL}" & _
                             "{BLANK_SPACE,10}" & _
                             "{VERTICAL_LINE_FULL}" & _
-                            "{Amount_Total,18,R}" & _
+                            "{Item_Grand_Total,18,R}" & _
                             "{HORIZ_LINE_FULL}" & _
                             "{BOLD_OFF}" & _
                             "{SPLIT_TAX_ARRAY}" & vbCrLf

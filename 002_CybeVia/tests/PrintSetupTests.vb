@@ -229,4 +229,47 @@ Public Class PrintSetupTests
             GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Header'", 1)
         End Try
     End Sub
+    ' Load Default on the body and totals tabs, saved: the print engine's page of a local GST sale in that format has the
+    ' line's values (fields the engine fills by name) and only the CGST + SGST variant of each section.
+    <Fact>
+    Public Sub LayoutDesigner_BodyLoadDefaults_PrintALocalSaleInItsTaxVariant()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic, Sale As Long = 0
+        Try
+            Dim Code As Long
+            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
+                F.Show()
+                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
+                F.txtFormatName.TextBox1.Text = "PST Body"
+                Run(F, "cmdAdd_Click")
+                Code = F.FormatTV.SelectedNode.Tag
+            End Using
+            Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
+                D.Show()
+                For Each Btn As String In {"BtnItems_Click", "BtnSubTotal_Click", "BtnBS_Click", "BtnGrandTotal_Click", "BtnCarry_Click", "BtnBrought_Click", "cmdSave_Click"}
+                    Run(D, Btn)
+                Next
+            End Using
+            MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PST Item", .MCName = 201}, Nothing, Nothing)
+            Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 19), .Vchno = "80", .Party = 1083, .MatCent = 201, .SalePurType = "1183", .VchAmount = 236}
+            Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+            With Vch.GridInfo(0)
+                .ItemCode = GlobalConstant.KP_Query("select Code from Master1 where Name = ?", 1, "PST Item").Fields(0).Value : .SrNo = 1 : .MainQty = 2 : .ListPriceMU = 100 : .NetPriceMU = 100 : .AmtBeforeTax = 200 : .NetAmt = 236
+                .CGSTPer = 9 : .SGSTPer = 9 : .CGSTAmt = 18 : .SGSTAmt = 18 : .TaxAmt = 36
+            End With
+            Sale = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
+            Using P As New CybeVia.FrmPrintingPreview With {.VchCode = Sale, .VchType = 9, .MasterFormatCode = Code, .MastType = 105}
+                P.GetType().GetMethod("RenderPages", Flags).Invoke(P, Nothing)
+                Dim Page As String = P.GetType().GetField("txtFinalPrinting", Flags).GetValue(P)
+                Dim Values = Function(Row As String) Text.RegularExpressions.Regex.Matches(Row, "\{(\w+),\d+,[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 1L))).Where(Function(V) IsNumeric(V)).ToArray()
+                Assert.Equal({"1", "2.00", "100.00", "9.00", "18.00", "9.00", "18.00", "236.00"}, Values(Split(Page, vbCrLf).Single(Function(L) L.Contains("{Item_SrNo,"))))
+                Assert.Equal({"2.00", "236.00"}, Values(Split(Page, vbCrLf).Single(Function(L) L.Contains("GRAND TOTAL"))))
+                Assert.Equal({"SUB TOTAL,40", "GRAND TOTAL,40"}, Text.RegularExpressions.Regex.Matches(Page, "(SUB|GRAND) TOTAL,\d+").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Value).ToArray())
+            End Using
+        Finally
+            If Sale > 0 Then CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
+            GlobalConstant.KP_Query("delete from Master1 where Name in ('PST Item', 'PST Body')", 1)
+        End Try
+    End Sub
 End Class

@@ -203,7 +203,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The trees are the program's menu. A click on a leaf, or Enter on it, hands the leaf to the
     ''' dispatcher of its tree, and Enter on a group opens or closes it. A click on a group does
-    ''' nothing more, since its sign already opens or closes it.
+    ''' nothing more, since its sign already opens or closes it. A leaf opens when its Enter is let
+    ''' go, so that key (and its repeats while held) never reaches the screen the leaf opens.
     ''' </summary>
     Private Sub MenuTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles CompTV.NodeMouseClick, MasterTV.NodeMouseClick, TransTV.NodeMouseClick, DispTV.NodeMouseClick, AdminTV.NodeMouseClick, AddonsTV.NodeMouseClick, BulkPrintTV.NodeMouseClick
         If e.Button = MouseButtons.Left And e.Node.Nodes.Count = 0 Then MenuNodeEnter(sender, e.Node)
@@ -213,7 +214,15 @@ Partial Public Class frmMain
         Dim Node As TreeNode = sender.SelectedNode
         If e.KeyCode <> Keys.Enter Or Node Is Nothing Then Exit Sub
         e.Handled = True
-        If Node.Nodes.Count > 0 Then Node.Toggle() Else MenuNodeEnter(sender, Node)
+        If Node.Nodes.Count > 0 Then Node.Toggle() Else MenuEnterNode = Node
+    End Sub
+
+    Private MenuEnterNode As TreeNode
+
+    Private Sub MenuTV_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CompTV.KeyUp, MasterTV.KeyUp, TransTV.KeyUp, DispTV.KeyUp, AdminTV.KeyUp, AddonsTV.KeyUp, BulkPrintTV.KeyUp
+        Dim Node As TreeNode = MenuEnterNode
+        MenuEnterNode = Nothing
+        If e.KeyCode = Keys.Enter And Node IsNot Nothing And Node Is sender.SelectedNode Then MenuNodeEnter(sender, Node)
     End Sub
 
     ''' <summary>

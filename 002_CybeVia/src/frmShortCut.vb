@@ -79,9 +79,17 @@ Public Class frmShortCut
 
     End Sub
 
+    Private EnterDown As Boolean
+
     Private Sub AdminTV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles AdminTV.KeyDown
-        ' Only Enter opens a dialog; other keys still move through the tree.
-        If e.KeyCode = Keys.Enter Then
+        EnterDown = e.KeyCode = Keys.Enter
+    End Sub
+
+    Private Sub AdminTV_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles AdminTV.KeyUp
+        ' Only Enter opens a dialog, when let go after it went down here, so that key never reaches the dialog;
+        ' other keys still move through the tree.
+        If e.KeyCode = Keys.Enter And EnterDown Then
+            EnterDown = False
             If AdminTV.SelectedNode Is Nothing Then
                 Exit Sub
             End If

@@ -63,6 +63,28 @@ Public Class PrintSetupTests
         End Try
     End Sub
 
+    ' Enter on the menu's Standard Document Setting opens the screen when the key is let go, not while it is down, so
+    ' the key (or its repeats while held) cannot reach the screen's tree, which opens a designer on Enter.
+    <Fact>
+    Public Sub StandardDocumentSetting_FromTheMenuByEnter_OpensOnTheKeysRelease()
+        TestCompany.Open()
+        Dim Opened As New List(Of Long)
+        Using Main As New CybeVia.frmMain, T As New Timer With {.Interval = 200}
+            Main.AdminTV.SelectedNode = Main.AdminTV.Nodes.Add("StandardInvDocPrintConfig", "Standard Document Setting")
+            AddHandler T.Tick, Sub()
+                                   Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(F) F.Modal AndAlso F.Visible)
+                                   If TypeOf Top Is CybeVia.frmConfigStandardPrint Then Opened.Add(CType(Top, CybeVia.frmConfigStandardPrint).MasterType)
+                                   If Top IsNot Nothing Then Top.Close()
+                               End Sub
+            T.Start()
+            For Each Handler As String In {"MenuTV_KeyDown", "MenuTV_KeyUp"}
+                Main.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Main, {Main.AdminTV, New KeyEventArgs(Keys.Enter)})
+                Assert.Equal(If(Handler = "MenuTV_KeyDown", 0, 1), Opened.Count)
+            Next
+        End Using
+        Assert.Equal(105L, Opened(0))
+    End Sub
+
     ' Standard Document Setting > Receipt (frmAccStdPrintDesign, format 1326) shows its stored setting: T63 in Terms 3.
     <Fact>
     Public Sub StandardDocumentSetting_Receipt_ShowsItsStoredSetting()

@@ -150,7 +150,8 @@ Partial Public Class KPListBoxText
             ' Typing moves the list to the first entry starting with the text typed so far. Save in a
             ' search key (free text), typing opens the list and a key that no entry follows is
             ' refused, so Enter takes an entry and the box keeps no fragment (as KPListBox); a space passes,
-            ' as the forms seed a box with the key typed and send a space and a backspace to open its list.
+            ' as the forms seed a box with the key typed and send a space and a backspace to open its list,
+            ' and a backspace moves the list to the first entry starting with the text it leaves.
             Dim PickOnly As Boolean = myListLoadType <> ListLoadType.AccountSearchKey And myListLoadType <> ListLoadType.ContactSearchKey
             Dim I As Integer = -1
             If e.KeyChar <> ChrW(8) Then
@@ -158,6 +159,7 @@ Partial Public Class KPListBoxText
                 If I >= 0 Then LBI.ListBox1.SelectedIndex = I Else e.Handled = PickOnly And LBI.ListBox1.Items.Count > 0 And e.KeyChar <> " "c
             End If
             If (PickOnly Or I >= 0) And Not LBI.Visible Then LBI.Visible = True : bbbb()
+            If e.KeyChar = ChrW(8) And TextBox1.SelectionStart > 0 Then I = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart - 1)) : If I >= 0 Then LBI.ListBox1.SelectedIndex = I
         End If
     End Sub
     ' As KPTextBox: an Alt+letter is the form's command (Mono sends it on as WM_SYSCHAR), never an entry typed.

@@ -31,6 +31,25 @@ Public Class PrintSetupTests
         End Using
     End Sub
 
+    ' Advanced Document Setting > Sales: a new format of that name, as the screen's Add makes it; its code.
+    Private Shared Function NewSalesFormat(Name As String) As Long
+        Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
+            F.Show()
+            F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
+            F.txtFormatName.TextBox1.Text = Name
+            Run(F, "cmdAdd_Click")
+            Return F.FormatTV.SelectedNode.Tag
+        End Using
+    End Function
+
+    ' The print engine's page text of a sale in format Code, as it lays it out before drawing.
+    Private Shared Function PageOf(Sale As Long, Code As Long) As String
+        Using P As New CybeVia.FrmPrintingPreview With {.VchCode = Sale, .VchType = 9, .MasterFormatCode = Code, .MastType = 105}
+            P.GetType().GetMethod("RenderPages", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(P, Nothing)
+            Return P.GetType().GetField("txtFinalPrinting", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(P)
+        End Using
+    End Function
+
     ' Standard Document Setting > Sales, as frmConfigStandardPrint opens it.
     Private Shared Function SalesDesign() As CybeVia.frmStandardPrintDesign
         Dim F As New CybeVia.frmStandardPrintDesign With {.tmpVchType = 9, .ModMasterCode = 1321, .MasterType = 105, .PrintingTypeInvAccount = 1}
@@ -149,14 +168,7 @@ Public Class PrintSetupTests
     Public Sub LayoutDesigner_HeaderOfTwoLines_IsSavedAsTwoPrintLines()
         TestCompany.Open()
         Try
-            Dim Code As Long
-            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
-                F.Show()
-                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
-                F.txtFormatName.TextBox1.Text = "PST Lines"
-                Run(F, "cmdAdd_Click")
-                Code = F.FormatTV.SelectedNode.Tag
-            End Using
+            Dim Code As Long = NewSalesFormat("PST Lines")
             Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
                 D.Show()
                 D.txtHeaderSetting.Text = "{Party_Name,25,L}" & vbLf & "{Voucher_Number,10,L}"
@@ -215,16 +227,9 @@ Public Class PrintSetupTests
     Public Sub LayoutDesigner_HeaderLoadDefault_PrintsTheCompanyTheSaleAndItsParty()
         TestCompany.Open()
         If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
-        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic, Sale As Long = 0
+        Dim Sale As Long = 0
         Try
-            Dim Code As Long
-            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
-                F.Show()
-                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
-                F.txtFormatName.TextBox1.Text = "PST Header"
-                Run(F, "cmdAdd_Click")
-                Code = F.FormatTV.SelectedNode.Tag
-            End Using
+            Dim Code As Long = NewSalesFormat("PST Header")
             Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
                 D.Show()
                 D.TabControl1.SelectedTab = D.TabHeader
@@ -238,35 +243,26 @@ Public Class PrintSetupTests
             Vch.SeriesCode = 258 : Vch.VchDate = New Date(2024, 4, 19) : Vch.Vchno = "79".PadLeft(20, " "c) : Vch.Party = 1083 : Vch.VchAmount = 0
             Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
             Sale = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
-            Using P As New CybeVia.FrmPrintingPreview With {.VchCode = Sale, .VchType = 9, .MasterFormatCode = Code, .MastType = 105}
-                P.GetType().GetMethod("RenderPages", Flags).Invoke(P, Nothing)
-                Dim Page As String = P.GetType().GetField("txtFinalPrinting", Flags).GetValue(P)
-                Dim Head As String = Text.RegularExpressions.Regex.Replace(Page.Substring(0, Page.IndexOf("{TEXT,Amount,")), "\{(\w+),\d+,[LRC]\}", Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 0L)))
-                For Each Shown As String In {GlobalConstant.KP_Query("Select Name From CompanyInfo", 0).Fields(0).Value & "", "79", "19-04-2024", "Cash", "{TEXT,S.N.,4,L}"}
-                    Assert.Contains(Shown, Head)
-                Next
-            End Using
+            Dim Page As String = PageOf(Sale, Code)
+            Dim Head As String = Text.RegularExpressions.Regex.Replace(Page.Substring(0, Page.IndexOf("{TEXT,Amount,")), "\{(\w+),\d+,[LRC]\}", Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 0L)))
+            For Each Shown As String In {GlobalConstant.KP_Query("Select Name From CompanyInfo", 0).Fields(0).Value & "", "79", "19-04-2024", "Cash", "{TEXT,S.N.,4,L}"}
+                Assert.Contains(Shown, Head)
+            Next
         Finally
             If Sale > 0 Then CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
             GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Header'", 1)
         End Try
     End Sub
+
     ' Load Default on the body and totals tabs, saved: the print engine's page of a local GST sale in that format has the
     ' line's values (fields the engine fills by name) and only the CGST + SGST variant of each section.
     <Fact>
     Public Sub LayoutDesigner_BodyLoadDefaults_PrintALocalSaleInItsTaxVariant()
         TestCompany.Open()
         If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
-        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic, Sale As Long = 0
+        Dim Sale As Long = 0
         Try
-            Dim Code As Long
-            Using F As New CybeVia.frmConfigPrint With {.PrintingTypeInvAccount = 1}
-                F.Show()
-                F.FormatTV.SelectedNode = F.FormatTV.Nodes("9")
-                F.txtFormatName.TextBox1.Text = "PST Body"
-                Run(F, "cmdAdd_Click")
-                Code = F.FormatTV.SelectedNode.Tag
-            End Using
+            Dim Code As Long = NewSalesFormat("PST Body")
             Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
                 D.Show()
                 For Each Btn As String In {"BtnItems_Click", "BtnSubTotal_Click", "BtnBS_Click", "BtnGrandTotal_Click", "BtnCarry_Click", "BtnBrought_Click", "cmdSave_Click"}
@@ -281,14 +277,11 @@ Public Class PrintSetupTests
                 .CGSTPer = 9 : .SGSTPer = 9 : .CGSTAmt = 18 : .SGSTAmt = 18 : .TaxAmt = 36
             End With
             Sale = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
-            Using P As New CybeVia.FrmPrintingPreview With {.VchCode = Sale, .VchType = 9, .MasterFormatCode = Code, .MastType = 105}
-                P.GetType().GetMethod("RenderPages", Flags).Invoke(P, Nothing)
-                Dim Page As String = P.GetType().GetField("txtFinalPrinting", Flags).GetValue(P)
-                Dim Values = Function(Row As String) Text.RegularExpressions.Regex.Matches(Row, "\{(\w+),\d+,[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 1L))).Where(Function(V) IsNumeric(V)).ToArray()
-                Assert.Equal({"1", "2.00", "100.00", "9.00", "18.00", "9.00", "18.00", "236.00"}, Values(Split(Page, vbCrLf).Single(Function(L) L.Contains("{Item_SrNo,"))))
-                Assert.Equal({"2.00", "236.00"}, Values(Split(Page, vbCrLf).Single(Function(L) L.Contains("GRAND TOTAL"))))
-                Assert.Equal({"SUB TOTAL,40", "GRAND TOTAL,40"}, Text.RegularExpressions.Regex.Matches(Page, "(SUB|GRAND) TOTAL,\d+").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Value).ToArray())
-            End Using
+            Dim Page As String = PageOf(Sale, Code)
+            Dim Values = Function(Row As String) Text.RegularExpressions.Regex.Matches(Row, "\{(\w+),\d+,[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 1L))).Where(Function(V) IsNumeric(V)).ToArray()
+            Assert.Equal({"1", "2.00", "100.00", "9.00", "18.00", "9.00", "18.00", "236.00"}, Values(Split(Page, vbCrLf).Single(Function(L) L.Contains("{Item_SrNo,"))))
+            Assert.Equal({"2.00", "236.00"}, Values(Split(Page, vbCrLf).Single(Function(L) L.Contains("GRAND TOTAL"))))
+            Assert.Equal({"SUB TOTAL,40", "GRAND TOTAL,40"}, Text.RegularExpressions.Regex.Matches(Page, "(SUB|GRAND) TOTAL,\d+").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Value).ToArray())
         Finally
             If Sale > 0 Then CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
             GlobalConstant.KP_Query("delete from Master1 where Name in ('PST Item', 'PST Body')", 1)

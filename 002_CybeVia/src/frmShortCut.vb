@@ -141,7 +141,7 @@ Public Class frmShortCut
     End Sub
 
     ''' <summary>
-    ''' This repeats the Enter handler's text matching, so a new entry needs a branch in both.
+    ''' This repeats the Enter handler's text matching and settings, so a new entry needs the same branch in both.
     ''' </summary>
     Private Sub AdminTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles AdminTV.NodeMouseClick
 
@@ -155,6 +155,7 @@ Public Class frmShortCut
             frmConfigPrint.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Standard Printing Settings" Then
+            frmConfigStandardPrint.MasterType = 105
             frmConfigStandardPrint.ShowDialog(Me)
             frmConfigStandardPrint.Dispose()
         End If

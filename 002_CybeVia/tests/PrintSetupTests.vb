@@ -104,6 +104,25 @@ Public Class PrintSetupTests
         Assert.Equal(105L, Opened(0))
     End Sub
 
+    ' A click on the Configuration list's Standard Printing Settings opens the document list (MasterType 105), as Enter does.
+    <Fact>
+    Public Sub StandardPrintingSettings_ByAClick_OpensTheDocumentList()
+        TestCompany.Open()
+        Dim Opened As Long = -1
+        Using S As New CybeVia.frmShortCut, T As New Timer With {.Interval = 200}
+            Dim Node As TreeNode = S.AdminTV.Nodes.Add("Standard Printing Settings")
+            S.AdminTV.SelectedNode = Node
+            AddHandler T.Tick, Sub()
+                                   Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(F) F.Modal AndAlso F.Visible)
+                                   If TypeOf Top Is CybeVia.frmConfigStandardPrint Then Opened = CType(Top, CybeVia.frmConfigStandardPrint).MasterType
+                                   If Top IsNot Nothing Then Top.Close()
+                               End Sub
+            T.Start()
+            S.GetType().GetMethod("AdminTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(S, {S.AdminTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+        End Using
+        Assert.Equal(105L, Opened)
+    End Sub
+
     ' Standard Document Setting > Receipt (frmAccStdPrintDesign, format 1326) shows its stored setting: T63 in Terms 3.
     <Fact>
     Public Sub StandardDocumentSetting_Receipt_ShowsItsStoredSetting()

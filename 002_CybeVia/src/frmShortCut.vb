@@ -145,6 +145,8 @@ Public Class frmShortCut
     ''' </summary>
     Private Sub AdminTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles AdminTV.NodeMouseClick
 
+        ' Mono raises the click before it selects the node, so the clicked node is selected here.
+        AdminTV.SelectedNode = e.Node
         If AdminTV.SelectedNode Is Nothing Then
             Exit Sub
         End If

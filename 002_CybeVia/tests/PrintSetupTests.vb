@@ -104,14 +104,14 @@ Public Class PrintSetupTests
         Assert.Equal(105L, Opened(0))
     End Sub
 
-    ' A click on the Configuration list's Standard Printing Settings opens the document list (MasterType 105), as Enter does.
+    ' A click on the Configuration list's Standard Printing Settings, not yet selected, opens the document list (MasterType
+    ' 105), as Enter does.
     <Fact>
     Public Sub StandardPrintingSettings_ByAClick_OpensTheDocumentList()
         TestCompany.Open()
         Dim Opened As Long = -1
         Using S As New CybeVia.frmShortCut, T As New Timer With {.Interval = 200}
             Dim Node As TreeNode = S.AdminTV.Nodes.Add("Standard Printing Settings")
-            S.AdminTV.SelectedNode = Node
             AddHandler T.Tick, Sub()
                                    Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(F) F.Modal AndAlso F.Visible)
                                    If TypeOf Top Is CybeVia.frmConfigStandardPrint Then Opened = CType(Top, CybeVia.frmConfigStandardPrint).MasterType

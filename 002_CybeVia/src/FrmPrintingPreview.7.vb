@@ -45,7 +45,7 @@ Partial Public Class FrmPrintingPreview
     Private Function LoadPrintFormat(ByVal P_Format As Long) As Boolean
         Dim Rs As ADODB.Recordset = C_EQ.RunSqlQueryReturn("Select * from master1 where code = " & P_Format, 1)
         If Rs.EOF Then Return False
-        PageHeader_Format = Rs.Fields("P1").Value & "" : PageHeader_Lines = Val(Rs.Fields("V2").Value & "")
+        PageHeader_Format = TaxVariant(Rs.Fields("P1").Value & "") : PageHeader_Lines = Val(Rs.Fields("V2").Value & "")
         PageSubHeader_Lines = Split(Rs.Fields("P2").Value & "", vbCrLf).Length
         PageBodyItems_Format = TaxVariant(Rs.Fields("P3").Value & "") : PageBody_Lines = Val(Rs.Fields("V3").Value & "")
         PageSkipTopLines = Val(Rs.Fields("V8").Value & "")

@@ -71,6 +71,10 @@ Partial Public Class frmConfigInvFormat
                         "{BOLD_OFF}" & _
                         "{FONT_OFF}" & vbCrLf
         Else
+            ' A taxed sale prints one of BtnItems' three item rows (no tax, CGST with SGST/UTGST, IGST),
+            ' whose columns differ: the header is given once for each, ended by {SPLIT_TAX_ARRAY}, its
+            ' captions over that row's columns, and the print keeps the sale's one.
+            Dim Common As String = tempText
             tempText = tempText & _
                         "{FONT_ON,Tahoma,7}" & _
                         "{BOLD_ON}" & _
@@ -89,12 +93,66 @@ Partial Public Class frmConfigInvFormat
                         "{TEXT,Amount,23,R}" & _
                         "{HORIZ_LINE_FULL}" & _
                         "{BOLD_OFF}" & _
-                        "{FONT_OFF}" & vbCrLf
+                        "{FONT_OFF}" & _
+                        "{SPLIT_TAX_ARRAY}" & vbCrLf
+            tempText = tempText & Common & _
+                        "{FONT_ON,Tahoma,7}" & _
+                        "{BOLD_ON}" & _
+                        "{TEXT,S.N.,4,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Description of Item,40,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,HSN,9,C}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Qty.,12,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Unit,8,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Price,13,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,CGST %,8,C}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,CGST Amt,10,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,SGST %,8,C}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,SGST Amt,10,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Amount,14,R}" & _
+                        "{HORIZ_LINE_FULL}" & _
+                        "{BOLD_OFF}" & _
+                        "{FONT_OFF}" & _
+                        "{SPLIT_TAX_ARRAY}" & vbCrLf
+            tempText = tempText & Common & _
+                        "{FONT_ON,Tahoma,7}" & _
+                        "{BOLD_ON}" & _
+                        "{TEXT,S.N.,4,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Description of Item,46,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,HSN,9,C}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Qty.,16,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Unit,8,L}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Price,17,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,IGST %,8,C}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,IGST Amt,10,R}" & _
+                        "{VERTICAL_LINE_FULL}" & _
+                        "{TEXT,Amount,18,R}" & _
+                        "{HORIZ_LINE_FULL}" & _
+                        "{BOLD_OFF}" & _
+                        "{FONT_OFF}" & _
+                        "{SPLIT_TAX_ARRAY}" & vbCrLf
         End If
         txtHeaderSetting.Text = tempText
         ' A new format prints no header lines until Page Setting gives it some; the default's
-        ' lines are made to print.
-        If Val(txtLineHeader.TextBox1.Text) < txtHeaderSetting.Lines.Count Then txtLineHeader.TextBox1.Text = txtHeaderSetting.Lines.Count
+        ' lines (one variant's, as they print) are made to print.
+        Dim Printed As Integer = Split(Split(tempText, "{SPLIT_TAX_ARRAY}")(0), vbCrLf).Length
+        If Val(txtLineHeader.TextBox1.Text) < Printed Then txtLineHeader.TextBox1.Text = Printed
     End Sub
 
     Private Sub BtnItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnItems.Click
@@ -126,8 +184,8 @@ Partial Public Class frmConfigInvFormat
             ' no tax columns, then CGST with SGST/UTGST, then IGST. This first one sums
             ' 4+49+9+21+8+22+23 = 136. Every section below repeats the three variants in the same
             ' order with the same column widths. A width changed here must also be changed in the
-            ' subtotal, charge, grand total, carried and brought forward templates, or their
-            ' columns stop lining up.
+            ' header's captions and the subtotal, charge, grand total, carried and brought forward
+            ' templates, or their columns stop lining up.
             tempText = "{FONT_ON,Tahoma,7}" & _
                         "{WRAP_INSERT_ROW_ON}" & _
                         "{Item_SrNo,4,L}" & _

@@ -222,12 +222,12 @@ Public Class PrintSetupTests
 
     ' Header > Load Default in the designer fills the header box; saved, the print engine's page of a sale in that format
     ' heads it with the company, the sale's number and date and its party (its fields filled as the engine fills them),
-    ' and the item captions at the widths of the item row Load Default gives the body.
+    ' and, for an untaxed, a local and an interstate sale, the item captions at the widths of the item row it prints.
     <Fact>
     Public Sub LayoutDesigner_HeaderLoadDefault_PrintsTheCompanyTheSaleAndItsParty()
         TestCompany.Open()
         If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
-        Dim Sale As Long = 0
+        Dim Sales As New List(Of Long)
         Try
             Dim Code As Long = NewSalesFormat("PST Header")
             Using D As New CybeVia.frmConfigInvFormat With {.ModMasterCode = Code, .PrintingTypeInvAccount = 1}
@@ -235,22 +235,27 @@ Public Class PrintSetupTests
                 D.TabControl1.SelectedTab = D.TabHeader
                 D.BtnDefHdr.PerformClick()
                 Run(D, "BtnItems_Click")
-                Dim Widths = Function(Row As String) String.Join(" ", Text.RegularExpressions.Regex.Matches(Row, ",(\d+),[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Groups(1).Value))
-                Assert.Equal(Widths(D.txtItemDetails.Lines(0)), Widths(D.txtHeaderSetting.Lines.Last(Function(L) L <> "")))
                 Run(D, "cmdSave_Click")
             End Using
-            Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = Nothing
-            Vch.SeriesCode = 258 : Vch.VchDate = New Date(2024, 4, 19) : Vch.Vchno = "79".PadLeft(20, " "c) : Vch.Party = 1083 : Vch.VchAmount = 0
-            Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
-            Sale = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False)
-            Dim Page As String = PageOf(Sale, Code)
-            Dim Head As String = Text.RegularExpressions.Regex.Replace(Page.Substring(0, Page.IndexOf("{TEXT,Amount,")), "\{(\w+),\d+,[LRC]\}", Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sale, 0L)))
-            For Each Shown As String In {GlobalConstant.KP_Query("Select Name From CompanyInfo", 0).Fields(0).Value & "", "79", "19-04-2024", "Cash", "{TEXT,S.N.,4,L}"}
-                Assert.Contains(Shown, Head)
+            MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PST Cap", .MCName = 201}, Nothing, Nothing)
+            Dim Widths = Function(Page As String, Row As String) String.Join(" ", Text.RegularExpressions.Regex.Matches(Split(Page, vbCrLf).Single(Function(L) L.Contains(Row)), ",(\d+),[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Groups(1).Value))
+            For Each SaleType As String In {Nothing, "1183", "1184"}
+                Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 19), .Vchno = "79".PadLeft(20, " "c), .Party = 1083, .MatCent = 201, .SalePurType = SaleType}
+                Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+                Vch.GridInfo(0).ItemCode = GlobalConstant.KP_Query("select Code from Master1 where Name = ?", 1, "PST Cap").Fields(0).Value : Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 1
+                Sales.Add(New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False))
+                Dim Page As String = PageOf(Sales.Last, Code)
+                Assert.Equal(Widths(Page, "{Item_SrNo,"), Widths(Page, "{TEXT,S.N.,"))
+                Dim Head As String = Text.RegularExpressions.Regex.Replace(Page.Substring(0, Page.IndexOf("{TEXT,Amount,")), "\{(\w+),\d+,[LRC]\}", Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sales.Last, 0L)))
+                For Each Shown As String In {GlobalConstant.KP_Query("Select Name From CompanyInfo", 0).Fields(0).Value & "", "79", "19-04-2024", "Cash"}
+                    Assert.Contains(Shown, Head)
+                Next
             Next
         Finally
-            If Sale > 0 Then CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
-            GlobalConstant.KP_Query("delete from Master1 where MasterType = 105 and Name = 'PST Header'", 1)
+            For Each Sale As Long In Sales
+                CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
+            Next
+            GlobalConstant.KP_Query("delete from Master1 where Name in ('PST Cap', 'PST Header')", 1)
         End Try
     End Sub
 

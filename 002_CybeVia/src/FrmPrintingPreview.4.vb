@@ -89,17 +89,18 @@ Partial Public Class FrmPrintingPreview
             f = New Font(PrintStyle_FONT_ON, PrintStyle_FONT_SIZE, FontStyle.Underline)
         End If
 
+        f = PrintTextFont(gfx, f, PrintDocument2.PrintController.IsPreview)
         ColorName = "0,255,0"
         b = New SolidBrush(Color.FromArgb(PrintColor_R, PrintColor_G, PrintColor_B))
 
         If CENTER_ALIGNMENT = False Then
 
-            gfx.DrawString(SSTring, f, b, x, y)
+            gfx.DrawString(SSTring, f, b, PrintTextBox(gfx, New Rectangle(x, y, 0, 0), PrintDocument2.PrintController.IsPreview).Location)
         Else
             ' In centre mode the text is laid out in a box CenterEndPoint wide and is always drawn
             ' in black.
             rect1 = New System.Drawing.Rectangle(x, y, CenterEndPoint, y)
-            gfx.DrawString(SSTring, f, Brushes.Black, rect1)
+            gfx.DrawString(SSTring, f, Brushes.Black, PrintTextBox(gfx, rect1, PrintDocument2.PrintController.IsPreview))
 
         End If
     End Sub

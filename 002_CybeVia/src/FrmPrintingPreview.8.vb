@@ -74,6 +74,8 @@ Partial Public Class FrmPrintingPreview
             Bmp.SetResolution(100, 100)
             Using G As Graphics = Graphics.FromImage(Bmp)
                 G.Clear(Color.White)
+                ' A pixel is the print's hundredth: the text is placed as on a preview, not as on a printer's page (PrintTextBox).
+                G.PageUnit = GraphicsUnit.Pixel
                 Dim Args As New PrintPageEventArgs(G, New Rectangle(50, 50, W - 100, H - 100), New Rectangle(0, 0, W, H), Nothing)
                 PrintDocument2_PrintPage(PrintDocument2, Args)
                 More = Args.HasMorePages

@@ -9,4 +9,14 @@ Partial Module GlobalVariables
         If Type.GetType("Mono.Runtime") Is Nothing Or Preview Or G.PageUnit <> GraphicsUnit.Display Then Return Box
         Return New RectangleF(Box.X * 0.72F, Box.Y * 0.72F, Box.Width * 0.72F, Box.Height * 0.72F)
     End Function
+
+    ''' <summary>
+    ''' The font a voucher's text is drawn in on a printed page. Under Mono a printer's page sizes a font given in points
+    ''' as pixels of the screen (96 to the inch) laid out in points, a third too large, and a font given in pixels as points;
+    ''' there the font is given in pixels, so the text has its size in points; a preview, and Windows, take the font as it is.
+    ''' </summary>
+    Public Function PrintTextFont(ByVal G As Graphics, ByVal F As Font, ByVal Preview As Boolean) As Font
+        If Type.GetType("Mono.Runtime") Is Nothing Or Preview Or G.PageUnit <> GraphicsUnit.Display Then Return F
+        Return New Font(F.FontFamily, F.SizeInPoints, F.Style, GraphicsUnit.Pixel)
+    End Function
 End Module

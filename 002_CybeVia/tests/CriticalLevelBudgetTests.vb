@@ -66,27 +66,19 @@ Public Class CriticalLevelBudgetTests
         Assert.Equal({"Budget Acc", "1200.00", "500.00", "700.00"}, Report("Budgetvariance").Find(Function(r) r(0) = "Budget Acc"))
     End Sub
 
-    <Runtime.InteropServices.DllImport("libX11.so.6")>
-    Private Shared Function XSetInputFocus(Display As IntPtr, Window As IntPtr, RevertTo As Integer, Time As IntPtr) As Integer
-    End Function
-
     ' In the levels grid a store typed as M and taken with Enter from the store list leaves the cursor on its Min level.
     <Fact>
     Public Sub StorePickedWithEnter_CursorLandsOnTheMinimumLevel()
         TestCompany.Open()
         Dim Kept As CybeVia.ItemCriticalInfo() = CybeVia.udtMasterItemCriticalDetails
         CybeVia.udtMasterItemCriticalDetails = New CybeVia.ItemCriticalInfo(999) {}
-        Dim Pump As Action = Sub()
-                                 For I As Integer = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
-                             End Sub
         Using F As New CybeVia.frmCriticalLevel
             F.Show()
-            ' Keys go to the active window, which under Xvfb no window manager sets.
-            Dim X11 As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
-            XSetInputFocus(CType(X11.GetField("DisplayHandle", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), IntPtr), F.Handle, 2, IntPtr.Zero)
-            F.KpGridW1.Grid.Focus() : Pump()
-            SendKeys.SendWait("M") : Pump()
-            SendKeys.SendWait("{ENTER}") : Pump()
+            ' Keys go to the active window's focused control: each is sent once the control it is for holds the focus.
+            FormKeys.Activate(F)
+            F.KpGridW1.Grid.Focus() : FormKeys.WaitFor(Function() F.KpGridW1.Grid.Focused, "the grid focused")
+            SendKeys.SendWait("M") : FormKeys.WaitFor(Function() F.ListMC.Visible AndAlso F.ListMC.TextBox1.Focused, "the store list open and focused")
+            SendKeys.SendWait("{ENTER}") : FormKeys.WaitFor(Function() Not F.ListMC.Visible, "the store list closed")
             Assert.Equal({"Main Store", "1"}, {CStr(F.KpGridW1.Grid.Rows(0).Cells(0).Value), F.KpGridW1.Grid.CurrentCell.ColumnIndex.ToString()})
         End Using
         CybeVia.udtMasterItemCriticalDetails = Kept

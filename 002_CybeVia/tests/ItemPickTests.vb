@@ -26,10 +26,6 @@ Public Class ItemPickTests
         End Using
     End Sub
 
-    <Runtime.InteropServices.DllImport("libX11.so.6")>
-    Private Shared Function XSetInputFocus(Display As IntPtr, Window As IntPtr, RevertTo As Integer, Time As IntPtr) As Integer
-    End Function
-
     ' G typed on a new line's item cell opens the item list with it; Enter takes the item starting with G, not the first.
     <Fact>
     Public Sub ItemTypedByItsFirstLetter_EnterTakesTheItemStartingWithIt()
@@ -40,16 +36,17 @@ Public Class ItemPickTests
         Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Using F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
             F.Show()
-            ' Keys the program sends on (SendKeys) go to the active window, which under Xvfb no window manager sets.
-            Dim X11 As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
-            XSetInputFocus(CType(X11.GetField("DisplayHandle", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), IntPtr), F.Handle, 2, IntPtr.Zero)
+            ' The space and backspace the item cell sends on (SendKeys) go to the active window's focused control.
+            FormKeys.Activate(F)
             F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1183, 0))
             Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
             F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))
             F.ListMasters.LBI.ListBox1.Items.AddRange({"Bolt Pick", "Gear Pick"})
             F.ListMasters.LBI.ListBox1.SelectedIndex = 0
+            Dim Typed As String = ""
+            AddHandler F.ListMasters.TextBox1.KeyPress, Sub(s, e) Typed &= e.KeyChar
             F.GetType().GetMethod("KpGridW1_RowColKeyPress", Flags).Invoke(F, {F.KpGridW1, New KeyPressEventArgs("G"c)})
-            For I As Integer = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+            FormKeys.WaitFor(Function() Typed = " " & ChrW(8), "the space and backspace in the item list")
             CType(F.GetType().GetMethod("ListMasters_KeyDown_Task_Async", Flags).Invoke(F, {F.ListMasters, New KeyEventArgs(Keys.Enter)}), Threading.Tasks.Task).Wait()
             Assert.Equal("Gear Pick", CStr(F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName")).Value))
         End Using

@@ -73,9 +73,8 @@ Public Class CriticalLevelBudgetTests
         Dim Kept As CybeVia.ItemCriticalInfo() = CybeVia.udtMasterItemCriticalDetails
         CybeVia.udtMasterItemCriticalDetails = New CybeVia.ItemCriticalInfo(999) {}
         Using F As New CybeVia.frmCriticalLevel
-            F.Show()
             ' Keys go to the active window's focused control: each is sent once the control it is for holds the focus.
-            FormKeys.Activate(F)
+            FormKeys.Show(F)
             F.KpGridW1.Grid.Focus() : FormKeys.WaitFor(Function() F.KpGridW1.Grid.Focused, "the grid focused")
             SendKeys.SendWait("M") : FormKeys.WaitFor(Function() F.ListMC.Visible AndAlso F.ListMC.TextBox1.Focused, "the store list open and focused")
             SendKeys.SendWait("{ENTER}") : FormKeys.WaitFor(Function() Not F.ListMC.Visible, "the store list closed")

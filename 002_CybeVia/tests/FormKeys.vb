@@ -1,13 +1,17 @@
 ' Keys sent to a form, by a test or by the form's own SendKeys, reach the focused control of the active window, which
-' under Xvfb no window manager sets. Activate gives the form the X input focus and waits until Mono takes it as the
-' active form; WaitFor pumps the messages until the state a test needs holds. A modal box that opens meanwhile (a key
-' gone astray) is closed and fails the test, instead of leaving the run waiting on it.
+' under Xvfb no window manager sets. Show opens the form, gives it the X input focus and waits until Mono takes it as
+' the active form; WaitFor pumps the messages until the state a test needs holds. A modal box that opens meanwhile (a
+' key gone astray) is closed and fails the test, instead of leaving the run waiting on it.
 Friend Module FormKeys
     <Runtime.InteropServices.DllImport("libX11.so.6")>
     Private Function XSetInputFocus(Display As IntPtr, Window As IntPtr, RevertTo As Integer, Time As IntPtr) As Integer
     End Function
 
-    Friend Sub Activate(F As Windows.Forms.Form)
+    Friend Sub Show(F As Windows.Forms.Form)
+        ' Keys an earlier test's form sent on and left unhandled are handled first: the wait for the new window to map
+        ' would hand them to its first box.
+        WaitFor(Function() True, "the keys left by an earlier test")
+        F.Show()
         Dim X11 As Type = GetType(Windows.Forms.Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
         XSetInputFocus(CType(X11.GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IntPtr), F.Handle, 2, IntPtr.Zero)
         WaitFor(Function() Windows.Forms.Form.ActiveForm Is F, "the form active")

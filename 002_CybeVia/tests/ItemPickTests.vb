@@ -15,7 +15,8 @@ Public Class ItemPickTests
         CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
         Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Using F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
-            F.Show()
+            ' Opened as the key tests open their forms, so keys an earlier test left do not reach its date box.
+            FormKeys.Show(F)
             F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1183, 0))
             Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
             F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))
@@ -35,9 +36,8 @@ Public Class ItemPickTests
         CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
         Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Using F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
-            F.Show()
             ' The space and backspace the item cell sends on (SendKeys) go to the active window's focused control.
-            FormKeys.Activate(F)
+            FormKeys.Show(F)
             F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(1183, 0))
             Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
             F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))

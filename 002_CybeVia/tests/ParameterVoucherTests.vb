@@ -111,6 +111,8 @@ Public Class ParameterVoucherTests
             F.GetType().GetMethod("KpGridW1_RowColKeyPress", Flags).Invoke(F, {F.KpGridW1, New KeyPressEventArgs("B"c)})
             Assert.Equal(1, F.RefListParaAdjust.Items.Count)
         Finally
+            ' The space and backspace the cell sent on go to its list now, not to the box the next test's form opens on.
+            FormKeys.WaitFor(Function() True, "the keys the parameter cell sent on")
             GlobalConstant.ConfInventoryVij = Conf : F.Close() : F.Dispose()
             GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
         End Try

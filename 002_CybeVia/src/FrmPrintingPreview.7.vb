@@ -19,7 +19,10 @@ Partial Public Class FrmPrintingPreview
             Leftmargin = 50 : TopMargin = 50
         Else
             Doc.DefaultPageSettings.Landscape = PageLandscape
-            pWidth = Doc.DefaultPageSettings.Bounds.Width : pHeight = Doc.DefaultPageSettings.Bounds.Height
+            ' The page's size, turned for Landscape (Mono's Bounds is the box inside the margins, Windows' the page).
+            With Doc.DefaultPageSettings.PaperSize
+                pWidth = If(PageLandscape, .Height, .Width) : pHeight = If(PageLandscape, .Width, .Height)
+            End With
             Leftmargin = Doc.DefaultPageSettings.Margins.Left : TopMargin = Doc.DefaultPageSettings.Margins.Top
         End If
         PrintStyleTextHeight = 17

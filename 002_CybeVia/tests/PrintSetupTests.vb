@@ -42,10 +42,10 @@ Public Class PrintSetupTests
         End Using
     End Function
 
-    ' The print engine's page text of a sale in format Code, as it lays it out before drawing.
-    Private Shared Function PageOf(Sale As Long, Code As Long) As String
+    ' The print engine's page text of a sale in format Code, as it lays it out before drawing; Image: its first page drawn.
+    Private Shared Function PageOf(Sale As Long, Code As Long, Optional ByRef Image As System.Drawing.Bitmap = Nothing) As String
         Using P As New CybeVia.FrmPrintingPreview With {.VchCode = Sale, .VchType = 9, .MasterFormatCode = Code, .MastType = 105}
-            P.GetType().GetMethod("RenderPages", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(P, Nothing)
+            Image = CType(P.GetType().GetMethod("RenderPages", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(P, Nothing), List(Of System.Drawing.Bitmap))(0)
             Return P.GetType().GetField("txtFinalPrinting", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(P)
         End Using
     End Function
@@ -270,6 +270,9 @@ Public Class PrintSetupTests
                     Assert.Contains(Shown, Head)
                 Next
             Next
+            ' The header's full lines run to the page's right margin (A4: 827 - 100), not to the box inside the margins.
+            Dim First As System.Drawing.Bitmap = Nothing : PageOf(Sales.Last, Code, First)
+            Assert.True(Enumerable.Range(0, First.Height).Any(Function(Y) Enumerable.Range(150, 570).All(Function(X) First.GetPixel(X, Y).R < 128)))
         Finally
             For Each Sale As Long In Sales
                 CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)

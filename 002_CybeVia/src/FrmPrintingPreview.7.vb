@@ -5,7 +5,7 @@ Partial Public Class FrmPrintingPreview
     ''' <summary>
     ''' Starts a page: pen and rule lists ready, margins and size from the printing document
     ''' (PrintDocument2 when P_Print, else PrintDocument1; A4 with no document or printer), positions at the
-    ''' top-left below the skipped lines plus P_Top, and the default style (Courier New 10, black,
+    ''' left (12) below the skipped lines plus P_Top, and the default style (Courier New 10, black,
     ''' no watermark). Units are hundredths of an inch.
     ''' </summary>
     Private Sub SetVariableForNewPage(ByVal P_Print As Boolean, ByVal P_Top As Integer)
@@ -27,10 +27,11 @@ Partial Public Class FrmPrintingPreview
         End If
         PrintStyleTextHeight = 17
         FONT_SPACE = 8.4
-        DEFAULT_LEFT = Leftmargin : DEFAULT_RIGHT = pWidth - Leftmargin : DEFAULT_BOTTOM = pHeight - TopMargin
+        ' Rows start at 12, where PrintPage takes each next row back: the full-width lines run 10 in from either edge.
+        DEFAULT_LEFT = 10 : DEFAULT_RIGHT = pWidth - 10 : DEFAULT_BOTTOM = pHeight - TopMargin
         S_PageSkipTopLines = PageSkipTopLines
         TOP_POSTION = TopMargin + P_Top + PageSkipTopLines * PrintStyleTextHeight
-        LEFT_POSTION = Leftmargin
+        LEFT_POSTION = 12
         PrintStyle_BOLD_ON = False : PrintStyle_ITALIC_ON = False : PrintStyle_ULINE_ON = False
         PrintStyle_COLOR_ON = False : PrintStyle_STRIKEOUT_ON = False : CENTER_ALIGNMENT = False
         PrintStyle_FONT_ON = "Courier New" : PrintStyle_FONT_OFF = "Courier New" : PrintStyle_FONT_SIZE = 10
@@ -39,7 +40,7 @@ Partial Public Class FrmPrintingPreview
         PrintColor_Code = "0,0,0" : PrintColor_R = 0 : PrintColor_G = 0 : PrintColor_B = 0
     End Sub
 
-    ''' <summary>Width of the page frame: the printable width between the side margins.</summary>
+    ''' <summary>Width of the page frame: the span of the full-width lines.</summary>
     Private Function DefRight() As Integer
         Return DEFAULT_RIGHT - DEFAULT_LEFT
     End Function

@@ -270,9 +270,9 @@ Public Class PrintSetupTests
                     Assert.Contains(Shown, Head)
                 Next
             Next
-            ' The header's full lines run to the page's right margin (A4: 827 - 100), not to the box inside the margins.
+            ' The header's full lines run across the page (A4: 10 to 817) under its rows, which start at 12.
             Dim First As System.Drawing.Bitmap = Nothing : PageOf(Sales.Last, Code, First)
-            Assert.True(Enumerable.Range(0, First.Height).Any(Function(Y) Enumerable.Range(150, 570).All(Function(X) First.GetPixel(X, Y).R < 128)))
+            Assert.True(Enumerable.Range(0, First.Height).Any(Function(Y) Enumerable.Range(20, 780).All(Function(X) First.GetPixel(X, Y).R < 128)))
         Finally
             For Each Sale As Long In Sales
                 CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)

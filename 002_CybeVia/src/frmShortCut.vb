@@ -90,70 +90,25 @@ Public Class frmShortCut
         ' other keys still move through the tree.
         If e.KeyCode = Keys.Enter And EnterDown Then
             EnterDown = False
-            If AdminTV.SelectedNode Is Nothing Then
-                Exit Sub
-            End If
-            If AdminTV.SelectedNode.Text = "Advanced Printing Settings" Then
-                ' frmConfigPrint has two modes: PrintingTypeInvAccount 1 for invoice and document
-                ' printing, 2 for accounting vouchers. Title and mode are set before ShowDialog.
-                frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-                frmConfigPrint.PrintingTypeInvAccount = 1
-                frmConfigPrint.ShowDialog(Me)
-                ' Disposing the default instance after the modal close means the next access
-                ' creates a new form.
-                frmConfigPrint.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "Standard Printing Settings" Then
-                frmConfigStandardPrint.MasterType = 105
-                frmConfigStandardPrint.ShowDialog(Me)
-                frmConfigStandardPrint.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "Company Features" Then
-                frmFeatureOption.ShowDialog(Me)
-                frmFeatureOption.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "Voucher Configuration" Then
-                frmConfigVoucher.KpBackScreen1.lblTitle.Text = "Voucher Configuration"
-                frmConfigVoucher.ShowDialog(Me)
-                frmConfigVoucher.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "Accounting Voucher Printing" Then
-                frmConfigPrint.KpBackScreen1.lblTitle.Text = "Accounting Voucher Printing Configuration"
-                frmConfigPrint.PrintingTypeInvAccount = 2
-                frmConfigPrint.ShowDialog(Me)
-                frmConfigPrint.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "Masters Configuration" Then
-                frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-                frmConfigPrint.PrintingTypeInvAccount = 1
-                frmConfigPrint.ShowDialog(Me)
-                frmConfigPrint.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "Hardware Configuration" Then
-                frmConfigHardware.ShowDialog(Me)
-                frmConfigHardware.Dispose()
-            End If
-            If AdminTV.SelectedNode.Text = "EMail Configuration" Then
-                frmConfigEmailSend.ShowDialog(Me)
-                frmConfigEmailSend.Dispose()
-            End If
+            OpenSelected()
         End If
     End Sub
 
     ''' <summary>
-    ''' This repeats the Enter handler's text matching and settings, so a new entry needs the same branch in both.
+    ''' Opens the dialog of the selected entry: Enter and a click both come here.
     ''' </summary>
-    Private Sub AdminTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles AdminTV.NodeMouseClick
-
-        ' Mono raises the click before it selects the node, so the clicked node is selected here.
-        AdminTV.SelectedNode = e.Node
+    Private Sub OpenSelected()
         If AdminTV.SelectedNode Is Nothing Then
             Exit Sub
         End If
         If AdminTV.SelectedNode.Text = "Advanced Printing Settings" Then
+            ' frmConfigPrint has two modes: PrintingTypeInvAccount 1 for invoice and document
+            ' printing, 2 for accounting vouchers. Title and mode are set before ShowDialog.
             frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
             frmConfigPrint.PrintingTypeInvAccount = 1
             frmConfigPrint.ShowDialog(Me)
+            ' Disposing the default instance after the modal close means the next access
+            ' creates a new form.
             frmConfigPrint.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Standard Printing Settings" Then
@@ -190,7 +145,12 @@ Public Class frmShortCut
             frmConfigEmailSend.ShowDialog(Me)
             frmConfigEmailSend.Dispose()
         End If
+    End Sub
 
+    Private Sub AdminTV_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles AdminTV.NodeMouseClick
+        ' Mono raises the click before it selects the node, so the clicked node is selected here.
+        AdminTV.SelectedNode = e.Node
+        OpenSelected()
     End Sub
 
 End Class

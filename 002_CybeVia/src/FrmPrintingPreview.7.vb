@@ -26,9 +26,9 @@ Partial Public Class FrmPrintingPreview
             Leftmargin = Doc.DefaultPageSettings.Margins.Left : TopMargin = Doc.DefaultPageSettings.Margins.Top
         End If
         PrintStyleTextHeight = 17
-        FONT_SPACE = 8.4
         ' Rows start at 12, where PrintPage takes each next row back: the full-width lines run 10 in from either edge.
         DEFAULT_LEFT = 10 : DEFAULT_RIGHT = pWidth - 10 : DEFAULT_BOTTOM = pHeight - TopMargin
+        FONT_SPACE = FitStep(PageBodyItems_Format, DEFAULT_RIGHT - 12)
         S_PageSkipTopLines = PageSkipTopLines
         TOP_POSTION = TopMargin + P_Top + PageSkipTopLines * PrintStyleTextHeight
         LEFT_POSTION = 12
@@ -39,6 +39,26 @@ Partial Public Class FrmPrintingPreview
         PrintStyle_SIZE_WaterMark = 100 : PrintStyle_Angle_WaterMark = 45 : PrintStyle_WATERMARK_ON = False
         PrintColor_Code = "0,0,0" : PrintColor_R = 0 : PrintColor_G = 0 : PrintColor_B = 0
     End Sub
+
+    ''' <summary>
+    ''' The column step: Courier New 10's (8.4), narrowed so that each line of the item row P_Row (its fields'
+    ''' widths in columns, each field one more) ends within P_Room, as a 136-column row must on a portrait page.
+    ''' </summary>
+    Private Function FitStep(ByVal P_Row As String, ByVal P_Room As Double) As Double
+        FitStep = 8.4
+        For Each Line As String In Split(P_Row & "", vbCrLf)
+            Dim Cols As Double = 0, Fields As Integer = 0
+            For Each Token As String In Split(Line, "{")
+                Dim F() As String = Split(Replace(Token, "}", "") & ",,,", ",")
+                If InStr("|L|R|C|", "|" & UCase(F(3)) & "|") > 0 Then
+                    Cols = Cols + Val(F(2)) : Fields = Fields + 1
+                ElseIf InStr("|L|R|C|", "|" & UCase(F(2)) & "|") > 0 Or F(0) = "BLANK_SPACE" Then
+                    Cols = Cols + Val(F(1)) : Fields = Fields + 1
+                End If
+            Next
+            If Cols > 0 Then FitStep = Math.Min(FitStep, (P_Room - Fields) / Cols)
+        Next
+    End Function
 
     ''' <summary>Width of the page frame: the span of the full-width lines.</summary>
     Private Function DefRight() As Integer

@@ -273,6 +273,11 @@ Public Class PrintSetupTests
             ' The header's full lines run across the page (A4: 10 to 817) under its rows, which start at 12.
             Dim First As System.Drawing.Bitmap = Nothing : PageOf(Sales.Last, Code, First)
             Assert.True(Enumerable.Range(0, First.Height).Any(Function(Y) Enumerable.Range(20, 780).All(Function(X) First.GetPixel(X, Y).R < 128)))
+            ' Its 136-column item row fits the portrait page: the last text row, the item's, shows all six of its values.
+            Dim Ink = Function(X As Integer, Y As Integer) First.GetPixel(X, Y).R < 128
+            Dim RowY As Integer = Enumerable.Range(0, First.Height).Last(Function(Y) Enumerable.Range(12, 6).Any(Function(X) Ink(X, Y)))
+            Dim Cols = Enumerable.Range(0, First.Width).Where(Function(X) Enumerable.Range(RowY - 6, 7).Any(Function(Y) Ink(X, Y))).ToList()
+            Assert.Equal(6, Cols.Where(Function(X, I) I = 0 OrElse X - Cols(I - 1) > 10).Count())
         Finally
             For Each Sale As Long In Sales
                 CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)

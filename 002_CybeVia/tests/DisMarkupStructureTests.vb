@@ -8,7 +8,7 @@ Public Class DisMarkupStructureTests
     Private Shared Function StructureForm(ByVal Code As Long) As CybeVia.frmDisMarkupStructure
         CybeVia.ConfUserControl.MasterDetails.DiscountStructure_Add = True : CybeVia.ConfUserControl.MasterDetails.DiscountStructure_Modify = True
         Dim F As New CybeVia.frmDisMarkupStructure With {.MarkupDiscountType = "Discount", .ModMasterCode = Code}
-        F.Show()
+        FormKeys.Show(F)
         Return F
     End Function
 
@@ -28,6 +28,8 @@ Public Class DisMarkupStructureTests
         F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(1).Cells(5)
         GetType(CybeVia.frmDisMarkupStructure).GetMethod("KpGridW1_RowColEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter)})
         GetType(CybeVia.frmDisMarkupStructure).GetMethod("cmdSave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, EventArgs.Empty})
+        ' The space and backspace the list cells send on are handled here, not by the next test's form.
+        FormKeys.WaitFor(Function() True, "the keys the list cells sent on")
         CybeVia.CompInfo.refreshTest = False : F.Close() : F.Dispose()   ' as Esc quits the emptied form
         Dim Code As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'Trade Two Lines'").Fields("Code").Value)
         Assert.Equal(2, CInt(TestCompany.Rows("Select count(*) as n from DisStructure where mastercode = " & Code).Fields("n").Value))
@@ -46,6 +48,7 @@ Public Class DisMarkupStructureTests
         GetType(CybeVia.frmDisMarkupStructure).GetMethod("KpGridW1_RowColEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter)})
         Assert.True(F.ListYesNo.Visible)
         Assert.Equal(3, F.KpGridW1.Grid.CurrentCell.ColumnIndex)
+        FormKeys.WaitFor(Function() True, "the keys the list cell sent on")
         CybeVia.CompInfo.refreshTest = False : F.Close() : F.Dispose()
     End Sub
 End Class

@@ -124,16 +124,18 @@ Public Class SeriesAddOptFldTests
         CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
         CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterOptionalFld = New ConfigurationInfo.udtVchOptFldRow(0) {}
         Using F As New CybeVia.frmConfigVoucherOF With {.NoOfOFLD = 1, .vchseries = "SALE"}
-            F.Show()
+            FormKeys.Show(F)
             F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(1)
             GetType(CybeVia.frmConfigVoucherOF).GetMethod("KpGridW1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridW1, New KeyPressEventArgs("d"c)})
+            FormKeys.WaitFor(Function() True, "the keys the type cell sent on")
             Enter.Invoke(F.ListType, {F.ListType.TextBox1, New KeyEventArgs(Keys.Enter)})
             Assert.Equal("Date", CStr(F.KpGridW1.Grid.Rows(0).Cells(1).Value))
         End Using
         Using F As New CybeVia.frmAddFldConfig
-            F.Show()
+            FormKeys.Show(F)
             F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(1)
             GetType(CybeVia.frmAddFldConfig).GetMethod("KpGridV1_RowColKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridV1, New KeyPressEventArgs("n"c)})
+            FormKeys.WaitFor(Function() True, "the keys the pick-item cell sent on")
             Enter.Invoke(F.ListYesNo, {F.ListYesNo.TextBox1, New KeyEventArgs(Keys.Enter)})
             Assert.Equal("N", CStr(F.KpGridV1.Grid.Rows(0).Cells(1).Value))
         End Using

@@ -21,7 +21,7 @@ Public Class SkipItemQtyTests
         GlobalConstant.C_Config.SaveSeriesPlain(258, Skip)
         Try
             Using F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
-                F.Show()
+                FormKeys.Show(F)
                 F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(CLng(TestCompany.Rows("Select Code From Master1 Where Name = 'I/GST-Exempt'").Fields("Code").Value), 0))
                 Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
                 F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))

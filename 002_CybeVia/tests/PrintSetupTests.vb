@@ -258,20 +258,20 @@ Public Class PrintSetupTests
             End Using
             MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PST Cap", .MCName = 201}, Nothing, Nothing)
             Dim Widths = Function(Page As String, Row As String) String.Join(" ", Text.RegularExpressions.Regex.Matches(Split(Page, vbCrLf).Single(Function(L) L.Contains(Row)), ",(\d+),[LRC]\}").Cast(Of Text.RegularExpressions.Match).Select(Function(M) M.Groups(1).Value))
+            Dim First As System.Drawing.Bitmap = Nothing
             For Each SaleType As String In {Nothing, "1183", "1184"}
                 Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 19), .Vchno = "79".PadLeft(20, " "c), .Party = 1083, .MatCent = 201, .SalePurType = SaleType}
                 Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
                 Vch.GridInfo(0).ItemCode = GlobalConstant.KP_Query("select Code from Master1 where Name = ?", 1, "PST Cap").Fields(0).Value : Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 1
                 Sales.Add(New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False))
-                Dim Page As String = PageOf(Sales.Last, Code)
+                Dim Page As String = PageOf(Sales.Last, Code, First)
                 Assert.Equal(Widths(Page, "{Item_SrNo,"), Widths(Page, "{TEXT,S.N.,"))
                 Dim Head As String = Text.RegularExpressions.Regex.Replace(Page.Substring(0, Page.IndexOf("{TEXT,Amount,")), "\{(\w+),\d+,[LRC]\}", Function(M) CStr(CallByName(New PrintFuntions, M.Groups(1).Value, CallType.Method, Sales.Last, 0L)))
                 For Each Shown As String In {GlobalConstant.KP_Query("Select Name From CompanyInfo", 0).Fields(0).Value & "", "79", "19-04-2024", "Cash"}
                     Assert.Contains(Shown, Head)
                 Next
             Next
-            ' The header's full lines run across the page (A4: 10 to 817) under its rows, which start at 12.
-            Dim First As System.Drawing.Bitmap = Nothing : PageOf(Sales.Last, Code, First)
+            ' On the interstate sale's first page the header's full lines run across the page (A4: 10 to 817) under its rows, which start at 12.
             Assert.True(Enumerable.Range(0, First.Height).Any(Function(Y) Enumerable.Range(20, 780).All(Function(X) First.GetPixel(X, Y).R < 128)))
             ' Its 136-column item row fits the portrait page: the last text row, the item's, shows all six of its values.
             Dim Ink = Function(X As Integer, Y As Integer) First.GetPixel(X, Y).R < 128

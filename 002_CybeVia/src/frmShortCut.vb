@@ -132,10 +132,9 @@ Public Class frmShortCut
             frmConfigPrint.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Masters Configuration" Then
-            frmConfigPrint.KpBackScreen1.lblTitle.Text = "Invoice /Document Printing Configuration"
-            frmConfigPrint.PrintingTypeInvAccount = 1
-            frmConfigPrint.ShowDialog(Me)
-            frmConfigPrint.Dispose()
+            frmConfigMaster.KpBackScreen1.lblTitle.Text = "Master Configurations"
+            frmConfigMaster.ShowDialog(Me)
+            frmConfigMaster.Dispose()
         End If
         If AdminTV.SelectedNode.Text = "Hardware Configuration" Then
             frmConfigHardware.ShowDialog(Me)

@@ -123,6 +123,24 @@ Public Class PrintSetupTests
         Assert.Equal(105L, Opened)
     End Sub
 
+    ' Masters Configuration in the Configuration list opens what the menu's entry opens: Master Configurations.
+    <Fact>
+    Public Sub MastersConfiguration_InTheList_OpensMasterConfigurations()
+        TestCompany.Open()
+        Dim Opened As String = Nothing
+        Using S As New CybeVia.frmShortCut, T As New Timer With {.Interval = 200}
+            Dim Node As TreeNode = S.AdminTV.Nodes.Add("Masters Configuration")
+            AddHandler T.Tick, Sub()
+                                   Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(F) F.Modal AndAlso F.Visible)
+                                   If TypeOf Top Is CybeVia.frmConfigMaster Then Opened = CType(Top, CybeVia.frmConfigMaster).KpBackScreen1.lblTitle.Text
+                                   If Top IsNot Nothing Then Top.Close()
+                               End Sub
+            T.Start()
+            S.GetType().GetMethod("AdminTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(S, {S.AdminTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+        End Using
+        Assert.Equal("Master Configurations", Opened)
+    End Sub
+
     ' Standard Document Setting > Receipt (frmAccStdPrintDesign, format 1326) shows its stored setting: T63 in Terms 3.
     <Fact>
     Public Sub StandardDocumentSetting_Receipt_ShowsItsStoredSetting()

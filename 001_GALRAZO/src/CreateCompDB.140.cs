@@ -19,7 +19,7 @@ namespace GALRAZO
 			"P3", "{Item_SrNo,4,L}{Item_Name,22,L}{Item_HSN_Code,8,L}{Item_Qty_Main_Unit,9,R}{BLANK_SPACE,1}{Item_Main_Unit,5,L}{Item_Price,9,R}{Item_Amount_Before_Tax,11,R}",
 			"P5", "{HORIZ_LINE_FULL}|{BLANK_SPACE,26}{TEXT,Total,8,L}{Quantity_Grand_Total_Main_Unit,9,R}{BLANK_SPACE,15}{Taxable_Value_Invoice,11,R}",
 			"P7", "{BLANK_SPACE,29}{BS_Name,20,L}{BS_Percentage,9,R}{BS_Amount,11,R}",
-			"P4", "{BLANK_SPACE,29}{TEXT,CGST,29,L}{CGST_Value_Invoice,11,R}|{BLANK_SPACE,29}{TEXT,SGST/UTGST,29,L}{SGST_Value_Invoice,11,R}|{BLANK_SPACE,29}{TEXT,IGST,29,L}{IGST_Value_Invoice,11,R}|{HORIZ_LINE_FULL}|{BLANK_SPACE,29}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,11,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}|{Amount_Grand_Total_In_Words,69,L}|{HORIZ_LINE_FULL}",
+			"P4", "{BLANK_SPACE,29}{TEXT,CGST,29,L}{CGST_Value_Invoice,11,R}|{BLANK_SPACE,29}{TEXT,SGST/UTGST,29,L}{SGST_Value_Invoice,11,R}|{BLANK_SPACE,29}{TEXT,IGST,29,L}{IGST_Value_Invoice,11,R}|{HORIZ_LINE_FULL}|{BLANK_SPACE,29}{BOLD_ON}{TEXT,Grand Total,29,L}{Amount_Grand_Total,11,R}{BOLD_OFF}|{TEXT,Amount in words :,17,L}|{Amount_Grand_Total_In_Words_Line1,69,L}|{Amount_Grand_Total_In_Words_Line2,69,L}|{HORIZ_LINE_FULL}",
 			"P9", "{TEXT,Narration :,12,L}{Narration1,57,L}||{BLANK_SPACE,41}{TEXT,For,4,L}{Company_Print_Name,24,L}||{BLANK_SPACE,45}{TEXT,Authorised Signatory,24,L}"
 		};
 

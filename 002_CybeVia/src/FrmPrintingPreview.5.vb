@@ -21,6 +21,7 @@ Partial Public Class FrmPrintingPreview
         Dim outtext As Object
 
         Dim I As Integer
+        Dim WordsCut As Long = 300
 
         ' Each element is the layout coding of one printed page, and the page count is
         ' UBound(outtext) + 1.
@@ -121,7 +122,11 @@ Partial Public Class FrmPrintingPreview
                         Dim cstr_formulaname As String
                         Dim fdc111 As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
-                        If Val(tmpDesLins(5)) > 0 Then
+                        ' The amount in words on two lines (TempChar): line 1 is cut at its width, line 2 goes on from there.
+                        If cstr_formulaname Like "*_In_Words_Line1" Then WordsCut = Val(tmpDesLins(1))
+                        If cstr_formulaname Like "*_In_Words_Line#" Then
+                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO, WordsCut)
+                        ElseIf Val(tmpDesLins(5)) > 0 Then
                             cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
                             cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)

@@ -145,6 +145,34 @@ Public Class PrintSetupTests
         End Using
     End Sub
 
+    ' The Standard sale format (1321) prints the amount in words on two lines, the second going on where the first, 69
+    ' wide, stops: the page of a sale of 3,122.20 (70 characters) has one text row more at its left edge than that of 100.00.
+    <Fact>
+    Public Sub StandardSaleFormat_LongAmountInWords_PrintsWhole()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PST Words", .MCName = 201}, Nothing, Nothing)
+        Dim Sales As New List(Of Long), Rows As New List(Of Integer)
+        Try
+            For Each Amt As Double In {3122.2, 100}
+                Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 19), .Vchno = "W" & Amt, .Party = 1083, .MatCent = 201, .VchAmount = Amt}
+                Vch.GridInfo = {New InventryVoucherUDT.TranInvBodyDetails With {.ItemCode = GlobalConstant.C_MS.MasterName2Code("PST Words", 6, 0), .SrNo = 1, .MainQty = 1, .ListPriceMU = Amt, .NetAmt = Amt}}
+                Sales.Add(New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "F2", Date.MinValue, False, False))
+                Dim Page As System.Drawing.Bitmap = Nothing
+                PageOf(Sales.Last, 1321, Page)
+                ' Text rows starting in the page's left column: runs of rows with ink there.
+                Dim Ink = Function(Y As Integer) Enumerable.Range(12, 6).Any(Function(X) Page.GetPixel(X, Y).R < 128)
+                Rows.Add(Enumerable.Range(1, Page.Height - 1).Count(Function(Y) Ink(Y) And Not Ink(Y - 1)))
+            Next
+            Assert.True(Rows(0) > Rows(1), Rows(0) & " runs against " & Rows(1))
+        Finally
+            For Each Sale As Long In Sales
+                CybeVia.GlobalVariables.DeleteInvTransaction(Sale, False)
+            Next
+            GlobalConstant.KP_Query("delete from Master1 where Name = 'PST Words'", 1)
+        End Try
+    End Sub
+
     ' Advanced Document Setting: a format named under Sales is made (type 105, V1 9) and selected; the same name again
     ' and a blank one are refused; the designer opened on it saves its layout to it, under its name, where the print
     ' dialog finds it by name.

@@ -41,11 +41,11 @@ namespace GALRAZO.Tests
 			Assert.Equal("121.50", P.CGST_Value_Invoice(VchCode, 0));
 			Assert.Equal("121.50", P.SGST_Value_Invoice(VchCode, 0));
 
-			// The sale document's Standard layout gives the words a field as wide as they are.
+			// The sale document's Standard layout gives the words a first line as wide as these are (a longer amount goes on in a second).
 			string Words = P.Amount_Grand_Total_In_Words(VchCode, 0);
 			Assert.EndsWith("Only", Words.Trim());
 			string Footer = Convert.ToString(TestCompany.Rows("Select P4 from Master1 where MasterType = 105 and Name = 'Standard' and V1 = 9").Fields["P4"].Value);
-			int At = Footer.IndexOf("{Amount_Grand_Total_In_Words,") + 29;
+			int At = Footer.IndexOf("{Amount_Grand_Total_In_Words_Line1,") + 35;
 			Assert.True(int.Parse(Footer.Substring(At, Footer.IndexOf(',', At) - At)) >= Words.Length, Words);
 		}
 

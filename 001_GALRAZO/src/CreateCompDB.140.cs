@@ -24,9 +24,19 @@ namespace GALRAZO
 		};
 
 
+		// Layout of an accounting voucher's Standard document and of every Standard voucher format: one
+		// row (P3) per account line of the voucher, its amount on the debit or the credit side.
+		private static readonly string[] KP_StdAccLayout = {
+			"P1", "{BOLD_ON}{Company_Name,69,C}{BOLD_OFF}|{Company_Add_Line,69,C}|{TEXT,GSTIN :,9,L}{Company_GST_Number,30,L}|{HORIZ_LINE_FULL}|{BOLD_ON}{Vouhcer_Type,69,C}{BOLD_OFF}|{TEXT,No.     :,9,L}{Voucher_Number,30,L}{TEXT,Date :,7,L}{Voucher_Date,12,L}|{HORIZ_LINE_FULL}|{TEXT,Particulars,43,L}{TEXT,Debit,13,R}{TEXT,Credit,13,R}|{HORIZ_LINE_FULL}",
+			"P3", "{Account_Name,43,L}{Account_Debit_Amount,13,R}{Account_Credit_Amount,13,R}",
+			"P4", "{HORIZ_LINE_FULL}|{BOLD_ON}{TEXT,Total,43,L}{Debit_Amount_Grand_Total,13,R}{Credit_Amount_Grand_Total,13,R}{BOLD_OFF}|{HORIZ_LINE_FULL}|{TEXT,Amount in words :,17,L}|{Amount_Grand_Total_In_Words,69,L}|{HORIZ_LINE_FULL}",
+			"P9", "{TEXT,Narration :,12,L}{Narration1,57,L}||{BLANK_SPACE,41}{TEXT,For,4,L}{Company_Print_Name,24,L}||{BLANK_SPACE,45}{TEXT,Authorised Signatory,24,L}"
+		};
+
 		// The Standard print formats every company starts with: a Master1 row each (name
-		// "Standard", V1 its voucher type; an item voucher's document gets KP_StdItemLayout, with V2
-		// header, V3 item and V4 footer lines and the outer frame B6) and its two StandardPrintSetting
+		// "Standard", V1 its voucher type; an item voucher's document gets KP_StdItemLayout with the
+		// outer frame B6, the others KP_StdAccLayout, each with V2 header, V3 item and V4 footer
+		// lines) and its two StandardPrintSetting
 		// rows: type 1 with every font group Courier New 10 Regular (as Set Default Fonts) and the
 		// columns Reset Configuration gives, type 2 with their Rate and Amount captions.
 		public void InsertDefaultMaster_StandardPrint()
@@ -38,11 +48,10 @@ namespace GALRAZO
 				{
 					int VchType = Formats[i + 1];
 					List<object> More = new List<object> { "V1", VchType };
-					if (Type == 105 && Array.IndexOf(new int[] { 14, 15, 16, 17, 18, 19 }, VchType) < 0)
-					{
-						for (int s = 0; s < KP_StdItemLayout.Length; s += 2) More.AddRange(new object[] { KP_StdItemLayout[s], KP_StdItemLayout[s + 1].Replace("|", "\r\n") });
-						More.AddRange(new object[] { "V2", KP_StdItemLayout[1].Split('|').Length, "V3", 20, "V4", KP_StdItemLayout[11].Split('|').Length, "B6", true });
-					}
+					bool Item = Type == 105 && Array.IndexOf(new int[] { 14, 15, 16, 17, 18, 19 }, VchType) < 0;
+					string[] Layout = Item ? KP_StdItemLayout : KP_StdAccLayout;
+					for (int s = 0; s < Layout.Length; s += 2) More.AddRange(new object[] { Layout[s], Layout[s + 1].Replace("|", "\r\n") });
+					More.AddRange(new object[] { "V2", Layout[1].Split('|').Length, "V3", 20, "V4", Layout[Layout.Length - 1].Split('|').Length, "B6", Item });
 					KP_Master(Formats[i], Type, "Standard", More.ToArray());
 					KP_InsertRow("MasterHelp", "[mastercode],[Mastertype]", Formats[i], Type);
 					List<string> Cols = new List<string> { "[code]", "[Type]" };

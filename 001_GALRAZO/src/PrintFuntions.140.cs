@@ -42,6 +42,9 @@ namespace GALRAZO
         private static string Line(long VchCode, long SrNo, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t left join master1 as i on i.code = t.mastercode1 where t.vchcode = ? and t.trantype = 1 and t.srno = ?", 1, VchCode, SrNo), 1, Columns);
         private static string Lines(long VchCode, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t where t.vchcode = ? and t.trantype = 1", 1, VchCode), 1, Columns);
         private static string Sundry(long VchCode, long RecNo, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t left join master1 as s on s.code = t.mastercode1 where t.vchcode = ? and t.trantype = 2 order by t.srno", 1, VchCode), (int)RecNo, Columns);
+        // An account line (Tran2 TranType 0, the TMPSRNO-th in SrNo order, Amount Dr positive as SaveAccVoucher and a
+        // sale's postings write it) with its account a.
+        private static string Account(long VchCode, long RecNo, string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from tran2 as t left join master1 as a on a.code = t.mastercode1 where t.vchcode = ? and t.trantype = 0 order by t.srno", 1, VchCode), (int)RecNo, Columns);
         private static string Company(string Columns) => PrintValue(GlobalConstant.KP_Query("select " + Cols(Columns) + " from CompanyInfo as c order by c.SrNo desc", 0), 1, Columns);
 
         // The line the print layout is working on; the layout sets it before the line's fields.
@@ -109,6 +112,12 @@ namespace GALRAZO
         public string CGST_Value_Invoice(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V16)");
         public string SGST_Value_Invoice(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V17)");
         public string GST_Value_Invoice(long TMPVCHCODE, long TMPSRNO) => Lines(TMPVCHCODE, "#sum(t.V15 + t.V16 + t.V17)");
+
+        public string Account_Name(long TMPVCHCODE, long TMPSRNO) => Account(TMPVCHCODE, TMPSRNO, "a.Name");
+        public string Account_Debit_Amount(long TMPVCHCODE, long TMPSRNO) => Account(TMPVCHCODE, TMPSRNO, "#iif(t.Amount > 0, t.Amount, null)");
+        public string Account_Credit_Amount(long TMPVCHCODE, long TMPSRNO) => Account(TMPVCHCODE, TMPSRNO, "#iif(t.Amount < 0, -t.Amount, null)");
+        public string Debit_Amount_Grand_Total(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "#(select sum(t.Amount) from tran2 as t where t.vchcode = h.vchcode and t.trantype = 0 and t.Amount > 0)");
+        public string Credit_Amount_Grand_Total(long TMPVCHCODE, long TMPSRNO) => Head(TMPVCHCODE, "#(select -sum(t.Amount) from tran2 as t where t.vchcode = h.vchcode and t.trantype = 0 and t.Amount < 0)");
 
         public string BS_Name(long TMPVCHCODE, long TMPSRNO) => Sundry(TMPVCHCODE, TMPSRNO, "s.Name");
         public string BS_Print_Name(long TMPVCHCODE, long TMPSRNO) => Sundry(TMPVCHCODE, TMPSRNO, "s.PrintName");

@@ -113,10 +113,13 @@ Partial Public Class FrmPrintingPreview
         tmpPrintBroughtDown_Values = "" : tmpPrintBroughtDown_Lines = 0
     End Sub
 
-    ''' <summary>Builds every section of voucher P_VchCode in the loaded format.</summary>
+    ''' <summary>
+    ''' Builds every section of voucher P_VchCode in the loaded format: a voucher format (106) and an accounting
+    ''' voucher's document (types 14 to 19) take the voucher's account lines as body rows, the others its item lines.
+    ''' </summary>
     Private Sub BuildSections(ByVal P_VchCode As Long)
         ClearSections()
-        If MastType = 106 Then PrintAccEntries(P_VchCode) Else PrintItemEntries(P_VchCode)
+        If MastType = 106 Or (VchType >= 14 And VchType <= 19) Then PrintAccEntries(P_VchCode) Else PrintItemEntries(P_VchCode)
         PrintSubTotal()
         PrintBillSundries(P_VchCode)
         PrintGrandTotal(P_VchCode)

@@ -29,7 +29,7 @@ namespace GALRAZO
 		private static readonly string[] KP_StdAccLayout = {
 			"P1", "{BOLD_ON}{Company_Name,69,C}{BOLD_OFF}|{Company_Add_Line,69,C}|{TEXT,GSTIN :,9,L}{Company_GST_Number,30,L}|{HORIZ_LINE_FULL}|{BOLD_ON}{Vouhcer_Type,69,C}{BOLD_OFF}|{TEXT,No.     :,9,L}{Voucher_Number,30,L}{TEXT,Date :,7,L}{Voucher_Date,12,L}|{HORIZ_LINE_FULL}|{TEXT,Particulars,43,L}{TEXT,Debit,13,R}{TEXT,Credit,13,R}|{HORIZ_LINE_FULL}",
 			"P3", "{Account_Name,43,L}{Account_Debit_Amount,13,R}{Account_Credit_Amount,13,R}",
-			"P4", "{HORIZ_LINE_FULL}|{BOLD_ON}{TEXT,Total,43,L}{Debit_Amount_Grand_Total,13,R}{Credit_Amount_Grand_Total,13,R}{BOLD_OFF}|{HORIZ_LINE_FULL}|{TEXT,Amount in words :,17,L}|{Amount_Grand_Total_In_Words,69,L}|{HORIZ_LINE_FULL}",
+			"P4", "{HORIZ_LINE_FULL}|{BOLD_ON}{TEXT,Total,43,L}{Debit_Amount_Grand_Total,13,R}{Credit_Amount_Grand_Total,13,R}{BOLD_OFF}|{HORIZ_LINE_FULL}|{TEXT,Amount in words :,17,L}|{Amount_Grand_Total_In_Words_Line1,69,L}|{Amount_Grand_Total_In_Words_Line2,69,L}|{HORIZ_LINE_FULL}",
 			"P9", "{TEXT,Narration :,12,L}{Narration1,57,L}||{BLANK_SPACE,41}{TEXT,For,4,L}{Company_Print_Name,24,L}||{BLANK_SPACE,45}{TEXT,Authorised Signatory,24,L}"
 		};
 

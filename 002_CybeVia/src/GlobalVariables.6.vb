@@ -333,7 +333,7 @@ Partial Module CompInfo
         Next
         Dim D As Integer = CInt(Val(P(If(DayFirst, 0, 1)))), M As Integer = CInt(Val(P(If(DayFirst, 1, 0)))), Y As Integer = CInt(Val(P(2)))
         If Y < 100 Then Y += 2000
-        If M < 1 Or M > 12 Or Y < 1900 Or Y > 9999 OrElse D < 1 Or D > Date.DaysInMonth(Y, M) Then Return False
+        If M < 1 Or M > 12 Or Y < 1900 Or Y > 9999 OrElse D < 1 OrElse D > Date.DaysInMonth(Y, M) Then Return False
         Dim Sep As String = "-"
         If GlobalConstant.ConfDefaultInfoVij.DateSeparator = DateSeparator_Slash Then Sep = "/"
         If GlobalConstant.ConfDefaultInfoVij.DateSeparator = DateSeparator_Point Then Sep = "."

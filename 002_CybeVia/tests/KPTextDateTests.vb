@@ -16,4 +16,12 @@ Public Class KPTextDateTests
             Assert.NotEqual("05042026", c.TextBox1.Text)
         End Using
     End Sub
+
+    ' A typed date whose month is past 12 or whose year is past 9999 is refused, not thrown on (ChkDate, every date box's check).
+    <Fact>
+    Public Sub ChkDate_MonthOrYearOutOfRange_IsRefused()
+        For Each Typed As String In {"01-13-2026", "01-04-202026"}
+            Assert.False(CybeVia.CompInfo.ChkDate(Typed, True), Typed)
+        Next
+    End Sub
 End Class

@@ -329,7 +329,7 @@ Partial Module CompInfo
         Dim L() As String = (LastCheckDate & "//").Split(Seps)
         For I As Integer = 0 To 2
             If Trim(P(I)) = "" Then P(I) = L(I)
-            If Not IsNumeric(P(I)) Then Return False
+            If Not IsNumeric(P(I)) OrElse Val(P(I)) > 9999 Then Return False
         Next
         Dim D As Integer = CInt(Val(P(If(DayFirst, 0, 1)))), M As Integer = CInt(Val(P(If(DayFirst, 1, 0)))), Y As Integer = CInt(Val(P(2)))
         If Y < 100 Then Y += 2000

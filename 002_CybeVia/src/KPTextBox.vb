@@ -373,6 +373,8 @@ Public Class KPTextBox
                                 YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo : frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "Date is out of range in current financial year." : frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose() : TextBox1.Focus()
                                 TextBox1.Text = Format(DDMMDate, "dd-MM-yyyy") : Exit Sub
                             End If
+                        Else
+                            TextBox1.Text = LastCheckDate
                         End If
                     End If
 

@@ -555,6 +555,10 @@ namespace GALRAZO
                         rs = DS.RunSqlQueryReturn(ref Value3, ref j);
                         while (!rs.EOF)
                         {
+                            TaxAmt = 0;
+                            IGSTAmt = 0;
+                            SGSTAmt = 0;
+                            CGSTAmt = 0;
                             ExecuteQuery DSN = GlobalConstant.C_EQ;
                             // Tax sundry lines are tied to a rate through v7 equal to the item
                             // lines' v12; a local type's CGST and SGST lines through half of it.
@@ -590,8 +594,8 @@ namespace GALRAZO
                                 udtMST = MasterConfig.LoadBSundryMaster(Conversions.ToLong(rs4.Fields["mastercode1"].Value));
                                 // When several sundries of one nature share the rate, only the
                                 // last one counts, because each assignment overwrites the previous
-                                // value. The totals also carry over from the previous rate
-                                // whenever a rate has no sundry of that nature.
+                                // value. The totals start from zero for each rate, so a rate
+                                // with no sundry of that nature keeps zero.
                                 if (udtMST.Nature == GlobalConstant.BSNature_SGST)
                                     SGSTAmt = Conversions.ToDouble(rs4.Fields["v3"].Value);
                                 else if (udtMST.Nature == GlobalConstant.BSNature_CGST)
@@ -1250,8 +1254,8 @@ namespace GALRAZO
                                 }
                                 else
                                 {
-                                    oGSTData2.Add(new MasterStuctures.Galaxy("TaxAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(Operators.SubtractObject(rs3.Fields["v56"].Value, Operators.AddObject(Operators.AddObject(Operators.AddObject(Operators.AddObject(rs3.Fields["v49"].Value, rs3.Fields["v50"].Value), rs3.Fields["v51"].Value), rs3.Fields["v58"].Value), rs3.Fields["v60"].Value))), 0))));
-                                    oGSTData2.Add(new MasterStuctures.Galaxy("ActualAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(Operators.SubtractObject(rs3.Fields["v56"].Value, Operators.AddObject(Operators.AddObject(Operators.AddObject(Operators.AddObject(rs3.Fields["v49"].Value, rs3.Fields["v50"].Value), rs3.Fields["v51"].Value), rs3.Fields["v58"].Value), rs3.Fields["v60"].Value))), 0))));
+                                    oGSTData2.Add(new MasterStuctures.Galaxy("TaxAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(rs3.Fields["v56"].Value), 0))));
+                                    oGSTData2.Add(new MasterStuctures.Galaxy("ActualAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(rs3.Fields["v56"].Value), 0))));
                                     oGSTData2.Add(new MasterStuctures.Galaxy("IGSTAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(rs3.Fields["v49"].Value), 0))));
                                     oGSTData2.Add(new MasterStuctures.Galaxy("CGSTAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(rs3.Fields["v50"].Value), 0))));
                                     oGSTData2.Add(new MasterStuctures.Galaxy("SGSTAmt", Conversions.ToString(GlobalConstant.KP_DoubleValue(Conversions.ToString(rs3.Fields["v51"].Value), 0))));

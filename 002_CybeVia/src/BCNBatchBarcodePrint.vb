@@ -314,10 +314,11 @@ Public Class BCNBatchBarcodePrint
         For EofNo = 0 To GridParameter.Grid.RowCount - 1
             If GridParameter.Grid.Rows.Item(EofNo).Cells(GrdTag_BCN_Batch).Value = Nothing Then Exit For
         Next
+        If EofNo >= GridParameter.Grid.RowCount Then Exit Sub
 
         ' The BCN/Batch cell doubles as the row-in-use marker for the free-slot scan, so it must
         ' be written for every added row.
-        GridParameter.Grid.Rows.Item(EofNo).Cells(GrdTag_BCN_Batch).Value = txtUBCBatchNo.TextBox1.Text
+        GridParameter.Grid.Rows.Item(EofNo).Cells(GrdTag_BCN_Batch).Value = lblBcnBatch.Text
         GridParameter.Grid.Rows.Item(EofNo).Cells(GrdTag_ItemName).Value = itemName
         GridParameter.Grid.Rows.Item(EofNo).Cells(GrdTag_Param1).Value = GlobalConstant.C_MS.MasterParameterCode2Name(para1)
         GridParameter.Grid.Rows.Item(EofNo).Cells(GrdTag_Param2).Value = GlobalConstant.C_MS.MasterParameterCode2Name(para2)
@@ -440,6 +441,7 @@ Public Class BCNBatchBarcodePrint
             Stkbal = GlobalConstant.C_MS.GetParameterStk_BalanceWoMCBin(itemcode, Format(CDate(txtDate4.TextBox1.Text), "dd-MM-yyyy"), para1, para2, para3, para4, para5, "", txtUBCBatchNo.TextBox1.Text, 0, "")
             qty = Stkbal.MainStkBalance
         Else
+            cmdTab4Down.Enabled = False
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Invalid BCN "

@@ -90,7 +90,7 @@ Module BatchParamSrNoList
             ' The values are reset for each row so that a NULL field is written as an empty string
             ' or 0, not the previous row's value.
             SubItemcode = 0 : SubLotNo = "" : SubPara1 = "" : Subpara2 = "" : SubPara3 = "" : SubPara4 = "" : SubPara5 = ""
-            SubBcn = "" : SubBatchNo = "" : SubTrackingId = "" : SubHsnNo = ""
+            SubBcn = "" : SubBatchNo = "" : SubTrackingId = "" : SubHsnNo = "" : SubExpDated = Nothing : SubMfgDated = Nothing
             SubMrp = 0 : SubSalePrice1 = 0 : SubSalePrice2 = 0 : SubSalePrice3 = 0
             SubMainQty = 0 : SubAltQty = 0 : SubSubQty = 0 : amount = 0
 

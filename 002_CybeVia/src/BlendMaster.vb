@@ -813,8 +813,12 @@ Public Class BlendMaster
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 KpGridW1.Focus()
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                KpGridW1.Focus()
+                If Me.KpGridW1.Grid.CurrentRow.Index = Me.KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
+                Else
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    KpGridW1.Focus()
+                End If
             End If
             Application.DoEvents()
             txtWT.Visible = False

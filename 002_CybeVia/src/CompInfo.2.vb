@@ -11,8 +11,7 @@ Partial Module CompInfo
         On Error GoTo ErrorHand
         Dim StrQuery As String
         ' 1 is adStateOpen. ADO will not accept a new ConnectionString while the connection is
-        ' open, so it is closed first. This also closes a connection that an earlier failed call
-        ' left open.
+        ' open, so it is closed first. This also closes a connection that other code left open.
         If KP_Comp_conn.State = 1 Then KP_Comp_conn.Close()
         KP_dr.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         ' Jet opens an existing database file but does not create one, so Format.dds must already
@@ -210,9 +209,9 @@ Partial Module CompInfo
         ' Only reached when every statement succeeded.
         KP_Comp_conn.Close()
         Exit Sub
-' The error path returns without closing the connection. The State check at the start of the next
-' call closes it.
+' The error path closes the connection if it is still open, then returns.
 ErrorHand:
+        If KP_Comp_conn.State = 1 Then KP_Comp_conn.Close()
         Exit Sub
     End Sub
 End Module

@@ -54,13 +54,14 @@ Partial Public Class FrmAccountingVch
         End If
 
 
-        ' F9 moves every udtAccountRefArray entry from index 0 up one place, dropping entry 0. The
+        ' F9 moves every udtAccountRefArray entry from the current row's index up one place,
+        ' dropping that row's entry. The
         ' shift stops at the first entry whose MasterCode is 0, which is treated as the end of the
         ' used entries. The totals are then recalculated.
         If e.KeyCode = Keys.F9 Then
             Dim tmpRowCount As Long
             tmpRowCount = KpGridW1.Grid.CurrentRow.Index
-            For i As Long = 0 To KpGridW1.Grid.RowCount
+            For i As Long = tmpRowCount To KpGridW1.Grid.RowCount
                 If GlobalConstant.udtAccountRefArray(i, 0).MasterCode = 0 Then Exit For
                 GlobalConstant.udtAccountRefArray(i, 0) = GlobalConstant.udtAccountRefArray(i + 1, 0)
             Next

@@ -332,8 +332,8 @@ Partial Public Class FrmAccountingVch
         End If
 
         ExterNalVoucherCode = 0
-        ' A positive V15 disables save and delete. The grid loop below sets cmdSave again and
-        ' enables it for any voucher that is not cancelled. BtnDelete is not changed there.
+        ' A positive V15 disables save and delete. The grid loop below enables cmdSave for a
+        ' voucher that is not cancelled only when V15 is not positive. BtnDelete is not changed there.
         ExterNalVoucherCode = udtVoucher.V15
         If ExterNalVoucherCode > 0 Then
             cmdSave.Enabled = False
@@ -402,7 +402,7 @@ Partial Public Class FrmAccountingVch
                 lblCancel.Visible = False
                 KpGridW1.Enabled = True
                 TabControl1.Enabled = True
-                cmdSave.Enabled = True
+                If ExterNalVoucherCode <= 0 Then cmdSave.Enabled = True
                 KpBackScreen1.lbl_Short26.Text = "Alt. X - Cancel"
             End If
 

@@ -107,7 +107,7 @@ Partial Public Class FrmBOM
                 ' for the list.
                 SendKeys.Send(" ")
                 SendKeys.Send("{backspace}")
-            Else
+            ElseIf Me.KpGridWByProduct.Grid.CurrentCell.RowIndex > 0 Then
                 Me.txtGrid2Item.TextGridListName = Me.KpGridWByProduct.Grid.Rows(Me.KpGridWByProduct.Grid.CurrentRow.Index - 1).Cells(0).Value
             End If
             EnterKey_NotValid = True

@@ -339,6 +339,7 @@ ErrGrid3:
 
     Private Sub txtMarkupStructure_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMarkupStructure.Text_KeyDown
         If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
+            If NewGlobalConstant.ConfUserControl.MasterDetails.MarkupStructure_Add = False Then Exit Sub
             frmDisMarkupStructure.Master_F3New = True
             GlobalConstant.Master_F3 = ""
             frmDisMarkupStructure.KpBackScreen1.lblTitle.Text = "Markup Structure Master - Add"

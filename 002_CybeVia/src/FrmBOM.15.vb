@@ -74,11 +74,11 @@ Partial Public Class FrmBOM
             End If
         End If
 
-        ' Moves on to ColNew, the next visible column, unless the current cell is already there or
-        ' is column 85. Beyond column 85 it always takes ColNew; otherwise it drops to column 0 of
+        ' Moves on to ColCurr, the next visible column, unless the current cell is already there or
+        ' is column 85. Beyond column 85 it always takes ColCurr; otherwise it drops to column 0 of
         ' the next row.
         If (KpGridWByProduct.Grid.CurrentCell.ColumnIndex <> ColCurr And KpGridWByProduct.Grid.CurrentCell.ColumnIndex <> 85) Or ColCurr > 85 Then
-            KpGridWByProduct.Grid.CurrentCell = KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(ColNew)
+            KpGridWByProduct.Grid.CurrentCell = KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(ColCurr)
             KpGridWByProduct.Focus()
         Else
             KpGridWByProduct.Grid.CurrentCell = KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index + 1).Cells(0)
@@ -268,6 +268,7 @@ Partial Public Class FrmBOM
             If LASTIMEINo.RecordCount > 0 Then
                 txtName.TextBox1.Text = LASTIMEINo.Fields("Name").Value
             End If
+            LASTIMEINo.Close()
         End If
     End Sub
 End Class

@@ -127,9 +127,9 @@ Partial Public Class FrmBOM
                 Exit Sub
             End If
 
-        ElseIf (e.KeyCode = Keys.D And e.Control) Or (e.KeyCode = Keys.D And e.Alt) Or (e.KeyCode = Keys.F8 And ModMasterCode > 0 And ConfUserControl.MasterDetails.AccountGroup_Delete = True And ConfUserControl.MasterDetails.AccountGroup_Modify = True) Then
-            ' Every delete key needs BOM delete rights. F8 also needs a saved master and the
-            ' account group delete and modify rights.
+        ElseIf (e.KeyCode = Keys.D And e.Control) Or (e.KeyCode = Keys.D And e.Alt) Or (e.KeyCode = Keys.F8 And ModMasterCode > 0 And ConfUserControl.MasterDetails.BOM_Delete = True And ConfUserControl.MasterDetails.BOM_Modify = True) Then
+            ' Every delete key needs BOM delete rights. F8 also needs a saved master and BOM
+            ' modify rights.
             If ConfUserControl.MasterDetails.BOM_Delete = False Then Exit Sub
             If cmdQuit.Enabled = False Then Exit Sub
 

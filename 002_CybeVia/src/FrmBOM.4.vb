@@ -65,7 +65,7 @@ Partial Public Class FrmBOM
 
         ' A match on ModMasterCode is the master being edited, so it is not reported as a
         ' duplicate.
-        If GlobalConstant.C_MS.MasterBOMName2Code(txtName.TextBox1.Text, 0) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterBOMName2Code(txtName.TextBox1.Text, 0) Then
+        If GlobalConstant.C_MS.MasterBOMName2Code(txtName.TextBox1.Text.Replace("'", "''"), 0) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterBOMName2Code(txtName.TextBox1.Text.Replace("'", "''"), 0) Then
 
 
             If GlobalConstant.C_MS.IsMasterDeactivate(GlobalConstant.C_MS.MasterBOMName2Code(txtName.TextBox1.Text.Replace("'", "''"), 0)) = True Then
@@ -101,7 +101,7 @@ Partial Public Class FrmBOM
         Dim aMsg As String
 
         ' A blank alias is never looked up or compared with the name.
-        If txtAlias.TextBox1.Text <> "" And GlobalConstant.C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text, 0) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text, 0) Then
+        If txtAlias.TextBox1.Text <> "" And GlobalConstant.C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 0) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 0) Then
 
             If GlobalConstant.C_MS.IsMasterDeactivate(GlobalConstant.C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 0)) = True Then
                 aMsg = "Master Alias Already Exists as Deactivated Master."

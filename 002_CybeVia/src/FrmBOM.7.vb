@@ -252,8 +252,8 @@ Partial Public Class FrmBOM
                 frmBOMWastage.ItemName = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_ItmName).Value
                 frmBOMWastage.ShowDialog()
                 frmBOMWastage.Dispose()
-                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageQty).Value = Bom_WastageQty
-                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagByProduct_WastageUnit).Value = Bom_WastageUnit
+                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageQty).Value = Bom_WastageQty
+                KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_WastageUnit).Value = Bom_WastageUnit
             End If
         End If
 

@@ -27,8 +27,8 @@ Partial Public Class FrmBOM
                 KpGridWConsume.Grid.CurrentCell = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(i)
                 KpGridWConsume.Focus()
             Else
-                ' Wrapping reads the row below, so the current row must not be the last row.
-                KpGridWConsume.Grid.CurrentCell = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index + 1).Cells(0)
+                ' Wrapping reads the row below, so it happens only when the current row is not the last row.
+                If KpGridWConsume.Grid.CurrentRow.Index + 1 < KpGridWConsume.Grid.Rows.Count Then KpGridWConsume.Grid.CurrentCell = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridWConsume.Focus()
             End If
             ' Pending messages are processed before and after hiding so the grid handles its new
@@ -97,7 +97,7 @@ Partial Public Class FrmBOM
                 KpGridWConsume.Grid.CurrentCell = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(i)
                 KpGridWConsume.Focus()
             Else
-                KpGridWConsume.Grid.CurrentCell = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridWConsume.Grid.CurrentRow.Index + 1 < KpGridWConsume.Grid.Rows.Count Then KpGridWConsume.Grid.CurrentCell = KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridWConsume.Focus()
             End If
             Application.DoEvents()

@@ -253,7 +253,7 @@ Partial Public Class FrmBarCodeDesigner
         TxtPlaceMent.ListBox1.Items.Add("Horizontal")
         TxtPlaceMent.ListBox1.Items.Add("Vertical")
     End Sub
-    Private Sub pickcolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pickcolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pickcolor.Click
         If ColorDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Me.cmdColors.BackColor = Me.ColorDialog1.Color
             SetBarCodelabel()
@@ -272,13 +272,16 @@ Partial Public Class FrmBarCodeDesigner
             ' The image is scaled to the button's current size for the preview only; the record
             ' keeps the file path.
             Dim PreviewImg As New Bitmap(DefaultImg, CmdStatic.Width, CmdStatic.Height)
+            DefaultImg.Dispose()
+            Dim OldImg As Image = CmdStatic.Image
             CmdStatic.Image = PreviewImg
+            If OldImg IsNot Nothing Then OldImg.Dispose()
         End If
     End Sub
     ''' <summary>
-    ''' Handles pickcolor as well, so both buttons set the back colour.
+    ''' Sets the back colour from the colour chosen in the dialog.
     ''' </summary>
-    Private Sub PickBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PickBackColor.Click, pickcolor.Click
+    Private Sub PickBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PickBackColor.Click
         If ColorDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Me.CmdBackColor.BackColor = Me.ColorDialog1.Color
             SetBarCodelabel()

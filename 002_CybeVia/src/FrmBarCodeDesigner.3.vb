@@ -21,6 +21,7 @@ Partial Public Class FrmBarCodeDesigner
         Dim image As System.Drawing.Image = qrcodeEncoder.Encode(P_BarLabels(P_Prow).Caption & inputData)
         ' Copies the encoder's image into a new Bitmap, which is what this function returns.
         Dim bitmap As Bitmap = New Bitmap(image)
+        image.Dispose()
         Return bitmap
     End Function
     ''' <summary>
@@ -78,7 +79,7 @@ Partial Public Class FrmBarCodeDesigner
     ''' Clear All: after a Yes, every label on the design area and its record go, and the label
     ''' buttons wait for a new label as at the start.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click, CmdClearbarcode.Click
         YesNoClick = 0
         frmMsgYesNo.MsgImg.Image = My.Resources.Question
         frmMsgYesNo.lblTitle.Text = "Clear All !"
@@ -161,11 +162,11 @@ Partial Public Class FrmBarCodeDesigner
 
 
     ''' <summary>
-    ''' Shared by the coding and clear buttons. The current text is handed to the modal dialog
+    ''' The current text is handed to the modal dialog
     ''' through P_BarCdeCodingStruct and read back only after ShowDialog returns, so these steps
     ''' must stay in this order.
     ''' </summary>
-    Private Sub cmdbarcodecoding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbarcodecoding.Click, CmdClearbarcode.Click
+    Private Sub cmdbarcodecoding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbarcodecoding.Click
         P_BarCdeCodingStruct = lblCoding.Text
         FrmBCodingStruct.ShowDialog(Me)
         FrmBCodingStruct.Dispose()
@@ -189,8 +190,7 @@ Partial Public Class FrmBarCodeDesigner
     End Sub
 
     ''' <summary>
-    ''' Neither P_Default1 nor P_Default2 is set here, so both keep their values from the previous
-    ''' add button.
+    ''' P_Default2 is not set here, so it keeps its value from the previous add button.
     ''' </summary>
     Private Sub CmdPlainText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPlainText.Click
         GroupBox1.Enabled = True
@@ -198,6 +198,7 @@ Partial Public Class FrmBarCodeDesigner
         Button2.Enabled = True
         i = i + 1
         i = GetLastLabel(i)
+        P_Default1 = CmdPlainText.Text
         Call NewButton(i, True)
         txtValue.Focus()
     End Sub

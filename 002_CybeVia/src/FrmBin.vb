@@ -68,7 +68,7 @@ Public Class FrmBin
                 CopiedMaster = ModMasterCode
                 Exit Sub
             End If
-        ElseIf sender.text = "F8/Alt D - Delete" And ModMasterCode > 0 Then
+        ElseIf sender.text = "F8/Alt D - Delete" And ModMasterCode > 0 And NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Delete = True And NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Modify = True Then
             ' A default bin is refused before any other delete check. The flag comes from
             ' lblDefaultBin.Visible, which ModifyMaster_Load sets.
             If lblDefaultBin.Visible = True Then
@@ -169,7 +169,7 @@ Public Class FrmBin
         ' modify and F3 paths the form closes without re-enabling them.
         cmdSave.Enabled = False
         cmdQuit.Enabled = False
-        udtMasterBin.MasterCode = ModMasterCode
+        udtMasterBin.MasterCode = If(Master_Duplicate, 0, ModMasterCode)
         udtMasterBin.AliasName = Me.txtAlias.TextBox1.Text
         udtMasterBin.Name = Me.txtName.TextBox1.Text
         udtMasterBin.UnderMC = C_MS.MasterName2Code(Me.txtUnderMC.TextBox1.Text, 11)
@@ -242,6 +242,7 @@ Public Class FrmBin
             If recDT.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & recDT.Fields.Item("username").Value & "  " & recDT.Fields.Item("entrydate").Value
             End If
+            recDT.Close()
             ' The text starts as "(" (length 1). It exceeds 5 only if the "Added By" part was
             ' appended, so the separator appears only between two entries.
             If Len(Strings.Trim(LblCheckListDetail.Text)) > 5 Then
@@ -251,6 +252,7 @@ Public Class FrmBin
             If recDT.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & recDT.Fields.Item("username").Value & "  " & recDT.Fields.Item("entrydate").Value
             End If
+            recDT.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -427,12 +429,12 @@ Public Class FrmBin
             Me.KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Because this is ElseIf, a missing Bin_Add also disables saving on an existing record
-        ' when Bin_Modify is granted.
+        ' A missing Bin_Add disables saving only for a new record or a duplicate; an existing
+        ' record depends on Bin_Modify.
         If NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Modify = False And ModMasterCode > 0 Then
             Me.cmdSave.Enabled = False
             Me.KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             Me.cmdSave.Enabled = False
             Me.KpBackScreen1.lbl_Short3.Visible = False
         End If
@@ -444,7 +446,7 @@ Public Class FrmBin
             Me.KpBackScreen1.lbl_Short4.Visible = True
         End If
 
-        If NewGlobalConstant.ConfUserControl.MasterDetails.Bin_List = False Then Me.KpBackScreen1.lbl_Short8.Visible = False
+        If NewGlobalConstant.ConfUserControl.MasterDetails.Bin_List = False Then Me.KpBackScreen1.lbl_Short7.Visible = False
 
         Me.KpBackScreen1.frm = Me
 
@@ -465,8 +467,10 @@ Public Class FrmBin
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(250, Byte), Integer))
 
         If ModMasterCode > 0 Then
-            KpBackScreen1.lbl_Short4.Visible = True
+            KpBackScreen1.lbl_Short4.Visible = (NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Delete = True And NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Modify = True)
             ModifyMaster_Load()
+            ' A duplicate saves as a new bin: its name must differ from the source's, and it is not the default bin.
+            If Master_Duplicate Then ModMasterCode = 0 : lblDefaultBin.Visible = False
         End If
         ' The designer default for txtEnableMaxQty is "N", so a new record starts with txtMaxQty
         ' hidden.
@@ -632,7 +636,7 @@ Public Class FrmBin
             If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Add = False Then Exit Sub
             frmMC.Master_F3New = True
             Master_F3 = ""
-            frmAccGrp.KpBackScreen1.lblTitle.Text = "MC Master - Add"
+            frmMC.KpBackScreen1.lblTitle.Text = "MC Master - Add"
             frmMC.ShowDialog(Me)
             frmMC.Dispose()
             If Master_F3 = "" Then Exit Sub
@@ -644,7 +648,7 @@ Public Class FrmBin
             Master_AltM = ""
         ElseIf (e.Alt = True And e.KeyCode = Windows.Forms.Keys.M) Or (e.Control = True And e.KeyCode = Windows.Forms.Keys.M) Then 'Master Edit ALt+M
             If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Modify = False Then Exit Sub
-            frmAccGrp.KpBackScreen1.lblTitle.Text = "Modify Account Group Master"
+            frmMC.KpBackScreen1.lblTitle.Text = "Modify MC Master"
             frmMC.ModMasterCode = C_MS.MasterName2Code(txtUnderMC.TextBox1.Text, 11)
             frmMC.ShowDialog(Me)
             frmMC.Dispose()
@@ -677,8 +681,10 @@ Public Class FrmBin
             recDT = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & 130 & " order by code desc ", 1)
             If recDT.RecordCount > 0 Then
                 txtName.TextBox1.Text = recDT.Fields.Item("Name").Value
+                recDT.Close()
                 Exit Sub
             End If
+            recDT.Close()
         End If
     End Sub
 End Class

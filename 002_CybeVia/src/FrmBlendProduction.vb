@@ -372,7 +372,7 @@ Partial Public Class FrmBlendProduction
 
         ' Column 0 receives the Name loaded from the process master, not the raw list text.
         Vch_Process_Info = MasterStuctures.LoadProcessMaster(GlobalConstant.C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0))
-        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTagProcessName).Value = Vch_Process_Info.Name
+        If txtGridProcess.TextBox1.Text <> "" Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTagProcessName).Value = Vch_Process_Info.Name
 
         If txtGridProcess.TextBox1.Text = "" Then
             YesNoClick = 0
@@ -559,7 +559,7 @@ errhand:
         g = Ri
         If e.KeyCode = Keys.Enter Then
 
-            If txtGridQty.TextBox1.Text = 0 Then
+            If Not IsNumeric(txtGridQty.TextBox1.Text) OrElse CDbl(txtGridQty.TextBox1.Text) = 0 Then
                 txtGridQty.TextBox1.Text = "1.00"
             End If
             KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtGridQty.TextBox1.Text), ConfInventoryVij.QtyDecimal)
@@ -658,7 +658,7 @@ errhand:
             txtDate.Focus()
             Exit Sub
         End If
-        If KpGridW1.Grid.Rows(0).Cells(GrdTagItemName).Value.ToString = "" Then
+        If Convert.ToString(KpGridW1.Grid.Rows(0).Cells(GrdTagItemName).Value) = "" Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -764,16 +764,16 @@ errhand:
             ' Serial numbers start at 1001: row 0 gets 1001 and row 4 gets 1005.
             Vch_Stock_info.GridInfoConsumed(RowIndex).SrNo = RowIndex + 1001
             ' Desc1 to Desc10 take grid columns 0 to 9 in order, matching the GrdTag indexes.
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc1 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagProcessName).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc2 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagItemName).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc3 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPtype).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc4 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPercantageGPL).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc5 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagWT).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc6 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagConcentration).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc7 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagWtGram).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc8 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPricePerKg).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc9 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPercentage).Value.ToString
-            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc10 = KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagCalcWeight).Value.ToString
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc1 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagProcessName).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc2 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagItemName).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc3 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPtype).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc4 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPercantageGPL).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc5 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagWT).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc6 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagConcentration).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc7 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagWtGram).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc8 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPricePerKg).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc9 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagPercentage).Value)
+            Vch_Stock_info.GridInfoConsumed(RowIndex).Desc10 = Convert.ToString(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagCalcWeight).Value)
 
             Vch_Stock_info.GridInfoConsumed(RowIndex).ItemCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(RowIndex).Cells(GrdTagItemName).Value.ToString, 6, 0)
 

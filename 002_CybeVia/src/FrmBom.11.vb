@@ -183,7 +183,7 @@ ErrHandler:
         C_MS.MasterName2Code(txtGrid2AltItem.TextBox1.Text, Master_Types.ItemMaster, 0), _
         "", False, 0, 9, DateTime.MinValue, 0)
         ' The cell takes the name from the item master record, not the text as typed.
-        KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_AltItem).Value = gs.Name
+        If txtGrid2AltItem.TextBox1.Text <> "" Then KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_AltItem).Value = gs.Name
 
         If txtGrid2AltItem.TextBox1.Text = "" Then
             CompInfo.YesNoClick = 0
@@ -275,6 +275,7 @@ ExitHere:
         Dim gs As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster( _
         C_MS.MasterName2Code(txtGrid2Item.TextBox1.Text, Master_Types.ItemMaster, 0), _
         "", False, 0, 9, DateTime.MinValue, 0)
+        If txtGrid2Item.TextBox1.Text <> "" Then
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_ItmName).Value = gs.Name
         ' A newly chosen item starts with quantity 1 and wastage 0, both in the item's main unit.
         ' It also starts with no parameters and no alternate item, so any earlier values for the
@@ -289,6 +290,7 @@ ExitHere:
 
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_AltYN).Value = "N"
         KpGridWByProduct.Grid.Rows(KpGridWByProduct.Grid.CurrentRow.Index).Cells(GrdTagByProduct_AltItem).Value = ""
+        End If
 
 
         If txtGrid2Item.TextBox1.Text = "" Then
@@ -336,9 +338,9 @@ ExitHere:
 
 
             If e.KeyCode = Keys.Enter Then
-                ' A quantity of zero is replaced with 1.00, so a committed row never has a zero
-                ' quantity.
-                If txtGrid2Qty.TextBox1.Text = 0 Then txtGrid2Qty.TextBox1.Text = "1.00"
+                ' A zero, blank or non-numeric quantity is replaced with 1.00, so a committed row
+                ' never has a zero quantity.
+                If Not IsNumeric(txtGrid2Qty.TextBox1.Text) OrElse CDbl(txtGrid2Qty.TextBox1.Text) = 0 Then txtGrid2Qty.TextBox1.Text = "1.00"
                 ' Only column 1 is written, rounded to QtyDecimal places. For example, "2.5" with
                 ' QtyDecimal 3 becomes "2.500".
                 If KpGridWByProduct.Grid.CurrentCell.ColumnIndex = 1 Then KpGridWByProduct.Grid.CurrentCell.Value = FormatNumber(txtGrid2Qty.TextBox1.Text, GlobalConstant.ConfInventoryVij.QtyDecimal)

@@ -61,6 +61,7 @@ Partial Public Class FrmBulkPrintFilter
                 frmAccStdPrintDesign.ShowDialog(Me)
                 frmAccStdPrintDesign.Dispose()
             End If
+            P_RS.Close()
             ' This pause runs for every Standard format, whether or not the setup dialog was
             ' shown.
             Threading.Thread.Sleep(2000)
@@ -141,6 +142,7 @@ Partial Public Class FrmBulkPrintFilter
                 P_RS.MoveNext()
             End While
         End If
+        P_RS.Close()
     End Sub
     ''' <summary>
     ''' Same as the debit note routine, but for credit notes (voucher type 17 is replaced by 18) and
@@ -171,6 +173,7 @@ Partial Public Class FrmBulkPrintFilter
                 frmAccStdPrintDesign.ShowDialog(Me)
                 frmAccStdPrintDesign.Dispose()
             End If
+            P_RS.Close()
             Threading.Thread.Sleep(2000)
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -237,5 +240,6 @@ Partial Public Class FrmBulkPrintFilter
                 P_RS.MoveNext()
             End While
         End If
+        P_RS.Close()
     End Sub
 End Class

@@ -256,7 +256,7 @@ Partial Public Class FrmBulkPrintFilter
         LD(CtrlIndex).ListBox1.Items.Add("ALL")
         LD(CtrlIndex).ListBox1.Items.Add("SELECTED")
 
-        LD(CtrlIndex).ListBox1.SelectedIndex = 0
+        LD(CtrlIndex).ListBox1.SelectedIndex = 2
         LD(CtrlIndex).TextBox1.Text = "ALL"
         LD(CtrlIndex).Name = "LD(" & CtrlIndex & ")"
 
@@ -325,7 +325,7 @@ Partial Public Class FrmBulkPrintFilter
         LD(CtrlIndex).ListBox1.Items.Add("ALL")
         LD(CtrlIndex).ListBox1.Items.Add("SELECTED")
 
-        LD(CtrlIndex).ListBox1.SelectedIndex = 0
+        LD(CtrlIndex).ListBox1.SelectedIndex = 2
         LD(CtrlIndex).TextBox1.Text = "ALL"
         LD(CtrlIndex).Name = "LD(" & CtrlIndex & ")"
 
@@ -458,7 +458,7 @@ Partial Public Class FrmBulkPrintFilter
         LD(CtrlIndex).ListBox1.Items.Add("ALL")
         LD(CtrlIndex).ListBox1.Items.Add("SELECTED")
 
-        LD(CtrlIndex).ListBox1.SelectedIndex = 0
+        LD(CtrlIndex).ListBox1.SelectedIndex = 2
         LD(CtrlIndex).TextBox1.Text = "ALL"
         LD(CtrlIndex).Name = "LD(" & CtrlIndex & ")"
         LD(CtrlIndex).Visible = True

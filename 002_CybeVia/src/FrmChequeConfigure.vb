@@ -107,7 +107,7 @@ Public Class FrmChequeConfigure
             If KpListDefault2.TextControl = "Inches" Then
                 ' Each bound is checked on its own, and a message is shown only when the value is
                 ' out of range. The checks run only when Enter or Tab is pressed in this field.
-                If KpTextBox6.TextControl > 12.0 Then
+                If ParseSize(KpTextBox6.TextControl) > 12.0 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -118,7 +118,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
                 ' The lower bounds agree across units: 2.5 in × 25.4 = 63.5 mm.
-                If KpTextBox6.TextControl < 2.5 Then
+                If ParseSize(KpTextBox6.TextControl) < 2.5 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -129,17 +129,17 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
             Else
-                If KpTextBox6.TextControl > 203.2 Then
+                If ParseSize(KpTextBox6.TextControl) > 304.8 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
-                        .lblMessage.Text = "Cheque height can not be more than 203.2 mm "
+                        .lblMessage.Text = "Cheque height can not be more than 304.8 mm "
                         .TopMost = True
                         .ShowDialog(Me)
                     End With
                     e.SuppressKeyPress = False
                 End If
-                If KpTextBox6.TextControl < 63.5 Then
+                If ParseSize(KpTextBox6.TextControl) < 63.5 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -153,6 +153,12 @@ Public Class FrmChequeConfigure
         End If
 
     End Sub
+
+    Private Function ParseSize(ByVal text As String) As Double
+        Dim value As Double = 0
+        Double.TryParse(text, value)
+        Return value
+    End Function
 
     Private Sub KpTextBox6_Load_1(sender As Object, e As EventArgs) Handles KpTextBox6.Load
 
@@ -189,11 +195,11 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
             Else
-                If KpTextBox7.TextControl > 228.6 Then
+                If KpTextBox7.TextControl > 381 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
-                        .lblMessage.Text = "Cheque Width can not be more than 228.6 mm "
+                        .lblMessage.Text = "Cheque Width can not be more than 381 mm "
                         .TopMost = True
                         .ShowDialog(Me)
                     End With

@@ -96,10 +96,12 @@ Public Class FrmClosingStkValue
             ' found and the current column is not 75, or whenever that column is past 75. Exit For
             ' leaves LastValIndex equal to rColIdx.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> rColIdx And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or rColIdx > 75 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(LastValIndex)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(rColIdx)
             Else
                 ' Otherwise Enter wraps to the first column of the next row.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
             End If
         End If
     End Sub

@@ -124,6 +124,7 @@ Public Class FrmComposite
                 txtColumns2.ListBox1.Items.Add(rs.Fields("FieldName").Value.ToString)
                 rs.MoveNext()
             Loop
+            rs.Close()
 
         End If
     End Sub
@@ -187,7 +188,7 @@ Public Class FrmComposite
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Column And e.KeyCode = Keys.Enter _
                                                                  And Len(KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Column).Value) = 0 Then
 
-            txtAlignment.TextBox1.Text = ""
+            txtColumns.TextBox1.Text = ""
 
             txtColumns.TextBox1.SelectionStart = 1
             ' GetCellDisplayRectangle is relative to the grid, and the editors are children of the
@@ -452,7 +453,7 @@ Public Class FrmComposite
         If KpGridW2.Grid.CurrentCell.ColumnIndex = GrdTag_Column And e.KeyCode = Keys.Enter _
                                                                  And Len(KpGridW2.Grid.Rows.Item(KpGridW2.Grid.CurrentRow.Index).Cells(GrdTag_Column).Value) = 0 Then
 
-            txtAlignment2.TextBox1.Text = ""
+            txtColumns2.TextBox1.Text = ""
 
             txtColumns2.TextBox1.SelectionStart = 1
             txtColumns2.Left = KpGridW2.Grid.GetCellDisplayRectangle(KpGridW2.Grid.CurrentCell.ColumnIndex, KpGridW2.Grid.CurrentCell.RowIndex, False).Left + KpGridW2.Left

@@ -64,7 +64,7 @@ Partial Public Class FrmConfigBatch
             ' A later visible cell then receives focus; otherwise Enter falls through to row
             ' handling.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> d And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or d > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Column)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(d)
                 KpGridW1.Focus()
                 Exit Sub
             End If

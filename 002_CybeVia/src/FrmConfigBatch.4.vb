@@ -110,6 +110,7 @@ Partial Public Class FrmConfigBatch
             End If
             GridRecordset.MoveNext()
         Loop
+        GridRecordset.Close()
         ' The font is built once after the loop, so the size and style rows can come in any order
         ' in columnconfig. With neither row present the grid gets Tahoma 9 bold.
         If FontStyle1 = "BOLD" Then

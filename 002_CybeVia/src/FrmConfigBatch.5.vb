@@ -46,9 +46,8 @@ Partial Public Class FrmConfigBatch
             Application.DoEvents()
 
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> ColVar And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or ColVar > 85 Then
-                ' Loopvar is where the search loop stopped, which equals ColVar when a later
-                ' visible column was found.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Loopvar)
+                ' ColVar is the next visible column, or the current column when none was found.
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColVar)
 
                 KpGridW1.Focus()
 
@@ -269,7 +268,9 @@ Partial Public Class FrmConfigBatch
                 ' Enter moves to the next visible column. At the end of the row it moves to the
                 ' next row instead.
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColVar And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ColVar > 75 Then
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Loopvar)
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColVar)
+                ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
                 Else
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     ' When the new row has no serial and the label totals equal the expected

@@ -1,6 +1,8 @@
 Partial Public Class FrmConfigBatch
     Inherits System.Windows.Forms.Form
 
+    Private BatchSaveError As String = ""
+
     ''' <summary>
     ''' Doubles single quotes so the text can sit inside a '...' SQL literal, e.g. it's becomes
     ''' it''s; appending "" turns a null cell into an empty string.
@@ -11,6 +13,7 @@ Partial Public Class FrmConfigBatch
 
     Private Sub InsertGridBatchChanges(GridRowIndex As Integer)
         On Error GoTo ErrHand
+        BatchSaveError = ""
         Dim MRs As ADODB.Recordset
         MRs = New ADODB.Recordset
         ' Clears earlier rows stored with vchcode and vchtype 0 for this bin, so repeated calls
@@ -47,9 +50,9 @@ Partial Public Class FrmConfigBatch
             If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = "0.00"
             MainPrice = 0.0# : AltPRice = 0.0# : SubPrice = 0.0#
             ' Per-unit prices come from the row amount, e.g. amount 500 over main qty 20 gives 25.
-            MainPrice = KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value
-            AltPRice = KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value
-            SubPrice = KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value
+            If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value) <> 0 Then MainPrice = KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value
+            If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value) <> 0 Then AltPRice = KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value
+            If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value) <> 0 Then SubPrice = KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value
             sql = ""
             sql = "Insert into  BatchDetails (Vchcode, Vchtype, Method, VchNo, Dated, ExpDated, MfgDated, BatchNo, MasterCode1, MasterCode2, BinCode, ItemSrno, Srno, MainQty, MainPrice, AltQty, AltPrice, SubQty, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, Narration, DrugLic1, DrugLic2, ManufactureName, SupplierName,"
             sql &= " Desc1, Desc2, Desc3, Desc4, Desc5, Desc6, Desc7, Desc8, Desc9, Desc10, Desc11, Desc12, Desc13, Desc14, Desc15, Desc16, Desc17, Desc18, Desc19, Desc20, V1, V2, V3, V4, V5, ListPrice, Discount, Markup, GrdPrice, GrdAmount,[NepaliDate],[NepaliFY],AutoNo)"
@@ -72,9 +75,10 @@ Partial Public Class FrmConfigBatch
             C_EQ.RunTmpSqlQueryExecute(sql, 1)
         Next
         Exit Sub
-' Any error ends the loop here without a message; rows inserted before the error stay in
+' Any error ends the loop here and is recorded for the caller; rows inserted before the error stay in
 ' BatchDetails.
 ErrHand:
+        BatchSaveError = "Batch details could not be saved. " & Err.Description
     End Sub
 
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
@@ -102,6 +106,16 @@ ErrHand:
             If CompInfo.YesNoClick = 27 Or CompInfo.YesNoClick = 0 Then KpGridW1.Focus() : Exit Sub
         End If
         InsertGridBatchChanges(MCSrno)
+        If BatchSaveError <> "" Then
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Save"
+            frmMsgOk.lblMsg.Text = BatchSaveError
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            CompInfo.YesNoClick = 0
+            Exit Sub
+        End If
         ' Set to 1 only after the batch rows are written, as this form's result.
         CompInfo.YesNoClick = 1
         Me.Close()

@@ -101,9 +101,9 @@ Partial Public Class FrmConfigBatch
             'end of if statement
             RecalculateGrid()
             ' And binds tighter than Or here. The jump to CtrlCnt happens when a later visible
-            ' column exists and the current column is not 85, or whenever TempCol1 is past 85.
-            ' Otherwise the caret wraps to the next row or to Save.
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> TempCol1) And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or (TempCol1 > 85) Then
+            ' column exists and the current column is not 85, or when TempCol1 is past 85 and a later
+            ' visible column exists. Otherwise the caret wraps to the next row or to Save.
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> TempCol1) And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or (TempCol1 > 85 And CtrlCnt < KpGridW1.Grid.ColumnCount) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CtrlCnt)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

@@ -93,6 +93,7 @@ Public Class FrmConfigBatchStuc
                     rs.MoveNext()
                 End While
             End If
+            rs.Close()
 
         End If
     End Sub

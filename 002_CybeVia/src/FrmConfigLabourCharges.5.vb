@@ -215,6 +215,11 @@ Partial Public Class FrmConfigLabourCharges
     ''' new one. It then reloads the tab 3 list and clears the inputs for the next item.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdTab3Down.Click
+        If Not IsNumeric(txtTab3Price.TextBox1.Text) Then
+            MsgBox("Enter a numeric price.")
+            txtTab3Price.Focus()
+            Exit Sub
+        End If
         Label37.Text = "Last Save (Item : " & txtTab3Item.TextBox1.Text & " Process : " & txtTab3Process.TextBox1.Text & " )"
         Label37.Visible = True
         Dim strSql As String
@@ -236,8 +241,8 @@ Partial Public Class FrmConfigLabourCharges
             strSql = strSql & ",[ItemCode] = " & C_MS.MasterName2Code(txtTab3Item.TextBox1.Text, 6, 0) & " "
             strSql = strSql & ",[ProcessCode] = " & C_MS.MasterName2Code(txtTab3Process.TextBox1.Text, 206, 0) & " "
             strSql = strSql & ",[Dated] = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " "
-            ' CDbl raises InvalidCastException on non-numeric price text, and here that happens
-            ' before any SQL is run.
+            ' The price text is checked as numeric at the start of this handler, so CDbl here
+            ' converts it before any SQL is run.
             strSql = strSql & ",[Price] = " & CDbl(txtTab3Price.TextBox1.Text) & " "
             ' Single quotes are doubled so the text can sit inside the SQL string literal.
             strSql = strSql & ",[ApplyOn] = '" & txtTab3ApplicableOn.TextBox1.Text.Replace("'", "''") & "'"

@@ -56,6 +56,7 @@ Partial Public Class FrmConfigLabourCharges
             ' Without this step the loop never reaches EOF.
             cRecSet.MoveNext()
         Loop
+        cRecSet.Close()
         '----------------------------------------------------------------------
     End Sub
 
@@ -102,6 +103,7 @@ Partial Public Class FrmConfigLabourCharges
             Tab2List.Items.Add(cItem)
             cRecSet.MoveNext()
         Loop
+        cRecSet.Close()
         '----------------------------------------------------------------------
     End Sub
     '----------------------------------------------------------------------
@@ -145,6 +147,7 @@ Partial Public Class FrmConfigLabourCharges
             Tab3List.Items.Add(cItem)
             cRecSet.MoveNext()
         Loop
+        cRecSet.Close()
         '----------------------------------------------------------------------
     End Sub
     '----------------------------------------------------------------------
@@ -188,6 +191,7 @@ Partial Public Class FrmConfigLabourCharges
             Tab4List.Items.Add(cItem)
             cRecSet.MoveNext()
         Loop
+        cRecSet.Close()
         '----------------------------------------------------------------------
     End Sub
     '----------------------------------------------------------------------
@@ -229,6 +233,7 @@ Partial Public Class FrmConfigLabourCharges
             Tab5List.Items.Add(cItem)
             cRecSet.MoveNext()
         Loop
+        cRecSet.Close()
         '----------------------------------------------------------------------
     End Sub
     Private Sub List6Load()
@@ -267,6 +272,7 @@ Partial Public Class FrmConfigLabourCharges
             Tab6List.Items.Add(cItem)
             cRecSet.MoveNext()
         Loop
+        cRecSet.Close()
         '----------------------------------------------------------------------
     End Sub
 

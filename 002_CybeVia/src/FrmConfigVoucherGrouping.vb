@@ -653,6 +653,10 @@ Public Class FrmConfigVoucherGrouping
             ' comma-separated code list that passes the character check there.
             C_EQ.RunSqlQueryExecute("Update master1 set p1='" & FStr & "' where code = " & lLSupId & "", 1, 0, "")
 
+        Else
+            MsgBox("Select a valid series group before saving.", MsgBoxStyle.Exclamation)
+            KpListBox1.Focus()
+            Exit Sub
         End If
         ' frmMsgOk is a default instance, so it is set up, shown modally over this form, then
         ' disposed so the next use starts fresh.

@@ -15,6 +15,11 @@ Public Class FrmCostCenter
     ''' name is returned in GlobalConstant.Master_F3.
     ''' </summary>
     Public Master_F3New As Boolean
+    ''' <summary>
+    ''' Set by a caller that opens a record as a template. After loading, the form treats it as a
+    ''' new record, so a save creates a copy.
+    ''' </summary>
+    Public Master_Duplicate As Boolean
     Dim ConfigMisc3 As MasterStuctures.udtConfigMisc3
 
     ''' <summary>
@@ -97,7 +102,7 @@ Public Class FrmCostCenter
             frmMsgOk.Dispose()
         ElseIf e.KeyCode = Keys.F12 And e.Alt = False Then
             If cmdQuit.Enabled = False then exit sub
-            Dim newMast As New frmAccount
+            Dim newMast As New FrmCostCenter
             newMast.KpBackScreen1.lblTitle.text = "Duplicate  Master"
             newMast.ModMasterCode = ModMasterCode
             newMast.Master_Duplicate = True
@@ -302,6 +307,7 @@ Public Class FrmCostCenter
                 GlobalConstant.CopiedMaster = ModMasterCode
                 newMast.KpBackScreen1.lblTitle.text = "Duplicate  Master"
                 newMast.ModMasterCode = ModMasterCode
+                newMast.Master_Duplicate = True
                 newMast.ShowDialog(Me)
                 newMast.Dispose()
             ElseIf CompInfo.YesNoClick = 1 Then
@@ -413,6 +419,7 @@ Public Class FrmCostCenter
         If ModMasterCode > 0 Then
             KpBackScreen1.lbl_Short4.Visible=true
             ModifyMaster_Load()
+            If Master_Duplicate Then ModMasterCode = 0
         End If
         ' A white selection hides the highlight until the grid has focus. The focus handlers below
         ' switch it between Silver and White.
@@ -693,7 +700,7 @@ erring:
         ElseIf e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Account_Modify = False Then Exit Sub
             frmAccount.KpBackScreen1.lblTitle.Text = "Modify Account Master"
-            frmAccount.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GridAcc.TextBox1.Text, 2, 0)
+            frmAccount.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GridAcc.TextBox1.Text.Replace("'", "''"), 2, 0)
             frmAccount.ShowDialog(Me)
             frmAccount.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -763,6 +770,11 @@ erring:
             ' Reads up to UBound - 1 and stops at the first entry with MasterCode2 = 0, the blank
             ' entry cmdSave_Click leaves after the last filled row. Entry i is written to grid row
             ' i.
+            For i = 0 To KpGridW1.Grid.RowCount - 1
+                KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing
+                KpGridW1.Grid.Rows(i).Cells(1).Value = Nothing
+                KpGridW1.Grid.Rows(i).Cells(2).Value = Nothing
+            Next
             For i = 0 To UBound(myCostCenterDetail.udtMasterCostCenterDetail) - 1
                 If myCostCenterDetail.udtMasterCostCenterDetail(i).MasterCode2 = 0 Then Exit For
                 KpGridW1.Grid.Rows(i).Cells(0).Value = GlobalConstant.C_MS.MasterCode2Name(myCostCenterDetail.udtMasterCostCenterDetail(i).MasterCode2)
@@ -779,6 +791,7 @@ erring:
             If rs1.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & rs1.Fields("username").Value & "  " & rs1.Fields("entrydate").value
             End If
+            rs1.Close()
             ' The label holds just "(" unless an Added By part was appended, so the separator is
             ' added only when that part exists. Example: "(" has length 1 and gets no separator.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then
@@ -790,6 +803,7 @@ erring:
             If rs1.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & rs1.Fields("username").Value & "  " & rs1.Fields("entrydate").value
             End If
+            rs1.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -826,7 +840,7 @@ erring:
             cmdSave.Enabled = True
             Exit Sub
         End If
-        If GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text, 4, 0) > 0 And (ModMasterCode <> GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text, 4, 0)) Then
+        If GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 4, 0) > 0 And (ModMasterCode <> GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 4, 0)) Then
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -930,6 +944,7 @@ erring:
             Master_F3New = False
             Me.Close()
         Else
+            CompInfo.bValidateTextBox = True
             txtName.Focus()
         End If
     End Sub

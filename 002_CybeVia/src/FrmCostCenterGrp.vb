@@ -244,6 +244,9 @@ Public Class FrmCostCenterGrp
             frmListFilter.ShowDialog(Me)
             frmListFilter.Dispose()
         ElseIf sender.text = "Esc - Quit" Then
+            If cmdQuit.Enabled = False Then Exit Sub
+            GlobalConstant.Master_F3 = ""
+            GlobalConstant.Master_AltM = ""
             Me.Close()
         ElseIf sender.text = "F2/Alt S - Save" Then
             If cmdSave.Enabled = False Then Exit Sub
@@ -261,7 +264,7 @@ Public Class FrmCostCenterGrp
             frmMsgYesNo.ShowDialog()
             frmMsgYesNo.Dispose()
             If CompInfo.YesNoClick = 0 Then
-                Dim tmpfrm As FrmCostCenter = New FrmCostCenter()
+                Dim tmpfrm As FrmCostCenterGrp = New FrmCostCenterGrp()
                 GlobalConstant.CopiedMaster = ModMasterCode
                 tmpfrm.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
                 tmpfrm.ModMasterCode = ModMasterCode
@@ -347,7 +350,6 @@ Public Class FrmCostCenterGrp
         End If
 
         If ModMasterCode > 0 Then
-            KpBackScreen1.lbl_Short4.Visible = True
             ModifyMaster_Load()
         End If
     End Sub
@@ -399,11 +401,13 @@ Public Class FrmCostCenterGrp
             ' The text starts as "(", so its trimmed length passes 5 only after the Added By part
             ' was appended. The separator therefore appears only between two parts.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "  ;  "
+            RsTemp.Close()
             ' Method 2 rows are changes. Only the newest one by entrydate1 is shown.
             RsTemp = GlobalConstant.C_EQ.RunSqlQueryReturn("select top 1 username,entrydate from checklist where type=1 and method=2 and vchcode=" & ModMasterCode & " order by entrydate1 desc", 1)
             If RsTemp.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & RsTemp.Fields("username").Value & "  " & RsTemp.Fields("entrydate").Value & ""
             End If
+            RsTemp.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False

@@ -197,6 +197,7 @@ Public Class FrmDelevryNoteRef
                 ' Parameter slot i maps to column GrdTag_Param1 + i, so the parameter columns must
                 ' sit next to each other in order. A SrNo of 0 leaves all parameter columns
                 ' hidden.
+                ReDim tmpParaSetting(4)
                 For i = 0 To ConfigParam.SrNo - 1
                     KpGridW1.Grid.Columns(GrdTag_Param1 + i).Visible = True
                     If i = 0 Then

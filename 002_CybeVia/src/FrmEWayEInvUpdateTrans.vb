@@ -117,6 +117,7 @@ Public Class FrmEWayEInvUpdateTrans
             End If
             rs.MoveNext()
         Loop
+        rs.Close()
         ' Type 1 hides only the e-invoice fields. Save still writes their loaded values unchanged.
         If EwayEinvType = 1 Then
             lblEAckNo.Visible = False
@@ -163,19 +164,27 @@ Public Class FrmEWayEInvUpdateTrans
         If (e.Alt And e.KeyCode = Keys.M Or e.Control And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.Transport_Modify = False Then Exit Sub
             frmF3Transport.lblTitle.Text = "Transport Master - Modify"
-            ' Setting the text after the dialog fires the text-change handler, which refills these
-            ' labels.
+            ' After a save the labels are refilled from the master, also when the name is unchanged
+            ' (setting the same text raises no text change). A cancelled dialog restores their
+            ' previous text.
+            Dim strGSTTin As String = lblGSTTin.Text
+            Dim strUin As String = lblUin.Text
             lblGSTTin.Text = ""
             lblUin.Text = ""
             frmF3Transport.CreateF3MasterCode = 70
             frmF3Transport.ModMasterCode = C_MS.MasterName2Code(txtTransport.TextBox1.Text, 70, 0)
             frmF3Transport.ShowDialog(Me)
             frmF3Transport.Dispose()
-            If Master_AltM = "" Then Exit Sub
+            If Master_AltM = "" Then
+                lblGSTTin.Text = strGSTTin
+                lblUin.Text = strUin
+                Exit Sub
+            End If
             txtTransport.ListBox1.Items.Clear()
             txtTransport.ListBox1.Items.Add(Master_AltM)
             txtTransport.ListBox1.SelectedIndex = 0
             txtTransport.TextBox1.Text = Master_AltM
+            txtTransport_Text_Change(sender, e)
             Master_AltM = ""
         End If
     End Sub
@@ -202,7 +211,7 @@ Public Class FrmEWayEInvUpdateTrans
 
     Private Sub txtStation_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStation.Text_KeyDown
         If e.KeyCode = Keys.F4 Then
-            frmF4List.F4Id = 2
+            frmF4List.F4Id = 3
             frmF4List.ShowDialog(Me)
             frmF4List.Dispose()
             txtStation.TextBox1.Text = Master_AltM

@@ -8,6 +8,7 @@ Public Class FrmExportMasterInXML
         ' overwrites the earlier file, because this constructor creates or truncates the target.
         ' Encoding.UTF8 makes the writer emit a byte-order mark and declare utf-8.
         Dim writer As New Xml.XmlTextWriter("e:\Master_" & Format(Now, "ddMMyyyy") & ".xml", System.Text.Encoding.UTF8)
+        Try
         ' Passing True adds standalone="yes" to the XML declaration.
         writer.WriteStartDocument(True)
         ' Formatting and Indentation only affect output written after they are set. Setting them
@@ -24,7 +25,9 @@ Public Class FrmExportMasterInXML
         writer.WriteEndDocument()
         ' Close flushes the buffered output and releases the file. The message box below is only
         ' reached after the file is complete on disk.
-        writer.Close()
+        Finally
+            writer.Close()
+        End Try
         MsgBox("File Generated")
 
     End Sub
@@ -83,6 +86,7 @@ Public Class FrmExportMasterInXML
         End If
         ' Type 2 rows are exported as Account records under the Accounts wrapper.
         RS = C_EQ.RunSqlQueryReturn("SELECT Code FROM Master1  where mastertype =" & 2 & " order by Name", 1)
+        mCount = 1
         If RS.RecordCount > 0 Then
             writer.WriteStartElement("Accounts")
             While Not RS.EOF
@@ -99,6 +103,7 @@ Public Class FrmExportMasterInXML
         End If
         ' Type 5 rows are exported as ItemGroup records under the ItemGroups wrapper.
         RS = C_EQ.RunSqlQueryReturn("SELECT Code FROM Master1  where mastertype =" & 5 & " order by Name", 1)
+        mCount = 1
         If RS.RecordCount > 0 Then
             writer.WriteStartElement("ItemGroups")
             While Not RS.EOF
@@ -115,6 +120,7 @@ Public Class FrmExportMasterInXML
         End If
         ' Type 6 rows are exported as Item records under the Items wrapper.
         RS = C_EQ.RunSqlQueryReturn("SELECT Code FROM Master1  where mastertype =" & 6 & " order by Name", 1)
+        mCount = 1
         If RS.RecordCount > 0 Then
             writer.WriteStartElement("Items")
             While Not RS.EOF
@@ -1478,7 +1484,7 @@ Public Class FrmExportMasterInXML
                     writer.WriteEndElement()
 
                     writer.WriteStartElement("Narration")
-                    writer.WriteString(Rs.Fields("Narration").Value)
+                    writer.WriteString(Convert.ToString(Rs.Fields("Narration").Value))
                     writer.WriteEndElement()
 
                     writer.WriteStartElement("RefGrp")

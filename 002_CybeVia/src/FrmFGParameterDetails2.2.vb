@@ -62,6 +62,7 @@ Partial Public Class FrmFGParameterDetails2
             End If
             Rs_Column.MoveNext()
         Loop
+        Rs_Column.Close()
         ' The font is applied after the loop, so a font-size row and a font-type row take effect
         ' whatever order they arrive in. With no such rows the grid gets bold Tahoma at 9.
         If ColumnName = "BOLD" Then

@@ -119,8 +119,10 @@ Partial Public Class FrmFGParameterDetails2
                 End If
             Next GridCol
         Next GridRow
-' Any error ends the save here with no message. The delete and any inserts already run are kept.
+        Exit Sub
+' Any error ends the save here with a message. The delete and any inserts already run are kept.
 ErrGrid:
+        MsgBox(Err.Description)
 
         Exit Sub
     End Sub
@@ -176,6 +178,7 @@ ErrGrid:
             KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_AltQty).Value = KPQuantityFormat(Rst.Fields("AltQty").Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_SubQty).Value = KPQuantityFormat(Rst.Fields("SubQty").Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_LotNumber).Value = Rst.Fields("LotNo").Value
+            KpGridW1.Grid.Rows(Indexi).Cells(GrdTag_TrackingID).Value = Rst.Fields("TrackingID").Value
 
             Indexi = Indexi + 1
             Rst.MoveNext()

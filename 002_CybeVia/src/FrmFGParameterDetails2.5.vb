@@ -125,7 +125,7 @@ Partial Public Class FrmFGParameterDetails2
             Application.DoEvents()
             ' And binds tighter than Or, so this reads (moved off the column And not on 85) Or
             ' started beyond 85.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrGridColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or CurrGridColIndex > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrGridColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or CurrGridColIndex > 85) And i < KpGridW1.Grid.ColumnCount Then
                 ' At this point i still holds the next visible column found by the loop above.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 KpGridW1.Focus()

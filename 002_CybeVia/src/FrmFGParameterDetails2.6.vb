@@ -238,7 +238,7 @@ Partial Public Class FrmFGParameterDetails2
         Dim curr As Integer
         curr = CurrentColIndex
         Dim i As Integer
-        ' After Exit For, i holds the column that was found, and the move below uses i.
+        ' After Exit For, CurrentColIndex holds the column that was found, and the move below uses it.
         For i = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i).Visible Then
                 CurrentColIndex = i
@@ -382,15 +382,15 @@ Partial Public Class FrmFGParameterDetails2
                 End If
             End If
 
-            ' Moves right to column i when a later visible column exists and the current column is
-            ' not 75. It also moves whenever the next visible column's index is above 75.
-            ' Otherwise the row-end handling below runs.
-            If ((KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrentColIndex) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75)) Or (CurrentColIndex > 75) Then
+            ' Moves right to column CurrentColIndex when a later visible column exists and the current column is
+            ' not 75. It also moves whenever a later visible column's index is above 75.
+            ' Otherwise, as on the row's last visible column, the row-end handling below runs.
+            If ((KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrentColIndex) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75)) Or (CurrentColIndex > 75 And CurrentColIndex <> curr) Then
 
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CurrentColIndex)
             Else
 
-                If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
                 End If
 
@@ -398,7 +398,7 @@ Partial Public Class FrmFGParameterDetails2
                 ' quantity shown equals MainQty. The label text must convert to a number. CDbl
                 ' parses it, so "12.50" matches a MainQty of 12.5. The comparison is exact, so
                 ' 12.499 does not match.
-                If (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing) And (CDbl(lblMainQty.Text) = MainQty) Then
+                If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 AndAlso ((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing) And (CDbl(lblMainQty.Text) = MainQty)) Then
                     cmdSave.Focus()
                 End If
             End If

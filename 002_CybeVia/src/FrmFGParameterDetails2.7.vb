@@ -307,6 +307,7 @@ Partial Public Class FrmFGParameterDetails2
                         RsLot.MoveNext()
                     End While
                 End If
+                RsLot.Close()
             End If
             ' Same grouping as the parameter editor: (column <> ox And column <> 88) Or ox > 88.
             ' Only the limit differs, and it is kept as written.

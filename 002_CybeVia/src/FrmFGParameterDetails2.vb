@@ -98,7 +98,7 @@ Partial Public Class FrmFGParameterDetails2
     Dim GrdTag_Param3_3 As Integer = 36
     Dim GrdTag_Param3_4 As Integer = 37
     Dim GrdTag_Param3_5 As Integer = 38
-    Dim GrdTag_Param3_6 As Integer = 49
+    Dim GrdTag_Param3_6 As Integer = 39
     Dim GrdTag_Param3_7 As Integer = 40
     Dim GrdTag_Param3_8 As Integer = 41
     Dim GrdTag_Param3_9 As Integer = 42

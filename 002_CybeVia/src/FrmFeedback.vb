@@ -125,11 +125,14 @@ Public Class FrmFeedback
             txtFeedback.Focus()
         Else
             cmdSave.Enabled = False
+            Dim trans As SqlTransaction = Nothing
+            Try
+            trans = SqlDBCon.BeginTransaction()
             Dim slno As Integer
             slno = 1
             Dim selstr As String
-            selstr = "select top 1 srno from feedbackPoints order by srno desc"
-            SqlComand = New SqlCommand(selstr, SqlDBCon)
+            selstr = "select top 1 srno from feedbackPoints with (updlock, holdlock) order by srno desc"
+            SqlComand = New SqlCommand(selstr, SqlDBCon, trans)
             sqlReader = SqlComand.ExecuteReader
             While sqlReader.Read()
                 slno = Val(sqlReader(0).ToString) + 1
@@ -158,7 +161,7 @@ Public Class FrmFeedback
             auto_StrSql = auto_StrSql & ",@city"
             auto_StrSql = auto_StrSql & ",''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "''" & "," & "'CybeVia'" & "," & "''" & "," & fbtyp & " )"
 
-            SqlComand = New SqlCommand(auto_StrSql, SqlDBCon)
+            SqlComand = New SqlCommand(auto_StrSql, SqlDBCon, trans)
             SqlComand.Parameters.AddWithValue("@category", txtCategory.TextBox1.Text)
             SqlComand.Parameters.AddWithValue("@feedback", strf)
             SqlComand.Parameters.AddWithValue("@subcategory", txtSubCategory.TextBox1.Text)
@@ -170,6 +173,24 @@ Public Class FrmFeedback
             SqlComand.Parameters.AddWithValue("@state", txtState.TextBox1.Text)
             SqlComand.Parameters.AddWithValue("@city", txtCity.TextBox1.Text)
             SqlComand.ExecuteNonQuery()
+            trans.Commit()
+            Catch ex As Exception
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then
+                    Try
+                        trans.Rollback()
+                    Catch
+                    End Try
+                End If
+                cmdSave.Enabled = True
+                CompInfo.YesNoClick = 0
+                frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
+                frmMsgOk.lblTitle.Text = "Warning"
+                frmMsgOk.lblMsg.Text = ex.Message
+                frmMsgOk.ShowDialog(Me)
+                frmMsgOk.Dispose()
+                Exit Sub
+            End Try
 
             cmdSave.Enabled = True
             CompInfo.YesNoClick = 0
@@ -191,6 +212,10 @@ Public Class FrmFeedback
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Me.Close()
+    End Sub
+
+    Private Sub FrmFeedback_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If SqlDBCon IsNot Nothing Then SqlDBCon.Dispose()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -223,7 +248,7 @@ Public Class FrmFeedback
         DataGridView1.Columns(3).Width = 100
         DataGridView1.Columns(4).Width = 300
         DataGridView1.Columns(5).Width = 100
-        DataGridView1.Columns.Item(0).Name = "Feedback No."
+        DataGridView1.Columns.Item(0).HeaderText = "Feedback No."
     End Sub
 
     Private Sub txtWhatsappNo_Load(sender As Object, e As EventArgs) Handles txtWhatsappNo.Load

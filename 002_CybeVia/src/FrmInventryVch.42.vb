@@ -156,6 +156,9 @@ Partial Public Class frmInventryVch
             tmpRS1.MoveNext()
         Loop
         tmpRS1.Close()
+        If tmpRS2 IsNot Nothing AndAlso tmpRS2.State = ADODB.ObjectStateEnum.adStateOpen Then
+            tmpRS2.Close()
+        End If
 
 
         Exit Sub
@@ -163,6 +166,12 @@ Partial Public Class frmInventryVch
 ' their new values.
 Err:
         MsgBox(Err.Description, , Err.Erl)
+        If tmpRS1 IsNot Nothing AndAlso tmpRS1.State = ADODB.ObjectStateEnum.adStateOpen Then
+            tmpRS1.Close()
+        End If
+        If tmpRS2 IsNot Nothing AndAlso tmpRS2.State = ADODB.ObjectStateEnum.adStateOpen Then
+            tmpRS2.Close()
+        End If
 
     End Sub
 

@@ -40,7 +40,7 @@ Partial Public Class frmInventryVch_ReStr
             FrmItemPriceDiscount.ShowDialog(Me)
 
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = FrmItemPriceDiscount.tmpStructureName
-            tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = " & FrmItemPriceDiscount.tmpStructureName & "    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             SettingDiscountAccounts(FrmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)

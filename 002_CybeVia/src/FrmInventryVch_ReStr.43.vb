@@ -132,6 +132,7 @@ Partial Public Class frmInventryVch_ReStr
                 mrs.MoveNext()
             End While
             mrs.Close()
+            If mrs1.State = 1 Then mrs1.Close()
         Catch ex As Exception
             MsgBox(Err.Description, , Err.Erl)
         End Try

@@ -103,6 +103,7 @@ Partial Public Class frmInventryVch_ReStr
         Next
         strSQLQuery = strSQLQuery + " where  method = 1 and  ItemSrNo = " & ItemSrno + 1 & " and  SrNo = " & 1 & "  and FormID = '" & FormID & "'"
         C_EQ.RunTmpSqlQueryExecute(strSQLQuery, 1)
+        dts13.Close()
     End Sub
 
     Private Sub jobWorkSave_JobWorkTransfer(ByRef ItemSrno As Integer)

@@ -445,6 +445,15 @@ err_Renamed:
         txtWorker.TextBox1.Text = txtWorker.ListBox1.Text
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Worker).Value = txtWorker.TextBox1.Text
 
+        If txtWorker.TextBox1.Text = "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "No Worker Found"
+            frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose()
+        End If
+
+        If txtWorker.TextBox1.Text = "" Then Exit Sub
+
         ' An empty process means the row is being filled for the first time, so it is prefilled
         ' from the voucher: the voucher process, the quantity still unallocated, the tag unit and
         ' the item's hidden main, alt and sub quantities. With Grid_TagQty 10 and a total of 6.00
@@ -470,14 +479,6 @@ err_Renamed:
 
         End If
 
-        If txtWorker.TextBox1.Text = "" Then
-            YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "No Worker Found"
-            frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose()
-        End If
-
-        If txtWorker.TextBox1.Text = "" Then Exit Sub
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> cngrd And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or cngrd > 85 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmp) : KpGridW1.Focus()
         Else
@@ -565,7 +566,7 @@ err_Renamed:
         Next
 
         If e.KeyCode = Keys.Enter Then
-            If txtGrid1Qty.TextBox1.Text = 0 Then txtGrid1Qty.TextBox1.Text = "0.00"
+            If Not IsNumeric(txtGrid1Qty.TextBox1.Text) OrElse CDbl(txtGrid1Qty.TextBox1.Text) = 0 Then txtGrid1Qty.TextBox1.Text = "0.00"
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Then KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtGrid1Qty.TextBox1.Text, 2)
             e.Handled = True
             ' Keeps this Enter from also producing a key press in the box.
@@ -584,8 +585,7 @@ err_Renamed:
 
     End Sub
     ''' <summary>
-    ''' Unlike the other overlays, this scan does not test Visible. It takes the column right after
-    ''' the current one.
+    ''' Like the other overlays, this scan takes the next visible column after the current one.
     ''' </summary>
     Private Sub txtUnit_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUnit.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
@@ -594,7 +594,7 @@ err_Renamed:
             Dim tmp As Integer = 0
             Dim cngrd As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
             For tmp = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
-                cngrd = tmp : Exit For
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmp).Visible = True Then cngrd = tmp : Exit For
             Next
 
             ' The cell takes the list's selected unit, not the typed text.

@@ -141,9 +141,9 @@ Partial Public Class FrmMRPParam
         ' Only the main quantity is returned, formatted to the configured quantity decimals.
         GetParameterStk_Balance = KPCurrencyFormat(rsTemp.Fields("mainQty1").Value, ConfInventoryVij.QtyDecimal)
         Exit Function
-' Any failure while building or running the query returns a formatted zero instead of raising.
+' Any failure while building or running the query is raised to the caller.
 ErrPart:
-        GetParameterStk_Balance = KPCurrencyFormat(0, ConfInventoryVij.QtyDecimal)
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
 
 

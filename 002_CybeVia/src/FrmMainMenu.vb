@@ -229,6 +229,7 @@ Public Class frmMainMenu
         MasterTV.EndUpdate()
         Exit Sub
 ErrHand:
+        MasterTV.EndUpdate()
         ' Any error while filling the tree is shown in a message box instead of being raised to
         ' the caller.
         MsgBox(Err.Description, , Err.Erl)

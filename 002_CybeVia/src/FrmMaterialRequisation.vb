@@ -99,12 +99,17 @@ Partial Public Class FrmMaterialRequisation
 
     Private Function GetItemUnit(ItemCode As String) As String
         Dim Rs As ADODB.Recordset
-        Rs = New ADODB.Recordset
         ' The item code goes through Val, so non-numeric text looks up code 0. The unit is the
         ' master named by V1 of the type-6 record.
         Rs = C_EQ.RunSqlQueryReturn("Select  Name From Master1  Where Code In (  Select V1 From Master1  Where MasterType=6 and Code=" & CLng(Val(ItemCode)) & " )", 1)
 
-        Return Rs.Fields("Name").Value.ToString
+        Dim Unit As String = ""
+        Try
+            If Not Rs.EOF Then Unit = Rs.Fields("Name").Value.ToString
+        Finally
+            If Rs.State = ADODB.ObjectStateEnum.adStateOpen Then Rs.Close()
+        End Try
+        Return Unit
     End Function
     Private Function IsParamEnabled(P_ItemName) As Boolean
         Dim Itm = GALRAZO.NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(P_ItemName, 6, 0), P_ItemName, True, 0, 9, DateTime.MinValue, 0, False, 0, False, False, 201, "", "", "", 1)

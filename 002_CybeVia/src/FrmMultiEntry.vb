@@ -564,7 +564,7 @@ Public Class FrmMultiEntry
             Exit Sub
         ElseIf KpGridV1.Grid.CurrentCell.ColumnIndex = 0 And Len(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value) > 0 Then
             If DefCrDr <> KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(0).Value And Len(DefCrDr) > 0 Then
-                DefCrDr = 0
+                DefCrDr = ""
                 KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value = ""
                 KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value = ""
                 KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_InstType).Value = "--N.A.--"
@@ -697,7 +697,7 @@ Public Class FrmMultiEntry
             lblCurBalance.Visible = True
             Dim AccBal As Double
             AccBal = 0
-            If Val(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) >= 0 Then
+            If Val(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) > 0 Or Val(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value) <= 0 Then
                 If Val(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value) = 0 Then
                     AccBal = C_MS.GetAccountBalance(C_MS.MasterName2Code(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2), txtDate.TextBox1.Text, 0, True, False)
                 Else
@@ -1148,7 +1148,7 @@ EnterLoop:
             End If
             KpGridV1.Grid.Columns(GrdTag_InstType).Visible = False
             KpGridV1.Grid.Columns(GrdTag_InstNO).Visible = False
-            If Not KpGridV1.Grid.Columns(GrdTag_InstNO).Visible And Not KpGridV1.Grid.Columns(GrdTag_InstNO).Visible Then
+            If Not KpGridV1.Grid.Columns(GrdTag_PDCType).Visible And Not KpGridV1.Grid.Columns(GrdTag_PDCDate).Visible Then
                 ' 485 keeps the visible total at 1035 with only the four base columns: 550 + 485.
                 KpGridV1.Grid.Columns(8).Width = 485
             Else
@@ -1163,7 +1163,7 @@ EnterLoop:
             End If
             KpGridV1.Grid.Columns(GrdTag_InstType).Visible = True
             KpGridV1.Grid.Columns(GrdTag_InstNO).Visible = True
-            If Not KpGridV1.Grid.Columns(GrdTag_InstNO).Visible And Not KpGridV1.Grid.Columns(GrdTag_InstNO).Visible Then
+            If Not KpGridV1.Grid.Columns(GrdTag_PDCType).Visible And Not KpGridV1.Grid.Columns(GrdTag_PDCDate).Visible Then
                 KpGridV1.Grid.Columns(8).Width = 300
             Else
                 KpGridV1.Grid.Columns(8).Width = 130

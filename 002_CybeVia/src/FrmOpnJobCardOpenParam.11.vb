@@ -74,7 +74,7 @@ LastNext:
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice3).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_SalePrice3).Value
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MRP).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_MRP).Value
 
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SupplierName).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_SupplierName).Value
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_GrdPrice).Value
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SupplierName).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(GrdTag_SupplierName).Value
                 End If
 
@@ -83,9 +83,9 @@ LastNext:
             ' This runs on every Enter, not only on rows that were just filled.
             RecalculateGrid()
 
-            ' And binds tighter than Or, so this reads as (column <> StartIndex And column <> 85)
-            ' Or StartIndex > 85.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> StartIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or StartIndex > 85 Then
+            ' This reads as column <> StartIndex And (column <> 85 Or StartIndex > 85), so the
+            ' move stays in the row only when a later visible column was found.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> StartIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or StartIndex > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 KpGridW1.Focus()
             Else

@@ -108,7 +108,7 @@ Partial Public Class FrmOpnJobCardOpenParam
             ' Move right to the next visible column when one exists and the current column is not
             ' 85, or when that column lies beyond 85. Otherwise wrap to the next row, or go to
             ' Save on the last row.
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or tmpI > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or (tmpI > 85 And KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCol)
                 KpGridW1.Focus()
             Else
@@ -184,7 +184,7 @@ Line1:
             Next
             ' Narration text is written as typed, with no defaults or recalculation.
             KpGridW1.Grid.CurrentCell.Value = txtLotNarration.TextBox1.Text
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or tmpI > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or (tmpI > 85 And KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCol)
                 KpGridW1.Focus()
             Else
@@ -354,13 +354,17 @@ Line1:
 
             End If
             RecalculateGrid()
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or tmpI > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or (tmpI > 85 And KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpI) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(TmpCol)
                 KpGridW1.Focus()
             Else
                 ' With no later visible column and the current column not 85, focus stays on this
                 ' row.
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = tmpI And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Then
+                    GoTo SkipNextRow
+                End If
+                If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
                     GoTo SkipNextRow
                 End If
                 ' Unlike the other editors, this wraps to column 1 of the next row, not the first

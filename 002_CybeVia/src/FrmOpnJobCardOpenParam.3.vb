@@ -106,9 +106,13 @@ Partial Public Class FrmOpnJobCardOpenParam
         ' with no option to continue.
         If KpGridW1.Grid.Columns(GrdTag_SalePrice1).Visible = True Then
             For J As Int32 = 0 To KpGridW1.Grid.Rows.Count - 1
-                ' This loop stops at the first row with an empty Param1, not at the first fully
-                ' empty row as above. CDbl of Nothing is 0, so a blank price passes.
-                If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing Then Exit For
+                ' Like the loop above, this loop stops at the first row whose five parameter cells
+                ' are all Nothing. CDbl of Nothing is 0, so a blank price passes.
+                If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param2).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param3).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param4).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param5).Value = Nothing Then Exit For
                 If CDbl(KpGridW1.Grid.Rows(J).Cells(GrdTag_SalePrice1).Value) < 0 Then
 
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -126,7 +130,11 @@ Partial Public Class FrmOpnJobCardOpenParam
 
         If KpGridW1.Grid.Columns(GrdTag_SalePrice2).Visible = True Then
             For J As Int32 = 0 To KpGridW1.Grid.Rows.Count - 1
-                If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing Then Exit For
+                If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param2).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param3).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param4).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param5).Value = Nothing Then Exit For
                 If CDbl(KpGridW1.Grid.Rows(J).Cells(GrdTag_SalePrice2).Value) < 0 Then
 
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -144,7 +152,11 @@ Partial Public Class FrmOpnJobCardOpenParam
 
         If KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True Then
             For J As Int32 = 0 To KpGridW1.Grid.Rows.Count - 1
-                If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing Then Exit For
+                If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param2).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param3).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param4).Value = Nothing And _
+                    KpGridW1.Grid.Rows(J).Cells(GrdTag_Param5).Value = Nothing Then Exit For
                 If CDbl(KpGridW1.Grid.Rows(J).Cells(GrdTag_SalePrice3).Value) < 0 Then
 
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -161,13 +173,17 @@ Partial Public Class FrmOpnJobCardOpenParam
         End If
 
         For J As Int32 = 0 To KpGridW1.Grid.Rows.Count - 1
-            If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing Then Exit For
+            If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing And _
+                KpGridW1.Grid.Rows(J).Cells(GrdTag_Param2).Value = Nothing And _
+                KpGridW1.Grid.Rows(J).Cells(GrdTag_Param3).Value = Nothing And _
+                KpGridW1.Grid.Rows(J).Cells(GrdTag_Param4).Value = Nothing And _
+                KpGridW1.Grid.Rows(J).Cells(GrdTag_Param5).Value = Nothing Then Exit For
             ' Each row's share of the item amount is its quantity over the opening quantity,
             ' rounded to 2 places: amount 1000, MainQty 4 and a row quantity of 1.5 give 1000 / 4
-            ' * 1.5 = 375. With Double division, a MainQty of zero gives Infinity or NaN, not an
-            ' error. Amounts are written before the supplier check below, so they stay changed
+            ' * 1.5 = 375. When MainQty is zero the row amount is left as it is.
+            ' Amounts are written before the supplier check below, so they stay changed
             ' even when that check stops the save.
-            KpGridW1.Grid.Rows(J).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value, 2)
+            If MainQty <> 0 Then KpGridW1.Grid.Rows(J).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value, 2)
             If Len(KpGridW1.Grid.Rows(J).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(J).Cells(GrdTag_SupplierName).Visible = True Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo

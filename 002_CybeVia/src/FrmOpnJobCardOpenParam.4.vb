@@ -65,6 +65,16 @@ Partial Public Class FrmOpnJobCardOpenParam
 
             ReDim ParameterCode(5)
 
+            If Trim(Convert.ToString(KpGridW1.Grid.Rows(j).Cells(GrdTag_MainQty).Value)) = "" Then
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_MainQty).Value = "0"
+            End If
+            If Trim(Convert.ToString(KpGridW1.Grid.Rows(j).Cells(GrdTag_AltQty).Value)) = "" Then
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_AltQty).Value = "0"
+            End If
+            If Trim(Convert.ToString(KpGridW1.Grid.Rows(j).Cells(GrdTag_SubQty).Value)) = "" Then
+                KpGridW1.Grid.Rows(j).Cells(GrdTag_SubQty).Value = "0"
+            End If
+
             ' Unit prices come from the row amount divided by each quantity. For example, an
             ' amount of 500 with a main quantity of 20 gives a main price of 25. When a quantity
             ' is zero, its price keeps the value set above.

@@ -63,12 +63,14 @@ Partial Public Class FrmOpnJobCardOpenParam
             ' Column 85 and any aa past it take part in choosing whether focus stays, moves within
             ' the row or goes to the next row.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> aa And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or aa > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(aa)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = aa And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Then
                 Exit Sub
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
                 KpGridW1.Focus()
             End If
         End If

@@ -97,6 +97,7 @@ Partial Public Class FrmOpnJobCardOpenRef
                 RsTmpC1.MoveNext()
             Next
         End If
+        RsTmpC1.Close()
 
 
         ' Every GrdTag_ and Item_ index used below must be lower than this count, or

@@ -9,7 +9,7 @@ Partial Public Class FrmOpnJobCardOpenRef
     Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         Dim ignoreCol, selCol, i As Integer
         '--- for master creation
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Bin And e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Bin And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True) Then
 
             ' Exit Sub ends the whole handler, so nothing below it runs for this key either.
             If NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Add = False Then Exit Sub
@@ -31,7 +31,7 @@ Partial Public Class FrmOpnJobCardOpenRef
 
         End If
 
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Bin And e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Bin And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Bin_Modify = False Then Exit Sub
             FrmBin.KpBackScreen1.lblTitle.Text = "Modify Bin Master"
             ' The cell holds the master name, and MasterName2Code turns it into the code the
@@ -47,7 +47,7 @@ Partial Public Class FrmOpnJobCardOpenRef
         End If
 
         '*************MC No Master
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MC And e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MC And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True) Then
 
             If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Add = False Then Exit Sub
             frmMC.Master_F3New = True
@@ -62,7 +62,7 @@ Partial Public Class FrmOpnJobCardOpenRef
 
         End If
 
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MC And e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MC And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Modify = False Then Exit Sub
             frmMC.KpBackScreen1.lblTitle.Text = "Modify Location Master"
             frmMC.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value, 11, 0)
@@ -73,7 +73,7 @@ Partial Public Class FrmOpnJobCardOpenRef
             GlobalConstant.Master_AltM = ""
         End If
 
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Process And e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Process And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True) Then
 
             If NewGlobalConstant.ConfUserControl.MasterDetails.ProcessMaster_Add = False Then Exit Sub
             FrmProcessMaster.Master_F3New = True
@@ -88,7 +88,7 @@ Partial Public Class FrmOpnJobCardOpenRef
 
         End If
 
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Process And e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Process And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.ProcessMaster_Modify = False Then Exit Sub
             FrmProcessMaster.KpBackScreen1.lblTitle.Text = "Modify Process Master"
             FrmProcessMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Process).Value, 206, 0)
@@ -100,7 +100,7 @@ Partial Public Class FrmOpnJobCardOpenRef
         End If
 
         ''------------(Item Name)
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemName And e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemName And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt = True) Then
 
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Add = False Then Exit Sub
             frmItem.Master_F3New = True
@@ -115,7 +115,7 @@ Partial Public Class FrmOpnJobCardOpenRef
 
         End If
 
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemName And e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ItemName And (e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_Modify = False Then Exit Sub
             frmItem.KpBackScreen1.lblTitle.Text = "Modify Item Master"
             frmItem.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemName).Value, 6, 0)
@@ -238,13 +238,13 @@ Partial Public Class FrmOpnJobCardOpenRef
                 ' Suppressing the key stops the grid's own Enter handling, which would move down a
                 ' row, so only the move made here applies.
                 e.SuppressKeyPress = True
-                If KpGridW1.Grid.CurrentCell.ColumnIndex <> selCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or selCol > 75 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex <> selCol And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or selCol > 75) Then
                     ' After Exit For, i holds the found column's index, so Cells(i) is the next
                     ' visible cell.
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
 
-                    ' From columns up to 75 with no later visible column, focus goes to cmdSave on
+                    ' With no later visible column, focus goes to cmdSave on
                     ' the last row.
                     cmdSave.Focus()
 

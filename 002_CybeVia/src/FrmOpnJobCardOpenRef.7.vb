@@ -24,9 +24,9 @@ Partial Public Class FrmOpnJobCardOpenRef
         Next N
 
         If (e.KeyCode = Keys.Enter) Then
-            ' Zero or non-numeric input (Val gives 0) becomes "0.00", so the CDbl on the price
+            ' Zero or non-numeric input becomes "0.00", so the CDbl on the price
             ' path gets a number.
-            If (Val(txtMainQty.TextBox1.Text) = 0) Then
+            If (Val(txtMainQty.TextBox1.Text) = 0) Or Not IsNumeric(txtMainQty.TextBox1.Text) Then
                 txtMainQty.TextBox1.Text = "0.00"
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MQ Then
@@ -121,7 +121,7 @@ Partial Public Class FrmOpnJobCardOpenRef
             e.SuppressKeyPress = True
             EnterKey_NotValid = True
 
-            txtMainQty.Visible = False
+            txtVchNo.Visible = False
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> i And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or i > 85 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(N)

@@ -81,10 +81,11 @@ Public Class FrmOpnJobCardOpening
                                           " Where PurchaseOrder_No = @PurchaseOrderNo  and  SlNo = " & Val(SNO) & " and ForOrderBy_IdNo = " & Val(Common_Procedures.CommonLedger.LooM_Jobs)
                         Nr = cmd.ExecuteNonQuery()
 
-                        ' A row matching no detail line aborts by exception, leaving later rows
+                        ' A row matching no detail line stops the save, leaving later rows
                         ' unwritten.
                         If Val(Nr) = 0 Then
-                            Throw New ApplicationException("Error on Updation Delivery Details")
+                            Me.Cursor = Cursors.Default
+                            MessageBox.Show("Error on Updation Delivery Details", "DOES NOT UPDATE...", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Exit Sub
                         End If
 
@@ -94,5 +95,6 @@ Public Class FrmOpnJobCardOpening
             Next
         End With
 
+        Me.Cursor = Cursors.Default
     End Sub
 End Class

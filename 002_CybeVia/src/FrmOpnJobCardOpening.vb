@@ -354,7 +354,9 @@ Public Class FrmOpnJobCardOpening
         ' spelling rather than whatever the list text showed.
         ListProcess.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(GlobalConstant.C_MS.MasterName2Code(ListProcess.ListBox1.Text, 206))
         KpGridW1.Grid.CurrentCell.Value = ListProcess.TextBox1.Text
-        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Process)
+        If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Process)
+        End If
         KpGridW1.Focus()
     End Sub
     ''' <summary>
@@ -529,6 +531,7 @@ Public Class FrmOpnJobCardOpening
             If NewGlobalConstant.ConfUserControl.TransactionControl.VoucherCreation = False Then
                 If NewGlobalConstant.ConfUserControl.TransactionControl.ClosingFYearVchCreation = False Then
                     If ClosingFYearV = False Then
+                        Me.cmdSave.Enabled = True
                         Exit Sub
                     End If
                 Else
@@ -540,6 +543,7 @@ Public Class FrmOpnJobCardOpening
                     If YesNoClick = 0 Then
                         EnterKey_NotValid = True
                         txtDate.Focus()
+                        Me.cmdSave.Enabled = True
                         Exit Sub
                     End If
                 End If
@@ -550,6 +554,7 @@ Public Class FrmOpnJobCardOpening
             If NewGlobalConstant.ConfUserControl.TransactionControl.VoucherEdit = False Then
                 If NewGlobalConstant.ConfUserControl.TransactionControl.ClosingFYearVchEdit = False Then
                     If ClosingFYearV = False Then
+                        Me.cmdSave.Enabled = True
                         Exit Sub
                     End If
                 Else
@@ -561,13 +566,16 @@ Public Class FrmOpnJobCardOpening
                     If YesNoClick = 0 Then
                         EnterKey_NotValid = True
                         txtDate.Focus()
+                        Me.cmdSave.Enabled = True
                         Exit Sub
                     End If
                 End If
             End If
         End If
 
-        VchCode = GetMaxVchcode()
+        If VchCode = 0 Then
+            VchCode = GetMaxVchcode()
+        End If
 
         GetParameterDetails(0, OpnItemMCBin, 0)
 
@@ -579,6 +587,7 @@ Public Class FrmOpnJobCardOpening
         C_EQ.RunTmpSqlQueryExecute("Delete  from OpenJobCardOpn")
 
         VchCode = GetMaxRefcode()
+        Me.cmdSave.Enabled = True
     End Sub
     ''' <summary>
     ''' Returns the next vchcode as the current maximum plus 1. For example, a maximum of 57 gives
@@ -737,9 +746,9 @@ Public Class FrmOpnJobCardOpening
                 VchInfo = VchInfo & ",[Narr],[Para1],[Para2],[Para3],[Para4],[Para5],[BCN],[LotNo],[TrackId],[HSNNo]"
                 VchInfo = VchInfo & ",[NepaliDate],[NepaliFY])"
 
-                ' Dates go in as dd-MM-yyyy between # delimiters, the date literal form used by
-                ' the temporary store.
-                VchInfo = VchInfo + " VALUES (#" & Format(tmpAccountInfo.Dated, "dd-MM-yyyy") & "#,"
+                ' Dates go in as yyyy-MM-dd between # delimiters, a date literal form the
+                ' temporary store reads without ambiguity.
+                VchInfo = VchInfo + " VALUES (#" & Format(tmpAccountInfo.Dated, "yyyy-MM-dd") & "#,"
                 VchInfo = VchInfo & tmpAccountInfo.VchType & ", " & tmpAccountInfo.VchCode & ","
                 ' ItemSrno comes from the header row's Srno. Srno is kept from each stored
                 ' parameter row so their order survives.
@@ -1271,7 +1280,9 @@ Public Class FrmOpnJobCardOpening
                 Next Counter
                 EnterKey_GridList = True
                 e.SuppressKeyPress = True
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Process)
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Process)
+                End If
                 KpGridW1.Focus()
                 Exit Sub
             End If
@@ -1630,6 +1641,7 @@ Public Class FrmOpnJobCardOpening
                 KpGridW1.Grid.Rows(counter).Cells(GrdTag_Process).Value = ""
             Next
 
+            counter = 0
             Do While Not processRS.EOF
                 KpGridW1.Grid.Rows(counter).Cells(GrdTag_Process).Value = processRS.Fields("nm").Value
 

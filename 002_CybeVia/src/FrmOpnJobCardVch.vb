@@ -6,7 +6,9 @@ Public Class FrmOpnJobCardVch
         lstAllocationFirstStageRawMaterial.ListBox1.SelectedIndex = 0
         lstAllocationFirstStageRawMaterial.TextBox1.Text = "Stock Transfer"
 
-        lstAllocationFirstStageRawMaterial.ListBox1.SelectedIndex = ConfVoucherSeries.udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterial
+        If ConfVoucherSeries.udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterial < lstAllocationFirstStageRawMaterial.ListBox1.Items.Count Then
+            lstAllocationFirstStageRawMaterial.ListBox1.SelectedIndex = ConfVoucherSeries.udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterial
+        End If
         lstAllocationFirstStageRawMaterial.TextBox1.Text = lstAllocationFirstStageRawMaterial.ListBox1.Text
 
         txtShortedSeries.ListLoadType = ListLoadType.Series

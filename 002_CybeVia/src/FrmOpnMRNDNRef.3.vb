@@ -237,7 +237,7 @@ Partial Public Class FrmOpnMRNDNRef
                 ' otherwise move down a row, and the cell changes below would not be the only
                 ' navigation.
                 e.SuppressKeyPress = True
-                If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ColIndex > 75 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ColIndex > 75) Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 Else
                     ' On the last row the cursor leaves the grid for the Save button. On any other

@@ -73,6 +73,8 @@ Partial Public Class FrmOpnMRNDNRef
             frmMsgOk.lblMsg.Text = "No Item Found"
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
+            txtItem.Visible = False
+            Exit Sub
         End If
 
         Dim ItemMaster As NewMasterService.udtMasterItem

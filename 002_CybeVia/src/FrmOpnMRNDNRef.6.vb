@@ -81,10 +81,10 @@ Partial Public Class FrmOpnMRNDNRef
             EnterKey_NotValid = True
 
             txtMainQty.Visible = False
-            ' VB's And binds tighter than Or. The caret moves right only when a later visible
-            ' column exists and the current column isn't 85. Otherwise it moves to the first cell
+            ' The caret moves right only when a later visible column exists and either the current
+            ' column isn't 85 or that later column is past 85. Otherwise it moves to the first cell
             ' of the next row, or to Save on the last row.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrentRow_Left And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or CurrentRow_Left > 85 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrentRow_Left And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or CurrentRow_Left > 85) Then
 
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Next_col)
                 KpGridW1.Focus()
@@ -124,7 +124,7 @@ Partial Public Class FrmOpnMRNDNRef
             e.SuppressKeyPress = True
             EnterKey_NotValid = True
             txtMainQty.Visible = False
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrentRow_Left And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or CurrentRow_Left > 85 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> CurrentRow_Left And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or CurrentRow_Left > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Next_col)
                 KpGridW1.Focus()
 

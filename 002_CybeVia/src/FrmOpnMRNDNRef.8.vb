@@ -272,9 +272,9 @@ Partial Public Class FrmOpnMRNDNRef
         ' Returnable goods label the reference column "Ref. No."; every other type labels it "Job
         ' ID".
         If txtType2.TextBox1.Text = "RGP - Returnable Goods" Then
-            KpGridW1.Grid.Columns(GrdTag_RefNo).Name = "Ref. No."
+            KpGridW1.Grid.Columns(GrdTag_RefNo).HeaderText = "Ref. No."
         Else
-            KpGridW1.Grid.Columns(GrdTag_RefNo).Name = "Job ID"
+            KpGridW1.Grid.Columns(GrdTag_RefNo).HeaderText = "Job ID"
         End If
         KpGridW1.Focus()
     End Sub

@@ -284,6 +284,7 @@ Public Class FrmPackLstGridConfig
             TmpRs.MoveNext()
 
         Loop
+        TmpRs.Close()
 
         ' The Enable_ flags must be set by the caller before the form loads. Each one decides
         ' whether its column can be edited on this screen. One flag covers both the alternate
@@ -418,6 +419,11 @@ Public Class FrmPackLstGridConfig
         Dim Qry As String
 
         Dim TmpRs As New ADODB.Recordset
+        KpGridV2.Grid.EndEdit()
+        For i = 0 To tmpGrdIndex - 1
+            KpGridV1.Grid.Columns(i).Name = KpGridV2.Grid.Rows(i).Cells(0).Value
+            KpGridV1.Grid.Columns(i).Width = KpGridV2.Grid.Rows(i).Cells(1).Value
+        Next
         For i = 0 To KpGridV1.Grid.ColumnCount - 1
             ' Single quotes are doubled in the caption and the GridID. Example: a caption Pkg's No
             ' is written as 'Pkg''s No'. Seriescode is an Int64 and the width is an integer, so

@@ -405,6 +405,7 @@ Partial Public Class FrmPendPackList
     End Sub
 
     Private Sub KpGridW1_Row_InsertRow(ByVal sender As Object) Handles KpGridW1.Row_InsertRow
+        GlobalConstant.KP_Query("UPDATE tran2pack SET SrNo = SrNo + 1 where SrNo > ? and SrNo < 1000 and FormID = ? and ItemGridSrno = ?", 2, KpGridW1.Grid.CurrentRow.Index, FormID, ItemGridSrno)
         RecalculateGrid()
     End Sub
 
@@ -799,6 +800,7 @@ Partial Public Class FrmPendPackList
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing And lblMainQty.Text = MainQty Then
+                    txtNumber.Visible = False
                     cmdSave.Focus()
                     Exit Sub
                 End If
@@ -961,7 +963,7 @@ Partial Public Class FrmPendPackList
             frmQtyOtherUnit.ShowDialog(Me)
             frmQtyOtherUnit.Dispose()
 
-            If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value) = 0 Then
+            If YesNoClick = 1 And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value) = 0 Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMUnit).Value Then
                 ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemAUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemSUnit).Value Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMQty).Value = KPCurrencyFormat(tmpSubQty / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFAU).Value, 2)

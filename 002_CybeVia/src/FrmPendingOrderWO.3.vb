@@ -25,6 +25,8 @@ Partial Public Class FrmPendingOrderWO
             ' make this Add fail.
             dt.Columns.Add(clm.Text)
         Next
+        ' Extra column (auto-named) keeps each original row so its check mark and tag survive the sort.
+        Dim itemCol As DataColumn = dt.Columns.Add(String.Empty, GetType(ListViewItem))
         For Each i As ListViewItem In lv.Items
             Dim DR As DataRow = dt.NewRow
             For cnt As Integer = 0 To lv.Columns.Count - 1
@@ -36,6 +38,7 @@ Partial Public Class FrmPendingOrderWO
                     DR(cnt) = i.SubItems(cnt).Text
                 End If
             Next
+            DR(itemCol.ColumnName) = i
             dt.Rows.Add(DR)
         Next
 
@@ -63,7 +66,7 @@ Partial Public Class FrmPendingOrderWO
         For Each r As DataRow In dt.Rows
             Dim itm As New ListViewItem
             Dim values As New List(Of String)
-            For cnt As Integer = 0 To dt.Columns.Count - 1
+            For cnt As Integer = 0 To lv.Columns.Count - 1
                 If cnt = 0 Then
                     itm.Text = r(cnt).ToString
                 Else
@@ -71,6 +74,9 @@ Partial Public Class FrmPendingOrderWO
                 End If
             Next
             itm.SubItems.AddRange(values.ToArray())
+            Dim orig As ListViewItem = CType(r(itemCol.ColumnName), ListViewItem)
+            itm.Checked = orig.Checked
+            itm.Tag = orig.Tag
             lv.Items.Add(itm)
         Next
 

@@ -143,7 +143,7 @@ Partial Public Class FrmPendingOrderWO
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Starting" Then
 
-            cnstg = " dated like " & (C_MS.getLongDate(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "% "
+            cnstg = " dated like '" & (C_MS.getLongDate(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "%'"
 
         ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order") And fltrcondtn = "Starting" Then
 
@@ -179,7 +179,7 @@ Partial Public Class FrmPendingOrderWO
 
         ElseIf fltrcol = "Pen. Qty." And fltrcondtn = "Starting" Then
 
-            cnstg = " pendingqty like " & FormatSqlNumber(fltrvalue) & "%"
+            cnstg = " pendingqty like '" & FormatSqlNumber(fltrvalue) & "%'"
 
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Starting" Then
 
@@ -233,7 +233,7 @@ Partial Public Class FrmPendingOrderWO
 
         ElseIf fltrcol = "Pen. Qty." And fltrcondtn = "Containing" Then
 
-            cnstg = " pendingqty like " & FormatSqlNumber(fltrvalue) & "%"
+            cnstg = " pendingqty like '%" & FormatSqlNumber(fltrvalue) & "%'"
 
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Containing" Then
 
@@ -558,6 +558,8 @@ Partial Public Class FrmPendingOrderWO
             rs.MoveNext()
 
         Loop
+
+        rs.Close()
 
     End Sub
 

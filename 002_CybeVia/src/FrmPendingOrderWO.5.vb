@@ -96,7 +96,7 @@ Partial Public Class FrmPendingOrderWO
 
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Starting" Then
-            ss = " dated like " & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "% "
+            ss = " dated like '" & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "%'"
         ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order") And fltrcondtn = "Starting" Then
             ss = " refno like '" & fltrvalue & "%'"
 
@@ -115,7 +115,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol = "Para5" And fltrcondtn = "Starting" Then
             ss = " para5 like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Pen. Qty." And fltrcondtn = "Starting" Then
-            ss = " pendingqty like " & NumericFilterValue(fltrvalue) & "%"
+            ss = " pendingqty like '" & NumericFilterValue(fltrvalue) & "%'"
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Starting" Then
             ss = " duedate like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Starting" Then
@@ -144,7 +144,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol = "Para5" And fltrcondtn = "Containing" Then
             ss = " para5 like '%" & fltrvalue & "%'"
         ElseIf fltrcol = "Pen. Qty." And fltrcondtn = "Containing" Then
-            ss = " pendingqty like " & NumericFilterValue(fltrvalue) & "%"
+            ss = " pendingqty like '%" & NumericFilterValue(fltrvalue) & "%'"
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Containing" Then
             ss = " duedate like '%" & fltrvalue & "%'"
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Containing" Then
@@ -214,7 +214,7 @@ Partial Public Class FrmPendingOrderWO
 
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Starting" Then
-            ss2 = " dated like " & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing))) & "% "
+            ss2 = " dated like '" & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing))) & "%'"
         ElseIf (fltrcol2 = "Ref No" Or fltrcol2 = "Work Order") And fltrcondtn2 = "Starting" Then
             ss2 = " refno like '" & fltrvalue2 & "%'"
 
@@ -233,7 +233,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol2 = "Para5" And fltrcondtn2 = "Starting" Then
             ss2 = " para5 like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Pen. Qty." And fltrcondtn2 = "Starting" Then
-            ss2 = " pendingqty like " & NumericFilterValue(fltrvalue2) & "%"
+            ss2 = " pendingqty like '" & NumericFilterValue(fltrvalue2) & "%'"
         ElseIf fltrcol2 = "Due Date" And fltrcondtn2 = "Starting" Then
             ss2 = " duedate like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Tracking ID" And fltrcondtn2 = "Starting" Then
@@ -262,7 +262,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol2 = "Para5" And fltrcondtn2 = "Containing" Then
             ss2 = " para5 like '%" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Pen. Qty." And fltrcondtn2 = "Containing" Then
-            ss2 = " pendingqty like " & NumericFilterValue(fltrvalue2) & "%"
+            ss2 = " pendingqty like '%" & NumericFilterValue(fltrvalue2) & "%'"
         ElseIf fltrcol2 = "Due Date" And fltrcondtn2 = "Containing" Then
             ss2 = " duedate like '%" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Tracking ID" And fltrcondtn2 = "Containing" Then

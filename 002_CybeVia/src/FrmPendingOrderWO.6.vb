@@ -91,7 +91,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol = "Process" And fltrcondtn = "Not Having" Then
             srchexpr1 = " v4 <> '" & fltrvalue & "'"
         ElseIf fltrcol = "Date" And fltrcondtn = "Starting" Then
-            srchexpr1 = " dated like " & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "% "
+            srchexpr1 = " dated like '" & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "%'"
         ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order") And fltrcondtn = "Starting" Then
             srchexpr1 = " refno like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Starting" Then
@@ -114,6 +114,8 @@ Partial Public Class FrmPendingOrderWO
             srchexpr1 = " duedate like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Starting" Then
             srchexpr1 = " t1 like '" & fltrvalue & "%'"
+        ElseIf fltrcol = "Process" And fltrcondtn = "Starting" Then
+            srchexpr1 = " v4 like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Date" And fltrcondtn = "Containing" Then
             srchexpr1 = " dated like '%" & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing))) & "%'"
         ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order") And fltrcondtn = "Containing" Then
@@ -636,6 +638,7 @@ Partial Public Class FrmPendingOrderWO
             ' same row is added forever.
             tempRS.MoveNext()
         Loop
+        tempRS.Close()
 
     End Sub
 

@@ -28,14 +28,14 @@ Partial Public Class FrmPendingOrderWO
         ' This runs before date parsing, which is unaffected because a valid date holds no quote.
         fltrvalue = Replace(fltrvalue, "'", "''")
 
-        ' fltrcol matches the column captions. "Ref No" and "Work Order" both filter on refno, the
-        ' column shown as "Job ID".
+        ' fltrcol matches the column captions. "Ref No", "Work Order" and "Job ID" all filter on
+        ' refno, the column shown as "Job ID".
         If fltrcol = "Date" And fltrcondtn = "Having" Then
             ' The value must be exactly day-month-year with dashes, such as "05-03-2024". Any
             ' other shape makes ParseExact throw a FormatException.
             dbldatefmt = DateTime.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing)
             whrcls = " dated = " & C_MS.getLongDate(dbldatefmt) & " "
-        ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order") And fltrcondtn = "Having" Then
+        ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order" Or fltrcol = "Job ID") And fltrcondtn = "Having" Then
             whrcls = " refno = '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Having" Then
             whrcls = " itemname = '" & fltrvalue & "'"
@@ -60,7 +60,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol = "Date" And fltrcondtn = "Not Having" Then
             dbldatefmt = DateTime.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing)
             whrcls = " dated <> " & C_MS.getLongDate(dbldatefmt) & " "
-        ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order") And fltrcondtn = "Not Having" Then
+        ElseIf (fltrcol = "Ref No" Or fltrcol = "Work Order" Or fltrcol = "Job ID") And fltrcondtn = "Not Having" Then
             whrcls = " refno <> '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Not Having" Then
             whrcls = " itemname <> '" & fltrvalue & "'"
@@ -78,6 +78,8 @@ Partial Public Class FrmPendingOrderWO
             whrcls = " pendingqty <> " & Str(Val(fltrvalue)) & ""
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Not Having" Then
             whrcls = " duedate <> '" & fltrvalue & "'"
+        Else
+            whrcls = " 1 = 1 "
         End If
 
         MastList.Columns.Add("Date", 110, HorizontalAlignment.Left)
@@ -274,7 +276,7 @@ Partial Public Class FrmPendingOrderWO
                     ' Negative quantities are multiplied by -1, so the cell shows the magnitude.
                     ' For example, -12.5 shows without its minus sign.
                     If rs.Fields("pendingqty").Value < 0 Then
-                        str(ctr) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1
+                        str(ctr) = KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2)
                         ctr = ctr + 1
                     Else
                         str(ctr) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2)
@@ -282,7 +284,7 @@ Partial Public Class FrmPendingOrderWO
                     End If
                 Else
                     If rs.Fields("pendingqty").Value < 0 Then
-                        str(ctr) = "(" & KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1 & ")"
+                        str(ctr) = "(" & KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2) & ")"
                         ctr = ctr + 1
                     Else
                         str(ctr) = "(" & KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) & ")"
@@ -291,7 +293,7 @@ Partial Public Class FrmPendingOrderWO
                 End If
             Else
                 If rs.Fields("pendingqty").Value < 0 Then
-                    str(ctr) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1
+                    str(ctr) = KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2)
                     ctr = ctr + 1
                 Else
                     str(ctr) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2)

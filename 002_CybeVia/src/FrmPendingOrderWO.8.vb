@@ -80,6 +80,7 @@ Partial Public Class FrmPendingOrderWO
 
                 rssome22.MoveNext()
             End While
+            rssome22.Close()
 
         Else
 
@@ -114,6 +115,7 @@ Partial Public Class FrmPendingOrderWO
             End If
             rssomesize.MoveNext()
         End While
+        rssomesize.Close()
     End Sub
 
     Private Sub MastList_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles MastList.ColumnClick
@@ -300,6 +302,14 @@ Partial Public Class FrmPendingOrderWO
         AndOrEnd.TextBox1.Text = ""
         ' The column choices are read from MastList as it stands after the reload above, so they
         ' follow whatever columns that load produces.
+        listcol.ListBox1.Items.Clear()
+        listcol2.ListBox1.Items.Clear()
+        listcol3.ListBox1.Items.Clear()
+        filterslst.ListBox1.Items.Clear()
+        filterslst2.ListBox1.Items.Clear()
+        filterslst3.ListBox1.Items.Clear()
+        AndOrEnd.ListBox1.Items.Clear()
+        AndOrEnd3.ListBox1.Items.Clear()
         For Each column As ColumnHeader In MastList.Columns
             listcol.ListBox1.Items.Add(column.Text)
             listcol2.ListBox1.Items.Add(column.Text)

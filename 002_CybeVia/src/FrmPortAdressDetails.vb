@@ -26,7 +26,7 @@ Public Class FrmPortAdressDetails
 
         ' Rejects a code another record already uses; on a new record (ModMasterCode 0) any match
         ' rejects, while an edit may keep its own name.
-        If C_MS.MasterName2Code(txtPortCode.TextBox1.Text, 212, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtPortCode.TextBox1.Text, 212, 0) Then
+        If C_MS.MasterName2Code(txtPortCode.TextBox1.Text.Replace("'", "''"), 212, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtPortCode.TextBox1.Text.Replace("'", "''"), 212, 0) Then
             ls_Msg = "Port Code Already Exists."
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -140,7 +140,7 @@ Public Class FrmPortAdressDetails
         End If
         Dim ls_Msg As String
 
-        If C_MS.MasterName2Code(txtPortCode.TextBox1.Text, 212, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtPortCode.TextBox1.Text, 212, 0) Then
+        If C_MS.MasterName2Code(txtPortCode.TextBox1.Text.Replace("'", "''"), 212, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtPortCode.TextBox1.Text.Replace("'", "''"), 212, 0) Then
             ls_Msg = "Port Code Already Exists."
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo

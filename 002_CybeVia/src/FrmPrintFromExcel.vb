@@ -61,10 +61,12 @@ Public Class FrmPrintFromExcel
         Dim oBooks As Microsoft.Office.Interop.Excel.Workbook
         Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
         Dim oRange As Microsoft.Office.Interop.Excel.Range
+        Dim P_ArrExcel(,) As Object = Nothing
+        Try
         oBooks = oExcel.Workbooks.Open(KpTextBox3.TextControl)
         oSheet = oBooks.Sheets(Val(KpTextBox6.TextControl))
         oRange = oSheet.UsedRange
-        Dim P_ArrExcel(,) As Object = oRange.Value
+        P_ArrExcel = oRange.Value
         If P_ArrExcel Is Nothing = False Then
             Dim r As Integer
             Dim c As Integer
@@ -78,10 +80,11 @@ Public Class FrmPrintFromExcel
                 P_MaxExcelCount = Val(KpTextBox5.TextControl)
             End If
         End If
+        Finally
         ' The cell values are already copied into P_Excelarray, so the workbook is closed and
         ' Excel quit here. The COM references are then released so the Excel process does not stay
         ' open.
-        oBooks.Close()
+        If oBooks IsNot Nothing Then oBooks.Close()
         'release all objects
         oExcel.UserControl = True
         oExcel.Quit()
@@ -90,6 +93,7 @@ Public Class FrmPrintFromExcel
         releaseObject(oSheet)
         releaseObject(oRange)
         releaseObject(P_ArrExcel)
+        End Try
         P_CurrentPage = 1
         P_TotalPage = 1
         P_StartRow = Val(KpTextBox4.TextControl)
@@ -120,6 +124,7 @@ Public Class FrmPrintFromExcel
         ' markers. An empty layout stops here.
         P_BarString = P_Recordset.Fields("M1").Value
         If P_BarString.ToString() = "" Then
+            P_Recordset.Close()
             KpListBox1.Focus()
             Exit Sub
         End If
@@ -163,6 +168,7 @@ Public Class FrmPrintFromExcel
         End If
         P_OneMM = 0.0393701 * P_Graphics.DpiX
         P_Graphics.Dispose()
+        P_Recordset.Close()
         ' Any value other than "Print" opens a preview instead.
         If P_Type = "Print" Then
             If Len(P_PrinterName) > 0 Then
@@ -178,6 +184,7 @@ Public Class FrmPrintFromExcel
                 PRPD.Document.PrinterSettings.PrinterName = P_PrinterName
             End If
             PRPD.ShowDialog()
+            PRPD.Dispose()
         End If
         CmdConfigure.Enabled = True
         CmdPrint.Enabled = True
@@ -272,6 +279,7 @@ ErrHand:
                     ElseIf P_strFontStyle = "Bold Italic" Then
                         P_PrintFont = New Font(KcolArr(19).ToString, KcolArr(23), P_normalFont.Style Or FontStyle.Italic Or FontStyle.Bold)
                     End If
+                    Dim P_BaseFont As Font = P_PrintFont
                     If KcolArr(21) = "Y" And KcolArr(20) = "N" Then
                         P_PrintFont = New Font(KcolArr(19).ToString, KcolArr(23), P_PrintFont.Style Or FontStyle.Underline)
                     ElseIf KcolArr(21) = "N" And KcolArr(20) = "Y" Then
@@ -282,6 +290,7 @@ ErrHand:
                         ' When neither flag is set, underline is removed from the chosen style.
                         P_PrintFont = New Font(KcolArr(19).ToString, KcolArr(23), P_PrintFont.Style And Not FontStyle.Underline)
                     End If
+                    If P_BaseFont IsNot Nothing AndAlso P_BaseFont IsNot P_PrintFont Then P_BaseFont.Dispose()
                     ' This leaves LineAlignment as Near for every alignment, including Centre.
                     P_Stringformat.LineAlignment = StringAlignment.Near
                     Dim solidbrsh5 As New SolidBrush(Color.FromArgb(KcolArr(17)))
@@ -306,10 +315,16 @@ ErrHand:
                     Else
                         e.Graphics.DrawString(KcolArr(5) & Fldvd, P_PrintFont, solidbrsh7, P_rectanglef1, P_Stringformat)
                     End If
+                    P_PrintFont.Dispose()
+                    P_normalFont.Dispose()
+                    solidbrsh5.Dispose()
+                    solidbrsh7.Dispose()
                 ElseIf KcolArr(2) = "Image" Then
                     Dim BmpImage As Bitmap = New Bitmap(KcolArr(6).ToString())
                     Dim AdjBtmpImage As Bitmap = New Bitmap(BmpImage, KcolArr(14), KcolArr(13))
                     e.Graphics.DrawImage(AdjBtmpImage, KcolArr(12), KcolArr(11))
+                    AdjBtmpImage.Dispose()
+                    BmpImage.Dispose()
                 ElseIf KcolArr(2) = "Bar-Code" And Subheadstr = "N" Then
                     If KcolArr(28) = "Composite" Then
                         Dim P_UPCABarcode As String
@@ -326,12 +341,16 @@ ErrHand:
                         Dim BmpImage As Bitmap = New Bitmap(My.Application.Info.DirectoryPath.ToString + "\KPS_BarCode.Jpeg")
                         Dim AdjBtmpImage As Bitmap = New Bitmap(BmpImage, KcolArr(14), KcolArr(13))
                         e.Graphics.DrawImage(AdjBtmpImage, KcolArr(12), KcolArr(11))
+                        AdjBtmpImage.Dispose()
+                        BmpImage.Dispose()
                     Else
                         ' Field 23, the font size, is passed as the QR module scale. The generated
                         ' image is then stretched to the element's width and height.
                         Dim BmpImage As Bitmap = GetQrCodeImage(Fldvd, Color.FromArgb(KcolArr(17)), Color.FromArgb(KcolArr(18)), KcolArr(23))
                         Dim AdjBtmpImage As Bitmap = New Bitmap(BmpImage, KcolArr(14), KcolArr(13))
                         e.Graphics.DrawImage(AdjBtmpImage, KcolArr(12), KcolArr(11))
+                        AdjBtmpImage.Dispose()
+                        BmpImage.Dispose()
                     End If
                 End If
             Next
@@ -363,6 +382,8 @@ ErrHand:
             End If
         Next
         e.HasMorePages = False
+        P_CurrentPage = 1
+        P_StartRow = Val(KpTextBox4.TextControl)
         releaseObject(P_Excelarray)
 Lbl_Exit:
     End Sub

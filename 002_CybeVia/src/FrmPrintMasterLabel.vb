@@ -83,7 +83,7 @@ Public Class FrmPrintMasterLabel
 
         ' Val gives 0 for empty or non-numeric text, so such input stops at the message below.
         LastNo = Val(KpTextBox1.TextControl)
-        If LastNo = 0 Then
+        If LastNo <= 0 Then
             MsgBox("Enter Minimum 1 Qty To Print")
         ElseIf txtGroup.Visible = True And txtGroup.TextControl = "" Then
             MsgBox("Enter A Valid Group")

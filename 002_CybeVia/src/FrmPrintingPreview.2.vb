@@ -24,6 +24,8 @@ Partial Public Class FrmPrintingPreview
 
         Dim chkBlankItem As Boolean
 
+        Try
+
         '-- Current Page's Items Display
         RsTag = New Recordset
         With RsTag
@@ -57,8 +59,8 @@ Partial Public Class FrmPrintingPreview
             cntHead = 0
             blnFirstTime = False
             cntHead = RsTag.RecordCount
-            ' Preview renders only the first item row, whatever RecordCount says.
-            If P_Preview Then
+            ' Preview renders only the first item row, when there is one.
+            If P_Preview AndAlso cntHead > 0 Then
                 cntHead = 1
             End If
             RsSubTag = New Recordset
@@ -81,15 +83,15 @@ Partial Public Class FrmPrintingPreview
 
                     For loopCount = 0 To UBound(TotalBodyLines)
 
-                        ' Extra fields and bundles below are looked up by the loop position i, not
-                        ' by the row's SrNo field.
+                        ' Extra fields and bundles below are looked up by the row's SrNo field,
+                        ' not by the loop position i.
                         If InStr(1, TotalBodyLines(loopCount), "Item_Add_Field_Continue", vbTextCompare) > 0 Then
                             If RsSubTag.State = 1 Then RsSubTag.Close()
-                            RsSubTag.Open("Select * From MultiVchOtherInfo   Where Vchcode = " & Vchcode & " And ItemSrNo = " & i, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
+                            RsSubTag.Open("Select * From MultiVchOtherInfo   Where Vchcode = " & Vchcode & " And ItemSrNo = " & RsTag.Fields("SrNo").Value.ToString, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
 
                             While Not RsSubTag.EOF
                                 tmpLine = AdjustSrNoInText(TotalBodyLines(loopCount), "Item_Add_Field_Continue", RsSubTag.Fields("SrNo").Value.ToString)
-                                tmpPrintItemEntry_Values = tmpPrintItemEntry_Values & "{NewCreate_SrNo," & i & "}" & tmpLine & vbCrLf
+                                tmpPrintItemEntry_Values = tmpPrintItemEntry_Values & "{NewCreate_SrNo," & RsTag.Fields("SrNo").Value.ToString & "}" & tmpLine & vbCrLf
                                 tmpPrintItemEntry_Lines = tmpPrintItemEntry_Lines + 1
                                 RsSubTag.MoveNext()
                             End While
@@ -97,11 +99,11 @@ Partial Public Class FrmPrintingPreview
                         ElseIf InStr(1, TotalBodyLines(loopCount), "Bundle_Print_ON", vbTextCompare) > 0 Then
 
                             If RsSubTag.State = 1 Then RsSubTag.Close()
-                            RsSubTag.Open("Select gridsn,SrNo From MasterBundle   Where Vchcode = " & Vchcode & " And VchItemSrno  = " & i, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
+                            RsSubTag.Open("Select gridsn,SrNo From MasterBundle   Where Vchcode = " & Vchcode & " And VchItemSrno  = " & RsTag.Fields("SrNo").Value.ToString, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
                             tmpPrintItemEntry_Values = tmpPrintItemEntry_Values & "{GET_LEFT}"
 
                             While Not RsSubTag.EOF
-                                tmpPrintItemEntry_Values = tmpPrintItemEntry_Values & "{NewCreate_SrNo," & i & "}{Bundle_Print_ON," & RsSubTag.Fields("gridsn").Value.ToString & "," & RsSubTag.Fields("SrNo").Value.ToString & "}{SET_LEFT,*}" & TotalBodyLines(loopCount) & vbCrLf
+                                tmpPrintItemEntry_Values = tmpPrintItemEntry_Values & "{NewCreate_SrNo," & RsTag.Fields("SrNo").Value.ToString & "}{Bundle_Print_ON," & RsSubTag.Fields("gridsn").Value.ToString & "," & RsSubTag.Fields("SrNo").Value.ToString & "}{SET_LEFT,*}" & TotalBodyLines(loopCount) & vbCrLf
                                 tmpPrintItemEntry_Lines = tmpPrintItemEntry_Lines + 1
                                 RsSubTag.MoveNext()
                             End While
@@ -180,6 +182,11 @@ Partial Public Class FrmPrintingPreview
                 Next i
             End If
         End If
+
+        Finally
+            If RsSubTag IsNot Nothing AndAlso RsSubTag.State = 1 Then RsSubTag.Close()
+            If RsTag IsNot Nothing AndAlso RsTag.State = 1 Then RsTag.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -300,6 +307,9 @@ Partial Public Class FrmPrintingPreview
                 End While
             End If
         End If
+
+        If RsBBB_ReferanceNo IsNot Nothing AndAlso RsBBB_ReferanceNo.State = 1 Then RsBBB_ReferanceNo.Close()
+        If RsTag.State = 1 Then RsTag.Close()
 
     End Sub
 End Class

@@ -151,7 +151,7 @@ Partial Public Class FrmPrintingPreview
                         If PRINT_XXXXX_PREVIEW = True And cstr_formulaname = "" Then cstr_formulaname = StrDup(200, "X")
 
                         PrLine(Trim(LSet(cstr_formulaname, tmpDesLins(1))), e.Graphics, LEFT_POSTION, TOP_POSTION, 11)
-                        LEFT_POSTION = LEFT_POSTION + (Val(Trim(tmpDesLins(1).ToString.Length)) * FONT_SPACE) + 1
+                        LEFT_POSTION = LEFT_POSTION + (Trim(LSet(cstr_formulaname, tmpDesLins(1))).Length * FONT_SPACE) + 1
 
                     End If
                     ''''''''''''''''''''' Center Field Print
@@ -195,7 +195,7 @@ Partial Public Class FrmPrintingPreview
                         CENTER_ALIGNMENT = True
                         CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                         PrLine(LSet(cstr_formulaname, tmpDesLins(1)), e.Graphics, LEFT_POSTION, TOP_POSTION, 11)
-                        LEFT_POSTION = LEFT_POSTION + (Val(tmpDesLins(2)) * FONT_SPACE) + 1
+                        LEFT_POSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                         CENTER_ALIGNMENT = False
                     End If
 
@@ -302,6 +302,7 @@ Partial Public Class FrmPrintingPreview
                             .Graphics.DrawRectangle(pen, 10, TOP_POSTION - 1, pWidth - 20, pHeight - ((TOP_POSTION * PageSkipTopLines) + 21))
                         End With
 
+                        Dim PageLines As Object = TotalLines
                         If TmpRS.State = ObjectStateEnum.adStateOpen Then TmpRS.Close()
                         TmpRS.Open("Select * from master1 where code = " & MasterFormatCode, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                         ' If no layout record is found, all previously loaded layout values stay
@@ -335,6 +336,7 @@ Partial Public Class FrmPrintingPreview
                             PageBlankFullUse = TmpRS.Fields("B1").Value
                             PageLandscape = TmpRS.Fields("B16").Value
                         End If
+                        If TmpRS.State = ObjectStateEnum.adStateOpen Then TmpRS.Close()
 
 
                         TotalLines = Split(PageHeader_Format, vbCrLf)
@@ -359,6 +361,7 @@ Partial Public Class FrmPrintingPreview
                                 txtPageCoding = txtPageCoding + vbCrLf
                             Next HeaderLine
                         End If
+                        TotalLines = PageLines
 
                     End If
                     '''''''''''' Underline_on
@@ -376,6 +379,8 @@ Partial Public Class FrmPrintingPreview
                         ' Image.FromFile throws if the path in field 1 cannot be loaded, which
                         ' ends this event.
                         PictureToPrint = Image.FromFile(tmpDesLins(1))
+                        e.Graphics.DrawImage(PictureToPrint, CSng(LEFT_POSTION), CSng(TOP_POSTION), CSng(Val(tmpDesLins(2))), CSng(Val(tmpDesLins(3))))
+                        PictureToPrint.Dispose()
                         ' Advances by field 3 as a raw amount, not scaled by FONT_SPACE.
                         LEFT_POSTION = LEFT_POSTION + Val(tmpDesLins(3))
                     End If
@@ -436,7 +441,7 @@ Partial Public Class FrmPrintingPreview
                         TOP_POSTION = Val(myList1(J1).ToString)
                     End If
 
-                    If TOP_POSTION <> Val(myList1(J1).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And TmpTopPositionList(0) > TmpBottomPositionList(1) Then
+                    If TOP_POSTION <> Val(myList1(J1).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And Val(TmpTopPositionList(0)) > Val(TmpBottomPositionList(1)) Then
                         BOTTOM_POSTION = Val(myList1(J1).ToString)
                     End If
                 Next
@@ -463,7 +468,9 @@ Partial Public Class FrmPrintingPreview
                 e.Graphics.TranslateTransform(pWidth / 2, pHeight / 2)
                 e.Graphics.RotateTransform(PrintStyle_Angle_WaterMark * -1)
                 e.Graphics.TranslateTransform(-1 * pWidth / 2, -1 * pHeight / 2)
-                e.Graphics.DrawString(PrintStyle_TEXT_WaterMark, fontWaterMark, MyBrush, New Rectangle(0, 0, m.Width.Point, m.Height.Point))
+                e.Graphics.DrawString(PrintStyle_TEXT_WaterMark, fontWaterMark, MyBrush, New RectangleF(0, 0, pWidth, pHeight))
+                MyBrush.Dispose()
+                fontWaterMark.Dispose()
             End If
 
             ' One layout page per event: HasMorePages asks for another event, and the loop resumes

@@ -301,13 +301,13 @@ Err_Rtn:
 
     Private Function ThrowVerticalLineInReport()
 
-        For i = 0 To GlobalLstVewPrint.Items.Count - 1
+        For i = 0 To ListBox1.Items.Count - 1
             ' Snaps to a stored position within 2 units so header and row separators line up.
-            If LEFT_POSTION - 1 = Val(GlobalLstVewPrint.Items.Item(i).ToString) Or LEFT_POSTION - 2 = Val(GlobalLstVewPrint.Items.Item(i).ToString) Then
-                LEFT_POSTION = Val(GlobalLstVewPrint.Items.Item(i).ToString)
+            If LEFT_POSTION - 1 = Val(ListBox1.Items.Item(i).ToString) Or LEFT_POSTION - 2 = Val(ListBox1.Items.Item(i).ToString) Then
+                LEFT_POSTION = Val(ListBox1.Items.Item(i).ToString)
                 Exit For
-            ElseIf LEFT_POSTION + 1 = Val(GlobalLstVewPrint.Items.Item(i).ToString) Or LEFT_POSTION + 2 = Val(GlobalLstVewPrint.Items.Item(i).ToString) Then
-                LEFT_POSTION = Val(GlobalLstVewPrint.Items.Item(i).ToString)
+            ElseIf LEFT_POSTION + 1 = Val(ListBox1.Items.Item(i).ToString) Or LEFT_POSTION + 2 = Val(ListBox1.Items.Item(i).ToString) Then
+                LEFT_POSTION = Val(ListBox1.Items.Item(i).ToString)
                 Exit For
             End If
         Next

@@ -154,7 +154,7 @@ Partial Public Class FrmPrintingPreview
             ' When the loop ends, i equals the number of template lines written, so padding
             ' carries on from there.
             Dim StartFrom As Integer = i
-            For i = StartFrom To Val(PageFooter_Lines)
+            For i = StartFrom To Val(PageFooter_Lines) - 1
 
                 txtPageCoding = txtPageCoding & Chr(13) + Chr(10)
 
@@ -343,6 +343,7 @@ Partial Public Class FrmPrintingPreview
                     Next
                 Next
             End If
+            Rs.Close()
         End If
     End Sub
 
@@ -413,6 +414,7 @@ Partial Public Class FrmPrintingPreview
                         tmpPrintGrandTotal_Lines = tmpPrintGrandTotal_Lines + 1
                         Rs.MoveNext()
                     Loop
+                    Rs.Close()
                     ' The closing full-width rule appears only when at least one reference row was
                     ' written.
                     If i1 = 1 Then

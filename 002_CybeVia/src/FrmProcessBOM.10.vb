@@ -114,6 +114,18 @@ Partial Public Class FrmProcessBOM
         Dim m As NewMasterService.udtMasterItem
         txtGridItem.TextBox1.Text = txtGridItem.ListBox1.Text
 
+        ' The empty-item message appears before the row is changed, and the exit then leaves the
+        ' cursor where it is.
+        If txtGridItem.TextBox1.Text = "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Item Found."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
+
         Dim strItemName As String = ""
         Dim boolBatchExpiry As Boolean = False
         Dim lngColumnType As Long = 0
@@ -139,14 +151,14 @@ Partial Public Class FrmProcessBOM
         End If
 
         ' The main unit is always listed. The alternate unit is added when it differs from the
-        ' main unit, and the sub unit when it differs from the alternate unit; the sub unit is
-        ' never compared with the main unit.
+        ' main unit, and the sub unit when it differs from both the alternate unit and the main
+        ' unit.
         txtGridUnit.ListBox1.Items.Clear()
         txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(m.MainUnit))
         If Not m.MainUnit = m.AltUnit Then
             txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(m.AltUnit))
         End If
-        If Not m.AltUnit = m.SubUnit Then
+        If Not m.AltUnit = m.SubUnit And Not m.MainUnit = m.SubUnit Then
             txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(m.SubUnit))
         End If
         tmpConFAU = m.AltConFact
@@ -243,7 +255,7 @@ Partial Public Class FrmProcessBOM
         ' their values. CDate throws when txtDate does not hold a date.
         If KpGridW1.Grid.Columns(GrdTag_Price).Visible = True Then
             Dim tmpCurrentPrice As Double = 0
-            tmpCurrentPrice = C_MS.ItemCosting(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, 6, 0), C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value, 11, 0), CDate(Format(CDate(txtDate.TextBox1.Text), "dd-MM-yyyy")), 0, 0, 0)
+            tmpCurrentPrice = C_MS.ItemCosting(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, 6, 0), C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value, 11, 0), CDate(txtDate.TextBox1.Text).Date, 0, 0, 0)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Price).Value = GlobalConstant.KPCurrencyFormat(tmpCurrentPrice, 2)
             ' Amount is quantity times price, rounded to 2 places. For example, 4 at 12.50 gives
             ' 50.00.
@@ -254,16 +266,6 @@ Partial Public Class FrmProcessBOM
         RecalculateGrid()
 
 
-        ' The empty-item message appears only after the pop-up, pricing and recalculation have
-        ' already run. The exit at 281 then leaves the cursor where it is.
-        If txtGridItem.TextBox1.Text = "" Then
-            YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Item Found."
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-        End If
         ' Parameter details are copied only from the second row on, when the row is flagged Y and
         ' its item has the same parameter group as the item in the row above. The previous row
         ' index is passed first, then the current row index.

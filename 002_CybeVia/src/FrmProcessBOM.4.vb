@@ -232,7 +232,7 @@ Partial Public Class FrmProcessBOM
         If ConfUserControl.MasterDetails.ProcessBOM_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.ProcessBOM_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.ProcessBOM_Add = False And (ModMasterCode <= 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

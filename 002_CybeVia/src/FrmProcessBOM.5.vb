@@ -244,6 +244,7 @@ Partial Public Class FrmProcessBOM
 
                 rs.MoveNext()
             Loop
+            rs.Close()
         End If
 
         ' Runs only after every row is filled, so it works on the loaded values.

@@ -764,8 +764,8 @@ Partial Public Class FrmProcessBOM
             With C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, 6))
                 txtGridUnit.ListBox1.Items.Clear()
                 txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.MainUnit))
-                If Not Itm.MainUnit = Itm.AltUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.AltUnit))
-                If Not Itm.AltUnit = Itm.SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.SubUnit))
+                If Not .MainUnit = .AltUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.AltUnit))
+                If Not .AltUnit = .SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.SubUnit))
             End With
         End If
 
@@ -776,9 +776,9 @@ Partial Public Class FrmProcessBOM
             ' ColIndex > 75. When no visible column lies to the right, ColIndex equals the current
             ' column, so with ColIndex at or below 75 the cursor wraps to the next row.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ColIndex > 75 Then
-                ' K is the column where the search loop above stopped, which is the same column as
-                ' ColIndex when a visible one was found.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(K)
+                ' ColIndex is the first visible column to the right, or the current column when
+                ' none is visible.
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColIndex)
             Else
                 ' Goes to the first column of the row below.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

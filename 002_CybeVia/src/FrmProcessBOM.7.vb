@@ -107,13 +107,13 @@ Partial Public Class FrmProcessBOM
             txtGridUnit.ListBox1.Items.Clear()
             txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(MI.MainUnit))
             ' The main unit is always listed, the alternate unit only when it differs from the
-            ' main, and the sub unit only when it differs from the alternate. For example, main,
+            ' main, and the sub unit only when it differs from both. For example, main,
             ' alternate and sub all equal to code 5 gives one entry.
             If MI.MainUnit <> MI.AltUnit Then
                 txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(MI.AltUnit))
             End If
 
-            If MI.AltUnit <> MI.SubUnit Then
+            If MI.AltUnit <> MI.SubUnit And MI.MainUnit <> MI.SubUnit Then
                 txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(MI.SubUnit))
             End If
 

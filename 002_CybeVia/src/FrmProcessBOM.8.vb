@@ -72,6 +72,16 @@ Partial Public Class FrmProcessBOM
 exitfor:
         ' Takes the list selection, so partly typed text is replaced before the master lookup.
         txtGridProcess.TextBox1.Text = txtGridProcess.ListBox1.Text
+        ' An empty process stops here, before the row is changed, leaving the list editor visible.
+        If txtGridProcess.TextBox1.Text = "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Process Found."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End If
         Dim udtProcessMaster As MasterStuctures.udtMasterProcess = MasterStuctures.LoadProcessMaster(C_MS.MasterName2Code(txtGridProcess.TextBox1.Text, ConstMasters.ProcessMaster, 0))
         ' Runs only when the row switches to a different process. Re-entering the same process
         ' keeps what the row already holds, because the defaults below fill only blank cells.
@@ -129,20 +139,6 @@ exitfor:
         End If
 
 
-        ' An empty process stops here, before navigation, leaving the list editor visible.
-        If txtGridProcess.TextBox1.Text = "" Then
-            YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Process Found."
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-        End If
-
-        If txtGridProcess.TextBox1.Text = "" Then
-            Exit Sub
-        End If
-
         ChangeGridColor()
 
         ' When a later visible column was found, focus moves to it (column i). At column 85, or
@@ -184,8 +180,8 @@ exitfor:
 
         If e.KeyCode = Keys.Return Then
 
-            ' Val gives 0 for blank or non-numeric text, so those commit as 1.00 rather than zero.
-            If Val(txtGridQty.TextBox1.Text) = 0 Then
+            ' Blank or non-numeric text commits as 1.00; a typed zero is kept.
+            If Not IsNumeric(txtGridQty.TextBox1.Text) Then
                 txtGridQty.TextBox1.Text = "1.00"
             End If
 

@@ -252,7 +252,7 @@ Partial Public Class FrmProcessBOM
                     .Dispose()
                 End With
 
-            ElseIf YesNoClick = 1 Then  'COPY
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then  'COPY
                 With frmMsgOk
                     .MsgImg.Image = My.Resources.smile
                     .lblTitle.Text = "Master Copied !"

@@ -213,7 +213,11 @@ Public Class FrmProcessMaster
             txtProcessSeq.TextBox1.Text = udtPo.ProcessSquence
 
             ' The stored work area is used directly as a list index, so it must fall within the
-            ' items added above.
+            ' items in the list.
+            If udtPo.ProcessWorkArea >= txtWorkingArea.ListBox1.Items.Count And txtWorkingArea.ListBox1.Items.Count = 1 Then
+                txtWorkingArea.ListBox1.Items.Add("Out-Side Job Work")
+                txtWorkingArea.ListBox1.Items.Add("Open Area")
+            End If
             txtWorkingArea.ListBox1.SelectedIndex = udtPo.ProcessWorkArea
             txtWorkingArea.TextBox1.Text = txtWorkingArea.ListBox1.Text
 
@@ -245,7 +249,7 @@ Public Class FrmProcessMaster
         frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        If YesNoClick = 0 Then
+        If YesNoClick = 0 Or YesNoClick = 27 Then
         Else
             Me.Close()
         End If

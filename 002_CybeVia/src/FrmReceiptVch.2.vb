@@ -88,8 +88,8 @@ Partial Public Class FrmReceiptVch
                 ' Refreshes the reference list after allocation may have changed it.
                 referencelist()
             End If
-            EnterKey_NotValid = False
         End If
+        EnterKey_NotValid = False
     End Sub
 
 

@@ -326,11 +326,11 @@ Partial Public Class FrmReceiptVch
         For intCOunt = 1 To 100
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = intCOunt
-            KpBackScreen1.ProgBar.Value = 100
             Application.DoEvents()
             System.Threading.Thread.Sleep(1)
             Application.DoEvents()
         Next
+        KpBackScreen1.ProgBar.Value = 100
     End Sub
 
     Private Sub KpGridV1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridV1.Grid_CellGotFocus

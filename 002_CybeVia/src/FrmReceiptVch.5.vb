@@ -86,8 +86,8 @@ Partial Public Class FrmReceiptVch
 
         ' An account that is not multi-currency enabled is rejected, and the handler exits before
         ' any balance lookup or cell write.
-        If (KpGridV1.Grid.CurrentCell.ColumnIndex = GrdTag_Account And (Len(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value) > 0)) Then
-            If (IsCurrencyEnabledAct(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value) = False) Then
+        If (KpGridV1.Grid.CurrentCell.ColumnIndex = GrdTag_Account And (Len(ListMaster.TextBox1.Text) > 0)) Then
+            If (IsCurrencyEnabledAct(ListMaster.TextBox1.Text) = False) Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -316,6 +316,7 @@ Partial Public Class FrmReceiptVch
             If Not KpGridV1.Grid.Rows(gridHead).Cells(GrdTag_Saleman2).Value = "0" Then KpGridV1.Grid.Rows(gridHead).Cells(GrdTag_SalemanApplied2).Value = True
             If Not KpGridV1.Grid.Rows(gridHead).Cells(GrdTag_Saleman3).Value = "0" Then KpGridV1.Grid.Rows(gridHead).Cells(GrdTag_SalemanApplied3).Value = True
         End If
+        rstVchDetail.Close()
     End Sub
     ''' <summary>
     ''' Returns at once, so text changes in the account list trigger nothing on this form.

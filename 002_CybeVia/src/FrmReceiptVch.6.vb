@@ -52,10 +52,10 @@ Partial Public Class FrmReceiptVch
         ElseIf e.KeyCode <> Keys.Return Then
             Exit Sub
         End If
-' Reached by Enter, by a found last account, and after a successful F3 add or Alt/Ctrl+M modify.
-' The picker's current list text is then committed to the grid as the chosen account.
-jmp:
+' On Enter and after a successful F3 add or Alt/Ctrl+M modify, the picker's current list text
+' is committed to the grid as the chosen account. A found last account joins at jmp.
         ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
+jmp:
         ' Only the foreign-currency case can reject an account. Rejection leaves the grid cell and
         ' the picker as they were.
         If (IsCurrencyEnabledAct(ListMaster.TextBox1.Text) = False) Then
@@ -160,8 +160,11 @@ jmp:
         ' matches the master type used by MasterName2Code on this screen.
         rs = C_EQ.RunSqlQueryReturn("SELECT B6 FROM Master1 where MasterType=2 and Name='" & Replace(Master_Name, "'", "''") & "'  ", 1)
         ' The name must match an existing account. With no row, the recordset is at EOF and
-        ' reading the field raises an ADO error.
-        Return rs.Fields("B6").Value
+        ' the account is treated as not enabled.
+        Dim result As Boolean = False
+        If Not rs.EOF Then result = rs.Fields("B6").Value
+        rs.Close()
+        Return result
     End Function
 
     '--------------------------------------- code for Credit combo

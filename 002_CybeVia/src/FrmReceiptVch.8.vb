@@ -24,13 +24,14 @@ Partial Public Class FrmReceiptVch
                 Dim Rs_AccountRef As MasterStuctures.udtMasterAcc = LoadAccMaster(C_MS.MasterName2Code(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value, 2, 0), ModVchCode)
 
                 ' For this combination no allocation dialog opens and only the warning is shown.
-                ' The check below still runs with whatever Allocated_AccAmount currently holds.
+                ' Allocated_AccAmount is cleared, so the check below has no total to apply.
                 If Rs_AccountRef.BillByBill And Rs_AccountRef.MultiCurrency And C_MS.MasterName2Code(txtCurrency.TextBox1.Text, 7, 0) = 1391 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Warning !"
                     frmMsgOk.lblMsg.Text = "Bill By Bill Reference for  Account ( " & KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value & " ) Will Be Managed In Foreign Currency Only."
                     frmMsgOk.ShowDialog()
                     frmMsgOk.Dispose()
+                    Allocated_AccAmount = 0
 
                 ElseIf Rs_AccountRef.BillByBill Then
                     ' When the currency or rate boxes are hidden, the dialog receives code 1391

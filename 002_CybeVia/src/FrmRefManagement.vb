@@ -126,16 +126,17 @@ Public Class FrmRefManagement
         Dim tempGrp As String = C_MS.MasterName2Code(tempGrpName, 1, 0)
         Dim searchgrp As String = C_MS.MasterName2Code(tempGrpName, 1, 0) & " , "
         Dim rsTemp As ADODB.Recordset
-        ' Each of the 20 passes reads the children of tempGrp. tempGrp is then replaced by the
-        ' last child read, so the next pass starts one level lower.
+        ' Each of the 20 passes reads the children of tempGrp. tempGrp is then replaced by all
+        ' children read, so the next pass starts one level lower.
         For i = 0 To 19
+            Dim nextGrp As String = ""
             rsTemp = New ADODB.Recordset
             Dim tempQ As String = "select code from master1 where " & _
                     " mastertype=1 and parentgrp in(" & tempGrp & " )"
             rsTemp = C_EQ.RunSqlQueryReturn(tempQ, 1)
             If rsTemp.RecordCount <> 0 Then
                 While Not rsTemp.EOF
-                    tempGrp = rsTemp.Fields("Code").Value
+                    nextGrp = nextGrp & rsTemp.Fields("Code").Value & ", "
                     Dim rsTemp1 As ADODB.Recordset
                     rsTemp1 = New ADODB.Recordset
                     Dim tempQ1 As String = "select code from master1 where " & _
@@ -162,6 +163,7 @@ Public Class FrmRefManagement
                     searchgrp = searchgrp & rsTemp.Fields("Code").Value & ", "
                     rsTemp.MoveNext()
                 End While
+                tempGrp = nextGrp & "-1"
             End If
         Next
         ' The -1 ends the list so it never ends in a comma.

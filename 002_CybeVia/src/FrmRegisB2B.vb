@@ -310,7 +310,11 @@ Public Class FrmRegisB2B
         End If
         Tval = 0
 
-        KpGridV1.Grid.CurrentCell.Value = ListMaster.TextBox1.Text
+        If KpGridV1.Grid.CurrentCell.ColumnIndex = GrdTag_UNIT Then
+            KpGridV1.Grid.CurrentCell.Value = txtUnit.TextBox1.Text
+        Else
+            KpGridV1.Grid.CurrentCell.Value = ListMaster.TextBox1.Text
+        End If
 
     End Sub
 
@@ -360,8 +364,8 @@ Public Class FrmRegisB2B
 
             If KpGridV1.Grid.CurrentCell.ColumnIndex = GrdTag_ITC Then
 
-                ' The ITC list is cleared whenever a choice is confirmed, so its four items are
-                ' added again each time it opens.
+                ' The ITC list is cleared and its four items are added again each time it opens.
+                ListITC.ListBox1.Items.Clear()
                 ListITC.ListBox1.Items.Add("Input Goods")
                 ListITC.ListBox1.Items.Add("Input Services")
                 ListITC.ListBox1.Items.Add("Capital Goods")
@@ -528,9 +532,8 @@ Alok:
 
 
 
-        ' tmpGrdIndex is the column count (10), so this loop covers at most rows 0 to 10 and stops
-        ' at the first row whose account is empty.
-        For I = 0 To tmpGrdIndex
+        ' This loop covers every grid row and stops at the first row whose account is empty.
+        For I = 0 To KpGridV1.Grid.RowCount - 1
             ' An untouched cell holds Nothing, and VB's = treats Nothing as equal to "", so
             ' never-edited and cleared account cells both end the list here.
             If KpGridV1.Grid.Rows(I).Cells(GrdTag_Account).Value = "" Then
@@ -588,11 +591,11 @@ Alok:
             If YesNoClick = 0 Then Exit Sub
         End If
 
-        If TotalCGST <> CDbl(lblSGST.Text) And udtRegB2BRef(0).ActCentral = False Then
+        If TotalSGSt <> CDbl(lblSGST.Text) And udtRegB2BRef(0).ActCentral = False Then
             YesNoClick = 0
             frmMsgYesNo.MsgImg.Image = My.Resources.Resources.save
             frmMsgYesNo.lblTitle.Text = "Amount Mismatch !"
-            frmMsgYesNo.lblMsg.Text = "SGST  Adjustment Amount Rs." & Format(CDbl(lblSGST.Text), "0.00") & " is not equal to Amount of Revenue Amount(S) Rs." & Format(CDbl(TotalCGST), "0.00") & ". Do you want to continue ?"
+            frmMsgYesNo.lblMsg.Text = "SGST  Adjustment Amount Rs." & Format(CDbl(lblSGST.Text), "0.00") & " is not equal to Amount of Revenue Amount(S) Rs." & Format(CDbl(TotalSGSt), "0.00") & ". Do you want to continue ?"
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then Exit Sub
@@ -610,9 +613,9 @@ Alok:
         End If
 
 
-        ' Same bounds as the check loop above: rows 0 to tmpGrdIndex, stopping at the first empty
+        ' Same bounds as the check loop above: every grid row, stopping at the first empty
         ' account, so only rows that passed the checks are copied back.
-        For I = 0 To tmpGrdIndex
+        For I = 0 To KpGridV1.Grid.RowCount - 1
 
             If KpGridV1.Grid.Rows(I).Cells(GrdTag_Account).Value = "" Then
                 Exit For
@@ -651,7 +654,7 @@ Alok:
                 Case Else
                     udtRegB2BRef(I).ItCCode = 3
             End Select
-            udtRegB2BRef(I).UnitCode = C_MS.MasterName2Code(CStr(udtRegB2BRef(I).Unit), 8)
+            udtRegB2BRef(I).UnitCode = udtRegB2BRef(I).Unit
             udtRegB2BRef(I).TypeOfDealer = 1
 
             If udtRegB2BRef(I).ActCentral = False Then
@@ -756,6 +759,7 @@ Alok:
         Else
             udtRegB2BRef(0).ActCentral = True
             udtRegB2BRef(0).State = C_MS.MasterCode2Name(P_Account.StateName)
+            udtRegB2BRef(0).StateCode = Format(MasterStuctures.MasterState2StateCode(CompInfo.DatabaseFullPath, C_MS.MasterCode2Name(P_Account.StateName), 56), "00")
             Label11.Visible = False
             Label17.Text = "IGST"
             lblRegion.Text = "Region : Central , Place of Suplly : " & udtRegB2BRef(0).State & " (" & udtRegB2BRef(0).StateCode & ")"

@@ -113,7 +113,7 @@ Public Class FrmTDSDeduction
             KpGridW1.Grid.Rows(0).Cells(GrdTag_ExpAmt).Value = GlobalConstant.KPCurrencyFormat(Exp_Amt, 2)
             KpGridW1.Grid.Rows(0).Cells(GrdTag_TDSDate).Value = Vch_Date
             KpGridW1.Grid.Rows(0).Cells(GrdTag_ExpDate).Value = Vch_Date
-            KpGridW1.Grid.Rows(0).Cells(GrdTag_TdsPer).Value = GlobalConstant.KPCurrencyFormat(ss.TDSWithoutPANPer, 2)
+            KpGridW1.Grid.Rows(0).Cells(GrdTag_TdsPer).Value = GlobalConstant.KPCurrencyFormat(IIf(Len(Trim(GlobalConstant.C_MS.CheckAccITPAN(GlobalConstant.C_MS.MasterName2Code(SurAcc_Name, MasterService.MasterType.Account, 0)))) > 0, ss.TDSWithPANPer, ss.TDSWithoutPANPer), 2)
 
             ' A payee counts as having a PAN when the trimmed value returned for the account is
             ' non-blank. In that case the with-PAN rate applies; otherwise the without-PAN rate
@@ -154,7 +154,7 @@ Public Class FrmTDSDeduction
                 KpGridW1.Grid.Rows(1).Cells(GrdTag_ExpAmt).Value = GlobalConstant.KPCurrencyFormat(c, 2)
                 KpGridW1.Grid.Rows(1).Cells(GrdTag_TDSDate).Value = Vch_Date
                 KpGridW1.Grid.Rows(1).Cells(GrdTag_ExpDate).Value = Vch_Date
-                KpGridW1.Grid.Rows(1).Cells(GrdTag_TdsPer).Value = GlobalConstant.KPCurrencyFormat(ss.TDSWithoutPANPer, 2)
+                KpGridW1.Grid.Rows(1).Cells(GrdTag_TdsPer).Value = GlobalConstant.KPCurrencyFormat(IIf(Len(Trim(GlobalConstant.C_MS.CheckAccITPAN(GlobalConstant.C_MS.MasterName2Code(SurAcc_Name, MasterService.MasterType.Account, 0)))) > 0, ss.TDSWithPANPer, ss.TDSWithoutPANPer), 2)
 
                 If Len(Trim(GlobalConstant.C_MS.CheckAccITPAN(GlobalConstant.C_MS.MasterName2Code(SurAcc_Name, MasterService.MasterType.Account, 0)))) > 0 Then
                     KpGridW1.Grid.Rows(1).Cells(GrdTag_TDSAmt).Value = GlobalConstant.KPCurrencyFormat(c * ss.TDSWithPANPer / 100, 2)

@@ -67,6 +67,7 @@ Partial Public Class FrmWorkOrder
 
                 ' GridSrNo in VchBinItem is 1-based, so slot 0 reads GridSrNo = 1. Quotes in
                 ' FormID are doubled to keep the value inside the SQL literal.
+                If Rs3.State = 1 Then Rs3.Close()
                 Rs3 = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  VchBinItem  where   FormID='" & Replace(FormID, "'", "''") & "' and GridSrNo = " & cntIndex + 1)
                 cntLevel = 0
                 Do While Not Rs3.EOF
@@ -246,6 +247,10 @@ Partial Public Class FrmWorkOrder
             ' Errors are shown and not rethrown. vchData keeps every slot filled before the
             ' failure, and the rows after it are not loaded.
             MsgBox(Err.Description, , Err.Erl)
+        Finally
+            If Rs3 IsNot Nothing AndAlso Rs3.State = 1 Then Rs3.Close()
+            If Rs2 IsNot Nothing AndAlso Rs2.State = 1 Then Rs2.Close()
+            If Rs1 IsNot Nothing AndAlso Rs1.State = 1 Then Rs1.Close()
         End Try
     End Sub
 

@@ -34,7 +34,7 @@ Partial Public Class FrmWorkOrder
             ' Or FocusColInx > 85. When true, focus moves to the visible column found above,
             ' otherwise to the first cell of the next row.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> FocusColInx And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or FocusColInx > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(fColNum)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(FocusColInx)
                 KpGridW1.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
@@ -88,8 +88,8 @@ Partial Public Class FrmWorkOrder
         rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemSerialNumer SET  VchItemSN = VchItemSN -1 where VchItemSN > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and VchItemSN < 1000 ", 1)
 
         'Add Fld info
-        rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryExecute("delete from  AddFldInfo  where GridRowIndex = " & KpGridW1.Grid.CurrentRow.Index, 1)
-        rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE AddFldInfo SET  GridRowIndex = GridRowIndex -1 where GridRowIndex > " & KpGridW1.Grid.CurrentRow.Index & "  and GridRowIndex < 1000 ", 1)
+        rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryExecute("delete from  AddFldInfo  where    FormID='" & SafeFormID & "' and GridRowIndex = " & KpGridW1.Grid.CurrentRow.Index, 1)
+        rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE AddFldInfo SET  GridRowIndex = GridRowIndex -1 where    FormID='" & SafeFormID & "' and GridRowIndex > " & KpGridW1.Grid.CurrentRow.Index & "  and GridRowIndex < 1000 ", 1)
 
         rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryExecute("delete from  VchBatchDetails  where ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1, 1)
         rstTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE VchBatchDetails SET  ItemSrno = ItemSrno -1 where ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and ItemSrno < 1000 ", 1)

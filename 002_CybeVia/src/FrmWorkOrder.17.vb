@@ -72,7 +72,7 @@ Partial Public Class FrmWorkOrder
             .Fields("MaxMainPrice").Value = RS.Fields("MaxMainPrice").Value
             .Fields("MinAltPrice").Value = RS.Fields("MinAltPrice").Value
             .Fields("MaxAltPrice").Value = RS.Fields("MaxAltPrice").Value
-            .Fields("MaxAltPrice").Value = RS.Fields("MaxAltPrice").Value
+            .Fields("MinSubPrice").Value = RS.Fields("MinSubPrice").Value
             .Fields("MaxSubPrice").Value = RS.Fields("MaxSubPrice").Value
             .Fields("OpnDated").Value = RS.Fields("OpnDated").Value
             .Fields("ParaItemSrno").Value = RS.Fields("ParaItemSrno").Value
@@ -95,6 +95,7 @@ Partial Public Class FrmWorkOrder
             ' The row is written only here. If an earlier field fails, control skips to ErrPart
             ' and nothing is saved.
             .Update()
+            .Close()
         End With
 ErrPart:
     End Sub

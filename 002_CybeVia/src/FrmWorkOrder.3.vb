@@ -222,9 +222,9 @@ Partial Public Class FrmWorkOrder
                     ' matched on the zero-based row index, while VchBinItem below is matched on
                     ' index plus one.
                     C_EQ.RunTmpSqlQueryExecute(" Update  WorkOrderVch  Set  MainQty=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) & ",AltQty=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) & ",SubQty=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) & "    where FormID='" & FormID & "' and    SrNo = " & KpGridW1.Grid.CurrentRow.Index & "")
-                    ' This runs once per bin, after that bin's dialog, and gives every VchBinItem
-                    ' row of the line the same line totals.
-                    C_EQ.RunTmpSqlQueryExecute(" Update  VchBinItem  Set V1=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) & ",V2=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) & ",V3=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) & "    where FormID='" & FormID & "' and    GridSrNo = " & KpGridW1.Grid.CurrentRow.Index + 1 & "")
+                    ' This runs once per bin, after that bin's dialog, and writes only that bin's
+                    ' VchBinItem row.
+                    C_EQ.RunTmpSqlQueryExecute(" Update  VchBinItem  Set V1=" & CDbl(RsMaster.Fields("v1").Value) & ",V2=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value) & ",V3=" & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) & "    where FormID='" & FormID & "' and    GridSrNo = " & KpGridW1.Grid.CurrentRow.Index + 1 & " and SrNo = " & RsMaster.Fields("Srno").Value & "")
 
                     frmItemPurchaseParameter2.Dispose()
                 End If

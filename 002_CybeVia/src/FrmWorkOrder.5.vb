@@ -180,7 +180,7 @@ Partial Public Class FrmWorkOrder
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Bin And passwd = False Then
             ' The bin list is built for the code set in ListBinMC_CodeAllocate, so it is assigned
             ' before the picker opens.
-            Me.txtGridBin.ListBinMC_CodeAllocate = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value(), 11, 0)
+            Me.txtGridBin.ListBinMC_CodeAllocate = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value(), 11, 0)
             Me.txtGridBin.TextBox1.Text = ""
             Me.txtGridBin.TextBox1.SelectionStart = 1
             Me.txtGridBin.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left

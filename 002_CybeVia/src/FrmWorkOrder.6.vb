@@ -18,8 +18,8 @@ Partial Public Class FrmWorkOrder
         Next
 
         If e.KeyCode = Keys.Enter Then
-            ' A zero quantity is not stored. It becomes 1.00 before formatting and conversion.
-            If txtGridQty.TextBox1.Text = 0 Then txtGridQty.TextBox1.Text = "1.00"
+            ' A zero, empty or non-numeric quantity is not stored. It becomes 1.00 before formatting and conversion.
+            If Not IsNumeric(txtGridQty.TextBox1.Text) OrElse CDbl(txtGridQty.TextBox1.Text) = 0 Then txtGridQty.TextBox1.Text = "1.00"
             KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtGridQty.TextBox1.Text, ConfInventoryVij.QtyDecimal)
             ' The Unit cell names the unit the quantity was typed in. That decides which of main,
             ' alt or sub quantity is the source. The other two are derived from it. If Unit

@@ -357,7 +357,7 @@ Partial Public Class frmInventryVch
             ' Selecting the index moves the list box selection, and its Text becomes the price
             ' list name. For example, three lists and a stored index of 2 give the text of the
             ' third entry. After the loop, the box is left on the last row's selection.
-            If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(i).ItemMultiPriceLst Then
+            If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(i).ItemMultiPriceLst Then
                 txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(i).ItemMultiPriceLst
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(i).ItemMultiPriceLst
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

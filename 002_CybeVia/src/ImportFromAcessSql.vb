@@ -28,6 +28,7 @@ Public Class ImportFromAcessSql
     Public ImportFrom As String
     Dim UserTrue As Boolean
     Dim PasswordTrue As Boolean
+    Dim ImportFailed As Boolean
 
     Private Sub ImportFromAcessSql_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
@@ -129,6 +130,7 @@ Public Class ImportFromAcessSql
                 ' data before this point.
                 C_EQ.RunSqlQueryExecute("delete from " & QuoteName(dbSchemaRow("TABLE_NAME").ToString))
                 AcessToSql(Query, 0)
+                If ImportFailed Then Exit Sub
             Next
         End Using
         Label3.Text = ""
@@ -152,6 +154,7 @@ Public Class ImportFromAcessSql
                 Query = "select * from " & QuoteName(dbSchemaRow1("TABLE_NAME").ToString)
                 C_EQ.RunSqlQueryExecute("delete from " & QuoteName(dbSchemaRow1("TABLE_NAME").ToString), 1, 0)
                 AcessToSql(Query, 1)
+                If ImportFailed Then Exit Sub
             Next
         End Using
         Label3.Text = ""
@@ -198,8 +201,9 @@ Public Class ImportFromAcessSql
 
         End Using
         Exit Sub
-' A failed table shows its message and returns, so ImportDatatable goes on to the next table.
+' A failed table shows its message, marks the import as failed and returns, so ImportDatatable stops.
 ErrorHandler:
+        ImportFailed = True
         MsgBox(Err.Description)
 
     End Sub
@@ -290,6 +294,9 @@ ErrorHandler:
         Exit Sub
 ' Any failure ends the copy at the current table, and the tables after it are not processed.
 ErrorHandler:
+        ImportFailed = True
+        If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+        If SqlDBCon IsNot Nothing Then SqlDBCon.Close()
         MsgBox(Err.Description)
 
     End Sub
@@ -551,13 +558,16 @@ ErrorHandler:
         End If
 
         SqlDBCon.Open()
-        SqlComand = New SqlClient.SqlCommand(Sqlquery, SqlDBCon)
-        sqlReader = SqlComand.ExecuteReader
-        ' The same rule applies here: the result is True as soon as UserControl returns a row.
-        While sqlReader.Read = True
-            CheckSuperPassSQL = True
-        End While
-        SqlDBCon.Close()
+        Try
+            SqlComand = New SqlClient.SqlCommand(Sqlquery, SqlDBCon)
+            sqlReader = SqlComand.ExecuteReader
+            ' The same rule applies here: the result is True as soon as UserControl returns a row.
+            While sqlReader.Read = True
+                CheckSuperPassSQL = True
+            End While
+        Finally
+            SqlDBCon.Close()
+        End Try
         sqlReader.Close()
     End Function
 
@@ -619,6 +629,10 @@ ErrorHandler:
     End Sub
 
     Private Sub CmdImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdImport.Click
+        If Not (UserTrue And PasswordTrue) Then
+            txtUserName.Focus()
+            Exit Sub
+        End If
         YesNoClick = 0
 
         frmMsgYesNo.tmpYesNo = True
@@ -677,6 +691,7 @@ ErrorHandler:
             cmdQuit.Enabled = True
             Exit Sub
         End If
+        ImportFailed = False
         If ImportFrom = "Access" Then
             ' Each copy runs only when both the user name and the password have passed validation
             ' since the last Select or Change.
@@ -698,6 +713,12 @@ ErrorHandler:
         ConfGSTVij = C_Config.LoadConfigGSTInfo()
         ConfTDSTCSVij = C_Config.LoadConfigTDSTCS()
         ConfInventoryVij = C_Config.LoadConfigInventory()
+        If ImportFailed Then
+            Label3.Visible = False
+            KpBackScreen1.ProgBar.Visible = False
+            cmdQuit.Enabled = True
+            Exit Sub
+        End If
 
         frmMsgOk.MsgImg.Image = My.Resources.smile
         frmMsgOk.lblTitle.Text = "Import"

@@ -173,7 +173,7 @@ Public Class FrmChequeConfigure
     Private Sub KpTextBox7_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpTextBox7.Text_KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Tab Then
             If KpListDefault2.TextControl = "Inches" Then
-                If KpTextBox7.TextControl > 15 Then
+                If ParseSize(KpTextBox7.TextControl) > 15 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -184,7 +184,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
                 ' The lower bounds agree across units: 8 in × 25.4 = 203.2 mm.
-                If KpTextBox7.TextControl < 8 Then
+                If ParseSize(KpTextBox7.TextControl) < 8 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -195,7 +195,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
             Else
-                If KpTextBox7.TextControl > 381 Then
+                If ParseSize(KpTextBox7.TextControl) > 381 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -205,7 +205,7 @@ Public Class FrmChequeConfigure
                     End With
                     e.SuppressKeyPress = False
                 End If
-                If KpTextBox7.TextControl < 203.2 Then
+                If ParseSize(KpTextBox7.TextControl) < 203.2 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"

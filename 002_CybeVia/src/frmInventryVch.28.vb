@@ -567,7 +567,7 @@ Partial Public Class frmInventryVch
                 ' A positive index selects that entry in the price-list box, and the box text
                 ' becomes the row's price-list name. For example, index 2 in a list of 3 selects
                 ' the third entry.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(I).ItemMultiPriceLst And vchData.GridInfo(I).ItemMultiPriceLst > 0 Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(I).ItemMultiPriceLst And vchData.GridInfo(I).ItemMultiPriceLst > 0 Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(I).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(I).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(I).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -1028,7 +1028,7 @@ Partial Public Class frmInventryVch
 
             If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
                 ' The selected price-list index here is the stored value itself.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(Ctr).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(Ctr).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(Ctr).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Ctr).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -1121,10 +1121,10 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItemAfterBSundryAdjustment).Value = vchData.GridInfoConsumed(X1).ItemAfterBSundryAdjustment
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(X1).ItemMultiPriceLst
                 ' The consumed grid has no reset to index 0 for a single-entry list or the -10
-                ' marker. The stored index is applied as loaded when it is not above the list
+                ' marker. The stored index is applied as loaded when it is below the list
                 ' count.
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(X1).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(X1).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(X1).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(X1).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

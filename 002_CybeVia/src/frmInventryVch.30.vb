@@ -763,7 +763,7 @@ Partial Public Class frmInventryVch
                     vchData.GridInfo(k).ItemMultiPriceLst = 0
                 End If
 
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(k).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(k).ItemMultiPriceLst Then
                     ' Selecting the stored position makes ListBox1.Text that entry's text, which
                     ' becomes the price-list name for the row. After the loop, txtFindIDPostion
                     ' keeps the last row's selection.
@@ -1274,7 +1274,7 @@ Partial Public Class frmInventryVch
                 ' Same price-list selection gating as the item grid.
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
 
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(M).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(M).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(M).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(M).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(M).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(M).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -508,7 +508,7 @@ Partial Public Class frmInventryVch
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(i).ItemMultiPriceLst = -10 Then
                     vchData.GridInfo(i).ItemMultiPriceLst = 0
                 End If
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(i).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(i).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -955,7 +955,7 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst
 
             If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -508,10 +508,10 @@ Partial Public Class frmInventryVch
                     ' A stored value of -10, or any value when the price list has a single entry,
                     ' becomes 0, and that 0 is written back into vchData.GridInfo as well.
                     If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(tmpSale11).ItemMultiPriceLst = -10 Then vchData.GridInfo(tmpSale11).ItemMultiPriceLst = 0
-                    ' The stored index is applied only when the list count is at least that index.
+                    ' The stored index is applied only when the list count is above that index.
                     ' The list's text after selecting becomes the price name shown in the row, and
                     ' the selection left in txtFindIDPostion is that of the last row processed.
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(tmpSale11).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(tmpSale11).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(tmpSale11).ItemMultiPriceLst
                         .Grid.Rows(tmpSale11).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(tmpSale11).ItemMultiPriceLst
                         .Grid.Rows(tmpSale11).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -527,7 +527,7 @@ Partial Public Class frmInventryVch
             If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
 
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(tmpR).ItemMultiPriceLst = -10 Then vchData.GridInfo(tmpR).ItemMultiPriceLst = 0
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(tmpR).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(tmpR).ItemMultiPriceLst Then
 
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(tmpR).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(tmpR).ItemMultiPriceLst
@@ -1009,7 +1009,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst
 
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -452,7 +452,7 @@ Partial Public Class frmInventryVch
                     And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" _
                     And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
                     If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(gridRow).ItemMultiPriceLst = -10 Then vchData.GridInfo(gridRow).ItemMultiPriceLst = 0
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(gridRow).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(gridRow).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(gridRow).ItemMultiPriceLst
                         KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(gridRow).ItemMultiPriceLst
                         KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -854,7 +854,7 @@ Partial Public Class frmInventryVch
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" _
                     And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" _
                     And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

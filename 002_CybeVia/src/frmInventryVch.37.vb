@@ -598,8 +598,8 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst = -10 Then vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst = 0
                 ' The list box is used as a lookup. Selecting the stored index makes ListBox1.Text
                 ' return that price list's name, which is then written to the row. The selection
-                ' is set only while the item count is at least the stored index.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst Then txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst : KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst : KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
+                ' is set only while the item count is above the stored index.
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst Then txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst : KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(Cnt_Grid).ItemMultiPriceLst : KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
             End If
             ' For an IC system voucher against an indent, the list price is replaced by the item's
             ' costing. The costing uses the item, its material centre, the voucher date and the
@@ -1016,7 +1016,7 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 ' The price-list name is filled for the same pending types as in the item grid.
                 ' The -10 reset used for item rows is not applied to consumed rows.
                 If Not txtType2.TextBox1.Text = "Against Work Order" And Not txtType2.TextBox1.Text = "Against Requisition" And Not txtType2.TextBox1.Text = "Against Indent" And Not txtType2.TextBox1.Text = "Against Production Order" And Not txtType2.TextBox1.Text = "Against Requisition" And Not txtType2.TextBox1.Text = "Job Order" Then
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst Then txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst Then txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
                 End If
                 ' For an IC system voucher against an indent, consumed rows are also priced from
                 ' item costing for the quantity already in their Qty cell.

@@ -512,7 +512,7 @@ Partial Public Class frmInventryVch
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(i).ItemMultiPriceLst = -10 Then
                     vchData.GridInfo(i).ItemMultiPriceLst = 0
                 End If
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(i).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(i).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -956,7 +956,7 @@ Partial Public Class frmInventryVch
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And _
                txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
 
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(i1).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(i1).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(i1).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(i1).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(i1).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -378,7 +378,7 @@ Partial Public Class frmInventryVch
         If txtFindIDPostion.ListBox1.Items.Count > 0 Then
             ' A list with exactly one entry always selects index 0.
             If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(k).ItemMultiPriceLst = -10 Then vchData.GridInfo(k).ItemMultiPriceLst = 0
-            If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(k).ItemMultiPriceLst And vchData.GridInfo(k).ItemMultiPriceLst <> -10 Then
+            If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(k).ItemMultiPriceLst And vchData.GridInfo(k).ItemMultiPriceLst <> -10 Then
                 ' Selecting the index makes ListBox1.Text that entry's text, which is then copied
                 ' as the price list name.
                 txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(k).ItemMultiPriceLst

@@ -74,5 +74,34 @@ namespace GALRAZO.Tests
 			for (; !rs.EOF; rs.MoveNext()) { Got.Add(Convert.ToDouble(rs.Fields["CGSTAmt"].Value)); Got.Add(Convert.ToDouble(rs.Fields["SGSTAmt"].Value)); }
 			Assert.Equal(new double[] { -18, -18, -10, -10 }, Got);   // a sale's summary amounts are kept negative
 		}
+
+		[Fact]
+		public void SaveInvVoucher_LocalMultiRateSale_RateWithoutTaxLinesGetsNoCGSTOrSGST()
+		{
+			TestCompany.Open();
+			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
+			It.Name = "Untaxed Rate Item";
+			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(720, 2, 4);   // L/GST-MultiRate: 300 at 12% with no tax lines, 400 at 5%
+			Vch.SalePurType = "1187";
+			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[3];   // CGST and SGST rows of the 5% rate only
+			double[][] Lines = { new double[] { 300, 12 }, new double[] { 400, 5 } };
+			for (int i = 0; i < 2; i++)
+			{
+				Vch.GridInfo[i].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Untaxed Rate Item'").Fields["Code"].Value);
+				Vch.GridInfo[i].NetAmt = Lines[i][0]; Vch.GridInfo[i].AmtBeforeTax = Lines[i][0];
+				Vch.GridInfo[i].IGSTPer = Lines[i][1]; Vch.GridInfo[i].CGSTPer = Lines[i][1] / 2; Vch.GridInfo[i].SGSTPer = Lines[i][1] / 2;
+			}
+			for (int k = 0; k < 2; k++)
+			{
+				Vch.GridBSInfo[k].BSCode = 1162 + k; Vch.GridBSInfo[k].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[k].BSType = 0;
+				Vch.GridBSInfo[k].Percentage = 2.5; Vch.GridBSInfo[k].Calculate = 400; Vch.GridBSInfo[k].Amount = 10;
+			}
+			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
+			ADODB.Recordset rs = TestCompany.Rows("Select CGSTAmt, SGSTAmt from GSTSummary where vchcode = " + VchCode + " order by SrNo");
+			System.Collections.Generic.List<double> Got = new System.Collections.Generic.List<double>();
+			for (; !rs.EOF; rs.MoveNext()) { Got.Add(Convert.ToDouble(rs.Fields["CGSTAmt"].Value)); Got.Add(Convert.ToDouble(rs.Fields["SGSTAmt"].Value)); }
+			Assert.Equal(new double[] { 0, 0, -10, -10 }, Got);   // the 12% rate keeps none of the 5% rate's tax
+		}
 	}
 }

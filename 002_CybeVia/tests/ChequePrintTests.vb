@@ -68,4 +68,27 @@ Public Class ChequePrintTests
             Assert.Equal("Meena Devi Proprietor 2,345.00", GetData.Invoke(F, {"CHEQUE_PRINT_NAME", Q.MasterCode, Q.ItemRow, Q.ItemName, Q.Amount}) & " " & GetData.Invoke(F, {"TOTAL_AMOUNT_TRIMMED", Q.MasterCode, Q.ItemRow, Q.ItemName, Q.Amount}))
         End Using
     End Sub
+
+    ' Cheque Print Setting > Configure: the height box cleared and left with Enter is checked against the limits and
+    ' answered with the form's own message, instead of failing on the empty text.
+    <Fact>
+    Public Sub ChequeConfigure_HeightLeftEmpty_ShowsItsMessage()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Msg As String = ""
+        Using F As New CybeVia.FrmChequeConfigure
+            F.Show()
+            F.KpTextBox6.TextControl = ""
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList()
+                                           If TypeOf Open Is CybeVia.FrmError Then Msg = CType(Open, CybeVia.FrmError).lblMessage.Text
+                                           Open.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                GetType(CybeVia.FrmChequeConfigure).GetMethod("KpTextBox6_Text_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F.KpTextBox6, New KeyEventArgs(Keys.Enter)})
+            End Using
+        End Using
+        Assert.Equal("Cheque height can not be less than 2.5 inches ", Msg)
+    End Sub
 End Class

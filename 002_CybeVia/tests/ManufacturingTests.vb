@@ -97,4 +97,17 @@ Public Class ManufacturingTests
         Assert.Equal(CDbl(Item), CDbl(Rs.Fields("ItemCode").Value))
         Assert.Equal(50.0, CDbl(Rs.Fields("v1").Value))
     End Sub
+
+    ' Transactions > Blend Production > Add: saved with a blend named but no item line, the save stops at its own message
+    ' (a valid item name) and leaves Save enabled, instead of failing on the empty item cell.
+    <Fact>
+    Public Sub BlendProductionSave_WithoutItemLine_StopsAtItsMessage()
+        TestCompany.Open()
+        Using F As New CybeVia.FrmBlendProduction
+            Open(F)
+            F.KpListBox1.TextBox1.Text = "Blend Without Lines"
+            Run(F, "cmdSave_Click")
+            Assert.True(F.cmdSave.Enabled)
+        End Using
+    End Sub
 End Class

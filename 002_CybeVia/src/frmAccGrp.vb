@@ -380,7 +380,7 @@ Public Class frmAccGrp
             KpBackScreen1.lbl_Short4.Visible = True
         End If
         If NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
         DefaultGrpName = ""
 

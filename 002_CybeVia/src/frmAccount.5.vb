@@ -786,7 +786,7 @@ Partial Public Class frmAccount
         End If
 
         If ConfUserControl.MasterDetails.Account_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         ' Only a new account gets zeroed budget targets for the year total and every month.

@@ -63,7 +63,7 @@ Partial Public Class frmBSundry2
         End If
 
         If ConfUserControl.MasterDetails.BillSundry_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         ' The form fills the screen width and starts 22 pixels down. On a screen 768 high, the

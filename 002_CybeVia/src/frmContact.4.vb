@@ -286,7 +286,7 @@ Partial Public Class frmContact
         End If
 
         If NewGlobalConstant.ConfUserControl.MasterDetails.Contact_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         KpBackScreen1.frm = Me

@@ -322,7 +322,7 @@ Public Class frmCurrency
         If ConfUserControl.MasterDetails.Currency_Delete = True And ConfUserControl.MasterDetails.Currency_Modify = True And ModMasterCode > 0 Then
             KpBackScreen1.lbl_Short4.Visible = True
         End If
-        If ConfUserControl.MasterDetails.Currency_List = False Then KpBackScreen1.lbl_Short8.Visible = False
+        If ConfUserControl.MasterDetails.Currency_List = False Then KpBackScreen1.lbl_Short7.Visible = False
         ' The record must be loaded before the duplicate block, because the "Copy of" title reads
         ' the loaded name.
         If ModMasterCode > 0 Then ModifyMaster_Load()

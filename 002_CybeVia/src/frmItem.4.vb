@@ -82,7 +82,7 @@ Partial Public Class frmItem
             KpBackScreen1.lbl_Short4.Visible = True
         End If
         If ConfUserControl.MasterDetails.Item_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
         'User Control - END
 

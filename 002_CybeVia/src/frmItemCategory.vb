@@ -424,7 +424,7 @@ Public Class frmItemCategory
         ' The final visibility of the delete label is decided here, after the earlier settings.
         KpBackScreen1.lbl_Short4.Visible = False
         If ConfUserControl.MasterDetails.ItemCategory_Delete = True And ConfUserControl.MasterDetails.ItemCategory_Modify And ModMasterCode > 0 Then KpBackScreen1.lbl_Short4.Visible = True
-        If ConfUserControl.MasterDetails.ItemCategory_List = False Then KpBackScreen1.lbl_Short8.Visible = False
+        If ConfUserControl.MasterDetails.ItemCategory_List = False Then KpBackScreen1.lbl_Short7.Visible = False
         If ModMasterCode > 0 Then
             KpBackScreen1.lblTitle.Text = "Modify Item Category Master"
             ' This must follow the list fill above, because the stored index selects from it.

@@ -130,9 +130,9 @@ Partial Public Class frmItmGrp
         If (ConfUserControl.MasterDetails.ItemGroup_Delete = True And ConfUserControl.MasterDetails.ItemGroup_Modify = True And ModMasterCode > 0) Then
             KpBackScreen1.lbl_Short4.Visible = True
         End If
-        ' Without list rights, the eighth hint is hidden.
+        ' Without list rights, the Show List hint is hidden.
         If (ConfUserControl.MasterDetails.ItemGroup_List = False) Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         txtSaleAccount.TextBox1.Text = "Sales"

@@ -361,7 +361,7 @@ Partial Public Class frmMC
         End If
 
         If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         ' These are defaults for a new master; ModifyMaster_Load overwrites them for an existing

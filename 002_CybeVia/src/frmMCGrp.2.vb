@@ -477,7 +477,7 @@ MasterCode1_Lost_SecurityLevel:
             KpBackScreen1.lbl_Short4.Visible = True
         End If
         If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenterGroup_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
         ' The items have to exist before ModifyMaster_Load runs further down, because mod_master
         ' sets SelectedIndex on this list.

@@ -475,7 +475,7 @@ Public Class frmSaleMan
         End If
 
         If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
 

@@ -56,9 +56,9 @@ Partial Public Class frmSaleType2
             KpBackScreen1.lbl_Short4.Visible = True
         End If
 
-        ' Without list rights the configuration shortcut hint is hidden.
+        ' Without list rights the Show List hint is hidden.
         If ConfUserControl.MasterDetails.SaleType_List = False And tmpSTPTType_Load = "SaleType" Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
 
@@ -76,7 +76,7 @@ Partial Public Class frmSaleType2
         End If
 
         If ConfUserControl.MasterDetails.PurchaseType_List = False And tmpSTPTType_Load <> "SaleType" Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         KpBackScreen1.Left = 0

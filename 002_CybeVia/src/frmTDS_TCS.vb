@@ -474,7 +474,7 @@ Public Class frmTDS_TCS
         KpBackScreen1.lbl_Short4.Visible = False
 
         If ConfUserControl.MasterDetails.TDSCategory_Delete = True And ConfUserControl.MasterDetails.TDSCategory_Modify = True And Me.ModMasterCode > 0 Then KpBackScreen1.lbl_Short4.Visible = True
-        If ConfUserControl.MasterDetails.TDSCategory_List = False Then KpBackScreen1.lbl_Short8.Visible = False
+        If ConfUserControl.MasterDetails.TDSCategory_List = False Then KpBackScreen1.lbl_Short7.Visible = False
 
         KpBackScreen1.frm = Me
         Me.Height = ScreenHeight - 112

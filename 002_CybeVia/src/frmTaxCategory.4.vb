@@ -60,9 +60,9 @@ Partial Public Class frmTaxCategory
         If ConfUserControl.MasterDetails.TaxCategory_Delete = True And ConfUserControl.MasterDetails.TaxCategory_Modify = True And ModMasterCode > 0 Then
             KpBackScreen1.lbl_Short4.Visible = True
         End If
-        ' Without the List right, the configuration shortcut is hidden.
+        ' Without the List right, the Show List hint is hidden.
         If ConfUserControl.MasterDetails.TaxCategory_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
 

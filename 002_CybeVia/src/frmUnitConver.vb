@@ -540,9 +540,9 @@ Public Class frmUnitConver
             If ModMasterCode > 0 Then KpBackScreen1.lbl_Short4.Visible = True
         End If
 
-        ' The List right controls lbl_Short8, which is the Configuration shortcut.
+        ' The List right controls lbl_Short7, which is the Show List hint.
         If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
         If ModMasterCode > 0 Then
             Call ModifyMaster_Load()

@@ -164,12 +164,12 @@ Partial Public Class FrmProcessBOM
             End If
             Exit Sub
         End If
-        ' And binds tighter than Or, so the ModMasterCode and AccountGroup checks apply only to
-        ' F8. Ctrl+D and Alt+D reach the ProcessBOM_Delete check below without them.
+        ' And binds tighter than Or, so the ModMasterCode and ProcessBOM rights checks apply only
+        ' to F8. Ctrl+D and Alt+D reach the ProcessBOM_Delete check below without them.
         If e.KeyCode = Keys.D And e.Control = True Or e.KeyCode = Keys.D And e.Alt = True _
             Or e.KeyCode = Keys.F8 And ModMasterCode > 0 _
-            And NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_Delete = True _
-            And NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_Modify = True Then
+            And NewGlobalConstant.ConfUserControl.MasterDetails.ProcessBOM_Delete = True _
+            And NewGlobalConstant.ConfUserControl.MasterDetails.ProcessBOM_Modify = True Then
             'Delete Master
             If NewGlobalConstant.ConfUserControl.MasterDetails.ProcessBOM_Delete = False Then
                 Exit Sub

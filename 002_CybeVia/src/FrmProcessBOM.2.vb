@@ -153,7 +153,7 @@ Partial Public Class FrmProcessBOM
                 tForm.Master_Duplicate = True
                 tForm.ShowDialog(Me)
                 tForm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -117,7 +117,7 @@ Partial Public Class FrmBOM
                 FrmCopy.Master_Duplicate = True
                 FrmCopy.ShowDialog(Me)
                 FrmCopy.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 My.Forms.frmMsgOk.MsgImg.Image = My.Resources.smile
                 My.Forms.frmMsgOk.lblTitle.Text = "Master Copied !"
                 My.Forms.frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

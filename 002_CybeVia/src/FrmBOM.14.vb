@@ -84,7 +84,7 @@ Partial Public Class FrmBOM
                 obj.Master_Duplicate = True
                 obj.ShowDialog(Me)
                 obj.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 '' Copy Master
 
                 frmMsgOk.MsgImg.Image = My.Resources.smile

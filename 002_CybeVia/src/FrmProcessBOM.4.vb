@@ -40,6 +40,7 @@ Partial Public Class FrmProcessBOM
             If rs.RecordCount > 0 Then
                 txtName.TextBox1.Text = rs("Name").Value
             End If
+            rs.Close()
         End If
 
     End Sub

@@ -65,7 +65,7 @@ Partial Public Class FrmProcessBOM
         ' An existing code is accepted only when it equals ModMasterCode, so a master can be
         ' resaved under its own name. In copy and new mode ModMasterCode is 0, so any match is
         ' rejected.
-        If C_MS.MasterBOMName2Code(txtName.TextBox1.Text, 0) > 0 And ModMasterCode <> C_MS.MasterBOMName2Code(txtName.TextBox1.Text, 0) Then
+        If C_MS.MasterBOMName2Code(txtName.TextBox1.Text.Replace("'", "''"), 0) > 0 And ModMasterCode <> C_MS.MasterBOMName2Code(txtName.TextBox1.Text.Replace("'", "''"), 0) Then
             If C_MS.IsMasterDeactivate(C_MS.MasterBOMName2Code(txtName.TextBox1.Text.Replace("'", "''"), 0)) = True Then
                 ErrorMsg = "Master Name Already Exists as Deactivated Master."
             Else
@@ -95,7 +95,7 @@ Partial Public Class FrmProcessBOM
     Private Sub txtAlias_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlias.Validated
         Dim ErrorMsg As String
         ' Alias is optional, so a blank alias skips the duplicate lookup.
-        If txtAlias.TextBox1.Text <> "" And C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text, 0) > 0 And ModMasterCode <> C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text, 0) Then
+        If txtAlias.TextBox1.Text <> "" And C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 0) > 0 And ModMasterCode <> C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 0) Then
             If C_MS.IsMasterDeactivate(C_MS.MasterBOMName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 0)) = True Then
                 ErrorMsg = "Master Alias Already Exists as Deactivated Master."
             Else

@@ -596,6 +596,7 @@ Public Class FrmProcessMaster
             RsTRansport.CursorLocation = CursorLocationEnum.adUseClient
             RsTRansport = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & 206 & " order by code desc ", 1)
             If RsTRansport.RecordCount > 0 Then txtName.TextBox1.Text = RsTRansport.Fields("Name").Value
+            RsTRansport.Close()
         End If
 
     End Sub

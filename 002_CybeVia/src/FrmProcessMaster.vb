@@ -155,12 +155,12 @@ Public Class FrmProcessMaster
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' Save is disabled for an existing master without the modify right, and in every case when
-        ' the add right is missing.
+        ' Save is disabled for an existing master without the modify right, and for a new master
+        ' without the add right.
         If Not ConfUserControl.MasterDetails.ProcessMaster_Modify And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf Not ConfUserControl.MasterDetails.ProcessMaster_Add Then
+        ElseIf Not ConfUserControl.MasterDetails.ProcessMaster_Add And ModMasterCode <= 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

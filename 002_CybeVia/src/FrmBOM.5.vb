@@ -46,13 +46,13 @@ Partial Public Class FrmBOM
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' Saving an existing record needs modify rights. In every other case save is turned off
-        ' when add rights are missing, including an existing record the user is allowed to modify.
+        ' Saving an existing record needs modify rights. A new record or a duplicate needs add
+        ' rights.
         If ConfUserControl.MasterDetails.BOM_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         Else
-            If ConfUserControl.MasterDetails.BOM_Add = False Then
+            If ConfUserControl.MasterDetails.BOM_Add = False And (ModMasterCode <= 0 Or Master_Duplicate = True) Then
                 cmdSave.Enabled = False
                 KpBackScreen1.lbl_Short3.Visible = False
             End If

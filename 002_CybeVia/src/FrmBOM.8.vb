@@ -87,7 +87,9 @@ Partial Public Class FrmBOM
 
         ' Choosing an item resets the whole row: quantity 1, unit and wastage unit from the item's
         ' main unit, wastage 0, parameter flag "N", alternative "N" with no alternative item. Any
-        ' earlier quantity or alternative on the row is discarded.
+        ' earlier quantity or alternative on the row is discarded. An empty name leaves the row as
+        ' it was.
+        If txtGrid1Item.TextBox1.Text <> "" Then
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_ItmName).Value = udtMasterItem.Name
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Qty).Value = GlobalConstant.KPQuantityFormat(1, GlobalConstant.ConfInventoryVij.QtyDecimal)
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_Unit).Value = udtMasterItem.MainUnitName
@@ -97,9 +99,9 @@ Partial Public Class FrmBOM
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_SelectedParameter).Value = ""
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltYN).Value = "N"
         KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltItem).Value = ""
+        End If
 
-        ' The row is filled before this check. An empty name therefore exits here with the editor
-        ' still visible and no cursor move.
+        ' An empty name exits here with the editor still visible and no cursor move.
         If txtGrid1Item.TextBox1.Text = "" Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -232,7 +234,7 @@ Partial Public Class FrmBOM
 
         ' Only the alternative item cell is updated. Unlike the item editor, no totals
         ' recalculation follows.
-        KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltItem).Value = udtMasterItem.Name
+        If txtGrid1AltItem.TextBox1.Text <> "" Then KpGridWConsume.Grid.Rows(KpGridWConsume.Grid.CurrentRow.Index).Cells(GrdTagConsumed_AltItem).Value = udtMasterItem.Name
 
         If txtGrid1AltItem.TextBox1.Text = "" Then
             YesNoClick = 0

@@ -216,13 +216,13 @@ Partial Public Class FrmProcessBOM
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LabourCharges).Value = 0
 
                 ' The unit choices are the main unit, then the alternate unit if its code differs
-                ' from the main, then the sub unit if its code differs from the alternate. For
+                ' from the main, then the sub unit if its code differs from both. For
                 ' example, with codes main 5, alt 5 and sub 8, the list holds the names for 5 and
                 ' 8.
                 txtGridUnit.ListBox1.Items.Clear()
                 txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.MainUnit))
                 If Not ItemMst.MainUnit = ItemMst.AltUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.AltUnit))
-                If Not ItemMst.AltUnit = ItemMst.SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.SubUnit))
+                If Not ItemMst.AltUnit = ItemMst.SubUnit And Not ItemMst.MainUnit = ItemMst.SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.SubUnit))
 
 
                 tmpConFAU = ItemMst.AltConFact
@@ -351,7 +351,7 @@ Partial Public Class FrmProcessBOM
                 txtGridUnit.ListBox1.Items.Clear()
                 txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.MainUnit))
                 If Not ItemMst.MainUnit = ItemMst.AltUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.AltUnit))
-                If Not ItemMst.AltUnit = ItemMst.SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.SubUnit))
+                If Not ItemMst.AltUnit = ItemMst.SubUnit And Not ItemMst.MainUnit = ItemMst.SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(ItemMst.SubUnit))
 
                 tmpConFAU = ItemMst.AltConFact
                 tmpConFSU = ItemMst.SubConFact
@@ -765,7 +765,7 @@ Partial Public Class FrmProcessBOM
                 txtGridUnit.ListBox1.Items.Clear()
                 txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.MainUnit))
                 If Not .MainUnit = .AltUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.AltUnit))
-                If Not .AltUnit = .SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.SubUnit))
+                If Not .AltUnit = .SubUnit And Not .MainUnit = .SubUnit Then txtGridUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(.SubUnit))
             End With
         End If
 

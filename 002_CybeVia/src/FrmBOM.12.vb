@@ -116,8 +116,8 @@ Partial Public Class FrmBOM
             End If
             Dim udtMasterItem As GALRAZO.NewMasterService.udtMasterItem = C_NMS.LoadItemMaster(C_MS.MasterName2Code(txtItemName.ListBox1.Text, 6, 0), "", False, 0, 9, Date.MinValue, 0)
             ' The unit list is rebuilt for each item. The main unit is always added, the alternate
-            ' unit only if it differs from main, and the sub unit only if it differs from
-            ' alternate. Example: main 1, alt 2, sub 1 lists main twice.
+            ' unit only if it differs from main, and the sub unit only if it differs from both.
+            ' Example: main 1, alt 2, sub 1 lists main once.
             txtUnit.ListBox1.Items.Clear()
             txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(udtMasterItem.MainUnit))
 
@@ -125,7 +125,7 @@ Partial Public Class FrmBOM
                 txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(udtMasterItem.AltUnit))
             End If
 
-            If udtMasterItem.AltUnit <> udtMasterItem.SubUnit Then
+            If udtMasterItem.AltUnit <> udtMasterItem.SubUnit And udtMasterItem.MainUnit <> udtMasterItem.SubUnit Then
                 txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(udtMasterItem.SubUnit))
             End If
 

@@ -110,4 +110,25 @@ Public Class ManufacturingTests
             Assert.True(F.cmdSave.Enabled)
         End Using
     End Sub
+
+    ' Master > Process BOM > Add with process-wise pricing: a price of 0 typed into a line's price cell stays 0.00.
+    <Fact>
+    Public Sub ProcessBomAdd_PriceTypedAsZero_StaysZero()
+        TestCompany.Open()
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        Dim Was As Object = TestCompany.Rows("Select B65 from Configuration2 where MasterCode = 6 and MasterType = 4").Fields("B65").Value
+        TestCompany.Exec("Update Configuration2 set B65 = -1 where MasterCode = 6 and MasterType = 4")   ' Process Wise Price
+        Try
+            Using F As New CybeVia.FrmProcessBOM
+                Open(F)
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(8)   ' the price column
+                F.txtGridQty.TextBox1.Text = "0"
+                F.GetType().GetMethod("txtGrid1Qty_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.txtGridQty, New KeyEventArgs(Keys.Return)})
+                Assert.Equal("0.00", CStr(F.KpGridW1.Grid.Rows(0).Cells(8).Value))
+            End Using
+        Finally
+            TestCompany.Exec("Update Configuration2 set B65 = " & If(CBool(Was), "-1", "0") & " where MasterCode = 6 and MasterType = 4")
+            GlobalConstant.ConfInventoryVij = Conf
+        End Try
+    End Sub
 End Class

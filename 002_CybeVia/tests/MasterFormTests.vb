@@ -150,4 +150,22 @@ Public Class MasterFormTests
             Assert.Equal({"Master Name is Blank. "}, Msgs)
         End Using
     End Sub
+
+    ' A process saved with work area Out-Side Job Work opens in Modify after job work is switched off, showing that area.
+    <Fact>
+    Public Sub ProcessMasterModify_SavedOutSideJobWork_OpensWithJobWorkOff()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim P As New GALRAZO.MasterConfig.udtMasterProcess With {.Name = "Outside Plating", .AliasName = "", .ProcessSquence = 3, .DefaultMC = 201, .ProcessWorkArea = 1}
+        GALRAZO.MasterConfig.SetProcessMaster(P)
+        Dim Was As Boolean = GALRAZO.GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite
+        GALRAZO.GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = False
+        Try
+            Using f As New FrmProcessMaster With {.ModMasterCode = CInt(GALRAZO.GlobalConstant.C_MS.MasterName2Code("Outside Plating", 206, 0))}
+                f.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+                Assert.Equal("Out-Side Job Work", f.txtWorkingArea.TextBox1.Text)
+            End Using
+        Finally
+            GALRAZO.GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = Was
+        End Try
+    End Sub
 End Class

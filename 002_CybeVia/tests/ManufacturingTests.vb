@@ -131,4 +131,17 @@ Public Class ManufacturingTests
             GlobalConstant.ConfInventoryVij = Conf
         End Try
     End Sub
+
+    ' Master > BOM > Add: Enter on a by-product line's quantity left blank takes 1 instead of failing.
+    <Fact>
+    Public Sub BomAdd_ByProductQuantityLeftBlank_Takes1()
+        TestCompany.Open()
+        Using F As New CybeVia.FrmBOM
+            Open(F)
+            F.KpGridWByProduct.Grid.CurrentCell = F.KpGridWByProduct.Grid.Rows(0).Cells(1)   ' the quantity column
+            F.txtGrid2Qty.TextBox1.Text = ""
+            F.GetType().GetMethod("txtGrid2Qty_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.txtGrid2Qty, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(1.0, Val(F.KpGridWByProduct.Grid.Rows(0).Cells(1).Value))
+        End Using
+    End Sub
 End Class

@@ -27,6 +27,7 @@ Partial Public Class FrmFGParameterDetails2
                 .Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(Rst.Fields("SalePrice2").Value, 2)
                 .Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(Rst.Fields("SalePrice3").Value, 2)
                 .Cells(GrdTag_LotNumber).Value = Rst.Fields("LotNo").Value & ""
+                .Cells(GrdTag_TrackingID).Value = Rst.Fields("TrackingID").Value & ""
                 Dim Name As String = C_MS.MasterParameterCode2Name(Rst.Fields("Para" & (ColPara + 1)).Value & "")
                 For c As Integer = 1 To 15
                     If KpGridW1.Grid.Columns(GrdColumnerParam + c).Name = Name Then .Cells(GrdColumnerParam + c).Value = KPQuantityFormat(Rst.Fields("MainQty").Value, GlobalConstant.ConfInventoryVij.QtyDecimal) : Exit For

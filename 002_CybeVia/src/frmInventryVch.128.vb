@@ -223,11 +223,10 @@ Partial Public Class frmInventryVch
                 FrmItemPriceDiscount.ShowDialog(Me)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = FrmItemPriceDiscount.tmpStructureName
 
-                ' SrNo is matched to the zero-based grid row index, so the tran2 rows for this
-                ' FormID must be numbered the same way for the structure name to land on the right
-                ' row. Single quotes are doubled so that a name containing an apostrophe stays
-                ' inside the SQL literal.
-                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(CStr(FrmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                ' SrNo is the zero-based grid row index + 1000, the key the consumed rows are
+                ' kept under in tran2 for this FormID. Single quotes are doubled so that a name
+                ' containing an apostrophe stays inside the SQL literal.
+                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(CStr(FrmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 SettingDiscountAccounts(FrmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
                 FrmItemPriceDiscount.Dispose()

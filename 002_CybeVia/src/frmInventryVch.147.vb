@@ -189,8 +189,8 @@ Partial Public Class frmInventryVch
                 ' disposed, since it is read from the form's field.
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = FrmItemPriceDiscount.tmpStructureName
                 ' Single quotes are doubled so the name and FormID stay inside their SQL string
-                ' literals. The tran2 row is matched by the grid row index.
-                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                ' literals. The tran2 row is matched by the grid row index + 1000.
+                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' Discount accounts are set from the structure name before the dialog is disposed
@@ -263,7 +263,7 @@ Partial Public Class frmInventryVch
                 FrmItemPriceDiscount.ShowDialog(Me)
 
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = FrmItemPriceDiscount.tmpStructureName
-                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 SettingDiscountAccounts(FrmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
@@ -346,7 +346,7 @@ Partial Public Class frmInventryVch
                 FrmItemPriceDiscount.ShowDialog(Me)
 
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkStructure).Value = FrmItemPriceDiscount.tmpStructureName
-                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' Markup accounts are set from the structure name before the form is disposed.
@@ -412,7 +412,7 @@ Partial Public Class frmInventryVch
                 FrmItemPriceDiscount.ShowDialog(Me)
 
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkStructure).Value = FrmItemPriceDiscount.tmpStructureName
-                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 SettingMarkupAccounts(FrmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)

@@ -121,8 +121,8 @@ Partial Public Class frmInventryVch
             FrmItemPriceDiscount.tmpStructureName
 
             ' Single quotes in the structure name are doubled so the SQL literal stays valid. This
-            ' update keys SrNo by the zero-based row index.
-            tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(CStr(FrmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & FormID & "'"
+            ' update keys SrNo by the zero-based row index + 1000.
+            tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(CStr(FrmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             SettingMarkupAccounts(FrmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
 

@@ -267,9 +267,9 @@ Partial Public Class frmInventryVch_ReStr
                 FrmItemPriceDiscount.ShowDialog(Me)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = FrmItemPriceDiscount.tmpStructureName
                 ' The chosen structure is stored against the tran2 row whose SrNo equals the
-                ' zero-based grid row index for this form's FormID. Single quotes are doubled so
+                ' zero-based grid row index + 1000 for this form's FormID. Single quotes are doubled so
                 ' the name stays inside the SQL string literal.
-                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(FrmItemPriceDiscount.tmpStructureName, "'", "''") & "'    where SrNo = " & KpGridConsumed.Grid.CurrentRow.Index + 1000 & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata)
                 SettingDiscountAccounts(FrmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
                 FrmItemPriceDiscount.Dispose()

@@ -221,8 +221,8 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = frmItemPriceDiscount.tmpStructureName
                 ' Single quotes in the structure name are doubled because the name sits inside a
                 ' quoted SQL literal. Example: Men's becomes Men''s. This update keys on SrNo
-                ' equal to the raw grid row index.
-                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index) & "  and FormID = '" & FormID & "'"
+                ' equal to the grid row index + 1000.
+                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index + 1000) & "  and FormID = '" & FormID & "'"
                 rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 ' Discount accounts are set only after the structure name is stored in both the
                 ' grid and tran2.
@@ -285,7 +285,7 @@ Partial Public Class frmInventryVch_ReStr
                 frmItemPriceDiscount.TopGridPosition = 50 + KpGridConsumed.Grid.GetCellDisplayRectangle(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentCell.RowIndex, False).Top + KpGridConsumed.Top
                 frmItemPriceDiscount.ShowDialog(Me)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_DisStructure).Value = frmItemPriceDiscount.tmpStructureName
-                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index) & "  and FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemDisStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index + 1000) & "  and FormID = '" & FormID & "'"
                 rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 SettingDiscountAccounts(frmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
                 frmItemPriceDiscount.Dispose()
@@ -352,7 +352,7 @@ Partial Public Class frmInventryVch_ReStr
                 frmItemPriceDiscount.TopGridPosition = 50 + KpGridConsumed.Grid.GetCellDisplayRectangle(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentCell.RowIndex, False).Top + KpGridConsumed.Top
                 frmItemPriceDiscount.ShowDialog(Me)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkStructure).Value = frmItemPriceDiscount.tmpStructureName
-                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index) & "  and FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index + 1000) & "  and FormID = '" & FormID & "'"
                 rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 SettingMarkupAccounts(frmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
                 frmItemPriceDiscount.Dispose()
@@ -406,7 +406,7 @@ Partial Public Class frmInventryVch_ReStr
                 frmItemPriceDiscount.TopGridPosition = 50 + KpGridConsumed.Grid.GetCellDisplayRectangle(KpGridConsumed.Grid.CurrentCell.ColumnIndex, KpGridConsumed.Grid.CurrentCell.RowIndex, False).Top + KpGridConsumed.Top
                 frmItemPriceDiscount.ShowDialog(Me)
                 KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MarkStructure).Value = frmItemPriceDiscount.tmpStructureName
-                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index) & "  and FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemMarkStrature = '" & Replace(CStr(frmItemPriceDiscount.tmpStructureName), "'", "''") & "'    where SrNo = " & CStr(KpGridConsumed.Grid.CurrentRow.Index + 1000) & "  and FormID = '" & FormID & "'"
                 rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 SettingMarkupAccounts(frmItemPriceDiscount.tmpStructureName, KpGridConsumed.Grid.CurrentRow.Index)
                 frmItemPriceDiscount.Dispose()

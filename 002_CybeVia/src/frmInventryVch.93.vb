@@ -106,6 +106,7 @@ Partial Public Class frmInventryVch
         Next
         strQ = strQ + " where  method = 1 and  ItemSrNo = " & ItemSrno + 1 & " and  SrNo = " & 1 & "  and FormID = '" & FormID & "'"
         C_EQ.RunTmpSqlQueryExecute(strQ, 1)
+        RecPara.Close()
     End Sub
     Private Sub jobWorkSave_JobWorkTransfer(ByRef ItemSrno As Integer)
         Dim strQ As String = ""

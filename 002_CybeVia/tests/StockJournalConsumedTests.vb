@@ -32,4 +32,55 @@ Public Class StockJournalConsumedTests
             End Try
         End Using
     End Sub
+
+    ' Stock Journal > Add on a series with Item-wise Discount (discount columns hidden): Enter on the list price of a
+    ' consumed line holding the Default Discount structure opens the discount window; the structure it leaves goes to
+    ' that consumed line's working row, and the produced line in the same grid row keeps its own.
+    <Fact>
+    Public Sub ConsumedLinesDiscountStructure_LeavesTheProducedLineOfItsRow()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Jrnl Bowl", .MCName = 201, .MainSalePrice = "60", .MainPurPrice = 60}, Nothing, Nothing)
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Jrnl Clay", .MCName = 201, .MainSalePrice = "20", .MainPurPrice = 20}, Nothing, Nothing)
+        CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Series As Long = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 8)
+        Dim Before As ConfigurationInfo.udtVoucherSeriesConfig = GlobalConstant.C_Config.LoadVoucherSeriesConfig(Series, "")
+        Dim Disc As ConfigurationInfo.udtVoucherSeriesConfig = Before
+        Disc.ItmDiscount = True
+        Disc.ItmDiscMaster = CDbl(TestCompany.Rows("Select Code From Master1 Where MasterType = 30 And Name = 'Default Discount'").Fields("Code").Value)
+        GlobalConstant.C_Config.SaveSeriesPlain(Series, Disc)
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 8, .tmpSeriescode = Series}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim FormID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(CLng(TestCompany.Rows("Select Code From Master1 Where Name = 'I/GST-Exempt'").Fields("Code").Value), 0))
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))
+                F.ListMasters.LBI.ListBox1.Items.Add("Jrnl Bowl")
+                F.ListMasters.LBI.ListBox1.SelectedIndex = 0
+                CType(F.GetType().GetMethod("ListMasters_KeyDown_Task_Async", Flags).Invoke(F, {F.ListMasters, New KeyEventArgs(Keys.Enter)}), Threading.Tasks.Task).Wait()
+                Dim Produced = Function() GlobalConstant.KP_Query("Select ItemDisStrature from Tran2 where FormID = '" & FormID & "' and SrNo = 0", 2).Fields("ItemDisStrature").Value
+                Dim Own As Object = Produced()
+                F.KpGridConsumed.Grid.CurrentCell = F.KpGridConsumed.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))
+                F.ListMastersConsumed.TextBox1.Text = "Jrnl Clay"
+                F.GetType().GetMethod("ListMastersConsumed_ItemToRow", Flags).Invoke(F, Nothing)
+                Dim Row As DataGridViewRow = F.KpGridConsumed.Grid.Rows(0)
+                Row.Cells(Tag("GrdTag_Qty")).Value = 2 : Row.Cells(Tag("GrdTag_MainQty")).Value = 2
+                For Each D As String In {"GrdTag_Discount1", "GrdTag_Discount2", "GrdTag_Discount3", "GrdTag_Discount4", "GrdTag_Discount5"}
+                    F.KpGridConsumed.Grid.Columns(Tag(D)).Visible = False
+                Next
+                Row.Cells(Tag("GrdTag_DisStructure")).Value = Disc.ItmDiscMaster
+                F.KpGridConsumed.Grid.CurrentCell = Row.Cells(Tag("GrdTag_ListPriceMU"))
+                F.txtNumberConsumed.TextBox1.Text = "20"
+                F.GetType().GetMethod("txtNumberConsumed_Text_KeyDown", Flags).Invoke(F, {F.txtNumberConsumed, New KeyEventArgs(Keys.Enter)})
+                Assert.Equal(CDbl(Own), CDbl(Produced()))
+            Finally
+                F.Close() : F.Dispose()
+                GlobalConstant.C_Config.SaveSeriesPlain(Series, Before)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -58,4 +58,36 @@ Public Class SeriesSetupsTests
             TestCompany.Exec("Update Master1 Set b1 = 0, b2 = 0, b3 = 0, b7 = 0 Where Code = " & Code)
         End Using
     End Sub
+
+    ' A series kept with Internal Challan Issue (1) as its first-stage allocation opens its allocation dialog on Stock Transfer
+    ' once the internal challan system is off and that choice is no longer listed.
+    <Fact>
+    Public Sub AllocationDialog_SavedChoiceNotListed_OpensOnStockTransfer()
+        TestCompany.Open()
+        Dim InternalChallan As Boolean = GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem
+        Dim Shown As String = Nothing
+        Try
+            GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = False
+            Using F As New CybeVia.frmConfigVoucher
+                F.Show()
+                Dim Node As TreeNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().SelectMany(Function(N) N.Nodes.Cast(Of TreeNode)()).First(Function(N) CStr(N.Tag) = "SLRT-Main")
+                GetType(CybeVia.frmConfigVoucher).GetMethod("SeriesTV_NodeMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.SeriesTV, New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                CybeVia.NewGlobalConstant.ConfVoucherSeries.udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterial = 1
+                Using T As New Timer With {.Interval = 200}
+                    AddHandler T.Tick, Sub()
+                                           For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                               If TypeOf Open Is CybeVia.FrmOpnJobCardVch Then Shown = DirectCast(Open, CybeVia.FrmOpnJobCardVch).lstAllocationFirstStageRawMaterial.TextBox1.Text
+                                               If Open.Modal Then Open.Close()
+                                           Next
+                                       End Sub
+                    T.Start()
+                    GetType(CybeVia.frmConfigVoucher).GetMethod("cmdAllocationFirstStageRawMaterial_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                End Using
+            End Using
+        Finally
+            GlobalConstant.ConfInventoryVij.EnableInternalChalanSystem = InternalChallan
+            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtConfigVchOpenJobCardDet.AllocationFirstStageRawMaterial = 0
+        End Try
+        Assert.Equal("Stock Transfer", Shown)
+    End Sub
 End Class

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports GALRAZO
 Imports GALRAZO.Tests
 Imports Xunit
@@ -26,5 +27,32 @@ Public Class PackingListPendingTests
             Assert.Equal(1, F.ParameterList.Items.Count)
             Assert.Equal(5.0, Val(Split(F.ParameterList.Items(0).Tag & "", ";")(1)))
         End Using
+    End Sub
+
+    ' Insert Row on the second line of a packing line's picker moves the working row below it down one place and keeps the
+    ' first line where it is, so each working row stays at its grid line.
+    <Fact>
+    Public Sub InsertRow_MovesOnlyTheWorkingRowsBelowItDown()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("Delete from tran2Pack where FormID = ?", 2, "PLPINS")
+        For Each Sr As Integer In {1, 2}
+            GlobalConstant.KP_Query("Insert into tran2Pack (FormID, ItemGridSrno, SrNo, ItemCode, MainQty) values (?, 1, ?, ?, 1)", 2, "PLPINS", Sr, 900 + Sr)
+        Next
+        Using F As New CybeVia.FrmPendPackList With {.FormID = "PLPINS", .ItemGridSrno = 1}
+            ' The grid as the form's load lays it out, then the row-header menu's Insert Row on the second line.
+            Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            F.KpGridW1.Grid.ColumnCount = CInt(GetType(CybeVia.FrmPendPackList).GetField("GrdTag_ColumIndex", Flags).GetValue(F))
+            F.KpGridW1.Grid.RowCount = 999
+            GetType(CybeVia.KPGridW).GetField("GRow", Flags).SetValue(F.KpGridW1, 1)
+            Dim Item As New ToolStripMenuItem("Insert Row") With {.Tag = "Insert Row"}
+            GetType(CybeVia.KPGridW).GetMethod("ContextMenuStrip1_ItemClicked1", Flags).Invoke(F.KpGridW1, {F.KpGridW1.ContextMenuStrip1, New ToolStripItemClickedEventArgs(Item)})
+        End Using
+        Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select ItemCode, SrNo From tran2Pack where FormID = ? order by ItemCode", 2, "PLPINS")
+        Dim Got As New List(Of String)
+        Do Until Rs.EOF
+            Got.Add(Rs.Fields("ItemCode").Value & "/" & Rs.Fields("SrNo").Value)
+            Rs.MoveNext()
+        Loop
+        Assert.Equal({"901/1", "902/3"}, Got.ToArray())
     End Sub
 End Class

@@ -47,4 +47,17 @@ Public Class StandardPreviewTests
             GlobalConstant.KP_Query("drop table SPV_Keep", 1)
         End Try
     End Sub
+
+    ' A footer of one line on a format of 3 footer lines takes 3 lines of the page, padded with 2 blank ones.
+    <Fact>
+    Public Sub Footer_TakesItsLineCountOfThePage()
+        Using P As New CybeVia.FrmPrintingPreview
+            Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            GetType(CybeVia.FrmPrintingPreview).GetField("PageFooter_Format", Flags).SetValue(P, "{TEXT,Thank You,20,L}")
+            GetType(CybeVia.FrmPrintingPreview).GetField("PageFooter_Lines", Flags).SetValue(P, 3)
+            GetType(CybeVia.FrmPrintingPreview).GetField("txtPageCoding", Flags).SetValue(P, "")
+            GetType(CybeVia.FrmPrintingPreview).GetMethod("PrintFooter", Flags).Invoke(P, Nothing)
+            Assert.Equal("{TEXT,Thank You,20,L}" & vbCrLf & vbCrLf & vbCrLf, CStr(GetType(CybeVia.FrmPrintingPreview).GetField("txtPageCoding", Flags).GetValue(P)))
+        End Using
+    End Sub
 End Class

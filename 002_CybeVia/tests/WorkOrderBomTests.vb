@@ -50,4 +50,16 @@ Public Class WorkOrderBomTests
         Assert.Equal(Expected, Lines(F))
         F.Close() : F.Dispose()
     End Sub
+
+    ' The work order's pending-order picker filtered on Pen. Qty. starting with 5 lists the pending line of 5.
+    <Fact>
+    Public Sub PendingOrderPicker_PenQtyStartingFilter_ListsThePendingLine()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("Delete from tempPendingRefDet", 2)
+        GlobalConstant.KP_Query("Insert into tempPendingRefDet (refcode, srno, vchcode, itemsrno, refno, itemname, partyname, pendingqty, v6, dated, duedate) values (?, 0, ?, 1, ?, ?, ?, ?, 0, ?, ?)", 2, 1, 1, 1, "WOF Item", "", 5, New Date(2024, 4, 10), New Date(2024, 4, 20))
+        Using F As New CybeVia.FrmPendingOrderWO
+            Run(F, "LoadPurchaseOrderVchfltr", "Pen. Qty.", "Starting", "5")
+            Assert.Equal(1, F.MastList.Items.Count)
+        End Using
+    End Sub
 End Class

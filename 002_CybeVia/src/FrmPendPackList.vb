@@ -280,8 +280,8 @@ Partial Public Class FrmPendPackList
         KpGridW1.Grid.RowCount = 999
 
 
-        ' Headers are 1-based for display. The srno stored in tran2pack and used when a row is
-        ' deleted is the 0-based row index.
+        ' Headers are 1-based for display, the same number as the srno stored in tran2pack for the
+        ' row (row index + 1).
         For Each row As DataGridViewRow In KpGridW1.Grid.Rows
             row.HeaderCell.Value = String.Format("{0}", row.Index + 1)
         Next
@@ -390,17 +390,17 @@ Partial Public Class FrmPendPackList
     End Sub
 
     ''' <summary>
-    ''' Removes the saved pack row whose srno equals this grid row, then shifts every later row down
-    ''' by one so srno keeps matching the grid row index. The delete has to run before the shift; if
-    ''' the order were reversed, the row moved into this slot would be deleted instead. Example:
-    ''' deleting row 2 of saved rows 0 to 4 leaves rows 0, 1, 2 and 3, with old rows 3 and 4 now at
-    ''' 2 and 3.
+    ''' Removes the saved pack row whose srno is this grid row's number (index + 1), then shifts every
+    ''' later row down by one so srno keeps matching the row number. The delete has to run before the
+    ''' shift; if the order were reversed, the row moved into this slot would be deleted instead.
+    ''' Example: deleting srno 2 of saved rows 1 to 5 leaves rows 1, 2, 3 and 4, with old rows 3, 4
+    ''' and 5 now at 2, 3 and 4.
     ''' </summary>
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
-        C_EQ.RunTmpSqlQueryExecute("delete from tran2pack where ItemGridSrno = " & ItemGridSrno & " and FormID = '" & Replace(FormID, "'", "''") & "' and srno = " & KpGridW1.Grid.CurrentRow.Index, 1)
+        C_EQ.RunTmpSqlQueryExecute("delete from tran2pack where ItemGridSrno = " & ItemGridSrno & " and FormID = '" & Replace(FormID, "'", "''") & "' and srno = " & KpGridW1.Grid.CurrentRow.Index + 1, 1)
         ' Only srno values below 1000 are shifted, which covers the 999 grid rows. FormID has its
         ' single quotes doubled before it goes into the SQL text.
-        C_EQ.RunTmpSqlQueryExecute("UPDATE tran2pack SET  SrNo = SrNo -1 where SrNo > " & KpGridW1.Grid.CurrentRow.Index & "  and SrNo < 1000  and FormID = '" & Replace(FormID, "'", "''") & "' and ItemGridSrno = " & ItemGridSrno & " ", 1)
+        C_EQ.RunTmpSqlQueryExecute("UPDATE tran2pack SET  SrNo = SrNo -1 where SrNo > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and SrNo < 1000  and FormID = '" & Replace(FormID, "'", "''") & "' and ItemGridSrno = " & ItemGridSrno & " ", 1)
         RecalculateGrid()
     End Sub
 

@@ -109,7 +109,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol = "Para5" And fltrcondtn = "Starting" Then
             srchexpr1 = " para5 like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Pen. Qty." And fltrcondtn = "Starting" Then
-            srchexpr1 = " pendingqty like " & QtyLiteral(fltrvalue) & "%"
+            srchexpr1 = " pendingqty like '" & QtyLiteral(fltrvalue) & "%'"
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Starting" Then
             srchexpr1 = " duedate like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Starting" Then
@@ -135,7 +135,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol = "Para5" And fltrcondtn = "Containing" Then
             srchexpr1 = " para5 like '%" & fltrvalue & "%'"
         ElseIf fltrcol = "Pen. Qty." And fltrcondtn = "Containing" Then
-            srchexpr1 = " pendingqty like " & QtyLiteral(fltrvalue) & "%"
+            srchexpr1 = " pendingqty like '%" & QtyLiteral(fltrvalue) & "%'"
         ElseIf fltrcol = "Due Date" And fltrcondtn = "Containing" Then
             srchexpr1 = " duedate like '%" & fltrvalue & "%'"
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Containing" Then
@@ -199,7 +199,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol2 = "Process" And fltrcondtn2 = "Not Having" Then
             srcexpr2 = " v4 <> '" & fltrvalue2 & "'"
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Starting" Then
-            srcexpr2 = " dated like " & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing))) & "% "
+            srcexpr2 = " dated like '" & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing))) & "%'"
         ElseIf (fltrcol2 = "Ref No" Or fltrcol2 = "Work Order") And fltrcondtn2 = "Starting" Then
             srcexpr2 = " refno like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Starting" Then
@@ -217,7 +217,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol2 = "Para5" And fltrcondtn2 = "Starting" Then
             srcexpr2 = " para5 like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Pen. Qty." And fltrcondtn2 = "Starting" Then
-            srcexpr2 = " pendingqty like " & QtyLiteral(fltrvalue2) & "%"
+            srcexpr2 = " pendingqty like '" & QtyLiteral(fltrvalue2) & "%'"
         ElseIf fltrcol2 = "Due Date" And fltrcondtn2 = "Starting" Then
             srcexpr2 = " duedate like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Tracking ID" And fltrcondtn2 = "Starting" Then
@@ -243,7 +243,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol2 = "Para5" And fltrcondtn2 = "Containing" Then
             srcexpr2 = " para5 like '%" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Pen. Qty." And fltrcondtn2 = "Containing" Then
-            srcexpr2 = " pendingqty like " & QtyLiteral(fltrvalue2) & "%"
+            srcexpr2 = " pendingqty like '%" & QtyLiteral(fltrvalue2) & "%'"
         ElseIf fltrcol2 = "Due Date" And fltrcondtn2 = "Containing" Then
             srcexpr2 = " duedate like '%" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Tracking ID" And fltrcondtn2 = "Containing" Then
@@ -306,7 +306,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol3 = "Process" And fltrcondtn3 = "Not Having" Then
             srchexpr3 = " v4 <> '" & fltrvalue3 & "'"
         ElseIf fltrcol3 = "Date" And fltrcondtn3 = "Starting" Then
-            srchexpr3 = " dated like " & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing))) & "% "
+            srchexpr3 = " dated like '" & C_MS.getLongDate(CStr(Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing))) & "%'"
         ElseIf (fltrcol3 = "Ref No" Or fltrcol3 = "Work Order") And fltrcondtn3 = "Starting" Then
             srchexpr3 = " refno like '" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Item Name" And fltrcondtn3 = "Starting" Then
@@ -324,7 +324,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol3 = "Para5" And fltrcondtn3 = "Starting" Then
             srchexpr3 = " para5 like '" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Pen. Qty." And fltrcondtn3 = "Starting" Then
-            srchexpr3 = " pendingqty like " & QtyLiteral(fltrvalue3) & "%"
+            srchexpr3 = " pendingqty like '" & QtyLiteral(fltrvalue3) & "%'"
         ElseIf fltrcol3 = "Due Date" And fltrcondtn3 = "Starting" Then
             srchexpr3 = " duedate like '" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Tracking ID" And fltrcondtn3 = "Starting" Then
@@ -350,7 +350,7 @@ Partial Public Class FrmPendingOrderWO
         ElseIf fltrcol3 = "Para5" And fltrcondtn3 = "Containing" Then
             srchexpr3 = " para5 like '%" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Pen. Qty." And fltrcondtn3 = "Containing" Then
-            srchexpr3 = " pendingqty like " & QtyLiteral(fltrvalue3) & "%"
+            srchexpr3 = " pendingqty like '%" & QtyLiteral(fltrvalue3) & "%'"
         ElseIf fltrcol3 = "Due Date" And fltrcondtn3 = "Containing" Then
             srchexpr3 = " duedate like '%" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Tracking ID" And fltrcondtn3 = "Containing" Then

@@ -504,7 +504,7 @@ Partial Public Class FrmPendingOrderWO
 
                 If rs.Fields("v6").Value = 1 Then
                     If rs.Fields("pendingqty").Value < 0 Then
-                        ttlrow(j) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1
+                        ttlrow(j) = KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2)
                         j = j + 1
                     Else
                         ttlrow(j) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2)
@@ -512,7 +512,7 @@ Partial Public Class FrmPendingOrderWO
                     End If
                 Else
                     If rs.Fields("pendingqty").Value < 0 Then
-                        ttlrow(j) = "(" & (KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1) & ")"
+                        ttlrow(j) = "(" & (KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2)) & ")"
                         j = j + 1
                     Else
                         ttlrow(j) = "(" & KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) & ")"
@@ -523,7 +523,7 @@ Partial Public Class FrmPendingOrderWO
             Else
 
                 If rs.Fields("pendingqty").Value < 0 Then
-                    ttlrow(j) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1
+                    ttlrow(j) = KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2)
                     j = j + 1
                 Else
                     ttlrow(j) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2)

@@ -516,7 +516,7 @@ Partial Public Class FrmPendingOrderWO
             If tempvchtype = 8 And temprectype = 41 Then
                 If rs.Fields("v6").Value = 1 Then
                     If rs.Fields("pendingqty").Value < 0 Then
-                        lvItms(icols) = (KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1)
+                        lvItms(icols) = (KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2))
                         icols = icols + 1
                     Else
                         lvItms(icols) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2)
@@ -524,7 +524,7 @@ Partial Public Class FrmPendingOrderWO
                     End If
                 Else
                     If rs.Fields("pendingqty").Value < 0 Then
-                        lvItms(icols) = "(" & (KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1) & ")"
+                        lvItms(icols) = "(" & (KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2)) & ")"
                         icols = icols + 1
                     Else
                         lvItms(icols) = "(" & KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) & ")"
@@ -533,7 +533,7 @@ Partial Public Class FrmPendingOrderWO
                 End If
             Else
                 If rs.Fields("pendingqty").Value < 0 Then
-                    lvItms(icols) = (KPCurrencyFormat(rs.Fields("pendingqty").Value, 2) * -1)
+                    lvItms(icols) = (KPCurrencyFormat(rs.Fields("pendingqty").Value * -1, 2))
                     icols = icols + 1
                 Else
                     lvItms(icols) = KPCurrencyFormat(rs.Fields("pendingqty").Value, 2)

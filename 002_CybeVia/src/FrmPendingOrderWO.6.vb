@@ -579,10 +579,10 @@ Partial Public Class FrmPendingOrderWO
             ' Only when tempvchtype is 8 and temprectype is 41 does v6 matter.
             If tempvchtype = 8 And temprectype = 41 Then
                 If tempRS.Fields("v6").Value = 1 Then
-                    ' A negative pending quantity is multiplied by -1 after formatting, so the
+                    ' A negative pending quantity is multiplied by -1 before formatting, so the
                     ' cell shows its size without the minus sign.
                     If tempRS.Fields("pendingqty").Value < 0 Then
-                        tempgrd(i) = KPCurrencyFormat(tempRS.Fields("pendingqty").Value, 2) * -1
+                        tempgrd(i) = KPCurrencyFormat(tempRS.Fields("pendingqty").Value * -1, 2)
                         i = i + 1
                     Else
                         tempgrd(i) = KPCurrencyFormat(tempRS.Fields("pendingqty").Value, 2)
@@ -592,7 +592,7 @@ Partial Public Class FrmPendingOrderWO
                     If tempRS.Fields("pendingqty").Value < 0 Then
                         ' A negative quantity in the parenthesised case is negated before
                         ' wrapping, the same way as in the unwrapped case.
-                        tempgrd(i) = "(" & KPCurrencyFormat(tempRS.Fields("pendingqty").Value, 2) * -1 & ")"
+                        tempgrd(i) = "(" & KPCurrencyFormat(tempRS.Fields("pendingqty").Value * -1, 2) & ")"
                         i = i + 1
                     Else
                         tempgrd(i) = "" & "(" & KPCurrencyFormat(tempRS.Fields("pendingqty").Value, 2) & ")" & ""
@@ -603,7 +603,7 @@ Partial Public Class FrmPendingOrderWO
                 ' For any other voucher and record type, the quantity is shown with the sign
                 ' dropped and no parentheses.
                 If tempRS.Fields("pendingqty").Value < 0 Then
-                    tempgrd(i) = KPCurrencyFormat(tempRS.Fields("pendingqty").Value, 2) * -1
+                    tempgrd(i) = KPCurrencyFormat(tempRS.Fields("pendingqty").Value * -1, 2)
                     i = i + 1
                 Else
                     tempgrd(i) = KPCurrencyFormat(tempRS.Fields("pendingqty").Value, 2)

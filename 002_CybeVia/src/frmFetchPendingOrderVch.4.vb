@@ -354,7 +354,7 @@ Partial Public Class frmFetchPendingOrderVch
                     ' Negative quantities are multiplied by -1, so -5 and 5 both display as 5. The
                     ' sign is dropped for display only and is not kept anywhere in the row.
                     If rsMast.Fields("pendingqty").Value < 0 Then
-                        datalist(n) = KPCurrencyFormat(rsMast.Fields("pendingqty").Value, 2) * -1
+                        datalist(n) = KPCurrencyFormat(rsMast.Fields("pendingqty").Value * -1, 2)
                         n = n + 1
                     Else
                         datalist(n) = KPCurrencyFormat(rsMast.Fields("pendingqty").Value, 2)
@@ -362,7 +362,7 @@ Partial Public Class frmFetchPendingOrderVch
                     End If
                 Else
                     If rsMast.Fields("pendingqty").Value < 0 Then
-                        datalist(n) = "(" & KPCurrencyFormat(rsMast.Fields("pendingqty").Value, 2) * -1 & ")"
+                        datalist(n) = "(" & KPCurrencyFormat(rsMast.Fields("pendingqty").Value * -1, 2) & ")"
                         n = n + 1
                     Else
                         datalist(n) = "(" & KPCurrencyFormat(rsMast.Fields("pendingqty").Value, 2) & ")"
@@ -371,7 +371,7 @@ Partial Public Class frmFetchPendingOrderVch
                 End If
             Else
                 If rsMast.Fields("pendingqty").Value < 0 Then
-                    datalist(n) = KPCurrencyFormat(rsMast.Fields("pendingqty").Value, 2) * -1
+                    datalist(n) = KPCurrencyFormat(rsMast.Fields("pendingqty").Value * -1, 2)
                     n = n + 1
                 Else
                     datalist(n) = KPCurrencyFormat(rsMast.Fields("pendingqty").Value, 2)

@@ -447,25 +447,24 @@ Partial Class frmFetchPendingOrderVch
             If tempvchtype = 8 And temprectype = 41 Then
                 If rs_Temp.Fields("v6").Value = 1 Then
                     If rs_Temp.Fields("pendingqty").Value < 0 Then
-                        ' A negative pending quantity is shown as its magnitude. Multiplying the
-                        ' formatted text by -1 makes VB turn it into a number and back into text,
-                        ' so -12.5 is shown as 12.5.
-                        mfields(j) = (KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value, 2)) * -1 : j = j + 1
+                        ' A negative pending quantity is shown as its magnitude, negated before it
+                        ' is formatted, so -12.5 is shown as 12.50.
+                        mfields(j) = (KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value * -1, 2)) : j = j + 1
                     Else
                         mfields(j) = KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value, 2) : j = j + 1
                     End If
                 Else
                     If rs_Temp.Fields("pendingqty").Value < 0 Then
                         ' Same sign removal as above, then wrapped in brackets, so -12.5 shows as
-                        ' "(12.5)".
-                        mfields(j) = "(" & (KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value, 2)) * -1 & ")" : j = j + 1
+                        ' "(12.50)".
+                        mfields(j) = "(" & (KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value * -1, 2)) & ")" : j = j + 1
                     Else
                         mfields(j) = "(" & KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value, 2) & ")" : j = j + 1
                     End If
                 End If
             Else
                 If rs_Temp.Fields("pendingqty").Value < 0 Then
-                    mfields(j) = (KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value, 2)) * -1 : j = j + 1
+                    mfields(j) = (KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value * -1, 2)) : j = j + 1
                 Else
                     mfields(j) = KPCurrencyFormat(rs_Temp.Fields("pendingqty").Value, 2) : j = j + 1
                 End If

@@ -641,12 +641,12 @@ Partial Public Class frmFetchPendingOrderVch
 
 
                 ' Rows with v6 = 1 show the plain magnitude. All other rows show the magnitude
-                ' inside parentheses, so a pending quantity of -12.5 appears as (12.5) after
+                ' inside parentheses, so a pending quantity of -12.5 appears as (12.50) after
                 ' formatting to two places.
                 If RS.Fields("v6").Value = 1 Then
                     ' Negative pending quantities are shown without their sign.
                     If RS.Fields("pendingqty").Value < 0 Then
-                        strArr(n) = KPCurrencyFormat(RS.Fields("pendingqty").Value, 2) * -1
+                        strArr(n) = KPCurrencyFormat(RS.Fields("pendingqty").Value * -1, 2)
                         n = n + 1
                     Else
                         strArr(n) = KPCurrencyFormat(RS.Fields("pendingqty").Value, 2)
@@ -654,7 +654,7 @@ Partial Public Class frmFetchPendingOrderVch
                     End If
                 Else
                     If RS.Fields("pendingqty").Value < 0 Then
-                        strArr(n) = "(" & KPCurrencyFormat(RS.Fields("pendingqty").Value, 2) * -1 & ")"
+                        strArr(n) = "(" & KPCurrencyFormat(RS.Fields("pendingqty").Value * -1, 2) & ")"
                         n = n + 1
                     Else
                         strArr(n) = "(" & KPCurrencyFormat(RS.Fields("pendingqty").Value, 2) & ")"
@@ -666,7 +666,7 @@ Partial Public Class frmFetchPendingOrderVch
                 ' For every other voucher and record type, the magnitude is shown with no
                 ' parentheses.
                 If RS.Fields("pendingqty").Value < 0 Then
-                    strArr(n) = KPCurrencyFormat(RS.Fields("pendingqty").Value, 2) * -1
+                    strArr(n) = KPCurrencyFormat(RS.Fields("pendingqty").Value * -1, 2)
                     n = n + 1
                 Else
                     strArr(n) = KPCurrencyFormat(RS.Fields("pendingqty").Value, 2)

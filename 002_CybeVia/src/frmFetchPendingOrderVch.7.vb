@@ -456,7 +456,7 @@ Partial Public Class frmFetchPendingOrderVch
                     End If
                     '---------------------------------------------------------
                     If GenLed.Fields("pendingqty").Value < 0 Then
-                        ff(cntr) = KPCurrencyFormat(GenLed.Fields("pendingqty").Value, 2) * -1
+                        ff(cntr) = KPCurrencyFormat(GenLed.Fields("pendingqty").Value * -1, 2)
                         cntr = cntr + 1
                     Else
                         ff(cntr) = KPCurrencyFormat(GenLed.Fields("pendingqty").Value, 2)
@@ -675,7 +675,7 @@ Partial Public Class frmFetchPendingOrderVch
                         '---------------------------------------------------------
                     End If
                     If GenLed.Fields("pendingqty").Value < 0 Then
-                        ff(cntr) = KPCurrencyFormat(GenLed.Fields("pendingqty").Value, 2) * -1
+                        ff(cntr) = KPCurrencyFormat(GenLed.Fields("pendingqty").Value * -1, 2)
                         cntr = cntr + 1
                     Else
                         ff(cntr) = KPCurrencyFormat(GenLed.Fields("pendingqty").Value, 2)

@@ -64,6 +64,8 @@ Partial Public Class FrmOpnJobCardOpenRef
             frmMsgOk.lblMsg.Text = "No Item Found"
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
+            txtItem.Visible = False
+            Exit Sub
         End If
         Dim udtmasteritem As GALRAZO.NewMasterService.udtMasterItem
         udtmasteritem = GlobalConstant.C_NMS.LoadItemMaster(GlobalConstant.C_MS.MasterName2Code(txtItem.TextBox1.Text, 6))

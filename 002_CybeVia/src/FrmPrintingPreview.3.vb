@@ -104,7 +104,7 @@ Partial Public Class FrmPrintingPreview
                     End If
                     If PRINT_XXXXX_PREVIEW And aa = "" Then aa = StrDup(200, "X")
                     PrLine(Trim(LSet(aa, tmpDesLins(1))), e2.Graphics, LEFT_POSTION, TOP_POSTION, 11)
-                    LEFT_POSTION = LEFT_POSTION + (Val(Trim(tmpDesLins(1).ToString.Length)) * FONT_SPACE) + 1
+                    LEFT_POSTION = LEFT_POSTION + (Trim(LSet(aa, tmpDesLins(1))).Length * FONT_SPACE) + 1
                 End If
                 If UCase(tmpDesLins(2)) = "C" Then
                     Dim aa As String = tmpDesLins(0)
@@ -139,7 +139,7 @@ Partial Public Class FrmPrintingPreview
                     CENTER_ALIGNMENT = True
                     CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     PrLine(LSet(aa, tmpDesLins(1)), e2.Graphics, LEFT_POSTION, TOP_POSTION, 11)
-                    LEFT_POSTION = LEFT_POSTION + (Val(tmpDesLins(2)) * FONT_SPACE) + 1
+                    LEFT_POSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     CENTER_ALIGNMENT = False
                 End If
                 If UCase(tmpDesLins(2)) = "R" Then

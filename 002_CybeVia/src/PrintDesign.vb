@@ -249,9 +249,9 @@ Partial Module PrintDesign
             ' After a For loop finishes, its counter holds one past the last value, so PLIN2 is
             ' the number of design lines already added.
             Dim PLIN2 As Integer = PLIN
-            ' Pads with blank lines through PageFooter_Lines inclusive, so 3 design lines and a
-            ' count of 5 add 3 blank lines.
-            For PLIN = PLIN2 To Val(PageFooter_Lines)
+            ' Pads with blank lines up to PageFooter_Lines, so 3 design lines and a count of 5 add
+            ' 2 blank lines.
+            For PLIN = PLIN2 To Val(PageFooter_Lines) - 1
                 txtPageCoding = txtPageCoding & vbCrLf
             Next
         End If
@@ -581,7 +581,7 @@ Partial Module PrintDesign
                     If GlobalConstant.PRINT_XXXXX_PREVIEW = True And ss2 = "" Then ss2 = StrDup(200, "X")
                     tmpStr = Trim(LSet(ss2, tmpDesLins(1)))
                     PrLine(tmpStr, gfx, LEFT_POSTION, TOP_POSTION)
-                    LEFT_POSTION += (Val(Trim(tmpDesLins(1).ToString.Length)) * FONT_SPACE) + 1
+                    LEFT_POSTION += (tmpStr.Length * FONT_SPACE) + 1
                 End If
                 'END FILL FIELD IN FULL
 
@@ -624,7 +624,7 @@ Partial Module PrintDesign
                     CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     tmpStr = LSet(ss1, tmpDesLins(1))
                     PrLine(tmpStr, gfx, LEFT_POSTION, TOP_POSTION)
-                    LEFT_POSTION += (Val(tmpDesLins(2)) * FONT_SPACE) + 1
+                    LEFT_POSTION += (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     CENTER_ALIGNMENT = False
                 End If
 

@@ -200,6 +200,7 @@ Partial Public Class FrmPrintingPreview
                     ' The frame uses PageSkipTopLines as it was before the master record is
                     ' reloaded below.
                     e2.Graphics.DrawRectangle(pen, 10, TOP_POSTION - 1, pWidth - 20, pHeight - ((TOP_POSTION * PageSkipTopLines) + 21))
+                    Dim PageLines As Object = TotalLines
                     ' The ADO recordset is closed first because opening one that is already open
                     ' raises an error. State 1 means open.
                     If KP_dr.State = 1 Then KP_dr.Close()
@@ -217,8 +218,6 @@ Partial Public Class FrmPrintingPreview
                         PageSkipTopLines = KP_dr.Fields("V8").Value
 
                         PageBodyGrandT_Format = KP_dr.Fields("P4").Value
-                        ' The outer For bound was fixed when the loop began, so later iterations
-                        ' read from whichever array TotalLines was last assigned here.
                         TotalLines = Split(PageBodyGrandT_Format, vbNewLine)
                         PageBodyGrandT_Lines = TotalLines.Length
 
@@ -266,6 +265,9 @@ Partial Public Class FrmPrintingPreview
                             txtPageCoding = txtPageCoding & vbNewLine
                         Next
                     End If
+                    ' The page's own lines are put back, so the rows after NewPage are read from
+                    ' this page and not from the header just built.
+                    TotalLines = PageLines
 
 
                 End If

@@ -724,6 +724,7 @@ Partial Module PrintDesign
                 End If
                 'NewPage
                 If tmpDesLins(0) = "NewPage" Then
+                    Dim PageLines As Object = TotalLines
                     page = document.AddPage()
                     gfx = XGraphics.FromPdfPage(page)
                     ' On a page break inside the design, the frame is drawn whether or not B6 is
@@ -790,6 +791,7 @@ Partial Module PrintDesign
                             txtPageCoding = txtPageCoding & vbCrLf
                         Next
                     End If
+                    TotalLines = PageLines
                 End If
 
                 'END NEW PAGE
@@ -1241,6 +1243,7 @@ Partial Module PrintDesign
                 End If
                 'NewPage
                 If tmpDesLins(0) = "NewPage" Then
+                    Dim PageLines As Object = TotalLines
                     page = document.AddPage()
                     gfx = XGraphics.FromPdfPage(page)
                     gfx.DrawRectangle(pen, 10, TOP_POSTION - 1, pWidth - 20, pHeight - ((TOP_POSTION * PageSkipTopLines) + 21))
@@ -1302,6 +1305,7 @@ Partial Module PrintDesign
                             txtPageCoding = txtPageCoding & vbCrLf
                         Next
                     End If
+                    TotalLines = PageLines
                 End If
 
                 'END NEW PAGE

@@ -277,6 +277,8 @@ Partial Public Class FrmPrintingPreview
 
                 If tmpDesLins(0) = "IMAGE" Then
                     Dim img As Image = Image.FromFile(tmpDesLins(1))
+                    e2.Graphics.DrawImage(img, CSng(LEFT_POSTION), CSng(TOP_POSTION), CSng(Val(tmpDesLins(2))), CSng(Val(tmpDesLins(3))))
+                    img.Dispose()
                     LEFT_POSTION = LEFT_POSTION + Val(tmpDesLins(3))
                 End If
 

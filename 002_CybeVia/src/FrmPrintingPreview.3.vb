@@ -358,6 +358,8 @@ Partial Public Class FrmPrintingPreview
                 e2.Graphics.RotateTransform(PrintStyle_Angle_WaterMark * -1)
                 e2.Graphics.TranslateTransform(-pWidth / 2, -pHeight / 2)
                 e2.Graphics.DrawString(PrintStyle_TEXT_WaterMark, fontWaterMark, myBrush, New Rectangle(0, 0, .DefaultPageSettings.Bounds.Width, .DefaultPageSettings.Bounds.Height))
+                myBrush.Dispose()
+                fontWaterMark.Dispose()
 
 
             End If

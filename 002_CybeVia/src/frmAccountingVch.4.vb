@@ -63,7 +63,7 @@ Partial Public Class FrmAccountingVch
                     frmMsgOk.lblMsg.Text = "Bill By Bill Reference for  Account ( " & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value & " ) Will Be Managed In Foreign Currency Only."
                     frmMsgOk.ShowDialog()
                     frmMsgOk.Dispose()
-
+                    Allocated_AccAmount = 0
 
                 ElseIf tmpAccRef.BillByBill = True Then
                     ' Cleared before the dialog so the fill-in below only sees an amount allocated

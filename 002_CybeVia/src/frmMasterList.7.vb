@@ -182,10 +182,11 @@ Partial Public Class frmMasterList
         Dim i As Integer
         mainGrpCode = C_MS.MasterName2Code(tempGrpName, 1, 0)
         tempCode = C_MS.MasterName2Code(tempGrpName, 1, 0) & " , "
-        ' Each pass queries the children of mainGrpCode. mainGrpCode is then overwritten with the
-        ' last child read, so later passes walk down through the last child of each level. Codes
+        ' Each pass queries the children of mainGrpCode. mainGrpCode is then replaced by all the
+        ' children read, so later passes walk down through every child of each level. Codes
         ' can repeat in the list, which does not change the result of an IN filter.
         For i = 0 To 20
+            Dim nextGrpCode As String = ""
             Dim Frs As ADODB.Recordset
             Dim strSql1 As String
             Frs = New ADODB.Recordset
@@ -194,9 +195,9 @@ Partial Public Class frmMasterList
             If Frs.RecordCount = 0 Then
             Else
                 While Not Frs.EOF
-                    ' This overwrite feeds the next pass of the outer loop, not the queries in
+                    ' This list feeds the next pass of the outer loop, not the queries in
                     ' this pass.
-                    mainGrpCode = Frs.Fields("Code").Value
+                    nextGrpCode = nextGrpCode & Frs.Fields("Code").Value & ", "
                     Dim Irs As ADODB.Recordset
                     Dim strSql2 As String
                     Irs = New ADODB.Recordset
@@ -224,6 +225,7 @@ Partial Public Class frmMasterList
                     tempCode = tempCode & Frs.Fields("Code").Value & ", "
                     Frs.MoveNext()
                 End While
+                mainGrpCode = nextGrpCode & "-1"
             End If
         Next
         getAccGrp = tempCode

@@ -302,12 +302,13 @@ Public Class frmUpdateTrportDetail
         Counter = 0
 
         ' This runs a fixed 21 passes. Each pass reads the children of tempGrpCode, adds every
-        ' child's own children and then the child itself, and leaves tempGrpCode set to the last
-        ' child read, where the next pass starts. Example: group 5 has children 7 and 8, and 8 has
+        ' child's own children and then the child itself, and leaves tempGrpCode set to all the
+        ' children read, where the next pass starts. Example: group 5 has children 7 and 8, and 8 has
         ' child 11. The first pass gives "5 , 7, 11, 8, " and the second gives "5 , 7, 11, 8, 11,
         ' ". Repeated codes do no harm inside an IN list. Once a pass finds no children,
         ' tempGrpCode stops changing and the remaining passes add nothing.
         For Counter = 0 To 20
+            Dim nextGrpCode As String = ""
             rsTemp = New ADODB.Recordset
             tempSqlStr = "select code from master1 where  mastertype=1 and parentgrp in(" & tempGrpCode & " )"
             rsTemp = GlobalConstant.C_EQ.RunSqlQueryReturn(tempSqlStr, 1)
@@ -315,7 +316,7 @@ Public Class frmUpdateTrportDetail
             If rsTemp.RecordCount <> 0 Then
                 Do Until rsTemp.EOF
 
-                    tempGrpCode = rsTemp.Fields("Code").Value
+                    nextGrpCode = nextGrpCode & rsTemp.Fields("Code").Value & ", "
 
                     rsTemp1 = New ADODB.Recordset
                     tempSqlStr1 = "select code from master1 where  mastertype=1 and parentgrp in(" & rsTemp.Fields("Code").Value & " )"
@@ -328,6 +329,7 @@ Public Class frmUpdateTrportDetail
                     tempGroupName = tempGroupName & rsTemp.Fields("Code").Value & ", "
                     rsTemp.MoveNext()
                 Loop
+                tempGrpCode = nextGrpCode & "-1"
 
             End If
         Next

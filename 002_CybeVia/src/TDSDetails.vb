@@ -158,7 +158,7 @@ Public Class TDSDetails
         KpGridW1.Grid.Rows(0).Cells(GrdTag_ExpAmt).Value = KPCurrencyFormat(Exp_Amt, 2)
         KpGridW1.Grid.Rows(0).Cells(GrdTag_TDSDate).Value = Vch_Date
         KpGridW1.Grid.Rows(0).Cells(GrdTag_ExpDate).Value = Vch_Date
-        KpGridW1.Grid.Rows(0).Cells(GrdTag_TdsPer).Value = KPCurrencyFormat(ss.TDSWithoutPANPer, 2)
+        KpGridW1.Grid.Rows(0).Cells(GrdTag_TdsPer).Value = KPCurrencyFormat(IIf(Len(Trim(C_MS.CheckAccITPAN(C_MS.MasterName2Code(SurAcc_Name, 2, 0)))) > 0, ss.TDSWithPANPer, ss.TDSWithoutPANPer), 2)
         ' A non-blank PAN on record for the party account selects the with-PAN rate. A blank or
         ' whitespace-only result falls back to the without-PAN rate.
         If Len(Trim(C_MS.CheckAccITPAN(C_MS.MasterName2Code(SurAcc_Name, 2, 0)))) > 0 Then
@@ -206,7 +206,7 @@ Public Class TDSDetails
             KpGridW1.Grid.Rows(1).Cells(GrdTag_ExpAmt).Value = KPCurrencyFormat(tmpExp_Amt, 2)
             KpGridW1.Grid.Rows(1).Cells(GrdTag_TDSDate).Value = Vch_Date
             KpGridW1.Grid.Rows(1).Cells(GrdTag_ExpDate).Value = Vch_Date
-            KpGridW1.Grid.Rows(1).Cells(GrdTag_TdsPer).Value = KPCurrencyFormat(ss.TDSWithoutPANPer, 2)
+            KpGridW1.Grid.Rows(1).Cells(GrdTag_TdsPer).Value = KPCurrencyFormat(IIf(Len(Trim(C_MS.CheckAccITPAN(C_MS.MasterName2Code(SurAcc_Name, 2, 0)))) > 0, ss.TDSWithPANPer, ss.TDSWithoutPANPer), 2)
             If Len(Trim(C_MS.CheckAccITPAN(C_MS.MasterName2Code(SurAcc_Name, 2, 0)))) > 0 Then
                 KpGridW1.Grid.Rows(1).Cells(GrdTag_TDSAmt).Value = KPCurrencyFormat(tmpExp_Amt * ss.TDSWithPANPer / 100, 2)
             Else

@@ -226,7 +226,7 @@ Partial Public Class FrmWorkOrder
         rsTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemSerialNumer SET  VchItemSN = VchItemSN +1 where VchItemSN >= " & (KpGridW1.Grid.CurrentRow.Index + 1) & "  and VchItemSN < 1000 ", 1)
         ' AddFldInfo, tran2, GSTSummary and WorkorderVch compare against the grid index itself,
         ' without the + 1.
-        rsTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE AddFldInfo SET  GridRowIndex = GridRowIndex +1 where GridRowIndex >= " & (KpGridW1.Grid.CurrentRow.Index) & "  and GridRowIndex < 1000 ", 1)
+        rsTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE AddFldInfo SET  GridRowIndex = GridRowIndex +1 where    FormID='" & Replace(FormID, "'", "''") & "' and GridRowIndex >= " & (KpGridW1.Grid.CurrentRow.Index) & "  and GridRowIndex < 1000 ", 1)
         rsTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE VchBatchDetails SET  ItemSrno = ItemSrno +1 where ItemSrno >= " & (KpGridW1.Grid.CurrentRow.Index + 1) & "  and ItemSrno < 1000 ", 1)
 
         rsTemp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemParameterDetails SET  ItemSrno = ItemSrno +1 where    FormID='" & Replace(FormID, "'", "''") & "' and  ItemSrno >= " & (KpGridW1.Grid.CurrentRow.Index + 1) & "  and ItemSrno < 1000 ", 1)

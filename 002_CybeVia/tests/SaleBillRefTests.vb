@@ -35,4 +35,24 @@ Public Class SaleBillRefTests
         Assert.Equal(New Date(2024, 5, 10), CDate(Ref.Fields("duedate").Value))
         Assert.Equal(1360.0, CDbl(Ref.Fields("Pen").Value))
     End Sub
+
+    ' Clear Bill By Bill References for a group reaches the accounts of its sub-groups at every depth.
+    <Fact>
+    Public Sub ClearReferencesOfAGroup_ClearsItsDeeperSubGroups()
+        TestCompany.Open()
+        Dim Grp As Func(Of String, Long, Long) = Function(N, P) MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = N, .PrintName = N, .AliasName = "", .ParentGrp = P}, 1)
+        ' CRG Debtors holds CRG North and CRG South; under North, CRG Region > CRG District > CRG Town holds the party.
+        Dim Top As Long = Grp("CRG Debtors", 116)
+        Dim North As Long = Grp("CRG North", Top)
+        Grp("CRG South", Top)
+        Dim Town As Long = Grp("CRG Town", Grp("CRG District", Grp("CRG Region", North)))
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "CRG Party", .PrintName = "CRG Party", .AliasName = "", .ParentGrp = Town}, 2)
+        TestCompany.Exec("Insert into MasterOpening (MasterCode, Vchcode, Amount, method, refno, OrginalBillAmt) values (" & Party & ", 0, 500, 'New Ref.', 'CRG1', 500)")
+        Dim F As New CybeVia.FrmRefManagement With {.ActionType = 1}
+        F.KpListAccountRange.TextBox1.Text = "Group"
+        F.KpListAccountGroup.TextBox1.Text = "CRG Debtors"
+        F.ClearRecord()
+        F.Dispose()
+        Assert.Equal(0, CInt(TestCompany.Rows("Select count(*) as n from MasterOpening where MasterCode = " & Party).Fields("n").Value))
+    End Sub
 End Class

@@ -137,4 +137,36 @@ Public Class WorkOrderLineRefTests
         Loop
         Assert.Equal({"A1 6 1", "A2 4 1", "B1 10 2"}, Got.ToArray())
     End Sub
+
+    <Fact>
+    Public Sub LineQuantityLeftEmpty_EnterTakesOne()
+        TestCompany.Open()
+        LineRef_Calendar()
+        Dim It As New NewMasterService.udtMasterItem With {.Name = "WOQ Item", .MCName = 201}
+        It.MainUnit = CDbl(TestCompany.Rows("Select min(code) as c From Master1 Where mastertype = 8").Fields("c").Value)
+        MasterConfig.SetItemMaster(It, Nothing, Nothing)
+        MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "WOQ Cutting", .PrintName = "WOQ Cutting", .AliasName = ""}, 206)
+        Dim F As New CybeVia.FrmWorkOrder With {.InventryVchtype = 30, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 30)}
+        F.Show()
+        F.txtDateNepali.TextDateBefore = New Date(2024, 4, 5)
+        F.txtVchNo.TextBox1.Text = "WOQ1"
+        Dim R As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+        F.KpGridW1.Grid.CurrentCell = R.Cells(0)
+        F.ListMaster.TextBox1.Text = "WOQ Item"
+        Run(F, "LoadNewItemSetting_Task_vij", False)
+        R.Cells(2).Value = "WOQ Cutting" : R.Cells(3).Value = "In-house" : R.Cells(4).Value = "Output Goods"
+        ' The quantity box emptied and Enter: the line takes 1; the references dialog it opens is closed.
+        F.KpGridW1.Grid.CurrentCell = R.Cells(7)
+        F.txtGridQty.TextBox1.Text = ""
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               Dim D As CybeVia.frmWorkOrderRef = Application.OpenForms.OfType(Of CybeVia.frmWorkOrderRef)().FirstOrDefault()
+                               If D IsNot Nothing AndAlso D.Visible Then T.Stop() : D.Close()
+                           End Sub
+        T.Start()
+        Run(F, "txtGrid1Qty_Text_KeyDown", F.txtGridQty, New KeyEventArgs(Keys.Enter))
+        T.Dispose()
+        Assert.Equal({1.0, 1.0}, {Val(R.Cells(7).Value), Val(R.Cells(8).Value)})
+        F.Close() : F.Dispose()
+    End Sub
 End Class

@@ -449,6 +449,7 @@ Partial Public Class FrmAccountingVch
                                             frmMsgOk.lblMsg.Text = "Bill By Bill Reference for  Account ( " & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Account).Value & " ) Will Be Managed In Foreign Currency Only."
                                             frmMsgOk.ShowDialog()
                                             frmMsgOk.Dispose()
+                                            Allocated_AccAmount = 0
 
                                         ElseIf udtBbB.BillByBill = True Then
                                             ' When the currency or rate box is hidden, the dialog

@@ -141,7 +141,7 @@ Partial Public Class frmConfigAdvancePOS
         If e.KeyCode = Keys.Escape Then
             Exit Sub
         End If
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 And e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt) Then
             If ConfUserControl.MasterDetails.BillSundry_Add = False Then
                 Exit Sub
             End If

@@ -2,9 +2,8 @@ Partial Public Class frmGatePassInOut
     Inherits System.Windows.Forms.Form
 
     Private Sub KpGridW1_RowColEnter(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
-        ' VB's And binds tighter than Or, so this reads (unit column And F3) Or (Alt+C). Alt+C
-        ' opens the add-unit dialog from any column, but F3 only works in the unit column.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Unit And e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt Then
+        ' F3 and Alt+C open the add-unit dialog in the unit column only.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Unit And (e.KeyCode = Keys.F3 Or e.KeyCode = Keys.C And e.Alt) Then
             If ConfUserControl.MasterDetails.Unit_Add = False Then Exit Sub
             frmUnit.Master_F3New = True
             ' Master_F3 is cleared before the dialog, so a non-empty value afterwards can only

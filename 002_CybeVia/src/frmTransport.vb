@@ -402,8 +402,10 @@ Public Class frmTransport
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.Transport_Modify = False Then Exit Sub
             frmF3Transport.lblTitle.Text = "Transport Master - Modify"
-            ' The GSTIN is cleared before the dialog. Setting the returned name afterwards lets
-            ' Text_Change look it up again.
+            ' The GSTIN is cleared before the dialog. After a save Text_Change looks it up again,
+            ' also when the name is unchanged; a cancelled dialog restores the previous text.
+            Dim strGSTTin As String = lblGSTTin.Text
+            Dim strUin As String = lblUin.Text
             lblGSTTin.Text = ""
             lblUin.Text = ""
             frmF3Transport.CreateF3MasterCode = 70
@@ -411,11 +413,16 @@ Public Class frmTransport
             frmF3Transport.ShowDialog(Me)
             frmF3Transport.Dispose()
             ' An empty Master_AltM after the dialog leaves the current transport unchanged.
-            If Master_AltM = "" Then Exit Sub
+            If Master_AltM = "" Then
+                lblGSTTin.Text = strGSTTin
+                lblUin.Text = strUin
+                Exit Sub
+            End If
             txtTransport.ListBox1.Items.Clear()
             txtTransport.ListBox1.Items.Add(Master_AltM)
             txtTransport.ListBox1.SelectedIndex = 0
             txtTransport.TextBox1.Text = Master_AltM
+            txtTransport_Text_Change(sender, e)
             Master_AltM = ""
         End If
     End Sub
@@ -525,7 +532,7 @@ Public Class frmTransport
 
     Private Sub txtStation_Text_KeyDown(sender As Object, e As KeyEventArgs) Handles txtStation.Text_KeyDown
         If e.KeyCode = Keys.F4 Then
-            frmF4List.F4Id = 2
+            frmF4List.F4Id = 3
             frmF4List.ShowDialog(Me)
             frmF4List.Dispose()
             txtStation.TextBox1.Text = Master_AltM

@@ -13,6 +13,11 @@ Partial Public Class FrmConfigLabourCharges
         Dim lSRNO As Long
         Dim sSql As String
 
+        If Not IsNumeric(txtTab2Price.TextBox1.Text) Then
+            MsgBox("Enter a numeric price.")
+            txtTab2Price.Focus()
+            Exit Sub
+        End If
         lblLastSave2.Text = "Last Save (Worker : " & txtTab2Worker.TextBox1.Text & "  Item Group : " & txtTab2ItemGrp.TextBox1.Text & " Process : " & txtTab2Process.TextBox1.Text & " )"
         lblLastSave2.Visible = True
         sSql = ""

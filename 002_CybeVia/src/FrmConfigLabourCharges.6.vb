@@ -13,6 +13,11 @@ Partial Public Class FrmConfigLabourCharges
         Dim strSql As String
         Dim lMaxID As Long
 
+        If Not IsNumeric(txtTab4Price.TextBox1.Text) Then
+            MsgBox("Enter a numeric price.")
+            txtTab4Price.Focus()
+            Exit Sub
+        End If
         ' The label is set before the save runs, so it still changes if the save throws.
         Label38.Text = "Last Save (Item Group : " + txtTab4ItemGrp.TextBox1.Text + " Process : " + txtTab4Process.TextBox1.Text + " )"
         Label38.Visible = True
@@ -108,6 +113,11 @@ Partial Public Class FrmConfigLabourCharges
         Dim strSql As String
         Dim lMaxID As Long
 
+        If Not IsNumeric(txtTab5Price.TextBox1.Text) Then
+            MsgBox("Enter a numeric price.")
+            txtTab5Price.Focus()
+            Exit Sub
+        End If
         Label39.Text = "Last Save (Worker : " + txtTab5Worker.TextBox1.Text + "  Process : " + txtTab5Process.TextBox1.Text + " )"
         Label39.Visible = True
         strSql = ""

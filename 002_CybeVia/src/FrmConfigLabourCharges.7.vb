@@ -13,6 +13,11 @@ Partial Public Class FrmConfigLabourCharges
         Dim TmpCode As Long
         Dim SqlStr As String
 
+        If Not IsNumeric(txtTab6Price.TextBox1.Text) Then
+            MsgBox("Enter a numeric price.")
+            txtTab6Price.Focus()
+            Exit Sub
+        End If
         ' The caption is set before anything is written, so it still shows if the save below
         ' throws.
         Label40.Text = "Last Save (Worker Group : " & txtTab6WorkerGrp.TextBox1.Text & " Process : " & txtTab6Process.TextBox1.Text & " )"

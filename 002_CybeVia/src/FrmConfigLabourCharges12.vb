@@ -50,6 +50,11 @@ Partial Public Class FrmConfigLabourCharges
         Dim itmX As ListViewItem
         Dim strArr(0 To 10) As String
 
+        If Not IsNumeric(txtTab1Price.TextBox1.Text) Then
+            MsgBox("Enter a numeric price.")
+            txtTab1Price.Focus()
+            Exit Sub
+        End If
         ' The label is set before any query runs, so it shows the attempted combination even if
         ' the save then fails.
         lblLastSave1.Text = "Last Save (Worker : " & txtTab1Worker.TextBox1.Text & "  Item : " & txtTab1Item.TextBox1.Text & " Process : " & txtTab1Process.TextBox1.Text & " )"

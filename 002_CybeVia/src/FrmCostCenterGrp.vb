@@ -11,6 +11,11 @@ Public Class FrmCostCenterGrp
     ''' </summary>
     Public ModMasterCode As Long = 0
     ''' <summary>
+    ''' Set by the Duplicate option: after loading, the form treats the group as a new record, so a
+    ''' save creates a copy.
+    ''' </summary>
+    Public Master_Duplicate As Boolean
+    ''' <summary>
     ''' Becomes True after the first character typed anywhere on the form, since KeyPreview is on.
     ''' From then on Escape asks before closing.
     ''' </summary>
@@ -97,6 +102,7 @@ Public Class FrmCostCenterGrp
             Dim tmpfrm As FrmCostCenterGrp = New FrmCostCenterGrp()
             tmpfrm.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
             tmpfrm.ModMasterCode = ModMasterCode
+            tmpfrm.Master_Duplicate = True
             tmpfrm.ShowDialog(Me)
             tmpfrm.Dispose()
         End If
@@ -268,6 +274,7 @@ Public Class FrmCostCenterGrp
                 GlobalConstant.CopiedMaster = ModMasterCode
                 tmpfrm.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
                 tmpfrm.ModMasterCode = ModMasterCode
+                tmpfrm.Master_Duplicate = True
                 tmpfrm.ShowDialog(Me)
                 tmpfrm.Dispose()
             ElseIf CompInfo.YesNoClick = 1 Then
@@ -351,6 +358,7 @@ Public Class FrmCostCenterGrp
 
         If ModMasterCode > 0 Then
             ModifyMaster_Load()
+            If Master_Duplicate Then ModMasterCode = 0
         End If
     End Sub
     ''' <summary>

@@ -417,7 +417,6 @@ Public Class FrmCostCenter
         If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_List = False Then 	KpBackScreen1.lbl_Short8.Visible=false
 
         If ModMasterCode > 0 Then
-            KpBackScreen1.lbl_Short4.Visible=true
             ModifyMaster_Load()
             If Master_Duplicate Then ModMasterCode = 0
         End If

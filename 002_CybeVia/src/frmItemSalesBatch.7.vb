@@ -57,10 +57,10 @@ Partial Public Class frmItemSalesBatch
             AltPrice = 0
             SubPrice = 0
             ' Each unit price is the row amount spread over that unit's quantity. For example, an
-            ' amount of 500 with a main qty of 20 gives 25.
-            PurPrice = KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value
-            AltPrice = KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value
-            SubPrice = KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value
+            ' amount of 500 with a main qty of 20 gives 25. A quantity of zero keeps the price 0.
+            If Val(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value) <> 0 Then PurPrice = KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value
+            If Val(KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value) <> 0 Then AltPrice = KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value
+            If Val(KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value) <> 0 Then SubPrice = KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value
             Dim StrBatchDetails As String = ""
 
             StrBatchDetails = "Insert into  VchBatchDetails (FormID ,Vchcode, Vchtype, " &

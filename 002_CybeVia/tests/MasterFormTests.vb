@@ -168,4 +168,39 @@ Public Class MasterFormTests
             GALRAZO.GlobalConstant.ConfInventoryVij.EnableJobWorkOutSite = Was
         End Try
     End Sub
+
+    ' Duplicate (F12) of a cost centre or a cost centre group opens the master as a new one: saved under another name it
+    ' is a second master, and the original keeps its name.
+    <Fact>
+    Public Sub CostCentreAndGroupDuplicate_SavedUnderNewName_AddsACopy_KeepsTheOriginal()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.CostCenter_Add = True : ConfUserControl.MasterDetails.CostCenter_Modify = True
+        ConfUserControl.MasterDetails.CostCenterGroup_Add = True : ConfUserControl.MasterDetails.CostCenterGroup_Modify = True
+        Dim Centre As Long = GALRAZO.MasterStuctures.SaveAllMaster(New GALRAZO.GlobalConstant.MasterDetails With {.Name = "CCD Source", .PrintName = "CCD Source", .AliasName = ""}, 4)
+        GALRAZO.MasterConfig.SetCostCenterGrpMaster(New GALRAZO.MasterConfig.udtMasterCostCenterGrp With {.Name = "CCG Source", .AliasName = "", .PrimaryGrp = True})
+        Dim Grp As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("CCG Source", 3)
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf Open Is frmMsgYesNo Then Open.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                       If TypeOf Open Is frmMsgOk Then Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            Dim CentreForm As New FrmCostCenter With {.ModMasterCode = Centre, .Master_Duplicate = True}
+            Dim GrpForm As New FrmCostCenterGrp With {.ModMasterCode = Grp, .Master_Duplicate = True}
+            For Each Case1 As Object() In {New Object() {CentreForm, CentreForm.txtName, Centre, "CCD Source", "CCD Copy", 4},
+                                           New Object() {GrpForm, GrpForm.txtName, Grp, "CCG Source", "CCG Copy", 3}}
+                Dim F As Form = Case1(0), Name As KPTextBox = Case1(1)
+                F.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+                Assert.Equal(Case1(3), Name.TextBox1.Text)
+                Name.TextBox1.Text = Case1(4)
+                F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+                F.Close() : F.Dispose()
+                Assert.Equal(Case1(3), GALRAZO.GlobalConstant.C_MS.MasterCode2Name(Case1(2)))
+                Dim Copy As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code(Case1(4), Case1(5))
+                Assert.True(Copy > 0 And Copy <> Case1(2))
+            Next
+        End Using
+    End Sub
 End Class

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports GALRAZO
 Imports GALRAZO.Tests
 Imports Xunit
@@ -38,5 +39,53 @@ Public Class EInvoiceTransportTests
         Assert.Equal(135.0, CDbl(J("ValDtls")("SgstVal")))
         Assert.Equal(1770.0, CDbl(J("ValDtls")("TotInvVal")))
         Assert.Equal(2, J("ItemList").Count())
+    End Sub
+    ' Alt+M on the transporter in the bulk e-way bill list's Update Transport Details (FrmEWayEInvUpdateTrans), the
+    ' master cancelled, or saved with a new GSTIN under the same name: the voucher keeps the transporter's GSTIN.
+    <Fact>
+    Public Sub UpdateTransportDetails_AltMOnTransporter_KeepsItsGstin()
+        TestCompany.Open()
+        refreshTest = True : bValidateTextBox = True
+        ConfUserControl.MasterDetails.Transport_Add = True : ConfUserControl.MasterDetails.Transport_Modify = True
+        MasterConfig.SetTransportMaster(New MasterConfig.udtTransportMaster With {.Name = "UTT Roadways", .GSTTIN = "24AAACU1234A1Z5"})
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "UTT Item", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = GlobalConstant.C_MS.MasterName2Code("UTT Item", 6)
+        Dim T As New CybeVia.frmTransport With {.FormID = "UTTSA", .VchDate = New Date(2024, 4, 12), .tmpVchDate = "12-04-2024"}
+        T.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(T, {EventArgs.Empty})
+        T.txtTransport.TextBox1.Text = "UTT Roadways"
+        T.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(T, {Nothing, EventArgs.Empty})
+        T.Dispose()
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 12), .Vchno = "UTT1", .Party = 1083, .MatCent = 201, .VchAmount = 100, .VchNetAmt = 100}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        Vch.GridInfo(0).ItemCode = Item : Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 1 : Vch.GridInfo(0).MatCentCode = 201 : Vch.GridInfo(0).AmtBeforeTax = 100 : Vch.GridInfo(0).NetAmt = 100
+        Dim VchCode As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "UTTSA", Date.MinValue, False, False)
+        Dim Gstin = Function() As String
+                        Using F As New CybeVia.FrmEWayEInvUpdateTrans With {.Vchcode = VchCode, .EwayEinvType = 3}
+                            F.Show() : Return F.lblUin.Text
+                        End Using
+                    End Function
+        Assert.Equal("24AAACU1234A1Z5", Gstin())
+        For Each NewGstin As String In {"", "24AAACU1234A1Z6"}
+            Dim Done As Boolean = False
+            Using F As New CybeVia.FrmEWayEInvUpdateTrans With {.Vchcode = VchCode, .EwayEinvType = 3}, Tm As New Timer With {.Interval = 200}
+                AddHandler Tm.Tick, Sub()
+                                        For Each Msg As CybeVia.frmMsgOk In Application.OpenForms.OfType(Of CybeVia.frmMsgOk)().ToList()
+                                            Msg.Close()
+                                        Next
+                                        Dim M As CybeVia.frmF3Transport = Application.OpenForms.OfType(Of CybeVia.frmF3Transport)().FirstOrDefault()
+                                        If Done Or M Is Nothing Then Exit Sub
+                                        Done = True
+                                        If NewGstin = "" Then M.Close() : Exit Sub
+                                        M.txtGST.TextBox1.Text = NewGstin
+                                        M.BeginInvoke(New Action(Sub() M.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(M, {Nothing, EventArgs.Empty})))
+                                    End Sub
+                Tm.Start()
+                F.Show()
+                GlobalConstant.Master_AltM = ""
+                F.GetType().GetMethod("txtTransport_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.txtTransport, New KeyEventArgs(Keys.Alt Or Keys.M)})
+                F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+            End Using
+            Assert.Equal(If(NewGstin = "", "24AAACU1234A1Z5", NewGstin), Gstin())
+        Next
     End Sub
 End Class

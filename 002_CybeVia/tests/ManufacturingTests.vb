@@ -144,4 +144,23 @@ Public Class ManufacturingTests
             Assert.Equal(1.0, Val(F.KpGridWByProduct.Grid.Rows(0).Cells(1).Value))
         End Using
     End Sub
+
+    ' Manufacturing > Worker Labour Charges: a tab's Down with its price box emptied is refused and saves no rate, on each
+    ' of the six tabs, instead of failing on the empty price.
+    <Fact>
+    Public Sub LabourCharges_EmptyPrice_RefusedOnEveryTab_SavesNoRate()
+        TestCompany.Open()
+        Dim Rates As Func(Of Integer) = Function() TestCompany.Rows("Select Srno from LabourChargesStracture").RecordCount
+        Dim Before As Integer = Rates()
+        Using F As New CybeVia.FrmConfigLabourCharges
+            Open(F)
+            For Each Tab As Object() In {New Object() {F.txtTab1Price, "cmdTab1Down_Click"}, New Object() {F.txtTab2Price, "Button6_Click"},
+                                         New Object() {F.txtTab3Price, "Button1_Click"}, New Object() {F.txtTab4Price, "Button3_Click"},
+                                         New Object() {F.txtTab5Price, "Button4_Click"}, New Object() {F.txtTab6Price, "Button5_Click"}}
+                CType(Tab(0), CybeVia.KPTextBox).TextBox1.Text = ""
+                Run(F, CStr(Tab(1)))
+            Next
+        End Using
+        Assert.Equal(Before, Rates())
+    End Sub
 End Class

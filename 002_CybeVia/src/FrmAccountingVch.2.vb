@@ -310,12 +310,12 @@ Partial Public Class FrmAccountingVch
 
                                 ' If the side differs from the remembered one, the amounts,
                                 ' instrument and short narration are cleared so a value keyed for
-                                ' the other side does not stay on the row. Setting DefCrDr to 0
+                                ' the other side does not stay on the row. Emptying DefCrDr
                                 ' makes this clearing run once per change. An empty DefCrDr skips
                                 ' the comparison.
                                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_DC And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value) > 0 Then
                                     If DefCrDr <> KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value And Len(DefCrDr) > 0 Then
-                                        DefCrDr = 0
+                                        DefCrDr = ""
                                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Credit).Value = ""
                                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Debit).Value = ""
                                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_InstType).Value = "--N.A.--"

@@ -502,11 +502,11 @@ Public Class FrmMultiEntry
         For ProgCount As Integer = 1 To 100
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = ProgCount
-            KpBackScreen1.ProgBar.Value = 100
             Application.DoEvents()
             Threading.Thread.Sleep(1)
             Application.DoEvents()
         Next
+        KpBackScreen1.ProgBar.Value = 100
     End Sub
     ''' <summary>
     ''' Every loss of cell focus resets the selection colour and recomputes the totals.

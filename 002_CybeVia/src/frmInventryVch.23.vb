@@ -11,12 +11,12 @@ Partial Public Class frmInventryVch
       For k = 1 To 100
          KpBackScreen1.ProgBar.Visible = True
          KpBackScreen1.ProgBar.Value = k
-         KpBackScreen1.ProgBar.Value = 100
          ' DoEvents lets the form repaint and handle input while this loop holds the UI thread.
          System.Windows.Forms.Application.DoEvents()
          System.Threading.Thread.Sleep(1)
          System.Windows.Forms.Application.DoEvents()
       Next k
+      KpBackScreen1.ProgBar.Value = 100
    End Sub
 
 

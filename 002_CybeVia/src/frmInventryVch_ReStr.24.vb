@@ -13,13 +13,13 @@ Partial Public Class frmInventryVch_ReStr
         For i = 1 To 100
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = i
-            KpBackScreen1.ProgBar.Value = 100
             ' DoEvents repaints the bar mid-loop, but also lets clicks, including quit, run before
             ' the loop ends.
             System.Windows.Forms.Application.DoEvents()
             System.Threading.Thread.Sleep(1)
             System.Windows.Forms.Application.DoEvents()
         Next
+        KpBackScreen1.ProgBar.Value = 100
     End Sub
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
         Close()

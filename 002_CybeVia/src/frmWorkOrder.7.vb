@@ -37,16 +37,16 @@ Partial Public Class FrmWorkOrder
     End Sub
 
     Private Sub loadProg()
-        ' Each pass sets the bar to v and then straight to 100, so it always shows full. The loop
-        ' pumps messages about 100 times with a 1 ms sleep each.
+        ' Each pass sets the bar to v, and it shows full after the loop. The loop pumps messages
+        ' about 100 times with a 1 ms sleep each.
         For v = 1 To 100
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = v
-            KpBackScreen1.ProgBar.Value = 100
             Application.DoEvents()
             System.Threading.Thread.Sleep(1)
             Application.DoEvents()
         Next
+        KpBackScreen1.ProgBar.Value = 100
     End Sub
 
     Private Sub cmdQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuit.Click

@@ -107,7 +107,7 @@ Public Class FrmChequeConfigure
             If KpListDefault2.TextControl = "Inches" Then
                 ' Each bound is checked on its own, and a message is shown only when the value is
                 ' out of range. The checks run only when Enter or Tab is pressed in this field.
-                If ParseSize(KpTextBox6.TextControl) > 12.0 Then
+                If Val(KpTextBox6.TextControl & "") > 12.0 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -118,7 +118,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
                 ' The lower bounds agree across units: 2.5 in × 25.4 = 63.5 mm.
-                If ParseSize(KpTextBox6.TextControl) < 2.5 Then
+                If Val(KpTextBox6.TextControl & "") < 2.5 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -129,7 +129,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
             Else
-                If ParseSize(KpTextBox6.TextControl) > 304.8 Then
+                If Val(KpTextBox6.TextControl & "") > 304.8 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -139,7 +139,7 @@ Public Class FrmChequeConfigure
                     End With
                     e.SuppressKeyPress = False
                 End If
-                If ParseSize(KpTextBox6.TextControl) < 63.5 Then
+                If Val(KpTextBox6.TextControl & "") < 63.5 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -154,12 +154,6 @@ Public Class FrmChequeConfigure
 
     End Sub
 
-    Private Function ParseSize(ByVal text As String) As Double
-        Dim value As Double = 0
-        Double.TryParse(text, value)
-        Return value
-    End Function
-
     Private Sub KpTextBox6_Load_1(sender As Object, e As EventArgs) Handles KpTextBox6.Load
 
     End Sub
@@ -173,7 +167,7 @@ Public Class FrmChequeConfigure
     Private Sub KpTextBox7_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpTextBox7.Text_KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Tab Then
             If KpListDefault2.TextControl = "Inches" Then
-                If ParseSize(KpTextBox7.TextControl) > 15 Then
+                If Val(KpTextBox7.TextControl & "") > 15 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -184,7 +178,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
                 ' The lower bounds agree across units: 8 in × 25.4 = 203.2 mm.
-                If ParseSize(KpTextBox7.TextControl) < 8 Then
+                If Val(KpTextBox7.TextControl & "") < 8 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -195,7 +189,7 @@ Public Class FrmChequeConfigure
                     e.SuppressKeyPress = False
                 End If
             Else
-                If ParseSize(KpTextBox7.TextControl) > 381 Then
+                If Val(KpTextBox7.TextControl & "") > 381 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"
@@ -205,7 +199,7 @@ Public Class FrmChequeConfigure
                     End With
                     e.SuppressKeyPress = False
                 End If
-                If ParseSize(KpTextBox7.TextControl) < 203.2 Then
+                If Val(KpTextBox7.TextControl & "") < 203.2 Then
                     With FrmError
                         .lblCry.Visible = True
                         .lblTitle.Text = "Invalid Data !"

@@ -450,9 +450,8 @@ err_Renamed:
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "No Worker Found"
             frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose()
+            Exit Sub
         End If
-
-        If txtWorker.TextBox1.Text = "" Then Exit Sub
 
         ' An empty process means the row is being filled for the first time, so it is prefilled
         ' from the voucher: the voucher process, the quantity still unallocated, the tag unit and

@@ -208,9 +208,9 @@ Public Class frmVchJobIDAdjRef
     ''' Rewrites this item's allocation rows for the current FormID by deleting and then inserting.
     ''' First come the method 2 rows, with quantities stored negated and RecType taken from the
     ''' grid. Then come the method 1 rows, with positive quantities and a RecType chosen by Vchtype.
-    ''' Any runtime error jumps to errHand, which shows nothing and just ends the Sub. Rows already
-    ''' deleted or inserted stay as they are, and cmdSave_Click still sets YesNoClick = 1 and
-    ''' closes.
+    ''' Any runtime error jumps to errHand, which raises it again to the caller. Rows already
+    ''' deleted or inserted stay as they are, and cmdSave_Click shows the error and keeps the
+    ''' dialog open.
     ''' </summary>
     Private Sub InsertGridMCChanges()
         On Error GoTo errHand
@@ -365,10 +365,10 @@ Public Class frmVchJobIDAdjRef
         Next
 
 
-        ' This deletes only method 1 rows with RecType 801 for this FormID and item before the
-        ' second pass re-inserts them.
+        ' This deletes only method 1 rows with RecType 801 (803 for Vchtype 4) for this FormID and
+        ' item before the second pass re-inserts them.
         Call C_EQ.RunTmpSqlQueryExecute("Delete from  VchJobDetails where  FormID = '" & _
-            Replace(FormID, "'", "''") & "' and  RecType = " & 801 & " and method = 1 and mastercode1 =  " & _
+            Replace(FormID, "'", "''") & "' and  RecType = " & IIf(Vchtype = 4, 803, 801) & " and method = 1 and mastercode1 =  " & _
             ItemMasterCode & "  ", 1)
 
 
@@ -501,7 +501,7 @@ Public Class frmVchJobIDAdjRef
 
         Exit Sub
 errHand:
-
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
@@ -543,6 +543,7 @@ errHand:
                                                         Vchcode, _
                                                         Trim(tmpRec.Fields("refcode").Value), _
                                                         Dated) = True Then
+                tmpRec.Close()
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 Application.DoEvents()
@@ -556,6 +557,7 @@ errHand:
             End If
             If MasterStuctures.CheckVchAdjRefMC_Match(MsgRefInformation, PartyCode, MCCode, _
             Vchcode, Trim(tmpRec.Fields("refcode").Value)) = True Then
+                tmpRec.Close()
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 Application.DoEvents()
@@ -569,6 +571,7 @@ errHand:
             End If
             tmpRec.MoveNext()
         Loop
+        tmpRec.Close()
 
         ' This compares two Doubles with <>, so they must match exactly and there is no rounding
         ' tolerance. It uses the public fields set by the caller, not the grid cells.
@@ -585,7 +588,18 @@ errHand:
 
         ' The write happens only after every check above has passed. YesNoClick = 1 is how the
         ' caller learns the allocation was saved.
-        InsertGridMCChanges()
+        Try
+            InsertGridMCChanges()
+        Catch ex As Exception
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = ex.Message
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            KpGridW1.Focus()
+            Exit Sub
+        End Try
         CompInfo.YesNoClick = 1
         Me.Close()
 
@@ -686,7 +700,7 @@ errHand:
                 End If
                 If cnt = 4 Then
                     KpGridW1.Grid.Columns(GrdTag_Para1 + cnt).Name = ConfigParam.ParaCaption5
-                    tmpParaSetting(cnt) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine5
+                    tmpParaSetting(cnt) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
                 End If
 
 
@@ -823,7 +837,7 @@ errHand:
                     KpGridW1.Grid.CurrentCell.Value = KPQuantityFormat(txtNumber.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
                 End If
 
-                ' Every Enter on a quantity cell inserts one more vchjobdetails row through
+                ' Every Enter on a quantity cell rewrites this row's vchjobdetails row through
                 ' UpdateRowSetting before the totals are recalculated.
                 UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index)
                 e.Handled = True
@@ -1264,7 +1278,7 @@ errHand:
 
     End Sub
     ''' <summary>
-    ''' Inserts one method 2 row for the given grid row, with the quantities negated and v2, v4, v9
+    ''' Replaces the method 2 row for the given grid row, with the quantities negated and v2, v4, v9
     ''' and v14 fixed at 1. ItemSrNo and SrNo are GridRowIndex + 1, so they are 1-based. Refcode,
     ''' quantities and RecType go in straight from the cells, not through the KP_ value wrappers.
     ''' </summary>
@@ -1275,14 +1289,22 @@ errHand:
         Dim i As Integer
         tmpRec = New ADODB.Recordset
         tmpRec = C_EQ.RunTmpSqlQueryReturn("Select * from vchjobdetails where  FormID = '" & _
-                                       Replace(FormID, "'", "''") & "' and  srno = " & _
-                                       GridRowIndex & " and Mastercode  = " & _
+                                       Replace(FormID, "'", "''") & "' and  method = 2 and srno = " & _
+                                       (GridRowIndex + 1) & " and Mastercode  = " & _
                                        ItemMasterCode, 1)
+        If Not tmpRec.EOF Then
+            Call C_EQ.RunTmpSqlQueryExecute("Delete from vchjobdetails where  FormID = '" & _
+                                       Replace(FormID, "'", "''") & "' and  method = 2 and srno = " & _
+                                       (GridRowIndex + 1) & " and Mastercode  = " & _
+                                       ItemMasterCode, 1)
+        End If
+        tmpRec.Close()
 
         tmpQry = ""
         Galaxy = New List(Of Galaxy)
         Galaxy.Add(New Galaxy("FormID ", KP_StringValue(FormID)))
         Galaxy.Add(New Galaxy("MasterCode", ItemMasterCode))
+        Galaxy.Add(New Galaxy("MasterCode1", ItemMasterCode))
         Galaxy.Add(New Galaxy("ItemSrNo", KP_LongValue(GridRowIndex + 1)))
         Galaxy.Add(New Galaxy("JobID", KP_StringValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_JobID).Value)))
         Galaxy.Add(New Galaxy("SrNo", GridRowIndex + 1))

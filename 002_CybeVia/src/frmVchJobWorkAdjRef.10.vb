@@ -271,7 +271,7 @@ CinusExitFromforclause:
                 ' Issue references of RectypeID 3 are listed for the item without any party
                 ' filter.
                 ExcuteQrystr = "SELECT Refcode,t1,DueDate,Refno,ItemCode,Srno,ItemSrno as tmpItemSrNo, sum(MainQty) as tmq,sum(AltQty) as taq,sum(SubQty) as tsq ,Para1,Para2,Para3,Para4,Para5,sum(Amount) as ParAmt  from vchitemRef where    vchcode <> " + CStr(Vchcode) + "   and ItemCode =  " + CStr(Master_Code) + " and Refcode not in (" + Item_Str + ") and  rectype = " + CStr(RectypeID) + " " & _
-                                   "group by Refno,ItemCode,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,t1,dated,ItemSrno having sum(MainQty) > 0"
+                                   "group by Refno,ItemCode,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,t1,DueDate,ItemSrno having sum(MainQty) > 0"
             ElseIf RectypeID = 5 Or RectypeID = 2 Then 'check for Order Refrence
                 If ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then
                     ' In this branch none of the three SaleOrderPartyList options filters by
@@ -527,6 +527,7 @@ CinusExitFromforclause:
             FillFlg = True
             MyRecordSet.MoveNext()
         Loop
+        MyRecordSet.Close()
         ' The result is True only when at least one record was added. When the query returns no
         ' rows, the list keeps its headers and nothing else.
         Return FillFlg

@@ -179,7 +179,7 @@ Partial Public Class frmVchJobWorkAdjRef
             Next
         Else
             For Each orec As ListViewItem In FinishGoodsList.Items
-                If Mid(UCase(orec.Text), 1, Len(txtRefFinishGoods.Text)) = UCase(txtRefFinishGoods.Text) Then
+                If Mid(UCase(orec.Text), 1, Math.Max(Len(txtRefFinishGoods.Text) - 1, 0)) = UCase(Mid(txtRefFinishGoods.Text, 1, Math.Max(Len(txtRefFinishGoods.Text) - 1, 0))) Then
                     FinishGoodsList.Items(orec.Index).Selected = True
                     FinishGoodsList.Items(orec.Index).EnsureVisible()
                     FinishGoodsList.Focus()

@@ -227,8 +227,10 @@ Partial Public Class frmVchJobWorkAdjRef
             Next
             SqlString = SqlString + " )"
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute(SqlString, 1)
+            tmpRs.Close()
         Next
 err1:
+        If tmpRs IsNot Nothing AndAlso tmpRs.State <> ADODB.ObjectStateEnum.adStateClosed Then tmpRs.Close()
     End Sub
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim tmpRs1 As New ADODB.Recordset
@@ -258,11 +260,13 @@ err1:
                     ' Moving focus to Rows(0) needs the grid to have at least one row.
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(0)
                     KpGridW1.Focus()
+                    tmpRs1.Close()
                     Exit Sub
                 End If
             End If
             tmpRs1.MoveNext()
         Loop
+        tmpRs1.Close()
         ' Both totals are compared after formatting to the configured quantity decimals, so
         ' differences finer than that precision do not block the save.
         If (GlobalConstant.KPQuantityFormat(MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal) <> GlobalConstant.KPQuantityFormat(tmpItemMainQty, GlobalConstant.ConfInventoryVij.QtyDecimal)) Then

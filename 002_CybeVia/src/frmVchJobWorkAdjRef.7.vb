@@ -52,9 +52,18 @@ Partial Public Class frmVchJobWorkAdjRef
                 If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                     cmdSave.Focus()
                 Else
-                    ' From this editor the cursor moves to the next row's Param1 cell, not its
-                    ' first visible column.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    ' From this editor the cursor moves to the next row's Param1 cell when it is
+                    ' visible, else to its first visible column.
+                    OldInd = GrdTag_Param1
+                    If Not KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1).Visible Then
+                        For i = 0 To KpGridW1.Grid.ColumnCount - 1
+                            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(i).Visible = True Then
+                                OldInd = i
+                                Exit For
+                            End If
+                        Next
+                    End If
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(OldInd)
                     KpGridW1.Focus()
                 End If
             End If

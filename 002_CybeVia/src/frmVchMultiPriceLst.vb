@@ -25,12 +25,16 @@ Public Class frmVchMultiPriceLst
         ' A negative incoming position falls back to the first entry.
         If ItemMultiPriceLst < 0 Then
             ItemMultiPriceLst = 0
-            txtFindIDPostion.ListBox1.SelectedIndex = ItemMultiPriceLst
+            If txtFindIDPostion.ListBox1.Items.Count > 0 Then
+                txtFindIDPostion.ListBox1.SelectedIndex = ItemMultiPriceLst
+            End If
             txtPriceCate.TextBox1.Text = txtFindIDPostion.ListBox1.Text
             txtPriceCate.ListBox1.Text = txtFindIDPostion.ListBox1.Text
         Else
 
-            txtFindIDPostion.ListBox1.SelectedIndex = ItemMultiPriceLst
+            If txtFindIDPostion.ListBox1.Items.Count > 0 Then
+                txtFindIDPostion.ListBox1.SelectedIndex = ItemMultiPriceLst
+            End If
             txtPriceCate.TextBox1.Text = txtFindIDPostion.ListBox1.Text
             txtPriceCate.ListBox1.Text = txtFindIDPostion.ListBox1.Text
         End If

@@ -19,13 +19,13 @@ Partial Public Class frmVchOptFld
         ' With AutoSize on, the label works out its own size from its text and font. The Height of
         ' 22 set just above is therefore not kept once the text or font changes.
         LB(tmpTabIndex).AutoSize = True
+        LB(tmpTabIndex).Text = lbltext
+        LB(tmpTabIndex).Font = New Font("Microsoft Sans Serif", 9.75)
         ' The stored maximum includes the extra 20 pixels, but the test compares the label's plain
         ' width against it. After a 130-pixel label sets the maximum to 150, a 140-pixel label
         ' does not raise it; only a label wider than 150 does.
         If LB(tmpTabIndex).Width > tmplblWidthMax Then tmplblWidthMax = LB(tmpTabIndex).Width + 20
-        LB(tmpTabIndex).Text = lbltext
         LB(tmpTabIndex).Name = "lblMasterRange"
-        LB(tmpTabIndex).Font = New Font("Microsoft Sans Serif", 9.75)
         LB(tmpTabIndex).Visible = True
         LB(tmpTabIndex).Enabled = True
         ' BringToFront moves the label to the top of its parent's z-order. That way an overlapping

@@ -45,7 +45,9 @@ Partial Public Class frmVchOptFld
         If e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
 
             frmF3DefaultMaster.KpBackScreen1.lblTitle.Text = "Modify Optional Field"
-            frmF3DefaultMaster.ModMasterCode = C_MS.MasterName2Code(LM(Val(Mid(ActiveControl.Name, 4, 2))).TextBox1.Text, 2, ListLoadType)
+            ListLoadType = MasterString2Constant(LM(Val(Mid(ActiveControl.Name, 4, 2))).ListLoadType.ToString)
+            frmF3DefaultMaster.CreateF3MasterCode = ListLoadType
+            frmF3DefaultMaster.ModMasterCode = C_MS.MasterName2Code(LM(Val(Mid(ActiveControl.Name, 4, 2))).TextBox1.Text, ListLoadType, 0)
             frmF3DefaultMaster.ShowDialog(Me)
 
             frmF3DefaultMaster.Dispose()
@@ -143,11 +145,12 @@ Partial Public Class frmVchOptFld
     OT4.Text_KeyDown, OT5.Text_KeyDown, OT6.Text_KeyDown, OT7.Text_KeyDown
 
         If e.KeyCode = Keys.F4 Then
+            Dim Fld As Control = ActiveControl
             frmF4List.ShowDialog(Me)
             frmF4List.Dispose()
 
             ' The lookup returns its pick through Master_AltM.
-            OT1.TextBox1.Text = Master_AltM
+            Fld.Controls.Find("TextBox1", True)(0).Text = Master_AltM
         Else
 
         End If

@@ -239,9 +239,10 @@ Partial Public Class frmVchPackingList
 
 
 ' No error is rethrown. The caller gets back a PackItmInfo holding whatever fields were set before
-' the failing read, and rsData stays open.
+' the failing read.
 ErrGTR:
         MsgBox(Err.Description, , Err.Erl)
+        If Not rsData Is Nothing AndAlso rsData.State = ADODB.ObjectStateEnum.adStateOpen Then rsData.Close()
 
     End Sub
 
@@ -370,7 +371,7 @@ ErrGTR:
         Dim tmppRefcode As String, tmppItemSrno As String, tmpparaSrno As String, Vchtype As String
         ' The party label and field are shown again on every validation, then hidden only for an
         ' open work order, where the party comes from the chosen order.
-        lblPackQty.Visible = True
+        lblParty.Visible = True
         txtParty.Visible = True
         If txtType2.TextBox1.Text = "Against Open Work Order" Then
             lblParty.Visible = False
@@ -387,6 +388,7 @@ ErrGTR:
             ' An empty code means no work order was picked, and the pending code, reference and
             ' type keep their earlier values.
             If tmppVchcode = "" Then
+                frmProcessList.Dispose()
             Else
                 ' genermc is read before frmProcessList is disposed, because the chosen work
                 ' order's material centre is taken from that form.

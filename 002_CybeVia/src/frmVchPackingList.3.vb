@@ -109,7 +109,7 @@ Partial Public Class frmVchPackingList
                     If udtTransport.EInvIRN <> "" Then
                         FrmCancelEInvoice.P_VchCode = ModVchCode
                         FrmCancelEInvoice.ShowDialog()
-                        YesNoClick = FrmCancelEWay.P_IsEntryCancelled
+                        YesNoClick = FrmCancelEInvoice.P_IsEntryCancelled
                         FrmCancelEInvoice.Dispose()
                         If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
                     End If

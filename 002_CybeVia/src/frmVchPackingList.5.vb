@@ -40,6 +40,7 @@ Partial Public Class frmVchPackingList
             GetMismatchWarning = True
             frmMsgOk.Dispose()
         End If
+        tmpRs.Close()
     End Function
 
     Private Sub UpdateFormTotalLabel()
@@ -92,8 +93,8 @@ Partial Public Class frmVchPackingList
                 lblQty.Text = KPQuantityFormat(0, ConfInventoryVij.QtyDecimal)
 
             End If
-            tmpRs.Close()
         End If
+        tmpRs.Close()
 
 
 

@@ -44,6 +44,7 @@ Partial Public Class frmVchPackingList
             frmItem.KpBackScreen1.lblTitle.Text = "Item  Master - Add"
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
+            If GlobalConstant.Master_F3 = "" Then Exit Sub
             ' Blanks every cell of the current row before the new item name is placed in it.
             For i = 0 To KpGridW1.Grid.ColumnCount - 1
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i).Value = ""
@@ -311,11 +312,11 @@ Partial Public Class frmVchPackingList
                         Exit For
                     End If
                 Next
-                ' VB And binds tighter than Or, so this reads (current <> i And current <> 75) Or
-                ' i > 75. For example, from column 3 with column 5 the next visible one, k stops
+                ' This reads current <> i And (current <> 75 Or i > 75). For example, from
+                ' column 3 with column 5 the next visible one, k stops
                 ' at 5 and the cursor moves there. When no later column is visible, i keeps the
                 ' current index and the cursor goes to column 0 of the next row.
-                If KpGridW1.Grid.CurrentCell.ColumnIndex <> i And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or i > 75 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex <> i And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or i > 75) Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(k)
                 Else
                     ' Rows(Index + 1) must exist, so this branch expects a row below the current

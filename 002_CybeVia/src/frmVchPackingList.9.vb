@@ -20,7 +20,6 @@ Partial Public Class frmVchPackingList
     ''' </summary>
     Private Sub CvsetLoadDataFromInsertGrid(Optional ByRef rowIndex As Integer = 1000)
 
-        Try
         Dim rsTmp As New ADODB.Recordset
         rsTmp.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         Dim rsTmp1 As New ADODB.Recordset
@@ -29,6 +28,7 @@ Partial Public Class frmVchPackingList
         rsTmpAF.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         Dim rsTmpAF1 As New ADODB.Recordset
         rsTmpAF1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Try
         Dim I As Integer, J As Integer, K As Integer
         Dim udtItem As GALRAZO.NewMasterService.udtMasterItem
         Dim strSQLQuery As String
@@ -210,6 +210,7 @@ Partial Public Class frmVchPackingList
                 J = J + 1
                 rsTmp1.MoveNext()
             End While
+            If rsTmp1.State = 1 Then rsTmp1.Close()
 
 
             ' GridInfo.SrNo is one-based, so it is one more than the tran2 Srno that chose the
@@ -344,6 +345,11 @@ Partial Public Class frmVchPackingList
             ' Errors are shown to the user and not rethrown. Rows loaded before the failure stay
             ' in GridInfo, so the grid may be only partly rebuilt.
             MsgBox(Err.Description, , Err.Erl)
+        Finally
+            If rsTmp IsNot Nothing AndAlso rsTmp.State = 1 Then rsTmp.Close()
+            If rsTmp1 IsNot Nothing AndAlso rsTmp1.State = 1 Then rsTmp1.Close()
+            If rsTmpAF IsNot Nothing AndAlso rsTmpAF.State = 1 Then rsTmpAF.Close()
+            If rsTmpAF1 IsNot Nothing AndAlso rsTmpAF1.State = 1 Then rsTmpAF1.Close()
         End Try
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class frmVchPackingList2
 
     Private Sub CPackItem_LoadDataFromInsertGrid(ByRef rowIndex As Integer, ByRef PackItmInfo As InventryVoucherUDT.udtVchPackListInvBodyDetails, ByRef tSrno As Integer)
         ' Any runtime error shows its description with Erl as the caption and leaves the sub. Rows
-        ' read before the error stay in PackItmInfo, and the recordset is not closed on that path.
+        ' read before the error stay in PackItmInfo, and an open recordset is closed on that path.
         On Error GoTo err
         Dim TmpSql As String
         Dim j As Integer
@@ -218,6 +218,7 @@ Exit0:
         Exit Sub
 err:
         MsgBox(Err.Description, , Erl)
+        If Not temRste Is Nothing AndAlso temRste.State = ADODB.ObjectStateEnum.adStateOpen Then temRste.Close()
         Resume Exit0
     End Sub
 #Region "Form Root Properties"
@@ -342,7 +343,7 @@ err:
         Dim PackVchtype As String
         ' The label and party box are shown on every validation. Only the open-work-order path
         ' hides the party box again.
-        lblPackQty.Visible = True
+        lblParty.Visible = True
         txtParty.Visible = True
         If txtType2.TextBox1.Text = "Against Open Work Order" Then
             lblParty.Visible = False

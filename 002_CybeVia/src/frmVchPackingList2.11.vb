@@ -47,8 +47,11 @@ Partial Public Class frmVchPackingList2
 
             Record_SetTmp = C_EQ.RunTmpSqlQueryReturn(SqlCmdTmp)
 
+            Qty = 0
+            AltQty = 0
+            SubQty = 0
             ' An aggregate with no GROUP BY returns one row. With nothing packed yet the sums are
-            ' NULL, so the IsDBNull checks leave the earlier values in place (zero at the start).
+            ' NULL, so the IsDBNull checks leave the values at zero for this group.
             While Not Record_SetTmp.EOF
                 If Not IsDBNull(Record_SetTmp.Fields("mq").Value) Then
                     Qty = CDbl(Record_SetTmp.Fields("mq").Value)
@@ -168,7 +171,7 @@ Partial Public Class frmVchPackingList2
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrossWeight).Value = KPQuantityFormat(txtGrossWt.TextBox1.Text, 2)
             ' Value is price times net weight, e.g. 25 × 75 = 1875.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Value).Value = CDbl(txtPrice.Text) * CDbl(txtNetWt.TextBox1.Text)
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Value).Value = If(txtPrice.Text = "", 0, CDbl(txtPrice.Text)) * CDbl(txtNetWt.TextBox1.Text)
 
 
             ' The label shows the conversion direction, e.g. "Box/Kg" for type 0 and "Kg/Box"

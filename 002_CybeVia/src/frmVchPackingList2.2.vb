@@ -148,7 +148,7 @@ Partial Public Class frmVchPackingList2
                 If MasterStuctures.udtTransport.EInvIRN <> "" Then
                     FrmCancelEInvoice.P_VchCode = ModVchCode
                     FrmCancelEInvoice.ShowDialog()
-                    YesNoClick = FrmCancelEWay.P_IsEntryCancelled
+                    YesNoClick = FrmCancelEInvoice.P_IsEntryCancelled
                     FrmCancelEInvoice.Dispose()
                     If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
                 End If

@@ -43,7 +43,7 @@ Partial Public Class frmVchPackingList2
             KpGridW1.Grid.ColumnHeadersHeight = VchSer.ColHeight
         End If
 
-        KpGridW1.Grid.ColumnHeadersHeight = 46
+        If VchSer.ColHeight = 0 Then KpGridW1.Grid.ColumnHeadersHeight = 46
 
         ' Rows come back ordered by SrNo, so columns are configured from the left-most position to
         ' the right. SeriesCode is placed in the SQL text as a bare value, so it has to be numeric
@@ -55,6 +55,7 @@ Partial Public Class frmVchPackingList2
 
         ' An empty result leaves every column at its defaults and every index variable at the
         ' value it already had. The helper block below still runs.
+        Try
         Do While Not rsGridSetting.EOF
             ' GridID values not listed here have no effect, since there is no Case Else. If the
             ' same GridID appears twice, the later row (the higher SrNo) sets the index variable,
@@ -404,6 +405,9 @@ Partial Public Class frmVchPackingList2
             rsGridSetting.MoveNext()
 
         Loop
+        Finally
+            If (rsGridSetting.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rsGridSetting.Close()
+        End Try
 
 
         ' This block runs after the loop, so if a helper index equals any SrNo from the settings,

@@ -42,6 +42,7 @@ Partial Public Class frmVchPackingList2
             GetMismatchWarning = True
             frmMsgOk.Dispose()
         End If
+        Rs.Close()
     End Function
 
     Private Sub UpdateFormTotalLabel()

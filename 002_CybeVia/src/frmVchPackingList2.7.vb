@@ -297,7 +297,7 @@ Partial Public Class frmVchPackingList2
                 ' visible cell lies to its right (tmpC unchanged), focus goes to column 0 of the
                 ' next row, which must exist. Otherwise it moves within the row, e.g. from column
                 ' 3 to the next visible column 5, or from 75 to a visible 76.
-                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpC And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or tmpC > 75 Then
+                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpC And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or (tmpC > 75 And KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpC) Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCntr2)
                 Else
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

@@ -171,16 +171,16 @@ Partial Public Class frmVchPackingList2
             End If
             ' The key is consumed here so the grid does not act on the same Enter a second time.
             e.Handled = True : e.SuppressKeyPress = True : EnterKey_NotValid = True
+            UpdateRowSetting_FromGrid(KpGridW1.Grid.CurrentRow.Index, GrdTag_ItemName, 0)
             ' This uses the same stay-or-wrap rule as the description editor, with column 75 as
             ' the boundary.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> LasColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or LasColIndex > 75 Then
+            If I < KpGridW1.Grid.ColumnCount And (KpGridW1.Grid.CurrentCell.ColumnIndex <> LasColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or LasColIndex > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 KpGridW1.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             End If
-            UpdateRowSetting_FromGrid(KpGridW1.Grid.CurrentRow.Index, GrdTag_ItemName, 0)
             txtNumber.Visible = False
         End If
     End Sub

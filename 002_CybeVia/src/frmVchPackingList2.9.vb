@@ -15,11 +15,11 @@ Partial Public Class frmVchPackingList2
     ''' rowIndex is ByRef, so the caller's variable ends up holding the Srno of the last row read.
     ''' </summary>
     Private Sub CvsetLoadDataFromInsertGrid(Optional ByRef rowIndex As Integer = 1000)
+        Dim RTran2 As New ADODB.Recordset
+        RTran2.CursorLocation = CursorLocationEnum.adUseClient
         Try
         Dim vchSrNo As Integer
 
-        Dim RTran2 As New ADODB.Recordset
-        RTran2.CursorLocation = CursorLocationEnum.adUseClient
         Dim RAddFldInfo As New ADODB.Recordset
         RAddFldInfo.CursorLocation = CursorLocationEnum.adUseClient
         Dim RVchBinDet As New ADODB.Recordset
@@ -96,6 +96,7 @@ Partial Public Class frmVchPackingList2
                 RAddFldInfo.MoveNext()
             End While
             '====================================================================================================
+            If RVchBinDet.State = 1 Then RVchBinDet.Close()
             RVchBinDet = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  VchBinItem  where  FormID = '" & Replace(FormID, "'", "''") & "' and  GridSrNo = " & vchSrNo + 1, 1)
             AddFldIndex = 0
 
@@ -282,10 +283,12 @@ Partial Public Class frmVchPackingList2
             RTran2.MoveNext()
         End While
         RTran2.Close()
+        If RVchBinDet.State = 1 Then RVchBinDet.Close()
         Catch ex As Exception
-            ' Any failure stops the load and only shows a message box. Rows already copied into
+            ' Any failure stops the load and shows a message box. Rows already copied into
             ' vchData stay in place.
             MsgBox(Err.Description, , Err.Erl)
+            If Not RTran2 Is Nothing AndAlso RTran2.State = 1 Then RTran2.Close()
         End Try
     End Sub
 

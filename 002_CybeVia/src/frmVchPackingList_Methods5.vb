@@ -292,7 +292,7 @@ Partial Public Class frmVchPackingList
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt1, ConfInventoryVij.QtyDecimal)
             ' Packed units are stored as master codes and turned back into names here.
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedUnit).Value = C_MS.MasterCode2Name(vchData.GridInfo(i).DisAmt2)
-            Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedAltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt3, ConfInventoryVij.SubUnitDecimal)
+            Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedAltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt3, ConfInventoryVij.AltQtyDecimal)
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedAltUnit).Value = C_MS.MasterCode2Name(vchData.GridInfo(i).DisAmt4)
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedSubQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).DisAmt5, ConfInventoryVij.SubUnitDecimal)
             Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_PackedSubUnit).Value = C_MS.MasterCode2Name(vchData.GridInfo(i).Markamt1)

@@ -114,11 +114,12 @@ Partial Public Class frmVchPrint
         ' second preview would carry on from the last one.
         CurrentPageNumber = 1
         PrintDesign.PageStartPostion = 0
-        C_CI.SetPrintFormatCode(C_MS.MasterName2Code(txtFormat.TextBox1.Text, 105, 9), txtPrintTitleNo.TextBox1.Text)
+        Dim FmtType As Integer = FormatMasterType()
+        C_CI.SetPrintFormatCode(C_MS.MasterName2Code(txtFormat.TextBox1.Text, FmtType, 9), txtPrintTitleNo.TextBox1.Text)
         C_CI.CurrentPrintCopyNumber(1)
         PrintDesign.newPDFFile_Create()
 
-        PrintDesign.CreatePrintPreview_Test(C_MS.MasterName2Code(txtFormat.TextBox1.Text, 105, 9), VchCode)
+        PrintDesign.CreatePrintPreview_Test(C_MS.MasterName2Code(txtFormat.TextBox1.Text, FmtType, 9), VchCode)
         ' This runs once and adds copy 2. A new page starts when the copy number divides evenly by
         ' the number of copies, so with 2 copies the second copy goes on its own page.
         For I = 1 To 1
@@ -126,10 +127,10 @@ Partial Public Class frmVchPrint
             If (I + 1) Mod Val(txtNoOfCopies.TextBox1.Text) = 0 Then
                 PrintDesign.PrintNewPage(VchCode)
             End If
-            PrintDesign.CreatePrintPreview_Test(C_MS.MasterName2Code(txtFormat.TextBox1.Text, 105, 9), VchCode)
+            PrintDesign.CreatePrintPreview_Test(C_MS.MasterName2Code(txtFormat.TextBox1.Text, FmtType, 9), VchCode)
         Next
 
-        PrintDesign.SavePDFFile(C_MS.MasterName2Code(txtFormat.TextBox1.Text, 105, 9), VchCode)
+        PrintDesign.SavePDFFile(C_MS.MasterName2Code(txtFormat.TextBox1.Text, FmtType, 9), VchCode)
 
         Me.Close()
     End Sub
@@ -260,6 +261,7 @@ Partial Public Class frmVchPrint
             ' BOTTOM_POSTION is reset for each vertical line. While it still equals DEFAULT_BOTTOM
             ' it counts as unset, so only the first matching horizontal line ends it.
             BOTTOM_POSTION = DEFAULT_BOTTOM
+            TOP_POSTION = 5000
 
             For x = 0 To ListBox1.Items.Count - 1
                 row = Split(ListBox2.Items.Item(x1).ToString, "-")
@@ -267,12 +269,12 @@ Partial Public Class frmVchPrint
 
                 LEFT_POSTION = CInt(row(0))
 
-                If TOP_POSTION > Val(ListBox2.Items.Item(x1).ToString) Then
+                If TOP_POSTION > Val(row(1)) Then
                     TOP_POSTION = Val(ListBox1.Items.Item(x).ToString)
                 End If
                 If TOP_POSTION <> Val(ListBox1.Items.Item(x).ToString) And _
                 BOTTOM_POSTION = DEFAULT_BOTTOM And _
-                row(0) > row1(1) Then
+                Val(row(0)) > Val(row1(1)) Then
                     BOTTOM_POSTION = Val(ListBox1.Items.Item(x).ToString)
                 End If
             Next

@@ -45,40 +45,40 @@ Partial Public Class frmVchQC
         Next
         ' Totals are always shown with 2 decimals, whatever the per-unit decimal settings are.
         lblMain1.Text = GlobalConstant.KPCurrencyFormat(MainQty, 2)
-        ' All total labels sit at a fixed Top of 550. Left and Width come from the column's cell
-        ' in row 0, offset by KpGridW1.Left, so each label lines up under its column. If that cell
+        ' All total labels sit at a fixed Top of 550. Left and Width come from the column's display
+        ' rectangle, offset by KpGridW1.Left, so each label lines up under its column. If that column
         ' is not displayed, the rectangle is empty and the label gets zero width.
-        lblMain1.Top = 550 : lblMain1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainQty, 0, False).Left + KpGridW1.Left : lblMain1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainQty, 0, False).Width
+        lblMain1.Top = 550 : lblMain1.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainQty, False).Left + KpGridW1.Left : lblMain1.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainQty, False).Width
         lblMain2.Text = GlobalConstant.KPCurrencyFormat(MainShort, 2)
-        lblMain2.Top = 550 : lblMain2.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainShort, 0, False).Left + KpGridW1.Left : lblMain2.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainShort, 0, False).Width
+        lblMain2.Top = 550 : lblMain2.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainShort, False).Left + KpGridW1.Left : lblMain2.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainShort, False).Width
         lblMain3.Text = GlobalConstant.KPCurrencyFormat(MainRejected, 2)
-        lblMain3.Top = 550 : lblMain3.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainRejected, 0, False).Left + KpGridW1.Left : lblMain3.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainRejected, 0, False).Width
+        lblMain3.Top = 550 : lblMain3.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainRejected, False).Left + KpGridW1.Left : lblMain3.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainRejected, False).Width
         lblMain4.Text = GlobalConstant.KPCurrencyFormat(MainAccepted, 2)
-        lblMain4.Top = 550 : lblMain4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainAccepted, 0, False).Left + KpGridW1.Left : lblMain4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainAccepted, 0, False).Width
+        lblMain4.Top = 550 : lblMain4.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainAccepted, False).Left + KpGridW1.Left : lblMain4.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainAccepted, False).Width
         lblMain5.Text = GlobalConstant.KPCurrencyFormat(MainReWork, 2)
-        lblMain5.Top = 550 : lblMain5.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainReWork, 0, False).Left + KpGridW1.Left : lblMain5.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainReWork, 0, False).Width
+        lblMain5.Top = 550 : lblMain5.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainReWork, False).Left + KpGridW1.Left : lblMain5.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainReWork, False).Width
         ' Alternate-unit totals are filled and made visible only when AltUnit is on. This method
         ' only ever sets Visible to True and never hides them.
         If GlobalConstant.ConfInventoryVij.AltUnit Then
             lblAlt1.Text = GlobalConstant.KPCurrencyFormat(AltQty, 2)
-            lblAlt1.Top = 550 : lblAlt1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltQty, 0, False).Left + KpGridW1.Left : lblAlt1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltQty, 0, False).Width : lblAlt1.Visible = True
+            lblAlt1.Top = 550 : lblAlt1.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltQty, False).Left + KpGridW1.Left : lblAlt1.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltQty, False).Width : lblAlt1.Visible = True
             lblAlt2.Text = GlobalConstant.KPCurrencyFormat(AltShort, 2)
-            lblAlt2.Top = 550 : lblAlt2.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltShort, 0, False).Left + KpGridW1.Left : lblAlt2.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltShort, 0, False).Width : lblAlt2.Visible = True
+            lblAlt2.Top = 550 : lblAlt2.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltShort, False).Left + KpGridW1.Left : lblAlt2.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltShort, False).Width : lblAlt2.Visible = True
             lblAlt3.Text = GlobalConstant.KPCurrencyFormat(AltRejected, 2)
-            lblAlt3.Top = 550 : lblAlt3.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltRejected, 0, False).Left + KpGridW1.Left : lblAlt3.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltRejected, 0, False).Width : lblAlt3.Visible = True
+            lblAlt3.Top = 550 : lblAlt3.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltRejected, False).Left + KpGridW1.Left : lblAlt3.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltRejected, False).Width : lblAlt3.Visible = True
             lblAlt4.Text = GlobalConstant.KPCurrencyFormat(AltAccepted, 2)
-            lblAlt4.Top = 550 : lblAlt4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltAccepted, 0, False).Left + KpGridW1.Left : lblAlt4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltAccepted, 0, False).Width : lblAlt4.Visible = True
+            lblAlt4.Top = 550 : lblAlt4.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltAccepted, False).Left + KpGridW1.Left : lblAlt4.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltAccepted, False).Width : lblAlt4.Visible = True
         End If
         ' Sub-unit totals follow the same rule under the SubUnit setting.
         If GlobalConstant.ConfInventoryVij.SubUnit Then
             lblSub1.Text = GlobalConstant.KPCurrencyFormat(SubQty, 2)
-            lblSub1.Top = 550 : lblSub1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, 0, False).Left + KpGridW1.Left : lblSub1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, 0, False).Width : lblSub1.Visible = True
+            lblSub1.Top = 550 : lblSub1.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubQty, False).Left + KpGridW1.Left : lblSub1.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubQty, False).Width : lblSub1.Visible = True
             lblSub2.Text = GlobalConstant.KPCurrencyFormat(SubShort, 2)
-            lblSub2.Top = 550 : lblSub2.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubShort, 0, False).Left + KpGridW1.Left : lblSub2.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubShort, 0, False).Width : lblSub2.Visible = True
+            lblSub2.Top = 550 : lblSub2.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubShort, False).Left + KpGridW1.Left : lblSub2.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubShort, False).Width : lblSub2.Visible = True
             lblSub3.Text = GlobalConstant.KPCurrencyFormat(SubRejected, 2)
-            lblSub3.Top = 550 : lblSub3.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubRejected, 0, False).Left + KpGridW1.Left : lblSub3.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubRejected, 0, False).Width : lblSub3.Visible = True
+            lblSub3.Top = 550 : lblSub3.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubRejected, False).Left + KpGridW1.Left : lblSub3.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubRejected, False).Width : lblSub3.Visible = True
             lblSub4.Text = GlobalConstant.KPCurrencyFormat(SubAccepted, 2)
-            lblSub4.Top = 550 : lblSub4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubAccepted, 0, False).Left + KpGridW1.Left : lblSub4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubAccepted, 0, False).Width : lblSub4.Visible = True
+            lblSub4.Top = 550 : lblSub4.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubAccepted, False).Left + KpGridW1.Left : lblSub4.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubAccepted, False).Width : lblSub4.Visible = True
         End If
     End Sub
 

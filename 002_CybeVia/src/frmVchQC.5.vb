@@ -48,7 +48,7 @@ Partial Public Class frmVchQC
                 Exit Sub
             End If
         End If
-        ' Save stays disabled from here on, so a second click can't start another pass while this
+        ' Save is disabled from here on, so a second click can't start another pass while this
         ' one runs.
         Me.cmdSave.Enabled = False
         Dim lcls As ADODB.Recordset, strsql As String = ""
@@ -65,6 +65,7 @@ Partial Public Class frmVchQC
                 frmMsgOk.lblMsg.Text = "This voucher cannot be deleted as its Reference are adjusted with other voucher"
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
+                Me.cmdSave.Enabled = True
                 Exit Sub
             End If
             lcls.MoveNext()

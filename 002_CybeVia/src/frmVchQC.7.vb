@@ -71,7 +71,7 @@ Partial Public Class frmVchQC
 
     Private Sub txtNumber_Text_LostFocus(sender As Object, e As EventArgs) Handles txtNumber.Text_LostFocus
         If Val(txtNumber.TextBox1.Text) = 0 Then
-            txtNumber.Visible = ("0.00")
+            txtNumber.TextBox1.Text = ("0.00")
         End If
         ' Hidden on every focus loss, whatever the value.
         txtNumber.Visible = False

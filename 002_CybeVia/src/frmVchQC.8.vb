@@ -288,8 +288,9 @@ Partial Public Class frmVchQC
                 ' cell.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(grdIndex)
             Else
-                ' Wraps to column 0 of the following row.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                ' Wraps to column 0 of the following row. On the last row the cursor stays where it
+                ' is.
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             End If
             ' Returns keyboard focus to the grid from the number box, so the next keystroke goes
             ' to the newly selected cell.

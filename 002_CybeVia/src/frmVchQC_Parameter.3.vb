@@ -292,6 +292,7 @@ Partial Public Class frmVchQC_Parameter
         ' the earlier value: widths of 150 or 75, size 9, bold. Val turns non-numeric text into 0.
         r_Col = GlobalConstant.C_EQ.RunSqlQueryReturn("select srno,width,tagname from columnconfig where type='Parameter_In'", 1)
 
+        Try
         Do While Not r_Col.EOF
             If r_Col.Fields("tagname").Value = "Grid_Width_In" Then
                 ' Any stored Grid_Width_In is replaced further down by the sum of visible column
@@ -332,6 +333,9 @@ Partial Public Class frmVchQC_Parameter
             End If
             r_Col.MoveNext()
         Loop
+        Finally
+            If r_Col.State = ADODB.ObjectStateEnum.adStateOpen Then r_Col.Close()
+        End Try
 
         ' fonttype can only be BOLD or REGULAR here, so one branch always runs.
         If fonttype = "BOLD" Then
@@ -401,8 +405,10 @@ Partial Public Class frmVchQC_Parameter
         Me.Width = KpGridW1.Width + 50
 
         ' With no parameters configured COLWIDTH is 0. DataGridView rejects row header widths
-        ' under 4 with ArgumentOutOfRangeException.
-        KpGridW1.Grid.RowHeadersWidth = COLWIDTH
+        ' under 4 with ArgumentOutOfRangeException, so the current width is kept in that case.
+        If COLWIDTH > 0 Then
+            KpGridW1.Grid.RowHeadersWidth = COLWIDTH
+        End If
         'set the parameter column visivility False
 
         KpGridW1.Grid.Columns(GrdTag_Param1).Visible = False

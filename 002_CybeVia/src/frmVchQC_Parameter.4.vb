@@ -121,12 +121,14 @@ Partial Public Class frmVchQC_Parameter
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_AltRejected).Value = KPQuantityFormat(RsTmp2.Fields("AltRejected").Value, ConfInventoryVij.AltQtyDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_SubRejected).Value = KPQuantityFormat(RsTmp2.Fields("SubRejected").Value, ConfInventoryVij.SubUnitDecimal)
             End If
+            RsTmp2.Close()
             ' recalculate runs only after the short and rejected cells are filled, so it works
             ' from the recorded values rather than the zero defaults.
             recalculate(I)
             I = I + 1
             RsTmp.MoveNext()
         Loop
+        RsTmp.Close()
 
         For Each r As DataGridViewRow In KpGridW1.Grid.Rows
             I = r.Index

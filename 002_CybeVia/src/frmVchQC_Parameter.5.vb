@@ -159,21 +159,21 @@ Partial Public Class frmVchQC_Parameter
             RecCol.Add(New Galaxy("ConFSU", KP_DoubleValue(KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFSU).Value, 0)))
             ' ConFTypeAU is stored as 0 for text "Alt/Main" and 1 for "Main/Alt". If the text
             ' matches neither, the column is left out of the insert.
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
+            If KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(mrow).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(mrow).Cells(GrdTag_MainUnit).Value Then
                 RecCol.Add(New Galaxy("ConFTypeAU", 0))
-            ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Then
+            ElseIf KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(mrow).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(mrow).Cells(GrdTag_AltUnit).Value Then
                 RecCol.Add(New Galaxy("ConFTypeAU", 1))
             End If
 
             ' ConFTypeSU codes: 0 for "Sub/Alt", 1 for "Alt/Sub", 2 for "Sub/Main", 3 for
             ' "Main/Sub". If the text matches none of these, the column is left out.
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Then
+            If KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(mrow).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(mrow).Cells(GrdTag_AltUnit).Value Then
                 RecCol.Add(New Galaxy("ConFTypeSU", 0))
-            ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
+            ElseIf KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(mrow).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(mrow).Cells(GrdTag_SubUnit).Value Then
                 RecCol.Add(New Galaxy("ConFTypeSU", 1))
-            ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
+            ElseIf KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(mrow).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(mrow).Cells(GrdTag_MainUnit).Value Then
                 RecCol.Add(New Galaxy("ConFTypeSU", 2))
-            ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
+            ElseIf KpGridW1.Grid.Rows(mrow).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(mrow).Cells(GrdTag_MainUnit).Value & "/" & KpGridW1.Grid.Rows(mrow).Cells(GrdTag_SubUnit).Value Then
                 RecCol.Add(New Galaxy("ConFTypeSU", 3))
             End If
 

@@ -44,7 +44,7 @@ Partial Public Class frmVchQC_Parameter
     End Sub
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.Text_LostFocus
         If Val(txtNumber.TextBox1.Text) = 0.0 Then
-            txtNumber.Visible = "0.00"
+            txtNumber.TextBox1.Text = "0.00"
         End If
         txtNumber.Visible = False
 

@@ -456,7 +456,7 @@ Partial Public Class frmVchQC_Parameter
             ' (temp2 > tmpGrdIndex). Neither operator short-circuits.
             If j < KpGridW1.Grid.ColumnCount And (KpGridW1.Grid.CurrentCell.ColumnIndex <> temp2 And KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpGrdIndex Or (temp2 > tmpGrdIndex)) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(j)
-            Else
+            ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
                 ' Moves to the first column of the next row. A row must exist below the current
                 ' one, and its first column must be visible, because the grid only accepts an
                 ' existing, visible cell as the current cell.

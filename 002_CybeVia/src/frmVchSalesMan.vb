@@ -308,16 +308,21 @@ Public Class frmVchSalesMan
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
         If (Convert.ToBoolean(e.State And Windows.Forms.DrawItemState.Selected)) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(153, 180, 209)), r)
+            Using fillBrush As New SolidBrush(Color.FromArgb(153, 180, 209))
+                e.Graphics.FillRectangle(fillBrush, r)
+            End Using
 
             Dim f As Font = New Font(Me.TabControl1.Font.Name, Me.TabControl1.Font.Size, FontStyle.Bold)
 
             e.Graphics.DrawString(currentTab.Text, f, TextBrush, r, sf)
+            f.Dispose()
         Else
             e.Graphics.DrawString(currentTab.Text, e.Font, DefaultTextBrush, r, sf)
         End If
         DefaultTextBrush.Dispose()
         SelectedTextBrush.Dispose()
+        TextBrush.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>

@@ -176,8 +176,12 @@ Partial Public Class frmVchSerialNoDetails
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColumn)
                     KpGridW1.Focus()
                 ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                    KpGridW1.Focus()
+                    If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                        cmdSave.Focus()
+                    Else
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                        KpGridW1.Focus()
+                    End If
                 End If
             Else
                 ' On the last row there is no next row to move to, so focus goes to Save instead.

@@ -93,8 +93,9 @@ Partial Public Class frmVchSerialNoDetails
 
             '''''''Enter tracking on last cell
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> StartCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or StartCol > 85 Then
-                ' Move on to column I, the visible column found by the search above.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+                ' Move on to column StartCol, the visible column found by the search above, or the
+                ' starting column when none was found.
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(StartCol)
                 KpGridW1.Focus()
             Else
                 ' On the last row, Enter moves on to Save; on any other row it goes to the first

@@ -79,6 +79,7 @@ Partial Public Class frmVchSerialNoDetails
             End If
             tmpRsSrno.MoveNext()
         Loop
+        tmpRsSrno.Close()
         ' A number is proposed only for the first row after the loaded serials, and only while
         ' that row is still blank.
         If cntItemStarting <= KpGridW1.Grid.RowCount - 1 Then
@@ -90,18 +91,20 @@ Partial Public Class frmVchSerialNoDetails
                     End If
                     tmpRsSrno.MoveNext()
                 Loop
+                tmpRsSrno.Close()
                 ' Either maximum can win. A saved-serial maximum of 10 gives 11, and a temporary
                 ' maximum of 15 then raises it to 16. When both maxima are null, the starting
                 ' number from the structure stays.
                 tmpRsSrno = C_EQ.RunTmpSqlQueryExecute("select max(AutoSrNo) as tmpAutoStart from VchItemSerialNumer where  FormID = '" & FormID & "' ", 1)
                 Do While Not tmpRsSrno.EOF
                     If Not IsDBNull(tmpRsSrno.Fields("tmpAutoStart").Value) Then
-                        If tmpAutoStartNo < tmpRsSrno.Fields("tmpAutoStart").Value Then
+                        If tmpAutoStartNo <= tmpRsSrno.Fields("tmpAutoStart").Value Then
                             tmpAutoStartNo = tmpRsSrno.Fields("tmpAutoStart").Value + 1
                         End If
                     End If
                     tmpRsSrno.MoveNext()
                 Loop
+                tmpRsSrno.Close()
                 ' A structure name of zero gives no prefix, and then nothing is generated.
                 If tmpPreFix > 0 Then
                     AutoGeneratenumber(tmpPreFix, tmpAutoStartNo)
@@ -223,13 +226,13 @@ Partial Public Class frmVchSerialNoDetails
             End If
         End If
 
-        ' The in-grid duplicate scan covers only the rows up to the current cell's row and
+        ' The in-grid duplicate scan covers every filled row of the grid and
         ' compares column 0. The message names the later of the two rows, one-based.
-        For x = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For x = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(x).Cells(0).Value = Nothing Then
                 Exit For
             End If
-            For y = x + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For y = x + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(y).Cells(0).Value = Nothing Then
                     Exit For
                 Else
@@ -275,8 +278,7 @@ Partial Public Class frmVchSerialNoDetails
     End Sub
 
     Private Function InsertCheckGridChanges(ByRef rowIndex As Integer, ByRef StartingNumber As String) As Boolean
-        ' Any failure jumps to the end and returns whatever was set so far, which is False unless
-        ' a clash was already found.
+        ' Any failure jumps to the end and is raised again to the caller.
         On Error GoTo exit_out
         Dim tmpRs As Recordset
         Dim tmprRs1 As Recordset
@@ -308,6 +310,7 @@ Partial Public Class frmVchSerialNoDetails
             tmpRs = C_EQ.RunSqlQueryExecute(tmpSql, 1, 0, "")
             tmprRs1.MoveNext()
         Loop
+        tmprRs1.Close()
 
         If tmpVchCode > 0 Then
             ' Stock serials with MainQty > 0 from other vouchers are unioned with the scratch
@@ -327,8 +330,10 @@ Partial Public Class frmVchSerialNoDetails
                 MsgBoxString = tmpRsChk.Fields("ICode").Value
             End If
         End If
+        tmpRsChk.Close()
         Exit Function
 exit_out:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
 
 End Class

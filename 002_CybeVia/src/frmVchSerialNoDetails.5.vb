@@ -131,7 +131,7 @@ Partial Public Class frmVchSerialNoDetails
         ' Opening stock up to 30000 gives one row per unit, and Double to Integer rounds half to
         ' even, so 2.5 gives 2 rows and 3.5 gives 4. Larger values get only 100 rows, so the grid
         ' is not built at full size before the form is refused below.
-        If ItemOpnValue < 30000 Then
+        If ItemOpnValue <= 30000 Then
             KpGridW1.Grid.RowCount = ItemOpnValue
         Else
             KpGridW1.Grid.RowCount = 100

@@ -147,6 +147,7 @@ Partial Public Class frmVchSerialNoDetails
                 tmpDes = Split(tmpDesSetting(KpGridW1.Grid.CurrentCell.ColumnIndex - GrdTag_Desc1), "@@@@@")
                 If tmpDes(0) = 0 And tmpDes(1) = True Then
                     frmF3DefaultMaster.Master_F3New = True
+                    Master_F3 = ""
                     frmF3DefaultMaster.lblTitle.Text = "Serial Description Master - Add"
                     ' Codes run 152 to 171, one per description: Desc1 gives 152, Desc7 gives 158,
                     ' Desc20 gives 171.
@@ -172,7 +173,7 @@ Partial Public Class frmVchSerialNoDetails
                     If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc20 Then frmF3DefaultMaster.CreateF3MasterCode = 171
                     frmF3DefaultMaster.ShowDialog(Me)
                     frmF3DefaultMaster.Dispose()
-
+                    If Master_F3 = "" Then Exit Sub
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Master_F3
                     Master_F3 = ""
                 Else

@@ -14,6 +14,14 @@ Public Class frmVchSeries
     End Sub
 
     Private Sub cmdSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        If Len(Trim(txtSeriesName.TextBox1.Text)) = 0 Then
+            txtSeriesName.Focus()
+            Exit Sub
+        End If
+        If C_MS.MasterSeriesIDName2Code(SeriesTag & "-" & txtSeriesName.TextBox1.Text, 21) > CLng(0) And ModMasterCode <> C_MS.MasterSeriesIDName2Code(SeriesTag & "-" & txtSeriesName.TextBox1.Text, 21) Then
+            txtSeriesName.Focus()
+            Exit Sub
+        End If
         cmdSave.Enabled = False : cmdQuit.Enabled = False
         SeriesTag = UCase(SeriesTag)
         If ModMasterCode > CLng(0) Then

@@ -553,9 +553,9 @@ Partial Public Class frmVchSettlement
         End If
         '=====================================================================================================================================
         If Len(txtAccCard10.TextBox1.Text) > 0 And Val(txtCard10Amt.TextBox1.Text) = 0 And txtCard10Amt.Visible = True And Val(txtPartyAmt.TextBox1.Text) = 0 And tmpBalance > 0 Then
-            txtCard10Amt.TextBox1.Text = KPCurrencyFormat(tmpVchAmt, 2)
+            txtCard10Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         ElseIf Val(txtCashAmt.TextBox1.Text) = 0 And txtCashAmt.Visible = True And Val(txtPartyAmt.TextBox1.Text) = 0 And tmpBalance > 0 Then
-            txtCashAmt.TextBox1.Text = KPCurrencyFormat(tmpVchAmt, 2)
+            txtCashAmt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
 
         ' The order matters. The party, card 10 and cash fills above all come before this call.

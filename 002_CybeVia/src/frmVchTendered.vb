@@ -25,7 +25,8 @@ Public Class frmVchTendered
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ' Change is taken from the label, which is updated only when the tendered field validates.
+        ' Change is taken from the label, which is refreshed from the tendered field first.
+        txtVchCashTender_Text_Validate(txtVchCashTender)
         tmptVchCashReturn = txtVchCashReturn.Text
         tmptVchCashTender = Me.txtVchCashTender.TextBox1.Text
         Me.Close()
@@ -41,10 +42,12 @@ Public Class frmVchTendered
 
     Private Sub txtVchCashTender_Text_Validate(ByVal sender As Object) Handles txtVchCashTender.Text_Validate
         If Len(Me.txtVchCashTender.TextBox1.Text) = 0 Then Me.txtVchCashTender.TextBox1.Text = "0.00"
-        ' Blank text becomes 0.00 first. Only a positive amount updates the change, so for example
-        ' 500 - 420 shows 80.00.
+        ' Blank text becomes 0.00 first. A positive amount gives the change, otherwise the change
+        ' is 0.00, so for example 500 - 420 shows 80.00.
         If Me.txtVchCashTender.TextBox1.Text > 0 Then
             txtVchCashReturn.Text = KPCurrencyFormat(Me.txtVchCashTender.TextBox1.Text - Me.tmpVchcashAmt, 2)
+        Else
+            txtVchCashReturn.Text = KPCurrencyFormat(0, 2)
         End If
     End Sub
 

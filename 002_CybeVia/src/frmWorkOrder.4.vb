@@ -272,7 +272,8 @@ Partial Public Class FrmWorkOrder
             m = C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ProcessName).Value, 206, 0)
             ' These texts must match the entries put in txtGridArea exactly: "In-house" gives 1,
             ' "OS.Job Work" gives 2 and "Open Area" gives 3. The number is stored in
-            ' VchItemRef.V5. Any other text leaves mWorkArea unset.
+            ' VchItemRef.V5. Any other text leaves V5 as it is stored.
+            mWorkArea = "V5"
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WorkArea).Value = "In-house" Then
                 mWorkArea = 1
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WorkArea).Value = "OS.Job Work" Then
@@ -281,7 +282,8 @@ Partial Public Class FrmWorkOrder
                 mWorkArea = 3
             End If
             ' The mode text maps to V6: "Output Goods" gives 1, "Input Goods" 2, "Issued" 3 and
-            ' "Received" 4. Any other text leaves k unset.
+            ' "Received" 4. Any other text leaves V6 as it is stored.
+            k = "V6"
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ModeType).Value = "Output Goods" Then
                 k = 1
             ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ModeType).Value = "Input Goods" Then

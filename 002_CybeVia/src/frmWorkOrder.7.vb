@@ -120,6 +120,7 @@ Partial Public Class FrmWorkOrder
             GetMismatchWarning = True
             frmMsgOk.Dispose()
         End If
+        tmpRec.Close()
     End Function
 
 

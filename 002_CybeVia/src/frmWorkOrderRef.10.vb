@@ -46,13 +46,18 @@ Partial Public Class frmWorkOrderRef
 
             ' Stays on the row and moves to the next visible column. It moves to column 0 of the
             ' next row when no later column is visible (J equals the current column) or the
-            ' current column is 75. J above 75 always stays on the row.
+            ' current column is 75. J above 75 always stays on the row. On the last row, focus
+            ' goes to Save instead of a next row.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> J And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or J > 75 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 KpGridW1.Focus()
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                KpGridW1.Focus()
+                If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
+                Else
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    KpGridW1.Focus()
+                End If
             End If
             txtNumber.Visible = False
 

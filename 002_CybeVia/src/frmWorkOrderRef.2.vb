@@ -97,11 +97,13 @@ Partial Public Class frmWorkOrderRef
                     ' No, or 27 (the Escape key code), abandons the save with the form still open
                     ' and cmdSave still enabled.
                     If CompInfo.YesNoClick = 0 Or CompInfo.YesNoClick = 27 Then                    'No
+                        rsTrackingNumber.Close()
                         Exit Sub
                     End If
                     rsTrackingNumber.MoveNext()
                 End While
             End If
+            rsTrackingNumber.Close()
         End If
 
         ' Disabled before inserting so a repeated click returns at the first check instead of

@@ -115,6 +115,7 @@ Partial Public Class frmWorkOrderRef
         Loop
         ' RecalculateGrid runs only after every record has been written to the grid.
         RSSTAX.Close()
+        If RSSTAXTMP.State = 1 Then RSSTAXTMP.Close()
         RecalculateGrid()
     End Sub
 

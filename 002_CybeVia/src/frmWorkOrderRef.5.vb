@@ -111,6 +111,7 @@ Partial Public Class frmWorkOrderRef
 
         Exit Sub
 ErrHandler:
+        Throw Err.GetException()
     End Sub
 
 

@@ -257,6 +257,7 @@ Partial Public Class frmWorkOrderRef
         Else
             LoadGridBinModify()
         End If
+        RsSearch.Close()
 
         txtItemRow.ListBox1.Items.Clear()
         Dim i As Integer

@@ -35,9 +35,9 @@ Partial Public Class frmWorkOrderRef
                 Exit Sub
             End If
         End If
-        ' This test does not look at the key, so any key in a column past 1 opens the reference
-        ' list while cell 1 of the row is empty. It then exits without setting e.Handled.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex > 1 And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
+        ' Enter in a column past 1 opens the reference list while cell 1 of the row is empty.
+        ' It then exits without setting e.Handled.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex > 1 And e.KeyCode = Keys.Enter And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
             Call LoadMIRECRef(RefList, ItemMasterCode)
             txtRefList.Text = ""
             txtRefList.SelectionStart = 1
@@ -104,12 +104,9 @@ Partial Public Class frmWorkOrderRef
                 txtParaPredifine.Focus()
                 txtParaPredifine.TextBox1.SelectionStart = 1
                 ' The space-then-backspace pair is queued to the focused control, so its text
-                ' changes and ends up empty again. For Param1 this is only sent when the list
-                ' already has items.
-                If txtParaPredifine.ListBox1.Items.Count > 0 Then
-                    SendKeys.Send(" ")
-                    SendKeys.Send("{backspace}")
-                End If
+                ' changes and ends up empty again.
+                SendKeys.Send(" ")
+                SendKeys.Send("{backspace}")
                 System.Windows.Forms.Application.DoEvents()
                 Exit Sub
             End If
@@ -370,11 +367,11 @@ Partial Public Class frmWorkOrderRef
                 KpGridW1.Focus()
                 Exit Sub
             End If
-            ' And binds tighter than Or. The cell moves right when a later visible column exists
-            ' and the current column is not 75, or when that next column is past 75. For example,
+            ' The cell moves right when a later visible column exists and either the current
+            ' column is not 75 or that next column is past 75. For example,
             ' from column 10 with next column 12 it moves to 12. From column 75 with next column
             ' 76 it still moves, because 76 > 75. Otherwise it wraps to the next row.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpObjColCnt2 And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpObjColCnt2 > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpObjColCnt2 And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpObjColCnt2 > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
             Else
                 ' A row must exist below the current one, or indexing CurrentRow.Index + 1 fails.

@@ -358,7 +358,7 @@ Partial Public Class frmWorkOrderRef
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(j)
                 KpGridW1.Focus()
             Else
-                If KpGridW1.Grid.CurrentCell.ColumnIndex = Col And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex = Col And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 And KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                 End If

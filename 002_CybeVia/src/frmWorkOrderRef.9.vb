@@ -45,53 +45,54 @@ Partial Public Class frmWorkOrderRef
         ' Several of these tests can match at once. With Vchtype 11 and MIRecType 16 the value is
         ' 16, with Vchtype 4 and MIRecType 17 it is 17, and with any other nonzero MIRecType on
         ' Vchtype 4 or 11 it is 3.
+        Dim tmpRecType As Object = RecTypeID
         If RecTypeID = 1 Or RecTypeID = 2 Or RecTypeID = 16 Or RecTypeID = 17 Then
-            pData.Add(New Galaxy("RecType", RecTypeID))
+            tmpRecType = RecTypeID
         End If
         If Vchtype = 12 Or Vchtype = 13 Then
-            pData.Add(New Galaxy("RecType", 4))
+            tmpRecType = 4
         End If
         If Vchtype = 4 And MIRecType = 0 Then
-            pData.Add(New Galaxy("RecType", 7))
+            tmpRecType = 7
         End If
         If Vchtype = 11 And MIRecType = 0 Then
-            pData.Add(New Galaxy("RecType", 6))
+            tmpRecType = 6
         End If
         If Vchtype = 11 And MIRecType = 16 Then
-            pData.Add(New Galaxy("RecType", 16))
+            tmpRecType = 16
         Else
             If Vchtype = 4 And MIRecType = 17 Then
-                pData.Add(New Galaxy("RecType", 17))
+                tmpRecType = 17
             Else
                 If (Vchtype = 4 Or Vchtype = 11) And MIRecType <> 0 Then
-                    pData.Add(New Galaxy("RecType", 3))
+                    tmpRecType = 3
                 End If
             End If
         End If
 
         If Vchtype = 9 Or Vchtype = 2 Then
-            pData.Add(New Galaxy("RecType", 1))
+            tmpRecType = 1
         End If
         If Vchtype = 32 Then
-            pData.Add(New Galaxy("RecType", 15))
+            tmpRecType = 15
         End If
 
         If Vchtype = 31 And MIRecType = 22 Then
-            pData.Add(New Galaxy("RecType", 10))
+            tmpRecType = 10
         End If
 
         If Vchtype = 31 And MIRecType = 23 Then
-            pData.Add(New Galaxy("RecType", 15))
+            tmpRecType = 15
         End If
 
         If Vchtype = 31 And MIRecType = 24 Then
-            pData.Add(New Galaxy("RecType", 22))
+            tmpRecType = 22
         End If
 
         pData.Add(New Galaxy("VchType", Vchtype))
         pData.Add(New Galaxy("PartyCode", PartyCode))
         pData.Add(New Galaxy("ItemCode", ItemMasterCode))
-        pData.Add(New Galaxy("RecType", RecTypeID))
+        pData.Add(New Galaxy("RecType", tmpRecType))
         pData.Add(New Galaxy("AdjRecType", RectypeAdjustID)) ' Adjusted recType
 
         pData.Add(New Galaxy("MCCode", MCCode))

@@ -154,7 +154,7 @@ Public Class frmWorker
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         Else
-            If ConfUserControl.MasterDetails.Worker_Add = False Then
+            If ConfUserControl.MasterDetails.Worker_Add = False And ModMasterCode = 0 Then
                 cmdSave.Enabled = False
                 KpBackScreen1.lbl_Short3.Visible = False
             End If
@@ -491,6 +491,7 @@ Public Class frmWorker
             If pRs.RecordCount > 0 Then
                 txtName.TextBox1.Text = pRs("Name").Value
             End If
+            pRs.Close()
         End If
     End Sub
 End Class

@@ -143,12 +143,11 @@ Public Class frmWorkerGroup
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Editing needs Modify; Add is checked in every other case, so an existing group also
-        ' loses Save when Add is denied.
+        ' Editing needs Modify; Add is checked only for a new group.
         If ConfUserControl.MasterDetails.WorkerGroup_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.WorkerGroup_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.WorkerGroup_Add = False And ModMasterCode <= 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If
@@ -184,8 +183,8 @@ Public Class frmWorkerGroup
         frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        ' Only 0 keeps the form open; any other answer, including 27, closes it.
-        If YesNoClick = 0 Then
+        ' 0 or 27 keeps the form open; any other answer closes it.
+        If YesNoClick = 0 Or YesNoClick = 27 Then
         Else
             Me.Close()
         End If

@@ -42,6 +42,7 @@ Public Class frmWorkorderBomParam
     Public GridNo As Integer
     Public ItemName, ProcessName, MCName, BINName As String
     Dim ConfigParam As udtInvParameterSetting
+    Dim InsertGridFailed As Boolean
     ''' <summary>
     ''' Grid column indices. Param1-Param5 must stay contiguous, because the handlers compute
     ''' ColumnIndex - GrdTag_Param1.
@@ -328,6 +329,10 @@ Public Class frmWorkorderBomParam
         ' Enabled first, cannot start a second save.
         cmdSave.Enabled = False
         InsertGridChanges()
+        If InsertGridFailed Then
+            cmdSave.Enabled = True
+            Exit Sub
+        End If
         YesNoClick = 0
         frmMsgYesNo.MsgImg.Image = My.Resources.save
         frmMsgYesNo.lblTitle.Text = "Records Changed ?"
@@ -379,6 +384,8 @@ Public Class frmWorkorderBomParam
 
         rs1 = C_EQ.RunTmpSqlQueryExecute(tmpQry, 1)
         If rs1.RecordCount = 0 Then
+            rs1.Close()
+            rsVch.Close()
             Exit Sub
         End If
         While Not rs1.EOF
@@ -411,8 +418,11 @@ Public Class frmWorkorderBomParam
                 C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemParameterDetails VALUES ('" & FormID & "', " & ModVchcode & "," & 30 & ",0,0,'',#" & Format(rsVch.Fields("VchDate").Value, "dd-MMM-yyyy") & "#,#" & Format(rsVch.Fields("Dated").Value, "dd-MMM-yyyy") & "# ,  " & rsVch.Fields("ItemCode").Value & " ," & rsVch.Fields("MasterCode1").Value & "," & rsVch.Fields("MasterCode2").Value & "," & rsVch.Fields("BinCode").Value & "," & tmpRow & " , " & tmpP1 & ", " & CDbl(tmpMainQtyConverted) & ", " & 0 & ", " & CDbl(tmpAlt) & " , " & 0 & " , " & CDbl(tmpSub) & ", " & 0 & " , " & 0 & ", " & 0 & ", " & 0 & ", " & 0 & ", '' , '" & SqlText(rs1.Fields("P1").Value) & "', '" & SqlText(rs1.Fields("P2").Value) & "', '" & SqlText(rs1.Fields("P3").Value) & "', '" & SqlText(rs1.Fields("P4").Value) & "', '" & SqlText(rs1.Fields("P5").Value) & "', " & 0 & " , " & 0 & " , " & 0 & " , " & 0 & " , '', 0, '" & SqlText(rs1.Fields("TrackingID").Value) & "', 0 , " & 0 & ", 0, " & 0 & " , " & 0 & " , " & 0 & " , " &
                         "#" & Format(rsVch.Fields("ExpDated").Value, "dd-MMM-yyyy") & "# , #" & Format(rsVch.Fields("MfgDated").Value, "dd-MMM-yyyy") & "# , '', " & rsVch.Fields("ProcessCode").Value & "," & rsVch.Fields("WorkingArea").Value & "," & rsVch.Fields("ModeType").Value & "," & rsVch.Fields("MasterCode1").Value & "," & rsVch.Fields("BinCode").Value & ",'" & SqlText(rs1.Fields("TrackingID").Value) & "'," & tmpNepaliDate & "," & tmpNepaliFYear & ",'') ", 1)
             End If
+            rs.Close()
             rs1.MoveNext()
         End While
+        rs1.Close()
+        rsVch.Close()
         ' Rows are read in SrNo order, so tmpP1 ends as the highest SrNo copied. Details above it
         ' are removed. Example: if the source has SrNo 1-3 and the voucher held 1-5, rows 4 and 5
         ' are deleted. When the source is empty, the Exit Sub above returns before this, and
@@ -423,11 +433,12 @@ Public Class frmWorkorderBomParam
     ''' <summary>
     ''' Replaces this grid's saved split. All rows for FormID, GridSrNo and Mastercode are deleted
     ''' first, then every grid row with a non-zero quantity is inserted again. An error anywhere
-    ''' jumps to InsertGridErr, which returns without a message; whatever was deleted or inserted by
-    ''' then stays.
+    ''' jumps to InsertGridErr, which shows the error and flags the save as failed; whatever was
+    ''' deleted or inserted by then stays.
     ''' </summary>
     Private Sub InsertGridChanges()
         On Error GoTo InsertGridErr:
+        InsertGridFailed = False
         Dim rs As New ADODB.Recordset
         Dim SrNo As Integer
         SrNo = 1
@@ -503,7 +514,13 @@ Public Class frmWorkorderBomParam
         Exit Sub
 
 InsertGridErr:
+        InsertGridFailed = True
+        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+        frmMsgOk.lblTitle.Text = "Save Failed !"
+        frmMsgOk.lblMsg.Text = Err.Description
         On Error GoTo 0
+        frmMsgOk.ShowDialog(Me)
+        frmMsgOk.Dispose()
     End Sub
     Private Sub GridColumnSetting()
         Dim GridFontSize As Single = 9
@@ -543,6 +560,7 @@ InsertGridErr:
             End If
             rs.MoveNext()
         End While
+        rs.Close()
         If FontType = "BOLD" Then
             KpGridW1.Grid.Font = New Font("Tahoma", GridFontSize, FontStyle.Bold)
             KpGridW1.Grid.Font = New Font("Tahoma", GridFontSize, FontStyle.Bold)
@@ -867,17 +885,19 @@ InsertGridErr:
                 Else
 
                     ' At the last column, a matching total sends focus to Save when the next row's
-                    ' Param1 is empty. Otherwise the caret moves to the next row's Param1. This
-                    ' reads row index + 1, so that row must exist.
+                    ' Param1 is empty or there is no next row. Otherwise the caret moves to the next
+                    ' row's Param1; on the last row it stays where it is.
                     If lblMainQty.Text = MainQty Then
-                        If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1).Value = Nothing Then
+                        If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 OrElse KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1).Value = Nothing Then
                             cmdSave.Focus()
                         Else
                             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
                         End If
                         Exit Sub
                     Else
-                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                        If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                        End If
                     End If
 
                 End If
@@ -1265,8 +1285,10 @@ InsertGridErr:
                     Exit Sub
                 Else
                     ' At the row end with totals not matching, the caret moves to the next row's
-                    ' Param1. This reads row index + 1, so that row must exist.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    ' Param1. On the last row the caret stays where it is.
+                    If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    End If
                     KpGridW1.Focus()
                 End If
 

@@ -396,7 +396,7 @@ Partial Public Class frmVchItemAdjRef
                 cri = cri & ", (select sum(Amount) from vchitemRef as v  where v.RefCode=vchitemRef.RefCode) as ParAmt "
                 cri = cri & ",Para1,Para2,Para3,Para4,Para5  from vchitemRef where  method=1 and  vchcode <> " & Vchcode & " "
                 cri = cri & "   and ItemCode =  " & Master_Code & " and Refcode not in (" & strv24 & ") and  rectype = " & RectypeID & ""
-                cri = cri & "  group by Refno,ItemCode,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,t1,dated,ItemSrno ) as v "
+                cri = cri & "  group by Refno,ItemCode,Srno,Para1,Para2,Para3,Para4,Para5,Refcode,t1,DueDate,ItemSrno ) as v "
 
             ElseIf RectypeID = 5 Or RectypeID = 2 Then
                 If GlobalConstant.ConfInventoryVij.udtInvSaleOrderDet.SaleOrderPartyList = 0 Then

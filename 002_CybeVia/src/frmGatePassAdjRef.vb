@@ -425,7 +425,7 @@ ErrHand:
 
         ''=== Erase Single Column
         For Each lm In FinishGoodsList.Items
-            If Mid(UCase(lm.Text), 1, Len(txtRefFinishGoods.Text)) = UCase(txtRefFinishGoods.Text) Then
+            If Mid(UCase(lm.Text), 1, Math.Max(Len(txtRefFinishGoods.Text) - 1, 0)) = UCase(Mid(txtRefFinishGoods.Text, 1, Math.Max(Len(txtRefFinishGoods.Text) - 1, 0))) Then
                 FinishGoodsList.Items(lm.Index).Selected = True
                 FinishGoodsList.Items(lm.Index).EnsureVisible()
                 FinishGoodsList.Focus()

@@ -193,7 +193,7 @@ Partial Public Class frmVchItemAdjRef
         ' With the caret at the start, the typed key replaces the whole search text.
         If Me.txtRefFinishGoods.SelectionStart = 0 Then txtRefFinishGoods.Text = ""
         ' KeyPress fires before the character reaches Text, so the prefix to match is Text plus
-        ' KeyChar. On backspace the match uses Text as it stands, before the deletion is applied.
+        ' KeyChar. On backspace the match uses Text less its last character, as the deletion leaves it.
         If e.KeyChar <> vbBack Then
             For Each A In FinishGoodsList.Items
                 ' This is a case-insensitive prefix match. The first hit is selected and the list
@@ -210,7 +210,7 @@ Partial Public Class frmVchItemAdjRef
             Next A
         Else
             For Each A In FinishGoodsList.Items
-                If Mid(UCase(A.Text), 1, Len(txtRefFinishGoods.Text)) = UCase(txtRefFinishGoods.Text) Then
+                If Mid(UCase(A.Text), 1, Math.Max(Len(txtRefFinishGoods.Text) - 1, 0)) = UCase(Mid(txtRefFinishGoods.Text, 1, Math.Max(Len(txtRefFinishGoods.Text) - 1, 0))) Then
                     FinishGoodsList.Items(A.Index).Selected = True
                     FinishGoodsList.Items(A.Index).EnsureVisible()
                     FinishGoodsList.Focus()

@@ -151,14 +151,19 @@ Public Class frmAccountRefSaleman
         ' The selected tab is filled light blue with bold white text. Other tabs get black text on
         ' the default background.
         If Convert.ToBoolean((e.State And DrawItemState.Selected)) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(153, 180, 209)), r)
+            Using fillBrush2 As New SolidBrush(Color.FromArgb(153, 180, 209))
+                e.Graphics.FillRectangle(fillBrush2, r)
+            End Using
             Dim f As New Font(Me.TabControl1.Font.Name, Me.TabControl1.Font.Size, FontStyle.Bold)
             e.Graphics.DrawString(tp.Text, f, TextBrush, r, sf)
+            f.Dispose()
         Else
             e.Graphics.DrawString(tp.Text, e.Font, FillBrush, r, sf)
         End If
         FillBrush.Dispose()
         ActiveBrush.Dispose()
+        TextBrush.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub txtSpcSalesman2_Text_Change(sender As Object, e As System.EventArgs) Handles txtSpcSalesman2.Text_Change

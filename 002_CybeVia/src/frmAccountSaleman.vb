@@ -400,14 +400,19 @@ Public Class frmAccountSaleman
         sf.LineAlignment = StringAlignment.Center
 
         If Convert.ToBoolean(e.State And DrawItemState.Selected) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(153, 180, 209)), r)
+            Using fillBrush As New SolidBrush(Color.FromArgb(153, 180, 209))
+                e.Graphics.FillRectangle(fillBrush, r)
+            End Using
             Dim newFont As New Font(TabControl1.Font.Name, TabControl1.Font.Size, FontStyle.Bold)
             e.Graphics.DrawString(currentTab.Text, newFont, foreColorBrush, r, sf)
+            newFont.Dispose()
         Else
             e.Graphics.DrawString(currentTab.Text, e.Font, normalBrush, r, sf)
         End If
         normalBrush.Dispose()
         selectedBrush.Dispose()
+        foreColorBrush.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>

@@ -767,14 +767,19 @@ Public Class frmVchItemSalesMan
         ' The selected tab is drawn bold in white on a filled rectangle. Other tabs get plain
         ' black text on the default background.
         If Convert.ToBoolean(e.State And DrawItemState.Selected) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(153, 180, 209)), _TabRect)
+            Using fillBrush As New SolidBrush(Color.FromArgb(153, 180, 209))
+                e.Graphics.FillRectangle(fillBrush, _TabRect)
+            End Using
             Dim f1 As New Font(TabControl1.Font.Name, TabControl1.Font.Size, FontStyle.Bold)
             e.Graphics.DrawString(_TabPage.Text, f1, w, _TabRect, tf)
+            f1.Dispose()
         Else
             e.Graphics.DrawString(_TabPage.Text, e.Font, b, _TabRect, tf)
         End If
         b.Dispose()
         r.Dispose()
+        w.Dispose()
+        tf.Dispose()
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged

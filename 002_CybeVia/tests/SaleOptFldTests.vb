@@ -63,4 +63,73 @@ Public Class SaleOptFldTests
             End Try
         End Using
     End Sub
+
+    ' The optional field screen of a series with two text fields and one list field (Sale_OF1), its values as the sale
+    ' leaves them; the test's own steps run on it, and the series gets its setup back.
+    Private Sub OnOptionalFieldScreen(Steps As Action(Of CybeVia.frmVchOptFld))
+        TestCompany.Open()
+        Dim Code As Long = CLng(TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SALE' And Name = 'Main'").Fields("Code").Value)
+        Dim Saved As New ConfigurationInfo.udtVoucherSeriesConfig With {.OptFld = 3}
+        Saved.udtMasterOptionalFld = {New ConfigurationInfo.udtVchOptFldRow With {.SrNo = 1, .Caption = "Lorry No", .Type = 1},
+                                      New ConfigurationInfo.udtVchOptFldRow With {.SrNo = 2, .Caption = "Driver", .Type = 1},
+                                      New ConfigurationInfo.udtVchOptFldRow With {.SrNo = 3, .Caption = "Gate", .Type = 1, .MaintainDatabase = True, .MasterTypecode = 1001}}
+        GlobalConstant.C_Config.SaveSeriesAddOptFld(Code, Saved)
+        MasterStuctures.OFld_Vch = New String(20) {}
+        MasterStuctures.OFld_Vch(0) = "GJ01"
+        Try
+            Using F As New CybeVia.frmVchOptFld With {.tmpSeriescode = Code, .tmpVchtype = 9, .tmpVchDate = "10-04-2024"}
+                FormKeys.Show(F)
+                Steps(F)
+            End Using
+        Finally
+            TestCompany.Exec("Update Master1 Set V14 = 0 Where Code = " & Code)
+            TestCompany.Exec("Delete From GridSetting Where GridID = 'VchOptFld' And MasterCode = " & Code)
+        End Try
+    End Sub
+
+    ' F4 in the second text field puts the value picked from the list into that field; the first keeps its own.
+    <Fact>
+    Public Sub F4InSecondOptionalField_FillsThatField()
+        OnOptionalFieldScreen(
+            Sub(F)
+                F.OT2.TextBox1.Focus()
+                FormKeys.WaitFor(Function() F.OT2.TextBox1.Focused, "the second field focused")
+                Using T As New Timer With {.Interval = 50}
+                    AddHandler T.Tick, Sub()
+                                           For Each L As CybeVia.frmF4List In Application.OpenForms.OfType(Of CybeVia.frmF4List)().Where(Function(o) o.Modal).ToList()
+                                               GlobalConstant.Master_AltM = "Ramesh" : L.Close()
+                                           Next
+                                       End Sub
+                    T.Start()
+                    F.GetType().GetMethod("OT1_Text_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F.OT2.TextBox1, New KeyEventArgs(Keys.F4)})
+                End Using
+                Assert.Equal({"GJ01", "Ramesh"}, {F.OT1.TextBox1.Text, F.OT2.TextBox1.Text})
+            End Sub)
+    End Sub
+
+    ' Alt+M on a list field opens its entry of that field's own list for modifying, and the modify screen saves it
+    ' under that list.
+    <Fact>
+    Public Sub AltMOnOptionalListField_OpensItsEntry()
+        OnOptionalFieldScreen(
+            Sub(F)
+                Dim Gate As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "North Gate"}, 1001)
+                F.LM3.TextBox1.Text = "North Gate"
+                F.LM3.TextBox1.Focus()
+                FormKeys.WaitFor(Function() F.LM3.TextBox1.Focused, "the list field focused")
+                Dim Opened As Long = -1, OpenedType As Long = -1
+                Using T As New Timer With {.Interval = 50}
+                    AddHandler T.Tick, Sub()
+                                           For Each M As CybeVia.frmF3DefaultMaster In Application.OpenForms.OfType(Of CybeVia.frmF3DefaultMaster)().Where(Function(o) o.Modal).ToList()
+                                               Opened = M.ModMasterCode : OpenedType = M.CreateF3MasterCode
+                                               ' Closed as its Esc closes it, with the blank-name check of the box it leaves off.
+                                               CybeVia.CompInfo.bValidateTextBox = False : M.Close() : CybeVia.CompInfo.bValidateTextBox = True
+                                           Next
+                                       End Sub
+                    T.Start()
+                    F.Text_KeyDown(F.LM3.TextBox1, New KeyEventArgs(Keys.Alt Or Keys.M))
+                End Using
+                Assert.Equal({Gate, 1001L}, {Opened, OpenedType})
+            End Sub)
+    End Sub
 End Class

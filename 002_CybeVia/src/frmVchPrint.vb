@@ -322,8 +322,8 @@ Partial Public Class frmVchPrint
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        C_CI.SetPrintFormatCode(C_MS.MasterName2Code(txtFormat.TextBox1.Text, 105, 9), txtPrintTitleNo.TextBox1.Text)
-        PrintDesign.CreatePdfSinglePage_ForChecking(C_MS.MasterName2Code(txtFormat.TextBox1.Text, 105, 9), VchCode, txtChecking.Text)
+        C_CI.SetPrintFormatCode(C_MS.MasterName2Code(txtFormat.TextBox1.Text, FormatMasterType(), 9), txtPrintTitleNo.TextBox1.Text)
+        PrintDesign.CreatePdfSinglePage_ForChecking(C_MS.MasterName2Code(txtFormat.TextBox1.Text, FormatMasterType(), 9), VchCode, txtChecking.Text)
         Me.Close()
 
 

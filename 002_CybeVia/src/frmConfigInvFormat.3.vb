@@ -219,6 +219,7 @@ Partial Public Class frmConfigInvFormat
         Dim All_lblName_Position(4) As String
         For j = 0 To (ListBox2.Items.Count - 1)
             BOTTOM_POSTION = DEFAULT_BOTTOM
+            TOP_POSTION = 5000
             For ii = 0 To (ListBox1.Items.Count - 1)
 
                 All_Txt_Position = Split(ListBox2.Items(j).ToString(), "-")
@@ -226,14 +227,14 @@ Partial Public Class frmConfigInvFormat
 
                 LEFT_POSTION = CInt(All_Txt_Position(0))
 
-                ' Val reads only the leading number of an "a-b-c-d" or "y-x1-x2" entry.
-                If TOP_POSTION > (Val(ListBox2.Items(j).ToString)) Then
+                ' Val reads only the leading number of a "y-x1-x2" entry.
+                If TOP_POSTION > Val(All_Txt_Position(1)) Then
 
                     TOP_POSTION = (Val(ListBox1.Items(ii).ToString))
                 End If
 
 
-                If TOP_POSTION <> (Val(ListBox1.Items(ii).ToString)) And BOTTOM_POSTION = DEFAULT_BOTTOM And All_Txt_Position(0) > All_lblName_Position(1) Then
+                If TOP_POSTION <> (Val(ListBox1.Items(ii).ToString)) And BOTTOM_POSTION = DEFAULT_BOTTOM And Val(All_Txt_Position(0)) > Val(All_lblName_Position(1)) Then
 
                     BOTTOM_POSTION = (Val(ListBox1.Items(ii).ToString))
                 End If

@@ -200,14 +200,15 @@ Partial Public Class frmConfigInvRegFormat
             ' A vertical line keeps DEFAULT_BOTTOM when no horizontal line qualifies as its
             ' bottom.
             BOTTOM_POSTION = DEFAULT_BOTTOM
+            TOP_POSTION = 5000
             For j = 0 To ListBox1.Items.Count - 1
                 ' ListBox2 entries are "x-top-x-bottom" and ListBox1 entries are "y-x1-x2".
                 ListString = Split(ListBox2.Items(i).ToString, "-")
                 TopBottom = Split(ListBox1.Items(j).ToString, "-")
                 LEFT_POSTION = ListString(0)
 
-                If TOP_POSTION > Val(ListBox2.Items(i).ToString) Then TOP_POSTION = Val(ListBox1.Items(j).ToString)
-                If TOP_POSTION <> Val(ListBox1.Items(j).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And ListString(0) > TopBottom(1) Then BOTTOM_POSTION = Val(ListBox1.Items(j).ToString)
+                If TOP_POSTION > Val(ListString(1)) Then TOP_POSTION = Val(ListBox1.Items(j).ToString)
+                If TOP_POSTION <> Val(ListBox1.Items(j).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And Val(ListString(0)) > Val(TopBottom(1)) Then BOTTOM_POSTION = Val(ListBox1.Items(j).ToString)
 
             Next
             PR_AllVERTICLE_LINE(pen, gfx, LEFT_POSTION, TOP_POSTION, LEFT_POSTION, BOTTOM_POSTION)

@@ -60,68 +60,67 @@ Partial Public Class frmVchQC_Parameter
         ' Totals are always shown with 2 decimals, whatever decimals the row cells use.
         lblMain1.Text = KPCurrencyFormat(TotValueMm, 2)
         lblMain1.Top = 310
-        ' Labels line up with the column's cell in row 0. GetCellDisplayRectangle returns an empty
-        ' rectangle when that cell is not displayed, which leaves the label at the grid's left
-        ' edge with zero width.
-        lblMain1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainQty, 0, False).Left + KpGridW1.Left
-        lblMain1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainQty, 0, False).Width
+        ' Labels line up with the column's display rectangle. It is empty when the column is not
+        ' displayed, which leaves the label at the grid's left edge with zero width.
+        lblMain1.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainQty, False).Left + KpGridW1.Left
+        lblMain1.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainQty, False).Width
         lblMain2.Text = KPCurrencyFormat(TotValueMs, 2)
         lblMain2.Top = 310
-        lblMain2.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainShort, 0, False).Left + KpGridW1.Left
-        lblMain2.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainShort, 0, False).Width
+        lblMain2.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainShort, False).Left + KpGridW1.Left
+        lblMain2.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainShort, False).Width
         lblMain3.Text = KPCurrencyFormat(TotValueMr, 2)
         lblMain3.Top = 310
-        lblMain3.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainRejected, 0, False).Left + KpGridW1.Left
-        lblMain3.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainRejected, 0, False).Width
+        lblMain3.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainRejected, False).Left + KpGridW1.Left
+        lblMain3.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainRejected, False).Width
         lblMain4.Text = KPCurrencyFormat(TotValueMa, 2)
         lblMain4.Top = 310
-        lblMain4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainAccepted, 0, False).Left + KpGridW1.Left
-        lblMain4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_MainAccepted, 0, False).Width
+        lblMain4.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainAccepted, False).Left + KpGridW1.Left
+        lblMain4.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_MainAccepted, False).Width
         ' Alternate and sub total labels are only made visible here and are never hidden, so they
         ' stay hidden unless the unit is enabled.
         If ConfInventoryVij.AltUnit = True Then
             lblAlt1.Text = KPCurrencyFormat(TotValueAm, 2)
             lblAlt1.Top = 310
-            lblAlt1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltQty, 0, False).Left + KpGridW1.Left
-            lblAlt1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltQty, 0, False).Width
+            lblAlt1.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltQty, False).Left + KpGridW1.Left
+            lblAlt1.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltQty, False).Width
             lblAlt1.Visible = True
             lblAlt2.Text = KPCurrencyFormat(TotValueAs, 2)
             lblAlt2.Top = 310
-            lblAlt2.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltShort, 0, False).Left + KpGridW1.Left
-            lblAlt2.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltShort, 0, False).Width
+            lblAlt2.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltShort, False).Left + KpGridW1.Left
+            lblAlt2.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltShort, False).Width
             lblAlt2.Visible = True
             lblAlt3.Text = KPCurrencyFormat(TotValueAr, 2)
             lblAlt3.Top = 310
-            lblAlt3.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltRejected, 0, False).Left + KpGridW1.Left
-            lblAlt3.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltRejected, 0, False).Width
+            lblAlt3.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltRejected, False).Left + KpGridW1.Left
+            lblAlt3.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltRejected, False).Width
             lblAlt3.Visible = True
             lblAlt4.Text = KPCurrencyFormat(TotValueAa, 2)
             lblAlt4.Top = 310
-            lblAlt4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltAccepted, 0, False).Left + KpGridW1.Left
-            lblAlt4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_AltAccepted, 0, False).Width
+            lblAlt4.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltAccepted, False).Left + KpGridW1.Left
+            lblAlt4.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_AltAccepted, False).Width
             lblAlt4.Visible = True
 
         End If
         If ConfInventoryVij.SubUnit = True Then
             lblSub1.Text = KPCurrencyFormat(TotValueSm, 2)
             lblSub1.Top = 310
-            lblSub1.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, 0, False).Left + KpGridW1.Left
-            lblSub1.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubQty, 0, False).Width
+            lblSub1.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubQty, False).Left + KpGridW1.Left
+            lblSub1.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubQty, False).Width
             lblSub1.Visible = True
             lblSub2.Text = KPCurrencyFormat(TotValueSs, 2)
             lblSub2.Top = 310
-            lblSub2.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubShort, 0, False).Left + KpGridW1.Left
-            lblSub2.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubShort, 0, False).Width
+            lblSub2.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubShort, False).Left + KpGridW1.Left
+            lblSub2.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubShort, False).Width
             lblSub2.Visible = True
             lblSub3.Text = KPCurrencyFormat(TotValueSr, 2)
             lblSub3.Top = 310
-            lblSub3.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubRejected, 0, False).Left + KpGridW1.Left
-            lblSub3.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubRejected, 0, False).Width
+            lblSub3.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubRejected, False).Left + KpGridW1.Left
+            lblSub3.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubRejected, False).Width
             lblSub3.Visible = True
             lblSub4.Text = KPCurrencyFormat(TotValueSa, 2)
             lblSub4.Top = 310
-            lblSub4.Left = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubAccepted, 0, False).Left + KpGridW1.Left
-            lblSub4.Width = KpGridW1.Grid.GetCellDisplayRectangle(GrdTag_SubAccepted, 0, False).Width
+            lblSub4.Left = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubAccepted, False).Left + KpGridW1.Left
+            lblSub4.Width = KpGridW1.Grid.GetColumnDisplayRectangle(GrdTag_SubAccepted, False).Width
             lblSub4.Visible = True
 
         End If

@@ -24,6 +24,7 @@ Partial Public Class frmVchQC
                 lblLocation2.Text = rsFromVch_Pka.Fields("MatCentName").Value
 
             End If
+            rsFromVch_Pka.Close()
         End With
 
         Sprd_rw = 0
@@ -129,13 +130,14 @@ Partial Public Class frmVchQC
                     KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_DesAccept2).Value = rsFromVchSpec.Fields("DesAccMat2").Value
 
                 End If
-
+                rsFromVchSpec.Close()
             End With
             recalculate(Sprd_rw)
             Sprd_rw = Sprd_rw + 1
             rsFromVch.MoveNext()
 
         Loop
+        rsFromVch.Close()
         lblShortVch.Visible = False
         lblRejectVch.Visible = False
 
@@ -159,6 +161,7 @@ Partial Public Class frmVchQC
                 End If
                 rsFromVch.MoveNext()
             Loop
+            rsFromVch.Close()
         End With
 
         ' ------------ VchQCItem_parameter 
@@ -234,5 +237,6 @@ Partial Public Class frmVchQC
             Sprd_rw = Sprd_rw + 1
             Mydata.MoveNext()
         Loop
+        Mydata.Close()
     End Sub
 End Class

@@ -43,4 +43,33 @@ Public Class BatchVoucherTests
             Assert.Equal({"BT1 7.00", "BT2 8.00"}, Rows)
         Next
     End Sub
+
+    ' A purchase line of three units of a serial-numbered item: three serials typed, the last two the same, and the
+    ' serial screen saved with the cursor back on the first row. The save names the repeated serial and keeps nothing.
+    <Fact>
+    Public Sub SerialScreen_RepeatedSerialBelowTheCursor_IsRefused()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Serial Phone", .MCName = 201, .SerialNoWise = True}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Serial Phone'").Fields("Code").Value)
+        Dim Msgs As New List(Of String)
+        Using F As New CybeVia.frmVchSerialNoDetails With {.FormID = "SNDUP", .ItemGridSrno = 1, .ItemCode = Item, .MCCode = 201, .BINCode = GlobalConstant.C_MS.MasterMC2BinDefCode(201), .VchType = 2, .Dated = New Date(2024, 4, 2), .PartyCode = 1083, .MainQty = 3, .ItemOpnValue = 3},
+              T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgOk Then Msgs.Add(CType(Open, CybeVia.frmMsgOk).lblMsg.Text)
+                                       Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            F.Show()
+            For I As Integer = 0 To 2
+                F.KpGridW1.Grid.Rows(I).Cells(0).Value = {"SN-A1", "SN-B2", "SN-B2"}(I)
+            Next
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+            CybeVia.CompInfo.YesNoClick = 0
+            GetType(CybeVia.frmVchSerialNoDetails).GetMethod("cmdSave_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+        End Using
+        Assert.Equal({"Duplicate Serial No : 3."}, Msgs)
+        Assert.NotEqual(1, CInt(CybeVia.CompInfo.YesNoClick))
+    End Sub
 End Class

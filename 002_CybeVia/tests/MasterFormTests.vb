@@ -203,4 +203,26 @@ Public Class MasterFormTests
             Next
         End Using
     End Sub
+
+    ' A user who may modify workers and worker groups but not add them opens an existing worker and an existing group:
+    ' Save stays on for the permitted edit.
+    <Fact>
+    Public Sub WorkerAndWorkerGroupModify_ModifyRightWithoutAddRight_KeepsSave()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.MasterConfig.SetWorkerMaster(New GALRAZO.MasterConfig.udtMasterWorker With {.Name = "Modify Only Worker", .AliasName = "", .ParentWorker = 1447, .DefaultAccount = 1450})
+        Dim Worker As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("Modify Only Worker", 210, 0)
+        Dim Was = ConfUserControl.MasterDetails
+        Try
+            ConfUserControl.MasterDetails.Worker_Add = False : ConfUserControl.MasterDetails.Worker_Modify = True
+            ConfUserControl.MasterDetails.WorkerGroup_Add = False : ConfUserControl.MasterDetails.WorkerGroup_Modify = True
+            Using W As New frmWorker With {.ModMasterCode = Worker}, G As New frmWorkerGroup With {.ModMasterCode = 1447}
+                For Each F As Form In {W, G}
+                    F.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+                Next
+                Assert.Equal({True, True}, {W.cmdSave.Enabled, G.cmdSave.Enabled})
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+    End Sub
 End Class

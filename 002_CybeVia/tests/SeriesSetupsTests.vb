@@ -90,4 +90,32 @@ Public Class SeriesSetupsTests
         End Try
         Assert.Equal("Stock Transfer", Shown)
     End Sub
+
+    ' Series Configuration's Add with the name of a series the voucher type already has, or with no name, and Ok: no
+    ' second series of that name and no nameless series is kept.
+    <Fact>
+    Public Sub AddSeries_ExistingOrBlankName_IsNotSaved()
+        TestCompany.Open()
+        Dim Count As Func(Of String, Integer) = Function(Name) TestCompany.Rows("Select Code From Master1 Where MasterType = 21 And Alias = 'SLRT' And Name = '" & Name & "'").RecordCount
+        Dim Kept As Long = GlobalConstant.C_MS.MasterSeriesIDName2Code("SLRT-Main", 21)
+        Try
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.Close())
+                T.Start()
+                For Each Name As String In {"Main", ""}
+                    Using F As New CybeVia.frmVchSeries With {.SeriesTag = "SLRT", .MasterType = 3}
+                        F.Show()
+                        F.txtSeriesName.TextBox1.Text = Name
+                        GetType(CybeVia.frmVchSeries).GetMethod("cmdSave_Click_1", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                    End Using
+                Next
+            End Using
+            Assert.Equal({1, 0}, {Count("Main"), Count("")})
+        Finally
+            Dim Extra As String = "Select Code From Master1 Where MasterType = 21 And Alias = 'SLRT' And (Name = '' Or Name = 'Main') And Code <> " & Kept
+            For Each Table As String In {"GridSetting Where SeriesCode", "SeriesConfig Where Code", "SeriesConfig2 Where Code", "Master1 Where Code"}
+                TestCompany.Exec("Delete From " & Table & " In (" & Extra & ")")
+            Next
+        End Try
+    End Sub
 End Class

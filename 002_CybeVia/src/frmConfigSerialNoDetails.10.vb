@@ -103,7 +103,7 @@ Partial Public Class frmConfigSerialNoDetails
             ' equals the current column only when no later visible column exists. In that case the
             ' cursor goes to Save on the last row, or else to the first cell of the next row.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpCurrCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpCurrCol > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCurrCol)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 cmdSave.Focus()
@@ -205,7 +205,7 @@ Partial Public Class frmConfigSerialNoDetails
             Application.DoEvents()
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpCurrCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpCurrCol > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCurrCol)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 cmdSave.Focus()
@@ -312,7 +312,7 @@ Partial Public Class frmConfigSerialNoDetails
         ' With no supplier, the list stays open and the cursor stays on this cell.
         If ListSupplier.TextBox1.Text = "" Then Exit Sub
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpCurrCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpCurrCol > 85 Then
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCurrCol)
             KpGridW1.Focus()
         ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
             cmdSave.Focus()

@@ -171,9 +171,9 @@ Partial Public Class frmVchSerialNoDetails
                 ' every operand. Use AndAlso/OrElse or add parentheses only if that exact grouping
                 ' is kept.
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumnCursor And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColumnCursor > 85 Then
-                    ' When the search above found a visible column, tmpColumn holds the same index
-                    ' as tmpColumnCursor.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColumn)
+                    ' Move on to the visible column found by the search above, or stay on the
+                    ' starting column when none was found.
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColumnCursor)
                     KpGridW1.Focus()
                 ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
                     If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

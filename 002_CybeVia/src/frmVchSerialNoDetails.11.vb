@@ -101,7 +101,7 @@ Partial Public Class frmVchSerialNoDetails
             ' Otherwise the cursor moves to the first cell of the next row, or to Save on the last
             ' row.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> p1 And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or p1 > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(p1)
                 KpGridW1.Focus()
             Else
                 If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
@@ -195,7 +195,7 @@ Partial Public Class frmVchSerialNoDetails
             Exit Sub
         Else
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> p1 And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or p1 > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(p1)
                 KpGridW1.Focus()
             Else
                 If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

@@ -876,7 +876,7 @@ ErrorHandler:
                 End If
             Next i
             If KpGridW1.Grid.CurrentCell.ColumnIndex > 0 And KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColIndex)
                 KpGridW1.Focus()
             ElseIf (KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Or KpGridW1.Grid.CurrentCell.ColumnIndex = tmpColIndex) And (KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1) Then
                 cmdSave.Focus()
@@ -1004,7 +1004,7 @@ ErrorHandler:
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice3).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColIndex)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 cmdSave.Focus()
@@ -1149,7 +1149,7 @@ ErrorHandler:
                     ' it moves down to the next row, or to Save on the last row.
                     If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SalesRowColumnCursor = 1 Then
                         If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColIndex)
                             KpGridW1.Focus()
                         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
                             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
@@ -1295,7 +1295,7 @@ ErrorHandler:
             ' SalesRowColumnCursor is 1, otherwise down rows.
             If GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.SalesRowColumnCursor = 1 Then
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColIndex)
                     KpGridW1.Focus()
                 ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

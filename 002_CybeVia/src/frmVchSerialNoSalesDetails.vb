@@ -1152,8 +1152,12 @@ ErrorHandler:
                             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColIndex)
                             KpGridW1.Focus()
                         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                            KpGridW1.Focus()
+                            If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                                cmdSave.Focus()
+                            Else
+                                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                                KpGridW1.Focus()
+                            End If
                         End If
                     ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                         cmdSave.Focus()
@@ -1298,8 +1302,12 @@ ErrorHandler:
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpColIndex)
                     KpGridW1.Focus()
                 ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                    KpGridW1.Focus()
+                    If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                        cmdSave.Focus()
+                    Else
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                        KpGridW1.Focus()
+                    End If
                 End If
             Else
                 If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

@@ -86,11 +86,11 @@ Partial Public Class frmConfigSerialNoDetails
         End If
 
         Dim intFromRowIndex, intToRowIndex As Integer
-        ' Only rows up to the current cell are compared pairwise. The message shows the later
-        ' duplicate as a 1-based row number.
-        For intToRowIndex = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        ' Every filled row is compared pairwise. The message shows the later duplicate as a
+        ' 1-based row number.
+        For intToRowIndex = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(intToRowIndex).Cells(0).Value = Nothing Then Exit For
-            For intFromRowIndex = intToRowIndex + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For intFromRowIndex = intToRowIndex + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(intFromRowIndex).Cells(0).Value = Nothing Then Exit For
                 If KpGridW1.Grid.Rows(intFromRowIndex).Cells(0).Value = KpGridW1.Grid.Rows(intToRowIndex).Cells(0).Value Then
                     YesNoClick = 0 : frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -152,9 +152,11 @@ Partial Public Class frmConfigSerialNoDetails
             InsertCheckGridChanges = True
             If Not IsDBNull(Rs.Fields("ICode").Value) Then GlobalVariables.MsgBoxString = Rs.Fields("ICode").Value
         End If
+        Rs.Close()
         Exit Function
-' Any error lands here with the result still False, which reads as no clash.
+' Any error lands here and is raised again to the caller.
 Err_:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
 
 End Class

@@ -109,10 +109,10 @@ Partial Public Class frmConfigSerialNoDetails
         KpGridW1.Grid.Columns(GrdTag_Desc20).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         KpGridW1.Grid.Columns(GrdTag_Supplier).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
-        ' Rows follow the opening stock only below 30000; at 30000 and above just 100 rows are
+        ' Rows follow the opening stock up to 30000; above 30000 just 100 rows are
         ' made. CInt rounds half to even, so 2.5 gives 2 rows and 3.5 gives 4, and a negative
         ' stock makes the RowCount assignment throw.
-        If ItemOpnValue < 30000 Then
+        If ItemOpnValue <= 30000 Then
             KpGridW1.Grid.RowCount = CInt(ItemOpnValue)
         Else
             KpGridW1.Grid.RowCount = 100

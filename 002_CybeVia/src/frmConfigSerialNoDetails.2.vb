@@ -28,6 +28,7 @@ Partial Public Class frmConfigSerialNoDetails
         If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt = True) Then
 
             frmF3DefaultMaster.Master_F3New = True
+            Master_F3 = ""
             frmF3DefaultMaster.lblTitle.Text = "Serial Description Master - Add"
             ' Each of the twenty description lists maps to its own master code:
             ' SerialDescription_1 gives 152 and SerialDescription_20 gives 171. If no list type
@@ -94,6 +95,7 @@ Partial Public Class frmConfigSerialNoDetails
             End If
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
+            If Master_F3 = "" Then Exit Sub
 
             ' The list is replaced by the single value in Master_F3. That value is then cleared so
             ' a later call does not reuse it.

@@ -225,6 +225,7 @@ Partial Public Class frmConfigSerialNoDetails
             StayicInfoFile = Split(Me.tmpDesSetting(KpGridW1.Grid.CurrentCell.ColumnIndex - GrdTag_Desc1), "@@@@@")
             If StayicInfoFile(0) = 0 And StayicInfoFile(1) = True Then
                 frmF3DefaultMaster.Master_F3New = True
+                Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Serial Description Master - Add"
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Desc1 Then
                     ' Each description maps to its own master code, 151 plus the description
@@ -292,6 +293,7 @@ Partial Public Class frmConfigSerialNoDetails
 
                 frmF3DefaultMaster.ShowDialog(Me)
                 frmF3DefaultMaster.Dispose()
+                If Master_F3 = "" Then Exit Sub
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Master_F3
                 Master_F3 = ""
             Else

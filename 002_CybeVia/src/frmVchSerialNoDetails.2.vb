@@ -18,6 +18,7 @@ Partial Public Class frmVchSerialNoDetails
             ' e.g. SerialDescription_1 gives 152 and SerialDescription_20 gives 171. If no list
             ' type matches, the code set last time is kept.
             frmF3DefaultMaster.Master_F3New = True
+            GlobalConstant.Master_F3 = ""
             frmF3DefaultMaster.lblTitle.Text = "Serial Description Master - Add"
             If txtDescList.ListLoadType = ListLoadType.SerialDescription_1 Then frmF3DefaultMaster.CreateF3MasterCode = 152
             If txtDescList.ListLoadType = ListLoadType.SerialDescription_2 Then frmF3DefaultMaster.CreateF3MasterCode = 153
@@ -43,6 +44,7 @@ Partial Public Class frmVchSerialNoDetails
             frmF3DefaultMaster.ShowDialog(Me)
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             frmF3DefaultMaster.Dispose()
+            If GlobalConstant.Master_F3 = "" Then Exit Sub
             ' The list is reduced to just the value returned by the master form, and the same
             ' value is shown in the list and the text box.
             txtDescList.ListBox1.Items.Clear()

@@ -579,10 +579,10 @@ Partial Public Class frmSettlementUpdate2
             txtPartyAmt.TextBox1.Text = KPCurrencyFormat(tmpVchAmt, 2)
         End If
 
-        ' The full total goes to cash only when the cash box is visible, both cash and party are
+        ' The balance goes to cash only when the cash box is visible, both cash and party are
         ' still zero, and a balance remains.
         If Val(txtCashAmt.TextBox1.Text) = 0 And txtCashAmt.Visible = True And Val(txtPartyAmt.TextBox1.Text) = 0 And tmpBalance > 0 Then
-            txtCashAmt.TextBox1.Text = KPCurrencyFormat(tmpVchAmt, 2)
+            txtCashAmt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         ' The amounts may have changed above, so this recalculates before the balance is routed to
         ' a mode.

@@ -196,7 +196,7 @@ Public Class frmWorker
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
 
-        If YesNoClick = 0 Then
+        If YesNoClick = 0 Or YesNoClick = 27 Then
             Exit Sub
         Else
             Me.Close()

@@ -45,6 +45,7 @@ Partial Public Class frmVchSerialNoDetails
             End If
 
         End If
+        RS2.Close()
 
         Exit Function
 err_exit:

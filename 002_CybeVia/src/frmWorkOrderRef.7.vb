@@ -373,8 +373,10 @@ Partial Public Class frmWorkOrderRef
             ' 76 it still moves, because 76 > 75. Otherwise it wraps to the next row.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpObjColCnt2 And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpObjColCnt2 > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+            ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                ' On the last row, focus goes to Save instead of a next row.
+                cmdSave.Focus()
             Else
-                ' A row must exist below the current one, or indexing CurrentRow.Index + 1 fails.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_RefNo)
                 ' CurrentRow is now the new row. Save gets focus only when that row's first cell
                 ' is empty and the quantity label equals MainQty. The label text must be numeric

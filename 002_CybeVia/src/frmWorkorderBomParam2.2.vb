@@ -176,6 +176,10 @@ Partial Class frmWorkorderBomParam2
         End If
         cmdSave.Enabled = False
         InsertGridChanges()
+        If InsertGridFailed Then
+            cmdSave.Enabled = True
+            Exit Sub
+        End If
         YesNoClick = 1
         Me.Close()
     End Sub

@@ -32,6 +32,7 @@ Public Class frmWorkorderBomParam2
     ''' </summary>
     Dim tmpParaSetting(5) As String
     Dim tmpParaMaster(5) As String
+    Dim InsertGridFailed As Boolean
 
     Dim ConfigNoOfParaDefine As Integer = 5
     Dim ItemNoOfParaDefine As Integer = 5
@@ -312,13 +313,14 @@ Public Class frmWorkorderBomParam2
     ''' <summary>
     ''' Saves the grid by deleting every WorkOrderProcessParameter row for this GridNo and
     ''' ModifyCode and then inserting one row per non-zero sub-column cell. SNo runs 1, 2, 3 across
-    ''' all grid rows, not per row. The empty Catch means an error mid-loop ends the save quietly,
+    ''' all grid rows, not per row. An error mid-loop is shown and flags the save as failed,
     ''' leaving the delete and any inserts already done in place.
     ''' </summary>
     Private Sub InsertGridChanges()
         Dim tmpParaQry As String
         Dim tmpAmount As Double
         Err.Clear()
+        InsertGridFailed = False
         Dim Rs_user As ADODB.Recordset, GridRowCounter As Integer
         Try
             Rs_user = New ADODB.Recordset
@@ -412,7 +414,13 @@ Public Class frmWorkorderBomParam2
                 Next
 
             Next I
-        Catch
+        Catch ex As Exception
+            InsertGridFailed = True
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Save Failed !"
+            frmMsgOk.lblMsg.Text = ex.Message
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
         End Try
     End Sub
 
@@ -506,6 +514,7 @@ Public Class frmWorkorderBomParam2
             GrdColumnerParam = GrdTag_Param5
             Columner_Param_Position = 5
         End If
+        Rs_Config.Close()
     End Sub
 
     ''' <summary>
@@ -811,7 +820,7 @@ Public Class frmWorkorderBomParam2
         If e.KeyCode = Keys.Return Then
             ' Enter moves right within the row. From the last column it goes to the next row's
             ' Param1, or to the Save button when the total already equals MainQty and the next row
-            ' is empty.
+            ' is empty or missing.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> CellCount And KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_MainQty) Or CellCount > GrdTag_MainQty Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
             Else
@@ -819,14 +828,14 @@ Public Class frmWorkorderBomParam2
                 ' lblMainQty.Text is compared with the Double MainQty through implicit conversion,
                 ' so the label must hold a plain number.
                 If lblMainQty.Text = MainQty Then
-                    If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1).Value = Nothing Then
+                    If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 OrElse KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1).Value = Nothing Then
                         cmdSave.Focus()
                     Else
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
                     End If
                     Exit Sub
 
-                Else
+                ElseIf KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
                 End If
 
@@ -1179,7 +1188,7 @@ NextStep:
                     cmdSave.Focus()
                     Exit Sub
                 Else
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
                     KpGridW1.Focus()
                 End If
 

@@ -762,13 +762,8 @@ InsertGridErr:
                     txtParaPredifine.Visible = True
                     txtParaPredifine.Focus()
                     txtParaPredifine.TextBox1.SelectionStart = 1
-                    ' Only the Param1 branch skips the keystrokes when the list is empty. Param2
-                    ' to Param5 always send them.
-                    If txtParaPredifine.ListBox1.Items.Count > 0 Then
-                        SendKeys.Send(" ")
-                        SendKeys.Send("{backspace}")
-
-                    End If
+                    SendKeys.Send(" ")
+                    SendKeys.Send("{backspace}")
 
                     Application.DoEvents()
                     Exit Sub

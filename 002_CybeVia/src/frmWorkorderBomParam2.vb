@@ -696,14 +696,10 @@ Public Class frmWorkorderBomParam2
                 txtParaPredifine.Visible = True
                 txtParaPredifine.Focus()
                 txtParaPredifine.TextBox1.SelectionStart = 1
-                If txtParaPredifine.ListBox1.Items.Count > 0 Then
-                    ' A space followed by a backspace leaves the text unchanged but feeds the box
-                    ' keystrokes, so its key handling runs with empty search text. Param1 does
-                    ' this only when the list already has items; the other parameters always do
-                    ' it.
-                    System.Windows.Forms.SendKeys.Send(" ")
-                    System.Windows.Forms.SendKeys.Send("{backspace}")
-                End If
+                ' A space followed by a backspace leaves the text unchanged but feeds the box
+                ' keystrokes, so its key handling runs with empty search text.
+                System.Windows.Forms.SendKeys.Send(" ")
+                System.Windows.Forms.SendKeys.Send("{backspace}")
                 Application.DoEvents()
 
 

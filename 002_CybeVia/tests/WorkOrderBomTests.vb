@@ -62,4 +62,27 @@ Public Class WorkOrderBomTests
             Assert.Equal(1, F.MastList.Items.Count)
         End Using
     End Sub
+
+    ' The BOM's parameter split: Enter at the last column of its last row, the quantities short of the line's and then
+    ' making it up, stays on that row.
+    <Fact>
+    Public Sub ParameterSplit_EnterOnTheLastRow_StaysOnIt()
+        TestCompany.Open()
+        Dim Unit As Double = CDbl(TestCompany.Rows("Select min(code) as c From Master1 Where mastertype = 8").Fields("c").Value)
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "WBP Shirt", .MCName = 201, .MainUnit = Unit}, Nothing, Nothing)
+        Dim Item As Long = GlobalConstant.C_MS.MasterName2Code("WBP Shirt", 6, 0)
+        Using F As New CybeVia.frmWorkorderBomParam With {.FormID = "WBP", .MainQty = 10, .ItemMasterCode = Item, .ItemGrpCode = GlobalConstant.C_MS.MasterCode2ParGrpCode(Item),
+                                                         .ModifyCode = -7, .GridNo = -1, .VchNo = "WBP1", .ItemName = "WBP Shirt", .ProcessName = "", .MCName = "", .BINName = ""}
+            F.Show()
+            Dim G As Windows.Forms.DataGridView = F.KpGridW1.Grid
+            Dim Last As Windows.Forms.DataGridViewRow = G.Rows(G.RowCount - 1)
+            For Each Qty As String In {"4.00", "10.00"}
+                Last.Cells(7).Value = Qty
+                Run(F, "RecalculateGrid")
+                G.CurrentCell = Last.Cells(7)
+                Run(F, "KpGridW1_RowColEnter", G, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter))
+                Assert.Equal(Last.Index, G.CurrentRow.Index)
+            Next
+        End Using
+    End Sub
 End Class

@@ -169,4 +169,100 @@ Public Class WorkOrderLineRefTests
         Assert.Equal({1.0, 1.0}, {Val(R.Cells(7).Value), Val(R.Cells(8).Value)})
         F.Close() : F.Dispose()
     End Sub
+
+    ' Opens a line's references by its quantity, reads them (job card and quantity of each row) and closes the dialog.
+    Private Shared Function ShownRefs(ByVal F As CybeVia.FrmWorkOrder, ByVal Row As Integer) As String()
+        Dim Shown As New List(Of String)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               Dim D As CybeVia.frmWorkOrderRef = Application.OpenForms.OfType(Of CybeVia.frmWorkOrderRef)().FirstOrDefault()
+                               If D Is Nothing OrElse Not D.Visible Then Exit Sub
+                               T.Stop()
+                               Shown.AddRange(D.KpGridW1.Grid.Rows.Cast(Of DataGridViewRow)().TakeWhile(Function(R) Len(R.Cells(0).Value & "") > 0).Select(Function(R) CStr(R.Cells(0).Value & " " & Val(R.Cells(7).Value))))
+                               D.Close()
+                           End Sub
+        T.Start()
+        Run(F, "UpdateRowSetting", Row, 7, 0L)
+        T.Dispose()
+        Return Shown.ToArray()
+    End Function
+
+    ' A new work order of one line of 10 (Cutting, In-house, Output Goods) of the given item.
+    Private Shared Function NewLine(ByVal Item As String, ByVal Processes As String()) As CybeVia.FrmWorkOrder
+        TestCompany.Open()
+        LineRef_Calendar()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = Item, .MCName = 201, .MainUnit = CDbl(TestCompany.Rows("Select min(code) as c From Master1 Where mastertype = 8").Fields("c").Value)}, Nothing, Nothing)
+        For Each P As String In Processes
+            MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = P, .PrintName = P, .AliasName = ""}, 206)
+        Next
+        Dim F As New CybeVia.FrmWorkOrder With {.InventryVchtype = 30, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 30)}
+        F.Show()
+        F.txtDateNepali.TextDateBefore = New Date(2024, 4, 5)
+        F.txtVchNo.TextBox1.Text = Item
+        Dim R As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+        F.KpGridW1.Grid.CurrentCell = R.Cells(0)
+        F.ListMaster.TextBox1.Text = Item
+        Run(F, "LoadNewItemSetting_Task_vij", False)
+        R.Cells(2).Value = Processes(0) : R.Cells(3).Value = "In-house" : R.Cells(4).Value = "Output Goods"
+        R.Cells(7).Value = "10.00" : R.Cells(8).Value = "10.00"
+        Return F
+    End Function
+
+    ' The line's details (Enter on its item) given another process, the working area emptied: the line's references
+    ' follow it and its quantity shows them again.
+    <Fact>
+    Public Sub DetailsWithWorkingAreaEmptied_ReferencesFollowTheLine()
+        Dim F As CybeVia.FrmWorkOrder = NewLine("WOD Panel", {"WOD Cutting", "WOD Stitching"})
+        EnterQty(F, 0, {"A1 6", "A2 4"})
+        Dim R As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+        F.KpGridW1.Grid.CurrentCell = R.Cells(0)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               Dim D As CybeVia.frmWorkOrderItemsDetails = Application.OpenForms.OfType(Of CybeVia.frmWorkOrderItemsDetails)().FirstOrDefault()
+                               If D Is Nothing OrElse Not D.Visible Then Exit Sub
+                               T.Stop()
+                               D.txtProcessName.TextBox1.Text = "WOD Stitching" : D.txtWorkingArea.TextBox1.Text = ""
+                               Run(D, "cmdSave_Click", D, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Run(F, "KpGridW1_RowColEnter", F.KpGridW1.Grid, New KeyEventArgs(Keys.Enter))
+        T.Dispose()
+        Assert.Equal({"WOD Stitching", ""}, {CStr(R.Cells(2).Value), CStr(R.Cells(3).Value & "")})
+        Assert.Equal({"A1 6", "A2 4"}, ShownRefs(F, 0))
+        F.Close() : F.Dispose()
+    End Sub
+
+    ' In the references, Enter on the due date of the grid's last row, in its date box and then in the grid, keeps the
+    ' date and stays on the dialog.
+    <Fact>
+    Public Sub References_EnterOnTheLastRowsDueDate_StaysOnTheDialog()
+        Dim F As CybeVia.FrmWorkOrder = NewLine("WOL Panel", {"WOL Cutting"})
+        Dim Failed As String = "", Kept As String = ""
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               Dim D As CybeVia.frmWorkOrderRef = Application.OpenForms.OfType(Of CybeVia.frmWorkOrderRef)().FirstOrDefault()
+                               If D Is Nothing OrElse Not D.Visible Then Exit Sub
+                               T.Stop()
+                               Dim G As DataGridView = D.KpGridW1.Grid
+                               Dim Last As DataGridViewRow = G.Rows(G.RowCount - 1)
+                               Try
+                                   G.CurrentCell = Last.Cells(18)
+                                   D.txtDate.TextBox1.Text = "05-04-2024"
+                                   Run(D, "txtDate_Text_KeyDown", D.txtDate, New KeyEventArgs(Keys.Enter))
+                                   Last.Cells(1).Value = "1"
+                                   G.CurrentCell = Last.Cells(18)
+                                   Run(D, "KpGridW1_RowColEnter", G, New KeyEventArgs(Keys.Enter))
+                               Catch ex As TargetInvocationException
+                                   Failed = ex.InnerException.Message
+                               End Try
+                               Kept = CStr(Last.Cells(18).Value)
+                               D.Close()
+                           End Sub
+        T.Start()
+        Run(F, "UpdateRowSetting", 0, 7, 0L)
+        T.Dispose()
+        F.Close() : F.Dispose()
+        Assert.Equal("", Failed)
+        Assert.Equal("05-04-2024", Kept)
+    End Sub
 End Class

@@ -228,7 +228,7 @@ Partial Public Class frmBundlePurcParameter
             End If
             If Trn = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1 + Trn).Name = ConfigParam.ParaCaption5
-                tmpParaSetting(Trn) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine5
+                tmpParaSetting(Trn) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
             End If
         Next
 

@@ -953,7 +953,7 @@ Partial Public Class frmInventryVch_ReStr
                                 tmpParaSetting(para) = ConfigParam.ParaMaxChr4 & "@@@@@" & ConfigParam.Predefine4
                             End If
                             If para = 4 Then
-                                tmpParaSetting(para) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine5
+                                tmpParaSetting(para) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
                             End If
                         Next
                         ''************** Parameter Setting one grp one paramter.

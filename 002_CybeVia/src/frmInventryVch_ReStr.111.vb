@@ -226,7 +226,7 @@ Partial Public Class frmInventryVch_ReStr
                 If i = 1 Then tmpParaSetting(i) = ConfigParam.ParaMaxChr2 & "@@@@@" & ConfigParam.Predefine2
                 If i = 2 Then tmpParaSetting(i) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine3
                 If i = 3 Then tmpParaSetting(i) = ConfigParam.ParaMaxChr4 & "@@@@@" & ConfigParam.Predefine4
-                If i = 4 Then tmpParaSetting(i) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine5
+                If i = 4 Then tmpParaSetting(i) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
             Next i
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Then Param = Split(tmpParaSetting(0), "@@@@@")
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Para2 Then Param = Split(tmpParaSetting(1), "@@@@@")

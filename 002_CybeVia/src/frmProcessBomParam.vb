@@ -489,7 +489,7 @@ ErrHandler:
             End If
             If I = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Param1 + I).Name = ConfigParam.ParaCaption5
-                tmpParaSetting(I) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine5
+                tmpParaSetting(I) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
             End If
 
         Next

@@ -570,7 +570,7 @@ Public Class frmProcessBomParam2
             If CntMin = 4 Then
                 KpGridW1.Grid.Columns(GrdTag_Param5).Name = ConfigParam.ParaCaption5
                 KpGridW1.Grid.Columns(GrdTag_Param5).Visible = True
-                tmpParaSetting(CntMin) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine5
+                tmpParaSetting(CntMin) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
             End If
         Next
         ' Must run after the captions above are set, because it finds the spread parameter by

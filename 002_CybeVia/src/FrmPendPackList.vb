@@ -337,9 +337,9 @@ Partial Public Class FrmPendPackList
                 End If
             Next
         Else
-            ' On Backspace the prefix is the text as it stands before the deletion.
+            ' On Backspace the prefix is the text less its last character, as the deletion leaves it.
             For Each Me_List As ListViewItem In ParameterList.Items
-                If Mid(UCase(Me_List.Text), 1, Len(txtRefList.Text)) = UCase(txtRefList.Text) Then
+                If Mid(UCase(Me_List.Text), 1, Math.Max(Len(txtRefList.Text) - 1, 0)) = UCase(Mid(txtRefList.Text, 1, Math.Max(Len(txtRefList.Text) - 1, 0))) Then
                     ParameterList.Items(Me_List.Index).Selected = True
                     ParameterList.Items(Me_List.Index).EnsureVisible()
                     ParameterList.Focus()

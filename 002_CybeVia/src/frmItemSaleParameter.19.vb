@@ -205,9 +205,9 @@ Partial Public Class frmItemSaleParameter
                 End If
             Next
         Else
-            ' Backspace matches on the text as it stands before the deletion.
+            ' Backspace matches on the text less its last character, as the deletion leaves it.
             For Each lvi1 In batchList.Items
-                If Mid(UCase(lvi1.Text), 1, Len(txtRefListBatch.Text)) = UCase(txtRefListBatch.Text) Then
+                If Mid(UCase(lvi1.Text), 1, Math.Max(Len(txtRefListBatch.Text) - 1, 0)) = UCase(Mid(txtRefListBatch.Text, 1, Math.Max(Len(txtRefListBatch.Text) - 1, 0))) Then
                     batchList.Items(lvi1.Index).Selected = True
                     batchList.Items(lvi1.Index).EnsureVisible()
                     batchList.Focus()

@@ -134,7 +134,7 @@ Partial Public Class frmItemSaleParameter
             Next
         Else
             For Each lvItem As ListViewItem In LotNoList.Items
-                If Mid(UCase(lvItem.Text), 1, Len(txtRefListLotNo.Text)) = UCase(txtRefListLotNo.Text) Then
+                If Mid(UCase(lvItem.Text), 1, Math.Max(Len(txtRefListLotNo.Text) - 1, 0)) = UCase(Mid(txtRefListLotNo.Text, 1, Math.Max(Len(txtRefListLotNo.Text) - 1, 0))) Then
                     LotNoList.Items.Item(lvItem.Index).Selected = True
                     LotNoList.Items.Item(lvItem.Index).EnsureVisible()
                     LotNoList.Focus()

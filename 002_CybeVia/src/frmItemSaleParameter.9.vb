@@ -126,7 +126,7 @@ Partial Public Class frmItemSaleParameter
             txtRefList.Text = ""
         End If
 
-        ' For Backspace, the search uses the text as it was before the deletion.
+        ' For Backspace, the search uses the text less its last character, as the deletion leaves it.
         If e.KeyChar <> vbBack Then
 
             For Each itm In ParameterList.Items
@@ -142,7 +142,7 @@ Partial Public Class frmItemSaleParameter
             Next
         Else
             For Each itm In ParameterList.Items
-                If Mid(UCase(itm.Text), 1, Len(txtRefList.Text)) = UCase(txtRefList.Text) Then
+                If Mid(UCase(itm.Text), 1, Math.Max(Len(txtRefList.Text) - 1, 0)) = UCase(Mid(txtRefList.Text, 1, Math.Max(Len(txtRefList.Text) - 1, 0))) Then
                     ParameterList.Items(itm.Index).Selected = True
                     ParameterList.Items(itm.Index).EnsureVisible()
                     ParameterList.Focus()

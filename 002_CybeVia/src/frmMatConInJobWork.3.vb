@@ -159,8 +159,8 @@ Partial Public Class frmMatConInJobWork
             Next
         Else
             For Each i In RefList.Items
-                ' On Backspace the match uses the text as it stands before the deletion.
-                If Mid(UCase(i.Text), 1, Len(txtRefList.Text)) = UCase(txtRefList.Text) Then
+                ' On Backspace the match uses the text less its last character, as the deletion leaves it.
+                If Mid(UCase(i.Text), 1, Math.Max(Len(txtRefList.Text) - 1, 0)) = UCase(Mid(txtRefList.Text, 1, Math.Max(Len(txtRefList.Text) - 1, 0))) Then
                     RefList.Items(i.Index).Selected = True
                     RefList.Items(i.Index).EnsureVisible()
                     RefList.Focus()

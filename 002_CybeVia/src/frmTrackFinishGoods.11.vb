@@ -28,10 +28,10 @@ Partial Public Class frmTrackFinishGoods
                 End If
             Next
         Else
-            ' On backspace, Text still holds the character being removed, so the match uses the
-            ' text as it was before the deletion.
+            ' On backspace, Text still holds the character being removed, so the match leaves it
+            ' out.
             For Each item As ListViewItem In FinishGoodsList.Items
-                If Mid(UCase(item.Text), 1, Len(Me.txtRefFinishGoods.Text)) = UCase(Me.txtRefFinishGoods.Text) Then
+                If Mid(UCase(item.Text), 1, Math.Max(Len(Me.txtRefFinishGoods.Text) - 1, 0)) = UCase(Mid(Me.txtRefFinishGoods.Text, 1, Math.Max(Len(Me.txtRefFinishGoods.Text) - 1, 0))) Then
                     Me.FinishGoodsList.Items(item.Index).Selected = True
                     Me.FinishGoodsList.Items(item.Index).EnsureVisible()
                     Me.FinishGoodsList.Focus()

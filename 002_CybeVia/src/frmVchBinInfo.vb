@@ -587,12 +587,12 @@ ErrPart:
                     End If
                 Next
             Else
-                ' On backspace, the match uses the text as it was before the deletion.
+                ' On backspace, the match uses the text less its last character, as the deletion leaves it.
                 Dim LstItm As ListViewItem
                 Dim DummyMat As String
                 For Each LstItm In BinList.Items
-                    DummyMat = Mid(UCase(LstItm.Text), 1, Len(txtBin.Text))
-                    If DummyMat = UCase(txtBin.Text) Then
+                    DummyMat = Mid(UCase(LstItm.Text), 1, Math.Max(Len(txtBin.Text) - 1, 0))
+                    If DummyMat = UCase(Mid(txtBin.Text, 1, Math.Max(Len(txtBin.Text) - 1, 0))) Then
                         BinList.Items(LstItm.Index).Selected = True
                         BinList.Items(LstItm.Index).EnsureVisible()
                         BinList.Focus()
@@ -627,8 +627,8 @@ ErrPart:
                 Dim LstItm As ListViewItem
                 Dim DummyMat As String
                 For Each LstItm In TargetBinList.Items
-                    DummyMat = Mid(UCase(LstItm.Text), 1, Len(txtTargetBin.Text))
-                    If DummyMat = UCase(txtTargetBin.Text) Then
+                    DummyMat = Mid(UCase(LstItm.Text), 1, Math.Max(Len(txtTargetBin.Text) - 1, 0))
+                    If DummyMat = UCase(Mid(txtTargetBin.Text, 1, Math.Max(Len(txtTargetBin.Text) - 1, 0))) Then
                         TargetBinList.Items(LstItm.Index).Selected = True
                         TargetBinList.Items(LstItm.Index).EnsureVisible()
                         TargetBinList.Focus()

@@ -154,7 +154,7 @@ Public Class frmVchSerialNoSalesDetails
     ''' <summary>
     ''' Incremental search over SrNoList. At KeyPress time the new character is not yet in Text, so
     ''' it is appended for the match. For Backspace, Text still holds the character being deleted,
-    ''' so the match uses the unchanged text. Focus jumps to the list at the first match, so later
+    ''' so the match leaves it out. Focus jumps to the list at the first match, so later
     ''' keys go to the list. Enter is ignored.
     ''' </summary>
     Private Sub txtRefList_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRefList.KeyPress
@@ -178,7 +178,7 @@ Public Class frmVchSerialNoSalesDetails
                 Next
             Else
                 For Each i As ListViewItem In SrNoList.Items
-                    If Mid(UCase(i.Text), 1, Len(txtRefList.Text)) = UCase(txtRefList.Text) Then
+                    If Mid(UCase(i.Text), 1, Math.Max(Len(txtRefList.Text) - 1, 0)) = UCase(Mid(txtRefList.Text, 1, Math.Max(Len(txtRefList.Text) - 1, 0))) Then
                         SrNoList.Items(i.Index).Selected = True
                         SrNoList.Items(i.Index).EnsureVisible()
                         SrNoList.Focus()

@@ -357,9 +357,9 @@ err:
             itmGridSrno = frmProcessList.tmppItemSrno
             paraSrno = frmProcessList.tmpparaSrno
             PackVchtype = frmProcessList.TempPackingVchtype
-            ' With no selection, the pending values stay unchanged and frmProcessList is not
-            ' disposed here.
+            ' With no selection, the pending values stay unchanged.
             If vchcode = "" Then
+                frmProcessList.Dispose()
                 Exit Sub
             End If
             ' The material centre is read from the list form before it is disposed.

@@ -89,8 +89,8 @@ Partial Public Class frmVchPackingList2
             Else
                 lblQty.Text = KPQuantityFormat(0, ConfInventoryVij.QtyDecimal)
             End If
-            rsTagSum.Close()
         End If
+        rsTagSum.Close()
 
 
     End Sub

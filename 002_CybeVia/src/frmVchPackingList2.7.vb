@@ -37,6 +37,7 @@ Partial Public Class frmVchPackingList2
             frmItem.KpBackScreen1.lblTitle.Text = "Item  Master - Add"
             frmItem.ShowDialog(Me)
             frmItem.Dispose()
+            If GlobalConstant.Master_F3 = "" Then Exit Sub
             ' Every cell of the current row is blanked, so nothing from the previous item stays
             ' with the new one.
             For tmpCntr1 = 0 To KpGridW1.Grid.ColumnCount - 1

@@ -179,11 +179,13 @@ Partial Public Class frmVchPackingList
             e.Handled = True
             e.SuppressKeyPress = True
             EnterKey_NotValid = True
+            ' Runs before the move, while CurrentRow is still the row just edited.
+            UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, GrdTag_ItemName, 0)
 
             ' Moves to the next visible column found above. When none exists, dummy still equals
-            ' the current column and, for columns up to 75, Enter wraps to column 0 of the next
-            ' row, which must already exist in the grid.
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> dummy And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or dummy > 75 Then
+            ' the current column and Enter wraps to column 0 of the next row, which must already
+            ' exist in the grid.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> dummy And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or dummy > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 KpGridW1.Focus()
             Else
@@ -191,9 +193,6 @@ Partial Public Class frmVchPackingList
                 KpGridW1.Focus()
             End If
 
-            ' Runs after the move, so CurrentRow is the destination row; after a wrap that is the
-            ' row below the one just edited.
-            UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, GrdTag_ItemName, 0)
             txtNumber.Visible = False
 
         End If

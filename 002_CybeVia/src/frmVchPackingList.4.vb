@@ -29,16 +29,14 @@ Partial Public Class frmVchPackingList
         Dim c1 As String = ""
         tmpRow = 0
         KpGridW1.Grid.ColumnHeadersHeight = 23
-        ' A stored height of 0 means the series has no height of its own, so 23 is used.
+        ' A stored height of 0 means the series has no height of its own, so 46 is used below.
         If VchSer.ColHeight = 0 Then
             KpGridW1.Grid.ColumnHeadersHeight = 23
         ElseIf VchSer.ColHeight = 0 Or VchSer.ColHeight <> 23 Then
             KpGridW1.Grid.ColumnHeadersHeight = VchSer.ColHeight
         End If
 
-        ' This assignment runs last, so the header height shown is always 46. The series-based
-        ' value chosen above never takes effect unless this line moves or goes.
-        KpGridW1.Grid.ColumnHeadersHeight = 46
+        If VchSer.ColHeight = 0 Then KpGridW1.Grid.ColumnHeadersHeight = 46
 
         Dim rs01cc As New ADODB.Recordset
         ' Rows arrive in SrNo order, so columns are set up from left index to right. If two rows
@@ -389,6 +387,7 @@ Partial Public Class frmVchPackingList
             ' Without this step the While loop never reaches EOF.
             rs01cc.MoveNext()
         End While
+        rs01cc.Close()
 
 
         ' This runs after the loop, so it wins over any stored setting for these four indexes:

@@ -203,7 +203,7 @@ Partial Public Class frmVchPackingList2
             ' Packed units are stored as master codes in numeric fields. They are converted to
             ' Long and turned into names for display.
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedUnit).Value = GlobalConstant.C_MS.MasterCode2Name(CLng(vchData.GridInfo(lLoop).DisAmt2))
-            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedAltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt3, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedAltQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt3, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedAltUnit).Value = GlobalConstant.C_MS.MasterCode2Name(CLng(vchData.GridInfo(lLoop).DisAmt4))
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedSubQty).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(lLoop).DisAmt5, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             KpGridW1.Grid.Rows(lLoop).Cells(GrdTag_PackedSubUnit).Value = GlobalConstant.C_MS.MasterCode2Name(CLng(vchData.GridInfo(lLoop).Markamt1))

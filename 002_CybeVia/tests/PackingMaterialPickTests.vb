@@ -26,4 +26,30 @@ Public Class PackingMaterialPickTests
             Assert.Equal({"PMP Carton", Tag("GrdTag_MainQty").ToString(), "True"}, {CStr(F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItemName")).Value), F.KpGridW1.Grid.CurrentCell.ColumnIndex.ToString(), F.ListPackMaterial.StopValidListAfterEnter.ToString()})
         End Using
     End Sub
+
+    ' Enter in a line's number box on its last visible column wraps to the next line; the Qty typed is kept in the working
+    ' row of the line it was typed on (the row the save reads), on both packing list forms.
+    <Fact>
+    Public Sub EnterOnTheLastVisibleColumnOfALine_KeepsItsQtyInThatLinesWorkingRow()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PMW Carton", .MCName = 201}, Nothing, Nothing)
+        Dim Series As Long = Val(TestCompany.Rows("Select min(Code) as C From Master1 where MasterType = 21 and V1 = 35").Fields("C").Value & "")
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        For Each F As Object In New Object() {New CybeVia.frmVchPackingList With {.InventryVchtype = 35, .tmpSeriescode = Series}, New CybeVia.frmVchPackingList2 With {.InventryVchtype = 35, .tmpSeriescode = Series}}
+            Using CType(F, Form)
+                F.Show()
+                Dim Field = Function(N As String) F.GetType().GetField(N, Flags).GetValue(F)
+                Dim Ctl = Function(N As String) F.GetType().GetProperty(N, Flags).GetValue(F)
+                Dim Grid As DataGridView = CType(Ctl("KpGridW1"), CybeVia.KPGridW).Grid
+                Dim Qty As Integer = CInt(Field("GrdTag_MainQty"))
+                For c As Integer = Qty + 1 To Grid.ColumnCount - 1 : Grid.Columns(c).Visible = False : Next
+                Grid.Rows(0).Cells(CInt(Field("GrdTag_ItemName"))).Value = "PMW Carton"
+                Grid.CurrentCell = Grid.Rows(0).Cells(Qty)
+                CType(Ctl("txtNumber"), CybeVia.KPTextBox).TextBox1.Text = "7"
+                F.GetType().GetMethod("txtNumber_Text_KeyDown", Flags).Invoke(F, {Ctl("txtNumber"), New KeyEventArgs(Keys.Enter)})
+                Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select MainQty From tran2 where FormID = ? and SrNo = 0", 2, Field("FormID"))
+                Assert.Equal({F.Name, "1", "7"}, {F.Name, Grid.CurrentCell.RowIndex.ToString(), If(Rs.EOF, "", Val(Rs.Fields("MainQty").Value & "").ToString())})
+            End Using
+        Next
+    End Sub
 End Class

@@ -41,4 +41,31 @@ Public Class PackingListPackRefTests
             Assert.Equal({CDbl(Carton), 2.0, 10.0}, {CDbl(Line.ItemCode), Line.MainQty, Line.DisAmt1})
         End Using
     End Sub
+
+    ' Modify shows a line's packed alternate quantity with the alternate unit's decimals (as its picker writes it), on both
+    ' packing list forms, so a save after Modify keeps it unrounded.
+    <Fact>
+    Public Sub ModifyLoad_ShowsThePackedAltQtyWithTheAltUnitDecimals()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLA Carton", .MCName = 201}, Nothing, Nothing)
+        Dim Carton As Long = GlobalConstant.C_MS.MasterName2Code("PLA Carton", 6)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.VchDate = New Date(2024, 4, 11), .Vchno = "PLA1", .MatCent = 201}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+        Vch.GridInfo(0).ItemCode = Carton : Vch.GridInfo(0).MainQty = 2 : Vch.GridInfo(0).DisAmt3 = 1.25 : Vch.GridInfo(0).SrNo = 1
+        Dim Code As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 35, Nothing, 0, "PLASAVE", Date.MinValue, False, False)
+        Dim AltWas As Double = GlobalConstant.ConfInventoryVij.AltQtyDecimal, SubWas As Double = GlobalConstant.ConfInventoryVij.SubUnitDecimal
+        GlobalConstant.ConfInventoryVij.AltQtyDecimal = 2 : GlobalConstant.ConfInventoryVij.SubUnitDecimal = 0
+        Try
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            For Each F As Windows.Forms.Form In New Windows.Forms.Form() {New CybeVia.frmVchPackingList With {.InventryVchtype = 35, .ModVchCode = Code}, New CybeVia.frmVchPackingList2 With {.InventryVchtype = 35, .ModVchCode = Code}}
+                Using F
+                    F.GetType().GetMethod(F.GetType().Name & "_Load", Flags).Invoke(F, {F, EventArgs.Empty})
+                    Dim Grid As Windows.Forms.DataGridView = CType(F.GetType().GetProperty("KpGridW1", Flags).GetValue(F), CybeVia.KPGridW).Grid
+                    Assert.Equal({F.Name, "1.25"}, {F.Name, CStr(Grid.Rows(0).Cells(CInt(F.GetType().GetField("GrdTag_PackedAltQty", Flags).GetValue(F))).Value)})
+                End Using
+            Next
+        Finally
+            GlobalConstant.ConfInventoryVij.AltQtyDecimal = AltWas : GlobalConstant.ConfInventoryVij.SubUnitDecimal = SubWas
+        End Try
+    End Sub
 End Class

@@ -55,4 +55,38 @@ Public Class PackingListPendingTests
         Loop
         Assert.Equal({"901/1", "902/3"}, Got.ToArray())
     End Sub
+
+    ' A job card picked on the job packing list shows the last of its items with what is still to pack of that item: what
+    ' the form already packs of an earlier item of the card is not taken off it.
+    <Fact>
+    Public Sub JobCardPick_ShowsTheLastItemsOwnPendingQty()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLJ Yarn", .MCName = 201}, Nothing, Nothing)
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLJ Thread", .MCName = 201}, Nothing, Nothing)
+        Dim Yarn As Long = GlobalConstant.C_MS.MasterName2Code("PLJ Yarn", 6), Thread As Long = GlobalConstant.C_MS.MasterName2Code("PLJ Thread", 6)
+        Dim Due As Date = New Date(2024, 4, 1)
+        TestCompany.Exec("Delete from VchItemRef where refcode = 9101")
+        TestCompany.Exec("Insert into VchItemRef (refcode, vchcode, method, AdjRecType, MainQty, Amount) values (9101, 77, 1, 0, 140, 700)")
+        TestCompany.Exec("Delete from OpenJobCardRef where RefCode = 9102")
+        TestCompany.Exec("Insert into OpenJobCardRef (RefCode, vchcode, PartyCode) values (9102, 76, 0)")
+        For Each Line As Object() In {New Object() {Math.Min(Yarn, Thread), 100, 10}, New Object() {Math.Max(Yarn, Thread), 40, 4}}
+            TestCompany.Exec("Insert into VchItemRef (refcode, vchcode, method, AdjRecType, v4, v6, t5, DueDate, ItemCode, PartyCode, MainQty, AltQty, Para1, Para2, Para3, Para4, Para5) values (9101, 77, 2, 50, 0, 9102, 'JCQ1', " & MasterStuctures.KP_DateQry(Due, 0) & ", " & Line(0) & ", 0, " & Line(1) & ", " & Line(2) & ", 0, 0, 0, 0, 0)")
+        Next
+        Dim Series As Long = Val(TestCompany.Rows("Select min(Code) as C From Master1 where MasterType = 21 and V1 = 35").Fields("C").Value & "")
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        ' Access dates in the job card query, as the program's start sets the model.
+        Dim ModelWas As String = CybeVia.CompInfo.KP_Model : CybeVia.CompInfo.KP_Model = "Acc_Model"
+        Try
+            Using F As New CybeVia.frmVchPackingList2 With {.InventryVchtype = 35, .tmpSeriescode = Series}
+                F.Show()
+                ' The form already packs 30 of the card's first item.
+                GlobalConstant.KP_Query("Insert into tran2Pack (FormID, ItemGridSrno, SrNo, ItemCode, MainQty, AltQty, DisAmt4) values (?, 1, 1, ?, 30, 3, 9101)", 2, F.GetType().GetField("FormID", Flags).GetValue(F), Math.Min(Yarn, Thread))
+                F.txtDateNepali.TextDateBefore = New Date(2024, 4, 10) : F.txtJobCardNo.TextBox1.Text = "JCQ1" : F.txtJobCardRef.Text = "9101"
+                F.GetType().GetMethod("callJob", Flags).Invoke(F, Nothing)
+                Assert.Equal({Math.Max(Yarn, Thread).ToString(), "40.00", "4.00"}, {F.txtItemCode.Text, F.txtNetWt.TextBox1.Text, F.txtNOC.TextBox1.Text})
+            End Using
+        Finally
+            CybeVia.CompInfo.KP_Model = ModelWas
+        End Try
+    End Sub
 End Class

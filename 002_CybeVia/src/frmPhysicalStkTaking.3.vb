@@ -93,7 +93,7 @@ Partial Class frmPhysicalStkTaking
                 If MasterStuctures.udtTransport.EInvIRN <> "" Then  'added on 24 Dec 2020 12.55
                     FrmCancelEInvoice.P_VchCode = ModVchCode
                     FrmCancelEInvoice.ShowDialog()
-                    YesNoClick = FrmCancelEWay.P_IsEntryCancelled
+                    YesNoClick = FrmCancelEInvoice.P_IsEntryCancelled
                     FrmCancelEInvoice.Dispose()
                     If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
                 End If

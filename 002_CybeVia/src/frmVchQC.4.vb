@@ -62,8 +62,8 @@ Partial Public Class frmVchQC
             End If
 
             KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_MainUnit).Value = rsFromVch.Fields("MainUnitName").Value
-            KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_AltUnit).Value = rsFromVch.Fields("AltUnitName").Value
-            KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_SubUnit).Value = rsFromVch.Fields("SubUnitName").Value
+            KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_AltUnit).Value = rsFromVch.Fields("AltUnitName").Value & ""
+            KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_SubUnit).Value = rsFromVch.Fields("SubUnitName").Value & ""
             KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_ConFAU).Value = rsFromVch.Fields("V67").Value
             KpGridW1.Grid.Rows(Sprd_rw).Cells(GrdTag_ConFSU).Value = rsFromVch.Fields("V70").Value
 

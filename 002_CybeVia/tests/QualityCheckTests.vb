@@ -61,4 +61,19 @@ Public Class QualityCheckTests
             Assert.True(F.KpGridW1.Grid.RowHeadersWidth > 0)
         End Using
     End Sub
+
+    ' A shortage typed on the line of an item with no alternate or sub unit (their names read as NULL) is kept and taken
+    ' off the accepted quantity: 10 Pcs less 2.
+    <Fact>
+    Public Sub ShortageOnALineWithoutAltOrSubUnit_LeavesTheRestAccepted()
+        TestCompany.Open()
+        Dim Code As Long = Purchase("QC4", "QC Jute")
+        Using F As New CybeVia.frmVchQC With {.ModVchCode = Code, .InventryVchtype = 2, .tmpSeriescode = 251}
+            FormKeys.Show(F)
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(11)
+            F.txtNumber.TextBox1.Text = "2"
+            F.GetType().GetMethod("txtNumber_Text_KeyDown", Flags).Invoke(F, {F.txtNumber, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(8.0, CDbl(F.KpGridW1.Grid.Rows(0).Cells(20).Value))
+        End Using
+    End Sub
 End Class

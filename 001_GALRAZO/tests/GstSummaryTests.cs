@@ -46,62 +46,59 @@ namespace GALRAZO.Tests
 			Assert.Equal(12.0, Convert.ToDouble(TestCompany.Rows("Select TaxRate from GSTSummary where vchcode = " + VchCode).Fields["TaxRate"].Value));
 		}
 
-		[Fact]
-		public void SaveInvVoucher_LocalMultiRateSale_SummarizesEachRatesCGSTAndSGST()
+		// An L/GST-MultiRate sale of two lines of a new item, 300 at 12% and 400 at 5%, with room for BSRows bill sundry rows.
+		static InventryVoucherUDT.TranSaleVchHeaderDetails MultiRateSale(string Item, double Amount, int BSRows)
 		{
 			TestCompany.Open();
 			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
-			It.Name = "Multi Rate Item";
+			It.Name = Item;
 			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
-			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(756, 2, 4);   // L/GST-MultiRate: 300 at 12%, 400 at 5%
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(Amount, 2, 4);
 			Vch.SalePurType = "1187";
-			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[5];   // CGST and SGST rows of each rate, at half of it
+			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[BSRows];
 			double[][] Lines = { new double[] { 300, 12 }, new double[] { 400, 5 } };
 			for (int i = 0; i < 2; i++)
 			{
-				Vch.GridInfo[i].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Multi Rate Item'").Fields["Code"].Value);
+				Vch.GridInfo[i].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = '" + Item + "'").Fields["Code"].Value);
 				Vch.GridInfo[i].NetAmt = Lines[i][0]; Vch.GridInfo[i].AmtBeforeTax = Lines[i][0];
 				Vch.GridInfo[i].IGSTPer = Lines[i][1]; Vch.GridInfo[i].CGSTPer = Lines[i][1] / 2; Vch.GridInfo[i].SGSTPer = Lines[i][1] / 2;
-				for (int k = 0; k < 2; k++)
-				{
-					Vch.GridBSInfo[2 * i + k].BSCode = 1162 + k; Vch.GridBSInfo[2 * i + k].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[2 * i + k].BSType = 0;
-					Vch.GridBSInfo[2 * i + k].Percentage = Lines[i][1] / 2; Vch.GridBSInfo[2 * i + k].Calculate = Lines[i][0]; Vch.GridBSInfo[2 * i + k].Amount = Lines[i][0] * Lines[i][1] / 200;
-				}
 			}
+			return Vch;
+		}
+
+		// The sale saved, and the CGST and SGST of each of its GSTSummary rows in SrNo order.
+		static double[] SavedCGSTAndSGST(InventryVoucherUDT.TranSaleVchHeaderDetails Vch)
+		{
 			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
 			ADODB.Recordset rs = TestCompany.Rows("Select CGSTAmt, SGSTAmt from GSTSummary where vchcode = " + VchCode + " order by SrNo");
 			System.Collections.Generic.List<double> Got = new System.Collections.Generic.List<double>();
 			for (; !rs.EOF; rs.MoveNext()) { Got.Add(Convert.ToDouble(rs.Fields["CGSTAmt"].Value)); Got.Add(Convert.ToDouble(rs.Fields["SGSTAmt"].Value)); }
-			Assert.Equal(new double[] { -18, -18, -10, -10 }, Got);   // a sale's summary amounts are kept negative
+			return Got.ToArray();
+		}
+
+		[Fact]
+		public void SaveInvVoucher_LocalMultiRateSale_SummarizesEachRatesCGSTAndSGST()
+		{
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = MultiRateSale("Multi Rate Item", 756, 5);   // 300 at 12%, 400 at 5%
+			for (int i = 0; i < 2; i++)
+				for (int k = 0; k < 2; k++)   // CGST and SGST rows of each rate, at half of it
+				{
+					Vch.GridBSInfo[2 * i + k].BSCode = 1162 + k; Vch.GridBSInfo[2 * i + k].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[2 * i + k].BSType = 0;
+					Vch.GridBSInfo[2 * i + k].Percentage = Vch.GridInfo[i].CGSTPer; Vch.GridBSInfo[2 * i + k].Calculate = Vch.GridInfo[i].NetAmt; Vch.GridBSInfo[2 * i + k].Amount = Vch.GridInfo[i].NetAmt * Vch.GridInfo[i].CGSTPer / 100;
+				}
+			Assert.Equal(new double[] { -18, -18, -10, -10 }, SavedCGSTAndSGST(Vch));   // a sale's summary amounts are kept negative
 		}
 
 		[Fact]
 		public void SaveInvVoucher_LocalMultiRateSale_RateWithoutTaxLinesGetsNoCGSTOrSGST()
 		{
-			TestCompany.Open();
-			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
-			It.Name = "Untaxed Rate Item";
-			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
-			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(720, 2, 4);   // L/GST-MultiRate: 300 at 12% with no tax lines, 400 at 5%
-			Vch.SalePurType = "1187";
-			Vch.GridBSInfo = new InventryVoucherUDT.TranInvBSundry[3];   // CGST and SGST rows of the 5% rate only
-			double[][] Lines = { new double[] { 300, 12 }, new double[] { 400, 5 } };
-			for (int i = 0; i < 2; i++)
-			{
-				Vch.GridInfo[i].ItemCode = Convert.ToInt64(TestCompany.Rows("Select Code from Master1 where Name = 'Untaxed Rate Item'").Fields["Code"].Value);
-				Vch.GridInfo[i].NetAmt = Lines[i][0]; Vch.GridInfo[i].AmtBeforeTax = Lines[i][0];
-				Vch.GridInfo[i].IGSTPer = Lines[i][1]; Vch.GridInfo[i].CGSTPer = Lines[i][1] / 2; Vch.GridInfo[i].SGSTPer = Lines[i][1] / 2;
-			}
-			for (int k = 0; k < 2; k++)
+			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = MultiRateSale("Untaxed Rate Item", 720, 3);   // 300 at 12% with no tax lines, 400 at 5%
+			for (int k = 0; k < 2; k++)   // CGST and SGST rows of the 5% rate only
 			{
 				Vch.GridBSInfo[k].BSCode = 1162 + k; Vch.GridBSInfo[k].BS_NonAffectiveNature = "1"; Vch.GridBSInfo[k].BSType = 0;
 				Vch.GridBSInfo[k].Percentage = 2.5; Vch.GridBSInfo[k].Calculate = 400; Vch.GridBSInfo[k].Amount = 10;
 			}
-			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
-			ADODB.Recordset rs = TestCompany.Rows("Select CGSTAmt, SGSTAmt from GSTSummary where vchcode = " + VchCode + " order by SrNo");
-			System.Collections.Generic.List<double> Got = new System.Collections.Generic.List<double>();
-			for (; !rs.EOF; rs.MoveNext()) { Got.Add(Convert.ToDouble(rs.Fields["CGSTAmt"].Value)); Got.Add(Convert.ToDouble(rs.Fields["SGSTAmt"].Value)); }
-			Assert.Equal(new double[] { 0, 0, -10, -10 }, Got);   // the 12% rate keeps none of the 5% rate's tax
+			Assert.Equal(new double[] { 0, 0, -10, -10 }, SavedCGSTAndSGST(Vch));   // the 12% rate keeps none of the 5% rate's tax
 		}
 	}
 }

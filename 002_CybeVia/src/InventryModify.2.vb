@@ -17,6 +17,7 @@ Partial Module InventryModify
         ' the order were dropped, an earlier high Srno could be followed by a ReDim to a smaller
         ' size, which cuts off slots already filled.
         rs = C_EQ.RunSqlQueryReturn("SELECT *  FROM MasterBinItem where MCSrNo = " & ItemSrno & " and  vchcode = " & Master_code & "  order by Srno", 1)
+        Try
         Do While Not rs.EOF
             ' The query filters on MCSrNo, so i is ItemSrno - 1 for every row, and gridinfo must
             ' already hold at least ItemSrno entries. With the default ItemSrno of 0, any matching
@@ -52,7 +53,7 @@ Partial Module InventryModify
                 ' Each apostrophe in FormID is doubled so that a quote inside it cannot close the
                 ' string literal. The numeric fields go in unquoted. GridSrNo takes MCSrNo, and
                 ' BranchCode and Rectype are both written as 0.
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 32 Then
@@ -63,7 +64,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin],[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 27 Then
@@ -74,7 +75,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2],[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 13 Then
@@ -85,7 +86,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin],[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 4 Then
@@ -96,7 +97,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin],[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 3 Then
@@ -107,7 +108,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2],[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 11 Then
@@ -123,7 +124,7 @@ Partial Module InventryModify
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin],[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
                 ' Here the value is multiplied by -1 before CDbl, so the text written to the table
                 ' is the negated number. This matches what was just placed in the grid slot.
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 9 Or gridinfo(0).VchType = 40 Then
@@ -134,7 +135,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value * -1
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin],[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 5 Or gridinfo(0).VchType = 31 Then
@@ -145,7 +146,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value * -1
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 12 Then
@@ -156,7 +157,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value * -1
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 26 Then
@@ -167,7 +168,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value * -1
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin],[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 10 Then
@@ -178,7 +179,7 @@ Partial Module InventryModify
                 gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value * -1
                 gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
                 sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                 sql &= " )"
 
             ElseIf gridinfo(0).VchType = 8 Or gridinfo(0).VchType = 6 Then
@@ -194,7 +195,7 @@ Partial Module InventryModify
                     gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                     gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                     sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2],[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                     sql &= " )"
                 Else
                     ' This branch covers zero and negative v1. The grid slot and the inserted row
@@ -207,7 +208,7 @@ Partial Module InventryModify
                     gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
 
                     sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                     sql &= " )"
                 End If
 
@@ -222,7 +223,7 @@ Partial Module InventryModify
                     gridinfo(i).udtVchItemMCBinRef(r).Discount = rs.Fields("v5").Value
                     gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value
                     sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo],[ItemCode] ,[MasterCode1] ,[MasterCode2],[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value) & "," & CDbl(rs.Fields("v2").Value) & " ," & CDbl(rs.Fields("V3").Value) & " ," & CDbl(rs.Fields("V4").Value) & "," & CDbl(rs.Fields("V5").Value) & "," & CDbl(rs.Fields("V6").Value) & ",0,0  "
+                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & "," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value) & "," & InvariantNum(rs.Fields("v2").Value) & " ," & InvariantNum(rs.Fields("V3").Value) & " ," & InvariantNum(rs.Fields("V4").Value) & "," & InvariantNum(rs.Fields("V5").Value) & "," & InvariantNum(rs.Fields("V6").Value) & ",0,0  "
                     sql &= " )"
                 Else
                     gridinfo(i).udtVchItemMCBinRef(r).MainQty = rs.Fields("v1").Value * -1
@@ -233,7 +234,7 @@ Partial Module InventryModify
                     gridinfo(i).udtVchItemMCBinRef(r).NetAmt = rs.Fields("v6").Value * -1
 
                     sql = " INSERT INTO VchBinItem (FormID,[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[TargetBin] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & CDbl(rs.Fields("V1").Value * -1) & "," & CDbl(rs.Fields("v2").Value * -1) & " ," & CDbl(rs.Fields("V3").Value * -1) & " ," & CDbl(rs.Fields("V4").Value * -1) & "," & CDbl(rs.Fields("V5").Value * -1) & "," & CDbl(rs.Fields("V6").Value * -1) & ",0,0  "
+                    sql &= " '" & Replace(FormID, "'", "''") & "'," & rs.Fields("MCSrNo").Value & ", " & rs.Fields("SrNo").Value & " ," & rs.Fields("MasterCode").Value & "," & rs.Fields("MasterCode1").Value & "," & rs.Fields("MasterCode2").Value & "," & rs.Fields("TargetBin").Value & "," & InvariantNum(rs.Fields("V1").Value * -1) & "," & InvariantNum(rs.Fields("v2").Value * -1) & " ," & InvariantNum(rs.Fields("V3").Value * -1) & " ," & InvariantNum(rs.Fields("V4").Value * -1) & "," & InvariantNum(rs.Fields("V5").Value * -1) & "," & InvariantNum(rs.Fields("V6").Value * -1) & ",0,0  "
                     sql &= " )"
                 End If
             End If
@@ -246,9 +247,16 @@ Partial Module InventryModify
             Application.DoEvents()
             rs.MoveNext()
         Loop
+        Finally
+            rs.Close()
+        End Try
 
 
     End Sub
+
+    Private Function InvariantNum(ByVal v As Object) As String
+        Return CDbl(v).ToString(System.Globalization.CultureInfo.InvariantCulture)
+    End Function
 #End Region
 #End Region
 

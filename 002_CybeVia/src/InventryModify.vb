@@ -18,7 +18,7 @@ Partial Module InventryModify
             s = "SELECT *  FROM MultiVchOtherInfo where ItemSrno = " & ItemSrno & " and  vchcode = " & Master_code & "  order by Srno"
 
             m_List_RecordSet = C_EQ.RunSqlQueryReturn(s, 1)
-            If m_List_RecordSet.RecordCount = 0 Then Exit Sub
+            If m_List_RecordSet.RecordCount = 0 Then m_List_RecordSet.Close() : Exit Sub
 
 
             While Not m_List_RecordSet.EOF
@@ -58,7 +58,7 @@ Partial Module InventryModify
             s = "SELECT *  FROM MultiVchOtherInfo where ItemSrno = " & ItemSrno - 1000 & " and  vchcode = " & Master_code & "  order by Srno"
 
             m_List_RecordSet = C_EQ.RunSqlQueryReturn(s, 1)
-            If m_List_RecordSet.RecordCount = 0 Then Exit Sub
+            If m_List_RecordSet.RecordCount = 0 Then m_List_RecordSet.Close() : Exit Sub
 
 
             While Not m_List_RecordSet.EOF
@@ -87,5 +87,6 @@ Partial Module InventryModify
                 m_List_RecordSet.MoveNext()
             End While
         End If
+        m_List_RecordSet.Close()
     End Sub
 End Module

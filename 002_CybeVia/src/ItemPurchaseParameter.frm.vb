@@ -252,7 +252,9 @@ Partial Public Class frmItemPurchaseParameter
             ' example, an amount of 300 with MainQty 3 gives a row with qty 1 an amount of 100,
             ' rounded to 2 places. Amounts are written before the supplier check, so they stay in
             ' the grid even when that check exits.
-            KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_MainQty).Value, 2)
+            If MainQty <> 0 Then
+                KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_MainQty).Value, 2)
+            End If
             If Len(KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_SupplierName).Visible = True Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -276,7 +278,7 @@ Partial Public Class frmItemPurchaseParameter
                             flgValid = CheckBCNBatchDuplicate(KpGridW1.Grid.Rows(tmprowLoop).Cells(GrdTag_BCN_Manual).Value, 2, tmpVchCode, False, ItemCode, ItemGridSrno, FormID)
                         End If
                         If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then
-                            flgValid = CheckBCNBatchDuplicate(KpGridW1.Grid.Rows(tmprowLoop).Cells(GrdTag_BCN).Value, 2, tmpVchCode, False, ItemCode, ItemGridSrno, FormID)
+                            flgValid = flgValid OrElse CheckBCNBatchDuplicate(KpGridW1.Grid.Rows(tmprowLoop).Cells(GrdTag_BCN).Value, 2, tmpVchCode, False, ItemCode, ItemGridSrno, FormID)
                         End If
                         ' A True result means the value is already in use, and the save stops at
                         ' the first such row.

@@ -174,9 +174,9 @@ Public Class KPGridV
 
             ContextMenuStrip1.Show(Grid, e.Location)
 
-            ' Labels use the 0-based index, so the row whose header shows 1 is offered as "No. 0".
-            ContextMenuStrip1.Items(0).Text = "Delete Row (No. " & e.RowIndex & ")"
-            ContextMenuStrip1.Items(1).Text = "Insert Row (No. " & e.RowIndex & ")"
+            ' Labels use the 1-based number shown in the row header.
+            ContextMenuStrip1.Items(0).Text = "Delete Row (No. " & (e.RowIndex + 1) & ")"
+            ContextMenuStrip1.Items(1).Text = "Insert Row (No. " & (e.RowIndex + 1) & ")"
             ContextMenuStrip1.Show(System.Windows.Forms.Cursor.Position)
 
         Else
@@ -192,7 +192,7 @@ Public Class KPGridV
     Private Sub ContextMenuStrip1_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.ItemClicked
         ' The clicked text is compared with a label rebuilt from the current rowIndex. It matches
         ' only while rowIndex still equals the value used in CellMouseUp.
-        If Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Delete Row (No. " & Me.rowIndex & ")" Then
+        If Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Delete Row (No. " & (Me.rowIndex + 1) & ")" Then
 
 
             ' Removing a row and then appending a blank one keeps the row count constant, since
@@ -216,7 +216,7 @@ Public Class KPGridV
                 row.HeaderCell.Value = String.Format("{0}", row.Index + 1)
             Next
 
-        ElseIf Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Insert Row (No. " & Me.rowIndex & ")" Then
+        ElseIf Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Insert Row (No. " & (Me.rowIndex + 1) & ")" Then
 
             Grid.Rows.Insert(rowIndex)
             Grid.CurrentCell = Grid.Rows(rowIndex).Cells(0)
@@ -457,10 +457,22 @@ Public Class KPGridV
             fetchListFY(ListMaster, txtLstMaster.Text & e.KeyChar, "BankCashAcc", Asc(e.KeyChar), 0)
         End If
         ' With no match the key is dropped and the list is refetched from the current text under
-        ' the RefGrp list, whatever the column code.
+        ' the column's own list.
         If ListMaster.SelectedIndex = -1 Then
             e.KeyChar = ""
-            fetchListFY(ListMaster, txtLstMaster.Text, "RefGrp", Asc(e.KeyChar), 0)
+            If Grd_Nature(GCol) = 8 Then
+                fetchListFY(ListMaster, txtLstMaster.Text, "Item", Asc(e.KeyChar), 0)
+            ElseIf Grd_Nature(GCol) = 9 Then
+                fetchListFY(ListMaster, txtLstMaster.Text, "Unit", Asc(e.KeyChar), 0)
+            ElseIf Grd_Nature(GCol) = 10 Then
+                fetchListFY(ListMaster, txtLstMaster.Text, "Account", Asc(e.KeyChar), 0)
+            ElseIf Grd_Nature(Grid.CurrentCell.ColumnIndex) = 15 Then
+                fetchListFY(ListMaster, txtLstMaster.Text, "BSundry", Asc(e.KeyChar), 0)
+            ElseIf Grd_Nature(GCol) = 12 Then
+                fetchListFY(ListMaster, txtLstMaster.Text, "BankCashAcc", Asc(e.KeyChar), 0)
+            Else
+                fetchListFY(ListMaster, txtLstMaster.Text, "RefGrp", Asc(e.KeyChar), 0)
+            End If
         End If
     End Sub
 

@@ -530,7 +530,15 @@ er:
         ' without it.
         If ListMaster.SelectedIndex = -1 Then
             e.KeyChar = ChrW(0)
-            GlobalConstant.fetchListFY(ListMaster, txtLstMaster.Text, "RefGrp", Asc(e.KeyChar), 0)
+            If Grd_Nature(GCol) = 8 Then
+                GlobalConstant.fetchListFY(ListMaster, txtLstMaster.Text, "Item", Asc(e.KeyChar), 0)
+            ElseIf Grd_Nature(GCol) = 10 Then
+                GlobalConstant.fetchListFY(ListMaster, txtLstMaster.Text, "Account", Asc(e.KeyChar), 0)
+            ElseIf Grd_Nature(GCol) = 12 Then
+                GlobalConstant.fetchListFY(ListMaster, txtLstMaster.Text, "BankCashAcc", Asc(e.KeyChar), 0)
+            Else
+                GlobalConstant.fetchListFY(ListMaster, txtLstMaster.Text, "RefGrp", Asc(e.KeyChar), 0)
+            End If
         End If
 
     End Sub

@@ -200,7 +200,7 @@ Partial Public Class KPGridW
 
             End Select
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, SItemName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

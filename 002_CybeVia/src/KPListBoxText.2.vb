@@ -32,12 +32,14 @@ Partial Public Class KPListBoxText
         ' LBI is kept hidden while it is moved and reparented. It is made visible again only in
         ' the unlocked, empty-text branch further down.
         LBI.Visible = False
-        ' Me.Location is measured in this control's own parent, while LBI is placed on the form.
-        ' The list therefore lines up under the box only when this control sits directly on the
-        ' form. Example: a box at Y = 100 with a height of 20 puts the top of LBI at 122, two
-        ' pixels below the box's bottom edge.
-        LBI.Top = Me.Location.Y + Me.Size.Height + 2
-        LBI.Left = Me.Location.X
+        ' Me.Location is measured in this control's own parent, while LBI is placed on the form,
+        ' so the location is converted to the form's client coordinates first. Example: a box at
+        ' form Y = 100 with a height of 20 puts the top of LBI at 122, two pixels below the box's
+        ' bottom edge. With no active form the location is used as it is.
+        Dim pos As Point = Me.Location
+        If frm IsNot Nothing AndAlso Me.Parent IsNot Nothing Then pos = frm.PointToClient(Me.Parent.PointToScreen(Me.Location))
+        LBI.Top = pos.Y + Me.Size.Height + 2
+        LBI.Left = pos.X
         ' This is the same substring the check at the top of this handler tests child names for.
         LBI.Name = "ListBoxInfo"
         ' Assigning Parent takes LBI out of whichever container held it before and adds it to the
@@ -58,7 +60,7 @@ Partial Public Class KPListBoxText
         ' LBA is stacked under LBI and overlaps its bottom edge by two pixels, so this line must
         ' run after LBI.Top is set. Example: LBI at top 122 with a height of 150 puts LBA at 270.
         LBA.Top = LBI.Top + LBI.Height - 2
-        LBA.Left = Me.Location.X
+        LBA.Left = pos.X
         LBA.Name = "ListBoxAddress"
         ' The same reparenting rule applies as for LBI. LBA has to be on the same form as LBI for
         ' the stacked Top to line up.

@@ -13,7 +13,7 @@ Public Class KPTextBarcode
 
         If (e.Control Or e.Control) And e.KeyCode = Keys.C Then
             Try
-                Clipboard.SetData(TextBox1.SelectedText, "")
+                Clipboard.SetData(DataFormats.Text, TextBox1.SelectedText)
             Catch ex As Exception
 
             End Try

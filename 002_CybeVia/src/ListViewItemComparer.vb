@@ -17,13 +17,14 @@ Public Class ListViewItemComparer
     End Sub
 
     ''' <summary>
-    ''' Tries the column as dates first, then numbers, then text; if either item fails date parsing,
+    ''' Compares the column as numbers when both items are numeric, otherwise as dates, then text; if either item fails date parsing,
     ''' both fall back together.
     ''' </summary>
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim returnVal As Integer
         Try
             Dim dte1 As DateTime, dte2 As DateTime
+            If IsNumeric(DirectCast(x, ListViewItem).SubItems(col).Text) And IsNumeric(DirectCast(y, ListViewItem).SubItems(col).Text) Then Throw New FormatException()
             dte1 = DateTime.Parse(DirectCast(x, ListViewItem).SubItems(col).Text)
             dte2 = DateTime.Parse(DirectCast(y, ListViewItem).SubItems(col).Text)
 

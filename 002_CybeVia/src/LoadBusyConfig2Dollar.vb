@@ -15,7 +15,7 @@ Public Class LoadBusyConfig2Dollar
         Else
             ' Alt+S and F2 run the same save as the button. KeyPreview lets the form see these
             ' keys before the focused control.
-            If (e.KeyCode = Keys.S And e.Alt) Or e.KeyCode = Keys.F2 Then
+            If ((e.KeyCode = Keys.S And e.Alt) Or e.KeyCode = Keys.F2) And cmdSave.Enabled Then
                 cmdSave_Click(sender, e)
             Else
 
@@ -56,7 +56,11 @@ Public Class LoadBusyConfig2Dollar
         Dim Budgets As String = ""
         Dim EnableGrpRef As String = ""
         Dim ShowPendingRef As String = ""
-        XmlD.Load(File)
+        Try
+            XmlD.Load(File)
+        Finally
+            File.Close()
+        End Try
         XmlDList = XmlD.GetElementsByTagName("Config")
         ' When the file holds several Config elements, each pass overwrites the values, so the
         ' last one wins. With no Config element, every value stays "".
@@ -78,8 +82,8 @@ Public Class LoadBusyConfig2Dollar
             ShowPendingRef = XN.SelectSingleNode("ShowPendRefsTillDate").InnerText
             BillByBillRefNarration = XN.SelectSingleNode("BillByBillRefNarration").InnerText
         Next
-        If Budgets = "False" And Targets = "False" Then
-            Budgets = False
+        If Budgets <> "False" Or Targets <> "False" Then
+            Budgets = "True"
         End If
         ' This method also runs again after a save, so columns and items must be cleared first, or
         ' the headers and rows would be added twice.
@@ -180,7 +184,11 @@ Public Class LoadBusyConfig2Dollar
         Dim Budgets As String = ""
         Dim EnableGrpRef As String = ""
         Dim ShowPendingRef As String = ""
-        XmlD.Load(File)
+        Try
+            XmlD.Load(File)
+        Finally
+            File.Close()
+        End Try
         XmlDList = XmlD.GetElementsByTagName("Config")
         For Each XN As Xml.XmlNode In XmlDList
             billByBill = XN.SelectSingleNode("BillByBill").InnerText
@@ -302,7 +310,11 @@ Public Class LoadBusyConfig2Dollar
         Dim EnableMultiParamStock As String = ""
         Dim ConfigDescDetail As GlobalConstant.MasterDetails
         Dim ConfigDescDetail2 As GlobalConstant.MasterDetails
-        XmlD.Load(File)
+        Try
+            XmlD.Load(File)
+        Finally
+            File.Close()
+        End Try
         XmlDList = XmlD.GetElementsByTagName("Config")
         For Each XN As Xml.XmlNode In XmlDList
             ' Here a missing element is tolerated: its value keeps the default declared above,
@@ -470,7 +482,8 @@ Public Class LoadBusyConfig2Dollar
 
         arr(0) = "Batch Mfg. Date Format"
         ' Source and target share the codes 0, 1 and 2 for the date format. A source value outside
-        ' 0 to 2 leaves arr(1) holding the text of the previous row.
+        ' 0 to 2 is shown as it is.
+        arr(1) = BatchMfgDateFormat
         If BatchMfgDateFormat = "0" Then
             arr(1) = "Full Date Format"
         End If
@@ -481,7 +494,7 @@ Public Class LoadBusyConfig2Dollar
             arr(1) = "Not Required"
         End If
 
-        ' A stored type outside 0 to 2 likewise leaves arr(2) with the previous row's text.
+        ' A stored type outside 0 to 2 leaves arr(2) with the previous row's text.
         If ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 0 Then
             arr(2) = "Full Date Format"
         End If
@@ -495,6 +508,7 @@ Public Class LoadBusyConfig2Dollar
         MastList.Items.Add(lvi)
 
         arr(0) = "Batch Exp. Date Format"
+        arr(1) = BatchExpDateFormat
         If BatchExpDateFormat = "0" Then
             arr(1) = "Full Date Format"
         End If
@@ -599,7 +613,8 @@ Public Class LoadBusyConfig2Dollar
         arr(0) = "Parameter 1 Type"
         ' Source type 1/2 and target Predefine 0/1 both show as Open/Predefine. For example, a
         ' source type of 2 and a target Predefine of 1 display the same word. A source value other
-        ' than 1 or 2 leaves arr(1) with the previous row's text.
+        ' than 1 or 2 is shown as it is.
+        arr(1) = Parameter1Type
         If Parameter1Type = 1 Then
             arr(1) = "Open"
         End If
@@ -629,6 +644,7 @@ Public Class LoadBusyConfig2Dollar
         MastList.Items.Add(lvi)
 
         arr(0) = "Parameter 2 Type"
+        arr(1) = Parameter2Type
         If Parameter2Type = 1 Then
             arr(1) = "Open"
         End If
@@ -657,7 +673,9 @@ Public Class LoadBusyConfig2Dollar
         MastList.Items.Add(lvi)
 
         arr(0) = "Parameter 3 Type"
+        arr(1) = Parameter3Type
         If Parameter3Type = 1 Then
+
             arr(1) = "Open"
         End If
         If Parameter3Type = 2 Then
@@ -784,94 +802,97 @@ Public Class LoadBusyConfig2Dollar
         Dim ConfigDescDetail As GlobalConstant.MasterDetails
         Dim ConfigDescDetail2 As GlobalConstant.MasterDetails
 
-        XmlD.Load(File)
+        Try
+            XmlD.Load(File)
+        Finally
+            File.Close()
+        End Try
         XmlDList = XmlD.GetElementsByTagName("Config")
         For Each XN As Xml.XmlNode In XmlDList
-            ' Unlike ItemConfiguration2, this tests InnerText and not the node itself, so every
-            ' listed element must be present in each Config element. A missing one makes
-            ' SelectSingleNode return Nothing and the InnerText call throw.
-            If IsNothing(XN.SelectSingleNode("BatchByBatch").InnerText) = False Then
+            ' As in ItemConfiguration2, a missing element is tolerated: its value keeps the
+            ' default declared above.
+            If IsNothing(XN.SelectSingleNode("BatchByBatch")) = False Then
                 EnableBatch = XN.SelectSingleNode("BatchByBatch").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainMRPWithBatch").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainMRPWithBatch")) = False Then
                 MaintainMRPWithBatch = XN.SelectSingleNode("MaintainMRPWithBatch").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainSalesPriceWithBatch").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainSalesPriceWithBatch")) = False Then
                 MaintainSalesPriceBatch = XN.SelectSingleNode("MaintainSalesPriceWithBatch").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("BatchMfgDateFormat").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("BatchMfgDateFormat")) = False Then
                 BatchMfgDateFormat = XN.SelectSingleNode("BatchMfgDateFormat").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("BatchExpDateFormat").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("BatchExpDateFormat")) = False Then
                 BatchExpDateFormat = XN.SelectSingleNode("BatchExpDateFormat").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("AlternateUnit").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("AlternateUnit")) = False Then
                 IsAltUnit = XN.SelectSingleNode("AlternateUnit").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("QtyDecimal").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("QtyDecimal")) = False Then
                 QtyDecimal = XN.SelectSingleNode("QtyDecimal").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MultiGodown").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MultiGodown")) = False Then
                 MultiGodown = XN.SelectSingleNode("MultiGodown").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MCAtItemLevel").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MCAtItemLevel")) = False Then
                 MCAtItemLevel = XN.SelectSingleNode("MCAtItemLevel").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("EnableMRPWiseStock").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("EnableMRPWiseStock")) = False Then
                 EnableMRPWiseStock = XN.SelectSingleNode("EnableMRPWiseStock").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("EnableFreeQty").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("EnableFreeQty")) = False Then
                 EnableFreeQty = XN.SelectSingleNode("EnableFreeQty").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("EnableSerialNoTracking").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("EnableSerialNoTracking")) = False Then
                 EnableSerialNo = XN.SelectSingleNode("EnableSerialNoTracking").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainMRPWithSrNo").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainMRPWithSrNo")) = False Then
                 EnableSerialNoMRP = XN.SelectSingleNode("MaintainMRPWithSrNo").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainSalesPriceWithSrNo").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainSalesPriceWithSrNo")) = False Then
                 EnableSerialNoSalesPrice = XN.SelectSingleNode("MaintainSalesPriceWithSrNo").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainSerialNoImage").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainSerialNoImage")) = False Then
                 SerialNoImage = XN.SelectSingleNode("MaintainSerialNoImage").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("SerialNoImagePath").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("SerialNoImagePath")) = False Then
                 SerialNoImagePath = XN.SelectSingleNode("SerialNoImagePath").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainItemSNAltUnitAlso").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainItemSNAltUnitAlso")) = False Then
                 IsAltUnitDesc = XN.SelectSingleNode("MaintainItemSNAltUnitAlso").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainItemSerialNoDescAlso").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainItemSerialNoDescAlso")) = False Then
                 MaintainAltUnitDesc = XN.SelectSingleNode("MaintainItemSerialNoDescAlso").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("ItemSNDescLines").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("ItemSNDescLines")) = False Then
                 DescLines = XN.SelectSingleNode("ItemSNDescLines").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("ItemSNWarranty").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("ItemSNWarranty")) = False Then
                 ItemSNWarranty = XN.SelectSingleNode("ItemSNWarranty").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("EnableMultiParamStock").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("EnableMultiParamStock")) = False Then
                 EnableMultiParamStock = XN.SelectSingleNode("EnableMultiParamStock").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("NoOfStockParam").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("NoOfStockParam")) = False Then
                 NoOfParameter = XN.SelectSingleNode("NoOfStockParam").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("Parameter1").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("Parameter1")) = False Then
                 Parameter1 = XN.SelectSingleNode("Parameter1").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("Parameter2").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("Parameter2")) = False Then
                 Parameter2 = XN.SelectSingleNode("Parameter2").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("Parameter3").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("Parameter3")) = False Then
                 Parameter3 = XN.SelectSingleNode("Parameter3").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainMRPWithParam").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainMRPWithParam")) = False Then
                 MaintainMRPWithParam = XN.SelectSingleNode("MaintainMRPWithParam").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("MaintainSalesPriceWithParam").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("MaintainSalesPriceWithParam")) = False Then
                 MaintainSalesPriceWithParam = XN.SelectSingleNode("MaintainSalesPriceWithParam").InnerText
             End If
-            If IsNothing(XN.SelectSingleNode("EnableParamBCNGeneration").InnerText) = False Then
+            If IsNothing(XN.SelectSingleNode("EnableParamBCNGeneration")) = False Then
                 EnableParamBCNGeneration = XN.SelectSingleNode("EnableParamBCNGeneration").InnerText
             End If
         Next
@@ -1109,7 +1130,7 @@ Public Class LoadBusyConfig2Dollar
                         ' must be numeric text. It is written with the invariant culture: a value
                         ' of 12.5 goes into the SQL as "12.5" whatever the machine's decimal
                         ' separator is.
-                        If arrStock(inSArr + 2) > 0 Then bL = "Y"
+                        If arrStock(inSArr + 2) > 0 Then bL = "Y" Else bL = "N"
                         ' PreDefineParameter is filled by position, with no column list, so the
                         ' nine values must stay in the table's column order. They are: code p,
                         ' parameter slot 1, -1, the first field, the second field, the flag from
@@ -1129,7 +1150,7 @@ Public Class LoadBusyConfig2Dollar
                 For inSArr = 0 To UBound(arrBcd) - 1 Step 3
                     If C_MS.MasterParaName2Code(arrBcd(inSArr).Replace("'", "''"), 2, 0, -1) = 0 Then
                         p = C_MS.ParaMaxCode()
-                        If arrBcd(inSArr + 2) > 0 Then bL = "Y"
+                        If arrBcd(inSArr + 2) > 0 Then bL = "Y" Else bL = "N"
                         C_EQ.RunSqlQueryExecute("Insert into  PreDefineParameter VALUES (" & p & "," & 2 & "," & -1 & ",'" & arrBcd(inSArr).Replace("'", "''") & "','" & arrBcd(inSArr + 1).Replace("'", "''") & "'," & GlobalConstant.MasterYesNo2TrueFalse(bL) & " ," & CDbl(arrBcd(inSArr + 2)).ToString(Globalization.CultureInfo.InvariantCulture) & "," & GlobalConstant.MasterYesNo2TrueFalse("N") & ",0)", 1, 0, "")
                     End If
                 Next
@@ -1145,7 +1166,7 @@ Public Class LoadBusyConfig2Dollar
                 For inSArr = 0 To UBound(arrImg) - 1 Step 3
                     If C_MS.MasterParaName2Code(arrImg(inSArr).Replace("'", "''"), 3, 0, -1) = 0 Then
                         p = C_MS.ParaMaxCode()
-                        If arrImg(inSArr + 2) > 0 Then bL = "Y"
+                        If arrImg(inSArr + 2) > 0 Then bL = "Y" Else bL = "N"
                         C_EQ.RunSqlQueryExecute("Insert into  PreDefineParameter VALUES (" & p & "," & 3 & "," & -1 & ",'" & arrImg(inSArr).Replace("'", "''") & "','" & arrImg(inSArr + 1).Replace("'", "''") & "'," & GlobalConstant.MasterYesNo2TrueFalse(bL) & " ," & CDbl(arrImg(inSArr + 2)).ToString(Globalization.CultureInfo.InvariantCulture) & "," & GlobalConstant.MasterYesNo2TrueFalse("N") & ",0)", 1, 0, "")
                     End If
                 Next

@@ -42,9 +42,9 @@ Partial Module MainMenuModule
             ' order. Index (0) takes the first match. If no node carries the key, (0) throws, so
             ' the Find must follow the Add that created the key.
             StkAcctRNodeKey = DispTV.Nodes.Find("StockStatus", True)
-            ' The Closing Stock group is gated by the alphabetical flag, not a group flag. So the
-            ' tree-format entry below appears only when the alphabetical flag is also set.
-            If NewGlobalConstant.ConfUserControl.ReportDetails.ClosingStockAlphabetical = True Then
+            ' The Closing Stock group is gated by its two report flags, not a group flag. So it
+            ' appears when either the alphabetical or the tree-format entry below is permitted.
+            If NewGlobalConstant.ConfUserControl.ReportDetails.ClosingStockAlphabetical = True Or NewGlobalConstant.ConfUserControl.ReportDetails.ClosingStockHierarchical = True Then
                 ' DispTV.Nodes(X.Index) reaches the found node only because it sits at root level:
                 ' Index is its position among its own siblings. For example, with Stock Status at
                 ' root 0 and Stock Reports at root 1, StkAcctRNodeKey(0).Index is 1 and

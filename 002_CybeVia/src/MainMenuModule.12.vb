@@ -86,7 +86,7 @@ Partial Module MainMenuModule
             End If
             ' The group appears when any sale or purchase discount, markup or price mode is
             ' party-item-wise, and the user holds the permission.
-            If ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise Or ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise Or ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise Or ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise Then
+            If ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise Or ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise Or ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise Or ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise Or ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise Or ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise Then
                 If ConfUserControl.AdminDetails.PartyItemPriceStructure = True Then
                     AdminTV.Nodes(nodes(0).Index).Nodes.Add("PartyItemPriceStructure", "Party-Item Price Structure", 0, 0)
                     Dim PartyItem() As TreeNode

@@ -48,6 +48,7 @@ Module MainMenuModule
             CompInfo.KP_Model = KPModel
             Dim BkKey As Microsoft.Win32.RegistryKey
             BkKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("CybeVia")
+            BkKey.Close()
 
             companyNode = New TreeNode("Exit")
             CompTV.Nodes.Add(companyNode)

@@ -470,7 +470,7 @@ Partial Module MainMenuModule
                 frmItemCategoryGrp.Dispose()
 
             Case "ICGrpModify"
-                frmModMaster.KpBackScreen1.lblTitle.Text = "Select Item Category to Modify"
+                frmModMaster.KpBackScreen1.lblTitle.Text = "Select Item Category Group to Modify"
                 frmModMaster.NewMasterType = 102
                 frmModMaster.ShowDialog()
                 frmModMaster.Dispose()

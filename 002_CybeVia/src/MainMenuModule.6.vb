@@ -156,6 +156,7 @@ Partial Module MainMenuModule
                         End If
 
                     End If
+                    rs.Close()
 
             Case "UserModify"
                 Dim rs As ADODB.Recordset
@@ -189,6 +190,7 @@ Partial Module MainMenuModule
                         frms.ShowDialog()
                         frms.Dispose()
                     End If
+                    rs.Close()
 
 
             Case "UserList"
@@ -332,6 +334,7 @@ Partial Module MainMenuModule
                     ' series while the voucher form is in use.
                     SelectVchSeriesCode = rs.Fields("Code").Value
                     frmVchPackingList2.tmpSeriescode = SelectVchSeriesCode
+                    rs.Close()
                     frmVchPackingList2.ShowDialog()
                     frmVchPackingList2.Dispose()
                     sssss = False

@@ -201,6 +201,10 @@ Partial Public Class MasterVchApproval
         ' An empty result leaves every preallocated row blank.
         If Rs.RecordCount > 0 Then
             While Not Rs.EOF
+                If I >= KpGridW1.Grid.RowCount Then
+                    KpGridW1.Grid.RowCount = I + 1
+                    KpGridW1.Grid.Rows(I).HeaderCell.Value = String.Format("{0}", I + 1)
+                End If
                 ' V3 only has a meaning together with V1. Code 2 shows as "Accounts" for masters
                 ' but as "Purchase" for vouchers, so this branch has to be tested before any V3
                 ' mapping. A V3 value with no match leaves the type cell blank.

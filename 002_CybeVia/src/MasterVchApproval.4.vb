@@ -29,8 +29,9 @@ Partial Public Class MasterVchApproval
 
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = Grd_Tag_VoucherSeries Then
             ' The series type is set only when the voucher type cell exactly matches one of the
-            ' names below. If the cell is empty or holds any other text, the series type from the
-            ' previous call is kept.
+            ' names below. If the cell is empty, no series list is opened. If it holds any other
+            ' text, the series type from the previous call is kept.
+            If Convert.ToString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Grd_Tag_MasterVchType).Value) = "" Then Exit Sub
             listVchSeries.ListLoadType = ListLoadType.AllSeries
             ' These names must match, character for character, the texts that the voucher type
             ' list writes into this column.

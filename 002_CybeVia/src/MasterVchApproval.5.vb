@@ -158,7 +158,7 @@ Partial Public Class MasterVchApproval
             If KpGridW1.Grid.Rows(loc_cmd).Cells(Grd_Tag_MasterVchType).Value = Nothing Then
                 Exit For
             Else
-                For loc_col As Integer = loc_cmd + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+                For loc_col As Integer = loc_cmd + 1 To KpGridW1.Grid.RowCount - 1
                     If KpGridW1.Grid.Rows(loc_col).Cells(Grd_Tag_MasterVchType).Value = Nothing Then
                         Exit For
                     Else
@@ -455,6 +455,7 @@ Partial Public Class MasterVchApproval
                         ' the same user and document type. The result is one row per user,
                         ' approval type and document type.
                         SQLCMD = "select * from UserApproval where V20=" & SqlNumber(VerUsercoma(VerCodeAuto)) & " and V1=" & MasterVchApprovalType & " and V3=" & VchType & " "
+                        If rsComp.State = ADODB.ObjectStateEnum.adStateOpen Then rsComp.Close()
                         rsComp = C_EQ.RunSqlQueryReturn(SQLCMD, 0)
                         SQLCMD = ""
                         If rsComp.RecordCount > 0 Then
@@ -530,6 +531,7 @@ Partial Public Class MasterVchApproval
                     Dim ApprUsercoma = Split(ApprUsercode, ";")
                     For ApprCodeAuto As Integer = 0 To UBound(ApprUsercoma) - 1
                         SQLCMD = "select * from UserApproval where V20=" & SqlNumber(ApprUsercoma(ApprCodeAuto)) & " and V1=" & MasterVchApprovalType & " and V3=" & VchType & " "
+                        If rsComp.State = ADODB.ObjectStateEnum.adStateOpen Then rsComp.Close()
                         rsComp = C_EQ.RunSqlQueryReturn(SQLCMD, 0)
                         SQLCMD = ""
                         If rsComp.RecordCount > 0 Then
@@ -542,9 +544,9 @@ Partial Public Class MasterVchApproval
                             row_Insert_AppUser.Add(New Galaxy("V1", MasterVchApprovalType))
                             row_Insert_AppUser.Add(New Galaxy("V2", 0))
                             row_Insert_AppUser.Add(New Galaxy("V3", VchType))
-                            ' Unlike the verifier insert, V4 here copies the row's verification
-                            ' setting instead of writing 0.
-                            row_Insert_AppUser.Add(New Galaxy("V4", MasterYesNo2TrueFalse(VerificationRequired)))
+                            ' Like the verifier insert, V4 here is written as 0 rather than the
+                            ' row's verification setting.
+                            row_Insert_AppUser.Add(New Galaxy("V4", 0))
                             row_Insert_AppUser.Add(New Galaxy("V5", MasterYesNo2TrueFalse(ApprovalRequired)))
                             row_Insert_AppUser.Add(New Galaxy("V6", MasterYesNo2TrueFalse(AllowTransaction)))
                             row_Insert_AppUser.Add(New Galaxy("V7", VariableType))
@@ -598,6 +600,7 @@ Partial Public Class MasterVchApproval
                 End If
             End If
         Next
+        If rsComp.State = ADODB.ObjectStateEnum.adStateOpen Then rsComp.Close()
         ' This clears the temporary UserApproval table read by the 'Selected And All' checks
         ' above. It runs only after every grid row has been written.
         C_EQ.RunTmpSqlQueryExecute("Delete from UserApproval", 1)

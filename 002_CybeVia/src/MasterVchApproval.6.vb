@@ -226,7 +226,7 @@ Partial Public Class MasterVchApproval
             SomeCollection.Add(New NewGlobalConstant.Galaxy("V1", MasterVchApprovalType)) ' MaserType
             SomeCollection.Add(New NewGlobalConstant.Galaxy("V2", 0)) 'VotherNo
             SomeCollection.Add(New NewGlobalConstant.Galaxy("V3", MasterVchTypeCode)) 'Voucher Type
-            SomeCollection.Add(New NewGlobalConstant.Galaxy("V4", GlobalConstant.MasterYesNo2TrueFalse(YesNo1))) 'Is Verification Required
+            SomeCollection.Add(New NewGlobalConstant.Galaxy("V4", 0)) 'Is Verification Required
             SomeCollection.Add(New NewGlobalConstant.Galaxy("V5", GlobalConstant.MasterYesNo2TrueFalse(YesNo2))) 'Is Approval Required
             SomeCollection.Add(New NewGlobalConstant.Galaxy("V6", GlobalConstant.MasterYesNo2TrueFalse(YesNo3))) 'Allow Transaction
             SomeCollection.Add(New NewGlobalConstant.Galaxy("V7", iAll))

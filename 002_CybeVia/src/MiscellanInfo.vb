@@ -154,8 +154,8 @@ Module MiscellanInfo
                 End If
                 LoadMacPrevBill.Amount_Grand_Total_Prev = KPCurrencyFormat(tmpRs.Fields("amount").Value, 2)
                 LoadMacPrevBill.Amount_Before_Tax_Prev = KPCurrencyFormat(tmpRs.Fields("AmtBeforetax").Value, 2)
-                ' Tax is always the formatted zero, even when a bill is found.
-                LoadMacPrevBill.Tax_Amt_Prev = KPCurrencyFormat(0, 2)
+                ' Tax is the grand total less the amount before tax.
+                LoadMacPrevBill.Tax_Amt_Prev = KPCurrencyFormat(tmpRs.Fields("amount").Value - tmpRs.Fields("AmtBeforetax").Value, 2)
             End If
 
             tmpRs.MoveNext()

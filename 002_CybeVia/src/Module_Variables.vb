@@ -74,7 +74,7 @@ Module Module_Variables
         GetVerticalAlignText = ""
         ' Existing line breaks are removed first, so they do not end up as lines of their own in
         ' the stacked output.
-        P_Te = Replace(P_Te, vbCrLf, "")
+        If P_Method = "Vertical" Then P_Te = Replace(P_Te, vbCrLf, "")
         L1 = Len(P_Te)
         ' Any method other than exactly "Vertical" returns the text unchanged. "AB" gives "A", a
         ' line break, then "B". Empty text gives "".

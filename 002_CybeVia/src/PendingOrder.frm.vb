@@ -134,7 +134,7 @@ Partial Public Class FrmPendingOrderWO
 
             ' This branch reads the TrackFinishGoods column set (itemcode, jobid, srno). The other
             ' branch reads refcode, mastercode1, itemsrno and duedated.
-            If temprectype = 11 Or temprectype = 29 Then
+            If temprectype = 11 Or temprectype = 29 Or temprectype = 45 Or (temprectype = 12 And tempvchtype = 11) Then
                 ' Only rows with pending quantity above zero are listed and saved. Fully cleared
                 ' or overdrawn rows are left out of both the list and the temp table.
                 If rsTemp.Fields("pendingqty").Value > 0 Then

@@ -84,6 +84,7 @@ Public NotInheritable Class SplashScreen1
         Else
             regKey.SetValue("StringModel", "SQL_Model")
         End If
+        regKey.Close()
 
         ' Ticks run on the UI thread, so none fire until CreateCompDatabase and this handler have
         ' returned.

@@ -102,8 +102,8 @@ Public Class UpdateItmSPFromPurPrice
         KpGridW1.Grid.Columns(GrdTag_CurrSalePrice).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
-        ' Rows are made once here. The loading loop fills them from index 0 and never adds more,
-        ' so only 100 qualifying items have a row.
+        ' Rows are made here. The loading loop fills them from index 0 and adds more when
+        ' there are over 100 qualifying items.
         KpGridW1.Grid.RowCount = 100
 
         Dim tmpRecordSet As ADODB.Recordset
@@ -135,6 +135,11 @@ Public Class UpdateItmSPFromPurPrice
             ' gaps for items whose group has EnableSPCalConfig off.
             If TmpItmGrp.EnableSPCalConfig = False Then GoTo CntnueNext2
 
+            If TmpRowIndex >= KpGridW1.Grid.RowCount Then
+                KpGridW1.Grid.RowCount = TmpRowIndex + 1
+                KpGridW1.Grid.Rows(TmpRowIndex).HeaderCell.Value = String.Format("{0}", TmpRowIndex + 1)
+            End If
+
             KpGridW1.Grid.Rows(TmpRowIndex).Cells(GrdTag_ItemName).Value = GlobalConstant.C_MS.MasterCode2Name(tmpRecordSet.Fields("Mastercode1").Value)
             KpGridW1.Grid.Rows(TmpRowIndex).Cells(GrdTag_ItemGrp).Value = TmpItmGrp.Name
 
@@ -164,6 +169,7 @@ Public Class UpdateItmSPFromPurPrice
 CntnueNext2:
             tmpRecordSet.MoveNext()
         End While
+        tmpRecordSet.Close()
 
 
     End Sub

@@ -245,9 +245,10 @@ Module UserControlInfo
                     ' truncates. With width 12, "9876543210" gains two trailing spaces, while a
                     ' longer value keeps its full length and pushes later columns right. A
                     ' negative width raises ArgumentOutOfRangeException.
-                    ListView_Info_InfoDetails = rsData.Fields(0).Value.PadRight(FieldTypeWidth, " ")
+                    ListView_Info_InfoDetails = CStr(rsData.Fields(0).Value).PadRight(FieldTypeWidth, " ")
                 End If
             End If
+            rsData.Close()
         End If
     End Function
 

@@ -667,7 +667,7 @@ Public Class frmGridViewReportLst
                         If rwmastercode > 0 And CtrlFlag = 1 Then
                             ' The advance rows open fixed masters instead of the code found above:
                             ' 117 for "Advance Received" and 116 for "Advance Paid".
-                            If Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value) = "Advance Received" Or Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value) = "Advance Paid" Then
+                            If Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value) = "Advance Received" Or Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value) = "Advance Paid" Then
 
                                 If Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value) = "Advance Received" Then
                                     frmV.NewMasterType = "OnenterGrpTradingProfitLossbal"
@@ -690,7 +690,7 @@ Public Class frmGridViewReportLst
                                     frmV.Dispose()
                                     frmV.Refresh()
                                     Call loadBalanceSheet(1)
-                                ElseIf Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value) = "Advance Paid" Then
+                                ElseIf Trim(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value) = "Advance Paid" Then
                                     frmV.NewMasterType = "OnenterGrpTradingProfitLossbal"
                                     If Me.ReportFilters(10) = "Y" Then
                                         frmV.tempcode = 4

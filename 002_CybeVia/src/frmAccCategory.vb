@@ -165,8 +165,8 @@ Public Class frmAccCategory
             frmMsgYesNo.ShowDialog()
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then
-                ' The duplicate form gets ModMasterCode, so it opens in modify mode on the same
-                ' record.
+                ' The duplicate form gets ModMasterCode to load the record's fields, and saves
+                ' them as a new master.
                 Dim fm As New frmAccCategory
                 CopiedMaster = ModMasterCode
                 fm.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
@@ -212,6 +212,7 @@ Public Class frmAccCategory
                 End If
             End If
         ElseIf sender.text = "F11 - Show List" Then
+            If Not NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_List Then Exit Sub
             frmMasterList.NewMasterType = 101
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
@@ -277,6 +278,7 @@ Public Class frmAccCategory
                 frmMsgOk.Dispose()
             ElseIf e.KeyCode = Keys.F11 And e.Alt = False Then
                 If cmdQuit.Enabled = False Then Exit Sub
+                If Not NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_List Then Exit Sub
                 frmMasterList.NewMasterType = 101
                 frmMasterList.ShowDialog(Me)
                 frmMasterList.Dispose()
@@ -383,12 +385,11 @@ Public Class frmAccCategory
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' In modify mode with the modify right but without the add right, the ElseIf is still
-        ' reached and Save is disabled.
+        ' In modify mode the modify right decides Save; in add mode the add right decides it.
         If (Not (NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_Modify)) And (ModMasterCode > 0) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf (Not (NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_Add)) Then
+        ElseIf (Not (NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_Add)) And (ModMasterCode = 0) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If
@@ -400,11 +401,16 @@ Public Class frmAccCategory
             KpBackScreen1.lbl_Short4.Visible = True
         End If
         If (Not NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_List) Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         If ModMasterCode > 0 Then
             ModifyMaster_Load()
+            If Master_Duplicate Then
+                ModMasterCode = 0
+                cmdSave.Enabled = NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_Add
+                KpBackScreen1.lbl_Short3.Visible = cmdSave.Enabled
+            End If
         End If
 
     End Sub

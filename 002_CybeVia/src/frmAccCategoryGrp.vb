@@ -80,6 +80,7 @@ Public Class frmAccCategoryGrp
             adoRs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             adoRs = C_EQ.RunSqlQueryReturn("select username,entrydate from checklist where type=1 and method=1 and vchcode=" & ModMasterCode & "", 1)
             If adoRs.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & adoRs.Fields("username").Value & "  " & adoRs.Fields("entrydate").Value
+            adoRs.Close()
             ' The text is "(" (length 1) until "Added By" is appended, so the separator is added
             ' only after an added-by entry.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "  ;  "
@@ -87,6 +88,7 @@ Public Class frmAccCategoryGrp
             ' entrydate1.
             adoRs = C_EQ.RunSqlQueryReturn("select top 1 username,entrydate from checklist where type=1 and method=2 and vchcode=" & ModMasterCode & " order by entrydate1 desc", 1)
             If adoRs.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & adoRs.Fields("username").Value & "  " & adoRs.Fields("entrydate").Value
+            adoRs.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -361,11 +363,12 @@ Public Class frmAccCategoryGrp
             frmMsgYesNo.Dispose()
 
             ' Escape closes only on an answer of 1. The Quit button instead closes on any answer
-            ' except 0.
+            ' except 0 or 27.
             If YesNoClick = 1 Then Me.Close()
 
         ElseIf e.KeyCode = Keys.F11 And Not e.Alt Then
             If Not cmdQuit.Enabled Then Exit Sub
+            If Not ConfUserControl.MasterDetails.AccountCategoryGroup_List Then Exit Sub
             frmMasterList.NewMasterType = 113
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
@@ -418,7 +421,7 @@ Public Class frmAccCategoryGrp
             And ConfUserControl.MasterDetails.AccountCategoryGroup_Modify And ModMasterCode > 0 Then
             KpBackScreen1.lbl_Short4.Visible = True
         End If
-        If Not ConfUserControl.MasterDetails.AccountCategoryGroup_List Then KpBackScreen1.lbl_Short8.Visible = False
+        If Not ConfUserControl.MasterDetails.AccountCategoryGroup_List Then KpBackScreen1.lbl_Short7.Visible = False
 
         KpBackScreen1.frm = Me
 
@@ -440,6 +443,7 @@ Public Class frmAccCategoryGrp
 
         ' Runs after layout and title setup, so loaded values are not overwritten.
         If ModMasterCode > 0 Then ModifyMaster_Load()
+        If Master_Duplicate Then ModMasterCode = 0
 
     End Sub
 
@@ -462,7 +466,7 @@ Public Class frmAccCategoryGrp
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
 
-        If YesNoClick = 0 Then Exit Sub
+        If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
         Me.Close()
     End Sub
 
@@ -501,7 +505,7 @@ Public Class frmAccCategoryGrp
         MasterUDT.MasterCode = ModMasterCode
         MasterUDT.Name = txtName.TextBox1.Text
         MasterUDT.PrimaryGrp = MasterYesNo2TrueFalse(txtPrimary.TextBox1.Text)
-        If txtUnderGrp.Enabled Then
+        If txtUnderGrp.Visible Then
             MasterUDT.UnderGrp = C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, 113)
         Else
             MasterUDT.UnderGrp = 0
@@ -603,6 +607,7 @@ Public Class frmAccCategoryGrp
             ' Reads only the first row; an empty table leaves the name blank.
             ADORs = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & 113 & " order by code desc ", 1)
             If ADORs.RecordCount > 0 Then txtName.TextBox1.Text = ADORs.Fields("Name").Value
+            ADORs.Close()
         End If
     End Sub
 End Class

@@ -134,7 +134,7 @@ Partial Public Class frmAccContactCreate
             ' With a formula, the name is filled one field at a time from TB(1) through TB(10), so
             ' TB must have indexes 1 to 10 however few entries are configured. The separator found
             ' in the formula is replaced by tmpString on every pass.
-            tmpAcc.Name = Replace(Replace(Replace(VchSer.udtMConfigAccCreationFld.FormulaString, "‡", txtSearchKey.TextBox1.Text), "ˆ1", TB(1).TextBox1.Text), "g", tmpString)
+            tmpAcc.Name = Replace(Replace(Replace(Replace(VchSer.udtMConfigAccCreationFld.FormulaString, "ˆ10", TB(10).TextBox1.Text), "‡", txtSearchKey.TextBox1.Text), "ˆ1", TB(1).TextBox1.Text), "g", tmpString)
             ' In this KeyField 0 branch, later passes replace the search-key marker with the name
             ' built so far. The KeyField 1 branch below uses the search key on every pass.
             tmpAcc.Name = Replace(Replace(Replace(tmpAcc.Name, "‡", tmpAcc.Name), "ˆ2", TB(2).TextBox1.Text), "g", tmpString)
@@ -147,7 +147,7 @@ Partial Public Class frmAccContactCreate
             tmpAcc.Name = Replace(Replace(Replace(tmpAcc.Name, "‡", tmpAcc.Name), "ˆ9", TB(9).TextBox1.Text), "g", tmpString)
             tmpAcc.Name = Replace(Replace(Replace(tmpAcc.Name, "‡", tmpAcc.Name), "ˆ10", TB(10).TextBox1.Text), "g", tmpString)
         ElseIf VchSer.udtMConfigAccCreationFld.KeyField = 1 Then
-            tmpAcc.Name = Replace(Replace(Replace(VchSer.udtMConfigAccCreationFld.FormulaString, "‡", txtSearchKey.TextBox1.Text), "ˆ1", TB(1).TextBox1.Text), "g", tmpString)
+            tmpAcc.Name = Replace(Replace(Replace(Replace(VchSer.udtMConfigAccCreationFld.FormulaString, "ˆ10", TB(10).TextBox1.Text), "‡", txtSearchKey.TextBox1.Text), "ˆ1", TB(1).TextBox1.Text), "g", tmpString)
             tmpAcc.Name = Replace(Replace(Replace(tmpAcc.Name, "‡", txtSearchKey.TextBox1.Text), "ˆ2", TB(2).TextBox1.Text), "g", tmpString)
             tmpAcc.Name = Replace(Replace(Replace(tmpAcc.Name, "‡", txtSearchKey.TextBox1.Text), "ˆ3", TB(3).TextBox1.Text), "g", tmpString)
             tmpAcc.Name = Replace(Replace(Replace(tmpAcc.Name, "‡", txtSearchKey.TextBox1.Text), "ˆ4", TB(4).TextBox1.Text), "g", tmpString)

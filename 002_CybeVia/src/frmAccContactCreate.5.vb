@@ -34,7 +34,7 @@ Partial Public Class frmAccContactCreate
                     ' label runs in turn.
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Master Name" Then TB(i + 1).TextBox1.Text = udtM.Name
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Master Alias" Then TB(i + 1).TextBox1.Text = udtM.AliasName
-                    If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Master Name" Then TB(i + 1).TextBox1.Text = udtM.PrintName
+                    If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Print Name" Then TB(i + 1).TextBox1.Text = udtM.PrintName
 
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Opt Field1" Then TB(i + 1).TextBox1.Text = udtM.OptFld1
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Opt Field2" Then TB(i + 1).TextBox1.Text = udtM.OptFld2
@@ -121,7 +121,7 @@ Partial Public Class frmAccContactCreate
 
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Master Name" Then TB(i + 1).TextBox1.Text = udtM.Name
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Master Alias" Then TB(i + 1).TextBox1.Text = udtM.AliasName
-                    If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Master Name" Then TB(i + 1).TextBox1.Text = udtM.PrintName
+                    If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Print Name" Then TB(i + 1).TextBox1.Text = udtM.PrintName
 
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Opt Field1" Then TB(i + 1).TextBox1.Text = udtM.OptFld1
                     If VchSer.udtMConfigAccCreationFld.AccCreationFields(i).MapWith = "Opt Field2" Then TB(i + 1).TextBox1.Text = udtM.OptFld2

@@ -64,7 +64,7 @@ Public Class frmAccCreationConfig
                 ConfVoucherSeries.udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 1)
             Else
                 udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 110)
-                ConfVoucherSeries.udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 1)
+                ConfVoucherSeries.udtMConfigAccCreationFld.MasterGroup = C_MS.MasterName2Code(txtMasterGrp.TextBox1.Text, 110)
             End If
         End If
         ' Position in txtListSpecifyKey's list. "Party Name" or "Contact Name" is added first, so

@@ -28,6 +28,7 @@ Public Class frmAccDepClassification
                 rs.MoveNext()
             Loop
         End If
+        rs.Close()
 
         ' Standard categories always follow the stored ones, outside their sort order.
         KpListDefault1.ListBox1.Items.Add("Computer & Peripherals")

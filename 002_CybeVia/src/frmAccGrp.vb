@@ -364,12 +364,12 @@ Public Class frmAccGrp
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' The ElseIf does not test ModMasterCode. A user without add rights gets Save disabled on
-        ' an existing record as well.
+        ' The ElseIf applies to new and duplicated records only. A user without add rights keeps
+        ' Save on an existing record.
         If NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If
@@ -691,12 +691,12 @@ ErrGridPress:
             If GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True Then
                 AccGrp.Prefix = txtPrefix.TextBox1.Text
                 AccGrp.Suffix = txtSuffix.TextBox1.Text
-                ' CLng needs numeric text. The field accepts digits without commas and starts at
+                ' Val reads empty text as 0. The field accepts digits without commas and starts at
                 ' "1".
-                AccGrp.StartNumber = CLng(txtStartingNumber.TextBox1.Text)
+                AccGrp.StartNumber = CLng(Val(txtStartingNumber.TextBox1.Text))
                 AccGrp.FixLength = GlobalConstant.MasterYesNo2TrueFalse(txtFixLength.TextBox1.Text)
                 If txtFixLength.TextBox1.Text = "Y" Then
-                    AccGrp.TotalLength = CLng(txtTotalLength.TextBox1.Text)
+                    AccGrp.TotalLength = CLng(Val(txtTotalLength.TextBox1.Text))
                     AccGrp.PaddingChr = txtPadChr.TextBox1.Text
                 Else
                     ' Without a fixed length, a total length of 4 and padding of 0 are stored, the
@@ -1082,6 +1082,7 @@ ErrGridPress:
             lrsCheckList.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             lrsCheckList = C_EQ.RunSqlQueryReturn("select username,entrydate from checklist where type=1 and method=1 and vchcode=" & ModMasterCode & "", 1)
             If lrsCheckList.RecordCount > 0 Then : LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & lrsCheckList.Fields("username").Value & "  " & lrsCheckList.Fields("entrydate").Value : End If
+            lrsCheckList.Close()
             ' After the opening "(" the text is longer than 5 characters only when an "Added By"
             ' part was appended. Only then is a separator added.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then : LblCheckListDetail.Text = LblCheckListDetail.Text & "  ;  " : End If
@@ -1089,6 +1090,7 @@ ErrGridPress:
             ' shown.
             lrsCheckList = C_EQ.RunSqlQueryReturn("select top 1 username,entrydate from checklist where type=1 and method=2 and vchcode=" & ModMasterCode & " order by entrydate1 desc", 1)
             If lrsCheckList.RecordCount > 0 Then : LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & lrsCheckList.Fields("username").Value & "  " & lrsCheckList.Fields("entrydate").Value : End If
+            lrsCheckList.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -1306,7 +1308,12 @@ ErrGridPress:
             EnterKey_NotValid = True
             KpGridW1.Grid.CurrentCell.Value = ListYesNo.ListBox1.Text
             If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt = True) Or e.KeyCode = Keys.Enter Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW1.Grid.Rows.Count <> KpGridW1.Grid.CurrentRow.Index + 1 Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                Else
+                    cmdSave.Focus()
+                    Exit Sub
+                End If
                 KpGridW1.Focus()
                 e.Handled = True
             End If

@@ -181,7 +181,10 @@ Partial Public Class frmAccItemList
         releaseObject(ExcelApp1)
         releaseObject(Wb1)
         releaseObject(Ws1)
+        Wb1 = Nothing
+        ExcelApp1 = Nothing
         Me.Cursor = Cursors.Default
+        tooltip.Hide(Me)
 
         frmMsgOk.MsgImg.Image = GetImageFromResource("CybeVia.AutoOkButton.png")
         frmMsgOk.lblTitle.Text = "File Create"
@@ -204,6 +207,9 @@ Partial Public Class frmAccItemList
 ExportXls_Error:
         KpBackScreen1.ProgBar.Visible = False
         Me.Cursor = Cursors.Default
+        If tooltip IsNot Nothing Then tooltip.Hide(Me)
+        If Wb1 IsNot Nothing Then Wb1.Close(False, oMissing, oMissing) : releaseObject(Ws1) : releaseObject(Wb1)
+        If ExcelApp1 IsNot Nothing Then ExcelApp1.Quit() : releaseObject(ExcelApp1)
         frmMsgOk.MsgImg.Image = GetImageFromResource("CybeVia.AutoOkButton.png")
         frmMsgOk.lblTitle.Text = "Error"
         frmMsgOk.lblMsg.Text = "Please Close The Excel " & DataPath & "File."
@@ -240,7 +246,7 @@ ExportXls_Error:
             LineRow = ""
 
             If Len(CompanyInfoIxdatix.Name) > 0 Then
-                LineRow = LineRow & """" & CompanyInfoIxdatix.Name & ""","
+                LineRow = LineRow & """" & CompanyInfoIxdatix.Name.Replace("""", """""") & ""","
                 LineRow = LineRow.Remove(LineRow.Length - 1, 1)
                 writer.WriteLine(LineRow)
                 LineRow = ""
@@ -248,14 +254,14 @@ ExportXls_Error:
 
 
             If Len(CompanyInfoIxdatix.Add1 & " " & CompanyInfoIxdatix.Add2) > 3 Then
-                LineRow = LineRow & """" & CompanyInfoIxdatix.Add1 & " " & CompanyInfoIxdatix.Add2 & ""","
+                LineRow = LineRow & """" & (CompanyInfoIxdatix.Add1 & " " & CompanyInfoIxdatix.Add2).Replace("""", """""") & ""","
                 LineRow = LineRow.Remove(LineRow.Length - 1, 1)
                 writer.WriteLine(LineRow)
                 LineRow = ""
             End If
 
             If Len(CompanyInfoIxdatix.Add3 & " " & CompanyInfoIxdatix.Add4) > 3 Then
-                LineRow = LineRow & """" & CompanyInfoIxdatix.Add3 & " " & CompanyInfoIxdatix.Add4 & ""","
+                LineRow = LineRow & """" & (CompanyInfoIxdatix.Add3 & " " & CompanyInfoIxdatix.Add4).Replace("""", """""") & ""","
                 LineRow = LineRow.Remove(LineRow.Length - 1, 1)
                 writer.WriteLine(LineRow)
                 LineRow = ""
@@ -263,7 +269,7 @@ ExportXls_Error:
 
 
             If Len(KpBackScreen1.lblTitle.Text) > 0 Then
-                LineRow = LineRow & """" & KpBackScreen1.lblTitle.Text & ""","
+                LineRow = LineRow & """" & KpBackScreen1.lblTitle.Text.Replace("""", """""") & ""","
                 LineRow = LineRow.Remove(LineRow.Length - 1, 1)
                 writer.WriteLine(LineRow)
                 LineRow = ""
@@ -271,7 +277,7 @@ ExportXls_Error:
 
 
             For i = 1 To MastList.Columns.Count
-                LineRow = LineRow & """" & MastList.Columns(i - 1).Text & ""","
+                LineRow = LineRow & """" & MastList.Columns(i - 1).Text.Replace("""", """""") & ""","
             Next
             ' This needs at least one column; with none, LineRow is empty and Remove fails.
             LineRow = LineRow.Remove(LineRow.Length - 1, 1)
@@ -283,7 +289,7 @@ ExportXls_Error:
                 For Each ListSubItem As ListViewItem.ListViewSubItem In item.SubItems
                     ' All subitems are written, so an item with more subitems than there are
                     ' columns yields extra fields on its line.
-                    LineRow = LineRow & """" & ListSubItem.Text & ""","
+                    LineRow = LineRow & """" & ListSubItem.Text.Replace("""", """""") & ""","
                 Next
                 ' Every ListViewItem has at least one subitem (its own text), so LineRow is never
                 ' empty here.

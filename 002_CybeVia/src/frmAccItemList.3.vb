@@ -54,6 +54,7 @@ Partial Public Class frmAccItemList
         ' The taxtype subquery returns V5 of the master record whose code equals the item's V40,
         ' the same code that Tax_Category turns into a name. It feeds the Tax_Type_Name column.
         ' Rows arrive sorted by name, and that becomes the grid order.
+        TmpRs.Close()
         TmpRs = C_EQ.RunSqlQueryReturn("SELECT (select v5 from master1 where code=m1.v40) as taxtype,* FROM Master1 as m1 where mastertype=6 order by name", 1)
         Dim n As Integer = 0
         If TmpRs.RecordCount > 0 Then
@@ -78,15 +79,14 @@ Partial Public Class frmAccItemList
 
                 ' Fills arrdata left to right, so entry n lines up with column n. Every branch
                 ' must advance n, or this loop never ends. A header text that matches no branch
-                ' falls to the Else, and that leaves that column and every column to its right
-                ' blank on every row.
+                ' falls to the Else, and that leaves only that column blank on every row.
                 While n <> MastList.Columns.Count
 
                     ' Headers are matched by exact string equality against the fieldname stored in
                     ' accitemlistconfig. The spellings tested here, such as
                     ' "Converstion_Factor_Sub", "Minimum_Aliternate_Price" and
                     ' "Purchase_Price_Allternate", must match the stored values exactly. Changing
-                    ' either side alone empties that column and all the columns after it.
+                    ' either side alone empties that column.
                     If MastList.Columns(n).Text = "Name" Then
                         ' Direct field assignments convert Value to String. A database NULL here
                         ' raises an InvalidCastException instead of showing a blank cell.
@@ -628,7 +628,7 @@ Partial Public Class frmAccItemList
                         n = n + 1
 
                     Else
-                        Exit While
+                        n = n + 1
                     End If
 
                 End While
@@ -641,6 +641,7 @@ Partial Public Class frmAccItemList
             End While
         End If
 
+        TmpRs.Close()
         KpBackScreen1.ProgBar.Visible = False
         ' Lets pending window messages run, so the filled grid and the hidden progress bar repaint
         ' before the method returns.

@@ -178,8 +178,8 @@ Public Class frmAccOpnRefBillByBill2
     End Sub
 
     Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
-        ' Any runtime error jumps to errHand and the sub returns silently. For example, CDbl on
-        ' "12abc", which Val reads as 12, throws before the cell is written.
+        ' Any runtime error jumps to errHand and the sub returns silently. Text that CDbl cannot
+        ' read, such as "12abc", is first replaced by its Val value (here 12).
         On Error GoTo errHand
 
 
@@ -206,6 +206,7 @@ Public Class frmAccOpnRefBillByBill2
             ' Val returns 0 for empty or non-numeric text. Writing "0.00" first keeps the CDbl
             ' below from throwing on those.
             If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
+            If Not IsNumeric(txtNumber.TextBox1.Text) Then txtNumber.TextBox1.Text = CStr(Val(txtNumber.TextBox1.Text))
             ' Assigning the  value of text box to the cell where cursor pointer is present
             KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
             ' The same formatted amount also goes into OrigAmt, so committing either Amount or
@@ -628,8 +629,18 @@ errHand:
             Exit Sub
         End If
         ' Every other branch above exits, so this is reached only after a successful add or modify
-        ' from the grid keys. It writes the list selection into the current cell, moves to the
-        ' Group column and resets ListMaster.
+        ' from the grid keys. On the salesman column it writes the salesman list selection into
+        ' the cell and resets ListMasterSaleman. Otherwise it writes the group list selection into
+        ' the current cell, moves to the Group column and resets ListMaster.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SaleMan1 Then
+            ListMasterSaleman.TextBox1.Text = ListMasterSaleman.ListBox1.Text
+            KpGridW1.Grid.CurrentCell.Value = ListMasterSaleman.TextBox1.Text
+            ListMasterSaleman.TextBox1.Text = ""
+            ListMasterSaleman.ListBox1.Items.Clear()
+            ListMasterSaleman.Visible = False
+            KpGridW1.Focus()
+            Exit Sub
+        End If
         ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
         KpGridW1.Grid.CurrentCell.Value = ListMaster.TextBox1.Text
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Group)

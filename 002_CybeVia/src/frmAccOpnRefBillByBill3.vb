@@ -225,9 +225,10 @@ maxtake: If e.KeyCode = Keys.Escape Then Exit Sub
             Else
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = intCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Then
                     ' No visible column follows the amount, so entry continues at the first cell
-                    ' of the next row. If there is no next row, the error goes to err_Renamed and
-                    ' the handler ends without a message.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    ' of the next row. If there is no next row, the caret stays where it is.
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    End If
                     KpGridW1.Focus()
                 End If
             End If
@@ -375,7 +376,7 @@ err_Renamed:
             ' This comparison is true for an unset or empty flag cell. Such a row takes the
             ' account's default salesmen, from udtAccountSalemanDetail, when its reference is
             ' committed.
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable1).Value = Nothing Then
+            If Convert.ToString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable1).Value) = "" Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable1).Value = udtAccountSalemanDetail.SpecifySalesman1
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleMan1).Value = udtAccountSalemanDetail.SalesmanName1
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable2).Value = udtAccountSalemanDetail.SpecifySalesman2
@@ -505,7 +506,7 @@ err_Renamed:
         KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SaleMan1 Then
             ' Same rights check for modifying a salesman.
             If ConfUserControl.MasterDetails.Salesman_Modify = False Then Exit Sub
-            frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference Group Master - Modify"
+            frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference Saleman Master - Modify"
             ' Salesman names are looked up under master code 19, not the group code 115.
             frmSaleMan.ModMasterCode = C_MS.MasterName2Code(KpGridW1.Grid.CurrentCell.Value, 19, 0)
             frmSaleMan.ShowDialog(Me)
@@ -622,8 +623,10 @@ err_Renamed:
 
                 End If
 
-                ' A finished row always moves the caret to the first cell of the next row.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                ' A finished row moves the caret to the first cell of the next row, when there is one.
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
                 RecalculateGrid()
                 ' When the row now current has no reference and lblOnAccount is hidden, entry
                 ' counts as finished and focus moves to Save.
@@ -636,8 +639,17 @@ err_Renamed:
         End If
 
         ' Reached only after an add or modify branch that didn't exit, since every other path
-        ' exits above. It writes ListMaster's current text into the cell and then selects the
+        ' exits above. On the salesman column it writes the salesman list's text into the cell;
+        ' otherwise it writes ListMaster's current text into the cell and then selects the
         ' group column.
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SaleMan1 Then
+            KpGridW1.Grid.CurrentCell.Value = ListMasterSaleman.ListBox1.Text
+            KpGridW1.Focus()
+            ListMasterSaleman.TextBox1.Text = ""
+            ListMasterSaleman.ListBox1.Items.Clear()
+            ListMasterSaleman.Visible = False
+            Exit Sub
+        End If
         ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
         KpGridW1.Grid.CurrentCell.Value = ListMaster.TextBox1.Text
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Group)
@@ -729,7 +741,7 @@ err_Renamed:
         ElseIf (e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.Salesman_Modify = False Then Exit Sub
             frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference SaleMan Master - Modify"
-            frmSaleMan.ModMasterCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, 115, 0)
+            frmSaleMan.ModMasterCode = C_MS.MasterName2Code(ListMasterSaleman.TextBox1.Text, 19, 0)
             frmSaleMan.ShowDialog(Me)
             frmSaleMan.Dispose()
             If Master_AltM = "" Then Exit Sub

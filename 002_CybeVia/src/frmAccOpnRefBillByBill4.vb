@@ -287,7 +287,7 @@ ErrPart:
     End Sub
 
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.Text_LostFocus
-        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.Visible = "0.00"
+        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
         txtNumber.Visible = False
     End Sub
     Private Sub KpGridW1_RowColKeyPress(sender As Object, e As KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
@@ -474,13 +474,13 @@ ErrPart:
 
             ' Nepali companies also fill the derived date columns when the reference is confirmed.
             If CompanyInfoIxdatix.NepaliCompany = True Then
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Dated).Value = Nothing Then
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Dated).Value <> Nothing Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDate).Value = GlobalConstant.SetDateString_2_NepaliDateString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Dated).Value)
                 End If
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Dated).Value <> Nothing Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDated).Value = GlobalConstant.SetDateString_2_RomanDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Dated).Value)
                 End If
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value = Nothing Then
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value <> Nothing Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NepaliDueDate).Value = GlobalConstant.SetDateString_2_RomanDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DueDate).Value)
                 End If
             End If
@@ -613,7 +613,11 @@ ErrPart:
             ListMasterSaleman.ListBox1.SelectedIndex = 0
             ListMasterSaleman.TextBox1.Text = Master_F3
             Master_F3 = ""
-            GoTo Levattendt
+            KpGridW1.Grid.CurrentCell.Value = ListMasterSaleman.TextBox1.Text
+            ListMasterSaleman.TextBox1.Text = ""
+            ListMasterSaleman.ListBox1.Items.Clear()
+            KpGridW1.Focus()
+            Exit Sub
         ElseIf ((e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M)) And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SaleMan1 Then
             ' Modifying a salesman needs the user's Salesman_Modify right. The name is looked up
             ' with 19, as in the salesman list handler.
@@ -629,7 +633,11 @@ ErrPart:
             ListMasterSaleman.ListBox1.SelectedIndex = 0
             ListMasterSaleman.TextBox1.Text = Master_AltM
             Master_AltM = ""
-            GoTo Levattendt
+            KpGridW1.Grid.CurrentCell.Value = ListMasterSaleman.TextBox1.Text
+            ListMasterSaleman.TextBox1.Text = ""
+            ListMasterSaleman.ListBox1.Items.Clear()
+            KpGridW1.Focus()
+            Exit Sub
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SaleMan1 And e.KeyCode = Keys.Enter And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleMan1).Value) = 0 Then
             ListMasterSaleman.TextBox1.Text = ""
             ListMasterSaleman.TextBox1.SelectionStart = 1

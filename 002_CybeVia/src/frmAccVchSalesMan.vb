@@ -179,7 +179,7 @@ Public Class frmAccVchSalesMan
                 txtCommAmt2.TextBox1.Text = KPCurrencyFormat(tmpVchSubQty * CDbl(txtComm2.TextBox1.Text), 2)
                 lblAppliedOn2.Text = KPCurrencyFormat(tmpVchSubQty, 2) & " x " & KPCurrencyFormat(CDbl(txtComm2.TextBox1.Text), 2)
             Else
-                txtCommAmt2.TextBox1.Text = KPCurrencyFormat(tmpVchTaxableAmt - Val(txtComm2.TextBox1.Text), 2)
+                txtCommAmt2.TextBox1.Text = KPCurrencyFormat(0, 2)
             End If
         End If
         ' Here enabling comes after the calculation, unlike in calComm1. Enabled does not touch
@@ -285,7 +285,7 @@ Public Class frmAccVchSalesMan
                 txtCommAmt3.TextBox1.Text = KPCurrencyFormat(tmpVchSubQty * CDbl(txtComm3.TextBox1.Text), 2)
                 lblAppliedOn3.Text = KPCurrencyFormat(tmpVchSubQty, 2) & " x " & KPCurrencyFormat(CDbl(txtComm3.TextBox1.Text), 2)
             Else
-                txtCommAmt3.TextBox1.Text = KPCurrencyFormat(tmpVchTaxableAmt - Val(txtComm3.TextBox1.Text), 2)
+                txtCommAmt3.TextBox1.Text = KPCurrencyFormat(0, 2)
             End If
         End If
         ' Only the separate-commission setting decides whether salesman 3's commission fields can

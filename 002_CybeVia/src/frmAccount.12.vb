@@ -44,7 +44,7 @@ Partial Public Class frmAccount
 
             MasterStuctures.udtAccountSalemanDetail.SalesmanName2 = udtAccount.udtSalemanDetails.SalesmanName2
             MasterStuctures.udtAccountSalemanDetail.Mode2 = udtAccount.udtSalemanDetails.Mode2
-            MasterStuctures.udtAccountSalemanDetail.Commission2 = udtAccount.udtSalemanDetails.Commission3
+            MasterStuctures.udtAccountSalemanDetail.Commission2 = udtAccount.udtSalemanDetails.Commission2
 
             MasterStuctures.udtAccountSalemanDetail.SalesmanName3 = udtAccount.udtSalemanDetails.SalesmanName3
             MasterStuctures.udtAccountSalemanDetail.Mode3 = udtAccount.udtSalemanDetails.Mode3
@@ -238,6 +238,7 @@ Partial Public Class frmAccount
             txtPrintName.TextBox1.Text = udtAccount.PrintName
             '**************************Account Image************************************************
             '*****Account Image***************
+            If AccImage.Image IsNot Nothing Then AccImage.Image.Dispose()
             AccImage.Image = My.Resources.NoImage
             ' The image file is ImgAcFolder\<text>.jpg. The text is the name for basis 0, the
             ' alias for basis 1 and the print name for basis 2. This block must stay after those
@@ -246,15 +247,15 @@ Partial Public Class frmAccount
             If GlobalConstant.ConfAcctVij.EnableAccImage = True Then
                 Try
                     If (GlobalConstant.ConfAcctVij.AccImageBasis = 0) And (Len(Trim(txtName.TextBox1.Text)) > 0) Then
-                        AccImage.Image = Bitmap.FromFile(ImgAcFolder + "\" + txtName.TextBox1.Text + ".jpg")
+                        AccImage.Image = LoadAccImageFile(ImgAcFolder + "\" + txtName.TextBox1.Text + ".jpg")
                     End If
 
                     If (GlobalConstant.ConfAcctVij.AccImageBasis = 1) And (Len(Trim(txtAlias.TextBox1.Text)) > 0) Then
-                        AccImage.Image = Bitmap.FromFile(ImgAcFolder + "\" + txtAlias.TextBox1.Text + ".jpg")
+                        AccImage.Image = LoadAccImageFile(ImgAcFolder + "\" + txtAlias.TextBox1.Text + ".jpg")
                     End If
 
                     If (GlobalConstant.ConfAcctVij.AccImageBasis = 2) And (Len(Trim(txtPrintName.TextBox1.Text)) > 0) Then
-                        AccImage.Image = Bitmap.FromFile(ImgAcFolder + "\" + txtPrintName.TextBox1.Text + ".jpg")
+                        AccImage.Image = LoadAccImageFile(ImgAcFolder + "\" + txtPrintName.TextBox1.Text + ".jpg")
                     End If
 
                 Catch ex As Exception
@@ -881,6 +882,7 @@ Partial Public Class frmAccount
                 RSCheckListDetail = C_EQ.RunSqlQueryReturn(SQL, 1)
             End With
             If RSCheckListDetail.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & RSCheckListDetail.Fields("username").Value & "  " & RSCheckListDetail.Fields("entrydate").Value
+            RSCheckListDetail.Close()
             ' The label starts as "(", which is one character. It passes the length check only
             ' after an Added By part has been appended, so the separator appears only between two
             ' parts.
@@ -889,6 +891,7 @@ Partial Public Class frmAccount
 
             RSCheckListDetail = C_EQ.RunSqlQueryReturn(SQL, 1)
             If RSCheckListDetail.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & RSCheckListDetail.Fields("username").Value & "  " & RSCheckListDetail.Fields("entrydate").Value
+            RSCheckListDetail.Close()
 
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
@@ -1015,5 +1018,11 @@ Partial Public Class frmAccount
         '*************Modify By On 03-07-2024**********************
         txtName.Focus()
     End Sub
+
+    Private Function LoadAccImageFile(ByVal FilePath As String) As Image
+        Using Img As Image = Image.FromFile(FilePath)
+            Return New Bitmap(Img)
+        End Using
+    End Function
 #End Region
 End Class

@@ -54,6 +54,9 @@ Partial Public Class frmAccount
                     frmMsgYesNo.Dispose()
                     If YesNoClick = 1 Then
                         AccImage.ImageLocation = fd.FileName
+                    Else
+                        Button15.Focus()
+                        Exit Sub
                     End If
                 End If
             End If
@@ -65,7 +68,11 @@ Partial Public Class frmAccount
                 AccImage.ImageLocation = ""
                 filePathselected = False
             Else
-                AccImage.Image = System.Drawing.Image.FromFile(fd.FileName)
+                Dim oldImg As System.Drawing.Image = AccImage.Image
+                Using tmpImg As System.Drawing.Image = System.Drawing.Image.FromFile(fd.FileName)
+                    AccImage.Image = New Bitmap(tmpImg)
+                End Using
+                If oldImg IsNot Nothing Then oldImg.Dispose()
                 filePathselected = True
             End If
             Button15.Focus()
@@ -335,7 +342,7 @@ Partial Public Class frmAccount
 
             ' The paired TB field receives the code of the new name, looked up under the same list
             ' type.
-            TB(Val(Mid(ActiveControl.Name, 4, 2))).TextBox1.Text = C_MS.MasterName2Code(Master_F3, MasterString2Constant(LM(Val(Mid(ActiveControl.Name, 4, 2))).ListLoadType.ToString), 0)
+            TB(Val(Mid(ActiveControl.Name, 4, 2))).TextBox1.Text = C_MS.MasterName2Code(Master_F3.Replace("'", "''"), MasterString2Constant(LM(Val(Mid(ActiveControl.Name, 4, 2))).ListLoadType.ToString), 0)
             Master_F3 = ""
             Master_AltM = ""
             TB(Val(Mid(ActiveControl.Name, 4, 2))).Focus()
@@ -392,10 +399,9 @@ Partial Public Class frmAccount
                 Else
                     frmMultiCurrency.tmpBillByBill = False
                 End If
-                ' CInt raises an exception when either days field is empty or not numeric. Both
-                ' must hold a number before Enter is pressed here.
-                frmMultiCurrency.LimitSaleDays = CInt(txtCrSaleDays.TextBox1.Text)
-                frmMultiCurrency.LimitPurDays = CInt(txtCrDaysPur.TextBox1.Text)
+                ' Val turns an empty or non-numeric days field into 0.
+                frmMultiCurrency.LimitSaleDays = CInt(Val(txtCrSaleDays.TextBox1.Text))
+                frmMultiCurrency.LimitPurDays = CInt(Val(txtCrDaysPur.TextBox1.Text))
                 frmMultiCurrency.tmpItmGrpNatureDC = txtOpDrCr.TextBox1.Text
                 frmMultiCurrency.MasterAccountSaleman = GlobalConstant.ConfAcctVij.SalesManBroker
                 frmMultiCurrency.tmpAccount = txtName.TextBox1.Text
@@ -557,7 +563,9 @@ Partial Public Class frmAccount
             Master_AltM = ""
             ' Rows(CurrentRow.Index + 1) needs a row below the current one, or indexing raises an
             ' exception.
-            KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridContact.Grid.CurrentRow.Index + 1 < KpGridContact.Grid.Rows.Count Then
+                KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+            End If
             KpGridContact.Focus()
 
             settingContact()
@@ -591,7 +599,9 @@ Partial Public Class frmAccount
 
 
         ElseIf e.KeyCode = Keys.Enter Then
-            KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridContact.Grid.CurrentRow.Index + 1 < KpGridContact.Grid.Rows.Count Then
+                KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+            End If
             KpGridContact.Focus()
         End If
     End Sub

@@ -430,6 +430,7 @@ Partial Public Class frmAccount
             If ConfUserControl.MasterDetails.CostCenter_Modify = False Then
                 Exit Sub
             End If
+            Master_AltM = ""
             FrmCostCenter.KpBackScreen1.lblTitle.Text = "Modify Cost Center Master"
             ' The cost centre name is looked up with quotes doubled because it goes into SQL text.
             FrmCostCenter.ModMasterCode = C_MS.MasterName2Code(txtCostCenterAcc.TextBox1.Text.Replace("'", "''"), 4, 0)

@@ -110,7 +110,7 @@ Partial Public Class frmAccount
                 If cmdSave.Enabled = False Then Exit Sub
                 cmdSave_Click(sender, e)
             ElseIf (e.KeyCode = Keys.S And e.Alt) Or e.KeyCode = Keys.F2 Then
-                Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex + 1)
+                If Me.TabControl1.SelectedIndex < Me.TabControl1.TabCount - 1 Then Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex + 1)
             ElseIf e.KeyCode = Keys.F1 And Me.TabControl1.SelectedIndex > 0 Then
                 Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex - 1)
 

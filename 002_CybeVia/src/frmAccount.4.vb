@@ -148,11 +148,11 @@ Partial Public Class frmAccount
         tmpCntPur = 0
         tmpCntSale = 0
         rs = C_EQ.RunSqlQueryReturn("select sum(v12) as opnBal from master1 where mastertype=2 and v12<=0", 1)
-        If rs.RecordCount > 0 Then
+        If rs.RecordCount > 0 AndAlso Not IsDBNull(rs.Fields("opnBal").Value) Then
             tmpCntPur = rs.Fields("opnBal").Value
         End If
         rs = C_EQ.RunSqlQueryReturn("select sum(v12) as opnBal from master1 where mastertype=2 and v12>=0", 1)
-        If rs.RecordCount > 0 Then
+        If rs.RecordCount > 0 AndAlso Not IsDBNull(rs.Fields("opnBal").Value) Then
             tmpCntSale = rs.Fields("opnBal").Value
         End If
 

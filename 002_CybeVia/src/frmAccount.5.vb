@@ -618,11 +618,11 @@ Partial Public Class frmAccount
 
         ' The count of optional fields is read from element 0. It must not exceed 20, the size of
         ' TB, LB and LM, or the indexing below goes out of range.
-        If ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld > 0 Then
+        ' Fills the field definitions read in the loop. The loop bound is evaluated once,
+        ' after this call.
+        LoadConfigMastOptFld(101)
 
-            ' Fills the field definitions read in the loop. The loop bound is evaluated once,
-            ' after this call.
-            LoadConfigMastOptFld(101)
+        If ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld > 0 Then
 
             For i = 0 To ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0).NoofOptFld - 1
                 LB(i).Text = ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(i).Name
@@ -766,20 +766,18 @@ Partial Public Class frmAccount
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Because this is an ElseIf, a user without the add right also loses Save when editing an
-        ' existing account that they have the right to modify. Editing therefore needs both
-        ' rights.
+        ' The add right is checked only for a new or duplicated account, so editing an existing
+        ' account needs only the modify right.
         If ConfUserControl.MasterDetails.Account_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.Account_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.Account_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If
 
         ' The Delete shortcut is reset here and shown only with both delete and modify rights on
-        ' an existing account. The block further down sets it visible again for every existing
-        ' account.
+        ' an existing account. The block further down applies the same rights check.
         KpBackScreen1.lbl_Short4.Visible = False 'Key 'Alt D - Delete'
         If ConfUserControl.MasterDetails.Account_Delete = True And ConfUserControl.MasterDetails.Account_Modify = True And ModMasterCode > 0 Then
             KpBackScreen1.lbl_Short4.Visible = True
@@ -812,7 +810,7 @@ Partial Public Class frmAccount
         ' default above is in place. The configuration blocks that follow run after it, so the
         ' configuration has the last word over whatever the load put into those controls.
         If ModMasterCode > 0 Then
-            KpBackScreen1.lbl_Short4.Visible = True
+            KpBackScreen1.lbl_Short4.Visible = (ConfUserControl.MasterDetails.Account_Delete = True And ConfUserControl.MasterDetails.Account_Modify = True)
             ModifyMaster_Load()
         End If
 
@@ -964,11 +962,15 @@ Partial Public Class frmAccount
                 lblDateOfAnniversary.Enabled = True
                 txtSpcDateOfAnniversery.Visible = True
                 If txtSpcDateOfAnniversery.TextBox1.Text = "Y" Then
+                    txtDateofAnniversary.Visible = True
+                Else
                     txtDateofAnniversary.Visible = False
                 End If
                 lblDateofBirth.Enabled = True
                 txtSpcDateOfBirth.Visible = True
                 If txtSpcDateOfBirth.TextBox1.Text = "Y" Then
+                    txtDate.Visible = True
+                Else
                     txtDate.Visible = False
                 End If
             End If

@@ -264,8 +264,10 @@ Partial Public Class frmAccount
 
             RecAccSet = C_EQ.RunSqlQueryReturn(sqlStr, 1)
             If RecAccSet.RecordCount <> 0 Then
+                VenCust1 = ""
                 While Not RecAccSet.EOF
-                    VenCust1 = RecAccSet("code").Value
+                    If VenCust1 <> "" Then VenCust1 = VenCust1 & ", "
+                    VenCust1 = VenCust1 & RecAccSet("code").Value
                     RecAccSet2 = New ADODB.Recordset
                     sqlStr2 = "select code from master1 where  mastertype=1 and parentgrp in(" & RecAccSet("code").Value & " )"
 
@@ -414,7 +416,7 @@ Partial Public Class frmAccount
                     End If
                 End If
                 ' Refills a blank alias, also for an existing account. Here the rules are read
-                ' from the groups in AutoAliasGrp.
+                ' from the groups in AutoAliasGrp2.
                 If Len(Trim(txtAlias.TextBox1.Text)) = 0 Then
                     TempMaxAccAlias = 0
                     MaxLedgVoucherSet = New ADODB.Recordset
@@ -432,7 +434,7 @@ Partial Public Class frmAccount
                         TotalChar2 = 0
                         Dim chk3 As ADODB.Recordset
                         chk3 = New ADODB.Recordset
-                        chk3 = C_EQ.RunSqlQueryReturn("Select code,v6,v7,t2,t3,t4,b3 from master1 where mastertype=1 and code in ( " & AutoAliasGrp & ") and b4=-1 order by code desc", 1)
+                        chk3 = C_EQ.RunSqlQueryReturn("Select code,v6,v7,t2,t3,t4,b3 from master1 where mastertype=1 and code in ( " & AutoAliasGrp2 & ") and b4=-1 order by code desc", 1)
                         If chk3.RecordCount > 0 Then
                             If Not IsDBNull(chk3("t2").Value) Then Prefix2 = chk3("t2").Value
                             If Not IsDBNull(chk3("t3").Value) Then Suffix2 = chk3("t3").Value

@@ -354,7 +354,7 @@ Partial Public Class frmAccount
     ''' <summary>
     ''' Escape empties the cell. F3 or Alt+C adds a category, but only when the user holds
     ''' AccountCategory_Add. Enter on an empty column-0 cell opens the txtAccCategory overlay. Any
-    ''' other key that reaches the last test moves to column 0 of the next row, including right
+    ''' other key that reaches the last test moves to column 0 of the next row, if one exists, including right
     ''' after a category was added.
     ''' </summary>
     Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
@@ -404,7 +404,7 @@ Partial Public Class frmAccount
             ' the Focus call above.
             SendKeys.Send(" ")
             EnterKey_NotValid = True
-        Else
+        ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
 
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
         End If

@@ -70,6 +70,7 @@ Partial Public Class frmAccount
                         ' so the tab order stays the same as for a text field.
                         LM(I).TabIndex = TB(I).TabIndex
                         LM(I).BringToFront()
+                        RemoveHandler LM(I).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(I).Text_KeyDown, AddressOf Text_KeyDown
                         LM(I).Width = 305
                         LM(I).Top = TB(I).Top
@@ -156,6 +157,7 @@ Partial Public Class frmAccount
                             LM(I).Visible = True
                             LM(I).TabIndex = TB(I).TabIndex
                             LM(I).BringToFront()
+                            RemoveHandler LM(I).Text_KeyDown, AddressOf Text_KeyDown
                             AddHandler LM(I).Text_KeyDown, AddressOf Text_KeyDown
                             LM(I).Width = 305
                             LM(I).Top = TB(I).Top

@@ -242,7 +242,7 @@ Public Class frmAddFldConfig
         ' message are the rows marked "Y", taken from tmpString with its trailing comma cut off.
         For i = 1 To UBound(Arg)
             j = Arg(i)
-            If j > KpGridV1.Grid.RowCount Then
+            If j > KpGridV1.Grid.RowCount Or j < 1 Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -261,7 +261,7 @@ Public Class frmAddFldConfig
 
                 ' "&" binds looser than "+", so this searches for "L" followed by i + 1. Row index
                 ' 0 therefore looks for "L1".
-                If txtFormula.TextBox1.Text.IndexOf("L" & i + 1) > -1 Then
+                If txtFormula.TextBox1.Text.ToUpper.IndexOf("L" & i + 1) > -1 Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"

@@ -163,10 +163,9 @@ Public Class frmAddFldMultiple
             ' the index into the shared array. Loading stops after the first row whose three cells
             ' are all empty.
             If Not IsNothing(MasterStuctures.udtAddFieldMultiple_Details(Me.tmpItemGridSrno).Info) Then
-                ' Each pass grows the shared Info array by one element, so Info(iCount) is always
-                ' in range even when fewer rows were saved. The array held in MasterStuctures is
-                ' resized in place just by opening the dialog.
-                ReDim Preserve MasterStuctures.udtAddFieldMultiple_Details(Me.tmpItemGridSrno).Info(MasterStuctures.udtAddFieldMultiple_Details(Me.tmpItemGridSrno).Info.Length)
+                ' Loading also stops after the last saved element, so Info(iCount) is always in
+                ' range and the array held in MasterStuctures is left as it was saved.
+                If iCount > UBound(MasterStuctures.udtAddFieldMultiple_Details(Me.tmpItemGridSrno).Info) Then Exit For
 
                 Me.KpGridW1.Grid.Rows(iCount).Cells(0).Value = MasterStuctures.udtAddFieldMultiple_Details(Me.tmpItemGridSrno).Info(iCount).AddfldNumber1
                 Me.KpGridW1.Grid.Rows(iCount).Cells(1).Value = MasterStuctures.udtAddFieldMultiple_Details(Me.tmpItemGridSrno).Info(iCount).AddfldNumber2
@@ -210,11 +209,11 @@ Public Class frmAddFldMultiple
             ' placeholders.
             FormulaStr = VchSer.udtMasterConfigAddFld.FormulaString
 
-            ' The formula pass stops at the first row whose three input cells are all empty. Rows
-            ' after such a gap get no new result and keep whatever column 3 already held, which
-            ' the result fold below still reads.
+            ' A row whose three input cells are all empty has its result cleared, and the pass
+            ' moves on to the rows after it.
             If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) = 0 And Len(Me.KpGridW1.Grid.Rows(IRw).Cells(1).Value) = 0 And Len(Me.KpGridW1.Grid.Rows(IRw).Cells(2).Value) = 0 Then
-                Exit For
+                Me.KpGridW1.Grid.Rows(IRw).Cells(3).Value = Nothing
+                Continue For
             End If
 
             If (Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value <> Nothing And VchSer.udtMasterConfigAddFld.AFields(0).PickItemInfo = True) Then
@@ -241,8 +240,12 @@ Public Class frmAddFldMultiple
             If FormulaStr <> vbNullString Or FormulaStr <> "" Then
                 ' Commas are stripped so grouped numbers such as "1,250" evaluate as 1250.
                 ' DataTable.Compute raises an exception for text it cannot parse, such as a
-                ' placeholder left unreplaced, and nothing here catches it.
-                RetV = (New DataTable).Compute(Replace(FormulaStr, ",", ""), Nothing)
+                ' placeholder left unreplaced; such a row is treated like a DBNull result.
+                Try
+                    RetV = (New DataTable).Compute(Replace(FormulaStr, ",", ""), Nothing)
+                Catch ex As InvalidExpressionException
+                    RetV = DBNull.Value
+                End Try
 
                 ' A DBNull result is stored as 0 in the hidden result column.
                 If Not IsDBNull(RetV) Then Me.KpGridW1.Grid.Rows(IRw).Cells(3).Value = RetV Else Me.KpGridW1.Grid.Rows(IRw).Cells(3).Value = 0
@@ -292,10 +295,9 @@ Public Class frmAddFldMultiple
 
                         ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                            ' For "-", the running total is subtracted from the cell, not the cell
-                            ' from the total. With seed 0 and cells 5, 3, 1 the total goes 5, then
-                            ' 3 - 5 = -2, then 1 - (-2) = 3.
-                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) > 0 Then Me.lblAddFld1.Text = RetV - Me.lblAddFld1.Text
+                            ' For "-", each cell is subtracted from the running total in row order.
+                            ' With seed 0 and cells 5, 3, 1 the total goes -5, then -8, then -9.
+                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) > 0 Then Me.lblAddFld1.Text = CDbl(Me.lblAddFld1.Text) - RetV
 
                         End If
                     End If
@@ -321,7 +323,7 @@ Public Class frmAddFldMultiple
 
                         ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(1).Value) > 0 Then Me.lblAddFld2.Text = RetV - Me.lblAddFld2.Text
+                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(1).Value) > 0 Then Me.lblAddFld2.Text = CDbl(Me.lblAddFld2.Text) - RetV
 
                         End If
                     End If
@@ -347,7 +349,7 @@ Public Class frmAddFldMultiple
 
                         ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(2).Value) > 0 Then Me.lblAddFld3.Text = RetV - Me.lblAddFld3.Text
+                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(2).Value) > 0 Then Me.lblAddFld3.Text = CDbl(Me.lblAddFld3.Text) - RetV
 
                         End If
                     End If
@@ -376,7 +378,7 @@ Public Class frmAddFldMultiple
 
                         ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) > 0 Then Me.lblAddFld1.Text = RetV - Me.lblAddFld1.Text
+                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) > 0 Then Me.lblAddFld1.Text = CDbl(Me.lblAddFld1.Text) - RetV
 
                         End If
                     End If
@@ -401,7 +403,7 @@ Public Class frmAddFldMultiple
 
                         ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(1).Value) > 0 Then Me.lblAddFld2.Text = RetV - Me.lblAddFld2.Text
+                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(1).Value) > 0 Then Me.lblAddFld2.Text = CDbl(Me.lblAddFld2.Text) - RetV
 
                         End If
                     End If
@@ -431,7 +433,7 @@ Public Class frmAddFldMultiple
 
                         ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) > 0 Then Me.lblAddFld1.Text = RetV - Me.lblAddFld1.Text
+                            If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(0).Value) > 0 Then Me.lblAddFld1.Text = CDbl(Me.lblAddFld1.Text) - RetV
 
                         End If
                     End If
@@ -458,12 +460,9 @@ Public Class frmAddFldMultiple
 
                 ElseIf VchSer.udtMasterConfigAddFld.DefOperatorValue = "-" Then
 
-                    If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(3).Value) > 0 Then Me.lblCopyTo.Text = RetV - Me.lblCopyTo.Text
+                    If Len(Me.KpGridW1.Grid.Rows(IRw).Cells(3).Value) > 0 Then Me.lblCopyTo.Text = CDbl(Me.lblCopyTo.Text) - RetV
 
                 End If
-                ' This assignment replaces whatever the operator branch above produced. After the
-                ' loop, lblCopyTo holds the result of the last row that has a value in column 3.
-                Me.lblCopyTo.Text = RetV
             End If
         Next
 
@@ -594,7 +593,7 @@ Public Class frmAddFldMultiple
                         cmdSave.Focus()
                     End If
                 End If
-            Else
+            ElseIf Me.KpGridW1.Grid.CurrentRow.Index < Me.KpGridW1.Grid.RowCount - 1 Then
                 ' When column 0 holds a value, entry moves to column 0 of the next row.
                 Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             End If

@@ -381,9 +381,9 @@ Public Class frmAddFormat
 
         End If
         ' Names are unique per series. The lookup key is SeriesTag, a dash, then the name, e.g.
-        ' "SALE-Retail", under master type 105. A match on the record being edited is allowed, so
+        ' "SALE-Retail", under master type 205. A match on the record being edited is allowed, so
         ' saving an unchanged name passes.
-        If C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 105) > 0 And ModMasterCode <> C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 105) Then
+        If C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205) > 0 And ModMasterCode <> C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205) Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"

@@ -436,10 +436,10 @@ Public Class frmAdjDrCrNote
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = rs.Fields("sgstper").Value
 
 
-                ' Summary labels exist for indexes 0 to 2 only. i advances only after a summary
-                ' line is filled.
+                ' Summary labels exist for indexes 0 to 2 only. Rows past index 2 are loaded into
+                ' the grid but get no summary line.
                 If i > 2 Then
-                    Exit Do
+                    i = i + 1
                 Else
                     If AccountCentral = True Then
                         TRate(i).Visible = True
@@ -742,13 +742,14 @@ TranNature:
                 Next
                 If row.Index = 0 Then j = 0
                 i = j
+                Dim blnAdd As Boolean = TRate(i).Visible AndAlso TRate(i).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_GSTTax).Value) & "%"
                 If AccountCentral = True Then
                     TRate(i).Visible = True
                     TRate(i).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_GSTTax).Value) & "%"
                     TAmt(i).Visible = True
-                    TAmt(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value, 2)
+                    TAmt(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(TAmt(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), 2)
                     IGST(i).Visible = True
-                    IGST(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAmt).Value, 2)
+                    IGST(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(IGST(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAmt).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAmt).Value), 2)
                     KpGroup2.Width = 416
                     Label5.Text = "IGST"
                     Label6.Visible = False
@@ -774,11 +775,11 @@ TranNature:
                     TRate(i).Visible = True
                     TRate(i).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_GSTTax).Value) & "%"
                     TAmt(i).Visible = True
-                    TAmt(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value, 2)
+                    TAmt(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(TAmt(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), 2)
                     IGST(i).Visible = True
-                    IGST(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAmt).Value, 2)
+                    IGST(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(IGST(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAmt).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAmt).Value), 2)
                     SGST(i).Visible = True
-                    SGST(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAmt).Value, 2)
+                    SGST(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(SGST(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAmt).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAmt).Value), 2)
                     Label6.Visible = True
                     Label5.Text = "CGST"
                     KpGroup2.Width = 535
@@ -934,13 +935,14 @@ TranNature:
             Next
             If row.Index = 0 Then j = 0
             i = j
+            Dim blnAdd As Boolean = TRate(i).Visible AndAlso TRate(i).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_GSTTax).Value) & "%"
             If AccountCentral = True Then
                 TRate(i).Visible = True
                 TRate(i).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_GSTTax).Value) & "%"
                 TAmt(i).Visible = True
-                TAmt(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value, 2)
+                TAmt(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(TAmt(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), 2)
                 IGST(i).Visible = True
-                IGST(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAmt).Value, 2)
+                IGST(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(IGST(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAmt).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAmt).Value), 2)
                 KpGroup2.Width = 416
                 Label5.Text = "IGST"
                 Label6.Visible = False
@@ -964,11 +966,11 @@ TranNature:
                 TRate(i).Visible = True
                 TRate(i).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_GSTTax).Value) & "%"
                 TAmt(i).Visible = True
-                TAmt(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value, 2)
+                TAmt(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(TAmt(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Amount).Value), 2)
                 IGST(i).Visible = True
-                IGST(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAmt).Value, 2)
+                IGST(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(IGST(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAmt).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAmt).Value), 2)
                 SGST(i).Visible = True
-                SGST(i).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAmt).Value, 2)
+                SGST(i).Text = KPCurrencyFormat(If(blnAdd, CDbl(SGST(i).Text) + CDbl(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAmt).Value), KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAmt).Value), 2)
                 Label6.Visible = True
                 Label5.Text = "CGST"
                 KpGroup2.Width = 535
@@ -1118,6 +1120,7 @@ TranNature:
                 Else
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = Format(tmpvchdate, "dd-MM-yyyy")
                 End If
+                rs.Close()
 
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_HSN Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_HSN)

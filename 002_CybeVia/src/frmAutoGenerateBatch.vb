@@ -89,6 +89,7 @@ Public Class frmAutoGenerateBatch
             a = a + 1
             rsTemp11.MoveNext()
         End While
+        rsTemp11.Close()
 
         ' An unfilled cell holds Nothing, which VB treats as equal to an empty string, so a
         ' default layout is filled in only when no stored layout was loaded. The yearly default is
@@ -108,14 +109,14 @@ Public Class frmAutoGenerateBatch
             KpGridW1.Grid.Rows(0).Cells(1).Value = 2
             KpGridW1.Grid.Rows(0).Cells(2).Value = 0
             KpGridW1.Grid.Rows(0).Cells(3).Value = "Right"
-            KpGridW1.Grid.Rows(0).Cells(0).Value = "YEAR"
-            KpGridW1.Grid.Rows(0).Cells(1).Value = 2
-            KpGridW1.Grid.Rows(0).Cells(2).Value = 0
-            KpGridW1.Grid.Rows(0).Cells(3).Value = "Right"
-            KpGridW1.Grid.Rows(1).Cells(0).Value = "AUTO_NUM"
-            KpGridW1.Grid.Rows(1).Cells(1).Value = 9
+            KpGridW1.Grid.Rows(1).Cells(0).Value = "YEAR"
+            KpGridW1.Grid.Rows(1).Cells(1).Value = 2
             KpGridW1.Grid.Rows(1).Cells(2).Value = 0
             KpGridW1.Grid.Rows(1).Cells(3).Value = "Right"
+            KpGridW1.Grid.Rows(2).Cells(0).Value = "AUTO_NUM"
+            KpGridW1.Grid.Rows(2).Cells(1).Value = 9
+            KpGridW1.Grid.Rows(2).Cells(2).Value = 0
+            KpGridW1.Grid.Rows(2).Cells(3).Value = "Right"
         End If
 
         If KpGridW1.Grid.Rows(0).Cells(0).Value = "" And txtFrequency.TextBox1.Text = "Daily" Then
@@ -123,18 +124,18 @@ Public Class frmAutoGenerateBatch
             KpGridW1.Grid.Rows(0).Cells(1).Value = 2
             KpGridW1.Grid.Rows(0).Cells(2).Value = 0
             KpGridW1.Grid.Rows(0).Cells(3).Value = "Right"
-            KpGridW1.Grid.Rows(0).Cells(0).Value = "MONTH"
-            KpGridW1.Grid.Rows(0).Cells(1).Value = 2
-            KpGridW1.Grid.Rows(0).Cells(2).Value = 0
-            KpGridW1.Grid.Rows(0).Cells(3).Value = "Right"
-            KpGridW1.Grid.Rows(0).Cells(0).Value = "YEAR"
-            KpGridW1.Grid.Rows(0).Cells(1).Value = 2
-            KpGridW1.Grid.Rows(0).Cells(2).Value = 0
-            KpGridW1.Grid.Rows(0).Cells(3).Value = "Right"
-            KpGridW1.Grid.Rows(1).Cells(0).Value = "AUTO_NUM"
-            KpGridW1.Grid.Rows(1).Cells(1).Value = 9
+            KpGridW1.Grid.Rows(1).Cells(0).Value = "MONTH"
+            KpGridW1.Grid.Rows(1).Cells(1).Value = 2
             KpGridW1.Grid.Rows(1).Cells(2).Value = 0
             KpGridW1.Grid.Rows(1).Cells(3).Value = "Right"
+            KpGridW1.Grid.Rows(2).Cells(0).Value = "YEAR"
+            KpGridW1.Grid.Rows(2).Cells(1).Value = 2
+            KpGridW1.Grid.Rows(2).Cells(2).Value = 0
+            KpGridW1.Grid.Rows(2).Cells(3).Value = "Right"
+            KpGridW1.Grid.Rows(3).Cells(0).Value = "AUTO_NUM"
+            KpGridW1.Grid.Rows(3).Cells(1).Value = 9
+            KpGridW1.Grid.Rows(3).Cells(2).Value = 0
+            KpGridW1.Grid.Rows(3).Cells(3).Value = "Right"
         End If
         txtFrequency.Focus()
     End Sub
@@ -221,7 +222,7 @@ Public Class frmAutoGenerateBatch
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                     KpGridW1.Focus()
                 Else
-                    If KpGridW1.Grid.CurrentRow.Index <= 10 Then
+                    If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.Rows.Count - 1 Then
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                         KpGridW1.Focus()
                     End If
@@ -278,7 +279,7 @@ Public Class frmAutoGenerateBatch
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> 3 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
-            Else
+            ElseIf KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.Rows.Count - 1 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             End If
@@ -364,7 +365,7 @@ Public Class frmAutoGenerateBatch
         ' itemcode, so both must change together.
         Call C_EQ.RunSqlQueryExecute("Delete from  BatchStructure where itemcode=1518", 1, 0, "")
 
-        For i As Integer = 0 To KpGridW1.Grid.Rows.Count
+        For i As Integer = 0 To KpGridW1.Grid.Rows.Count - 1
             ' The first row whose Component cell is empty ends the save, so any filled rows below
             ' a blank row are dropped rather than saved with a gap.
             If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then Exit For

@@ -249,7 +249,7 @@ Public Class frmAutoGenerateSerialNo
                     KpGridW1.Focus()
 
                 Else
-                    If KpGridW1.Grid.CurrentRow.Index <= 10 Then
+                    If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                         KpGridW1.Focus()
 
@@ -311,9 +311,11 @@ Public Class frmAutoGenerateSerialNo
                 KpGridW1.Focus()
 
             Else
-                ' Enter on the Alignment column wraps to the first column of the next row.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                KpGridW1.Focus()
+                ' Enter on the Alignment column wraps to the first column of the next row, when there is one.
+                If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    KpGridW1.Focus()
+                End If
 
             End If
 

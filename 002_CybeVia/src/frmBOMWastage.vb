@@ -96,7 +96,7 @@ Public Class frmBOMWastage
     Private Sub txtQty_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtQty.Validated
         ' The text is converted to a number here, so any value of 100 or more is reset to 100
         ' after the message; for example, 150 becomes 100.
-        If txtQty.TextBox1.Text >= 100.0 Then
+        If Val(txtQty.TextBox1.Text) >= 100.0 Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Invalid Wastage"
             frmMsgOk.lblMsg.Text = " Wastage can 't be more than 100%."

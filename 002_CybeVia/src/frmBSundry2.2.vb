@@ -93,7 +93,7 @@ Partial Public Class frmBSundry2
                 frm.Master_Duplicate = True
                 frm.ShowDialog(Me)
                 frm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -223,7 +223,7 @@ Partial Public Class frmBSundry2
                 frm.Master_Duplicate = True
                 frm.ShowDialog(Me)
                 frm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -276,7 +276,7 @@ Partial Public Class frmBSundry2
             cmdSave_Click(sender, e)
 
         ElseIf e.KeyCode = Keys.S And e.Alt Or e.KeyCode = Keys.F2 Then
-            TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
+            If TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
         ElseIf e.KeyCode = Keys.F1 And TabControl1.SelectedIndex > 0 Then
             TabControl1.SelectTab(TabControl1.SelectedIndex - 1)
 

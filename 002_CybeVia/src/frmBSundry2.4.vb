@@ -105,11 +105,6 @@ Partial Public Class frmBSundry2
             txtName.Focus()
         End If
 
-        ' Save and Quit stay disabled until the record is stored, so a second click cannot start
-        ' another save. They are enabled again further down.
-        cmdSave.Enabled = False
-        cmdQuit.Enabled = False
-
         Temp1.MasterCode = ModMasterCode
         Temp1.AliasName = txtAlias.TextBox1.Text
         Temp1.Name = txtName.TextBox1.Text
@@ -374,6 +369,10 @@ Partial Public Class frmBSundry2
         Temp1.RoundOffBSLimit = txtRoffLimit.ListBox1.SelectedIndex
         Temp1.RoundOffNearTo = CInt(txtBSRoffNear.TextBox1.Text)
 
+        ' Save and Quit stay disabled until the record is stored, so a second click cannot start
+        ' another save. They are enabled again further down.
+        cmdSave.Enabled = False
+        cmdQuit.Enabled = False
         txtName.Focus()
         ' The record is only written after every field has been read from the form. The form is
         ' reset only after this call returns.

@@ -64,6 +64,7 @@ Partial Class frmBSundry2
             txtSaleHeadPost.Visible = False
             lblAdjSaleParty.Enabled = False
             txtSpcSaleAcc.TextBox1.Text = "N"
+            txtSpcSaleAcc.Visible = False
             lblSalePartyAcc.Enabled = False
             txtSpcPartyHere.TextBox1.Text = "N"
             txtSpcPartyHere.Visible = False
@@ -585,6 +586,8 @@ Partial Class frmBSundry2
         Else
             lblSpcAccPurc.Enabled = True
             txtSpcPurcAcc.Visible = True
+            lblAccHeadPur.Enabled = txtSpcPurcAcc.TextBox1.Text <> "N"
+            txtPurcHeadPost.Visible = txtSpcPurcAcc.TextBox1.Text <> "N"
         End If
     End Sub
 

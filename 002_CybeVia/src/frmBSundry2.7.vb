@@ -77,6 +77,7 @@ Partial Public Class frmBSundry2
     ''' </summary>
     Private Sub txtPerAppOn_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerAppOn.Text_Change
         If txtPerAppOn.TextBox1.Text = "Previous Bill Sundry Amount" Then
+            HideSelectiveTotalFields()
             lblPrvBS.Enabled = True
             txtPrvBSNo.Visible = True
             lblBSCalOn.Enabled = False
@@ -84,6 +85,7 @@ Partial Public Class frmBSundry2
             txtAccCalOn.Visible = False
             lblBSCalAcc.Enabled = False
         ElseIf txtPerAppOn.TextBox1.Text = "Other Bill Sundry" Then
+            HideSelectiveTotalFields()
             lblBSCalOn.Enabled = True
             txtBSCaluOn.Visible = True
             txtAccCalOn.Visible = True
@@ -222,6 +224,42 @@ Partial Public Class frmBSundry2
         End If
     End Sub
 
+    Private Sub HideSelectiveTotalFields()
+        KpGroup1.Enabled = False
+        Label17.Enabled = False
+        TxtSelListAmt.Visible = False
+        Label18.Enabled = False
+        TxtSelTaxAmt.Visible = False
+        Label19.Enabled = False
+        TxtSelItmMrp.Visible = False
+        Label24.Enabled = False
+        TxtSelDiscAmt1.Visible = False
+        Label31.Enabled = False
+        TxtSelDiscAmt2.Visible = False
+        Label23.Enabled = False
+        TxtSelDiscAmt3.Visible = False
+        Label21.Enabled = False
+        TxtSelDiscAmt4.Visible = False
+        Label20.Enabled = False
+        TxtSelDiscAmt5.Visible = False
+        Label25.Enabled = False
+        TxtSelMarkAmt1.Visible = False
+        Label33.Enabled = False
+        TxtSelMarkAmt2.Visible = False
+        Label37.Enabled = False
+        TxtSelMarkAmt3.Visible = False
+        Label26.Enabled = False
+        TxtSelMarkAmt4.Visible = False
+        Label27.Enabled = False
+        TxtSelMarkAmt5.Visible = False
+        Label28.Enabled = False
+        TxtSelNotionalAmt.Visible = False
+        Label30.Enabled = False
+        TxtSelSurAmt.Visible = False
+        Label35.Enabled = False
+        TxtSelAcessAmt.Visible = False
+    End Sub
+
     ''' <summary>
     ''' Tabs are chosen by index, so reordering the tab pages changes where these buttons go.
     ''' </summary>
@@ -241,9 +279,9 @@ Partial Public Class frmBSundry2
     ''' current record and nothing is reloaded, so the form stays where it is.
     ''' </summary>
     Private Sub PageUp_MasterPrv()
-        ' The name is escaped twice: once for the previous-name lookup and once for the
-        ' name-to-code lookup.
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text.Replace("'", "''"), "BSundry"), 9)
+        ' The previous-name lookup takes the name as typed; the name it returns is escaped for
+        ' the name-to-code lookup.
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "BSundry").Replace("'", "''"), 9)
         If ModMasterCode = 0 Then
             ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 9)
         Else
@@ -258,7 +296,7 @@ Partial Public Class frmBSundry2
         If ModMasterCode = 0 Then
             Exit Sub
         Else
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text.Replace("'", "''"), "BSundry"), 9)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "BSundry").Replace("'", "''"), 9)
             If ModMasterCode = 0 Then
                 ' When there is no next record, this restores the current record's code so later
                 ' paging still works from here.

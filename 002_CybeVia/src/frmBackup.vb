@@ -85,6 +85,7 @@ Public Class frmBackup
             ' zipping later throws. Load reads it back as SetBackUp.
             tmpKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("CybeVia")
             tmpKey.SetValue("SetBackUp", txtDataDir.TextBox1.Text)
+            tmpKey.Close()
             KpBackScreen1.ProgBar.Visible = True
             KpBackScreen1.ProgBar.Value = 10
             Application.DoEvents()
@@ -166,9 +167,9 @@ ErrHand:
             tmpFile = a_array2(i)
             ' Only the two files this backup writes are removed. Other files in the chosen folder
             ' are left alone.
-            If tmpFile = txtDataDir.TextBox1.Text & "\Disk.DS" Then
+            If Path.GetFileName(tmpFile) = "Disk.DS" Then
                 File.Delete(tmpFile)
-            ElseIf tmpFile = txtDataDir.TextBox1.Text & "\DataDS.BKP" Then
+            ElseIf Path.GetFileName(tmpFile) = "DataDS.BKP" Then
                 File.Delete(tmpFile)
             End If
         Next
@@ -331,8 +332,8 @@ ErrHand:
         frmMsgYesNo.lblMsg.Text = "Backup for the company  " & s_array(0) & " taken on " & Format(System.IO.File.GetCreationTime(txtDataDir.TextBox1.Text & "\Disk.DS"), "dd-MM-yyyy") & " ' is found. Shall I Overwrite it ?"
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        ' Only 0 cancels here; any other reply lets the overwrite go ahead.
-        If YesNoClick = 0 Then
+        ' Escape counts as No, and the form closes as well as returning False.
+        If YesNoClick = 0 Or YesNoClick = vbKeyEscape Then
             CheckSQLBackup = False
             Me.Close()
         End If
@@ -354,9 +355,9 @@ ErrHand:
         a_array2 = Directory.GetFiles(txtDataDir.TextBox1.Text)
         For i As Integer = 0 To a_array2.Length - 1
             tmpFile = a_array2(i)
-            If tmpFile = txtDataDir.TextBox1.Text & "\Disk.DS" Then
+            If Path.GetFileName(tmpFile) = "Disk.DS" Then
                 File.Delete(tmpFile)
-            ElseIf tmpFile = txtDataDir.TextBox1.Text & "\DataDS.bkp" Then
+            ElseIf String.Equals(Path.GetFileName(tmpFile), "DataDS.bkp", StringComparison.OrdinalIgnoreCase) Then
                 File.Delete(tmpFile)
             End If
         Next

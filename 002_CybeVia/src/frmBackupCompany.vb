@@ -105,6 +105,8 @@ Partial Public Class frmBackupCompany
         'Draw text
         Dim headerFont As New Font("Arial", 10, FontStyle.Bold)
         e.Graphics.DrawString(e.Header.Text, headerFont, Brushes.White, e.Bounds, _HorizontalAlignment)
+        headerFont.Dispose()
+        _HorizontalAlignment.Dispose()
     End Sub
 
     Private Sub ListView1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem

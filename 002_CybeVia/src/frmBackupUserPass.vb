@@ -72,6 +72,9 @@ Public Class frmBackupUserPass
                 MsgBox("Invalid UserName or Password")
             End If
         End While
+        If Not read1.HasRows Then MsgBox("Invalid UserName or Password")
+        read1.Close()
+        conn.Close()
 
     End Sub
 
@@ -117,6 +120,7 @@ Public Class frmBackupUserPass
                     Me.cmdOLEDB.CommandText = "update CompanyInfo set BackupDate = " & GlobalConstant.C_MS.getLongDate(Now) & ""
                     Me.cmdOLEDB.Connection = Me.cnnOLEDB
                     Me.cmdOLEDB.ExecuteNonQuery()
+                    Me.cnnOLEDB.Close()
                 End If
                 Me.Close()
 

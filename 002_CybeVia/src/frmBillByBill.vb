@@ -189,11 +189,11 @@ Partial Public Class frmBillByBill
         ' Rows whose D/C equals the account's nature add to the total and the others subtract.
         ' tmpAccountAmt is therefore the net allocated in the account's own direction.
         For Each XRow As DataGridViewRow In KpGridV1.Grid.Rows
-            If KpGridV1.Grid.Rows(XRow.Index + 1).Cells(GrdTag_Amount).Value = Nothing Then Exit For
-            If KpGridV1.Grid.Rows(XRow.Index + 1).Cells(GrdTag_DC).Value = AccountDC_Nataure Then
-                tmpAccountAmt = tmpAccountAmt + KpGridV1.Grid.Rows(XRow.Index + 1).Cells(GrdTag_Amount).Value
+            If KpGridV1.Grid.Rows(XRow.Index).Cells(GrdTag_Amount).Value = Nothing Then Exit For
+            If KpGridV1.Grid.Rows(XRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure Then
+                tmpAccountAmt = tmpAccountAmt + KpGridV1.Grid.Rows(XRow.Index).Cells(GrdTag_Amount).Value
             Else
-                tmpAccountAmt = tmpAccountAmt - KpGridV1.Grid.Rows(XRow.Index + 1).Cells(GrdTag_Amount).Value
+                tmpAccountAmt = tmpAccountAmt - KpGridV1.Grid.Rows(XRow.Index).Cells(GrdTag_Amount).Value
             End If
         Next
 
@@ -219,7 +219,7 @@ Partial Public Class frmBillByBill
         Else
             If AccountDC_Nataure = "C" Then
                 lblCrDr_Nature.Text = "Cr"
-                lblOnAccount.Text = "( On Account :  Rs. " & FormatNumber(tmpAccountAmt - AccountAmount, 2) & " Cr ) "
+                lblOnAccount.Text = "( On Account :  Rs. " & FormatNumber(AccountAmount - tmpAccountAmt, 2) & " Cr ) "
             Else
                 lblCrDr_Nature.Text = "Dr"
                 lblOnAccount.Text = "( On Account :  Rs. " & FormatNumber(AccountAmount - tmpAccountAmt, 2) & " Dr ) "

@@ -352,7 +352,7 @@ Public Class frmBillByBillRef2
             txtNarration.Focus()
             txtNarration.TextBox1.Text = e.KeyChar
             txtNarration.TextBox1.SelectionStart = 1
-        ElseIf (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref) Then
+        ElseIf (KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref) And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value <> "Adj. Ref." Then
             ' Reference text is forced to ProperCase and capped at 25 characters.
             txtReference.TextLoadType = TextLoadType.ProperCase
             txtReference.TextMaxLength = 25

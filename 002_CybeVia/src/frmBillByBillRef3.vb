@@ -359,11 +359,11 @@ Public Class frmBillByBillRef3
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
                             tmpBalance = tmpBalance + (AccountAmount - tmpBalance)
                         Else
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = FormatNumber(AccountAmount + tmpBalance, 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = FormatNumber(AccountAmount - tmpBalance, 2)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DefCurrencyAmt).Value = (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value) * tmpCurrencyConRate
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = FormatNumber(AccountAmount, 2)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
-                            tmpBalance = tmpBalance + (AccountAmount + tmpBalance)
+                            tmpBalance = tmpBalance + (AccountAmount - tmpBalance)
                         End If
                     End If
                     ' This runs whether or not the amount was auto-filled, so a typed amount is

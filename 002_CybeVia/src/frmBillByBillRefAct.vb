@@ -85,6 +85,7 @@ Public Class frmBillByBillRefAct
         End If
 
         If e.KeyCode = Keys.Enter Then
+            If RefList.SelectedIndex < 0 Then Exit Sub
 
             ' A line with any text in the currency field is refused, and the row is left
             ' unchanged.
@@ -322,7 +323,7 @@ Public Class frmBillByBillRefAct
                 Exit Sub
             End If
 
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridW1.Grid.Rows.Count > KpGridW1.Grid.CurrentRow.Index + 1 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
 
             ' When the on-account label is hidden and the next row has no first-cell value, focus
             ' goes to Ok instead of the empty row.
@@ -599,7 +600,7 @@ Public Class frmBillByBillRefAct
 
             End If
 
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridW1.Grid.Rows.Count > KpGridW1.Grid.CurrentRow.Index + 1 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
 
             If Not lblOnAccount.Visible And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = Nothing Then
                 GridLast_Colindex = False

@@ -108,6 +108,7 @@ Partial Public Class frmBulkEWayEInv
         ElseIf sender.text = "F4-Transport Details" Then
             ' A row must be selected, because SelectedItems(0) throws when none is. The Tag holds
             ' the voucher code, voucher type and series code, separated by semicolons.
+            If MastList.SelectedItems.Count = 0 Then Exit Sub
             Dim vchcode = Split(MastList.SelectedItems(0).Tag, ";")
             ' If ReportFilters(2) matches none of these three kinds, EwayEinvType keeps whatever
             ' value it held before.
@@ -124,6 +125,7 @@ Partial Public Class frmBulkEWayEInv
             ' set here do not carry over to the next call.
             FrmEWayEInvUpdateTrans.Dispose()
         ElseIf sender.text = "Print Invoices" Then
+            If MastList.SelectedItems.Count = 0 Then Exit Sub
             Dim vchcode = Split(MastList.SelectedItems(0).Tag, ";")
             frmVchPrint.FormatNumber_Pos = 0
             frmVchPrint.lblTitle.Text = "Select Voucher to Print"

@@ -136,39 +136,39 @@ Partial Public Class frmBulkItemFeature
 
                             If RadioButton1.Checked = True Then
 
-                                saleprc = rs.Fields("v19").Value + ((rs.Fields("v19").Value * txtSalePrice.TextBox1.Text) / 100)
-                                purprc = rs.Fields("v22").Value + ((rs.Fields("v22").Value * txtPurPrice.TextBox1.Text) / 100)
-                                mrprc = rs.Fields("v25").Value + ((rs.Fields("v25").Value * txtMRPPrice.TextBox1.Text) / 100)
-                                minsaleprc = rs.Fields("v28").Value + ((rs.Fields("v28").Value * txtMinSale.TextBox1.Text) / 100)
-                                toselfprc = rs.Fields("v31").Value + ((rs.Fields("v31").Value * txtSelfPrice.TextBox1.Text) / 100)
+                                saleprc = rs.Fields("v19").Value + ((rs.Fields("v19").Value * PrcVal(txtSalePrice.TextBox1.Text)) / 100)
+                                purprc = rs.Fields("v22").Value + ((rs.Fields("v22").Value * PrcVal(txtPurPrice.TextBox1.Text)) / 100)
+                                mrprc = rs.Fields("v25").Value + ((rs.Fields("v25").Value * PrcVal(txtMRPPrice.TextBox1.Text)) / 100)
+                                minsaleprc = rs.Fields("v28").Value + ((rs.Fields("v28").Value * PrcVal(txtMinSale.TextBox1.Text)) / 100)
+                                toselfprc = rs.Fields("v31").Value + ((rs.Fields("v31").Value * PrcVal(txtSelfPrice.TextBox1.Text)) / 100)
 
-                                altsaleprc = rs.Fields("v20").Value + ((rs.Fields("v20").Value * txtAltSalePrice.TextBox1.Text) / 100)
-                                altpurprc = rs.Fields("v23").Value + ((rs.Fields("v23").Value * txtAltPurPrice.TextBox1.Text) / 100)
-                                altmrprc = rs.Fields("v26").Value + ((rs.Fields("v26").Value * txtAltMRPPrice.TextBox1.Text) / 100)
-                                altminsaleprc = rs.Fields("v29").Value + ((rs.Fields("v29").Value * txtAltMinSale.TextBox1.Text) / 100)
+                                altsaleprc = rs.Fields("v20").Value + ((rs.Fields("v20").Value * PrcVal(txtAltSalePrice.TextBox1.Text)) / 100)
+                                altpurprc = rs.Fields("v23").Value + ((rs.Fields("v23").Value * PrcVal(txtAltPurPrice.TextBox1.Text)) / 100)
+                                altmrprc = rs.Fields("v26").Value + ((rs.Fields("v26").Value * PrcVal(txtAltMRPPrice.TextBox1.Text)) / 100)
+                                altminsaleprc = rs.Fields("v29").Value + ((rs.Fields("v29").Value * PrcVal(txtAltMinSale.TextBox1.Text)) / 100)
 
-                                subsaleprc = rs.Fields("v21").Value + ((rs.Fields("v21").Value * txtSubSalePrice.TextBox1.Text) / 100)
-                                subpurprc = rs.Fields("v24").Value + ((rs.Fields("v24").Value * txtSubPurPrice.TextBox1.Text) / 100)
-                                submrprc = rs.Fields("v27").Value + ((rs.Fields("v27").Value * txtSubMRPPrice.TextBox1.Text) / 100)
-                                subminsaleprc = rs.Fields("v30").Value + ((rs.Fields("v30").Value * txtSubMinSale.TextBox1.Text) / 100)
+                                subsaleprc = rs.Fields("v21").Value + ((rs.Fields("v21").Value * PrcVal(txtSubSalePrice.TextBox1.Text)) / 100)
+                                subpurprc = rs.Fields("v24").Value + ((rs.Fields("v24").Value * PrcVal(txtSubPurPrice.TextBox1.Text)) / 100)
+                                submrprc = rs.Fields("v27").Value + ((rs.Fields("v27").Value * PrcVal(txtSubMRPPrice.TextBox1.Text)) / 100)
+                                subminsaleprc = rs.Fields("v30").Value + ((rs.Fields("v30").Value * PrcVal(txtSubMinSale.TextBox1.Text)) / 100)
 
                             ElseIf RadioButton2.Checked = True Then
 
-                                saleprc = rs.Fields("v19").Value + txtSalePrice.TextBox1.Text
-                                purprc = rs.Fields("v22").Value + txtPurPrice.TextBox1.Text
-                                mrprc = rs.Fields("v25").Value + txtMRPPrice.TextBox1.Text
-                                minsaleprc = rs.Fields("v28").Value + txtMinSale.TextBox1.Text
-                                toselfprc = rs.Fields("v31").Value + txtSelfPrice.TextBox1.Text
+                                saleprc = rs.Fields("v19").Value + PrcVal(txtSalePrice.TextBox1.Text)
+                                purprc = rs.Fields("v22").Value + PrcVal(txtPurPrice.TextBox1.Text)
+                                mrprc = rs.Fields("v25").Value + PrcVal(txtMRPPrice.TextBox1.Text)
+                                minsaleprc = rs.Fields("v28").Value + PrcVal(txtMinSale.TextBox1.Text)
+                                toselfprc = rs.Fields("v31").Value + PrcVal(txtSelfPrice.TextBox1.Text)
 
-                                altsaleprc = rs.Fields("v20").Value + txtAltSalePrice.TextBox1.Text
-                                altpurprc = rs.Fields("v23").Value + txtAltPurPrice.TextBox1.Text
-                                altmrprc = rs.Fields("v26").Value + txtAltMRPPrice.TextBox1.Text
-                                altminsaleprc = rs.Fields("v29").Value + txtAltMinSale.TextBox1.Text
+                                altsaleprc = rs.Fields("v20").Value + PrcVal(txtAltSalePrice.TextBox1.Text)
+                                altpurprc = rs.Fields("v23").Value + PrcVal(txtAltPurPrice.TextBox1.Text)
+                                altmrprc = rs.Fields("v26").Value + PrcVal(txtAltMRPPrice.TextBox1.Text)
+                                altminsaleprc = rs.Fields("v29").Value + PrcVal(txtAltMinSale.TextBox1.Text)
 
-                                subsaleprc = rs.Fields("v21").Value + txtSubSalePrice.TextBox1.Text
-                                subpurprc = rs.Fields("v24").Value + txtSubPurPrice.TextBox1.Text
-                                submrprc = rs.Fields("v27").Value + txtSubMRPPrice.TextBox1.Text
-                                subminsaleprc = rs.Fields("v30").Value + txtSubMinSale.TextBox1.Text
+                                subsaleprc = rs.Fields("v21").Value + PrcVal(txtSubSalePrice.TextBox1.Text)
+                                subpurprc = rs.Fields("v24").Value + PrcVal(txtSubPurPrice.TextBox1.Text)
+                                submrprc = rs.Fields("v27").Value + PrcVal(txtSubMRPPrice.TextBox1.Text)
+                                subminsaleprc = rs.Fields("v30").Value + PrcVal(txtSubMinSale.TextBox1.Text)
 
                             End If
 
@@ -311,39 +311,39 @@ Partial Public Class frmBulkItemFeature
 
                                     If RadioButton1.Checked = True Then
 
-                                        saleprc = rs1.Fields("v19").Value + ((rs1.Fields("v19").Value * txtSalePrice.TextBox1.Text) / 100)
-                                        purprc = rs1.Fields("v22").Value + ((rs1.Fields("v22").Value * txtPurPrice.TextBox1.Text) / 100)
-                                        mrprc = rs1.Fields("v25").Value + ((rs1.Fields("v25").Value * txtMRPPrice.TextBox1.Text) / 100)
-                                        minsaleprc = rs1.Fields("v28").Value + ((rs1.Fields("v28").Value * txtMinSale.TextBox1.Text) / 100)
-                                        toselfprc = rs1.Fields("v31").Value + ((rs1.Fields("v31").Value * txtSelfPrice.TextBox1.Text) / 100)
+                                        saleprc = rs1.Fields("v19").Value + ((rs1.Fields("v19").Value * PrcVal(txtSalePrice.TextBox1.Text)) / 100)
+                                        purprc = rs1.Fields("v22").Value + ((rs1.Fields("v22").Value * PrcVal(txtPurPrice.TextBox1.Text)) / 100)
+                                        mrprc = rs1.Fields("v25").Value + ((rs1.Fields("v25").Value * PrcVal(txtMRPPrice.TextBox1.Text)) / 100)
+                                        minsaleprc = rs1.Fields("v28").Value + ((rs1.Fields("v28").Value * PrcVal(txtMinSale.TextBox1.Text)) / 100)
+                                        toselfprc = rs1.Fields("v31").Value + ((rs1.Fields("v31").Value * PrcVal(txtSelfPrice.TextBox1.Text)) / 100)
 
-                                        altsaleprc = rs1.Fields("v20").Value + ((rs1.Fields("v20").Value * txtAltSalePrice.TextBox1.Text) / 100)
-                                        altpurprc = rs1.Fields("v23").Value + ((rs1.Fields("v23").Value * txtAltPurPrice.TextBox1.Text) / 100)
-                                        altmrprc = rs1.Fields("v26").Value + ((rs1.Fields("v26").Value * txtAltMRPPrice.TextBox1.Text) / 100)
-                                        altminsaleprc = rs1.Fields("v29").Value + ((rs1.Fields("v29").Value * txtAltMinSale.TextBox1.Text) / 100)
+                                        altsaleprc = rs1.Fields("v20").Value + ((rs1.Fields("v20").Value * PrcVal(txtAltSalePrice.TextBox1.Text)) / 100)
+                                        altpurprc = rs1.Fields("v23").Value + ((rs1.Fields("v23").Value * PrcVal(txtAltPurPrice.TextBox1.Text)) / 100)
+                                        altmrprc = rs1.Fields("v26").Value + ((rs1.Fields("v26").Value * PrcVal(txtAltMRPPrice.TextBox1.Text)) / 100)
+                                        altminsaleprc = rs1.Fields("v29").Value + ((rs1.Fields("v29").Value * PrcVal(txtAltMinSale.TextBox1.Text)) / 100)
 
-                                        subsaleprc = rs1.Fields("v21").Value + ((rs1.Fields("v21").Value * txtSubSalePrice.TextBox1.Text) / 100)
-                                        subpurprc = rs1.Fields("v24").Value + ((rs1.Fields("v24").Value * txtSubPurPrice.TextBox1.Text) / 100)
-                                        submrprc = rs1.Fields("v27").Value + ((rs1.Fields("v27").Value * txtSubMRPPrice.TextBox1.Text) / 100)
-                                        subminsaleprc = rs1.Fields("v30").Value + ((rs1.Fields("v30").Value * txtSubMinSale.TextBox1.Text) / 100)
+                                        subsaleprc = rs1.Fields("v21").Value + ((rs1.Fields("v21").Value * PrcVal(txtSubSalePrice.TextBox1.Text)) / 100)
+                                        subpurprc = rs1.Fields("v24").Value + ((rs1.Fields("v24").Value * PrcVal(txtSubPurPrice.TextBox1.Text)) / 100)
+                                        submrprc = rs1.Fields("v27").Value + ((rs1.Fields("v27").Value * PrcVal(txtSubMRPPrice.TextBox1.Text)) / 100)
+                                        subminsaleprc = rs1.Fields("v30").Value + ((rs1.Fields("v30").Value * PrcVal(txtSubMinSale.TextBox1.Text)) / 100)
 
                                     ElseIf RadioButton2.Checked = True Then
 
-                                        saleprc = rs1.Fields("v19").Value + txtSalePrice.TextBox1.Text
-                                        purprc = rs1.Fields("v22").Value + txtPurPrice.TextBox1.Text
-                                        mrprc = rs1.Fields("v25").Value + txtMRPPrice.TextBox1.Text
-                                        minsaleprc = rs1.Fields("v28").Value + txtMinSale.TextBox1.Text
-                                        toselfprc = rs1.Fields("v31").Value + txtSelfPrice.TextBox1.Text
+                                        saleprc = rs1.Fields("v19").Value + PrcVal(txtSalePrice.TextBox1.Text)
+                                        purprc = rs1.Fields("v22").Value + PrcVal(txtPurPrice.TextBox1.Text)
+                                        mrprc = rs1.Fields("v25").Value + PrcVal(txtMRPPrice.TextBox1.Text)
+                                        minsaleprc = rs1.Fields("v28").Value + PrcVal(txtMinSale.TextBox1.Text)
+                                        toselfprc = rs1.Fields("v31").Value + PrcVal(txtSelfPrice.TextBox1.Text)
 
-                                        altsaleprc = rs1.Fields("v20").Value + txtAltSalePrice.TextBox1.Text
-                                        altpurprc = rs1.Fields("v23").Value + txtAltPurPrice.TextBox1.Text
-                                        altmrprc = rs1.Fields("v26").Value + txtAltMRPPrice.TextBox1.Text
-                                        altminsaleprc = rs1.Fields("v29").Value + txtAltMinSale.TextBox1.Text
+                                        altsaleprc = rs1.Fields("v20").Value + PrcVal(txtAltSalePrice.TextBox1.Text)
+                                        altpurprc = rs1.Fields("v23").Value + PrcVal(txtAltPurPrice.TextBox1.Text)
+                                        altmrprc = rs1.Fields("v26").Value + PrcVal(txtAltMRPPrice.TextBox1.Text)
+                                        altminsaleprc = rs1.Fields("v29").Value + PrcVal(txtAltMinSale.TextBox1.Text)
 
-                                        subsaleprc = rs1.Fields("v21").Value + txtSubSalePrice.TextBox1.Text
-                                        subpurprc = rs1.Fields("v24").Value + txtSubPurPrice.TextBox1.Text
-                                        submrprc = rs1.Fields("v27").Value + txtSubMRPPrice.TextBox1.Text
-                                        subminsaleprc = rs1.Fields("v30").Value + txtSubMinSale.TextBox1.Text
+                                        subsaleprc = rs1.Fields("v21").Value + PrcVal(txtSubSalePrice.TextBox1.Text)
+                                        subpurprc = rs1.Fields("v24").Value + PrcVal(txtSubPurPrice.TextBox1.Text)
+                                        submrprc = rs1.Fields("v27").Value + PrcVal(txtSubMRPPrice.TextBox1.Text)
+                                        subminsaleprc = rs1.Fields("v30").Value + PrcVal(txtSubMinSale.TextBox1.Text)
 
                                     End If
 
@@ -354,6 +354,7 @@ Partial Public Class frmBulkItemFeature
                             C_EQ.RunSqlQueryExecute("Update master1 set v19= " & saleprc & " , v22= " & purprc & ", v25= " & mrprc & ", v28= " & minsaleprc & ", v31= " & toselfprc & "," _
                             & " v20= " & altsaleprc & ", v23= " & altpurprc & ", v26= " & altmrprc & ", v29= " & altminsaleprc & ", v21= " & subsaleprc & ", v24= " & subpurprc & ", v27= " & submrprc & ", v30= " & subminsaleprc & "  " _
                             & " where code = " & filtrcode1 & "")
+                            rs1.Close()
 
 
                         ElseIf KpListDefault1.TextBox1.Text = "HSN Code" Then
@@ -513,6 +514,7 @@ Partial Public Class frmBulkItemFeature
                     Loop
 
                     ti.Hide(Me)
+                    ti.Dispose()
                 End If
 
                 Cursor.Current = Cursors.Arrow
@@ -629,39 +631,39 @@ Partial Public Class frmBulkItemFeature
 
                             If RadioButton1.Checked = True Then
 
-                                saleprc = rs.Fields("v19").Value + ((rs.Fields("v19").Value * txtSalePrice.TextBox1.Text) / 100)
-                                purprc = rs.Fields("v22").Value + ((rs.Fields("v22").Value * txtPurPrice.TextBox1.Text) / 100)
-                                mrprc = rs.Fields("v25").Value + ((rs.Fields("v25").Value * txtMRPPrice.TextBox1.Text) / 100)
-                                minsaleprc = rs.Fields("v28").Value + ((rs.Fields("v28").Value * txtMinSale.TextBox1.Text) / 100)
-                                toselfprc = rs.Fields("v31").Value + ((rs.Fields("v31").Value * txtSelfPrice.TextBox1.Text) / 100)
+                                saleprc = rs.Fields("v19").Value + ((rs.Fields("v19").Value * PrcVal(txtSalePrice.TextBox1.Text)) / 100)
+                                purprc = rs.Fields("v22").Value + ((rs.Fields("v22").Value * PrcVal(txtPurPrice.TextBox1.Text)) / 100)
+                                mrprc = rs.Fields("v25").Value + ((rs.Fields("v25").Value * PrcVal(txtMRPPrice.TextBox1.Text)) / 100)
+                                minsaleprc = rs.Fields("v28").Value + ((rs.Fields("v28").Value * PrcVal(txtMinSale.TextBox1.Text)) / 100)
+                                toselfprc = rs.Fields("v31").Value + ((rs.Fields("v31").Value * PrcVal(txtSelfPrice.TextBox1.Text)) / 100)
 
-                                altsaleprc = rs.Fields("v20").Value + ((rs.Fields("v20").Value * txtAltSalePrice.TextBox1.Text) / 100)
-                                altpurprc = rs.Fields("v23").Value + ((rs.Fields("v23").Value * txtAltPurPrice.TextBox1.Text) / 100)
-                                altmrprc = rs.Fields("v26").Value + ((rs.Fields("v26").Value * txtAltMRPPrice.TextBox1.Text) / 100)
-                                altminsaleprc = rs.Fields("v29").Value + ((rs.Fields("v29").Value * txtAltMinSale.TextBox1.Text) / 100)
+                                altsaleprc = rs.Fields("v20").Value + ((rs.Fields("v20").Value * PrcVal(txtAltSalePrice.TextBox1.Text)) / 100)
+                                altpurprc = rs.Fields("v23").Value + ((rs.Fields("v23").Value * PrcVal(txtAltPurPrice.TextBox1.Text)) / 100)
+                                altmrprc = rs.Fields("v26").Value + ((rs.Fields("v26").Value * PrcVal(txtAltMRPPrice.TextBox1.Text)) / 100)
+                                altminsaleprc = rs.Fields("v29").Value + ((rs.Fields("v29").Value * PrcVal(txtAltMinSale.TextBox1.Text)) / 100)
 
-                                subsaleprc = rs.Fields("v21").Value + ((rs.Fields("v21").Value * txtSubSalePrice.TextBox1.Text) / 100)
-                                subpurprc = rs.Fields("v24").Value + ((rs.Fields("v24").Value * txtSubPurPrice.TextBox1.Text) / 100)
-                                submrprc = rs.Fields("v27").Value + ((rs.Fields("v27").Value * txtSubMRPPrice.TextBox1.Text) / 100)
-                                subminsaleprc = rs.Fields("v30").Value + ((rs.Fields("v30").Value * txtSubMinSale.TextBox1.Text) / 100)
+                                subsaleprc = rs.Fields("v21").Value + ((rs.Fields("v21").Value * PrcVal(txtSubSalePrice.TextBox1.Text)) / 100)
+                                subpurprc = rs.Fields("v24").Value + ((rs.Fields("v24").Value * PrcVal(txtSubPurPrice.TextBox1.Text)) / 100)
+                                submrprc = rs.Fields("v27").Value + ((rs.Fields("v27").Value * PrcVal(txtSubMRPPrice.TextBox1.Text)) / 100)
+                                subminsaleprc = rs.Fields("v30").Value + ((rs.Fields("v30").Value * PrcVal(txtSubMinSale.TextBox1.Text)) / 100)
 
                             ElseIf RadioButton2.Checked = True Then
 
-                                saleprc = rs.Fields("v19").Value + txtSalePrice.TextBox1.Text
-                                purprc = rs.Fields("v22").Value + txtPurPrice.TextBox1.Text
-                                mrprc = rs.Fields("v25").Value + txtMRPPrice.TextBox1.Text
-                                minsaleprc = rs.Fields("v28").Value + txtMinSale.TextBox1.Text
-                                toselfprc = rs.Fields("v31").Value + txtSelfPrice.TextBox1.Text
+                                saleprc = rs.Fields("v19").Value + PrcVal(txtSalePrice.TextBox1.Text)
+                                purprc = rs.Fields("v22").Value + PrcVal(txtPurPrice.TextBox1.Text)
+                                mrprc = rs.Fields("v25").Value + PrcVal(txtMRPPrice.TextBox1.Text)
+                                minsaleprc = rs.Fields("v28").Value + PrcVal(txtMinSale.TextBox1.Text)
+                                toselfprc = rs.Fields("v31").Value + PrcVal(txtSelfPrice.TextBox1.Text)
 
-                                altsaleprc = rs.Fields("v20").Value + txtAltSalePrice.TextBox1.Text
-                                altpurprc = rs.Fields("v23").Value + txtAltPurPrice.TextBox1.Text
-                                altmrprc = rs.Fields("v26").Value + txtAltMRPPrice.TextBox1.Text
-                                altminsaleprc = rs.Fields("v29").Value + txtAltMinSale.TextBox1.Text
+                                altsaleprc = rs.Fields("v20").Value + PrcVal(txtAltSalePrice.TextBox1.Text)
+                                altpurprc = rs.Fields("v23").Value + PrcVal(txtAltPurPrice.TextBox1.Text)
+                                altmrprc = rs.Fields("v26").Value + PrcVal(txtAltMRPPrice.TextBox1.Text)
+                                altminsaleprc = rs.Fields("v29").Value + PrcVal(txtAltMinSale.TextBox1.Text)
 
-                                subsaleprc = rs.Fields("v21").Value + txtSubSalePrice.TextBox1.Text
-                                subpurprc = rs.Fields("v24").Value + txtSubPurPrice.TextBox1.Text
-                                submrprc = rs.Fields("v27").Value + txtSubMRPPrice.TextBox1.Text
-                                subminsaleprc = rs.Fields("v30").Value + txtSubMinSale.TextBox1.Text
+                                subsaleprc = rs.Fields("v21").Value + PrcVal(txtSubSalePrice.TextBox1.Text)
+                                subpurprc = rs.Fields("v24").Value + PrcVal(txtSubPurPrice.TextBox1.Text)
+                                submrprc = rs.Fields("v27").Value + PrcVal(txtSubMRPPrice.TextBox1.Text)
+                                subminsaleprc = rs.Fields("v30").Value + PrcVal(txtSubMinSale.TextBox1.Text)
 
                             End If
 
@@ -824,39 +826,39 @@ Partial Public Class frmBulkItemFeature
 
                                     If RadioButton1.Checked = True Then
 
-                                        saleprc = rs1.Fields("v19").Value + ((rs1.Fields("v19").Value * txtSalePrice.TextBox1.Text) / 100)
-                                        purprc = rs1.Fields("v22").Value + ((rs1.Fields("v22").Value * txtPurPrice.TextBox1.Text) / 100)
-                                        mrprc = rs1.Fields("v25").Value + ((rs1.Fields("v25").Value * txtMRPPrice.TextBox1.Text) / 100)
-                                        minsaleprc = rs1.Fields("v28").Value + ((rs1.Fields("v28").Value * txtMinSale.TextBox1.Text) / 100)
-                                        toselfprc = rs1.Fields("v31").Value + ((rs1.Fields("v31").Value * txtSelfPrice.TextBox1.Text) / 100)
+                                        saleprc = rs1.Fields("v19").Value + ((rs1.Fields("v19").Value * PrcVal(txtSalePrice.TextBox1.Text)) / 100)
+                                        purprc = rs1.Fields("v22").Value + ((rs1.Fields("v22").Value * PrcVal(txtPurPrice.TextBox1.Text)) / 100)
+                                        mrprc = rs1.Fields("v25").Value + ((rs1.Fields("v25").Value * PrcVal(txtMRPPrice.TextBox1.Text)) / 100)
+                                        minsaleprc = rs1.Fields("v28").Value + ((rs1.Fields("v28").Value * PrcVal(txtMinSale.TextBox1.Text)) / 100)
+                                        toselfprc = rs1.Fields("v31").Value + ((rs1.Fields("v31").Value * PrcVal(txtSelfPrice.TextBox1.Text)) / 100)
 
-                                        altsaleprc = rs1.Fields("v20").Value + ((rs1.Fields("v20").Value * txtAltSalePrice.TextBox1.Text) / 100)
-                                        altpurprc = rs1.Fields("v23").Value + ((rs1.Fields("v23").Value * txtAltPurPrice.TextBox1.Text) / 100)
-                                        altmrprc = rs1.Fields("v26").Value + ((rs1.Fields("v26").Value * txtAltMRPPrice.TextBox1.Text) / 100)
-                                        altminsaleprc = rs1.Fields("v29").Value + ((rs1.Fields("v29").Value * txtAltMinSale.TextBox1.Text) / 100)
+                                        altsaleprc = rs1.Fields("v20").Value + ((rs1.Fields("v20").Value * PrcVal(txtAltSalePrice.TextBox1.Text)) / 100)
+                                        altpurprc = rs1.Fields("v23").Value + ((rs1.Fields("v23").Value * PrcVal(txtAltPurPrice.TextBox1.Text)) / 100)
+                                        altmrprc = rs1.Fields("v26").Value + ((rs1.Fields("v26").Value * PrcVal(txtAltMRPPrice.TextBox1.Text)) / 100)
+                                        altminsaleprc = rs1.Fields("v29").Value + ((rs1.Fields("v29").Value * PrcVal(txtAltMinSale.TextBox1.Text)) / 100)
 
-                                        subsaleprc = rs1.Fields("v21").Value + ((rs1.Fields("v21").Value * txtSubSalePrice.TextBox1.Text) / 100)
-                                        subpurprc = rs1.Fields("v24").Value + ((rs1.Fields("v24").Value * txtSubPurPrice.TextBox1.Text) / 100)
-                                        submrprc = rs1.Fields("v27").Value + ((rs1.Fields("v27").Value * txtSubMRPPrice.TextBox1.Text) / 100)
-                                        subminsaleprc = rs1.Fields("v30").Value + ((rs1.Fields("v30").Value * txtSubMinSale.TextBox1.Text) / 100)
+                                        subsaleprc = rs1.Fields("v21").Value + ((rs1.Fields("v21").Value * PrcVal(txtSubSalePrice.TextBox1.Text)) / 100)
+                                        subpurprc = rs1.Fields("v24").Value + ((rs1.Fields("v24").Value * PrcVal(txtSubPurPrice.TextBox1.Text)) / 100)
+                                        submrprc = rs1.Fields("v27").Value + ((rs1.Fields("v27").Value * PrcVal(txtSubMRPPrice.TextBox1.Text)) / 100)
+                                        subminsaleprc = rs1.Fields("v30").Value + ((rs1.Fields("v30").Value * PrcVal(txtSubMinSale.TextBox1.Text)) / 100)
 
                                     ElseIf RadioButton2.Checked = True Then
 
-                                        saleprc = rs1.Fields("v19").Value + txtSalePrice.TextBox1.Text
-                                        purprc = rs1.Fields("v22").Value + txtPurPrice.TextBox1.Text
-                                        mrprc = rs1.Fields("v25").Value + txtMRPPrice.TextBox1.Text
-                                        minsaleprc = rs1.Fields("v28").Value + txtMinSale.TextBox1.Text
-                                        toselfprc = rs1.Fields("v31").Value + txtSelfPrice.TextBox1.Text
+                                        saleprc = rs1.Fields("v19").Value + PrcVal(txtSalePrice.TextBox1.Text)
+                                        purprc = rs1.Fields("v22").Value + PrcVal(txtPurPrice.TextBox1.Text)
+                                        mrprc = rs1.Fields("v25").Value + PrcVal(txtMRPPrice.TextBox1.Text)
+                                        minsaleprc = rs1.Fields("v28").Value + PrcVal(txtMinSale.TextBox1.Text)
+                                        toselfprc = rs1.Fields("v31").Value + PrcVal(txtSelfPrice.TextBox1.Text)
 
-                                        altsaleprc = rs1.Fields("v20").Value + txtAltSalePrice.TextBox1.Text
-                                        altpurprc = rs1.Fields("v23").Value + txtAltPurPrice.TextBox1.Text
-                                        altmrprc = rs1.Fields("v26").Value + txtAltMRPPrice.TextBox1.Text
-                                        altminsaleprc = rs1.Fields("v29").Value + txtAltMinSale.TextBox1.Text
+                                        altsaleprc = rs1.Fields("v20").Value + PrcVal(txtAltSalePrice.TextBox1.Text)
+                                        altpurprc = rs1.Fields("v23").Value + PrcVal(txtAltPurPrice.TextBox1.Text)
+                                        altmrprc = rs1.Fields("v26").Value + PrcVal(txtAltMRPPrice.TextBox1.Text)
+                                        altminsaleprc = rs1.Fields("v29").Value + PrcVal(txtAltMinSale.TextBox1.Text)
 
-                                        subsaleprc = rs1.Fields("v21").Value + txtSubSalePrice.TextBox1.Text
-                                        subpurprc = rs1.Fields("v24").Value + txtSubPurPrice.TextBox1.Text
-                                        submrprc = rs1.Fields("v27").Value + txtSubMRPPrice.TextBox1.Text
-                                        subminsaleprc = rs1.Fields("v30").Value + txtSubMinSale.TextBox1.Text
+                                        subsaleprc = rs1.Fields("v21").Value + PrcVal(txtSubSalePrice.TextBox1.Text)
+                                        subpurprc = rs1.Fields("v24").Value + PrcVal(txtSubPurPrice.TextBox1.Text)
+                                        submrprc = rs1.Fields("v27").Value + PrcVal(txtSubMRPPrice.TextBox1.Text)
+                                        subminsaleprc = rs1.Fields("v30").Value + PrcVal(txtSubMinSale.TextBox1.Text)
 
                                     End If
 
@@ -867,6 +869,7 @@ Partial Public Class frmBulkItemFeature
                             C_EQ.RunSqlQueryExecute("Update master1 set v19= " & saleprc & " , v22= " & purprc & ", v25= " & mrprc & ", v28= " & minsaleprc & ", v31= " & toselfprc & "," _
                             & " v20= " & altsaleprc & ", v23= " & altpurprc & ", v26= " & altmrprc & ", v29= " & altminsaleprc & ", v21= " & subsaleprc & ", v24= " & subpurprc & ", v27= " & submrprc & ", v30= " & subminsaleprc & "  " _
                             & " where code = " & filtrcode & "")
+                            rs1.Close()
 
 
                         ElseIf KpListDefault1.TextBox1.Text = "HSN Code" Then
@@ -1005,6 +1008,7 @@ Partial Public Class frmBulkItemFeature
                     Loop
 
                     ti.Hide(Me)
+                    ti.Dispose()
 
                 End If
                 Cursor.Current = Cursors.Arrow
@@ -1033,5 +1037,10 @@ Partial Public Class frmBulkItemFeature
         End If
 
     End Sub
+
+    Private Function PrcVal(ByVal s As String) As Double
+        If s Is Nothing OrElse s.Trim() = "" Then Return 0
+        Return CDbl(s)
+    End Function
 
 End Class

@@ -466,7 +466,7 @@ Partial Module MainMenuModule
                 ItmCategoryGrp.Dispose()
             Case "ICGrpModify"
                 Dim ModifyICG As New frmModMaster
-                ModifyICG.KpBackScreen1.lblTitle.Text = "Select Item Category to Modify"
+                ModifyICG.KpBackScreen1.lblTitle.Text = "Select Item Category Group to Modify"
                 ' The item-category group screens select by ConstMasters.ItemGroupCategory, which
                 ' is a separate value from ItemCategory used by the ICModify and ICList branches
                 ' above.

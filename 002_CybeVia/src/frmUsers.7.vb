@@ -67,7 +67,9 @@ Partial Public Class frmUsers
             If GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.SaleDiscMode_PartyItemWise = True Or _
             GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.SaleMarkupMode_PartyItemWise = True Or _
             GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_PartyItemWise = True Or _
-            GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Then
+            GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.PurPriceMode_PartyItemWise = True Or _
+            GlobalConstant.ConfInventoryVij.udtInvDiscountConfigDet.PurDiscMode_PartyItemWise = True Or _
+            GlobalConstant.ConfInventoryVij.udtInvMarkupConfigDet.PurMarkupMode_PartyItemWise = True Then
                 If MastControl1(2021) = "M2021T" Then
                     AdminTV.Nodes(SelText(0).Index).Nodes.Add("M2021", "Party-Item Price Structure", 0, 0)
                     SubText = AdminTV.Nodes.Find("M2021", True)

@@ -59,7 +59,7 @@ Partial Public Class MasterVchApproval
             SendKeys.Send(" ")
 
             CompInfo.EnterKey_NotValid = True
-        ElseIf e.KeyCode = Keys.Enter And KpGridW1.Grid.CurrentCell.ColumnIndex = Grd_Tag_VoucherSeries And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Grd_Tag_VoucherSeries).Value) = 0 Then
+        ElseIf e.KeyCode = Keys.Enter And KpGridW1.Grid.CurrentCell.ColumnIndex = Grd_Tag_VoucherSeries And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Grd_Tag_VoucherSeries).Value) = 0 And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Grd_Tag_MasterVchType).Value) > 0 Then
 
             listVchSeries.ListLoadType = ListLoadType.AllSeries
             ' Only these exact type texts change ListTextSeriesType. Any other type leaves the

@@ -1284,16 +1284,14 @@ Partial Public Class FrmImportExcelAccVoucher
         Dim i As Integer
         Dim k As Integer
         i = 0
-        ' Only rows 0 to the current cell's row are compared, and each scan stops at the first
-        ' empty cell. Comparing an Object value with Nothing is also True for an empty string, so
-        ' a blank cell ends the scan as well. For example, with the current cell on row 3, every
-        ' pair among rows 0 to 3 is compared. The message shows k + 1, so a repeat at k = 2 is
-        ' reported as Srno 3.
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        ' Rows are compared from row 0, and each scan stops at the first empty cell. Comparing an
+        ' Object value with Nothing is also True for an empty string, so a blank cell ends the scan
+        ' as well. The message shows k + 1, so a repeat at k = 2 is reported as Srno 3.
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                 Exit For
             End If
-            For k = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For k = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(k).Cells(0).Value = Nothing Then
                     Exit For
                 End If
@@ -1313,11 +1311,11 @@ Partial Public Class FrmImportExcelAccVoucher
         Dim m As Integer
         ' Same pairwise check on the column letters, so no two fields can read the same sheet
         ' column.
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(1).Value = Nothing Then
                 Exit For
             End If
-            For m = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For m = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(m).Cells(1).Value = Nothing Then
                     Exit For
                 End If
@@ -1399,11 +1397,11 @@ Partial Public Class FrmImportExcelAccVoucher
         Dim i As Integer
         Dim k As Integer
         i = 0
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                 Exit For
             End If
-            For k = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For k = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(k).Cells(0).Value = Nothing Then
                     Exit For
                 End If
@@ -1421,11 +1419,11 @@ Partial Public Class FrmImportExcelAccVoucher
             Next
         Next
         Dim m As Integer
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(1).Value = Nothing Then
                 Exit For
             End If
-            For m = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For m = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(m).Cells(1).Value = Nothing Then
                     Exit For
                 End If

@@ -80,11 +80,11 @@ Partial Public Class frmImportExcelAccount
             End If
             ' Field column check: each mapped field may appear only once among the rows before the
             ' first blank.
-            For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+            For i = 0 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                     Exit For
                 Else
-                    For m = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+                    For m = i + 1 To KpGridW1.Grid.RowCount - 1
                         If KpGridW1.Grid.Rows(m).Cells(0).Value = Nothing Then
                             Exit For
                         Else
@@ -108,11 +108,11 @@ Partial Public Class frmImportExcelAccount
             Next
             ' Excel column check: the same rule is applied to the second column, so no spreadsheet
             ' column may feed two fields.
-            For j = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+            For j = 0 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(j).Cells(1).Value = Nothing Then
                     Exit For
                 Else
-                    For k = j + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+                    For k = j + 1 To KpGridW1.Grid.RowCount - 1
                         If KpGridW1.Grid.Rows(k).Cells(1).Value = Nothing Then
                             Exit For
                         Else
@@ -228,11 +228,11 @@ Partial Public Class frmImportExcelAccount
         Else
 
             i = 0
-            For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+            For i = 0 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                     Exit For
                 Else
-                    For m = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+                    For m = i + 1 To KpGridW1.Grid.RowCount - 1
                         If KpGridW1.Grid.Rows(m).Cells(0).Value = Nothing Then
                             Exit For
                         Else
@@ -251,11 +251,11 @@ Partial Public Class frmImportExcelAccount
                     Next
                 End If
             Next
-            For j = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+            For j = 0 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(j).Cells(1).Value = Nothing Then
                     Exit For
                 Else
-                    For k = j + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+                    For k = j + 1 To KpGridW1.Grid.RowCount - 1
                         If KpGridW1.Grid.Rows(k).Cells(1).Value = Nothing Then
                             Exit For
                         Else

@@ -124,17 +124,17 @@ Partial Public Class frmImportVchFromExcel
     End Sub
     ''' <summary>
     ''' Validates before saving. Any duplicate caption (column 1) or Excel field (column 2) aborts
-    ''' without saving. Only rows from the top down to the current cell's row are compared, and each
-    ''' scan stops at the first empty cell.
+    ''' without saving. Rows are compared from the top down, and each scan stops at the first empty
+    ''' cell.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim i As Integer = 0
         Dim j As Integer = 0
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(1).Value = Nothing Then
                 Exit For
             End If
-            For j = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For j = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(j).Cells(1).Value = Nothing Then
                     Exit For
                 End If
@@ -155,11 +155,11 @@ Partial Public Class frmImportVchFromExcel
             Next
         Next
 
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(2).Value = Nothing Then
                 Exit For
             End If
-            For j = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For j = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(j).Cells(2).Value = Nothing Then
                     Exit For
                 End If

@@ -33,15 +33,15 @@ Public Class frmPartyWiseItem
         Dim i As Integer = 0
         Dim j As Integer = 0
         Dim Qry As String
-        ' Only rows up to the current cell's row are compared, and each row only against the rows
+        ' Rows are compared from the top down to the first blank row, each only against the rows
         ' after it.
-        For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             ' A cell holding an empty string also compares equal to Nothing in Visual Basic, so a
             ' cleared row ends the list too.
             If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                 Exit For
             Else
-                For j = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+                For j = i + 1 To KpGridW1.Grid.RowCount - 1
                     If KpGridW1.Grid.Rows(j).Cells(0).Value = Nothing Then
                         Exit For
                     Else

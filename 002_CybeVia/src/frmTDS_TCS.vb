@@ -145,11 +145,10 @@ Public Class frmTDS_TCS
             Exit Sub
         End If
 
-        ' The duplicate scan covers rows from 0 to the row of the current cell and stops at the
-        ' first blank category. Rows below the current cell are not compared.
-        For i As Integer = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+        ' The duplicate scan covers rows from 0 and stops at the first blank category.
+        For i As Integer = 0 To KpGridW1.Grid.RowCount - 1
             If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then Exit For
-            For k As Integer = i + 1 To KpGridW1.Grid.CurrentCell.RowIndex
+            For k As Integer = i + 1 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(k).Cells(0).Value = Nothing Then Exit For
                 If KpGridW1.Grid.Rows(k).Cells(0).Value = KpGridW1.Grid.Rows(i).Cells(0).Value Then
                     YesNoClick = 0
@@ -237,8 +236,7 @@ Public Class frmTDS_TCS
 
         C_MConfig.SetTDSMaster(udtMasterTDS, CurrentUser)
 
-        ' The current cell is moved back to row 0 before the grid is cleared. The next duplicate
-        ' scan then starts from the top row.
+        ' The current cell is moved back to row 0 before the grid is cleared.
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(0)
         KpGridW1.Focus()
         BlankGrid()

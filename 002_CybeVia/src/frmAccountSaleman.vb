@@ -365,7 +365,7 @@ Public Class frmAccountSaleman
             Me.txtCommMode1.Enabled = False
             Me.txtComm1.Enabled = False
         Else
-            Me.lblMode1.Enabled = True
+            Me.lblMode1.Enabled = Me.txtSpcSalesman1.TextBox1.Text <> "N"
             Me.lblComm1.Enabled = True
             Me.lblPerQty1.Enabled = True
             Me.lblAppliedOn.Enabled = True
@@ -446,10 +446,10 @@ Public Class frmAccountSaleman
             Me.txtCommMode2.Enabled = False
             Me.txtComm2.Enabled = False
         Else
-            Me.lblMode2.Enabled = True
+            Me.lblMode2.Enabled = Me.txtSpcSalesman2.TextBox1.Text <> "N"
             Me.lblComm2.Enabled = True
             Me.lblPerQty2.Enabled = True
-            Me.lblAppliedOn.Enabled = True
+            Me.lblAppliedOn2.Enabled = True
             Me.txtCommMode2.Enabled = True
             Me.txtComm2.Enabled = True
         End If
@@ -499,10 +499,10 @@ Public Class frmAccountSaleman
             Me.txtCommMode3.Enabled = False
             Me.txtComm3.Enabled = False
         Else
-            Me.lblMode3.Enabled = True
+            Me.lblMode3.Enabled = Me.txtSpcSalesman3.TextBox1.Text <> "N"
             Me.lblComm3.Enabled = True
             Me.lblPerQty3.Enabled = True
-            Me.lblAppliedOn.Enabled = True
+            Me.lblAppliedOn3.Enabled = True
             Me.txtCommMode3.Enabled = True
             Me.txtComm3.Enabled = True
         End If

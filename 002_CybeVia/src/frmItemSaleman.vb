@@ -362,7 +362,7 @@ Public Class frmItemSaleman
             Me.txtCommMode1.Enabled = False
             Me.txtComm1.Enabled = False
         Else
-            Me.lblMode1.Enabled = True
+            Me.lblMode1.Enabled = Me.txtSpcSalesman1.TextBox1.Text <> "N"
             Me.lblComm1.Enabled = True
             Me.lblPerQty1.Enabled = True
             Me.lblAppliedOn.Enabled = True
@@ -370,8 +370,8 @@ Public Class frmItemSaleman
             Me.txtComm1.Enabled = True
         End If
 
-        ' Both branches above set lblMode1.Enabled, so at this point it reflects only
-        ' SMDefCommPick, not the Yes/No choice.
+        ' Both branches above set lblMode1.Enabled, so at this point it reflects both
+        ' SMDefCommPick and the Yes/No choice.
         If Me.txtCommMode1.TextBox1.Text = "Percentage" And lblMode1.Enabled = True Then
             lblCommApplied1.Enabled = True
             txtTaxAppliedOn1.Visible = True
@@ -438,7 +438,7 @@ Public Class frmItemSaleman
             Me.txtCommMode2.Enabled = False
             Me.txtComm2.Enabled = False
         Else
-            Me.lblMode2.Enabled = True
+            Me.lblMode2.Enabled = Me.txtSpcSalesman2.TextBox1.Text <> "N"
             Me.lblComm2.Enabled = True
             Me.lblPerQty2.Enabled = True
             Me.lblAppliedOn.Enabled = True
@@ -485,7 +485,7 @@ Public Class frmItemSaleman
             Me.txtComm3.Enabled = False
 
         Else
-            Me.lblMode3.Enabled = True
+            Me.lblMode3.Enabled = Me.txtSpcSalesman3.TextBox1.Text <> "N"
             Me.lblComm3.Enabled = True
             Me.lblPerQty3.Enabled = True
             Me.lblAppliedOn.Enabled = True

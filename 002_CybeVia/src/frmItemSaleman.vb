@@ -441,7 +441,7 @@ Public Class frmItemSaleman
             Me.lblMode2.Enabled = Me.txtSpcSalesman2.TextBox1.Text <> "N"
             Me.lblComm2.Enabled = True
             Me.lblPerQty2.Enabled = True
-            Me.lblAppliedOn.Enabled = True
+            Me.lblAppliedOn2.Enabled = True
             Me.txtCommMode2.Enabled = True
             Me.txtComm2.Enabled = True
         End If
@@ -488,7 +488,7 @@ Public Class frmItemSaleman
             Me.lblMode3.Enabled = Me.txtSpcSalesman3.TextBox1.Text <> "N"
             Me.lblComm3.Enabled = True
             Me.lblPerQty3.Enabled = True
-            Me.lblAppliedOn.Enabled = True
+            Me.lblAppliedOn3.Enabled = True
             Me.txtCommMode3.Enabled = True
             Me.txtComm3.Enabled = True
 

@@ -495,7 +495,7 @@ errHand:
         ElseIf ((e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M)) And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_SaleMan1 Then
             ' Without salesman modify rights the key is ignored silently.
             If ConfUserControl.MasterDetails.Salesman_Modify = False Then Exit Sub
-            frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference Group Master - Modify"
+            frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference Saleman Master - Modify"
             frmSaleMan.ModMasterCode = C_MS.MasterName2Code(KpGridW1.Grid.CurrentCell.Value, MasterType.Salesman, 0)
             frmSaleMan.ShowDialog(Me)
             frmSaleMan.Dispose()

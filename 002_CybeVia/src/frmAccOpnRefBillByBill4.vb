@@ -622,7 +622,7 @@ ErrPart:
             ' Modifying a salesman needs the user's Salesman_Modify right. The name is looked up
             ' with 19, as in the salesman list handler.
             If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Modify = False Then Exit Sub
-            frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference Group Master - Modify"
+            frmSaleMan.KpBackScreen1.lblTitle.Text = "Reference Saleman Master - Modify"
             frmSaleMan.ModMasterCode = C_MS.MasterName2Code(KpGridW1.Grid.CurrentCell.Value, 19, 0)
             frmSaleMan.ShowDialog(Me)
             frmSaleMan.Dispose()

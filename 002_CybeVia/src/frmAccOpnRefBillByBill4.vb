@@ -447,7 +447,7 @@ ErrPart:
             ' Salesmen are seeded from udtAccountSalemanDetail only while the row's first enable
             ' cell is empty. A later Enter on the reference never overwrites salesmen already
             ' chosen for that row.
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable1).Value = Nothing Then
+            If Convert.ToString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable1).Value) = "" Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleManEnable1).Value = udtAccountSalemanDetail.SpecifySalesman1
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SaleMan1).Value = udtAccountSalemanDetail.SalesmanName1
 

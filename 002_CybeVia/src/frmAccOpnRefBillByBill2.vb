@@ -241,7 +241,7 @@ errHand:
     ''' Leaving the number editor without Enter hides it and writes nothing to the cell.
     ''' </summary>
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.Text_LostFocus
-        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.Visible = "0.00"
+        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
         txtNumber.Visible = False
     End Sub
 

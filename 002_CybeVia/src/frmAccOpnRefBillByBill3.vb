@@ -243,7 +243,7 @@ err_Renamed:
 
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.Text_LostFocus
         If Val(txtNumber.TextBox1.Text) = 0 Then
-            txtNumber.Visible = CBool("0.00")
+            txtNumber.TextBox1.Text = "0.00"
         End If
         ' The overlay is hidden on focus loss without writing to the grid; only Enter commits the
         ' typed amount.

@@ -404,12 +404,12 @@ Public Class frmAccCategoryGrp
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' Because of the ElseIf, editing an existing record needs both Modify and Add rights to
-        ' keep Save enabled, and a new record needs Add.
+        ' An existing record needs the Modify right to keep Save enabled; a new or duplicated
+        ' record needs Add.
         If Not ConfUserControl.MasterDetails.AccountCategoryGroup_Modify And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf Not ConfUserControl.MasterDetails.AccountCategoryGroup_Add Then
+        ElseIf Not ConfUserControl.MasterDetails.AccountCategoryGroup_Add And (ModMasterCode = 0 Or Master_Duplicate) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

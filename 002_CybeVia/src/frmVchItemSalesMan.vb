@@ -488,7 +488,7 @@ Public Class frmVchItemSalesMan
                 txtCommAmt1.TextBox1.Text = KPCurrencyFormat((tmpVchSubQty * txtComm1.TextBox1.Text), 2)
                 lblAppliedOn1.Text = KPCurrencyFormat(tmpVchSubQty, 2) & " x " & KPCurrencyFormat(txtComm1.TextBox1.Text, 2)
             Else
-                txtCommAmt1.TextBox1.Text = KPCurrencyFormat((tmpVchTaxableAmt - Val(txtComm1.TextBox1.Text)), 2)
+                txtCommAmt1.TextBox1.Text = KPCurrencyFormat(0, 2)
             End If
         End If
 
@@ -584,7 +584,7 @@ Public Class frmVchItemSalesMan
                 txtCommAmt2.TextBox1.Text = KPCurrencyFormat((tmpVchSubQty * txtComm2.TextBox1.Text), 2)
                 lblAppliedOn2.Text = KPCurrencyFormat(tmpVchSubQty, 2) & " x " & KPCurrencyFormat(txtComm2.TextBox1.Text, 2)
             Else
-                txtCommAmt2.TextBox1.Text = KPCurrencyFormat((tmpVchTaxableAmt - Val(txtComm2.TextBox1.Text)), 2)
+                txtCommAmt2.TextBox1.Text = KPCurrencyFormat(0, 2)
             End If
         End If
 
@@ -677,7 +677,7 @@ Public Class frmVchItemSalesMan
                 txtCommAmt3.TextBox1.Text = KPCurrencyFormat((tmpVchSubQty * txtComm3.TextBox1.Text), 2)
                 lblAppliedOn3.Text = KPCurrencyFormat(tmpVchSubQty, 2) & " x " & KPCurrencyFormat(txtComm3.TextBox1.Text, 2)
             Else
-                txtCommAmt3.TextBox1.Text = KPCurrencyFormat((tmpVchTaxableAmt - Val(txtComm3.TextBox1.Text)), 2)
+                txtCommAmt3.TextBox1.Text = KPCurrencyFormat(0, 2)
             End If
         End If
 

@@ -91,6 +91,7 @@ Public Class FrmCostCenter
             PageUp_MasterPrv()
         ElseIf e.KeyCode = Keys.F11 And e.Alt = False Then
             If cmdQuit.Enabled = False then exit sub
+            If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_List = False Then Exit Sub
             frmMasterList.NewMasterType = 4
             frmMasterList.ShowDialog(me)
             frmMasterList.Dispose()
@@ -414,7 +415,7 @@ Public Class FrmCostCenter
         End If
         KpBackScreen1.lbl_Short4.Visible=false
         If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Delete = true And NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Modify = true   And ModMasterCode>0  then KpBackScreen1.lbl_Short4.Visible=true
-        If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_List = False Then 	KpBackScreen1.lbl_Short8.Visible=false
+        If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_List = False Then 	KpBackScreen1.lbl_Short7.Visible=false
 
         If ModMasterCode > 0 Then
             ModifyMaster_Load()

@@ -86,6 +86,7 @@ Public Class FrmCostCenterGrp
             PageUp_MasterPrv()
         ElseIf e.KeyCode = Windows.Forms.Keys.F11 And e.Alt = False Then
             If cmdQuit.Enabled = False Then Exit Sub
+            If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_List = False Then Exit Sub
             frmListFilter.NewMasterType1 = 3
             frmListFilter.ShowDialog(Me)
             frmListFilter.Dispose()
@@ -339,9 +340,9 @@ Public Class FrmCostCenterGrp
         If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_Delete = True And NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_Modify = True And ModMasterCode > 0 Then
             KpBackScreen1.lbl_Short4.Visible = True
         End If
-        ' Without the List right, the Configuration shortcut hint is hidden.
+        ' Without the List right, the Show List shortcut hint is hidden.
         If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_List = False Then
-            KpBackScreen1.lbl_Short8.Visible = False
+            KpBackScreen1.lbl_Short7.Visible = False
         End If
 
         ' Under Group is used only when Primary is "N". The same rule is in ModifyMaster_Load and

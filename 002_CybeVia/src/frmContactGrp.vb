@@ -202,6 +202,7 @@ Public Class frmContactGrp
             Else
                 If e.KeyCode = Keys.F11 And e.Alt = False Then
                     If cmdQuit.Enabled = False Then Exit Sub
+                    If Not ConfUserControl.MasterDetails.ContactGroup_List Then Exit Sub
                     frmMasterList.NewMasterType = 110
                     frmMasterList.ShowDialog(Me)
                     frmMasterList.Dispose()
@@ -371,7 +372,7 @@ Public Class frmContactGrp
         KpBackScreen1.lbl_Short4.Visible = False
         If ConfUserControl.MasterDetails.ContactGroup_Delete And ConfUserControl.MasterDetails.ContactGroup_Modify And ModMasterCode > 0 Then KpBackScreen1.lbl_Short4.Visible = True
 
-        If Not ConfUserControl.MasterDetails.ContactGroup_List Then KpBackScreen1.lbl_Short8.Visible = False
+        If Not ConfUserControl.MasterDetails.ContactGroup_List Then KpBackScreen1.lbl_Short7.Visible = False
 
         DefaultGrpName = ""
         ' The order of these three items is the stored OptionalFldOption value: 0 Default, 1 Not

@@ -255,6 +255,7 @@ Public Class frmItemCategoryGrp
             Else
                 If e.KeyCode = Keys.F11 And e.Alt = False Then
                     If cmdQuit.Enabled = False Then Exit Sub
+                    If Not NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategoryGroup_List Then Exit Sub
                     frmMasterList.NewMasterType = MasterType.ItemCategoryGroup
                     frmMasterList.ShowDialog(Me)
                     frmMasterList.Dispose()
@@ -391,7 +392,7 @@ Public Class frmItemCategoryGrp
         KpBackScreen1.lbl_Short4.Visible = False
         If NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategoryGroup_Delete And NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategoryGroup_Modify Then KpBackScreen1.lbl_Short4.Visible = True
 
-        If Not NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategoryGroup_List Then KpBackScreen1.lbl_Short8.Visible = False
+        If Not NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategoryGroup_List Then KpBackScreen1.lbl_Short7.Visible = False
         KpBackScreen1.frm = Me
 
         Me.Height = CompInfo.ScreenHeight - 112

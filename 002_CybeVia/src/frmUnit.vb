@@ -481,6 +481,7 @@ Public Class frmUnit
         Else
             If e.KeyCode = Keys.F11 And Not e.Alt Then
                 If Not cmdQuit.Enabled Then Exit Sub
+                If Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_List Then Exit Sub
                 frmMasterList.NewMasterType = MasterType.UnitMaster
                 frmMasterList.ShowDialog(Me)
                 frmMasterList.Dispose()
@@ -777,7 +778,7 @@ Public Class frmUnit
             And ModMasterCode > 0 Then KpBackScreen1.lbl_Short4.Visible = True
 
         ' The Configuration caption is hidden without the list right.
-        If Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_List Then KpBackScreen1.lbl_Short8.Visible = False
+        If Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_List Then KpBackScreen1.lbl_Short7.Visible = False
 
         KpBackScreen1.Left = 0
         KpBackScreen1.Top = 0

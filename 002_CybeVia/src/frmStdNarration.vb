@@ -411,6 +411,7 @@ Public Class frmStdNarration
         If ModMasterCode > 0 Then
             ModifyMaster_Load()
         End If
+        If Master_Duplicate Then ModMasterCode = 0
     End Sub
 
     ''' <summary>

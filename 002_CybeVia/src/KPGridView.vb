@@ -232,10 +232,9 @@ er:
             ' Requires at least two columns.
             Grid.CurrentCell = Grid.Rows(e.RowIndex).Cells(1)
             ContextMenuStrip1.Show(Grid, e.Location)
-            ' The menu shows the zero-based index while the row headers show index + 1. For
-            ' example, right-clicking the third row gives "Delete Row (No. 2)" next to header 3.
-            ContextMenuStrip1.Items(0).Text = "Delete Row (No. " & e.RowIndex & ")"
-            ContextMenuStrip1.Items(1).Text = "Insert Row (No. " & e.RowIndex & ")"
+            ' The menu shows the 1-based number of the row header.
+            ContextMenuStrip1.Items(0).Text = "Delete Row (No. " & (e.RowIndex + 1) & ")"
+            ContextMenuStrip1.Items(1).Text = "Insert Row (No. " & (e.RowIndex + 1) & ")"
             ContextMenuStrip1.Show(Cursor.Position)
         Else
             ' Save current cell coords
@@ -250,7 +249,7 @@ er:
     Private Sub ContextMenuStrip1_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.ItemClicked
         ' Retrieve saved row index
 
-        If Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Delete Row (No. " & rowIndex & ")" Then
+        If Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Delete Row (No. " & (rowIndex + 1) & ")" Then
             ' A blank row is appended after each removal, so the row count stays constant. For
             ' example, 5 rows stay 5. Insert, by contrast, adds one row.
             Grid.Rows.RemoveAt(rowIndex)
@@ -270,7 +269,8 @@ er:
                 row.HeaderCell.Value = String.Format("{0}", row.Index + 1)
             Next
 
-        ElseIf Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Insert Row (No. " & rowIndex & ")" Then
+        ElseIf Not Grid.Rows(rowIndex).IsNewRow And e.ClickedItem.Text = "Insert Row (No. " & (rowIndex + 1) & ")" Then
+
             Grid.Rows.Insert(rowIndex)
             Grid.CurrentCell = Grid.Rows(rowIndex).Cells(0)
             'Rearrange the Header 

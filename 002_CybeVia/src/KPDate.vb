@@ -532,7 +532,7 @@ Public Class KPDate
         If (e.Control Or e.Control) And e.KeyCode = Keys.C Then
             If TextBox1.SelectedText = "" Then Exit Sub
             Try
-                Clipboard.SetData(TextBox1.SelectedText, "")
+                Clipboard.SetData(DataFormats.Text, TextBox1.SelectedText)
             Catch ex As Exception
             End Try
             Exit Sub

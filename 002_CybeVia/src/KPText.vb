@@ -313,7 +313,7 @@ Partial Public Class KPText
         If (e.Control Or e.Control) And e.KeyCode = Keys.C Then
             If TextBox1.SelectedText = "" Then Exit Sub
             Try
-                Clipboard.SetData(TextBox1.SelectedText, "")
+                Clipboard.SetData(DataFormats.Text, TextBox1.SelectedText)
             Catch ex As Exception
             End Try
 

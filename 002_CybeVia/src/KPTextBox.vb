@@ -230,7 +230,7 @@ Public Class KPTextBox
         ElseIf (e.Control Or e.Control) And e.KeyCode = Keys.C Then      'IF CTRL+C
             If TextBox1.SelectedText = "" Then Exit Sub
             Try
-                Clipboard.SetData(TextBox1.SelectedText, "")
+                Clipboard.SetData(DataFormats.Text, TextBox1.SelectedText)
             Catch ex As Exception
             End Try
 

@@ -24,7 +24,8 @@ Partial Public Class frmItemPurchaseParameter
             ' This scales the stored item amount to the new main quantity. Example: tmpItemAmount
             ' 500, MainQty 10, new cell value 4 gives 200.00. When ListPriceAppliedOn is 0, 1 or
             ' 2, the block below replaces this value.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpItemAmount / MainQty * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+            If MainQty <> 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpItemAmount / MainQty * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+
 
             ' ListPriceAppliedOn picks which quantity the price multiplies: 0 is main, 1 is
             ' alternate, 2 is sub. Both amount cells receive the same product. Example: alternate

@@ -178,12 +178,13 @@ Partial Module PrintDesign
         GlobalConstant.CurrentPageNumber += 1
         GlobalConstant.C_CI.CurrentPageNumber(GlobalConstant.CurrentPageNumber)
         LEFT_POSTION = 11 : FONT_SPACE = 6
+        page = document.AddPage()
         If PageLandscape = True Then    'New
             page.Orientation = PageOrientation.Landscape
         Else
             page.Orientation = PageOrientation.Portrait
         End If
-        page = document.AddPage() : gfx = XGraphics.FromPdfPage(page)
+        gfx = XGraphics.FromPdfPage(page)
 
         If CompInfo.KP_dr.State = 1 Then CompInfo.KP_dr.Close()
         ' Opens master1 by the argument value. B6 non-zero asks for a frame, and B18 non-zero
@@ -270,9 +271,9 @@ Partial Module PrintDesign
                 txtPageCoding = txtPageCoding & TotalLines(PLIN) & vbCrLf
             Next
             Dim PLIN2 As Integer = PLIN
-            ' Pads through PageSubHeader_Lines inclusive, so 3 design lines and a count of 5 add 3
-            ' blank lines.
-            For PLIN = PLIN2 To Val(PageSubHeader_Lines)
+            ' Pads up to PageSubHeader_Lines, so 3 design lines and a count of 5 add 2 blank
+            ' lines.
+            For PLIN = PLIN2 To Val(PageSubHeader_Lines) - 1
                 txtPageCoding = txtPageCoding & vbCrLf
             Next
         End If
@@ -623,7 +624,7 @@ Partial Module PrintDesign
                     ' centred and black.
                     CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     tmpStr = LSet(ss1, tmpDesLins(1))
-                    PrLine(tmpStr, gfx, LEFT_POSTION, TOP_POSTION)
+                    PrLine(tmpStr, gfx, LEFT_POSTION, TOP_POSTION, CENTER_ENDPOSTION - LEFT_POSTION)
                     LEFT_POSTION += (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     CENTER_ALIGNMENT = False
                 End If
@@ -727,6 +728,8 @@ Partial Module PrintDesign
                     Dim PageLines As Object = TotalLines
                     page = document.AddPage()
                     gfx = XGraphics.FromPdfPage(page)
+                    ' The new page starts at the top, as PrintNewPage does.
+                    TOP_POSTION = 11 + (PageSkipTopLines + 1) * 11
                     ' On a page break inside the design, the frame is drawn whether or not B6 is
                     ' set. master1 is then reread by MasterFormatCode, and txtPageCoding is
                     ' rebuilt from the header section.
@@ -805,9 +808,11 @@ Partial Module PrintDesign
                 If tmpDesLins(0) = "IMAGE" Then
                     Dim image = XImage.FromFile(tmpDesLins(1))
                     ' The image file is read from the path in index 1 as given, and drawn at the
-                    ' current position with the sizes from indexes 2 and 3, in points.
+                    ' current position with the sizes from indexes 2 and 3 (width, height), in
+                    ' points, and the cursor moves on by its width.
                     gfx.DrawImage(image, LEFT_POSTION, TOP_POSTION, Val(tmpDesLins(2)), Val(tmpDesLins(3)))
-                    LEFT_POSTION += Val(tmpDesLins(3))
+                    LEFT_POSTION += Val(tmpDesLins(2))
+                    image.Dispose()
                 End If
 
                 'COLOR_ON 000,000,00
@@ -836,9 +841,8 @@ Partial Module PrintDesign
             'NEW LINE
         Next
         ' 5000 lies beyond any page, so the first rule compared is always above it and becomes the
-        ' top. TOP_POSTION is set to 5000 only here, not for each vertical, so each vertical
-        ' starts from where the previous one left it. With no rules in myList1 the inner loop
-        ' never runs, and the verticals are drawn at x 5000.
+        ' top. TOP_POSTION is set back to 5000 for each vertical. With no rules in myList1 the
+        ' inner loop never runs, and the vertical starts at its own queued x and top.
         TOP_POSTION = 5000 : LEFT_POSTION = 5000
         Dim mi1(4), mi2(4) As String
         ' Each queued vertical is stretched between recorded horizontal rules, taken in drawing
@@ -847,6 +851,10 @@ Partial Module PrintDesign
         ' the left-end test. If no rule qualifies, the bottom stays at DEFAULT_BOTTOM (512).
         For i As Integer = 0 To myList2.Count - 1
             BOTTOM_POSTION = DEFAULT_BOTTOM
+            TOP_POSTION = 5000
+            mi1 = Split(myList2(i).ToString, "-")
+            LEFT_POSTION = mi1(0)
+            If myList1.Count = 0 Then TOP_POSTION = Val(mi1(1))
             For y = 0 To myList1.Count - 1
                 mi1 = Split(myList2(i).ToString, "-")
                 mi2 = Split(myList1(y).ToString, "-")
@@ -856,8 +864,8 @@ Partial Module PrintDesign
                 ElseIf Val(mi1(1)) >= Val(mi2(0)) Then
                     TOP_POSTION = Val(myList1(y).ToString)
                 End If
-                ' mi1(0) and mi2(1) are strings, so the left-end test compares text, not numbers.
-                If TOP_POSTION <> Val(myList1(y).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And mi1(0) > mi2(1) Then BOTTOM_POSTION = Val(myList1(y).ToString)
+                ' The left-end test compares mi1(0) and mi2(1) as numbers.
+                If TOP_POSTION <> Val(myList1(y).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And Val(mi1(0)) > Val(mi2(1)) Then BOTTOM_POSTION = Val(myList1(y).ToString)
             Next
             PR_AllVERTICLE_LINE(pen, gfx, LEFT_POSTION, TOP_POSTION, LEFT_POSTION, BOTTOM_POSTION)
         Next
@@ -916,6 +924,11 @@ Partial Module PrintDesign
         myList1.Clear() : myList2.Clear()
         document.Info.Title = "Created By IXRIRA Global"
 
+        ' This first read decides the orientation and whether to draw the frame. The record is
+        ' reopened below to load the section formats.
+        If CompInfo.KP_dr.State = 1 Then CompInfo.KP_dr.Close()
+        CompInfo.KP_dr.Open("Select * from master1 where code = " & MasterFormatCode, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        PageLandscape = CompInfo.KP_dr.Fields("B16").Value
         If PageLandscape = True Then    'New
             page.Orientation = PageOrientation.Landscape
         Else
@@ -927,18 +940,14 @@ Partial Module PrintDesign
 
         Dim a, b, c, d As Integer
 
-        ' pWidth and pHeight are taken before this format's landscape flag is applied below, so
-        ' they follow the orientation already on the page.
+        ' pWidth and pHeight are taken after this format's landscape flag is applied above, so
+        ' they follow its orientation.
         a = 10 : pWidth = page.Width
         ' Each PDF page is split into NoofDucumentInPage equal slots, so an 842-point page with 2
         ' slots gives 421. The count must be above zero. Dividing by 0 gives infinity, which
         ' cannot be stored in an Integer and throws.
         pHeight = Val(page.Height.Point) / NoofDucumentInPage
         gfx = XGraphics.FromPdfPage(page)
-        If CompInfo.KP_dr.State = 1 Then CompInfo.KP_dr.Close()
-        CompInfo.KP_dr.Open("Select * from master1 where code = " & MasterFormatCode, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        ' This first read only decides whether to draw the frame. The record is reopened below to
-        ' load the section formats.
         If CompInfo.KP_dr.Fields("B6").Value <> 0 Then
             gfx.DrawRectangle(pen, 10, TOP_POSTION - 1, pWidth - 20, pHeight - ((TOP_POSTION * PageSkipTopLines) + 21))
         End If
@@ -984,7 +993,8 @@ Partial Module PrintDesign
             PageBlankFullUse = CompInfo.KP_dr.Fields("B1").Value
             PageLandscape = CompInfo.KP_dr.Fields("B16").Value
         End If
-        ' Orientation from this format is applied only now, after the frame and pWidth were taken.
+        ' Orientation from this format is applied again here, as it was before the frame and
+        ' pWidth were taken.
         If PageLandscape = True Then    'New
             page.Orientation = PageOrientation.Landscape
         Else
@@ -1061,8 +1071,9 @@ Partial Module PrintDesign
                 GlobalConstant.PRINT_TMPVCHCODE = Val(tmpDesLins(5))
                 ' Here a numeric fourth value pins the serial number, so "{FIELD,10,L,3}" reads
                 ' row 3. Letters at index 3 give Val 0 and keep the current row, which lets the
-                ' literal alignment letters share this slot.
-                If Val(tmpDesLins(3)) > 0 Then
+                ' literal alignment letters share this slot. Colour, image and watermark tokens
+                ' never pin it.
+                If Val(tmpDesLins(3)) > 0 And tmpDesLins(0) <> "COLOR_ON" And tmpDesLins(0) <> "IMAGE" And tmpDesLins(0) <> "WATERMARK" Then
                     GlobalConstant.PRINT_TMPSRNO = Val(tmpDesLins(3))
                 Else
                     GlobalConstant.PRINT_TMPSRNO = GlobalConstant.PRINT_TMPSRNO
@@ -1111,7 +1122,7 @@ Partial Module PrintDesign
                     If GlobalConstant.PRINT_XXXXX_PREVIEW = True And ss2 = "" Then ss2 = StrDup(200, "X")
                     bb = Trim(LSet(ss2, tmpDesLins(1)))
                     PrLine(bb, gfx, LEFT_POSTION, TOP_POSTION)
-                    LEFT_POSTION += (Val(Trim(tmpDesLins(1).ToString.Length)) * FONT_SPACE) + 1
+                    LEFT_POSTION += (bb.Length * FONT_SPACE) + 1
                 End If
                 'END FILL FIELD IN FULL
 
@@ -1149,8 +1160,8 @@ Partial Module PrintDesign
                     CENTER_ALIGNMENT = True
                     CENTER_ENDPOSTION = LEFT_POSTION + (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     bb = LSet(ss1, tmpDesLins(1))
-                    PrLine(bb, gfx, LEFT_POSTION, TOP_POSTION)
-                    LEFT_POSTION += (Val(tmpDesLins(2)) * FONT_SPACE) + 1
+                    PrLine(bb, gfx, LEFT_POSTION, TOP_POSTION, CENTER_ENDPOSTION - LEFT_POSTION)
+                    LEFT_POSTION += (Val(tmpDesLins(1)) * FONT_SPACE) + 1
                     CENTER_ALIGNMENT = False
                 End If
 
@@ -1246,6 +1257,7 @@ Partial Module PrintDesign
                     Dim PageLines As Object = TotalLines
                     page = document.AddPage()
                     gfx = XGraphics.FromPdfPage(page)
+                    TOP_POSTION = 11 + (PageSkipTopLines + 1) * 11
                     gfx.DrawRectangle(pen, 10, TOP_POSTION - 1, pWidth - 20, pHeight - ((TOP_POSTION * PageSkipTopLines) + 21))
                     If CompInfo.KP_dr.State = 1 Then CompInfo.KP_dr.Close()
                     CompInfo.KP_dr.Open("Select * from master1 where code = " & MasterFormatCode, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -1320,7 +1332,8 @@ Partial Module PrintDesign
                 If tmpDesLins(0) = "IMAGE" Then
                     Dim image = XImage.FromFile(tmpDesLins(1))
                     gfx.DrawImage(image, LEFT_POSTION, TOP_POSTION, Val(tmpDesLins(2)), Val(tmpDesLins(3)))
-                    LEFT_POSTION += Val(tmpDesLins(3))
+                    LEFT_POSTION += Val(tmpDesLins(2))
+                    image.Dispose()
                 End If
 
                 'COLOR_ON 000,000,00
@@ -1350,6 +1363,10 @@ Partial Module PrintDesign
         Dim mi1(4), mi2(4) As String
         For i As Integer = 0 To myList2.Count - 1
             BOTTOM_POSTION = DEFAULT_BOTTOM
+            TOP_POSTION = 5000
+            mi1 = Split(myList2(i).ToString, "-")
+            LEFT_POSTION = mi1(0)
+            If myList1.Count = 0 Then TOP_POSTION = Val(mi1(1))
             For y = 0 To myList1.Count - 1
                 mi1 = Split(myList2(i).ToString, "-")
                 mi2 = Split(myList1(y).ToString, "-")
@@ -1359,7 +1376,7 @@ Partial Module PrintDesign
                 ElseIf Val(mi1(1)) >= Val(mi2(0)) Then
                     TOP_POSTION = Val(myList1(y).ToString)
                 End If
-                If TOP_POSTION <> Val(myList1(y).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And mi1(0) > mi2(1) Then BOTTOM_POSTION = Val(myList1(y).ToString)
+                If TOP_POSTION <> Val(myList1(y).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And Val(mi1(0)) > Val(mi2(1)) Then BOTTOM_POSTION = Val(myList1(y).ToString)
             Next
             PR_AllVERTICLE_LINE(pen, gfx, LEFT_POSTION, TOP_POSTION, LEFT_POSTION, BOTTOM_POSTION)
         Next
@@ -1422,7 +1439,8 @@ Partial Module PrintDesign
         Dim bcodeColor As String = "0,255,0"
         Dim brush1 As XBrush = New XSolidBrush(XColor.FromArgb(PrintColor_R, PrintColor_G, PrintColor_B))
         ' Colour applies only to normal drawing; centred text is always black in a box that starts
-        ' at x. Calls here pass no CenterEndPoint, so the box is 11 points wide.
+        ' at x and is CenterEndPoint wide. Calls that pass no CenterEndPoint get a box 11 points
+        ' wide.
         If CENTER_ALIGNMENT = False Then
             gfx.DrawString(SSTring, font1, brush1, x, y, XStringFormats.TopLeft)
         Else

@@ -42,35 +42,35 @@ Partial Module InventryModify
                                       rs_P1.Fields("BinCode").Value & "," & _
                                     rs_P1.Fields("ItemSrno").Value - 1000 & "," & _
                                     rs_P1.Fields("SrNo").Value & "," & _
-                                    rs_P1.Fields("MainQty").Value * -1 & "," & _
-                                    rs_P1.Fields("MainPrice").Value & "," & _
-                                    CDbl(rs_P1.Fields("AltQty").Value * -1) & "," & _
-                                    CDbl(rs_P1.Fields("AltPrice").Value) & "," & _
-                                    CDbl(rs_P1.Fields("SubQty").Value * -1) & "," & _
-                                    CDbl(rs_P1.Fields("SubPrice").Value) & "," & _
-                                    CDbl(rs_P1.Fields("MRP").Value) & "," & _
-                                    CDbl(rs_P1.Fields("SalePrice1").Value) & "," & _
-                                    CDbl(rs_P1.Fields("SalePrice2").Value) & "," & _
-                                    CDbl(rs_P1.Fields("SalePrice3").Value) & " ," & _
+                                    InvariantNum(rs_P1.Fields("MainQty").Value * -1) & "," & _
+                                    InvariantNum(rs_P1.Fields("MainPrice").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("AltQty").Value * -1) & "," & _
+                                    InvariantNum(rs_P1.Fields("AltPrice").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("SubQty").Value * -1) & "," & _
+                                    InvariantNum(rs_P1.Fields("SubPrice").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("MRP").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("SalePrice1").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("SalePrice2").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("SalePrice3").Value) & " ," & _
                                     KP_StringValue(rs_P1.Fields("Narration").Value) & "," & _
                                     KP_StringValue(rs_P1.Fields("Para1").Value) & "," & _
                                     KP_StringValue(rs_P1.Fields("Para2").Value) & "," & _
                                     KP_StringValue(rs_P1.Fields("Para3").Value) & "," & _
                                     KP_StringValue(rs_P1.Fields("Para4").Value) & "," & _
                                     KP_StringValue(rs_P1.Fields("Para5").Value) & "," & _
-                                    CDbl(rs_P1.Fields("ListPrice").Value) & "," & _
-                                    CDbl(rs_P1.Fields("Discount").Value) & "," & _
-                                    CDbl(rs_P1.Fields("Markup").Value) & "," & _
-                                    CDbl(rs_P1.Fields("Amount").Value) & " ,'" & _
+                                    InvariantNum(rs_P1.Fields("ListPrice").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("Discount").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("Markup").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("Amount").Value) & " ,'" & _
                                     EscapeParameterSqlText(rs_P1.Fields("BCN").Value) & "' ," & _
-                                    CDbl(rs_P1.Fields("AutoBCN").Value) & " ,'" & _
+                                    InvariantNum(rs_P1.Fields("AutoBCN").Value) & " ,'" & _
                                     EscapeParameterSqlText(rs_P1.Fields("LotNo").Value) & "' ," & _
-                                    CDbl(rs_P1.Fields("Supplier").Value) & " ," & _
-                                    CDbl(rs_P1.Fields("v1").Value * -1) & "," & _
-                                    CDbl(rs_P1.Fields("v2").Value * -1) & "," & _
-                                    CDbl(rs_P1.Fields("v3").Value * -1) & "," & _
-                                    CDbl(rs_P1.Fields("v4").Value) & "," & _
-                                    CDbl(rs_P1.Fields("v5").Value) & " ," & _
+                                    InvariantNum(rs_P1.Fields("Supplier").Value) & " ," & _
+                                    InvariantNum(rs_P1.Fields("v1").Value * -1) & "," & _
+                                    InvariantNum(rs_P1.Fields("v2").Value * -1) & "," & _
+                                    InvariantNum(rs_P1.Fields("v3").Value * -1) & "," & _
+                                    InvariantNum(rs_P1.Fields("v4").Value) & "," & _
+                                    InvariantNum(rs_P1.Fields("v5").Value) & " ," & _
                                      GlobalVariables.KP_DateQry(rs_P1.Fields("ExpDated").Value, 1) & "," & _
                                     GlobalVariables.KP_DateQry(rs_P1.Fields("MfgDated").Value, 1) & ",'" & EscapeParameterSqlText(rs_P1.Fields("BatchNo").Value) & "' ," & rs_P1.Fields("TargetMC").Value & "," & rs_P1.Fields("TargetBin").Value & ",'" & EscapeParameterSqlText(rs_P1.Fields("HSNNo").Value) & "'  "
 
@@ -121,35 +121,35 @@ Partial Module InventryModify
                                          rs_P1.Fields("BinCode").Value & "," & _
                                        rs_P1.Fields("ItemSrno").Value & "," & _
                                         rs_P1.Fields("SrNo").Value & "," & _
-                                        rs_P1.Fields("MainQty").Value * -1 & "," & _
-                                        rs_P1.Fields("MainPrice").Value & "," & _
-                                        CDbl(rs_P1.Fields("AltQty").Value * -1) & "," & _
-                                        CDbl(rs_P1.Fields("AltPrice").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SubQty").Value * -1) & "," & _
-                                        CDbl(rs_P1.Fields("SubPrice").Value) & "," & _
-                                        CDbl(rs_P1.Fields("MRP").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SalePrice1").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SalePrice2").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SalePrice3").Value) & " ," & _
+                                        InvariantNum(rs_P1.Fields("MainQty").Value * -1) & "," & _
+                                        InvariantNum(rs_P1.Fields("MainPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("AltQty").Value * -1) & "," & _
+                                        InvariantNum(rs_P1.Fields("AltPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SubQty").Value * -1) & "," & _
+                                        InvariantNum(rs_P1.Fields("SubPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("MRP").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SalePrice1").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SalePrice2").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SalePrice3").Value) & " ," & _
                                         KP_StringValue(rs_P1.Fields("Narration").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para1").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para2").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para3").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para4").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para5").Value) & "," & _
-                                        CDbl(rs_P1.Fields("ListPrice").Value) & "," & _
-                                        CDbl(rs_P1.Fields("Discount").Value) & "," & _
-                                        CDbl(rs_P1.Fields("Markup").Value) & "," & _
-                                        CDbl(rs_P1.Fields("Amount").Value) & " ,'" & _
+                                        InvariantNum(rs_P1.Fields("ListPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("Discount").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("Markup").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("Amount").Value) & " ,'" & _
                                         EscapeParameterSqlText(rs_P1.Fields("BCN").Value) & "' ," & _
-                                        CDbl(rs_P1.Fields("AutoBCN").Value) & " ,'" & _
+                                        InvariantNum(rs_P1.Fields("AutoBCN").Value) & " ,'" & _
                                         EscapeParameterSqlText(rs_P1.Fields("LotNo").Value) & "' ," & _
-                                        CDbl(rs_P1.Fields("Supplier").Value) & " ," & _
-                                        CDbl(rs_P1.Fields("v1").Value * -1) & "," & _
-                                        CDbl(rs_P1.Fields("v2").Value * -1) & "," & _
-                                        CDbl(rs_P1.Fields("v3").Value * -1) & "," & _
-                                        CDbl(rs_P1.Fields("v4").Value) & "," & _
-                                        CDbl(rs_P1.Fields("v5").Value * -1) & " ," & _
+                                        InvariantNum(rs_P1.Fields("Supplier").Value) & " ," & _
+                                        InvariantNum(rs_P1.Fields("v1").Value * -1) & "," & _
+                                        InvariantNum(rs_P1.Fields("v2").Value * -1) & "," & _
+                                        InvariantNum(rs_P1.Fields("v3").Value * -1) & "," & _
+                                        InvariantNum(rs_P1.Fields("v4").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("v5").Value * -1) & " ," & _
                                          GlobalVariables.KP_DateQry(rs_P1.Fields("ExpDated").Value, 1) & "," & _
                                                                          GlobalVariables.KP_DateQry(rs_P1.Fields("MfgDated").Value, 1) & ",'" & _
                                         EscapeParameterSqlText(rs_P1.Fields("BatchNo").Value) & "','" & _
@@ -178,35 +178,35 @@ Partial Module InventryModify
                                          rs_P1.Fields("BinCode").Value & "," & _
                                        rs_P1.Fields("ItemSrno").Value & "," & _
                                         rs_P1.Fields("SrNo").Value & "," & _
-                                        rs_P1.Fields("MainQty").Value & "," & _
-                                        rs_P1.Fields("MainPrice").Value & "," & _
-                                        CDbl(rs_P1.Fields("AltQty").Value) & "," & _
-                                        CDbl(rs_P1.Fields("AltPrice").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SubQty").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SubPrice").Value) & "," & _
-                                        CDbl(rs_P1.Fields("MRP").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SalePrice1").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SalePrice2").Value) & "," & _
-                                        CDbl(rs_P1.Fields("SalePrice3").Value) & " ," & _
+                                        InvariantNum(rs_P1.Fields("MainQty").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("MainPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("AltQty").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("AltPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SubQty").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SubPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("MRP").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SalePrice1").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SalePrice2").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("SalePrice3").Value) & " ," & _
                                         KP_StringValue(rs_P1.Fields("Narration").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para1").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para2").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para3").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para4").Value) & "," & _
                                         KP_StringValue(rs_P1.Fields("Para5").Value) & "," & _
-                                        CDbl(rs_P1.Fields("ListPrice").Value) & "," & _
-                                        CDbl(rs_P1.Fields("Discount").Value) & "," & _
-                                        CDbl(rs_P1.Fields("Markup").Value) & "," & _
-                                        CDbl(rs_P1.Fields("Amount").Value) & " ,'" & _
+                                        InvariantNum(rs_P1.Fields("ListPrice").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("Discount").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("Markup").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("Amount").Value) & " ,'" & _
                                         EscapeParameterSqlText(rs_P1.Fields("BCN").Value) & "' ," & _
-                                        CDbl(rs_P1.Fields("AutoBCN").Value) & " ,'" & _
+                                        InvariantNum(rs_P1.Fields("AutoBCN").Value) & " ,'" & _
                                         EscapeParameterSqlText(rs_P1.Fields("LotNo").Value) & "' ," & _
-                                        CDbl(rs_P1.Fields("Supplier").Value) & " ," & _
-                                           CDbl(rs_P1.Fields("v1").Value) & "," & _
-                                        CDbl(rs_P1.Fields("v2").Value) & "," & _
-                                        CDbl(rs_P1.Fields("v3").Value) & "," & _
-                                        CDbl(rs_P1.Fields("v4").Value) & "," & _
-                                        CDbl(rs_P1.Fields("v5").Value) & " ," & _
+                                        InvariantNum(rs_P1.Fields("Supplier").Value) & " ," & _
+                                           InvariantNum(rs_P1.Fields("v1").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("v2").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("v3").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("v4").Value) & "," & _
+                                        InvariantNum(rs_P1.Fields("v5").Value) & " ," & _
                                          GlobalVariables.KP_DateQry(rs_P1.Fields("ExpDated").Value, 1) & "," & _
                                              GlobalVariables.KP_DateQry(rs_P1.Fields("MfgDated").Value, 1) & ",'" & _
                                         EscapeParameterSqlText(rs_P1.Fields("BatchNo").Value) & "','" & _
@@ -222,6 +222,7 @@ Partial Module InventryModify
             Loop
 
         End If
+        rs_P1.Close()
     End Sub
 
     ''' <summary>

@@ -124,6 +124,8 @@ Partial Public Class frmDeleteCompany
         Dim headerFont As New Font("Arial", 10, FontStyle.Bold)
         e.Graphics.DrawString(e.Header.Text, _
             headerFont, Brushes.White, e.Bounds, sf)
+        headerFont.Dispose()
+        sf.Dispose()
     End Sub
     Private Sub ListView1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
         e.DrawDefault = True

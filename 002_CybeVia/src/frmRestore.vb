@@ -568,6 +568,8 @@ Err_1:
         e.Graphics.FillRectangle(Brushes.SteelBlue, e.Bounds)
         Dim headerFont As New Font("Arial", 10, FontStyle.Bold)
         e.Graphics.DrawString(e.Header.Text, headerFont, Brushes.White, e.Bounds, sf)
+        headerFont.Dispose()
+        sf.Dispose()
     End Sub
     Private Sub ListView1_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
         e.DrawDefault = True

@@ -154,7 +154,7 @@ Partial Public Class frmBSundry2
             End If
             .ListBox1.Items.Add("Amount Equal To.")
             .TextBox1.Text = "Percentage"
-            .ListBox1.SelectedIndex = 1
+            .ListBox1.SelectedIndex = .ListBox1.Items.IndexOf("Percentage")
         End With
 
         'txtPerAppOn
@@ -185,7 +185,7 @@ Partial Public Class frmBSundry2
             .ListBox1.Items.Add("Always Lower")
             .ListBox1.Items.Add("Automatic")
             .TextBox1.Text = "Automatic"
-            .ListBox1.SelectedIndex = 0
+            .ListBox1.SelectedIndex = 2
         End With
 
         'txtOtherMI

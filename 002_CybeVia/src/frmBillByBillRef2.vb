@@ -227,7 +227,7 @@ Public Class frmBillByBillRef2
 
                         ' With AccountAmount 1000 and tmpBalance 1200, the row gets 200 on the "C"
                         ' side. With tmpBalance 400, it gets 600 on the account's own side. When
-                        ' the two are equal, for example 500 and 500, it gets their sum, 1000.
+                        ' the two are equal, for example 500 and 500, it gets 0.
                         If (AccountAmount - tmpBalance) < 0 Then
 
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = FormatNumber(tmpBalance - AccountAmount, 2)
@@ -246,11 +246,11 @@ Public Class frmBillByBillRef2
 
                         Else
 
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = FormatNumber(AccountAmount + tmpBalance, 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = FormatNumber(AccountAmount - tmpBalance, 2)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DefCurrencyAmt).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value * tmpCurrencyConRate
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = FormatNumber(AccountAmount + tmpBalance, 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = FormatNumber(AccountAmount - tmpBalance, 2)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
-                            tmpBalance = tmpBalance + (AccountAmount + tmpBalance)
+                            tmpBalance = tmpBalance + (AccountAmount - tmpBalance)
 
                         End If
 

@@ -308,11 +308,11 @@ Partial Public Class frmBillByBillRef4
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
                             tmpBalance += (AccountAmount - tmpBalance)
                         Else
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((AccountAmount + tmpBalance), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat((AccountAmount - tmpBalance), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DefCurrencyAmt).Value = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value * GlobalConstant.tmpCurrencyConRate
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OrigAmt).Value = GlobalConstant.KPCurrencyFormat((AccountAmount), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_DC).Value = AccountDC_Nataure
-                            tmpBalance += (AccountAmount + tmpBalance)
+                            tmpBalance += (AccountAmount - tmpBalance)
                         End If
                     End If
                     ' This runs after the branches above, so amounts the user typed also get

@@ -479,7 +479,7 @@ Public Class frmBillByBillRef3
             txtNarration.TextBox1.Text = e.KeyChar
             txtNarration.TextBox1.SelectionStart = 1
 
-        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref Then
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value <> "Adj. Ref." And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value <> "Append Ref." Then
 
             ' The reference editor is switched to proper case with a maximum of 25 characters,
             ' replacing the designer values of normal case and 20.

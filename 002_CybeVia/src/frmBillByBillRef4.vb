@@ -422,7 +422,7 @@ Partial Public Class frmBillByBillRef4
             Me.txtNarration.Focus()
             Me.txtNarration.TextBox1.Text = (e.KeyChar)
             Me.txtNarration.TextBox1.SelectionStart = 1
-        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref Then
+        ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Ref And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value <> "Adj. Ref." And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Method).Value <> "Append Ref." Then
             ' These settings override the designer's NormalCase and 20 each time the reference
             ' editor opens.
             Me.txtReference.TextLoadType = TextLoadType.ProperCase

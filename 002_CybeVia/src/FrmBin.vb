@@ -59,7 +59,7 @@ Public Class FrmBin
                 frmM.Master_Duplicate = True
                 frmM.ShowDialog(Me)
                 frmM.Dispose()
-            ElseIf YesNoClick = 1 Then 'Copy
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then 'Copy
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -345,7 +345,7 @@ Public Class FrmBin
                     frmM.Master_Duplicate = True
                     frmM.ShowDialog(Me)
                     frmM.Dispose()
-                ElseIf YesNoClick = 1 Then 'Copy
+                ElseIf YesNoClick = 1 And ModMasterCode > 0 Then 'Copy
                     frmMsgOk.MsgImg.Image = My.Resources.smile
                     frmMsgOk.lblTitle.Text = "Master Copied !"
                     frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

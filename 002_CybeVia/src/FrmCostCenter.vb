@@ -311,7 +311,7 @@ Public Class FrmCostCenter
                 newMast.Master_Duplicate = True
                 newMast.ShowDialog(Me)
                 newMast.Dispose()
-            ElseIf CompInfo.YesNoClick = 1 Then
+            ElseIf CompInfo.YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -278,14 +278,12 @@ Public Class FrmCostCenterGrp
                 tmpfrm.Master_Duplicate = True
                 tmpfrm.ShowDialog(Me)
                 tmpfrm.Dispose()
-            ElseIf CompInfo.YesNoClick = 1 Then
+            ElseIf CompInfo.YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
-                ' On a new entry ModMasterCode is 0, and Alt V treats a copied code of 0 as
-                ' nothing copied.
                 GlobalConstant.CopiedMaster = ModMasterCode
                 Exit Sub
             End If

@@ -97,7 +97,7 @@ Partial Public Class frmContact
                 abc.Master_Duplicate = True
                 abc.ShowDialog(Me)
                 abc.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 With frmMsgOk
                     .MsgImg.Image = My.Resources.smile
                     .lblTitle.Text = "Master Copied !"
@@ -226,7 +226,7 @@ Partial Public Class frmContact
                     abc.Master_Duplicate = True
                     abc.ShowDialog(Me)
                     abc.Dispose()
-                ElseIf YesNoClick = 1 Then
+                ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                     With frmMsgOk
                         .MsgImg.Image = My.Resources.smile
                         .lblTitle.Text = "Master Copied !"

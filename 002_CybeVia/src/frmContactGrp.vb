@@ -118,7 +118,7 @@ Public Class frmContactGrp
                 frmNew.Master_Duplicate = True
                 frmNew.ShowDialog(Me)
                 frmNew.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -236,7 +236,7 @@ Public Class frmContactGrp
                             frmNew.Master_Duplicate = True
                             frmNew.ShowDialog(Me)
                             frmNew.Dispose()
-                        ElseIf YesNoClick = 1 Then
+                        ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                             frmMsgOk.MsgImg.Image = My.Resources.smile
                             frmMsgOk.lblTitle.Text = "Master Copied !"
                             frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

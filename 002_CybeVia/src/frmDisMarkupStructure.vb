@@ -405,7 +405,7 @@ Public Class frmDisMarkupStructure
                 newfrm.ModMasterCode = Me.ModMasterCode : newfrm.Master_Duplicate = True
                 newfrm.ShowDialog(Me)
                 newfrm.Dispose()
-            ElseIf (CompInfo.YesNoClick = 1) Then
+            ElseIf (CompInfo.YesNoClick = 1) And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -79,7 +79,7 @@ Partial Public Class frmItem
                 FRM.Master_Duplicate = True
                 FRM.ShowDialog(Me)
                 FRM.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -229,7 +229,7 @@ Partial Public Class frmItem
                 FRM.Master_Duplicate = True
                 FRM.ShowDialog(Me)
                 FRM.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

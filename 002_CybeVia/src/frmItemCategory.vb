@@ -175,7 +175,7 @@ Public Class frmItemCategory
                 frmAddMaster.Master_Duplicate = True
                 frmAddMaster.ShowDialog(Me)
                 frmAddMaster.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -289,7 +289,7 @@ Public Class frmItemCategory
                             frmAddMaster.Master_Duplicate = True
                             frmAddMaster.ShowDialog(Me)
                             frmAddMaster.Dispose()
-                        ElseIf YesNoClick = 1 Then
+                        ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                             frmMsgOk.MsgImg.Image = My.Resources.smile
                             frmMsgOk.lblTitle.Text = "Master Copied !"
                             frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

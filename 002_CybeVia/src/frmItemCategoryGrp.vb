@@ -173,7 +173,7 @@ Public Class frmItemCategoryGrp
                 tmpfrmedit.Master_Duplicate = True
                 tmpfrmedit.ShowDialog(Me)
                 tmpfrmedit.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 With frmMsgOk
                     .MsgImg.Image = My.Resources.smile
                     .lblTitle.Text = "Master Copied !"
@@ -287,7 +287,7 @@ Public Class frmItemCategoryGrp
                             tmpfrmedit.Master_Duplicate = True
                             tmpfrmedit.ShowDialog(Me)
                             tmpfrmedit.Dispose()
-                        ElseIf YesNoClick = 1 Then
+                        ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                             With frmMsgOk
                                 .MsgImg.Image = My.Resources.smile
                                 .lblTitle.Text = "Master Copied !"

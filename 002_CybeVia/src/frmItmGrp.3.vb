@@ -77,7 +77,7 @@ Partial Public Class frmItmGrp
                 TmpForm.Master_Duplicate = True
                 TmpForm.ShowDialog(Me)
                 TmpForm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

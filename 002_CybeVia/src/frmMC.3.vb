@@ -339,7 +339,7 @@ Partial Public Class frmMC
                 newform.Master_Duplicate = True
                 newform.ShowDialog(Me)
                 newform.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
 
                 frmMsgOk.lblTitle.Text = "Master Copied !"

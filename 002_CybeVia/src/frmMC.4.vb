@@ -101,7 +101,7 @@ Partial Public Class frmMC
                     Freq.Master_Duplicate = True
                     Freq.ShowDialog(Me)
                     Freq.Dispose()
-                ElseIf YesNoClick = 1 Then
+                ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.smile
                     frmMsgOk.lblTitle.Text = "Master Copied !"
                     frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

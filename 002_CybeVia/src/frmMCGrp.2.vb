@@ -160,7 +160,7 @@ Partial Public Class frmMCGrp
                 MasterAdd.Master_Duplicate = True
                 MasterAdd.ShowDialog(Me)
                 MasterAdd.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -276,7 +276,7 @@ MasterCode1_Lost_SecurityLevel:
                             MasterAdd.Master_Duplicate = True
                             MasterAdd.ShowDialog(Me)
                             MasterAdd.Dispose()
-                        ElseIf YesNoClick = 1 Then
+                        ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                             frmMsgOk.MsgImg.Image = My.Resources.smile
                             frmMsgOk.lblTitle.Text = "Master Copied !"
                             frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

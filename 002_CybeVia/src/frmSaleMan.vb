@@ -244,7 +244,7 @@ Public Class frmSaleMan
                 NewF3.Master_Duplicate = True
                 NewF3.ShowDialog(Me)
                 NewF3.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -361,7 +361,7 @@ Public Class frmSaleMan
                 NewF3.Master_Duplicate = True
                 NewF3.ShowDialog(Me)
                 NewF3.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -90,7 +90,7 @@ Partial Public Class frmSaleType2
                 tmp.tmpSTPTType_Load = tmpSTPTType_Load
                 tmp.Master_Duplicate = True
                 tmp.ShowDialog(Me) : tmp.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -140,7 +140,7 @@ Partial Public Class frmSaleType2
                         frm.ShowDialog(Me)
                         frm.Dispose()
 
-                    ElseIf YesNoClick = 1 Then 'COPY
+                    ElseIf YesNoClick = 1 And ModMasterCode > 0 Then 'COPY
 
 
                         frmMsgOk.MsgImg.Image = My.Resources.smile

@@ -135,7 +135,7 @@ Public Class frmStdNarration
                 NewMaster.Master_Duplicate = True ' It is for Master Duplicate
                 NewMaster.ShowDialog(Me)
                 NewMaster.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -246,7 +246,7 @@ Public Class frmStdNarration
                 NewMaster.Master_Duplicate = True ' It is for Master Duplicate
                 NewMaster.ShowDialog(Me)
                 NewMaster.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -63,7 +63,7 @@ Public Class frmTDS_TCS
                 mFrm.Master_Duplicate = True
                 mFrm.ShowDialog(Me)
                 mFrm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -92,14 +92,13 @@ Partial Public Class frmTaxCategory
                 objfrm.ShowDialog(Me)
                 objfrm.Dispose()
 
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
-                ' Only the record code is stored. Copying an unsaved screen (code 0) leaves
-                ' nothing to paste.
+                ' Only the record code is stored.
                 CopiedMaster = ModMasterCode
             End If
 
@@ -198,7 +197,7 @@ Partial Public Class frmTaxCategory
                 objfrm.Master_Duplicate = True
                 objfrm.ShowDialog(Me)
                 objfrm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -371,7 +371,7 @@ Public Class frmUnit
                 newobj.Master_Duplicate = True
                 newobj.ShowDialog(Me)
                 newobj.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -516,7 +516,7 @@ Public Class frmUnit
                         newobj.Master_Duplicate = True
                         newobj.ShowDialog(Me)
                         newobj.Dispose()
-                    ElseIf YesNoClick = 1 Then
+                    ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                         frmMsgOk.MsgImg.Image = My.Resources.smile
                         frmMsgOk.lblTitle.Text = "Master Copied !"
                         frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -113,7 +113,7 @@ Public Class frmUnitConver
                 objmaster.Master_Duplicate = True
                 objmaster.ShowDialog(Me)
                 objmaster.Dispose()
-            ElseIf yesnoclick = 1 Then
+            ElseIf yesnoclick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -396,7 +396,7 @@ Public Class frmUnitConver
                 objmaster.Master_Duplicate = True
                 objmaster.ShowDialog(Me)
                 objmaster.Dispose()
-            ElseIf yesnoclick = 1 Then
+            ElseIf yesnoclick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

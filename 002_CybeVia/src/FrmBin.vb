@@ -497,7 +497,7 @@ Public Class FrmBin
         tmpCode = ModMasterCode
         ' Navigation goes by name: the neighbouring name is fetched and turned back into a code. A
         ' zero result restores the old code and keeps the form unchanged.
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Bin"), 130)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Bin").Replace("'", "''"), 130)
         If ModMasterCode = Nothing Then
             ModMasterCode = tmpCode
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -507,7 +507,7 @@ Public Class FrmBin
             frmMsgOk.Dispose()
         Else
             If ModMasterCode = Nothing Then
-                ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Bin"), 130)
+                ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Bin").Replace("'", "''"), 130)
             End If
             ModifyMaster_Load()
         End If
@@ -518,7 +518,7 @@ Public Class FrmBin
             Exit Sub
         End If
         tmpCodenext = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Bin"), 130)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Bin").Replace("'", "''"), 130)
         ' The end of the list is recognised only when the lookup returns the current code again.
         If tmpCodenext = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry

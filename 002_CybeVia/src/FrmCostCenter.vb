@@ -117,15 +117,15 @@ Public Class FrmCostCenter
     End Sub
 
     ''' <summary>
-    ''' Does nothing for a new record. The lookup starts from the name in txtName, with quotes
-    ''' doubled for the SQL. A result of 0 means there is no earlier record, and the current code is
+    ''' Does nothing for a new record. The lookup starts from the name in txtName; the name it
+    ''' returns has its quotes doubled for the SQL. A result of 0 means there is no earlier record, and the current code is
     ''' restored.
     ''' </summary>
     Private Sub PageUp_MasterPrv()
         If ModMasterCode = 0 Then Exit Sub
         Dim tmpMasterCode As Long
         tmpMasterCode = ModMasterCode
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text.Replace("'", "''"),"CostCenter"),4, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text,"CostCenter").Replace("'", "''"),4, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = tmpMasterCode
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -134,7 +134,7 @@ Public Class FrmCostCenter
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         Else
-            If ModMasterCode = 0 Then ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text.Replace("'", "''"),"CostCenter"),4, 0)
+            If ModMasterCode = 0 Then ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text,"CostCenter").Replace("'", "''"),4, 0)
             ModifyMaster_Load()
         End If
     End Sub
@@ -145,7 +145,7 @@ Public Class FrmCostCenter
         If ModMasterCode = 0 Then Exit Sub
         Dim tmpMasterCode As Long
         tmpMasterCode = ModMasterCode
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text.Replace("'", "''"),"CostCenter"),4, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text,"CostCenter").Replace("'", "''"),4, 0)
         If tmpMasterCode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

@@ -111,9 +111,9 @@ Public Class FrmCostCenterGrp
     Private Sub PageUp_MasterPrv()
         If ModMasterCode = 0 Then Exit Sub
         Dim oldcode As Long = ModMasterCode
-        ' The name is sent with single quotes doubled, so "Head's Office" goes as "Head''s
+        ' The name found is sent with single quotes doubled, so "Head's Office" goes as "Head''s
         ' Office". If the lookup gives 0, the current code is put back.
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text.Replace("'", "''"), "CostCenterGrp"), 3, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "CostCenterGrp").Replace("'", "''"), 3, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = oldcode
             frmMsgOk.MsgImg.Image = My.Resources.Resources.cry
@@ -122,7 +122,7 @@ Public Class FrmCostCenterGrp
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         Else
-            If ModMasterCode = 0 Then ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text.Replace("'", "''"), "CostCenterGrp"), 3, 0)
+            If ModMasterCode = 0 Then ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "CostCenterGrp").Replace("'", "''"), 3, 0)
             ModifyMaster_Load()
         End If
     End Sub
@@ -132,7 +132,7 @@ Public Class FrmCostCenterGrp
     Private Sub PageDown_MasterNext()
         If ModMasterCode = 0 Then Exit Sub
         Dim oldcode As Long = ModMasterCode
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text.Replace("'", "''"), "CostCenterGrp"), 3, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "CostCenterGrp").Replace("'", "''"), 3, 0)
         If oldcode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

@@ -492,7 +492,7 @@ Partial Public Class frmAccount
         Dim tmpMasterCode As Long
 
         tmpMasterCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode((txtName.TextBox1.Text.Replace("'", "''")), "Account"), 2)
+        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Account").Replace("'", "''"), 2)
 
         If ModMasterCode = 0 Then
 
@@ -505,7 +505,7 @@ Partial Public Class frmAccount
             Exit Sub
         End If
         If ModMasterCode = 0 Then
-            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode((txtName.TextBox1.Text.Replace("'", "''")), "Account"), 2)
+            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Account").Replace("'", "''"), 2)
         End If
         ModifyMaster_Load()
     End Sub
@@ -518,7 +518,7 @@ Partial Public Class frmAccount
         Dim tmpMasterCode As Long
 
         tmpMasterCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode((txtName.TextBox1.Text.Replace("'", "''")), "Account"), 2)
+        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Account").Replace("'", "''"), 2)
 
         If tmpMasterCode = ModMasterCode Then
 

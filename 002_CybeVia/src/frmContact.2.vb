@@ -22,7 +22,7 @@ Partial Public Class frmContact
         Dim localModMasterCode As Long = ModMasterCode
         ' The previous contact's name is turned back into a code; a result of 0 means no earlier
         ' contact was found.
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Contact"), 109, 0L)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Contact").Replace("'", "''"), 109, 0L)
         If ModMasterCode = 0 Then
             ' Restore the old code so the form stays on the record it is still showing.
             ModMasterCode = localModMasterCode
@@ -32,7 +32,7 @@ Partial Public Class frmContact
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         ElseIf ModMasterCode = 0 Then
-            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Contact"), 109, 0L)
+            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Contact").Replace("'", "''"), 109, 0L)
             ModifyMaster_Load()
         Else
             ModifyMaster_Load()
@@ -45,7 +45,7 @@ Partial Public Class frmContact
     Private Sub PageDown_MasterNext()
         If ModMasterCode = 0 Then Return
         Dim localModMasterCode As Long = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Contact"), 109, 0L)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Contact").Replace("'", "''"), 109, 0L)
         ' Here the end of the list is detected by the lookup giving back the same code. The code
         ' is not restored, and the current record stays loaded.
         If localModMasterCode = ModMasterCode Then

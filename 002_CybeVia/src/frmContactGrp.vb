@@ -761,7 +761,7 @@ Public Class frmContactGrp
     Private Sub PageUp_MasterPrv()
         If ModMasterCode = 0 Then Exit Sub
         Dim ModCode As Long = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "ContactGrp"), 110, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "ContactGrp").Replace("'", "''"), 110, 0)
 
         If ModMasterCode = 0 Then
             ModMasterCode = ModCode
@@ -771,7 +771,7 @@ Public Class frmContactGrp
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         Else
-            If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "ContactGrp"), 110, 0)
+            If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "ContactGrp").Replace("'", "''"), 110, 0)
             Call ModifyMaster_Load()
         End If
     End Sub
@@ -780,7 +780,7 @@ Public Class frmContactGrp
         If ModMasterCode = 0 Then Exit Sub
 
         Dim ModCode As Long = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "ContactGrp"), 110, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "ContactGrp").Replace("'", "''"), 110, 0)
 
         ' The next-record lookup signals the end by returning the current code again, not 0.
         If ModCode = ModMasterCode Then

@@ -30,7 +30,7 @@ Public Class frmCurrency
         If ModMasterCode = 0 Then Exit Sub
         Dim ModMasterCode1 As Long
         ModMasterCode1 = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Currency"), 7, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Currency").Replace("'", "''"), 7, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = ModMasterCode1
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -40,7 +40,7 @@ Public Class frmCurrency
             frmMsgOk.Dispose()
             Exit Sub
         End If
-        If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Currency"), 7, 0)
+        If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Currency").Replace("'", "''"), 7, 0)
         ModifyMaster_Load()
     End Sub
     ''' <summary>
@@ -51,7 +51,7 @@ Public Class frmCurrency
         If ModMasterCode = 0 Then Exit Sub
         Dim ModMasterCode1 As Long
         ModMasterCode1 = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Currency"), 7, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Currency").Replace("'", "''"), 7, 0)
         If ModMasterCode1 = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

@@ -50,7 +50,7 @@ Public Class frmDisMarkupStructure
             tmpmastercode = ModMasterCode
             ' The previous master is looked up by the current name. A result of 0 means there is
             ' none, and the old code is restored so the form stays on the record shown.
-            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "DiscountStruct"), 30)
+            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "DiscountStruct").Replace("'", "''"), 30)
             If ModMasterCode = 0 Then
                 ModMasterCode = tmpmastercode
                 frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -62,7 +62,7 @@ Public Class frmDisMarkupStructure
             Else
 
                 If ModMasterCode = 0 Then
-                    ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "DiscountStruct"), 30)
+                    ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "DiscountStruct").Replace("'", "''"), 30)
                 End If
                 ModifyMaster_Load()
             End If
@@ -72,7 +72,7 @@ Public Class frmDisMarkupStructure
             If ModMasterCode = 0 Then Exit Sub
             Dim tmpmastercode1 As Long
             tmpmastercode1 = ModMasterCode
-            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "MarkupStruct"), 31)
+            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "MarkupStruct").Replace("'", "''"), 31)
             If ModMasterCode = 0 Then
                 ModMasterCode = tmpmastercode1
                 frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -82,7 +82,7 @@ Public Class frmDisMarkupStructure
                 frmMsgOk.Dispose()
                 Exit Sub
             Else
-                If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "MarkupStruct"), 31)
+                If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "MarkupStruct").Replace("'", "''"), 31)
                 ModifyMaster_Load()
             End If
 
@@ -286,7 +286,7 @@ Public Class frmDisMarkupStructure
             If ModMasterCode = 0 Then Exit Sub
             Dim tmpmastercode As Long
             tmpmastercode = ModMasterCode
-            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "DiscountStruct"), 30)
+            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "DiscountStruct").Replace("'", "''"), 30)
             ' An unchanged code marks the end of the list here, unlike the zero check used for
             ' previous.
             If tmpmastercode = ModMasterCode Then
@@ -304,7 +304,7 @@ Public Class frmDisMarkupStructure
             If ModMasterCode = 0 Then Exit Sub
             Dim tmpmastercode As Long
             tmpmastercode = ModMasterCode
-            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "MarkupStruct"), 31)
+            ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "MarkupStruct").Replace("'", "''"), 31)
             If tmpmastercode = ModMasterCode Then
                 frmMsgOk.MsgImg.Image = My.Resources.cry
                 frmMsgOk.lblTitle.Text = "Next Voucher "

@@ -552,7 +552,7 @@ Partial Public Class frmItem
         If ModMasterCode = 0 Then
         Else
             PrvMasterCode = ModMasterCode
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), ConstMasters.Item)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), ConstMasters.Item)
             ' A zero code means there is no earlier item. The code being edited is restored, so
             ' the screen stays on the current record.
             If ModMasterCode = 0 Then
@@ -564,7 +564,7 @@ Partial Public Class frmItem
                 frmMsgOk.Dispose()
             Else
                 If ModMasterCode = 0 Then
-                    ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), ConstMasters.Item)
+                    ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), ConstMasters.Item)
                 End If
                 ModifyMaster_Load()
             End If
@@ -580,7 +580,7 @@ Partial Public Class frmItem
         If ModMasterCode = 0 Then
         Else
             PrvMasterCode = ModMasterCode
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item"), ConstMasters.Item)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), ConstMasters.Item)
 
             ' At the end of the list the lookup yields the same code again, so the end is detected
             ' by equality rather than by zero.

@@ -27,7 +27,7 @@ Public Class frmItemCategory
             Exit Sub
         Else
             LastCode = ModMasterCode
-            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 121, 0)
+            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 121, 0)
             If ModMasterCode = 0 Then
                 ModMasterCode = LastCode
                 frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -36,7 +36,7 @@ Public Class frmItemCategory
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
             Else
-                If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 121, 0)
+                If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 121, 0)
                 ModifyMaster_Load()
             End If
         End If
@@ -92,7 +92,7 @@ Public Class frmItemCategory
             Exit Sub
         Else
             LastCode = ModMasterCode
-            ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Item"), 121, 0)
+            ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 121, 0)
             If LastCode = ModMasterCode Then
                 frmMsgOk.MsgImg.Image = My.Resources.cry
                 frmMsgOk.lblTitle.Text = "Next Voucher "

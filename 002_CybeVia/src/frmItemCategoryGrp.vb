@@ -20,7 +20,7 @@ Public Class frmItemCategoryGrp
         If ModMasterCode = Nothing Then Exit Sub
         Dim tmpMasterCode As Long
         tmpMasterCode = ModMasterCode
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), MasterType.ItemCategoryGroup, Nothing)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), MasterType.ItemCategoryGroup, Nothing)
         If ModMasterCode = Nothing Then
             ModMasterCode = tmpMasterCode
             With frmMsgOk
@@ -32,7 +32,7 @@ Public Class frmItemCategoryGrp
             End With
             Exit Sub
         End If
-        If ModMasterCode = Nothing Then ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), MasterType.ItemCategoryGroup, Nothing)
+        If ModMasterCode = Nothing Then ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), MasterType.ItemCategoryGroup, Nothing)
         ModifyMaster_Load()
     End Sub
     ''' <summary>
@@ -43,7 +43,7 @@ Public Class frmItemCategoryGrp
         If ModMasterCode = Nothing Then Exit Sub
         Dim tmpMasterCode As Long
         tmpMasterCode = ModMasterCode
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item"), MasterType.ItemCategoryGroup, Nothing)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), MasterType.ItemCategoryGroup, Nothing)
         If tmpMasterCode = ModMasterCode Then
             With frmMsgOk
                 .MsgImg.Image = My.Resources.cry

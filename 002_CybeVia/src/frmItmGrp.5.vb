@@ -14,7 +14,7 @@ Partial Public Class frmItmGrp
         l_MasterCode = ModMasterCode
         ' The previous group is found by the name in the box and turned back into a code. A result
         ' of zero means there is nothing before it.
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "ItemGrp"), 5, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "ItemGrp").Replace("'", "''"), 5, 0)
         If (ModMasterCode = 0&) Then
             ModMasterCode = l_MasterCode
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -27,7 +27,7 @@ Partial Public Class frmItmGrp
             Exit Sub
         End If
         If (ModMasterCode = 0&) Then
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "ItemGrp"), 5, 0)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "ItemGrp").Replace("'", "''"), 5, 0)
         End If
         ModifyMaster_Load()
 
@@ -40,7 +40,7 @@ Partial Public Class frmItmGrp
         Dim l_MasterCode As Long
 
         l_MasterCode = ModMasterCode
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "ItemGrp"), 5, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "ItemGrp").Replace("'", "''"), 5, 0)
         ' At the last group the lookup gives back the same code, not zero. That is the end test
         ' here, unlike the zero test used for the previous record.
         If (l_MasterCode = ModMasterCode) Then

@@ -209,7 +209,7 @@ Partial Public Class frmMC
         Dim TmpMasCode As Long
         If ModMasterCode = 0 Then Exit Sub
         TmpMasCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MC"), 11, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MC").Replace("'", "''"), 11, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = TmpMasCode
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -218,7 +218,7 @@ Partial Public Class frmMC
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         Else
-            If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MC"), 11, 0)
+            If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MC").Replace("'", "''"), 11, 0)
             ModifyMaster_Load()
         End If
     End Sub
@@ -304,7 +304,7 @@ Partial Public Class frmMC
         Dim TmpMasCode As Long
         If ModMasterCode = 0 Then Exit Sub
         TmpMasCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "MC"), 11, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "MC").Replace("'", "''"), 11, 0)
         If TmpMasCode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

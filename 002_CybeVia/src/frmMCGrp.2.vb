@@ -55,7 +55,7 @@ Partial Public Class frmMCGrp
         ' there is no previous record, and the old code is restored.
         If ModMasterCode = 0 Then Exit Sub
         TmpMCCountNo = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MCGrp"), 10, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MCGrp").Replace("'", "''"), 10, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = TmpMCCountNo
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -66,7 +66,7 @@ Partial Public Class frmMCGrp
             Exit Sub
         End If
         If ModMasterCode = 0 Then
-            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MCGrp"), 10, 0)
+            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "MCGrp").Replace("'", "''"), 10, 0)
         End If
         ModifyMaster_Load()
     End Sub
@@ -77,7 +77,7 @@ Partial Public Class frmMCGrp
         Dim TmpMCCountNo As Long
         If ModMasterCode = 0 Then Exit Sub
         TmpMCCountNo = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "MCGrp"), 10, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "MCGrp").Replace("'", "''"), 10, 0)
         ' Getting the same code back is treated as having reached the last record.
         If TmpMCCountNo = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry

@@ -28,7 +28,7 @@ Public Class frmSaleMan
         Dim tmpCode As Long
         ' Kept so the current record can be put back when there is no previous one.
         tmpCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 19)
+        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 19)
         If ModMasterCode = 0 Then
             ModMasterCode = tmpCode
             frmMsgOk.MsgImg.Image = My.Resources.Resources.cry
@@ -147,7 +147,7 @@ Public Class frmSaleMan
         If ModMasterCode = 0 Then Exit Sub
         Dim tmpCode As Long
         tmpCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item"), 19)
+        ModMasterCode = C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 19)
         If tmpCode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

@@ -21,7 +21,7 @@ Partial Public Class frmSaleType2
 
             ' The previous record is looked up from the name in the text box, not from the code,
             ' so an edited name changes where PageUp goes.
-            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Sale_Type"), ConstMasters.SaleType)
+            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Sale_Type").Replace("'", "''"), ConstMasters.SaleType)
 
             ' If no earlier record is found, the current code is restored so the form stays on the
             ' record it shows.
@@ -36,7 +36,7 @@ Partial Public Class frmSaleType2
             End If
 
             If ModMasterCode = 0 Then
-                ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Sale_Type"), ConstMasters.SaleType)
+                ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Sale_Type").Replace("'", "''"), ConstMasters.SaleType)
             End If
 
             ModifyMaster_Load()
@@ -47,7 +47,7 @@ Partial Public Class frmSaleType2
 
             oldMasterCode = ModMasterCode
 
-            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Purc_Type"), ConstMasters.PurchaseType)
+            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Purc_Type").Replace("'", "''"), ConstMasters.PurchaseType)
 
             If ModMasterCode = 0 Then
                 ModMasterCode = oldMasterCode
@@ -60,7 +60,7 @@ Partial Public Class frmSaleType2
             End If
 
             If ModMasterCode = 0 Then
-                ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Purc_Type"), ConstMasters.PurchaseType)
+                ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtSaleTypeName.TextBox1.Text, "Purc_Type").Replace("'", "''"), ConstMasters.PurchaseType)
             End If
 
             ModifyMaster_Load()

@@ -265,7 +265,7 @@ Partial Public Class frmSaleType2
             tmpName2Code = 0
             ' The next record is found by name: the name after the current one is turned back into
             ' a code. tmpName2Code is reset to 0 before each lookup.
-            ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtSaleTypeName.TextBox1.Text, "Sale_Type"), MasterConfig.MasterGroup.Sale_Type, tmpName2Code)
+            ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtSaleTypeName.TextBox1.Text, "Sale_Type").Replace("'", "''"), MasterConfig.MasterGroup.Sale_Type, tmpName2Code)
 
             ' An unchanged code means the current record was the last one. ModMasterCode keeps its
             ' value and the form is not reloaded.
@@ -285,7 +285,7 @@ Partial Public Class frmSaleType2
             If ModMasterCode = Nothing Then Exit Sub
             tmpOldMastercode2 = ModMasterCode
             tmpName2Code = 0
-            ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtSaleTypeName.TextBox1.Text, "Purc_Type"), MasterConfig.MasterGroup.Purc_Type, tmpName2Code)
+            ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtSaleTypeName.TextBox1.Text, "Purc_Type").Replace("'", "''"), MasterConfig.MasterGroup.Purc_Type, tmpName2Code)
 
             If tmpOldMastercode2 = ModMasterCode Then
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.cry

@@ -744,7 +744,7 @@ Public Class frmTDS_TCS
     Private Sub PageUp_MasterPrv()
         If ModMasterCode = 0 Then Exit Sub
         Dim mLastCode As Long = Me.ModMasterCode
-        Me.ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "TDS_TCS"), 201, 0)
+        Me.ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "TDS_TCS").Replace("'", "''"), 201, 0)
         If Me.ModMasterCode = 0 Then
             Me.ModMasterCode = mLastCode
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -764,7 +764,7 @@ Public Class frmTDS_TCS
     Private Sub PageDown_MasterNext()
         If ModMasterCode = 0 Then Exit Sub
         Dim mLastCode As Long = Me.ModMasterCode
-        Me.ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "TDS_TCS"), 201, 0)
+        Me.ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "TDS_TCS").Replace("'", "''"), 201, 0)
         If mLastCode = Me.ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

@@ -61,7 +61,7 @@ Partial Public Class frmTaxCategory
         'save current modmastercode
         CrntModMastercode = ModMasterCode
         'get previous modmastercode
-        Me.ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(Me.txtName.TextBox1.Text, "TaxCategory"), 25, 0)
+        Me.ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(Me.txtName.TextBox1.Text, "TaxCategory").Replace("'", "''"), 25, 0)
         'if prvmodmastercode=0 then use the current one
         'since first record doesn't have any previous one
         If ModMasterCode = 0 Then
@@ -78,7 +78,7 @@ Partial Public Class frmTaxCategory
                 .Dispose()
             End With
         Else
-            If ModMasterCode = 0 Then Me.ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(Me.txtName.TextBox1.Text, "TaxCategory"), 25, 0)
+            If ModMasterCode = 0 Then Me.ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(Me.txtName.TextBox1.Text, "TaxCategory").Replace("'", "''"), 25, 0)
             Call ModifyMaster_Load()
         End If
     End Sub
@@ -347,7 +347,7 @@ Partial Public Class frmTaxCategory
         'save current modmastercode
         CrntModMastercode = ModMasterCode
         'get next modmastercode
-        Me.ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(Me.txtName.TextBox1.Text, "TaxCategory"), 25, 0)
+        Me.ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(Me.txtName.TextBox1.Text, "TaxCategory").Replace("'", "''"), 25, 0)
         'if nextmodmastercode is unchanged then there is no next one
         'since last voucher don't have any ahead one
         If CrntModMastercode = ModMasterCode Then

@@ -42,7 +42,7 @@ Public Class frmUnit
         ' an edited but unsaved name changes where navigation starts.
         ModMasterCode = GlobalConstant.C_MS.MasterName2Code _
                 (GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, _
-                                                      "Unit"), MasterType.UnitMaster, 0L)
+                                                      "Unit").Replace("'", "''"), MasterType.UnitMaster, 0L)
 
         If ModMasterCode = 0 Then
             ' reset when all thing fails and shown error
@@ -133,7 +133,7 @@ Public Class frmUnit
         ' unlike PageUp, which tests for 0.
         ModMasterCode = GlobalConstant.C_MS.MasterName2Code _
                             (GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, _
-                                                      "Unit"), MasterType.UnitMaster, 0L)
+                                                      "Unit").Replace("'", "''"), MasterType.UnitMaster, 0L)
         If tmpcurcode = ModMasterCode Then
 
             frmMsgOk.MsgImg.Image = My.Resources.cry

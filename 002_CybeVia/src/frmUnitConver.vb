@@ -15,7 +15,7 @@ Public Class frmUnitConver
         ' text.
         If ModMasterCode = 0 Then Exit Sub
         lCurrentVoucherNo = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover"), 16)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover").Replace("'", "''"), 16)
         If ModMasterCode = 0 Then
             ' The current code is restored so that the form stays on the record already shown.
             ModMasterCode = lCurrentVoucherNo
@@ -26,9 +26,9 @@ Public Class frmUnitConver
             frmMsgOk.Dispose()
             Exit Sub
         End If
-        If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover"), 16)
+        If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover").Replace("'", "''"), 16)
         Call ModifyMaster_Load()
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover"), 16)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover").Replace("'", "''"), 16)
         If ModMasterCode = 0 Then
             ModMasterCode = C_MS.MasterName2Code(txtMainUnit.TextBox1.Text, 16)
         Else
@@ -196,7 +196,7 @@ Public Class frmUnitConver
         Dim lCurrentVoucherNo As Long
         If ModMasterCode = 0 Then Exit Sub
         lCurrentVoucherNo = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtMainUnit.TextBox1.Text, "UnitCover"), 16)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtMainUnit.TextBox1.Text, "UnitCover").Replace("'", "''"), 16)
         ' The end of the list is detected when the lookup returns the current code again.
         If lCurrentVoucherNo = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry

@@ -390,7 +390,7 @@ Public Class frmConfigBatchStructure
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
             Else
-                If KpGridW1.Grid.CurrentRow.Index <= 10 Then
+                If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.Rows.Count - 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                 End If
@@ -453,7 +453,7 @@ Public Class frmConfigBatchStructure
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> 3 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
-            Else
+            ElseIf KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.Rows.Count - 1 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             End If

@@ -379,7 +379,7 @@ Public Class frmConfigSerialNoStructure
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                     KpGridW1.Focus()
                 Else
-                    If KpGridW1.Grid.CurrentRow.Index <= 10 Then
+                    If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.Rows.Count - 1 Then
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                         KpGridW1.Focus()
                     End If
@@ -431,7 +431,7 @@ Public Class frmConfigSerialNoStructure
 
         ElseIf e.KeyCode = Keys.Enter Then
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 3 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.Rows.Count - 1 Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)

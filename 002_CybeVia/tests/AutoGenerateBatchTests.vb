@@ -24,4 +24,21 @@ Public Class AutoGenerateBatchTests
             GALRAZO.GlobalConstant.ConfInventoryVij.udtInvBatchDet.AutoGenerateFrequency = Was
         End Try
     End Sub
+
+    ' Enter on the Alignment cell of the last row, in the grid or from its alignment list, stays on that row.
+    <Xunit.Fact>
+    Public Sub EnterOnTheLastRowsAlignment_StaysOnTheLastRow()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Flags As System.Reflection.BindingFlags = System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic
+        Using F As New frmAutoGenerateBatch
+            F.Show()
+            Dim Last As Integer = F.KpGridW1.Grid.Rows.Count - 1
+            F.KpGridW1.Grid.Rows(Last).Cells(3).Value = "Right"
+            For Each Handler As String In {"KpGridW1_RowColEnter", "ListAlign_Text_KeyDown"}
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(Last).Cells(3)
+                GetType(frmAutoGenerateBatch).GetMethod(Handler, Flags).Invoke(F, {Nothing, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
+                Xunit.Assert.Equal(Last, F.KpGridW1.Grid.CurrentCell.RowIndex)
+            Next
+        End Using
+    End Sub
 End Class

@@ -38,4 +38,30 @@ Public Class BulkUpdationTests
         Assert.True(CBool(TestCompany.Rows("Select B15 from Master1 where Name = 'Bulk In'").Fields("B15").Value))
         Assert.False(CBool(TestCompany.Rows("Select B15 from Master1 where Name = 'Bulk Out'").Fields("B15").Value))
     End Sub
+
+    ' Item Price Info by percentage with one price box left blank: the filled box raises its price (sale 200 + 10%) and the
+    ' blank one leaves its price as it was.
+    <Fact>
+    Public Sub ItemPriceInfo_ByPercentage_ABlankBoxLeavesItsPrice()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Bulk Price", .MCName = 201}, Nothing, Nothing)
+        TestCompany.Exec("Update Master1 set V19 = 200, V22 = 100 where Name = 'Bulk Price'")
+        Using F As New CybeVia.frmBulkItemFeature With {.tmpfiltertype = "ONE", .tmpfilterNmae = "Bulk Price"}, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(X) X.Modal AndAlso X.Visible)
+                                   If TypeOf Top Is CybeVia.frmMsgYesNoCancel Then
+                                       CType(Top, CybeVia.frmMsgYesNoCancel).cmdYes.PerformClick()
+                                   ElseIf Top IsNot Nothing Then
+                                       Top.Close()
+                                   End If
+                               End Sub
+            T.Start()
+            F.Show()
+            F.KpListDefault1.TextBox1.Text = "Item Price Info" : F.RadioButton1.Checked = True
+            F.txtSalePrice.TextBox1.Text = "10" : F.txtPurPrice.TextBox1.Text = ""
+            GetType(CybeVia.frmBulkItemFeature).GetMethod("Button1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Dim R As ADODB.Recordset = TestCompany.Rows("Select V19, V22 from Master1 where Name = 'Bulk Price'")
+        Assert.Equal({220.0, 100.0}, {CDbl(R.Fields("V19").Value), CDbl(R.Fields("V22").Value)})
+    End Sub
 End Class

@@ -39,4 +39,27 @@ Public Class BillSundryMasterTests
             Xunit.Assert.Equal("Qa'Sundry Two", F.txtName.TextBox1.Text)
         End Using
     End Sub
+
+    ' A save refused by a blank default value leaves Save and Quit usable, so the entry can be corrected or left.
+    <Xunit.Fact>
+    Public Sub Save_WithABlankDefaultValue_LeavesSaveAndQuitOn()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.BillSundry_Add = True : ConfUserControl.MasterDetails.BillSundry_Modify = True
+        Using F As New frmBSundry2, T As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                       If TypeOf Open Is frmMsgYesNo Then Open.GetType().GetMethod("cmdOk_Click", Flags).Invoke(Open, {Open, EventArgs.Empty})
+                                       If TypeOf Open Is frmMsgOk Then Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            F.Show()
+            F.txtName.TextBox1.Text = "Blank Default Sundry" : F.txtDefValue.TextBox1.Text = ""
+            Try
+                GetType(frmBSundry2).GetMethod("cmdSave_Click", Flags).Invoke(F, {Nothing, EventArgs.Empty})
+            Catch ex As System.Reflection.TargetInvocationException
+            End Try
+            Xunit.Assert.Equal({True, True}, {F.cmdSave.Enabled, F.cmdQuit.Enabled})
+        End Using
+    End Sub
 End Class

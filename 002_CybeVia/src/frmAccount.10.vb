@@ -492,6 +492,7 @@ Partial Public Class frmAccount
                         LM(i).TabIndex = TB(i).TabIndex
                         LM(i).BringToFront()
 
+                        RemoveHandler LM(i).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(i).Text_KeyDown, AddressOf Text_KeyDown
 
                         LM(i).Width = 305
@@ -594,6 +595,7 @@ Partial Public Class frmAccount
                         LM(i).TabIndex = TB(i).TabIndex
                         LM(i).BringToFront()
 
+                        RemoveHandler LM(i).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(i).Text_KeyDown, AddressOf Text_KeyDown
 
                         LM(i).Width = 305

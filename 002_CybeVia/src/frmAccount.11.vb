@@ -32,6 +32,7 @@ Partial Public Class frmAccount
         ' This reads as (Alt and M) or (Ctrl and M).
         If e.Alt = True And e.KeyCode = Keys.M Or e.Control = True And e.KeyCode = Keys.M Then
             If ConfUserControl.MasterDetails.AccountGroup_Modify = False Then Exit Sub
+            Master_AltM = ""
             frmAccGrp.KpBackScreen1.lblTitle.Text = "Modify Account Group Master"
             ' Single quotes are doubled before the name is passed, e.g. A'B becomes A''B.
             frmAccGrp.ModMasterCode = C_MS.MasterName2Code((txtGrpName.TextBox1.Text.Replace("'", "''")), 1)

@@ -58,7 +58,9 @@ Partial Public Class frmAccount
                 KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index).Cells(KpGridContact.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridContact.Focus()
             Else
-                KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridContact.Grid.CurrentRow.Index + 1 < KpGridContact.Grid.Rows.Count Then
+                    KpGridContact.Grid.CurrentCell = KpGridContact.Grid.Rows(KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
                 KpGridContact.Focus()
             End If
             settingContact()
@@ -79,7 +81,9 @@ Partial Public Class frmAccount
             Me.txtContact.Visible = False
             Me.KpGridContact.Focus()
             Me.txtContact.ListBox1.Text = ""
-            Me.KpGridContact.Grid.CurrentCell = Me.KpGridContact.Grid.Rows(Me.KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+            If Me.KpGridContact.Grid.CurrentRow.Index + 1 < Me.KpGridContact.Grid.Rows.Count Then
+                Me.KpGridContact.Grid.CurrentCell = Me.KpGridContact.Grid.Rows(Me.KpGridContact.Grid.CurrentRow.Index + 1).Cells(0)
+            End If
             Me.KpGridContact.Focus()
             ' Runs after the move so the row just filled gets its group, email and mobile.
             settingContact()

@@ -404,12 +404,12 @@ Public Class FrmCostCenter
             res.HeaderCell.Value = String.Format("{0}", res.Index + 1)
         Next
 
-        ' The Modify right applies only when editing. The Add right is tested whenever the first
-        ' test does not disable Save, so it also applies when editing with the Modify right.
+        ' The Modify right applies only when editing. The Add right is tested only for a new or
+        ' duplicated cost center.
         If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Modify = False And ModMasterCode>0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible=false
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Add = False
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True)
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible=false
         End If

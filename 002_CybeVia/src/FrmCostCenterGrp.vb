@@ -325,12 +325,12 @@ Public Class FrmCostCenterGrp
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Save stays enabled only when the user has the Add right, and also the Modify right when
-        ' an existing group is loaded.
+        ' Editing an existing group needs the Modify right; the Add right is checked only for a
+        ' new or duplicated group.
         If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.CostCenterGroup_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

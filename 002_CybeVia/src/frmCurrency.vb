@@ -307,12 +307,12 @@ Public Class frmCurrency
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' Editing needs Currency_Modify. Because of the ElseIf, every other case, including an
-        ' edit with Modify granted, still needs Currency_Add.
+        ' Editing needs Currency_Modify. Currency_Add is checked only for a new or duplicated
+        ' currency.
         If ConfUserControl.MasterDetails.Currency_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.Currency_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.Currency_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -94,11 +94,11 @@ Public Class frmF3Transport
         KpBackScreen1.BackGroundScreen.BackColor = Color.FromArgb(235, 235, 250)
         Me.BackColor = Color.FromArgb(235, 235, 250)
 
-        ' The Add right is checked whenever the Modify test does not apply. Editing an existing
-        ' record therefore needs both rights.
+        ' Editing an existing record needs the Modify right; the Add right is checked only for a
+        ' new record.
         If ConfUserControl.MasterDetails.Transport_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
-        ElseIf ConfUserControl.MasterDetails.Transport_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.Transport_Add = False And ModMasterCode = 0 Then
             cmdSave.Enabled = False
         End If
         If ModMasterCode > 0 Then

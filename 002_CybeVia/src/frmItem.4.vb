@@ -71,7 +71,7 @@ Partial Public Class frmItem
         If ConfUserControl.MasterDetails.Item_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.Item_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.Item_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -343,12 +343,12 @@ Partial Public Class frmMC
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Save stays enabled only with the Add right, plus the Modify right when editing an
-        ' existing master.
+        ' Editing an existing master needs the Modify right; the Add right is checked only for a
+        ' new or duplicated master.
         If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

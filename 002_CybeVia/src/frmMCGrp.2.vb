@@ -461,12 +461,12 @@ MasterCode1_Lost_SecurityLevel:
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' Save stays enabled only with the Add right, and, when an existing master is open, also
-        ' with the Modify right. The Add test runs whenever the first test fails.
+        ' Editing an existing master needs the Modify right; the Add right is checked only for a
+        ' new or duplicated master.
         If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenterGroup_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenterGroup_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenterGroup_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -142,12 +142,12 @@ Public Class frmMachine
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' The ElseIf runs whenever the first test fails. Without Add rights, Save is disabled even
-        ' for an existing master that may be modified.
+        ' Without Add rights, Save is disabled for a new master; an existing master that may be
+        ' modified keeps it.
         If ConfUserControl.MasterDetails.Machine_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.Machine_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.Machine_Add = False And ModMasterCode = 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

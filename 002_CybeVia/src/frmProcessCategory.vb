@@ -115,7 +115,7 @@ Public Class frmProcessCategory
         If ConfUserControl.MasterDetails.ProcessCategory_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.ProcessCategory_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.ProcessCategory_Add = False And ModMasterCode = 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -458,12 +458,12 @@ Public Class frmSaleMan
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Without Modify rights an existing record is read-only. Without Add rights nothing can be
-        ' saved.
+        ' Without Modify rights an existing record is read-only. Without Add rights no new or
+        ' duplicated record can be saved.
         If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -46,7 +46,7 @@ Partial Public Class frmSaleType2
         If ConfUserControl.MasterDetails.SaleType_Modify = False And ModMasterCode > 0 And tmpSTPTType_Load = "SaleType" Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.SaleType_Add = False And tmpSTPTType_Load = "SaleType" Then
+        ElseIf ConfUserControl.MasterDetails.SaleType_Add = False And tmpSTPTType_Load = "SaleType" And ModMasterCode = 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If
@@ -65,7 +65,7 @@ Partial Public Class frmSaleType2
         If ConfUserControl.MasterDetails.PurchaseType_Modify = False And ModMasterCode > 0 And tmpSTPTType_Load <> "SaleType" Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.PurchaseType_Add = False And tmpSTPTType_Load <> "SaleType" Then
+        ElseIf ConfUserControl.MasterDetails.PurchaseType_Add = False And tmpSTPTType_Load <> "SaleType" And ModMasterCode = 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

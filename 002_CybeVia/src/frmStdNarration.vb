@@ -345,7 +345,7 @@ Public Class frmStdNarration
         If ConfUserControl.MasterDetails.StandardNarration_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.StandardNarration_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.StandardNarration_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -458,12 +458,12 @@ Public Class frmTDS_TCS
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' For an existing master, saving needs the Modify right. Otherwise a missing Add right
-        ' disables saving.
+        ' For an existing master, saving needs the Modify right. For a new or duplicated master a
+        ' missing Add right disables saving.
         If ConfUserControl.MasterDetails.TDSCategory_Modify = False And Me.ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.TDSCategory_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.TDSCategory_Add = False And (Me.ModMasterCode = 0 Or Master_Duplicate = True) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

@@ -526,10 +526,9 @@ Public Class frmUnitConver
         End If
 
         ' With no Modify right on an existing record, Save stays enabled here and cmdSave_Click
-        ' refuses it instead. Otherwise a missing Add right disables Save, for new and existing
-        ' records alike.
+        ' refuses it instead. A missing Add right disables Save for a new or duplicated record.
         If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Modify = False And ModMasterCode > 0 Then
-        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = False Then
+        ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             CmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

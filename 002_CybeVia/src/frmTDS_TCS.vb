@@ -529,7 +529,7 @@ Public Class frmTDS_TCS
         Next
 
         If Me.ModMasterCode > 0 Then
-            KpBackScreen1.lbl_Short4.Visible = True
+            KpBackScreen1.lbl_Short4.Visible = (ConfUserControl.MasterDetails.TDSCategory_Delete = True And ConfUserControl.MasterDetails.TDSCategory_Modify = True)
             ModifyMaster_Load()
         End If
 

@@ -42,6 +42,8 @@ Partial Public Class frmItem
                 frmMsgYesNo.Dispose()
                 If YesNoClick = 1 Then
                     Me.AccImage.ImageLocation = open.FileName()
+                Else
+                    Exit Sub
                 End If
             End If
         End If
@@ -52,7 +54,11 @@ Partial Public Class frmItem
             Me.AccImage.ImageLocation = ""
             filePathselected = False
         Else
-            Me.AccImage.Image = System.Drawing.Image.FromFile(open.FileName())
+            Dim oldImg As System.Drawing.Image = Me.AccImage.Image
+            Using tmpImg As System.Drawing.Image = System.Drawing.Image.FromFile(open.FileName())
+                Me.AccImage.Image = New Bitmap(tmpImg)
+            End Using
+            If oldImg IsNot Nothing Then oldImg.Dispose()
             filePathselected = True
         End If
     End Sub

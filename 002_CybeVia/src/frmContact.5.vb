@@ -66,14 +66,17 @@ Partial Public Class frmContact
         End If
 
         ' The photo is read from "<ImgAcFolder>\<name>.jpg". Any failure, such as a missing file
-        ' or an unreadable image, falls back to the NoImage resource. Image.FromFile keeps the
-        ' file open while the image is in use.
+        ' or an unreadable image, falls back to the NoImage resource. The picture is a copy, so
+        ' the file is not kept open, and the picture it replaces is released.
         If AccImage.Enabled = True Then
+            If AccImage.Image IsNot Nothing Then AccImage.Image.Dispose()
             If txtName.TextBox1.Text = "" Then
                 AccImage.Image = My.Resources.NoImage
             Else
                 Try
-                    AccImage.Image = Image.FromFile(ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg")
+                    Using Img As Image = Image.FromFile(ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg")
+                        AccImage.Image = New Bitmap(Img)
+                    End Using
                 Catch ex As Exception
                     AccImage.Image = My.Resources.NoImage
                 End Try

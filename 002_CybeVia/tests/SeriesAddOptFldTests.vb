@@ -154,4 +154,28 @@ Public Class SeriesAddOptFldTests
             Assert.Equal({1, 0}, {F.KpGridV1.Grid.CurrentCell.RowIndex, F.KpGridV1.Grid.CurrentCell.ColumnIndex})
         End Using
     End Sub
+
+    ' A formula naming, in lower case, a field that takes no item data (line 2, Pick Item N) is refused like L2.
+    <Fact>
+    Public Sub AddFldSetup_LowerCaseFormulaOnAFieldWithoutItemData_IsRefused()
+        CybeVia.NewGlobalConstant.ConfVoucherSeries = Nothing
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.NoofAddFld = "2"
+        CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Length", .PickItemInfo = True, .ValueThrough = "No Where"},
+                                                                                   New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Colour", .PickItemInfo = False, .ValueThrough = "No Where"}}
+        Dim Msgs As New List(Of String)
+        Using F As New CybeVia.frmAddFldConfig, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As CybeVia.frmMsgOk In Application.OpenForms.OfType(Of CybeVia.frmMsgOk)().ToList()
+                                       Msgs.Add(Open.lblMsg.Text) : Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            F.Show()
+            F.txtSpcFormula.Visible = True : F.txtSpcFormula.TextBox1.Text = "Y"
+            F.txtFormula.TextBox1.Text = "l2"
+            GetType(CybeVia.frmAddFldConfig).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.cmdSave, EventArgs.Empty})
+        End Using
+        Assert.Equal(1, Msgs.Count)
+        Assert.StartsWith("Only Line Number [ L1 ]", Msgs(0))
+    End Sub
 End Class

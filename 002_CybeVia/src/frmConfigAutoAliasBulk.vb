@@ -784,8 +784,8 @@ skipProcess:
     End Function
     ''' <summary>
     ''' Returns the given code followed by descendant codes, in the same list form as getAccGrpCode.
-    ''' Each pass adds every child and that child's own children, then continues only from the last
-    ''' child read. Depth is bounded by the same 21 passes.
+    ''' Each pass adds every child and that child's own children, then continues from all the
+    ''' children read. Depth is bounded by the same 21 passes.
     ''' </summary>
     Public Function getAccGrpCode2(ByVal tempGrpName As Long) As String
         getAccGrpCode2 = ""
@@ -799,8 +799,10 @@ skipProcess:
             rs = New Recordset
             rs = C_EQ.RunSqlQueryReturn("select code from master1 where  mastertype=1 and parentgrp in(" & tempGroupCode & " )", 1)
             If Not rs.RecordCount = 0 Then
+                tempGroupCode = ""
                 Do While rs.EOF = False
-                    tempGroupCode = rs.Fields("code").Value
+                    If tempGroupCode <> "" Then tempGroupCode = tempGroupCode & ", "
+                    tempGroupCode = tempGroupCode & rs.Fields("code").Value
                     rssub = New Recordset
                     rssub = C_EQ.RunSqlQueryReturn("select code from master1 where  mastertype=1 and parentgrp in(" & rs.Fields("code").Value & " )", 1)
                     Do While rssub.EOF = False
@@ -865,8 +867,10 @@ skipProcess:
             rs = New Recordset
             rs = C_EQ.RunSqlQueryReturn("select code from master1 where  mastertype=5 and parentgrp in(" & tempGroupCode & " )", 1)
             If Not rs.RecordCount = 0 Then
+                tempGroupCode = ""
                 Do While rs.EOF = False
-                    tempGroupCode = rs.Fields("code").Value
+                    If tempGroupCode <> "" Then tempGroupCode = tempGroupCode & ", "
+                    tempGroupCode = tempGroupCode & rs.Fields("code").Value
                     rssub = New Recordset
                     rssub = C_EQ.RunSqlQueryReturn("select code from master1 where  mastertype=5 and parentgrp in(" & rs.Fields("code").Value & " )", 1)
                     Do While rssub.EOF = False

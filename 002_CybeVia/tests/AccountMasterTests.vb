@@ -55,4 +55,30 @@ Public Class AccountMasterTests
             GALRAZO.Tests.TestCompany.Exec("Update Master1 Set B12 = False, T90 = Null Where Code = 1083")
         End Try
     End Sub
+
+    ' A group numbering the aliases of its accounts and subgroups (start 100, prefix G-): a new account gets the number after
+    ' the highest one in use, also when that account sits two levels down under the group's first subgroup.
+    <Fact>
+    Public Sub AccountAdd_GroupAlias_CountsTheDeeperSubgroupsOfEveryBranch()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was As GALRAZO.ConfigurationInfo.udtAccountConfiguration = GALRAZO.GlobalConstant.ConfAcctVij
+        For Each Row In {"990001, 1, 'Alias Group', 104, True, 100, 'G-'", "990002, 1, 'Alias Sub A', 990001, False, 0, ''", "990003, 1, 'Alias Sub B', 990001, False, 0, ''",
+                         "990004, 1, 'Alias Sub A1', 990002, False, 0, ''", "990005, 1, 'Alias Sub A2', 990004, False, 0, ''"}
+            GALRAZO.Tests.TestCompany.Exec("Insert into Master1 (Code, MasterType, Name, ParentGrp, B4, V6, T2) values (" & Row & ")")
+        Next
+        GALRAZO.Tests.TestCompany.Exec("Insert into Master1 (Code, MasterType, Name, ParentGrp, V59) values (990006, 2, 'Alias Party', 990005, 7)")
+        Try
+            GALRAZO.GlobalConstant.ConfAcctVij.EnableAutoAlias = True
+            GALRAZO.GlobalConstant.ConfAcctVij.udtAccountAutoAliasConfigDet.SeperateItemGrp = True
+            Using F As New frmAccount
+                F.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+                F.txtGrpName.TextBox1.Text = "Alias Group"
+                F.GetType().GetMethod("txtGrpName_Leave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.txtGrpName, EventArgs.Empty})
+                Assert.Equal("G-107", F.txtAlias.TextBox1.Text)
+            End Using
+        Finally
+            GALRAZO.GlobalConstant.ConfAcctVij = Was
+            GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Code >= 990001 And Code <= 990006")
+        End Try
+    End Sub
 End Class

@@ -174,7 +174,7 @@ Public Class frmAccCategory
                 fm.Master_Duplicate = True
                 fm.ShowDialog(Me)
                 fm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -301,7 +301,7 @@ Public Class frmAccCategory
                     fm.Master_Duplicate = True
                     fm.ShowDialog(Me)
                     fm.Dispose()
-                ElseIf YesNoClick = 1 Then
+                ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.smile
                     frmMsgOk.lblTitle.Text = "Master Copied !"
                     frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -199,7 +199,7 @@ Public Class frmAccCategoryGrp
                     .ShowDialog(Me)
                     .Dispose()
                 End With
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -310,7 +310,7 @@ Public Class frmAccCategoryGrp
                     .ShowDialog(Me)
                     .Dispose()
                 End With
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.Smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -140,7 +140,7 @@ Public Class frmAccGrp
                 frm.Master_Duplicate = True
                 frm.ShowDialog(Me)
                 frm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."
@@ -255,7 +255,7 @@ Public Class frmAccGrp
                 frm.Master_Duplicate = True
                 frm.ShowDialog(Me)
                 frm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -152,7 +152,7 @@ Partial Public Class frmAccount
                     Obj.Master_Duplicate = True
                     Obj.ShowDialog(Me)
                     Obj.Dispose()
-                ElseIf YesNoClick = 1 Then
+                ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.smile
                     frmMsgOk.lblTitle.Text = "Master Copied !"
                     frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

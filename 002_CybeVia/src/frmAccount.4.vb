@@ -82,7 +82,7 @@ Partial Public Class frmAccount
                 DuplicateForm.Master_Duplicate = True
                 DuplicateForm.ShowDialog(Me)
                 DuplicateForm.Dispose()
-            ElseIf YesNoClick = 1 Then
+            ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 frmMsgOk.MsgImg.Image = My.Resources.smile
                 frmMsgOk.lblTitle.Text = "Master Copied !"
                 frmMsgOk.lblMsg.Text = "Master Copied to Clip Board."

@@ -17,7 +17,7 @@ Public Class frmAccCategory
         rtint = ModMasterCode
         ' Steps to the previous type-101 master by name. A result of 0 means there is none, so the
         ' old code is restored and the form stays on the current record.
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 101, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 101, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = rtint
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -26,7 +26,7 @@ Public Class frmAccCategory
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         ElseIf ModMasterCode = 0 Then
-            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 101, 0)
+            ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 101, 0)
             ModifyMaster_Load()
         Else
             ModifyMaster_Load()
@@ -36,7 +36,7 @@ Public Class frmAccCategory
         If ModMasterCode = 0 Then Exit Sub
         Dim OldMasterCode As Long = ModMasterCode
         ' When the code comes back unchanged there is no later record, so nothing is reloaded.
-        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item"), 101, 0)
+        ModMasterCode = GlobalConstant.C_MS.MasterName2Code(GlobalConstant.LoadNextMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 101, 0)
 
         If OldMasterCode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry

@@ -18,7 +18,7 @@ Public Class frmAccCategoryGrp
         _tmpMasterCode = ModMasterCode
         ' Steps to the previous record by the current name. A result of 0 means there is none, and
         ' the old code is restored.
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 113)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 113)
         If ModMasterCode = 0 Then
             ModMasterCode = _tmpMasterCode
             frmMsgOk.MsgImg.Image = My.Resources.Cry
@@ -27,7 +27,7 @@ Public Class frmAccCategoryGrp
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
         Else
-            If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item"), 113)
+            If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 113)
             ModifyMaster_Load()
         End If
     End Sub
@@ -36,7 +36,7 @@ Public Class frmAccCategoryGrp
         Dim _tmpMasterCode As Long
         If ModMasterCode = 0 Then Exit Sub
         _tmpMasterCode = ModMasterCode
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Item"), 113)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "Item").Replace("'", "''"), 113)
         ' An unchanged code means there is no next record.
         If _tmpMasterCode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry

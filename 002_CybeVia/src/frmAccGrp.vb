@@ -904,7 +904,7 @@ ErrGridPress:
         ' LoadPrvMasterCode returns the name of the neighbouring group, which is turned back into
         ' a code. A result of 0 means there is no earlier record, and the current code is
         ' restored.
-        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "AccountGrp"), 1, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "AccountGrp").Replace("'", "''"), 1, 0)
         If ModMasterCode = 0 Then
             ModMasterCode = mNewMasterCode
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -914,7 +914,7 @@ ErrGridPress:
             frmMsgOk.Dispose()
             Exit Sub
         ElseIf ModMasterCode = 0 Then
-            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "AccountGrp"), 1, 0)
+            ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtName.TextBox1.Text, "AccountGrp").Replace("'", "''"), 1, 0)
         End If
         ModifyMaster_Load()
     End Sub
@@ -925,7 +925,7 @@ ErrGridPress:
         mNewMasterCode = ModMasterCode
         ' At the last record the lookup gives back the current code, and that is taken to mean
         ' there is no next record.
-        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "AccountGrp"), 1, 0)
+        ModMasterCode = C_MS.MasterName2Code(LoadNextMasterCode(txtName.TextBox1.Text, "AccountGrp").Replace("'", "''"), 1, 0)
         If mNewMasterCode = ModMasterCode Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Next Voucher "

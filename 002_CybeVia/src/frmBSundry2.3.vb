@@ -45,12 +45,12 @@ Partial Public Class frmBSundry2
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' An existing record without modify rights cannot be saved. In every other case, including
-        ' an existing record with modify rights, the add right decides.
+        ' An existing record without modify rights cannot be saved. A new or duplicated record
+        ' needs the add right.
         If ConfUserControl.MasterDetails.BillSundry_Modify = False And ModMasterCode > 0 Then
             Me.cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf ConfUserControl.MasterDetails.BillSundry_Add = False Then
+        ElseIf ConfUserControl.MasterDetails.BillSundry_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             Me.cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If

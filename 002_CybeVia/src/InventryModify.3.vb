@@ -48,13 +48,13 @@ Partial Module InventryModify
                     rec_itemSerialNumer.Fields("AutoSrNo").Value & "," & _
                     rec_itemSerialNumer.Fields("MonthVal").Value & "," & _
                     rec_itemSerialNumer.Fields("WarrantyMonth").Value & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("MainQty").Value)) & " ," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("AltQty").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("SubQty").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("MRP").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("SalePrice1").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("SalePrice2").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("SalePrice3").Value)) & " ,'" & _
+                    InvariantNum(rec_itemSerialNumer.Fields("MainQty").Value) & " ," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("AltQty").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("SubQty").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("MRP").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("SalePrice1").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("SalePrice2").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("SalePrice3").Value) & " ,'" & _
                     SqlQuoteText(rec_itemSerialNumer.Fields("Des1").Value) & "','" & _
                     SqlQuoteText(rec_itemSerialNumer.Fields("Des2").Value) & "','" & _
                     SqlQuoteText(rec_itemSerialNumer.Fields("Des3").Value) & "','" & _
@@ -75,11 +75,11 @@ Partial Module InventryModify
                     SqlQuoteText(rec_itemSerialNumer.Fields("Des18").Value) & "','" & _
                     SqlQuoteText(rec_itemSerialNumer.Fields("Des19").Value) & "','" & _
                     SqlQuoteText(rec_itemSerialNumer.Fields("Des20").Value) & "'," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("V1").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("V2").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("V3").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("V4").Value)) & "," & _
-                    Str(CDbl(rec_itemSerialNumer.Fields("V5").Value)) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("V1").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("V2").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("V3").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("V4").Value) & "," & _
+                    InvariantNum(rec_itemSerialNumer.Fields("V5").Value) & "," & _
                     rec_itemSerialNumer.Fields("Supplier").Value & " "
 
                 ' The column list and value list must stay in the same order and have the same
@@ -113,13 +113,13 @@ Partial Module InventryModify
                      rec_itemSerialNumer.Fields("AutoSrNo").Value & "," & _
                      rec_itemSerialNumer.Fields("MonthVal").Value & "," & _
                      rec_itemSerialNumer.Fields("WarrantyMonth").Value & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("MainQty").Value)) & " ," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("AltQty").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("SubQty").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("MRP").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("SalePrice1").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("SalePrice2").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("SalePrice3").Value)) & " ,'" & _
+                     InvariantNum(rec_itemSerialNumer.Fields("MainQty").Value) & " ," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("AltQty").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("SubQty").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("MRP").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("SalePrice1").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("SalePrice2").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("SalePrice3").Value) & " ,'" & _
                      SqlQuoteText(rec_itemSerialNumer.Fields("Des1").Value) & "','" & _
                      SqlQuoteText(rec_itemSerialNumer.Fields("Des2").Value) & "','" & _
                      SqlQuoteText(rec_itemSerialNumer.Fields("Des3").Value) & "','" & _
@@ -140,11 +140,11 @@ Partial Module InventryModify
                      SqlQuoteText(rec_itemSerialNumer.Fields("Des18").Value) & "','" & _
                      SqlQuoteText(rec_itemSerialNumer.Fields("Des19").Value) & "','" & _
                      SqlQuoteText(rec_itemSerialNumer.Fields("Des20").Value) & "'," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("V1").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("V2").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("V3").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("V4").Value)) & "," & _
-                     Str(CDbl(rec_itemSerialNumer.Fields("V5").Value)) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("V1").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("V2").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("V3").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("V4").Value) & "," & _
+                     InvariantNum(rec_itemSerialNumer.Fields("V5").Value) & "," & _
                      rec_itemSerialNumer.Fields("Supplier").Value & " "
 
                 ' The closing parenthesis finishes the VALUES list built above.

@@ -188,39 +188,7 @@ Partial Public Class frmBSundry2
             lblPrvBS.Enabled = False
             txtPrvBSNo.Visible = False
 
-            KpGroup1.Enabled = False
-            Label17.Enabled = False
-            TxtSelListAmt.Visible = False
-            Label18.Enabled = False
-            TxtSelTaxAmt.Visible = False
-            Label19.Enabled = False
-            TxtSelItmMrp.Visible = False
-            Label24.Enabled = False
-            TxtSelDiscAmt1.Visible = False
-            Label31.Enabled = False
-            TxtSelDiscAmt2.Visible = False
-            Label23.Enabled = False
-            TxtSelDiscAmt3.Visible = False
-            Label21.Enabled = False
-            TxtSelDiscAmt4.Visible = False
-            Label20.Enabled = False
-            TxtSelDiscAmt5.Visible = False
-            Label25.Enabled = False
-            TxtSelMarkAmt1.Visible = False
-            Label33.Enabled = False
-            TxtSelMarkAmt2.Visible = False
-            Label37.Enabled = False
-            TxtSelMarkAmt3.Visible = False
-            Label26.Enabled = False
-            TxtSelMarkAmt4.Visible = False
-            Label27.Enabled = False
-            TxtSelMarkAmt5.Visible = False
-            Label28.Enabled = False
-            TxtSelNotionalAmt.Visible = False
-            Label30.Enabled = False
-            TxtSelSurAmt.Visible = False
-            Label35.Enabled = False
-            TxtSelAcessAmt.Visible = False
+            HideSelectiveTotalFields()
         End If
     End Sub
 

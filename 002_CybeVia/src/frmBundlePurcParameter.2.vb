@@ -92,14 +92,17 @@ Partial Public Class frmBundlePurcParameter
         Next
 
         Dim tmpInd1 = KpGridW1.Grid.Rows.Count - 1
+        Dim tmpCumQty As Double = 0
         For i = 0 To tmpInd1
             ' Filling amounts and checking suppliers stops at the first row with no Param1.
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_Param1).Value = Nothing Then Exit For
-            ' Each row gets its share of the item amount in proportion to its quantity, rounded to
-            ' 2 places. For example, an amount of 1000 with MainQty 4 gives 250.00 for a row of
+            ' Each row gets its share of the item amount in proportion to its quantity, rounded on
+            ' the running quantity so the shares add up to the item amount. For example, an amount of 1000 with MainQty 4 gives 250.00 for a row of
             ' quantity 1. The amount is written before the supplier check, so rows above a failing
             ' row keep their new amount.
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / Me.MainQty) * KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value, 2)
+            Dim tmpPrevQty As Double = tmpCumQty
+            tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Round(tmpItemAmount * tmpCumQty / Me.MainQty, 2) - Round(tmpItemAmount * tmpPrevQty / Me.MainQty, 2), 2)
             If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_SupplierName).Value) = 0 And _
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_SupplierName).Visible = True _
             Then

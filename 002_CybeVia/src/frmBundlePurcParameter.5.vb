@@ -96,9 +96,9 @@ Partial Public Class frmBundlePurcParameter
             End If
             RecalculateGrid()
             Application.DoEvents()
-            ' And binds tighter than Or: (current <> next and current <> 85) or next > 85. When it
+            ' The test is current <> next and (current <> 85 or next > 85). When it
             ' holds, the cursor moves right within the row. Otherwise it wraps to the next row.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> TmpSaveRowColumnIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or TmpSaveRowColumnIndex > 85 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> TmpSaveRowColumnIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or TmpSaveRowColumnIndex > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 KpGridW1.Focus()
             Else
@@ -191,7 +191,7 @@ Partial Public Class frmBundlePurcParameter
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Date).Value = Format(Dated, "dd-MM-yyyy")
         End If
         RecalculateGrid()
-        If KpGridW1.Grid.CurrentCell.ColumnIndex <> TmpSaveRowColumnIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or TmpSaveRowColumnIndex > 85 Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex <> TmpSaveRowColumnIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or TmpSaveRowColumnIndex > 85) Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
             KpGridW1.Focus()
         Else

@@ -102,10 +102,10 @@ Partial Public Class frmBundlePurcParameter
             RecalculateGrid()
 
             ' Moves to the next visible cell in the same row when the search above found one.
-            If ((KpGridW1.Grid.CurrentCell.ColumnIndex <> OldCol) And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or OldCol > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> OldCol) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or OldCol > 85) Then
 
 
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(OldCol)
                 KpGridW1.Focus()
 
             Else

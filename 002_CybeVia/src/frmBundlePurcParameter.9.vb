@@ -91,9 +91,9 @@ Partial Public Class frmBundlePurcParameter
             ' price-list setting, after the grid totals are up to date.
             Call ConfigSettingParameterPriceList(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value, PartyCode, ItemCode, Dated, KpGridW1.Grid.CurrentCell.ColumnIndex)
 
-            ' And binds tighter than Or, so this reads as (column is not tag And column is not 85)
-            ' Or tag > 85.
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tag) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or tag > 85 Then
+            ' This reads as column is not tag And (column is not 85 Or tag > 85), so it only
+            ' moves right when a visible column to the right was found.
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> tag) And ((KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or tag > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CurrentColumn)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = (KpGridW1.Grid.RowCount - 1) Then

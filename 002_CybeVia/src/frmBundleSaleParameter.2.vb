@@ -72,7 +72,7 @@ Partial Public Class frmBundleSaleParameter
          End If
          ' Each row gets its share of the item amount in proportion to its quantity, e.g. 300 / 4
          ' * 1 = 75.00. Rows before a failing supplier check keep their new amounts.
-         KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpItemAmount / MainQty * KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_MainQty).Value, 2)
+         If MainQty <> 0 Then KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpItemAmount / MainQty * KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_MainQty).Value, 2)
          If Len(KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_SupplierName).Visible = True Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo : System.Windows.Forms.Application.DoEvents()

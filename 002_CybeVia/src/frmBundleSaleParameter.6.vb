@@ -73,9 +73,9 @@ Partial Public Class frmBundleSaleParameter
             ConfigSettingParameterPriceList(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value, PartyCode, ItemCode, Dated, KpGridW1.Grid.CurrentCell.ColumnIndex)
 
             ' And binds tighter than Or, so this reads (column moved and column is not 85) or
-            ' curCol is past 85. If it holds, focus stays on this row at nextCol; otherwise it
-            ' wraps to the next row or to Save.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> curCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or curCol > 85 Then
+            ' (curCol is past 85 and a visible column lies to the right). If it holds, focus stays
+            ' on this row at nextCol; otherwise it wraps to the next row or to Save.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> curCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or curCol > 85 And nextCol <= totCol Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(nextCol)
                 KpGridW1.Focus()
             Else

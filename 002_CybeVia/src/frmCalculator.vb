@@ -110,6 +110,14 @@ Public Class frmCalculator
                 If Not (lblDisplay.Text.Length = 0) Then
                     If sOperator = "" Then
                         dNumber1 = CDbl(lblDisplay.Text)
+                    ElseIf sOpSent = "%" Then
+                        ' With a pending operator, percent takes a percentage of the first operand
+                        ' as the keyboard does: 200 + 15 % shows 30.
+                        dNumber2 = CDbl(lblDisplay.Text)
+                        lblDisplay.Text = dNumber1 * dNumber2 / 100
+                        lblRecord.Text = dNumber2 & "% of " & dNumber1 & " is"
+                        ' It stays the operand of a next operator: 200 + 15 % + shows 230.
+                        bDone = True
                     Else
                         ' A pending operator is applied first, so sums run left to right without
                         ' precedence: 2 + 3 * 4 = gives 20.
@@ -129,9 +137,11 @@ Public Class frmCalculator
                             sOperator = "Divide"
                         ' Percent is applied at once to the value on display: 50 % shows 25.
                         Case "%"
-                            sOperator = "Percent"
+                            If sOperator = "" Then
+                                sOperator = "Percent"
 
-                            CalculateTotals()
+                                CalculateTotals()
+                            End If
                     End Select
                 End If
             End If
@@ -155,6 +165,8 @@ Public Class frmCalculator
                     dNumber1 = dNumber1 * dNumber2
                 Case "Percent"
                     dNumber1 = (dNumber1 * dNumber2) / 100
+                Case Else
+                    dNumber1 = dNumber2
             End Select
             lblDisplay.Text = dNumber1
         Catch ex As Exception
@@ -182,9 +194,9 @@ Public Class frmCalculator
             bQDone = True
             Select Case sender.text
                 Case "="
-                    ' Nothing is computed while the first operand is zero. With 12 + 3 the display
+                    ' Nothing is computed on an empty display. With 12 + 3 the display
                     ' becomes 15.
-                    If lblDisplay.Text.Length > 0 AndAlso dNumber1 <> 0 Then
+                    If lblDisplay.Text.Length > 0 Then
                         CalculateTotals()
                     End If
                 Case "%"
@@ -266,9 +278,11 @@ Public Class frmCalculator
             ' Takes a percentage of the first operand without changing the pending operator: 200 +
             ' 15 % shows 30.
             Case Convert.ToChar(37) ' %
-                dNumber2 = CDbl(lblDisplay.Text)
-                lblDisplay.Text = dNumber1 * dNumber2 / 100
-                lblRecord.Text = dNumber2 & "% of " & dNumber1 & " is"
+                If Not (lblDisplay.Text.Length = 0) Then
+                    dNumber2 = CDbl(lblDisplay.Text)
+                    lblDisplay.Text = dNumber1 * dNumber2 / 100
+                    lblRecord.Text = dNumber2 & "% of " & dNumber1 & " is"
+                End If
         End Select
         ' A focused button is pressed by Enter, so this lets Enter reach the equals button.
         btnEquals.Focus()
@@ -291,7 +305,7 @@ Public Class frmCalculator
         On Error GoTo BErr
         Dim ilen As Integer
         ilen = Len(lblTypeString.Text)
-        If Len(ilen) > 1 Then
+        If ilen > 1 Then
             ilen -= 1
             lblTypeString.Text = Mid(lblTypeString.Text, 1, ilen)
         Else
@@ -366,6 +380,7 @@ BErr:
         lblDisplay.Text = ""
         dNumber1 = 0
         dNumber2 = 0
+        sOperator = ""
     End Sub
     Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles Button2.Click
         BackSpace()

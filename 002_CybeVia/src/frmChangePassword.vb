@@ -36,10 +36,11 @@ Public Class frmChangePassword
         Dim oRs As New ADODB.Recordset
         oRs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         With C_EQ
-            oRs = .RunSqlQueryReturn("SELECT * FROM UserControl  WHERE Name <> '" & Replace(UCase(CurrentUser), "'", "''") & "' ", 0)
+            oRs = .RunSqlQueryReturn("SELECT * FROM UserControl  WHERE Name <> '" & Replace(CurrentUser, "'", "''") & "' ", 0)
             If oRs.RecordCount > 0 Then
                 Do Until oRs.EOF
-                    If UCase(txtUserName.TextBox1.Text) = oRs.Fields("Name").Value Then
+                    If UCase(txtUserName.TextBox1.Text) = UCase(oRs.Fields("Name").Value) Then
+                        oRs.Close()
                         YesNoClick = 0
                         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                         frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -52,6 +53,7 @@ Public Class frmChangePassword
                     oRs.MoveNext()
                 Loop
             End If
+            oRs.Close()
         End With
         Me.cmdSave.Enabled = False
         Me.cmdQuit.Enabled = False
@@ -248,6 +250,15 @@ Public Class frmChangePassword
             "M5941TÆM5942TÆM5943TÆM5944TÆM5945TÆM5946TÆM5947TÆM5948TÆM5949TÆM5950TÆM5951TÆM5952TÆM5953TÆM5954TÆM5955TÆM5956TÆM5957TÆM5958TÆM5959TÆM5960TÆ" & _
             "M5961TÆM5962TÆM5963TÆM5964TÆM5965TÆM5966TÆM5967TÆM5968TÆM5969TÆM5970TÆM5971TÆM5972TÆM5973TÆM5974TÆM5975TÆM5976TÆM5977TÆM5978TÆM5979TÆM5980TÆ" & _
             "M5981TÆM5982TÆM5983TÆM5984TÆM5985TÆM5986TÆM5987TÆM5988TÆM5989TÆM5990TÆM5991TÆM5992TÆM5993TÆM5994TÆM5995TÆM5996TÆM5997TÆM5998TÆM5999TÆM6000TÆ'"
+            Dim oRsC1 As ADODB.Recordset = C_EQ.RunSqlQueryReturn("select C1 from UserControl where [Name] = '" & Replace(CurrentUser, "'", "''") & "'", 0)
+            If oRsC1.RecordCount > 0 Then
+                Dim StoredC1 As String = oRsC1.Fields("C1").Value & ""
+                If InStr(StoredC1, "ÆM2312TÆ") > 0 Or InStr(StoredC1, "ÆM2312FÆ") > 0 Then
+                    StoredC1 = Replace(Replace(StoredC1, "ÆM2312TÆ", "Æ" & MaintainAuditTrail & "Æ"), "ÆM2312FÆ", "Æ" & MaintainAuditTrail & "Æ")
+                    C1 = "'" & Replace(StoredC1, "'", "''") & "'"
+                End If
+            End If
+            oRsC1.Close()
             C_EQ.RunSqlQueryExecute("  UPDATE UserControl SET  [C1] = " & C1 & " WHERE [name] ='" & Replace(CurrentUser, "'", "''") & "'", 0, 0, "")
         End If
 
@@ -305,6 +316,7 @@ Public Class frmChangePassword
                 ConfigMisc3A = Split(oRs.Fields("C1").Value, "Æ")
             End If
         End With
+        oRs.Close()
         If ConfGeneralVij.EnableDataCheckList = True Then
             With C_EQ
                 oRs = .RunSqlQueryReturn("select * from UserControl where [Name] = '" & Replace(CurrentUser, "'", "''") & "'", 0)
@@ -318,9 +330,10 @@ Public Class frmChangePassword
                     End If
                 End If
             End With
+            oRs.Close()
             If txtDataCheckList.Visible = True Then
-                If ConfigMisc3A(341) = "M341T" Then txtDataCheckList.TextBox1.Text = "Y"
-                If ConfigMisc3A(341) = "M341F" Then txtDataCheckList.TextBox1.Text = "N"
+                If ConfigMisc3A(2312) = "M2312T" Then txtDataCheckList.TextBox1.Text = "Y"
+                If ConfigMisc3A(2312) = "M2312F" Then txtDataCheckList.TextBox1.Text = "N"
             End If
         Else
             txtDataCheckList.Visible = False
@@ -348,10 +361,11 @@ Public Class frmChangePassword
             Dim oRs As New ADODB.Recordset
             oRs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             With C_EQ
-                oRs = .RunSqlQueryReturn("SELECT * FROM UserControl  WHERE Name <> '" & Replace(UCase(CurrentUser), "'", "''") & "' ", 0)
+                oRs = .RunSqlQueryReturn("SELECT * FROM UserControl  WHERE Name <> '" & Replace(CurrentUser, "'", "''") & "' ", 0)
                 If oRs.RecordCount > 0 Then
                     Do Until oRs.EOF
-                        If UCase(txtUserName.TextBox1.Text) = oRs.Fields("Name").Value Then
+                        If UCase(txtUserName.TextBox1.Text) = UCase(oRs.Fields("Name").Value) Then
+                            oRs.Close()
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -364,6 +378,7 @@ Public Class frmChangePassword
                         oRs.MoveNext()
                     Loop
                 End If
+                oRs.Close()
             End With
         End If
 

@@ -217,7 +217,7 @@ Public Class frmChequeDepositedIssued
             KpGridW1.Focus()
 
         End If
-        If (e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M) And (KpGridW1.Grid.CurrentCell.ColumnIndex = 2) Then
+        If ((e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M)) And (KpGridW1.Grid.CurrentCell.ColumnIndex = 2) Then
             frmAdd.ShowDialog(Me)
             frmAdd.Dispose()
             If Master_AltM = "" Then
@@ -462,7 +462,7 @@ Public Class frmChequeDepositedIssued
         Dim rowCount As Integer
         rowCount = KpGridW1.Grid.RowCount
         'Check for Zero Currency Amount Entry is Done by user
-        For index = 0 To rowCount
+        For index = 0 To rowCount - 1
             If Len(KpGridW1.Grid.Rows(index).Cells(0).Value) = 0 Then
                 Exit For
             End If
@@ -492,10 +492,10 @@ Public Class frmChequeDepositedIssued
                 Exit Sub
             End If
         Next
-        ' Compares each row with every later row up to index. All seven trimmed texts must match,
+        ' Compares each row with every later row before index. All seven trimmed texts must match,
         ' and amounts are compared as formatted text. For example, if rows 2 and 5 are identical,
         ' the message reads "Row Nos. 5." and the cursor moves to the fifth row.
-        For i = 0 To KpGridW1.Grid.RowCount
+        For i = 0 To KpGridW1.Grid.RowCount - 1
             If Len(KpGridW1.Grid.Rows(i).Cells(0).Value) = 0 Then
                 Exit For
             End If
@@ -520,12 +520,12 @@ Public Class frmChequeDepositedIssued
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 KpGridW1.Focus()
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIndex).Cells(0)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(i).Cells(0)
                 Exit Sub
             End If
 
             'Value for Variable 
-            For RowIndex = i + 1 To index
+            For RowIndex = i + 1 To index - 1
                 EntryDate1 = Trim(KpGridW1.Grid.Rows(RowIndex).Cells(0).Value)
                 Vchno1 = Trim(KpGridW1.Grid.Rows(RowIndex).Cells(1).Value)
                 Account1 = Trim(KpGridW1.Grid.Rows(RowIndex).Cells(2).Value)
@@ -555,9 +555,14 @@ Public Class frmChequeDepositedIssued
         'validation procedure End Here
         'Data Write execute
         If tmpChequeDeposite = True Then
-            For i = 0 To KpGridW1.Grid.RowCount
+            For i = 0 To KpGridW1.Grid.RowCount - 1
 
                 If Len(KpGridW1.Grid.Rows(i).Cells(0).Value) = 0 Then
+                    If IsArray(udtMasterChequeDepositeOpn) = True Then
+                        For j = i To UBound(udtMasterChequeDepositeOpn)
+                            udtMasterChequeDepositeOpn(j).SrNo = 0
+                        Next
+                    End If
                     Exit For
                 End If
 
@@ -575,9 +580,14 @@ Public Class frmChequeDepositedIssued
                 udtMasterChequeDepositeOpn(i).Narration = KpGridW1.Grid.Rows(i).Cells(6).Value
             Next
         Else
-            For i = 0 To KpGridW1.Grid.RowCount
+            For i = 0 To KpGridW1.Grid.RowCount - 1
 
                 If Len(KpGridW1.Grid.Rows(i).Cells(0).Value) = 0 Then
+                    If IsArray(udtMasterChequeIssuedOpn) = True Then
+                        For j = i To UBound(udtMasterChequeIssuedOpn)
+                            udtMasterChequeIssuedOpn(j).SrNo = 0
+                        Next
+                    End If
                     Exit For
                 End If
                 udtMasterChequeIssuedOpn(i).SrNo = i + 1
@@ -757,7 +767,11 @@ Public Class frmChequeDepositedIssued
             e.SuppressKeyPress = True
             txtAmt.Visible = False
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3)
-            KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtAmt.TextBox1.Text), 2)
+            If IsNumeric(txtAmt.TextBox1.Text) Then
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtAmt.TextBox1.Text), 2)
+            Else
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(0, 2)
+            End If
             txtAmt.Visible = False
             KpGridW1.Focus()
             If e.KeyCode = Keys.Enter Then

@@ -231,6 +231,7 @@ Partial Public Class frmChequeDesigner
                 KpListBox2.ListBox1.Items.Add(P_Rs.Fields("FieldName").Value.ToString)
                 P_Rs.MoveNext()
             Loop
+            P_Rs.Close()
             ' After the list is loaded, this field is preselected.
             KpListBox2.ListBox1.Text = "Party_PrintName_Payment_Voucher"
             KpListBox2.TextControl = "Party_PrintName_Payment_Voucher"
@@ -284,6 +285,7 @@ Partial Public Class frmChequeDesigner
             ' The picture is resampled to the button's size at that moment, so a later resize does
             ' not rescale it.
             Y = New Bitmap(X, PicLol.Width, PicLol.Height)
+            X.Dispose()
             PicLol.Image = Y
         Else
             Exit Sub
@@ -406,11 +408,10 @@ Partial Public Class frmChequeDesigner
         PictureBox4.Controls.Clear()
 
         Dim P_ItemCount As String
-        Dim P_CountFix
-        P_CountFix = 0
         P_First = True
 
-        ' Slots run from 1 to 100. A slot with a non-empty LabelNo holds a label.
+        ' Slots run from 1 to 100, all read past the gaps deleted labels leave. A slot with a non-empty
+        ' LabelNo holds a label.
         For II As Integer = 1 To 100
             P_ItemCount = ""
             P_ItemCount = P_BarLabels(II).LabelNo
@@ -447,13 +448,6 @@ Partial Public Class frmChequeDesigner
                     GroupBox1.Enabled = True
                     mOutlineDrawn = False
                     m_Down = False
-                End If
-            Else
-                ' The count of empty slots never resets. The scan stops at the fifth empty slot it
-                ' meets anywhere, not five in a row, and any later slots are not loaded.
-                P_CountFix = Val(P_CountFix) + 1
-                If Val(P_CountFix) = 5 Then
-                    Exit For
                 End If
             End If
         Next

@@ -20,6 +20,7 @@ Public Class frmChequeIssue
             Loop
 
         End If
+        objRs.Close()
 
 
         ' The handlers address these five columns by index 0 to 4, so the order must stay fixed.
@@ -77,7 +78,9 @@ Public Class frmChequeIssue
         ElseIf KpGridV1.Grid.CurrentCell.ColumnIndex = 3 Then
             KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(4)
         ElseIf KpGridV1.Grid.CurrentCell.ColumnIndex = 4 Then
-            KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridV1.Grid.CurrentRow.Index < KpGridV1.Grid.RowCount - 1 Then
+                KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index + 1).Cells(0)
+            End If
         End If
     End Sub
 

@@ -56,8 +56,10 @@ Partial Public Class frmColumnConfig
             'Change Tab - Save adni Move to Next Tb
         ElseIf e.KeyCode = Keys.S And e.Alt = True Or e.KeyCode = Keys.F2 Then
             ' Alt+S is already caught above, so only F2 with Button3 hidden reaches this line and
-            ' moves to the next tab.
-            Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex + 1)
+            ' moves to the next tab, if there is one.
+            If Me.TabControl1.SelectedIndex + 1 < Me.TabControl1.TabCount Then
+                Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex + 1)
+            End If
 
         ElseIf e.KeyCode = Keys.F1 And Me.TabControl1.SelectedIndex > 0 Then
             Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex - 1)

@@ -171,12 +171,15 @@ Partial Public Class frmColumnConfig
     ''' </summary>
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         fontSize = Val(txtGridSize.TextBox1.Text)
+        ' A size of 0 or less, as Val gives for empty or non-numeric text, makes the Font
+        ' constructor throw, so the fonts are left unchanged.
+        If fontSize <= 0 Then
+            Exit Sub
+        End If
         fontType = KpListDefault1.TextBox1.Text
         ' The match is exact and case-sensitive. Any style other than "BOLD" or "REGULAR" leaves
         ' every font unchanged.
         If fontType = "BOLD" Then
-            ' A size of 0 or less, as Val gives for empty or non-numeric text, makes the Font
-            ' constructor throw.
             KpGridV1.Grid.Font = New Drawing.Font("Tahoma", fontSize, FontStyle.Bold)
             KpGridV2.Grid.Font = New Drawing.Font("Tahoma", fontSize, FontStyle.Bold)
             KpGridV3.Grid.Font = New Drawing.Font("Tahoma", fontSize, FontStyle.Bold)

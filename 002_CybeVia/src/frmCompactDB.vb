@@ -156,6 +156,7 @@ Partial Public Class FrmCompactDB
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        If (KP_Model = Nothing Or KP_Model = "Acc_Model") AndAlso Me.ListView1.SelectedItems.Count = 0 Then Exit Sub
         YesNoClick = 0
         YesCancel = False
         frmMsgYesNoCancel.cmdCancel.Text = "Cancel"
@@ -200,14 +201,14 @@ Partial Public Class FrmCompactDB
 
             ' Characters 7-8 of part 2 are the year, minus one. For example, "25" gives 24 and the
             ' path ...\db2024.dds.
-            cmultiDBDir = csingleDBDir & "\db20" & FormatNumber((tass(2).Substring(7, 2)) - 1, 0) & ".dds"
-            cTempmultiDB = csingleDBDir & "\Tempdb20" & FormatNumber((tass(2).Substring(7, 2)) - 1, 0) & ".dds"
+            cmultiDBDir = csingleDBDir & "\db20" & (CInt(tass(2).Substring(7, 2)) - 1).ToString("00") & ".dds"
+            cTempmultiDB = csingleDBDir & "\Tempdb20" & (CInt(tass(2).Substring(7, 2)) - 1).ToString("00") & ".dds"
 
         End If
 
-        GlobalConstant.C_MConfig.CompactDatabase(csingleDB, cTempsingleDB, "YOUR_DB_PASSWORD")
-        ' Only this second result is shown to the user.
-        Str = GlobalConstant.C_MConfig.CompactDatabase(cmultiDBDir, cTempmultiDB, "YOUR_DB_PASSWORD")
+        Str = GlobalConstant.C_MConfig.CompactDatabase(csingleDB, cTempsingleDB, "YOUR_DB_PASSWORD")
+        ' Both results are shown to the user.
+        Str = Str & vbCrLf & GlobalConstant.C_MConfig.CompactDatabase(cmultiDBDir, cTempmultiDB, "YOUR_DB_PASSWORD")
         YesNoClick = 0
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = ""

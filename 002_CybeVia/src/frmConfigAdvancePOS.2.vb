@@ -39,7 +39,7 @@ Partial Public Class frmConfigAdvancePOS
                 Else
                     cmdSave_Click(sender, e)
                 End If
-            Else
+            ElseIf TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then
                 TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
             End If
 

@@ -686,6 +686,7 @@ Partial Public Class frmConfigAdvancePOS
         txtDefault2.ListBox1.SelectedIndex = 1
         txtDefault2.TextBox1.Text = txtDefault2.ListBox1.Text
 
+        txtCashCreditFld.ListBox1.Items.Clear()
         txtCashCreditFld.ListBox1.Items.Add("Fixed")
         txtCashCreditFld.ListBox1.Items.Add("Variable")
         txtCashCreditFld.ListBox1.Items.Add("Semi-Variable")
@@ -1088,6 +1089,7 @@ Partial Public Class frmConfigAdvancePOS
         If adoRs.RecordCount > 0 Then
             IntVal = adoRs.Fields("v1").Value
         End If
+        adoRs.Close()
 
         ' These additions run after the saved priorities were matched. They only add choices for
         ' the user and do not change the text already shown.

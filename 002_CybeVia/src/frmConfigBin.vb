@@ -134,15 +134,16 @@ Public Class frmConfigBin
                     udtItemBinRef(I).NetAmt & ",0," & udtItemBinRef(I).NetAmt & ",'','') "
                 RsTemp = C_EQ.RunTmpSqlQueryExecute(sql, 1)
             Else                             '// Now  Condition For Transfer Voucher.
-                sql = "Insert into  VchBinItem VALUES (" & Me.GridSrNo & "," & udtItemBinRef(I).SrNo & "," & MCCode & "," & udtItemBinRef(I).Bin & "," & udtItemBinRef(I).TargetBin & "," & _
+                sql = "Insert into  VchBinItem (GridSrNo,SrNo,MasterCode1,MasterCode2,TargetBin,v1,V2,V3,V4,V5,V6,BranchCode,Rectype) VALUES (" & Me.GridSrNo & "," & udtItemBinRef(I).SrNo & "," & MCCode & "," & udtItemBinRef(I).Bin & "," & udtItemBinRef(I).TargetBin & "," & _
                      udtItemBinRef(I).MainQty & "," & udtItemBinRef(I).AltQty & "," & udtItemBinRef(I).SubQty & "," & _
                      udtItemBinRef(I).Amount & "," & udtItemBinRef(I).Discount & "," & _
-                     udtItemBinRef(I).NetAmt & ",0,," & udtItemBinRef(I).NetAmt & ") "
+                     udtItemBinRef(I).NetAmt & ",0," & udtItemBinRef(I).NetAmt & ") "
                 RsTemp = C_EQ.RunTmpSqlQueryExecute(sql, 1)
             End If
         Next
         Exit Sub
 er:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
     Private Sub frmConfigBin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

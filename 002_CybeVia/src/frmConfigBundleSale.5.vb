@@ -272,7 +272,7 @@ Load_ItmeDetailes:
             ElseIf KpGridW1.Grid.Item(GrdTag_ConFTypeSU, KpGridW1.Grid.CurrentRow.Index).Value = KpGridW1.Grid.Item(GrdTag_MainUnit, KpGridW1.Grid.CurrentRow.Index).Value + "/" + KpGridW1.Grid.Item(GrdTag_SubUnit, KpGridW1.Grid.CurrentRow.Index).Value Then
                 KpGridW1.Grid.Item(GrdTag_ListPriceMU, KpGridW1.Grid.CurrentRow.Index).Value = KPCurrencyFormat(KpGridW1.Grid.Item(GrdTag_ListPriceSU, KpGridW1.Grid.CurrentRow.Index).Value / itmGet.SubConFact, 2)
             Else
-                KpGridW1.Grid.Item(GrdTag_ListPriceAU, KpGridW1.Grid.CurrentRow.Index).Value = KPCurrencyFormat(itmGet.SubSalePrice * itmGet.SubConFact, 2)
+                KpGridW1.Grid.Item(GrdTag_ListPriceAU, KpGridW1.Grid.CurrentRow.Index).Value = KPCurrencyFormat(itmGet.SubPurPrice * itmGet.SubConFact, 2)
 
                 If KpGridW1.Grid.Item(GrdTag_ConFTypeAU, KpGridW1.Grid.CurrentRow.Index).Value = KpGridW1.Grid.Item(GrdTag_AltUnit, KpGridW1.Grid.CurrentRow.Index).Value + "/" + KpGridW1.Grid.Item(GrdTag_MainUnit, KpGridW1.Grid.CurrentRow.Index).Value Then
                     KpGridW1.Grid.Item(GrdTag_ListPriceMU, KpGridW1.Grid.CurrentRow.Index).Value = KPCurrencyFormat(KpGridW1.Grid.Item(GrdTag_ListPriceAU, KpGridW1.Grid.CurrentRow.Index).Value * itmGet.AltConFact, 2)
@@ -303,9 +303,9 @@ Load_ItmeDetailes:
         End If
         ' End If For Item Not Belongs To This Master 
         If Not KpGridW1.Grid.CurrentCell.ColumnIndex = M_Grid And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 85 Or M_Grid > 85 Then
-            ' i is the loop variable from the visible-column search, so it equals M_Grid when a
-            ' visible column was found.
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+            ' M_Grid is the visible column found by the search, or the current column when none
+            ' was found.
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(M_Grid)
             KpGridW1.Focus()
         ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 0 Then
             ' From column 0 the cursor goes to the first cell of the next row, which must exist.

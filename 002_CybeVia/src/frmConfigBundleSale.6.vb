@@ -204,11 +204,11 @@ Partial Public Class frmConfigBundleSale
             e.SuppressKeyPress = True
             EnterKey_NotValid = True
 
-            ' And binds tighter than Or here. The test moves right when a visible column exists
-            ' and the current column is not 75, or when the next visible column is past 75.
+            ' The test moves right when a visible column exists to the right and either the
+            ' current column is not 75 or the next visible column is past 75.
             ' Example: at column 3 with 4 hidden and 5 visible, TmpIndex and i are both 5.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> TmpIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 _
-            Or TmpIndex > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> TmpIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 _
+            Or TmpIndex > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 KpGridW1.Focus()
             Else

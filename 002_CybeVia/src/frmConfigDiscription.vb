@@ -136,6 +136,7 @@ Public Class frmConfigDiscription
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             Me.txtNoofDescription.Focus()
+            Exit Sub
         End If
         System.Windows.Forms.Application.DoEvents()
         Me.KpGridW1.Grid.RowCount = CDbl(Val(Me.txtNoofDescription.TextBox1.Text))
@@ -390,7 +391,9 @@ Public Class frmConfigDiscription
                     If Me.KpGridW1.Grid.Rows.Count <> Me.KpGridW1.Grid.CurrentRow.Index + 1 Then
                         Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows.Item(Me.KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     ElseIf Me.KpGridW1.Grid.Rows.Count = Me.KpGridW1.Grid.CurrentRow.Index + 1 Then
+                        Me.LstType.Visible = False
                         Me.cmdSave.Focus()
+                        Exit Sub
                     Else
                         Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows.Item(Me.KpGridW1.Grid.CurrentRow.Index).Cells(2)
                     End If
@@ -411,7 +414,9 @@ Public Class frmConfigDiscription
             If (e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt = True) Or (e.KeyCode = Keys.Enter)) And Me.KpGridW1.Grid.RowCount <> Me.KpGridW1.Grid.CurrentRow.Index + 1 Then
                 Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows.Item(Me.KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             Else
+                Me.LstMDB.Visible = False
                 Me.cmdSave.Focus()
+                Exit Sub
             End If
             Me.LstMDB.Visible = False
             Me.KpGridW1.Focus()

@@ -339,7 +339,7 @@ Partial Class frmConfigEmailSend
         Me.txtPassword.TextListLocked = CybeVia.TextListLocked.LockFalse
         Me.txtPassword.TextLoadDateFinYear = CybeVia.TextLoadDateFinYear.DateFinYear
         Me.txtPassword.TextLoadDateFormatIndian = CybeVia.TextLoadDateFormatIndian.DateFormat_DDMMYYYY
-        Me.txtPassword.TextLoadType = CybeVia.TextLoadType.LowerCase
+        Me.txtPassword.TextLoadType = CybeVia.TextLoadType.NormalCase
         Me.txtPassword.TextLocked = CybeVia.TextLocked.LockFalse
         Me.txtPassword.TextMaxLength = CType(0, Short)
         Me.txtPassword.TextPasswordChar = "*"

@@ -86,6 +86,7 @@ Public Class frmConfigEmailSend
                 txtPort.TextBox1.Text = 0
             End If
         End If
+        Rs.Close()
 
     End Sub
 

@@ -623,8 +623,8 @@ Public Class frmConfigGridSetting
             If KpGridV1.Grid.Columns(i).Tag = "GrdTag_IGSTAmt" Then
                 GrdTag_IGSTAmt = KpGridV1.Grid.Columns(i).Index
             End If
-            If KpGridV1.Grid.Columns(i).Tag = "GrdTag_IGSTPer" Then
-                GrdTag_IGSTPer = KpGridV1.Grid.Columns(i).Index
+            If KpGridV1.Grid.Columns(i).Tag = "GrdTag_TaxPer" Then
+                GrdTag_TaxPer = KpGridV1.Grid.Columns(i).Index
             End If
             If KpGridV1.Grid.Columns(i).Tag = "GrdTag_CessIGSTPer" Then
                 GrdTag_CessIGSTPer = KpGridV1.Grid.Columns(i).Index
@@ -748,12 +748,16 @@ Public Class frmConfigGridSetting
         ElseIf (KpGridV2.Grid.CurrentCell.ColumnIndex = 5) And (Len((KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5).Value())) = 0) Then
             KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(5)
         Else
-            ' i ends at the first row below the current one whose cell is visible.
+            ' i ends at the first row below the current one whose cell is visible, or at the current
+            ' row when there is none.
             For i = KpGridV2.Grid.CurrentCell.RowIndex + 1 To KpGridV2.Grid.RowCount - 1
                 If KpGridV2.Grid.Rows(i).Cells(0).Visible = True Then
                     Exit For
                 End If
             Next
+            If i > KpGridV2.Grid.RowCount - 1 Then
+                i = KpGridV2.Grid.CurrentCell.RowIndex
+            End If
             ' And binds tighter than Or. The current cell has not moved in this branch, so the
             ' first pair is False and the test reduces to lastColIndex > 50; in every other case
             ' focus goes to column 0 of the row found above.
@@ -1106,8 +1110,8 @@ Public Class frmConfigGridSetting
             If DataGridTrans.Rows(i).Tag = "GrdTag_IGSTAmt" Then
                 KpGridV1.Grid.Columns(GrdTag_IGSTAmt).Visible = (CBool(DataGridTrans.Rows(i).Cells(0).Value))
             End If
-            If DataGridTrans.Rows(i).Tag = "GrdTag_IGSTPer" Then
-                KpGridV1.Grid.Columns(GrdTag_IGSTPer).Visible = (CBool(DataGridTrans.Rows(i).Cells(0).Value))
+            If DataGridTrans.Rows(i).Tag = "GrdTag_TaxPer" Then
+                KpGridV1.Grid.Columns(GrdTag_TaxPer).Visible = (CBool(DataGridTrans.Rows(i).Cells(0).Value))
             End If
             If DataGridTrans.Rows(i).Tag = "GrdTag_CessIGSTPer" Then
                 KpGridV1.Grid.Columns(GrdTag_CessIGSTPer).Visible = (CBool(DataGridTrans.Rows(i).Cells(0).Value))
@@ -1354,8 +1358,8 @@ Public Class frmConfigGridSetting
             If DataGridTrans.Rows(i).Tag = "GrdTag_IGSTAmt" Then
                 KpGridV2.Grid.Rows(GrdTag_IGSTAmt).Cells(0).Value = DataGridTrans.Rows(i).HeaderCell.Value
             End If
-            If DataGridTrans.Rows(i).Tag = "GrdTag_IGSTPer" Then
-                KpGridV2.Grid.Rows(GrdTag_IGSTPer).Cells(0).Value = DataGridTrans.Rows(i).HeaderCell.Value
+            If DataGridTrans.Rows(i).Tag = "GrdTag_TaxPer" Then
+                KpGridV2.Grid.Rows(GrdTag_TaxPer).Cells(0).Value = DataGridTrans.Rows(i).HeaderCell.Value
             End If
             If DataGridTrans.Rows(i).Tag = "GrdTag_CessIGSTPer" Then
                 KpGridV2.Grid.Rows(GrdTag_CessIGSTPer).Cells(0).Value = DataGridTrans.Rows(i).HeaderCell.Value
@@ -1654,8 +1658,8 @@ Public Class frmConfigGridSetting
         If DataGridTrans.Rows(rw).Tag = "GrdTag_IGSTAmt" Then
             KpGridV2.Grid.Rows(GrdTag_IGSTAmt).Visible = True
         End If
-        If DataGridTrans.Rows(rw).Tag = "GrdTag_IGSTPer" Then
-            KpGridV2.Grid.Rows(GrdTag_IGSTPer).Visible = True
+        If DataGridTrans.Rows(rw).Tag = "GrdTag_TaxPer" Then
+            KpGridV2.Grid.Rows(GrdTag_TaxPer).Visible = True
         End If
         If DataGridTrans.Rows(rw).Tag = "GrdTag_CessIGSTPer" Then
             KpGridV2.Grid.Rows(GrdTag_CessIGSTPer).Visible = True

@@ -301,6 +301,7 @@ Public Class frmConfigGridSetting2
             m += 1
             RsTemp.MoveNext()
         End While
+        RsTemp.Close()
 
         With DataGridTrans
             .Columns(0).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -533,8 +534,8 @@ Public Class frmConfigGridSetting2
             If KpGridV1.Grid.Columns(i).Tag = "GrdTag_IGSTAmt" Then
                 GrdTag_IGSTAmt = KpGridV1.Grid.Columns(i).Index
             End If
-            If KpGridV1.Grid.Columns(i).Tag = "GrdTag_IGSTPer" Then
-                GrdTag_IGSTPer = KpGridV1.Grid.Columns(i).Index
+            If KpGridV1.Grid.Columns(i).Tag = "GrdTag_TaxPer" Then
+                GrdTag_TaxPer = KpGridV1.Grid.Columns(i).Index
             End If
             If KpGridV1.Grid.Columns(i).Tag = "GrdTag_CessIGSTPer" Then
                 GrdTag_CessIGSTPer = KpGridV1.Grid.Columns(i).Index
@@ -666,6 +667,8 @@ Public Class frmConfigGridSetting2
             ListYesNo.TextBox1.SelectionStart = 1
             System.Windows.Forms.SendKeys.Send(" ")
             CompInfo.EnterKey_NotValid = True
+            e.Handled = True
+            Exit Sub
         End If
 
 
@@ -687,12 +690,14 @@ Public Class frmConfigGridSetting2
             ListPriceOn.TextBox1.SelectionStart = 1
             System.Windows.Forms.SendKeys.Send(" ")
             CompInfo.EnterKey_NotValid = True
+            e.Handled = True
+            Exit Sub
         End If
 
 
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> Col And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or Col > 75 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(l)
-        Else
+        ElseIf KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
         End If
         e.Handled = True
@@ -784,8 +789,8 @@ Public Class frmConfigGridSetting2
             KpGridW1.Focus()
 
             ' When the pick is "N", the width and field type cells of the row are drawn in white
-            ' text. The cursor then jumps to column 0 of the next row, so those two cells are
-            ' skipped.
+            ' text. The cursor then jumps to column 0 of the next row, if there is one, so those two
+            ' cells are skipped.
             If ListYesNo.TextBox1.Text = "N" Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Style.ForeColor = Color.White
 
@@ -793,8 +798,13 @@ Public Class frmConfigGridSetting2
 
                 e.SuppressKeyPress = True
 
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
                 Application.DoEvents()
+            Else
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Style.ForeColor = Color.Empty
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Style.ForeColor = Color.Empty
             End If
 
 

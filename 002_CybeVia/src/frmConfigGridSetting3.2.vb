@@ -236,10 +236,13 @@ Partial Public Class frmConfigGridSetting3
         ' Hidden rows are skipped, so a column trades places with the nearest visible one above
         ' it.
         For r = 1 To (tmpGrdIndex - 1)
+            ' If no visible row lies above, nothing is moved.
+            If (idxBefore - r) < 0 Then Exit Sub
             If (KpGridV2.Grid.Rows((idxBefore - r)).Visible) = True Then
                 Exit For
             End If
         Next
+        If (idxBefore - r) < 0 Then Exit Sub
         ' Position 0 is never swapped.
         If KpGridV2.Grid.Rows(idxBefore - r).Cells(2).Value = 0 Then Exit Sub
         KpGridV2.Grid.Rows(idxBefore).Cells(0).Value = KpGridV2.Grid.Rows((idxBefore - r)).Cells(0).Value

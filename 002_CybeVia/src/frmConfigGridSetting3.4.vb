@@ -216,11 +216,12 @@ Partial Public Class frmConfigGridSetting3
             ElseIf KpGridV2.Grid.CurrentCell.ColumnIndex = 5 And Len(.Grid.Rows(.Grid.CurrentRow.Index).Cells(5).Value) = 0 Then
                 .Grid.CurrentCell = .Grid.Rows(.Grid.CurrentRow.Index).Cells(5)
             Else
-                ' Searches for the next row whose first cell is visible. If none is found, i ends
-                ' at RowCount.
+                ' Searches for the next row whose first cell is visible. If none is found, the
+                ' current row is kept.
                 For i = .Grid.CurrentCell.RowIndex + 1 To .Grid.RowCount - 1
                     If .Grid.Rows(i).Cells(0).Visible = True Then Exit For
                 Next
+                If i >= .Grid.RowCount Then i = .Grid.CurrentCell.RowIndex
                 If (.Grid.CurrentCell.ColumnIndex <> tmpcol And .Grid.CurrentCell.ColumnIndex <> 50) Or tmpcol > 50 Then
                     .Grid.CurrentCell = .Grid.Rows(.Grid.CurrentRow.Index).Cells(i)
                 Else
@@ -235,7 +236,7 @@ Partial Public Class frmConfigGridSetting3
         ' step.
         For i = 0 To tmpGrdIndex - 1
             KpGridV1.Grid.Columns(i).Name = KpGridV2.Grid.Rows(i).Cells(0).Value
-            KpGridV1.Grid.Columns(i).Width = KpGridV2.Grid.Rows(i).Cells(1).Value
+            KpGridV1.Grid.Columns(i).Width = Math.Max(KpGridV1.Grid.Columns(i).MinimumWidth, CInt(Val(CStr(KpGridV2.Grid.Rows(i).Cells(1).Value))))
 
         Next
         KpGridV2.Grid.Rows(0).Cells(2).Value = KpGridV2.Grid.Rows(0).Cells(2).Value

@@ -134,17 +134,21 @@ Partial Public Class frmConfigGridSetting4
                     Exit For
                 End If
             Next
-            If KpGridV2.Grid.CurrentCell.ColumnIndex <> tmpCurrGrdCellIndex And KpGridV2.Grid.CurrentCell.ColumnIndex <> 50 Or tmpCurrGrdCellIndex > 50 Then
+            If tmpNextRowsrchIndex >= KpGridV2.Grid.RowCount Then
+            ElseIf KpGridV2.Grid.CurrentCell.ColumnIndex <> tmpCurrGrdCellIndex And KpGridV2.Grid.CurrentCell.ColumnIndex <> 50 Or tmpCurrGrdCellIndex > 50 Then
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(KpGridV2.Grid.CurrentRow.Index).Cells(tmpNextRowsrchIndex)
             Else
                 KpGridV2.Grid.CurrentCell = KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(0)
             End If
         End If
-        ' Copies each row's name and width back onto the matching column, so the width cell must
-        ' hold a number.
+        ' Copies each row's name and width back onto the matching column; a width cell that holds
+        ' no number, or one below the column's minimum width, leaves that column's width as it is.
+        Dim tmpWidth As Double
         For tmpNextRowsrchIndex = 0 To tmpGrdIndex - 1
             KpGridV1.Grid.Columns(tmpNextRowsrchIndex).Name = KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(0).Value
-            KpGridV1.Grid.Columns(tmpNextRowsrchIndex).Width = KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(1).Value
+            If Double.TryParse(Convert.ToString(KpGridV2.Grid.Rows(tmpNextRowsrchIndex).Cells(1).Value), tmpWidth) AndAlso CInt(tmpWidth) >= KpGridV1.Grid.Columns(tmpNextRowsrchIndex).MinimumWidth Then
+                KpGridV1.Grid.Columns(tmpNextRowsrchIndex).Width = CInt(tmpWidth)
+            End If
         Next
         KpGridV2.Grid.Rows(0).Cells(2).Value = KpGridV2.Grid.Rows(0).Cells(2).Value
         grdCal()

@@ -6,6 +6,7 @@ Partial Public Class frmConfigGridSetting4
         Dim index As Integer = KpGridV2.Grid.CurrentRow.Index
         KpGridV2.Grid.Rows(index).Visible = False
         KpGridV1.Grid.Columns(index).Visible = False
+        KpGridV2.Grid.Rows(index).Cells(3).Value = False
         ' ListBox1 gets the caption and ListBox2 the field name, added together so their entries
         ' stay index-aligned.
         ListBox1.Items.Add(KpGridV2.Grid.Rows(index).Cells(0).Value)
@@ -60,8 +61,11 @@ ErrLn:
         ' distance to the nearest visible row. Example: row 3 hidden and row 2 visible, moving row
         ' 4 gives intFlag 2, so rows 4 and 2 swap and row 3 keeps its place.
         For intFlag = 1 To tmpGrdIndex - 1
+            ' No visible row above, so nothing changes.
+            If index - intFlag < 0 Then Exit Sub
             If KpGridV2.Grid.Rows(index - intFlag).Visible = True Then Exit For
         Next
+        If index - intFlag < 0 Then Exit Sub
         ' A row whose position cell holds 0 is never swapped, so the first column keeps its place.
         If KpGridV2.Grid.Rows(index - intFlag).Cells(2).Value = 0 Then Exit Sub
         KpGridV2.Grid.Rows(index).Cells(0).Value = KpGridV2.Grid.Rows(index - intFlag).Cells(0).Value

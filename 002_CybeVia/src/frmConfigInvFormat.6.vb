@@ -6,14 +6,14 @@ Partial Public Class frmConfigInvFormat
 
 
     Private Sub ListPrintStyle_DoubleClick(sender As System.Object, e As System.EventArgs) Handles ListPrintStyle.DoubleClick
-        PrintStyles(ListPrintStyle.SelectedItem.ToString)
+        If ListPrintStyle.SelectedItem IsNot Nothing Then PrintStyles(ListPrintStyle.SelectedItem.ToString)
 
     End Sub
 
     Private Sub ListPrintStyle_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ListPrintStyle.KeyDown
         ' Escape passes an empty style name, and Enter passes the highlighted entry.
         If e.KeyCode = Keys.Escape Then PrintStyles("")
-        If e.KeyCode = Keys.Enter Then PrintStyles(ListPrintStyle.SelectedItem.ToString)
+        If e.KeyCode = Keys.Enter AndAlso ListPrintStyle.SelectedItem IsNot Nothing Then PrintStyles(ListPrintStyle.SelectedItem.ToString)
 
     End Sub
 

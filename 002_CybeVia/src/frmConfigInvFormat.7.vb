@@ -158,6 +158,8 @@ Partial Public Class frmConfigInvFormat
 NextTitle:
             Rs.MoveNext()
         Loop
+        If RsItemName.State = 1 Then RsItemName.Close()
+        If Rs.State = 1 Then Rs.Close()
         Me.TreeCategory.EndUpdate()
         Me.ListDefault.Visible = False
     End Sub

@@ -12,7 +12,7 @@ Partial Public Class frmConfigInvRegFormat
             PrintStyles("")
         End If
         If e.KeyCode = Keys.Enter Then
-            PrintStyles(ListPrintStyle.SelectedItem.ToString)
+            If ListPrintStyle.SelectedItem IsNot Nothing Then PrintStyles(ListPrintStyle.SelectedItem.ToString)
         End If
     End Sub
 
@@ -56,6 +56,8 @@ Partial Public Class frmConfigInvRegFormat
             txtMaximumEntries.Visible = True
             Label7.Visible = True
         Else
+            txtMaximumEntries.Visible = False
+            Label7.Visible = False
         End If
     End Sub
 
@@ -250,6 +252,8 @@ Partial Public Class frmConfigInvRegFormat
                 Ctr = Ctr + 1
                 rsCategory.MoveNext()
             Loop
+            If rsMaster.State = ADODB.ObjectStateEnum.adStateOpen Then rsMaster.Close()
+            If rsCategory.State = ADODB.ObjectStateEnum.adStateOpen Then rsCategory.Close()
             TreeCategory.EndUpdate()
             ListDefault.Visible = False
         End If
@@ -303,6 +307,7 @@ Partial Public Class frmConfigInvRegFormat
                 Ctr = Ctr + 1
                 rsCategory.MoveNext()
             Loop
+            If rsCategory.State = ADODB.ObjectStateEnum.adStateOpen Then rsCategory.Close()
             ListDefault.Focus()
         End If
     End Sub

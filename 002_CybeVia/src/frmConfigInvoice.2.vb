@@ -33,7 +33,7 @@ Partial Public Class frmConfigInvoice
             ' in that case F2 never saves here and only advances tabs.
             If tabcontrol.SelectedIndex + 1 = Val(txtNoofFormat.TextBox1.Text) Then
                 cmdSave_Click(sender, e)
-            Else
+            ElseIf tabcontrol.SelectedIndex + 1 < tabcontrol.TabCount Then
                 tabcontrol.SelectTab(tabcontrol.SelectedIndex + 1)
             End If
             Exit Sub

@@ -61,7 +61,7 @@ Public Class frmConfigLoyalityPoints
         If FirstLoad = True Then Exit Sub
         FirstLoad = True
         If Me.Rectype = 3 Then
-            If KpGridW1.Enabled = True Then
+            If KpGridW1.Enabled = True And KpGridW1.Grid.RowCount > 0 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_Param_ParamName) : KpGridW1.Focus()
             End If
         End If
@@ -353,6 +353,7 @@ Public Class frmConfigLoyalityPoints
     Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtGridNoWDec.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             txtGridNoWDec.Visible = False
+            If Not IsNumeric(txtGridNoWDec.TextBox1.Text) Then txtGridNoWDec.TextBox1.Text = "0"
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Param_Value Then
                 If txtConfigurePoints.TextBox1.Text = "In Percentage (%)" Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param_Value)
@@ -362,8 +363,8 @@ Public Class frmConfigLoyalityPoints
                     If CDbl(txtGridNoWDec.TextBox1.Text) >= 100 Then
                         KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(100, 2)
                     Else
-                        ' CDbl needs numeric text; an empty editor raises an InvalidCastException
-                        ' here.
+                        ' CDbl needs numeric text; empty or non-numeric editor text was set to 0
+                        ' above.
                         KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtGridNoWDec.TextBox1.Text), 2)
                     End If
                 Else
@@ -931,6 +932,7 @@ Public Class frmConfigLoyalityPoints
         Dim Rowcnt, RowIndex As Integer
 
         Rowcnt = 0 : RowIndex = 0
+        KpGridW1.Grid.RowCount = Rowcnt
 
 
         Dim rsFromVchInfo1 As Recordset
@@ -966,7 +968,7 @@ Public Class frmConfigLoyalityPoints
             ss.HeaderCell.Value = String.Format("{0}", ss.Index + 1)
         Next
 
-        If KpGridW1.Enabled = True Then
+        If KpGridW1.Enabled = True And KpGridW1.Grid.RowCount > 0 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_Param_ParamName) : KpGridW1.Focus()
         End If
     End Sub
@@ -1000,14 +1002,14 @@ Public Class frmConfigLoyalityPoints
             ' Val reads the leading number and returns 0 for empty text: "30" saves 30, a blank
             ' field saves 0.
             tmpSqlStmt = tmpSqlStmt & " ," & Val(txtExpiryDays.TextBox1.Text) & " "
-            ' The Double becomes text in the current culture. The statement expects a period as
+            ' The Double becomes text in the invariant culture. The statement expects a period as
             ' decimal separator, since 12,5 would read as two values.
-            tmpSqlStmt = tmpSqlStmt & " ," & CDbl(txtPerPointVal.TextBox1.Text) & " "
-            tmpSqlStmt = tmpSqlStmt & " ," & CDbl(txtdefaultValue.TextBox1.Text) & " "
+            tmpSqlStmt = tmpSqlStmt & " ," & CDbl(txtPerPointVal.TextBox1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
+            tmpSqlStmt = tmpSqlStmt & " ," & CDbl(txtdefaultValue.TextBox1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
             ' V11 is the row's code and V12 its value; the load routines match saved values back
             ' to rows through V11.
             tmpSqlStmt = tmpSqlStmt & " ," & KpGridW1.Grid.Rows(I).Cells(GrdTag_Param_ParamCode).Value & " "
-            tmpSqlStmt = tmpSqlStmt & " ," & CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_Param_Value).Value) & " "
+            tmpSqlStmt = tmpSqlStmt & " ," & CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_Param_Value).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
             ' T1 holds the parameter code after a fixed prefix; T2 below holds the name.
             tmpSqlStmt = tmpSqlStmt & " ,'@#@#@#" & KpGridW1.Grid.Rows(I).Cells(GrdTag_Param_ParamCode).Value & "' "
             ' Single quotes are doubled so a name such as Men's Wear is written as 'Men''s Wear'

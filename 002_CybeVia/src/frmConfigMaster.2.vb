@@ -117,8 +117,7 @@ Partial Public Class frmConfigMaster
             End If
         End If
 
-        ' Any error raised from here on runs cmdSave_Click. Escape is handled above this line, so
-        ' it never reaches the save.
+        ' Any error raised from here on ends the handler without saving.
         On Error GoTo Err1
 
         ' This sits before the save-enabled check, so the default list opens even when saving is
@@ -134,15 +133,17 @@ Partial Public Class frmConfigMaster
         If (e.KeyCode = Keys.S And e.Control) Or (e.KeyCode = Keys.S And e.Alt) Or (e.KeyCode = Keys.F2 And Button2.Visible = True And cmdSave.Enabled = True) Then
             cmdSave_Click(sender, e)
         ElseIf e.KeyCode = Keys.F2 Then
-            ' On the last tab this index is out of range, and SelectTab throws. The error handler
-            ' then runs cmdSave_Click, so F2 on the last tab acts as save.
-            TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
+            ' F2 on the last tab acts as save.
+            If TabControl1.SelectedIndex + 1 < TabControl1.TabCount Then
+                TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
+            Else
+                cmdSave_Click(sender, e)
+            End If
         ElseIf e.KeyCode = Keys.F1 And TabControl1.SelectedIndex > 0 Then
             TabControl1.SelectTab(TabControl1.SelectedIndex - 1)
         End If
         Exit Sub
 Err1:
-        cmdSave_Click(sender, e)
     End Sub
 
     Private Sub cmdQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdQuit.Click
@@ -201,7 +202,7 @@ Err1:
             ' The row count is applied only when the tab is selected. Editing the count does not
             ' resize the grid until the tab is entered again. For example, "5" gives 5 rows, and
             ' any rows beyond that are dropped.
-            KpGridW1.Grid.RowCount = Val(txtAccount.TextBox1.Text)
+            KpGridW1.Grid.RowCount = Math.Max(0, Val(txtAccount.TextBox1.Text))
         End If
         If TabControl1.SelectedIndex = 1 Then
             txtItem.Focus()

@@ -304,6 +304,7 @@ Err_:
                         ListType.Visible = False
 
                         cmdNext.Focus()
+                        Exit Sub
                     Else
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2)
                     End If
@@ -346,6 +347,7 @@ Err_:
             Else
                 cmdNext.Focus()
                 A = 1846
+                Exit Sub
             End If
 
 

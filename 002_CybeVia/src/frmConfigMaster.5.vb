@@ -254,7 +254,9 @@ Partial Public Class frmConfigMaster
             If (e.KeyCode = System.Windows.Forms.Keys.F3 Or e.KeyCode = System.Windows.Forms.Keys.C And e.Alt Or e.KeyCode = System.Windows.Forms.Keys.Return) And Not KpGridW2.Grid.RowCount = KpGridW2.Grid.CurrentRow.Index + 1 Then
                 KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
             Else
+                ListYesNoItem.Visible = False
                 cmdNext2.Focus()
+                Return
             End If
 
             ListYesNoItem.Visible = False
@@ -280,7 +282,9 @@ Partial Public Class frmConfigMaster
             If (e.KeyCode = System.Windows.Forms.Keys.F3 Or e.KeyCode = System.Windows.Forms.Keys.C And e.Alt Or e.KeyCode = System.Windows.Forms.Keys.Return) And Not KpGridW3.Grid.RowCount = KpGridW3.Grid.CurrentRow.Index + 1 Then
                 KpGridW3.Grid.CurrentCell = KpGridW3.Grid.Rows(KpGridW3.Grid.CurrentRow.Index + 1).Cells(0)
             Else
+                ListYesNoMC.Visible = False
                 Button1.Focus()
+                Return
             End If
 
             ListYesNoMC.Visible = False
@@ -306,7 +310,9 @@ Partial Public Class frmConfigMaster
             If (e.KeyCode = System.Windows.Forms.Keys.F3 Or e.KeyCode = System.Windows.Forms.Keys.C And e.Alt Or e.KeyCode = System.Windows.Forms.Keys.Return) And Not KpGridW4.Grid.RowCount = KpGridW4.Grid.CurrentRow.Index + 1 Then
                 KpGridW4.Grid.CurrentCell = KpGridW4.Grid.Rows(KpGridW4.Grid.CurrentRow.Index + 1).Cells(0)
             Else
+                ListYesNoContact.Visible = False
                 Button2.Focus()
+                Return
             End If
 
             ListYesNoContact.Visible = False

@@ -464,9 +464,9 @@ Err_:
             ' fresh one, with the image and texts set again above.
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then
-                ' With the flag cleared on No, the next validation of this field skips the prompt
-                ' and rebuilds the grid directly.
-                tmpAlreadyMCMasterExist = False
+                ' The flag stays set on No, so the next validation of this field prompts again
+                ' before rebuilding the grid.
+                tmpAlreadyMCMasterExist = True
                 ' On No, the previous value in tempMCOpnNo is put back and focus returns to the
                 ' field, so KpGridW3 is not rebuilt.
                 Me.txtMC.TextBox1.Text = tempMCOpnNo
@@ -496,7 +496,7 @@ Err_:
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then
-                tmpAlreadyAccMasterExist = False
+                tmpAlreadyAccMasterExist = True
                 ' On No, the earlier value is restored and KpGridW1 is left untouched.
                 Me.txtAccount.TextBox1.Text = tempAccOpnNo
                 Me.txtAccount.Focus()
@@ -523,7 +523,7 @@ Err_:
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then
-                tmpAlreadyContactMasterExist = False
+                tmpAlreadyContactMasterExist = True
                 ' On No, the earlier value is restored and KpGridW4 is left untouched.
                 Me.txtContact.TextBox1.Text = tempContactOpnNo
                 Me.txtContact.Focus()

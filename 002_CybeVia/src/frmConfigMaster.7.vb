@@ -75,6 +75,7 @@ Partial Public Class frmConfigMaster
             Loop
             ListDefault.Focus()
         End If
+        If rs.State = 1 Then rs.Close()
     End Sub
     Private Sub KpBackScreen1_ShortCutId(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpBackScreen1.ShortCutId
         ' The shortcut is matched by its exact caption, so renaming the caption disables it.
@@ -91,6 +92,7 @@ Partial Public Class frmConfigMaster
 
     Private Sub ListDefault_DoubleClick(sender As Object, e As EventArgs) Handles ListDefault.DoubleClick
         ' A double-click inserts a placeholder: field Name becomes "{Name,15,L}".
+        If ListDefault.SelectedItem Is Nothing Then Exit Sub
         PrintFldAvlable("{" & ListDefault.SelectedItem.ToString & ",15,L}")
     End Sub
 
@@ -102,7 +104,7 @@ Partial Public Class frmConfigMaster
         End If
 
 
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso ListDefault.SelectedItem IsNot Nothing Then
             PrintFldAvlable(C_MS.MasterPrintFld2DefaultValue(ListDefault.SelectedItem.ToString))
         End If
     End Sub

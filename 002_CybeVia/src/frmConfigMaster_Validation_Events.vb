@@ -18,8 +18,8 @@ Partial Public Class frmConfigMaster
             ' explicitly.
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then
-                ' Clearing the flag means the next validation rebuilds the grid without asking.
-                tmpAlreadyItemMasterExist = False
+                ' Keeping the flag set means the next validation asks again before rebuilding the grid.
+                tmpAlreadyItemMasterExist = True
                 ' Puts back the count saved in tempItmOpnNo.
                 txtItem.TextBox1.Text = tempItmOpnNo
                 txtItem.Focus()

@@ -86,6 +86,8 @@ Public Class frmConfigMultiPrice
         ' Counts over 24 are clamped, so typing 30 gives 24 rows.
         If Val(txtNoPriceLines.TextBox1.Text) > 24 Then
             txtNoPriceLines.TextBox1.Text = 24
+        ElseIf Val(txtNoPriceLines.TextBox1.Text) < 0 Then
+            txtNoPriceLines.TextBox1.Text = 0
         End If
 
         Application.DoEvents()

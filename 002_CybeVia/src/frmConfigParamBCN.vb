@@ -94,9 +94,9 @@ Public Class frmConfigParamBCN
     End Sub
 
     ''' <summary>
-    ''' Shows or hides fields from the mode alone. Automatic hides the duplicate option; Manual
-    ''' hides prefix, length, format and uniqueness. Unlike BatchSetting, this always shows the
-    ''' uniqueness field in the automatic modes, whatever the batch type.
+    ''' Shows or hides fields from the mode. Automatic hides the duplicate option; Manual
+    ''' hides prefix, length, format and uniqueness. BatchSetting then reapplies the batch type
+    ''' rules, so the layout matches the type as well as the mode.
     ''' </summary>
     Private Sub KpListDefault1_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtModeBarcode.Text_Change
         If txtModeBarcode.TextBox1.Text = "Automatic" Or txtModeBarcode.TextBox1.Text = "Semi Automatic" Then
@@ -120,6 +120,7 @@ Public Class frmConfigParamBCN
             Label8.Enabled = True : txtDuplicate.Visible = True
             Label9.Enabled = True : txtImageBarcode.Visible = True
         End If
+        BatchSetting()
     End Sub
     Private Sub KpTextBox4_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtImageBarcode.Text_Change
         If txtImageBarcode.TextBox1.Text = "Y" Then
@@ -350,6 +351,10 @@ Public Class frmConfigParamBCN
             Else
                 txtImagePath.Visible = False : Button1.Visible = False
             End If
+        End If
+        If GlobalConstant.ConfInventoryVij.udtInvParameterDet.EnableParamterImage = True Then
+            Label9.Enabled = False : txtImageBarcode.Visible = False : txtImageBarcode.TextBox1.Text = "N"
+            txtImagePath.Visible = False : Button1.Visible = False
         End If
     End Sub
 

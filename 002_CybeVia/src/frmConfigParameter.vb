@@ -485,8 +485,8 @@ Public Class frmConfigParameter
         Else
             txtDatewise.Visible = True
             Label16.Enabled = True ' date wise
-            Label21.Enabled = True
-            txtPromptSalePrice.Visible = True
+            Label21.Enabled = (txtPriceFld.TextBox1.Text <> "1")
+            txtPromptSalePrice.Visible = (txtPriceFld.TextBox1.Text <> "1")
 
         End If
         ' All lot-number extras are hidden first. The lot options are then shown only when lot

@@ -481,9 +481,11 @@ Public Class frmConfigParameterCriticalLevel
         If e.KeyCode = Keys.Enter Then
             ' The grid has 9 columns, so the comparisons with 75 never change the result. Enter
             ' moves right when a later visible column exists, and otherwise moves to column 0 of
-            ' the next row.
+            ' the next row, or to Save on the last row.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> idxEnd And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or idxEnd > 75 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+            ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                cmdSave.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             End If
@@ -641,10 +643,12 @@ Public Class frmConfigParameterCriticalLevel
             KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(txtNumber.TextBox1.Text, 2)
             txtNumber.Visible = False
             ' Min and Reorder move one column right. Max, the last level column, moves to column 0
-            ' of the next row.
+            ' of the next row, or to Save on the last row.
             If Not KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MaxLevel Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
+            ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                cmdSave.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
@@ -761,7 +765,7 @@ Public Class frmConfigParameterCriticalLevel
     End Sub
 
     Private Sub cmdTab1Down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTab1Down.Click
-        ' The grid is given exactly 100 rows. Both loaders below write rows by index starting at
+        ' The grid starts with 100 rows. Both loaders below write rows by index starting at
         ' 0.
         KpGridW1.Grid.RowCount = 100
         KpGridW1.Enabled = True
@@ -800,6 +804,9 @@ Public Class frmConfigParameterCriticalLevel
             txtItemName.Enabled = False
 
             While Not RsReport.EOF
+                If idxRow >= KpGridW1.Grid.RowCount Then
+                    KpGridW1.Grid.RowCount = idxRow + 1
+                End If
                 KpGridW1.Grid.Rows(idxRow).Cells(GrdTag_Param1).Value = C_MS.MasterParameterCode2Name(RsReport.Fields("Param1").Value)
                 KpGridW1.Grid.Rows(idxRow).Cells(GrdTag_Param2).Value = C_MS.MasterParameterCode2Name(RsReport.Fields("Param2").Value)
                 KpGridW1.Grid.Rows(idxRow).Cells(GrdTag_Param3).Value = C_MS.MasterParameterCode2Name(RsReport.Fields("Param3").Value)
@@ -825,6 +832,9 @@ Public Class frmConfigParameterCriticalLevel
                 txtItemName.Enabled = False
 
                 While Not RsReport2.EOF
+                    If idxRow >= KpGridW1.Grid.RowCount Then
+                        KpGridW1.Grid.RowCount = idxRow + 1
+                    End If
                     KpGridW1.Grid.Rows(idxRow).Cells(GrdTag_Param1).Value = C_MS.MasterParameterCode2Name(RsReport2.Fields("Para1").Value)
                     KpGridW1.Grid.Rows(idxRow).Cells(GrdTag_Param2).Value = C_MS.MasterParameterCode2Name(RsReport2.Fields("Para2").Value)
                     KpGridW1.Grid.Rows(idxRow).Cells(GrdTag_Param3).Value = C_MS.MasterParameterCode2Name(RsReport2.Fields("Para3").Value)
@@ -847,7 +857,7 @@ Public Class frmConfigParameterCriticalLevel
         KpGridW1.Focus()
     End Sub
     ''' <summary>
-    ''' Resetting clears all 100 rows. Edits not yet saved are dropped, and the item can be chosen
+    ''' Resetting clears all rows. Edits not yet saved are dropped, and the item can be chosen
     ''' again.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -41,8 +41,8 @@ Public Class frmConfigPartyCreditLimit
         If Val(txtSlabStart1.TextBox1.Text) > 0 Then
             ' The end date counts the start day itself, so it is start + days - 1. For example, 1
             ' day ends on the start date and 30 days from the 1st ends on the 30th.
-            tempdate = Format(CDate(txtDate.TextBox1.Text).AddDays(Val(txtSlabStart1.TextBox1.Text)), "dd-MM-yyyy")
-            tempdate = Format(CDate(tempdate).AddDays(-1), "dd-MM-yyyy")
+            tempdate = Format(Date.ParseExact(txtDate.TextBox1.Text, "dd-MM-yyyy", Nothing).AddDays(Val(txtSlabStart1.TextBox1.Text)), "dd-MM-yyyy")
+            tempdate = Format(Date.ParseExact(tempdate, "dd-MM-yyyy", Nothing).AddDays(-1), "dd-MM-yyyy")
             Label6.Text = tempdate
         End If
     End Sub

@@ -460,9 +460,7 @@ Public Class frmConfigQCVch
             End If
 
             If txtAcceptMaterialAction.Visible = True Then
-                If txtAcceptMaterialAction.TextBox1.Text = "No Action" Then
-                    AllNoAction = True
-                Else
+                If txtAcceptMaterialAction.TextBox1.Text <> "No Action" Then
                     AllNoAction = False
                 End If
             End If

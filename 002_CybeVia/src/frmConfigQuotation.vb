@@ -23,6 +23,7 @@ Public Class frmConfigQuotation
         If rs.RecordCount > 0 Then
             txtEnableQuote.TextBox1.Text = "Y"
         End If
+        rs.Close()
         If tempQuotation = True Then
             GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableQuotaionRef = GlobalConstant.MasterYesNo2TrueFalse(txtQuotRefer.TextBox1.Text)
             GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate = GlobalConstant.MasterYesNo2TrueFalse(txtPendQuotTillDate.TextBox1.Text)
@@ -92,6 +93,7 @@ Public Class frmConfigQuotation
             txtEnableQuote.TextListLocked = TextListLocked.LockFalse
             txtEnableQuote.TextLocked = TextLocked.LockFalse
         End If
+        rs.Close()
         If tempQuotation = True Then
             txtQuotRefer.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.EnableQuotaionRef)
             txtPendQuotTillDate.TextBox1.Text = GlobalConstant.MasterTrueFalse2YesNo(GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.ShowPendingTillDate)

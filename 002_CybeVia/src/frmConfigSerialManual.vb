@@ -32,13 +32,27 @@ Public Class frmConfigSerialManual
             Exit Sub
         End If
 
+        Dim NumText As String
+        For Each NumText In New String() {txtNoSerNumber.TextBox1.Text, txtItmAlt.TextBox1.Text, txtItmSub.TextBox1.Text, txtItmSalePrice1.TextBox1.Text, txtItmSalePrice2.TextBox1.Text, txtItmSalePrice3.TextBox1.Text, txtMrp.TextBox1.Text}
+            If Not IsNumeric(NumText) Then
+                YesNoClick = 0
+                frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+                Application.DoEvents()
+                frmMsgOk.lblTitle.Text = "Invalid Data !"
+                frmMsgOk.lblMsg.Text = "Invalid Number, Quantity, Price or MRP. Enter a Numeric value."
+                frmMsgOk.ShowDialog(Me)
+                frmMsgOk.Dispose()
+                Exit Sub
+            End If
+        Next
+
         ' YesNoClick is set to 1 only after this check passes. Closing by Esc or the X label never
         ' sets it here.
         YesNoClick = 1
 
         StartingNumber = txtStaringNumber.TextBox1.Text
-        ' These Double fields take the box text by implicit conversion, so an empty or non-numeric
-        ' box throws here. Hidden boxes still convert whatever Load put in them.
+        ' These Double fields take the box text by implicit conversion; an empty or non-numeric
+        ' box is rejected above. Hidden boxes still convert whatever Load put in them.
         NoOfSerialNumber = txtNoSerNumber.TextBox1.Text
         ItmAlt = txtItmAlt.TextBox1.Text
         ItmSub = txtItmSub.TextBox1.Text

@@ -249,6 +249,7 @@ Partial Public Class frmConfigSerialNoDetails
             End If
             tmpRs.MoveNext()
         Loop
+        tmpRs.Close()
 
         ' The maximum is NULL when the item has no saved serials. In that case the structure's
         ' startingNumber is kept; otherwise the next number follows the item's highest AutoSrNo.
@@ -260,20 +261,22 @@ Partial Public Class frmConfigSerialNoDetails
             End If
             tmpRs.MoveNext()
         Loop
+        tmpRs.Close()
 
         TmpSQL = "select max(AutoSrNo) as tmpAutoStart from VchItemSerialNumer "
         tmpRs = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(TmpSQL, 1)
         Do While Not tmpRs.EOF
             If Not IsDBNull((tmpRs.Fields("tmpAutoStart").Value)) Then
-                ' StartingNumber only moves when the voucher table's maximum is the larger one,
+                ' StartingNumber only moves when the voucher table's maximum is not below it,
                 ' and then becomes that maximum plus one. For example, an item maximum of 41 gives
                 ' "42", and a voucher maximum of 57 then gives 58.
-                If StartingNumber < tmpRs.Fields("tmpAutoStart").Value Then
+                If Val(StartingNumber) <= tmpRs.Fields("tmpAutoStart").Value Then
                     StartingNumber = tmpRs.Fields("tmpAutoStart").Value + 1
                 End If
             End If
             tmpRs.MoveNext()
         Loop
+        tmpRs.Close()
 
         ' ISerialName stays 0 unless some master row had ItemSerialType 1, so no number is
         ' generated then.

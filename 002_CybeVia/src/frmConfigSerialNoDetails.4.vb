@@ -15,7 +15,7 @@ Partial Public Class frmConfigSerialNoDetails
 
     ''' <summary>
     ''' Replaces every serial record of this bin with one record per grid row. Any runtime error
-    ''' jumps to ErrHand, which ends the sub without a message. Rows already inserted stay, and the
+    ''' jumps to ErrHand, which raises it again to the caller. Rows already inserted stay, and the
     ''' earlier delete is not undone.
     ''' </summary>
     Private Sub InsertGridChanges()
@@ -95,5 +95,6 @@ Partial Public Class frmConfigSerialNoDetails
 
         Exit Sub
 ErrHand:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 End Class

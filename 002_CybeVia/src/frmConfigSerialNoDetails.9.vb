@@ -281,7 +281,7 @@ Partial Public Class frmConfigSerialNoDetails
             ' This moves right when a later visible column exists and the current column is not
             ' 85, or when that next column lies beyond 85. Otherwise the branches below keep the
             ' cell or drop to the next row.
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> prevColumn And Not (KpGridW1.Grid.CurrentCell.ColumnIndex = 85)) Or prevColumn > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> prevColumn And Not (KpGridW1.Grid.CurrentCell.ColumnIndex = 85)) Or (prevColumn > 85 And KpGridW1.Grid.CurrentCell.ColumnIndex <> prevColumn) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(m)
                 KpGridW1.Focus()
                 Exit Sub
@@ -334,7 +334,7 @@ Partial Public Class frmConfigSerialNoDetails
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice2).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice3).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice1).Value
             End If
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> prevColumn And Not (KpGridW1.Grid.CurrentCell.ColumnIndex = 85)) Or prevColumn > 85 Then
+            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> prevColumn And Not (KpGridW1.Grid.CurrentCell.ColumnIndex = 85)) Or (prevColumn > 85 And KpGridW1.Grid.CurrentCell.ColumnIndex <> prevColumn) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(m)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

@@ -305,6 +305,7 @@ Partial Public Class frmConfigSettlement
         Else
             txtCashCreditEnable.TextLocked = TextLocked.LockFalse
         End If
+        rs.Close()
 
         ' The row handlers compare against the "Y" produced here. Those handlers only change
         ' Visible, so the account, caption and narration values loaded below stay filled in even

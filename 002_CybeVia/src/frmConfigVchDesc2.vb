@@ -191,7 +191,7 @@ Public Class frmConfigVchDesc2
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
-                frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, (Len(tmpLineFldName) - 1)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
+                frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, Max(Len(tmpLineFldName) - 1, 0)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 txtFormula1.Focus()
@@ -200,6 +200,10 @@ Public Class frmConfigVchDesc2
             End If
         Next
 
+        LineFldName = ""
+        For j = 1 To UBound(ArrLine)
+            LineFldName = LineFldName & "L" & ArrLine(j) & ","
+        Next
         For i = 0 To KpGridV1.Grid.RowCount - 1
             If KpGridV1.Grid.Rows(i).Cells(1).Value = "Y" Then
                 LineFldName = Replace(LineFldName, "L" & (i + 1) & ",", "")
@@ -210,7 +214,7 @@ Public Class frmConfigVchDesc2
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, (Len(tmpLineFldName) - 1)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
+            frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, Max(Len(tmpLineFldName) - 1, 0)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             txtFormula1.Focus() : Exit Sub
@@ -354,7 +358,7 @@ Public Class frmConfigVchDesc2
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
-                    frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, (Len(tmpLineFldName) - 1)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
+                    frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, Max(Len(tmpLineFldName) - 1, 0)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
                     txtFormula2.Focus()
@@ -363,6 +367,10 @@ Public Class frmConfigVchDesc2
                 End If
             Next
 
+            LineFldName = ""
+            For j = 1 To UBound(ArrLine)
+                LineFldName = LineFldName & "L" & ArrLine(j) & ","
+            Next
             For i = 0 To KpGridV1.Grid.RowCount - 1
                 If KpGridV1.Grid.Rows(i).Cells(1).Value = "Y" Then
                     LineFldName = Replace(LineFldName, "L" & (i + 1) & ",", "")
@@ -373,7 +381,7 @@ Public Class frmConfigVchDesc2
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
-                frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, (Len(tmpLineFldName) - 1)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
+                frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, Max(Len(tmpLineFldName) - 1, 0)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 txtFormula2.Focus() : Exit Sub
@@ -509,7 +517,7 @@ Public Class frmConfigVchDesc2
                     CompInfo.YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
-                    frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, (Len(tmpLineFldName) - 1)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
+                    frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, Max(Len(tmpLineFldName) - 1, 0)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
                     txtFormula3.Focus()
@@ -518,6 +526,10 @@ Public Class frmConfigVchDesc2
                 End If
             Next
 
+            LineFldName = ""
+            For j = 1 To UBound(ArrLine)
+                LineFldName = LineFldName & "L" & ArrLine(j) & ","
+            Next
             For i = 0 To KpGridV1.Grid.RowCount - 1
                 If KpGridV1.Grid.Rows(i).Cells(1).Value = "Y" Then
                     LineFldName = Replace(LineFldName, "L" & (i + 1) & ",", "")
@@ -528,7 +540,7 @@ Public Class frmConfigVchDesc2
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
-                frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, (Len(tmpLineFldName) - 1)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
+                frmMsgOk.lblMsg.Text = "Only Line Number [ " & Mid(tmpLineFldName, 1, Max(Len(tmpLineFldName) - 1, 0)) & " ]  or  [ + - * / ( ) ]   Operators are allowed in Formula."
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 txtFormula3.Focus() : Exit Sub
@@ -639,6 +651,10 @@ Public Class frmConfigVchDesc2
                 txtFormulaThrough1.Visible = True
                 Label7.Visible = True
                 txtBlankDefault.Visible = True
+                lblFThrough2.Visible = txtFormula2.Visible
+                txtFormulaThrough2.Visible = txtFormula2.Visible
+                lblFThrough3.Visible = txtFormula3.Visible
+                txtFormulaThrough3.Visible = txtFormula3.Visible
             End If
         Next
         ' With no target visible, the formula count is reset to 0.
@@ -667,7 +683,7 @@ Public Class frmConfigVchDesc2
         End If
         If Not KpGridV1.Grid.CurrentCell.ColumnIndex = ColCount And Not KpGridV1.Grid.CurrentCell.ColumnIndex = 36 Then
             KpGridV1.Grid.CurrentCell = KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(ColCount)
-            If Len(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(2).Value) > 0 Then KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(2).Value = Val(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(2).Value)
+            If KpGridV1.Grid.ColumnCount > 2 AndAlso Len(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(2).Value) > 0 Then KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(2).Value = Val(KpGridV1.Grid.Rows(KpGridV1.Grid.CurrentRow.Index).Cells(2).Value)
         Else
             ' After the last row, focus leaves the grid: it goes to Specify Formula when a line is
             ' flagged, and to Show In Item Master otherwise.
@@ -911,6 +927,10 @@ Public Class frmConfigVchDesc2
                     txtFormulaThrough1.Visible = True
                     Label7.Visible = True
                     txtBlankDefault.Visible = True
+                    lblFThrough2.Visible = txtFormula2.Visible
+                    txtFormulaThrough2.Visible = txtFormula2.Visible
+                    lblFThrough3.Visible = txtFormula3.Visible
+                    txtFormulaThrough3.Visible = txtFormula3.Visible
                 End If
             Next
             If txtFormulaThrough1.Visible = False And txtFormulaThrough2.Visible = False And txtFormulaThrough3.Visible = False Then

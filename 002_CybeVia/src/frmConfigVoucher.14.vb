@@ -311,7 +311,7 @@ Partial Public Class frmConfigVoucher
         '**** Enable Vch Image
         L = L + 26
         ' Voucher images are usable only when the general settings enable them. Otherwise the
-        ' input and the placed button sit at the row position while the input stays hidden.
+        ' input and its button are hidden but still placed at the row position.
         If GlobalConstant.ConfGeneralVij.EnableVchImages = True Then
             Label16.Enabled = True
             Label16.Visible = True
@@ -320,6 +320,7 @@ Partial Public Class frmConfigVoucher
             Label16.Enabled = False
             Label16.Visible = True
             txtEnableImage.Visible = False
+            cmdEnableImage.Visible = False
         End If
         Label16.Location = New System.Drawing.Point(LV, L)
         txtEnableImage.Location = New System.Drawing.Point(Label16.Left + Label16.Width + 11, L)

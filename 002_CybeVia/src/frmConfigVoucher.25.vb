@@ -390,7 +390,7 @@ Partial Public Class frmConfigVoucher
         txtAutoCalculateQty.TabIndex = txtShowItmGrp.TabIndex + 1
         txtEnableQC.TabIndex = txtAutoCalculateQty.TabIndex + 1
 
-        txtInputMRP.TabIndex = txtSkipItem.TabIndex + 1
+        txtInputMRP.TabIndex = txtEnableQC.TabIndex + 1
         txtCashTendered.TabIndex = txtInputMRP.TabIndex + 1
         txtEnableAccLabourCharge.TabIndex = txtCashTendered.TabIndex + 1
 

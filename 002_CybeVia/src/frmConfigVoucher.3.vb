@@ -143,10 +143,12 @@ Partial Public Class frmConfigVoucher
             ' The message reads SelectedNode.Parent, so the selected node must be a child node. A
             ' top-level node has no Parent.
             frmMsgOk.lblMsg.Text = "This series already used in " & SeriesTV.SelectedNode.Parent.Text & " , Voucher No : " & Trim(rst3.Fields("vchno").Value) & " , Date : " & Format(rst3.Fields("dated").Value, "dd-MM-yyyy") & " .  Can not be deleted."
+            rst3.Close()
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             Exit Sub
         End If
+        rst3.Close()
 
         ' The tree is reloaded after the delete, so node indices taken before this point may no
         ' longer match.
@@ -399,7 +401,7 @@ Partial Public Class frmConfigVoucher
             Else
                 txtPrintSalesInv.Focus()
             End If
-        Else
+        ElseIf Val(txtNoOptFld.TextBox1.Text) <= 0 Then
             cmdNoOfOptFld.Visible = False
         End If
     End Sub

@@ -73,7 +73,7 @@ Partial Public Class frmConfigVoucher
             If NewGlobalConstant.ConfUserControl.MasterDetails.MarkupStructure_Modify = False Then Exit Sub
             frmDisMarkupStructure.MarkupDiscountType = "Markup"
             frmDisMarkupStructure.KpBackScreen1.lblTitle.Text = "Modify Markup Structrue Master"
-            frmDisMarkupStructure.lblNoOf.Text = "No.Of Discount"
+            frmDisMarkupStructure.lblNoOf.Text = "No.Of Markup"
             frmDisMarkupStructure.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtSpcItmMarkup.TextBox1.Text, 31, 0)
             frmDisMarkupStructure.ShowDialog(Me)
             frmDisMarkupStructure.Dispose()
@@ -119,7 +119,7 @@ Partial Public Class frmConfigVoucher
             frmAccCreationConfig.Dispose()
             txtPrintSalesInv.Focus()
         Else
-            cmdAddFld.Visible = False
+            cmdAccCreation.Visible = False
         End If
     End Sub
 
@@ -237,6 +237,7 @@ Partial Public Class frmConfigVoucher
                     rst11.MoveNext()
                     VDCnt += 1
                 End While
+                rst11.Close()
                 System.Windows.Forms.Application.DoEvents()
                 frmMsgOk.lblTitle.Text = "Done "
                 frmMsgOk.MsgImg.Image = My.Resources.smile
@@ -364,7 +365,9 @@ Partial Public Class frmConfigVoucher
                 KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index).Cells(tmpColNo)
             Else
                 ' Enter on column 1 wraps to column 0 of the next row.
-                KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW2.Grid.CurrentRow.Index + 1 < KpGridW2.Grid.Rows.Count Then
+                    KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
             End If
 
         End If
@@ -412,7 +415,7 @@ Partial Public Class frmConfigVoucher
             KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index).Cells(1).Value = KpListPartyDetail.TextBox1.Text
             KpListPartyDetail.Visible = False
             KpGridW2.Focus()
-            KpListPrevBill.ListBox1.Text = ""
+            KpListPartyDetail.ListBox1.Text = ""
             Application.DoEvents()
         End If
     End Sub

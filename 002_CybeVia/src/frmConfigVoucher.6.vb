@@ -68,11 +68,10 @@ Partial Public Class frmConfigVoucher
 
         ' col is always one past the current index, so the first test always holds and only the
         ' column-1 check decides. From column 0 the cursor moves to column 1, and from column 1 it
-        ' wraps to column 0 of the next row. That next row must exist, because Rows(index + 1) is
-        ' used without a bounds check.
+        ' wraps to column 0 of the next row. On the last row the cursor stays where it is.
         If KpGridW3.Grid.CurrentCell.ColumnIndex <> col And KpGridW3.Grid.CurrentCell.ColumnIndex <> 1 Then
             KpGridW3.Grid.CurrentCell = KpGridW3.Grid.Rows(KpGridW3.Grid.CurrentRow.Index).Cells(col)
-        Else
+        ElseIf KpGridW3.Grid.CurrentRow.Index + 1 < KpGridW3.Grid.Rows.Count Then
             KpGridW3.Grid.CurrentCell = KpGridW3.Grid.Rows(KpGridW3.Grid.CurrentRow.Index + 1).Cells(0)
         End If
     End Sub
@@ -220,10 +219,10 @@ Partial Public Class frmConfigVoucher
         End If
 
         ' Same navigation rule as KpGridW3: column 0 moves to column 1, and column 1 wraps to
-        ' column 0 of the next row, which must exist.
+        ' column 0 of the next row, if there is one.
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> col And KpGridW1.Grid.CurrentCell.ColumnIndex <> 1 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(col)
-        Else
+        ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
         End If
     End Sub

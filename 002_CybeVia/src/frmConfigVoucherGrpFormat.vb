@@ -1,13 +1,13 @@
 Public Class FrmConfigVoucherGrpFormat
 
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
-        ' "And" does not short-circuit, so the lookup runs even for an empty name; an empty name
-        ' then skips this message and is saved.
-        If (txtFormatName.TextBox1.Text <> "" And (C_MS.MasterName2Code(txtFormatName.TextBox1.Text.Replace("'", "''"), 51, 0) > 0)) Then
+        ' An empty name or a name that already exists is rejected before saving; "OrElse" skips
+        ' the lookup for an empty name.
+        If (txtFormatName.TextBox1.Text = "" OrElse (C_MS.MasterName2Code(txtFormatName.TextBox1.Text.Replace("'", "''"), 51, 0) > 0)) Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "Format Already Exist."
+            frmMsgOk.lblMsg.Text = If(txtFormatName.TextBox1.Text = "", "Format Name Required.", "Format Already Exist.")
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             txtFormatName.Focus()

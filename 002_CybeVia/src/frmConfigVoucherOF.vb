@@ -314,6 +314,7 @@ Public Class frmConfigVoucherOF
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     ElseIf KpGridW1.Grid.Rows.Count = KpGridW1.Grid.CurrentRow.Index + 1 Then
                         cmdSave.Focus()
+                        ListType.Visible = False
                         Exit Sub
                     End If
                 ElseIf ListType.ListBox1.Text = "Y/N" Then

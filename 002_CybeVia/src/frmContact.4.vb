@@ -92,7 +92,7 @@ Partial Public Class frmContact
 
         KpBackScreen1.ProgBar.Value = 20
         Application.DoEvents()
-        myContact.City = C_MS.MasterName2Code(txtAddCity.TextBox1.Text, 104, 0)
+        myContact.City = C_MS.MasterName2Code(txtAddCity.TextBox1.Text, 114, 0)
         myContact.StateName = C_MS.MasterName2Code(txtState.TextBox1.Text, 56, 0)
         myContact.CountryName = C_MS.MasterName2Code(txtCountry.TextBox1.Text, 55, 0)
         myContact.TelNo = txtTeleNo.TextBox1.Text
@@ -149,7 +149,16 @@ Partial Public Class frmContact
         ' The image file is named after the contact. It must be saved before txtName is cleared
         ' below, or the file would get an empty name.
         If GlobalConstant.ConfAcctVij.EnableAccImage = True Then
-            AccImage.Image.Save(ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg")
+            Try
+                AccImage.Image.Save(ImgAcFolder & "\" & txtName.TextBox1.Text & ".jpg")
+            Catch ex As Exception
+                YesNoClick = 0
+                frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+                frmMsgOk.lblTitle.Text = "Warning"
+                frmMsgOk.lblMsg.Text = "Master saved, but its image could not be saved."
+                frmMsgOk.ShowDialog(Me)
+                frmMsgOk.Dispose()
+            End Try
             AccImage.Image = My.Resources.NoImage
         End If
 
@@ -272,7 +281,7 @@ Partial Public Class frmContact
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         Else
-            If NewGlobalConstant.ConfUserControl.MasterDetails.Contact_Add = False Then
+            If NewGlobalConstant.ConfUserControl.MasterDetails.Contact_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
                 cmdSave.Enabled = False
                 KpBackScreen1.lbl_Short3.Visible = False
             End If

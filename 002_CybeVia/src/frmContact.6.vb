@@ -62,6 +62,7 @@ Partial Public Class frmContact
                         LM(i).TabIndex = TB(i).TabIndex
 
                         LM(i).BringToFront()
+                        RemoveHandler LM(i).Text_KeyDown, New KPListBox.Text_KeyDownEventHandler(AddressOf Me.Text_KeyDown)
                         AddHandler LM(i).Text_KeyDown, New KPListBox.Text_KeyDownEventHandler(AddressOf Me.Text_KeyDown)
                         LM(i).Width = 305
                         LM(i).Top = TB(i).Top
@@ -152,6 +153,7 @@ Partial Public Class frmContact
                         LM(i).TabIndex = TB(i).TabIndex
 
                         LM(i).BringToFront()
+                        RemoveHandler LM(i).Text_KeyDown, New KPListBox.Text_KeyDownEventHandler(AddressOf Me.Text_KeyDown)
                         AddHandler LM(i).Text_KeyDown, New KPListBox.Text_KeyDownEventHandler(AddressOf Me.Text_KeyDown)
                         LM(i).Width = 305
                         LM(i).Top = TB(i).Top
@@ -248,6 +250,7 @@ Partial Public Class frmContact
             If Rs_PartyName.RecordCount > 0 Then
                 txtName.TextBox1.Text = Rs_PartyName.Fields("Name").Value
             End If
+            Rs_PartyName.Close()
         End If
     End Sub
 

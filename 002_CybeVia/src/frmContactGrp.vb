@@ -904,8 +904,10 @@ Public Class frmContactGrp
 
             ' On its own "(" has length 1, so the separator is added only after an Added By part.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "  ;  "
+            RsRecSet.Close()
             RsRecSet = C_EQ.RunSqlQueryReturn("select top 1 username,entrydate from checklist where type=1 and method=2 and vchcode=" & ModMasterCode & " order by entrydate1 desc", 1)
             If RsRecSet.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & RsRecSet.Fields("username").Value & "  " & RsRecSet.Fields("entrydate").Value
+            RsRecSet.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -924,11 +926,11 @@ Public Class frmContactGrp
         If txtPrimary.TextBox1.Text = "N" Then
             lblUdrGrp.Enabled = True
             txtUnderGrp.Visible = True
-            txtUnderGrp.Visible = True
+            txtUnderGrp.Enabled = True
         Else
             lblUdrGrp.Enabled = False
             txtUnderGrp.Visible = False
-            txtUnderGrp.Visible = False
+            txtUnderGrp.Enabled = False
         End If
 
     End Sub
@@ -1287,6 +1289,7 @@ Public Class frmContactGrp
             RsRecSet.CursorLocation = CursorLocationEnum.adUseClient
             RsRecSet = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & 110 & " order by code desc ", 1)
             If RsRecSet.RecordCount > 0 Then txtName.TextBox1.Text = RsRecSet.Fields("Name").Value
+            RsRecSet.Close()
         End If
 
     End Sub

@@ -117,6 +117,8 @@ Partial Public Class frmCopyMasterConfig
 
         'Draw the text.
         e.Graphics.DrawString(e.Header.Text, font, Brushes.White, e.Bounds, sf)
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub ListView1_DrawItem(sender As Object, e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
@@ -427,6 +429,7 @@ Partial Public Class frmCopyMasterConfig
 
         End If
         rd.Close()
+        cnnOLEDB.Close()
 
         If ccp = cup Then
             ok = True
@@ -435,6 +438,7 @@ Partial Public Class frmCopyMasterConfig
         Return ok
 ' This label is reached only through the error handler, because the normal path returns above it.
 dbError: ok = False
+        If cnnOLEDB.State = ConnectionState.Open Then cnnOLEDB.Close()
         Return ok
     End Function
 End Class

@@ -72,6 +72,8 @@ Public Class frmCopyMasterConfig2
                 frmMsgOk.Dispose()
                 CompInfo.EnterKey_NotValid = True
                 Me.txtUserName.Focus()
+                DataSetOLEDB.Close()
+                cnnOLEDB.Close()
                 Exit Sub
             End If
         Else
@@ -83,6 +85,8 @@ Public Class frmCopyMasterConfig2
             frmMsgOk.Dispose()
             CompInfo.EnterKey_NotValid = True
             Me.txtUserName.Focus()
+            DataSetOLEDB.Close()
+            cnnOLEDB.Close()
             Exit Sub
         End If
         DataSetOLEDB.Close()
@@ -122,6 +126,13 @@ Public Class frmCopyMasterConfig2
                 CompInfo.UserType = rsADODB.Fields("UT").Value
                 CompInfo.CurrentUserPromptBackup = rsADODB.Fields("PromptBackup").Value
                 CompInfo.CurrentUserEnforceBackup = rsADODB.Fields("EnforceBackup").Value
+                CompInfo.CurrentUserBackUp_Mon = rsADODB.Fields("MondayBackup").Value
+                CompInfo.CurrentUserBackUp_Tue = rsADODB.Fields("TuesdayBackup").Value
+                CompInfo.CurrentUserBackUp_Wed = rsADODB.Fields("WednesdayBackup").Value
+                CompInfo.CurrentUserBackUp_Thu = rsADODB.Fields("ThrusdayBackup").Value
+                CompInfo.CurrentUserBackUp_Fri = rsADODB.Fields("FridayBackup").Value
+                CompInfo.CurrentUserBackUp_Sat = rsADODB.Fields("SaturdayBackup").Value
+                CompInfo.CurrentUserBackUp_Sun = rsADODB.Fields("SundayBackup").Value
                 CompInfo.CurrentCompOpen = True
                 CompInfo.CurrentUser = Me.txtUserName.TextBox1.Text
                 If cnnADODB.State = ADODB.ObjectStateEnum.adStateOpen Then cnnADODB.Close()
@@ -130,7 +141,11 @@ Public Class frmCopyMasterConfig2
             Else
                 MsgBox("Invalid UserName or Password")
             End If
+        Else
+            MsgBox("Invalid UserName or Password")
         End If
+        If rsADODB.State = ADODB.ObjectStateEnum.adStateOpen Then rsADODB.Close()
+        If cnnADODB.State = ADODB.ObjectStateEnum.adStateOpen Then cnnADODB.Close()
     End Sub
 
     Private Sub frmCopyMasterConfig2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

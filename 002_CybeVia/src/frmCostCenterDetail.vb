@@ -131,6 +131,7 @@ Public Class frmCostCenterDetail
             GridOpnBal.TextBox1.Text = ""
             GridOpnBal.TextBox1.SelectionStart = 1
             SendKeys.Send(" ")
+            SendKeys.Send("{backspace}")
             Exit Sub
         ElseIf e.KeyCode = Keys.Enter Then
 

@@ -131,6 +131,7 @@ Partial Public Class frmCreateCompany
             txtIRDNorm.TextBox1.Text = "Normal"
             txtIRDNorm.ListBox1.SelectedIndex = 0
             txtIRDNorm.Visible = False
+            txtAuthentication.TextLocked = TextLocked.LockFalse
         End If
 
         ' This block runs after the state block above, so its state visibility wins. Its Else

@@ -14,13 +14,13 @@ Partial Public Class frmCreateCompany
     ''' the chosen calendar and format.
     ''' </summary>
     Private Sub Roman2Nepal()
-        ' Any error jumps to the label at the end, returning silently with the fields as they
-        ' stood when it failed.
+        ' Any error jumps to the label at the end, which reports it, closes the reader and
+        ' connection, and returns with the fields as they stood when it failed.
         On Error GoTo err_Renamed
         Dim cmd As OleDbCommand = New OleDbCommand
         Dim cn As OleDbConnection = New OleDbConnection
         Dim dbpath As String
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
         Dim sqlstring As String
         sqlstring = ""
         If cn.State = ConnectionState.Open Then cn.Close()
@@ -100,9 +100,13 @@ Partial Public Class frmCreateCompany
                 End If
             End If
         End While
+        dr.Close()
         cn.Close()
         Exit Sub
 err_Renamed:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
+        If dr IsNot Nothing Then dr.Close()
+        If cn IsNot Nothing Then cn.Close()
     End Sub
 
     Private Sub txtDateType_Text_LostFocus(sender As Object, e As EventArgs) Handles txtDateType.Text_LostFocus
@@ -299,9 +303,9 @@ err_Renamed:
                 txtAdd3.TextBox1.Text = _Add3
                 txtAdd4.TextBox1.Text = _Add4
                 ' PAN is taken as the 10 characters after the 2-character prefix, i.e. characters
-                ' 3 to 12 of the GSTIN. Substring throws if the GSTIN is shorter than 12
-                ' characters.
-                txtPan.TextBox1.Text = txtGSTIN.TextBox1.Text.Substring(2, 10)
+                ' 3 to 12 of the GSTIN. A GSTIN shorter than 12 characters gives a shorter or
+                ' empty PAN.
+                txtPan.TextBox1.Text = Mid(txtGSTIN.TextBox1.Text, 3, 10)
             End If
         Else
             frmMsgOk.MsgImg.Image = My.Resources.cry

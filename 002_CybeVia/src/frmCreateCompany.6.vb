@@ -49,30 +49,30 @@ Partial Public Class frmCreateCompany
             ' Every piece starts its search again at Add1. So a short later piece can land on an
             ' earlier line after a longer piece went further down.
             If Len(Trim(Add1 & tCkJson.StringOf("pradr.addr.flno"))) < 40 Then
-                ' A separator is added only when the line already has text. An empty line takes
-                ' the piece as it is.
-                If Len(Add1) > 0 Then
+                ' A separator is added only when the line already has text and the piece is not
+                ' empty. An empty line takes the piece as it is.
+                If Len(Add1) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.flno")) > 0 Then
                     Add1 = Add1 & ", " & tCkJson.StringOf("pradr.addr.flno")
                 End If
                 If Len(Add1) = 0 Then
                     Add1 = Add1 & tCkJson.StringOf("pradr.addr.flno")
                 End If
             ElseIf Len(Trim(Add2 & tCkJson.StringOf("pradr.addr.flno"))) < 40 Then
-                If Len(Add2) > 0 Then
+                If Len(Add2) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.flno")) > 0 Then
                     Add2 = Add2 & ", " & tCkJson.StringOf("pradr.addr.flno")
                 End If
                 If Len(Add2) = 0 Then
                     Add2 = Add2 & tCkJson.StringOf("pradr.addr.flno")
                 End If
             ElseIf Len(Trim(Add3 & tCkJson.StringOf("pradr.addr.flno"))) < 40 Then
-                If Len(Add3) > 0 Then
+                If Len(Add3) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.flno")) > 0 Then
                     Add3 = Add3 & ", " & tCkJson.StringOf("pradr.addr.flno")
                 End If
                 If Len(Add3) = 0 Then
                     Add3 = Add3 & tCkJson.StringOf("pradr.addr.flno")
                 End If
             ElseIf Len(Trim(Add4 & tCkJson.StringOf("pradr.addr.flno"))) < 40 Then
-                If Len(Add4) > 0 Then
+                If Len(Add4) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.flno")) > 0 Then
                     Add4 = Add4 & ", " & tCkJson.StringOf("pradr.addr.flno")
                 End If
                 If Len(Add4) = 0 Then
@@ -81,28 +81,28 @@ Partial Public Class frmCreateCompany
             End If
 
             If Len(Trim(Add1 & tCkJson.StringOf("pradr.addr.bnm"))) < 40 Then
-                If Len(Add1) > 0 Then
+                If Len(Add1) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.bnm")) > 0 Then
                     Add1 = Add1 & ", " & tCkJson.StringOf("pradr.addr.bnm")
                 End If
                 If Len(Add1) = 0 Then
                     Add1 = Add1 & tCkJson.StringOf("pradr.addr.bnm")
                 End If
             ElseIf Len(Trim(Add2 & tCkJson.StringOf("pradr.addr.bnm"))) < 40 Then
-                If Len(Add2) > 0 Then
+                If Len(Add2) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.bnm")) > 0 Then
                     Add2 = Add2 & ", " & tCkJson.StringOf("pradr.addr.bnm")
                 End If
                 If Len(Add2) = 0 Then
                     Add2 = Add2 & tCkJson.StringOf("pradr.addr.bnm")
                 End If
             ElseIf Len(Trim(Add3 & tCkJson.StringOf("pradr.addr.bnm"))) < 40 Then
-                If Len(Add3) > 0 Then
+                If Len(Add3) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.bnm")) > 0 Then
                     Add3 = Add3 & ", " & tCkJson.StringOf("pradr.addr.bnm")
                 End If
                 If Len(Add3) = 0 Then
                     Add3 = Add3 & tCkJson.StringOf("pradr.addr.bnm")
                 End If
             ElseIf Len(Trim(Add4 & tCkJson.StringOf("pradr.addr.bnm"))) < 40 Then
-                If Len(Add4) > 0 Then
+                If Len(Add4) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.bnm")) > 0 Then
                     Add4 = Add4 & ", " & tCkJson.StringOf("pradr.addr.bnm")
                 End If
                 If Len(Add4) = 0 Then
@@ -111,28 +111,28 @@ Partial Public Class frmCreateCompany
             End If
 
             If Len(Trim(Add1 & tCkJson.StringOf("pradr.addr.st"))) < 40 Then
-                If Len(Add1) > 0 Then
+                If Len(Add1) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.st")) > 0 Then
                     Add1 = Add1 & ", " & tCkJson.StringOf("pradr.addr.st")
                 End If
                 If Len(Add1) = 0 Then
                     Add1 = Add1 & tCkJson.StringOf("pradr.addr.st")
                 End If
             ElseIf Len(Trim(Add2 & tCkJson.StringOf("pradr.addr.st"))) < 40 Then
-                If Len(Add2) > 0 Then
+                If Len(Add2) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.st")) > 0 Then
                     Add2 = Add2 & ", " & tCkJson.StringOf("pradr.addr.st")
                 End If
                 If Len(Add2) = 0 Then
                     Add2 = Add2 & tCkJson.StringOf("pradr.addr.st")
                 End If
             ElseIf Len(Trim(Add3 & tCkJson.StringOf("pradr.addr.st"))) < 40 Then
-                If Len(Add3) > 0 Then
+                If Len(Add3) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.st")) > 0 Then
                     Add3 = Add3 & ", " & tCkJson.StringOf("pradr.addr.st")
                 End If
                 If Len(Add3) = 0 Then
                     Add3 = Add3 & tCkJson.StringOf("pradr.addr.st")
                 End If
             ElseIf Len(Trim(Add4 & tCkJson.StringOf("pradr.addr.st"))) < 40 Then
-                If Len(Add4) > 0 Then
+                If Len(Add4) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.st")) > 0 Then
                     Add4 = Add4 & ", " & tCkJson.StringOf("pradr.addr.st")
                 End If
                 If Len(Add4) = 0 Then
@@ -141,7 +141,7 @@ Partial Public Class frmCreateCompany
             End If
 
             If Len(Trim(Add1 & tCkJson.StringOf("pradr.addr.loc"))) < 40 Then
-                If Len(Add1) > 0 Then
+                If Len(Add1) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.loc")) > 0 Then
                     Add1 = Add1 & ", " & tCkJson.StringOf("pradr.addr.loc")
                 End If
                 If Len(Add1) = 0 Then
@@ -149,7 +149,7 @@ Partial Public Class frmCreateCompany
                 End If
 
             ElseIf Len(Trim(Add2 & tCkJson.StringOf("pradr.addr.loc"))) < 40 Then
-                If Len(Add2) > 0 Then
+                If Len(Add2) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.loc")) > 0 Then
                     Add2 = Add2 & ", " & tCkJson.StringOf("pradr.addr.loc")
                 End If
                 If Len(Add2) = 0 Then
@@ -157,7 +157,7 @@ Partial Public Class frmCreateCompany
                 End If
 
             ElseIf Len(Trim(Add3 & tCkJson.StringOf("pradr.addr.loc"))) < 40 Then
-                If Len(Add3) > 0 Then
+                If Len(Add3) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.loc")) > 0 Then
                     Add3 = Add3 & ", " & tCkJson.StringOf("pradr.addr.loc")
                 End If
                 If Len(Add3) = 0 Then
@@ -165,7 +165,7 @@ Partial Public Class frmCreateCompany
                 End If
 
             ElseIf Len(Trim(Add4 & tCkJson.StringOf("pradr.addr.loc"))) < 40 Then
-                If Len(Add4) > 0 Then
+                If Len(Add4) > 0 AndAlso Len(tCkJson.StringOf("pradr.addr.loc")) > 0 Then
                     Add4 = Add4 & ", " & tCkJson.StringOf("pradr.addr.loc")
                 End If
                 If Len(Add4) = 0 Then
@@ -192,7 +192,7 @@ Partial Public Class frmCreateCompany
             ' A GSTIN carries the PAN at zero-based positions 2 to 11, after the two-character
             ' state code. Substring(2, 10) needs at least 12 characters, or it throws
             ' ArgumentOutOfRangeException.
-            txtPan.TextBox1.Text = txtGSTIN.TextBox1.Text.Substring(2, 10)
+            If Len(txtGSTIN.TextBox1.Text) >= 12 Then txtPan.TextBox1.Text = txtGSTIN.TextBox1.Text.Substring(2, 10)
 
         End If
         txtDealer.Focus()

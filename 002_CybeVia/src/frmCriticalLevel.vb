@@ -157,7 +157,7 @@ Public Class frmCriticalLevel
                 ' Equal values pass here. For example, Min 10, Reorder 50, Max 50 moves on to the
                 ' next row.
                 If nMax >= nReOrd And nReOrd >= nMin Then
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                     Exit Sub
                 End If
@@ -165,7 +165,7 @@ Public Class frmCriticalLevel
                 ' Max 100 is accepted, while Min 10, Reorder 100, Max 50 shows the warning.
                 If nMax > nReOrd Or nMax = 0 Or nReOrd = 0 Then
                     If nReOrd > nMin Or nReOrd = 0 Or nMin = 0 Then
-                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                        If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                         KpGridW1.Focus()
                         Exit Sub
                     End If

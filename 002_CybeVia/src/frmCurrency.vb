@@ -109,19 +109,19 @@ Public Class frmCurrency
                 ModMasterCode = 0
             End If
 
-        ElseIf sender.text = "Show List" Then '''''''''''''''''''''''''''''''''''''''''''''''''''''' alt S - Show Master List
+        ElseIf sender.text = "F11 - Show List" Then '''''''''''''''''''''''''''''''''''''''''''''''''''''' alt S - Show Master List
             frmMasterList.NewMasterType = 7
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
 
-        ElseIf sender.text = "Esc. - Quit" Then '''''''''''''''''''''''''''''''''''''''''''''''''''''' Quit Entry Screen
+        ElseIf sender.text = "Esc - Quit" Then '''''''''''''''''''''''''''''''''''''''''''''''''''''' Quit Entry Screen
             Me.Close()
 
-        ElseIf sender.text = "F2 - Save" Then ''''''''''''''''''''''''''''''F2 - Save F2''''''''''''''''''''''''''''''''''''''''''''
+        ElseIf sender.text = "F2/Alt S - Save" Then ''''''''''''''''''''''''''''''F2 - Save F2''''''''''''''''''''''''''''''''''''''''''''
             If cmdSave.Enabled = False Then Exit Sub
             cmdSave_Click(sender, e)
 
-        ElseIf sender.text = "F12 Duplicate Master" Then '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''' Duplicate
+        ElseIf sender.text = "F12- Copy/Duplicate" Then '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''' Duplicate
             ' A separate instance is used, and ModMasterCode and Master_Duplicate must be set
             ' before ShowDialog because its Load event reads them.
             Dim frm3 As New frmCurrency : frm3.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
@@ -129,7 +129,7 @@ Public Class frmCurrency
             frm3.ShowDialog(Me)
             frm3.Dispose()
 
-        ElseIf sender.text = "Alt. D - Delete" And ModMasterCode > 0 And _
+        ElseIf sender.text = "F8/Alt D - Delete" And ModMasterCode > 0 And _
                 ConfUserControl.MasterDetails.Currency_Delete = True And ConfUserControl.MasterDetails.Currency_Modify = True Then '''''''''''''''''''''''''''''''''''''''''''''' Delete Master 
             ' Codes below 1390 are predefined masters and are never deleted from here.
             If ModMasterCode < 1390 Then
@@ -408,8 +408,8 @@ Public Class frmCurrency
 
         ' A name is taken when it resolves to a code other than the one being edited, so a record
         ' keeps its own name. Deactivated masters also count.
-        If C_MS.MasterName2Code(txtName.TextBox1.Text, 7, 0) > 0 And ModMasterCode <> _
-        C_MS.MasterName2Code(txtName.TextBox1.Text, 7, 0) Then
+        If C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 7, 0) > 0 And ModMasterCode <> _
+        C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 7, 0) Then
             If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 7, 0)) = True Then
                 STR21 = "Master Name Already Exists as Deactivated Master."
             Else : STR21 = "Master Name Already Exists."
@@ -452,6 +452,17 @@ Public Class frmCurrency
             ' Re-enabled here because this exit happens before the buttons are disabled for
             ' saving.
             cmdSave.Enabled = True
+            Exit Sub
+        End If
+
+        If C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 7, 0) > 0 And ModMasterCode <> _
+        C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 7, 0) Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !" : frmMsgOk.lblMsg.Text = "Master Name Already Exists."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtName.Focus()
             Exit Sub
         End If
 

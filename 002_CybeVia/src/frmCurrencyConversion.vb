@@ -36,19 +36,19 @@ Public Class frmCurrencyConversion
             frmMsgOk.lblMsg.Text = "Help file Coming Soon."
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
-        ElseIf sender.text = "Alt.F - Configuration" Then
+        ElseIf sender.text = "Alt.F - Configuration" Or sender.text = "Alt F - Configuration" Then
             frmShortCut.lblTitle.Text = "Configuration Type"
             frmShortCut.ShowDialog(Me)
             frmShortCut.Dispose()
-        ElseIf sender.text = "Show List" Then
+        ElseIf sender.text = "Show List" Or sender.text = "F11 - Show List" Then
             frmMasterList.NewMasterType = 9999
             frmMasterList.ShowDialog(Me)
             frmMasterList.Dispose()
-        ElseIf sender.text = "Esc. - Quit" Then
+        ElseIf sender.text = "Esc. - Quit" Or sender.text = "Esc - Quit" Then
             Me.Close()
-        ElseIf sender.text = "F2 - Save" Then
+        ElseIf sender.text = "F2 - Save" Or sender.text = "F2/Alt S - Save" Then
             cmdSave_Click(sender, e)
-        ElseIf sender.text = "F12 Duplicate Master" Then
+        ElseIf sender.text = "F12 Duplicate Master" Or sender.text = "F12- Copy/Duplicate" Then
             ' A separate instance opens with the same ModMasterCode and Master_Duplicate set. It
             ' is shown modally and disposed when it closes.
             frm = New frmCurrencyConversion
@@ -57,7 +57,7 @@ Public Class frmCurrencyConversion
             frm.Master_Duplicate = True
             frm.ShowDialog(Me)
             frm.Dispose()
-        ElseIf sender.text = "Alt. D - Delete" And ModMasterCode > 0 Then
+        ElseIf (sender.text = "Alt. D - Delete" Or sender.text = "F8/Alt D - Delete") And ModMasterCode > 0 Then
             ' Codes below 1390 are refused as predefined masters. Only higher codes reach the
             ' confirmation.
             If ModMasterCode < 1390 Then
@@ -117,12 +117,12 @@ Public Class frmCurrencyConversion
                 frmMsgYesNo.lblMsg.Text = "Do you want to delete this Currency Conversion ?"
                 frmMsgYesNo.ShowDialog(Me)
                 frmMsgYesNo.Dispose()
-                If YesNoClick = 0 Then
+                If YesNoClick = 0 Or YesNoClick = 27 Then
                     Exit Sub
                 End If
                 ' This removes the rates of every currency saved for the date in txtDate, not just
                 ' the current row. The form then closes without saving any grid edits.
-                C_EQ.RunSqlQueryExecute("Delete from CurrencyConver where [Date] = #" & CDate(txtDate.TextBox1.Text) & "# ", 1, 0, "")
+                C_EQ.RunSqlQueryExecute("Delete from CurrencyConver where [Date] = #" & Format(CDate(txtDate.TextBox1.Text), "yyyy-MM-dd") & "# ", 1, 0, "")
                 Me.Close()
             ElseIf e.KeyCode = Keys.Escape Then
                 ' These globals carry a currency name back from the currency dialog. They are
@@ -260,7 +260,7 @@ Public Class frmCurrencyConversion
         If tmpModifyCurrency Then
 
             Dim rsEdit As ADODB.Recordset = New ADODB.Recordset
-            rsEdit = C_EQ.RunSqlQueryReturn(" select srno,date,mastercode,(select name from master1 where code=currencyconver.mastercode) as currname,stdrate,sellrate,buyrate from currencyconver  where date = #" & tmpModifyDate & "# order by date,srno ", 1)
+            rsEdit = C_EQ.RunSqlQueryReturn(" select srno,date,mastercode,(select name from master1 where code=currencyconver.mastercode) as currname,stdrate,sellrate,buyrate from currencyconver  where date = #" & Format(tmpModifyDate, "yyyy-MM-dd") & "# order by date,srno ", 1)
             Dim tmpDate As String
             tmpDate = "mmmmm"
             Dim ii As Integer = 0
@@ -547,7 +547,7 @@ Public Class frmCurrencyConversion
             txtDate.Focus()
 
             Dim rsEdit As ADODB.Recordset = New ADODB.Recordset
-            rsEdit = C_EQ.RunSqlQueryReturn(" select srno,date,mastercode,(select name from master1 where code=currencyconver.mastercode) as currname,stdrate,sellrate,buyrate from currencyconver  where date = #" & tmpModifyDate & "# order by date,srno ", 1)
+            rsEdit = C_EQ.RunSqlQueryReturn(" select srno,date,mastercode,(select name from master1 where code=currencyconver.mastercode) as currname,stdrate,sellrate,buyrate from currencyconver  where date = #" & Format(tmpModifyDate, "yyyy-MM-dd") & "# order by date,srno ", 1)
             Dim tmpDate As String
             tmpDate = "mmmmm"
             Dim ii As Integer = 0

@@ -100,6 +100,7 @@ Public Class frmDashBoard
                 rsSales.MoveNext()
             Loop
         End If
+        rsSales.Close()
 
     End Sub
 #End Region
@@ -120,6 +121,7 @@ Public Class frmDashBoard
                 rspur.MoveNext()
             Loop
         End If
+        rspur.Close()
 
     End Sub
 #End Region
@@ -138,6 +140,7 @@ Public Class frmDashBoard
                 rsrcpt.MoveNext()
             Loop
         End If
+        rsrcpt.Close()
     End Sub
 #End Region
 #Region "Payment Detail"
@@ -155,6 +158,7 @@ Public Class frmDashBoard
                 rsPayment.MoveNext()
             Loop
         End If
+        rsPayment.Close()
     End Sub
 #End Region
 End Class

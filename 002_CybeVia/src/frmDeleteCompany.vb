@@ -178,7 +178,7 @@ Partial Public Class frmDeleteCompany
 
 
         frmDelete.FullYear = tyear
-        frmDelete.ComapnyCode = ListView1.SelectedItems(0).Text
+        frmDelete.ComapnyCode = ListView1.SelectedItems(0).SubItems(1).Text
         frmDelete.ShowDialog()
         frmDelete.Dispose()
         ' The screen closes once the delete dialog returns, whether or not anything was deleted,

@@ -513,6 +513,7 @@ Public Class frmDisMarkupUpdate
                     tmpVchGridInfoDetails(i).ItemGroup = txtItemGroup.TextBox1.Text) Then
                     KpGridW1.Grid.Rows.Item(j).Cells(0).Value = tmpVchGridInfoDetails(i).ItemName
                     KpGridW1.Grid.Rows.Item(j).Cells(1).Value = tmpVchGridInfoDetails(i).ItemGroup
+                    newNotionalSetting(j, tmpVchGridInfoDetails(i).ItemNotionalPer)
                     KpGridW1.Grid.Rows.Item(j).Cells(4).Value = i
                     j = j + 1
                 ElseIf txtSpcGrpOnly.TextBox1.Text = "N" Then

@@ -211,6 +211,7 @@ Partial Public Class frmEditCompany
         Me.Close()
         Exit Sub
 l_ErrHand:
+        frmMsgOk.MsgImg.Image = My.Resources.save : frmMsgOk.lblTitle.Text = "Error !!" : frmMsgOk.lblMsg.Text = "Company Information was not fully saved. " & Err.Description : frmMsgOk.ShowDialog(Me) : frmMsgOk.Dispose()
         Me.Close()
 
     End Sub

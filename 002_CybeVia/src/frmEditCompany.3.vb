@@ -120,6 +120,7 @@ Partial Public Class frmEditCompany
         Else
             txtBooksComm.TextLocked = TextLocked.LockFalse
         End If
+        rs.Close()
 
 
         ' The IRD/Normal choice shows only for Nepal. IRD_Normal 1 shows "IRD" and 0 shows
@@ -194,6 +195,7 @@ Partial Public Class frmEditCompany
             PreviousAuthentication = MasterTrueFalse2YesNo(rs.Fields("B1").Value)
             txtAuthentication.TextBox1.Text = MasterTrueFalse2YesNo(rs.Fields("B1").Value)
         End If
+        rs.Close()
 
     End Sub
     Private Sub txtFYBegin_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -283,9 +285,11 @@ Partial Public Class frmEditCompany
     End Sub
 
     Private Sub txtFYBegin_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFYBegin.Text_Change
-        ' Every change to the FY start overwrites the books start date, even when it already holds
-        ' text. The Leave handler, by contrast, copies only into a blank box.
-        txtBooksComm.TextBox1.Text = txtFYBegin.TextBox1.Text
+        ' Every change to the FY start overwrites the books start date unless it is locked, even
+        ' when it already holds text. The Leave handler, by contrast, copies only into a blank box.
+        If txtBooksComm.TextLocked <> TextLocked.LockTrue Then
+            txtBooksComm.TextBox1.Text = txtFYBegin.TextBox1.Text
+        End If
     End Sub
 
     ''' <summary>
@@ -327,8 +331,8 @@ Partial Public Class frmEditCompany
     End Sub
 
     ''' <summary>
-    ''' This handler switches only the payer and TAN fields. The TCS handler also switches the
-    ''' circle and SHE cess fields, so which fields show depends on which of the two changed last.
+    ''' This handler switches the payer, TAN, circle and SHE cess fields, by the same rule as the
+    ''' TCS handler.
     ''' </summary>
     Private Sub txtTDSReport_Text_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTDSReport.Text_Change
         If txtTDSReport.TextBox1.Text = "Y" Or txtTCSReporting.TextBox1.Text = "Y" Then
@@ -336,12 +340,20 @@ Partial Public Class frmEditCompany
             txtPayers.Visible = True
             lblTanNo.Enabled = True
             txtTANNo.Visible = True
+            lblTDSTCScircle.Enabled = True
+            txtTDSTCSCircle.Visible = True
+            lblEduSheTDS.Enabled = True
+            txtEduSheCess.Visible = True
         Else
             lblTanNo.Enabled = False
             txtTANNo.Visible = False
             lblPayer.Enabled = False
             txtPayers.Visible = False
 
+            lblTDSTCScircle.Enabled = False
+            txtTDSTCSCircle.Visible = False
+            lblEduSheTDS.Enabled = False
+            txtEduSheCess.Visible = False
         End If
     End Sub
 

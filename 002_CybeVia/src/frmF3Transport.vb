@@ -164,6 +164,10 @@ Public Class frmF3Transport
             txtName.Focus()
             Exit Sub
         End If
+        If C_MS.MasterName2Code(txtName.TextBox1.Text, CreateF3MasterCode, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, CreateF3MasterCode, 0) Then
+            txtName_Validated(sender, e)
+            Exit Sub
+        End If
         If ConfUserControl.MasterDetails.Transport_Modify = False And ModMasterCode > 0 And CreateF3MasterCode = 70 Then
             YesNoClick = Nothing
             frmMsgOk.MsgImg.Image = My.Resources.cry
@@ -199,6 +203,7 @@ Public Class frmF3Transport
             Master_F3New = False
             Me.Close()
         End If
+        txtGST.TextBox1.Text = ""
         cmdSave.Enabled = True
         cmdQuit.Enabled = True
 

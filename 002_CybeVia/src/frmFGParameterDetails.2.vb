@@ -83,6 +83,7 @@ Partial Public Class frmFGParameterDetails
             End If
             Rs.MoveNext()
         Loop
+        Rs.Close()
 
         ' The font is applied after the loop, so the size and style rows can arrive in any order.
         If fontName = "BOLD" Then

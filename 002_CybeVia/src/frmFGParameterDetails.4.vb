@@ -41,6 +41,9 @@ Partial Public Class frmFGParameterDetails
                 If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice1).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice1).Value = "0.00"
                 If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value = "0.00"
                 If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value = "0.00"
+                If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value = "0"
+                If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_AltQty).Value = "0"
+                If Val(KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value) = 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_SubQty).Value = "0"
 
                 ' A fresh array for each row, so codes from the previous row never carry over.
                 ' Only indexes 0 to 4 are used.
@@ -241,6 +244,7 @@ Partial Public Class frmFGParameterDetails
 
             ' With no source row DefPartY stays 0, and the group lookup below runs with 0.
             If rst.RecordCount > 0 Then DefPartY = GlobalConstant.C_MS.MasterCode2ParGrpCode(rst.Fields("itemcode").Value)
+            rst.Close()
             ParaX = GlobalConstant.C_MS.MasterCode2ParGrpCode(ItemCode)
 
             ' A group with ParameterConfigType 0 is mapped to -1, so any two such groups count as

@@ -349,7 +349,7 @@ Partial Public Class frmFGParameterDetails
 
                 ''Check Whether Next Row Cell Contain any values
                 ''If Then Bypass Entry Page and Goto Save
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing And CDbl(lblMainQty.Text) = MainQty Then
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing And CDbl(lblMainQty.Text) = MainQty Then
                     cmdSave.Focus()
                     Exit Sub
                 End If

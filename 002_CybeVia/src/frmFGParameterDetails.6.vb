@@ -126,9 +126,9 @@ Partial Public Class frmFGParameterDetails
                     Exit For
                 End If
             Next
-            ' Moves along the row when a later visible column exists and the current column is not
-            ' 85, or whenever ActCol is past 85.
-            If (KpGridW1.Grid.CurrentCell.ColumnIndex <> ActCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or ActCol > 85 Then
+            ' Moves along the row when a later visible column exists and either the current column
+            ' is not 85 or ActCol is past 85.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> ActCol And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or ActCol > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(pos)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

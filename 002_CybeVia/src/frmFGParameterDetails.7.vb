@@ -386,7 +386,7 @@ Partial Public Class frmFGParameterDetails
                 ' Column 75 ends the row: Enter there never moves right unless a visible column
                 ' past 75 exists. Any other column moves to the next visible column when there is
                 ' one.
-                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or ColIndex > 75 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex <> ColIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ColIndex > 75) Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ci)
                 Else
                     ' On the last row, Enter at the end of the row goes to Save instead of adding
@@ -407,7 +407,7 @@ Partial Public Class frmFGParameterDetails
                         ' current row is still empty and the shown total equals MainQty, entry is
                         ' treated as complete. Focus then goes to Save. The label text is compared
                         ' as a number, so "100" matches a MainQty of 100.
-                        If (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing And lblMainQty.Text = MainQty) Then
+                        If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount AndAlso (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing And lblMainQty.Text = MainQty) Then
                             cmdSave.Focus()
                             Exit Sub
                         End If

@@ -186,23 +186,22 @@ GenerateTrackingID:
 
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TrackID).Value = prefix & autonum
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AutoNumber).Value = AutoNo
-            ' Rows are scanned only up to the first row whose Param1 is empty. Later rows are
-            ' compared to row i only up to the first empty TrackID. Any match found forces a new
+            ' Rows whose Param1 is empty are not compared. Later rows are compared to row i only
+            ' up to the first empty TrackID. Any match involving the current row forces a new
             ' ID for the current row.
             For i As Int32 = 0 To KpGridW1.Grid.Rows.Count - 1
-                If KpGridW1.Grid.Rows(i).Cells(GrdTag_Param1).Value = Nothing Then
-                    Exit For
+                If Not (KpGridW1.Grid.Rows(i).Cells(GrdTag_Param1).Value = Nothing) Then
+                    For K As Int32 = i + 1 To KpGridW1.Grid.Rows.Count - 1
+                        If KpGridW1.Grid.Rows(K).Cells(GrdTag_TrackID).Value = Nothing Then
+                            Exit For
+                        End If
+                        If (i = KpGridW1.Grid.CurrentRow.Index OrElse K = KpGridW1.Grid.CurrentRow.Index) AndAlso _
+                            KpGridW1.Grid.Rows(K).Cells(GrdTag_TrackID).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_TrackID).Value Then
+                            GoTo GenerateTrackingID
+                        End If
+                    Next
                 End If
-
-                For K As Int32 = i + 1 To KpGridW1.Grid.Rows.Count - 1
-                    If KpGridW1.Grid.Rows(K).Cells(GrdTag_TrackID).Value = Nothing Then
-                        Exit For
-                    End If
-                    If KpGridW1.Grid.Rows(K).Cells(GrdTag_TrackID).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_TrackID).Value Then
-                        GoTo GenerateTrackingID
-                    End If
-                Next
-
+            Next
 
                 ' The new ID must not already exist in FGParameterDetails, whatever form it
                 ' belongs to.
@@ -227,7 +226,6 @@ GenerateTrackingID:
                 If RsResult.RecordCount > 0 Then
                     GoTo GenerateTrackingID
                 End If
-            Next
 
 
         ElseIf ConfInventoryVij.udtInvWorkOrderDet.BasedOn = ENUM_TRACKINGNO_BASEDON.FormWise Then

@@ -426,8 +426,10 @@ Partial Public Class frmFeatureOption
         End If
 
         ' Reached only when no series matched, so the new choice stands.
+        If rsEntry.State = 1 Then rsEntry.Close()
         Exit Sub
 TakeAction:
+        If rsEntry.State = 1 Then rsEntry.Close()
         If UsedAnywhere = True Then
             YesNoClick = 0
 

@@ -439,7 +439,7 @@ Partial Public Class frmFeatureOption
             txtAccImageBasis.Visible = False
         End If
         If txtEnableAccImg.TextBox1.Text = "Y" And Trim(txtAccImgFloder.TextBox1.Text) = "" Then
-            txtAccImageBasis.Focus()
+            cmdBrowseAcc.Focus()
         End If
     End Sub
     ''' <summary>

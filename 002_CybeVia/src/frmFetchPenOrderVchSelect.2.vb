@@ -41,17 +41,17 @@ Partial Public Class frmFetchPenOrderVchSelect
             ' A and B gives "'-1','A','B'".
             tmpwhere = "'-1'"
             For Each chkitem In CheckedListBox1.CheckedItems
-                tmpwhere = tmpwhere & ",'" & chkitem.ToString & "'"
+                tmpwhere = tmpwhere & ",'" & Replace(chkitem.ToString, "'", "''") & "'"
             Next
         ElseIf txtPreFilterType = "Open Job Card No" Then
             tmpwhere = "'-1'"
             For Each chkitem In CheckedListBox1.CheckedItems
-                tmpwhere = tmpwhere & ",'" & chkitem.ToString & "'"
+                tmpwhere = tmpwhere & ",'" & Replace(chkitem.ToString, "'", "''") & "'"
             Next
         ElseIf txtPreFilterType = "Ref No" Then
             tmpwhere = "'-1'"
             For Each chkitem In CheckedListBox1.CheckedItems
-                tmpwhere = tmpwhere & ",'" & chkitem.ToString & "'"
+                tmpwhere = tmpwhere & ",'" & Replace(chkitem.ToString, "'", "''") & "'"
             Next
         ElseIf txtPreFilterType = "Item Name" Then
             ' Item names are turned into codes and joined unquoted, for example "-1,12,15".
@@ -105,6 +105,7 @@ Partial Public Class frmFetchPenOrderVchSelect
             CheckedListBox1.Focus()
             CmdSelectAll.Visible = True
         End If
+        Recordset.Close()
     End Sub
 
     ''' <summary>

@@ -97,10 +97,12 @@ Partial Public Class frmFetchPendingOrderVch
         Dim tbltemp As New DataTable
         Dim sortOrder As String = String.Empty
         ' Columns are named by their header text, so two headers with the same text make Add
-        ' throw. Every column is a string, so sorting is by text and "10" comes before "9".
+        ' throw. The sorted column also gets a typed key, so numbers and dates sort by value.
         For Each item As ColumnHeader In lv.Columns
             tbltemp.Columns.Add(item.Text)
         Next
+        Dim keyType As Type = SortKeyType(lv, index)
+        Dim keyCol As DataColumn = tbltemp.Columns.Add(Nothing, keyType)
 
         For Each itm As ListViewItem In lv.Items
             Dim dr As DataRow = tbltemp.NewRow
@@ -115,6 +117,7 @@ Partial Public Class frmFetchPendingOrderVch
                 End If
                 ctr = ctr + 1
             End While
+            dr(keyCol) = SortKeyValue(itm.SubItems(index).Text, keyType)
             tbltemp.Rows.Add(dr)
         Next
 
@@ -137,14 +140,14 @@ Partial Public Class frmFetchPendingOrderVch
         ' text.
         lv.Items.Clear()
 
-        tbltemp.DefaultView.Sort = lv.Columns(index).Text & " " & sortOrder
+        tbltemp.DefaultView.Sort = keyCol.ColumnName & " " & sortOrder
         tbltemp = tbltemp.DefaultView.ToTable
 
         For Each dr As DataRow In tbltemp.Rows
             Dim itm As New ListViewItem
             Dim otheritms As New List(Of String)
             Dim ctr As Integer = 0
-            While ctr < tbltemp.Columns.Count
+            While ctr < tbltemp.Columns.Count - 1
                 If ctr = 0 Then
                     itm.Text = dr(ctr).ToString
                 Else
@@ -158,4 +161,27 @@ Partial Public Class frmFetchPendingOrderVch
             lv.Items.Add(itm)
         Next
     End Sub
+
+    Private Function SortKeyType(ByVal lv As ListView, ByVal index As Integer) As Type
+        Dim allNumbers As Boolean = True
+        Dim allDates As Boolean = True
+        Dim d As Decimal
+        Dim dt As Date
+        For Each itm As ListViewItem In lv.Items
+            Dim s As String = itm.SubItems(index).Text
+            If s.Trim() = String.Empty Then Continue For
+            If Not Decimal.TryParse(s, d) Then allNumbers = False
+            If Not Date.TryParse(s, dt) Then allDates = False
+        Next
+        If allNumbers Then Return GetType(Decimal)
+        If allDates Then Return GetType(Date)
+        Return GetType(String)
+    End Function
+
+    Private Function SortKeyValue(ByVal s As String, ByVal keyType As Type) As Object
+        If keyType Is GetType(String) Then Return s
+        If s.Trim() = String.Empty Then Return DBNull.Value
+        If keyType Is GetType(Decimal) Then Return Decimal.Parse(s)
+        Return Date.Parse(s)
+    End Function
 End Class

@@ -329,16 +329,17 @@ Public Class frmConfigSerialNoStructure
             KpGridW1.Grid.CurrentCell.Value = ListMethod.TextBox1.Text
             ListMethod.Visible = False
             KpGridW1.Focus()
-            ' AUTO_NUM and the date parts get their fixed width, pad and alignment only while the
-            ' width is still empty, so picking the same component again leaves them as they are.
+            ' AUTO_NUM gets its default width only while the width is still empty, so picking it
+            ' again keeps its width. Its pad and alignment, and the date parts' width, pad and
+            ' alignment, are always set to their fixed values.
             ' Any other component always gets width 1 and Left, and its pad character is left
             ' alone. RowColKeyPress blocks typing into the fixed cells of AUTO_NUM and date rows,
             ' so these are the values those rows keep.
-            If KpGridW1.Grid.CurrentCell.Value = "AUTO_NUM" And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = 9
+            If KpGridW1.Grid.CurrentCell.Value = "AUTO_NUM" Then
+                If Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = 9
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = 0
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = "Right"
-            ElseIf (KpGridW1.Grid.CurrentCell.Value = "DAY" Or KpGridW1.Grid.CurrentCell.Value = "MONTH" Or KpGridW1.Grid.CurrentCell.Value = "YEAR") And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
+            ElseIf (KpGridW1.Grid.CurrentCell.Value = "DAY" Or KpGridW1.Grid.CurrentCell.Value = "MONTH" Or KpGridW1.Grid.CurrentCell.Value = "YEAR") Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = 2
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = 0
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = "Right"

@@ -6,7 +6,7 @@ Partial Public Class frmConfigSerialNoDetails
         ' Escape confirms only when the first serial cell has a value; an empty grid closes at
         ' once.
         If e.KeyCode = Keys.Escape And Len(KpGridW1.Grid.Rows(0).Cells(0).Value) > 0 Then
-            If KpGridW1.Visible And KpGridW1.Focus Then KpGridW1.Grid.CurrentCell.Value = ""
+            If KpGridW1.Visible And KpGridW1.Focused Then KpGridW1.Grid.CurrentCell.Value = ""
             YesNoClick = 0
             frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
             frmMsgYesNo.tmpfocusNo = True

@@ -186,7 +186,7 @@ Partial Public Class frmConfigVoucher
         ' special-discount list are hidden. The row still takes its 26 pixels so the rows below
         ' keep their place.
         If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then lblItmDiscount.Enabled = True : lblItmDiscount.Visible = True : txtItmDiscount.Visible = True
-        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = False Then lblItmDiscount.Enabled = False : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
+        If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = False Then lblItmDiscount.Enabled = False : lblItmDiscount.Visible = True : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
         lblItmDiscount.Location = New Point(lfd, tpd)
         txtItmDiscount.Location = New Point(lblItmDiscount.Left + lblItmDiscount.Width + 11, tpd)
         ' txtSpcItmDis is placed right of the discount input and shares its row.

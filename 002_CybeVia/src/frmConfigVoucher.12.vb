@@ -215,6 +215,7 @@ Partial Public Class frmConfigVoucher
             txtItmDiscount.Visible = True
         Else
             lblItmDiscount.Enabled = False
+            lblItmDiscount.Visible = True
             txtItmDiscount.Visible = False
             txtSpcItmDis.Visible = False
         End If
@@ -227,7 +228,7 @@ Partial Public Class frmConfigVoucher
 
         RightPosY = RightPosY + 26
 
-        ' Same pattern as the discount row, except that the label stays visible and greyed out
+        ' Same pattern as the discount row: the label stays visible and greyed out
         ' when markups are off.
         If ConfInventoryVij.EnableItemWiseMarkup = True Then
             lblItmMark.Enabled = True

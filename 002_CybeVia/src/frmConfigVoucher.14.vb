@@ -259,6 +259,7 @@ Partial Public Class frmConfigVoucher
             txtItmDiscount.Visible = True
         Else
             lblItmDiscount.Enabled = False
+            lblItmDiscount.Visible = True
             txtItmDiscount.Visible = False
             txtSpcItmDis.Visible = False
         End If

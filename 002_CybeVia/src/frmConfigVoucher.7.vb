@@ -191,6 +191,7 @@ Partial Public Class frmConfigVoucher
 
         Else
             lblItmDiscount.Enabled = False
+            lblItmDiscount.Visible = True
             txtItmDiscount.Visible = False
             txtSpcItmDis.Visible = False
         End If

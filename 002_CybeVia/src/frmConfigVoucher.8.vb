@@ -173,7 +173,7 @@ Partial Public Class frmConfigVoucher
         If GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount = True Then
             lblItmDiscount.Enabled = True : lblItmDiscount.Visible = True : txtItmDiscount.Visible = True
         Else
-            lblItmDiscount.Enabled = False : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
+            lblItmDiscount.Enabled = False : lblItmDiscount.Visible = True : txtItmDiscount.Visible = False : txtSpcItmDis.Visible = False
         End If
         lblItmDiscount.Location = New System.Drawing.Point(startX1, dYear)
         txtItmDiscount.Location = New System.Drawing.Point(lblItmDiscount.Left + lblItmDiscount.Width + 11, dYear)

@@ -32,7 +32,7 @@ Partial Public Class frmConfigVoucher
         txtSpcItmMarkup.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(Ser.ItmMarkMaster)
         ' Each switch that is on offers its setup's button or list, as when it is set on (the layout has shown the rows, though
         ' they are not yet on screen).
-        cmdConfigRndOff.Visible = Ser.AutoRoundOff : cmdZeroValidation.Visible = Ser.ConfigZeroValidation : cmdEnableImage.Visible = Ser.EnableImage
+        cmdConfigRndOff.Visible = Ser.AutoRoundOff : cmdZeroValidation.Visible = Ser.ConfigZeroValidation : cmdEnableImage.Visible = Ser.EnableImage And GlobalConstant.ConfGeneralVij.EnableVchImages
         cmdPrintInvASave.Visible = Ser.PrintSalesInv : cmdPrintAccounts.Visible = Ser.PrintAccount : cmdPrintInventory.Visible = Ser.PrintInvent
         cmdSendRALBETO.Visible = Ser.SendRALBETO : cmdSendEMail.Visible = Ser.SendEMail
         txtSpcItmDis.Visible = Ser.ItmDiscount And GlobalConstant.ConfInventoryVij.EnableItemWiseDiscount

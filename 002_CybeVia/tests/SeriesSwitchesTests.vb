@@ -73,4 +73,57 @@ Public Class SeriesSwitchesTests
             Assert.Equal("Driver", CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigAddFld.AFields(1).Caption)
         End Using
     End Sub
+    ' The description setup: Enter on a line's caption moves to its Y/N cell.
+    <Fact>
+    Public Sub DescriptionSetup_EnterOnACaption_MovesToItsYNCell()
+        Using F As New CybeVia.frmConfigVchDesc2
+            F.txtNoAddFld.TextBox1.Text = "2"
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(0)
+            GetType(CybeVia.frmConfigVchDesc2).GetMethod("KpGridV1_RowColEnter2", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing})
+            Assert.Equal(1, F.KpGridV1.Grid.CurrentCell.ColumnIndex)
+        End Using
+    End Sub
+
+    ' The description setup's Ok with two formulas: a formula on a line not flagged Y, or on a line past the grid while no
+    ' line is flagged, is refused with a message; a right one is kept with both targets, after a move in the grid too.
+    <Fact>
+    Public Sub DescriptionSetup_Ok_RefusesLinesNotFlagged_AndKeepsBothTargets()
+        With CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigDesFld
+            .NoofAddFld = "2" : .SpcFormula = True : .NoofFormula = 2 : .ShowInItmMaster = False : .BlankDefValue = 0
+            .AFields = {New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Length", .PickItemInfo = True, .CharSize = 50},
+                        New ConfigurationInfo.udtMConfigAddFldRowSet With {.Caption = "Shade", .PickItemInfo = False, .CharSize = 50}, Nothing}
+            .FormulaString = "L1" : .FormulaStringThrough = "Main Qty" : .FormulaString2 = "L1*2" : .FormulaStringThrough2 = "Amount"
+            .FormulaString3 = "" : .FormulaStringThrough3 = "No Where"
+        End With
+        Dim Told As Integer
+        Using F As New CybeVia.frmConfigVchDesc2
+            F.Show()
+            Dim Ok As Action = Sub()
+                                   Using T As New Timer With {.Interval = 200}
+                                       AddHandler T.Tick, Sub()
+                                                              For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                                  If Open.Modal Then Told += 1 : Open.Close()
+                                                              Next
+                                                          End Sub
+                                       T.Start()
+                                       GetType(CybeVia.frmConfigVchDesc2).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                                   End Using
+                               End Sub
+            F.txtFormula1.TextBox1.Text = "L2"
+            Ok()
+            Assert.Equal(1, Told)
+            F.KpGridV1.Grid.Rows(0).Cells(1).Value = "N" : F.txtFormula1.TextBox1.Text = "L3"
+            Ok()
+            Assert.Equal(2, Told)
+            F.KpGridV1.Grid.Rows(0).Cells(1).Value = "Y" : F.txtFormula1.TextBox1.Text = "L1"
+            F.KpGridV1.Grid.CurrentCell = F.KpGridV1.Grid.Rows(0).Cells(1)
+            GetType(CybeVia.frmConfigVchDesc2).GetMethod("KpGridV1_RowColEnter2", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing})
+            Ok()
+            Assert.Equal(2, Told)
+            Assert.True(F.IsDisposed)
+        End Using
+        With CybeVia.NewGlobalConstant.ConfVoucherSeries.udtMasterConfigDesFld
+            Assert.Equal({"L1", "Main Qty", "L1*2", "Amount"}, {.FormulaString, .FormulaStringThrough, .FormulaString2, .FormulaStringThrough2})
+        End With
+    End Sub
 End Class

@@ -228,6 +228,10 @@ Public Class frmF3DefaultMaster
             Me.txtName.Focus()
             Exit Sub
         End If
+        If GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text, CreateF3MasterCode, 0) > 0 And ModMasterCode <> GlobalConstant.C_MS.MasterName2Code(txtName.TextBox1.Text, CreateF3MasterCode, 0) Then
+            Call txtName_Validated(sender, e)
+            Exit Sub
+        End If
 
         ' Only edits (ModMasterCode > 0) are checked here; a refused edit shows a warning and
         ' saves nothing.

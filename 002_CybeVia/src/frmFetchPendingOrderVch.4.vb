@@ -29,7 +29,7 @@ Partial Public Class frmFetchPendingOrderVch
             ' The value must be in the form dd-MM-yyyy, or ParseExact throws FormatException
             ' before any query runs. The # delimiters mark the result as a date literal in the
             ' query.
-            fltrstr = " dated = #" & CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing)) & "# "
+            fltrstr = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Having" Then
             fltrstr = " refno = '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Having" Then
@@ -64,7 +64,7 @@ Partial Public Class frmFetchPendingOrderVch
             ' Tracking ID column.
             fltrstr = " NepaliDate  = '" & fltrvalue & "'"
         ElseIf fltrcol = "Date" And fltrcondtn = "Not Having" Then
-            fltrstr = " dated <> #" & CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing)) & "# "
+            fltrstr = " dated <> #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Not Having" Then
             fltrstr = " refno <> '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Not Having" Then
@@ -92,7 +92,7 @@ Partial Public Class frmFetchPendingOrderVch
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Not Having" Then
             fltrstr = " NepaliDate  <> '" & fltrvalue & "'"
         ElseIf fltrcol = "Date" And fltrcondtn = "Starting" Then
-            fltrstr = " dated = #" & CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing)) & "# "
+            fltrstr = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Starting" Then
             fltrstr = " refno like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Starting" Then
@@ -120,7 +120,7 @@ Partial Public Class frmFetchPendingOrderVch
         ElseIf fltrcol = "Tracking ID" And fltrcondtn = "Starting" Then
             fltrstr = " NepaliDate like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Date" And fltrcondtn = "Containing" Then
-            fltrstr = " dated = #" & CStr(Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing)) & "# "
+            fltrstr = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Containing" Then
             fltrstr = " refno like '%" & fltrvalue & "%'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Containing" Then
@@ -199,6 +199,7 @@ Partial Public Class frmFetchPendingOrderVch
         'showing data in the listview
         rsMast = New ADODB.Recordset
         ' The whole filter text is used as the WHERE clause against tempPendingRefDet.
+        Try
         rsMast = C_EQ.RunTmpSqlQueryReturn("select * from tempPendingRefDet where " & fltrstr & "", 1)
 
         ' An empty result leaves the headers in place with no rows.
@@ -405,6 +406,9 @@ Partial Public Class frmFetchPendingOrderVch
 
             rsMast.MoveNext()
         Loop
+        Finally
+            If rsMast IsNot Nothing AndAlso (CInt(rsMast.State) And CInt(ObjectStateEnum.adStateOpen)) <> 0 Then rsMast.Close()
+        End Try
 
     End Sub
 

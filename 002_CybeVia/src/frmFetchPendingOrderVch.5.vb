@@ -22,9 +22,9 @@ Partial Class frmFetchPendingOrderVch
         ' including case.
         If fltrcol = "Date" And fltrcondtn = "Having" Then
             ' The value must be exactly dd-MM-yyyy, or ParseExact throws FormatException before
-            ' any query runs. The parsed Date is then turned back into text with the current
-            ' culture's date format inside the # delimiters.
-            fltr1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            ' any query runs. The parsed Date is then turned back into text as MM/dd/yyyy, the
+            ' order the engine reads, inside the # delimiters.
+            fltr1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Having" Then
             fltr1 = " refno = '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Having" Then
@@ -57,7 +57,7 @@ Partial Class frmFetchPendingOrderVch
             fltr1 = " NepaliDate = '" & fltrvalue & "'"
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Not Having" Then
-            fltr1 = " dated <> #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            fltr1 = " dated <> #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Not Having" Then
             fltr1 = " refno <> '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Not Having" Then
@@ -88,7 +88,7 @@ Partial Class frmFetchPendingOrderVch
         ElseIf fltrcol = "Date" And fltrcondtn = "Starting" Then
             ' Dates have no prefix match, so "Starting" on Date falls back to an exact date match.
             ' The same applies to "Containing" on Date.
-            fltr1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            fltr1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Starting" Then
             fltr1 = " refno like '" & fltrvalue & "%'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Starting" Then
@@ -119,7 +119,7 @@ Partial Class frmFetchPendingOrderVch
             fltr1 = " NepaliDate like '" & fltrvalue & "%'"
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Containing" Then
-            fltr1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            fltr1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Containing" Then
             fltr1 = " refno like '%" & fltrvalue & "%'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Containing" Then
@@ -151,7 +151,7 @@ Partial Class frmFetchPendingOrderVch
         ' This chain mirrors the one for the first filter. When a column is added to one chain,
         ' add it to the other as well.
         If fltrcol2 = "Date" And fltrcondtn2 = "Having" Then
-            fltr2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            fltr2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Having" Then
             fltr2 = " refno = '" & fltrvalue2 & "'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Having" Then
@@ -181,7 +181,7 @@ Partial Class frmFetchPendingOrderVch
 
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Not Having" Then
-            fltr2 = " dated <> #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            fltr2 = " dated <> #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Not Having" Then
             fltr2 = " refno <> '" & fltrvalue2 & "'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Not Having" Then
@@ -210,7 +210,7 @@ Partial Class frmFetchPendingOrderVch
             fltr2 = " NepaliDate  <> '" & fltrvalue2 & "'"
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Starting" Then
-            fltr2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            fltr2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Starting" Then
             fltr2 = " refno like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Starting" Then
@@ -239,7 +239,7 @@ Partial Class frmFetchPendingOrderVch
             fltr2 = " NepaliDate like '" & fltrvalue2 & "%'"
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Containing" Then
-            fltr2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            fltr2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Containing" Then
             fltr2 = " refno like '%" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Containing" Then
@@ -484,6 +484,7 @@ Partial Class frmFetchPendingOrderVch
             MastList.Items.Add(lvitem)
             rs_Temp.MoveNext()
         Loop
+        rs_Temp.Close()
     End Sub
 
     ''' <summary>

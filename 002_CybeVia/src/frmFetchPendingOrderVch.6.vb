@@ -37,7 +37,7 @@ Partial Public Class frmFetchPendingOrderVch
         If fltrcol = "Date" And fltrcondtn = "Having" Then
             ' Date values must be typed as dd-MM-yyyy. Any other shape makes ParseExact throw a
             ' FormatException. The # delimiters mark the result as a date literal in the SQL text.
-            str1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            str1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Having" Then
             str1 = " refno = '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Having" Then
@@ -74,7 +74,7 @@ Partial Public Class frmFetchPendingOrderVch
 
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Not Having" Then
-            str1 = " dated <> #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            str1 = " dated <> #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Not Having" Then
             str1 = " refno <> '" & fltrvalue & "'"
         ElseIf fltrcol = "Item Name" And fltrcondtn = "Not Having" Then
@@ -105,7 +105,7 @@ Partial Public Class frmFetchPendingOrderVch
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Starting" Then
             ' A date cannot be matched partly, so "Starting" on Date is an exact equality test.
-            str1 = " dated =#" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            str1 = " dated =#" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Starting" Then
             ' "Starting" appends a % wildcard to the value, so "JW" matches any refno that begins
             ' with JW.
@@ -138,7 +138,7 @@ Partial Public Class frmFetchPendingOrderVch
 
         ElseIf fltrcol = "Date" And fltrcondtn = "Containing" Then
             ' "Containing" on Date is also an exact equality test, the same as "Having".
-            str1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing) & "# "
+            str1 = " dated = #" & Date.ParseExact(fltrvalue, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol = "Job ID" And fltrcondtn = "Containing" Then
             ' "Containing" wraps the value in % on both sides. Any % or _ the user types also acts
             ' as a wildcard.
@@ -172,7 +172,7 @@ Partial Public Class frmFetchPendingOrderVch
         ' The second filter follows exactly the same column and condition table as the first, and
         ' it fills str2.
         If fltrcol2 = "Date" And fltrcondtn2 = "Having" Then
-            str2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            str2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Having" Then
             str2 = " refno = '" & fltrvalue2 & "'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Having" Then
@@ -201,7 +201,7 @@ Partial Public Class frmFetchPendingOrderVch
             str2 = " NepaliDate  = '" & fltrvalue2 & "'"
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Not Having" Then
-            str2 = " dated <> #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            str2 = " dated <> #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Not Having" Then
             str2 = " refno <> '" & fltrvalue2 & "'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Not Having" Then
@@ -231,7 +231,7 @@ Partial Public Class frmFetchPendingOrderVch
 
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Starting" Then
-            str2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            str2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Starting" Then
             str2 = " refno like '" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Starting" Then
@@ -260,7 +260,7 @@ Partial Public Class frmFetchPendingOrderVch
             str2 = " NepaliDate like '" & fltrvalue2 & "%'"
 
         ElseIf fltrcol2 = "Date" And fltrcondtn2 = "Containing" Then
-            str2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing) & "# "
+            str2 = " dated = #" & Date.ParseExact(fltrvalue2, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol2 = "Job ID" And fltrcondtn2 = "Containing" Then
             str2 = " refno like '%" & fltrvalue2 & "%'"
         ElseIf fltrcol2 = "Item Name" And fltrcondtn2 = "Containing" Then
@@ -291,7 +291,7 @@ Partial Public Class frmFetchPendingOrderVch
 
         ' The third filter follows the same table again, and it fills str3.
         If fltrcol3 = "Date" And fltrcondtn3 = "Having" Then
-            str3 = " dated = #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing) & "# "
+            str3 = " dated = #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol3 = "Job ID" And fltrcondtn3 = "Having" Then
             str3 = " refno = '" & fltrvalue3 & "'"
         ElseIf fltrcol3 = "Item Name" And fltrcondtn3 = "Having" Then
@@ -319,7 +319,7 @@ Partial Public Class frmFetchPendingOrderVch
         ElseIf fltrcol3 = "Tracking ID" And fltrcondtn3 = "Having" Then
             str3 = " NepaliDate  = '" & fltrvalue3 & "'"
         ElseIf fltrcol3 = "Date" And fltrcondtn3 = "Not Having" Then
-            str3 = " dated <> #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing) & "# "
+            str3 = " dated <> #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol3 = "Job ID" And fltrcondtn3 = "Not Having" Then
             str3 = " refno <> '" & fltrvalue3 & "'"
         ElseIf fltrcol3 = "Item Name" And fltrcondtn3 = "Not Having" Then
@@ -349,7 +349,7 @@ Partial Public Class frmFetchPendingOrderVch
 
 
         ElseIf fltrcol3 = "Date" And fltrcondtn3 = "Starting" Then
-            str3 = " dated = #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing) & "# "
+            str3 = " dated = #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol3 = "Job ID" And fltrcondtn3 = "Starting" Then
             str3 = " refno like '" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Item Name" And fltrcondtn3 = "Starting" Then
@@ -378,7 +378,7 @@ Partial Public Class frmFetchPendingOrderVch
             str3 = " NepaliDate like '" & fltrvalue3 & "%'"
 
         ElseIf fltrcol3 = "Date" And fltrcondtn3 = "Containing" Then
-            str3 = " dated = #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing) & "# "
+            str3 = " dated = #" & Date.ParseExact(fltrvalue3, "dd-MM-yyyy", Nothing).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# "
         ElseIf fltrcol3 = "Job ID" And fltrcondtn3 = "Containing" Then
             str3 = " refno like '%" & fltrvalue3 & "%'"
         ElseIf fltrcol3 = "Item Name" And fltrcondtn3 = "Containing" Then
@@ -691,6 +691,7 @@ Partial Public Class frmFetchPendingOrderVch
             MastList.Items.Add(lstRow)
             RS.MoveNext()
         Loop
+        RS.Close()
     End Sub
 
     ''' <summary>

@@ -568,6 +568,7 @@ Partial Public Class FrmPendingOrderWO
             rs.MoveNext()
 
         End While
+        rs.Close()
     End Sub
 
     ''' <summary>

@@ -316,6 +316,7 @@ Partial Public Class FrmPendingOrderWO
             MastList.Items.Add(ilist)
             rs.MoveNext()
         Loop
+        rs.Close()
 
     End Sub
 

@@ -225,4 +225,33 @@ Public Class MasterFormTests
             ConfUserControl.MasterDetails = Was
         End Try
     End Sub
+
+    ' Transport Master - Add, kept open for the next entry: a master saved without typing a GSTIN keeps none, and
+    ' F2 on a name already saved, pressed while the name box has focus, says so and stores no second master.
+    <Fact>
+    Public Sub TransportAdd_NextMasterWithoutGstin_F2OnSavedName_NotStoredTwice()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.Transport_Add = True : ConfUserControl.MasterDetails.Transport_Modify = True
+        Dim Code As Func(Of String, Long) = Function(N) GALRAZO.GlobalConstant.C_MS.MasterName2Code(N, 70, 0)
+        Dim Msgs As New List(Of String)
+        Using F As New frmF3Transport With {.CreateF3MasterCode = 70}, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each M As frmMsgOk In Application.OpenForms.OfType(Of frmMsgOk)().ToList()
+                                       Msgs.Add(M.lblMsg.Text) : M.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            FormKeys.Show(F)
+            refreshTest = True : bValidateTextBox = True
+            For Each Entry As String() In {New String() {"MFT Roadways", "24AAACU1234A1Z5"}, New String() {"MFT Carriers", Nothing}, New String() {"MFT Roadways", Nothing}}
+                F.txtName.TextBox1.Text = Entry(0)
+                If Entry(1) IsNot Nothing Then F.txtGST.TextBox1.Text = Entry(1)
+                F.GetType().GetMethod("frmF3DefaultMaster_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.F2)})
+            Next
+            Assert.Equal("", GALRAZO.MasterConfig.LoadTransportMaster(Code("MFT Carriers")).GSTTIN & "")
+            Assert.Equal(1, CInt(GALRAZO.Tests.TestCompany.Rows("Select count(*) as n from Master1 where MasterType = 70 and Name = 'MFT Roadways'").Fields("n").Value))
+            Assert.Equal({"Master Name Already Exists."}, Msgs)
+            bValidateTextBox = False : F.Close() : bValidateTextBox = True
+        End Using
+    End Sub
 End Class

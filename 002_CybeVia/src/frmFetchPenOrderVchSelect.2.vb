@@ -144,6 +144,7 @@ Partial Public Class frmFetchPenOrderVchSelect
             If Len(Rs.Fields(Col).Value & "") > 0 Then CheckedListBox1.Items.Add(Rs.Fields(Col).Value & "")
             Rs.MoveNext()
         Loop
+        Rs.Close()
         CheckedListBox1.Enabled = CheckedListBox1.Items.Count > 0
         CmdSelectAll.Visible = CheckedListBox1.Items.Count > 0
         CmdSelectAll.Text = "Select All"

@@ -31,8 +31,8 @@ Partial Public Class frmContact
         End If
         ' A name already used by another master of this type is rejected. A match whose code
         ' equals ModMasterCode is the record being edited, so keeping its own name passes.
-        If C_MS.MasterName2Code(txtName.TextBox1.Text, 109) > 0 And
-           ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, 109) Then
+        If C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 109) > 0 And
+           ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 109) Then
             ' Deactivated and active duplicates are both rejected; only the message differs.
             If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 109)) = True Then
                 str = "Master Name Already Exists as Deactivated Master."

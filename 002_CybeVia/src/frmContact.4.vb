@@ -46,7 +46,7 @@ Partial Public Class frmContact
         ' MasterName2Code returns a code above zero when the name already exists as master type
         ' 109. The match is allowed only when it is the record being edited, so a new record
         ' (ModMasterCode 0) is blocked by any existing match.
-        If C_MS.MasterName2Code(txtName.TextBox1.Text, 109, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, 109, 0) Then
+        If C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 109, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 109, 0) Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"

@@ -524,7 +524,7 @@ Public Class frmContactGrp
 
         ' An existing name is accepted only when it resolves to the group being edited. This lets
         ' a group be saved under its own name.
-        If C_MS.MasterName2Code(txtName.TextBox1.Text, 110, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, 110, 0) Then
+        If C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 110, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 110, 0) Then
 
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -689,7 +689,7 @@ Public Class frmContactGrp
 
         End If
 
-        If C_MS.MasterName2Code(txtName.TextBox1.Text, 110, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, 110, 0) Then
+        If C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 110, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 110, 0) Then
             Dim str As String
             If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 110, 0)) Then
                 str = "Master Name Already Exists as Deactivated Master."
@@ -726,7 +726,7 @@ Public Class frmContactGrp
 
         ' An empty alias is allowed. A non-empty alias must not resolve to any contact group other
         ' than the one being edited.
-        If txtAlias.TextBox1.Text <> "" And C_MS.MasterName2Code(txtAlias.TextBox1.Text, 110, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtAlias.TextBox1.Text, 110, 0) Then
+        If txtAlias.TextBox1.Text <> "" And C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 110, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 110, 0) Then
             Dim str As String
             If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtAlias.TextBox1.Text.Replace("'", "''"), 110, 0)) Then
                 str = "Master Alias Already Exists as Deactivated Master."

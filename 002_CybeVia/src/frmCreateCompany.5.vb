@@ -229,60 +229,61 @@ err_Renamed:
                 End If
 
                 If Len(Trim(_Add1 & json.StringOf("pradr.addr.flno"))) < 40 Then
-                    ' The separator is added only when the line already has text. The second test
-                    ' runs after the first, but it cannot fire once the first has appended.
-                    If Len(_Add1) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.flno")
+                    ' The separator is added only when the line already has text and the piece is not
+                    ' empty. The second test runs after the first, but it cannot fire once the first has
+                    ' appended.
+                    If Len(_Add1) > 0 AndAlso Len(json.StringOf("pradr.addr.flno")) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.flno")
                     If Len(_Add1) = 0 Then _Add1 = _Add1 & json.StringOf("pradr.addr.flno")
                 ElseIf Len(Trim(_Add2 & json.StringOf("pradr.addr.flno"))) < 40 Then
-                    If Len(_Add2) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.flno")
+                    If Len(_Add2) > 0 AndAlso Len(json.StringOf("pradr.addr.flno")) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.flno")
                     If Len(_Add2) = 0 Then _Add2 = _Add2 & json.StringOf("pradr.addr.flno")
                 ElseIf Len(Trim(_Add3 & json.StringOf("pradr.addr.flno"))) < 40 Then
-                    If Len(_Add3) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.flno")
+                    If Len(_Add3) > 0 AndAlso Len(json.StringOf("pradr.addr.flno")) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.flno")
                     If Len(_Add3) = 0 Then _Add3 = _Add3 & json.StringOf("pradr.addr.flno")
                 ElseIf Len(Trim(_Add4 & json.StringOf("pradr.addr.flno"))) < 40 Then
-                    If Len(_Add4) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.flno")
+                    If Len(_Add4) > 0 AndAlso Len(json.StringOf("pradr.addr.flno")) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.flno")
                     If Len(_Add4) = 0 Then _Add4 = _Add4 & json.StringOf("pradr.addr.flno")
                 End If
 
                 If Len(Trim(_Add1 & json.StringOf("pradr.addr.bnm"))) < 40 Then
-                    If Len(_Add1) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.bnm")
+                    If Len(_Add1) > 0 AndAlso Len(json.StringOf("pradr.addr.bnm")) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.bnm")
                     If Len(_Add1) = 0 Then _Add1 = _Add1 & json.StringOf("pradr.addr.bnm")
                 ElseIf Len(Trim(_Add2 & json.StringOf("pradr.addr.bnm"))) < 40 Then
-                    If Len(_Add2) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.bnm")
+                    If Len(_Add2) > 0 AndAlso Len(json.StringOf("pradr.addr.bnm")) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.bnm")
                     If Len(_Add2) = 0 Then _Add2 = _Add2 & json.StringOf("pradr.addr.bnm")
                 ElseIf Len(Trim(_Add3 & json.StringOf("pradr.addr.bnm"))) < 40 Then
-                    If Len(_Add3) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.bnm")
+                    If Len(_Add3) > 0 AndAlso Len(json.StringOf("pradr.addr.bnm")) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.bnm")
                     If Len(_Add3) = 0 Then _Add3 = _Add3 & json.StringOf("pradr.addr.bnm")
                 ElseIf Len(Trim(_Add4 & json.StringOf("pradr.addr.bnm"))) < 40 Then
-                    If Len(_Add4) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.bnm")
+                    If Len(_Add4) > 0 AndAlso Len(json.StringOf("pradr.addr.bnm")) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.bnm")
                     If Len(_Add4) = 0 Then _Add4 = _Add4 & json.StringOf("pradr.addr.bnm")
                 End If
 
                 If Len(Trim(_Add1 & json.StringOf("pradr.addr.st"))) < 40 Then
-                    If Len(_Add1) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.st")
+                    If Len(_Add1) > 0 AndAlso Len(json.StringOf("pradr.addr.st")) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.st")
                     If Len(_Add1) = 0 Then _Add1 = _Add1 & json.StringOf("pradr.addr.st")
                 ElseIf Len(Trim(_Add2 & json.StringOf("pradr.addr.st"))) < 40 Then
-                    If Len(_Add2) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.st")
+                    If Len(_Add2) > 0 AndAlso Len(json.StringOf("pradr.addr.st")) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.st")
                     If Len(_Add2) = 0 Then _Add2 = _Add2 & json.StringOf("pradr.addr.st")
                 ElseIf Len(Trim(_Add3 & json.StringOf("pradr.addr.st"))) < 40 Then
-                    If Len(_Add3) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.st")
+                    If Len(_Add3) > 0 AndAlso Len(json.StringOf("pradr.addr.st")) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.st")
                     If Len(_Add3) = 0 Then _Add3 = _Add3 & json.StringOf("pradr.addr.st")
                 ElseIf Len(Trim(_Add4 & json.StringOf("pradr.addr.st"))) < 40 Then
-                    If Len(_Add4) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.st")
+                    If Len(_Add4) > 0 AndAlso Len(json.StringOf("pradr.addr.st")) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.st")
                     If Len(_Add4) = 0 Then _Add4 = _Add4 & json.StringOf("pradr.addr.st")
                 End If
 
                 If Len(Trim(_Add1 & json.StringOf("pradr.addr.loc"))) < 40 Then
-                    If Len(_Add1) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.loc")
+                    If Len(_Add1) > 0 AndAlso Len(json.StringOf("pradr.addr.loc")) > 0 Then _Add1 = _Add1 & ", " & json.StringOf("pradr.addr.loc")
                     If Len(_Add1) = 0 Then _Add1 = _Add1 & json.StringOf("pradr.addr.loc")
                 ElseIf Len(Trim(_Add2 & json.StringOf("pradr.addr.loc"))) < 40 Then
-                    If Len(_Add2) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.loc")
+                    If Len(_Add2) > 0 AndAlso Len(json.StringOf("pradr.addr.loc")) > 0 Then _Add2 = _Add2 & ", " & json.StringOf("pradr.addr.loc")
                     If Len(_Add2) = 0 Then _Add2 = _Add2 & json.StringOf("pradr.addr.loc")
                 ElseIf Len(Trim(_Add3 & json.StringOf("pradr.addr.loc"))) < 40 Then
-                    If Len(_Add3) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.loc")
+                    If Len(_Add3) > 0 AndAlso Len(json.StringOf("pradr.addr.loc")) > 0 Then _Add3 = _Add3 & ", " & json.StringOf("pradr.addr.loc")
                     If Len(_Add3) = 0 Then _Add3 = _Add3 & json.StringOf("pradr.addr.loc")
                 ElseIf Len(Trim(_Add4 & json.StringOf("pradr.addr.loc"))) < 40 Then
-                    If Len(_Add4) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.loc")
+                    If Len(_Add4) > 0 AndAlso Len(json.StringOf("pradr.addr.loc")) > 0 Then _Add4 = _Add4 & ", " & json.StringOf("pradr.addr.loc")
                     If Len(_Add4) = 0 Then _Add4 = _Add4 & json.StringOf("pradr.addr.loc")
                 End If
 

@@ -82,4 +82,23 @@ Public Class CriticalLevelBudgetTests
         End Using
         CybeVia.udtMasterItemCriticalDetails = Kept
     End Sub
+
+    ' Enter on the reorder level of the grid's last row keeps the cursor there instead of failing.
+    <Fact>
+    Public Sub LastRow_EnterOnReorderLevel_StaysOnTheRow()
+        TestCompany.Open()
+        Dim Kept As CybeVia.ItemCriticalInfo() = CybeVia.udtMasterItemCriticalDetails
+        CybeVia.udtMasterItemCriticalDetails = New CybeVia.ItemCriticalInfo(999) {}
+        Try
+            Using F As New CybeVia.frmCriticalLevel
+                F.Show()
+                Dim Last As Integer = F.KpGridW1.Grid.RowCount - 1
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(Last).Cells(3)
+                GetType(CybeVia.frmCriticalLevel).GetMethod("KpGridW1_RowColEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, New KeyEventArgs(Keys.Enter)})
+                Assert.Equal(Last, F.KpGridW1.Grid.CurrentRow.Index)
+            End Using
+        Finally
+            CybeVia.udtMasterItemCriticalDetails = Kept
+        End Try
+    End Sub
 End Class

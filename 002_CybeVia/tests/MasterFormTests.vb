@@ -254,4 +254,91 @@ Public Class MasterFormTests
             bValidateTextBox = False : F.Close() : bValidateTextBox = True
         End Using
     End Sub
+
+    ' Answers every Save? prompt with Yes and closes every message, collecting the messages.
+    Private Shared Function AnswerYes(Msgs As List(Of String)) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If TypeOf Open Is frmMsgYesNo Then Open.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                   If TypeOf Open Is frmMsgOk Then Msgs.Add(CType(Open, frmMsgOk).lblMsg.Text) : Open.Close()
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    ' A contact named with an apostrophe, its city picked from the city master, saves, and keeps that city's code.
+    <Fact>
+    Public Sub Contact_NameWithApostrophe_SavesWithItsCity()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.Contact_Add = True : ConfUserControl.MasterDetails.Contact_Modify = True
+        Dim City As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("Contact City", 114, 0)
+        If City = 0 Then City = GALRAZO.MasterStuctures.SaveAllMaster(New GALRAZO.GlobalConstant.MasterDetails With {.Name = "Contact City", .PrintName = "Contact City", .AliasName = ""}, 114)
+        Dim Msgs As New List(Of String)
+        Using F As New frmContact, T As Timer = AnswerYes(Msgs)
+            F.Show()
+            F.txtName.TextBox1.Text = "D'Souza Traders" : F.txtAddCity.TextBox1.Text = "Contact City"
+            GetType(frmContact).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Dim R As ADODB.Recordset = GALRAZO.Tests.TestCompany.Rows("Select V1 from Master1 where MasterType = 109 and Name = 'D''Souza Traders'")
+        Assert.Equal(1, R.RecordCount)
+        Assert.Equal(City, CLng(R.Fields("V1").Value))
+    End Sub
+
+    ' A contact group under another one, switched to Primary Y in Modify, saves with no parent.
+    <Fact>
+    Public Sub ContactGroupModify_SwitchedToPrimary_SavesWithoutParent()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.ContactGroup_Add = True : ConfUserControl.MasterDetails.ContactGroup_Modify = True
+        GALRAZO.GlobalConstant.ConfContactMasterOpnFldVij = GALRAZO.GlobalConstant.c_config.LoadConfigMasterContactOpnFld()   ' as opening the company loads it
+        GALRAZO.MasterConfig.SetContactGrpMaster(New GALRAZO.MasterConfig.udtMasterContactGrp With {.Name = "CGrp Parent", .AliasName = "", .PrimaryGrp = True})
+        Dim Parent As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("CGrp Parent", 110, 0)
+        GALRAZO.MasterConfig.SetContactGrpMaster(New GALRAZO.MasterConfig.udtMasterContactGrp With {.Name = "CGrp Child", .AliasName = "", .PrimaryGrp = False, .UnderGrp = Parent})
+        Dim Child As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("CGrp Child", 110, 0)
+        Dim Msgs As New List(Of String)
+        Using F As New frmContactGrp With {.ModMasterCode = Child}, T As Timer = AnswerYes(Msgs)
+            F.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+            Assert.Equal("CGrp Parent", F.txtUnderGrp.TextBox1.Text)
+            F.txtPrimary.TextBox1.Text = "Y"
+            GetType(frmContactGrp).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.Equal(0L, CLng(GALRAZO.Tests.TestCompany.Rows("Select ParentGrp from Master1 where Code = " & Child).Fields("ParentGrp").Value))
+    End Sub
+
+    ' A new currency saved under the name of an existing one is refused; the name stays with one master.
+    <Fact>
+    Public Sub Currency_SavedUnderAnExistingName_IsRefused()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.Currency_Add = True : ConfUserControl.MasterDetails.Currency_Modify = True
+        If GALRAZO.GlobalConstant.C_MS.MasterName2Code("Peso", 7, 0) = 0 Then GALRAZO.MasterConfig.SetCurrencyMaster(New GALRAZO.MasterConfig.udtMasterCurrency With {.Name = "Peso", .CurrencyString = "Peso", .CurrencySubString = "Centavo"})
+        Dim Msgs As New List(Of String)
+        Using F As New frmCurrency, T As Timer = AnswerYes(Msgs)
+            F.Show()
+            F.txtName.TextBox1.Text = "Peso"
+            GetType(frmCurrency).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.Equal(1, GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 7 and Name = 'Peso'").RecordCount)
+        Assert.Contains("Master Name Already Exists.", Msgs)
+    End Sub
+
+    ' Currency Conversion opened to modify 5 April 2025 (day-first dates) shows the rates saved for that day.
+    <Fact>
+    Public Sub CurrencyConversionModify_DayFirstDate_ShowsThatDaysRates()
+        GALRAZO.Tests.TestCompany.Open()
+        If GALRAZO.GlobalConstant.C_MS.MasterName2Code("Dinar", 7, 0) = 0 Then GALRAZO.MasterConfig.SetCurrencyMaster(New GALRAZO.MasterConfig.udtMasterCurrency With {.Name = "Dinar", .CurrencyString = "Dinar", .CurrencySubString = "Fils"})
+        Dim Dinar As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("Dinar", 7, 0)
+        GALRAZO.Tests.TestCompany.Exec("Delete from CurrencyConver where MasterCode = " & Dinar)
+        GALRAZO.Tests.TestCompany.Exec("Insert into CurrencyConver (mastercode, srno, buyrate, [date], sellrate, stdrate) Values (" & Dinar & ", 1, 220, #2025-04-05#, 230, 225)")
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Try
+            Using F As New frmCurrencyConversion With {.tmpModifyCurrency = True, .tmpModifyDate = New Date(2025, 4, 5)}
+                F.Show()
+                Assert.Equal("Dinar", F.KpGridW1.Grid.Rows(0).Cells(0).Value)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
 End Class

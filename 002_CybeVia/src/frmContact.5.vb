@@ -332,6 +332,7 @@ Partial Public Class frmContact
             NoOfRows = 1
             rsChekList = C_EQ.RunSqlQueryReturn(strQuery, NoOfRows)
             If rsChekList.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & rsChekList.Fields("username").Value & "  " & rsChekList.Fields("entrydate").Value
+            rsChekList.Close()
 
             ' "(" on its own is 1 character, so the separator is added only after an Added By
             ' entry was appended.
@@ -342,6 +343,7 @@ Partial Public Class frmContact
             NoOfRows = 1
             rsChekList = C_EQ.RunSqlQueryReturn(strQuery, NoOfRows)
             If rsChekList.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & rsChekList.Fields("username").Value & "  " & rsChekList.Fields("entrydate").Value
+            rsChekList.Close()
 
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else

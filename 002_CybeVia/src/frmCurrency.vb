@@ -362,6 +362,7 @@ Public Class frmCurrency
             Rset = C_EQ.RunSqLQueryreturn("select username,entrydate from checklist where type=1 and method=1 and vchcode=" & ModMasterCode & "", 1)
             If Rset.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & _
                                                                     "Added By - " & Rset.Fields("username").Value & "  " & Rset.Fields("entrydate").Value
+            Rset.Close()
 
             ' "(" alone has length 1, so a length above 5 means the Added By part was appended and
             ' needs a separator.
@@ -371,6 +372,7 @@ Public Class frmCurrency
             Rset = C_EQ.RunSqLQueryreturn("select top 1 username,entrydate from checklist where type=1 and method=2 and vchcode=" & ModMasterCode & " order by entrydate1 desc", 1)
             If Rset.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & _
                                                                    " Modify By - " & Rset.Fields("username").Value & "  " & Rset.Fields("entrydate").Value
+            Rset.Close()
 
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
@@ -517,6 +519,7 @@ Public Class frmCurrency
             Rset.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             Rset = C_EQ.RunSqLQueryreturn("SELECT top 1 Name FROM Master1  where mastertype =" & 7 & " order by code desc ", 1)
             If Rset.RecordCount > 0 Then txtName.TextBox1.Text = Rset.Fields("Name").Value
+            Rset.Close()
         End If
     End Sub
 

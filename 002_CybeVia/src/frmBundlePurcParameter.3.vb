@@ -24,8 +24,8 @@ Partial Public Class frmBundlePurcParameter
     Private Sub frmItemPurchaseParameter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim tmpItemGrpData As MasterStuctures.udtMasterItemGrp
         ConfigMisc3 = MasterStuctures.LoadConfigMiscInfo3(7)
-        txtDate.TextDateBefore = New Date(Now.ToString("2021"), "04", "01")
-        txtDate.TextDateEnd = New Date(Now.ToString("2021"), "04", "01")
+        txtDate.TextDateBefore = New Date(Now.ToString("yyyy"), "04", "01")
+        txtDate.TextDateEnd = New Date(Now.ToString("yyyy"), "04", "01")
 
 
         'For Amount Displaying in Tag Column Label

@@ -12,8 +12,8 @@ Partial Public Class frmItemParameter
         txtDate.TextDateBefore = NewGlobalConstant.CompanyInfoIxdatix.BooksFrom
         txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
 
-        txtDate.TextDateBefore = New Date(Now.ToString("2021"), "04", "01")
-        txtDate.TextDateEnd = New Date(Now.ToString("2021"), "04", "01")
+        txtDate.TextDateBefore = New Date(Now.ToString("yyyy"), "04", "01")
+        txtDate.TextDateEnd = New Date(Now.ToString("yyyy"), "04", "01")
 
 
         AutoNumber = GetBCNAutoNo(0, "")

@@ -358,10 +358,10 @@ Partial Public Class frmConfigBundleSale
         Next
         ' And binds tighter than Or here, so this reads (not already on the next visible column
         ' and not on column 75) or next visible column beyond 75. When that holds, focus moves
-        ' right along the row; otherwise it moves to the first cell of the next row.
+        ' right along the row; otherwise it moves to the first cell of the next row, if any.
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> MsColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or MsColIndex > 75 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(MsColIndex)
-        Else
+        ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
         End If
     End Sub

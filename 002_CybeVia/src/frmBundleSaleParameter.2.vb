@@ -64,6 +64,7 @@ Partial Public Class frmBundleSaleParameter
          End If
       Next RowNo
 
+      Dim tmpCumQty As Double = 0
       For RowNo = 0 To KpGridW1.Grid.Rows.Count - 1
          ' This loop stops at the first row with an empty first parameter, not at the all-empty
          ' rule used above.
@@ -71,8 +72,11 @@ Partial Public Class frmBundleSaleParameter
             Exit For
          End If
          ' Each row gets its share of the item amount in proportion to its quantity, e.g. 300 / 4
-         ' * 1 = 75.00. Rows before a failing supplier check keep their new amounts.
-         If MainQty <> 0 Then KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpItemAmount / MainQty * KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_MainQty).Value, 2)
+         ' * 1 = 75.00, rounded on the running quantity so the shares add up to the item amount.
+         ' Rows before a failing supplier check keep their new amounts.
+         Dim tmpPrevQty As Double = tmpCumQty
+         tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_MainQty).Value)
+         If MainQty <> 0 Then KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Math.Round(tmpItemAmount * tmpCumQty / MainQty, 2) - Math.Round(tmpItemAmount * tmpPrevQty / MainQty, 2), 2)
          If Len(KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_SupplierName).Visible = True Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo : System.Windows.Forms.Application.DoEvents()

@@ -64,4 +64,38 @@ Public Class BundleConfigTests
             Assert.Equal(Grid.RowCount - 1, Grid.CurrentCell.RowIndex)
         End Using
     End Sub
+
+    ' An item priced on its sub unit (5 per sub unit, 8 to sell), 4 sub units to the alternate unit (the default order
+    ' Sub/Alt) and 10 alternate units to the main unit, chosen in a row: the main list price comes from the purchase
+    ' price, 5 x 4 x 10 = 200, not from the sale price (320).
+    Private Shared Function SubPricedItemListPrice(F As Form, ListMaster As CybeVia.KPListBox, Grid As DataGridView) As Double
+        TestCompany.Exec("Delete From Master1 Where Code In (91101, 91102)")
+        TestCompany.Exec("Insert Into Master1 ([Code],[MasterType],[Name],[PrintName]) Values (91101, 8, 'BC Box', 'BC Box')")
+        TestCompany.Exec("Insert Into Master1 ([Code],[MasterType],[Name],[PrintName]) Values (91102, 8, 'BC Gm', 'BC Gm')")
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "BC Sub Priced", .MCName = 201, .MainUnit = 1149, .AltUnit = 91101, .AltConFact = 10, .SubUnit = 91102, .SubConFact = 4, .PurPriceAppON = 2, .SubPurPrice = 5, .SubSalePrice = 8}, Nothing, Nothing)
+        Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+        Grid.CurrentCell = Grid.Rows(0).Cells(Tag("GrdTag_Name"))
+        Dim List = ListMaster.ListBox1
+        List.Items.Clear() : List.Items.Add("BC Sub Priced") : List.SelectedIndex = 0
+        F.GetType().GetMethod("ListMaster_Text_KeyDown", Flags).Invoke(F, {ListMaster, New KeyEventArgs(Keys.Enter)})
+        Return Val(Grid.Rows(0).Cells(Tag("GrdTag_ListPriceMU")).Value)
+    End Function
+
+    <Fact>
+    Public Sub PurchaseBundle_SubPricedItem_TakesItsListPriceFromThePurchasePrice()
+        TestCompany.Open()
+        Using F As New CybeVia.frmConfigBundle With {.VchType = GlobalConstant.PURCHASE}
+            F.Show()
+            Assert.Equal(200.0, SubPricedItemListPrice(F, F.ListMaster, F.KpGridW1.Grid))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaleBundle_SubPricedItem_TakesItsListPriceFromThePurchasePrice()
+        TestCompany.Open()
+        Using F As New CybeVia.frmConfigBundleSale With {.VchType = CybeVia.List_TransactionTypes.SalesOrder}
+            F.Show()
+            Assert.Equal(200.0, SubPricedItemListPrice(F, F.ListMaster, F.KpGridW1.Grid))
+        End Using
+    End Sub
 End Class

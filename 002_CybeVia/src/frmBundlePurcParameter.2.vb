@@ -102,7 +102,7 @@ Partial Public Class frmBundlePurcParameter
             ' row keep their new amount.
             Dim tmpPrevQty As Double = tmpCumQty
             tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_MainQty).Value)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Round(tmpItemAmount * tmpCumQty / Me.MainQty, 2) - Round(tmpItemAmount * tmpPrevQty / Me.MainQty, 2), 2)
+            If Me.MainQty <> 0 Then KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Round(tmpItemAmount * tmpCumQty / Me.MainQty, 2) - Round(tmpItemAmount * tmpPrevQty / Me.MainQty, 2), 2)
             If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_SupplierName).Value) = 0 And _
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_SupplierName).Visible = True _
             Then

@@ -172,6 +172,7 @@ Partial Public Class FrmOpnJobCardOpenParam
             Next
         End If
 
+        Dim tmpCumQty As Double = 0
         For J As Int32 = 0 To KpGridW1.Grid.Rows.Count - 1
             If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing And _
                 KpGridW1.Grid.Rows(J).Cells(GrdTag_Param2).Value = Nothing And _
@@ -179,11 +180,14 @@ Partial Public Class FrmOpnJobCardOpenParam
                 KpGridW1.Grid.Rows(J).Cells(GrdTag_Param4).Value = Nothing And _
                 KpGridW1.Grid.Rows(J).Cells(GrdTag_Param5).Value = Nothing Then Exit For
             ' Each row's share of the item amount is its quantity over the opening quantity,
-            ' rounded to 2 places: amount 1000, MainQty 4 and a row quantity of 1.5 give 1000 / 4
-            ' * 1.5 = 375. When MainQty is zero the row amount is left as it is.
+            ' rounded on the running quantity so the shares add up to the item amount: amount 1000,
+            ' MainQty 4 and a first row quantity of 1.5 give 1000 / 4 * 1.5 = 375. When MainQty is
+            ' zero the row amount is left as it is.
             ' Amounts are written before the supplier check below, so they stay changed
             ' even when that check stops the save.
-            If MainQty <> 0 Then KpGridW1.Grid.Rows(J).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value, 2)
+            Dim tmpPrevQty As Double = tmpCumQty
+            tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value)
+            If MainQty <> 0 Then KpGridW1.Grid.Rows(J).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Math.Round(tmpItemAmount * tmpCumQty / MainQty, 2) - Math.Round(tmpItemAmount * tmpPrevQty / MainQty, 2), 2)
             If Len(KpGridW1.Grid.Rows(J).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(J).Cells(GrdTag_SupplierName).Visible = True Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo

@@ -245,15 +245,18 @@ Partial Public Class frmItemPurchaseParameter
 
 
         'Calculate the Amount from the Main Item Qty
+        Dim tmpCumQty As Double = 0
         For rowLoop = 0 To KpGridW1.Grid.Rows.Count - 1
             'Exit for the first Empty Row
             If KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_Param1).Value = Nothing Then Exit For
             ' Spreads the item amount over the rows in proportion to each row's MainQty. For
             ' example, an amount of 300 with MainQty 3 gives a row with qty 1 an amount of 100,
-            ' rounded to 2 places. Amounts are written before the supplier check, so they stay in
-            ' the grid even when that check exits.
+            ' rounded on the running quantity so the shares add up to the item amount. Amounts are
+            ' written before the supplier check, so they stay in the grid even when that check exits.
+            Dim tmpPrevQty As Double = tmpCumQty
+            tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_MainQty).Value)
             If MainQty <> 0 Then
-                KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_MainQty).Value, 2)
+                KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Math.Round(tmpItemAmount * tmpCumQty / MainQty, 2) - Math.Round(tmpItemAmount * tmpPrevQty / MainQty, 2), 2)
             End If
             If Len(KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(rowLoop).Cells(GrdTag_SupplierName).Visible = True Then
                 YesNoClick = 0

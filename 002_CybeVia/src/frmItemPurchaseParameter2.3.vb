@@ -81,14 +81,17 @@ Partial Public Class frmItemPurchaseParameter2
         Next I
 
         ' Pricing and the supplier check stop at the first row with an empty Param1.
+        Dim tmpCumQty As Double = 0
         For I = 0 To KpGridW1.Grid.Rows.Count - 1
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_Param1).Value = Nothing Then
                 Exit For
             End If
 
             ' Each row gets its share of the item amount by quantity. Example: 1000 / 4 * 1.5 =
-            ' 375.00.
-            KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value = KPCurrencyFormat(CDbl((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), 2)
+            ' 375.00. Rounding on the running quantity makes the shares add up to the item amount.
+            Dim tmpPrevQty As Double = tmpCumQty
+            tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value)
+            KpGridW1.Grid.Rows(I).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Math.Round(tmpItemAmount * tmpCumQty / MainQty, 2) - Math.Round(tmpItemAmount * tmpPrevQty / MainQty, 2), 2)
 
             If Len(KpGridW1.Grid.Rows(I).Cells(GrdTag_SupplierName).Value) = 0 And KpGridW1.Grid.Rows(I).Cells(GrdTag_SupplierName).Visible = True Then
                 YesNoClick = 0

@@ -13,13 +13,17 @@ Partial Public Class frmItemSaleParameter
 
         Dim J, RowCnt As Integer
         RowCnt = KpGridW1.Grid.Rows.Count - 1
+        Dim tmpCumQty As Double = 0
         For J = 0 To RowCnt
             ' Rows are handled up to the first one with no parameter. Each row's amount is the
-            ' item amount prorated by its quantity, e.g. 500 / 10 * 4 = 200.00.
+            ' item amount prorated by its quantity, e.g. 500 / 10 * 4 = 200.00, rounded on the
+            ' running quantity so the shares add up to the item amount.
             If KpGridW1.Grid.Rows(J).Cells(GrdTag_Param1).Value = Nothing Then Exit For
 
             'for Wholesale 
-            KpGridW1.Grid.Rows(J).Cells(GrdTag_Amount).Value = KPCurrencyFormat((tmpItemAmount / MainQty) * KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value, 2)
+            Dim tmpPrevQty As Double = tmpCumQty
+            tmpCumQty = tmpCumQty + CDbl(KpGridW1.Grid.Rows(J).Cells(GrdTag_MainQty).Value)
+            KpGridW1.Grid.Rows(J).Cells(GrdTag_Amount).Value = KPCurrencyFormat(Math.Round(tmpItemAmount * tmpCumQty / MainQty, 2) - Math.Round(tmpItemAmount * tmpPrevQty / MainQty, 2), 2)
 
             ' An empty cell has length 0, so it counts as blank. The check applies only while the
             ' supplier column is visible.

@@ -106,7 +106,7 @@ Partial Class frmBundleSaleParameter
             End If
             RecalculateGrid()
             Application.DoEvents()
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpX)
                 KpGridW1.Focus()
             Else

@@ -928,10 +928,10 @@ Public Class frmConfigBundle
 
         End If
 
-        ' In VB And binds tighter than Or, so this reads (column differs from tmpColO And column
-        ' is not 85) Or tmpColO is above 85. When true, focus goes to column Key1 on the same row.
+        ' This reads column differs from tmpColO And (column is not 85 Or tmpColO is above 85),
+        ' so it holds only when a visible column follows. Then focus goes to column Key1 on the same row.
         ' Otherwise it moves down a row only when the current column is 0.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColO And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColO > 85 Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColO And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColO > 85) Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Key1)
             KpGridW1.Focus()
         Else
@@ -1214,10 +1214,10 @@ Public Class frmConfigBundle
 
             CompInfo.EnterKey_NotValid = True
 
-            ' Same precedence as in the item list handler: (column differs from tmpColO And column
-            ' is not 75) Or tmpColO is above 75. The Else branch moves to column 0 of the next
+            ' As in the item list handler: column differs from tmpColO And (column is not 75 Or
+            ' tmpColO is above 75). The Else branch moves to column 0 of the next
             ' row when there is one.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColO And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpColO > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColO And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpColO > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Key1)
                 KpGridW1.Focus()
             Else

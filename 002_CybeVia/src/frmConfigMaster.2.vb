@@ -206,15 +206,15 @@ Err1:
         End If
         If TabControl1.SelectedIndex = 1 Then
             txtItem.Focus()
-            KpGridW2.Grid.RowCount = Val(txtItem.TextBox1.Text)
+            KpGridW2.Grid.RowCount = Math.Max(0, Val(txtItem.TextBox1.Text))
         End If
         If TabControl1.SelectedIndex = 2 Then
             txtMC.Focus()
-            KpGridW3.Grid.RowCount = Val(txtMC.TextBox1.Text)
+            KpGridW3.Grid.RowCount = Math.Max(0, Val(txtMC.TextBox1.Text))
         End If
         If TabControl1.SelectedIndex = 3 Then
             txtContact.Focus()
-            KpGridW4.Grid.RowCount = Val(txtContact.TextBox1.Text)
+            KpGridW4.Grid.RowCount = Math.Max(0, Val(txtContact.TextBox1.Text))
         End If
 
     End Sub

@@ -127,6 +127,48 @@ Public Class ProductionPlanningTests
         End Try
     End Sub
 
+    ' An item with more than the grid's first 100 saved levels loads them all (the 101st row was out of range).
+    <Fact>
+    Public Sub ParameterCriticalLevel_LoadsMoreThan100SavedLevels()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanLvl101")
+        For I As Integer = 1 To 101
+            TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", " & I & ", 0, 'Blue', '', '', '', '', 1, 2, " & I & ")")
+        Next
+        Dim F As New CybeVia.frmConfigParameterCriticalLevel
+        Try
+            F.Show()
+            F.txtItemName.TextBox1.Text = "PlanLvl101 Item"
+            F.GetType().GetMethod("cmdTab1Down_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal({"101", "101.00"}, {CStr(F.KpGridW1.Grid.RowCount), CStr(F.KpGridW1.Grid.Rows(100).Cells(8).Value)})
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
+
+    ' Enter on the last row's maximum level, in the grid or in its number editor, leaves the row as it is (the move to
+    ' the next row was out of range).
+    <Fact>
+    Public Sub ParameterCriticalLevel_EnterOnTheLastRowsMaxLevel_KeepsTheRow()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanLvlEnd")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Blue', '', '', '', '', 2, 6, 12)")
+        Dim F As New CybeVia.frmConfigParameterCriticalLevel
+        Try
+            F.Show()
+            F.txtItemName.TextBox1.Text = "PlanLvlEnd Item"
+            F.GetType().GetMethod("cmdTab1Down_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Dim Grid As DataGridView = F.KpGridW1.Grid
+            Dim Last As Integer = Grid.RowCount - 1
+            Grid.CurrentCell = Grid.Rows(Last).Cells(8)
+            F.GetType().GetMethod("KpGridW1_RowColEnter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.Enter)})
+            Grid.CurrentCell = Grid.Rows(Last).Cells(8)
+            F.txtNumber.TextBox1.Text = "5"
+            F.GetType().GetMethod("txtNumber_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({CStr(Last), "5.00"}, {CStr(Grid.CurrentCell.RowIndex), CStr(Grid.Rows(Last).Cells(8).Value)})
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
+
     ' Esc on the sheet's grid opens no quantity editor (it opened one with the Esc character, whose formatting threw, and
     ' the program lost its main window before the sheet's Quit could ask).
     <Fact>

@@ -227,10 +227,13 @@ Public Class frmConfigGridSetting
         ' stepped over and the swap is always with a row the user can see. Example: current row 7
         ' with rows 6 and 5 hidden gives i = 3 and a swap with row 4.
         For i = 1 To tmpGrdIndex - 1
+            ' No visible row above, so nothing is moved.
+            If RwIndex - i < 0 Then Exit Sub
             If KpGridV2.Grid.Rows(RwIndex - i).Visible = True Then
                 Exit For
             End If
         Next
+        If RwIndex - i < 0 Then Exit Sub
 
         ' Cells(2) holds the row's position in KpGridV1 from the last rebuild, so 0 means the
         ' neighbour is the first column. Returning here keeps the first column fixed: nothing can
@@ -768,10 +771,10 @@ Public Class frmConfigGridSetting
             End If
         End If
         ' Cells(2) holds each row's column position, so widths return to the right column even
-        ' after reordering. Cells(1) is converted to Integer on assignment, and a value that
-        ' cannot be converted throws.
+        ' after reordering. Cells(1) is read as a number; an empty, non-numeric or too small width
+        ' gives the column's minimum width.
         For i = 0 To tmpGrdIndex - 1
-            KpGridV1.Grid.Columns(KpGridV2.Grid.Rows(i).Cells(2).Value).Width = KpGridV2.Grid.Rows(i).Cells(1).Value
+            KpGridV1.Grid.Columns(KpGridV2.Grid.Rows(i).Cells(2).Value).Width = Math.Max(KpGridV1.Grid.Columns(KpGridV2.Grid.Rows(i).Cells(2).Value).MinimumWidth, CInt(Val(CStr(KpGridV2.Grid.Rows(i).Cells(1).Value))))
         Next
         grdCal()
     End Sub
@@ -889,6 +892,7 @@ Public Class frmConfigGridSetting
             rowNo = rowNo + 1
             rs.MoveNext()
         Loop
+        rs.Close()
         With DataGridTrans
             .Columns(0).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
             .Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter

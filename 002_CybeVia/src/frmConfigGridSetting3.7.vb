@@ -352,6 +352,7 @@ Partial Public Class frmConfigGridSetting3
         tmpIndex = KpGridV2.Grid.CurrentRow.Index
         KpGridV2.Grid.Rows(tmpIndex).Visible = False
         KpGridV1.Grid.Columns(tmpIndex).Visible = False
+        KpGridV2.Grid.Rows(tmpIndex).Cells(3).Value = False
         ' The name and tag are appended to the ends of ListBox1 and ListBox2 together, so the same
         ' index refers to the same column in both lists.
         ListBox1.Items.Add(KpGridV2.Grid.Rows(tmpIndex).Cells(0).Value)

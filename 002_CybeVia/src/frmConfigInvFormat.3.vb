@@ -66,9 +66,9 @@ Partial Public Class frmConfigInvFormat
                 txtPageCoding.Text = txtPageCoding.Text + sLines(j) + vbNewLine
             Next
             i = j
-            ' Padding runs from the copied line count to the configured count inclusive; 3 lines
-            ' with a count of 5 adds blanks for j = 3, 4 and 5.
-            For j = i To Val(txtLineHeader.TextBox1.Text)
+            ' Padding runs from the copied line count up to one below the configured count; 3 lines
+            ' with a count of 5 adds blanks for j = 3 and 4.
+            For j = i To Val(txtLineHeader.TextBox1.Text) - 1
                 txtPageCoding.Text = txtPageCoding.Text + vbNewLine
             Next
 
@@ -98,7 +98,7 @@ Partial Public Class frmConfigInvFormat
 
         txtPageCoding.Text = txtPageCoding.Text + vbNewLine + txtGrandTotal.Text
         txtPageCoding.Text = txtPageCoding.Text + vbNewLine + txtSubTotal.Text
-        txtPageCoding.Text = txtPageCoding.Text + vbNewLine + txtBillSundry.Text
+        txtPageCoding.Text = txtPageCoding.Text + vbNewLine + txtBillSundry.Text + vbNewLine
 
         '*************************************end Header Line Puting Procedure ***************************************
 
@@ -114,7 +114,7 @@ Partial Public Class frmConfigInvFormat
                 txtPageCoding.Text = txtPageCoding.Text + sLines(j) + vbNewLine
             Next
             i = j
-            For j = i To Val(txtLineFooter.TextBox1.Text)
+            For j = i To Val(txtLineFooter.TextBox1.Text) - 1
                 txtPageCoding.Text = txtPageCoding.Text + vbNewLine
             Next
         End If
@@ -301,6 +301,7 @@ Partial Public Class frmConfigInvFormat
     ''' </summary>
     Private Sub ListDefault_DoubleClick(sender As Object, e As EventArgs) Handles ListDefault.DoubleClick
 
+        If ListDefault.SelectedItem Is Nothing Then Exit Sub
         If txtNatureFormat.TextControl = "Print" Then
             PrintFldAvlable("{" + ListDefault.SelectedItem.ToString + ",15,L}")
         Else

@@ -201,11 +201,13 @@ Partial Public Class frmConfigInvRegFormat
             ' bottom.
             BOTTOM_POSTION = DEFAULT_BOTTOM
             TOP_POSTION = 5000
+            ' ListBox2 entries are "x-top-x-bottom" and ListBox1 entries are "y-x1-x2".
+            ListString = Split(ListBox2.Items(i).ToString, "-")
+            LEFT_POSTION = ListString(0)
+            ' With no horizontal line the line starts at its own top.
+            If ListBox1.Items.Count = 0 Then TOP_POSTION = Val(ListString(1))
             For j = 0 To ListBox1.Items.Count - 1
-                ' ListBox2 entries are "x-top-x-bottom" and ListBox1 entries are "y-x1-x2".
-                ListString = Split(ListBox2.Items(i).ToString, "-")
                 TopBottom = Split(ListBox1.Items(j).ToString, "-")
-                LEFT_POSTION = ListString(0)
 
                 If TOP_POSTION > Val(ListString(1)) Then TOP_POSTION = Val(ListBox1.Items(j).ToString)
                 If TOP_POSTION <> Val(ListBox1.Items(j).ToString) And BOTTOM_POSTION = DEFAULT_BOTTOM And Val(ListString(0)) > Val(TopBottom(1)) Then BOTTOM_POSTION = Val(ListBox1.Items(j).ToString)

@@ -45,8 +45,8 @@ Partial Public Class frmConfigInvRegFormat
         txtPageCoding.Text = ""
 
         ' A section with more lines than its limit is cut to the limit. A shorter one is padded
-        ' with blank rows from its line count up to the limit inclusive: a limit of 5 with 3 lines
-        ' gives 3 lines plus 3 blank rows.
+        ' with blank rows from its line count up to the limit: a limit of 5 with 3 lines gives 3
+        ' lines plus 2 blank rows.
         If txtHeaderSetting.Lines.Count > Val(txtLineHeader.TextBox1.Text) Then
 
             For j = 0 To Val(txtLineHeader.TextBox1.Text) - 1
@@ -57,7 +57,7 @@ Partial Public Class frmConfigInvRegFormat
                 txtPageCoding.Text = txtPageCoding.Text & Templines(j) & vbNewLine
             Next
             StartCounter = j
-            For j = StartCounter To Val(txtLineHeader.TextBox1.Text)
+            For j = StartCounter To Val(txtLineHeader.TextBox1.Text) - 1
                 txtPageCoding.Text = txtPageCoding.Text & vbNewLine
             Next
         End If
@@ -85,7 +85,7 @@ Partial Public Class frmConfigInvRegFormat
         End If
         txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtGrandTotal.Lines, vbNewLine)
         txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtSubTotal.Lines, vbNewLine)
-        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtBillSundry.Lines, vbNewLine)
+        txtPageCoding.Text = txtPageCoding.Text & vbNewLine & Join(txtBillSundry.Lines, vbNewLine) & vbNewLine
         Templines = Nothing
         Templines = txtFooterSetting.Lines
 
@@ -100,7 +100,7 @@ Partial Public Class frmConfigInvRegFormat
                 txtPageCoding.Text = txtPageCoding.Text & Templines(j) & vbNewLine
             Next
             StartCounter = j
-            For j = StartCounter To Val(txtLineFooter.TextBox1.Text)
+            For j = StartCounter To Val(txtLineFooter.TextBox1.Text) - 1
                 txtPageCoding.Text = txtPageCoding.Text & vbNewLine
             Next
         End If
@@ -251,7 +251,7 @@ Partial Public Class frmConfigInvRegFormat
 
     Private Sub ListDefault_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListDefault.DoubleClick
         ' Double-click inserts the field as 15 characters wide, left aligned, with no arguments.
-        PrintFldAvlable("{" & ListDefault.SelectedItem.ToString & ",15,L}")
+        If ListDefault.SelectedItem IsNot Nothing Then PrintFldAvlable("{" & ListDefault.SelectedItem.ToString & ",15,L}")
 
     End Sub
 

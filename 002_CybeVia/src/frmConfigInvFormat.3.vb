@@ -220,12 +220,13 @@ Partial Public Class frmConfigInvFormat
         For j = 0 To (ListBox2.Items.Count - 1)
             BOTTOM_POSTION = DEFAULT_BOTTOM
             TOP_POSTION = 5000
+            All_Txt_Position = Split(ListBox2.Items(j).ToString(), "-")
+            LEFT_POSTION = CInt(All_Txt_Position(0))
+            ' With no horizontal line the line starts at its own top.
+            If ListBox1.Items.Count = 0 Then TOP_POSTION = Val(All_Txt_Position(1))
             For ii = 0 To (ListBox1.Items.Count - 1)
 
-                All_Txt_Position = Split(ListBox2.Items(j).ToString(), "-")
                 All_lblName_Position = Split(ListBox1.Items(ii).ToString(), "-")
-
-                LEFT_POSTION = CInt(All_Txt_Position(0))
 
                 ' Val reads only the leading number of a "y-x1-x2" entry.
                 If TOP_POSTION > Val(All_Txt_Position(1)) Then

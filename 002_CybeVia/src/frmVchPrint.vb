@@ -262,12 +262,13 @@ Partial Public Class frmVchPrint
             ' it counts as unset, so only the first matching horizontal line ends it.
             BOTTOM_POSTION = DEFAULT_BOTTOM
             TOP_POSTION = 5000
+            row = Split(ListBox2.Items.Item(x1).ToString, "-")
+            LEFT_POSTION = CInt(row(0))
+            ' With no horizontal line the line starts at its own top.
+            If ListBox1.Items.Count = 0 Then TOP_POSTION = Val(row(1))
 
             For x = 0 To ListBox1.Items.Count - 1
-                row = Split(ListBox2.Items.Item(x1).ToString, "-")
                 row1 = Split(ListBox1.Items.Item(x).ToString, "-")
-
-                LEFT_POSTION = CInt(row(0))
 
                 If TOP_POSTION > Val(row(1)) Then
                     TOP_POSTION = Val(ListBox1.Items.Item(x).ToString)

@@ -67,13 +67,14 @@ Partial Public Class frmConfigInvFormat
     End Sub
 
     Private Sub txtFooterLastPage_Text_Change(sender As System.Object, e As System.EventArgs) Handles txtFooterLastPage.Text_Change
-        ' Only an exact "Y" shows the maximum-entries field and its label. Any other value leaves
-        ' their visibility as it is.
+        ' Only an exact "Y" shows the maximum-entries field and its label. Any other value hides
+        ' them.
         If txtFooterLastPage.TextBox1.Text = "Y" Then
             txtMaximumEntries.Visible = True
             Label7.Visible = True
         Else
-
+            txtMaximumEntries.Visible = False
+            Label7.Visible = False
         End If
 
     End Sub

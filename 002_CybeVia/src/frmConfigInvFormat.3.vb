@@ -318,7 +318,7 @@ Partial Public Class frmConfigInvFormat
             PrintFldAvlable("")
         End If
 
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso ListDefault.SelectedItem IsNot Nothing Then
             PrintFldAvlable(GlobalConstant.C_MS.MasterPrintFld2DefaultValue(ListDefault.SelectedItem.ToString))
 
         End If

@@ -257,7 +257,7 @@ Partial Public Class frmConfigInvRegFormat
 
     Private Sub ListDefault_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListDefault.KeyDown
         If e.KeyCode = Keys.Escape Then PrintFldAvlable("")
-        If e.KeyCode = Keys.Enter Then PrintFldAvlable(C_MS.MasterPrintFld2DefaultValue((ListDefault.SelectedItem.ToString)))
+        If e.KeyCode = Keys.Enter AndAlso ListDefault.SelectedItem IsNot Nothing Then PrintFldAvlable(C_MS.MasterPrintFld2DefaultValue((ListDefault.SelectedItem.ToString)))
     End Sub
 
 

@@ -4,7 +4,7 @@ Partial Public Class frmConfigInvRegFormat
     Inherits System.Windows.Forms.Form
 
     Private Sub ListPrintStyle_DoubleClick(sender As Object, e As EventArgs) Handles ListPrintStyle.DoubleClick
-        PrintStyles(ListPrintStyle.SelectedItem.ToString)
+        If ListPrintStyle.SelectedItem IsNot Nothing Then PrintStyles(ListPrintStyle.SelectedItem.ToString)
     End Sub
 
     Private Sub ListPrintStyle_KeyDown(sender As Object, e As KeyEventArgs) Handles ListPrintStyle.KeyDown

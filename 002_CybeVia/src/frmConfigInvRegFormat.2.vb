@@ -176,6 +176,7 @@ Partial Public Class frmConfigInvRegFormat
             End If
             cmdSave_Click(sender, e)
             e.Handled = True
+            Exit Sub
         End If
         If e.KeyData = Keys.Alt + Keys.A And cmdSavePrev.Enabled = True Then
             If ListPrintStyle.Visible = True Then

@@ -58,4 +58,76 @@ Public Class SeriesGridSettingTests
             TestCompany.Exec("Delete From Master1 Where Code = " & Code)
         End Try
     End Sub
+
+    Private Shared Sub Run(G As CybeVia.frmConfigGridSetting4, Handler As String)
+        Dim M As MethodInfo = GetType(CybeVia.frmConfigGridSetting4).GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic)
+        M.Invoke(G, If(M.GetParameters().Length = 1, {G.KpGridV2}, {G, EventArgs.Empty}))
+    End Sub
+
+    ' On the company's first series: Enter on the filled Field Type of the last shown row keeps the cursor there, and a
+    ' cleared width leaves its column as it was; a column hidden (Hide) stays hidden through Move up, and Move up with
+    ' every row above hidden, the first included, moves nothing.
+    <Fact>
+    Public Sub GridSetting_LastRowClearedWidthAndHiddenRows_AreTakenWithoutError()
+        TestCompany.Open()
+        Using G As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = 258}
+            G.Show()
+            Dim Rows = G.KpGridV2.Grid.Rows
+            Dim Last As DataGridViewRow = Rows.Cast(Of DataGridViewRow).Last(Function(R) R.Visible)
+            G.KpGridV2.Grid.CurrentCell = Last.Cells(5)
+            Run(G, "KpGridV2_RowColEnter2")
+            Assert.Equal(Last.Index, G.KpGridV2.Grid.CurrentRow.Index)
+            Dim Width As Integer = G.KpGridV1.Grid.Columns(0).Width
+            Rows(0).Cells(1).Value = ""
+            Run(G, "KpGridV2_RowColEnter2")
+            Assert.Equal(Width, G.KpGridV1.Grid.Columns(0).Width)
+            Rows(0).Cells(1).Value = Width
+
+            Dim Shown = Rows.Cast(Of DataGridViewRow).Where(Function(R) R.Visible).Select(Function(R) R.Index).ToList()
+            G.KpGridV2.Grid.CurrentCell = Rows(Shown(2)).Cells(0)
+            Dim Tag As String = Rows(Shown(2)).Cells(4).Value
+            Run(G, "Button4_Click")
+            G.KpGridV2.Grid.CurrentCell = Rows(Shown(4)).Cells(0)
+            Run(G, "cmdUp_Click")
+            Assert.False(G.KpGridV1.Grid.Columns.Cast(Of DataGridViewColumn).Single(Function(C) CStr(C.Tag) = Tag).Visible)
+
+            Dim K As Integer = Rows.Cast(Of DataGridViewRow).First(Function(R) R.Visible And R.Index >= 2).Index
+            For Each R As DataGridViewRow In Rows.Cast(Of DataGridViewRow).Where(Function(W) W.Visible And W.Index < K).ToList()
+                G.KpGridV2.Grid.CurrentCell = R.Cells(0)
+                Run(G, "Button4_Click")
+            Next
+            G.KpGridV2.Grid.CurrentCell = Rows(K).Cells(0)
+            Run(G, "cmdUp_Click")
+            Assert.Equal(K, G.KpGridV2.Grid.CurrentRow.Index)
+        End Using
+    End Sub
+
+    ' A save whose width cell holds text tells so and keeps the screen, with nothing written (it ran the save again,
+    ' which threw out of the screen).
+    <Fact>
+    Public Sub GridSetting_SaveWithATextWidth_TellsAndWritesNothing()
+        TestCompany.Open()
+        Dim Stored As String = TestCompany.Rows("Select width From GridSetting Where SeriesCode = 258 Order By SrNo").Fields("width").Value & ""
+        Dim Told As New List(Of String)
+        Using G As New CybeVia.frmConfigGridSetting4 With {.tmpSeriesCode = 258}
+            G.Show()
+            G.KpGridV2.Grid.Rows(0).Cells(1).Value = "abc"
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If TypeOf Open Is CybeVia.frmMsgYesNo Then
+                                               Open.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, EventArgs.Empty})
+                                           ElseIf TypeOf Open Is CybeVia.frmMsgOk Then
+                                               Told.Add(CType(Open, CybeVia.frmMsgOk).lblTitle.Text) : Open.Close()
+                                           End If
+                                       Next
+                                   End Sub
+                T.Start()
+                Run(G, "cmdSave_Click")
+            End Using
+            Assert.Equal({"Error !"}, Told.ToArray())
+            Assert.True(G.Visible)
+        End Using
+        Assert.Equal(Stored, TestCompany.Rows("Select width From GridSetting Where SeriesCode = 258 Order By SrNo").Fields("width").Value & "")
+    End Sub
 End Class

@@ -74,4 +74,35 @@ Public Class RegisterFormatTests
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, "KPG.pdf"))   ' the preview's page
         End Try
     End Sub
+
+    ' The designer's preview lays a header shorter than its count over that count of rows and starts the footer on a row
+    ' of its own after the bill sundries; Enter or a double-click on its lists with nothing selected does nothing.
+    <Fact>
+    Public Sub RegisterDesigner_Preview_KeepsTheLineCounts_AndListsWithNothingSelectedDoNothing()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        Try
+            Using D As New CybeVia.frmConfigInvRegFormat With {.ModMasterCode = NewFormat()}
+                D.Show()
+                D.txtLineHeader.TextBox1.Text = "3" : D.txtLineBody.TextBox1.Text = "5" : D.txtLineFooter.TextBox1.Text = "2"
+                D.txtHeaderSetting.Text = "{TEXT,HEAD,10,L}"
+                D.txtItemDetails.Text = "{TEXT,BODY,10,L}"
+                D.txtSubTotal.Text = "" : D.txtGrandTotal.Text = ""
+                D.txtBillSundry.Text = "{TEXT,SUNDRY,10,L}"
+                D.txtFooterSetting.Text = "{TEXT,FOOT,10,L}"
+                D.GetType().GetMethod("cmdPrev_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(D, {D, EventArgs.Empty})
+                Dim Lines As String() = Split(D.txtPageCoding.Text, vbNewLine)
+                Assert.Equal(3, Array.IndexOf(Lines, "{TEXT,BODY,10,L}"))
+                Assert.Contains("{TEXT,FOOT,10,L}", Lines)
+                For Each L As ListBox In {D.ListPrintStyle, D.ListDefault}
+                    L.SelectedIndex = -1
+                    D.GetType().GetMethod(L.Name & "_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(D, {L, New KeyEventArgs(Keys.Enter)})
+                    D.GetType().GetMethod(L.Name & "_DoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(D, {L, EventArgs.Empty})
+                Next
+            End Using
+        Finally
+            DropFormat()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "KPG.pdf"))   ' the preview's page
+        End Try
+    End Sub
 End Class

@@ -115,7 +115,7 @@ Partial Public Class frmConfigAdvancePOS
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If TabControl1.TabCount = 2 Then
             If TabControl1.SelectedIndex < 1 Then
-                TabControl1.SelectTab(2)
+                TabControl1.SelectTab(1)
             Else
                 cmdSave_Click(sender, e)
             End If
@@ -165,7 +165,7 @@ Partial Public Class frmConfigAdvancePOS
             ' Master_AltM is cleared as well so a leftover modify result cannot be applied later.
             Master_AltM = ""
         End If
-        If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 And (e.Alt And e.KeyCode = Keys.M) Or e.Control And e.KeyCode = Keys.M Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 And ((e.Alt And e.KeyCode = Keys.M) Or e.Control And e.KeyCode = Keys.M) Then
             If ConfUserControl.MasterDetails.BillSundry_Modify = False Then
                 Exit Sub
             End If

@@ -39,7 +39,7 @@ Public Class frmConfigBatchStructure
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim I As Integer
 
-        ' Duplicate names are checked in txtName_Validated, not here.
+        ' Duplicate names are checked in txtName_Validated and again below.
         If Len(Trim(txtName.TextBox1.Text)) = 0 Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -48,6 +48,19 @@ Public Class frmConfigBatchStructure
             frmMsgOk.ShowDialog(Me)
             ' frmMsgOk is the VB default instance, so after Dispose the next reference creates a
             ' fresh form.
+            frmMsgOk.Dispose()
+            txtName.Focus()
+            cmdSave.Enabled = True
+            Exit Sub
+        End If
+
+        '-- Duplicate Master
+        If C_MS.MasterName2Code(txtName.TextBox1.Text, 172, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, 172, 0) Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Master Name Already Exists."
+            frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             txtName.Focus()
             cmdSave.Enabled = True
@@ -339,14 +352,14 @@ Public Class frmConfigBatchStructure
         KpGridW1.Grid.CurrentCell.Value = ListMethod.TextBox1.Text
         ListMethod.Visible = False
         KpGridW1.Focus()
-        ' Len of an empty cell is 0, so these defaults apply only while the width cell is empty,
-        ' and a width already entered is kept. Example: AUTO_NUM on a blank row becomes width 9,
-        ' pad 0, Right.
-        If KpGridW1.Grid.CurrentCell.Value = "AUTO_NUM" And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
+        ' These defaults apply whenever one of these components is picked, replacing earlier
+        ' values, as their pad and alignment cannot be edited afterwards. Example: AUTO_NUM
+        ' becomes width 9, pad 0, Right.
+        If KpGridW1.Grid.CurrentCell.Value = "AUTO_NUM" Then
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = 9
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = 0
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = "Right"
-        ElseIf (KpGridW1.Grid.CurrentCell.Value = "DAY" Or KpGridW1.Grid.CurrentCell.Value = "MONTH" Or KpGridW1.Grid.CurrentCell.Value = "YEAR") And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value) = 0 Then
+        ElseIf (KpGridW1.Grid.CurrentCell.Value = "DAY" Or KpGridW1.Grid.CurrentCell.Value = "MONTH" Or KpGridW1.Grid.CurrentCell.Value = "YEAR") Then
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = 2
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2).Value = 0
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(3).Value = "Right"

@@ -259,13 +259,13 @@ Public Class frmChequeDepositedIssued
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 0 And e.KeyCode = Keys.Enter And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = Nothing Then
                 KpGridW1.Grid.CurrentCell.Value = Format(CompanyInfoIxdatix.BooksFrom, "dd-MM-yyyy")
             End If
-            ' Enter moves one column right. From column 6 it moves to column 0 of the next row.
+            ' Enter moves one column right. From column 6 it moves to column 0 of the next row, if any.
             If e.KeyCode = Keys.Enter Then
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> 6 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                     KpGridW1.Focus()
                     grdCal()
-                Else
+                ElseIf KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                     grdCal()
@@ -813,7 +813,7 @@ Public Class frmChequeDepositedIssued
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> 6 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                     KpGridW1.Focus()
-                Else
+                ElseIf KpGridW1.Grid.CurrentRow.Index < KpGridW1.Grid.RowCount - 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                 End If

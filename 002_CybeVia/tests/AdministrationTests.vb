@@ -86,4 +86,52 @@ Public Class AdministrationTests
         Assert.Equal("Invalid Key", CybeVia.My.MyProject.Forms.frmMsgOk.lblTitle.Text)
         CybeVia.My.MyProject.Forms.frmMsgOk.Dispose()
     End Sub
+
+    ' Change Password of a super user with the data checklist option: the form shows the option as saved
+    ' (N), and a save keeps the user's other rights (right 5 off) while it stores the option's new value.
+    <Fact>
+    Public Sub ChangePassword_SuperUser_ShowsSavedCheckListAndKeepsOtherRights()
+        TestCompany.Open()
+        Dim C1 As String = "Æ" & String.Join("Æ", Enumerable.Range(1, 6000).Select(Function(i) "M" & i & If(i = 5 Or i = 2312, "F", "T"))) & "Æ"
+        TestCompany.Exec("Insert into UserControl ([Name],[SuperUser],[Password],[UT],[C1]) Values ('Cpw Admin',-1,'" & GlobalConstant.EncryptPassword("OLD") & "',2,'" & C1 & "')", 0)
+        Dim WasUser As String = CybeVia.CompInfo.CurrentUser, WasCheckList As Boolean = GlobalConstant.ConfGeneralVij.EnableDataCheckList
+        Try
+            CybeVia.CompInfo.CurrentUser = "Cpw Admin" : GlobalConstant.ConfGeneralVij.EnableDataCheckList = True
+            Using F As New CybeVia.frmChangePassword
+                F.Show()
+                Assert.Equal("N", F.txtDataCheckList.TextBox1.Text)
+                F.txtDataCheckList.TextBox1.Text = "Y"
+                Click(F, "cmdSave_Click")
+            End Using
+        Finally
+            CybeVia.CompInfo.CurrentUser = WasUser : GlobalConstant.ConfGeneralVij.EnableDataCheckList = WasCheckList
+        End Try
+        Dim Saved As String = GlobalConstant.C_EQ.RunSqlQueryReturn("Select C1 from UserControl where Name = 'Cpw Admin'", 0).Fields("C1").Value & ""
+        TestCompany.Exec("Delete from UserControl where Name = 'Cpw Admin'", 0)
+        Assert.Contains("ÆM5FÆ", Saved)
+        Assert.Contains("ÆM2312TÆ", Saved)
+    End Sub
+
+    ' Compact Database's Select with no company selected in the list does nothing, before the backup question.
+    <Fact>
+    Public Sub CompactDB_SelectWithNoRowSelected_DoesNothing()
+        Dim WasModel As String = CybeVia.CompInfo.KP_Model
+        Try
+            CybeVia.CompInfo.KP_Model = "Acc_Model"
+            Using F As New CybeVia.FrmCompactDB
+                Using T As New Timer With {.Interval = 200}
+                    AddHandler T.Tick, Sub()
+                                           For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                               CybeVia.CompInfo.YesNoClick = 1 : Open.Close()
+                                           Next
+                                       End Sub
+                    T.Start()
+                    GetType(CybeVia.FrmCompactDB).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                End Using
+                Assert.True(F.cmdSave.Enabled)
+            End Using
+        Finally
+            CybeVia.CompInfo.KP_Model = WasModel
+        End Try
+    End Sub
 End Class

@@ -341,4 +341,27 @@ Public Class MasterFormTests
             Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try
     End Sub
+
+    ' A batch structure saved, with Yes to its save question, under the name another structure already has is
+    ' refused, so the name stays with the first one.
+    <Fact>
+    Public Sub BatchStructure_SavedUnderATakenName_IsRefused()
+        GALRAZO.Tests.TestCompany.Open()
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       CompInfo.YesNoClick = 1 : Open.Close()
+                                   Next
+                               End Sub
+            T.Start()
+            For Each Attempt As Integer In {1, 2}
+                Using F As New frmConfigBatchStructure With {.Frequecy = "Yearly"}
+                    F.Show()
+                    F.txtName.TextBox1.Text = "Twice Named Structure"
+                    GetType(frmConfigBatchStructure).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                End Using
+            Next
+        End Using
+        Assert.Equal(1, CInt(GALRAZO.Tests.TestCompany.Rows("Select Count(*) as N From Master1 Where MasterType = 172 And Name = 'Twice Named Structure'").Fields("N").Value))
+    End Sub
 End Class

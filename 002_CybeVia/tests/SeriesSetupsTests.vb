@@ -118,4 +118,14 @@ Public Class SeriesSetupsTests
             Next
         End Try
     End Sub
+
+    ' Advanced POS data entry lists each cash/credit field type once.
+    <Fact>
+    Public Sub AdvancePOS_ListsEachCashCreditFieldTypeOnce()
+        TestCompany.Open()
+        Using F As New CybeVia.frmConfigAdvancePOS With {.TempParentText = "Sales", .ModSeriesCode = GlobalConstant.C_MS.MasterSeriesIDName2Code("SALE-Main", 21)}
+            F.Show()
+            Assert.Equal({"Fixed", "Variable", "Semi-Variable"}, F.txtCashCreditFld.ListBox1.Items.Cast(Of String)())
+        End Using
+    End Sub
 End Class

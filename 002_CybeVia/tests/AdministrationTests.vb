@@ -108,8 +108,31 @@ Public Class AdministrationTests
         End Try
         Dim Saved As String = GlobalConstant.C_EQ.RunSqlQueryReturn("Select C1 from UserControl where Name = 'Cpw Admin'", 0).Fields("C1").Value & ""
         TestCompany.Exec("Delete from UserControl where Name = 'Cpw Admin'", 0)
-        Assert.Contains("ÆM5FÆ", Saved)
-        Assert.Contains("ÆM2312TÆ", Saved)
+        Assert.Contains("ÆM5FÆ", Saved, StringComparison.Ordinal)
+        Assert.Contains("ÆM2312TÆ", Saved, StringComparison.Ordinal)
+    End Sub
+
+    ' Change Password to another user's name in other letters' case is refused, so no two users share a name.
+    <Fact>
+    Public Sub ChangePassword_ToAnotherUsersNameInOtherCase_IsRefused()
+        TestCompany.Open()
+        For Each Name As String In {"Cpw First", "Cpw Second"}
+            TestCompany.Exec("Insert into UserControl ([Name],[SuperUser],[Password],[UT],[C1]) Values ('" & Name & "',0,'" & GlobalConstant.EncryptPassword("OLD") & "',1,'Æ')", 0)
+        Next
+        Dim WasUser As String = CybeVia.CompInfo.CurrentUser
+        Try
+            CybeVia.CompInfo.CurrentUser = "Cpw First"
+            Using F As New CybeVia.frmChangePassword
+                F.Show()
+                F.txtUserName.TextBox1.Text = "CPW SECOND"
+                Click(F, "cmdSave_Click")
+            End Using
+        Finally
+            CybeVia.CompInfo.CurrentUser = WasUser
+        End Try
+        Dim Kept As Integer = CInt(GlobalConstant.C_EQ.RunSqlQueryReturn("Select Count(*) as N from UserControl where Name = 'Cpw First'", 0).Fields("N").Value)
+        TestCompany.Exec("Delete from UserControl where Name In ('Cpw First', 'Cpw Second')", 0)
+        Assert.Equal(1, Kept)
     End Sub
 
     ' Compact Database's Select with no company selected in the list does nothing, before the backup question.

@@ -12,6 +12,7 @@ Public Class SeriesGridSettingTests
     <Fact>
     Public Sub AddedSeries_GridSettingOpensWithItsRows_AndALetterWithNoCurrentCellIsLeft()
         TestCompany.Open()
+        CybeVia.CompInfo.refreshTest = False   ' as the program starts; tests before this one leave it True
         Using F As New CybeVia.frmConfigVoucher
             F.Show()
             F.SeriesTV.SelectedNode = F.SeriesTV.Nodes.Cast(Of TreeNode)().First(Function(N) CStr(N.Tag) = "SALE")

@@ -296,6 +296,7 @@ Partial Public Class frmFetchPendingOrderVch
         str = "Delete  From tempPendingRefDet "
 
         tmp_GenLed = C_EQ.RunTmpSqlQueryExecute(str, 1)
+        CloseIfOpen(tmp_GenLed)
         ' If no branch above matched, refno is still empty when passed here.
         GenLed = C_EQ.RunSqlQueryReturn(refno, 1)
 
@@ -534,9 +535,10 @@ Partial Public Class frmFetchPendingOrderVch
                     ' VALUES has no column list, so the order of values must match the column
                     ' order of tempPendingRefDet. Text values have single quotes doubled, dates go
                     ' between # as date literals, and numeric values go in unquoted.
-                    str = "Insert into tempPendingRefDet VALUES (#" & fltrdate & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & fltrduedate & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & Replace(fltrpartyname & "", "'", "''") & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'" & Replace(fltrtrackingId & "", "'", "''") & "','')"
+                    str = "Insert into tempPendingRefDet VALUES (#" & CDate(fltrdate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & CDate(fltrduedate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & Replace(fltrpartyname & "", "'", "''") & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'" & Replace(fltrtrackingId & "", "'", "''") & "','')"
 
                     tmp_GenLed = C_EQ.RunTmpSqlQueryExecute(str, 1)
+                    CloseIfOpen(tmp_GenLed)
                 End If
             Else
 
@@ -739,18 +741,24 @@ Partial Public Class frmFetchPendingOrderVch
                         fltrsrno = 0
                     End If
                     fltrv6 = 11
-                    str = "Insert into tempPendingRefDet VALUES (#" & fltrdate & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & fltrduedate & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & Replace(fltrpartyname & "", "'", "''") & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'" & Replace(fltrtrackingId & "", "'", "''") & "','')"
+                    str = "Insert into tempPendingRefDet VALUES (#" & CDate(fltrdate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & CDate(fltrduedate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & Replace(fltrpartyname & "", "'", "''") & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'" & Replace(fltrtrackingId & "", "'", "''") & "','')"
 
                     tmp_GenLed = C_EQ.RunTmpSqlQueryExecute(str, 1)
+                    CloseIfOpen(tmp_GenLed)
                 End If
             End If
             ' MoveNext runs for skipped rows too; moving it inside the pending check would keep
             ' the loop from ever reaching EOF.
             GenLed.MoveNext()
         End While
+        CloseIfOpen(GenLed)
 
 
 
+    End Sub
+
+    Private Sub CloseIfOpen(ByVal rs As ADODB.Recordset)
+        If rs IsNot Nothing AndAlso rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
     End Sub
 
 End Class

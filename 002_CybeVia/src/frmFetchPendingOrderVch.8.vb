@@ -62,6 +62,7 @@ Partial Public Class frmFetchPendingOrderVch
             End If
             Rst1.MoveNext()
         Loop
+        Rst1.Close()
         txtPreFilter1.ListBox1.Items.Clear()
         txtPreFilter1.ListBox1.Items.Add("All")
         ' The job card pre-filter is offered only when job card numbers are enabled and the

@@ -42,7 +42,7 @@ Public Class frmFetchPurchaseVch
         Try
             ' TopItem is Nothing when no vouchers matched. The resulting exception is swallowed,
             ' so an empty list just opens unselected.
-            MastList.TopItem.Selected = True
+            If MastList.SelectedItems.Count = 0 Then MastList.TopItem.Selected = True
             MastList.Focus()
         Catch ex As Exception
         End Try

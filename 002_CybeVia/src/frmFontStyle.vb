@@ -8,7 +8,7 @@ Imports System.Drawing.Text ' importing this namespace for working with fonts
 Public Class frmFontStyle
     ''' <summary>
     ''' Selects the column group, from 1 to 22. Any other value keeps the default font in the
-    ''' dialog, and Save then writes nothing but still closes the form.
+    ''' dialog, and Save then writes nothing but still closes the form once the size is numeric.
     ''' </summary>
     Public FontTypeID As Integer
     ''' <summary>
@@ -362,6 +362,8 @@ Public Class frmFontStyle
         ' exactly.
         txtFontSize.ListBox1.Text = (txtFontSize.TextBox1.Text)
 
+        If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+
     End Sub
 
     ''' <summary>
@@ -374,13 +376,15 @@ Public Class frmFontStyle
     ''' <summary>
     ''' Writes the chosen font to the database for the current FontTypeID, then copies the same
     ''' values into StandardPrintConfig so later printing uses them without reloading. The form
-    ''' closes in every case, even when no branch matches.
+    ''' closes after a successful save, and also when no branch matches.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim SqlQ As String
         Dim RunSql As Integer
         Dim RefreshSql As Integer
         Dim ErrorString As String
+
+        If SqlNumber(txtFontSize.TextBox1.Text) = "" Then MsgBox("Please enter a numeric font size.") : Exit Sub
 
         ' Each branch uses the load mapping for FontTypeID n: T(n+7), T(n+29), V(n), B(n+8), plus
         ' FontConfigHeader(n). Group 1 writes T8, T30, V1 and B9 and updates FontConfigHeader1.
@@ -396,11 +400,12 @@ Public Class frmFontStyle
                    " where  [Type] = 1 and   [code] = " & ModMasterCode & " "
             RunSql = 1
             RefreshSql = 0
-            ' ErrorString is cleared before each call, and nothing after the call reads it.
+            ' ErrorString is cleared before each call and checked right after it.
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
-            ' The in-memory settings are updated right after the execute call, whatever
-            ' ErrorString holds at that point.
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
+            ' The in-memory settings are updated only when the execute call left ErrorString
+            ' empty.
             StandardPrintConfig.FontConfigHeader1.FontName = Trim(txtFontname.TextBox1.Text)
             ' The size is copied here as the raw text box text, not the SqlNumber result. The
             ' value in memory can therefore differ from what the update wrote.
@@ -423,6 +428,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader2.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader2.FontSize = (txtFontSize.TextBox1.Text)
@@ -441,6 +447,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader3.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader3.FontSize = (txtFontSize.TextBox1.Text)
@@ -459,6 +466,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader4.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader4.FontSize = (txtFontSize.TextBox1.Text)
@@ -477,6 +485,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader5.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader5.FontSize = (txtFontSize.TextBox1.Text)
@@ -495,6 +504,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader6.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader6.FontSize = (txtFontSize.TextBox1.Text)
@@ -513,6 +523,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader7.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader7.FontSize = (txtFontSize.TextBox1.Text)
@@ -531,6 +542,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader8.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader8.FontSize = (txtFontSize.TextBox1.Text)
@@ -549,6 +561,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader9.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader9.FontSize = (txtFontSize.TextBox1.Text)
@@ -567,6 +580,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader10.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader10.FontSize = (txtFontSize.TextBox1.Text)
@@ -587,6 +601,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader11.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader11.FontSize = (txtFontSize.TextBox1.Text)
@@ -605,6 +620,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader12.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader12.FontSize = (txtFontSize.TextBox1.Text)
@@ -623,6 +639,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader13.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader13.FontSize = (txtFontSize.TextBox1.Text)
@@ -641,6 +658,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader14.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader14.FontSize = (txtFontSize.TextBox1.Text)
@@ -659,6 +677,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader15.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader15.FontSize = (txtFontSize.TextBox1.Text)
@@ -677,6 +696,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader16.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader16.FontSize = (txtFontSize.TextBox1.Text)
@@ -695,6 +715,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader17.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader17.FontSize = (txtFontSize.TextBox1.Text)
@@ -713,6 +734,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader18.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader18.FontSize = (txtFontSize.TextBox1.Text)
@@ -731,6 +753,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader19.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader19.FontSize = (txtFontSize.TextBox1.Text)
@@ -749,6 +772,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader20.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader20.FontSize = (txtFontSize.TextBox1.Text)
@@ -769,6 +793,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader21.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader21.FontSize = (txtFontSize.TextBox1.Text)
@@ -789,6 +814,7 @@ Public Class frmFontStyle
             RefreshSql = 0
             ErrorString = ""
             C_EQ.RunSqlQueryExecute(SqlQ, RunSql, RefreshSql, ErrorString)
+            If ErrorString <> "" Then MsgBox(ErrorString) : Exit Sub
 
             StandardPrintConfig.FontConfigHeader22.FontName = Trim(txtFontname.TextBox1.Text)
             StandardPrintConfig.FontConfigHeader22.FontSize = (txtFontSize.TextBox1.Text)
@@ -796,7 +822,7 @@ Public Class frmFontStyle
             StandardPrintConfig.FontConfigHeader22.FontUnderLine = MasterYesNo2TrueFalse(Trim(txtUnderLine.TextBox1.Text))
 
         End If
-        ' Reached after every branch and also when FontTypeID matches no branch. In that case
+        ' Reached after every successful branch and also when FontTypeID matches no branch. In that case
         ' nothing is written and the form simply closes.
         Me.Close()
     End Sub

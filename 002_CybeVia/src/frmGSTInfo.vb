@@ -190,6 +190,7 @@ Public Class frmGSTInfo
             MastList.Items.Add(ItmGrp)
             rsRst.MoveNext()
         Loop
+        rsRst.Close()
 
     End Sub
     ''' <summary>
@@ -250,6 +251,7 @@ Public Class frmGSTInfo
             MastList.Items.Add(ItmGrp)
             rsRst.MoveNext()
         Loop
+        rsRst.Close()
         lblTitle.Text = "VAT Posting Information"
     End Sub
 

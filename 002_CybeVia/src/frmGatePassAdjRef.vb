@@ -18,6 +18,8 @@ Public Class frmGatePassAdjRef
 
     Private tmpR1 As Integer
     Private tmpC1 As Integer
+    Private loadFailed As Boolean
+    Private saveFailed As Boolean
 #Region "Variables"
     '-------------------Mouse Locator Code Here
 
@@ -108,7 +110,12 @@ Public Class frmGatePassAdjRef
     End Sub
 
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
+        If loadFailed Then
+            MsgBox("Stored references could not be loaded, so they cannot be saved.")
+            Exit Sub
+        End If
         InsertGridChanges()
+        If saveFailed Then Exit Sub
         ' The save path leaves 1 here, while the quit paths leave 0.
         CompInfo.YesNoClick = 1
         ' This is read after InsertGridChanges, which sets the text back to N when the grid has no
@@ -168,8 +175,8 @@ Public Class frmGatePassAdjRef
 
 
     Private Sub LoadGridModify(ByVal GridRowIndex As Integer)
-        ' Any failing line is skipped and the loop carries on with the next record.
-        On Error Resume Next
+        ' Any error stops loading, is reported, and blocks saving.
+        On Error GoTo ErrLoad
         Dim tmprs As ADODB.Recordset
         tmprs = New ADODB.Recordset
         Dim Tmpstr As String
@@ -183,8 +190,8 @@ Public Class frmGatePassAdjRef
         While tmprs.EOF = False
             txtApplyGatePass.TextBox1.Text = "Y"
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_RefNo).Value = tmprs.Fields("RefNo").Value
-            ' Dates are shown as dd-MM-yyyy text, and InsertGridChanges parses them back with
-            ' CDate.
+            ' Dates are shown as dd-MM-yyyy text, and InsertGridChanges parses them back in that
+            ' format.
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Dated).Value = Format(tmprs.Fields("Dated").Value, "dd-MM-yyyy")
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_DocDate).Value = Format(tmprs.Fields("PartyDocDate").Value, "dd-MM-yyyy")
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_DocNo).Value = tmprs.Fields("PartyDocNo").Value
@@ -195,7 +202,17 @@ Public Class frmGatePassAdjRef
             tmprs.MoveNext()
         End While
         tmprs.Close()
+        Exit Sub
+ErrLoad:
+        loadFailed = True
+        MsgBox("Stored references could not be loaded: " & Err.Description)
     End Sub
+
+    Private Function ParseGridDate(ByVal v As Object) As Date
+        Dim d As Date
+        If Date.TryParseExact(CStr(v), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, d) Then Return d
+        Return CDate(v)
+    End Function
     Private Sub lblClose_Click(sender As System.Object, e As System.EventArgs) Handles lblClose.Click
         Me.Close()
     End Sub
@@ -203,9 +220,10 @@ Public Class frmGatePassAdjRef
 #Region "INSERT Data from Grid to VchGatePassRef TABLE"
 
     Private Sub InsertGridChanges()
-        ' Any error jumps to the empty handler. Rows inserted before the error stay, and the
-        ' earlier delete is not undone.
+        ' Any error jumps to the handler, which reports it and keeps the dialog open. Rows
+        ' inserted before the error stay, and the earlier delete is not undone.
         On Error GoTo ErrHand
+        saveFailed = False
         ''=== START Here
         Dim rs As New ADODB.Recordset
         Dim Rs1 As New ADODB.Recordset
@@ -231,8 +249,8 @@ Public Class frmGatePassAdjRef
             FldAddFx.Add(New Galaxy("FormID ", KP_StringValue(FormID)))
             ' The date goes in as a #...# literal with the month as a name, so day and month
             ' cannot be swapped.
-            FldAddFx.Add(New Galaxy("Dated", "#" & Format(CDate(KpGridW1.Grid.Rows(r).Cells(GrdTag_Dated).Value), "dd-MMM-yyyy") & "#"))
-            FldAddFx.Add(New Galaxy("PartyDocDate", "#" & Format(CDate(KpGridW1.Grid.Rows(r).Cells(GrdTag_DocDate).Value), "dd-MMM-yyyy") & "#"))
+            FldAddFx.Add(New Galaxy("Dated", "#" & Format(ParseGridDate(KpGridW1.Grid.Rows(r).Cells(GrdTag_Dated).Value), "dd-MMM-yyyy") & "#"))
+            FldAddFx.Add(New Galaxy("PartyDocDate", "#" & Format(ParseGridDate(KpGridW1.Grid.Rows(r).Cells(GrdTag_DocDate).Value), "dd-MMM-yyyy") & "#"))
             FldAddFx.Add(New Galaxy("VchCode", KP_LongValue(vchcode)))
             FldAddFx.Add(New Galaxy("VchType", Vchtype))
             FldAddFx.Add(New Galaxy("RefNo", KP_StringValue(KpGridW1.Grid.Rows(r).Cells(GrdTag_RefNo).Value)))
@@ -283,7 +301,8 @@ Public Class frmGatePassAdjRef
 
         Exit Sub
 ErrHand:
-
+        saveFailed = True
+        MsgBox("The references could not be saved: " & Err.Description)
     End Sub
 #End Region
     Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter

@@ -209,7 +209,7 @@ Partial Public Class frmGatePassInOut
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("GRNo", KP_StringValue(CompInfo.KP_dr.Fields("GRNo").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("Station", KP_StringValue(CompInfo.KP_dr.Fields("Station").Value)))
                 ' Date values are wrapped in # delimiters, the date literal form of Access SQL.
-                Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("Dated", "#" & CompInfo.KP_dr.Fields("Dated").Value & "#"))
+                Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("Dated", KP_DateLiteral(CompInfo.KP_dr.Fields("Dated").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("Vechile", KP_StringValue(CompInfo.KP_dr.Fields("Vechile").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("PinNo", KP_StringValue(CompInfo.KP_dr.Fields("PinNo").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EwayRequire", CompInfo.KP_dr.Fields("EwayRequire").Value))
@@ -230,9 +230,9 @@ Partial Public Class frmGatePassInOut
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("T8", KP_StringValue(CompInfo.KP_dr.Fields("T8").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("DispatchState", CompInfo.KP_dr.Fields("DispatchState").Value))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EWayBillNo", KP_StringValue(CompInfo.KP_dr.Fields("EWayBillNo").Value)))
-                Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EWayBillDate", "#" & CompInfo.KP_dr.Fields("EWayBillDate").Value & "#"))
+                Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EWayBillDate", KP_DateLiteral(CompInfo.KP_dr.Fields("EWayBillDate").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EInvAckNo", KP_StringValue(CompInfo.KP_dr.Fields("EInvAckNo").Value)))
-                Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EInvAckDate", "#" & CompInfo.KP_dr.Fields("EInvAckDate").Value & "#"))
+                Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EInvAckDate", KP_DateLiteral(CompInfo.KP_dr.Fields("EInvAckDate").Value)))
                 Fld_Vchdata.Add(New NewGlobalConstant.Galaxy("EInvIRN", KP_StringValue(CompInfo.KP_dr.Fields("EInvIRN").Value)))
 
                 tmpAll = ""
@@ -287,8 +287,8 @@ Partial Public Class frmGatePassInOut
                 ' takes priority and is displayed; a .pdf shows only the icon and keeps its path
                 ' in the header.
                 If System.IO.File.Exists(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg") Then
-                    ' Image.FromFile keeps the file open for as long as the image is in use.
-                    VchImage2.Image = Image.FromFile(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg")
+                    ' The image is read into memory, so the file itself is not kept open.
+                    VchImage2.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg")))
                     VchImage2.ImageLocation = VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg"
                 ElseIf System.IO.File.Exists(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".pdf") Then
                     VchImage2.Image = My.Resources.pdf
@@ -296,7 +296,7 @@ Partial Public Class frmGatePassInOut
                 End If
 
                 If System.IO.File.Exists(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg") Then
-                    VchImage3.Image = Image.FromFile(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg")
+                    VchImage3.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg")))
                     VchImage3.ImageLocation = VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg"
                 ElseIf System.IO.File.Exists(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".pdf") Then
                     VchImage3.Image = My.Resources.pdf
@@ -334,5 +334,10 @@ Partial Public Class frmGatePassInOut
         ' Restores the white selection colour when leaving the grid.
         KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
     End Sub
+
+    Private Function KP_DateLiteral(ByVal Value As Object) As String
+        If Value Is Nothing OrElse IsDBNull(Value) Then Return "Null"
+        Return "#" & CDate(Value).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#"
+    End Function
 
 End Class

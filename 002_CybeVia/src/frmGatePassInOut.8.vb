@@ -43,10 +43,15 @@ Partial Public Class frmGatePassInOut
                 rec.MoveNext()
 
             Loop
+            For ClrRow As Integer = VchCnt To KpGridW1.Grid.Rows.Count - 1
+                KpGridW1.Grid.Rows(ClrRow).Cells(GrdTag_ItmName).Value = Nothing
+                KpGridW1.Grid.Rows(ClrRow).Cells(GrdTag_Qty).Value = Nothing
+                KpGridW1.Grid.Rows(ClrRow).Cells(GrdTag_Unit).Value = Nothing
+                KpGridW1.Grid.Rows(ClrRow).Cells(GrdTag_Amount).Value = Nothing
+            Next
 
 
-            ' The single-item boxes mirror grid row 0. With no tran2 lines they show whatever row
-            ' 0 already held.
+            ' The single-item boxes mirror grid row 0. With no tran2 lines they come out blank.
             txtDec.TextBox1.Text = KpGridW1.Grid.Rows(0).Cells(GrdTag_ItmName).Value
             txtQty.TextBox1.Text = KpGridW1.Grid.Rows(0).Cells(GrdTag_Qty).Value
             txtUnit.TextBox1.Text = KpGridW1.Grid.Rows(0).Cells(GrdTag_Unit).Value
@@ -234,8 +239,9 @@ Partial Public Class frmGatePassInOut
 
             ' Scans are found by voucher number in the configured folders. A .jpg is preferred
             ' over a .pdf. A pdf shows a placeholder and stores its path in vchData, while a jpg
-            ' sets ImageLocation. If neither file exists, the picture box keeps its previous
-            ' image.
+            ' sets ImageLocation. If neither file exists, the box shows its empty picture again.
+            ClearVchImage(VchImage2, My.Resources.Vch2_Image)
+            vchData.VchImageFileName2 = ""
             If File.Exists(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg") Then
                 ' Image.FromFile keeps the file open for as long as the image lives.
                 VchImage2.Image = Image.FromFile(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg")
@@ -245,6 +251,8 @@ Partial Public Class frmGatePassInOut
                 vchData.VchImageFileName2 = VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".pdf"
             End If
 
+            ClearVchImage(VchImage3, My.Resources.vch3_Image)
+            vchData.VchImageFileName3 = ""
             If File.Exists(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg") Then
                 VchImage3.Image = Image.FromFile(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg")
                 VchImage3.ImageLocation = VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg"
@@ -269,9 +277,11 @@ Partial Public Class frmGatePassInOut
             ModVchCode = A
             ModGatePass()
             ' A non-empty result means other records refer to this voucher, so saving is blocked.
-            ' Nothing in this block re-enables Save.
+            ' Otherwise Save is enabled again.
             If Len(Trim((C_MS.RistrictRefModify(ModVchCode, False)))) > 0 Then
                 Me.cmdSave.Enabled = False
+            Else
+                Me.cmdSave.Enabled = True
             End If
 
         Else
@@ -296,6 +306,8 @@ Partial Public Class frmGatePassInOut
             ModGatePass()
             If Len(Trim((C_MS.RistrictRefModify(ModVchCode, False)))) > 0 Then
                 Me.cmdSave.Enabled = False
+            Else
+                Me.cmdSave.Enabled = True
             End If
 
         Else
@@ -341,5 +353,14 @@ Partial Public Class frmGatePassInOut
         ' Raising the control in z-order keeps its list drawn above overlapping controls while it
         ' has focus.
         txtMode.BringToFront()
+    End Sub
+
+    Private Sub ClearVchImage(ByVal Pic As PictureBox, ByVal EmptyImage As Image)
+        Dim OldImg As Image = Pic.Image
+        Pic.Image = EmptyImage
+        Pic.ImageLocation = ""
+        If OldImg IsNot Nothing Then
+            OldImg.Dispose()
+        End If
     End Sub
 End Class

@@ -133,6 +133,7 @@ Public Class frmHSNUpdateUtility
 
             rs1.MoveNext()
         Loop
+        rs1.Close()
         frmMsgOk.MsgImg.Image = My.Resources.smile
         frmMsgOk.lblTitle.Text = "Done"
         frmMsgOk.lblMsg.Text = "HSN Update Sucessfully Done."

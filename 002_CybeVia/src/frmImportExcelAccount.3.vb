@@ -25,6 +25,10 @@ Partial Public Class frmImportExcelAccount
                 lblSubU.Visible = True
             End If
             Label8.Visible = True
+            If tempimportfilenum = 7 Then
+                AccParentGrp.Visible = False
+                Label12.Visible = False
+            End If
         ElseIf tempimportfilenum = 1 Or tempimportfilenum = 3 Or tempimportfilenum = 4 Then
             txtUnit.Visible = False
             txtAltUnit.Visible = False
@@ -194,7 +198,7 @@ Partial Public Class frmImportExcelAccount
             If e.KeyCode = 13 Then
                 If KpGridW1.Grid.CurrentCell.ColumnIndex <> 1 Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1)
-                Else
+                ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 End If
             End If
@@ -280,9 +284,9 @@ Partial Public Class frmImportExcelAccount
         If tempimportfilenum = 7 Then
             BlankItemName = True
             Dim I As Integer
-            ' Only rows from the top down to the current cell's row are searched, and the search
+            ' Rows are searched from the top down, and the search
             ' stops at the first empty master field.
-            For I = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+            For I = 0 To KpGridW1.Grid.RowCount - 1
                 If KpGridW1.Grid.Rows(I).Cells(0).Value = Nothing Then
                     Exit For
                 End If

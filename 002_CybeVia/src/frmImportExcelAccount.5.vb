@@ -72,6 +72,7 @@ Partial Public Class frmImportExcelAccount
                 TxtParentGrp.TextBox1.Text = ""
                 TxtParentGrp.Visible = True
             End If
+            Rs.Close()
         ElseIf tempimportfilenum = 2 Then ' Item Master
             strsql = "select Caption,ExcelField,Path,StartingRow,EndingRow,SheetNo,ParentGroup,B1,T1,T2,T3,B2,B3,B4 from ImportExcelFormat  where Type= " & 4 & " and  MasterCode = " & C_MS.MasterName2Code(ListMaster.TextBox1.Text, 1201, 0) & " order by srno "
             Dim Rs As New ADODB.Recordset
@@ -155,6 +156,7 @@ Partial Public Class frmImportExcelAccount
                 TxtParentGrp.TextBox1.Text = ""
                 txtUnit.TextBox1.Text = ""
             End If
+            Rs.Close()
         ElseIf tempimportfilenum = 6 Then ' Serviceable Grade
             strsql = "select Caption,ExcelField,Path,StartingRow,EndingRow,SheetNo,ParentGroup,B1,T1,T2,T3,B2,B3,B4 from ImportExcelFormat  where Type= " & 4 & " and  MasterCode = " & C_MS.MasterName2Code(ListMaster.TextBox1.Text, 1805, 0) & " order by srno "
             Dim Rs As New ADODB.Recordset
@@ -228,6 +230,7 @@ Partial Public Class frmImportExcelAccount
                 TxtParentGrp.TextBox1.Text = ""
                 txtUnit.TextBox1.Text = ""
             End If
+            Rs.Close()
         ElseIf tempimportfilenum = 7 Then ' Units Number
             strsql = "select Caption,ExcelField,Path,StartingRow,EndingRow,SheetNo,ParentGroup,B1,T1,T2,T3,B2,B3,B4 from ImportExcelFormat  where Type= " & 4 & " and  MasterCode = " & C_MS.MasterName2Code(ListMaster.TextBox1.Text, 1806, 0) & " order by srno "
             Dim Rs As New ADODB.Recordset
@@ -301,6 +304,7 @@ Partial Public Class frmImportExcelAccount
             End If
 
 
+            Rs.Close()
         ElseIf tempimportfilenum = 3 Then ' Account Master
             strsql = "select Caption,ExcelField,Path,StartingRow,EndingRow,SheetNo,ParentGroup,B1 from ImportExcelFormat  where Type= " & 5 & " and  MasterCode = " & C_MS.MasterName2Code(ListMaster.TextBox1.Text, 1801, 0) & " order by srno "
             Dim Rs As New ADODB.Recordset
@@ -330,6 +334,7 @@ Partial Public Class frmImportExcelAccount
                 TxtParentGrp.TextBox1.Text = ""
                 TxtParentGrp.Visible = True
             End If
+            Rs.Close()
         ElseIf tempimportfilenum = 4 Then 'Employee Master
             strsql = "select Caption,ExcelField,Path,StartingRow,EndingRow,SheetNo,ParentGroup,B1 from ImportExcelFormat  where Type= " & 6 & " and  MasterCode = " & C_MS.MasterName2Code(ListMaster.TextBox1.Text, 1802, 0) & " order by srno "
             Dim Rs As New ADODB.Recordset
@@ -359,6 +364,7 @@ Partial Public Class frmImportExcelAccount
                 TxtParentGrp.TextBox1.Text = ""
                 TxtParentGrp.Visible = True
             End If
+            Rs.Close()
         ElseIf tempimportfilenum = 5 Then 'Bom Details
             ' The bill of materials layout reads no flag columns. Only the mapping, path, row
             ' range and sheet are loaded.
@@ -375,7 +381,10 @@ Partial Public Class frmImportExcelAccount
                     KpTextBox3.TextBox1.Text = Rs.Fields("SheetNo").Value
                     Rs.MoveNext()
                 Next
+            Else
+                TxtPath.TextBox1.Text = ""
             End If
+            Rs.Close()
             ' The parent group is shown for bills of materials whether or not a saved layout
             ' exists.
             TxtParentGrp.Visible = True
@@ -396,6 +405,8 @@ Partial Public Class frmImportExcelAccount
         ' again.
         TxtParentGrp.Visible = True
         Label1.Visible = True
+        Label12.Visible = False
+        AccParentGrp.Visible = False
 
         ' This overrides the per-record B2/B3/B4 visibility set above. Only the Text values loaded
         ' from the layout survive. The alternate and sub unit boxes appear only when the inventory
@@ -490,9 +501,8 @@ Partial Public Class frmImportExcelAccount
                     Label1.Visible = True
                     TxtParentGrp.Visible = True
                 End If
-                ' The account group picker is defaulted to the name for master code 116. Nothing
-                ' in this method hides AccParentGrp or Label12 again, so they stay as set here
-                ' when another master is chosen.
+                ' The account group picker is defaulted to the name for master code 116. It and
+                ' Label12 are hidden before the grid scan, so they show only for this mapping.
                 If KpGridW1.Grid.Rows(i).Cells(0).Value = "Party_Name" Then
 
                     AccParentGrp.ListLoadType = ListLoadType.AccountGrp

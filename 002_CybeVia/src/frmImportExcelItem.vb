@@ -499,12 +499,12 @@ Public Class frmImportExcelItem
         ' shows no message.
         If Len(TxtParentGrp.TextBox1.Text) > 0 And Len(TxtUnit.TextBox1.Text) > 0 And Len(TxtPath.TextBox1.Text) > 0 And Len(KpTextBox3.TextBox1.Text) > 0 And Len(KpTextBox1.TextBox1.Text) > 0 And Len(KpTextBox2.TextBox1.Text) > 0 Then
             Dim xlApp As Excel.Application
-            Dim xlWorkBook As Excel.Workbook
-            Dim xlWorkSheet As Excel.Worksheet
+            Dim xlWorkBook As Excel.Workbook = Nothing
+            Dim xlWorkSheet As Excel.Worksheet = Nothing
             xlApp = CreateObject("Excel.Application")
+            Try
             ' CreateObject starts its own Excel instance through COM, so Excel must be installed.
-            ' That instance stays visible for the whole import and is quit only after the last row
-            ' is saved.
+            ' That instance stays visible for the whole import and is quit when the import ends.
             xlApp.Visible = True
             ' The path text is passed unchanged, and a missing or unreadable file throws here.
             xlWorkBook = xlApp.Workbooks.Open(TxtPath.TextBox1.Text)
@@ -520,6 +520,8 @@ Public Class frmImportExcelItem
                 ' records. When the start row is greater than the end row nothing is saved, but
                 ' the workbook is still opened and closed.
                 For i = tmpStartingRow To tmpEndRow
+                    tmpMasterind = Nothing
+                    tmpAccMaster = Nothing
                     Dim r As DataGridViewRow
                     For Each r In KpGridV1.Grid.Rows
                         ' Rows with an empty or Nothing field name are skipped, because Len of
@@ -885,6 +887,8 @@ Public Class frmImportExcelItem
                 tmpEndRow = CInt(KpTextBox2.TextBox1.Text)
 
                 For i = tmpStartingRow To tmpEndRow
+                    tmpMasterind = Nothing
+                    tmpItemMaster = Nothing
                     Dim r As DataGridViewRow
                     For Each r In KpGridV1.Grid.Rows
                         If Len(KpGridV1.Grid.Rows(r.Index).Cells(0).Value) > 0 Then
@@ -905,10 +909,9 @@ Public Class frmImportExcelItem
                                 tmpItemMaster.AliasName = xlWorkSheet.Range(KpGridV1.Grid.Rows(r.Index).Cells(1).Value & i).Value
                                 tmpMasterind.AliasName = tmpItemMaster.AliasName
                             End If
-                            ' The sheet's group is taken only while UnderGrp is still empty.
-                            ' Whichever value lands first, from this column or from TxtParentGrp
-                            ' just below, is the one the record keeps.
-                            If KpGridV1.Grid.Rows(r.Index).Cells(0).Value = "Item Group" And Len(tmpItemMaster.UnderGrp) = 0 Then
+                            ' The sheet's group, when mapped, replaces any value already taken
+                            ' from TxtParentGrp just below.
+                            If KpGridV1.Grid.Rows(r.Index).Cells(0).Value = "Item Group" Then
                                 tmpItemMaster.UnderGrp = xlWorkSheet.Range(KpGridV1.Grid.Rows(r.Index).Cells(1).Value & i).Value
                                 tmpMasterind.ParentGrp = tmpItemMaster.UnderGrp
                             End If
@@ -917,18 +920,18 @@ Public Class frmImportExcelItem
                             ' the lost-focus handler has hidden the box. It runs for every mapped
                             ' grid row, so it fills UnderGrp at the first grid row processed while
                             ' UnderGrp is empty. An "Item Group" mapping placed below any other
-                            ' mapping then finds UnderGrp already set and is not read. The typed
+                            ' mapping then replaces that value. The typed
                             ' group name is turned into a code with MasterName2Code before it is
                             ' stored.
                             If TxtParentGrp.Enabled And Len(tmpItemMaster.UnderGrp) = 0 Then
                                 tmpItemMaster.UnderGrp = C_MS.MasterName2Code(TxtParentGrp.TextBox1.Text, 5)
                                 tmpMasterind.ParentGrp = tmpItemMaster.UnderGrp
                             End If
-                            If KpGridV1.Grid.Rows(r.Index).Cells(0).Value = "Item Unit" And Len(tmpItemMaster.MainUnit) Then
+                            If KpGridV1.Grid.Rows(r.Index).Cells(0).Value = "Item Unit" Then
                                 tmpItemMaster.MainUnit = xlWorkSheet.Range(KpGridV1.Grid.Rows(r.Index).Cells(1).Value & i).Value
                                 tmpMasterind.V1 = tmpItemMaster.MainUnit
                             End If
-                            If TxtUnit.Enabled And Len(tmpItemMaster.MainUnit) Then
+                            If TxtUnit.Enabled And tmpItemMaster.MainUnit = 0 Then
                                 tmpItemMaster.MainUnit = C_MS.MasterName2Code(TxtUnit.TextBox1.Text, 8)
                                 tmpMasterind.V1 = tmpItemMaster.MainUnit
                             End If
@@ -1183,7 +1186,7 @@ Public Class frmImportExcelItem
 
                             If KpGridV1.Grid.Rows(r.Index).Cells(0).Value = "Alternate_Unit_Minimum_Sale_Price" Then
                                 tmpItemMaster.AltMinPrice = xlWorkSheet.Range(KpGridV1.Grid.Rows(r.Index).Cells(1).Value & i).Value
-                                tmpMasterind.V28 = tmpItemMaster.MainMinPrice
+                                tmpMasterind.V28 = tmpItemMaster.AltMinPrice
                             End If
 
                             If KpGridV1.Grid.Rows(r.Index).Cells(0).Value = "Alternate_Unit_Opening_Stock" Then
@@ -1320,6 +1323,8 @@ Public Class frmImportExcelItem
                 tmpEndRow = CInt(KpTextBox2.TextBox1.Text)
                 ' The range is inclusive, as in the other branches.
                 For i = tmpStartingRow To tmpEndRow
+                    tmpMasterind = Nothing
+                    tmpSalesmanMaster = Nothing
                     Dim r As DataGridViewRow
                     For Each r In KpGridV1.Grid.Rows
                         If Len(KpGridV1.Grid.Rows(r.Index).Cells(0).Value) > 0 Then
@@ -1381,9 +1386,11 @@ Public Class frmImportExcelItem
                     SaveAllMaster(tmpMasterind, 19)
                 Next
             End If
-            ' This is reached only after every sheet row in the range has been saved.
-            xlWorkBook.Close()
-            xlApp.Quit()
+            Finally
+                ' This is reached when the import ends, after the last row is saved or on an error.
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close()
+                xlApp.Quit()
+            End Try
         End If
     End Sub
 

@@ -44,15 +44,15 @@ Partial Public Class frmImportVchFromExcel
 
         If Settelment_CashAmount <> "" Then vchData.udtVchSettlementDet.AmtCash = wshTest.Range(Settelment_CashAmount & b).Value
         If Settelment_Amount1 <> "" Then vchData.udtVchSettlementDet.AmtCard1 = wshTest.Range(Settelment_Amount1 & b).Value
-        If Settelment_Account2 <> "" Then vchData.udtVchSettlementDet.AmtCard2 = wshTest.Range(Settelment_Account2 & b).Value
-        If Settelment_Account3 <> "" Then vchData.udtVchSettlementDet.AmtCard3 = wshTest.Range(Settelment_Account3 & b).Value
-        If Settelment_Account4 <> "" Then vchData.udtVchSettlementDet.AmtCard4 = wshTest.Range(Settelment_Account4 & b).Value
-        If Settelment_Account5 <> "" Then vchData.udtVchSettlementDet.AmtCard5 = wshTest.Range(Settelment_Account5 & b).Value
-        If Settelment_Account6 <> "" Then vchData.udtVchSettlementDet.AmtCard6 = wshTest.Range(Settelment_Account6 & b).Value
-        If Settelment_Account7 <> "" Then vchData.udtVchSettlementDet.AmtCard7 = wshTest.Range(Settelment_Account7 & b).Value
-        If Settelment_Account8 <> "" Then vchData.udtVchSettlementDet.AmtCard8 = wshTest.Range(Settelment_Account8 & b).Value
-        If Settelment_Account9 <> "" Then vchData.udtVchSettlementDet.AmtCard9 = wshTest.Range(Settelment_Account9 & b).Value
-        If Settelment_Account10 <> "" Then vchData.udtVchSettlementDet.AmtCard10 = wshTest.Range(Settelment_Account10 & b).Value
+        If Settelment_Amount2 <> "" Then vchData.udtVchSettlementDet.AmtCard2 = wshTest.Range(Settelment_Amount2 & b).Value
+        If Settelment_Amount3 <> "" Then vchData.udtVchSettlementDet.AmtCard3 = wshTest.Range(Settelment_Amount3 & b).Value
+        If Settelment_Amount4 <> "" Then vchData.udtVchSettlementDet.AmtCard4 = wshTest.Range(Settelment_Amount4 & b).Value
+        If Settelment_Amount5 <> "" Then vchData.udtVchSettlementDet.AmtCard5 = wshTest.Range(Settelment_Amount5 & b).Value
+        If Settelment_Amount6 <> "" Then vchData.udtVchSettlementDet.AmtCard6 = wshTest.Range(Settelment_Amount6 & b).Value
+        If Settelment_Amount7 <> "" Then vchData.udtVchSettlementDet.AmtCard7 = wshTest.Range(Settelment_Amount7 & b).Value
+        If Settelment_Amount8 <> "" Then vchData.udtVchSettlementDet.AmtCard8 = wshTest.Range(Settelment_Amount8 & b).Value
+        If Settelment_Amount9 <> "" Then vchData.udtVchSettlementDet.AmtCard9 = wshTest.Range(Settelment_Amount9 & b).Value
+        If Settelment_Amount10 <> "" Then vchData.udtVchSettlementDet.AmtCard10 = wshTest.Range(Settelment_Amount10 & b).Value
 
         If Settelment_ChequeAmount <> "" Then vchData.udtVchSettlementDet.AmtCheque = wshTest.Range(Settelment_ChequeAmount & b).Value
         If Settelment_Account_Party <> "" Then vchData.udtVchSettlementDet.AmtParty = wshTest.Range(Settelment_Account_Party & b).Value

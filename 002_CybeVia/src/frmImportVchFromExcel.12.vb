@@ -515,7 +515,7 @@ Partial Public Class frmImportVchFromExcel
             If KpGridW1.Grid.Rows(i).Cells(0).Value = "Item Field" And KpGridW1.Grid.Rows(i).Cells(1).Value = "Discount_Percentage1" Then
                 DisPer1_Field = KpGridW1.Grid.Rows(i).Cells(2).Value
             End If
-            If KpGridW1.Grid.Rows(i).Cells(0).Value = "Item Field" And KpGridW1.Grid.Rows(i).Cells(1).Value = "Discount_Percentage1" Then
+            If KpGridW1.Grid.Rows(i).Cells(0).Value = "Item Field" And KpGridW1.Grid.Rows(i).Cells(1).Value = "Discount_Amount1" Then
                 DisAmt1_Field = KpGridW1.Grid.Rows(i).Cells(2).Value
             End If
             If KpGridW1.Grid.Rows(i).Cells(0).Value = "Item Field" And KpGridW1.Grid.Rows(i).Cells(1).Value = "Item" Then

@@ -103,6 +103,7 @@ Partial Public Class frmImportVchFromExcel
             i = i + 1
             rssp.MoveNext()
         Loop
+        rssp.Close()
 
     End Sub
 #End If
@@ -123,7 +124,7 @@ Partial Public Class frmImportVchFromExcel
         i = 0
         rssp = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(STR_SQL, 1)
         Do While rssp.EOF = False
-            ReDim Preserve OpnItmInfo.udtItmParameterRef(0 To i + 1)
+            ReDim Preserve OpnItmInfo.udtItmParameterRef(0 To i)
             ' The voucher code, record types and voucher number come from the form state, not
             ' from the database row.
             OpnItmInfo.udtItmParameterRef(i).Vchcode = vchData.VchCode

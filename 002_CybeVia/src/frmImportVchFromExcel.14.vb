@@ -175,6 +175,7 @@ Partial Public Class frmImportVchFromExcel
             I = I + 1
             RS1.MoveNext()
         Loop
+        RS1.Close()
     End Sub
 
 

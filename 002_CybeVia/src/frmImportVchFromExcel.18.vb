@@ -371,14 +371,18 @@ Partial Public Class frmImportVchFromExcel
 
     End Sub
 
+    Private mainUnitCopiedText As String = ""
+
     Private Sub txtMainUnit_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMainUnit.Text_Change
-        ' Main unit text is copied only while the alternate unit is empty. For example, typing Kg
+        ' Main unit text is copied only while the alternate unit is empty or still holds the last
+        ' copied value. For example, typing Kg
         ' with no alternate unit sets both alternate and sub unit to Kg. Once the alternate unit
-        ' has text, later main unit edits no longer spread, and the sub unit is overwritten
-        ' whenever the alternate unit is empty, whatever it holds.
-        If txtAltUnit.TextBox1.Text = "" Then
+        ' holds other text, later main unit edits no longer spread, and the sub unit is overwritten
+        ' whenever the copy is made, whatever it holds.
+        If txtAltUnit.TextBox1.Text = "" OrElse txtAltUnit.TextBox1.Text = mainUnitCopiedText Then
             txtAltUnit.TextBox1.Text = txtMainUnit.TextBox1.Text
             txtSubUnit.TextBox1.Text = txtMainUnit.TextBox1.Text
+            mainUnitCopiedText = txtMainUnit.TextBox1.Text
         End If
 
     End Sub

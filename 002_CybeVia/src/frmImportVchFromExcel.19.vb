@@ -148,14 +148,14 @@ Partial Public Class frmImportVchFromExcel
 
             If RecTypeID = 12 Then 'JobWorkQty 
                 tmpSql = tmpSql & " where FormID = '" & FormID & "' and SrNo = " & i & _
-                         " and ItemCode =  " & ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem & " and Method = 1 "
+                         " and ItemCode =  " & VchItemCode & " and Method = 1 "
             ElseIf RectypeAdjustID = 50 Then
                 tmpSql = tmpSql & " where FormID = '" & FormID & "' and SrNo = " & i & _
                          " and ItemCode =  " & VchItemCode & " and Method = 1 "
 
             ElseIf RecTypeID = 29 Then
                 tmpSql = tmpSql & " where FormID = '" & FormID & "' and SrNo = " & i & _
-                        " and ItemCode =  " & ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem & " and Method = 1 "
+                        " and ItemCode =  " & VchItemCode & " and Method = 1 "
             Else
                 tmpSql = tmpSql & " where FormID = '" & FormID & "' and SrNo = " & i & _
                      " and ItemCode =  " & VchItemCode & " and Method = 1 "
@@ -267,7 +267,7 @@ Err_Header:
                 TmpSql = "UPDATE BSunInfo set SrNo = 1" & _
                             ",SeriesCode = " & vchData.SeriesCode & ",VchType = " & vchData.VchType & ",BSCode = " & 1163 & ",Dated = #" & _
                             Format(vchData.VchDate, "dd-MMM-yyyy") & "#,VchNo = '" & Replace(vchData.Vchno, "'", "''") & "',TranType = 2,VchCode = 0,Nature = 6,AppliedOn = 3,Calculateon = " & _
-                            tmpQuantity & ",Percentage = " & STypes.CGST & ",Amount = " & tmpQuantity * STypes.SGST / 100 & _
+                            tmpQuantity & ",Percentage = " & STypes.SGST & ",Amount = " & tmpQuantity * STypes.SGST / 100 & _
                             " ,BSNetAmount = " & tmpQuantity * STypes.SGST / 100 & ",TaxAmount = 0,ZeroTax = 0,AccountPost = " & 1112 & _
                             ",AdjustInSaleAmt = False,AccountPartyPost = 0,BSType = 0,BSPerRs = 3,BS_MultiCurrency = " & _
                                tmpQuantity * STypes.SGST / 100 & _

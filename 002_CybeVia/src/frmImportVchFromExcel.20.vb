@@ -79,6 +79,7 @@ Partial Public Class frmImportVchFromExcel
             i = i + 1
             rs.MoveNext()
         Loop
+        rs.Close()
 
     End Sub
 
@@ -142,6 +143,7 @@ Partial Public Class frmImportVchFromExcel
             rs3.MoveNext()
 
         Loop
+        rs3.Close()
 
     End Sub
 

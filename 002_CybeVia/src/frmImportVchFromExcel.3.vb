@@ -289,6 +289,7 @@ Partial Public Class frmImportVchFromExcel
             ListMaster.ListBox1.Items.Add(MyRs.Fields("name").Value)
             MyRs.MoveNext()
         Loop
+        MyRs.Close()
     End Sub
     Private Sub ListMaster_Load(sender As System.Object, e As System.EventArgs) Handles ListMaster.Load
 

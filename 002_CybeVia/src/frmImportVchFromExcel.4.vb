@@ -221,7 +221,9 @@ Partial Public Class frmImportVchFromExcel
             txtExcelFld.ListBox1.Text = ""
             Application.DoEvents()
             ' After a spreadsheet column is chosen, moves to the first column of the next row.
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+            End If
             KpGridW1.Focus()
         End If
     End Sub

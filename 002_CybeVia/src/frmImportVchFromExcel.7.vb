@@ -266,7 +266,7 @@ Partial Public Class frmImportVchFromExcel
         If NetAmt_Field <> "" Then vchData.GridInfo(rInd).NetAmt = CType(wshTest.Range(NetAmt_Field & srcRInd).Value, Double)
         ' This adds NetAmt to the voucher total as read from the sheet. It runs before a zero
         ' NetAmt is filled in from price times quantity further down, so that derived amount is
-        ' not part of VchNetAmt.
+        ' added to VchNetAmt where it is filled in.
         vchData.VchNetAmt = vchData.VchNetAmt + vchData.GridInfo(rInd).NetAmt
         ' Region 1 carries IGST only and Region 0 carries CGST and SGST only. The
         ' ItemOrginalTaxCategory fields always keep all three category rates.
@@ -327,6 +327,7 @@ Partial Public Class frmImportVchFromExcel
         If vchData.GridInfo(rInd).NetAmt = 0 Then
             ' A zero net amount is derived from the unit price. For example, 50 * 4 gives 200.
             vchData.GridInfo(rInd).NetAmt = KPCurrencyFormat(vchData.GridInfo(rInd).NetPriceAllUnit * vchData.GridInfo(rInd).MainQty)
+            vchData.VchNetAmt = vchData.VchNetAmt + vchData.GridInfo(rInd).NetAmt
         End If
 
         If AmtBeforeTax_Field <> "" Then vchData.GridInfo(rInd).AmtBeforeTax = CType(wshTest.Range(AmtBeforeTax_Field & srcRInd).Value, Double)
@@ -446,11 +447,11 @@ Partial Public Class frmImportVchFromExcel
             '===Added to avoid zero division-Issue 5(MISC) End===================
 
             vchData.GridInfo(rInd).IGSTAmt_MultiCurr = 0
-            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).CGSTAmt_MultiCurr = KPCurrencyFormat(CType(wshTest.Range(NetAmt_Field & srcRInd).Value, Double) / (vchData.GridInfo(rInd).CGSTPer + vchData.GridInfo(rInd).SGSTPer + 100) * vchData.GridInfo(rInd).CGSTPer)
-            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).SGSTAmt_MultiCurr = KPCurrencyFormat(CType(wshTest.Range(NetAmt_Field & srcRInd).Value, Double) / (vchData.GridInfo(rInd).CGSTPer + vchData.GridInfo(rInd).SGSTPer + 100) * vchData.GridInfo(rInd).SGSTPer)
+            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).CGSTAmt_MultiCurr = vchData.GridInfo(rInd).GSTCGST_AMT
+            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).SGSTAmt_MultiCurr = vchData.GridInfo(rInd).GSTSGST_AMT
             vchData.GridInfo(rInd).IGSTAmt = 0
-            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).CGSTAmt = KPCurrencyFormat(CType(wshTest.Range(NetAmt_Field & srcRInd).Value, Double) / (vchData.GridInfo(rInd).CGSTPer + vchData.GridInfo(rInd).SGSTPer + 100) * vchData.GridInfo(rInd).CGSTPer)
-            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).SGSTAmt = KPCurrencyFormat(CType(wshTest.Range(NetAmt_Field & srcRInd).Value, Double) / (vchData.GridInfo(rInd).CGSTPer + vchData.GridInfo(rInd).SGSTPer + 100) * vchData.GridInfo(rInd).SGSTPer)
+            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).CGSTAmt = vchData.GridInfo(rInd).GSTCGST_AMT
+            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).SGSTAmt = vchData.GridInfo(rInd).GSTSGST_AMT
 
         ElseIf STypes.TaxInclu = False And STypes.TaxType = EnumTaxType.TaxOnAmount And STypes.CalMRP = False And STypes.Region = 1 Then
             vchData.GridInfo(rInd).GSTIGST_AMT = 0
@@ -471,7 +472,7 @@ Partial Public Class frmImportVchFromExcel
             If NetAmt_Field <> "" Then vchData.GridInfo(rInd).NetPriceAllUnit = KPCurrencyFormat(vchData.GridInfo(rInd).AmtBeforeTax / vchData.GridInfo(rInd).MainQty)
             '===Added to avoid zero division-Issue 5(MISC) End===================
             vchData.GridInfo(rInd).IGSTAmt_MultiCurr = 0
-            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).IGSTAmt_MultiCurr = KPCurrencyFormat(CType(wshTest.Range(NetAmt_Field & srcRInd).Value, Double) / (vchData.GridInfo(rInd).IGSTPer + 100) * vchData.GridInfo(rInd).IGSTPer)
+            If NetAmt_Field <> "" Then vchData.GridInfo(rInd).IGSTAmt_MultiCurr = vchData.GridInfo(rInd).GSTIGST_AMT
         End If
 
         ' The bin line is keyed by the one-based grid serial number. Deleting it first means that

@@ -138,6 +138,8 @@ Public Class frmInventoryReg
         ' A node must be selected, or SelectedNode is Nothing and this throws. The index is taken
         ' before LoadAllSeries so the selection can be restored by position afterwards.
         SelectTreeID = SeriesTV.SelectedNode.Index
+        Dim ParentTreeID As Integer = -1
+        If SeriesTV.SelectedNode.Parent IsNot Nothing Then ParentTreeID = SeriesTV.SelectedNode.Parent.Index
         ' Set before ShowDialog so the dialog has the series tag when it loads.
         frmAddFormat.SeriesTag = CStr(SeriesTV.SelectedNode.Tag)
         frmAddFormat.ShowDialog(Me)
@@ -145,14 +147,19 @@ Public Class frmInventoryReg
         ' default instance start fresh.
         frmAddFormat.Dispose()
         LoadAllSeries()
-        ' SelectTreeID is the node's position within its own parent, but here it indexes the root
-        ' collection. With 2 roots, it works only for index 0 or 1.
-        SeriesTV.SelectedNode = SeriesTV.Nodes.Item(SelectTreeID)
+        ' SelectTreeID is the node's position within its own parent, so a child is found again
+        ' under its root by ParentTreeID.
+        If ParentTreeID >= 0 Then
+            SeriesTV.SelectedNode = SeriesTV.Nodes.Item(ParentTreeID).Nodes.Item(SelectTreeID)
+        Else
+            SeriesTV.SelectedNode = SeriesTV.Nodes.Item(SelectTreeID)
+        End If
         SeriesTV.SelectedNode.Expand()
     End Sub
 
     Private Sub cmdFormat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFormat.Click
         ' Only the child nodes carry a Tag, so a root node gives no series identifier here.
+        If SeriesTV.SelectedNode Is Nothing OrElse SeriesTV.SelectedNode.Tag Is Nothing Then Exit Sub
         ModMasterCode = GlobalConstant.C_MS.MasterSeriesIDName2Code(CStr(SeriesTV.SelectedNode.Tag), 205)
         frmConfigInvRegFormat.KpBackScreen1.lblTitle.Text = KpBackScreen1.lblTitleSeries.Text
         ' Must be assigned before ShowDialog so the dialog opens on this series.

@@ -34,11 +34,13 @@ Partial Public Class frmInventryVch
                 AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where    JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and TrackID = " & SqlTextLiteral(AdjDetailRs.Fields("TrackID").Value) & " and ItemCode = " & AdjDetailRs.Fields("ItemCode").Value & " and ProcessCode = " & AdjDetailRs.Fields("ProcessCode").Value & " and adjrectype in (" & 20 & "," & 41 & "," & 11 & "," & 50 & " ," & 29 & ")  ")
                 AdjTrackRs = C_EQ.RunSqlQueryReturn("select  * from TrackFinishGoods where    JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and TrackID = " & SqlTextLiteral(AdjDetailRs.Fields("TrackID").Value) & " and ItemCode = " & AdjDetailRs.Fields("ItemCode").Value & " and ProcessCode = " & AdjDetailRs.Fields("ProcessCode").Value & " and adjrectype in (" & 20 & "," & 41 & "," & 11 & "," & 50 & " ," & 29 & ")  ")
             ElseIf AdjRectype = 41 And TmpVchtype = 11 Then
-                AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   refcode = " & AdjDetailRs.Fields("refcode").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ")
+                AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ")
+                AdjTrackRs = C_EQ.RunSqlQueryReturn("select  * from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ")
             Else
                 AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & AdjDetailRs.Fields("Srno").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " ")
+                AdjTrackRs = C_EQ.RunSqlQueryReturn("select  * from TrackFinishGoods where   Srno = " & AdjDetailRs.Fields("Srno").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " ")
             End If
-            If AdjDetail.Fields("mqty").Value <= 0 Then
+            If IsDBNull(AdjDetail.Fields("mqty").Value) OrElse AdjDetail.Fields("mqty").Value <= 0 Then
                 GoTo NextRecord
             End If
             With KpGridW1.Grid

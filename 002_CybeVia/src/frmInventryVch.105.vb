@@ -19,6 +19,7 @@ Partial Public Class frmInventryVch
 
         tmpmRs = C_EQ.RunSqlQueryReturn("select * from TrackFinishGoods where   vchcode in ( " & PencingVchCode & ") ", 1)
         C_EQ.RunTmpSqlQueryExecute("Delete from TrackFinishGoods where  FormID = " & KP_StringValue(FormID), 1)
+        C_EQ.RunTmpSqlQueryExecute("Delete from VchItemParameterDetails where  FormID = " & KP_StringValue(FormID), 1)
         While tmpmRs.EOF = False
 
             tmpMRs2 = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & tmpmRs.Fields("Srno").Value & " and JobId   = " & KP_StringValue(tmpmRs.Fields("JobId").Value), 1)
@@ -102,9 +103,8 @@ Partial Public Class frmInventryVch
             sqlqry2 = sqlqry2 & " )"
             C_EQ.RunTmpSqlQueryExecute(sqlqry2, 1)
 
-            tmpmRs1 = C_EQ.RunSqlQueryReturn("select * from FGParameterDetails where vchcode in ( " & PencingVchCode & ") ", 1)
+            tmpmRs1 = C_EQ.RunSqlQueryReturn("select * from FGParameterDetails where vchcode = " & tmpmRs.Fields("vchcode").Value & " and ItemSrno = " & tmpmRs.Fields("Srno").Value, 1)
 
-            C_EQ.RunTmpSqlQueryExecute("Delete from VchItemParameterDetails where  FormID = " & KP_StringValue(FormID), 1)
             While tmpmRs1.EOF = False
                 Galaxy2.Clear()
                 Galaxy2.Add(New Galaxy("FormID", KP_StringValue(FormID)))
@@ -116,7 +116,7 @@ Partial Public Class frmInventryVch
                 Galaxy2.Add(New Galaxy("MasterCode1", CStr(vchData.MatCent)))
                 Galaxy2.Add(New Galaxy("BinCode", C_MS.MasterMC2BinDefCode(vchData.MatCent)))
 
-                Galaxy2.Add(New Galaxy("ItemSrno", KP_LongValue(tmpmRs1.Fields("ItemSrno").Value)))
+                Galaxy2.Add(New Galaxy("ItemSrno", tmpRow + 1))
                 Galaxy2.Add(New Galaxy("Srno", tmpRow))
                 Galaxy2.Add(New Galaxy("MainPrice", 0))
                 Galaxy2.Add(New Galaxy("AltPrice", 0))
@@ -184,7 +184,7 @@ Partial Public Class frmInventryVch
 
             GridCellEditCalculate(GrdTag_SubQty, 0, False)
 
-            C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & tmpMRs2.Fields("mqty").Value & " , v2 = " & tmpMRs2.Fields("mqty").Value & " , v3 = " & tmpMRs2.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = " & KP_StringValue(FormID), 1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & tmpMRs2.Fields("mqty").Value & " , v2 = " & tmpMRs2.Fields("aqty").Value & " , v3 = " & tmpMRs2.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = " & KP_StringValue(FormID), 1)
             UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
             Application.DoEvents()
             tmpRow = tmpRow + 1

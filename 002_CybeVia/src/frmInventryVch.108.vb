@@ -177,7 +177,7 @@ Partial Public Class frmInventryVch
                     If ParaCnt = 1 Then tmpParaSetting(ParaCnt) = CStr(ConfigParam.ParaMaxChr2) & "@@@@@" & ConfigParam.Predefine2
                     If ParaCnt = 2 Then tmpParaSetting(ParaCnt) = CStr(ConfigParam.ParaMaxChr3) & "@@@@@" & ConfigParam.Predefine3
                     If ParaCnt = 3 Then tmpParaSetting(ParaCnt) = CStr(ConfigParam.ParaMaxChr4) & "@@@@@" & ConfigParam.Predefine4
-                    If ParaCnt = 4 Then tmpParaSetting(ParaCnt) = CStr(ConfigParam.ParaMaxChr3) & "@@@@@" & ConfigParam.Predefine5
+                    If ParaCnt = 4 Then tmpParaSetting(ParaCnt) = CStr(ConfigParam.ParaMaxChr5) & "@@@@@" & ConfigParam.Predefine5
                 Next ParaCnt
                 Dim ParaArr() As String
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Para1 Then ParaArr = Split(tmpParaSetting(0), "@@@@@")
@@ -189,8 +189,8 @@ Partial Public Class frmInventryVch
                 ' Predefine 0 opens a free-text box capped at the configured length, and 1 opens
                 ' the predefined list for that parameter number. Any other value opens nothing.
                 If Val(ParaArr(1)) = 0 Then
-                    ' This open-text branch has no Exit Sub, so the later column checks still run
-                    ' after the box is shown.
+                    ' This open-text branch exits once the box is shown, so the later column checks
+                    ' do not run.
                     txtParaOpenConsumed.TextLoadType = TextLoadType.ProperCase
                     txtParaOpenConsumed.TextMaxLength = CInt(ParaArr(0))
                     txtParaOpenConsumed.TextBox1.SelectionStart = 1
@@ -201,6 +201,7 @@ Partial Public Class frmInventryVch
                     txtParaOpenConsumed.Focus()
                     txtParaOpenConsumed.TextBox1.Text = e.KeyChar
                     txtParaOpenConsumed.TextBox1.SelectionStart = 1
+                    Exit Sub
                 ElseIf Val(ParaArr(1)) = 1 Then
                     txtParaPredifineConsumed.TextBox1.Text = ""
                     txtParaPredifineConsumed.TextBox1.SelectionStart = 1

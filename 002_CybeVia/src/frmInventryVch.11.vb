@@ -50,7 +50,7 @@ Partial Public Class frmInventryVch
                 Exit For
             End If
 
-            BillSundries = LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(row.Index).Cells(GrdTag_ItmName).Value, MasterType.BillSundry, 0))
+            BillSundries = LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(row.Index).Cells(GrdTag_BSName).Value, MasterType.BillSundry, 0))
 
             ' Rates are spread only where BSFedAs is 3, TaxType is 1, BSPercentAppliedOn is 3 and
             ' Region is 0, and only for CGST and SGST. Every other combination leaves the line
@@ -75,9 +75,8 @@ Partial Public Class frmInventryVch
                     If STypes.Region = 0 And BillSundries.Nature = BSNature_SGST Then
                         For iRow = 0 To KpGridW1.Grid.RowCount - 1
 
-                            ' This loop ends at the first line with no SGST percent, not at a
-                            ' blank item name.
-                            If KpGridW1.Grid.Rows(iRow).Cells(GrdTag_SGSTPer).Value = Nothing Then
+                            ' This loop ends at the first blank item name.
+                            If Len(KpGridW1.Grid.Rows(iRow).Cells(GrdTag_ItmName).Value) = 0 Then
                                 Exit For
                             End If
                             If KpGridW1.Grid.Rows(iRow).Cells(GrdTag_SGSTPer).Value = KpGridW2.Grid.Rows(row.Index).Cells(GrdTag_BSAtRate).Value Then

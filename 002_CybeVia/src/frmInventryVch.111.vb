@@ -24,7 +24,7 @@ Partial Public Class frmInventryVch
     End Sub
 
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtNumber.Text_LostFocus
-        If (Val(txtNumber.TextBox1.Text) = 0) Then txtNumber.Visible = "0.00"
+        If (Val(txtNumber.TextBox1.Text) = 0) Then txtNumber.TextBox1.Text = "0.00"
         ' While WaitAsyncEnterResponse is set, the box stays visible and focus is not moved.
         If WaitAsyncEnterResponse Then Exit Sub
         txtNumber.Visible = False
@@ -177,7 +177,7 @@ Partial Public Class frmInventryVch
                 tmptestEnter_ProcessComplete = True
                 KpGridW2.Focus()
 
-            ElseIf KpGridW2.Grid.CurrentCell.ColumnIndex = GrdTag_BSName And (e.Alt And e.KeyCode = Keys.M) Or e.Control And e.KeyCode = Keys.M Then
+            ElseIf KpGridW2.Grid.CurrentCell.ColumnIndex = GrdTag_BSName And ((e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M)) Then
                 ' Without modify rights the key is ignored silently.
                 If (ConfUserControl.MasterDetails.BillSundry_Modify = False) Then Exit Sub
                 frmBSundry2.KpBackScreen1.lblTitle.Text = "Modify BillSundry Master"

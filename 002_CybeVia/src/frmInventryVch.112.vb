@@ -94,8 +94,8 @@ Partial Public Class frmInventryVch
             ' RowCount therefore never changes, and the Rows(i) writes that follow stay in the
             ' same range.
             For Z = J To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(J).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(J)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 
@@ -172,6 +172,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
                 i = i + 1
+                J = J + 1
             End If
             'Add Cess
             If ConfGSTVij.EnableAddCess And STypes.AdCess > 0 Then
@@ -262,6 +263,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
                 i = i + 1
+                J = J + 1
             End If
             'AddCess
             If ConfGSTVij.EnableAddCess And STypes.AdCess > 0 Then
@@ -323,7 +325,7 @@ Partial Public Class frmInventryVch
             If IsDBNull(GSTTaxRS.Fields("M").Value) Then
                 i = 0
             Else
-                If GSTTaxRS.Fields("TSrno2").Value = -1 Then
+                If Not IsDBNull(GSTTaxRS.Fields("TSrno2").Value) AndAlso GSTTaxRS.Fields("TSrno2").Value = -1 Then
                     i = (GSTTaxRS.Fields("M").Value + 1)
                 Else
                     i = (GSTTaxRS.Fields("M").Value + 1)
@@ -446,6 +448,7 @@ Partial Public Class frmInventryVch
                 GSTTaxRS.MoveNext()
             End While
 
+            recbillsun(J, 0)
 
         ElseIf STypes.Region = 0 And STypes.TaxType = 1 Then
             'multireg- staete

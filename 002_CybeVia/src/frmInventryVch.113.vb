@@ -95,8 +95,8 @@ Partial Public Class frmInventryVch
             ' The row count stays fixed, because each removed row is replaced by a blank row
             ' appended at the end. The loop stops at the first row with no name.
             For CurrRowIndex = CurrSrno To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(CurrRowIndex).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(CurrRowIndex)
+                If KpGridW2.Grid.Rows(CurrSrno).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(CurrSrno)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
             ' Header numbers are 1-based and are reset after rows move. Row index 0 shows "1".
@@ -175,7 +175,7 @@ Partial Public Class frmInventryVch
             Else
                 KpGridW2.Grid.Rows(TMaxsr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1467)
                 UpdateBSunRowSetting(TMaxsr, GrdTag_BSName, True)
-                MaxSr = MaxSr + 2
+                MaxSr = TMaxsr + 2
             End If
 
 
@@ -193,8 +193,8 @@ Partial Public Class frmInventryVch
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
             End If
             For CurrRowIndex = CurrSrno To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(CurrRowIndex).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(CurrRowIndex)
+                If KpGridW2.Grid.Rows(CurrSrno).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(CurrSrno)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 
@@ -265,7 +265,7 @@ Partial Public Class frmInventryVch
 
 
             ' As in the block above, MaxSr advances by 2 in both arms. In the else arm it starts
-            ' from M + 1, not from TMaxsr.
+            ' from TMaxsr.
             If MaxSr < TMaxsr Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1162)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
@@ -273,7 +273,7 @@ Partial Public Class frmInventryVch
             Else
                 KpGridW2.Grid.Rows(TMaxsr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1162)
                 UpdateBSunRowSetting(TMaxsr, GrdTag_BSName, True)
-                MaxSr = MaxSr + 2
+                MaxSr = TMaxsr + 2
 
             End If
 
@@ -294,8 +294,8 @@ Partial Public Class frmInventryVch
 
             'removing all the previous details from sundry f4 from the new srno and deleting from bsun info table
             For CurrRowIndex = CurrSrno To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(CurrRowIndex).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(CurrRowIndex)
+                If KpGridW2.Grid.Rows(CurrSrno).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(CurrSrno)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 
@@ -420,18 +420,18 @@ Partial Public Class frmInventryVch
                 End While
             End If
 
-            If CurrSrno > 0 Then
-                MaxSr = CurrSrno
+            If MaxSr > 0 Then
+                CurrSrno = MaxSr
             End If
-            ' MaxSr is back at CurrSrno here, so rows already moved by 1000 move again. For
+            ' MaxSr is one past the last tax line here, so rows already moved by 1000 move again. For
             ' example, 5 becomes 1005 and then 3005. The renumber loop below brings them back into
             ' a consecutive run.
             C_EQ.RunTmpSqlQueryReturn("update  BsunInfo set SrNo = SrNo + 2000 where  FormID = '" & FormID & "' and  SrNo > " & MaxSr)
 
             cursrno = MaxSr
             For CurrRowIndex = cursrno To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(CurrRowIndex).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(CurrRowIndex)
+                If KpGridW2.Grid.Rows(cursrno).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(cursrno)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 
@@ -441,11 +441,11 @@ Partial Public Class frmInventryVch
             Next
 
             cursrno = MaxSr
-            ' MaxSr is 0 here, so the query reads every stored row above SrNo 0, in order, and
-            ' renumbers them from CurrSrno.
+            ' The query reads every stored row above CurrSrno, in order, and renumbers them from
+            ' CurrSrno.
             MaxSr = 0
             ' MAXSR+2000 ---> INCREMENT(DONE) ---> FETCH FROM BILLSUNDRY
-            RsBsunInfo = C_EQ.RunTmpSqlQueryReturn("select * from BsunInfo where SrNo >  " & MaxSr & "  and FormID = '" & FormID & "'    order by srno")
+            RsBsunInfo = C_EQ.RunTmpSqlQueryReturn("select * from BsunInfo where SrNo > " & CurrSrno & " and FormID = '" & FormID & "'    order by srno")
 
             If CurrSrno > 0 Then
                 MaxSr = CurrSrno
@@ -505,8 +505,8 @@ Partial Public Class frmInventryVch
             ' In this block the old lines are cleared before the new tax lines are written,
             ' starting at CurrSrno.
             For CurrRowIndex = MaxSr To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(CurrRowIndex).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(CurrRowIndex)
+                If KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(MaxSr)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 

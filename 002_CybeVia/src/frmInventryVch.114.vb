@@ -108,7 +108,7 @@ Partial Public Class frmInventryVch
             ' tran2 rows, with its adjusted amount summed. Records are ordered by the first srno
             ' at which each rate appears, so tax rows follow the order the rates first occur among
             ' the items. FormID has its quotes doubled so it stays inside the SQL literal.
-            StrSql = "select * from (SELECT IGSTPer , CGSTPer, SGSTPer, sum (ItemAfterBSundryAdjustment) as sum_ItemAfterBSundryAdjustment, (select top 1 srno from tran2 as t2 where  t2.FormID = '" & Replace(FormID, "'", "''") & "' and t2.IGSTPer = tran2.IGSTPer) as tmpIGSTPer  , (select top 1 srno from tran2 as t2 where  t2.FormID = '" & Replace(FormID, "'", "''") & "' and t2.CGSTPer = tran2.CGSTPer) as tmpCGSTPer , (select top 1 srno from tran2 as t2 where  t2.FormID = '" & Replace(FormID, "'", "''") & "' and t2.SGSTPer = tran2.SGSTPer) as tmpSGSTPer  from tran2 where  FormID = '" & Replace(FormID, "'", "''") & "'  group by IGSTPer , CGSTPer, SGSTPer) order by  tmpIGSTPer,tmpCGSTPer, tmpSGSTPer"
+            StrSql = "select * from (SELECT IGSTPer , CGSTPer, SGSTPer, sum (ItemAfterBSundryAdjustment) as sum_ItemAfterBSundryAdjustment, (select min(srno) from tran2 as t2 where  t2.FormID = '" & Replace(FormID, "'", "''") & "' and t2.IGSTPer = tran2.IGSTPer) as tmpIGSTPer  , (select min(srno) from tran2 as t2 where  t2.FormID = '" & Replace(FormID, "'", "''") & "' and t2.CGSTPer = tran2.CGSTPer) as tmpCGSTPer , (select min(srno) from tran2 as t2 where  t2.FormID = '" & Replace(FormID, "'", "''") & "' and t2.SGSTPer = tran2.SGSTPer) as tmpSGSTPer  from tran2 where  FormID = '" & Replace(FormID, "'", "''") & "'  group by IGSTPer , CGSTPer, SGSTPer) order by  tmpIGSTPer,tmpCGSTPer, tmpSGSTPer"
             rsGST = C_EQ.RunTmpSqlQueryReturn(StrSql, 1)
 
             For RowNo = 0 To KpGridW2.Grid.RowCount - 1
@@ -121,11 +121,12 @@ Partial Public Class frmInventryVch
                         ' further record and inserts rows beneath it, so the later records have
                         ' rows to overwrite.
                         For RecNo = 1 To rsGST.RecordCount - 1
-                            For NextRow = RowNo To KpGridW2.Grid.RowCount - 1
+                            For NextRow = RowNo + RecNo To KpGridW2.Grid.RowCount - 1
                                 If KpGridW2.Grid.Rows(NextRow).Cells(GrdTag_BSName).Value = "" Then
                                     Exit For
                                 End If
-                                If KpGridW2.Grid.Rows(NextRow).Cells(GrdTag_BSName).Value <> C_MS.MasterCode2Name(1164) Then KpGridW2.Grid.Rows.Insert(RowNo + 1)
+                                If KpGridW2.Grid.Rows(NextRow).Cells(GrdTag_BSName).Value <> C_MS.MasterCode2Name(1164) Then KpGridW2.Grid.Rows.Insert(NextRow)
+                                Exit For
                             Next
                         Next
                     End If
@@ -231,6 +232,9 @@ SGSTRow:
             BSundry_EditCalculate(FirstRow, 0, True)
             KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(RowIndex).Cells(0)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+        Finally
+            If rsGST IsNot Nothing AndAlso rsGST.State <> ADODB.ObjectStateEnum.adStateClosed Then rsGST.Close()
         End Try
     End Sub
 

@@ -7,8 +7,8 @@ Partial Public Class frmInventryVch
     ''' <summary>
     ''' Recalculates bill sundry rows from rowSrno onward in srno order, then refreshes the grid,
     ''' the net total and the GST tax. When ColNo is 3, most percentage and quantity rows keep their
-    ''' stored Amount instead of being recomputed. The GST branches test the grid's current cell
-    ''' column instead of ColNo.
+    ''' stored Amount instead of being recomputed. The GST branches also test ColNo, and with 3
+    ''' take the amount already in the grid.
     ''' </summary>
     Private Sub recbillsun(Optional ByVal rowSrno As Integer = 0, Optional ByVal ColNo As Integer = 0)
 
@@ -165,10 +165,10 @@ Partial Public Class frmInventryVch
                             tmpAmount = 0
                         Else
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", NewGlobalConstant.KP_DoubleValue(RsTaxCredit.Fields("XAmt").Value)))
-                            ' When the current cell is in column 3, the BSAmount value already in
+                            ' When ColNo is 3, the BSAmount value already in
                             ' the grid is kept, negated for subtractive rows, instead of being
                             ' recomputed from the rate.
-                            If KpGridW2.Grid.CurrentCell.ColumnIndex <> 3 Then
+                            If ColNo <> 3 Then
                                 If rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage And rsBSun.Fields("BSType").Value = BSType_Subtractive Then
                                     ' Subtractive percentage rows are stored as negative amounts;
                                     ' the grid later shows them without the sign.
@@ -200,7 +200,7 @@ Partial Public Class frmInventryVch
                             tmpAmount = 0
                         Else
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", NewGlobalConstant.KP_DoubleValue(RsTaxCredit.Fields("XAmt").Value)))
-                            If KpGridW2.Grid.CurrentCell.ColumnIndex <> 3 Then
+                            If ColNo <> 3 Then
                                 If rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage And rsBSun.Fields("BSType").Value = BSType_Subtractive Then
                                     recSet.Add(New NewGlobalConstant.Galaxy("Amount", NewGlobalConstant.KP_DoubleValue(((rsBSun.Fields("Percentage").Value * RsTaxCredit.Fields("XAmt").Value) / 100) * -1)))
                                     tmpAmount = ((rsBSun.Fields("Percentage").Value * RsTaxCredit.Fields("XAmt").Value) / 100) * -1
@@ -230,7 +230,7 @@ Partial Public Class frmInventryVch
                             tmpAmount = 0
                         Else
                             recSet.Add(New NewGlobalConstant.Galaxy("Calculateon", NewGlobalConstant.KP_DoubleValue(RsTaxCredit.Fields("XAmt").Value)))
-                            If KpGridW2.Grid.CurrentCell.ColumnIndex <> 3 Then
+                            If ColNo <> 3 Then
                                 If rsBSun.Fields("BSPerRs").Value = BSFedAs_Percentage And rsBSun.Fields("BSType").Value = BSType_Subtractive Then
                                     recSet.Add(New NewGlobalConstant.Galaxy("Amount", NewGlobalConstant.KP_DoubleValue(((rsBSun.Fields("Percentage").Value * RsTaxCredit.Fields("XAmt").Value) / 100) * -1)))
                                     tmpAmount = ((rsBSun.Fields("Percentage").Value * RsTaxCredit.Fields("XAmt").Value) / 100) * -1

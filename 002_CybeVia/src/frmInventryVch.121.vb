@@ -177,7 +177,7 @@ Partial Public Class frmInventryVch
             ' Or RT > 75.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> RT And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or RT > 75 Then
 
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(NextI)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(RT)
 
                 tmptestEnter_ProcessComplete = True
                 KpGridW1.Focus()

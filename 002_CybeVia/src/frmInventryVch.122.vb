@@ -69,7 +69,7 @@ Partial Public Class frmInventryVch
             rsPara = C_EQ.RunSqlQueryReturn(" select top 1 * from ItemParameterDetails where  Para1='" & EscapeSqlLiteral(Para1) & "' and Para2='" & EscapeSqlLiteral(Para2) & "' and Para3='" & EscapeSqlLiteral(Para3) & "' and Para4='" & EscapeSqlLiteral(Para4) & "' and Para5 ='" & EscapeSqlLiteral(Para5) & "' and BCN ='" & EscapeSqlLiteral(BCN) & "' and mainQty > 0", 1)
 
         End If
-        If rsParaTmp.RecordCount > 0 Then
+        If rsParaTmp.RecordCount > 0 AndAlso Not IsDBNull(rsParaTmp.Fields("TmpMainQty").Value) AndAlso Not rsPara.EOF Then
             ' A nonzero quantity above the summed stock shows a message, and YesNoClick is reset
             ' first. If the dialog leaves it at 0 or 27, the function returns False without
             ' touching the row. Otherwise it continues and the quantity is capped below.
@@ -82,6 +82,8 @@ Partial Public Class frmInventryVch
                 frmMsgOk.Dispose()
                 If YesNoClick = 27 Or YesNoClick = 0 Then
                     KpGridW1.Focus()
+                    rsParaTmp.Close()
+                    rsPara.Close()
                     Exit Function
                 End If
             End If
@@ -169,6 +171,8 @@ Partial Public Class frmInventryVch
 
 
         End If
+        rsParaTmp.Close()
+        rsPara.Close()
 
     End Function
 
@@ -259,9 +263,9 @@ Partial Public Class frmInventryVch
             dlg.RestoreDirectory = True
 
             If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                ' Only the last three characters are compared, and the comparison is
-                ' case-sensitive.
-                If Mid(dlg.FileName, Len(dlg.FileName) - 2) = "pdf" Then
+                ' Only the last three characters are compared, and the comparison ignores
+                ' case.
+                If LCase(Mid(dlg.FileName, Len(dlg.FileName) - 2)) = "pdf" Then
                     VchImage1.Image = My.Resources.pdf
                     ' A PDF shows a fixed icon and is copied into the Image1 folder under the
                     ' voucher number. A picture is only shown from where it lies, with no copy.

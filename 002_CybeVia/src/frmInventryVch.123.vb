@@ -22,7 +22,7 @@ Partial Public Class frmInventryVch
             If Dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 ' Mid is 1-based, so starting at Len - 2 takes the last three characters: for
                 ' "C:\a\scan.pdf" (length 13) it reads from position 11 and gives "pdf".
-                If Mid(Dialog.FileName, Len(Dialog.FileName) - 2) = "pdf" Then
+                If LCase(Mid(Dialog.FileName, Len(Dialog.FileName) - 2)) = "pdf" Then
                     ' A PictureBox cannot render a PDF, so the built-in PDF icon stands in for it.
                     VchImage2.Image = My.Resources.pdf
                     ' The copy is named after the voucher number, so it must be entered before the
@@ -44,7 +44,7 @@ Partial Public Class frmInventryVch
         If e.Button = MouseButtons.Right Then
             Dim Dialog As New OpenFileDialog
             Dialog.Title = "Choose a Profile Photo"
-            Dialog.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            Dialog.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\Downloads")
             Dialog.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif;*.pdf)|*.jpg;*.jpeg;*.png;*.bmp;*.gif;*.pdf"
             Dialog.FilterIndex = 2
             Dialog.RestoreDirectory = True

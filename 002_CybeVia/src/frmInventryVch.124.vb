@@ -708,7 +708,7 @@ Partial Public Class frmInventryVch
                 txtMatCent2.Enabled = True
 
             End If
-            If txtType2.TextBox1.Text = "Against Work Order" Then
+            If txtType2.TextBox1.Text = "Against Work Order" Or txtType2.TextBox1.Text = "Against Indent" Then
 
                 lblType3.Enabled = False
                 txtMatCent2.Enabled = False

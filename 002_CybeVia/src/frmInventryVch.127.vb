@@ -87,7 +87,7 @@ Partial Public Class frmInventryVch
             ' txtFindIDPostion list, not its name.
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = txtFindIDPostion.ListBox1.SelectedIndex
             If Not KpGridW1.Grid.CurrentCell.ColumnIndex = tmpclmIndx And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or tmpclmIndx > 75 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ii)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpclmIndx)
 
                 GlobalVariables.tmptestEnter_ProcessComplete = True
                 KpGridW1.Focus()
@@ -328,7 +328,7 @@ Partial Public Class frmInventryVch
             loadGridChanges_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, False)
 
             If Not KpGridConsumed.Grid.CurrentCell.ColumnIndex = tmpclmIndx And Not KpGridConsumed.Grid.CurrentCell.ColumnIndex = 75 Or tmpclmIndx > 75 Then
-                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(ii)
+                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(tmpclmIndx)
 
                 GlobalVariables.tmptestEnter_ProcessComplete = True
                 KpGridConsumed.Focus()
@@ -349,7 +349,7 @@ Partial Public Class frmInventryVch
     End Sub
 
     Private Sub txtNumberConsumed_Text_LostFocus(sender As Object, e As EventArgs) Handles txtNumberConsumed.Text_LostFocus
-        If Val(txtNumberConsumed.TextBox1.Text) = 0 Then txtNumberConsumed.Visible = "0.00"
+        If Val(txtNumberConsumed.TextBox1.Text) = 0 Then txtNumberConsumed.TextBox1.Text = "0.00"
         txtNumberConsumed.Visible = False
         KpGridConsumed.Focus()
     End Sub

@@ -16,8 +16,8 @@ Partial Public Class frmInventryVch
             Dim i As Integer
             ' Find the next visible column whose grdTypes entry is 1. From column 5, with 6 hidden
             ' and 7 editable, both the counter and i end at 7. If nothing is found, the counter
-            ' keeps the current column. i is read again when focus moves, so do not reuse it in
-            ' between.
+            ' keeps the current column. The counter is read again when focus moves, so do not
+            ' reuse it in between.
             For i = KpGridConsumed.Grid.CurrentCell.ColumnIndex + 1 To KpGridConsumed.Grid.ColumnCount - 1
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i).Visible = True And grdTypes(i) = 1 Then
                     tmpGrdCell_Counter = i
@@ -210,7 +210,7 @@ Partial Public Class frmInventryVch
                         ' With a sub price, the amount is sub qty × sub price, so 24 × 1.50 =
                         ' 36.00, and the per-unit price is that amount ÷ Qty. Both are recomputed
                         ' further down.
-                        If tmpSubPrice > 0 Then
+                        If tmpSubPrice > 0 AndAlso Val(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) <> 0 Then
                             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat((tmpSubQty * tmpSubPrice), ConfDefaultInfoVij.CurrencyDecimalPlace)
                             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat((tmpSubQty * tmpSubPrice) / KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value, ConfInventoryVij.ItemPriceDecimal)
                         End If
@@ -301,10 +301,10 @@ Partial Public Class frmInventryVch
             Call Me.loadGridChanges_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, False)
 
             ' And binds tighter than Or, so this reads (column is not the target and not 75) Or
-            ' target is past 75. In that case focus goes to column i, which is the column found by
-            ' the scan above. Otherwise it goes to the first cell of the next row.
+            ' target is past 75. In that case focus goes to the target column, which is the column
+            ' found by the scan above. Otherwise it goes to the first cell of the next row.
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex <> tmpGrdCell_Counter And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 75 Or tmpGrdCell_Counter > 75 Then
-                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i)
+                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(tmpGrdCell_Counter)
                 GlobalVariables.tmptestEnter_ProcessComplete = True
                 KpGridConsumed.Focus()
             Else

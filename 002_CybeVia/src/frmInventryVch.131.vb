@@ -156,7 +156,7 @@ Partial Public Class frmInventryVch
             Me.KpGridConsumed.Grid.Rows(Me.KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = Me.txtFindIDPostionConsumed.ListBox1.SelectedIndex
 
             If Not Me.KpGridConsumed.Grid.CurrentCell.ColumnIndex = tmpColumnIndex And Not Me.KpGridConsumed.Grid.CurrentCell.ColumnIndex = 75 Or tmpColumnIndex > 75 Then
-                Me.KpGridConsumed.Grid.CurrentCell = Me.KpGridConsumed.Grid.Rows(Me.KpGridConsumed.Grid.CurrentRow.Index).Cells(tempColmnIndex)
+                Me.KpGridConsumed.Grid.CurrentCell = Me.KpGridConsumed.Grid.Rows(Me.KpGridConsumed.Grid.CurrentRow.Index).Cells(tmpColumnIndex)
                 GlobalVariables.tmptestEnter_ProcessComplete = True
                 Me.KpGridConsumed.Focus()
             Else
@@ -197,6 +197,7 @@ Partial Public Class frmInventryVch
             tmpNotInArr = tmpNotInArr & ",'" & Replace(rds.Fields("SerialNo").Value & "", "'", "''") & "'"
             rds.MoveNext()
         End While
+        rds.Close()
 
         ' The first check is only that the serial exists for the item.
         If C_MS.SerialNumberIsExist(ItemCode, Me.txtItemBarcodeConsumed.TextBox1.Text) = False Then

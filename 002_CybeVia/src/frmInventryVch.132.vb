@@ -75,8 +75,13 @@ Partial Public Class frmInventryVch
                 ' Backs the combined tax out of the inclusive amount and splits it between CGST
                 ' and SGST in proportion to their rates. For 1180.00 at 9% + 9%, the tax is 180.00
                 ' and CGST gets 180 * 9 / 18 = 90.00.
+                If CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value) = 0 Then
+                    KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = 0
+                    KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = 0
+                Else
                 KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat((KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value - (KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value / (CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value) + 100) * 100)) * (CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) / (CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value))), 2)
                 KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = GlobalConstant.KPCurrencyFormat((KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value - (KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value / (CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value) + 100) * 100)) * (CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value) / (CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTPer).Value))), 2)
+                End If
                 KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = 0
                 ' As in the IGST branch, TaxAmt ends up as the amount minus CGST and SGST, for
                 ' example 1180.00 - 180.00 = 1000.00.

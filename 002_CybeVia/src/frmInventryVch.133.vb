@@ -480,7 +480,7 @@ Partial Public Class frmInventryVch
             mMainQty = CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_MainQty).Value) + CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeMU).Value)
             mAltQty = CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_AltQty).Value) + CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeAU).Value)
             mSubQty = CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_SubQty).Value) + CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_FreeSU).Value)
-            mQry = "update VchItemRef set MainQty =" & mMainQty & ", AltQty =" & mAltQty & ", SubQty = " & mSubQty & "     where Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_ItmName).Value, 6) & "  and FormID = '" & FormID & "'"
+            mQry = "update VchItemRef set MainQty =" & mMainQty & ", AltQty =" & mAltQty & ", SubQty = " & mSubQty & "     where ItemSrNo = " & GridRowIndex + 1 & " and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells.Item(GrdTag_ItmName).Value, 6) & "  and FormID = '" & FormID & "'"
             C_EQ.RunTmpSqlQueryExecute(mQry)
 
         End If
@@ -519,8 +519,8 @@ Partial Public Class frmInventryVch
         UpdateGSTTax()
         UpdateFormTotalLabel()
 
-        InsertParameterSaleGrid_Consumed(KpGridConsumed.Grid.CurrentCell.RowIndex + 1000)
-        InsertSerialSaleGrid(KpGridConsumed.Grid.CurrentCell.RowIndex + 1000)
+        InsertParameterSaleGrid_Consumed(GridRowIndex + 1000)
+        InsertSerialSaleGrid(GridRowIndex + 1000)
 
     End Sub
 End Class

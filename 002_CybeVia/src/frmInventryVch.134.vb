@@ -274,7 +274,7 @@ Partial Public Class frmInventryVch
                 If txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = InventryVchtypes.Sales_Invoice Then
                     vchData.GridInfoConsumed(MRow).RecType = RecTypeX.InvAgnChln
                 End If
-                If txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = InventryVchtypes.Credit_Note Or InventryVchtype = InventryVchtypes.Sales_Return Then
+                If txtMode.TextBox1.Text = "Challan Reversal" And (InventryVchtype = InventryVchtypes.Credit_Note Or InventryVchtype = InventryVchtypes.Sales_Return) Then
                     vchData.GridInfoConsumed(MRow).RecType = RecTypeX.InvAgnChln
                 End If
                 If txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = InventryVchtypes.Purchase_Invoice Then

@@ -30,7 +30,6 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(ItemGridSrno).Cells(GrdTag_Para4).Visible = False And _
             KpGridConsumed.Grid.Rows(ItemGridSrno).Cells(GrdTag_Para5).Visible = False Then Exit Sub
         Dim rsTemp As ADODB.Recordset : rsTemp = New ADODB.Recordset
-        rsTemp = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where  FormID = '" & FormID & "' and ItemSrno = " & ItemGridSrno + 1 & " and  bincode  = " & vchData.GridInfoConsumed(ItemGridSrno).udtVchItemMCBinRef(0).Bin, 1)
         Dim Count As Integer = ItemGridSrno
         Dim ParaName(5) As String
         Dim codeOfParaG As Long = C_MS.MasterCode2ParGrpCode(vchData.GridInfoConsumed(ItemGridSrno).ItemCode)
@@ -81,6 +80,7 @@ Partial Public Class frmInventryVch
         For j As Integer = 0 To 4
             ParaName(j) = Replace(ParaName(j), "'", "''")
         Next
+        rsTemp = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where  FormID = '" & FormID & "' and ItemSrno = " & ItemGridSrno + 1 & " and  bincode  = " & vchData.GridInfoConsumed(ItemGridSrno).udtVchItemMCBinRef(0).Bin, 1)
         If InventryVchtype = _Sales Or InventryVchtype = _ProFormaSales Or InventryVchtype = _EcommerceSales Or InventryVchtype = _DeliveryNote Or InventryVchtype = _RejectionIn Or InventryVchtype = _MSale Or InventryVchtype = _SaleRet Or InventryVchtype = _SaleOrder Then
             rsTemp = C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & ",0,''," & _
             "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#,#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# ,  " & vchData.GridInfoConsumed(ItemGridSrno).ItemCode & " ," & vchData.GridInfoConsumed(ItemGridSrno).MatCentCode & "," & 0 & "," & vchData.GridInfoConsumed(ItemGridSrno).udtVchItemMCBinRef(0).Bin & "," & ItemGridSrno + 1 & " , " & 1 & ", " & _

@@ -540,7 +540,7 @@ Partial Public Class frmInventryVch
 
             ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
 
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
 
             Else
                 ' With no matching sub shape, free sub quantity is taken from the free main
@@ -558,7 +558,7 @@ Partial Public Class frmInventryVch
 
             ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
 
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
             Else
                 ' With no matching sub shape, free sub quantity is taken from the free main
                 ' quantity, not the alt one just edited.

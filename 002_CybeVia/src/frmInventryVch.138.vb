@@ -13,9 +13,9 @@ Partial Public Class frmInventryVch
 #Region "Private Sub"
     Private Sub InsertGridAddFeildChanges_Consumed(ByVal GridRowIndex As Integer)
 
-        ' Errors are not raised to the caller. A failed delete or insert moves on to the next
-        ' statement.
-        On Error Resume Next
+        ' Errors are raised to the caller. A failed delete or insert stops the remaining
+        ' statements.
+        On Error GoTo 0
 
         Dim RsAddtionalFld As ADODB.Recordset
         Dim SqlStr As String
@@ -161,7 +161,7 @@ Partial Public Class frmInventryVch
             ' rows any earlier array is left as it was.
             ReDim Preserve OpnItmInfo.udtItemSRNoRef(TmpCtr + 1)
             OpnItmInfo.udtItemSRNoRef(TmpCtr).VchCode = ModVchCode
-            OpnItmInfo.udtItemSRNoRef(TmpCtr).VchType = 9
+            OpnItmInfo.udtItemSRNoRef(TmpCtr).VchType = InventryVchtype
             OpnItmInfo.udtItemSRNoRef(TmpCtr).VchNo = txtVchNo.TextBox1.Text
             OpnItmInfo.udtItemSRNoRef(TmpCtr).VchItemSN = 1000 + GridRowIndex + 1
             OpnItmInfo.udtItemSRNoRef(TmpCtr).Dated = rsTmp.Fields("Dated").Value

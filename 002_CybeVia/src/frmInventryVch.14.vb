@@ -78,6 +78,7 @@ Partial Public Class frmInventryVch
         End If
         ' VchBinItem keys rows by the 1-based grid serial, so Srno 0 in tran2 matches GridSrNo 1.
         ' This is the same +1 applied to GridInfo.SrNo further down.
+        If tRstVchMCBin.State = ObjectStateEnum.adStateOpen Then tRstVchMCBin.Close()
         tRstVchMCBin = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  VchBinItem  where  FormID = '" & Replace(FormID, "'", "''") & "' and GridSrNo = " & tRowCount + 1, 1)
         tCount = 0
         Do While tRstVchMCBin.EOF = False
@@ -195,7 +196,7 @@ Partial Public Class frmInventryVch
         ' RecType is set from the mode text and voucher type. When more than one condition holds,
         ' the later one wins. When none holds, RecType keeps its existing value.
         If txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = VchTypeE.Sales Then vchData.GridInfo(tRowCount).RecType = 16
-        If txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = VchTypeE.SalesChallan Or InventryVchtype = VchTypeE.SalesChallanReturn Then vchData.GridInfo(tRowCount).RecType = 16
+        If txtMode.TextBox1.Text = "Challan Reversal" And (InventryVchtype = VchTypeE.SalesChallan Or InventryVchtype = VchTypeE.SalesChallanReturn) Then vchData.GridInfo(tRowCount).RecType = 16
         If txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = VchTypeE.Purchase Then vchData.GridInfo(tRowCount).RecType = 17
         If txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = VchTypeE.JournalChallanReturnInward Then vchData.GridInfo(tRowCount).RecType = 17
 
@@ -483,8 +484,9 @@ Partial Public Class frmInventryVch
         tRowCount = tRowCount + 1
         tRst.MoveNext()
     Loop
-    ' Only tRst is closed here. The handler below is reached only through the error jump.
+    ' tRst and the last bin recordset are closed here. The handler below is reached only through the error jump.
     tRst.Close()
+    If tRstVchMCBin.State = ObjectStateEnum.adStateOpen Then tRstVchMCBin.Close()
 
 
     Exit Sub

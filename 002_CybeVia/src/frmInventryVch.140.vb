@@ -23,6 +23,7 @@ Partial Public Class frmInventryVch
         SQR = "SELECT *  FROM VchBatchDetails  where  FormID = '" & Replace(FormID, "'", "''") & "' and  ItemSrno = " & 1000 + GridRowIndex + 1 & " and  vchtype = " & InventryVchtype & " and BinCode = " & BinCode & " order by Srno "
         Indx = 0
         RSBArry = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(SQR, 1)
+        Try
         While Not RSBArry.EOF
             ' ReDim Preserve keeps the earlier entries. Sizing to Indx + 1 leaves one unfilled
             ' element past the last row, so after 3 rows the bounds are 0 to 3. With no rows the
@@ -75,7 +76,9 @@ Partial Public Class frmInventryVch
             Indx = Indx + 1
             RSBArry.MoveNext()
         End While
+        Finally
         RSBArry.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -179,10 +182,10 @@ Partial Public Class frmInventryVch
             OpnItmInfo.udtItmBundleDetailsInfo(Indx).MainPrice = GlobalConstant.KPCurrencyFormat(RSBArry.Fields("MainPrice").Value, 2)
             OpnItmInfo.udtItmBundleDetailsInfo(Indx).AltPrice = GlobalConstant.KPCurrencyFormat(RSBArry.Fields("AltPrice").Value, 2)
             OpnItmInfo.udtItmBundleDetailsInfo(Indx).SubPrice = GlobalConstant.KPCurrencyFormat(RSBArry.Fields("SubPrice").Value, 2)
-            ' Conversion factors are also rounded to two decimals, so a stored 0.3333 is kept as
-            ' 0.33.
-            OpnItmInfo.udtItmBundleDetailsInfo(Indx).ConFAU = GlobalConstant.KPCurrencyFormat(RSBArry.Fields("ConFAU").Value, 2)
-            OpnItmInfo.udtItmBundleDetailsInfo(Indx).ConFSU = GlobalConstant.KPCurrencyFormat(RSBArry.Fields("ConFSU").Value, 2)
+            ' Conversion factors are copied unrounded, so a stored 0.3333 is kept as
+            ' 0.3333.
+            OpnItmInfo.udtItmBundleDetailsInfo(Indx).ConFAU = RSBArry.Fields("ConFAU").Value
+            OpnItmInfo.udtItmBundleDetailsInfo(Indx).ConFSU = RSBArry.Fields("ConFSU").Value
             OpnItmInfo.udtItmBundleDetailsInfo(Indx).ConFTypeAU = RSBArry.Fields("ConFTypeAU").Value
             OpnItmInfo.udtItmBundleDetailsInfo(Indx).ConFTypeSU = RSBArry.Fields("ConFTypeSU").Value
 

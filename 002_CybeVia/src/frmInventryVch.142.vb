@@ -319,11 +319,11 @@ Partial Public Class frmInventryVch
 
         Application.DoEvents()
 
-        tmpItem_Code = retUDT.MasterCode
-
         'Save new Item Details information in Invoice Grid
         'Inventory Item
         retUDT = LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ItmName).Value, 6, 0), KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ItmName).Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridConsumed.Grid.Rows(RowNum).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+
+        tmpItem_Code = retUDT.MasterCode
         ' The sale price goes only to the list-price column of the unit the row is in, and
         ' MainSalePrice is used whichever unit that is. If the row's unit matches none of the
         ' three, no price is written.

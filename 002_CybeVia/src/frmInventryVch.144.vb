@@ -28,6 +28,7 @@ Partial Public Class frmInventryVch
         SQ1 = "SELECT top 1 *  FROM ItemParameterDetails  where    BCN = '" & SqlQuoted(BCNParameter) & "' and MainQty > 0 "
         rs = GlobalConstant.C_EQ.RunSqlQueryReturn(SQ1, 1)
 
+        Try
         Do While Not rs.EOF
 
             ' The bin row key for a consumed line is 1000 + current row index + 1, e.g. row index
@@ -99,8 +100,10 @@ Partial Public Class frmInventryVch
             rs.MoveNext()
         Loop
 
+        Finally
         ' The recordset is closed whether or not a record matched.
         rs.Close()
+        End Try
 
     End Sub
 #End Region

@@ -39,10 +39,8 @@ Partial Public Class frmInventryVch
                     tmpItemNotationalPer = vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).NotionalPer
                     tmpItemNotationalAmt = vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).NotionalAmt
                 Else
-                    MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = GlobalVariables.GlobalTmpNotionalCalOn
+                    MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = VchSer.udtConfigNotationalDetails.NotionalCalOn
                 End If
-
-                MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = VchSer.udtConfigNotationalDetails.NotionalCalOn
 
                 ' This chooses the amount the notional dialog is based on, and at most one of
                 ' these tests can match. Lumsum and ItemAmount both take NetAmt. If none matches,
@@ -101,7 +99,7 @@ Partial Public Class frmInventryVch
                 ' The item is looked up by the name on the row, and only its GST HSN code and tax
                 ' category are used. The category, loaded for the voucher date, decides whether
                 ' cess and additional cess are offered in the dialog.
-                ItemMast = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+                ItemMast = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
 
                 Dim tmpCess As MasterStuctures.udtMasterTaxCategory
                 frmItemInc.ItmHSNCode = ItemMast.HSNCodeGST
@@ -182,7 +180,7 @@ Partial Public Class frmInventryVch
                 ' ItmTaxableAmt.
                 If STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
                     Dim ItemMast As NewMasterService.udtMasterItem
-                    ItemMast = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value, 6, 0), KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+                    ItemMast = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value, 6, 0), KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
 
                     Dim tmpCess As MasterStuctures.udtMasterTaxCategory
                     frmItemInc.ItmHSNCode = ItemMast.HSNCodeGST

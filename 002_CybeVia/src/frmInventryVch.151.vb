@@ -15,7 +15,7 @@ Partial Public Class frmInventryVch
 
 
         Dim currentItmCode As String = ListMastersConsumed.TextBox1.Text
-        Dim tmpGridColumn As Integer
+        Dim tmpGridColumn As Integer = GrdTag_ItmName
         Dim tmpColumnF As Integer
         tmpR1 = KpGridConsumed.Grid.CurrentRow.Index
         tmpC1 = GrdTag_ItmName
@@ -102,11 +102,12 @@ Partial Public Class frmInventryVch
 
         ' SUM returns a single row, so the loop keeps that one value.
         Do While Not rsTmp.EOF
-            grdAmt = rsTmp.Fields("grdAmt").Value
+            If Not IsDBNull(rsTmp.Fields("grdAmt").Value) Then grdAmt = rsTmp.Fields("grdAmt").Value
             rsTmp.MoveNext()
         Loop
 
 
+        rsTmp.Close()
         Return grdAmt
     End Function
     Private Sub loadGridChanges_Consumed(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, Optional ByRef editBSun As Boolean = False)
@@ -300,7 +301,7 @@ Err:
                 txtMatCent2.Enabled = True
             End If
 
-            If txtType2.TextBox1.Text = "Against Work Order" Then
+            If txtType2.TextBox1.Text = "Against Work Order" Or txtType2.TextBox1.Text = "Against Indent" Then
 
                 lblType3.Enabled = False
                 txtMatCent2.Enabled = False

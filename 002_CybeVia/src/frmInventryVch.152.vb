@@ -253,6 +253,8 @@ Partial Public Class frmInventryVch
                 BomQty = FrmPendingOrderWO.txtQty.Text
                 pProcess = FrmPendingOrderWO.TextBox1.Text
                 pBomList = FrmPendingOrderWO.txtProcessBomSlashBom.Text
+                ' Nothing picked: the BOM boxes and the working rows are left untouched.
+                If pVchcode = "" Then FrmPendingOrderWO.Dispose() : Exit Sub
                 ' Filled from the picker before Dispose, since the values live in its controls.
                 txtBomList.TextBox1.Text = pBomList : txtBomQty.TextBox1.Text = BomQty
                 FrmPendingOrderWO.Dispose()

@@ -60,6 +60,7 @@ Partial Public Class frmInventryVch
 
             tmppVchcode = frmPendingOrderWO.txtVchcode.Text
             tmppRefcode = frmPendingOrderWO.txtRefCode.Text
+            If tmppRefcode = "" Then tmppRefcode = "-11"
             tmppItemSrno = frmPendingOrderWO.txtItemSrno.Text
             tmpparaSrno = frmPendingOrderWO.txtParaSrno.Text
             tmpProcessBOM = frmPendingOrderWO.txtProcessBOM.Text
@@ -165,6 +166,7 @@ Partial Public Class frmInventryVch
 
                 rs_stock.MoveNext()
             Loop
+            rs_stock.Close()
 
             Me.Enabled = True
 
@@ -294,6 +296,7 @@ Partial Public Class frmInventryVch
 
                 rs_stock.MoveNext()
             Loop
+            rs_stock.Close()
             txtBomQty_Validated(sender, e)
             Me.Enabled = True
             txtNarration1.Focus()
@@ -325,6 +328,7 @@ Partial Public Class frmInventryVch
                     tmppItemSrno = frmFetchPendingOrderVch.txtItemSrno.Text
                     tmpparaSrno = frmFetchPendingOrderVch.txtParaSrno.Text
                     If tmppVchcode = "" Then
+                        frmFetchPendingOrderVch.Dispose()
                         Exit Sub
                     End If
                     frmFetchPendingOrderVch.Dispose()

@@ -144,7 +144,7 @@ Partial Public Class frmInventryVch
         loadGridChanges(0, 0, False)
         Application.DoEvents()
         If Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value) <> 0 Then
-            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set v1 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v3 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v5 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , v4 = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & "  where ItemSrno = 1  and FormID = '" & FormID & "'", 1)
+            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set v1 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v3 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v5 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , ListPrice = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , v4 = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & "  where ItemSrno = 1  and FormID = '" & FormID & "'", 1)
         End If
         ' Unlike the loop, row 0's list price is filled only when it is still zero.
         If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value) = 0 Then

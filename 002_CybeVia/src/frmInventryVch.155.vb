@@ -35,6 +35,7 @@ Partial Public Class frmInventryVch
                 txtProcessBom.Visible = False
             Else
                 lblJobProcess.Visible = False : txtJobProcess.Visible = False
+                txtProcessBom.Visible = False
             End If
             ' The process comes from the BOM and is locked; the 208 branch unlocks it again.
             txtJobProcess.TextBox1.Text = C_MS.MasterCode2Name(BomMaster.ProcessMaster)
@@ -56,10 +57,12 @@ Partial Public Class frmInventryVch
             Dim rstvar2 As Recordset = New Recordset
             rstvar2 = C_EQ.RunSqlQueryReturn("select name from master1 where code in(SELECT  processCode FROM ProcessBomMaster where MasterCode = " & ProcessMaster.MasterCode & " ) order by name")
 
+            txtProcessBom.ListBox1.Items.Clear()
             Do While rstvar2.EOF = False
                 txtProcessBom.ListBox1.Items.Add((rstvar2.Fields("name").Value))
                 rstvar2.MoveNext()
             Loop
+            rstvar2.Close()
 
             txtProcessBom.Focus()
             txtJobProcess.Visible = False
@@ -121,7 +124,7 @@ Partial Public Class frmInventryVch
 
         Dim chars As Char() = "ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789".ToCharArray()
         Dim numChars As Char() = "0123456789".ToCharArray()
-        Dim random As New Random()
+        Static random As New Random()
         Dim tmpBarCode As String = String.Empty
 
         ' Each pass adds one character, except in alphanumeric mode, where a pass adds one only

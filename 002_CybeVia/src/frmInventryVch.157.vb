@@ -149,6 +149,7 @@ Partial Public Class frmInventryVch
         ExecRs = Nothing
         Exit Sub
 err_Renamed:
+        VB.MsgBox(VB.Err.Description, VB.MsgBoxStyle.Exclamation)
     End Sub
 
 End Class

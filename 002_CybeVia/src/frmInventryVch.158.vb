@@ -129,6 +129,7 @@ Partial Public Class frmInventryVch
 
                 C_EQ.RunTmpSqlQueryExecute(strSQL, 1)
 
+                SrNo = SrNo + 1
                 rsLoadFromDispatchPlan.MoveNext()
             Loop
             rsPara = New ADODB.Recordset
@@ -138,6 +139,7 @@ Partial Public Class frmInventryVch
                 txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(rsPara.Fields("v3").Value)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub TaxList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TaxList.SelectedIndexChanged

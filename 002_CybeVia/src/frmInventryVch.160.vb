@@ -27,6 +27,7 @@ Partial Public Class frmInventryVch
             ' AltQtyDecimal.
             vchData.GridInfo(GridRowIndex).FreeAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value = vchData.GridInfo(GridRowIndex).AltQty
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value = vchData.GridInfo(GridRowIndex).FreeAU
             ' MainQty is taken from vchData, not from the grid, so the caller must have stored the
             ' new main qty there first. Doubling single quotes keeps FormID inside the SQL string
             ' literal.
@@ -38,6 +39,7 @@ Partial Public Class frmInventryVch
             vchData.GridInfo(GridRowIndex).AltQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, ConfInventoryVij.AltQtyDecimal)
             vchData.GridInfo(GridRowIndex).FreeAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value = vchData.GridInfo(GridRowIndex).AltQty
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value = vchData.GridInfo(GridRowIndex).FreeAU
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & ",AltQty = " & vchData.GridInfo(GridRowIndex).AltQty & "  ,FreeAU = " & vchData.GridInfo(GridRowIndex).FreeAU & "   where SrNo = " & GridRowIndex & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
         End If
@@ -84,7 +86,7 @@ Partial Public Class frmInventryVch
             vchData.GridInfo(GridRowIndex).SubQty = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, ConfInventoryVij.SubUnitDecimal)
             vchData.GridInfo(GridRowIndex).FreeSU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, ConfInventoryVij.SubUnitDecimal)
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
             ' Only this branch writes the already rounded SubQty and FreeSU values, rather than
             ' letting SQL compute them.
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & ",SubQty = " & vchData.GridInfo(GridRowIndex).SubQty & " ,FreeSU = " & vchData.GridInfo(GridRowIndex).FreeSU & "   where SrNo = " & GridRowIndex & "  and FormID = '" & Replace(FormID, "'", "''") & "'"

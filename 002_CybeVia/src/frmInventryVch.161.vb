@@ -132,6 +132,7 @@ Partial Public Class frmInventryVch
             LastSrNo = LastSrNo + 1
             rs.MoveNext()
         Loop
+        rs.Close()
     End Sub
 
     ''' <summary>
@@ -229,6 +230,7 @@ Partial Public Class frmInventryVch
             LastSrNo = LastSrNo + 1
             rs.MoveNext()
         Loop
+        rs.Close()
     End Sub
 
     Private Sub txtJobProcess_Load(sender As Object, e As EventArgs) Handles txtJobProcess.Load
@@ -356,6 +358,7 @@ Partial Public Class frmInventryVch
         Else
 
         End If
+        rsCn.Close()
 
     End Sub
 End Class

@@ -63,9 +63,9 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItemMRP).Value) * CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItemMRP).Value) * CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItemMRP).Value) * CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
-                ' Out of state, TaxAmt takes AmtBeforTax unchanged, so the copy below only
-                ' re-formats it to two places.
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value, 2)
+                ' As in state, TaxAmt is AmtBeforTax minus every tax part, and the copy below
+                ' stores that reduced value.
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value - (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value))), 2)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value
             End If
             ' Net is the discounted amount plus every tax part. Cells zeroed above add nothing, so
@@ -97,9 +97,12 @@ Partial Public Class frmInventryVch
             ' Net is the base plus total tax. For example, 100 + 18 = 118.
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value), ConfDefaultInfoVij.CurrencyDecimalPlace)
         Else
-            ' This also runs for tax-inclusive rows that are not local transactions. Only the cess
-            ' and the total are cleared; IGST, CGST, SGST and additional cess keep whatever they
-            ' held before.
+            ' This also runs for tax-inclusive rows that are not local transactions. Every tax
+            ' part and the total are cleared.
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_IGSTAmt).Value = KPCurrencyFormat(0, 2)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(0, 2)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(0, 2)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value = KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(0, 2)
         End If

@@ -39,7 +39,7 @@ Partial Public Class frmInventryVch
                                                                        " from Tran2 where  FormID = '" & Replace(FormID, "'", "''") & "' " & _
                                                                        "   group by ItemCode,MatCentCode,ItemName,MCName,MainUnit,AltUnit,SubUnit  " & _
                                                                        ",ConFAU,ConFTypeAU ,ConFSU,ConFTypeSU" & _
-                                                                       "  ) order by tmpsrno", 1)
+                                                                       "  ) as v order by tmpsrno", 1)
 
                     Do While Not Rstmp.EOF
 
@@ -208,7 +208,11 @@ Partial Public Class frmInventryVch
 
                                 ' For voucher types not listed, the dialog keeps its own title.
                                 If InventryVchtype = 13 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 9 Then
-                                    .lblTitle.Text = "Adjustment Against Quotations"
+                                    If item = "AgainstOrderReferences" Then
+                                        .lblTitle.Text = "Adjustment Against Orders"
+                                    Else
+                                        .lblTitle.Text = "Adjustment Against Quotations"
+                                    End If
                                 End If
                                 .MIRecType = vchData.MatIssRecType
 

@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch
             MCValidation = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
 
             C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set MasterCode1 = " & MCValidation & " , MasterCode2 = " & MCValidation & ", BinCode = " & C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
-            C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & C_MS.MasterMC2BinDefCode(MCValidation) & "", 1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemRef set MCCode = " & MCValidation & " ,  BinCode = " & C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             C_EQ.RunTmpSqlQueryExecute("UPDATE tran2 set  MCName = '" & Replace(txtMatCent.TextBox1.Text, "'", "''") & "' , MatCentCode = " & MCValidation & "   where  FormID = '" & FormID & "'", 1)
 
@@ -68,7 +68,7 @@ Partial Public Class frmInventryVch
         If InventryVchtype = 11 And txtType2.TextBox1.Text = "Against Work Order" Then
             MCValidation = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
             C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set MasterCode1 = " & MCValidation & " , MasterCode2 = " & MCValidation & ", BinCode = " & C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
-            C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & C_MS.MasterMC2BinDefCode(MCValidation) & "", 1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemRef set MCCode = " & MCValidation & " ,  BinCode = " & C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             C_EQ.RunTmpSqlQueryExecute("UPDATE tran2 set  MCName = '" & Replace(txtMatCent.TextBox1.Text, "'", "''") & "' , MatCentCode = " & MCValidation & "   where  FormID = '" & FormID & "'", 1)
 

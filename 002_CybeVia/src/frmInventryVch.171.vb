@@ -414,7 +414,7 @@ Partial Public Class frmInventryVch
                             If vchData.ComanGrid_UIRows_Update.Count > 0 Then
                                 For i As Integer = 0 To vchData.ComanGrid_UIRows_Update.Count - 1 Step 1
 
-                                    If KpGridW1.Grid.RowCount > vchData.ComanGrid_UIRows_Update.Count Then
+                                    If i >= KpGridW1.Grid.RowCount Then
                                         Exit For
                                     End If
 
@@ -438,7 +438,7 @@ Partial Public Class frmInventryVch
                                     Next
 
 
-                                    KpGridW1.Grid.RowCount += 1
+                                    If i = vchData.ComanGrid_UIRows_Update.Count - 1 Then KpGridW1.Grid.RowCount += 1
 
                                 Next
 

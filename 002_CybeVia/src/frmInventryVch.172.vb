@@ -142,7 +142,7 @@ Partial Public Class frmInventryVch
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
                 WaitAsyncEnterResponse = True
 
-                Dim SrNo As String = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentRow.Index).Value
+                Dim SrNo As String = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value
                 SrNo = KpGridW1.Grid.CurrentCell.Value
 
                 ' The balance is read for the header material centre when that box is shown,
@@ -387,10 +387,7 @@ Partial Public Class frmInventryVch
                 Exit Sub
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount2 Or _
                     KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount3 Or _
-                    KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount5 _
-                    Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup2 Or _
-                    KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup3 Or _
-                    KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup5 Then
+                    KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount5 Then
 
                 ' A True result from ValidDiscountMarkup rejects the value. The second argument is
                 ' True for discount columns and False for markup columns.
@@ -689,7 +686,7 @@ Partial Public Class frmInventryVch
                          KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value) / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)
                 Else
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value * _
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), ConfInventoryVij.ItemPriceDecimal)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value) / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)
                 End If
                 ' CalculateDis runs before the list price copies so that NetPriceAllUnit already
                 ' reflects the discounts.
@@ -974,7 +971,7 @@ Partial Public Class frmInventryVch
                         Exit Sub
                     End If
                 ElseIf ConfWarningVij.MinimumLevel = 2 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty _
-                        And tmpStkBalance.StkBalance - txtNumber.TextBox1.Text + CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) > tmpItmCriticalInfo.MinQty _
+                        And tmpStkBalance.StkBalance - txtNumber.TextBox1.Text + CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < tmpItmCriticalInfo.MinQty _
                         And tmpItmCriticalInfo.MinQty > 0 Then
                     CompInfo.YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True

@@ -172,6 +172,7 @@ ErrExit:
             bb = bb + 1
             RecTmp.MoveNext()
         End While
+        RecTmp.Close()
     End Sub
     ''' <summary>
     ''' Fills tmpBS_CostAffect2 with the net bill sum and tmpBS_CostAffect with the cost-price

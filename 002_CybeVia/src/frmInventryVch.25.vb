@@ -21,6 +21,7 @@ Partial Public Class frmInventryVch
             End If
             rs.MoveNext()
         Loop
+        rs.Close()
     End Sub
 
     Private Sub LblCheckListDetail_Click(sender As Object, e As EventArgs) Handles LblCheckListDetail.Click

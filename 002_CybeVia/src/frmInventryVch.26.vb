@@ -53,7 +53,7 @@ Partial Public Class frmInventryVch
         ' pick the method-1 row's voucher code, serial and item serial only to order the grid,
         ' so each refcode should have at most one method-1 row. Refcodes pass through
         ' RefCodeList, so only integers reach the IN list.
-        Rs2 = C_EQ.RunSqlQueryReturn("select * from ( select refcode,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = 800 and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        Rs2 = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = 800 and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
 
         tmpEnterFromListMasters = True
         GridSrNo = 0
@@ -108,16 +108,16 @@ Partial Public Class frmInventryVch
             ' method-1 row for the refcode, whatever its RecType.
             If InventryVchtype = RecType.JW_ChallanInward Then
 
-                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & Rs2.Fields("Refcode").Value, 1)
+                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & Rs2.Fields("Refcode").Value & " and itemsrno = " & Rs2.Fields("itemsrno").Value, 1)
 
             Else
 
-                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & Rs2.Fields("Refcode").Value, 1)
+                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & Rs2.Fields("Refcode").Value & " and itemsrno = " & Rs2.Fields("itemsrno").Value, 1)
 
             End If
 
 
-            ' Writes one VchItemParameterDetails row per method-1 detail row of this refcode.
+            ' Writes one VchItemParameterDetails row per method-1 detail row of this refcode and item.
             While (Not Rs.EOF)
 
                 Dim DetailItemDefInsVch As New List(Of Galaxy)
@@ -264,11 +264,11 @@ Partial Public Class frmInventryVch
             If InventryVchtype = RecType.JW_ChallanInward Then
 
                 ' Queried again because the first pass left Rs at EOF.
-                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & Rs2.Fields("Refcode").Value, 1)
+                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & Rs2.Fields("Refcode").Value & " and itemsrno = " & Rs2.Fields("itemsrno").Value, 1)
 
             Else
 
-                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & Rs2.Fields("Refcode").Value, 1)
+                Rs = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & Rs2.Fields("Refcode").Value & " and itemsrno = " & Rs2.Fields("itemsrno").Value, 1)
 
             End If
 
@@ -462,7 +462,7 @@ Partial Public Class frmInventryVch
             End If
 skiiiii:
 
-            C_EQ.RunTmpSqlQueryExecute(sql_str, 1)
+            If sql_str <> "" Then C_EQ.RunTmpSqlQueryExecute(sql_str, 1)
             System.Windows.Forms.Application.DoEvents()
             ' Advances once per group, keeping grid row, ItemSrno and the bin row's GridSrNo
             ' in step.

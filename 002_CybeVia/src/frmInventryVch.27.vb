@@ -254,7 +254,7 @@ Partial Public Class frmInventryVch
                 ' row's v5. That replaces the ItemCosting price set above.
                 KpGridW1.Grid.Rows(I1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(RsItms.Fields("v5").Value, ConfInventoryVij.ItemPriceDecimal)
 
-                KpGridW1.Grid.Rows(I1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I1).Cells(GrdTag_ListPriceMU).Value, 2)
+                KpGridW1.Grid.Rows(I1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I1).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
 
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
 
@@ -555,7 +555,7 @@ Partial Public Class frmInventryVch
             ElseIf InventryVchtype = 10 Then
                 I = " INSERT INTO VchBinItem (FormID,[vchcode],[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
 
-                I = I & " '" & FormID & "'," & CStr(I1 + 1) & ", " & CStr(1) & " ," _
+                I = I & " '" & FormID & "'," & CStr(KP_LongValue(vchData.VchCode)) & "," & CStr(I1 + 1) & ", " & CStr(1) & " ," _
                     & RsMain.Fields("MasterCode1").Value & "," _
                     & vchData.MatCent & "," & C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," _
                     & CDbl(RsMain.Fields("mqty").Value) & "," & CDbl(RsMain.Fields("aqty").Value) & " ," _

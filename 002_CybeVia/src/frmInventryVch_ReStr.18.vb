@@ -207,9 +207,6 @@ Partial Public Class frmInventryVch_ReStr
             OpnItmInfo.udtItmBundleUID_LotRef(i).LotUID = rsTemp.Fields("LotUID").Value
             OpnItmInfo.udtItmBundleUID_LotRef(i).LotAutoNo = rsTemp.Fields("LotAutoNo").Value
             OpnItmInfo.udtItmBundleUID_LotRef(i).ConFAU = rsTemp.Fields("ConFAU").Value
-            OpnItmInfo.udtItmBundleUID_LotRef(i).ConFAU = rsTemp.Fields("ConFSU").Value
-            OpnItmInfo.udtItmBundleUID_LotRef(i).ConFAU = rsTemp.Fields("ConFTypeAU").Value
-            OpnItmInfo.udtItmBundleUID_LotRef(i).ConFAU = rsTemp.Fields("ConFTypeSU").Value
             OpnItmInfo.udtItmBundleUID_LotRef(i).ListPriceMU = rsTemp.Fields("ListPriceMU").Value
             OpnItmInfo.udtItmBundleUID_LotRef(i).ListPriceAU = rsTemp.Fields("ListPriceAU").Value
             OpnItmInfo.udtItmBundleUID_LotRef(i).ListPriceSU = rsTemp.Fields("ListPriceSU").Value

@@ -62,8 +62,7 @@ Partial Public Class frmInventryVch_ReStr
             If KpGridW2.Grid.Rows(R.Index).Cells(GrdTag_BSName).Value = vbNullString Then Exit For
 
 
-            ' The sundry is looked up from the KpGridW2 column at the GrdTag_ItmName index.
-            Bs = LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(R.Index).Cells(GrdTag_ItmName).Value, MasterNo.BillSundrys, 0))
+            Bs = LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(R.Index).Cells(GrdTag_BSName).Value, MasterNo.BillSundrys, 0))
             If Bs.BSFedAs = 3 Then
                 ' Only sundries with BSFedAs 3 and BSPercentAppliedOn 3 under TaxType 1 are
                 ' spread. The IGST branch and the whole TaxType 0 branch leave the lines
@@ -88,9 +87,7 @@ Partial Public Class frmInventryVch_ReStr
                     If (STypes.Region = 0 And Bs.Nature = BSNature_SGST) Then
                         Dim itrec As Integer = 0
                         For itrec = 0 To KpGridW1.Grid.RowCount - 1 Step 1
-                            ' This loop ends at the first blank SGST rate, not at a blank item
-                            ' name as the CGST loop does.
-                            If KpGridW1.Grid.Rows(itrec).Cells(GrdTag_SGSTPer).Value = vbNullString Then Exit For
+                            If Len(KpGridW1.Grid.Rows(itrec).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
                             If KpGridW1.Grid.Rows(itrec).Cells(GrdTag_SGSTPer).Value = KpGridW2.Grid.Rows(R.Index).Cells(GrdTag_BSAtRate).Value Then
                                 KpGridW1.Grid.Rows(itrec).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW2.Grid.Rows(R.Index).Cells(GrdTag_BSAtRate).Value * KpGridW1.Grid.Rows(itrec).Cells(GrdTag_ItemAfterBSundryAdjustment).Value) / 100, 2)
                                 UpdateRowSetting(itrec, GrdTag_SGSTAmt, 0)

@@ -31,7 +31,7 @@ Partial Public Class frmInventryVch
         ' and sqty. Because the grouping includes itemsrno, one refcode can give several grid
         ' rows. Each tmp subquery must find a single method 1 row for the refcode; if it finds
         ' more, SQL Server raises an error.
-        RsMain = C_EQ.RunSqlQueryReturn("select * from ( select refcode,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = " & 802 & " and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        RsMain = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = " & 802 & " and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
 
         tmpEnterFromListMasters = True
 
@@ -91,11 +91,11 @@ Partial Public Class frmInventryVch
             Application.DoEvents()
 
             ' For voucher type 11 only RecType 800 rows are copied. Other types take every method
-            ' 1 row of the refcode, whatever its RecType.
+            ' 1 row of the refcode and item serial, whatever its RecType.
             If InventryVchtype = 11 Then
-                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & RsMain.Fields("Refcode").Value, 1)
+                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & RsMain.Fields("Refcode").Value & " and itemsrno = " & RsMain.Fields("itemsrno").Value, 1)
             Else
-                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & RsMain.Fields("Refcode").Value, 1)
+                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & RsMain.Fields("Refcode").Value & " and itemsrno = " & RsMain.Fields("itemsrno").Value, 1)
             End If
             Do While Not RsItms.EOF
 
@@ -273,9 +273,9 @@ Partial Public Class frmInventryVch
             I2 = 1
 
             If InventryVchtype = 11 Then
-                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & RsMain.Fields("Refcode").Value, 1)
+                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & RsMain.Fields("Refcode").Value & " and itemsrno = " & RsMain.Fields("itemsrno").Value, 1)
             Else
-                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & RsMain.Fields("Refcode").Value, 1)
+                RsItms = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & RsMain.Fields("Refcode").Value & " and itemsrno = " & RsMain.Fields("itemsrno").Value, 1)
             End If
 
 

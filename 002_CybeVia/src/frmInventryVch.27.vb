@@ -565,7 +565,7 @@ Partial Public Class frmInventryVch
                 I = I & " )"
             End If
 
-            C_EQ.RunTmpSqlQueryExecute(I, 1)
+            If I <> "" Then C_EQ.RunTmpSqlQueryExecute(I, 1)
 
             Application.DoEvents()
 

@@ -29,7 +29,7 @@ Partial Public Class frmInventryVch_ReStr
         ' (v13) quantities. The three subqueries fetch the reference's Method 1 voucher, serial
         ' and item serial only for sorting, and each must match at most one row or the query
         ' fails. This order fixes which grid line each group lands in.
-        rsPara = C_EQ.RunSqlQueryReturn("select * from ( select refcode,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        rsPara = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
 
         tmpEnterFromListMasters = True
         ' i is the zero-based grid row, and everything written for it uses i + 1 as the grid
@@ -74,9 +74,9 @@ Partial Public Class frmInventryVch_ReStr
             ' Voucher type 11 takes only RecType 800 records; other types take every record type
             ' for the reference.
             If InventryVchtype = 11 Then
-                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & rsPara.Fields("Refcode").Value, 1)
+                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & rsPara.Fields("Refcode").Value & " and itemsrno = " & rsPara.Fields("itemsrno").Value, 1)
             Else
-                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & rsPara.Fields("Refcode").Value, 1)
+                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & rsPara.Fields("Refcode").Value & " and itemsrno = " & rsPara.Fields("itemsrno").Value, 1)
             End If
 
 
@@ -210,9 +210,9 @@ Partial Public Class frmInventryVch_ReStr
             ' SrNo numbering of the copies restarts at 1 for each reference.
             ii = 1
             If InventryVchtype = 11 Then
-                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & rsPara.Fields("Refcode").Value, 1)
+                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & rsPara.Fields("Refcode").Value & " and itemsrno = " & rsPara.Fields("itemsrno").Value, 1)
             Else
-                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & rsPara.Fields("Refcode").Value, 1)
+                RsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & rsPara.Fields("Refcode").Value & " and itemsrno = " & rsPara.Fields("itemsrno").Value, 1)
             End If
 
             While Not RsTmp.EOF
@@ -367,10 +367,10 @@ Partial Public Class frmInventryVch_ReStr
                 strBinObj = strBinObj & " )"
             ElseIf InventryVchtype = 10 Then
                 strBinObj = " INSERT INTO VchBinItem (FormID,[vchcode],[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                strBinObj = strBinObj & " " & "'" & FormID & "'," & i + 1 & ", " & 1 & " ," & rsPara.Fields("MasterCode1").Value & "," & vchData.MatCent & "," & C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & CDbl(rsPara.Fields("mqty").Value) & "," & CDbl(rsPara.Fields("aqty").Value) & " ," & CDbl(rsPara.Fields("sqty").Value) & " ," & 0 & "," & 0 & "," & 0 & ",0,0  "
+                strBinObj = strBinObj & " " & "'" & FormID & "'," & KP_LongValue(vchData.VchCode) & "," & i + 1 & ", " & 1 & " ," & rsPara.Fields("MasterCode1").Value & "," & vchData.MatCent & "," & C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & CDbl(rsPara.Fields("mqty").Value) & "," & CDbl(rsPara.Fields("aqty").Value) & " ," & CDbl(rsPara.Fields("sqty").Value) & " ," & 0 & "," & 0 & "," & 0 & ",0,0  "
                 strBinObj = strBinObj & " )"
             End If
-            C_EQ.RunTmpSqlQueryExecute(strBinObj, 1)
+            If strBinObj <> "" Then C_EQ.RunTmpSqlQueryExecute(strBinObj, 1)
             System.Windows.Forms.Application.DoEvents()
             ' The grid line and the grouped recordset advance together, one line per grouped row.
             i = i + 1

@@ -19,7 +19,7 @@ Partial Public Class frmInventryVch_ReStr
         Dim rsTmp As New Recordset
         rsTmp.CursorLocation = CursorLocationEnum.adUseClient
 
-        RsMainJob = C_EQ.RunSqlQueryReturn("select * from ( select refcode,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = " & 802 & " and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        RsMainJob = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = " & 802 & " and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
         tmpEnterFromListMasters = True
         Dim R1 As Integer = 0
         Dim Sr As Integer = 1
@@ -47,9 +47,9 @@ Partial Public Class frmInventryVch_ReStr
             Application.DoEvents()
 
             If InventryVchtype = 11 Then
-                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & RsMainJob.Fields("Refcode").Value, 1)
+                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and  RecType = 800 and   refcode = " & RsMainJob.Fields("Refcode").Value & " and itemsrno = " & RsMainJob.Fields("itemsrno").Value, 1)
             Else
-                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & RsMainJob.Fields("Refcode").Value, 1)
+                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where   method = 1 and     refcode = " & RsMainJob.Fields("Refcode").Value & " and itemsrno = " & RsMainJob.Fields("itemsrno").Value, 1)
             End If
             Do Until rsTmp.EOF
                 Dim BClm As New List(Of Galaxy)
@@ -151,9 +151,9 @@ Partial Public Class frmInventryVch_ReStr
 
             Sr = 1
             If InventryVchtype = 11 Then
-                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & RsMainJob.Fields("Refcode").Value, 1)
+                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and RecType = 800 and   refcode = " & RsMainJob.Fields("Refcode").Value & " and itemsrno = " & RsMainJob.Fields("itemsrno").Value, 1)
             Else
-                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & RsMainJob.Fields("Refcode").Value, 1)
+                rsTmp = C_EQ.RunSqlQueryReturn("select * from vchjobdetails  where    method = 1 and   refcode = " & RsMainJob.Fields("Refcode").Value & " and itemsrno = " & RsMainJob.Fields("itemsrno").Value, 1)
             End If
             Do Until rsTmp.EOF
                 Dim BClm As New List(Of Galaxy)
@@ -295,11 +295,11 @@ Partial Public Class frmInventryVch_ReStr
                 StrSql = StrSql & " )"
             ElseIf InventryVchtype = 10 Then
                 StrSql = " INSERT INTO VchBinItem (FormID,[vchcode],[GridSrNo] ,[SrNo] ,[ItemCode] ,[MasterCode1] ,[MasterCode2] ,[V1] ,[V2] ,[V3] ,[V4],[V5],[V6] ,[BranchCode] ,[Rectype]) VALUES  ("
-                StrSql = StrSql & " '" & Me.FormID & "'," & R1 + 1 & ", " & 1 & " ," & RsMainJob.Fields("MasterCode1").Value & "," & vchData.MatCent & "," & C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & CDbl(RsMainJob.Fields("mqty").Value) & "," & CDbl(RsMainJob.Fields("aqty").Value) & " ," & CDbl(RsMainJob.Fields("sqty").Value) & " ," & 0 & "," & 0 & "," & 0 & ",0,0  "
+                StrSql = StrSql & " '" & Me.FormID & "'," & KP_LongValue(vchData.VchCode) & "," & R1 + 1 & ", " & 1 & " ," & RsMainJob.Fields("MasterCode1").Value & "," & vchData.MatCent & "," & C_MS.MasterMC2BinDefCode(vchData.MatCent) & "," & CDbl(RsMainJob.Fields("mqty").Value) & "," & CDbl(RsMainJob.Fields("aqty").Value) & " ," & CDbl(RsMainJob.Fields("sqty").Value) & " ," & 0 & "," & 0 & "," & 0 & ",0,0  "
                 StrSql = StrSql & " )"
             End If
 
-            C_EQ.RunTmpSqlQueryExecute(StrSql, 1)
+            If StrSql <> "" Then C_EQ.RunTmpSqlQueryExecute(StrSql, 1)
 
             Application.DoEvents()
             R1 += 1

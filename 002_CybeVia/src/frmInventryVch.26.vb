@@ -92,7 +92,7 @@ Partial Public Class frmInventryVch
             ' from the text box, and the costing uses the voucher date and the quantity in the
             ' grid cell.
             KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ListPriceMU).Value = C_MS.ItemCosting(KPCurrencyFormat(Rs2.Fields("mastercode1").Value, 2), C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0), vchData.VchDate, KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_Qty).Value, 0, 0)
-            KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ListPriceMU).Value, 2)
+            KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
 
             GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
             GridEditCalculate(GrdTag_MainQty, 0, False)
@@ -245,7 +245,7 @@ Partial Public Class frmInventryVch
                 ' The grid price is overwritten for every detail row. When a refcode has
                 ' several method-1 rows, the last one's v5 is the row's final list price.
                 KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(Rs.Fields("v5").Value, ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ListPriceMU).Value, 2)
+                KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
 
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
 

@@ -57,7 +57,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(0, ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = C_MS.ItemCosting(KPCurrencyFormat(rsPara.Fields("mastercode1").Value, 2), C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0), vchData.VchDate, KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value, 0, 0)
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
+            KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
 
             ' Recalculation runs only after price and quantity are filled: the price cell first,
             ' then quantity, then price.
@@ -194,7 +194,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' shows the last record's price for this reference, not the ItemCosting result set
                 ' above.
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(RsTmp.Fields("v5").Value, ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
 
 
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)

@@ -139,7 +139,7 @@ Partial Public Class frmInventryVch_ReStr
                 C_EQ.RunTmpSqlQueryExecute(strFields, 1)
 
                 KpGridW1.Grid.Rows(R1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsTmp.Fields("v5").Value, ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R1).Cells(GrdTag_ListPriceMU).Value, 2)
+                KpGridW1.Grid.Rows(R1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R1).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
                 GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
                 GridEditCalculate(GrdTag_ListPriceMU, 0, False)
                 loadGridChanges(R1, 0, False)

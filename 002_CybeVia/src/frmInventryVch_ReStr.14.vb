@@ -224,10 +224,8 @@ Partial Public Class frmInventryVch_ReStr
 
                 '16 Against Issue Intentory Reversal
                 If txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = InventryVoucherEnum.A_Inventry_Purchase_Return Then vchData.GridInfo(inCount).RecType = InvoiceType.Against_Issue
-                ' And binds tighter than Or, so every Task_Completion_IOI row gets Against_Issue
-                ' whatever the mode text says. The mode text only matters for ChallanRetail_Sales
-                ' here. RecType is left untouched when none of these four lines applies.
-                If txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = InventryVoucherEnum.ChallanRetail_Sales Or InventryVchtype = InventryVoucherEnum.Task_Completion_IOI Then vchData.GridInfo(inCount).RecType = InvoiceType.Against_Issue
+                ' RecType is left untouched when none of these four lines applies.
+                If txtMode.TextBox1.Text = "Challan Reversal" And (InventryVchtype = InventryVoucherEnum.ChallanRetail_Sales Or InventryVchtype = InventryVoucherEnum.Task_Completion_IOI) Then vchData.GridInfo(inCount).RecType = InvoiceType.Against_Issue
                 '17 Against recipt Intentory Reversal
                 If txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = InventryVoucherEnum.Purchase_Order Then vchData.GridInfo(inCount).RecType = InvoiceType.Against_Receipt
                 If txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = InventryVoucherEnum.Sales_Order_Cancellation Then vchData.GridInfo(inCount).RecType = InvoiceType.Against_Receipt

@@ -24,6 +24,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             rsBS1.MoveNext()
         End While
+        rsBS1.Close()
     End Sub
 
 

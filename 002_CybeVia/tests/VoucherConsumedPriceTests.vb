@@ -56,4 +56,22 @@ Public Class VoucherConsumedPriceTests
                                          Assert.Equal({2.0, 2.0}, {Edit("GrdTag_FreeAU", "24"), Edit("GrdTag_FreeMU", "48")})
                                      End Sub)
     End Sub
+
+    ' The same item on two consumed lines, each linked (method 1) to its own reference: retyping the first line's
+    ' quantity updates the first link only, and the second keeps its own quantity.
+    <Fact>
+    Public Sub RetypedQtyOfOneLine_LeavesTheReferenceOfTheOtherLineOfTheSameItem()
+        WithJournal("Cons Gear", Sub(F, Tag)
+                                     LineWithQty(F, Tag, 0, "Cons Gear", "3")
+                                     LineWithQty(F, Tag, 1, "Cons Gear", "5")
+                                     Dim FormID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                                     Dim Item As Long = GlobalConstant.C_MS.MasterName2Code("Cons Gear", 6, 0)
+                                     For Each L As Integer In {1, 2}
+                                         GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemSrno, ItemCode, method, refcode, MainQty) values (?, ?, ?, ?, 1, 0, ?)", 2, FormID, L, L, Item, If(L = 1, 3, 5))
+                                     Next
+                                     TypeQty(F, Tag, 0, "4")
+                                     Dim Link = Function(L As Integer) CDbl(GlobalConstant.KP_Query("Select MainQty from VchItemRef where FormID = ? and ItemSrno = ?", 2, FormID, L).Fields("MainQty").Value)
+                                     Assert.Equal({4.0, 5.0}, {Link(1), Link(2)})
+                                 End Sub)
+    End Sub
 End Class

@@ -589,7 +589,7 @@ Partial Public Class frmInventryVch
                 If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value, 2)
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value, 2)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                 Else
                     ' If ConFTypeSU matches neither alt form, FreeSU is taken from FreeMU.
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value, 2)
@@ -602,7 +602,7 @@ Partial Public Class frmInventryVch
                 If KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value Then
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value, 2)
                 ElseIf KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value, 2)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value, 2)
                 Else
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_FreeMU).Value, 2)
                 End If

@@ -346,7 +346,7 @@ Partial Public Class frmInventryVch
             tmpItmMainQty = CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value)
             tmpItmAltQty = CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value)
             tmpItmSubQty = CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value)
-            C_EQ.RunTmpSqlQueryExecute("update VchItemRef set MainQty =" & tmpItmMainQty & ", AltQty =" & tmpItmAltQty & ", SubQty = " & tmpItmSubQty & "     where  FormID = '" & FormID & "' and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), 1)
+            C_EQ.RunTmpSqlQueryExecute("update VchItemRef set MainQty =" & tmpItmMainQty & ", AltQty =" & tmpItmAltQty & ", SubQty = " & tmpItmSubQty & "     where  ItemSrNo = " & (GridRowIndex + 1) & " and FormID = '" & FormID & "' and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), 1)
         End If
         rs = C_EQ.RunTmpSqlQueryReturn("Select count(RefCode) as cRef  from VchItemRef where  FormID = '" & FormID & "' and  Method = 2 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), 1)
         If rs.Fields("cRef").Value = 1 Then

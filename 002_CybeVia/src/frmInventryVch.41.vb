@@ -238,10 +238,9 @@ Partial Public Class frmInventryVch
                 vchData.GridInfo(rowStart).RecType = RecType.RCType
             End If
 
-            ' And binds tighter than Or, so voucher type 39 gets RCType whatever the mode text is.
-            ' The other three checks need both the mode text and the voucher type to match. When
+            ' Each of the four checks needs both the mode text and the voucher type to match. When
             ' none of the four matches, RecType keeps whatever the slot already held.
-            If txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = EntryType.Material_Receipt Or InventryVchtype = 39 Then
+            If txtMode.TextBox1.Text = "Challan Reversal" And (InventryVchtype = EntryType.Material_Receipt Or InventryVchtype = 39) Then
                 vchData.GridInfo(rowStart).RecType = RecType.RCType
             End If
 

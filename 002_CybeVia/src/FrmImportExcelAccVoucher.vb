@@ -895,13 +895,12 @@ Partial Public Class FrmImportExcelAccVoucher
         End If
 
         ' Enter on a filled cell moves from the caption to the letter in the same row, or from the
-        ' letter to the next row's caption. Moving to the next row needs a following row to exist
-        ' among the 128.
+        ' letter to the next row's caption. On the last of the 128 rows it stays where it is.
         If e.KeyCode = Keys.Enter Then
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> 1 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1)
-            Else
+            ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             End If
         End If
@@ -930,8 +929,8 @@ Partial Public Class FrmImportExcelAccVoucher
         End If
     End Sub
     ''' <summary>
-    ''' Commits the selected column letter into column 1 and then moves to the next row's caption.
-    ''' This needs a following row to exist.
+    ''' Commits the selected column letter into column 1 and then moves to the next row's caption,
+    ''' if there is a next row.
     ''' </summary>
     Private Sub txtExcelFld_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtExcelFld.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
@@ -940,7 +939,7 @@ Partial Public Class FrmImportExcelAccVoucher
             KpGridW1.Grid.CurrentCell.Value = txtExcelFld.TextBox1.Text
             txtExcelFld.Visible = False
             txtExcelFld.ListBox1.Text = ""
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+            If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             KpGridW1.Focus()
         End If
     End Sub

@@ -51,10 +51,9 @@ Partial Public Class frmImportExcelAccount
             If tempimportfilenum = 7 Then
                 Dim tempexsist As Boolean
                 tempexsist = True
-                ' Rows are scanned only up to the row of the current cell, so a current cell must
-                ' be set. The scan stops at the first row whose first cell has no value, and rows
+                ' The scan stops at the first row whose first cell has no value, and rows
                 ' below that gap are never looked at.
-                For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+                For i = 0 To KpGridW1.Grid.RowCount - 1
                     If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                         Exit For
                     Else
@@ -277,7 +276,7 @@ Partial Public Class frmImportExcelAccount
             If tempimportfilenum = 7 Then
                 Dim tempexsist As Boolean
                 tempexsist = True
-                For i = 0 To KpGridW1.Grid.CurrentCell.RowIndex
+                For i = 0 To KpGridW1.Grid.RowCount - 1
                     If KpGridW1.Grid.Rows(i).Cells(0).Value = Nothing Then
                         Exit For
                     Else

@@ -115,7 +115,7 @@ Partial Public Class frmImportVchFromExcel
         ElseIf e.KeyCode = Keys.Enter Then
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> 2 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
-            Else
+            ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
             End If
         End If

@@ -52,4 +52,26 @@ Public Class ExcelImportTests
         Assert.False(Saved.EOF, "the imported sale EXI1 is saved")
         Assert.Equal(500.0, CDbl(Saved.Fields("amount").Value))
     End Sub
+
+    ' Import From Excel Open Job Card Opening Ref: an Item_Name mapping in a row below the current cell counts, so Import
+    ' goes on to its next check (the blank path) instead of refusing with "Item Is Missing.".
+    <Fact>
+    Public Sub JobCardRefImport_ItemNameBelowTheCurrentRow_IsFound()
+        TestCompany.Open()
+        Dim Said As String = ""
+        Using F As New CybeVia.frmImportExcelAccount With {.tempimportfilenum = 7}, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o)
+                                                                                                                          Said = CType(o, CybeVia.frmMsgOk).lblMsg.Text : o.Close()
+                                                                                                                      End Sub)
+            T.Start()
+            F.Show()
+            F.KpGridW1.Grid.Rows(0).Cells(0).Value = "Party_Name" : F.KpGridW1.Grid.Rows(0).Cells(1).Value = "A"
+            F.KpGridW1.Grid.Rows(1).Cells(0).Value = "Item_Name" : F.KpGridW1.Grid.Rows(1).Cells(1).Value = "B"
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+            F.TxtPath.TextBox1.Text = ""
+            F.GetType().GetMethod("CmdImport_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F.CmdImport, EventArgs.Empty})
+            F.Close()
+        End Using
+        Assert.Equal("Excel File Path is Blank.", Said)
+    End Sub
 End Class

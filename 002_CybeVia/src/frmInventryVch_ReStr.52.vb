@@ -80,7 +80,7 @@ Partial Public Class frmInventryVch_ReStr
             MCValidation = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
             ' Each location's bin is its default bin from MasterMC2BinDefCode.
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set MasterCode1 = " & MCValidation & " , MasterCode2 = " & MCValidation & ", BinCode = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
-            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & "", 1)
+            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemRef set MCCode = " & MCValidation & " ,  BinCode = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE tran2 set  MCName = '" & Replace(txtMatCent.TextBox1.Text, "'", "''") & "' , MatCentCode = " & MCValidation & "   where  FormID = '" & FormID & "'", 1)
             For I = 0 To KpGridW1.Grid.RowCount - 1
@@ -96,7 +96,7 @@ Partial Public Class frmInventryVch_ReStr
 
             MCValidation = C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set MasterCode1 = " & MCValidation & " , MasterCode2 = " & MCValidation & ", BinCode = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
-            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & "", 1)
+            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set MasterCode1 = " & MCValidation & " , MasterCode2 = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemRef set MCCode = " & MCValidation & " ,  BinCode = " & GlobalConstant.C_MS.MasterMC2BinDefCode(MCValidation) & " where  FormID = '" & FormID & "'", 1)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE tran2 set  MCName = '" & Replace(txtMatCent.TextBox1.Text, "'", "''") & "' , MatCentCode = " & MCValidation & "   where  FormID = '" & FormID & "'", 1)
             For I = 0 To KpGridW1.Grid.RowCount - 1

@@ -142,7 +142,7 @@ Partial Public Class frmInventryVch_ReStr
         ' Set before the stock and MRP lookups. Every exit in this branch either restores False or
         ' assigns the awaited result.
         WaitAsyncEnterResponse = True
-        Dim RowItemName As String = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentRow.Index).Value)
+        Dim RowItemName As String = CStr(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value)
         RowItemName = CStr(KpGridW1.Grid.CurrentCell.Value)
 
         ' Stock is read for the header material centre when that box is shown, otherwise for the
@@ -388,7 +388,7 @@ Partial Public Class frmInventryVch_ReStr
         WaitAsyncEnterResponse = Await Update_TagNetPriceAllUnit()
         Exit Sub
 
-      ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount5 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Markup5 Then
+      ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Discount5 Then
         ' A True result from ValidDiscountMarkup rejects the value with the over-100% message, and
         ' nothing is written to the cell.
         If ValidDiscountMarkup(txtNumber.TextBox1.Text, True) = True Then
@@ -453,7 +453,7 @@ Partial Public Class frmInventryVch_ReStr
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeAU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
           KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)
         Else
-          KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)
+          KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)
         End If
 
         ' CalculateDis runs before the list and after-discount prices are copied.

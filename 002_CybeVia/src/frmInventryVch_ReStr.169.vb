@@ -32,7 +32,7 @@ Partial Public Class frmInventryVch_ReStr
                             ",ConFAU,ConFTypeAU ,ConFSU,ConFTypeSU " & _
                              "from Tran2 where  FormID = '" & Replace(FormID, "'", "''") & "'    " & _
                             "group by ItemCode,MatCentCode,ItemName,MCName,MainUnit,AltUnit,SubUnit  ,ConFAU,ConFTypeAU ,ConFSU,ConFTypeSU  " & _
-                            ") order by tmpsrno", 1)
+                            ") as v order by tmpsrno", 1)
                     Dim xid As String
                     Dim MR, AR, SR As Double
                     ' One dialog per group row. If a dialog leaves YesNoClick at 0, the rest of
@@ -184,7 +184,11 @@ Partial Public Class frmInventryVch_ReStr
                             InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or _
                             InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or _
                             InventryVchtype = 6 Or InventryVchtype = 9 Then
-                                frmVchItemAdjRef.lblTitle.Text = "Adjustment Against Quotations"
+                                If xrectID = "AgainstOrderReferences" Then
+                                    frmVchItemAdjRef.lblTitle.Text = "Adjustment Against Orders"
+                                Else
+                                    frmVchItemAdjRef.lblTitle.Text = "Adjustment Against Quotations"
+                                End If
                             End If
 
 

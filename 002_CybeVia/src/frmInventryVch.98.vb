@@ -10,7 +10,7 @@ Partial Public Class frmInventryVch
     ''' </summary>
     Private Sub F4Setting(Optional F4MainQty As Double = 0)
         Dim tmpI1 As Integer
-        Dim tmpCPosition As Integer
+        Dim tmpCPosition As Integer = GrdTag_ItmName
         Dim tmpStr1 As String = ListMasters.TextBox1.Text
 
         tmpR1 = KpGridW1.Grid.CurrentRow.Index

@@ -18,7 +18,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' column.
     ''' </summary>
     Private Sub F4Setting_Consumed(Optional ByVal F4MainQty As Double = 1)
-        Dim CCol As Integer
+        Dim CCol As Integer = GrdTag_ItmName
 
         Dim tmpItmName As String
         tmpItmName = ListMastersConsumed.TextBox1.Text

@@ -1,0 +1,39 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+Public Class VoucherReferenceTests
+    Private Shared Sub WithVoucher(VchType As Integer, Work As Action(Of CybeVia.frmInventryVch, String))
+        TestCompany.Open()
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = VchType, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", VchType)}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Work(F, CStr(F.GetType().GetField("FormID", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)))
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ' Purchase > Add: the header's location, applied to the voucher's lines, moves this voucher's bin rows only; the bin
+    ' rows of another voucher open at the same time keep their own location.
+    <Fact>
+    Public Sub HeaderLocationOfAPurchase_LeavesAnotherOpenVouchersBinRows()
+        WithVoucher(2, Sub(F, FormID)
+                           GlobalConstant.KP_Query("Delete from VchBinItem where FormID = 'OtherVoucher'", 2)
+                           GlobalConstant.KP_Query("Insert into VchBinItem (FormID, GridSrNo, SrNo, ItemCode, MasterCode1, MasterCode2) values ('OtherVoucher', 1, 1, 5, 777, 778)", 2)
+                           Try
+                               F.GetType().GetMethod("AgainstDataFilling", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {-1})
+                               Dim Other As ADODB.Recordset = GlobalConstant.KP_Query("Select MasterCode1, MasterCode2 from VchBinItem where FormID = 'OtherVoucher'", 2)
+                               Assert.Equal({777.0, 778.0}, {CDbl(Other.Fields("MasterCode1").Value), CDbl(Other.Fields("MasterCode2").Value)})
+                           Finally
+                               GlobalConstant.KP_Query("Delete from VchBinItem where FormID = 'OtherVoucher'", 2)
+                           End Try
+                       End Sub)
+    End Sub
+End Class

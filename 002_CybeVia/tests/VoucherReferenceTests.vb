@@ -36,4 +36,24 @@ Public Class VoucherReferenceTests
                            End Try
                        End Sub)
     End Sub
+
+    ' Sales on an MRP-based sale type within the state (CGST 9% + SGST 9%), MRP 118 on a line of 118: its taxable
+    ' amount is 100, the tax taken out of the MRP, as for an interstate line.
+    <Fact>
+    Public Sub MrpLineWithinTheState_HasItsTaxTakenOutOfTheTaxableAmount()
+        WithVoucher(9, Sub(F, FormID)
+                           Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+                           Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                           F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 2, .TaxInclu = False, .CalMRP = True, .TypeTrans = 1, .Region = 0})
+                           Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                           For Each C As String In {"GrdTag_IGSTPer", "GrdTag_CessIGSTPer", "GrdTag_ACessIGSTPer"}
+                               Row.Cells(Tag(C)).Value = "0.00"
+                           Next
+                           Row.Cells(Tag("GrdTag_CGSTPer")).Value = "9.00" : Row.Cells(Tag("GrdTag_SGSTPer")).Value = "9.00"
+                           Row.Cells(Tag("GrdTag_ItemMRP")).Value = "118.00"
+                           Row.Cells(Tag("GrdTag_AmtBeforTax")).Value = "118.00" : Row.Cells(Tag("GrdTag_AfterDiscount")).Value = "118.00"
+                           F.GetType().GetMethod("Update_NetAmtValues", Flags).Invoke(F, {0, 0})
+                           Assert.Equal(100.0, CDbl(Row.Cells(Tag("GrdTag_AmtBeforTax")).Value))
+                       End Sub)
+    End Sub
 End Class

@@ -150,7 +150,7 @@ Partial Public Class frmInventryVch_ReStr
         Application.DoEvents()
         If Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value) <> 0 Then
             ' ItemSrno 1 is grid row 0, the row that holds the remainder.
-            C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set v1 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v3 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v5 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , v4 = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & "  where ItemSrno = 1  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
+            C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails set v1 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v3 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & ", v5 = MainQty * " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , ListPrice = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & " , v4 = " & KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value & "  where ItemSrno = 1  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
             ' Here a list price is only filled in when it is still zero, so a price already set
             ' for row 0 is kept.
             If KpGridW1.Grid.Rows(0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(0).Cells(GrdTag_MainUnit).Value And Val(KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value) = 0 Then KpGridW1.Grid.Rows(0).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(0).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

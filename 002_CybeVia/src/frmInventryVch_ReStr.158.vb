@@ -43,6 +43,7 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     lblJobProcess.Visible = False
                     txtJobProcess.Visible = False
+                    txtProcessBom.Visible = False
                 End If
                 ' The process comes from the BOM and is locked, even when the field is hidden.
                 txtJobProcess.TextBox1.Text = C_MS.MasterCode2Name(TmpMaster.ProcessMaster)
@@ -66,10 +67,12 @@ Partial Public Class frmInventryVch_ReStr
                 ' by name.
                 tmpRecSet = C_EQ.RunSqlQueryReturn("select name from master1 where code in(SELECT  processCode " & _
                                                    "FROM ProcessBomMaster where MasterCode = " & mm.MasterCode & " ) order by name")
+                txtProcessBom.ListBox1.Items.Clear()
                 While Not tmpRecSet.EOF
                     txtProcessBom.ListBox1.Items.Add(tmpRecSet.Fields("name").Value)
                     tmpRecSet.MoveNext()
                 End While
+                tmpRecSet.Close()
 
                 txtProcessBom.Focus()
                 txtJobProcess.Visible = False
@@ -127,7 +130,7 @@ Partial Public Class frmInventryVch_ReStr
 
         Dim chars() As Char = "ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789".ToCharArray()
         Dim Nchar() As Char = "0123456789".ToCharArray()
-        Dim rand As New Random()
+        Static rand As New Random()
         tmpBCN = String.Empty
         ' The loop fills only what the prefix leaves free. For example, a length of 10 with prefix
         ' "AB" gives 8 generated characters. When the prefix is as long as the length, nothing is

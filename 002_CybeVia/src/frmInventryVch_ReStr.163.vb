@@ -14,6 +14,7 @@ Partial Public Class frmInventryVch_ReStr
             vchData.GridInfo(GridRowIndex).FreeAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value * KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
 
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value = vchData.GridInfo(GridRowIndex).AltQty
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value = vchData.GridInfo(GridRowIndex).FreeAU
             ' tran2 rows are keyed by SrNo equal to the grid row index, plus FormID. MainQty comes
             ' from vchData, not the grid, so the two must already agree.
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & ",AltQty = " & _
@@ -28,6 +29,7 @@ Partial Public Class frmInventryVch_ReStr
             vchData.GridInfo(GridRowIndex).FreeAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
 
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value = vchData.GridInfo(GridRowIndex).AltQty
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value = vchData.GridInfo(GridRowIndex).FreeAU
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & ",AltQty = " & _
                 vchData.GridInfo(GridRowIndex).AltQty & "  ,FreeAU = " & vchData.GridInfo(GridRowIndex).FreeAU & "   where SrNo = " & GridRowIndex & "  and FormID = '" & Replace(FormID, "'", "''") & "'"
             rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
@@ -86,7 +88,7 @@ Partial Public Class frmInventryVch_ReStr
 
 
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
-            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 2)
             ' Unlike the other branches, this one stores the rounded values it computed instead of
             ' letting the database recompute them.
             tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfo(GridRowIndex).MainQty & _

@@ -78,7 +78,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItemMRP).Value) * CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItemMRP).Value) * CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItemMRP).Value) * CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value) / (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTPer).Value + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTPer).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTPer).Value)) + 100), 2)
-                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value, 2)
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value - (CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value)), 2)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value
             End If
             ' Net amount is the after-discount value plus all five tax cells. Cells zeroed for the
@@ -119,8 +119,12 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AmtBeforTax).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         Else
             ' Every other combination, including tax-inclusive with CalMRP set or any TypeTrans
-            ' other than 1, reaches this branch. It clears only cess and TaxAmt. The IGST, CGST
-            ' and SGST cells and the net amount keep their previous values.
+            ' other than 1, reaches this branch. Every tax part and TaxAmt are cleared; the net
+            ' amount keeps its previous value.
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_IGSTAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CGSTAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SGSTAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ACessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_CessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(0, 2)
 

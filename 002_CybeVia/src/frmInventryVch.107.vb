@@ -252,8 +252,8 @@ Partial Public Class frmInventryVch
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Para5 Then ParaVal = Split(tmpParaSetting(4), "@@@@@")
 
             ' Predefine 0 opens free text limited to ParaVal(0) characters. Predefine 1 opens the
-            ' predefined list. Any other value opens nothing. The free-text branch has no Exit
-            ' Sub, so the blocks below are still tested for this key.
+            ' predefined list. Any other value opens nothing. The free-text and list branches
+            ' both exit once their editor is open.
             If Val(ParaVal(1)) = 0 Then
                 txtParaOpen.TextLoadType = TextLoadType.ProperCase
                 txtParaOpen.TextMaxLength = ParaVal(0)
@@ -265,6 +265,7 @@ Partial Public Class frmInventryVch
                 txtParaOpen.Focus()
                 txtParaOpen.TextBox1.Text = e.KeyChar
                 txtParaOpen.TextBox1.SelectionStart = 1
+                Exit Sub
             ElseIf Val(ParaVal(1)) = 1 Then
                 txtParaPredifine.TextBox1.Text = ""
                 txtParaPredifine.TextBox1.SelectionStart = 1
@@ -562,6 +563,7 @@ Partial Public Class frmInventryVch
                 tmpCmd = tmpCmd & "," & "'" & SqlLiteralText(rsInv("SerialNo").Value) & "'"
                 rsInv.MoveNext()
             Loop
+            rsInv.Close()
             For Each dr As DataGridViewRow In KpGridW1.Grid.Rows
                 If KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_ItemSrno).Value = Nothing Then Exit For
                 tmpCmd = tmpCmd & "," & "'" & SqlLiteralText(KpGridW1.Grid.Rows(dr.Index).Cells(GrdTag_ItemSrno).Value) & "'"
@@ -680,9 +682,9 @@ Partial Public Class frmInventryVch
             SendKeys.Send(" ")
         End If
 
-        ' The item count tested here is from the list's earlier contents, before it is cleared and
-        ' refilled below.
-        If ListPriceOn.ListBox1.Items.Count > 1 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_PerUnitSelection Then
+        ' The current row's units are compared here, so the list opens only when the refill
+        ' below gives more than one unit.
+        If (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value <> KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Or KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value <> KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value) And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_PerUnitSelection Then
             ListPriceOn.TextBox1.Text = ""
             ListPriceOn.TextBox1.SelectionStart = 1
             ListPriceOn.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left

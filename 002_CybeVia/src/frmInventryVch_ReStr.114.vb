@@ -57,7 +57,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' Enter in the number box hides the box and returns focus to the item grid.
     ''' </summary>
     Private Async Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
-        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.Visible = "0.00"
+        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
         ' While an asynchronous Enter is still pending, keys in the number box are ignored.
         If NewGlobalConstant.WaitAsyncEnterResponse = True Then
             Exit Sub
@@ -79,7 +79,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' Losing focus closes the number box and returns to the item grid, the same as Enter does.
     ''' </summary>
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumber.Text_LostFocus
-        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.Visible = "0.00"
+        If Val(txtNumber.TextBox1.Text) = 0 Then txtNumber.TextBox1.Text = "0.00"
         If NewGlobalConstant.WaitAsyncEnterResponse = True Then
             Exit Sub
         Else

@@ -213,7 +213,7 @@ Partial Public Class frmTaxCategory
     ''' The number editor hides whenever it loses focus, so clicking away dismisses it.
     ''' </summary>
     Private Sub txtNumber_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGrdNumber.Text_LostFocus
-        If Val(txtGrdNumber.TextBox1.Text) = 0 Then txtGrdNumber.Visible = "0.00"
+        If Val(txtGrdNumber.TextBox1.Text) = 0 Then txtGrdNumber.TextBox1.Text = "0.00"
         txtGrdNumber.Visible = False
     End Sub
 

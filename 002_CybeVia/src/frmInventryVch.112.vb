@@ -182,8 +182,8 @@ Partial Public Class frmInventryVch
             End If
 
             For Z = J To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(J).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(J)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 
@@ -272,8 +272,8 @@ Partial Public Class frmInventryVch
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
             End If
             For Z = J To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(J).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(J)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
 
@@ -358,8 +358,8 @@ Partial Public Class frmInventryVch
             ' Cleared from i before the rate rows are written, so names from a longer earlier list
             ' do not remain among or after them.
             For Z = i To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(i)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
             While Not GSTTaxRS.EOF
@@ -409,8 +409,8 @@ Partial Public Class frmInventryVch
             If i > 0 Then J = i
 
             For Z = J To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(J).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(J)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
             For Each r As DataGridViewRow In KpGridW2.Grid.Rows
@@ -479,8 +479,8 @@ Partial Public Class frmInventryVch
             GSTTaxRS = C_EQ.RunTmpSqlQueryReturn("select * from (select ItemCGSTPer ,(select top 1 srno  from GSTSummary as g where g.ItemCGSTPer = GSTSummary.ItemCGSTPer and FormID = '" & FormID & "' and vchcode = " & ModVchCode & ") as tmpsrno from GSTSummary where  FormID = '" & FormID & "' and vchcode = " & ModVchCode & "  group by ItemCGSTPer ) order by tmpsrno")
 
             For Z = i To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(i)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
             ' Each positive CGST rate yields two rows, masters 1162 and 1163, both carrying the
@@ -533,8 +533,8 @@ Partial Public Class frmInventryVch
             If i > 0 Then J = i
 
             For Z = J To KpGridW2.Grid.RowCount - 1
-                If KpGridW2.Grid.Rows(Z).Cells(GrdTag_BSName).Value = Nothing Then Exit For
-                KpGridW2.Grid.Rows.RemoveAt(Z)
+                If KpGridW2.Grid.Rows(J).Cells(GrdTag_BSName).Value = Nothing Then Exit For
+                KpGridW2.Grid.Rows.RemoveAt(J)
                 KpGridW2.Grid.Rows.Insert(KpGridW2.Grid.Rows.Count)
             Next
             For Each r As DataGridViewRow In KpGridW2.Grid.Rows

@@ -179,6 +179,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
+                J = J + 1
             End If
 
             For Z = J To KpGridW2.Grid.RowCount - 1
@@ -270,6 +271,7 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(i).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(i, GrdTag_BSName, True)
+                J = J + 1
             End If
             For Z = J To KpGridW2.Grid.RowCount - 1
                 If KpGridW2.Grid.Rows(J).Cells(GrdTag_BSName).Value = Nothing Then Exit For

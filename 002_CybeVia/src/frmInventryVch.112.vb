@@ -460,7 +460,7 @@ Partial Public Class frmInventryVch
             If IsDBNull(GSTTaxRS.Fields("M").Value) Then
                 i = 0
             Else
-                If GSTTaxRS.Fields("TSrno2").Value = -1 Then
+                If Not IsDBNull(GSTTaxRS.Fields("TSrno2").Value) AndAlso GSTTaxRS.Fields("TSrno2").Value = -1 Then
                     i = (GSTTaxRS.Fields("M").Value + 1)
                 Else
                     i = (GSTTaxRS.Fields("M").Value + 1)

@@ -355,7 +355,7 @@ Partial Public Class frmInventryVch
                 'thr is no data in the sundry table
                 MaxSr = 0
             Else
-                If tmpBSrs.Fields("TSrno2").Value = -1 Then
+                If Not IsDBNull(tmpBSrs.Fields("TSrno2").Value) AndAlso tmpBSrs.Fields("TSrno2").Value = -1 Then
                     MaxSr = tmpBSrs.Fields("M").Value + 1
                 Else
                     MaxSr = tmpBSrs.Fields("M").Value + 1
@@ -466,6 +466,7 @@ Partial Public Class frmInventryVch
                 MaxSr = MaxSr + 1
                 RsBsunInfo.MoveNext()
             End While
+            recbillsun(CurrSrno, 0)
 
         ElseIf (STypes.Region = 0 And STypes.TaxType = 1) Then
 
@@ -479,7 +480,7 @@ Partial Public Class frmInventryVch
                 'thr is no data in the sundry table
                 MaxSr = 0
             Else
-                If tmpBSrs.Fields("TSrno2").Value = -1 Then
+                If Not IsDBNull(tmpBSrs.Fields("TSrno2").Value) AndAlso tmpBSrs.Fields("TSrno2").Value = -1 Then
                     MaxSr = tmpBSrs.Fields("M").Value + 1
                 Else
                     MaxSr = tmpBSrs.Fields("M").Value + 1

@@ -77,8 +77,8 @@ Partial Public Class frmInventryVch
                 MaxSr = TMaxsr + 1
             End If
 
-            ' CurrSrno is the first row after the tax line. The cess rows and the renumbered
-            ' stored rows both start here.
+            ' CurrSrno is the first row after the tax line and moves past each cess row written
+            ' there, so the renumbered stored rows start after them.
             CurrSrno = MaxSr
 
             If GlobalConstant.ConfGSTVij.EnableCess = True And STypes.Cess > 0 Then
@@ -86,11 +86,13 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
                 MaxSr = MaxSr + 1
+                CurrSrno = CurrSrno + 1
             End If
             If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
+                CurrSrno = CurrSrno + 1
             End If
             ' The row count stays fixed, because each removed row is replaced by a blank row
             ' appended at the end. The loop stops at the first row with no name.
@@ -186,11 +188,13 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
                 MaxSr = MaxSr + 1
+                CurrSrno = CurrSrno + 1
             End If
             If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
+                CurrSrno = CurrSrno + 1
             End If
             For CurrRowIndex = CurrSrno To KpGridW2.Grid.RowCount - 1
                 If KpGridW2.Grid.Rows(CurrSrno).Cells(GrdTag_BSName).Value = Nothing Then Exit For
@@ -285,11 +289,13 @@ Partial Public Class frmInventryVch
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.Cess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
                 MaxSr = MaxSr + 1
+                CurrSrno = CurrSrno + 1
             End If
             If GlobalConstant.ConfGSTVij.EnableAddCess = True And STypes.AdCess > 0 Then
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1167)
                 KpGridW2.Grid.Rows(MaxSr).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(STypes.AdCess, 2)
                 UpdateBSunRowSetting(MaxSr, GrdTag_BSName, True)
+                CurrSrno = CurrSrno + 1
             End If
 
             'removing all the previous details from sundry f4 from the new srno and deleting from bsun info table

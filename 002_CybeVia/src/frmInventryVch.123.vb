@@ -49,7 +49,7 @@ Partial Public Class frmInventryVch
             Dialog.FilterIndex = 2
             Dialog.RestoreDirectory = True
             If Dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                If Mid(Dialog.FileName, Len(Dialog.FileName) - 2) = "pdf" Then
+                If LCase(Mid(Dialog.FileName, Len(Dialog.FileName) - 2)) = "pdf" Then
                     VchImage3.Image = My.Resources.pdf
                     FileCopy(Dialog.FileName, VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".pdf")
                 Else

@@ -230,8 +230,8 @@ Partial Public Class frmGatePassInOut
 
       If OpenFileDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
         ' Takes the last three characters of the path. For example, "scan.pdf" has length 8, so
-        ' Mid starts at 6 and returns "pdf". The test is case-sensitive.
-        If Mid(OpenFileDialog.FileName, Len(OpenFileDialog.FileName) - 2) = "pdf" Then
+        ' Mid starts at 6 and returns "pdf". Case is ignored.
+        If LCase(Mid(OpenFileDialog.FileName, Len(OpenFileDialog.FileName) - 2)) = "pdf" Then
           VchImage1.Image = My.Resources.pdf
           ' PDFs are copied into the configured image folder and named by voucher number. Pictures
           ' are not copied; they stay at their chosen path.
@@ -259,7 +259,7 @@ Partial Public Class frmGatePassInOut
       OpenFileDialog.RestoreDirectory = True
 
       If OpenFileDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-        If Mid(OpenFileDialog.FileName, Len(OpenFileDialog.FileName) - 2) = "pdf" Then
+        If LCase(Mid(OpenFileDialog.FileName, Len(OpenFileDialog.FileName) - 2)) = "pdf" Then
           VchImage2.Image = My.Resources.pdf
           FileCopy(OpenFileDialog.FileName, VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".pdf")
         Else
@@ -283,7 +283,7 @@ Partial Public Class frmGatePassInOut
       OpenFileDialog.RestoreDirectory = True
 
       If OpenFileDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-        If Mid(OpenFileDialog.FileName, Len(OpenFileDialog.FileName) - 2) = "pdf" Then
+        If LCase(Mid(OpenFileDialog.FileName, Len(OpenFileDialog.FileName) - 2)) = "pdf" Then
           VchImage3.Image = My.Resources.pdf
           FileCopy(OpenFileDialog.FileName, VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".pdf")
         Else

@@ -278,7 +278,7 @@ Partial Public Class frmInventryVch_ReStr
             If fd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 ' The last three characters of the name decide the type. For "a.pdf", of length 5,
                 ' Mid from position 3 gives "pdf".
-                If Mid(fd.FileName, Len(fd.FileName) - 2) = "pdf" Then
+                If LCase(Mid(fd.FileName, Len(fd.FileName) - 2)) = "pdf" Then
                     VchImage1.Image = My.Resources.pdf
                     ' A PDF is copied into the Image1 folder under the voucher number, and only a
                     ' PDF icon is shown. Other files are displayed from where they are and are not

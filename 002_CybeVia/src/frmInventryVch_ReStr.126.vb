@@ -16,7 +16,7 @@ Partial Class frmInventryVch_ReStr
 
                 ' Mid from Len - 2 keeps the last three characters, e.g. "C:\a\bill.pdf" has
                 ' length 13, so characters 11 to 13 give "pdf".
-                If Mid(img.FileName, Len(img.FileName) - 2) = "pdf" Then
+                If LCase(Mid(img.FileName, Len(img.FileName) - 2)) = "pdf" Then
                     ' A PictureBox cannot render a PDF, so the pdf resource icon is shown instead.
                     VchImage2.Image = My.Resources.pdf
                     ' The copy is named after the voucher number in the series' Image2 folder, so
@@ -42,7 +42,7 @@ Partial Class frmInventryVch_ReStr
             img.RestoreDirectory = True
             If img.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
-                If Mid(img.FileName, Len(img.FileName) - 2) = "pdf" Then
+                If LCase(Mid(img.FileName, Len(img.FileName) - 2)) = "pdf" Then
                     VchImage3.Image = My.Resources.pdf
                     ' Same as the VchImage2 handler, but the PDF goes to the Image3 folder.
                     FileCopy(img.FileName, VchSer.udtConfigImageInfo.Image3 + "\" + txtVchNo.TextBox1.Text + ".pdf")

@@ -49,7 +49,7 @@ Partial Public Class frmInventryVch
             Else
                 lblJobProcess.Visible = False : txtJobProcess.Visible = False
             End If
-        ElseIf txtMode.TextBox1.Text = "Issued for Job Work" Or txtMode.TextBox1.Text = "Received for Job Work" Then
+        ElseIf txtMode.TextBox1.Text = "Issued after Job Work" Or txtMode.TextBox1.Text = "Received after Job Work" Then
             lblJobID.Enabled = False
             lblJobProcess.Enabled = False
             txtJobID.Enabled = False

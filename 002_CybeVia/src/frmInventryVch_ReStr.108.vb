@@ -14,6 +14,7 @@ Partial Public Class frmInventryVch_ReStr
                             " vchcode in ( " & PencingVchCode & ") ", 1)
 
         GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from TrackFinishGoods where  FormID = '" & Replace(FormID, "'", "''") & "'", 1)
+        GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from VchItemParameterDetails where  FormID = '" & Replace(FormID, "'", "''") & "'", 1)
 
         While Not RsJobDet.EOF
             RsItemQty = GlobalConstant.C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where  " & _
@@ -97,8 +98,7 @@ Partial Public Class frmInventryVch_ReStr
 
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry, 1)
 
-            RsJobPar = GlobalConstant.C_EQ.RunSqlQueryReturn("select * from FGParameterDetails where vchcode in ( " & PencingVchCode & ") ", 1)
-            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from VchItemParameterDetails where  FormID = '" & Replace(FormID, "'", "''") & "'", 1)
+            RsJobPar = GlobalConstant.C_EQ.RunSqlQueryReturn("select * from FGParameterDetails where vchcode = " & RsJobDet.Fields("vchcode").Value & " and ItemSrno = " & RsJobDet.Fields("Srno").Value, 1)
             While Not RsJobPar.EOF
                 tmpStrArr.Clear()
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("FormID", KP_StringValue(FormID)))
@@ -109,7 +109,7 @@ Partial Public Class frmInventryVch_ReStr
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("ItemCode", KP_LongValue(RsJobPar.Fields("ItemCode").Value)))
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("MasterCode1", vchData.MatCent))
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("BinCode", GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.MatCent)))
-                tmpStrArr.Add(New NewGlobalConstant.Galaxy("ItemSrno", KP_LongValue(RsJobPar.Fields("ItemSrno").Value)))
+                tmpStrArr.Add(New NewGlobalConstant.Galaxy("ItemSrno", tmpRow + 1))
 
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("Srno", tmpRow))
                 tmpStrArr.Add(New NewGlobalConstant.Galaxy("MainPrice", 0))
@@ -175,7 +175,7 @@ Partial Public Class frmInventryVch_ReStr
             Call GridCellEditCalculate(GrdTag_SubQty, 0, False)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set " & _
                     "v1 = " & RsItemQty.Fields("mqty").Value & " , " & _
-                    "v2 = " & RsItemQty.Fields("mqty").Value & " , " & _
+                    "v2 = " & RsItemQty.Fields("aqty").Value & " , " & _
                     "v3 = " & RsItemQty.Fields("Sqty").Value & _
                     " where GridSrNo  = " & (tmpRow + 1) & _
                     "  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)

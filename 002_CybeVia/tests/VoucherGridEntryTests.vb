@@ -33,4 +33,25 @@ Public Class VoucherGridEntryTests
             End Try
         End Using
     End Sub
+
+    ' A combination picked for a sale line that no parameter stock row holds, or whose rows are all sold out, is refused
+    ' (the list opens again) rather than stopping the entry with an error.
+    <Fact>
+    Public Sub ParameterComboWithoutStock_IsRefused()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GlobalConstant.KP_Query("Insert into ItemParameterDetails (ItemCode, Para1, Para2, Para3, Para4, Para5, BCN, MainQty, AltQty, SubQty) values (0, 'Sold', '', '', '', '', '', 0, 0, 0)", 1)
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Try
+            F.Show()
+            Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+            F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_Qty")).Value = "0"
+            For Each P In {"Nowhere", "Sold"}
+                Assert.False(CBool(F.GetType().GetMethod("SetParameterInfo", Flags).Invoke(F, {0, P, "", "", "", "", -1L, ""})))
+            Next
+        Finally
+            F.Close() : F.Dispose()
+            GlobalConstant.KP_Query("Delete from ItemParameterDetails where Para1 = 'Sold'", 1)
+        End Try
+    End Sub
 End Class

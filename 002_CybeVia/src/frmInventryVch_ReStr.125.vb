@@ -88,7 +88,7 @@ Partial Public Class frmInventryVch_ReStr
             " from ItemParameterDetails where  Para1='" & Para1 & "' and Para2='" & Para2 & "' and Para3='" & Para3 & "' and Para4='" & Para4 & "' and Para5 ='" & Para5 & "' and BCN ='" & BCN & "' ", 1)
             rsTmp = C_EQ.RunSqlQueryReturn(" select top 1 * from ItemParameterDetails where  Para1='" & Para1 & "' and Para2='" & Para2 & "' and Para3='" & Para3 & "' and Para4='" & Para4 & "' and Para5 ='" & Para5 & "' and BCN ='" & BCN & "' and mainQty > 0", 1)
         End If
-        If rsTmpDocPara.RecordCount > 0 Then
+        If rsTmpDocPara.RecordCount > 0 AndAlso Not IsDBNull(rsTmpDocPara.Fields("TmpMainQty").Value) AndAlso Not rsTmp.EOF Then
             ' A nonzero entered quantity above the available total asks the user. YesNoClick is
             ' reset first, so a dialog that closes without setting it counts as a refusal. A
             ' result of 0 or 27 ends the function with False.

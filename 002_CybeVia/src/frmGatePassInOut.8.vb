@@ -140,10 +140,9 @@ Partial Public Class frmGatePassInOut
                 Trans.Add(New NewGlobalConstant.Galaxy("TransportID", KP_StringValue(CompInfo.KP_dr.Fields("TransportID").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("GRNo", KP_StringValue(CompInfo.KP_dr.Fields("GRNo").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("Station", KP_StringValue(CompInfo.KP_dr.Fields("Station").Value)))
-                ' Dates are wrapped in # as date literals. The text inside is the date's default
-                ' string form, so the target store must parse that format. The same applies to
-                ' EWayBillDate and EInvAckDate.
-                Trans.Add(New NewGlobalConstant.Galaxy("Dated", "#" & CompInfo.KP_dr.Fields("Dated").Value & "#"))
+                ' Dates go in as month-first # literals, and a missing date as Null. The same
+                ' applies to EWayBillDate and EInvAckDate.
+                Trans.Add(New NewGlobalConstant.Galaxy("Dated", KP_DateLiteral(CompInfo.KP_dr.Fields("Dated").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("Vechile", KP_StringValue(CompInfo.KP_dr.Fields("Vechile").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("PinNo", KP_StringValue(CompInfo.KP_dr.Fields("PinNo").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("EwayRequire", CompInfo.KP_dr.Fields("EwayRequire").Value))
@@ -164,9 +163,9 @@ Partial Public Class frmGatePassInOut
                 Trans.Add(New NewGlobalConstant.Galaxy("T8", KP_StringValue(CompInfo.KP_dr.Fields("T8").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("DispatchState", CompInfo.KP_dr.Fields("DispatchState").Value))
                 Trans.Add(New NewGlobalConstant.Galaxy("EWayBillNo", KP_StringValue(CompInfo.KP_dr.Fields("EWayBillNo").Value)))
-                Trans.Add(New NewGlobalConstant.Galaxy("EWayBillDate", "#" & CompInfo.KP_dr.Fields("EWayBillDate").Value & "#"))
+                Trans.Add(New NewGlobalConstant.Galaxy("EWayBillDate", KP_DateLiteral(CompInfo.KP_dr.Fields("EWayBillDate").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("EInvAckNo", KP_StringValue(CompInfo.KP_dr.Fields("EInvAckNo").Value)))
-                Trans.Add(New NewGlobalConstant.Galaxy("EInvAckDate", "#" & CompInfo.KP_dr.Fields("EInvAckDate").Value & "#"))
+                Trans.Add(New NewGlobalConstant.Galaxy("EInvAckDate", KP_DateLiteral(CompInfo.KP_dr.Fields("EInvAckDate").Value)))
                 Trans.Add(New NewGlobalConstant.Galaxy("EInvIRN", KP_StringValue(CompInfo.KP_dr.Fields("EInvIRN").Value)))
 
 

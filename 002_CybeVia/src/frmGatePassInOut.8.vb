@@ -242,8 +242,8 @@ Partial Public Class frmGatePassInOut
             ClearVchImage(VchImage2, My.Resources.Vch2_Image)
             vchData.VchImageFileName2 = ""
             If File.Exists(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg") Then
-                ' Image.FromFile keeps the file open for as long as the image lives.
-                VchImage2.Image = Image.FromFile(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg")
+                ' The image is read into memory, so the file itself is not kept open.
+                VchImage2.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg")))
                 VchImage2.ImageLocation = VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".jpg"
             ElseIf File.Exists(VchSer.udtConfigImageInfo.Image2 & "\" & txtVchNo.TextBox1.Text & ".pdf") Then
                 VchImage2.Image = My.Resources.pdf
@@ -253,7 +253,7 @@ Partial Public Class frmGatePassInOut
             ClearVchImage(VchImage3, My.Resources.vch3_Image)
             vchData.VchImageFileName3 = ""
             If File.Exists(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg") Then
-                VchImage3.Image = Image.FromFile(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg")
+                VchImage3.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg")))
                 VchImage3.ImageLocation = VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".jpg"
             ElseIf File.Exists(VchSer.udtConfigImageInfo.Image3 & "\" & txtVchNo.TextBox1.Text & ".pdf") Then
                 VchImage3.Image = My.Resources.pdf

@@ -67,6 +67,7 @@ Partial Public Class frmGatePassInOut
             EnterKey_NotValid = True
         Else
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value) = 0 Then
+                txtNumber.TextBox1.Text = ""
                 txtNumber.TextBox1.SelectionStart = 1
                 txtNumber.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
                 txtNumber.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
@@ -78,6 +79,7 @@ Partial Public Class frmGatePassInOut
             End If
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Amount And Len(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value) = 0 Then
 
+                txtNumber.TextBox1.Text = ""
                 txtNumber.TextBox1.SelectionStart = 1
                 txtNumber.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
                 txtNumber.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top

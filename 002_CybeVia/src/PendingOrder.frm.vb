@@ -331,7 +331,7 @@ Partial Public Class FrmPendingOrderWO
                     ' column order of tempPendingRefDet. Dates go in #...# literals and text
                     ' values have single quotes doubled. The same layout is built again for the
                     ' other branch.
-                    str = "Insert into tempPendingRefDet VALUES (#" & fltrdate & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & fltrduedate & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & fltrpartyname & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'','')"
+                    str = "Insert into tempPendingRefDet VALUES (#" & CDate(fltrdate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & CDate(fltrduedate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & fltrpartyname & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'','')"
 
                     rsTemp22 = C_EQ.RunTmpSqlQueryExecute(str, 1)
 
@@ -523,7 +523,7 @@ Partial Public Class FrmPendingOrderWO
                 End If
 
                 fltrv6 = 11
-                str = "Insert into tempPendingRefDet VALUES (#" & fltrdate & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & fltrduedate & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & fltrpartyname & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'','')"
+                str = "Insert into tempPendingRefDet VALUES (#" & CDate(fltrdate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltrrefno & "", "'", "''") & "'," & fltrrefcode & "," & fltritemcode & "," & fltrrectype & "," & fltrvchcode & ",'" & Replace(fltrpara1 & "", "'", "''") & "','" & Replace(fltrpara2 & "", "'", "''") & "','" & Replace(fltrpara3 & "", "'", "''") & "','" & Replace(fltrpara4 & "", "'", "''") & "','" & Replace(fltrpara5 & "", "'", "''") & "'," & fltrpndngqty & ",#" & CDate(fltrduedate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(fltritemname & "", "'", "''") & "','" & fltrpartyname & "'," & fltritemsrno & "," & fltrsrno & "," & fltrv6 & ",'" & fltrt1 & "'," & fltrmccode & "," & fltrv4 & ",'','')"
 
                 rsTemp22 = C_EQ.RunTmpSqlQueryExecute(str, 1)
 

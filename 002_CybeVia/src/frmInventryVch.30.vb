@@ -29,7 +29,7 @@ Partial Public Class frmInventryVch
         Dim i, j, k, M, m1 As Integer
         Dim rsemp As New ADODB.Recordset
 
-        Dim PendingVchData, vchDataRef As InventryVoucherUDT.TranSaleVchHeaderDetails
+        Dim PendingVchData As InventryVoucherUDT.TranSaleVchHeaderDetails
 
         ' Keeps only the comma-separated entries that Long.TryParse accepts, so only whole numbers
         ' reach the IN list of the queries below. Example: "101, 102,x" gives "101, 102", because
@@ -257,7 +257,7 @@ Partial Public Class frmInventryVch
 
         ' The grid loops below read from vchData, so these copies must happen before them.
         vchData.GridInfo = PendingVchData.GridInfo
-        vchData.GridInfoConsumed = vchDataRef.GridInfoConsumed
+        vchData.GridInfoConsumed = PendingVchData.GridInfoConsumed
         vchData.GridBSInfo = PendingVchData.GridBSInfo
 
         ' The salesman slots come from the form's udtVchSalemanDetail, not from PendingVchData, so
@@ -1319,12 +1319,12 @@ Partial Public Class frmInventryVch
                    ", UnitSelection = " & vchData.GridInfoConsumed(M).MainUnit & _
                    ", FreeUnit = " & vchData.GridInfoConsumed(M).MainUnit & _
                    ", MatCentCode = " & vchData.GridInfoConsumed(M).MatCentCode & _
-                   " where SrNo = " & M & " and  FormID = '" & FormID & "'"
+                   " where SrNo = " & M + 1000 & " and  FormID = '" & FormID & "'"
 
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & _
-                  " where SrNo = " & M & " and  FormID = '" & FormID & "'"
+                  " where SrNo = " & M + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' Applied after the tran2 updates above for this row.

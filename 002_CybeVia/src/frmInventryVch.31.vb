@@ -24,7 +24,6 @@ Partial Public Class frmInventryVch
         rs_PurchaseM.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
         Dim udtVchSaleDetails As New InventryVoucherUDT.TranSaleVchHeaderDetails
-        Dim udtVchSaleDetails_Consumed As New InventryVoucherUDT.TranSaleVchHeaderDetails
 
         If vchData.RectypeAdjustID = 3 Then
             udtVchSaleDetails = LoadPendingSaleInvVch_ref_2febItemwise_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
@@ -49,7 +48,7 @@ Partial Public Class frmInventryVch
         End If
 
         vchData.GridInfo = udtVchSaleDetails.GridInfo
-        vchData.GridInfoConsumed = udtVchSaleDetails_Consumed.GridInfoConsumed
+        vchData.GridInfoConsumed = udtVchSaleDetails.GridInfoConsumed
         vchData.GridBSInfo = udtVchSaleDetails.GridBSInfo
 
 
@@ -329,8 +328,8 @@ Partial Public Class frmInventryVch
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtMasterTaxCategory.TaxCGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtMasterTaxCategory.TaxSGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = udtMasterTaxCategory.TaxIGST
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = udtMasterTaxCategory.TaxIGST
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = udtMasterTaxCategory.TaxIGST
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = udtMasterTaxCategory.TaxCGST
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = udtMasterTaxCategory.TaxSGST
                 ElseIf STypes.TaxType <> 0 And udtMasterTaxCategory.BasisCondition = 20 And udtMasterTaxCategory.BasisAmt >= KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value And udtMasterTaxCategory.TaxChange = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtMasterTaxCategory.TaxIGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtMasterTaxCategory.TaxCGST
@@ -350,8 +349,8 @@ Partial Public Class frmInventryVch
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtMasterTaxCategory.BasisCGST_ForVch
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtMasterTaxCategory.BasisSGST_ForVch
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = udtMasterTaxCategory.BasisIGST_ForVch
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = udtMasterTaxCategory.BasisIGST_ForVch
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = udtMasterTaxCategory.BasisIGST_ForVch
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = udtMasterTaxCategory.BasisCGST_ForVch
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = udtMasterTaxCategory.BasisSGST_ForVch
                 Else
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtMasterTaxCategory.BasisIGST_ForVch
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtMasterTaxCategory.BasisCGST_ForVch
@@ -400,11 +399,11 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i).PerUnitSelectionName
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
             End If
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(i).NetPriceMU, ConfInventoryVij.ItemPriceDecimal)
@@ -489,9 +488,11 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkupAmt4).Value = vchData.GridInfo(i).MarkupAmount4
             KpGridW1.Grid.Rows(i).Cells(GrdTag_MarkupAmt5).Value = vchData.GridInfo(i).MarkupAmount5
 
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_IGST).Value = vchData.GridInfo(i).ItemOrginalTaxCategory_IGST
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = vchData.GridInfo(i).ItemOrginalTaxCategory_CGST
-            KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_SGST).Value = vchData.GridInfo(i).ItemOrginalTaxCategory_SGST
+            If txtType2.ListBox1.Text <> "Against Packing" Then
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_IGST).Value = vchData.GridInfo(i).ItemOrginalTaxCategory_IGST
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = vchData.GridInfo(i).ItemOrginalTaxCategory_CGST
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_SGST).Value = vchData.GridInfo(i).ItemOrginalTaxCategory_SGST
+            End If
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_AccPostTax_IGST).Value = vchData.GridInfo(i).AccPostTax_IGST
             KpGridW1.Grid.Rows(i).Cells(GrdTag_AccPostTax_CGST).Value = vchData.GridInfo(i).AccPostTax_CGST
@@ -955,6 +956,9 @@ Partial Public Class frmInventryVch
             KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst
 
             If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
+                If vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst = -10 Then
+                    vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst = 0
+                End If
                 If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Ind2).ItemMultiPriceLst
@@ -998,10 +1002,10 @@ Partial Public Class frmInventryVch
            "UnitSelection" & " = " & vchData.GridInfoConsumed(Ind2).MainUnit & ", " & _
            "FreeUnit" & " = " & vchData.GridInfoConsumed(Ind2).MainUnit & ", " & _
            "MatCentCode" & " = " & vchData.GridInfoConsumed(Ind2).MatCentCode & _
-           " where SrNo = " & Ind2 & " and  FormID = '" & FormID & "'"
+           " where SrNo = " & Ind2 + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2" & " " & "SET " & "NotionalCalculateOn" & " = " & GlobalTmpNotionalCalOn & " where SrNo = " & Ind2 & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2" & " " & "SET " & "NotionalCalculateOn" & " = " & GlobalTmpNotionalCalOn & " where SrNo = " & Ind2 + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             UpdateRowSetting_Consumed(Ind2, GrdTag_ItmName, 0)

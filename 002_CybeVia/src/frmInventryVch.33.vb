@@ -26,7 +26,6 @@ Partial Public Class frmInventryVch
         Dim tmps2 As Integer
         Dim a As Integer
         Dim tmpVchInfo As InventryVoucherUDT.TranSaleVchHeaderDetails
-        Dim tmpConsumedInfo As InventryVoucherUDT.TranSaleVchHeaderDetails
 
 
         SPLITVCHCODE = Split(PendingVchCode, ",")
@@ -113,12 +112,13 @@ Partial Public Class frmInventryVch
             C_EQ.RunTmpSqlQueryExecute(tmpSQLS, 1)
             tmpRs.MoveNext()
         Loop
+        tmpRs.Close()
 
         ' This runs only after RefConsolidate has been rebuilt, with the same FormID that tagged
         ' those rows. GridInfo and GridBSInfo below are taken from its result.
         tmpVchInfo = LoadPendingSaleInvVch_ref_3Jan_Consolidate_DLL(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         vchData.GridInfo = tmpVchInfo.GridInfo
-        vchData.GridInfoConsumed = tmpConsumedInfo.GridInfoConsumed
+        vchData.GridInfoConsumed = tmpVchInfo.GridInfoConsumed
         vchData.GridBSInfo = tmpVchInfo.GridBSInfo
         ' The salesman block is copied from the form's own udtVchSalemanDetail, not from
         ' tmpVchInfo, so the loaded vouchers' salesmen are not read here.
@@ -888,9 +888,10 @@ Partial Public Class frmInventryVch
                     ' To preserve Item price
                     .Grid.Rows(tmps1).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst
                     If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                        ' This is the same bound as in the item grid, written as Not (count <
-                        ' index); -10 is not reset to 0 here.
-                        If Not (txtFindIDPostion.ListBox1.Items.Count < vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst) Then
+                        ' This is the same bound as in the item grid, written as Not (count <=
+                        ' index); a stored -10 becomes 0, as in the item grid.
+                        If vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst = 0
+                        If Not (txtFindIDPostion.ListBox1.Items.Count <= vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst) Then
                             txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst
                             .Grid.Rows(tmps1).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmps1).ItemMultiPriceLst
                             .Grid.Rows(tmps1).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -922,11 +923,11 @@ Partial Public Class frmInventryVch
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                     ' PerUnitSelection, UnitSelection and FreeUnit all get the main unit code, and
                     ' both account fields get the same code looked up by the account name.
-                    tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(tmps1).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(tmps1).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(tmps1).MatCentCode & " where SrNo = " & tmps1 & " and  FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmps1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmps1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(tmps1).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(tmps1).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(tmps1).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(tmps1).MatCentCode & " where SrNo = " & tmps1 + 1000 & " and  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                     ' NotionalCalculateOn takes the single global GlobalTmpNotionalCalOn value,
                     ' the same for every row.
-                    tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & " where SrNo = " & tmps1 & " and  FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & " where SrNo = " & tmps1 + 1000 & " and  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                     ' This is called after the tran2 rows for this consumed row are written.

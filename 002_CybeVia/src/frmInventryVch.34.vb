@@ -16,7 +16,6 @@ Partial Public Class frmInventryVch
         Dim rs As ADODB.Recordset
         Dim PSql As String
 
-        Dim TII As TranSaleVchHeaderDetails
         Dim tmpEB As Integer
         Dim tmpR As Integer
         Dim tmpR2 As Integer
@@ -93,12 +92,13 @@ Partial Public Class frmInventryVch
 
             rs.MoveNext()
         End While
+        rs.Close()
 
         Pvd = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)
 
         vchData.GridInfo = Pvd.GridInfo
 
-        vchData.GridInfoConsumed = TII.GridInfoConsumed
+        vchData.GridInfoConsumed = Pvd.GridInfoConsumed
 
         vchData.GridBSInfo = Pvd.GridBSInfo
 
@@ -558,8 +558,8 @@ Partial Public Class frmInventryVch
             If rss_vchData2.RecordCount = 0 Then tmpQry_vchdata = "Insert into  tran2 (FormID,SrNo) VALUES " & " ('" & FormID & "'," & tmpR & " )" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             tmpQry_vchdata = "UPDATE tran2 SET " & " BSunOtherNature = " & 0 & "  where  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(tmpR).SubUnit & ", AltUnit = " & vchData.GridInfo(tmpR).AltUnit & ", MainUnit = " & vchData.GridInfo(tmpR).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(tmpR).MainUnit & ", UnitSelection = " & vchData.GridInfo(tmpR).MainUnit & ", FreeUnit = " & vchData.GridInfo(tmpR).MainUnit & ", MatCentCode = " & vchData.GridInfo(tmpR).MatCentCode & " where SrNo = " & tmpR & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
-            tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & tmpR & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(tmpR).SubUnit & ", AltUnit = " & vchData.GridInfo(tmpR).AltUnit & ", MainUnit = " & vchData.GridInfo(tmpR).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(tmpR).MainUnit & ", UnitSelection = " & vchData.GridInfo(tmpR).MainUnit & ", FreeUnit = " & vchData.GridInfo(tmpR).MainUnit & ", MatCentCode = " & vchData.GridInfo(tmpR).MatCentCode & " where SrNo = " & tmpR & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
+            tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & tmpR & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & tmpR & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             Update_GridValues(tmpR, GrdTag_Qty, False, True, True, False)
@@ -1009,6 +1009,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst
 
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
+                    If vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst = 0
                     If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmpR3).ItemMultiPriceLst
@@ -1039,10 +1040,10 @@ Partial Public Class frmInventryVch
                 tmpQry_vchdata = "UPDATE tran2 SET " & " BSunOtherNature = " & 0 & "  where  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(tmpR3).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(tmpR3).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(tmpR3).MatCentCode & " where SrNo = " & tmpR3 & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR3).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(tmpR3).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(tmpR3).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(tmpR3).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(tmpR3).MatCentCode & " where SrNo = " & tmpR3 + 1000 & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & tmpR3 & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & tmpR3 + 1000 & " and  FormID = '" & FormID & "'" : rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 UpdateRowSetting_Consumed(tmpR3, GrdTag_ItmName, 0)
                 InsertModifyGridAddFeildChanges(tmpR3)

@@ -1310,8 +1310,8 @@ Partial Public Class frmInventryVch
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 tmpQry_vchdata = "UPDATE tran2 SET " & _
-                   "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
-                   " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                   "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(M).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                   " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(M).Cells(GrdTag_AccountPost).Value, 2, 0) & _
                    ", SubUnit = " & vchData.GridInfoConsumed(M).SubUnit & _
                    ", AltUnit = " & vchData.GridInfoConsumed(M).AltUnit & _
                    ", MainUnit = " & vchData.GridInfoConsumed(M).MainUnit & _

@@ -1274,6 +1274,9 @@ Partial Public Class frmInventryVch
                 ' Same price-list selection gating as the item grid.
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
 
+                    If vchData.GridInfoConsumed(M).ItemMultiPriceLst = -10 Then
+                        vchData.GridInfoConsumed(M).ItemMultiPriceLst = 0
+                    End If
                     If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(M).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(M).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(M).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(M).ItemMultiPriceLst

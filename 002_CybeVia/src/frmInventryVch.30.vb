@@ -638,11 +638,11 @@ Partial Public Class frmInventryVch
             ' unit's list price. ListPriceMU, ListPriceAU and ListPriceSU must be filled before
             ' this.
             If KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
             End If
 
             KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceMU, ConfInventoryVij.ItemPriceDecimal)

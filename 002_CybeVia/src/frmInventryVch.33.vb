@@ -402,15 +402,15 @@ Partial Public Class frmInventryVch
                 .Grid.Rows(tmpSale11).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(tmpSale11).PerUnitSelectionName
                 ' RatePerUnit is replaced by the list price of the unit named in PerUnitSelection;
                 ' an alternate unit there picks ListPriceAU. It reads list price cells written
-                ' above, so it must stay after them, and it uses the quantity decimal setting of
-                ' the chosen unit. When no unit matches, RatePerUnit keeps the value written from
+                ' above, so it must stay after them, and it uses the item price decimal setting.
+                ' When no unit matches, RatePerUnit keeps the value written from
                 ' the loaded row.
                 If .Grid.Rows(tmpSale11).Cells(GrdTag_PerUnitSelection).Value = .Grid.Rows(tmpSale11).Cells(GrdTag_MainUnit).Value Then
-                    .Grid.Rows(tmpSale11).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                    .Grid.Rows(tmpSale11).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
                 ElseIf .Grid.Rows(tmpSale11).Cells(GrdTag_PerUnitSelection).Value = .Grid.Rows(tmpSale11).Cells(GrdTag_AltUnit).Value Then
-                    .Grid.Rows(tmpSale11).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                    .Grid.Rows(tmpSale11).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
                 ElseIf .Grid.Rows(tmpSale11).Cells(GrdTag_PerUnitSelection).Value = .Grid.Rows(tmpSale11).Cells(GrdTag_SubUnit).Value Then
-                    .Grid.Rows(tmpSale11).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                    .Grid.Rows(tmpSale11).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
                 End If
                 .Grid.Rows(tmpSale11).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(tmpSale11).NetPriceMU, ConfInventoryVij.ItemPriceDecimal)
                 .Grid.Rows(tmpSale11).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(tmpSale11).NetPriceAU, ConfInventoryVij.ItemPriceDecimal)

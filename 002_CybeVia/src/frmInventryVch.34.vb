@@ -421,11 +421,11 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(tmpR).PerUnitSelectionName
 
             If KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
             End If
 
 

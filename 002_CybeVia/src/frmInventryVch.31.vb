@@ -542,8 +542,8 @@ Partial Public Class frmInventryVch
 
             tmpQry_vchdata = _
            "UPDATE tran2" & " " & _
-           "SET ItemAccountPost" & " = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
-           "AccPostName" & " = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
+           "SET ItemAccountPost" & " = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
+           "AccPostName" & " = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
            "SubUnit" & " = " & vchData.GridInfo(i).SubUnit & ", " & _
            "AltUnit" & " = " & vchData.GridInfo(i).AltUnit & ", " & _
            "MainUnit" & " = " & vchData.GridInfo(i).MainUnit & ", " & _
@@ -554,8 +554,8 @@ Partial Public Class frmInventryVch
            " where SrNo = " & i & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2" & " " & "SET " & "AccPostTaxableNameCess" & " = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , " & _
-           "AccPostTaxableNameACess" & " = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & "  " & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2" & " " & "SET " & "AccPostTaxableNameCess" & " = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_CessAccPost).Value & " , " & _
+           "AccPostTaxableNameACess" & " = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_ACessAccPost).Value & "  " & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             tmpQry_vchdata = "UPDATE tran2" & " " & "SET " & "NotionalCalculateOn" & " = " & GlobalTmpNotionalCalOn & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
@@ -993,8 +993,8 @@ Partial Public Class frmInventryVch
 
             tmpQry_vchdata = _
            "UPDATE tran2" & " " & _
-           "SET ItemAccountPost" & " = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
-           "AccPostName" & " = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
+           "SET ItemAccountPost" & " = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
+           "AccPostName" & " = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(Ind2).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & _
            "SubUnit" & " = " & vchData.GridInfoConsumed(Ind2).SubUnit & ", " & _
            "AltUnit" & " = " & vchData.GridInfoConsumed(Ind2).AltUnit & ", " & _
            "MainUnit" & " = " & vchData.GridInfoConsumed(Ind2).MainUnit & ", " & _

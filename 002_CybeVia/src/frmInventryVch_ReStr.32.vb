@@ -968,9 +968,9 @@ Partial Public Class frmInventryVch_ReStr
 
                 tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(j1).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(j1).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(j1).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(j1).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(j1).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(j1).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(j1).MatCentCode & " where SrNo = " & j1 & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(j1).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(j1).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(j1).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(j1).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(j1).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(j1).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(j1).MatCentCode & " where SrNo = " & j1 + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & j1 & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & j1 + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 UpdateRowSetting_Consumed(j1, GrdTag_ItmName, 0)
                 InsertModifyGridAddFeildChanges(j1)

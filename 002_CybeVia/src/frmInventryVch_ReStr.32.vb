@@ -520,7 +520,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' The price-list name is read back from the list box after selecting the stored
                 ' index, so the grid shows the name that matches that index. The row's index is
                 ' also written back to the grid after any remapping above.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(j1).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(j1).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(j1).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(j1).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -935,10 +935,10 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItemAfterBSundryAdjustment).Value = vchData.GridInfoConsumed(j1).ItemAfterBSundryAdjustment
                 KpGridConsumed.Grid.Rows(j1).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(j1).ItemMultiPriceLst
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                    ' Unlike the main grid, the consumed grid does not remap -10 or the
-                    ' single-list case before selecting an index. The stored value is used as it
-                    ' stands.
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(j1).ItemMultiPriceLst Then
+                    ' Unlike the main grid, the consumed grid does not remap the single-list case
+                    ' before selecting an index; a stored -10 becomes 0, as in the main grid.
+                    If vchData.GridInfoConsumed(j1).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(j1).ItemMultiPriceLst = 0
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(j1).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(j1).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(j1).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(j1).Cells.Item(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

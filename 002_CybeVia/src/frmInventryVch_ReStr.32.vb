@@ -417,11 +417,11 @@ Partial Public Class frmInventryVch_ReStr
             ' checked in the order main, alt, sub, and the first match wins. If none matches, the
             ' cell keeps the raw RatePerUnit written earlier in the row.
             If KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(j1).Cells.Item(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(j1).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

@@ -499,12 +499,13 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_MarkupAmt3).Value = vchData.GridInfo(j1).MarkupAmount3
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_MarkupAmt4).Value = vchData.GridInfo(j1).MarkupAmount4
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_MarkupAmt5).Value = vchData.GridInfo(j1).MarkupAmount5
-            ' These writes replace the original-tax-category cells that the packing branch set
-            ' above, so the loaded voucher's values are what remain there. The percentage cells
-            ' set by that branch are not touched here.
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = vchData.GridInfo(j1).ItemOrginalTaxCategory_IGST
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = vchData.GridInfo(j1).ItemOrginalTaxCategory_CGST
-            KpGridW1.Grid.Rows(j1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = vchData.GridInfo(j1).ItemOrginalTaxCategory_SGST
+            ' Against Packing keeps the original-tax-category cells that the packing branch set
+            ' above; otherwise the loaded voucher's values go there.
+            If txtType2.ListBox1.Text <> "Against Packing" Then
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = vchData.GridInfo(j1).ItemOrginalTaxCategory_IGST
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = vchData.GridInfo(j1).ItemOrginalTaxCategory_CGST
+                KpGridW1.Grid.Rows(j1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = vchData.GridInfo(j1).ItemOrginalTaxCategory_SGST
+            End If
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_AccPostTax_IGST).Value = vchData.GridInfo(j1).AccPostTax_IGST
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_AccPostTax_CGST).Value = vchData.GridInfo(j1).AccPostTax_CGST
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_AccPostTax_SGST).Value = vchData.GridInfo(j1).AccPostTax_SGST

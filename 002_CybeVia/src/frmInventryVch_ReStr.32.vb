@@ -22,7 +22,6 @@ Partial Public Class frmInventryVch_ReStr
         Dim tmpBS As Integer
         Dim tmpBS_Consumed As Integer
         Dim MainVchData As TranSaleVchHeaderDetails
-        Dim ConsumedVchData As TranSaleVchHeaderDetails
         Dim JobWorkItemGrp As udtMasterItem
 
         ' The first matching branch wins. A RectypeAdjustID of 55 always uses the packing loader,
@@ -51,7 +50,7 @@ Partial Public Class frmInventryVch_ReStr
             MainVchData = LoadPendingSaleInvVch_ref_2febItemwise_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
         End If
         vchData.GridInfo = MainVchData.GridInfo
-        vchData.GridInfoConsumed = ConsumedVchData.GridInfoConsumed
+        vchData.GridInfoConsumed = MainVchData.GridInfoConsumed
         vchData.GridBSInfo = MainVchData.GridBSInfo
         vchData.udtSalesman.SpecifySalesman1 = MasterStuctures.udtVchSalemanDetail.SpecifySalesman1
         vchData.udtSalesman.SalesmanName1 = MasterStuctures.udtVchSalemanDetail.SalesmanName1

@@ -1,0 +1,51 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' A sale that loads a pending order line item-wise (and consolidated) shows the line's rate per unit at the item price
+' decimals: with quantities kept without decimals and prices with two, a price of 12.50 stays 12.50 and the line's
+' amount for 2 stays 25.
+Public Class PendingConsumedLoadTests
+    <Theory>
+    <InlineData("LoadPendingVchData_2febItemwise")>
+    <InlineData("LoadPendingVchData_2feb_Consolidate")>
+    Public Sub PendingLineLoaded_KeepsItsPriceDecimals(Loader As String)
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PCL Bolt", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'PCL Bolt'").Fields("Code").Value)
+        Dim Order As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 9), .Vchno = "PCL" & Loader.Length, .MatCent = 201, .SalePurType = 1183}
+        Order.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        With Order.GridInfo(0)
+            .ItemCode = Item : .SrNo = 1 : .MainQty = 2 : .MatCentCode = 201 : .MainUnit = 1149 : .PerUnitSelection = 1149 : .GrdTag_Unit = 1149
+            .ListPriceMU = 12.5 : .NetPriceMU = 12.5 : .NetPriceAllUnit = 12.5 : .ListPriceAllUnit = 12.5 : .AmtBeforeTax = 25 : .NetAmt = 25
+        End With
+        GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemSrno, ItemCode, method, refcode, MainQty) values ('PCLSO', 1, 1, ?, 1, 0, 2)", 2, Item)
+        Call New InventryVoucherUDT().SaveInvVoucher(Order, 12, Nothing, 0, "PCLSO", Date.MinValue, False, False)
+        Dim RefCode As String = CStr(TestCompany.Rows("Select max(refcode) as rc from VchItemRef").Fields("rc").Value)
+        CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Decimals As Double() = {GlobalConstant.ConfInventoryVij.QtyDecimal, GlobalConstant.ConfInventoryVij.ItemPriceDecimal}
+        GlobalConstant.ConfInventoryVij.QtyDecimal = 0 : GlobalConstant.ConfInventoryVij.ItemPriceDecimal = 2
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim VchField As FieldInfo = F.GetType().GetField("vchData", Flags)
+                Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = CType(VchField.GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails)
+                Vch.RectypeAdjustID = 3
+                VchField.SetValue(F, Vch)
+                F.GetType().GetMethod(Loader, Flags).Invoke(F, {RefCode})
+                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                Assert.Equal({12.5, 25.0}, {CDbl(Row.Cells(Tag("GrdTag_RatePerUnit")).Value), CDbl(Row.Cells(Tag("GrdTag_NetAmt")).Value)})
+            Finally
+                F.Close() : F.Dispose()
+                GlobalConstant.ConfInventoryVij.QtyDecimal = Decimals(0) : GlobalConstant.ConfInventoryVij.ItemPriceDecimal = Decimals(1)
+            End Try
+        End Using
+    End Sub
+End Class

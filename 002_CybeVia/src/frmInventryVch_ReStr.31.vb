@@ -13,7 +13,6 @@ Partial Public Class frmInventryVch_ReStr
         Dim SelectedVchItemSrno() As String
         Dim rsPend As ADODB.Recordset
         Dim udtVch As New GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails()
-        Dim udtVchOld As New GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails()
         Dim UserInfoLen As Integer = 0
         Dim UserInfoLenStore As Integer = 0
         Dim UserInfoLenDepts As Integer = 0
@@ -168,7 +167,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         vchData.GridInfo = udtVch.GridInfo
-        vchData.GridInfoConsumed = udtVchOld.GridInfoConsumed
+        vchData.GridInfoConsumed = udtVch.GridInfoConsumed
 
         vchData.GridBSInfo = udtVch.GridBSInfo
         vchData.udtSalesman.SpecifySalesman1 = udtVchSalemanDetail.SpecifySalesman1

@@ -557,7 +557,7 @@ Partial Public Class frmInventryVch_ReStr
                     txtType2.TextBox1.Text <> "Against Requisition" And
                     txtType2.TextBox1.Text <> "Job Order" Then
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(j).ItemMultiPriceLst = -10 Then vchData.GridInfo(j).ItemMultiPriceLst = 0
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(j).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(j).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(j).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(j).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(j).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(j).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -996,7 +996,8 @@ Partial Public Class frmInventryVch_ReStr
                         txtType2.TextBox1.Text <> "Against Production Order" And
                         txtType2.TextBox1.Text <> "Against Requisition" And
                         txtType2.TextBox1.Text <> "Job Order" Then
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(K5).ItemMultiPriceLst Then
+                    If vchData.GridInfoConsumed(K5).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(K5).ItemMultiPriceLst = 0
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(K5).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(K5).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(K5).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -1028,8 +1028,8 @@ Partial Public Class frmInventryVch_ReStr
                 tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) &
-                                    " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) &
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AccountPost).Value, 2, 0) &
+                                    " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(K5).Cells(GrdTag_AccountPost).Value, 2, 0) &
                                     ", SubUnit = " & vchData.GridInfoConsumed(K5).SubUnit &
                                     ", AltUnit = " & vchData.GridInfoConsumed(K5).AltUnit &
                                     ", MainUnit = " & vchData.GridInfoConsumed(K5).MainUnit &

@@ -1037,10 +1037,10 @@ Partial Public Class frmInventryVch_ReStr
                                     ", UnitSelection = " & vchData.GridInfoConsumed(K5).MainUnit &
                                     ", FreeUnit = " & vchData.GridInfoConsumed(K5).MainUnit &
                                     ", MatCentCode = " & vchData.GridInfoConsumed(K5).MatCentCode &
-                                    " where SrNo = " & K5 & " and  FormID = '" & FormID & "'"
+                                    " where SrNo = " & K5 + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & " where SrNo = " & K5 & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & " where SrNo = " & K5 + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 UpdateRowSetting_Consumed(K5, GrdTag_ItmName, 0)

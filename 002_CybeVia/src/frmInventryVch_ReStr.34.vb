@@ -71,6 +71,7 @@ Partial Public Class frmInventryVch_ReStr
             C_EQ.RunTmpSqlQueryExecute(Tmpstr, 1)
             tmpRSAdo_vchRef.MoveNext()
         End While
+        tmpRSAdo_vchRef.Close()
 
         tmpUdtVchHeader = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         vchData.GridInfo = tmpUdtVchHeader.GridInfo

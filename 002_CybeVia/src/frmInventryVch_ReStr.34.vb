@@ -8,7 +8,6 @@ Partial Public Class frmInventryVch_ReStr
         Dim PendingItemSrnoArr() As String = Split(PendingItemSrno, ",")
 
         Dim tmpUdtVchHeader As GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails
-        Dim tmpUdtVchRefConsumedDetail As New GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails
 
         Dim tmpRSAdo_vchRef As New Recordset
         tmpRSAdo_vchRef.CursorLocation = CursorLocationEnum.adUseClient
@@ -75,7 +74,7 @@ Partial Public Class frmInventryVch_ReStr
 
         tmpUdtVchHeader = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, vchData.RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
         vchData.GridInfo = tmpUdtVchHeader.GridInfo
-        vchData.GridInfoConsumed = tmpUdtVchRefConsumedDetail.GridInfoConsumed
+        vchData.GridInfoConsumed = tmpUdtVchHeader.GridInfoConsumed
         vchData.GridBSInfo = tmpUdtVchHeader.GridBSInfo
 
         vchData.udtSalesman.SpecifySalesman1 = MasterStuctures.udtVchSalemanDetail.SpecifySalesman1

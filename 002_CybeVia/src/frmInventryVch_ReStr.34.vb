@@ -484,7 +484,7 @@ Partial Public Class frmInventryVch_ReStr
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(i).ItemMultiPriceLst = -10 Then
                     vchData.GridInfo(i).ItemMultiPriceLst = 0
                 End If
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(i).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(i).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -957,7 +957,8 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItemAfterBSundryAdjustment).Value = vchData.GridInfoConsumed(d).ItemAfterBSundryAdjustment
                 KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(d).ItemMultiPriceLst
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(d).ItemMultiPriceLst Then
+                    If vchData.GridInfoConsumed(d).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(d).ItemMultiPriceLst = 0
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(d).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(d).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(d).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(d).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -989,9 +989,9 @@ Partial Public Class frmInventryVch_ReStr
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & _
-                C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(Me.tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(d).Cells(GrdTag_AccountPost).Value, 2, 0) & _
                 " , AccPostName = " & _
-                C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(Me.tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(d).Cells(GrdTag_AccountPost).Value, 2, 0) & _
                 ", SubUnit = " & vchData.GridInfoConsumed(d).SubUnit & _
                 ", AltUnit = " & vchData.GridInfoConsumed(d).AltUnit & _
                 ", MainUnit = " & vchData.GridInfoConsumed(d).MainUnit & _

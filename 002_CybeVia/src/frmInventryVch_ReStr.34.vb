@@ -999,11 +999,11 @@ Partial Public Class frmInventryVch_ReStr
                 ", UnitSelection = " & vchData.GridInfoConsumed(d).MainUnit & _
                 ", FreeUnit = " & vchData.GridInfoConsumed(d).MainUnit & _
                 ", MatCentCode = " & vchData.GridInfoConsumed(d).MatCentCode & _
-                " where SrNo = " & d & _
+                " where SrNo = " & d + 1000 & _
                 " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & _
-                                                                              " where SrNo = " & d & _
+                                                                              " where SrNo = " & d + 1000 & _
                                      " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

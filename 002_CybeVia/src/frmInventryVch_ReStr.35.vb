@@ -77,6 +77,7 @@ Partial Public Class frmInventryVch_ReStr
 
             rsTemp.MoveNext()
         Loop
+        rsTemp.Close()
 
 
         udtTmpAbc = MasterStuctures.LoadPendingSaleInvVch_ref_Others("", InventryVchtype, ModVchCode, vchData.RectypeAdjustID, "", PendingRefCode, "", FormID)

@@ -492,7 +492,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(i).ItemMultiPriceLst = -10 Then vchData.GridInfo(i).ItemMultiPriceLst = 0
 
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(i).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(i).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(i).ItemMultiPriceLst
 
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(i).ItemMultiPriceLst
@@ -963,7 +963,8 @@ Partial Public Class frmInventryVch_ReStr
 
                 If (Me.txtType2.TextBox1.Text <> "Against Work Order") And (Me.txtType2.TextBox1.Text <> "Against Requisition") And (Me.txtType2.TextBox1.Text <> "Against Indent") And (Me.txtType2.TextBox1.Text <> "Against Production Order") And (Me.txtType2.TextBox1.Text <> "Against Requisition") And (Me.txtType2.TextBox1.Text <> "Job Order") Then
 
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(k).ItemMultiPriceLst Then
+                    If vchData.GridInfoConsumed(k).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(k).ItemMultiPriceLst = 0
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(k).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(k).ItemMultiPriceLst
 
                         KpGridConsumed.Grid.Rows(k).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(k).ItemMultiPriceLst

@@ -999,11 +999,11 @@ Partial Public Class frmInventryVch_ReStr
                 tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2) & ", SubUnit = " & vchData.GridInfoConsumed(k).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(k).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(k).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(k).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(k).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(k).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(k).MatCentCode & " where SrNo = " & k & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2) & ", SubUnit = " & vchData.GridInfoConsumed(k).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(k).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(k).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(k).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(k).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(k).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(k).MatCentCode & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & k & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 

@@ -50,15 +50,17 @@ Public Class PendingConsumedLoadTests
     End Sub
 
     ' A sale that loads a pending line Against Packing, with the item's tax category set to change its tax (18% IGST,
-    ' 9% CGST and 9% SGST), puts CGST and SGST at 9% each on the line, not at 18% each.
-    <Fact>
-    Public Sub AgainstPackingLineLoaded_TakesTheCategorysCGSTAndSGSTRates()
+    ' 9% CGST and 9% SGST), puts CGST and SGST at 9% each on the line, not at 18% each; so does the twin voucher form.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub AgainstPackingLineLoaded_TakesTheCategorysCGSTAndSGSTRates(Twin As Boolean)
         TestCompany.Open()
         MasterConfig.SetTaxCategoryMaster(New MasterConfig.udtMasterTaxCategory With {.Name = "PCL GST 18", .TaxIGST = "18", .TaxCGST = "9", .TaxSGST = "9", .TaxChange = True})
         Dim Category As Long = CLng(TestCompany.Rows("Select Code from Master1 where MasterType = 25 and Name = 'PCL GST 18'").Fields("Code").Value)
         MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PCL Box", .MCName = 201, .TaxCategory = Category}, Nothing, Nothing)
         Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'PCL Box'").Fields("Code").Value)
-        Dim Order As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 9), .Vchno = "PCLP", .MatCent = 201, .SalePurType = 1183}
+        Dim Order As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 9), .Vchno = "PCLP" & Twin.ToString(), .MatCent = 201, .SalePurType = 1183}
         Order.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
         With Order.GridInfo(0)
             .ItemCode = Item : .SrNo = 1 : .MainQty = 2 : .MatCentCode = 201 : .MainUnit = 1149 : .PerUnitSelection = 1149 : .GrdTag_Unit = 1149
@@ -69,7 +71,14 @@ Public Class PendingConsumedLoadTests
         Dim RefCode As String = CStr(TestCompany.Rows("Select max(refcode) as rc from VchItemRef").Fields("rc").Value)
         CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
         Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
+        Dim F As Form, Grid As DataGridView, Types As ListBox
+        If Twin Then
+            Dim R As New CybeVia.frmInventryVch_ReStr With {.InventryVchtype = 9, .tmpSeriescode = 258}
+            F = R : Grid = R.KpGridW1.Grid : Types = R.txtType2.ListBox1
+        Else
+            Dim V As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
+            F = V : Grid = V.KpGridW1.Grid : Types = V.txtType2.ListBox1
+        End If
         Using T As New Timer With {.Interval = 200}
             AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
             T.Start()
@@ -80,10 +89,10 @@ Public Class PendingConsumedLoadTests
                 Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = CType(VchField.GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails)
                 Vch.RectypeAdjustID = 55 : Vch.VchDate = Order.VchDate
                 VchField.SetValue(F, Vch)
-                F.txtType2.ListBox1.Items.Add("Against Packing")
-                F.txtType2.ListBox1.SelectedIndex = F.txtType2.ListBox1.Items.Count - 1
+                Types.Items.Add("Against Packing")
+                Types.SelectedIndex = Types.Items.Count - 1
                 F.GetType().GetMethod("LoadPendingVchData_2febItemwise", Flags).Invoke(F, {RefCode})
-                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                Dim Row As DataGridViewRow = Grid.Rows(0)
                 Assert.Equal({9.0, 9.0}, {CDbl(Row.Cells(Tag("GrdTag_CGSTPer")).Value), CDbl(Row.Cells(Tag("GrdTag_SGSTPer")).Value)})
             Finally
                 F.Close() : F.Dispose()

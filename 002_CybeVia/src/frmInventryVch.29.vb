@@ -1160,10 +1160,10 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & (FormID) & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata)
 
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2) & ", SubUnit = " & vchData.GridInfoConsumed(X1).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(X1).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(X1).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(X1).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(X1).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(X1).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(X1).MatCentCode & " where SrNo = " & X1 & " and  FormID = '" & (FormID) & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2) & ", SubUnit = " & vchData.GridInfoConsumed(X1).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(X1).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(X1).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(X1).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(X1).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(X1).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(X1).MatCentCode & " where SrNo = " & X1 + 1000 & " and  FormID = '" & (FormID) & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata)
 
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & X1 & " and  FormID = '" & (FormID) & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & X1 + 1000 & " and  FormID = '" & (FormID) & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata)
 
                 UpdateRowSetting_Consumed(X1, GrdTag_ItmName, 0)

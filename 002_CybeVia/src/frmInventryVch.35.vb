@@ -884,9 +884,9 @@ Partial Public Class frmInventryVch
 
                 tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_AccountPost).Value, 2) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_AccountPost).Value, 2) & ", SubUnit = " & vchData.GridInfoConsumed(consumedRow).SubUnit _
                 & ", AltUnit = " & vchData.GridInfoConsumed(consumedRow).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(consumedRow).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(consumedRow).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(consumedRow).MainUnit _
-                & ", FreeUnit = " & vchData.GridInfoConsumed(consumedRow).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(consumedRow).MatCentCode & " where SrNo = " & consumedRow & " and  FormID = '" & FormID & "'"
+                & ", FreeUnit = " & vchData.GridInfoConsumed(consumedRow).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(consumedRow).MatCentCode & " where SrNo = " & consumedRow + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata)
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & consumedRow & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & consumedRow + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata)
                 UpdateRowSetting_Consumed(consumedRow, GrdTag_ItmName)
                 InsertModifyGridAddFeildChanges(consumedRow)

@@ -1006,10 +1006,10 @@ Partial Public Class frmInventryVch_ReStr
                 tmpQry_vchdata = tmpQry_vchdata & ", FreeUnit = " & vchData.GridInfoConsumed(i).MainUnit
 
 
-                tmpQry_vchdata = tmpQry_vchdata & ", MatCentCode = " & vchData.GridInfoConsumed(i).MatCentCode & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = tmpQry_vchdata & ", MatCentCode = " & vchData.GridInfoConsumed(i).MatCentCode & " where SrNo = " & i + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & i + 1000 & " and  FormID = '" & FormID & "'"
 
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

@@ -1216,13 +1216,13 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The account post name is turned back into its code. PerUnitSelection,
                 ' UnitSelection and FreeUnit are all set to the main unit code. The update targets
-                ' the tran2 row with SrNo = i.
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(i).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(i).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(i).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(i).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(i).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(i).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(i).MatCentCode & " where SrNo = " & i & " and  FormID = '" & SafeFormID & "'"
+                ' the consumed row's tran2 row, SrNo = i + 1000.
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(i).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(i).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(i).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(i).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(i).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(i).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(i).MatCentCode & " where SrNo = " & i + 1000 & " and  FormID = '" & SafeFormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' NotionalCalculateOn is taken from GlobalTmpNotionalCalOn, the same value for
                 ' every row.
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & i & " and  FormID = '" & SafeFormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & i + 1000 & " and  FormID = '" & SafeFormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' Row settings for consumed row i are applied after its tran2 row is updated.

@@ -1195,11 +1195,11 @@ Partial Public Class frmInventryVch_ReStr
                 "UnitSelection = " & vchData.GridInfoConsumed(kConsumed).MainUnit & ", " & _
                 "FreeUnit = " & vchData.GridInfoConsumed(kConsumed).MainUnit & ", " & _
                 "MatCentCode = " & vchData.GridInfoConsumed(kConsumed).MatCentCode & _
-                " where SrNo = " & kConsumed & " and  FormID = '" & Replace(FormID, "'", "''") & "'"
+                " where SrNo = " & kConsumed + 1000 & " and  FormID = '" & Replace(FormID, "'", "''") & "'"
 
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET " & "NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & " where SrNo = " & kConsumed & " and  FormID = '" & Replace(FormID, "'", "''") & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET " & "NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & " where SrNo = " & kConsumed + 1000 & " and  FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' Row settings are refreshed while rows load. The quantity recalculation for

@@ -866,9 +866,9 @@ Partial Public Class frmInventryVch
             tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(tmp3).SubUnit & ", AltUnit = " & vchData.GridInfo(tmp3).AltUnit & ", MainUnit = " & vchData.GridInfo(tmp3).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(tmp3).MainUnit & ", UnitSelection = " & vchData.GridInfo(tmp3).MainUnit & ", FreeUnit = " & vchData.GridInfo(tmp3).MainUnit & ", MatCentCode = " & vchData.GridInfo(tmp3).MatCentCode & " where SrNo = " & tmp3 & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(tmp3).SubUnit & ", AltUnit = " & vchData.GridInfo(tmp3).AltUnit & ", MainUnit = " & vchData.GridInfo(tmp3).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(tmp3).MainUnit & ", UnitSelection = " & vchData.GridInfo(tmp3).MainUnit & ", FreeUnit = " & vchData.GridInfo(tmp3).MainUnit & ", MatCentCode = " & vchData.GridInfo(tmp3).MatCentCode & " where SrNo = " & tmp3 + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
-            tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & tmp3 & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & tmp3 + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             'To Set Focus On Item Column In Case Of No Tax Voucher By Pending Stock

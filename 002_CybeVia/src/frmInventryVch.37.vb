@@ -1054,10 +1054,10 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(Cnt_Grid).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(Cnt_Grid).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(Cnt_Grid).MatCentCode & " where SrNo = " & Cnt_Grid & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(Cnt_Grid).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(Cnt_Grid).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(Cnt_Grid).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(Cnt_Grid).MatCentCode & " where SrNo = " & Cnt_Grid + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & Cnt_Grid & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & Cnt_Grid + 1000 & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' The consumed row's settings are refreshed once its cells and temp records are in

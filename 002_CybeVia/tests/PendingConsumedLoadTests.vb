@@ -99,4 +99,44 @@ Public Class PendingConsumedLoadTests
             End Try
         End Using
     End Sub
+
+    ' A stock journal against a work order that loads a pending line as a consumed line writes its unit and material centre to that consumed
+    ' line's working row (SrNo 1000), and leaves the produced line's working row (SrNo 0) as it was.
+    <Fact>
+    Public Sub ConsumedLineLoaded_WritesItsOwnWorkingRow()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PCL Clay", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'PCL Clay'").Fields("Code").Value)
+        Dim Order As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 258, .VchDate = New Date(2024, 4, 9), .Vchno = "PCLC", .MatCent = 201, .SalePurType = 1183}
+        Order.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        With Order.GridInfo(0)
+            .ItemCode = Item : .SrNo = 1 : .MainQty = 2 : .MatCentCode = 201 : .MainUnit = 1149 : .PerUnitSelection = 1149 : .GrdTag_Unit = 1149
+            .ListPriceMU = 20 : .NetPriceMU = 20 : .NetPriceAllUnit = 20 : .AmtBeforeTax = 40 : .NetAmt = 40
+        End With
+        GlobalConstant.KP_Query("Insert into VchItemRef (FormID, Srno, ItemSrno, ItemCode, MCCode, method, refcode, MainQty) values ('PCLCO', 1, 1, ?, 201, 1, 0, 2)", 2, Item)
+        Call New InventryVoucherUDT().SaveInvVoucher(Order, 12, Nothing, 0, "PCLCO", Date.MinValue, False, False)
+        Dim RefCode As String = CStr(TestCompany.Rows("Select max(refcode) as rc from VchItemRef").Fields("rc").Value)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 8, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 8)}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim FormID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                GlobalConstant.KP_Query("Delete from Tran2 where FormID = ? and SrNo = 0", 2, FormID)
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainUnit, MatCentCode) values (?, 0, 0, 7)", 2, FormID)
+                F.txtType2.TextBox1.Text = "Against Work Order"
+                Dim VchField As FieldInfo = F.GetType().GetField("vchData", Flags)
+                Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = CType(VchField.GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails)
+                Vch.RectypeAdjustID = 3
+                VchField.SetValue(F, Vch)
+                F.GetType().GetMethod("LoadPendingVchData_2feb_Consolidate_Workorder_Consumed", Flags).Invoke(F, {RefCode})
+                Dim Row = Function(SrNo As Integer) GlobalConstant.KP_Query("Select MainUnit, MatCentCode from Tran2 where FormID = ? and SrNo = ?", 2, FormID, SrNo)
+                Assert.Equal({0.0, 7.0, 1149.0, 201.0}, {Val(Row(0).Fields("MainUnit").Value & ""), Val(Row(0).Fields("MatCentCode").Value & ""), Val(Row(1000).Fields("MainUnit").Value & ""), Val(Row(1000).Fields("MatCentCode").Value & "")})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -449,11 +449,11 @@ Partial Public Class frmInventryVch
             ' (main, alt or sub). It overrides the RatePerUnit copied from the loaded line. If the
             ' selection matches none of the three units, the loaded rate stays.
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
 
             KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(I).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

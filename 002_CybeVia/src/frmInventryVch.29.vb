@@ -558,14 +558,14 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(K).PerUnitSelectionName
             If KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_MainUnit).Value Then
                 ' The rate per unit is the list price of whichever unit is chosen as the pricing
-                ' unit, but it is formatted with that unit's quantity decimals. If the chosen unit
+                ' unit, formatted with the item price decimals. If the chosen unit
                 ' matches none of the three, the RatePerUnit value set earlier from the loaded
                 ' data stays.
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(K).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(K).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(K).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(K).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -1032,7 +1032,7 @@ Retry1:         tmpUdtVchInfo(X1).AddFld = vchData.GridInfoConsumed(X1).AddFld
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfoConsumed(X1).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(X1).PerUnitSelectionName
                 ' The consumed rate per unit uses currency formatting with default decimals, while
-                ' the main grid applies the unit's quantity decimals.
+                ' the main grid applies the item price decimals.
                 If KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_MainUnit).Value Then
                     KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(X1).Cells(GrdTag_ListPriceMU).Value)
                 End If

@@ -358,11 +358,11 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).NetPriceAllUnit, ItemPriceDecimal)
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(gridRow).PerUnitSelectionName
                 If (KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_MainUnit).Value) Then
-                    KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceMU).Value, QtyDecimal)
+                    KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceMU).Value, ItemPriceDecimal)
                 ElseIf (KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_AltUnit).Value) Then
-                    KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceAU).Value, AltQtyDecimal)
+                    KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceAU).Value, ItemPriceDecimal)
                 ElseIf (KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_SubUnit).Value) Then
-                    KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceSU).Value, SubUnitDecimal)
+                    KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceSU).Value, ItemPriceDecimal)
                 End If
 
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(gridRow).NetPriceMU, ItemPriceDecimal)

@@ -495,14 +495,13 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
             ' per-unit selection name is compared against the main, alt and sub unit names, in
             ' that order.
             If KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then
-                ' The rate is run through the quantity formatter, with the decimal setting of the
-                ' matching unit.
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+                ' The rate is formatted with the item price decimal setting.
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
             ElseIf KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceMU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(vchData.GridInfo(Cnt_Grid).NetPriceAU, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -930,7 +929,7 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfoConsumed(Cnt_Grid).PerUnitSelectionName
 
                 ' For consumed rows the rate is formatted as currency to 2 places, while item rows
-                ' use the quantity formatter with unit decimals. All three unit checks are tested
+                ' use the item price decimals. All three unit checks are tested
                 ' here, so a later match wins.
                 If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_MainUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, 2)
                 If KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_AltUnit).Value Then KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceAU).Value, 2)

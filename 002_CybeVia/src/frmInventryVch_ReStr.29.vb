@@ -485,11 +485,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' Rate per unit copies the list price of the unit chosen for pricing. It reads the
                 ' formatted list price cells, so it must come after they are written.
                 If KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_MainUnit).Value Then '4.5
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal) '4.5
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal) '4.5
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_AltUnit).Value Then '4.5
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal) '4.5
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal) '4.5
                 ElseIf KpGridW1.Grid.Rows(k).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(k).Cells(GrdTag_SubUnit).Value Then '4.5
-                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal) '4.5
+                    KpGridW1.Grid.Rows(k).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal) '4.5
                 End If
 
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(vchData.GridInfo(k).NetPriceMU, ConfInventoryVij.ItemPriceDecimal) '4.5

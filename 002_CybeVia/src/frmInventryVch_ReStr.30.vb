@@ -615,11 +615,11 @@ Partial Public Class frmInventryVch_ReStr
                 ' PerUnitSelection, e.g. ListPriceAU when it names the alt unit. The value written
                 ' at the top of the row is replaced.
                 If KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_MainUnit).Value Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AltUnit).Value Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
                 ElseIf KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_SubUnit).Value Then
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
                 End If
 
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(.GridInfo(tmpR1).NetPriceMU, ConfInventoryVij.ItemPriceDecimal)

@@ -462,11 +462,11 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(i0).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i0).PerUnitSelectionName
 
             If (KpGridW1.Grid.Rows(i0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i0).Cells(GrdTag_MainUnit).Value) Then
-                KpGridW1.Grid.Rows(i0).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(i0).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf (KpGridW1.Grid.Rows(i0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i0).Cells(GrdTag_AltUnit).Value) Then
-                KpGridW1.Grid.Rows(i0).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(i0).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf (KpGridW1.Grid.Rows(i0).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i0).Cells(GrdTag_SubUnit).Value) Then
-                KpGridW1.Grid.Rows(i0).Cells(GrdTag_RatePerUnit).Value = KPQuantityFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(i0).Cells(GrdTag_RatePerUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
             End If
 
 

@@ -53,11 +53,11 @@ Partial Public Class frmInventryVch_ReStr
 
             KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(CurRowIndex).ListPriceAllUnit
             If KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.QtyDecimal)
+                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.AltQtyDecimal)
+                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.SubUnitDecimal)
+                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
             End If
 
             KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_BCN).Value = vchData.GridInfo(CurRowIndex).BCN

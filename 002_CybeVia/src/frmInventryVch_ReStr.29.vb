@@ -593,7 +593,7 @@ Partial Public Class frmInventryVch_ReStr
                         ' which the next test skips, so no price list is chosen.
                         vchData.GridInfo(k).ItemMultiPriceLst = 0
                     End If
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(k).ItemMultiPriceLst And vchData.GridInfo(k).ItemMultiPriceLst > 0 Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(k).ItemMultiPriceLst And vchData.GridInfo(k).ItemMultiPriceLst > 0 Then
                         ' Setting SelectedIndex changes ListBox1.Text to that entry, which is then
                         ' stored as the row's price list name, so these three lines must stay in
                         ' this order.
@@ -1091,7 +1091,8 @@ Partial Public Class frmInventryVch_ReStr
                     '69144
                     KpGridConsumed.Grid.Rows(k).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(k).ItemMultiPriceLst
                     If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                        If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(k).ItemMultiPriceLst Then
+                        If vchData.GridInfoConsumed(k).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(k).ItemMultiPriceLst = 0
+                        If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(k).ItemMultiPriceLst Then
 
                             txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(k).ItemMultiPriceLst
                             KpGridConsumed.Grid.Rows(k).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(k).ItemMultiPriceLst

@@ -724,7 +724,7 @@ Partial Public Class frmInventryVch_ReStr
                     End If
                     ' The shared txtFindIDPostion list is used to turn the stored index into a
                     ' name. Its selection is left on the last row's value.
-                    If txtFindIDPostion.ListBox1.Items.Count >= .GridInfo(tmpR1).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > .GridInfo(tmpR1).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = .GridInfo(tmpR1).ItemMultiPriceLst
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceLst).Value = .GridInfo(tmpR1).ItemMultiPriceLst
                         KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -1227,7 +1227,8 @@ Partial Public Class frmInventryVch_ReStr
                     ' The same voucher kinds as in the item grid skip the price list lookup for
                     ' consumed rows.
                     If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                        If txtFindIDPostion.ListBox1.Items.Count >= .GridInfoConsumed(tmpR2).ItemMultiPriceLst Then
+                        If .GridInfoConsumed(tmpR2).ItemMultiPriceLst = -10 Then .GridInfoConsumed(tmpR2).ItemMultiPriceLst = 0
+                        If txtFindIDPostion.ListBox1.Items.Count > .GridInfoConsumed(tmpR2).ItemMultiPriceLst Then
                             txtFindIDPostion.ListBox1.SelectedIndex = .GridInfoConsumed(tmpR2).ItemMultiPriceLst
                             KpGridConsumed.Grid.Rows(tmpR2).Cells(GrdTag_ItemMultiPriceLst).Value = .GridInfoConsumed(tmpR2).ItemMultiPriceLst
                             KpGridConsumed.Grid.Rows(tmpR2).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -569,7 +569,7 @@ Partial Public Class frmInventryVch_ReStr
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(i0).ItemMultiPriceLst = -10 Then
                     vchData.GridInfo(i0).ItemMultiPriceLst = 0
                 End If
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(i0).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(i0).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(i0).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i0).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(i0).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i0).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -1116,7 +1116,8 @@ Partial Public Class frmInventryVch_ReStr
                txtType2.TextBox1.Text <> "Against Production Order" And
                txtType2.TextBox1.Text <> "Against Requisition" And
                txtType2.TextBox1.Text <> "Job Order" Then
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(z).ItemMultiPriceLst Then
+                If vchData.GridInfoConsumed(z).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(z).ItemMultiPriceLst = 0
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(z).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(z).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(z).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(z).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(z).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

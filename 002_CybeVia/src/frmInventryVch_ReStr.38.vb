@@ -706,7 +706,7 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 ' Selecting the stored index moves txtFindIDPostion's list. Its Text then becomes
                 ' the price-list name shown in the row.
-                If Me.txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(i).ItemMultiPriceLst Then
+                If Me.txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(i).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(i).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -1177,9 +1177,10 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(i).ItemMultiPriceLst
 
                 If Not (Me.txtType2.TextBox1.Text = "Against Work Order") And Not (Me.txtType2.TextBox1.Text = "Against Requisition") And Not (Me.txtType2.TextBox1.Text = "Against Indent") And Not (Me.txtType2.TextBox1.Text = "Against Production Order") And Not (Me.txtType2.TextBox1.Text = "Against Requisition") And Not (Me.txtType2.TextBox1.Text = "Job Order") Then
-                    ' Unlike the item grid, no single-entry or -10 handling is done here, so the
-                    ' stored index is used as is.
-                    If Me.txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(i).ItemMultiPriceLst Then
+                    ' Unlike the item grid, no single-entry handling is done here; a stored -10
+                    ' becomes 0, as in the item grid.
+                    If vchData.GridInfoConsumed(i).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(i).ItemMultiPriceLst = 0
+                    If Me.txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(i).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(i).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(i).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -454,7 +454,7 @@ SalTenSelect:
 
                 End If
 
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(k).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(k).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfo(k).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(k).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
@@ -837,7 +837,8 @@ SalTenSelect:
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItemAfterBSundryAdjustment).Value = vchData.GridInfoConsumed(cc).ItemAfterBSundryAdjustment
             KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(cc).ItemMultiPriceLst
             If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(cc).ItemMultiPriceLst Then
+                If vchData.GridInfoConsumed(cc).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(cc).ItemMultiPriceLst = 0
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(cc).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(cc).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(cc).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(cc).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -629,7 +629,7 @@ Partial Public Class frmInventryVch_ReStr
                     If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfo(k).ItemMultiPriceLst = -10 Then
                         vchData.GridInfo(k).ItemMultiPriceLst = 0
                     End If
-                    If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(k).ItemMultiPriceLst Then
+                    If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(k).ItemMultiPriceLst Then
                         ' Setting SelectedIndex changes ListBox1.Text, which the next lines store
                         ' as the price list name. The selection must therefore happen before that
                         ' read.

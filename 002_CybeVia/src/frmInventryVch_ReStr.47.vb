@@ -425,7 +425,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' price-list name. For example, with 3 lists and index 2, the third entry is
                 ' selected and its text is shown. This replaces the index written to the grid just
                 ' above.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfo(CurRowIndex).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfo(CurRowIndex).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex() = vchData.GridInfo(CurRowIndex).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfo(CurRowIndex).ItemMultiPriceLst
                     KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -375,10 +375,10 @@ Partial Public Class frmInventryVch_ReStr
                 ' writes into vchData itself, so after the grid is filled the loaded voucher no
                 ' longer holds -10 for this row.
                 If txtFindIDPostion.ListBox1.Items.Count = 1 Or vchData.GridInfoConsumed(i).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(i).ItemMultiPriceLst = 0
-                ' The list index and name cells are written only when the list count is at least
+                ' The list index and name cells are written only when the list count is greater than
                 ' the stored index. Otherwise the index cell keeps the value written just above
                 ' and the name cell is not touched.
-                If txtFindIDPostion.ListBox1.Items.Count >= vchData.GridInfoConsumed(i).ItemMultiPriceLst Then
+                If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(i).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(i).ItemMultiPriceLst
                     Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(i).ItemMultiPriceLst
                     Me.KpGridConsumed.Grid.Rows(i).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text

@@ -521,8 +521,8 @@ Partial Public Class frmInventryVch
             & " where " & " FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " _
-            & " AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " _
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " _
+            & " AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " _
             & " SubUnit = " & vchData.GridInfo(i).SubUnit & ", " _
             & " AltUnit = " & vchData.GridInfo(i).AltUnit & ", " _
             & " MainUnit = " & vchData.GridInfo(i).MainUnit & ", " _
@@ -535,8 +535,8 @@ Partial Public Class frmInventryVch
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             tmpQry_vchdata = "UPDATE tran2 SET " _
-            & " AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , " _
-            & " AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & "  " _
+            & " AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_CessAccPost).Value & " , " _
+            & " AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_ACessAccPost).Value & "  " _
             & " where " & " SrNo = " & i & " and " _
             & " FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
@@ -942,8 +942,8 @@ LineBin2:
             & " where " & " FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " _
-            & " AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " _
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i2).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " _
+            & " AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i2).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " _
             & " SubUnit = " & vchData.GridInfoConsumed(i2).SubUnit & ", " _
             & " AltUnit = " & vchData.GridInfoConsumed(i2).AltUnit & ", " _
             & " MainUnit = " & vchData.GridInfoConsumed(i2).MainUnit & ", " _

@@ -530,8 +530,8 @@ Partial Public Class frmInventryVch_ReStr
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 tmpQry_vchdata = "UPDATE tran2 SET "
-                tmpQry_vchdata = tmpQry_vchdata & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " "
-                tmpQry_vchdata = tmpQry_vchdata & ", AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0)
+                tmpQry_vchdata = tmpQry_vchdata & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " "
+                tmpQry_vchdata = tmpQry_vchdata & ", AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0)
                 tmpQry_vchdata = tmpQry_vchdata & ", SubUnit = " & vchData.GridInfo(i).SubUnit
                 tmpQry_vchdata = tmpQry_vchdata & ", AltUnit = " & vchData.GridInfo(i).AltUnit
                 tmpQry_vchdata = tmpQry_vchdata & ", MainUnit = " & vchData.GridInfo(i).MainUnit
@@ -544,7 +544,7 @@ Partial Public Class frmInventryVch_ReStr
                 tmpQry_vchdata = tmpQry_vchdata & ", MatCentCode = " & vchData.GridInfo(i).MatCentCode & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET " & "AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & i & " and  FormID = '" & FormID & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET " & "AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & i & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
@@ -996,8 +996,8 @@ Partial Public Class frmInventryVch_ReStr
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 tmpQry_vchdata = "UPDATE tran2 SET "
-                tmpQry_vchdata = tmpQry_vchdata & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " "
-                tmpQry_vchdata = tmpQry_vchdata & ", AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0)
+                tmpQry_vchdata = tmpQry_vchdata & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " "
+                tmpQry_vchdata = tmpQry_vchdata & ", AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0)
                 tmpQry_vchdata = tmpQry_vchdata & ", SubUnit = " & vchData.GridInfoConsumed(i).SubUnit
                 tmpQry_vchdata = tmpQry_vchdata & ", AltUnit = " & vchData.GridInfoConsumed(i).AltUnit
                 tmpQry_vchdata = tmpQry_vchdata & ", MainUnit = " & vchData.GridInfoConsumed(i).MainUnit

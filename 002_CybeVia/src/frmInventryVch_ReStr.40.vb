@@ -677,7 +677,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' PerUnitSelection, UnitSelection and FreeUnit all receive the main unit code,
                 ' whatever unit the grid row displays. Every value is joined into the SQL without
                 ' quotes, so each must be numeric for the statement to parse.
-                tmpQry_vchdata = "UPDATE tran2 SET " & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & "AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " & _
+                tmpQry_vchdata = "UPDATE tran2 SET " & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & "AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " & _
                 "SubUnit = " & vchData.GridInfo(k).SubUnit & ", " & _
                 "AltUnit = " & vchData.GridInfo(k).AltUnit & ", " & _
                 "MainUnit = " & vchData.GridInfo(k).MainUnit & ", " & _
@@ -690,7 +690,7 @@ Partial Public Class frmInventryVch_ReStr
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 '17-12-19
-                tmpQry_vchdata = "UPDATE tran2 SET " & "AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , " & "AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & k & " and  FormID = '" & Replace(FormID, "'", "''") & "'"
+                tmpQry_vchdata = "UPDATE tran2 SET " & "AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(k).Cells(GrdTag_CessAccPost).Value & " , " & "AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(k).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & k & " and  FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 ' The same global NotionalCalculateOn value is written to every row, so each
@@ -1187,7 +1187,7 @@ Partial Public Class frmInventryVch_ReStr
                 tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & Replace(FormID, "'", "''") & "'" 'Added Closing 07-01-2016
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET " & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & "AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " & _
+                tmpQry_vchdata = "UPDATE tran2 SET " & "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AccountPost).Value, 2, 0) & " , " & "AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(kConsumed).Cells(GrdTag_AccountPost).Value, 2, 0) & ", " & _
                 "SubUnit = " & vchData.GridInfoConsumed(kConsumed).SubUnit & ", " & _
                 "AltUnit = " & vchData.GridInfoConsumed(kConsumed).AltUnit & ", " & _
                 "MainUnit = " & vchData.GridInfoConsumed(kConsumed).MainUnit & ", " & _

@@ -617,7 +617,7 @@ Partial Public Class frmInventryVch
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             ' The unit codes come from the loaded line. PerUnitSelection, UnitSelection and
             ' FreeUnit are all stored as the main unit code, whatever unit the grid shows.
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) _
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(I).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(I).Cells(GrdTag_AccountPost).Value, 2, 0) _
                 & ", SubUnit = " & vchData.GridInfo(I).SubUnit _
                 & ", AltUnit = " & vchData.GridInfo(I).AltUnit _
                 & ", MainUnit = " & vchData.GridInfo(I).MainUnit _
@@ -628,7 +628,7 @@ Partial Public Class frmInventryVch
                 & " where SrNo = " & I & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value _
+            tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(I).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(I).Cells(GrdTag_ACessAccPost).Value _
                 & "   where SrNo = " & I & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn _

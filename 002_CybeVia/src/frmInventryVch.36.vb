@@ -476,11 +476,11 @@ Partial Public Class frmInventryVch
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(i).SubUnit & ", AltUnit = " & vchData.GridInfo(i).AltUnit & ", MainUnit = " & vchData.GridInfo(i).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(i).MainUnit & ", UnitSelection = " & vchData.GridInfo(i).MainUnit & ", FreeUnit = " & vchData.GridInfo(i).MainUnit & ", MatCentCode = " & vchData.GridInfo(i).MatCentCode & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(i).SubUnit & ", AltUnit = " & vchData.GridInfo(i).AltUnit & ", MainUnit = " & vchData.GridInfo(i).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(i).MainUnit & ", UnitSelection = " & vchData.GridInfo(i).MainUnit & ", FreeUnit = " & vchData.GridInfo(i).MainUnit & ", MatCentCode = " & vchData.GridInfo(i).MatCentCode & " where SrNo = " & i & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 
-            tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & i & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(i).Cells(GrdTag_ACessAccPost).Value & "   where SrNo = " & i & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
 

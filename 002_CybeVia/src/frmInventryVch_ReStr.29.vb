@@ -647,14 +647,14 @@ Partial Public Class frmInventryVch_ReStr
                 tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2, 0) & _
                     ", SubUnit = " & vchData.GridInfo(k).SubUnit & ", AltUnit = " & vchData.GridInfo(k).AltUnit & _
                     ", MainUnit = " & vchData.GridInfo(k).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(k).MainUnit & _
                     ", UnitSelection = " & vchData.GridInfo(k).MainUnit & ", FreeUnit = " & vchData.GridInfo(k).MainUnit & _
                     ", MatCentCode = " & vchData.GridInfo(k).MatCentCode & " where SrNo = " & k & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & _
+                tmpQry_vchdata = "UPDATE tran2 SET AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(k).Cells(GrdTag_CessAccPost).Value & " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(k).Cells(GrdTag_ACessAccPost).Value & _
                      "   where SrNo = " & k & " and  FormID = '" & FormID & "'"
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

@@ -605,8 +605,8 @@ Partial Public Class frmInventryVch_ReStr
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             tmpQry_vchdata = "UPDATE tran2 SET " & _
-                       "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
-                       " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                       "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i0).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                       " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(i0).Cells(GrdTag_AccountPost).Value, 2, 0) & _
                        ", SubUnit = " & vchData.GridInfo(i0).SubUnit & _
                        ", AltUnit = " & vchData.GridInfo(i0).AltUnit & _
                        ", MainUnit = " & vchData.GridInfo(i0).MainUnit & _
@@ -621,8 +621,8 @@ Partial Public Class frmInventryVch_ReStr
 
 
             tmpQry_vchdata = "UPDATE tran2 SET " & _
-                       "AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_CessAccPost).Value & _
-                       " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ACessAccPost).Value & _
+                       "AccPostTaxableNameCess = " & KpGridW1.Grid.Rows(i0).Cells(GrdTag_CessAccPost).Value & _
+                       " , AccPostTaxableNameACess = " & KpGridW1.Grid.Rows(i0).Cells(GrdTag_ACessAccPost).Value & _
                        "   where SrNo = " & i0 & _
                        " and  FormID = '" & FormID & "'"
 

@@ -1267,7 +1267,7 @@ Partial Public Class frmInventryVch_ReStr
                     & " FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                    tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & (C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0)) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & .GridInfoConsumed(tmpR2).SubUnit & ", AltUnit = " & .GridInfoConsumed(tmpR2).AltUnit & ", MainUnit = " & .GridInfoConsumed(tmpR2).MainUnit & "" &
+                    tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & (C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR2).Cells(GrdTag_AccountPost).Value, 2, 0)) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmpR2).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & .GridInfoConsumed(tmpR2).SubUnit & ", AltUnit = " & .GridInfoConsumed(tmpR2).AltUnit & ", MainUnit = " & .GridInfoConsumed(tmpR2).MainUnit & "" &
                        ", PerUnitSelection = " & .GridInfoConsumed(tmpR2).MainUnit & ", UnitSelection = " & .GridInfoConsumed(tmpR2).MainUnit & ", FreeUnit = " & .GridInfoConsumed(tmpR2).MainUnit & ", MatCentCode = " & .GridInfoConsumed(tmpR2).MatCentCode & " where SrNo = " & tmpR2 + 1000 & " and  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

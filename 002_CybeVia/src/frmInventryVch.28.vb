@@ -1069,11 +1069,11 @@ Partial Public Class frmInventryVch
                 & ", UnitSelection = " & vchData.GridInfo(Ctr).MainUnit _
                 & ", FreeUnit = " & vchData.GridInfo(Ctr).MainUnit _
                 & ", MatCentCode = " & vchData.GridInfo(Ctr).MatCentCode _
-                & " where SrNo = " & Ctr & " and  FormID = '" & FormID & "'"
+                & " where SrNo = " & Ctr + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn _
-                & " where SrNo = " & Ctr & " and  FormID = '" & FormID & "'"
+                & " where SrNo = " & Ctr + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             'Multiple Select serial no Update
             UpdateRowSetting_Consumed(Ctr, GrdTag_ItmName, 0)

@@ -1133,10 +1133,10 @@ Partial Public Class frmInventryVch_ReStr
                         ", SubUnit = " & vchData.GridInfo(k).SubUnit & ", AltUnit = " & vchData.GridInfo(k).AltUnit & _
                         ", MainUnit = " & vchData.GridInfo(k).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(k).MainUnit & _
                         ", UnitSelection = " & vchData.GridInfo(k).MainUnit & ", FreeUnit = " & vchData.GridInfo(k).MainUnit & _
-                        ", MatCentCode = " & vchData.GridInfo(k).MatCentCode & " where SrNo = " & k & " and  FormID = '" & FormID & "'"
+                        ", MatCentCode = " & vchData.GridInfo(k).MatCentCode & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                    tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & k & " and  FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                     Call UpdateRowSetting_Consumed(k, GrdTag_ItmName, 0)

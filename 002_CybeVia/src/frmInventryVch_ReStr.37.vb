@@ -1164,14 +1164,14 @@ Partial Public Class frmInventryVch_ReStr
                        ", UnitSelection = " & vchData.GridInfo(z).MainUnit & _
                        ", FreeUnit = " & vchData.GridInfo(z).MainUnit & _
                        ", MatCentCode = " & vchData.GridInfo(z).MatCentCode & _
-                       " where SrNo = " & z & _
+                       " where SrNo = " & z + 1000 & _
                        " and  FormID = '" & FormID & "'"
 
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             tmpQry_vchdata = "UPDATE tran2 SET " & _
             "NotionalCalculateOn = " & GlobalVariables.GlobalTmpNotionalCalOn & _
-            " where SrNo = " & z & _
+            " where SrNo = " & z + 1000 & _
              " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

@@ -36,7 +36,7 @@ Public Class ExcelImportTests
                 F.txtParty.TextBox1.Text = "Cash"
                 F.txtSaleType.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(1183)
                 F.txtMatCent.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(201)
-                F.txtVchNo.TextBox1.Text = "EXI1"
+                F.txtVchNo.TextBox1.Text = "EXI1" : F.txtDateNepali.TextDateBefore = New Date(2024, 5, 15)
                 F.TxtPath.TextBox1.Text = Xlsx : F.KpTextBox3.TextBox1.Text = "Sheet1" : F.txtStartRow.TextBox1.Text = "2" : F.txtEndRow.TextBox1.Text = "3"
                 Dim Map As Object()() = {New Object() {"Item", "A"}, New Object() {"Quantity_Main_Unit", "B"}, New Object() {"List_Price", "C"}}
                 For i As Integer = 0 To Map.Length - 1

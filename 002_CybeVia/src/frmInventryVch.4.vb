@@ -29,6 +29,7 @@ Partial Public Class frmInventryVch
         Dim ItemInfo As NewMasterService.udtMasterItem
 
         Dim RsTmp1, RsTmp As ADODB.Recordset
+        Dim InsSql As String
         Dim UsdPar(5) As String, TagParameterOffset As Integer
 
         Dim UsdMRP As Double, UsdSalePrice1 As Double, UsdSalePrice2 As Double, UsdSalePrice3 As Double
@@ -135,9 +136,7 @@ Partial Public Class frmInventryVch
                 RsTmp1.MoveNext()
             Loop
 
-            ' Deleting first keeps at most one record per FormID and ItemSrno after the insert
-            ' below.
-            RsTmp1 = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where FormID = '" & FormID & "' and   ItemSrno = " & ItemGridSrno + 1 & " ", 1)
+            RsTmp1.Close()
 
 
             ' Only ParCode 0 to 4 get a value, and only UsdPar(0) to UsdPar(4) are inserted. A
@@ -189,7 +188,7 @@ Partial Public Class frmInventryVch
                 ' VALUES is positional, so every value must stay in the table's column order.
                 ' Dates are written as #dd-MMM-yyyy# literals. Single quotes in text are doubled.
                 ' BCN & "" turns an empty cell into an empty string.
-                RsTmp = C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & _
+                InsSql = ("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & _
                                         ",0,0,'',#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#,#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# ,  " & vchData.GridInfo(ItemGridSrno).ItemCode & _
                                         " ," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & vchData.Party & "," & C_MS.MasterMC2BinDefCode(vchData.GridInfo(ItemGridSrno).MatCentCode) & _
                                         "," & ItemGridSrno + 1 & " , " & 1 & ", " & CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MainQty).Value, Double) & ", " & _
@@ -203,13 +202,13 @@ Partial Public Class frmInventryVch
                                         CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value, Double) & " , " & CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value, Double) & " , " & _
                                         CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value, Double) & " , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , ''," & _
                                         0 & ",0,0," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & C_MS.MasterMC2BinDefCode(vchData.GridInfo(ItemGridSrno).MatCentCode) & _
-                                        ",'','','','') ", 1)
+                                        ",'','','','') ")
             Else
 
                 ' This branch writes the earlier saved MRP and sale prices back instead of the
                 ' grid MRP. The first bin entry of the row is used, so udtVchItemMCBinRef must
                 ' hold at least one element.
-                RsTmp = C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & _
+                InsSql = ("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & _
                                         ",0,0,'',#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#,#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# ,  " & vchData.GridInfo(ItemGridSrno).ItemCode & _
                                         " ," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & vchData.Party & "," & vchData.GridInfo(ItemGridSrno).udtVchItemMCBinRef(0).Bin & _
                                         "," & ItemGridSrno + 1 & " , " & 1 & ", " & CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MainQty).Value, Double) & ", " & _
@@ -223,9 +222,14 @@ Partial Public Class frmInventryVch
                                         CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value, Double) & " , " & CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value, Double) & " , " & _
                                         CType(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value, Double) & " , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , ''," & _
                                         0 & ",0,0," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & C_MS.MasterMC2BinDefCode(vchData.GridInfo(ItemGridSrno).MatCentCode) & _
-                                        ",'','','','') ", 1)
+                                        ",'','','','') ")
 
             End If
+
+            ' Deleting first keeps at most one record per FormID and ItemSrno after the insert
+            ' that follows.
+            RsTmp1 = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where FormID = '" & FormID & "' and   ItemSrno = " & ItemGridSrno + 1 & " ", 1)
+            RsTmp = C_EQ.RunTmpSqlQueryExecute(InsSql, 1)
 
 
         End If

@@ -14,8 +14,8 @@ Partial Public Class frmInventryVch
     ''' Srno of the last row read, and it is left unchanged when no row matches.
     ''' </summary>
     Private Sub CvsetLoadDataFromInsertGrid(Optional ByRef rowIndex As Integer = 1000)
-        Try
         Dim TmpRs As New ADODB.Recordset
+        Try
         TmpRs.CursorLocation = CursorLocationEnum.adUseClient
         Dim TmpRsAddFld As New ADODB.Recordset
         TmpRsAddFld.CursorLocation = CursorLocationEnum.adUseClient
@@ -193,6 +193,7 @@ Partial Public Class frmInventryVch
                 BinItemStart = BinItemStart + 1
                 TmpBinItemMCRs.MoveNext()
             Loop
+            If TmpBinItemMCRs.State = ObjectStateEnum.adStateOpen Then TmpBinItemMCRs.Close()
 
             vchData.GridInfo(rowStart).SrNo = TmpRs.Fields("SrNo").Value + 1
 
@@ -206,7 +207,7 @@ Partial Public Class frmInventryVch
             ' When the row carries no stock-balance flag, the flag is taken from the item master
             ' through LoadItemInfo_Vch.
             If IsDBNull(TmpRs.Fields("ItemMaintainStkBalance").Value) Then
-                UdtMItem = LoadItemInfo_Vch(TmpRs.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+                UdtMItem = LoadItemInfo_Vch(TmpRs.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, TmpRs.Fields("ItemMultiPriceLst").Value, False, 0, False, False, 201, "", "", "", 1)
                 vchData.GridInfo(rowStart).ItemMaintainStkBalance = UdtMItem.MaintainStk
             Else
                 vchData.GridInfo(rowStart).ItemMaintainStkBalance = TmpRs.Fields("ItemMaintainStkBalance").Value
@@ -508,6 +509,7 @@ Partial Public Class frmInventryVch
             ' failure early in a later row reports the last label of the row before it. Any
             ' exception ends the load, so rows after the failing one are not read.
             MsgBox(Err.Description, , Err.Erl)
+            If TmpRs IsNot Nothing AndAlso TmpRs.State = ObjectStateEnum.adStateOpen Then TmpRs.Close()
         End Try
     End Sub
 

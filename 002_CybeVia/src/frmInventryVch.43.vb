@@ -90,9 +90,9 @@ Partial Public Class frmInventryVch
             If TsqlR1.State = ADODB.ObjectStateEnum.adStateOpen Then
                 TsqlR1.Close()
             End If
-            ' rowIndex already holds the SrNo here, so the key is SrNo + 1000. For example, SrNo
-            ' 1004 reads GridRowIndex 2004.
-            Tsql = "SELECT *  FROM  AddFldInfo  where  FormID = '" & FormID & "' and  GridRowIndex = " & rowIndex + 1000 & ""
+            ' rowIndex already holds the SrNo here, so the key is the SrNo itself, as in the
+            ' single-row load. For example, SrNo 1004 reads GridRowIndex 1004.
+            Tsql = "SELECT *  FROM  AddFldInfo  where  FormID = '" & FormID & "' and  GridRowIndex = " & rowIndex & ""
             TsqlR1 = C_EQ.RunTmpSqlQueryReturn(Tsql, 1)
             Do While Not TsqlR1.EOF
                 ' Info grows by one entry per AddFldInfo row, keeping the earlier ones, and I1
@@ -143,7 +143,7 @@ Partial Public Class frmInventryVch
                     Call GetMRPWiseDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     Call GetParameterDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
                     Call GetBatchDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
-                    Call GetLabourDetails(j, vchData.GridInfo(j).udtVchItemMCBinRef(K), vchData.GridInfo(j).udtVchItemMCBinRef(K).Bin)
+                    Call GetLabourDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K), vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K).Bin)
 
                     Call GetJobIdDetails(j, vchData.GridInfoConsumed(j).udtVchItemMCBinRef(K))
                     ' When bundles are enabled, exactly one of the two bundle loaders runs, chosen
@@ -189,6 +189,7 @@ Partial Public Class frmInventryVch
                 TsqlR2.MoveNext()
 
             Loop
+            TsqlR2.Close()
 
             vchData.GridInfoConsumed(j).SrNo = TsqlR.Fields("SrNo").Value + 1
 
@@ -728,11 +729,20 @@ Partial Public Class frmInventryVch
             TsqlR.MoveNext()
         Loop
         TsqlR.Close()
+        If TsqlR1.State = ADODB.ObjectStateEnum.adStateOpen Then
+            TsqlR1.Close()
+        End If
         ' Leaving the sub here keeps a successful run from falling into the error handler below.
         Exit Sub
 ERR1:
         ' The error text is shown, and the sub then ends with vchData only partly loaded.
         MsgBox(Err.Description, , Err.Erl)
+        If Not TsqlR1 Is Nothing AndAlso TsqlR1.State = ADODB.ObjectStateEnum.adStateOpen Then
+            TsqlR1.Close()
+        End If
+        If Not TsqlR2 Is Nothing AndAlso TsqlR2.State = ADODB.ObjectStateEnum.adStateOpen Then
+            TsqlR2.Close()
+        End If
     End Sub
 
 #End Region

@@ -19,6 +19,9 @@ Partial Public Class frmInventryVch
         Dim ItemRateInfo As NewMasterService.udtMasterItem
         Dim tmpTaxCat As MasterStuctures.udtMasterTaxCategory
         Dim loop1 As Integer
+        Dim gridWasEnabled As Boolean = KpGridW1.Enabled
+        KpGridW1.Enabled = False
+        Try
         For loop1 = 0 To KpGridW1.Grid.RowCount - 1
             ' The first row with an empty item name ends the whole pass. That row and every row
             ' below it are left untouched and get no UpdateRowSetting call.
@@ -173,6 +176,9 @@ Partial Public Class frmInventryVch
                 UpdateRowSetting(loop1, GrdTag_AccountPost, 0)
             End With
         Next loop1
+        Finally
+            KpGridW1.Enabled = gridWasEnabled
+        End Try
     End Sub
 
 End Class

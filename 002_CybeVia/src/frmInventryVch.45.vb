@@ -17,7 +17,7 @@ Partial Public Class frmInventryVch
         KpGridW1.Grid.ClearSelection()
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Alias).Value = ListMasters.TextBox1.Text
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
-        If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 26 Or InventryVchtype = 26 _
+        If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 26 Or InventryVchtype = 26 _
             Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 3 Then
             If ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceList = True And ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 Then
                 masters = NewMasterService.LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(ListMasters.TextBox1.Text, 6), ListMasters.TextBox1.Text, False, 0, 9)
@@ -44,7 +44,7 @@ Partial Public Class frmInventryVch
                         frmVchMultiPriceLst.Dispose()
                     ElseIf KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = True Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.ItemMultiPriceLst
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = masters.DefaultSaleMultiPriceList
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
                     End If
                 End If
@@ -78,7 +78,7 @@ Partial Public Class frmInventryVch
                         frmVchMultiPriceLst.Dispose()
                     ElseIf KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = True Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.ItemMultiPriceLst
-                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = masters.DefaultSaleMultiPriceList
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
                         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
                     End If
                 End If

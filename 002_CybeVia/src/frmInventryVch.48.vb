@@ -21,12 +21,19 @@ Partial Public Class frmInventryVch
         Do While RsAcctInfo.EOF = False
             ' Only FormID is quoted, with single quotes doubled. The other columns are written as
             ' unquoted literals.
-            bSql = "Insert into  VchAccountCheck (FormID,[Srno] ,[SeriesCode] ,[vchtype] ,[mastercode1] ,v1 ,v2 , v3 , v4 , v5 , v6 , v7 , v8 ) VALUES ('" & Replace(FormID, "'", "''") & "'," & RsAcctInfo.Fields("Srno").Value & "," & RsAcctInfo.Fields("SeriesCode").Value & "," & RsAcctInfo.Fields("vchtype").Value & "," & RsAcctInfo.Fields("mastercode1").Value & "," & RsAcctInfo.Fields("v1").Value & "," & RsAcctInfo.Fields("v2").Value & "," & RsAcctInfo.Fields("v3").Value & "," & RsAcctInfo.Fields("v4").Value & "," & RsAcctInfo.Fields("v5").Value & "," & RsAcctInfo.Fields("v6").Value & "," & RsAcctInfo.Fields("v7").Value & "," & RsAcctInfo.Fields("v8").Value & ") "
+            bSql = "Insert into  VchAccountCheck (FormID,[Srno] ,[SeriesCode] ,[vchtype] ,[mastercode1] ,v1 ,v2 , v3 , v4 , v5 , v6 , v7 , v8 ) VALUES ('" & Replace(FormID, "'", "''") & "'," & AcctSqlValue(RsAcctInfo.Fields("Srno").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("SeriesCode").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("vchtype").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("mastercode1").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v1").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v2").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v3").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v4").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v5").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v6").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v7").Value) & "," & AcctSqlValue(RsAcctInfo.Fields("v8").Value) & ") "
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute(bSql, 1)
             RsAcctInfo.MoveNext()
         Loop
 
     End Sub
+
+    Private Function AcctSqlValue(ByVal v As Object) As String
+        If v Is Nothing OrElse IsDBNull(v) Then
+            Return "NULL"
+        End If
+        Return CStr(v)
+    End Function
     Private Sub UpdateGSTItem(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, Optional ByVal ItemTaxCat As Long = 0)
 
 

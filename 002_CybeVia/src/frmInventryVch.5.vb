@@ -63,13 +63,13 @@ err_Renamed:
 #If False Then
     ''' <summary>
     ''' Both loaders run on thread-pool threads, so they must not touch form controls directly.
-    ''' WaitAll blocks the caller until both finish.
+    ''' The returned task completes when both finish.
     ''' </summary>
     Private Function FormLoad_Task() As Task
         Dim t1 = Task.Run(Sub() FormLoad_TaskA())
         Dim t2 = Task.Run(Sub() FormLoad_TaskB())
         Dim tList As Task() = New Task() {t1, t2}
-        Task.WaitAll(tList)
+        Return Task.WhenAll(tList)
     End Function
 #End If
 

@@ -105,11 +105,11 @@ Partial Public Class frmInventryVch
                 ElseIf STypes.TaxType = 0 And STypes.Region = 0 Then
                     ChargeStr = "UPDATE GSTSummary set  Surcharge = " & STypes.Cess & "  where FormID = '" & SqlFormID & "'"
                     GlobalConstant.C_EQ.RunTmpSqlQueryExecute(ChargeStr, OutVal)
-                    ' The divisor follows the factor the CGST block used for TaxAmt: ZAmt when no
-                    ' CGST charge was found, XAmt otherwise. When both use the same base it
-                    ' cancels, so SurchargeAmt comes to ActualAmt * cess / Amount, e.g. 500 * 20 /
-                    ' 1000 = 10.
-                    If IsDBNull(RTmp_Net.Fields("tmpCGST_BS").Value) And IsDBNull(RTmp_Net.Fields("tmpCGST_BS").Value) Then
+                    ' The divisor follows the factor the SGST block, which runs last, used for
+                    ' TaxAmt: ZAmt when no SGST charge was found, XAmt otherwise. When both use
+                    ' the same base it cancels, so SurchargeAmt comes to ActualAmt * cess / Amount,
+                    ' e.g. 500 * 20 / 1000 = 10.
+                    If IsDBNull(RTmp_Net.Fields("tmpSGST_BS").Value) Then
                         ChargeStr = "UPDATE GSTSummary set  SurchargeAmt = TaxAmt * " & RTmp_Net.Fields("tmpBSCess").Value / RTmp_Net.Fields("ZAmt").Value & "  ,Surcharge = " & STypes.Cess & "  where FormID = '" & SqlFormID & "'"
                         GlobalConstant.C_EQ.RunTmpSqlQueryExecute(ChargeStr, OutVal)
                     Else
@@ -146,7 +146,7 @@ Partial Public Class frmInventryVch
                 ElseIf STypes.TaxType = 0 And STypes.Region = 0 Then
                     ChargeStr = "UPDATE GSTSummary set  ACessRate = " & STypes.AdCess & "  where FormID = '" & SqlFormID & "'"
                     GlobalConstant.C_EQ.RunTmpSqlQueryExecute(ChargeStr, OutVal)
-                    If IsDBNull(RTmp_Net.Fields("tmpCGST_BS").Value) And IsDBNull(RTmp_Net.Fields("tmpCGST_BS").Value) Then
+                    If IsDBNull(RTmp_Net.Fields("tmpSGST_BS").Value) Then
                         ChargeStr = "UPDATE GSTSummary set  ACessAmt = TaxAmt * " & RTmp_Net.Fields("tmpBSACess").Value / RTmp_Net.Fields("ZAmt").Value & "  ,ACessRate = " & STypes.AdCess & "  where FormID = '" & SqlFormID & "'"
                         GlobalConstant.C_EQ.RunTmpSqlQueryExecute(ChargeStr, OutVal)
                     Else

@@ -131,6 +131,7 @@ Partial Public Class frmInventryVch
             End If
             rsf.MoveNext()
         End While
+        rsf.Close()
 
         ' Header change handlers are refreshed only once oneTimeActivate is set.
         If oneTimeActivate = True Then

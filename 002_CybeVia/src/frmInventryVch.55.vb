@@ -29,7 +29,7 @@ Partial Public Class frmInventryVch
             ReDim Preserve InvId(InvId.Length)
             InvId(InvId.Length - 1) = New NewGlobalConstant.Galaxy("VchCode", KP_LongValue(rs.Fields("VchCode").Value))
             ReDim Preserve InvId(InvId.Length)
-            InvId(InvId.Length - 1) = New NewGlobalConstant.Galaxy("Dated", "#" & rs.Fields("Dated").Value & "#")
+            InvId(InvId.Length - 1) = New NewGlobalConstant.Galaxy("Dated", "#" & CDate(rs.Fields("Dated").Value).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
             ReDim Preserve InvId(InvId.Length)
             InvId(InvId.Length - 1) = New NewGlobalConstant.Galaxy("SeriesCode", rs.Fields("SeriesCode").Value)
             ReDim Preserve InvId(InvId.Length)

@@ -5,8 +5,8 @@ Partial Public Class frmInventryVch
 
     Private Sub beforeBsun()
 
-        ' Any error jumps to the end with no message. Grid rows and tran2 updates already done
-        ' stay in place.
+        ' Any error jumps to the end, which shows the error message. Grid rows and tran2 updates
+        ' already done stay in place.
         On Error GoTo err_coordinate
         tmpBS_NetBillAmount = 0
         tmpBS_TaxableAmt = 0
@@ -224,10 +224,12 @@ Partial Public Class frmInventryVch
             r = r + 1
             rs1.MoveNext()
         End While
+        rs1.Close()
 
         Exit Sub
 err_coordinate:
-
+        If Not rs1 Is Nothing AndAlso rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub txtBunNumeric_Text_KeyDown(sender As Object, e As KeyEventArgs) Handles txtBunNumeric.Text_KeyDown
@@ -252,7 +254,9 @@ err_coordinate:
                 KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index).Cells(GrdTag_BSAmount)
                 e.Handled = True
             ElseIf KpGridW2.Grid.CurrentCell().ColumnIndex = GrdTag_BSAmount Then
-                KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(GrdTag_BSName)
+                If KpGridW2.Grid.CurrentRow.Index + 1 < KpGridW2.Grid.RowCount Then
+                    KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(GrdTag_BSName)
+                End If
             End If
             e.Handled = True
             ' Stops the Enter key from also reaching the grid or text box after the move.

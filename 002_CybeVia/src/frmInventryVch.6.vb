@@ -229,7 +229,9 @@ Partial Public Class frmInventryVch
 
                 If InventryVchtype = VchType.SALES_INVOICE And GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_Sale = True Then
                     txtType2.ListBox1.Items.Add("Against Job Work")
-                    txtMode.ListBox1.Items.Add("Issued after Job Work")
+                    If Not txtMode.ListBox1.Items.Contains("Issued after Job Work") Then
+                        txtMode.ListBox1.Items.Add("Issued after Job Work")
+                    End If
                 End If
 
                 ' This runs after the order restriction and the job-work additions, so when sales

@@ -27,8 +27,8 @@ Partial Public Class frmInventryVch
     End Function
 
     Private Async Function LoadNewItemSetting_Task_vijAsync() As Task(Of Boolean)
-        Dim mprintPrice As Boolean = If(_expPrn = True Or (btnSave.Tag = "STOCKIN" And VNO <> ""), False, False)
-        Dim mprintBarCode As Boolean = If(_expPrn = True Or (btnSave.Tag = "STOCKIN" And VNO <> ""), False, False)
+        Dim mprintPrice As Boolean = If(_expPrn = True Or (btnSave.Tag = "STOCKIN" And VNO <> ""), True, False)
+        Dim mprintBarCode As Boolean = If(_expPrn = True Or (btnSave.Tag = "STOCKIN" And VNO <> ""), True, False)
         If _itp > "D" Then
 
         Else

@@ -30,7 +30,7 @@ Partial Public Class frmInventryVch
         'Checking udtAddFieldMultiple_Details details and defining vchData.GridInfo(GridRowIndex).udtAddFieldMultiple.Info(AddFieldSubIndex)
         'in fold outstanding udt = Application FormID"& Voucher ID & SeriesID"
 
-        If IsArray(MasterStuctures.udtAddFieldMultiple_Details) And IsArray(MasterStuctures.udtAddFieldMultiple_Details(GridRowIndex).Info) Then
+        If IsArray(MasterStuctures.udtAddFieldMultiple_Details) AndAlso IsArray(MasterStuctures.udtAddFieldMultiple_Details(GridRowIndex).Info) Then
 
             '       edited 10-oct-07 - BUG # 20070218 Join./Blankg. -   #
             For AddFieldSubIndex = 0 To MasterStuctures.udtAddFieldMultiple_Details(GridRowIndex).Info.Length - 1
@@ -77,7 +77,7 @@ Partial Public Class frmInventryVch
         'Checking udtAddFieldMultiple_Details details and defining vchData.GridInfo(GridRowIndex).udtAddFieldMultiple.Info(AddFieldSubIndex)
         'in fold outstanding udt = Application FormID"& Voucher ID & SeriesID"
 
-        If IsArray(MasterStuctures.udtAddFieldMultiple_Details) And IsArray(MasterStuctures.udtAddFieldMultiple_Details(GridRowIndex).Info) Then
+        If IsArray(MasterStuctures.udtAddFieldMultiple_Details) AndAlso IsArray(MasterStuctures.udtAddFieldMultiple_Details(GridRowIndex).Info) Then
 
             '       edited 10-oct-07 - BUG # 20070218 Join./Blankg. -   #
             For AddFieldSubIndex = 0 To MasterStuctures.udtAddFieldMultiple_Details(GridRowIndex).Info.Length - 1

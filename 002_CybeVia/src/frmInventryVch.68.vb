@@ -28,7 +28,7 @@ Partial Public Class frmInventryVch
             rs = C_EQ.RunTmpSqlQueryReturn("select top 1 srno,sum(mfqty)  as mqty  from (select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(FormID, "'", "''") & "' and  srno < 1000 union all select gridsrno-1 ,v1 *-1 from vchbinitem where  FormID = '" & Replace(FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0", 1)
         End If
         ' Only one mismatched srno is reported because the query takes top 1.
-        If rs.RecordCount > 0 Then
+        If rs.State = ADODB.ObjectStateEnum.adStateOpen AndAlso rs.RecordCount > 0 Then
             CompInfo.YesNoDefault = False
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -161,7 +161,7 @@ Partial Public Class frmInventryVch
                     BinStkBalance = C_MS.GetBinStk_Balance(rs.Fields("ItemCode").Value, rs.Fields("MasterCode1").Value, rs.Fields("MasterCode2").Value, vchData.VchDate, ModVchCode)
                     ' A zero bin balance fails even when the voucher quantity is zero.
                     ' BinNegativeStock 1 asks and lets the user go on. A value of 2 only shows a
-                    ' message and ends the check.
+                    ' message and stops the save.
                     If (BinStkBalance.StkBalance < rs.Fields("MainQty").Value Or BinStkBalance.StkBalance = 0) And GlobalConstant.ConfWarningVij.BinNegativeStock = 1 And (InventryVchtype = enmVoucherType.Sale Or InventryVchtype = enmVoucherType.DeliveryChallan Or InventryVchtype = enmVoucherType.IncomeCalculation Or InventryVchtype = enmVoucherType.SalesOrder Or InventryVchtype = enmVoucherType.ProductTranform Or InventryVchtype = enmVoucherType.InventoryIssue) And C_MS.ItemMasterMaintainStk(rs.Fields("ItemCode").Value) Then
                         CompInfo.YesNoDefault = False
                         CompInfo.YesNoClick = 0
@@ -184,6 +184,7 @@ Partial Public Class frmInventryVch
                         frmMsgOk.lblMsg.Text = "Stock of Item : " & C_MS.MasterCode2Name(rs.Fields("ItemCode").Value) & " ( Stock of Bin : " & C_MS.MasterCode2Name(rs.Fields("MasterCode2").Value) & " )  is going negative."
                         frmMsgOk.ShowDialog(Me)
                         frmMsgOk.Dispose()
+                        vchBeforeSave_ItemNegativeStk_check = True
                         KpGridW1.Focus()
                         Exit Function
                     End If

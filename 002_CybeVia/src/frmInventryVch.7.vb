@@ -11,13 +11,13 @@ Partial Public Class frmInventryVch
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim openFileDialog As New OpenFileDialog
             openFileDialog.Title = "Choose a Profile Photo"
-            openFileDialog.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            openFileDialog.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
             openFileDialog.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
             openFileDialog.FilterIndex = 2
             openFileDialog.RestoreDirectory = True
             If openFileDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 'This will load the image into the PictureBox1.
-                ItemImage.ImageLocation = openFileDialog.FileName
+                AccImage.Load(openFileDialog.FileName)
                 PictureBox1.ImageLocation = openFileDialog.FileName
                 ' Reset so that an answer from an earlier dialog cannot count. Only a Yes answer,
                 ' value 1, saves the image.
@@ -209,6 +209,7 @@ loadChanges:
             ListPrvBill.Items.Add(itmX)
             newproccat.MoveNext()
         End While
+        newproccat.Close()
 
     End Sub
 

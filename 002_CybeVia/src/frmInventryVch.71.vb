@@ -564,7 +564,7 @@ Label_General_InvalidTaxRate:
                                                        & rss_vchData2.Fields("SrNo").Value + 1 & " "
                         frmMsgOk.ShowDialog(Me)
                         frmMsgOk.Dispose()
-                        If YesNoClick = frmMsgYesNo.MsgClick.NoButton Or YesNoClick = 0 Then  ' No,ESC
+                        If YesNoClick = frmMsgOk.MsgClick.OKButton Or YesNoClick = 0 Then  ' Ok,ESC
                             Rtn = False
                             KpGridW1.Focus()
                             Exit Function
@@ -698,7 +698,7 @@ Label_General_InvalidTaxRate_NoText:
                             If Not Fnd Then frmMsgOk.lblMsg.Text = "Can't Proceed. Tax catgoery of item used and the tax % mentioned in sale type is not matched ." & vbNewLine & "(SNo- " & i + 1 & ")" & vbNewLine & " "
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
-                            If YesNoClick = frmMsgYesNo.MsgClick.NoButton Or YesNoClick = 0 Then  ' No,ESC
+                            If YesNoClick = frmMsgOk.MsgClick.OKButton Or YesNoClick = 0 Then  ' Ok,ESC
                                 Rtn = False
                                 Exit Function
                             End If
@@ -717,7 +717,7 @@ Label_General_InvalidTaxRate_NoText:
                             If Not Fnd Then frmMsgOk.lblMsg.Text = "Can't Proceed. Tax catgoery of item used and the tax % mentioned in sale type is not matched ." & vbNewLine & "(SNo- " & i + 1 & ")" & vbNewLine & " "
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
-                            If YesNoClick = frmMsgYesNo.MsgClick.NoButton Or YesNoClick = 0 Then  ' No,ESC
+                            If YesNoClick = frmMsgOk.MsgClick.OKButton Or YesNoClick = 0 Then  ' Ok,ESC
                                 Rtn = False
                                 Exit Function
                             End If
@@ -817,7 +817,7 @@ Label_General_InvalidTaxRate_NoText:
                     frmMsgOk.lblMsg.Text = "Account - " & txtParty.TextBox1.Text & " Can't Proceed. Credit Limit is exceeding by (Rs. " & Acc.MaxCrLmt & ").  "
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
-                    If YesNoClick = frmMsgYesNo.MsgClick.NoButton Or YesNoClick = 0 Then     ' No,ESC
+                    If YesNoClick = frmMsgOk.MsgClick.OKButton Or YesNoClick = 0 Then     ' Ok,ESC
                         Rtn = False
                         Exit Function
                     End If
@@ -830,7 +830,7 @@ Label_General_InvalidTaxRate_NoText:
                     frmMsgOk.lblMsg.Text = "Account - " & txtParty.TextBox1.Text & " Can't Proceed. Credit Limit is exceeding its credit limit ( Rs. " & Acc.MaxCrLmt & "). "
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
-                    If YesNoClick = frmMsgYesNo.MsgClick.NoButton Or YesNoClick = 0 Then     ' No,ESC
+                    If YesNoClick = frmMsgOk.MsgClick.OKButton Or YesNoClick = 0 Then     ' Ok,ESC
                         Rtn = False
                         Exit Function
                     End If

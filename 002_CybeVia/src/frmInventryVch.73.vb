@@ -25,7 +25,7 @@ Partial Public Class frmInventryVch
 
 
         ' Single-location voucher types. Each VchBinItem row is handled on its own, and the
-        ' counter i stands for its position.
+        ' variable i holds its GridSrNo.
         If InventryVchtype = 12 Or InventryVchtype = 26 Or InventryVchtype = 3 Or InventryVchtype = 9 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 2 Or InventryVchtype = 10 Or InventryVchtype = 4 Or InventryVchtype = 11 Then
             Dim MatCent As Long
             Dim DefBin As Long
@@ -38,14 +38,15 @@ Partial Public Class frmInventryVch
             ' Sets the location code on every trantype=1 row in one statement. The loop later
             ' fills in MCName row by row.
             C_EQ.RunTmpSqlQueryExecute("update tran2 set MatCentCode = (" & MatCent & ") where  FormID = '" & FormID & "'  and trantype=1  ", 1)
-            ' Rows are matched by counter, not by the GridSrNo read. The third row fetched (i = 3)
+            ' Rows are matched by the GridSrNo read. A row with GridSrNo 3 (i = 3)
             ' updates GridSrNo 3 and ItemSrno 3, but tran2 SrNo 2.
-            tmp = C_EQ.RunTmpSqlQueryExecute("SELECT MasterCode2  FROM  VchBinItem  where  FormID = '" & FormID & "'  ", 1)
+            tmp = C_EQ.RunTmpSqlQueryExecute("SELECT MasterCode2, GridSrNo  FROM  VchBinItem  where  FormID = '" & FormID & "'  ", 1)
             Dim i As Integer
             i = 1
 
 
             Do While tmp.EOF = False
+                i = CInt(tmp.Fields("GridSrNo").Value)
 
                 ' If the default bin defaults to another location, every row is forced onto
                 ' DefBin, whatever bin it had.

@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch
         ' keeping the deleted row's values.
         If RsTmp.RecordCount = 0 Then
             udtAddFieldMultiple_Details(KpGridConsumed.Grid.CurrentRow.Index).Info = Nothing
-            Me.vchData.GridInfo(KpGridConsumed.Grid.CurrentRow.Index).udtAddFieldMultiple.Info = Nothing
+            Me.vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).udtAddFieldMultiple.Info = Nothing
         End If
         ' Records arrive in SrNo order, so the i-th record fills slot i of Info.
         While Not RsTmp.EOF

@@ -31,6 +31,7 @@ Partial Public Class frmInventryVch
         ' and rewrites the same grid cells, so the last record decides the price.
         Strsql = "SELECT *  FROM ItemSerialNumer  where    SerialNo = '" & Replace(BarcodeSrno, "'", "''") & "'  "
         TmpRs = GlobalConstant.C_EQ.RunSqlQueryReturn(Strsql, 1)
+        Try
         While (Not TmpRs.EOF)
             lstData = New List(Of NewGlobalConstant.Galaxy)
             lstData.Add(New NewGlobalConstant.Galaxy("FormID ", NewGlobalConstant.KP_StringValue(FormID)))
@@ -45,7 +46,7 @@ Partial Public Class frmInventryVch
             lstData.Add(New NewGlobalConstant.Galaxy("MCCode", vchData.MatCent))
             lstData.Add(New NewGlobalConstant.Galaxy("BinCode", TmpRs.Fields("BinCode").Value))
             lstData.Add(New NewGlobalConstant.Galaxy("GridSN", 1))
-            lstData.Add(New NewGlobalConstant.Galaxy("SerialNo", TmpRs.Fields("SerialNo").Value))
+            lstData.Add(New NewGlobalConstant.Galaxy("SerialNo", NewGlobalConstant.KP_StringValue(TmpRs.Fields("SerialNo").Value)))
             lstData.Add(New NewGlobalConstant.Galaxy("AutoSrNo", 0))
             lstData.Add(New NewGlobalConstant.Galaxy("MonthVal", Month(NewGlobalConstant.CompanyInfoIxdatix.FYBegin)))
             lstData.Add(New NewGlobalConstant.Galaxy("WarrantyMonth", 1))
@@ -139,7 +140,9 @@ Partial Public Class frmInventryVch
             Update_GridValues(GridRowIndex, GrdTag_Unit, False, True, True, True)
             TmpRs.MoveNext()
         End While
+        Finally
         ' The recordset is closed once, after all matching records are processed.
         TmpRs.Close()
+        End Try
     End Sub
 End Class

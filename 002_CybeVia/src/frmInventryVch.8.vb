@@ -820,6 +820,7 @@ Partial Public Class frmInventryVch
             RS.MoveNext()
 
         End While
+        RS.Close()
         ' With Parameterized Details on, the configured parameters' cells show under their names and take entry (the
         ' parameter-wise item's line enters or picks them in KpGridW1_RowColKeyPress), whatever the series' setting.
         If ConfInventoryVij.ParameterDetails Then
@@ -843,8 +844,8 @@ Partial Public Class frmInventryVch
                 KpGridW1.Grid.Columns(Sr).Visible = False
             Next
 
-            ' The same query is run again instead of reusing the first recordset, which the loop
-            ' above left at EOF. If this returns no rows, every column from index 1 stays hidden,
+            ' The same query is run again instead of reusing the first recordset, which was closed
+            ' after the loop above. If this returns no rows, every column from index 1 stays hidden,
             ' item name included.
             RS = C_EQ.RunSqlQueryReturn(" select  *  from GridSetting   where SeriesCode = " & tmpSeriescode & "   order by SrNo ", 1)
             While Not RS.EOF
@@ -885,6 +886,7 @@ Partial Public Class frmInventryVch
                 RS.MoveNext()
 
             End While
+            RS.Close()
         Else
 
         End If

@@ -27,6 +27,7 @@ Partial Public Class frmInventryVch
             TmpSrno = TmpSrno & ",'" & RsTmp.Fields("SerialNo").Value & "'"
             RsTmp.MoveNext()
         Loop
+        RsTmp.Close()
 
         ' Existence is checked first, so the going-negative message only appears for a serial that
         ' is known.

@@ -178,11 +178,11 @@ Partial Public Class frmInventryVch
                             " NetPriceSU =  (MainQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/SubQty " & _
                              "  where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                     ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value Then
-                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = MainQty  *  " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetPriceAU = " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetAmt = (AltQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ") , NetPriceMU = (AltQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/MainQty , " & _
+                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = AltQty  *  " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetPriceAU = " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetAmt = (AltQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ") , NetPriceMU = (AltQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/MainQty , " & _
                             " NetPriceSU =  (AltQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/SubQty " & _
                              "  where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                     ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
-                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = MainQty  *  " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetPriceSU = " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetAmt = (SubQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ") , NetPriceMU = (SubQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/MainQty , " & _
+                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = SubQty  *  " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetPriceSU = " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & " ,NetAmt = (SubQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ") , NetPriceMU = (SubQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/MainQty , " & _
                           " NetPriceAU =  (SubQty * " & vchData.GridInfo(GridRowIndex).NetPriceAllUnit & ")/AltQty " & _
                            "  where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
                     End If
@@ -275,7 +275,7 @@ Partial Public Class frmInventryVch
                     ' Copies the amounts computed by the previous statement. It must run after
                     ' that statement, or it would copy the old values.
                     tmpQry_vchdata = "UPDATE tran2 SET  GSTIGST_AMT = IGSTAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt " & _
-                              "  where SrNo = " & GridRowIndex & " "
+                              "  where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
 
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
                 ElseIf STypes.Region = 0 Then 'if Intra
@@ -283,10 +283,10 @@ Partial Public Class frmInventryVch
                         tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100, IGSTAmt = 0 ,CGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CGSTPer/100 , SGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * SGSTPer/100 ,  CessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CessIGSTPer/100 ,  ACessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * ACessIGSTPer/100 , TaxAmt = (MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100 , NetAmt = (MainQty * NetPriceAllUnit)  where SrNo = " & _
                               GridRowIndex & "  and FormID = '" & FormID & "'"
                     ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value Then
-                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100, IGSTAmt = 0 ,CGSTAmt = ((AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CGSTPer/100 , SGSTAmt = ((AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * SGSTPer/100 ,  CessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CessIGSTPer/100 ,  ACessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * ACessIGSTPer/100 , TaxAmt = (MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100 , NetAmt = (AltQty * NetPriceAllUnit)  where SrNo = " & _
+                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100, IGSTAmt = 0 ,CGSTAmt = ((AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CGSTPer/100 , SGSTAmt = ((AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * SGSTPer/100 ,  CessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CessIGSTPer/100 ,  ACessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * ACessIGSTPer/100 , TaxAmt = (AltQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100 , NetAmt = (AltQty * NetPriceAllUnit)  where SrNo = " & _
                               GridRowIndex & "  and FormID = '" & FormID & "'"
                     ElseIf KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
-                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100, IGSTAmt = 0 ,CGSTAmt = ((SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CGSTPer/100 , SGSTAmt = ((SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * SGSTPer/100 ,  CessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CessIGSTPer/100 ,  ACessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * ACessIGSTPer/100 , TaxAmt = (MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100 , NetAmt = (SubQty * NetPriceAllUnit)  where SrNo = " & _
+                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100, IGSTAmt = 0 ,CGSTAmt = ((SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CGSTPer/100 , SGSTAmt = ((SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * SGSTPer/100 ,  CessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * CessIGSTPer/100 ,  ACessIGSTAmt = ((MainQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100) * ACessIGSTPer/100 , TaxAmt = (SubQty * NetPriceAllUnit)/ (CGSTPer + SGSTPer + CessIGSTPer + ACessIGSTPer + 100) * 100 , NetAmt = (SubQty * NetPriceAllUnit)  where SrNo = " & _
                               GridRowIndex & "  and FormID = '" & FormID & "'"
                     End If
 
@@ -487,11 +487,11 @@ Partial Public Class frmInventryVch
                     Exit For
                 End If
             Next
-            ' Moves to column J in the same row when a later column was found from any column
+            ' Moves to column CgridIndex in the same row when a later column was found from any column
             ' other than 85, or when the found index is above 85. Otherwise it jumps to column 0
             ' of the next row, which must already exist.
             If ((Not KpGridW1.Grid.CurrentCell.ColumnIndex = CgridIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 85) Or (CgridIndex > 85)) Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(J)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CgridIndex)
                 KpGridW1.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

@@ -334,7 +334,8 @@ Partial Public Class frmInventryVch
                         tmpQry_vchdata =
                             "UPDATE tran2 SET AmtBeforeTax = (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100, " &
                             "IGSTAmt = (( (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100) ,CGSTAmt = 0 , " &
-                            "SGSTAmt = 0 ,  CessIGSTAmt = 0 , TaxAmt = (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100    " &
+                            "SGSTAmt = 0 ,  CessIGSTAmt = 0 , TaxAmt = ((MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100)" &
+                            "-(( (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100)     " &
                             ", NetAmt = (MainQty * NetPriceAllUnit)  where SrNo = " & GridRowIndex + 1000 &
                             "  and FormID = '" & FormID & "'"
 

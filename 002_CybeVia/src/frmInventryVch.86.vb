@@ -57,7 +57,7 @@ Partial Public Class frmInventryVch
                     vchData.GridInfoConsumed(GridRowIndex).FreeAU = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeQty).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
 
 
-                    tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfoConsumed(GridRowIndex).MainQty & ",AltQty = " & vchData.GridInfoConsumed(GridRowIndex).MainQty & " / ConFAU ,FreeAU = " & vchData.GridInfoConsumed(GridRowIndex).MainQty & " / ConFAU  where SrNo = " & GridRowIndex + 1000 & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET MainQty = " & vchData.GridInfoConsumed(GridRowIndex).MainQty & ",AltQty = " & vchData.GridInfoConsumed(GridRowIndex).MainQty & " / ConFAU ,FreeAU = FreeQty / ConFAU  where SrNo = " & GridRowIndex + 1000 & "  and FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                 End If
@@ -145,7 +145,7 @@ Partial Public Class frmInventryVch
                             KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
                         ElseIf KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeAU).Value = KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value & "/" & KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value Then
                             KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value = KPQuantityFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, ConfInventoryVij.QtyDecimal)
-                            KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value / KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
+                            KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value * KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFAU).Value, 2)
                         End If
                     End If
                 ElseIf KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
@@ -207,7 +207,7 @@ Partial Public Class frmInventryVch
             If STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
                 If STypes.Region = 1 Then
                     If KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainUnit).Value Then
-                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100, IGSTAmt = (( (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100) ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = 0 , TaxAmt = (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100    , NetAmt = (MainQty * NetPriceAllUnit)  where SrNo = " & GridRowIndex + 1000 & "  and FormID = '" & FormID & "'"
+                        tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100, IGSTAmt = (( (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100) ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = 0 , TaxAmt = ((MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100)-(( (MainQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100)     , NetAmt = (MainQty * NetPriceAllUnit)  where SrNo = " & GridRowIndex + 1000 & "  and FormID = '" & FormID & "'"
                     ElseIf KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value Then
                         tmpQry_vchdata = "UPDATE tran2 SET AmtBeforeTax = (AltQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100, IGSTAmt = (( (AltQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100) ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = 0 , TaxAmt = ((AltQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100)-(( (AltQty * NetPriceAllUnit)/ (IGSTPer + 100) * 100) * IGSTPer/100)     , NetAmt = (AltQty * NetPriceAllUnit)  where SrNo = " & GridRowIndex + 1000 & "  and FormID = '" & FormID & "'"
                     ElseIf KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value Then
@@ -365,7 +365,7 @@ Partial Public Class frmInventryVch
                     frmVchBinInfo.TargetMCCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0)
                 End If
                 frmVchBinInfo.Vchcode = vchData.VchCode
-                frmVchBinInfo.CheckMaintainStk = C_MS.ItemMasterMaintainStk(vchData.GridInfo(GridRowIndex).ItemCode)
+                frmVchBinInfo.CheckMaintainStk = C_MS.ItemMasterMaintainStk(vchData.GridInfoConsumed(GridRowIndex).ItemCode)
                 frmVchBinInfo.FormID = FormID
                 frmVchBinInfo.ShowDialog(Me)
                 ' If MainQty is still zero after the dialog, the quantities totalled in the dialog

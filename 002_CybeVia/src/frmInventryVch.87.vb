@@ -46,7 +46,7 @@ CONTINUE_SUMMIT:
                 ' Rows with zero or negative quantity get no per-row update, but their net amount
                 ' is still read into LbRowTotNetAmt.
                 If CDbl(.Item("Qty", I).Value) > 0 Then
-                    If Microsoft.VisualBasic.Left(Trim(m_LandedCostAutoType), 6) = "Column" Then
+                    If Microsoft.VisualBasic.Left(Trim(m_LandedCostAutoType), 6) = "Column" AndAlso Microsoft.VisualBasic.Left(Trim(m_LandedCostAutoType), 13) <> "ColumnNetAmt" AndAlso Microsoft.VisualBasic.Left(Trim(m_LandedCostAutoType), 14) <> "ColumnGrsAmt" Then
                         ' The database name is joined into the SQL text, so mDataBaseName must
                         ' form a valid qualified name with ".TAG" after it. All values go in as
                         ' parameters.
@@ -82,7 +82,6 @@ CONTINUE_SUMMIT:
                             cmd.Parameters.AddWithValue("@VchSubType", mVchType)
                             cmd.Parameters.AddWithValue("@KID", CDbl(Val(.Item("KId", I).Value)))
                             cmd.ExecuteNonQuery()
-                            GoTo CONTINUE_SUMMIT
                         End If
                     ElseIf Microsoft.VisualBasic.Left(Trim(m_LandedCostAutoType), 14) = "ColumnGrsAmt" Then
                         LsSql = "UPDATE " & mDataBaseName & ".TAG SET "

@@ -77,6 +77,7 @@ Partial Public Class frmInventryVch
             If Not IsDBNull(rsMasterBundleNetAmt.Fields("grdAmt").Value) Then GetBundleNetAmt = rsMasterBundleNetAmt.Fields("grdAmt").Value
             rsMasterBundleNetAmt.MoveNext()
         Loop
+        rsMasterBundleNetAmt.Close()
     End Function
     Private Sub QCIN_Vch(ByRef ItemSrno As Integer)
         Dim rOUT As ADODB.Recordset
@@ -90,7 +91,7 @@ Partial Public Class frmInventryVch
         Dim ss As Integer
         ss = 1
 
-        rIN = C_EQ.RunSqlQueryReturn("Select * from QCINOUT where  SrNo = " & (ItemSrno + 1), 1)
+        rIN = C_EQ.RunSqlQueryReturn("Select * from QCINOUT where  FormID = '" & FormID & "' and SrNo = " & (ItemSrno + 1), 1)
         If rIN.RecordCount = 0 Then
             tmpSQL = "Insert into  QCINOUT (FormID,SrNo) VALUES "
             tmpSQL = tmpSQL & " ('" & FormID & "'," & (ItemSrno + 1) & " )"
@@ -134,7 +135,7 @@ Partial Public Class frmInventryVch
             If aa > 0 Then tmpSQL = tmpSQL & ","
             tmpSQL = tmpSQL & kstr(aa).ColumnName & " = " & kstr(aa).ColumnValue
         Next
-        tmpSQL = tmpSQL & " where  SrNo = " & (ItemSrno + 1) & "  "
+        tmpSQL = tmpSQL & " where  FormID = '" & FormID & "' and SrNo = " & (ItemSrno + 1) & "  "
 
         C_EQ.RunSqlQueryReturn(tmpSQL, 1)
 

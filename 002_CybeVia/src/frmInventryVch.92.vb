@@ -150,14 +150,18 @@ Partial Public Class frmInventryVch
                 Galaxy.Add(New NewGlobalConstant.Galaxy("TrackingID", NewGlobalConstant.KP_StringValue(RstVchItemParam.Fields("TrackingID").Value)))
 
                 Galaxy.Add(New NewGlobalConstant.Galaxy("OpnJobID", NewGlobalConstant.KP_StringValue("")))
-                Galaxy.Add(New NewGlobalConstant.Galaxy("SrNo", 1))
+                Galaxy.Add(New NewGlobalConstant.Galaxy("SrNo", i))
                 Galaxy.Add(New NewGlobalConstant.Galaxy("Method", 1))
                 Galaxy.Add(New NewGlobalConstant.Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
                 Galaxy.Add(New NewGlobalConstant.Galaxy("ProcessID", C_MS.MasterName2Code(txtJobProcess.TextBox1.Text, 206, 0)))
                 Galaxy.Add(New NewGlobalConstant.Galaxy("RefCode", NewGlobalConstant.KP_LongValue(0)))
 
                 Galaxy.Add(New NewGlobalConstant.Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))
-                Galaxy.Add(New NewGlobalConstant.Galaxy("MasterCode2", vchData.Party))
+                If InventryVchtype = 39 Then
+                    Galaxy.Add(New NewGlobalConstant.Galaxy("MasterCode2", vchData.Party2))
+                Else
+                    Galaxy.Add(New NewGlobalConstant.Galaxy("MasterCode2", vchData.Party))
+                End If
                 Galaxy.Add(New NewGlobalConstant.Galaxy("MasterCode3", 0))
                 If vchData.GridInfo(ItemSrno).MainQty < 0 Then
                     Galaxy.Add(New NewGlobalConstant.Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty * -1))

@@ -135,7 +135,7 @@ Partial Public Class frmInventryVch
         GG.Add(New Galaxy("JobID", KP_StringValue(txtJobID.TextBox1.Text)))
         GG.Add(New Galaxy("SrNo", 1))
         GG.Add(New Galaxy("Method", 1))
-        GG.Add(New Galaxy("DueDated", "#" & Format(CDate(txtJobDueDate2.TextBox1.Text), "dd-MMM-yyyy") & "#"))
+        GG.Add(New Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
         GG.Add(New Galaxy("ProcessID", 1443))
         GG.Add(New Galaxy("RefCode", KP_LongValue(0)))
         GG.Add(New Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))

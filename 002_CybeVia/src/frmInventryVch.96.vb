@@ -29,7 +29,7 @@ Partial Public Class frmInventryVch
             If tmpBOMRaw.udtMasterBOMRawConsumedDetails(k).SubBom > 0 Then KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Alias).Value = GlobalConstant.C_MS.MasterCode2Name(tmpBOMRaw.udtMasterBOMRawConsumedDetails(k).SubBom)
 
 
-            Update_GridValues(k, GrdTag_Qty, False, True, True, False)
+            Update_GridValues(tmpRow, GrdTag_Qty, False, True, True, False)
             UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
 
 

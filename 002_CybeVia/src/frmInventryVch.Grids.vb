@@ -175,6 +175,7 @@ Partial Public Class frmInventryVch
 
 
         Catch ex As Exception
+            WaitAsyncEnterResponse = False
             CustomMsg(ex.Message, Me)
         End Try
 
@@ -369,6 +370,7 @@ Partial Public Class frmInventryVch
         EnterkeyForDllProcess = True
 
         Dim NextColumn As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
+        Dim StartColumn As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
         Dim i As Integer
 
         ' If no column matches, i ends at ColumnCount.
@@ -390,10 +392,10 @@ Partial Public Class frmInventryVch
 
         End If
 
-        ' And binds before Or. Normally this moves to column i. When the cell is already on Net
-        ' Amount and no later numeric column exists, it goes to column 0 of the next row, which
-        ' must exist.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex <> NextColumn And KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Or NextColumn > GrdTag_NetAmt Then
+        ' And binds before Or. Normally this moves to column i. When the cell was already on or
+        ' after Net Amount and no later numeric column exists, it goes to column 0 of the next
+        ' row, which must exist.
+        If StartColumn <> NextColumn And StartColumn <> GrdTag_NetAmt Or NextColumn > GrdTag_NetAmt And i < KpGridW1.Grid.ColumnCount Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIndex).Cells(i)
         Else
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIndex + 1).Cells(0)

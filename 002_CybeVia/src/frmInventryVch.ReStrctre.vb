@@ -118,9 +118,9 @@ End Sub
             End If
         ElseIf InventryVchtype = 6 Then
             If txtMatCent.TextBox1.Visible = True Then
-                ' Here the header party, not the header centre, is passed as the second argument.
+                ' Here the header centre is passed as the second argument.
                 ' StkMatCent is not set on this path and stays 0 for LoadMissInfo.
-                ItmStkBal = C_MS.GetStk_Balance(mastercode, vchData.Party, vchData.VchDate, ModVchCode, 0, 0, False, 0)
+                ItmStkBal = C_MS.GetStk_Balance(mastercode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, False, 0)
             Else
                 ItmStkBal = C_MS.GetStk_Balance(mastercode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, vchData.VchDate, ModVchCode, 0, 0, False, 0)
             End If

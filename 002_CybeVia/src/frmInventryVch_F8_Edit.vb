@@ -188,7 +188,10 @@ Partial Public Class frmInventryVch
                     Dim tmpItemSrno As String = frmFetchPendingOrderVch.txtItemSrno.Text
                     Dim tmpParaSrno As String = frmFetchPendingOrderVch.txtParaSrno.Text
 
-                    If tmpVchcode = "" Then Exit Sub
+                    If tmpVchcode = "" Then
+                        frmFetchPendingOrderVch.Dispose()
+                        Exit Sub
+                    End If
                     ' The second centre is taken from the picked reference before the picker is
                     ' disposed. Its fields are read only up to this point.
                     txtMatCent2.TextBox1.Text = frmFetchPendingOrderVch.txtMatCentre.TextBox1.Text
@@ -267,12 +270,11 @@ Partial Public Class frmInventryVch
                     frmMsgOk.lblMsg.Text = "This party don't have any pending references."
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
-                    ' In this branch the type field, not the mode field, is reset to "Fixed Mode"
-                    ' and focused.
+                    ' In this branch the mode field is reset to "Fixed Mode" and focused.
                     If YesNoClick = 27 Or YesNoClick = 0 Then
                         txtParty.StopValidListAfterEnter = True
-                        txtType2.TextBox1.Text = "Fixed Mode"
-                        txtType2.Focus()
+                        txtMode.TextBox1.Text = "Fixed Mode"
+                        txtMode.Focus()
                         Exit Sub
                     End If
                 End If
@@ -312,8 +314,8 @@ Partial Public Class frmInventryVch
                     frmMsgOk.Dispose()
                     If YesNoClick = 27 Or YesNoClick = 0 Then
                         txtParty.StopValidListAfterEnter = True
-                        txtType2.TextBox1.Text = "Fixed Mode"
-                        txtType2.Focus()
+                        txtMode.TextBox1.Text = "Fixed Mode"
+                        txtMode.Focus()
                         Exit Sub
                     End If
                 End If
@@ -334,7 +336,10 @@ Partial Public Class frmInventryVch
                     Dim tmpItemSrno As String = frmFetchPendingOrderVch.txtItemSrno.Text
                     Dim tmpParaSrno As String = frmFetchPendingOrderVch.txtParaSrno.Text
 
-                    If tmpVchcode = "" Then Exit Sub
+                    If tmpVchcode = "" Then
+                        frmFetchPendingOrderVch.Dispose()
+                        Exit Sub
+                    End If
                     txtMatCent2.TextBox1.Text = frmFetchPendingOrderVch.txtMatCentre.TextBox1.Text
                     frmFetchPendingOrderVch.Dispose()
                     LoadPendingVchData(tmpVchcode, tmpRefCode, tmpItemSrno, tmpParaSrno)
@@ -369,7 +374,10 @@ Partial Public Class frmInventryVch
                     Dim tmpItemSrno As String = frmFetchPendingOrderVch.txtItemSrno.Text
                     Dim tmpParaSrno As String = frmFetchPendingOrderVch.txtParaSrno.Text
 
-                    If tmpVchcode = "" Then Exit Sub
+                    If tmpVchcode = "" Then
+                        frmFetchPendingOrderVch.Dispose()
+                        Exit Sub
+                    End If
                     txtMatCent2.TextBox1.Text = frmFetchPendingOrderVch.txtMatCentre.TextBox1.Text
                     frmFetchPendingOrderVch.Dispose()
                     LoadPendingVchData(tmpVchcode, tmpRefCode, tmpItemSrno, tmpParaSrno)

@@ -1166,6 +1166,7 @@ Partial Public Class frmInventryVch_ReStr
 
             rs.MoveNext()
         End While
+        rs.Close()
 
         ' When item values are hidden for these voucher types, every column from index 1 up is
         ' hidden first. The settings are then re-read to restore only the item-name, quantity and
@@ -1177,7 +1178,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridConsumed.Grid.Columns(j).Visible = False
             Next
 
-            ' The first recordset is already at EOF, so the settings are queried again for the
+            ' The first recordset is already closed, so the settings are queried again for the
             ' restore pass.
             Query$ = " select  *  from GridSetting " & _
                 "  where SeriesCode = " & tmpSeriescode & _
@@ -1216,6 +1217,7 @@ Partial Public Class frmInventryVch_ReStr
                 End Select
                 rs.MoveNext()
             End While
+            rs.Close()
         Else
 
         End If

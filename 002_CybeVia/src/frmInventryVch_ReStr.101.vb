@@ -238,7 +238,9 @@ Partial Public Class frmInventryVch_ReStr
 
 
     Private Sub txtMatCent2_Text_Change(sender As Object, e As EventArgs) Handles txtMatCent2.Text_Change
-        vchData.Party = vchData.Party
+        If InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 31 Then
+            vchData.Party = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, 11, 0)
+        End If
     End Sub
 
     Private Sub txtMatCent2_Text_GotFocus(sender As Object, e As EventArgs) Handles txtMatCent2.Text_GotFocus

@@ -226,6 +226,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' An empty voucher code means nothing was chosen. The sub exits and leaves the
                     ' fields as they were.
                     If tmpppVchcode = "" Then
+                        frmProcessList.Dispose()
                         Exit Sub
                     End If
 

@@ -353,7 +353,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' Overwrites the bin quantities just inserted with values from the pending balance
                 ' for this grid row and form.
-                C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & mRs.Fields("mqty").Value & " , v2 = " & mRs.Fields("mqty").Value & " , v3 = " & mRs.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
+                C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & mRs.Fields("mqty").Value & " , v2 = " & mRs.Fields("aqty").Value & " , v3 = " & mRs.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
 
                 UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
                 System.Windows.Forms.Application.DoEvents()

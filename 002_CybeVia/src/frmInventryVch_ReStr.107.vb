@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' A job with no remaining main quantity is skipped without advancing tmpRow, so the
             ' next job reuses the same grid row.
-            If rs2.Fields("mqty").Value <= 0 Then GoTo b1
+            If IsDBNull(rs2.Fields("mqty").Value) OrElse rs2.Fields("mqty").Value <= 0 Then GoTo b1
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_TrackingID).Value = Rs.Fields("TrackID").Value
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName).Value = C_MS.MasterCode2Name(Rs.Fields("ItemCode").Value)
 

@@ -130,8 +130,6 @@ Partial Public Class frmInventryVch_ReStr
             KpBackScreen1.ProgBar.Value = Int(((Ind + 1) / Req_row) * 100)
             System.Windows.Forms.Application.DoEvents()
 
-            tmpItem_Code = Itm.MasterCode
-
             ' The voucher's current price list is written into the row before LoadItemInfo_Vch
             ' reads it from that cell, so the item is priced from the new category.
             KpGridW1.Grid.Rows(Ind).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
@@ -141,6 +139,7 @@ Partial Public Class frmInventryVch_ReStr
                 Itm = NewMasterService.LoadItemInfo_Vch(Master_Code, .Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(Ind).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
             End With
+            tmpItem_Code = Itm.MasterCode
 
             ' Only the list price column matching the row's selected unit is overwritten, and all
             ' three take MainSalePrice. It is rounded to ItemPriceDecimal places.
@@ -192,8 +191,6 @@ Partial Public Class frmInventryVch_ReStr
         Req_row = KpGridW1.Grid.CurrentRow.Index
         System.Windows.Forms.Application.DoEvents()
 
-        tmpItem_Code = Itm.MasterCode
-
 
         Master_Code = C_MS.MasterName2Code(KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItmName).Value, Master1Type.ITEM_ALL, 0)
         With KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItmName)
@@ -201,6 +198,7 @@ Partial Public Class frmInventryVch_ReStr
             Itm = NewMasterService.LoadItemInfo_Vch(Master_Code, .Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
 
         End With
+        tmpItem_Code = Itm.MasterCode
 
         If KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_MainUnit).Value Then KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(Itm.MainSalePrice, ConfInventoryVij.ItemPriceDecimal)
         If KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_AltUnit).Value Then KpGridW1.Grid.Rows(Req_row).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(Itm.MainSalePrice, ConfInventoryVij.ItemPriceDecimal)

@@ -187,7 +187,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSPerRs).Value = "%"
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
-                Dim x As GALRAZO.MasterConfig.udtMasterBillSundry = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(j).Cells(GrdTag_ItmName).Value, MasterConstants.MasterType.BillSundry, 0))
+                Dim x As GALRAZO.MasterConfig.udtMasterBillSundry = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(j).Cells(GrdTag_BSName).Value, MasterConstants.MasterType.BillSundry, 0))
                 ' When the sundry adjusts in the amount, it posts to the sale type's goods
                 ' account. Otherwise it posts to the master's own sale account head.
                 If x.SaleAdjustInAmt = False Then
@@ -209,7 +209,7 @@ LabelGoTo:
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSPerRs).Value = "%"
                 KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 
-                x = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(j).Cells(GrdTag_ItmName).Value, MasterConstants.MasterType.BillSundry, 0))
+                x = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(j).Cells(GrdTag_BSName).Value, MasterConstants.MasterType.BillSundry, 0))
 
                 If x.SaleAdjustInAmt = False Then
                     KpGridW2.Grid.Rows(j).Cells(GrdTag_BSAccountPost).Value = x.SaleAccHeadPost

@@ -131,7 +131,7 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Focus()
         End If
         'Transport Information In Sales Invoice
-        If VchSer.EnableTransport And VchSer.EnableTransport = False Then
+        If VchSer.EnableTransport Then
 
             EnterKey_NotValid = True
             udtTransport.EnableTransport = True
@@ -194,7 +194,7 @@ Partial Public Class frmInventryVch_ReStr
         For aa = 0 To KpGridW1.Grid.ColumnCount - 1
             tmpSQL = tmpSQL & ", [" & KpGridW1.Grid.Columns(aa).Tag & "] varchar(50)"
         Next aa
-        tmpSQL = tmpSQL & ")"
+        tmpSQL = tmpSQL & ", [FormID] varchar(50))"
         rsfind = C_EQ.RunTmpSqlQueryExecute(tmpSQL, 1)
 
         For i = 0 To KpGridW1.Grid.RowCount - 1
@@ -204,11 +204,11 @@ Partial Public Class frmInventryVch_ReStr
                 Exit For
             End If
 
-            tmpSQL = "Insert into  Grid1 VALUES ('" & FormID & "'," & i + 1 & ""
+            tmpSQL = "Insert into  Grid1 VALUES (" & i + 1 & ""
             For aa = 0 To KpGridW1.Grid.ColumnCount - 1
                 tmpSQL = tmpSQL & ",'" & SqlTextLiteral(KpGridW1.Grid.Rows(i).Cells(aa).Value) & "'"
             Next aa
-            tmpSQL = tmpSQL & ")"
+            tmpSQL = tmpSQL & ",'" & FormID & "')"
             rsfind = C_EQ.RunTmpSqlQueryExecute(tmpSQL, 1)
         Next
         ' Existing codes are moved up by 1000 so that the renumbering loop can write 1, 2, 3
@@ -299,17 +299,17 @@ Partial Public Class frmInventryVch_ReStr
         For aa = 0 To KpGridW1.Grid.ColumnCount - 1
             tmpSQL = tmpSQL & ", [" & KpGridW1.Grid.Columns(aa).Tag & "] varchar(50)"
         Next aa
-        tmpSQL = tmpSQL & ")"
+        tmpSQL = tmpSQL & ", [FormID] varchar(50))"
         rsfind = C_EQ.RunTmpSqlQueryExecute(tmpSQL, 1)
         For i = 0 To KpGridW1.Grid.RowCount - 1
             If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then
                 Exit For
             End If
-            tmpSQL = "Insert into  Grid1 VALUES ('" & FormID & "'," & i + 1 & ""
+            tmpSQL = "Insert into  Grid1 VALUES (" & i + 1 & ""
             For aa = 0 To KpGridW1.Grid.ColumnCount - 1
                 tmpSQL = tmpSQL & ",'" & SqlTextLiteral(KpGridW1.Grid.Rows(i).Cells(aa).Value) & "'"
             Next aa
-            tmpSQL = tmpSQL & ")"
+            tmpSQL = tmpSQL & ",'" & FormID & "')"
             rsfind = C_EQ.RunTmpSqlQueryExecute(tmpSQL, 1)
         Next
 

@@ -378,11 +378,11 @@ Partial Public Class frmInventryVch_ReStr
             End If
             loadGridChanges(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex)
             ' And binds tighter than Or here, so this reads as (current column is neither tmpCol
-            ' nor 75) or tmpCol is past 75. The first branch moves to column i, which still holds
-            ' the value left by the search loop at the top, so that loop variable must not be
+            ' nor 75) or tmpCol is past 75. The first branch moves to column tmpCol, which still
+            ' holds the value left by the search loop at the top, so that variable must not be
             ' reused in between.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpCol > 75 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpCol)
                 tmptestEnter_ProcessComplete = True
                 KpGridW1.Focus()
             Else

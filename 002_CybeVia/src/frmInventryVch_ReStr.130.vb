@@ -86,9 +86,12 @@ Partial Public Class frmInventryVch_ReStr
             txtFindIDPostion.ListBox1.Text = txtPriceCate.ListBox1.Text
             KpGridW1.Grid.CurrentCell.Value = txtPriceCate.TextBox1.Text
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = txtFindIDPostion.ListBox1.SelectedIndex
+            ' This runs only after the category name and its index have been written to the row.
+            changeItemPriceCategory()
+            loadGridChanges(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex, False)
             ' If there is a further entry column and this is not column 75, or the target lies
             ' beyond 75, focus stays on this row. Otherwise it wraps to the next row.
-            If ((KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpC2) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75)) Or (tmpC2 > 75) Then
+            If ((KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpC2) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75)) Or ((tmpC2 > 75) And (KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpC2)) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpC1)
                 GlobalVariables.tmptestEnter_ProcessComplete = True
                 KpGridW1.Focus()
@@ -103,9 +106,6 @@ Partial Public Class frmInventryVch_ReStr
             GlobalVariables.tmptestEnter_ProcessComplete = True
             KpGridW1.Focus()
 
-            ' This runs only after the category name and its index have been written to the row.
-            changeItemPriceCategory()
-            loadGridChanges(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex, False)
             Application.DoEvents()
         End If
     End Sub
@@ -297,12 +297,11 @@ ok:
             KpGridConsumed.Grid.CurrentCell.Value = ListMCConsumed.TextBox1.Text
             ' Master type 11 is used to look up the material centre by name.
             GlobalConstant.tmpItemMCCode = GlobalConstant.C_MS.MasterName2Code(CStr(KpGridConsumed.Grid.CurrentCell.Value), 11, 0)
-            ' tmpR1 is the row stored at the last item selection from the list. The balance below
-            ' uses the current row.
-            KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value = MasterCode2Name(GlobalConstant.tmpItemMCCode)
+            ' The material centre and the balance below use the current row.
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value = MasterCode2Name(GlobalConstant.tmpItemMCCode)
             GlobalConstant.tmpMC_Code = GlobalConstant.tmpItemMCCode
-            vchData.GridInfoConsumed(tmpR1).MatCentCode = GlobalConstant.tmpItemMCCode
-            txtMatCent.TextBox1.Text = KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value
+            vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).MatCentCode = GlobalConstant.tmpItemMCCode
+            txtMatCent.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value
             ' This gets the item's stock balance at the chosen material centre as of the voucher
             ' date, passing the code of the voucher being modified.
             sblc = GlobalConstant.C_MS.GetStk_Balance((vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode), GlobalConstant.C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), (vchData.VchDate), ModVchCode, 0, 0, False, 0)
@@ -315,7 +314,7 @@ ok:
             ItemLst(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode)
 
             loadGridChanges_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, False)
-            If ((KpGridConsumed.Grid.CurrentCell.ColumnIndex <> tmpC1) And (KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 75)) Or (tmpC1 > 75) Then
+            If ((KpGridConsumed.Grid.CurrentCell.ColumnIndex <> tmpC1) And (KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 75)) Or ((tmpC1 > 75) And (KpGridConsumed.Grid.CurrentCell.ColumnIndex <> tmpC1)) Then
                 KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(tmpGridColIndex)
                 GlobalVariables.tmptestEnter_ProcessComplete = True
                 KpGridConsumed.Focus()

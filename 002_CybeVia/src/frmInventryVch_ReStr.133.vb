@@ -227,6 +227,9 @@ Partial Public Class frmInventryVch_ReStr
             ' not the category text.
             KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = txtFindIDPostionConsumed.ListBox1.SelectedIndex
 
+            Dim tmpEditedRow As Integer = KpGridConsumed.Grid.CurrentRow.Index
+            changeItemPriceCategory_Consumed()
+
             ' And binds tighter than Or, so this reads as (not on target and not column 75) or
             ' target beyond 75. Otherwise focus goes to column 0 of the next row, so a row below
             ' must exist.
@@ -245,11 +248,8 @@ Partial Public Class frmInventryVch_ReStr
             tmptestEnter_ProcessComplete = True
             KpGridConsumed.Focus()
 
-            ' These run after focus has moved, so the indexes passed belong to the cell focus
-            ' landed on.
-            changeItemPriceCategory_Consumed()
-
-            loadGridChanges_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex)
+            ' The category change runs before focus moves, and the reload is given the edited row.
+            loadGridChanges_Consumed(tmpEditedRow, tmpHoldOnCurrect)
             Application.DoEvents()
 
         End If
@@ -283,6 +283,7 @@ Partial Public Class frmInventryVch_ReStr
 
             rsTmp.MoveNext()
         End While
+        rsTmp.Close()
 
         ' Existence is checked first, so an unknown number gets "not found" rather than a stock
         ' message.

@@ -153,6 +153,7 @@ Partial Public Class frmInventryVch_ReStr
                     i = i + 1
                     rs2.MoveNext()
                 End While
+                If rs2.State = 1 Then rs2.Close()
 
 3:              vchData.GridInfoConsumed(tmpIndex).SrNo = rs.Fields("SrNo").Value + 1
 
@@ -463,6 +464,9 @@ Partial Public Class frmInventryVch_ReStr
             ' message box title. This is why the body carries numeric labels such as 1214 and
             ' 9500: they locate the failing field group.
             MsgBox(Err.Description, , Err.Erl)
+        Finally
+            If rs2 IsNot Nothing AndAlso rs2.State = 1 Then rs2.Close()
+            If rs IsNot Nothing AndAlso rs.State = 1 Then rs.Close()
         End Try
     End Sub
 #End Region

@@ -147,7 +147,7 @@ Partial Public Class frmInventryVch_ReStr
 110:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value = MasterStuctures.ItmV.IGSTAmt
 111:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = MasterStuctures.ItmV.CGSTAmt
 112:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = MasterStuctures.ItmV.SGSTAmt
-114:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value
+114:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(MasterStuctures.ItmV.IGSTAmt + MasterStuctures.ItmV.CGSTAmt + MasterStuctures.ItmV.SGSTAmt + MasterStuctures.ItmV.CessAmt + MasterStuctures.ItmV.ACessAmt, 2)
 115:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(MasterStuctures.ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 116:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_HSNCode).Value = MasterStuctures.ItmV.HSNCode
 119:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxType).Value = MasterStuctures.ItmV.TaxTypeName
@@ -455,7 +455,7 @@ Partial Public Class frmInventryVch_ReStr
 710:    If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then 'New DT 11 Mar 2015
 711:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then 'New DT 11 Mar 2015
-713:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
+713:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
         Else
 715:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value, 2)
         End If
@@ -465,7 +465,7 @@ Partial Public Class frmInventryVch_ReStr
 720:        If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then 'New DT 11 Mar 2015
 721:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then 'New DT 11 Mar 2015
-723:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
+723:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
         Else
 725:            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_FreeMU).Value, 2)
         End If

@@ -13,9 +13,9 @@ Partial Public Class frmInventryVch_ReStr
         ' Any failure ends the whole load at the current row, for example a DBNull reaching one of
         ' the unguarded assignments below. Lines already copied stay in vchData and later lines
         ' are not loaded. The caller learns nothing beyond the message box.
+        Dim inI As ADODB.Recordset = Nothing
         Try
 
-            Dim inI As ADODB.Recordset
             Dim inCount As Integer
             Dim strsql As String
             inI = New ADODB.Recordset
@@ -114,6 +114,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' tran2 row 0 reads the VchBinItem rows with GridSrNo 1. The grid SrNo set after
                 ' the bin loop uses the same +1, and the two must change together.
                 strsql = "SELECT *  FROM  VchBinItem  where  FormID = '" & Replace(FormID, "'", "''") & "' and GridSrNo = " & inCount + 1
+                If adJ.State = 1 Then adJ.Close()
                 adJ = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
                 ' Bin entries are counted from 0 again for each grid line.
                 Dim binCount As Integer = 0
@@ -582,7 +583,9 @@ Partial Public Class frmInventryVch_ReStr
                 inI.MoveNext()
             Loop
             inI.Close()
+            If adJ.State = 1 Then adJ.Close()
         Catch ex As Exception
+            If inI IsNot Nothing AndAlso inI.State = 1 Then inI.Close()
             MsgBox(Err.Description, , Err.Erl)
         End Try
     End Sub

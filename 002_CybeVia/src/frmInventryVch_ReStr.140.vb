@@ -158,7 +158,7 @@ ErrPart:
         Do While rs.EOF = False
             ReDim Preserve OpnItmInfo.udtItemSRNoRef(I + 1)
             OpnItmInfo.udtItemSRNoRef(I).VchCode = ModVchCode
-            OpnItmInfo.udtItemSRNoRef(I).VchType = 9
+            OpnItmInfo.udtItemSRNoRef(I).VchType = InventryVchtype
             OpnItmInfo.udtItemSRNoRef(I).VchNo = txtVchNo.TextBox1.Text
             OpnItmInfo.udtItemSRNoRef(I).VchItemSN = 1000 + GridRowIndex + 1
             OpnItmInfo.udtItemSRNoRef(I).Dated = rs.Fields.Item("Dated").Value

@@ -102,6 +102,7 @@ Partial Public Class frmInventryVch_ReStr
         ' Single quotes are doubled so the scanned text stays inside the SQL literal.
         strSql = "SELECT *  FROM ItemSerialNumer  where    SerialNo = '" & Replace(BarcodeSrno, "'", "''") & "'  "
         rs = C_EQ.RunSqlQueryReturn(strSql)
+        Try
         While rs.EOF = False
             ' Values are matched to the table's columns by position, so their order must follow
             ' the column order of VchItemSerialNumer. Alt and sub quantities are written with the
@@ -189,7 +190,9 @@ Partial Public Class frmInventryVch_ReStr
             GridCellEditCalculate_Consumed(GrdTag_SubQty)
             rs.MoveNext()
         End While
+        Finally
         rs.Close()
+        End Try
 
     End Sub
 

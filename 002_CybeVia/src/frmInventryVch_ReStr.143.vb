@@ -282,17 +282,18 @@ Partial Public Class frmInventryVch_ReStr
                 ' keeps the SQL divisions by MainQty away from zero.
                 tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & ListPrice & ",NetPriceAllUnit = " & ListPrice & "  " _
                                        & ",NetAmt =  MainQty * " & ListPrice & ", NetPriceMU = (MainQty * " & ListPrice & ")/MainQty " _
-                                       & ", NetPriceAU = (MainQty * " & ListPrice & ")/AltQty , NetPriceSU = (MainQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber + 1000 & " and MainQty <> 0  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                                       & IIf(Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0, ", NetPriceAU = (MainQty * " & ListPrice & ")/AltQty ", "") _
+                                       & IIf(Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) > 0, ", NetPriceSU = (MainQty * " & ListPrice & ")/SubQty ", "") _
+                                       & " where SrNo = " & RowNumber + 1000 & " and MainQty <> 0  and FormID = '" & Replace(FormID, "'", "''") & "'"
 
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             End If
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = KPCurrencyFormat(ListPrice, 2)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(ListPrice, ConfInventoryVij.ItemPriceDecimal)
-            ' RatePerUnit comes from the NetPriceAU the row already held. NetAmt is AltQty times
-            ' that rate rather than a quantity times ListPrice, and NetPriceAU is then recomputed
-            ' from NetAmt.
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value
+            ' RatePerUnit takes the discounted ListPrice. NetAmt is AltQty times that rate, and
+            ' NetPriceAU is then recomputed from NetAmt.
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = ListPrice
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)
@@ -311,8 +312,9 @@ Partial Public Class frmInventryVch_ReStr
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = KPCurrencyFormat(ListPrice, 2)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(ListPrice, ConfInventoryVij.ItemPriceDecimal)
             ' This follows the alternate-unit branch with SubQty and NetPriceSU. NetPriceSU itself
-            ' is not recomputed here and goes to tran2 as the row held it.
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value
+            ' is set from ListPrice here and goes to tran2 as set.
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = ListPrice
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(ListPrice, ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, ConfDefaultInfoVij.CurrencyDecimalPlace)
 
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, ConfInventoryVij.ItemPriceDecimal)

@@ -256,10 +256,10 @@ Partial Public Class frmInventryVch_ReStr
         Dim J%
         J% = KpGridConsumed.Grid.CurrentRow.Index
         Application.DoEvents()
-        tmpItem_Code = udtMstItem.MasterCode
 
         ' The price lookup goes by the row's chosen multi price list.
         udtMstItem = NewMasterService.LoadItemInfo_Vch(GlobalConstant.C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ItmName).Value, 6, 0), KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ItmName).Value, True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridConsumed.Grid.Rows(J%).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+        tmpItem_Code = udtMstItem.MasterCode
 
 
         ' The reloaded main sale price goes only into the list price column of whichever unit the

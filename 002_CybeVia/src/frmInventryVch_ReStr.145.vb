@@ -75,6 +75,7 @@ Partial Public Class frmInventryVch_ReStr
       " where  FormID = '" & Replace(FormID, "'", "''") & "' and  GridSN = " & (GridRowIndex + 1) & " and  vchtype = " & InventryVchtype & " and BinCode = " & BinCode & " order by Srno "
         I = 0
         ADORs = C_EQ.RunTmpSqlQueryExecute(TmpSQL, 1)
+        Try
         While ADORs.EOF = False
             ' The array is sized one past the current row each time. After the loop it holds one
             ' more slot than rows read, and that last slot keeps default values.
@@ -129,8 +130,10 @@ Partial Public Class frmInventryVch_ReStr
             I = I + 1
             ADORs.MoveNext()
         End While
-        ' The recordset is closed only when the loop ends normally.
+        Finally
+        ' The recordset is closed however the loop ends.
         ADORs.Close()
+        End Try
 
     End Sub
 

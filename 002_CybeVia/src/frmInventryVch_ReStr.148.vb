@@ -38,8 +38,8 @@ Partial Public Class frmInventryVch_ReStr
                 tmpItemNotationalAmt = vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).NotionalAmt
             Else
                 MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = GlobalVariables.GlobalTmpNotionalCalOn
+                MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = VchSer.udtConfigNotationalDetails.NotionalCalOn
             End If
-            MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = VchSer.udtConfigNotationalDetails.NotionalCalOn
             ' Chooses the base amount handed to the notional dialog according to NotionalCalOn. At
             ' most one of these tests matches. When none does, tmpAmtCalculateOn keeps the value
             ' it had before. Lump sum and item amount both use the net amount.
@@ -71,7 +71,7 @@ Partial Public Class frmInventryVch_ReStr
                 frmVchNotational.tmpAmtCalculateOn = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value
             End If
             If MasterStuctures.udtConfigNotationalDetails.NotionalCalOn = NotionalCalOn_ItemTaxableAmount Then
-                frmVchNotational.tmpAmtCalculateOn = KpGridConsumed.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value
+                frmVchNotational.tmpAmtCalculateOn = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value
             End If
             ' The dialog is modal, so the write-back below runs only after it closes.
             frmVchNotational.ShowDialog(Me)
@@ -90,7 +90,7 @@ Partial Public Class frmInventryVch_ReStr
             Dim udtItem As NewMasterService.udtMasterItem
             ' Loads the item master as of the voucher date. Only its GST HSN code and tax category
             ' are used here.
-            udtItem = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+            udtItem = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
             frmItemInc.ItmHSNCode = udtItem.HSNCodeGST
             '---- Get TaxCategory Info for EnableCess.
             TaxCat = C_MConfig.LoadTaxCategory(udtItem.TaxCategory, vchData.VchDate)

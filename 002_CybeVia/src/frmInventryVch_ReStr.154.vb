@@ -105,6 +105,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             rs3.MoveNext()
         Loop
+        rs3.Close()
     End Function
 
     Private Sub loadGridChanges_Consumed(ByVal GridRowIndex As Integer, ByVal GridColIndex As Integer, Optional ByRef editBSun As Boolean = False)

@@ -40,6 +40,7 @@ Partial Public Class frmInventryVch_ReStr
                     tmpItemSrNo = frmFetchPendingOrderVch.txtItemSrno.Text
                     tmpParaSrNo = frmFetchPendingOrderVch.txtParaSrno.Text
                     If tmpVchCode = "" Then
+                        frmFetchPendingOrderVch.Dispose()
                         Exit Sub
                     End If
                     frmFetchPendingOrderVch.Dispose()
@@ -96,6 +97,7 @@ Partial Public Class frmInventryVch_ReStr
                 tmpParaSrNo = frmProcessList.tmpparaSrno
 
                 If tmpVchCode = "" Then
+                    frmProcessList.Dispose()
                     Exit Sub
                 End If
                 txtJobProcess.TextBox1.Text = C_MS.MasterCode2Name(frmProcessList.tmpProcess)
@@ -215,6 +217,10 @@ Partial Public Class frmInventryVch_ReStr
                 FrmPendingOrderWO.ShowDialog()
                 tmpVchCode = FrmPendingOrderWO.txtVchcode.Text
                 tmpRefCode = FrmPendingOrderWO.txtRefCode.Text
+                If tmpRefCode = "" Then
+                    FrmPendingOrderWO.Dispose()
+                    Exit Sub
+                End If
                 tmpItemSrno = FrmPendingOrderWO.txtItemSrno.Text
                 tmpParaSrno = FrmPendingOrderWO.txtParaSrno.Text
                 tmpProcess = FrmPendingOrderWO.txtProcessBOM.Text

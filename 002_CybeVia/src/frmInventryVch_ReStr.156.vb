@@ -10,7 +10,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' empty.
     ''' </summary>
     Private Sub txtType2_Text_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtType2.Text_Validate
-        If txtType2.TextBox1.Text = "Against Challan" Then oneTimeActivate = oneTimeActivate
+        If txtType2.TextBox1.Text = "Against Challan" Then oneTimeActivate = True
         ' When oneTimeActivate is not set, nothing below runs, including the rectype lookup.
         If oneTimeActivate = False Then Exit Sub
 
@@ -52,6 +52,7 @@ Partial Public Class frmInventryVch_ReStr
             tmppItemSrno = frmPendingOrderWO.txtItemSrno.Text
             tmpparaSrno = frmPendingOrderWO.txtParaSrno.Text
             tmpProcess = frmPendingOrderWO.txtProcessBOM.Text
+            If tmppVchcode = "" Then frmPendingOrderWO.Dispose() : Exit Sub
 
             Dim tmpBomQty As String = frmPendingOrderWO.txtQty.Text
 
@@ -160,6 +161,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 tmpRs.MoveNext()
             Loop
+            tmpRs.Close()
             Me.Enabled = True
             txtJobProcess.TextBox1.Text = ""
             txtBomList.Focus()
@@ -264,6 +266,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 tmpRs.MoveNext()
             Loop
+            tmpRs.Close()
 
             ' Text set from code does not raise Validated, so the handler is called directly to
             ' act on the quantity just set.

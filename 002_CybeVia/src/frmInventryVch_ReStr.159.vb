@@ -59,7 +59,7 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     GetMismatchWarning = False
                 End If
-                frmMsgOk.Dispose()
+                frmMsgYesNo.Dispose()
                 ' Even when the user accepts, the function exits here, so the later checks never
                 ' run for a line without parameter rows.
                 Exit Function

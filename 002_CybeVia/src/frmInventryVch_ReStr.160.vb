@@ -29,7 +29,7 @@ Partial Public Class frmInventryVch_ReStr
             rsitemRef = C_EQ.RunTmpSqlQueryExecute(SqlStr, 1)
             RefInfo = New List(Of NewGlobalConstant.Galaxy)
             RefInfo.Add(New NewGlobalConstant.Galaxy("Vchcode", ModVchCode))
-            RefInfo.Add(New NewGlobalConstant.Galaxy("SrNo", NewGlobalConstant.KP_LongValue(RefSrNo)))
+            RefInfo.Add(New NewGlobalConstant.Galaxy("SrNo", NewGlobalConstant.KP_LongValue(RefSrNo + 1)))
             RefInfo.Add(New NewGlobalConstant.Galaxy("RefNo", NewGlobalConstant.KP_StringValue(rsPlanning.Fields("RefNo").Value)))
             RefInfo.Add(New NewGlobalConstant.Galaxy("ItemSrNo", ItemSrno))
             RefInfo.Add(New NewGlobalConstant.Galaxy("RefCode", NewGlobalConstant.KP_LongValue(rsPlanning.Fields("RefCode").Value)))
@@ -98,6 +98,7 @@ Partial Public Class frmInventryVch_ReStr
             Next
             SqlStr = SqlStr & " where SrNo = " & RefSrNo + 1 & " and ItemCode =  " & ItemMasterCode & " and Method = 3  and FormID = '" & FormID & "'"
             C_EQ.RunTmpSqlQueryExecute(SqlStr, 1)
+            RefSrNo = RefSrNo + 1
             rsPlanning.MoveNext()
         Loop
         Exit Sub

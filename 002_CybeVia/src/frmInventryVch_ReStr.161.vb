@@ -100,6 +100,7 @@ Partial Public Class frmInventryVch_ReStr
                 Sql &= " where SrNo = " & RowIndex + 1 & " and ItemCode =  " & ItemMasterCode & " and Method = 2  and FormID = '" & Me.FormID & "'"
                 GlobalConstant.C_EQ.RunTmpSqlQueryExecute(Sql, 1)
                 tmp_rs.MoveNext()
+                RowIndex += 1
             End While
             Dim tmp_SaleRs As New ADODB.Recordset
             tmp_SaleRs = GlobalConstant.C_EQ.RunSqlQueryReturn("SELECT v3 from tran1 where  vchcode = (select top 1 vchcode from VchItemRef where refcode = " & PlanningCode & ") ", 1)
@@ -107,6 +108,7 @@ Partial Public Class frmInventryVch_ReStr
                 Me.txtSaleType.TextBox1.Text = GlobalConstant.C_MS.MasterCode2Name(tmp_SaleRs.Fields("v3").Value)
             End If
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 

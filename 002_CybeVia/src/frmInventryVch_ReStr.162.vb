@@ -102,9 +102,9 @@ Partial Public Class frmInventryVch_ReStr
     Private Sub txtItemSerialNo_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemSerialNo.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             KpGridW1.Grid.CurrentCell.Value = Trim(txtItemSerialNo.TextBox1.Text)
-            ' The delete matches FormID only, so serial rows for other grid rows of this form are
-            ' removed too; after each Enter this form holds just one serial record.
-            C_EQ.RunTmpSqlQueryExecute("delete from  VchItemSerialNumer where FormID =  '" & FormID & "'", 1)
+            ' The delete matches FormID and this grid row only, so serial rows for other grid rows
+            ' of this form are kept.
+            C_EQ.RunTmpSqlQueryExecute("delete from  VchItemSerialNumer where FormID =  '" & FormID & "' and VchItemSN = " & KpGridW1.Grid.CurrentCell.RowIndex + 1 & " ", 1)
             ' Single quotes in the serial are doubled for the string literal. The date uses
             ' #dd-MMM-yyyy# literal syntax, and item and bin come from the row's first bin
             ' reference, index 0.

@@ -306,8 +306,8 @@ Partial Public Class frmInventryVch_ReStr
                 ' For example, prefix "AB", width 8 and AutoNumber 42 give "AB000042". An empty
                 ' prefix with width 6 and AutoNumber 7 gives "100007". PadLeft never truncates, so
                 ' a counter with more digits than the room left makes a longer barcode. A prefix
-                ' longer than the width makes the pad width negative, and PadLeft throws.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString.PadLeft(AutonumberWidth - Len(tmpPrefix), "0"))
+                ' longer than the width leaves no room for padding, so the counter follows it unpadded.
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString.PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"))
             End If
         End If
 

@@ -175,6 +175,8 @@ Partial Public Class frmInventryVch_ReStr
             ' per-unit share used in the rate. The total discount below sums that cell.
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(DVLDiscount1, ConfInventoryVij.ItemPriceDecimal)
             TempDisAmt1 = GlobalConstant.KPCurrencyFormat(DVLDiscount1, 2)
+        Else
+            KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(0, ConfInventoryVij.ItemPriceDecimal)
         End If
         ' If step one matched no type, DisAmt1 is still 0 and the running rate starts at the list
         ' price read above.
@@ -322,6 +324,8 @@ Partial Public Class frmInventryVch_ReStr
         ' Markups are read from the same disstructure table with the same code mapping, keyed by
         ' the markup structure code. They reuse the two arrays.
         SqlStr = "select mastercode,discaption ,naturedisc,ValueCalOn  from disstructure where mastercode = " & Val(Convert.ToString(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MarkStructure).Value)) & "  order by srno"
+        ReDim DisStruture(4)
+        ReDim DisValueOn(4)
         I = 0
         DVLQueryType = 1
         RSTempLoop = C_EQ.RunSqlQueryReturn(SqlStr, DVLQueryType)

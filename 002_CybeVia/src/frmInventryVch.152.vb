@@ -50,7 +50,7 @@ Partial Public Class frmInventryVch
                     pParaSrno = frmFetchPendingOrderVch.txtParaSrno.Text
                     ' An empty voucher code means nothing was picked; leaving here happens before
                     ' the screen is disabled, so nothing needs restoring.
-                    If pVchcode = "" Then Exit Sub
+                    If pVchcode = "" Then frmFetchPendingOrderVch.Dispose() : Exit Sub
                     frmFetchPendingOrderVch.Dispose()
                     ' The screen stays disabled with the progress bar shown until loading and
                     ' AgainstInfoSetting finish.

@@ -64,6 +64,7 @@ Partial Public Class frmInventryVch
             tmppItemSrno = frmPendingOrderWO.txtItemSrno.Text
             tmpparaSrno = frmPendingOrderWO.txtParaSrno.Text
             tmpProcessBOM = frmPendingOrderWO.txtProcessBOM.Text
+            If tmppVchcode = "" Then frmPendingOrderWO.Dispose() : Exit Sub
             tmpProcessQty = frmPendingOrderWO.txtQty.Text
             tmpDate = frmPendingOrderWO.TextBox1.Text
             tmpProcessBomSlashBom = frmPendingOrderWO.txtProcessBomSlashBom.Text

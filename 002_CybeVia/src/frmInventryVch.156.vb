@@ -51,7 +51,7 @@ Partial Public Class frmInventryVch
                 Else
                     GetMismatchWarning = False
                 End If
-                frmMsgOk.Dispose()
+                frmMsgYesNo.Dispose()
                 Exit Function
             End If
         End If

@@ -110,9 +110,9 @@ Partial Public Class frmInventryVch
     Private Sub txtItemSerialNo_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemSerialNo.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             KpGridW1.Grid.CurrentCell.Value = Trim(txtItemSerialNo.TextBox1.Text)
-            ' This clears every serial-number row for this form, not just the current grid row,
-            ' before the new one is inserted.
-            C_EQ.RunTmpSqlQueryExecute("delete from  VchItemSerialNumer where FormID =  '" & FormID & "'", 1)
+            ' This clears the serial-number row of the current grid row only, before the new one
+            ' is inserted, so the serials of other rows are kept.
+            C_EQ.RunTmpSqlQueryExecute("delete from  VchItemSerialNumer where FormID =  '" & FormID & "' and VchItemSN = " & KpGridW1.Grid.CurrentCell.RowIndex + 1 & " ", 1)
             ' The date is written as a #dd-MMM-yyyy# literal, and single quotes in the serial
             ' number are doubled. Item and bin come from the first bin reference of the row, which
             ' must exist.

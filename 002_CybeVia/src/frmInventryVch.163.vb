@@ -218,6 +218,8 @@ Partial Public Class frmInventryVch
                 NewDisAmt1 = (Per1) / GridNewQty
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(Per1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Updated_AgainstAmount = GlobalConstant.KPCurrencyFormat(Per1, 2)
+            Else
+                KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(0, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             ' This is the running price after step 1. If slot 0 matched no branch, NewDisAmt1 is
             ' still 0 and DM2 is the list price.
@@ -370,11 +372,10 @@ Partial Public Class frmInventryVch
             ' The count restarts at 0 so that markup row 1 fills slot 0 and governs Markup1.
             CountInt = 0
             RSDefault_Dis = GlobalConstant.C_EQ.RunSqlQueryReturn(Source, 1)
-            ' The flag arrays are not cleared before this second pass. When the markup structure
-            ' has fewer rows than the discount structure, the remaining slots keep the discount
-            ' flags, and those flags pick the formula for the later markup steps. A value part is
-            ' written only for naturedisc 0 and 5, so for any other kind that slot keeps whatever
-            ' it already held.
+            ' The flag arrays are cleared before this second pass, so slots the markup structure
+            ' does not fill match no markup step.
+            ReDim DisStructureFlagAgParts(4)
+            ReDim DisStructureFlagAgValueParts(4)
             Do While RSDefault_Dis.EOF = False
                 If RSDefault_Dis.Fields("naturedisc").Value = 0 Then
                     DisStructureFlagAgParts(CountInt) = "Percent"

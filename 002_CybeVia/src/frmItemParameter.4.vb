@@ -173,9 +173,9 @@ GenNextNO:
                 SPrefix = prefix
             End If
 
-            If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCN).Value = Trim(SPrefix & (AutoNumber.ToString().PadLeft(AutonumberWidth - Len(SPrefix), "0")))
+            If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCN).Value = Trim(SPrefix & (AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(SPrefix)), "0")))
             If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
-            If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Batch).Value = Trim(SPrefix & (AutoNumber.ToString().PadLeft(AutonumberWidth - Len(SPrefix), "0")))
+            If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Batch).Value = Trim(SPrefix & (AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(SPrefix)), "0")))
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
 
         End If

@@ -197,11 +197,10 @@ ErrHandler:
 
             ' This pads the number with zeros so the whole code fills the width. For example,
             ' prefix "B", width 6 and AutoNumber 42 give "B00042". Digits beyond the width are not
-            ' cut off. If the width is smaller than the prefix, PadLeft receives a negative width
-            ' and throws.
-            If KpGridW1.Grid.Columns(GrdTag_BCN).Visible Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(AutonumberWidth - Len(tmpPrefix), "0"c))
+            ' cut off. If the width is smaller than the prefix, the number follows it unpadded.
+            If KpGridW1.Grid.Columns(GrdTag_BCN).Visible Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"c))
             If KpGridW1.Grid.Columns(GrdTag_BCN).Visible Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
-            If KpGridW1.Grid.Columns(GrdTag_Batch).Visible Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(AutonumberWidth - Len(tmpPrefix), "0"c))
+            If KpGridW1.Grid.Columns(GrdTag_Batch).Visible Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"c))
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
 
         End If

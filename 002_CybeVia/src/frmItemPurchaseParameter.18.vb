@@ -57,16 +57,16 @@ ReCreateAutoNumber:
             End If
 
             If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then
-                ' With prefix "AB", width 8 and AutoNumber 42, this gives "AB000042". The width
-                ' must be at least the prefix length, or PadLeft throws. A number wider than the
-                ' room left is not cut.
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(AutonumberWidth - Len(tmpPrefix), "0"c))
+                ' With prefix "AB", width 8 and AutoNumber 42, this gives "AB000042". A prefix
+                ' longer than the width leaves no room for padding, so the number follows it
+                ' unpadded. A number wider than the room left is not cut.
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"c))
             End If
             If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
             End If
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(AutonumberWidth - Len(tmpPrefix), "0"c))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"c))
             End If
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
@@ -156,13 +156,13 @@ ReCreateAutoNumber:
                 tmpPrefix = prefix
             End If
             If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then
-                KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(AutonumberWidth - Len(tmpPrefix), "0"c))
+                KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCN).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"c))
             End If
             If KpGridW1.Grid.Columns(GrdTag_BCN).Visible = True Then
                 KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
             End If
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then
-                KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Batch).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(AutonumberWidth - Len(tmpPrefix), "0"c))
+                KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_Batch).Value = Trim(tmpPrefix & AutoNumber.ToString().PadLeft(Math.Max(0, AutonumberWidth - Len(tmpPrefix)), "0"c))
             End If
 
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then

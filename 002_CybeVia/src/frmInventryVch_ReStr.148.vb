@@ -174,7 +174,7 @@ Partial Public Class frmInventryVch_ReStr
             ' TypeTrans 1.
             If STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
                 Dim udtItem As NewMasterService.udtMasterItem
-                udtItem = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value, 6, 0), KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+                udtItem = NewMasterService.LoadItemInfo_Vch(C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value, 6, 0), KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, True, 0, 9, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
                 frmItemInc.ItmHSNCode = udtItem.HSNCodeGST
                 '---- Get TaxCategory Info for EnableCess.
                 TaxCat = C_MConfig.LoadTaxCategory(udtItem.TaxCategory, vchData.VchDate)

@@ -165,19 +165,19 @@ Partial Public Class frmInventryVch_ReStr
             ' Each differing field is reported as changed and the snapshot is moved to the new
             ' value. A later detail row is therefore compared with the updated value, not the
             ' original snapshot.
-            If tmpCheckEditMRPPrice_Consumed_MRP <> CDbl(rss.Fields("MRP").Value) Then
+            If tmpCheckEditMRPPrice_Consumed_MRP <> CDbl(KPCurrencyFormat(rss.Fields("MRP").Value, 2)) Then
                 tmpCheckEditMRPPrice_Consumed_MRP = KPCurrencyFormat(rss.Fields("MRP").Value, 2)
                 CheckEditMRPPrice_Consumed = True
             End If
-            If tmpCheckEditMRPPrice_Consumed_SalePrice1 <> CDbl(rss.Fields("SalePrice1").Value) Then
+            If tmpCheckEditMRPPrice_Consumed_SalePrice1 <> CDbl(KPCurrencyFormat(rss.Fields("SalePrice1").Value, 2)) Then
                 tmpCheckEditMRPPrice_Consumed_SalePrice1 = KPCurrencyFormat(rss.Fields("SalePrice1").Value, 2)
                 CheckEditMRPPrice_Consumed = True
             End If
-            If tmpCheckEditMRPPrice_Consumed_SalePrice2 <> CDbl(rss.Fields("SalePrice2").Value) Then
+            If tmpCheckEditMRPPrice_Consumed_SalePrice2 <> CDbl(KPCurrencyFormat(rss.Fields("SalePrice2").Value, 2)) Then
                 tmpCheckEditMRPPrice_Consumed_SalePrice2 = KPCurrencyFormat(rss.Fields("SalePrice2").Value, 2)
                 CheckEditMRPPrice_Consumed = True
             End If
-            If tmpCheckEditMRPPrice_Consumed_SalePrice3 <> CDbl(rss.Fields("SalePrice3").Value) Then
+            If tmpCheckEditMRPPrice_Consumed_SalePrice3 <> CDbl(KPCurrencyFormat(rss.Fields("SalePrice3").Value, 2)) Then
                 tmpCheckEditMRPPrice_Consumed_SalePrice3 = KPCurrencyFormat(rss.Fields("SalePrice3").Value, 2)
                 CheckEditMRPPrice_Consumed = True
             End If

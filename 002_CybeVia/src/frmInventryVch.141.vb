@@ -246,14 +246,15 @@ Partial Public Class frmInventryVch
             Else
                 ' Consumed rows are stored in tran2 under SrNo = grid index + 1000, so grid row 0
                 ' is SrNo 1000. FormID has its quotes doubled before it is embedded. The MainQty
-                ' <> 0 filter keeps this update from dividing by a zero MainQty.
-                tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & prate & ",NetPriceAllUnit = " & prate & "  ,NetAmt =  MainQty * " & prate & ", NetPriceMU = (MainQty * " & prate & ")/MainQty , NetPriceAU = (MainQty * " & prate & ")/AltQty , NetPriceSU = (MainQty * " & prate & ")/SubQty  where SrNo = " & RowNumber + 1000 & " and MainQty <> 0  and FormID = '" & Replace(FormID, "'", "''") & "'"
+                ' <> 0 filter keeps this update from dividing by a zero MainQty, and the alternate and
+                ' sub prices are set only for a line that has those quantities.
+                tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & prate & ",NetPriceAllUnit = " & prate & "  ,NetAmt =  MainQty * " & prate & ", NetPriceMU = (MainQty * " & prate & ")/MainQty " & IIf(Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) > 0, ", NetPriceAU = (MainQty * " & prate & ")/AltQty ", "") & IIf(Val(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) > 0, ", NetPriceSU = (MainQty * " & prate & ")/SubQty ", "") & " where SrNo = " & RowNumber + 1000 & " and MainQty <> 0  and FormID = '" & Replace(FormID, "'", "''") & "'"
                 rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             End If
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(prate, 2)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = prate
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -268,9 +269,10 @@ Partial Public Class frmInventryVch
         ElseIf KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(prate, 2)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            ' As in the alternate-unit branch, NetAmt uses the NetPriceSU already in the cell.
-            ' NetPriceSU itself is not recomputed here, and the SQL writes that same cell value.
-            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value
+            ' As in the alternate-unit branch, NetAmt uses the discounted price. NetPriceSU is set
+            ' from it here, and the SQL writes that cell value.
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value = prate
+            KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceSU).Value = GlobalConstant.KPCurrencyFormat(prate, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SubQty).Value) * KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_RatePerUnit).Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceMU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value / KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

@@ -186,7 +186,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = ItmV.CGSTAmt
                 KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = ItmV.SGSTAmt
 
-                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value
+                KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(ItmV.IGSTAmt + ItmV.CGSTAmt + ItmV.SGSTAmt + ItmV.CessAmt + ItmV.ACessAmt, 2)
 
                 ' NetAmt from the dialog is rounded to the company currency decimals.
                 KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, ConfDefaultInfoVij.CurrencyDecimalPlace)

@@ -33,9 +33,9 @@ Partial Public Class frmInventryVch
             ' Voucher code and number come from the form being edited, not from the temporary
             ' table. Loaded entries always belong to the current voucher.
             OpnItmInfo.udtItemSRNoRef(i).VchCode = Me.ModVchCode
-            ' Serial entries are stamped with the fixed type 9, while the query above filters by
-            ' Me.InventryVchtype. Batch and labour entries take Me.InventryVchtype.
-            OpnItmInfo.udtItemSRNoRef(i).VchType = 9
+            ' Serial entries take Me.InventryVchtype, the type the query above filters by, as batch
+            ' and labour entries do.
+            OpnItmInfo.udtItemSRNoRef(i).VchType = Me.InventryVchtype
             OpnItmInfo.udtItemSRNoRef(i).VchNo = Me.txtVchNo.TextBox1.Text
             OpnItmInfo.udtItemSRNoRef(i).VchItemSN = GridRowIndex + 1
             OpnItmInfo.udtItemSRNoRef(i).Dated = RstItemsRef.Fields("Dated").Value

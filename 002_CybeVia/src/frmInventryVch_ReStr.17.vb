@@ -33,7 +33,7 @@ Partial Public Class frmInventryVch_ReStr
             ' filled. Code that reads the array should not treat its length as the row count.
             ReDim Preserve OpnItmInfo.udtItemSRNoRef(Cnt + 1)
             OpnItmInfo.udtItemSRNoRef(Cnt).VchCode = ModVchCode
-            OpnItmInfo.udtItemSRNoRef(Cnt).VchType = 9
+            OpnItmInfo.udtItemSRNoRef(Cnt).VchType = InventryVchtype
             OpnItmInfo.udtItemSRNoRef(Cnt).VchNo = txtVchNo.TextBox1.Text
             OpnItmInfo.udtItemSRNoRef(Cnt).VchItemSN = GridRowIndex + 1
             OpnItmInfo.udtItemSRNoRef(Cnt).Dated = RSet.Fields("Dated").Value

@@ -171,6 +171,7 @@ Partial Public Class frmInventryVch_ReStr
 
                 RsJobPar.MoveNext()
             End While
+            RsJobPar.Close()
             Application.DoEvents()
             Call GridCellEditCalculate(GrdTag_SubQty, 0, False)
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set " & _
@@ -179,12 +180,14 @@ Partial Public Class frmInventryVch_ReStr
                     "v3 = " & RsItemQty.Fields("Sqty").Value & _
                     " where GridSrNo  = " & (tmpRow + 1) & _
                     "  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
+            RsItemQty.Close()
             UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
 
             Application.DoEvents()
             tmpRow = tmpRow + 1
             RsJobDet.MoveNext()
         End While
+        RsJobDet.Close()
         KpGridW1.Focus()
 
     End Sub

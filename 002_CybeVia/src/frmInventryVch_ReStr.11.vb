@@ -176,6 +176,7 @@ Partial Public Class frmInventryVch_ReStr
             vchData.udtTranport.EInvIRN = Rs.Fields("EInvIRN").Value
             Rs.MoveNext()
         Loop
+        Rs.Close()
     End Function
 
     ''' <summary>

@@ -424,6 +424,7 @@ Partial Public Class frmInventryVch_ReStr
                 tmp &= ",'" & EscSqlQuote(objRsItemSrNo.Fields("SerialNo").Value) & "'"
                 objRsItemSrNo.MoveNext()
             End While
+            objRsItemSrNo.Close()
             ' Grid serials are read only down to the first row whose serial cell is empty.
             For Each dgr As DataGridViewRow In KpGridConsumed.Grid.Rows
                 If KpGridConsumed.Grid.Rows(dgr.Index).Cells(GrdTag_ItemSrno).Value = Nothing Then Exit For

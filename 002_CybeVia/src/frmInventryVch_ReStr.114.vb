@@ -218,7 +218,7 @@ Partial Public Class frmInventryVch_ReStr
             Me.vchGST_check(False)
             GlobalVariables.tmptestEnter_ProcessComplete = True
             KpGridW2.Focus()
-        ElseIf KpGridW2.Grid.CurrentCell.ColumnIndex = GrdTag_BSName And (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
+        ElseIf KpGridW2.Grid.CurrentCell.ColumnIndex = GrdTag_BSName And ((e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M)) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.BillSundry_Modify = False Then Exit Sub
             frmBSundry2.KpBackScreen1.lblTitle.Text = "Modify BillSundry Master"
             frmBSundry2.ModMasterCode = C_MS.MasterName2Code(KpGridW2.Grid.CurrentCell.Value, MasterNo.BillSundry, 0)
@@ -332,7 +332,7 @@ Partial Public Class frmInventryVch_ReStr
                     GlobalVariables.tmptestEnter_ProcessComplete = True
                 Else
                     ' Moving down needs a row below the current one.
-                    KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
+                    If KpGridW2.Grid.CurrentRow.Index + 1 < KpGridW2.Grid.RowCount Then KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
                     GlobalVariables.tmptestEnter_ProcessComplete = True
                 End If
             End If

@@ -1119,6 +1119,7 @@ Partial Public Class frmInventryVch
 
 
         Loop
+        rsGrd1.Close()
 
 
         ' Item values are hidden only when Hide_Item_Value_Vch is on and the voucher type is
@@ -1133,7 +1134,7 @@ Partial Public Class frmInventryVch
                 KpGridConsumed.Grid.Columns(i).Visible = False
             Next
             Dim SQL1 As String
-            ' The first recordset is already at EOF after the settings loop, so the same
+            ' The first recordset is already closed after the settings loop, so the same
             ' settings are read again for the restore pass.
             SQL1 = " select  *  from GridSetting   where SeriesCode = " & tmpSeriescode & "   order by SrNo "
             i_EM = 1
@@ -1176,6 +1177,7 @@ Partial Public Class frmInventryVch
                 ' As in the first pass, this advance is what ends the loop at EOF.
                 rsGrd.MoveNext()
             Loop
+            rsGrd.Close()
 
         Else
 

@@ -72,6 +72,7 @@ Private Function vchTransport()
         End With
         Rsa.MoveNext()
     Loop
+    Rsa.Close()
 End Function
 #End Region
     Private Async Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click

@@ -180,16 +180,19 @@ Partial Public Class frmInventryVch
 
                 tmpmRs1.MoveNext()
             End While
+            tmpmRs1.Close()
             Application.DoEvents()
 
             GridCellEditCalculate(GrdTag_SubQty, 0, False)
 
             C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & tmpMRs2.Fields("mqty").Value & " , v2 = " & tmpMRs2.Fields("aqty").Value & " , v3 = " & tmpMRs2.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = " & KP_StringValue(FormID), 1)
+            tmpMRs2.Close()
             UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
             Application.DoEvents()
             tmpRow = tmpRow + 1
             tmpmRs.MoveNext()
         End While
+        tmpmRs.Close()
         KpGridW1.Focus()
     End Sub
 

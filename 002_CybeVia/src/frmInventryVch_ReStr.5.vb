@@ -309,7 +309,7 @@ Partial Public Class frmInventryVch_ReStr
                 End With
 
                 With GlobalConstant.C_EQ
-                    .RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & mCRsH.Fields("mqty").Value & " , v2 = " & mCRsH.Fields("mqty").Value & " , v3 = " & mCRsH.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = '" & FormID & "'", 1)
+                    .RunTmpSqlQueryExecute("UPDATE VchBinItem set v1 = " & mCRsH.Fields("mqty").Value & " , v2 = " & mCRsH.Fields("aqty").Value & " , v3 = " & mCRsH.Fields("Sqty").Value & " where GridSrNo  = " & tmpRow + 1 & "  and FormID = '" & FormID & "'", 1)
                 End With
                 UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
                 Windows.Forms.Application.DoEvents()

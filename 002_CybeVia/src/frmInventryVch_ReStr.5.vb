@@ -56,7 +56,7 @@ Partial Public Class frmInventryVch_ReStr
                 End With
             End If
 
-            If mCRsH.Fields("mqty").Value <= 0 Then
+            If IsDBNull(mCRsH.Fields("mqty").Value) OrElse mCRsH.Fields("mqty").Value <= 0 Then
             Else
                 With KpGridW1.Grid.Rows(tmpRow)
                     .Cells(GrdTag_TrackingID).Value = mRsH.Fields("TrackID").Value

@@ -55,7 +55,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' A record with no balance left is skipped without using a grid row, so tmpRow does
             ' not move.
-            If mRs.Fields("mqty").Value <= 0 Then
+            If IsDBNull(mRs.Fields("mqty").Value) OrElse mRs.Fields("mqty").Value <= 0 Then
             Else
 
 

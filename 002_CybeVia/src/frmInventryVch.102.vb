@@ -41,7 +41,7 @@ Partial Public Class frmInventryVch
                 Rs3 = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & Rs.Fields("Srno").Value & " and JobId   = '" & SqlLiteralText(Rs.Fields("JobId").Value) & "' ", 1)
             End If
 
-            If Rs3.Fields("mqty").Value <= 0 Then
+            If IsDBNull(Rs3.Fields("mqty").Value) OrElse Rs3.Fields("mqty").Value <= 0 Then
 
             Else
 

@@ -36,7 +36,7 @@ Partial Public Class frmInventryVch
             Else
                 RsTot = GlobalConstant.C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & RsData.Fields("Srno").Value & " and JobId   = '" & SqlLiteralText(RsData.Fields("JobId").Value) & "' ")
             End If
-            If RsTot.Fields("mqty").Value <= 0 Then
+            If IsDBNull(RsTot.Fields("mqty").Value) OrElse RsTot.Fields("mqty").Value <= 0 Then
                 RsData.MoveNext()
                 Continue While
             Else

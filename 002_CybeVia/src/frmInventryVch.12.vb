@@ -139,10 +139,10 @@ Partial Class frmInventryVch
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value), GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
         ElseIf STypes.TaxType = 2 And STypes.TaxInclu = False And STypes.TypeTrans = 0 Then
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTPer).Value) / 100, 2)
-            ' Cess in this branch is a percentage of the IGST amount, not of the base. A base of
-            ' 1000 at 18% gives IGST 180, and 10% cess on that gives 18. ACess, CGST and SGST are
-            ' not set here and are summed as they stand.
-            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
+            ' Cess in this branch is charged on the base, like IGST. A base of 1000 at 18% gives
+            ' IGST 180, and 10% cess gives 100. ACess, CGST and SGST are not set here and are
+            ' summed as they stand.
+            KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value), 2)
         ElseIf STypes.TaxType = 2 And STypes.TaxInclu = False And STypes.TypeTrans = 1 Then
             ' Region 1 puts the whole rate into IGST and zeroes CGST and SGST, and Region 0 does

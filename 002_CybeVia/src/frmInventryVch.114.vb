@@ -167,7 +167,7 @@ Partial Public Class frmInventryVch
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(rsGST.Fields("CGSTPer").Value, 2)
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSPerRs).Value = "%"
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_ItmName).Value, EnumMasterType.Billsundry, 0))
+                    udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSName).Value, EnumMasterType.Billsundry, 0))
                     ' When the sundry adjusts the item amount, the row posts to the sale type's
                     ' goods account instead of the sundry's own head.
                     If Not udtBS.SaleAdjustInAmt Then
@@ -186,7 +186,7 @@ SGSTRow:
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAtRate).Value = KPCurrencyFormat(rsGST.Fields("SGSTPer").Value, 2)
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSPerRs).Value = "%"
                     KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAmount).Value = KPCurrencyFormat("0.00", GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
-                    udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_ItmName).Value, EnumMasterType.Billsundry, 0))
+                    udtBS = GALRAZO.MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSName).Value, EnumMasterType.Billsundry, 0))
                     If Not udtBS.SaleAdjustInAmt Then
                         KpGridW2.Grid.Rows(RowNo).Cells(GrdTag_BSAccountPost).Value = udtBS.SaleAccHeadPost
                     Else

@@ -310,7 +310,7 @@ Partial Public Class frmInventryVch
 
                         tmptestEnter_ProcessComplete = True
                     Else
-                        KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
+                        If KpGridW2.Grid.CurrentRow.Index + 1 < KpGridW2.Grid.RowCount Then KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(0)
                         tmptestEnter_ProcessComplete = True
                     End If
                 End If

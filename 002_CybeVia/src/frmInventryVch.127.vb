@@ -86,6 +86,9 @@ Partial Public Class frmInventryVch
             ' The hidden multi-price column stores the category's index in the unsorted
             ' txtFindIDPostion list, not its name.
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = txtFindIDPostion.ListBox1.SelectedIndex
+            ' Runs before loadGridChanges so the row is reloaded after the category has changed.
+            changeItemPriceCategory()
+            loadGridChanges(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex, False)
             If Not KpGridW1.Grid.CurrentCell.ColumnIndex = tmpclmIndx And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or tmpclmIndx > 75 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpclmIndx)
 
@@ -104,9 +107,6 @@ Partial Public Class frmInventryVch
 
             GlobalVariables.tmptestEnter_ProcessComplete = True
             KpGridW1.Focus()
-            ' Runs before loadGridChanges so the row is reloaded after the category has changed.
-            changeItemPriceCategory()
-            loadGridChanges(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex, False)
             Application.DoEvents()
         End If
     End Sub
@@ -309,12 +309,11 @@ Partial Public Class frmInventryVch
             ListMCConsumed.TextBox1.Text = ListMCConsumed.ListBox1.Text
             KpGridConsumed.Grid.CurrentCell.Value = ListMCConsumed.TextBox1.Text
             tmpItemMCCode = C_MS.MasterName2Code(KpGridConsumed.Grid.CurrentCell.Value, 11, 0)
-            ' The location is written to row tmpR1, the row stored when an item was last picked,
-            ' while the stock lookup below uses the current row.
-            KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value = MasterCode2Name(tmpItemMCCode)
+            ' The location and the stock lookup below use the current row.
+            KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value = MasterCode2Name(tmpItemMCCode)
             tmpMC_Code = tmpItemMCCode
-            vchData.GridInfoConsumed(tmpR1).MatCentCode = tmpItemMCCode
-            txtMatCent.TextBox1.Text = KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_MC).Value
+            vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).MatCentCode = tmpItemMCCode
+            txtMatCent.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value
             ' The location code is looked up again from the name just copied into txtMatCent.
             StkBalanceFromDB = C_MS.GetStk_Balance(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
             If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True Then

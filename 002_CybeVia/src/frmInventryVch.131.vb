@@ -154,6 +154,10 @@ Partial Public Class frmInventryVch
             Me.KpGridConsumed.Grid.CurrentCell.Value = Me.txtPriceCateConsumed.TextBox1.Text
             ' The multi-price column stores the list index, not the category text.
             Me.KpGridConsumed.Grid.Rows(Me.KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = Me.txtFindIDPostionConsumed.ListBox1.SelectedIndex
+            ' The price change and grid reload run before the cell move, so they receive the
+            ' edited row.
+            changeItemPriceCategory_Consumed()
+            loadGridChanges_Consumed(Me.KpGridConsumed.Grid.CurrentRow.Index, Me.KpGridConsumed.Grid.CurrentCell.ColumnIndex, False)
 
             If Not Me.KpGridConsumed.Grid.CurrentCell.ColumnIndex = tmpColumnIndex And Not Me.KpGridConsumed.Grid.CurrentCell.ColumnIndex = 75 Or tmpColumnIndex > 75 Then
                 Me.KpGridConsumed.Grid.CurrentCell = Me.KpGridConsumed.Grid.Rows(Me.KpGridConsumed.Grid.CurrentRow.Index).Cells(tmpColumnIndex)
@@ -168,10 +172,6 @@ Partial Public Class frmInventryVch
             Me.txtPriceCateConsumed.Visible = False
             GlobalVariables.tmptestEnter_ProcessComplete = True
             Me.KpGridConsumed.Focus()
-            ' The price change and grid reload run after the cell move, so they receive the new
-            ' current cell position.
-            changeItemPriceCategory_Consumed()
-            loadGridChanges_Consumed(Me.KpGridConsumed.Grid.CurrentRow.Index, Me.KpGridConsumed.Grid.CurrentCell.ColumnIndex, False)
             System.Windows.Forms.Application.DoEvents()
         End If
     End Sub

@@ -23,6 +23,7 @@ Partial Public Class frmInventryVch_ReStr
             sn = sn & ",'" & rsTagSrNo.Fields("SerialNo").Value & "'"
             rsTagSrNo.MoveNext()
         Loop
+        rsTagSrNo.Close()
         If Not C_MS.SerialNumberIsExist(ItemCode, txtItemBarcode.TextBox1.Text) Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo

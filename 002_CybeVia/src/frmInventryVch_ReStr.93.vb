@@ -87,6 +87,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             tmprs.MoveNext()
         Loop
+        tmprs.Close()
     End Function
 
 
@@ -106,7 +107,7 @@ Partial Public Class frmInventryVch_ReStr
 
 
         i = 1
-        tmpQR1 = C_EQ.RunSqlQueryReturn("Select * from QCINOUT where  SrNo = " & ItemSrno + 1, 1)
+        tmpQR1 = C_EQ.RunSqlQueryReturn("Select * from QCINOUT where  FormID = '" & FormID & "' and SrNo = " & ItemSrno + 1, 1)
 
         If tmpQR1.RecordCount = 0 Then
             SqlStr = "Insert into  QCINOUT (FormID,SrNo) VALUES "
@@ -150,7 +151,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
             SqlStr = SqlStr & MyArr(i).ColumnName & " = " & MyArr(i).ColumnValue
         Next
-        SqlStr = SqlStr & " where  SrNo = " & ItemSrno + 1 & "  "
+        SqlStr = SqlStr & " where  FormID = '" & FormID & "' and SrNo = " & ItemSrno + 1 & "  "
         C_EQ.RunSqlQueryReturn(SqlStr, 1)
     End Sub
 End Class

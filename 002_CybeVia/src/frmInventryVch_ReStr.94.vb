@@ -139,7 +139,11 @@ Partial Public Class frmInventryVch_ReStr
                 listdel.Add(New Galaxy("ProcessID", C_MS.MasterName2Code(txtJobProcess.TextBox1.Text, 206, 0)))
                 listdel.Add(New Galaxy("RefCode", KP_LongValue(0)))
                 listdel.Add(New Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))
-                listdel.Add(New Galaxy("MasterCode2", vchData.Party))
+                If InventryVchtype = 39 Then
+                    listdel.Add(New Galaxy("MasterCode2", vchData.Party2))
+                Else
+                    listdel.Add(New Galaxy("MasterCode2", vchData.Party))
+                End If
                 listdel.Add(New Galaxy("MasterCode3", 0))
                 If vchData.GridInfo(ItemSrno).MainQty < 0 Then
                     listdel.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty * -1))

@@ -137,7 +137,7 @@ Partial Public Class frmInventryVch_ReStr
         qryData.Add(New NewGlobalConstant.Galaxy("JobID", NewGlobalConstant.KP_StringValue(txtJobID.TextBox1.Text)))
         qryData.Add(New NewGlobalConstant.Galaxy("SrNo", 1))
         qryData.Add(New NewGlobalConstant.Galaxy("Method", 1))
-        qryData.Add(New NewGlobalConstant.Galaxy("DueDated", "#" & Format(CDate(txtJobDueDate2.TextBox1.Text), "dd-MMM-yyyy") & "#"))
+        qryData.Add(New NewGlobalConstant.Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
         qryData.Add(New NewGlobalConstant.Galaxy("ProcessID", 1443))
         qryData.Add(New NewGlobalConstant.Galaxy("RefCode", NewGlobalConstant.KP_LongValue(0)))
         qryData.Add(New NewGlobalConstant.Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))

@@ -36,7 +36,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Alias).Value = GlobalConstant.C_MS.MasterCode2Name(BomData.udtMasterBOMRawConsumedDetails(SNo).SubBom)
             End If
 
-            Update_GridValues(SNo, GrdTag_Qty, False, True, True, False)
+            Update_GridValues(tmpRow, GrdTag_Qty, False, True, True, False)
             UpdateRowSetting(tmpRow, GrdTag_Unit, 0)
 
             ' Voucher types 8 and 6 take the store from txtMatCent. All other types take the

@@ -198,7 +198,10 @@ IF_1:
                 Dim tmppRefcode = frmFetchPendingOrderVch.txtRefCode.Text
                 Dim tmppItemSrno = frmFetchPendingOrderVch.txtItemSrno.Text
                 Dim tmpparaSrno = frmFetchPendingOrderVch.txtParaSrno.Text
-                If tmppVchcode = "" Then Exit Sub
+                If tmppVchcode = "" Then
+                    frmFetchPendingOrderVch.Dispose()
+                    Exit Sub
+                End If
                 txtMatCent2.TextBox1.Text = frmFetchPendingOrderVch.txtMatCentre.TextBox1.Text
                 frmFetchPendingOrderVch.Dispose()
                 ' IndentConsolidatedItemWise picks the loader. 0 and 1 use only the reference
@@ -354,7 +357,10 @@ IF_1:
                 Dim tmppRefcode = frmFetchPendingOrderVch.txtRefCode.Text
                 Dim tmppItemSrno = frmFetchPendingOrderVch.txtItemSrno.Text
                 Dim tmpparaSrno = frmFetchPendingOrderVch.txtParaSrno.Text
-                If tmppVchcode = "" Then Exit Sub
+                If tmppVchcode = "" Then
+                    frmFetchPendingOrderVch.Dispose()
+                    Exit Sub
+                End If
                 ' The target centre comes from the picked order and overwrites any value typed
                 ' earlier.
                 txtMatCent2.TextBox1.Text = frmFetchPendingOrderVch.txtMatCentre.TextBox1.Text
@@ -390,7 +396,10 @@ IF_1:
                 Dim tmppRefcode = frmFetchPendingOrderVch.txtRefCode.Text
                 Dim tmppItemSrno = frmFetchPendingOrderVch.txtItemSrno.Text
                 Dim tmpparaSrno = frmFetchPendingOrderVch.txtParaSrno.Text
-                If tmppVchcode = "" Then Exit Sub
+                If tmppVchcode = "" Then
+                    frmFetchPendingOrderVch.Dispose()
+                    Exit Sub
+                End If
                 txtMatCent2.TextBox1.Text = frmFetchPendingOrderVch.txtMatCentre.TextBox1.Text
                 frmFetchPendingOrderVch.Dispose()
                 LoadPendingVchData(tmppVchcode, tmppRefcode, tmppItemSrno, tmpparaSrno)

@@ -34,6 +34,7 @@ Partial Public Class frmInventryVch
             tmpsql &= " from VchItemRef as v where  rectype = " & vchData.RectypeAdjustID & "  and   method <> 3 and v6 = 2 and  refcode in "
             tmpsql &= " (" & PendingRefCode & ") group by refcode,v6 having sum(MainQty) <> 0 ) as m"
         Else
+            tmpsql = " select * ,(Select v21 from tran2 where    vchcode =m.tmpVchode   and srno = m.tmpItemsrono and trantype = 1  ) as ItemPrice  from("
             tmpsql &= "  select refcode,v6,sum(MainQty) as mqty , sum(AltQty) as aqty, sum(SubQty) as sqty  "
             tmpsql &= ", (Select (amount/MainQty) from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpPrice "
             tmpsql &= ", (Select vchcode from VchItemRef where    refcode =v.refcode and method = 1 ) as tmpVchode  "
@@ -80,6 +81,7 @@ Partial Public Class frmInventryVch
             C_EQ.RunTmpSqlQueryExecute(tmpsql)
             RstTmp.MoveNext()
         End While
+        RstTmp.Close()
 
         TmpTranSaleVchHeaderDetails = LoadPendingSaleInvVch_ref_2feb_Conso_WO_Consume_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
         vchData.GridInfo = VchTranSaleVchHeaderDetails.GridInfo
@@ -854,6 +856,7 @@ Partial Public Class frmInventryVch
                 If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" _
                     And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" _
                     And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
+                    If vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst = 0
                     If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst Then
                         txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst
                         KpGridConsumed.Grid.Rows(consumedRow).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(consumedRow).ItemMultiPriceLst

@@ -96,6 +96,7 @@ Partial Public Class frmInventryVch
             Call C_EQ.RunTmpSqlQueryExecute(glsql, 1)
             rs_ItemQty.MoveNext()
         Loop
+        rs_ItemQty.Close()
 
         'Listing Of Pending Vouchers According to Voucher detail, Voucher detail with Particular as Per Pending Stock Will be disped
         udt1 = LoadPendingSaleInvVch_ref_2feb_Consolidate_Workorder_DLL(InventryVchtype, vchData.RectypeAdjustID, PendingRefCode, FormID)
@@ -103,7 +104,7 @@ Partial Public Class frmInventryVch
 
 
         If InventryVchtype <> 8 Then
-            vchData.GridInfoConsumed = udt.GridInfoConsumed
+            vchData.GridInfoConsumed = udt1.GridInfoConsumed
         End If
         vchData.GridBSInfo = udt1.GridBSInfo
         vchData.udtSalesman.SpecifySalesman1 = udtVchSalemanDetail.SpecifySalesman1
@@ -457,7 +458,7 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value), 0, 0), ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value), 2)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, i, True)
             End If
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(i).GrdTag_RefGrpName
@@ -839,6 +840,7 @@ Partial Public Class frmInventryVch
 
             If txtType2.TextBox1.Text <> "Against Work Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Against Indent" And txtType2.TextBox1.Text <> "Against Production Order" And txtType2.TextBox1.Text <> "Against Requisition" And txtType2.TextBox1.Text <> "Job Order" Then
 
+                If vchData.GridInfoConsumed(tmp3).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(tmp3).ItemMultiPriceLst = 0
                 If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(tmp3).ItemMultiPriceLst Then
                     txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(tmp3).ItemMultiPriceLst
                     KpGridConsumed.Grid.Rows(tmp3).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(tmp3).ItemMultiPriceLst
@@ -866,7 +868,7 @@ Partial Public Class frmInventryVch
             tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfo(tmp3).SubUnit & ", AltUnit = " & vchData.GridInfo(tmp3).AltUnit & ", MainUnit = " & vchData.GridInfo(tmp3).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(tmp3).MainUnit & ", UnitSelection = " & vchData.GridInfo(tmp3).MainUnit & ", FreeUnit = " & vchData.GridInfo(tmp3).MainUnit & ", MatCentCode = " & vchData.GridInfo(tmp3).MatCentCode & " where SrNo = " & tmp3 + 1000 & " and  FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmp3).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(tmp3).Cells(GrdTag_AccountPost).Value, 2, 0) & ", SubUnit = " & vchData.GridInfoConsumed(tmp3).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(tmp3).AltUnit & ", MainUnit = " & vchData.GridInfoConsumed(tmp3).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(tmp3).MainUnit & ", UnitSelection = " & vchData.GridInfoConsumed(tmp3).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(tmp3).MainUnit & ", MatCentCode = " & vchData.GridInfoConsumed(tmp3).MatCentCode & " where SrNo = " & tmp3 + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & tmp3 + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)

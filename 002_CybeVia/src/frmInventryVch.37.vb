@@ -171,7 +171,7 @@ Partial Public Class frmInventryVch
         ' The grid arrays are assigned, not copied element by element. Later reads of
         ' vchData.GridInfo and GridBSInfo therefore see exactly what the loader returned.
         vchData.GridInfo = TranSaleVchHeaderDetails1.GridInfo
-        vchData.GridInfoConsumed = TranSaleVchHeaderDetails2.GridInfoConsumed
+        vchData.GridInfoConsumed = TranSaleVchHeaderDetails1.GridInfoConsumed
         vchData.GridBSInfo = TranSaleVchHeaderDetails1.GridBSInfo
         ' The three salesman slots are taken from the form-level udtVchSalemanDetail, not from the
         ' loaded pending voucher, so whatever salesman setup the form already holds is kept.
@@ -1013,8 +1013,9 @@ QtySet1Consumed:    KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Val
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemAfterBSundryAdjustment).Value = vchData.GridInfoConsumed(Cnt_Grid).ItemAfterBSundryAdjustment
                 KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst
                 ' The price-list name is filled for the same pending types as in the item grid.
-                ' The -10 reset used for item rows is not applied to consumed rows.
+                ' A stored -10 marker reads as list 0, as for item rows.
                 If Not txtType2.TextBox1.Text = "Against Work Order" And Not txtType2.TextBox1.Text = "Against Requisition" And Not txtType2.TextBox1.Text = "Against Indent" And Not txtType2.TextBox1.Text = "Against Production Order" And Not txtType2.TextBox1.Text = "Against Requisition" And Not txtType2.TextBox1.Text = "Job Order" Then
+                    If vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst = -10 Then vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst = 0
                     If txtFindIDPostion.ListBox1.Items.Count > vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst Then txtFindIDPostion.ListBox1.SelectedIndex = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.GridInfoConsumed(Cnt_Grid).ItemMultiPriceLst : KpGridConsumed.Grid.Rows(Cnt_Grid).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
                 End If
                 ' For an IC system voucher against an indent, consumed rows are also priced from

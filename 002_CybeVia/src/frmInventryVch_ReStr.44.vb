@@ -67,7 +67,7 @@ Partial Public Class frmInventryVch_ReStr
             ' The previous row's additional-field recordset is closed before the variable is given
             ' the next row's result set.
             If ConsumedTempRS.State = 1 Then ConsumedTempRS.Close()
-            ConsumedTempRS = C_EQ.RunTmpSqlQueryReturn("SELECT *  FROM  AddFldInfo  where  FormID = '" & Replace(FormID, "'", "''") & "' and  GridRowIndex = " & rowIndex + 1000, 1)
+            ConsumedTempRS = C_EQ.RunTmpSqlQueryReturn("SELECT *  FROM  AddFldInfo  where  FormID = '" & Replace(FormID, "'", "''") & "' and  GridRowIndex = " & rowIndex, 1)
             ' MCount restarts at 0 for each row. ReDim Preserve grows the Info array one entry per
             ' record, so afterwards its upper bound equals the count minus one. When a row has no
             ' AddFldInfo records, the Info array is left as it was. In single-row mode that means
@@ -130,7 +130,7 @@ Partial Public Class frmInventryVch_ReStr
                     GetParameterDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
                     GetBatchDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
 
-                    GetLabourDetails(RecNo, vchData.GridInfo(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfo(RecNo).udtVchItemMCBinRef(MCount).Bin)
+                    GetLabourDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount), vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount).Bin)
                     GetJobIdDetails(RecNo, vchData.GridInfoConsumed(RecNo).udtVchItemMCBinRef(MCount))
                     ' With bundles enabled, MaintainUID picks exactly one of the two bundle
                     ' loaders. With bundles disabled neither runs. VB's And evaluates both

@@ -37,8 +37,6 @@ Partial Public Class frmInventryVch_ReStr
         Or InventryVchtype = enuVchType.DeliveryChallanCash _
         Or InventryVchtype = enuVchType.DeliveryChallanCredit _
         Or InventryVchtype = enuVchType.Sales_Manufucturing _
-        Or InventryVchtype = enuVchType.Debit_Note_PurRate _
-        Or InventryVchtype = enuVchType.Debit_Note_SaleRate _
         Or InventryVchtype = enuVchType.ConsumptionVoucher _
         Or InventryVchtype = enuVchType.SaleReturns _
         Or InventryVchtype = enuVchType.SaleReturns _
@@ -85,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
                         Else
                             If KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = True Then
                                 txtFindIDPostion.ListBox1.SelectedIndex = vchData.ItemMultiPriceLst
-                                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = od.DefaultSaleMultiPriceList
+                                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
                                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
                             End If
                         End If
@@ -160,7 +158,7 @@ Partial Public Class frmInventryVch_ReStr
                         Else
                             If KpGridW1.Grid.Columns(GrdTag_ItemMultiPriceName).Visible = True Then
                                 txtFindIDPostion.ListBox1.SelectedIndex = vchData.ItemMultiPriceLst
-                                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = od.DefaultSaleMultiPriceList
+                                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceLst).Value = vchData.ItemMultiPriceLst
                                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItemMultiPriceName).Value = txtFindIDPostion.ListBox1.Text
                             End If
                         End If

@@ -121,10 +121,10 @@ Partial Public Class frmInventryVch
                     ' The cess rate is written first so it is stored even when the amount step
                     ' below changes nothing else.
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  Surcharge = " & STypes.Cess & " where  FormID = '" & FormID & "'")
-                    ' The cess share is divided by ZAmt when no CGST or VAT sundry exists, and by
-                    ' XAmt otherwise. This follows the base that the CGST step used to build
-                    ' TaxAmt.
-                    If IsDBNull(RsWork.Fields("tmpCGST_BS").Value) And IsDBNull(RsWork.Fields("tmpCGST_BS").Value) Then
+                    ' The cess share is divided by ZAmt when no sundry was found by the step that
+                    ' built TaxAmt last (SGST, or CGST/VAT for a Nepali company, which has no SGST
+                    ' step), and by XAmt otherwise.
+                    If IsDBNull(RsWork.Fields(If(NewGlobalConstant.CompanyInfoIxdatix.NepaliCompany, "tmpCGST_BS", "tmpSGST_BS")).Value) Then
                         ' For example, TaxAmt 236, tmpBSCess 11.8 and ZAmt 1180 give SurchargeAmt
                         ' 2.36.
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  SurchargeAmt = TaxAmt * " & RsWork.Fields("tmpBSCess").Value / RsWork.Fields("ZAmt").Value & "  ,Surcharge = " & STypes.Cess & " where  FormID = '" & FormID & "'")

@@ -162,11 +162,11 @@ Partial Public Class frmInventryVch_ReStr
                         ' The cess rate is stored before the amount so that every matched row
                         ' carries it even if the amount statement writes nothing.
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  Surcharge = " & STypes.Cess & " where  FormID = '" & FormID & "'", 1)
-                        ' The cess share uses the same divisor that scaled TaxAmt above. With no
-                        ' CGST or VAT line, TaxAmt was scaled by ZAmt, so ZAmt is used here;
-                        ' otherwise XAmt is used. Example: TaxAmt 210, cess 21 and XAmt 1050 give
+                        ' The cess share uses the same divisor that scaled TaxAmt last, in the SGST
+                        ' step (the CGST/VAT step for a Nepali company): with no such line, ZAmt;
+                        ' otherwise XAmt. Example: TaxAmt 210, cess 21 and XAmt 1050 give
                         ' SurchargeAmt 4.2.
-                        If IsDBNull(tmprs.Fields("tmpCGST_BS").Value) = True And IsDBNull(tmprs.Fields("tmpCGST_BS").Value) = True Then
+                        If IsDBNull(tmprs.Fields(If(CompanyInfoIxdatix.NepaliCompany, "tmpCGST_BS", "tmpSGST_BS")).Value) = True Then
                             C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  SurchargeAmt = TaxAmt * " & tmprs.Fields("tmpBSCess").Value / tmprs.Fields("ZAmt").Value & "  ,Surcharge = " & STypes.Cess & " where  FormID = '" & FormID & "'", 1)
 
                         Else

@@ -90,10 +90,10 @@ Partial Public Class frmInventryVch_ReStr
 
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  Surcharge = " & STypes.Cess & "  where FormID = '" & SafeFormID & "'")
 
-                    ' The divisor follows how TaxAmt was scaled: ZAmt when there is no CGST line,
-                    ' XAmt otherwise. When the bases match, the result is ActualAmt * tmpBSCess /
-                    ' Amount.
-                    If IsDBNull(objrs.Fields("tmpCGST_BS").Value) And IsDBNull(objrs.Fields("tmpCGST_BS").Value) Then
+                    ' The divisor follows how the SGST step, which runs last, scaled TaxAmt: ZAmt
+                    ' when there is no SGST line, XAmt otherwise. When the bases match, the result
+                    ' is ActualAmt * tmpBSCess / Amount.
+                    If IsDBNull(objrs.Fields("tmpSGST_BS").Value) Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  SurchargeAmt = TaxAmt * " & objrs.Fields("tmpBSCess").Value / objrs.Fields("ZAmt").Value & "  ,Surcharge = " & STypes.Cess & "  where FormID = '" & SafeFormID & "'")
                     Else
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  SurchargeAmt = TaxAmt * " & objrs.Fields("tmpBSCess").Value / objrs.Fields("XAmt").Value & "  ,Surcharge = " & STypes.Cess & "  where FormID = '" & SafeFormID & "'")
@@ -132,7 +132,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessRate = " & STypes.AdCess & "  where FormID = '" & SafeFormID & "'")
 
-                    If IsDBNull(objrs.Fields("tmpCGST_BS").Value) And IsDBNull(objrs.Fields("tmpCGST_BS").Value) Then
+                    If IsDBNull(objrs.Fields("tmpSGST_BS").Value) Then
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = TaxAmt * " & objrs.Fields("tmpBSACess").Value / objrs.Fields("ZAmt").Value & "  ,ACessRate = " & STypes.AdCess & "  where FormID = '" & SafeFormID & "'")
                     Else
                         C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = TaxAmt * " & objrs.Fields("tmpBSACess").Value / objrs.Fields("XAmt").Value & "  ,ACessRate = " & STypes.AdCess & "  where FormID = '" & SafeFormID & "'")

@@ -230,7 +230,7 @@ Partial Public Class FrmWorkOrder
             StrAryQueries = ""
 
             coll.Add(New NewGlobalConstant.Galaxy("VchCode", KP_LongValue(rs.Fields("VchCode").Value)))
-            coll.Add(New NewGlobalConstant.Galaxy("Dated", "#" & rs.Fields("Dated").Value & "#"))
+            coll.Add(New NewGlobalConstant.Galaxy("Dated", "#" & CDate(rs.Fields("Dated").Value).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"))
             coll.Add(New NewGlobalConstant.Galaxy("SeriesCode", rs.Fields("SeriesCode").Value))
             coll.Add(New NewGlobalConstant.Galaxy("VchType", rs.Fields("VchType").Value))
             coll.Add(New NewGlobalConstant.Galaxy("RecType", rs.Fields("RecType").Value))

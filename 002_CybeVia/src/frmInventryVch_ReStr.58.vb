@@ -345,7 +345,9 @@ er_Renamed:
                 KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index).Cells(GrdTag_BSAmount)
                 e.Handled = True
             ElseIf KpGridW2.Grid.CurrentCell.ColumnIndex = GrdTag_BSAmount Then
-                KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(GrdTag_BSName)
+                If KpGridW2.Grid.CurrentRow.Index + 1 < KpGridW2.Grid.RowCount Then
+                    KpGridW2.Grid.CurrentCell = KpGridW2.Grid.Rows(KpGridW2.Grid.CurrentRow.Index + 1).Cells(GrdTag_BSName)
+                End If
 
             End If
             ' Handled and SuppressKeyPress stop the Enter key from also reaching the grid, which

@@ -234,7 +234,9 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 If InventryVchtype = DsInventryVchType.RegularSale And GlobalConstant.ConfInventoryVij.EnableJobWork = True And GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_Sale = True Then
                     txtType2.ListBox1.Items.Add("Against Job Charges")
-                    txtMode.ListBox1.Items.Add("Issued after Job Work")
+                    If Not txtMode.ListBox1.Items.Contains("Issued after Job Work") Then
+                        txtMode.ListBox1.Items.Add("Issued after Job Work")
+                    End If
                 End If
                 ' Last restriction for sale. When it is on, the list is Against Challan only,
                 ' whatever was added above, and the selector is hidden.

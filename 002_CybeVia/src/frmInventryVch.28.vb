@@ -1061,14 +1061,14 @@ Partial Public Class frmInventryVch
             tmpQry_vchdata = "UPDATE tran2 SET " & " BSunOtherNature = 0 " & " where " & " FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) _
-                & ", SubUnit = " & vchData.GridInfo(Ctr).SubUnit _
-                & ", AltUnit = " & vchData.GridInfo(Ctr).AltUnit _
-                & ", MainUnit = " & vchData.GridInfo(Ctr).MainUnit _
-                & ", PerUnitSelection = " & vchData.GridInfo(Ctr).MainUnit _
-                & ", UnitSelection = " & vchData.GridInfo(Ctr).MainUnit _
-                & ", FreeUnit = " & vchData.GridInfo(Ctr).MainUnit _
-                & ", MatCentCode = " & vchData.GridInfo(Ctr).MatCentCode _
+            tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(Ctr).Cells(GrdTag_AccountPost).Value, 2, 0) _
+                & ", SubUnit = " & vchData.GridInfoConsumed(Ctr).SubUnit _
+                & ", AltUnit = " & vchData.GridInfoConsumed(Ctr).AltUnit _
+                & ", MainUnit = " & vchData.GridInfoConsumed(Ctr).MainUnit _
+                & ", PerUnitSelection = " & vchData.GridInfoConsumed(Ctr).MainUnit _
+                & ", UnitSelection = " & vchData.GridInfoConsumed(Ctr).MainUnit _
+                & ", FreeUnit = " & vchData.GridInfoConsumed(Ctr).MainUnit _
+                & ", MatCentCode = " & vchData.GridInfoConsumed(Ctr).MatCentCode _
                 & " where SrNo = " & Ctr + 1000 & " and  FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

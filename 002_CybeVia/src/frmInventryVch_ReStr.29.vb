@@ -1129,11 +1129,11 @@ Partial Public Class frmInventryVch_ReStr
                     tmpQry_vchdata = "UPDATE tran2 SET  BSunOtherNature = 0  where  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
-                    tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
-                        ", SubUnit = " & vchData.GridInfo(k).SubUnit & ", AltUnit = " & vchData.GridInfo(k).AltUnit & _
-                        ", MainUnit = " & vchData.GridInfo(k).MainUnit & ", PerUnitSelection = " & vchData.GridInfo(k).MainUnit & _
-                        ", UnitSelection = " & vchData.GridInfo(k).MainUnit & ", FreeUnit = " & vchData.GridInfo(k).MainUnit & _
-                        ", MatCentCode = " & vchData.GridInfo(k).MatCentCode & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2, 0) & " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(k).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                        ", SubUnit = " & vchData.GridInfoConsumed(k).SubUnit & ", AltUnit = " & vchData.GridInfoConsumed(k).AltUnit & _
+                        ", MainUnit = " & vchData.GridInfoConsumed(k).MainUnit & ", PerUnitSelection = " & vchData.GridInfoConsumed(k).MainUnit & _
+                        ", UnitSelection = " & vchData.GridInfoConsumed(k).MainUnit & ", FreeUnit = " & vchData.GridInfoConsumed(k).MainUnit & _
+                        ", MatCentCode = " & vchData.GridInfoConsumed(k).MatCentCode & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"
                     rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
                     tmpQry_vchdata = "UPDATE tran2 SET NotionalCalculateOn = " & GlobalTmpNotionalCalOn & " where SrNo = " & k + 1000 & " and  FormID = '" & FormID & "'"

@@ -1155,15 +1155,15 @@ Partial Public Class frmInventryVch_ReStr
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
             tmpQry_vchdata = "UPDATE tran2 SET " & _
-                       "ItemAccountPost = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
-                       " , AccPostName = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_AccountPost).Value, 2, 0) & _
-                       ", SubUnit = " & vchData.GridInfo(z).SubUnit & _
-                       ", AltUnit = " & vchData.GridInfo(z).AltUnit & _
-                       ", MainUnit = " & vchData.GridInfo(z).MainUnit & _
-                       ", PerUnitSelection = " & vchData.GridInfo(z).MainUnit & _
-                       ", UnitSelection = " & vchData.GridInfo(z).MainUnit & _
-                       ", FreeUnit = " & vchData.GridInfo(z).MainUnit & _
-                       ", MatCentCode = " & vchData.GridInfo(z).MatCentCode & _
+                       "ItemAccountPost = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(z).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                       " , AccPostName = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(z).Cells(GrdTag_AccountPost).Value, 2, 0) & _
+                       ", SubUnit = " & vchData.GridInfoConsumed(z).SubUnit & _
+                       ", AltUnit = " & vchData.GridInfoConsumed(z).AltUnit & _
+                       ", MainUnit = " & vchData.GridInfoConsumed(z).MainUnit & _
+                       ", PerUnitSelection = " & vchData.GridInfoConsumed(z).MainUnit & _
+                       ", UnitSelection = " & vchData.GridInfoConsumed(z).MainUnit & _
+                       ", FreeUnit = " & vchData.GridInfoConsumed(z).MainUnit & _
+                       ", MatCentCode = " & vchData.GridInfoConsumed(z).MatCentCode & _
                        " where SrNo = " & z + 1000 & _
                        " and  FormID = '" & FormID & "'"
 

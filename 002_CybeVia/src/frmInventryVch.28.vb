@@ -579,7 +579,7 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(I).ItemCode, vchData.GridInfo(I).MatCentCode, vchData.VchDate, 0, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceMU).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, I, True)
             End If
 
             ' For voucher type 11 against a work order, costing uses the form's material centre

@@ -675,7 +675,7 @@ Retry:      tmpUdtVchInfo(K).AddFld = vchData.GridInfo(K).AddFld
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(K).ItemCode, vchData.GridInfo(K).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(K).Cells(GrdTag_Qty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(K).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(K).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, K, True)
             End If
 
             KpGridW1.Grid.Rows(K).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(K).GrdTag_RefGrpName

@@ -779,7 +779,7 @@ Partial Public Class frmInventryVch
             If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(k).ItemCode, vchData.GridInfo(k).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(k).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, 2)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, k, True)
             End If
 
 

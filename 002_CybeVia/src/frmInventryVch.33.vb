@@ -525,7 +525,7 @@ Partial Public Class frmInventryVch
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                     .Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(tmpSale11).ItemCode, vchData.GridInfo(tmpSale11).MatCentCode, vchData.VchDate, .Grid.Rows(tmpSale11).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryVij.ItemPriceDecimal)
                     .Grid.Rows(tmpSale11).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(.Grid.Rows(tmpSale11).Cells(GrdTag_ListPriceMU).Value, 2)
-                    GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                    GridCellEditCalculate(GrdTag_ListPriceMU, tmpSale11, True)
                 End If
                 .Grid.Rows(tmpSale11).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(tmpSale11).GrdTag_RefGrpName
                 ' Val turns non numeric credit days into 0, whereas CDbl on the notional values

@@ -541,7 +541,7 @@ Partial Public Class frmInventryVch
 
                 KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(tmpR).Itemcode, vchData.GridInfo(tmpR).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR).Cells(GrdTag_ListPriceMU).Value, 2)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, tmpR, True)
 
             End If
 

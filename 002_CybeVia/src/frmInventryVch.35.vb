@@ -464,7 +464,7 @@ Partial Public Class frmInventryVch
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                     KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(gridRow).ItemCode, vchData.GridInfo(gridRow).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_Qty).Value, 0, 0), ItemPriceDecimal)
                     KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_ListPriceMU).Value, 2)
-                    GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                    GridCellEditCalculate(GrdTag_ListPriceMU, gridRow, True)
                 End If
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(gridRow).GrdTag_RefGrpName
                 KpGridW1.Grid.Rows(gridRow).Cells(GrdTag_RefGrpCreditDays).Value = Val(vchData.GridInfo(gridRow).GrdTag_RefGrpCreditDays)

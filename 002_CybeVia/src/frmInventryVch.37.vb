@@ -611,7 +611,7 @@ QtySet1:        KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_FreeQty).Value = KPQua
                 ' places, before the row is recalculated.
                 KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(Cnt_Grid).Cells(GrdTag_ListPriceMU).Value, 2)
 
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, Cnt_Grid, True)
             End If
 
 

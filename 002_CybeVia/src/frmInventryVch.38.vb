@@ -522,7 +522,7 @@ Partial Public Class frmInventryVch
             If InventryVchtype = GlobalVariables.InventryVchtype.Production And txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value), CDbl(0), CDbl(0)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value))
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, i, True)
             End If
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(i).GrdTag_RefGrpName
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefGrpCreditDays).Value = Val(vchData.GridInfo(i).GrdTag_RefGrpCreditDays)

@@ -608,7 +608,7 @@ Partial Public Class frmInventryVch_ReStr
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then '18/06/2018
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(k).ItemCode, vchData.GridInfo(k).MatCentCode, vchData.VchDate, 0, 0, 0), ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal) '4.5
-                    Call GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                    Call GridCellEditCalculate(GrdTag_ListPriceMU, k, True)
                 End If
                 ' For work orders on type 11, the cost is taken at the voucher's material centre
                 ' on GlobalVariables.DateValidation_Date, and the row's material centre cell is

@@ -738,7 +738,7 @@ Partial Public Class frmInventryVch_ReStr
                 If InventryVchtype = 5 And txtType2.TextBox1.Text = "Against Indent" Then
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(.GridInfo(tmpR1).ItemCode, .GridInfo(tmpR1).MatCentCode, .VchDate, KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryVij.ItemPriceDecimal)
                     KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
-                    GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                    GridCellEditCalculate(GrdTag_ListPriceMU, tmpR1, True)
                 End If
 
 

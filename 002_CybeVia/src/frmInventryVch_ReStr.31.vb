@@ -567,7 +567,7 @@ Partial Public Class frmInventryVch_ReStr
             If (InventryVchtype = 5 And (txtType2.TextBox1.Text = "Against Indent")) Then
                 KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(j).ItemCode, vchData.GridInfo(j).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(j).Cells(GrdTag_Qty).Value, 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(j).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(j).Cells(GrdTag_ListPriceMU).Value, 2)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, j, True)
             End If
             KpGridW1.Grid.Rows(j).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(j).GrdTag_RefGrpName
             KpGridW1.Grid.Rows(j).Cells(GrdTag_RefGrpCreditDays).Value = Val(vchData.GridInfo(j).GrdTag_RefGrpCreditDays)

@@ -535,7 +535,7 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(j1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(j1).Cells(GrdTag_ListPriceMU).Value, 2)
                 ' The edit calculation is run as if the list price had been typed in, so the
                 ' amounts derived from the new costing price are recomputed.
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, j1, True)
             End If
             KpGridW1.Grid.Rows(j1).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(j1).GrdTag_RefGrpName
             ' Val reads only the leading number, so a credit-days text of "30 days" becomes 30 and

@@ -581,7 +581,7 @@ Partial Public Class frmInventryVch_ReStr
             If InventryVchtype = FormsID.ProductionTransfer And txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i0).ItemCode, vchData.GridInfo(i0).MatCentCode, vchData.VchDate, KpGridW1.Grid.Rows(i0).Cells(GrdTag_Qty).Value, 0, 0), ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i0).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i0).Cells(GrdTag_ListPriceMU).Value, 2)
-                GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                GridCellEditCalculate(GrdTag_ListPriceMU, i0, True)
             End If
 
 

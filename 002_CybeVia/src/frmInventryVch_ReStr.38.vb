@@ -719,7 +719,7 @@ Partial Public Class frmInventryVch_ReStr
             If InventryVchtype = 5 And Me.txtType2.TextBox1.Text = "Against Indent" Then
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(C_MS.ItemCosting(vchData.GridInfo(i).ItemCode, vchData.GridInfo(i).MatCentCode, vchData.VchDate, CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Qty).Value), 0, 0), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, 2)
-                Call GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                Call GridCellEditCalculate(GrdTag_ListPriceMU, i, True)
             End If
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(i).GrdTag_RefGrpName

@@ -647,7 +647,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' Net price is copied from the costed list price using 2 decimals, not
                     ' ItemPriceDecimal.
                     KpGridW1.Grid.Rows(k).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(k).Cells(GrdTag_ListPriceMU).Value, 2)
-                    GridCellEditCalculate(GrdTag_ListPriceMU, 0, False)
+                    GridCellEditCalculate(GrdTag_ListPriceMU, k, True)
 
                 End If
                 KpGridW1.Grid.Rows(k).Cells(GrdTag_RefGrp).Value = vchData.GridInfo(k).GrdTag_RefGrpName

@@ -181,7 +181,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' When the saved row has no stock-balance flag, the item is looked up again
                     ' using the voucher's party, type and date, and only its MaintainStk value is
                     ' kept.
-                    ItemListMinDet = GALRAZO.NewMasterService.LoadItemInfo_Vch(tmpRsVch.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, Me.KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+                    ItemListMinDet = GALRAZO.NewMasterService.LoadItemInfo_Vch(tmpRsVch.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, tmpRsVch.Fields("ItemMultiPriceLst").Value, False, 0, False, False, 201, "", "", "", 1)
                     vchData.GridInfo(temprow).ItemMaintainStkBalance = ItemListMinDet.MaintainStk
                 Else
                     vchData.GridInfo(temprow).ItemMaintainStkBalance = tmpRsVch.Fields("ItemMaintainStkBalance").Value

@@ -195,7 +195,7 @@ Partial Public Class frmInventryVch_ReStr
             ' With no stored stock-maintenance flag, the item master is consulted for MaintainStk.
             ' Otherwise the value saved on the line is used.
             If IsDBNull(ConsumedRS.Fields("ItemMaintainStkBalance").Value) Then
-                Dim ItmList As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(ConsumedRS.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1)
+                Dim ItmList As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(ConsumedRS.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, ConsumedRS.Fields("ItemMultiPriceLst").Value, False, 0, False, False, 201, "", "", "", 1)
                 vchData.GridInfoConsumed(RecNo).ItemMaintainStkBalance = ItmList.MaintainStk
             Else
                 vchData.GridInfoConsumed(RecNo).ItemMaintainStkBalance = ConsumedRS.Fields("ItemMaintainStkBalance").Value

@@ -247,7 +247,7 @@ Partial Public Class frmInventryVch
                 ' When the row has no stored stock-balance flag, the item master's MaintainStk
                 ' setting is used instead.
                 If IsDBNull(tmpRecordset_Info.Fields("ItemMaintainStkBalance").Value) Then
-                    udtItem_MC = NewMasterService.LoadItemInfo_Vch(CLng(tmpRecordset_Info.Fields("ItemCode").Value), "", True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceLst).Value)
+                    udtItem_MC = NewMasterService.LoadItemInfo_Vch(CLng(tmpRecordset_Info.Fields("ItemCode").Value), "", True, vchData.Party, vchData.VchType, vchData.VchDate, tmpRecordset_Info.Fields("ItemMultiPriceLst").Value)
                     vchData.GridInfoConsumed(MRow).ItemMaintainStkBalance = udtItem_MC.MaintainStk
                 Else
                     vchData.GridInfoConsumed(MRow).ItemMaintainStkBalance = CBool(tmpRecordset_Info.Fields("ItemMaintainStkBalance").Value)

@@ -83,7 +83,7 @@ Partial Public Class frmInventryVch_ReStr
                                          & "select srno,(mainqty+FreeMU) as mfqty from tran2 where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  srno < 1000 union all " _
                                          & "select gridsrno-1 ,v1 *-1 from vchbinitem where  FormID = '" & Replace(Me.FormID, "'", "''") & "' and  gridsrno < 1000 ) as v   group by srno  having sum(mfqty)<>0"))
         End If
-        If gridData.RecordCount > 0 Then
+        If gridData.State = ADODB.ObjectStateEnum.adStateOpen AndAlso gridData.RecordCount > 0 Then
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"

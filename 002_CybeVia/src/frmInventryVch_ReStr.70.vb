@@ -225,7 +225,7 @@ Partial Public Class frmInventryVch_ReStr
                     frmMsgOk.lblMsg.Text = "Stock of Item : " & C_MS.MasterCode2Name(gridData.Fields("ItemCode").Value) & " ( Stock of Bin : " & C_MS.MasterCode2Name(gridData.Fields("MasterCode2").Value) & " )  is going negative."
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
-
+                    vchBeforeSave_ItemNegativeStk_check = True
                     KpGridW1.Focus()
                     GoTo lab1
                 Else

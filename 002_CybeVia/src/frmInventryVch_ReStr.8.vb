@@ -14,7 +14,7 @@ Partial Public Class frmInventryVch_ReStr
             Dim openFileDialog1 As New OpenFileDialog
             With openFileDialog1
                 .Title = "Choose a Profile Photo"
-                .InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+                .InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
                 .Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
                 .FilterIndex = 2
                 .RestoreDirectory = True

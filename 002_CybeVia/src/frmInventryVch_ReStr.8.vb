@@ -7,7 +7,7 @@ Partial Public Class frmInventryVch_ReStr
 
 #Region "Accimage"
     ''' <summary>
-    ''' Only a right click opens the picker. The chosen file is shown in ItemImage and PictureBox1.
+    ''' Only a right click opens the picker. The chosen file is shown in AccImage and PictureBox1.
     ''' </summary>
     Private Sub AccImage_MouseClick(sender As Object, e As MouseEventArgs) Handles AccImage.MouseClick
         If e.Button = MouseButtons.Right Then
@@ -20,7 +20,7 @@ Partial Public Class frmInventryVch_ReStr
                 .RestoreDirectory = True
             End With
             If openFileDialog1.ShowDialog(Me) = DialogResult.OK Then
-                ItemImage.ImageLocation = openFileDialog1.FileName
+                AccImage.Load(openFileDialog1.FileName)
                 PictureBox1.ImageLocation = openFileDialog1.FileName
 
                 ' Cleared before the dialog so that an earlier answer cannot count as a yes.

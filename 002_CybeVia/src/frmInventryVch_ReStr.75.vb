@@ -47,12 +47,12 @@ Partial Public Class frmInventryVch_ReStr
             ' This runs before the line pass, so tran2 rows with trantype 1 take the new code even
             ' when VchBinItem has no rows for the form.
             C_EQ.RunTmpSqlQueryExecute("update tran2 set MatCentCode = (" & MCODE & ") where  FormID = '" & FormID & "'  and trantype=1  ")
-            Rs = C_EQ.RunTmpSqlQueryExecute("SELECT MasterCode2  FROM  VchBinItem  where  FormID = '" & FormID & "'  ")
-            ' i is the 1-based position of the row in the recordset. It is matched to GridSrNo and
-            ' ItemSrno, while tran2 SrNo is one lower: the third row pairs GridSrNo 3 and ItemSrno
-            ' 3 with tran2 SrNo 2.
+            Rs = C_EQ.RunTmpSqlQueryExecute("SELECT MasterCode2, GridSrNo  FROM  VchBinItem  where  FormID = '" & FormID & "'  ")
+            ' i is the row's GridSrNo. It is matched to GridSrNo and ItemSrno, while tran2 SrNo is
+            ' one lower: GridSrNo 3 pairs ItemSrno 3 with tran2 SrNo 2.
             i = 1
             While Rs.EOF = False
+                i = CInt(Rs.Fields("GridSrNo").Value)
                 ' When DefBinCode differs from MCODE, the line's bin is replaced by the new
                 ' default bin whatever it held before.
                 If DefBinCode <> MCODE Then

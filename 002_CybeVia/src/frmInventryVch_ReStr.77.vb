@@ -63,7 +63,7 @@ Partial Public Class frmInventryVch_ReStr
         ' With no records at this key, the details are cleared so nothing stale remains.
         If MyRs.RecordCount = 0 Then
             MasterStuctures.udtAddFieldMultiple_Details(KpGridConsumed.Grid.CurrentRow.Index).Info = Nothing
-            vchData.GridInfo(KpGridConsumed.Grid.CurrentRow.Index).udtAddFieldMultiple.Info = Nothing
+            vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).udtAddFieldMultiple.Info = Nothing
         End If
 
         Do While MyRs.EOF = False

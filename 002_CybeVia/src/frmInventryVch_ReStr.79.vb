@@ -50,7 +50,7 @@ Partial Public Class frmInventryVch_ReStr
             GalaxyRecordset.Add(New Galaxy("MCCode", CStr(vchData.MatCent)))
             GalaxyRecordset.Add(New Galaxy("BinCode", CStr(ds.Fields("BinCode").Value)))
             GalaxyRecordset.Add(New Galaxy("GridSN", CStr(1)))
-            GalaxyRecordset.Add(New Galaxy("SerialNo", CStr(ds.Fields("SerialNo").Value)))
+            GalaxyRecordset.Add(New Galaxy("SerialNo", KP_StringValue(CStr(ds.Fields("SerialNo").Value))))
             GalaxyRecordset.Add(New Galaxy("AutoSrNo", 0))
 
             GalaxyRecordset.Add(New Galaxy("MonthVal", CStr(Month(CompanyInfoIxdatix.FYBegin))))

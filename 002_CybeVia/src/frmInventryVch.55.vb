@@ -241,7 +241,7 @@ err:
             End If
         ElseIf InventryVchtype = 6 Then
             If txtMatCent.TextBox1.Visible = True Then
-                StkBalance = C_MS.GetStk_Balance(mastercode, vchData.Party, vchData.VchDate, ModVchCode, , , False, 0)
+                StkBalance = C_MS.GetStk_Balance(mastercode, vchData.MatCent, vchData.VchDate, ModVchCode, , , False, 0)
             Else
                 StkBalance = C_MS.GetStk_Balance(mastercode, vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).MatCentCode, vchData.VchDate, ModVchCode, , , False, 0)
             End If

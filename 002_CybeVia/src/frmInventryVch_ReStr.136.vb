@@ -168,7 +168,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' A null stock-balance flag is filled from the item master instead, using the
                 ' voucher's party, type and date.
                 If IsDBNull(rs.Fields("ItemMaintainStkBalance").Value) = True Then
-                    udtItem = GALRAZO.NewMasterService.LoadItemInfo_Vch(rs.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_ItemMultiPriceLst).Value, False, 0, False, False, 201, "", "", "", 1) : vchData.GridInfoConsumed(tmpIndex).ItemMaintainStkBalance = udtItem.MaintainStk
+                    udtItem = GALRAZO.NewMasterService.LoadItemInfo_Vch(rs.Fields("ItemCode").Value, "", True, vchData.Party, vchData.VchType, vchData.VchDate, rs.Fields("ItemMultiPriceLst").Value, False, 0, False, False, 201, "", "", "", 1) : vchData.GridInfoConsumed(tmpIndex).ItemMaintainStkBalance = udtItem.MaintainStk
                 Else
                     vchData.GridInfoConsumed(tmpIndex).ItemMaintainStkBalance = rs.Fields("ItemMaintainStkBalance").Value
                 End If

@@ -37,6 +37,9 @@ namespace GALRAZO.Tests
 
 		static void Create()
 		{
+			// An exception in a window message's handler: Mono, with no handler, exits the application and closes every
+			// open form of the tests' one process, whatever test runs; Windows shows the error and work goes on, as here.
+			System.Windows.Forms.Application.ThreadException += (s, e) => Console.Error.WriteLine(e.Exception);
 			// Format.dds in the program folder, as CompInfo.CreateFormatDatabase lays it out.
 			string Format = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Format.dds");
 			File.Delete(Format);

@@ -52,10 +52,6 @@ Public Class BatchVoucherTests
         MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Serial Phone", .MCName = 201, .SerialNoWise = True}, Nothing, Nothing)
         Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Serial Phone'").Fields("Code").Value)
         Dim Msgs As New List(Of String)
-        ' An exception in another message handler during the save's DoEvents makes Mono, with no handler, exit the
-        ' application and close this screen before its message; on Windows such an error is shown and work goes on.
-        Dim Report As Threading.ThreadExceptionEventHandler = Sub(s, a) Console.Error.WriteLine(a.Exception)
-        AddHandler Application.ThreadException, Report
         Using F As New CybeVia.frmVchSerialNoDetails With {.FormID = "SNDUP", .ItemGridSrno = 1, .ItemCode = Item, .MCCode = 201, .BINCode = GlobalConstant.C_MS.MasterMC2BinDefCode(201), .VchType = 2, .Dated = New Date(2024, 4, 2), .PartyCode = 1083, .MainQty = 3, .ItemOpnValue = 3},
               T As New Timer With {.Interval = 200}
             AddHandler T.Tick, Sub()
@@ -73,7 +69,6 @@ Public Class BatchVoucherTests
             CybeVia.CompInfo.YesNoClick = 0
             GetType(CybeVia.frmVchSerialNoDetails).GetMethod("cmdSave_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
         End Using
-        RemoveHandler Application.ThreadException, Report
         Assert.Equal({"Duplicate Serial No : 3."}, Msgs)
         Assert.NotEqual(1, CInt(CybeVia.CompInfo.YesNoClick))
     End Sub

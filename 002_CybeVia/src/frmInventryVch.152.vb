@@ -48,10 +48,10 @@ Partial Public Class frmInventryVch
                     pRefcode = frmFetchPendingOrderVch.txtRefCode.Text
                     pItemSrno = frmFetchPendingOrderVch.txtItemSrno.Text
                     pParaSrno = frmFetchPendingOrderVch.txtParaSrno.Text
+                    frmFetchPendingOrderVch.Dispose()
                     ' An empty voucher code means nothing was picked; leaving here happens before
                     ' the screen is disabled, so nothing needs restoring.
-                    If pVchcode = "" Then frmFetchPendingOrderVch.Dispose() : Exit Sub
-                    frmFetchPendingOrderVch.Dispose()
+                    If pVchcode = "" Then Exit Sub
                     ' The screen stays disabled with the progress bar shown until loading and
                     ' AgainstInfoSetting finish.
                     Me.Enabled = False

@@ -56,9 +56,8 @@ Partial Public Class frmInventryVch_ReStr
                         frmVchItemRef.txtDate.TextLoadDateFormat = GlobalConstant.ConfDefaultInfoVij.DateFormat
                         frmVchItemRef.Vchcode = ModVchCode
                         ' Only the grid row under the cursor gets this default material centre,
-                        ' looked up by the name in txtMatCent. With no current row this throws,
-                        ' and the empty Catch ends the handler with no message.
-                        If vchData.GridInfo(Me.KpGridW1.Grid.CurrentRow.Index).MatCentCode = 0 Then vchData.GridInfo(Me.KpGridW1.Grid.CurrentRow.Index).MatCentCode = GlobalConstant.C_MS.MasterName2Code(Me.txtMatCent.TextBox1.Text, 11, 0)
+                        ' looked up by the name in txtMatCent. With no current row nothing is set.
+                        If Me.KpGridW1.Grid.CurrentRow IsNot Nothing AndAlso vchData.GridInfo(Me.KpGridW1.Grid.CurrentRow.Index).MatCentCode = 0 Then vchData.GridInfo(Me.KpGridW1.Grid.CurrentRow.Index).MatCentCode = GlobalConstant.C_MS.MasterName2Code(Me.txtMatCent.TextBox1.Text, 11, 0)
                         frmVchItemRef.MCCode = vchData.MatCent
                         frmVchItemRef.BinCode = GlobalConstant.C_MS.MasterMC2BinDefCode(vchData.MatCent)
                         frmVchItemRef.tmpMethod = 1
@@ -129,6 +128,7 @@ Partial Public Class frmInventryVch_ReStr
                             frmVchItemRef.ShowDialog()
                             frmVchItemRef.Dispose()
                             If CompInfo.YesNoClick = 0 Then
+                                rs.Close()
                                 Me.KpGridW2.Focus()
                                 Me.Enabled = True
                                 Me.cmdSave.Enabled = True
@@ -137,16 +137,17 @@ Partial Public Class frmInventryVch_ReStr
                         End If
                         rs.MoveNext()
                     Loop
+                    rs.Close()
                 Case "AgainstQuotationReferences", "AgainstOrderReferences"
                     Dim r As New Recordset
                     'Get distinct items once
                     r = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("select 0 as tmpsrno,sum(m) as mu,sum(a) as au," & _
-                    "sum(s) as su,ItemCode,MatCentCode,ItemName,MCName,MainUnit,AltUnit,SubUnit  from(select ItemCode," & _
+                    "sum(s) as su,ItemCode  from(select ItemCode," & _
                     "MatCentCode,ItemName,MCName,MainUnit,AltUnit,SubUnit ,   " & _
                       "sum(MainQty) as M , sum(AltQty) as A , sum(SubQty) as S  from Tran2 where " & _
                       " FormID = '" & Replace(FormID, "'", "''") & "' and srno < 999 " & _
                       " group by ItemCode,MatCentCode,ItemName,MCName,MainUnit,AltUnit,SubUnit" & _
-                      ") as v group by ItemCode,MatCentCode,ItemName,MCName,MainUnit,AltUnit,SubUnit", 1)
+                      ") as v group by ItemCode", 1)
                     ' Outer rows only decide which items get a dialog. They count just the rows
                     ' with srno below 999 and leave out free quantity.
                     While Not r.EOF
@@ -237,6 +238,8 @@ Partial Public Class frmInventryVch_ReStr
                             frmVchItemAdjRef.ShowDialog()
                             frmVchItemAdjRef.Dispose()
                             If CompInfo.YesNoClick = 0 Then
+                                r1.Close()
+                                r.Close()
                                 Me.KpGridW2.Focus()
                                 Me.Enabled = True
                                 Me.cmdSave.Enabled = True
@@ -244,10 +247,15 @@ Partial Public Class frmInventryVch_ReStr
                             End If
                             r1.MoveNext()
                         End While
+                        r1.Close()
                         r.MoveNext()
                     End While
+                    r.Close()
             End Select
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            Me.cmdSave.Enabled = True
         End Try
     End Sub
 

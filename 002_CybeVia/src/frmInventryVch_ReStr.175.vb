@@ -53,7 +53,7 @@ Partial Public Class frmInventryVch_ReStr
             If txtMatCent.TextBox1.Visible Then
                 getBal = GlobalConstant.C_MS.GetStk_Balance(Itm.MasterCode, vchData.MatCent, vchData.VchDate, ModVchCode, 0, 0, True, vchData.Party)
             Else
-                getBal = GlobalConstant.C_MS.GetStk_Balance(Itm.MasterCode, Itm.MCName, vchData.VchDate, ModVchCode, 0, 0, True, Itm.MCName)
+                getBal = GlobalConstant.C_MS.GetStk_Balance(Itm.MasterCode, Itm.MCName, vchData.VchDate, ModVchCode, 0, 0, True, vchData.Party)
             End If
             If GlobalConstant.ConfInventoryVij.MRPWiseDetails And Itm.MRPWise Then
                 ' GetGridMRP is given the row index plus one, so grid row 0 is asked for as 1.
@@ -103,7 +103,7 @@ Partial Public Class frmInventryVch_ReStr
             End If
         Next
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> NextCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or NextCol > 85 Then
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(NextCol)
         Else
             ' This needs a row below the current one.
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

@@ -57,8 +57,8 @@ Partial Public Class frmInventryVch_ReStr
             NewColIndex = GrdTag_NetAmt
         End If
         ' And binds tighter than Or, so this reads (current column is neither VisibleIndex nor
-        ' NetAmt) Or VisibleIndex > NetAmt.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex <> VisibleIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Or VisibleIndex > GrdTag_NetAmt Then
+        ' NetAmt) Or (VisibleIndex > NetAmt with NewColIndex still a valid column).
+        If KpGridW1.Grid.CurrentCell.ColumnIndex <> VisibleIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> GrdTag_NetAmt Or (VisibleIndex > GrdTag_NetAmt And NewColIndex < KpGridW1.Grid.ColumnCount) Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIndex).Cells(NewColIndex)
         Else
             ' Wrapping needs a next row to exist.

@@ -24,6 +24,7 @@ Partial Public Class frmInventryVch_ReStr
         " order by Srno "
         i = 0
         recTmp = C_EQ.RunTmpSqlQueryExecute(mySqlQuery, 1)
+        Try
         Do While Not recTmp.EOF
             ' Growing to i + 1 each pass always leaves one spare, unset element past the last row,
             ' so 3 rows give an upper bound of 3 and 4 elements. Preserve keeps the rows already
@@ -88,7 +89,9 @@ Partial Public Class frmInventryVch_ReStr
             i = i + 1
             recTmp.MoveNext()
         Loop
+        Finally
         recTmp.Close()
+        End Try
     End Sub
 #End Region
 #Region "Get parameter"
@@ -113,6 +116,7 @@ Partial Public Class frmInventryVch_ReStr
         " order by Srno "
         i = 0
         recTmp = C_EQ.RunTmpSqlQueryExecute(mySqlQuery, 1)
+        Try
         Do While Not recTmp.EOF
             ' Growing to i + 1 each pass always leaves one spare, unset element past the last row,
             ' so 2 rows give an upper bound of 2. With no matching rows the array keeps its
@@ -206,7 +210,9 @@ Partial Public Class frmInventryVch_ReStr
             i = i + 1
             recTmp.MoveNext()
         Loop
+        Finally
         recTmp.Close()
+        End Try
 
     End Sub
 

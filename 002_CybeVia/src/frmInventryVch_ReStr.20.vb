@@ -7,8 +7,8 @@ Partial Public Class frmInventryVch_ReStr
 
     Private Sub GetBundleParameterDetails(ByVal GridRowIndex As Integer, ByRef OpnItmInfo As GALRAZO.InventryVoucherUDT.udtItmBundle,
                                   ByRef BinCode As Long)
-        ' Any error is swallowed. The caller keeps the rows filled before it, and Close is
-        ' skipped.
+        ' Any error is swallowed. The caller keeps the rows filled before it, and the
+        ' recordset is still closed.
         Try
             ' With bundles off, OpnItmInfo is returned untouched.
             If ConfInventoryVij.EnableBundle = False Then Exit Sub
@@ -18,14 +18,14 @@ Partial Public Class frmInventryVch_ReStr
             ' numbers. Ordering by Srno keeps the saved bundle order.
             Dim strsql As String = "SELECT *  FROM VchBundleParameterDetails  where  FormID = '" & Replace(FormID, "'", "''") & "' and   ItemSrno = " & GridRowIndex & " and  vchtype = " & InventryVchtype & " and BinCode = " & BinCode & " order by Srno "
 
-            ' K starts at the grid row index, not zero. Rows land from that index upward, and
-            ' entries below it are left as they were.
-            Dim K As Integer = GridRowIndex
+            ' K starts at zero. Rows land from slot 0 upward.
+            Dim K As Integer = 0
             rsLocalx = C_EQ.RunTmpSqlQueryExecute(strsql, 1)
+            Try
             While rsLocalx.EOF = False
                 ' Grows the array to upper bound K + 1 and keeps earlier entries, so index K
-                ' exists before it is written. With GridRowIndex 3, the first row raises the bound
-                ' to 4 and fills slot 3.
+                ' exists before it is written. The first row raises the bound to 1 and fills
+                ' slot 0.
                 ReDim Preserve OpnItmInfo.udtBundleParameterRef(K + 2 - 1)
                 ' Voucher code, type and number come from the open form, not from the record.
                 OpnItmInfo.udtBundleParameterRef(K).Vchcode = ModVchCode
@@ -38,8 +38,8 @@ Partial Public Class frmInventryVch_ReStr
                 OpnItmInfo.udtBundleParameterRef(K).MasterCode2 = rsLocalx.Fields("MasterCode2").Value
                 OpnItmInfo.udtBundleParameterRef(K).BinCode = rsLocalx.Fields("BINCode").Value
                 OpnItmInfo.udtBundleParameterRef(K).AutoBCN = rsLocalx.Fields("AutoBCN").Value
-                ' Srno follows the slot, not the stored value, so grid row 3 numbers its bundles
-                ' 4, 5, 6.
+                ' Srno follows the slot, not the stored value, so an item's bundles are numbered
+                ' 1, 2, 3.
                 OpnItmInfo.udtBundleParameterRef(K).Srno = K + 1
                 OpnItmInfo.udtBundleParameterRef(K).MainQty = rsLocalx.Fields("MainQty").Value
                 OpnItmInfo.udtBundleParameterRef(K).AltQty = rsLocalx.Fields("AltQty").Value
@@ -73,7 +73,9 @@ Partial Public Class frmInventryVch_ReStr
                 K = K + 1
                 rsLocalx.MoveNext()
             End While
+            Finally
             rsLocalx.Close()
+            End Try
 
         Catch ex As Exception
         End Try

@@ -87,7 +87,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' Same as CGST: zero because SGSTPer was cleared at the start of this branch.
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value / (100 + GstRate)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value, 2)
 
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value) - CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value), 2)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value) - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value)), 2)
 
                 Else
                     ' Tax-exclusive case, with the tax added on top. Example: 1000 at 18% gives
@@ -135,7 +135,7 @@ Partial Public Class frmInventryVch_ReStr
 
 
                     KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value / (100 + GstRate)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value, 2)
-                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value) - CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value), 2)
+                    KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value) - (CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value)), 2)
 
                 Else
                     ' Exclusive local split: the IGST amount is forced to zero. IGST and cess
@@ -253,7 +253,7 @@ Partial Public Class frmInventryVch_ReStr
 111:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value = MasterStuctures.ItmV.CGSTAmt
 112:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = MasterStuctures.ItmV.SGSTAmt
 
-114:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value
+114:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(MasterStuctures.ItmV.IGSTAmt + MasterStuctures.ItmV.CGSTAmt + MasterStuctures.ItmV.SGSTAmt + MasterStuctures.ItmV.CessAmt + MasterStuctures.ItmV.ACessAmt, 2)
 115:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(MasterStuctures.ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
 116:            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_HSNCode).Value = MasterStuctures.ItmV.HSNCode
 
@@ -616,8 +616,8 @@ Partial Public Class frmInventryVch_ReStr
         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CurrencyRate).Value = GlobalConstant.tmpCurrencyConRate
 
         ' These foreign-currency copies are taken before the tax and net amount are recalculated
-        ' at the end of this sub. They hold the values as they stand at this point, so moving the
-        ' final tax steps above them would change what they show. Example: 1000 at rate 0.5 gives
+        ' at the end of this sub. They hold the values as they stand at this point; UpdateRowSetting,
+        ' the last step, takes the tax and net copies again. Example: 1000 at rate 0.5 gives
         ' 500.
         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
         ' Only the IGST copy is rounded to 2 places. The other foreign-currency cells keep full

@@ -114,7 +114,11 @@ Partial Public Class frmInventryVch_ReStr
             RsTmp.MoveNext()
         End While
 
-        ' The delete followed by the insert keeps one row per FormID and line.
+        ' The delete followed by the insert keeps one row per FormID and line. If a quantity or
+        ' price cell cannot be converted, nothing is deleted and the earlier row stays.
+        If Not ParaCellsConvert(ItemGridSrno, MRP = 0 And SP1 = 0 And SP2 = 0 And SP3 = 0) Then
+            Exit Sub
+        End If
         RsStk = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where FormID = '" & FormID & "' and   ItemSrno = " & ItemGridSrno + 1 & " ", 1)
 
 
@@ -162,8 +166,8 @@ Partial Public Class frmInventryVch_ReStr
         ' udtVchItemMCBinRef(0).
         If MRP = 0 And SP1 = 0 And SP2 = 0 And SP3 = 0 Then
             ' VALUES has no column list, so the value order must match the table's column order.
-            ' Dates are written as #dd-MMM-yyyy# literals. If CDbl cannot convert a quantity or
-            ' price cell, the whole insert is skipped after the delete has already run.
+            ' Dates are written as #dd-MMM-yyyy# literals. Quantity and price cells are checked
+            ' with CDbl before the delete, so a cell it cannot convert keeps the earlier row.
             RsStk = C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & ",0,0,'',#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#,#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# ,  " & vchData.GridInfo(ItemGridSrno).ItemCode & " ," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & vchData.Party & "," & C_MS.MasterMC2BinDefCode(vchData.GridInfo(ItemGridSrno).MatCentCode) & "," & ItemGridSrno + 1 & " , " & 1 & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MainQty).Value) & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_AltQty).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceAU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_SubQty).Value) & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceSU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ItemMRP).Value) & ", " & ItemMasterData.MainSalePrice & ", " & ItemMasterData.MainSalePrice & ", " & ItemMasterData.MainSalePrice & ", '' , '" & ParaStrt(0) & "', '" & ParaStrt(1) & "', '" & ParaStrt(2) & "', '" & ParaStrt(3) & "', '" & ParaStrt(4) & "', " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , 0 , 0 , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_NetAmt).Value) & " , '" & Replace(System.Convert.ToString(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_BCN).Value), "'", "''") & "', 0, '', 1 , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & ", 0, " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , ''," & 0 & ",0,0," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & C_MS.MasterMC2BinDefCode(vchData.GridInfo(ItemGridSrno).MatCentCode) & ",'','','','') ", 1)
         Else
             RsStk = C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemParameterDetails VALUES ( '" & FormID & "'," & ModVchCode & "," & InventryVchtype & ",0,0,'',#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#,#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# ,  " & vchData.GridInfo(ItemGridSrno).ItemCode & " ," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & vchData.Party & "," & vchData.GridInfo(ItemGridSrno).udtVchItemMCBinRef(0).Bin & "," & ItemGridSrno + 1 & " , " & 1 & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MainQty).Value) & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_AltQty).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceAU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_SubQty).Value) & ", " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceSU).Value) & " , " & MRP & ", " & SP1 & ", " & SP2 & ", " & SP3 & ", '' , '" & ParaStrt(0) & "', '" & ParaStrt(1) & "', '" & ParaStrt(2) & "', '" & ParaStrt(3) & "', '" & ParaStrt(4) & "', " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , 0 , 0 , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_NetAmt).Value) & " , '" & Replace(System.Convert.ToString(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_BCN).Value), "'", "''") & "', 0, '', 1 , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & ", 0, " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , " & CDbl(KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_ListPriceMU).Value) & " , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , ''," & 0 & ",0,0," & vchData.GridInfo(ItemGridSrno).MatCentCode & "," & C_MS.MasterMC2BinDefCode(vchData.GridInfo(ItemGridSrno).MatCentCode) & ",'','','','') ", 1)
@@ -171,6 +175,19 @@ Partial Public Class frmInventryVch_ReStr
 
 
     End Sub
+
+    Private Function ParaCellsConvert(ByVal RowNo As Integer, ByVal ChkMRP As Boolean) As Boolean
+        Dim Tot As Double
+        Try
+            With KpGridW1.Grid.Rows(RowNo)
+                Tot = CDbl(.Cells(GrdTag_MainQty).Value) + CDbl(.Cells(GrdTag_ListPriceMU).Value) + CDbl(.Cells(GrdTag_AltQty).Value) + CDbl(.Cells(GrdTag_ListPriceAU).Value) + CDbl(.Cells(GrdTag_SubQty).Value) + CDbl(.Cells(GrdTag_ListPriceSU).Value) + CDbl(.Cells(GrdTag_NetAmt).Value)
+                If ChkMRP Then Tot = CDbl(.Cells(GrdTag_ItemMRP).Value)
+            End With
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
 #End Region
 
 End Class

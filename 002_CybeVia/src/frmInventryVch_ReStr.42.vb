@@ -170,6 +170,7 @@ Partial Public Class frmInventryVch_ReStr
                     I = I + 1
                     tmpRsBinDetails.MoveNext()
                 Loop
+                If tmpRsBinDetails.State = 1 Then tmpRsBinDetails.Close()
 
                 ' GridInfo.SrNo is stored 1-based, so Srno 4 becomes SrNo 5. This matches the
                 ' GridSrNo key used for the bin rows above.
@@ -215,7 +216,7 @@ Partial Public Class frmInventryVch_ReStr
                 If (Me.txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = 9) Then
                     vchData.GridInfo(temprow).RecType = 16
                 End If
-                If (Me.txtMode.TextBox1.Text = "Challan Reversal" And InventryVchtype = 4 Or InventryVchtype = 39) Then
+                If (Me.txtMode.TextBox1.Text = "Challan Reversal" And (InventryVchtype = 4 Or InventryVchtype = 39)) Then
                     vchData.GridInfo(temprow).RecType = 16
                 End If
                 If (Me.txtMode.TextBox1.Text = "Against Challan" And InventryVchtype = 2) Then

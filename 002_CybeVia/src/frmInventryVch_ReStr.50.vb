@@ -26,6 +26,7 @@ Partial Public Class frmInventryVch_ReStr
             C_EQ.RunTmpSqlQueryExecute(mSql, 1)
             rs.MoveNext()
         Loop
+        rs.Close()
     End Sub
     Private Sub UpdateGSTItem(GridRowIndex As Integer, GridColIndex As Integer, Optional ItemTaxCat As Long = 0)
         ' If none of the calls below clears this flag, the GST detail list is reloaded only while

@@ -339,7 +339,7 @@ Partial Public Class frmInventryVch_ReStr
             Dim ASubQty As Double
             aTmpAltQty = CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value)
             ASubQty = CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value) + CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value)
-            C_EQ.RunTmpSqlQueryExecute("update VchItemRef set MainQty =" & tmpOrderQty & ", AltQty =" & aTmpAltQty & ", SubQty = " & ASubQty & "     where  FormID = '" & FormID & "' and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), 1)
+            C_EQ.RunTmpSqlQueryExecute("update VchItemRef set MainQty =" & tmpOrderQty & ", AltQty =" & aTmpAltQty & ", SubQty = " & ASubQty & "     where ItemSrNo = " & (GridRowIndex + 1) & " and FormID = '" & FormID & "' and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), 1)
         End If
 
         Rs = C_EQ.RunTmpSqlQueryReturn("Select count(RefCode) as cRef  from VchItemRef where  FormID = '" & FormID & "' and  Method = 2 and ItemCode = " & C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0), 1)

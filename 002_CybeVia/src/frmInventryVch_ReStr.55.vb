@@ -137,9 +137,9 @@ Partial Public Class frmInventryVch_ReStr
             ' keeps its earlier quantities.
             If InventryVchtype = EntryVchType.Sale_Return_12 Or InventryVchtype = EntryVchType.Purchase_Return_40 Or InventryVchtype = EntryVchType.Sale_Return_Rejection_41 Or InventryVchtype = EntryVchType.Purchase_Voucher_5 Or InventryVchtype = EntryVchType.Credit_Note_10 Or
               InventryVchtype = EntryVchType.PURCHASE_RETURN_26 Or InventryVchtype = EntryVchType.Sale_DipliyCharge_11 Or InventryVchtype = EntryVchType.Purchase_DipliyCharge_31 Then
-                rowInfo.Add(New Galaxy("ItmMainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * (-1), 0)))
-                rowInfo.Add(New Galaxy("ItmAltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * (-1), 0)))
-                rowInfo.Add(New Galaxy("ItmSubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value * (-1), 0)))
+                rowInfo.Add(New Galaxy("ItmMainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0) * (-1)))
+                rowInfo.Add(New Galaxy("ItmAltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0) * (-1)))
+                rowInfo.Add(New Galaxy("ItmSubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0) * (-1)))
             ElseIf InventryVchtype = EntryVchType.Purchase_40 Or InventryVchtype = EntryVchType.Purchase_Rejection_29 Or InventryVchtype = EntryVchType.Purchase_38 Or InventryVchtype = EntryVchType.Purchase_Return_40 Or InventryVchtype = EntryVchType.Sale_Return_Rejection_41 Or InventryVchtype = EntryVchType.Purchase_Voucher_5 Or InventryVchtype = EntryVchType.Debit_Note_31 Or
                 InventryVchtype = EntryVchType.Sale_Rejection_Out_34 Or InventryVchtype = EntryVchType.Sale_48 Or InventryVchtype = EntryVchType.Scrap_43 Or InventryVchtype = EntryVchType.Wastage_28 Then
                 rowInfo.Add(New Galaxy("ItmMainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))

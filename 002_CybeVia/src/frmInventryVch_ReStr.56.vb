@@ -117,6 +117,7 @@ Partial Public Class frmInventryVch_ReStr
             If Not IsDBNull(rs.Fields("lblBSAmt").Value) Then lblNetTotal.Text = KPCurrencyFormat(rs.Fields("lblBSAmt").Value, ConfDefaultInfoVij.CurrencyDecimalPlace)
             rs.MoveNext()
         Loop
+        rs.Close()
         ' Header amount and net amount are refreshed only once oneTimeActivate is set.
         If oneTimeActivate = True Then
             loadChanges(HeaderVchAmount_ChangeIndex)

@@ -35,6 +35,7 @@ Partial Public Class frmInventryVch_ReStr
                     ' FormID is written as a constant so the copied rows carry this form's tag,
                     ' which the delete above matches on. The Item*Per columns start out equal to
                     ' the voucher-level IGST, CGST and SGST percentages.
+                    rsTmpTx = C_EQ.RunSqlQueryReturn("select * from GSTSummaryOtherVch where    vchcode = " & ModVchCode, 1)
                     mSqlCmd = "" & _
                        "Insert INTO [GSTSummary]   " & _
                        "select '" & Replace(FormID, "'", "''") & "' as FormID, vchcode,Dated,SeriesCode,VchType,RecType,SrNo,VchNo " & _
@@ -57,14 +58,14 @@ Partial Public Class frmInventryVch_ReStr
                 ' The voucher type comes from the probe recordset's current row, not from the rows
                 ' just inserted. For types 10, 9, 11, 12, 40, 41, 5, 31 and 26 the amounts are
                 ' stored with the opposite sign.
-                If rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26 Then
+                If Not rsTmpTx.EOF AndAlso (rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26) Then
                     ' This must run after the insert so the fresh rows are included. Only amount
                     ' columns flip, and rates and percentages are left unchanged. For example,
                     ' IGSTAmt 18.00 with IGSTPer 18 becomes -18.00 with IGSTPer still 18. The
-                    ' filter is by vchcode only, so every working row with that code is flipped,
-                    ' whatever its FormID.
+                    ' filter is by FormID and vchcode, so only this form's working rows with that
+                    ' code are flipped.
                     C_EQ.RunTmpSqlQueryExecute("update GSTSummary set IGSTAmt = IGSTAmt *-1 ,CGSTAmt = CGSTAmt *-1,SGSTAmt= SGSTAmt *-1, ActualAmt= ActualAmt *-1 , TaxAmt = TaxAmt *-1, " & _
-                      "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where    vchcode = " & ModVchCode, 1)
+                      "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where  FormID = '" & Replace(FormID, "'", "''") & "' and  vchcode = " & ModVchCode, 1)
                 End If
             Else
                 ' Other voucher types mirror the branch above with the tables swapped. The probe
@@ -72,6 +73,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' no rows.
                 rsTmpTx = C_EQ.RunSqlQueryReturn("select * from GSTSummaryOtherVch where    vchcode = " & ModVchCode, 1)
                 If CopiedVchCode > 0 And rsTmpTx.RecordCount = 0 Then
+                    rsTmpTx = C_EQ.RunSqlQueryReturn("select * from GSTSummary where    vchcode = " & ModVchCode, 1)
                     mSqlCmd = "" & _
                        "Insert INTO [GSTSummary]   " & _
                        "select '" & Replace(FormID, "'", "''") & "' as FormID, vchcode,Dated,SeriesCode,VchType,RecType,SrNo,VchNo " & _
@@ -94,9 +96,9 @@ Partial Public Class frmInventryVch_ReStr
 
                 ' The same sign rule and type list apply as in the first branch. Keep the lists in
                 ' step if a type is added.
-                If rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26 Then
+                If Not rsTmpTx.EOF AndAlso (rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26) Then
                     C_EQ.RunTmpSqlQueryExecute("update GSTSummary set IGSTAmt = IGSTAmt *-1 ,CGSTAmt = CGSTAmt *-1,SGSTAmt= SGSTAmt *-1, ActualAmt= ActualAmt *-1 , TaxAmt = TaxAmt *-1, " & _
-                   "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where    vchcode = " & ModVchCode, 1)
+                   "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where  FormID = '" & Replace(FormID, "'", "''") & "' and  vchcode = " & ModVchCode, 1)
                 End If
             End If
         Else
@@ -108,6 +110,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' The fallback condition is the same as in the SQL Server branch. A copied voucher
                 ' with no GSTSummary rows is read from GSTSummaryOtherVch.
                 If CopiedVchCode > 0 And rsTmpTx.RecordCount = 0 Then
+                    rsTmpTx = C_EQ.RunSqlQueryReturn("select * from GSTSummaryOtherVch where    vchcode = " & ModVchCode, 1)
                     mSqlCmd = "" & _
                         "Insert INTO [GSTSummary]   " & _
                         "select '" & Replace(FormID, "'", "''") & "' as FormID, vchcode,Dated,SeriesCode,VchType,RecType,SrNo,VchNo " & _
@@ -132,14 +135,15 @@ Partial Public Class frmInventryVch_ReStr
                 End If
                 ' The negation applies only when the probed type is in the return or credit list.
                 ' The order is the same: insert first, then flip.
-                If rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26 Then
+                If Not rsTmpTx.EOF AndAlso (rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26) Then
                     C_EQ.RunTmpSqlQueryExecute("update GSTSummary set IGSTAmt = IGSTAmt *-1 ,CGSTAmt = CGSTAmt *-1,SGSTAmt= SGSTAmt *-1, ActualAmt= ActualAmt *-1 , TaxAmt = TaxAmt *-1, " & _
-                      "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where    vchcode = " & ModVchCode, 1)
+                      "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where  FormID = '" & Replace(FormID, "'", "''") & "' and  vchcode = " & ModVchCode, 1)
                 End If
             Else
                 ' The probe is on GSTSummaryOtherVch for types outside 9, 3, 2 and 10.
                 rsTmpTx = C_EQ.RunSqlQueryReturn("select * from GSTSummaryOtherVch where    vchcode = " & ModVchCode, 1)
                 If CopiedVchCode > 0 And rsTmpTx.RecordCount = 0 Then
+                    rsTmpTx = C_EQ.RunSqlQueryReturn("select * from GSTSummary where    vchcode = " & ModVchCode, 1)
                     mSqlCmd = "" & _
                         "Insert INTO [GSTSummary]   " & _
                         "select '" & Replace(FormID, "'", "''") & "' as FormID, vchcode,Dated,SeriesCode,VchType,RecType,SrNo,VchNo " & _
@@ -162,9 +166,9 @@ Partial Public Class frmInventryVch_ReStr
                     C_EQ.RunTmpSqlQueryExecute(mSqlCmd, 1)
                 End If
                 ' This is the same sign flip as the other branches and again runs after the copy.
-                If rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26 Then
+                If Not rsTmpTx.EOF AndAlso (rsTmpTx.Fields("VchType").Value = 10 Or rsTmpTx.Fields("VchType").Value = 9 Or rsTmpTx.Fields("VchType").Value = 11 Or rsTmpTx.Fields("VchType").Value = 12 Or rsTmpTx.Fields("VchType").Value = 40 Or rsTmpTx.Fields("VchType").Value = 41 Or rsTmpTx.Fields("VchType").Value = 5 Or rsTmpTx.Fields("VchType").Value = 31 Or rsTmpTx.Fields("VchType").Value = 26) Then
                     C_EQ.RunTmpSqlQueryExecute("update GSTSummary set IGSTAmt = IGSTAmt *-1 ,CGSTAmt = CGSTAmt *-1,SGSTAmt= SGSTAmt *-1, ActualAmt= ActualAmt *-1 , TaxAmt = TaxAmt *-1, " & _
-                      "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where    vchcode = " & ModVchCode, 1)
+                      "SurchargeAmt = SurchargeAmt * -1, ACessAmt = ACessAmt * -1 where  FormID = '" & Replace(FormID, "'", "''") & "' and  vchcode = " & ModVchCode, 1)
                 End If
             End If
         End If

@@ -196,7 +196,7 @@ Partial Public Class frmInventryVch_ReStr
                     End If
 
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSCalculateOn).Value = udtMultirateDetails(listIndex).ItemAmount
-                    KpGridW1.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW1.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_NetAmt).Value)) / 100, 2)
+                    KpGridW1.Grid.Rows(iBillSundRowIndex - 1).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(((KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value * KpGridW1.Grid.Rows(iBillSundRowIndex - 1).Cells(GrdTag_NetAmt).Value)) / 100, 2)
 
 
                     sInvQuery = "update tran2 set GSTSGST_AMT  = " & CDbl(udtMultirateDetails(listIndex).SGSTPer) & " * ItemAfterBSundryAdjustment / 100 ,  ItemAfterBSundryTaxAmtAdjustment = ItemAfterBSundryAdjustment where SGSTPer =   " & CDbl(udtMultirateDetails(listIndex).SGSTPer) & "  and FormID = '" & sFormID & "'"
@@ -224,9 +224,6 @@ Partial Public Class frmInventryVch_ReStr
                 ElseIf STypes.TaxType = 1 And STypes.Region = 1 Then
 
 
-                    ' The master is read from whatever row iBillSundRowIndex points at before the
-                    ' search. That is row 0 for the first group and the previous group's row after
-                    ' that.
                     BSMaster = MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_ItmName).Value, 9, 0))
 
 
@@ -240,6 +237,7 @@ Partial Public Class frmInventryVch_ReStr
 
                     For iBillSundRowIndex = 0 To KpGridW2.Grid.RowCount - 1
 
+                        BSMaster = MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_ItmName).Value, 9, 0))
 
                         ' A match only counts when the master applies its percentage on basis 3. A
                         ' matched row keeps its name and account, and only its amount is refreshed
@@ -256,6 +254,7 @@ Partial Public Class frmInventryVch_ReStr
                     Next
 
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSName).Value = C_MS.MasterCode2Name(1164)
+                    BSMaster = MasterConfig.LoadBSundryMaster(C_MS.MasterName2Code(KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_ItmName).Value, 9, 0))
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSAtRate).Value = GlobalConstant.KPCurrencyFormat(udtMultirateDetails(listIndex).IGSTPer, 2)
                     KpGridW2.Grid.Rows(iBillSundRowIndex).Cells(GrdTag_BSPerRs).Value = "%"
 
@@ -306,15 +305,19 @@ LL:
                 listIndex = listIndex + 1
                 Rs.MoveNext()
             Loop
+            Rs.Close()
 
 
         End With
 
         Exit Sub
 
-' Any runtime error ends the method here with no message. Grid cells and tran2 updates made before
+' Any runtime error ends the method here and its message is shown. Grid cells and tran2 updates made before
 ' the error stay as they are.
 er_Renamed:
+        If Not Rs Is Nothing AndAlso Rs.State = ADODB.ObjectStateEnum.adStateOpen Then Rs.Close()
+        If Not rs1 Is Nothing AndAlso rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
 
     End Sub

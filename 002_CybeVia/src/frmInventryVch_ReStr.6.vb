@@ -18,9 +18,9 @@ Partial Public Class frmInventryVch_ReStr
         ' Each unit price is set only when that unit's quantity is above zero, which avoids
         ' dividing by zero; otherwise the old price stays. For example, net amount 250 over main
         ' quantity 4 gives 62.5 before formatting.
-        If Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value) > 0 Then KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 2)
-        If Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value) > 0 Then KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 2)
-        If Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value) > 0 Then KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 2)
+        If Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value) > 0 Then KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceMU).Value = KPCurrencyFormat(Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value) / Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value), 2)
+        If Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value) > 0 Then KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value) / Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value), 2)
+        If Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value) > 0 Then KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetAmt).Value) / Val(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value), 2)
 
         InsertGridChanges(GridRowIndex, GridColIndex)
 
@@ -28,6 +28,7 @@ Partial Public Class frmInventryVch_ReStr
 
         Exit Sub
 err_:
+        MsgBox(Err.Description)
     End Sub
     Private Sub frmInventryVch_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
 

@@ -428,7 +428,7 @@ Partial Public Class frmInventryVch_ReStr
                         ' grid's. The MainQty <> 0 filter skips rows whose MainQty is zero, since
                         ' NetPriceMU divides by it. Example: MainQty 3 at price 12.5 gives NetAmt
                         ' 37.5 and NetPriceMU 12.5.
-                        tmpQry_vchdata = "UPDATE tran2 SET NetPriceAllUnit = " & ListPrice & "  ,NetAmt =  MainQty * " & ListPrice & ", NetPriceMU = (MainQty * " & ListPrice & ")/MainQty , NetPriceAU = (MainQty * " & ListPrice & ")/AltQty , NetPriceSU = (MainQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber & " and MainQty <> 0  and FormID = '" & FormID & "'"
+                        tmpQry_vchdata = "UPDATE tran2 SET NetPriceAllUnit = " & ListPrice & "  ,NetAmt =  MainQty * " & ListPrice & ", NetPriceMU = (MainQty * " & ListPrice & ")/MainQty , NetPriceAU = IIf(AltQty <> 0, (MainQty * " & ListPrice & ")/AltQty, NetPriceAU) , NetPriceSU = IIf(SubQty <> 0, (MainQty * " & ListPrice & ")/SubQty, NetPriceSU)  where SrNo = " & RowNumber & " and MainQty <> 0  and FormID = '" & FormID & "'"
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                         tmpQry_vchdata = "UPDATE tran2 SET NetPriceAllUnit = " & ListPrice & "  ,NetAmt =  AltQty * " & ListPrice & ", NetPriceMU = (AltQty * " & ListPrice & ")/MainQty , NetPriceAU = (AltQty * " & ListPrice & ")/AltQty , NetPriceSU = (AltQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber & " and AltQty <> 0  and FormID = '" & FormID & "'"
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then
@@ -488,7 +488,7 @@ Partial Public Class frmInventryVch_ReStr
                 Else
                     ' NetPriceMU and NetPriceSU are computed in SQL from tran2's AltQty. NetAmt
                     ' and NetPriceAU come from the grid.
-                    tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & ListPrice & ",NetPriceAllUnit = " & ListPrice & "  ,NetAmt =   " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value) & ", NetPriceMU = (AltQty * " & ListPrice & ")/MainQty , NetPriceAU =  " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value) & " , NetPriceSU = (AltQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & ListPrice & ",NetPriceAllUnit = " & ListPrice & "  ,NetAmt =   " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value) & ", NetPriceMU = (AltQty * " & ListPrice & ")/MainQty , NetPriceAU =  " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value) & " , NetPriceSU = IIf(SubQty <> 0, (AltQty * " & ListPrice & ")/SubQty, NetPriceSU)  where SrNo = " & RowNumber & "  and FormID = '" & FormID & "'"
                 End If
                 rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             End If

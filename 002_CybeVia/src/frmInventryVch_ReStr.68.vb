@@ -20,6 +20,7 @@ Partial Public Class frmInventryVch_ReStr
             If dtItmInv.Rows(0)(mIDColName).ToString() = 0 Then UpdateQueryIdentity("VchInvSale", mIDColName, dtItmInv.Rows(0)(mIDColName).ToString(), mLangID.ToString, dtItmInv.Rows(0)(mLangID.ToString))
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -424,7 +424,7 @@ Partial Public Class frmInventryVch_ReStr
             Dim TempMainQtyPlusFreeQty As Double = CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value) + CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeMU).Value)
             Dim TempAltQtyPlusFreeQty As Double = CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value) + CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeAU).Value)
             Dim TempSubQtyPlusFreeQty As Double = CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value) + CDbl(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_FreeSU).Value)
-            C_EQ.RunTmpSqlQueryExecute("update VchItemRef set MainQty =" & TempMainQtyPlusFreeQty & ", AltQty =" & TempAltQtyPlusFreeQty & ", SubQty = " & TempSubQtyPlusFreeQty & "     where Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, MasterNo.Inventory, 0) & "  and FormID = '" & FormID & "'")
+            C_EQ.RunTmpSqlQueryExecute("update VchItemRef set MainQty =" & TempMainQtyPlusFreeQty & ", AltQty =" & TempAltQtyPlusFreeQty & ", SubQty = " & TempSubQtyPlusFreeQty & "     where ItemSrNo = " & (GridRowIndex + 1) & " and Method = 1 and ItemCode = " & C_MS.MasterName2Code(KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, MasterNo.Inventory, 0) & "  and FormID = '" & FormID & "'")
         End If
         ' The Method 2 count is limited by FormID and item code only, not by ItemSrNo. It
         ' therefore counts that item's references across the whole form, and the update runs only

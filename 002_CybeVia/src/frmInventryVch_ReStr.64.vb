@@ -1009,15 +1009,15 @@ List:
             End If
             stloc = 709
             stloc = 710
-            ' For either order of SubUnit and AltUnit, FreeSU is ConFSU times FreeAU; any other
-            ' form uses FreeMU. Example: FreeAU 3 with ConFSU 4 gives 12.
+            ' For "SubUnit/AltUnit", FreeSU is ConFSU times FreeAU and "AltUnit/SubUnit" divides
+            ' FreeAU by ConFSU; any other form uses FreeMU. Example: FreeAU 3 with ConFSU 4 gives 12.
             If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then ''for pcs/pkt
                 stloc = 711
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
                 stloc = 712
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then ''for pkt/pcs
                 stloc = 713
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
                 stloc = 714
             Else
                 stloc = 715
@@ -1039,7 +1039,7 @@ List:
                 stloc = 722
             ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value & "/" & KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SubUnit).Value Then ''for pkt/pcs
                 stloc = 723
-                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value * KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value, 2)
+                KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeSU).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_FreeAU).Value / KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ConFSU).Value, 2)
                 stloc = 724
             Else
                 stloc = 725

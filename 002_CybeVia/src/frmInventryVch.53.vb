@@ -122,9 +122,9 @@ Partial Public Class frmInventryVch
         ' Types in neither list leave the quantity columns as they were.
         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
 
-            lstvariable.Add(New NewGlobalConstant.Galaxy("ItmMainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * -1, 0)))
-            lstvariable.Add(New NewGlobalConstant.Galaxy("ItmAltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * -1, 0)))
-            lstvariable.Add(New NewGlobalConstant.Galaxy("ItmSubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value * -1, 0)))
+            lstvariable.Add(New NewGlobalConstant.Galaxy("ItmMainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0) * -1))
+            lstvariable.Add(New NewGlobalConstant.Galaxy("ItmAltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0) * -1))
+            lstvariable.Add(New NewGlobalConstant.Galaxy("ItmSubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0) * -1))
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 3 Then
 
             lstvariable.Add(New NewGlobalConstant.Galaxy("ItmMainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))

@@ -503,7 +503,7 @@ Partial Public Class frmInventryVch
                         ' The quantity guard in the WHERE clause leaves the tran2 row untouched
                         ' when the row's quantity in its own unit is 0. NetPriceMU works out to
                         ' ListPrice itself, since MainQty cancels.
-                        tmpQry_vchdata = "UPDATE tran2 SET NetPriceAllUnit = " & ListPrice & "  ,NetAmt =  MainQty * " & ListPrice & ", NetPriceMU = (MainQty * " & ListPrice & ")/MainQty , NetPriceAU = (MainQty * " & ListPrice & ")/AltQty , NetPriceSU = (MainQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber & " and MainQty <> 0  and FormID = '" & FormID & "'"
+                        tmpQry_vchdata = "UPDATE tran2 SET NetPriceAllUnit = " & ListPrice & "  ,NetAmt =  MainQty * " & ListPrice & ", NetPriceMU = (MainQty * " & ListPrice & ")/MainQty , NetPriceAU = IIf(AltQty <> 0, (MainQty * " & ListPrice & ")/AltQty, NetPriceAU) , NetPriceSU = IIf(SubQty <> 0, (MainQty * " & ListPrice & ")/SubQty, NetPriceSU)  where SrNo = " & RowNumber & " and MainQty <> 0  and FormID = '" & FormID & "'"
 
                     ElseIf KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AltUnit).Value Then
                         tmpQry_vchdata = "UPDATE tran2 SET NetPriceAllUnit = " & ListPrice & "  ,NetAmt =  AltQty * " & ListPrice & ", NetPriceMU = (AltQty * " & ListPrice & ")/MainQty , NetPriceAU = (AltQty * " & ListPrice & ")/AltQty , NetPriceSU = (AltQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber & " and AltQty <> 0  and FormID = '" & FormID & "'"
@@ -570,7 +570,7 @@ Partial Public Class frmInventryVch
                     ' NetPriceMU and NetPriceSU are worked out in SQL from the stored quantities:
                     ' AltQty 2, ListPrice 30 and MainQty 24 give a NetPriceMU of 2.5. NetAmt and
                     ' NetPriceAU come from the grid.
-                    tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & ListPrice & ",NetPriceAllUnit = " & ListPrice & "  ,NetAmt =   " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value) & ", NetPriceMU = (AltQty * " & ListPrice & ")/MainQty , NetPriceAU =  " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value) & " , NetPriceSU = (AltQty * " & ListPrice & ")/SubQty  where SrNo = " & RowNumber & "  and FormID = '" & FormID & "'"
+                    tmpQry_vchdata = "UPDATE tran2 SET AfterDiscount = " & ListPrice & ",NetPriceAllUnit = " & ListPrice & "  ,NetAmt =   " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value) & ", NetPriceMU = (AltQty * " & ListPrice & ")/MainQty , NetPriceAU =  " & CDbl(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAU).Value) & " , NetPriceSU = IIf(SubQty <> 0, (AltQty * " & ListPrice & ")/SubQty, NetPriceSU)  where SrNo = " & RowNumber & "  and FormID = '" & FormID & "'"
                 End If
 
                 rss_vchData = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)

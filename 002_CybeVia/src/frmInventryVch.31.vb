@@ -338,9 +338,9 @@ Partial Public Class frmInventryVch
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = udtMasterTaxCategory.TaxCGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = udtMasterTaxCategory.TaxSGST
                 ElseIf STypes.TaxType <> 0 And udtMasterTaxCategory.BasisCondition = 19 And udtMasterTaxCategory.BasisAmt >= KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value And udtMasterTaxCategory.TaxChange = True Then
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtMasterTaxCategory.TaxIGST
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtMasterTaxCategory.TaxCGST
-                    KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtMasterTaxCategory.TaxSGST
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtMasterTaxCategory.BasisIGST
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtMasterTaxCategory.BasisCGST
+                    KpGridW1.Grid.Rows(i).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtMasterTaxCategory.BasisSGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_IGSTPer).Value = udtMasterTaxCategory.BasisIGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_CGSTPer).Value = udtMasterTaxCategory.BasisCGST
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_SGSTPer).Value = udtMasterTaxCategory.BasisSGST

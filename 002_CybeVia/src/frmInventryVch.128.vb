@@ -142,9 +142,9 @@ Partial Public Class frmInventryVch
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_SGSTPer).Value = udtTaxCat.TaxSGST
 
                 ElseIf STypes.TaxType <> 0 And udtTaxCat.BasisCondition = 19 And udtTaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And udtTaxCat.TaxChange = True Then
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.TaxIGST
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.TaxCGST
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.TaxSGST
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = udtTaxCat.BasisIGST
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = udtTaxCat.BasisCGST
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = udtTaxCat.BasisSGST
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_IGSTPer).Value = udtTaxCat.BasisIGST
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_CGSTPer).Value = udtTaxCat.BasisCGST

@@ -349,9 +349,9 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.Rows(j1).Cells(GrdTag_CGSTPer).Value = TaxCat.TaxCGST
                     KpGridW1.Grid.Rows(j1).Cells(GrdTag_SGSTPer).Value = TaxCat.TaxSGST
                 ElseIf STypes.TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt >= KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_NetPriceAllUnit).Value And TaxCat.TaxChange = True Then
-                    KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.TaxIGST
-                    KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = TaxCat.TaxCGST
-                    KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = TaxCat.TaxSGST
+                    KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.BasisIGST
+                    KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = TaxCat.BasisCGST
+                    KpGridW1.Grid.Rows.Item(j1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = TaxCat.BasisSGST
                     KpGridW1.Grid.Rows(j1).Cells(GrdTag_IGSTPer).Value = TaxCat.BasisIGST
                     KpGridW1.Grid.Rows(j1).Cells(GrdTag_CGSTPer).Value = TaxCat.BasisCGST
                     KpGridW1.Grid.Rows(j1).Cells(GrdTag_SGSTPer).Value = TaxCat.BasisSGST

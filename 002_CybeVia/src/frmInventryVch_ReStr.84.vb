@@ -101,9 +101,9 @@ Partial Public Class frmInventryVch_ReStr
                 vchData.GridInfo(GridRowIndex).SGSTPer = TaxCat.TaxSGST
 
             ElseIf STypes.TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt >= CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_NetPriceAllUnit).Value) And TaxCat.TaxChange = True Then
-                vchData.GridInfo(GridRowIndex).ItemOrginalTaxCategory_IGST = TaxCat.TaxIGST
-                vchData.GridInfo(GridRowIndex).ItemOrginalTaxCategory_CGST = TaxCat.TaxCGST
-                vchData.GridInfo(GridRowIndex).ItemOrginalTaxCategory_SGST = TaxCat.TaxSGST
+                vchData.GridInfo(GridRowIndex).ItemOrginalTaxCategory_IGST = TaxCat.BasisIGST
+                vchData.GridInfo(GridRowIndex).ItemOrginalTaxCategory_CGST = TaxCat.BasisCGST
+                vchData.GridInfo(GridRowIndex).ItemOrginalTaxCategory_SGST = TaxCat.BasisSGST
                 vchData.GridInfo(GridRowIndex).IGSTPer = TaxCat.BasisIGST
                 vchData.GridInfo(GridRowIndex).CGSTPer = TaxCat.BasisCGST
                 vchData.GridInfo(GridRowIndex).SGSTPer = TaxCat.BasisSGST

@@ -164,9 +164,9 @@ Partial Public Class frmInventryVch_ReStr
                 ElseIf STypes.TaxType <> 0 And TaxCat.BasisCondition = 19 And TaxCat.BasisAmt >= CDbl(KpGridConsumed.Grid.CurrentCell.Value) And TaxCat.TaxChange = True Then
 
 
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.TaxIGST
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = TaxCat.TaxCGST
-                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = TaxCat.TaxSGST
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_IGST).Value = TaxCat.BasisIGST
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_CGST).Value = TaxCat.BasisCGST
+                    KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_OrginalTaxCategory_SGST).Value = TaxCat.BasisSGST
 
 
                     KpGridConsumed.Grid.Rows(tmpR1).Cells(GrdTag_IGSTPer).Value = TaxCat.BasisIGST

@@ -184,13 +184,13 @@ Partial Public Class frmInventryVch_ReStr
                                      False, tmpCheckEditMRPPrice_MRP, tmpCheckEditMRPPrice_SalePrice1, _
                                      tmpCheckEditMRPPrice_SalePrice2, tmpCheckEditMRPPrice_SalePrice3, tmpCheckEditMRPPrice_MRPMainQty) = True Then
 
-          ' The MRP quantity cannot be both above and below zero. So the warning shows only when
-          ' tmpCheckEditMRPPrice_MRPMainQty is positive and the row's Qty cell exceeds it, for
+          ' The warning shows when tmpCheckEditMRPPrice_MRPMainQty is already below zero, or when
+          ' it is positive and the row's Qty cell exceeds it, for
           ' example 8 at this MRP against a Qty of 10. It reads the Qty cell, not the text being
           ' typed.
           If (InventryVchtype = VchType.SaleReturn Or InventryVchtype = VchType.RateDifference) And ( _
-            (tmpCheckEditMRPPrice_MRPMainQty > 0) And ((tmpCheckEditMRPPrice_MRPMainQty < 0) _
-               Or KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value > tmpCheckEditMRPPrice_MRPMainQty)) Then
+            (tmpCheckEditMRPPrice_MRPMainQty < 0) Or ((tmpCheckEditMRPPrice_MRPMainQty > 0) _
+               And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value > tmpCheckEditMRPPrice_MRPMainQty)) Then
             YesNoClick = 0
             frmMsgYesNo.tmpfocusNo = True
             frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -279,11 +279,11 @@ Partial Public Class frmInventryVch_ReStr
           End If
         End If
 
-        ' Catches a negative entry that brings the balance to exactly zero, for example a balance
-        ' of 5 and -5 typed. Unlike the checks above, it applies to every voucher type and ignores
+        ' Catches a negative entry that brings the balance to zero or below, for example a balance
+        ' of 5 and -5 or -7 typed. Unlike the checks above, it applies to every voucher type and ignores
         ' NegativeStk.
         If vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemMaintainStkBalance = True _
-          And (tmpStockBal.StkBalance + CDbl(txtNumber.TextBox1.Text) = 0 And CDbl(txtNumber.TextBox1.Text) < 0) _
+          And (tmpStockBal.StkBalance + CDbl(txtNumber.TextBox1.Text) <= 0 And CDbl(txtNumber.TextBox1.Text) < 0) _
          And C_MS.ItemMasterMaintainStk(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode) = True Then
           YesNoClick = 0
           frmMsgYesNo.tmpfocusNo = True
@@ -1086,9 +1086,7 @@ Partial Public Class frmInventryVch_ReStr
         If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpNextColumn _
         And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 _
         Or tmpNextColumn > 85 Then
-          ' tmpcolumnIndex equals tmpNextColumn only when the search loop left through Exit For.
-          ' Otherwise the For loop leaves it one past its limit, at ColumnCount.
-          KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpcolumnIndex)
+          KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpNextColumn)
           KpGridW1.Focus()
         Else
           KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
@@ -1106,7 +1104,7 @@ Partial Public Class frmInventryVch_ReStr
       ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpNextColumn _
       And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 _
       Or tmpNextColumn > 85 Then
-        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpcolumnIndex)
+        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(tmpNextColumn)
         KpGridW1.Focus()
       Else
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)

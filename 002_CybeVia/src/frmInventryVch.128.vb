@@ -47,10 +47,7 @@ Partial Public Class frmInventryVch
             Dim i As Integer
             EnterColumnindex = KpGridConsumed.Grid.CurrentCell.ColumnIndex
             ' Finds the first visible column to the right of the current one, in this row, whose
-            ' grdTypes entry is 1. The variable i is read again when the cell is moved at the end,
-            ' so it must keep the value this loop leaves. That value is the column found, or
-            ' ColumnCount when none is found, because a For loop ends one past its upper bound.
-            ' When nothing is found, EnterColumnindex stays on the current column.
+            ' grdTypes entry is 1. When nothing is found, EnterColumnindex stays on the current column.
             For i = KpGridConsumed.Grid.CurrentCell.ColumnIndex + 1 To KpGridConsumed.Grid.ColumnCount - 1
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i).Visible = True And grdTypes(i) = 1 Then
                     EnterColumnindex = i
@@ -378,11 +375,11 @@ Partial Public Class frmInventryVch
                 txtNumberConsumed.Visible = False
                 CalculateNotional_Consumed()
                 ' And binds tighter than Or, so this reads (current <> target And current <> 85)
-                ' Or target > 85. When it holds, the cell moves to column i of the same row;
+                ' Or target > 85. When it holds, the cell moves to the target column of the same row;
                 ' otherwise it moves to the first column of the next row. Every cell move in this
                 ' handler uses the same rule, so they must be changed together.
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex <> EnterColumnindex And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 85 Or EnterColumnindex > 85 Then
-                    KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i)
+                    KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(EnterColumnindex)
                     KpGridConsumed.Focus()
                 Else
                     KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index + 1).Cells(0)
@@ -720,7 +717,7 @@ Partial Public Class frmInventryVch
                 End If
                 txtNumberConsumed.Visible = False
                 If KpGridConsumed.Grid.CurrentCell.ColumnIndex <> EnterColumnindex And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 85 Or EnterColumnindex > 85 Then
-                    KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i)
+                    KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(EnterColumnindex)
                     KpGridConsumed.Focus()
                 Else
                     KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index + 1).Cells(0)
@@ -734,7 +731,7 @@ Partial Public Class frmInventryVch
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And STypes.TaxType = 0 And STypes.TaxInclu = False Then KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AmtBeforTax).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetAmt).Value
             UpdateRowSetting_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, 0)
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex <> EnterColumnindex And KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 85 Or EnterColumnindex > 85 Then
-                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i)
+                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(EnterColumnindex)
                 KpGridConsumed.Focus()
             Else
                 KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index + 1).Cells(0)

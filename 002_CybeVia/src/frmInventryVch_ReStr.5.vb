@@ -50,9 +50,15 @@ Partial Public Class frmInventryVch_ReStr
                 With GlobalConstant.C_EQ
                     mCRsH = .RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   refcode = " & mRs.Fields("refcode").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ", 1)
                 End With
+                With GlobalConstant.C_EQ
+                    mRsH = .RunSqlQueryReturn("select  * from TrackFinishGoods where   refcode = " & mRs.Fields("refcode").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ", 1)
+                End With
             Else
                 With GlobalConstant.C_EQ
                     mCRsH = .RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & mRs.Fields("Srno").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' ", 1)
+                End With
+                With GlobalConstant.C_EQ
+                    mRsH = .RunSqlQueryReturn("select  * from TrackFinishGoods where   Srno = " & mRs.Fields("Srno").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' ", 1)
                 End With
             End If
 

@@ -431,10 +431,10 @@ Partial Public Class frmInventryVch
                     tmpDTSStkStkBalance = tmpcurMRPStock.SubStkBalance
                 End If
                 If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And C_MS.CheckMRPRowCount(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), C_MS.MasterMC2BinDefCode(vchData.MatCent), vchData.VchCode, False, tmpCheckEditMRPPrice_Consumed_MRP, tmpCheckEditMRPPrice_Consumed_SalePrice1, tmpCheckEditMRPPrice_Consumed_SalePrice2, tmpCheckEditMRPPrice_Consumed_SalePrice3, tmpCheckEditMRPPrice_Consumed_MRPMainQty) = True Then
-                    ' With the MRP quantity above zero, this test reduces to Qty being greater
-                    ' than that quantity. Against an MRP quantity of 10, an entry of 12 warns and
-                    ' 8 does not; an MRP quantity of 0 never warns.
-                    If (InventryVchtype = 9 Or InventryVchtype = 10) And (tmpCheckEditMRPPrice_Consumed_MRPMainQty > 0 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty) And (tmpCheckEditMRPPrice_Consumed_MRPMainQty < 0 Or KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value > tmpCheckEditMRPPrice_Consumed_MRPMainQty) Then
+                    ' An MRP quantity already below zero warns; one above zero warns when Qty is
+                    ' greater. Against an MRP quantity of 10, an entry of 12 warns and 8 does not;
+                    ' an MRP quantity of 0 never warns.
+                    If (InventryVchtype = 9 Or InventryVchtype = 10) And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And (tmpCheckEditMRPPrice_Consumed_MRPMainQty < 0 Or (tmpCheckEditMRPPrice_Consumed_MRPMainQty > 0 And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value > tmpCheckEditMRPPrice_Consumed_MRPMainQty)) Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -489,9 +489,9 @@ Partial Public Class frmInventryVch
                     End If
                 End If
 
-                ' A separate prompt for a negative entry that exactly cancels the balance: a
-                ' balance of 3 and an entry of -3 raise it.
-                If vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemMaintainStkBalance = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance + CDbl(CStr(txtNumberConsumed.TextBox1.Text)) = Fix(0) And CDbl(CStr(txtNumberConsumed.TextBox1.Text)) < Fix(0) And C_MS.ItemMasterMaintainStk(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode) = True Then
+                ' A separate prompt for a negative entry that takes the balance to zero or
+                ' below: a balance of 3 and an entry of -3 or -5 raise it.
+                If vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemMaintainStkBalance = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance + CDbl(CStr(txtNumberConsumed.TextBox1.Text)) <= Fix(0) And CDbl(CStr(txtNumberConsumed.TextBox1.Text)) < Fix(0) And C_MS.ItemMasterMaintainStk(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode) = True Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

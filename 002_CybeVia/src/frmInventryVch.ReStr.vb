@@ -478,7 +478,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' returns True for this item, centre and default bin.
                 If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And C_MS.CheckMRPRowCount(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11), C_MS.MasterMC2BinDefCode(vchData.MatCent), vchData.VchCode, False, tmpCheckEditMRPPrice_Consumed_MRP, tmpCheckEditMRPPrice_Consumed_SalePrice1, tmpCheckEditMRPPrice_Consumed_SalePrice2, tmpCheckEditMRPPrice_Consumed_SalePrice3, tmpCheckEditMRPPrice_Consumed_MRPMainQty) = True Then
 
-                    If ((InventryVchtype = 9 Or InventryVchtype = 10) And tmpCheckEditMRPPrice_Consumed_MRPMainQty > 0 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty) And (tmpCheckEditMRPPrice_Consumed_MRPMainQty < 0 Or KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value > tmpCheckEditMRPPrice_Consumed_MRPMainQty) Then
+                    If ((InventryVchtype = 9 Or InventryVchtype = 10) And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty) And (tmpCheckEditMRPPrice_Consumed_MRPMainQty < 0 Or (tmpCheckEditMRPPrice_Consumed_MRPMainQty > 0 And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value > tmpCheckEditMRPPrice_Consumed_MRPMainQty)) Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True
                         frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -535,9 +535,9 @@ Partial Public Class frmInventryVch_ReStr
                 End If
 
 
-                ' A negative entry that brings the total balance to exactly zero raises the same
-                ' prompt. For example, a balance of 5 with -5 entered gives 0.
-                If vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemMaintainStkBalance = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpCalVali.StkBalance + CDbl(txtNumberConsumed.TextBox1.Text) = 0 And CDbl(txtNumberConsumed.TextBox1.Text) < 0 Then
+                ' A negative entry that brings the total balance to zero or below raises the same
+                ' prompt. For example, a balance of 5 with -5 or -7 entered.
+                If vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemMaintainStkBalance = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpCalVali.StkBalance + CDbl(txtNumberConsumed.TextBox1.Text) <= 0 And CDbl(txtNumberConsumed.TextBox1.Text) < 0 Then
                     If C_MS.ItemMasterMaintainStk(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode) Then
                         YesNoClick = 0
                         frmMsgYesNo.tmpfocusNo = True

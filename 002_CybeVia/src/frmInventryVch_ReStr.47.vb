@@ -52,13 +52,6 @@ Partial Public Class frmInventryVch_ReStr
 
 
             KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(CurRowIndex).ListPriceAllUnit
-            If KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
-            ElseIf KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
-            ElseIf KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
-            End If
 
             KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_BCN).Value = vchData.GridInfo(CurRowIndex).BCN
             KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_Para1).Value = vchData.GridInfo(CurRowIndex).Para1
@@ -287,6 +280,13 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The per-unit selection is written here, after the unit names are in place.
             KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(CurRowIndex).PerUnitSelectionName
+            If KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_MainUnit).Value Then
+                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceMU).Value, ConfInventoryVij.ItemPriceDecimal)
+            ElseIf KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_AltUnit).Value Then
+                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceAU).Value, ConfInventoryVij.ItemPriceDecimal)
+            ElseIf KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_SubUnit).Value Then
+                KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_ListPriceSU).Value, ConfInventoryVij.ItemPriceDecimal)
+            End If
             ' Unit and the three unit names are filled by now, so this choice reflects the saved
             ' line. For example, if Unit equals SubUnit, the sub-unit net price is shown.
             If KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(CurRowIndex).Cells(GrdTag_MainUnit).Value Then

@@ -50,17 +50,6 @@ Partial Public Class frmInventryVch
 
 
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAllUnit).Value = vchData.GridInfo(i).ListPriceAllUnit
-            ' The PerUnitSelection and unit-name cells compared here are read before this row's
-            ' unit names are written below and before PerUnitSelection is reassigned, so the
-            ' result depends on what the row already holds. If none of the three unit cells
-            ' matches, RatePerUnit is left unchanged.
-            If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
-            ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
-            ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
-                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
-            End If
             KpGridW1.Grid.Rows(i).Cells(GrdTag_BCN).Value = vchData.GridInfo(i).BCN
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para1).Value = vchData.GridInfo(i).Para1
             KpGridW1.Grid.Rows(i).Cells(GrdTag_Para2).Value = vchData.GridInfo(i).Para2
@@ -271,6 +260,14 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(i).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetPriceAllUnit, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_NetAmt).Value = GlobalConstant.KPCurrencyFormat(vchData.GridInfo(i).NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
             KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = vchData.GridInfo(i).PerUnitSelectionName
+            ' If none of the three unit cells matches, RatePerUnit is left unchanged.
+            If KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceMU).Value, GlobalConstant.ConfInventoryVij.QtyDecimal)
+            ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_AltUnit).Value Then
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceAU).Value, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+            ElseIf KpGridW1.Grid.Rows(i).Cells(GrdTag_PerUnitSelection).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_SubUnit).Value Then
+                KpGridW1.Grid.Rows(i).Cells(GrdTag_RatePerUnit).Value = GlobalConstant.KPQuantityFormat(KpGridW1.Grid.Rows(i).Cells(GrdTag_ListPriceSU).Value, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+            End If
 
 
             If KpGridW1.Grid.Rows(i).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(i).Cells(GrdTag_MainUnit).Value Then

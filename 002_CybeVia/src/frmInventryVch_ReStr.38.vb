@@ -31,7 +31,6 @@ Partial Public Class frmInventryVch_ReStr
         Dim J As Integer
         Dim K As Integer
         Dim UdtTranSaleVchHeaderDetails As GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails
-        Dim UdtTranSaleVchHeaderDetails_Consumed As GALRAZO.InventryVoucherUDT.TranSaleVchHeaderDetails
 
         Dim rsTemp As New ADODB.Recordset
         rsTemp.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -250,7 +249,7 @@ Partial Public Class frmInventryVch_ReStr
         Dim SafeFormID As String = Replace(FormID, "'", "''")
 
         vchData.GridInfo = UdtTranSaleVchHeaderDetails.GridInfo
-        vchData.GridInfoConsumed = UdtTranSaleVchHeaderDetails_Consumed.GridInfoConsumed
+        vchData.GridInfoConsumed = UdtTranSaleVchHeaderDetails.GridInfoConsumed
         vchData.GridBSInfo = UdtTranSaleVchHeaderDetails.GridBSInfo
 
         ' Salesman details are copied from the form's current udtVchSalemanDetail, not from the

@@ -26,10 +26,10 @@ Partial Public Class frmInventryVch_ReStr
         rsTmp2 = New ADODB.Recordset
         rsTmp2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         ' Returns one row per reference, item serial and item, summing main (v3), alt (v8) and sub
-        ' (v13) quantities. The three subqueries fetch the reference's Method 1 voucher, serial
-        ' and item serial only for sorting, and each must match at most one row or the query
-        ' fails. This order fixes which grid line each group lands in.
-        rsPara = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        ' (v13) quantities. The three subqueries fetch the lowest of the reference's Method 1
+        ' voucher, serial and item serial only for sorting. This order fixes which grid line each
+        ' group lands in.
+        rsPara = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select min(vchcode) from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select min(Srno) from vchjobdetails where    RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select min(ItemSrno) from vchjobdetails where     RecType = " & 800 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
 
         tmpEnterFromListMasters = True
         ' i is the zero-based grid row, and everything written for it uses i + 1 as the grid

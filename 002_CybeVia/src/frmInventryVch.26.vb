@@ -50,10 +50,10 @@ Partial Public Class frmInventryVch
         Rs1.CursorLocation = CursorLocationEnum.adUseClient
 
         ' Sums v3, v8 and v13 per refcode and item for RecType 800 rows. The scalar subqueries
-        ' pick the method-1 row's voucher code, serial and item serial only to order the grid,
-        ' so each refcode should have at most one method-1 row. Refcodes pass through
+        ' pick the lowest voucher code, serial and item serial of the refcode's method-1 rows
+        ' only to order the grid. Refcodes pass through
         ' RefCodeList, so only integers reach the IN list.
-        Rs2 = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = 800 and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        Rs2 = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select min(vchcode) from vchjobdetails where    RecType = 800 and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select min(Srno) from vchjobdetails where    RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select min(ItemSrno) from vchjobdetails where     RecType = 800 and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = 800 and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
 
         tmpEnterFromListMasters = True
         GridSrNo = 0

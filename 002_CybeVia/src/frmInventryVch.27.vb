@@ -29,9 +29,9 @@ Partial Public Class frmInventryVch
 
         ' One row per refcode, item serial and item, with v3, v8 and v13 summed into mqty, aqty
         ' and sqty. Because the grouping includes itemsrno, one refcode can give several grid
-        ' rows. Each tmp subquery must find a single method 1 row for the refcode; if it finds
-        ' more, SQL Server raises an error.
-        RsMain = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select vchcode from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select Srno from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select ItemSrno from vchjobdetails where     RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = " & 802 & " and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
+        ' rows. Each tmp subquery takes the lowest value over the refcode's method 1 rows, so
+        ' a refcode with several of them still gives one value.
+        RsMain = C_EQ.RunSqlQueryReturn("select * from ( select refcode,itemsrno,MasterCode1,sum(v3) as mqty , sum(v8) as aqty, sum(v13) as sqty , (Select min(vchcode) from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode and method = 1 ) as tmpVchode  , (Select min(Srno) from vchjobdetails where    RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpsrno, (Select min(ItemSrno) from vchjobdetails where     RecType = " & 802 & " and refcode =v.refcode  and method = 1 ) as tmpItemsrono from vchjobdetails   as v where   RecType = " & 802 & " and  refcode in ( " & RefCodeList(PendingRefCode) & ") group by refcode,itemsrno,MasterCode1,refcode ) as v order by refcode,tmpVchode,tmpItemsrono,tmpsrno", 1)
 
         tmpEnterFromListMasters = True
 

@@ -39,4 +39,34 @@ Public Class ModifyVoucherGstSummaryTests
             End Try
         End Using
     End Sub
+
+    ' A saved sale line reloaded into the grid (cvset) shows its rate per unit from its own list price and per-unit
+    ' selection: a line of 12 per Pcs shows 12, not the 0 of the still-empty cells.
+    <Fact>
+    Public Sub ModifiedSale_LineShowsItsRatePerUnit()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "MGS Rod", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'MGS Rod'").Fields("Code").Value)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim VchField As FieldInfo = F.GetType().GetField("vchData", Flags)
+                Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = CType(VchField.GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails)
+                Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+                With Vch.GridInfo(0)
+                    .ItemCode = Item : .ItemName = "MGS Rod" : .MainUnitName = "Pcs" : .PerUnitSelectionName = "Pcs" : .GrdTag_UnitName = "Pcs"
+                    .MainQty = 2 : .ListPriceMU = 12 : .NetPriceMU = 12 : .NetPriceAllUnit = 12 : .ListPriceAllUnit = 12 : .NetAmt = 24
+                End With
+                VchField.SetValue(F, Vch)
+                F.GetType().GetMethod("cvset", Flags).Invoke(F, Nothing)
+                Assert.Equal(12.0, CDbl(F.KpGridW1.Grid.Rows(0).Cells(CInt(F.GetType().GetField("GrdTag_RatePerUnit", Flags).GetValue(F))).Value))
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -129,7 +129,7 @@ Partial Public Class frmInventryVch
                 If Len(KpGridW1.Grid.Rows(I).Cells(GrdTag_ItmName).Value) = Nothing Then
                     Exit For
                 Else
-                    KpGridW1.Grid.Rows(I).Cells(GrdTag_MC).Value = txtMatCent2.TextBox1.Text
+                    KpGridW1.Grid.Rows(I).Cells(GrdTag_MC).Value = txtMatCent.TextBox1.Text
                 End If
             Next
         End If

@@ -96,7 +96,7 @@ Partial Public Class frmInventryVch
             Dim rowIndex As Integer
             For rowIndex = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
-                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MC).Value = txtMatCent2.TextBox1.Text
+                KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_MC).Value = txtMatCent.TextBox1.Text
             Next
         End If
         ' Rows numbered above 999 take the txtMatCent location with txtMatCent2 as target,

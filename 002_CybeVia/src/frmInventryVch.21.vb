@@ -84,15 +84,15 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value / (100 + CESSRate)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTPer).Value, 2)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value / (100 + CESSRate)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value, 2)
 
-                        ' Only the IGST amount is subtracted here; the four other amounts are
-                        ' added. With only IGST set, AmtBeforTax 118 and IGSTAmt 18 give 118 - 18
+                        ' All five tax amounts are subtracted, leaving the taxable value. With
+                        ' only IGST set, AmtBeforTax 118 and IGSTAmt 18 give 118 - 18
                         ' = 100.
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, Double) - _
-                                                                                           CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value, Double) + _
+                                                                                           (CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value, Double) + _
                                                                                            CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value, Double) + _
                                                                                            CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value, Double) + _
                                                                                            CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value, Double) + _
-                                                                                           CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value, Double), 2)
+                                                                                           CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value, Double)), 2)
                         '------------------------------------------------------
                     Else
                         ' Tax-exclusive, Region 1: amounts are AmtBeforTax × rate / 100, charged
@@ -120,11 +120,11 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value / (100 + CESSRate)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value, 2)
 
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value, Double) - _
-                                                                                           CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value, Double) + _
+                                                                                           (CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value, Double) + _
                                                                                            CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value, Double) + _
                                                                                            CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value, Double) + _
                                                                                            CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value, Double) + _
-                                                                                           CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value, Double), 2)
+                                                                                           CType(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value, Double)), 2)
 
                     Else
                         ' Tax-exclusive, Region not 1: charged as CGST plus SGST, with IGST
@@ -249,7 +249,7 @@ Partial Public Class frmInventryVch
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value = ItmV.IGSTAmt
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value = ItmV.CGSTAmt
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = ItmV.SGSTAmt
-                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value
+                        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(ItmV.IGSTAmt + ItmV.CGSTAmt + ItmV.SGSTAmt + ItmV.CessAmt + ItmV.ACessAmt, 2)
                         ' NetAmt is rounded to the configured currency decimal places, not to 2.
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value = KPCurrencyFormat(ItmV.NetAmt, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_HSNCode).Value = ItmV.HSNCode

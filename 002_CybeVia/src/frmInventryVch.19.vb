@@ -25,6 +25,7 @@ Partial Public Class frmInventryVch
         Dim I As Int32
         I = 0
         RsParameterDetails = C_EQ.RunTmpSqlQueryExecute(myQuery, 1)
+        Try
         Do While RsParameterDetails.EOF = False
             ' ReDim Preserve to I + 1 makes the upper bound one past the row just loaded, so after
             ' N rows the array holds N + 1 elements and the last one stays empty. For example, 3
@@ -97,7 +98,9 @@ Partial Public Class frmInventryVch
             I = I + 1
             RsParameterDetails.MoveNext()
         Loop
+        Finally
         RsParameterDetails.Close()
+        End Try
     End Sub
 
 
@@ -121,6 +124,7 @@ Partial Public Class frmInventryVch
         Dim I As Int32
         I = 0
         RsParameterDetails = C_EQ.RunTmpSqlQueryExecute(myQuery, 1)
+        Try
         Do While RsParameterDetails.EOF = False
             ' As above, the array always ends one element past the rows read, so 2 rows give
             ' indices 0 to 2 with index 2 left empty.
@@ -208,7 +212,9 @@ Partial Public Class frmInventryVch
             I = I + 1
             RsParameterDetails.MoveNext()
         Loop
+        Finally
         RsParameterDetails.Close()
+        End Try
     End Sub
 #End Region
 

@@ -63,17 +63,17 @@ Partial Public Class frmInventryVch
             & " vchtype = " & InventryVchtype & " and BinCode = " & BinCode & _
             " order by Srno "
 
-        ' Slots start at the grid row index, not at zero. For example, grid row 3 with two stored
-        ' rows fills slots 3 and 4.
-        gblnItmBundleVchPlace = GridRowIndex
+        ' Slots start at zero. For example, two stored rows fill slots 0 and 1.
+        gblnItmBundleVchPlace = 0
 
         retRecordSet = GALRAZO.GlobalConstant.C_EQ.RunTmpSqlQueryExecute(strSql, 1)
+        Try
 
         ' When no rows match, the array keeps its earlier size and contents.
         Do While retRecordSet.EOF = False
 
             ' Preserve keeps the filled slots, and the bound is one past the current slot. In the
-            ' example, the bound ends at 5. Any slots above that bound are dropped, because the
+            ' example, the bound ends at 2. Any slots above that bound are dropped, because the
             ' array is resized to exactly this size.
             ReDim Preserve OpnItmInfo.udtBundleParameterRef(gblnItmBundleVchPlace + 1)
 
@@ -95,7 +95,7 @@ Partial Public Class frmInventryVch
             OpnItmInfo.udtBundleParameterRef(gblnItmBundleVchPlace).AutoBCN = retRecordSet.Fields("AutoBCN").Value
 
 
-            ' Srno is renumbered as slot index + 1 (4 and 5 in the example), not copied from the
+            ' Srno is renumbered as slot index + 1 (1 and 2 in the example), not copied from the
             ' row's own Srno.
             OpnItmInfo.udtBundleParameterRef(gblnItmBundleVchPlace).Srno = gblnItmBundleVchPlace + 1
             OpnItmInfo.udtBundleParameterRef(gblnItmBundleVchPlace).MainQty = retRecordSet.Fields("MainQty").Value
@@ -138,8 +138,10 @@ Partial Public Class frmInventryVch
 
         Loop
 
+        Finally
         'release recordset
         retRecordSet.Close()
+        End Try
 
     End Sub
 

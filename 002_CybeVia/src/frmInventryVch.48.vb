@@ -25,6 +25,7 @@ Partial Public Class frmInventryVch
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute(bSql, 1)
             RsAcctInfo.MoveNext()
         Loop
+        RsAcctInfo.Close()
 
     End Sub
 

@@ -139,4 +139,34 @@ Public Class PendingConsumedLoadTests
             End Try
         End Using
     End Sub
+
+    ' A stock transfer against a work order from Main Store to a yard shows its lines at Main Store, the location its
+    ' working rows are moved to, with the yard as their target.
+    <Fact>
+    Public Sub StockTransferAgainstWorkOrder_ShowsItsLinesAtTheSourceLocation()
+        TestCompany.Open()
+        If TestCompany.Rows("Select Code from Master1 where MasterType = 11 and Name = 'PCL Yard'").EOF Then MasterConfig.SetMCMaster(New MasterConfig.udtMasterMC With {.Name = "PCL Yard", .PrintName = "PCL Yard", .AliasName = ""})
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = GlobalConstant.STOCK_TRANSFER}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim FormID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                GlobalConstant.KP_Query("Delete from Tran2 where FormID = ?", 2, FormID)
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo) values (?, 0)", 2, FormID)
+                F.txtType2.TextBox1.Text = "Against Work Order"
+                F.txtMatCent.TextBox1.Text = "Main Store"
+                F.txtMatCent2.TextBox1.Text = "PCL Yard"
+                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                Row.Cells(CInt(F.GetType().GetField("GrdTag_ItmName", Flags).GetValue(F))).Value = "PCL Clay"
+                F.GetType().GetMethod("AgainstDataFilling", Flags).Invoke(F, {-1})
+                Dim Stored As ADODB.Recordset = GlobalConstant.KP_Query("Select MCName, MatCentCode from Tran2 where FormID = ? and SrNo = 0", 2, FormID)
+                Assert.Equal({"Main Store", "Main Store", "201"}, {CStr(Row.Cells(CInt(F.GetType().GetField("GrdTag_MC", Flags).GetValue(F))).Value), CStr(Stored.Fields("MCName").Value), CStr(Stored.Fields("MatCentCode").Value)})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -644,10 +644,10 @@ Partial Public Class frmInventryVch
             ElseIf STypes.TaxType = 2 And Not STypes.TaxInclu = True And STypes.TypeTrans = 1 And STypes.Region = 0 Then
 
                 ' In Region 0, CGST and SGST are worked out from AmtBeforTax. Cess is a percentage
-                ' of the IGST cell, so it is 0 whenever IGSTAmt is 0.
+                ' of their sum, as it is of the IGST amount in the other branches.
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTPer).Value) / 100, 2)
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value) / 100, 2)
-                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
+                KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat(((CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) / 100, 2)
 
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value), Double) + CType((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value), Double), 2)
 

@@ -657,9 +657,8 @@ Partial Public Class frmInventryVch_ReStr
             ' Region 0 uses the CGST/SGST split. Example: 1000 at 9% each gives 90.00 and 90.00.
             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTPer).Value) / 100), 2)
             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTPer).Value) / 100), 2)
-            ' The IGST amount is not recomputed in this branch, so cess is based on whatever the
-            ' IGST cell already holds.
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat(((KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) / 100), 2)
+            ' Cess is a percentage of the CGST and SGST amounts, as it is of the IGST amount above.
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value = KPCurrencyFormat((((CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value)) * KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTPer).Value) / 100), 2)
             ' Example: CGST 90 plus SGST 90, with no IGST or cess, gives 180.00.
             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value) + CDbl(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value), 2)
         Else

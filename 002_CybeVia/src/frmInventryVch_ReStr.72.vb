@@ -184,10 +184,10 @@ Partial Public Class frmInventryVch_ReStr
                     End If
                 End If
             ElseIf STypes.Region = 0 Then
-                ' For intrastate vouchers the CGST rate is first checked against VAT-nature
-                ' charges and then again against CGST-nature charges. A row can therefore raise
-                ' two prompts.
-                rss_vchData2 = C_EQ.RunTmpSqlQueryReturn("SELECT * from tran2 where  FormID = '" & Replace(FormID, "'", "''") & "' and  GSTCGST not in (select Percentage from bsuninfo where  FormID = '" & Replace(FormID, "'", "''") & "' and  nature = " & BSNature_VAT & " and AppliedOn=3) and GSTCGST > 0", 1)
+                ' For intrastate vouchers the CGST rate is first checked against VAT- or
+                ' CGST-nature charges and then again against CGST-nature charges. A row can
+                ' therefore raise two prompts.
+                rss_vchData2 = C_EQ.RunTmpSqlQueryReturn("SELECT * from tran2 where  FormID = '" & Replace(FormID, "'", "''") & "' and  GSTCGST not in (select Percentage from bsuninfo where  FormID = '" & Replace(FormID, "'", "''") & "' and  nature in (" & BSNature_VAT & "," & BSNature_CGST & ") and AppliedOn=3) and GSTCGST > 0", 1)
                 If rss_vchData2.RecordCount > 0 Then
                     YesNoClick = 0
                     frmMsgOk.MsgImg.Image = My.Resources.Question

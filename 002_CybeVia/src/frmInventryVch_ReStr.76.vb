@@ -19,8 +19,9 @@ Partial Public Class frmInventryVch_ReStr
         GlobalVariables.tmptestEnter_ProcessComplete = False
         Dim Runproduct = New Task(New Action(Sub() run3_AutoCompleteSub()))
         ' RunSynchronously stores an exception thrown by the routine in the task instead of
-        ' raising it here. The flag below is set to True even when the routine fails.
+        ' raising it here. Wait raises it, so the flag below is set to True only on success.
         Runproduct.RunSynchronously()
+        Runproduct.Wait()
 
         GlobalVariables.tmptestEnter_ProcessComplete = True
 
@@ -34,6 +35,7 @@ Partial Public Class frmInventryVch_ReStr
         GlobalVariables.tmptestEnter_ProcessComplete = False
         Dim Runproduct = New Task(New Action(Sub() run3_AutoCompleteSub_Consumed()))
         Runproduct.RunSynchronously()
+        Runproduct.Wait()
 
         GlobalVariables.tmptestEnter_ProcessComplete = True
 
@@ -48,7 +50,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' Removes the current grid row. Its descriptions are shifted up first. Then every temporary
     ''' record keyed to the row is deleted and later rows are renumbered down by one. The extra
     ''' fields for the row index are reloaded and the bill is recalculated. Any runtime error jumps
-    ''' to Err1 and skips the remaining steps, including the flag resets at the end.
+    ''' to Err1 and skips the remaining steps; Err1 resets the flags.
     ''' </summary>
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
         On Error GoTo Err1
@@ -75,28 +77,28 @@ Partial Public Class frmInventryVch_ReStr
                 tmpUdtVchInfo(cnt).ItemDesc(i1).DesciptionValue = tmpUdtVchInfo(cnt + 1).ItemDesc(i1).DesciptionValue
             Next
 
-            ' Desc1 to Desc20 mirror ItemDesc(0) to ItemDesc(19) and must be refreshed after the
-            ' shift, or GridInfo keeps the deleted row's text.
-            vchData.GridInfo(cnt).Desc1 = tmpUdtVchInfo(cnt).ItemDesc(0).DesciptionValue
-            vchData.GridInfo(cnt).Desc2 = tmpUdtVchInfo(cnt).ItemDesc(1).DesciptionValue
-            vchData.GridInfo(cnt).Desc3 = tmpUdtVchInfo(cnt).ItemDesc(2).DesciptionValue
-            vchData.GridInfo(cnt).Desc4 = tmpUdtVchInfo(cnt).ItemDesc(3).DesciptionValue
-            vchData.GridInfo(cnt).Desc5 = tmpUdtVchInfo(cnt).ItemDesc(4).DesciptionValue
-            vchData.GridInfo(cnt).Desc6 = tmpUdtVchInfo(cnt).ItemDesc(5).DesciptionValue
-            vchData.GridInfo(cnt).Desc7 = tmpUdtVchInfo(cnt).ItemDesc(6).DesciptionValue
-            vchData.GridInfo(cnt).Desc8 = tmpUdtVchInfo(cnt).ItemDesc(7).DesciptionValue
-            vchData.GridInfo(cnt).Desc9 = tmpUdtVchInfo(cnt).ItemDesc(8).DesciptionValue
-            vchData.GridInfo(cnt).Desc10 = tmpUdtVchInfo(cnt).ItemDesc(9).DesciptionValue
-            vchData.GridInfo(cnt).Desc11 = tmpUdtVchInfo(cnt).ItemDesc(10).DesciptionValue
-            vchData.GridInfo(cnt).Desc12 = tmpUdtVchInfo(cnt).ItemDesc(11).DesciptionValue
-            vchData.GridInfo(cnt).Desc13 = tmpUdtVchInfo(cnt).ItemDesc(12).DesciptionValue
-            vchData.GridInfo(cnt).Desc14 = tmpUdtVchInfo(cnt).ItemDesc(13).DesciptionValue
-            vchData.GridInfo(cnt).Desc15 = tmpUdtVchInfo(cnt).ItemDesc(14).DesciptionValue
-            vchData.GridInfo(cnt).Desc16 = tmpUdtVchInfo(cnt).ItemDesc(15).DesciptionValue
-            vchData.GridInfo(cnt).Desc17 = tmpUdtVchInfo(cnt).ItemDesc(16).DesciptionValue
-            vchData.GridInfo(cnt).Desc18 = tmpUdtVchInfo(cnt).ItemDesc(17).DesciptionValue
-            vchData.GridInfo(cnt).Desc19 = tmpUdtVchInfo(cnt).ItemDesc(18).DesciptionValue
-            vchData.GridInfo(cnt).Desc20 = tmpUdtVchInfo(cnt).ItemDesc(19).DesciptionValue
+            ' Desc1 to Desc20 mirror ItemDesc(0) to ItemDesc(19). They are written one slot below
+            ' so that the GridInfo shift further down moves them into place.
+            vchData.GridInfo(cnt + 1).Desc1 = tmpUdtVchInfo(cnt).ItemDesc(0).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc2 = tmpUdtVchInfo(cnt).ItemDesc(1).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc3 = tmpUdtVchInfo(cnt).ItemDesc(2).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc4 = tmpUdtVchInfo(cnt).ItemDesc(3).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc5 = tmpUdtVchInfo(cnt).ItemDesc(4).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc6 = tmpUdtVchInfo(cnt).ItemDesc(5).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc7 = tmpUdtVchInfo(cnt).ItemDesc(6).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc8 = tmpUdtVchInfo(cnt).ItemDesc(7).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc9 = tmpUdtVchInfo(cnt).ItemDesc(8).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc10 = tmpUdtVchInfo(cnt).ItemDesc(9).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc11 = tmpUdtVchInfo(cnt).ItemDesc(10).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc12 = tmpUdtVchInfo(cnt).ItemDesc(11).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc13 = tmpUdtVchInfo(cnt).ItemDesc(12).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc14 = tmpUdtVchInfo(cnt).ItemDesc(13).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc15 = tmpUdtVchInfo(cnt).ItemDesc(14).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc16 = tmpUdtVchInfo(cnt).ItemDesc(15).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc17 = tmpUdtVchInfo(cnt).ItemDesc(16).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc18 = tmpUdtVchInfo(cnt).ItemDesc(17).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc19 = tmpUdtVchInfo(cnt).ItemDesc(18).DesciptionValue
+            vchData.GridInfo(cnt + 1).Desc20 = tmpUdtVchInfo(cnt).ItemDesc(19).DesciptionValue
         Next
 
         rsTmpItem = New ADODB.Recordset
@@ -178,17 +180,6 @@ Partial Public Class frmInventryVch_ReStr
                  " GridRowIndex = GridRowIndex -1" &
                  " where GridRowIndex > " & KpGridW1.Grid.CurrentRow.Index &
                  "  and GridRowIndex < 1000 " &
-                 " and FormID = '" & SqlFormID & "'"
-        rsTmpItem = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(strSql, 1)
-
-        strSql = "delete from  VchBatchDetails " &
-                 " where  FormID = '" & SqlFormID & "' and ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1
-        rsTmpItem = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(strSql, 1)
-
-        strSql = "UPDATE VchBatchDetails SET " &
-                 " ItemSrno = ItemSrno -1" &
-                 " where ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 &
-                 "  and ItemSrno < 1000 " &
                  " and FormID = '" & SqlFormID & "'"
         rsTmpItem = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(strSql, 1)
 
@@ -315,11 +306,13 @@ Partial Public Class frmInventryVch_ReStr
         ' Totals are recalculated only after every dependent table has been renumbered.
         recbillsun(0, 0)
 
-        ' These flags are reset only on the success path. An error jumps past them.
+        ' These flags are also reset in the error handler below.
         NewGlobalConstant.WaitAsyncEnterResponse = False
         GlobalConstant.EnterkeyForDllProcess = False
         Exit Sub
 Err1:
+        NewGlobalConstant.WaitAsyncEnterResponse = False
+        GlobalConstant.EnterkeyForDllProcess = False
     End Sub
     Private Sub KpGridConsumed_Grid_CellValueChange(sender As Object, e As DataGridViewCellEventArgs) Handles KpGridConsumed.Grid_CellValueChange
         If e.ColumnIndex = GrdTag_MainUnit Then

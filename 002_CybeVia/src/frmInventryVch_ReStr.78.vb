@@ -24,9 +24,9 @@ Partial Public Class frmInventryVch_ReStr
     ''' </summary>
     Private Sub CheckSkipPopForm(ByVal NExtCol As Integer)
         Dim i As Integer
-        i = 0
-        ' i starts at 0. The value i has when the loop finishes is read again after Next to choose
-        ' the target cell.
+        i = KpGridW1.Grid.CurrentCell.ColumnIndex
+        ' i starts at the column being left. The value i has when the loop finishes is read again
+        ' after Next to choose the target cell.
         For i = i To NExtCol
             Dim aa As Boolean
             ' True only at the Unit column when the item has a second unit whose quantity column
@@ -525,11 +525,11 @@ Partial Public Class frmInventryVch_ReStr
         UpdateRowSetting(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.CurrentCell.ColumnIndex, 0)
 
 
-        ' When the loop ends normally, i holds NExtCol + 1. So this goes to the first column of
-        ' the next row only when NExtCol + 1 equals GrdTag_NetAmt. Example: NExtCol 5 with
-        ' GrdTag_NetAmt 6 leaves i at 6, and the cursor moves down. NExtCol 3 stays on this row at
-        ' column 3. Any NExtCol past GrdTag_NetAmt also stays on this row.
-        If (i <> NExtCol And i <> GrdTag_NetAmt) Or NExtCol > GrdTag_NetAmt Then
+        ' When the loop runs, i ends at NExtCol + 1, and the cursor stays on this row at NExtCol,
+        ' including the amount column and the column before it. When the loop does not run, i
+        ' holds the column being left. The cursor moves to the next row only from the column
+        ' after GrdTag_NetAmt to a column before it, and never from the last row.
+        If (i <> NExtCol And i <> GrdTag_NetAmt + 1) Or NExtCol >= GrdTag_NetAmt Or KpGridW1.Grid.CurrentRow.Index + 1 >= KpGridW1.Grid.Rows.Count Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(NExtCol)
         Else
             ' Expects a row below the current one to exist in the grid.

@@ -204,6 +204,7 @@ err1:
             ListPrvBill.Items.Add(itmX)
             RsSide.MoveNext()
         Loop
+        RsSide.Close()
         Exit Sub
     End Sub
 #Region "Setup Option"

@@ -33,6 +33,7 @@ Partial Public Class frmInventryVch_ReStr
 
         rs = GlobalConstant.C_EQ.RunSqlQueryReturn(QrySrt, 1)
 
+        Try
         Do While rs.EOF = False
             ' Deleting before the insert below keeps a single bin row per line when the same line
             ' is scanned again. GridSrNo is one-based.
@@ -311,18 +312,18 @@ Partial Public Class frmInventryVch_ReStr
                     vchData.GridInfo(tmpR1).ListPriceMU = RP_UpdateBatchCode.Fields("v3").Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = RP_UpdateBatchCode.Fields("v3").Value
 
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value, ConfInventoryVij.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value, ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value, ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value, ConfInventoryVij.ItemPriceDecimal)
 
                     vchData.GridInfo(tmpR1).ListPriceMU = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value
 
-                    GlobalConstant.C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails set MainPrice= " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value, _
-                                                          ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                        , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
+                    GlobalConstant.C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails set MainPrice= " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value, _
+                                                          ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value _
+                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value _
+                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value _
+                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value _
+                                                        , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v3").Value _
                                                        , ConfInventoryVij.ItemPriceDecimal) & "  where " _
                                                                & "FormID = '" & FormID & "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
 
@@ -383,18 +384,18 @@ Partial Public Class frmInventryVch_ReStr
                     vchData.GridInfo(tmpR1).ListPriceMU = RP_UpdateBatchCode.Fields("v4").Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = RP_UpdateBatchCode.Fields("v4").Value
 
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value, ConfInventoryVij.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value, ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value, ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value, ConfInventoryVij.ItemPriceDecimal)
 
                     vchData.GridInfo(tmpR1).ListPriceMU = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value
 
-                    GlobalConstant.C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails set MainPrice= " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value, _
-                                                          ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
-                                                        , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v2").Value _
+                    GlobalConstant.C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails set MainPrice= " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value, _
+                                                          ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value _
+                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value _
+                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value _
+                                                       , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value _
+                                                        , ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & GlobalConstant.KPCurrencyFormat(RP_UpdateBatchCode.Fields("v4").Value _
                                                        , ConfInventoryVij.ItemPriceDecimal) & "  where " _
                                                                & "FormID = '" & FormID & "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
 
@@ -412,9 +413,12 @@ Partial Public Class frmInventryVch_ReStr
             GridCellEditCalculate(GrdTag_SubQty, 0, False)
             rs.MoveNext()
         Loop
+        Finally
         ' Closed only after the loop, because every step inside reads fields from the current
         ' stock row.
-        rs.Close()
+        If rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+        If RP_UpdateBatchCode.State <> ObjectStateEnum.adStateClosed Then RP_UpdateBatchCode.Close()
+        End Try
 
     End Sub
 

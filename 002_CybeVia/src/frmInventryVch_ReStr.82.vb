@@ -24,7 +24,7 @@ Partial Public Class frmInventryVch_ReStr
 
         ' Only a batch row with stock on hand counts, and top 1 means the loop below runs at most
         ' once. Single quotes in the batch number are doubled to fit inside the SQL literal.
-        mStr = "SELECT top 1 *  FROM ItemParameterDetails  where    BatchNo = '" & Replace(BatchParameter, "'", "''") & "' and MainQty > 0 "
+        mStr = "SELECT top 1 *  FROM ItemParameterDetails  where    BatchNo = '" & Replace(BatchParameter, "'", "''") & "' and MainQty > 0 " & If(ItemCode <> 0, " and ItemCode = " & ItemCode & " ", "")
 
 
         mRs = C_EQ.RunSqlQueryReturn(mStr, 1)
@@ -84,8 +84,8 @@ Partial Public Class frmInventryVch_ReStr
                                & " , " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) * 1 & ", " & CDbl(mRs.Fields("SubPrice").Value) & " , " & CDbl(mRs.Fields("MRP").Value) _
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice1").Value) & " , " & CDbl(mRs.Fields("SalePrice1").Value * 1) _
-                               & ", #" & Format(CDate(mRs.Fields("ExpDated").Value), "dd-MMM-yyyy") & "# , #" & Format(CDate(mRs.Fields("MfgDated").Value), "dd-MMM-yyyy") _
-                    & "# , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                               & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
 
                 ' The list price and the net price both take the chosen sale price, rounded to the
                 ' configured item price decimals.
@@ -103,8 +103,8 @@ Partial Public Class frmInventryVch_ReStr
                                & " , " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) * 1 & ", " & CDbl(mRs.Fields("SubPrice").Value) & " , " & CDbl(mRs.Fields("MRP").Value) _
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice2").Value) & " , " & CDbl(mRs.Fields("SalePrice2").Value * 1) _
-                               & ", #" & Format(CDate(mRs.Fields("ExpDated").Value), "dd-MMM-yyyy") & "# , #" & Format(CDate(mRs.Fields("MfgDated").Value), "dd-MMM-yyyy") _
-                    & "# , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                               & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
 
 
                 ' SalePrice2 here replaces the SalePrice1 used for list 0. Otherwise the insert is
@@ -123,8 +123,8 @@ Partial Public Class frmInventryVch_ReStr
                                & " , " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) * 1 & ", " & CDbl(mRs.Fields("SubPrice").Value) & " , " & CDbl(mRs.Fields("MRP").Value) _
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice3").Value) & " , " & CDbl(mRs.Fields("SalePrice3").Value * 1) _
-                               & ", #" & Format(CDate(mRs.Fields("ExpDated").Value), "dd-MMM-yyyy") & "# , #" & Format(CDate(mRs.Fields("MfgDated").Value), "dd-MMM-yyyy") _
-                    & "# , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                               & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
 
 
                 ' List 2 takes SalePrice3.
@@ -143,8 +143,8 @@ Partial Public Class frmInventryVch_ReStr
                                & " , " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value) * 1 & ", " & CDbl(mRs.Fields("SubPrice").Value) & " , " & CDbl(mRs.Fields("MRP").Value) _
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice3").Value) & " , " & CDbl(mRs.Fields("SalePrice3").Value * 1) _
-                               & ", #" & Format(CDate(mRs.Fields("ExpDated").Value), "dd-MMM-yyyy") & "# , #" & Format(CDate(mRs.Fields("MfgDated").Value), "dd-MMM-yyyy") _
-                    & "# , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                               & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
 
                 ' List 3 also takes SalePrice3, the same as list 2.
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -173,6 +173,15 @@ Partial Public Class frmInventryVch_ReStr
     Private Function SqlText(ByVal Value As Object) As String
         If Value Is Nothing OrElse IsDBNull(Value) Then Return ""
         Return Replace(CStr(Value), "'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Converts a field value to a # date literal in dd-MMM-yyyy form, or to Null when the value
+    ''' is Nothing or DBNull.
+    ''' </summary>
+    Private Function SqlDate(ByVal Value As Object) As String
+        If Value Is Nothing OrElse IsDBNull(Value) Then Return "Null"
+        Return "#" & Format(CDate(Value), "dd-MMM-yyyy") & "#"
     End Function
 
 

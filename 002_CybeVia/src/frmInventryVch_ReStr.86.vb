@@ -29,9 +29,10 @@ Partial Public Class frmInventryVch_ReStr
             R = Await TagUpdate()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return False
         End Try
-        ' Zero converts to False, any other value to True, including the -1 kept when TagUpdate
-        ' throws.
+        ' Zero converts to False, any other value to True. When TagUpdate
+        ' throws, False is returned above.
         Return R
     End Function
 

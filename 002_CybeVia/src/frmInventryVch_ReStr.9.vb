@@ -1012,6 +1012,7 @@ Partial Public Class frmInventryVch_ReStr
             End Select
             rsTemp1.MoveNext()
         End While
+        rsTemp1.Close()
 
 
         ' This applies to voucher types 11, 4 and 39 when the user setting hides item values.
@@ -1065,6 +1066,7 @@ Partial Public Class frmInventryVch_ReStr
                 End Select
                 rsTemp1.MoveNext()
             End While
+            rsTemp1.Close()
 
         Else
 

@@ -83,6 +83,7 @@ Partial Public Class frmInventryVch_ReStr
             ' centre. When it is shown, its godown replaces the row's material centre, the BOM
             ' line's bin is used, and the party's default bin goes in the second bin column.
             If txtMatCent2.Visible = False Then
+                C_EQ.RunTmpSqlQueryExecute("delete from VchBinItem where  FormID = '" & Me.FormID & "' and GridSrNo = " & i + 2 & " ", 1)
                 ' Each quantity written is the unit's main value plus its free value.
                 C_EQ.RunTmpSqlQueryExecute("Insert into  VchBinItem VALUES ('" & Me.FormID & "'," & i + 2 & ", 1 " & _
                                     " ," & vchData.GridInfo(i + 1).ItemCode & " ," & _
@@ -94,7 +95,7 @@ Partial Public Class frmInventryVch_ReStr
                                 CDbl(KpGridConsumed.Grid.Rows(i + 1).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(i + 1).Cells(GrdTag_NetAmt).Value) & "," & CDbl(KpGridConsumed.Grid.Rows(i + 1).Cells(GrdTag_NetAmt).Value) & ",0,0) ", 1)
             Else
                 vchData.GridInfo(i + 1).MatCentCode = C_MS.MasterName2Code(txtMatCent2.TextBox1.Text, GALRAZO.MasterType._Godown, 0)
-                ' The old bin row for this serial is deleted only in this branch, so rerunning
+                ' The old bin row for this serial is deleted first, so rerunning
                 ' replaces it instead of adding a second one.
                 C_EQ.RunTmpSqlQueryExecute("delete from VchBinItem where  FormID = '" & Me.FormID & "' and GridSrNo = " & i + 2 & " ", 1)
                 C_EQ.RunTmpSqlQueryExecute("Insert into  VchBinItem VALUES ('" & Me.FormID & "'," & i + 2 & ", 1 " & _
@@ -115,7 +116,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' Existing parameter rows for this serial are cleared so that a refill does not
             ' duplicate them.
-            C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where   ItemSrno = " & i + 2 & " ", 1)
+            C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where  FormID = '" & Me.FormID & "' and ItemSrno = " & i + 2 & " ", 1)
 
             rs1 = C_EQ.RunSqlQueryExecute(Qrystr, 1, 0, "")
 

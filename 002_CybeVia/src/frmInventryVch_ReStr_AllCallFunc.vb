@@ -310,7 +310,10 @@ Partial Public Class frmInventryVch_ReStr
         Me.TabControl1.Enabled = False
 
         ' With a hidden tab control or no tabs, no tab is selected and no focus moves.
-        If TabControl1.Visible = False Or Me.TabControl1.TabCount = 0 Then Exit Sub
+        If TabControl1.Visible = False Or Me.TabControl1.TabCount = 0 Then
+            Me.TabControl1.Enabled = True
+            Exit Sub
+        End If
 
         If tabSelection = 0 And Not tabFocusNo = 0 Then
             Me.tabFocusNo = 0

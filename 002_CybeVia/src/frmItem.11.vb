@@ -403,6 +403,7 @@ Partial Public Class frmItem
                         LM(I1).TabIndex = TB(I1).TabIndex
                         LM(I1).BringToFront()
                         ' Text_KeyDown returns at once, so this adds no key behaviour to the list.
+                        RemoveHandler LM(I1).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(I1).Text_KeyDown, AddressOf Text_KeyDown
                         LM(I1).Width = 305
                         LM(I1).Top = TB(I1).Top
@@ -493,6 +494,7 @@ Partial Public Class frmItem
                         LM(Ire).Visible = True
                         LM(Ire).TabIndex = TB(Ire).TabIndex
                         LM(Ire).BringToFront()
+                        RemoveHandler LM(Ire).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(Ire).Text_KeyDown, AddressOf Text_KeyDown
                         LM(Ire).Width = 305
                         LM(Ire).Top = TB(Ire).Top

@@ -119,12 +119,12 @@ Partial Public Class frmItem
             End If
 
             ' The main unit is always listed. The alt unit is added only if it differs from main,
-            ' and the sub unit only if it differs from alt. Units Box, Box, Pcs list Box and Pcs,
-            ' while Box, Pcs, Box list Box twice.
+            ' and the sub unit only if it differs from both. Units Box, Box, Pcs list Box and Pcs,
+            ' and Box, Pcs, Box list Box and Pcs.
             ListUnit.ListBox1.Items.Clear()
             ListUnit.ListBox1.Items.Add(txtUnit.TextBox1.Text)
             If txtUnit.TextBox1.Text <> txtAltUnit.TextBox1.Text Then ListUnit.ListBox1.Items.Add(txtAltUnit.TextBox1.Text)
-            If txtAltUnit.TextBox1.Text <> txtSubUnit.TextBox1.Text Then ListUnit.ListBox1.Items.Add(txtSubUnit.TextBox1.Text)
+            If txtAltUnit.TextBox1.Text <> txtSubUnit.TextBox1.Text AndAlso txtUnit.TextBox1.Text <> txtSubUnit.TextBox1.Text Then ListUnit.ListBox1.Items.Add(txtSubUnit.TextBox1.Text)
 
 
             ListUnit.TextBox1.Text = CStr(KpGridMultiAlias.Grid.Rows(KpGridMultiAlias.Grid.CurrentRow.Index).Cells(2).Value)
@@ -164,8 +164,8 @@ Partial Public Class frmItem
                 MRP = CDbl(KpGridMultiAlias.Grid.Rows(KpGridMultiAlias.Grid.CurrentRow.Index).Cells(5).Value)
                 ' Zero means a price was not entered, and that price is left out of the check. For
                 ' example, PP 100, SP 0 and MRP 80 moves on with no warning. If SP equals PP and
-                ' neither is zero, this test and both warnings below fail, so the cursor stays on
-                ' column 6.
+                ' neither is zero, this test and both warnings below fail, and the Else branch
+                ' moves on.
                 If ((SP > PP Or PP = 0 Or SP = 0) And (MRP > SP Or SP = 0 Or MRP = 0)) Then
 
                     ' A row must exist below the current one, because the index plus one is used
@@ -206,6 +206,9 @@ Partial Public Class frmItem
                         KpGridMultiAlias.Grid.CurrentCell = KpGridMultiAlias.Grid.Rows(KpGridMultiAlias.Grid.CurrentRow.Index + 1).Cells(0)
                         KpGridMultiAlias.Focus()
                     End If
+                Else
+                    KpGridMultiAlias.Grid.CurrentCell = KpGridMultiAlias.Grid.Rows(KpGridMultiAlias.Grid.CurrentRow.Index + 1).Cells(0)
+                    KpGridMultiAlias.Focus()
                 End If
                 ''-----------------
             End If
@@ -226,7 +229,7 @@ Partial Public Class frmItem
             ListUnit.ListBox1.Items.Clear()
             ListUnit.ListBox1.Items.Add(txtUnit.TextBox1.Text)
             If txtUnit.TextBox1.Text <> txtAltUnit.TextBox1.Text Then ListUnit.ListBox1.Items.Add(txtAltUnit.TextBox1.Text)
-            If txtAltUnit.TextBox1.Text <> txtSubUnit.TextBox1.Text Then ListUnit.ListBox1.Items.Add(txtSubUnit.TextBox1.Text)
+            If txtAltUnit.TextBox1.Text <> txtSubUnit.TextBox1.Text AndAlso txtUnit.TextBox1.Text <> txtSubUnit.TextBox1.Text Then ListUnit.ListBox1.Items.Add(txtSubUnit.TextBox1.Text)
 
 
             ' Any text already in the unit cell is dropped, and only the typed key is kept.
@@ -367,9 +370,9 @@ Partial Public Class frmItem
             EnterKey_NotValid = True
 
             KpGridMultiAlias.Grid.CurrentCell = KpGridMultiAlias.Grid.Rows(KpGridMultiAlias.Grid.CurrentRow.Index).Cells(KpGridMultiAlias.Grid.CurrentCell.ColumnIndex)
-            ' Empty or non-numeric text makes CDbl throw. The price check reads this formatted
+            ' Empty or non-numeric text is stored as 0. The price check reads this formatted
             ' text back with CDbl, so the format must stay parseable by it.
-            KpGridMultiAlias.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text), 2)
+            KpGridMultiAlias.Grid.CurrentCell.Value = KPCurrencyFormat(If(IsNumeric(txtNumber.TextBox1.Text), CDbl(txtNumber.TextBox1.Text), 0), 2)
             txtNumber.Visible = False
 
             If KpGridMultiAlias.Grid.CurrentCell.ColumnIndex <> 6 Then

@@ -171,7 +171,7 @@ Partial Public Class frmItem
             cmdSave_Click(sender, e)
         ElseIf e.KeyCode = Keys.S And e.Alt Or e.KeyCode = Keys.F2 Then
             If Len(txtName.TextBox1.Text) > 0 Then
-                Me.TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
+                If TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then Me.TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
             Else
                 txtName.Focus()
             End If

@@ -30,6 +30,8 @@ Partial Public Class frmItem
     End Sub
 
     Private Sub txtConType_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtConType.Leave
+        If Len(txtConFact.TextBox1.Text) = 0 Then Me.txtConFact.TextBox1.Text = KPCurrencyFormat(1, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+        If Len(txtStkQty.TextBox1.Text) = 0 Then Me.txtStkQty.TextBox1.Text = KPCurrencyFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
 
         If txtConType.ListBox1.SelectedIndex = 0 Then
             ' The text fields are converted to numbers implicitly; the result is formatted with

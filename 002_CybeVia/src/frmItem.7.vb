@@ -70,6 +70,7 @@ Partial Public Class frmItem
                 Else
                     TempMaxItemAlias = 0
                 End If
+                rs.Close()
                 If GlobalConstant.ConfInventoryVij.EnableAutoAlias Then
                     Dim Prefix As String
                     Dim NumericPart As String
@@ -207,6 +208,16 @@ Partial Public Class frmItem
             lblDefUnitSale.Enabled = True
             txtDefUnitSale.Visible = True
             KpGroup3.Enabled = True
+
+            lblSalePriceAlt.Enabled = True
+            lblPurPriceAlt.Enabled = True
+            lblMRPAlt.Enabled = True
+            lblMinSaleAlt.Enabled = True
+
+            txtAltSalePrice.Visible = True
+            txtAltPurPrice.Visible = True
+            txtAltMRPPrice.Visible = True
+            txtAltMinSale.Visible = True
         End If
 
         ' The sub unit starts with the alternate unit's value in both branches, because when the
@@ -424,10 +435,23 @@ Partial Public Class frmItem
             txtSubConType.Visible = False
             txtOpSubQty.Visible = False
         Else
+            lblSubCF.Enabled = True
+            lblSubCT.Enabled = True
+            lblOpSU.Enabled = True
             txtSubConFact.Visible = True
             txtSubConType.Visible = True
             txtOpSubQty.Visible = True
             KpGroup4.Enabled = True
+
+            lblSalePriceSub.Enabled = True
+            lblPurPriceSub.Enabled = True
+            lblMRPSub.Enabled = True
+            lblMinSaleSub.Enabled = True
+
+            txtSubSalePrice.Visible = True
+            txtSubPurPrice.Visible = True
+            txtSubMRPPrice.Visible = True
+            txtSubMinSale.Visible = True
         End If
 
 

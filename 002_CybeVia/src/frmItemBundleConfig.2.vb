@@ -29,10 +29,15 @@ Partial Public Class frmItemBundleConfig
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ' Empty or non-numeric price text makes CDbl throw before anything is written. Single
+        ' Empty or non-numeric price text is saved as 0. Single
         ' quotes in the remarks are doubled so they stay inside the SQL string.
-        C_EQ.RunTmpSqlQueryExecute("Update BundleUID set MRP= " & CDbl(txtMRP.TextBox1.Text) & " , SalePrice1 = " & CDbl(txtSalePrice1.TextBox1.Text) & "  , SalePrice2 = " & CDbl(txtSalePrice2.TextBox1.Text) & " , SalePrice3 = " & CDbl(txtSalePrice3.TextBox1.Text) & " , Narration = '" & Replace(txtRemarks.TextBox1.Text, "'", "''") & "'  where SrNo = " & MCSrno & " and ItemSrno = " & ItemGridSrno, 1)
-        InsertGridBinChanges(MCSrno)
+        Try
+            C_EQ.RunTmpSqlQueryExecute("Update BundleUID set MRP= " & KP_DoubleValue(txtMRP.TextBox1.Text) & " , SalePrice1 = " & KP_DoubleValue(txtSalePrice1.TextBox1.Text) & "  , SalePrice2 = " & KP_DoubleValue(txtSalePrice2.TextBox1.Text) & " , SalePrice3 = " & KP_DoubleValue(txtSalePrice3.TextBox1.Text) & " , Narration = '" & Replace(txtRemarks.TextBox1.Text, "'", "''") & "'  where SrNo = " & MCSrno & " and ItemSrno = " & ItemGridSrno, 1)
+            InsertGridBinChanges(MCSrno)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End Try
         ' These values and YesNoClick are set only on save; closing with Esc leaves them as they
         ' were.
         tmpBundleQty = lblMainQty.Text
@@ -43,7 +48,7 @@ Partial Public Class frmItemBundleConfig
     End Sub
 
     Private Sub InsertGridBinChanges(ByVal GridRowIndex As Integer)
-        ' Any error, such as CDbl on an empty cell, ends the sub without a message. The delete and
+        ' Any error, such as CDbl on an empty cell, ends the sub and is passed to the caller. The delete and
         ' any rows inserted before the error stay in place.
         On Error GoTo eDelBincodeCode
 
@@ -68,6 +73,7 @@ Partial Public Class frmItemBundleConfig
         Next
 
     eDelBincodeCode:
+        If Err.Number <> 0 Then Err.Raise(Err.Number, Err.Source, Err.Description)
         Exit Sub
 
     End Sub

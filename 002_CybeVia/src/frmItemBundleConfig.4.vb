@@ -15,7 +15,7 @@ Partial Public Class frmItemBundleConfig
     ''' visible column. Any other key ends the handler early.
     ''' </summary>
     Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
-        Dim EnteredItemDetails As MasterStuctures.udtMasterItem
+        Dim EnteredItemDetails As NewMasterService.udtMasterItem
         Dim k1 As Integer
 
         ' The flag is cleared on every key, so the add branch below depends only on the column and
@@ -194,6 +194,7 @@ Partial Public Class frmItemBundleConfig
         ' These are the same defaults as the add path, taken from EnteredItemDetails. They apply
         ' only while the main quantity is unset or empty.
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
+            EnteredItemDetails = C_NMS.LoadItemMaster(C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, 6, 0), "", False, 0, 9, Date.MinValue, 0)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = "0.00"
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = "0.00"
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = "0.00"

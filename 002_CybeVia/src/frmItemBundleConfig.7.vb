@@ -113,7 +113,7 @@ Partial Public Class frmItemBundleConfig
                 getBal = GlobalConstant.C_MS.GetStk_BalanceBudle(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Name).Value, 6, 0), MCCode, Dated, tmpVchCode, 0, 0)
                 ' Only voucher type 9 warns, and only on the main quantity column. The balance is
                 ' fetched on every Enter, whatever the column.
-                If VchType = 9 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty And (getBal.StkBalance < 0 Or CDbl(txtNumber.TextBox1.Text)) > getBal.MainStkBalance Then
+                If VchType = 9 And KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty And (getBal.StkBalance < 0 Or Val(txtNumber.TextBox1.Text) > getBal.MainStkBalance) Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -171,8 +171,8 @@ Partial Public Class frmItemBundleConfig
                     KpGridW1.Focus()
                 Else
                     ' With no later visible column, editing continues in the first column of the
-                    ' next row.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    ' next row, if there is one.
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                 End If
                 ' The editor is hidden only after the new cell is selected.

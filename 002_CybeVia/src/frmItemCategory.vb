@@ -168,7 +168,7 @@ Public Class frmItemCategory
             frmMsgYesNo.ShowDialog()
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Then
-                Dim frmAddMaster As New frmAccCategory
+                Dim frmAddMaster As New frmItemCategory
                 CopiedMaster = ModMasterCode
                 frmAddMaster.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
                 frmAddMaster.ModMasterCode = ModMasterCode
@@ -282,7 +282,7 @@ Public Class frmItemCategory
                         frmMsgYesNo.ShowDialog()
                         frmMsgYesNo.Dispose()
                         If YesNoClick = 0 Then
-                            Dim frmAddMaster As New frmAccCategory
+                            Dim frmAddMaster As New frmItemCategory
                             CopiedMaster = ModMasterCode
                             frmAddMaster.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
                             frmAddMaster.ModMasterCode = ModMasterCode

@@ -487,7 +487,7 @@ Public Class frmItemCategoryGrp
         CategoryGroup.MasterCode = ModMasterCode
         CategoryGroup.Name = txtName.TextBox1.Text
         CategoryGroup.PrimaryGrp = MasterYesNo2TrueFalse(txtPrimary.TextBox1.Text)
-        If txtUnderGrp.Enabled = True Then
+        If txtPrimary.TextBox1.Text = "N" Then
             CategoryGroup.UnderGrp = GlobalConstant.C_MS.MasterName2Code(txtUnderGrp.TextBox1.Text, GlobalConstant.MasterType.ItemCategoryGroup, Nothing)
         Else
             CategoryGroup.UnderGrp = Nothing

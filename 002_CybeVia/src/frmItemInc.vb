@@ -267,20 +267,20 @@ Public Class frmItemInc
 
     Private Sub txtIGSTAmt_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIGSTAmt.Text_KeyDown
         If e.KeyCode = Windows.Forms.Keys.Enter Then
-            txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt + CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text), 2)
+            txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt - (CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text) + CDbl(txtCessAmt.TextBox1.Text) + CDbl(txtACessAmt.TextBox1.Text)), 2)
         End If
     End Sub
 
     Private Sub txtSGSTAmt_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSGSTAmt.Text_KeyDown
         If e.KeyCode = Windows.Forms.Keys.Enter Then
-            txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt + CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text), 2)
+            txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt - (CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text) + CDbl(txtCessAmt.TextBox1.Text) + CDbl(txtACessAmt.TextBox1.Text)), 2)
         End If
 
     End Sub
 
     Private Sub txtCGSTAmt_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCGSTAmt.Text_KeyDown
         If e.KeyCode = Windows.Forms.Keys.Enter Then
-            txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt + CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text), 2)
+            txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt - (CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text) + CDbl(txtCessAmt.TextBox1.Text) + CDbl(txtACessAmt.TextBox1.Text)), 2)
         End If
     End Sub
 
@@ -378,12 +378,12 @@ Public Class frmItemInc
     ''' </summary>
     Private Sub txtCessPer_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCessPer.Text_Change
         If firstActive = False Then Exit Sub
-        txtIGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtIGSTPer.TextBox1.Text) / 100, 2)
+        txtIGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtIGSTPer.TextBox1.Text) / 100, 2)
 
-        txtCGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCGSTPer.TextBox1.Text) / 100, 2)
-        txtSGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtSGSTPer.TextBox1.Text) / 100, 2)
-        txtCessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCessPer.TextBox1.Text) / 100, 2)
-        txtACessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtACessPer.TextBox1.Text) / 100, 2)
+        txtCGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCGSTPer.TextBox1.Text) / 100, 2)
+        txtSGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtSGSTPer.TextBox1.Text) / 100, 2)
+        txtCessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCessPer.TextBox1.Text) / 100, 2)
+        txtACessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtACessPer.TextBox1.Text) / 100, 2)
         txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt - (CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text) + CDbl(txtCessAmt.TextBox1.Text) + CDbl(txtACessAmt.TextBox1.Text)), 2)
 
         If Val(txtIGSTPer.TextBox1.Text) = 0 And Val(txtCGSTPer.TextBox1.Text) = 0 And Val(txtSGSTPer.TextBox1.Text) = 0 Then
@@ -404,12 +404,12 @@ Public Class frmItemInc
     ''' </summary>
     Private Sub txtACessPer_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtACessPer.Text_Change
         If firstActive = False Then Exit Sub
-        txtIGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtIGSTPer.TextBox1.Text) / 100, 2)
+        txtIGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtIGSTPer.TextBox1.Text) / 100, 2)
 
-        txtCGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCGSTPer.TextBox1.Text) / 100, 2)
-        txtSGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtSGSTPer.TextBox1.Text) / 100, 2)
-        txtCessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCessPer.TextBox1.Text) / 100, 2)
-        txtACessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtACessPer.TextBox1.Text) / 100, 2)
+        txtCGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCGSTPer.TextBox1.Text) / 100, 2)
+        txtSGSTAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtSGSTPer.TextBox1.Text) / 100, 2)
+        txtCessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtCessPer.TextBox1.Text) / 100, 2)
+        txtACessAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt * 100 / (100 + Val(txtIGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtSGSTPer.TextBox1.Text) + Val(txtCessPer.TextBox1.Text) + Val(txtACessPer.TextBox1.Text)) * Val(txtACessPer.TextBox1.Text) / 100, 2)
         txtFinalAmt.TextBox1.Text = KPCurrencyFormat(ItmTaxableAmt - (CDbl(txtIGSTAmt.TextBox1.Text) + CDbl(txtCGSTAmt.TextBox1.Text) + CDbl(txtSGSTAmt.TextBox1.Text) + CDbl(txtCessAmt.TextBox1.Text) + CDbl(txtACessAmt.TextBox1.Text)), 2)
 
         If Val(txtIGSTPer.TextBox1.Text) = 0 And Val(txtCGSTPer.TextBox1.Text) = 0 And Val(txtSGSTPer.TextBox1.Text) = 0 Then

@@ -14,6 +14,7 @@ Public Class frmItemLotNoConfig
     ''' instance queries the table at most once and then counts on in memory.
     ''' </summary>
     Dim TempMaxID As Long
+    Dim SaveFailed As Boolean
 
 
     Dim ConfigMisc2 As MasterStuctures.udtConfigMisc2
@@ -231,7 +232,7 @@ Public Class frmItemLotNoConfig
         Rowno = 0
 
         RsTemp = C_EQ.RunTmpSqlQueryExecute(Sql, 1)
-        Do While RsTemp.EOF = False
+        Do While RsTemp.EOF = False AndAlso Rowno < KpGridW1.Grid.Rows.Count
             KpGridW1.Grid.Rows(Rowno).Cells(GrdTag_LotNo_Manual).Value = RsTemp.Fields("LotUID").Value
             KpGridW1.Grid.Rows(Rowno).Cells(GrdTag_MRP).Value = KPCurrencyFormat(RsTemp.Fields("MRP").Value, 2)
             KpGridW1.Grid.Rows(Rowno).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(RsTemp.Fields("SalePrice1").Value, 2)
@@ -391,7 +392,7 @@ Public Class frmItemLotNoConfig
 
             Else
                 ' On the last row, Enter goes to the OK button. Otherwise it goes to the next
-                ' row's first lot column.
+                ' row's first visible column.
                 If KpGridW1.Grid.Rows.Count = KpGridW1.Grid.CurrentRow.Index + 1 Then
                     cmdSave.Focus()
                     Exit Sub
@@ -400,7 +401,7 @@ Public Class frmItemLotNoConfig
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
 
                 Else
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(1)
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
 
                 End If
             End If
@@ -439,7 +440,7 @@ Public Class frmItemLotNoConfig
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value = SubQty / MainQty
             End If
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_LotNo).Value = Nothing Then
-                If TempMaxID = 0 Then
+                If TempMaxID = 0 AndAlso ConfInventoryVij.udtInvBundleDet.MaintainUID Then
                     RsTemp = New ADODB.Recordset
                     RsTemp = C_EQ.RunSqlQueryReturn("Select Max(LotAutoNo) as v  from BundleUID ", 1)
                     If RsTemp.RecordCount > 0 Then
@@ -449,6 +450,7 @@ Public Class frmItemLotNoConfig
                             TempMaxID = 0
                         End If
                     End If
+                    RsTemp.Close()
                 End If
                 If ConfInventoryVij.udtInvBundleDet.MaintainUID Then
                     Prefix = ConfInventoryVij.udtInvBundleDet.Prefix
@@ -647,12 +649,12 @@ Public Class frmItemLotNoConfig
                     Exit Sub
                 End If
                 ' The next row starts at the manual lot column when it is shown. Otherwise it
-                ' starts at column 1.
+                ' starts at the first visible column.
                 If KpGridW1.Grid.Columns(GrdTag_LotNo_Manual).Visible = True Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
 
                 Else
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(1)
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(KpGridW1.Grid.Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
 
                 End If
                 KpGridW1.Focus()
@@ -667,12 +669,13 @@ Public Class frmItemLotNoConfig
         Dim I As Integer
         Dim RsTemp As ADODB.Recordset
         Dim Strsql As String
+        SaveFailed = False
         On Error GoTo IncomingErr
         RsTemp = New ADODB.Recordset
 
         ' Every existing row for this item line and bin is removed first. The grid is then written
         ' back in full, so the table reflects the grid as it stands.
-        RsTemp = C_EQ.RunTmpSqlQueryExecute("Delete from  BundleUID where ItemSrno = " & ItemGridSrno & " and  bincode  = " & BINCode & "", 1)
+        RsTemp = C_EQ.RunTmpSqlQueryExecute("Delete from  BundleUID where ItemSrno = " & ItemGridSrno & " and vchtype = " & VchType & " and MasterCode1 = " & ItemCode & " and  vchcode = " & tmpVchCode & " and  bincode  = " & BINCode & "", 1)
 
         For I = 0 To KpGridW1.Grid.Rows.Count - 1
             If KpGridW1.Grid.Rows(I).Cells(GrdTag_MRP).Value = Nothing Then
@@ -706,10 +709,13 @@ Public Class frmItemLotNoConfig
         Next I
         Exit Sub
 IncomingErr:
+        SaveFailed = True
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Call InsertGridChanges()
+        If SaveFailed Then Exit Sub
         ' YesNoClick is only set on this path. Closing with Esc or the X label leaves it
         ' unchanged.
         YesNoClick = 1

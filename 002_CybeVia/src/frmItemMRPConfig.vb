@@ -365,8 +365,9 @@ Partial Public Class frmItemMRPConfig
                 ' Reaching this branch means the loop left through Exit For, so i equals j here.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index()).Cells(i)
             Else
-                ' Enter on the last visible column moves to the first cell of the next row, which
-                ' must exist.
+                ' Enter on the last visible column moves to the first cell of the next row, if
+                ' there is one.
+                If KpGridW1.Grid.CurrentRow.Index() + 1 >= KpGridW1.Grid.RowCount Then Exit Sub
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index() + 1).Cells(0)
                 ' When that next row is empty and the three totals equal the item's opening
                 ' quantities, the split is complete and focus goes to OK.

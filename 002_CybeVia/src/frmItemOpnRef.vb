@@ -208,13 +208,13 @@ Public Class frmItemOpnRef
         Else
             iCol = Me.KpGridV1.Grid.CurrentCell.ColumnIndex
         End If
-        ' This path fills an empty row with the full opening quantities, not the remainder used in
+        ' This path fills an empty row with the unallocated remainder, as in
         ' ListMaster_Text_KeyDown.
         If Me.KpGridV1.Grid.CurrentCell.ColumnIndex = GrdTag_MC And Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = Nothing Then
-            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(MainQty, 2)
-            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(AltQty, 2)
-            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(SubQty, 2)
-            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(MainAmount, 2)
+            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = GlobalConstant.KPCurrencyFormat(MainQty - Me.lblMainQty.Text, 2)
+            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = GlobalConstant.KPCurrencyFormat(AltQty - Me.lblAltQty.Text, 2)
+            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = GlobalConstant.KPCurrencyFormat(SubQty - Me.lblSubQty.Text, 2)
+            Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(MainAmount - Me.lblAmount.Text, 2)
         ElseIf Me.KpGridV1.Grid.CurrentCell.ColumnIndex = 3 Then
         ElseIf Me.KpGridV1.Grid.CurrentCell.ColumnIndex = 4 Then
         ElseIf Me.KpGridV1.Grid.CurrentCell.ColumnIndex = 5 Then
@@ -227,8 +227,10 @@ Public Class frmItemOpnRef
             Me.KpGridV1.Grid.CurrentCell = Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index).Cells(iCol)
             Call RecalculateGrid()
         Else
-            ' On the last row this index is out of range, and On Error sends control to ErrH.
-            Me.KpGridV1.Grid.CurrentCell = Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index + 1).Cells(0)
+            ' On the last row there is no next row, so the cursor stays where it is.
+            If Me.KpGridV1.Grid.CurrentRow.Index + 1 < Me.KpGridV1.Grid.RowCount Then
+                Me.KpGridV1.Grid.CurrentCell = Me.KpGridV1.Grid.Rows(Me.KpGridV1.Grid.CurrentRow.Index + 1).Cells(0)
+            End If
             Call RecalculateGrid()
             ' Focus jumps to Save only after the last visible column and when the main quantity
             ' label equals the full MainQty, meaning everything is allocated.

@@ -354,10 +354,9 @@ Partial Public Class frmItemParamColmner
 
 CheckinArray:
 
-            ' VB evaluates And before Or, so this reads (current <> b And current <> 99) Or b >
-            ' 99. When the current column is 99, the cursor stays in the row only if b is above
-            ' 99.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> b And KpGridW1.Grid.CurrentCell.ColumnIndex <> 99 Or b > 99 Then
+            ' This reads current <> b And (current <> 99 Or b > 99). When the current column is
+            ' 99, the cursor stays in the row only if b is above 99.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> b And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 99 Or b > 99) Then
                 ' Stays on the same row and moves to the next visible cell found by the scan.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColParamInt)
                 KpGridW1.Focus()

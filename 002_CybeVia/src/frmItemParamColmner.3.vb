@@ -213,6 +213,7 @@ Partial Public Class frmItemParamColmner
                 Rs.MoveNext()
             Loop
         End If
+        Rs.Close()
         ' This first load uses the item group's own code, so the caption match below always runs
         ' against the group's own captions. It must run before ItemGrpCode can be set to -1
         ' further down. The query above also relies on the unchanged code.
@@ -842,7 +843,7 @@ Partial Public Class frmItemParamColmner
         cmdQuit.Left = cmdSave.Left + 100
         ' The form takes the grid width plus 70, but is never wider than the screen width in
         ' CompInfo.
-        If CompInfo.ScreenWidth > KpGridW1.Width Then
+        If CompInfo.ScreenWidth > KpGridW1.Width + 70 Then
             Me.Width = KpGridW1.Width + 70
         Else
             Me.Width = CompInfo.ScreenWidth

@@ -146,7 +146,7 @@ Partial Public Class frmItemParamColmner
                          " and Para3='" & SqlText(Rs1.Fields("Para3").Value) & "'" & _
                          " and Para4='" & SqlText(Rs1.Fields("Para4").Value) & "'" & _
                          " and Para5='" & SqlText(Rs1.Fields("Para5").Value) & "'  " & _
-                         " Group BY   Para1"
+                         " and BINCode = " & Me.BinCode & " Group BY   Para1"
                     Case GrdTag_Param2
                         TmpstrSQL = "Select Para2 as Prm ,Sum(MainQty) as MQ,Sum(AltQty) as AQ ,Sum(SubQty) as SQ " & _
                            " FROM ItemParameterDetails   " & _
@@ -154,7 +154,7 @@ Partial Public Class frmItemParamColmner
                            " and Para3='" & SqlText(Rs1.Fields("Para3").Value) & "'" & _
                            " and Para4='" & SqlText(Rs1.Fields("Para4").Value) & "'" & _
                            " and Para5='" & SqlText(Rs1.Fields("Para5").Value) & "'  " & _
-                           " Group BY   Para2"
+                           " and BINCode = " & Me.BinCode & " Group BY   Para2"
                     Case GrdTag_Param3
                         TmpstrSQL = "Select Para3 as Prm ,Sum(MainQty) as MQ,Sum(AltQty) as AQ ,Sum(SubQty) as SQ " & _
                            " FROM ItemParameterDetails   " & _
@@ -162,7 +162,7 @@ Partial Public Class frmItemParamColmner
                            " and Para1='" & SqlText(Rs1.Fields("Para1").Value) & "'" & _
                            " and Para4='" & SqlText(Rs1.Fields("Para4").Value) & "'" & _
                            " and Para5='" & SqlText(Rs1.Fields("Para5").Value) & "'  " & _
-                           " Group BY   Para3"
+                           " and BINCode = " & Me.BinCode & " Group BY   Para3"
                     Case GrdTag_Param4
                         TmpstrSQL = "Select Para4 as Prm ,Sum(MainQty) as MQ,Sum(AltQty) as AQ ,Sum(SubQty) as SQ " & _
                            " FROM ItemParameterDetails   " & _
@@ -170,7 +170,7 @@ Partial Public Class frmItemParamColmner
                            " and Para3='" & SqlText(Rs1.Fields("Para3").Value) & "'" & _
                            " and Para1='" & SqlText(Rs1.Fields("Para1").Value) & "'" & _
                            " and Para5='" & SqlText(Rs1.Fields("Para5").Value) & "'  " & _
-                           " Group BY   Para4"
+                           " and BINCode = " & Me.BinCode & " Group BY   Para4"
 
                     Case GrdTag_Param5
                         TmpstrSQL = "Select Para5 as Prm ,Sum(MainQty) as MQ,Sum(AltQty) as AQ ,Sum(SubQty) as SQ " & _
@@ -179,7 +179,7 @@ Partial Public Class frmItemParamColmner
                            " and Para3='" & SqlText(Rs1.Fields("Para3").Value) & "'" & _
                            " and Para4='" & SqlText(Rs1.Fields("Para4").Value) & "'" & _
                            " and Para1='" & SqlText(Rs1.Fields("Para1").Value) & "'  " & _
-                           " Group BY   Para5"
+                           " and BINCode = " & Me.BinCode & " Group BY   Para5"
                 End Select
 
 
@@ -208,8 +208,8 @@ Partial Public Class frmItemParamColmner
                                 ' quantity here, whatever their names say. The main total adds
                                 ' every matched value: MQ of 3 and 5 gives 8.
                                 LineBinManf = LineBinManf + Rs2.Fields("MQ").Value
-                                LineBinExp = Rs2.Fields("AQ").Value
-                                LineBinMrp = Rs2.Fields("SQ").Value
+                                LineBinExp = LineBinExp + Rs2.Fields("AQ").Value
+                                LineBinMrp = LineBinMrp + Rs2.Fields("SQ").Value
                                 ' The cell shows only the main quantity for that parameter value.
                                 ' Alt and sub quantities appear only in the row's total columns.
                                 KpGridW1.Grid.Rows(I).Cells(k).Value = KPQuantityFormat(Rs2.Fields("MQ").Value, ConfInventoryVij.QtyDecimal)
@@ -219,6 +219,7 @@ Partial Public Class frmItemParamColmner
                         Rs2.MoveNext()
                     Loop
                 End If
+                Rs2.Close()
 
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value = KPQuantityFormat(LineBinManf, ConfInventoryVij.QtyDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value = KPQuantityFormat(LineBinExp, ConfInventoryVij.AltQtyDecimal)

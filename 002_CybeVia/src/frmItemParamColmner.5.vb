@@ -4,7 +4,7 @@ Partial Public Class frmItemParamColmner
 
     Private Sub InsertGridChanges()
 
-        ' Any runtime error jumps to ErrorGen, which ends the sub without a message. The delete
+        ' Any runtime error jumps to ErrorGen, which shows the error and ends the sub. The delete
         ' and any inserts already run stay in place.
         On Error GoTo ErrorGen
         Dim Qty As Double
@@ -169,6 +169,7 @@ Partial Public Class frmItemParamColmner
         Exit Sub
 
 ErrorGen:
+        MsgBox(Err.Description)
     End Sub
 
     ''' <summary>

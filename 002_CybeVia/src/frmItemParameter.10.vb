@@ -68,6 +68,7 @@ Partial Public Class frmItemParameter
                     ' non-numeric label text as 0.
                     cmdSave.Focus()
                     Exit Sub
+                ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 Else
                     ' Moving down relies on a row existing below the current one. The next row
                     ' starts at column 0 when manual barcodes are shown, otherwise at the first
@@ -171,7 +172,7 @@ Partial Public Class frmItemParameter
 
 
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> j And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or j > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(j)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 If Val(lblMainQty.Text) = Opnqty Then

@@ -53,7 +53,7 @@ Partial Public Class frmItemParameter
                     Exit For
                 End If
             Next
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumnIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpColumnIndex > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColumnIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or tmpColumnIndex > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 KpGridW1.Focus()
             Else

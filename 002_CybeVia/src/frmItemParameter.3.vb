@@ -187,7 +187,7 @@ Partial Public Class frmItemParameter
                     Exit For
                 End If
 
-                If CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice1).Value) < 0 Then
+                If Len(Convert.ToString(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice1).Value)) > 0 AndAlso CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice1).Value) < 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     Application.DoEvents()
                     frmMsgOk.lblTitle.Text = "Invalid Data !"

@@ -146,6 +146,7 @@ Partial Public Class frmItemParameter
         Next
         Exit Sub
 ErrHandler:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
     ''' <summary>

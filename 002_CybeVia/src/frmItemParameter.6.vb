@@ -58,6 +58,7 @@ Partial Public Class frmItemParameter
             End If
             rs.MoveNext()
         Loop
+        rs.Close()
 
 
         'adjust invisible columns width

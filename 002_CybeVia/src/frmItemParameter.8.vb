@@ -134,7 +134,7 @@ Partial Public Class frmItemParameter
 
         ' Focus moves to a later visible column in the same row when the scan above found one; the
         ' other branches move to the next row.
-        If KpGridW1.Grid.CurrentCell.ColumnIndex <> J And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or J > 85 Then
+        If KpGridW1.Grid.CurrentCell.ColumnIndex <> J And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or J > 85) Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
             KpGridW1.Focus()
 
@@ -185,6 +185,7 @@ Cont:
         ' is set.
         txtDate.Visible = False
         If firstActive = False Then Exit Sub
+        Dim OldImage As Image = ItemImage.Image
 
 
         ' The image file is BarcodeImagePath\<cell value>.jpg; a value of A1 loads A1.jpg.
@@ -229,6 +230,9 @@ Cont:
                 End If
             End If
         End If
+
+        If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
+        OldImage = ItemImage.Image
 
         ' This block runs after the barcode lookup, so with both settings enabled the parameter
         ' image replaces the barcode image. A PNoImage outside 1 to 5 leaves the earlier image in
@@ -294,6 +298,8 @@ Cont:
                 End If
             End If
         End If
+
+        If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
 
     End Sub
 

@@ -12,6 +12,7 @@ Partial Public Class frmItemParameter
     Private Sub KpGridW1_RowColEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         Dim nColumn As Integer
         If e.KeyCode = Keys.F9 Then
+            Dim oldImage As Image = ItemImage.Image
             ' The image key comes from the first visible column of BCN, Batch_Manual and
             ' BCN_Manual. An empty key shows the built-in item image.
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
@@ -54,6 +55,7 @@ Partial Public Class frmItemParameter
                     End If
                 End If
             End If
+            Dim midImage As Image = ItemImage.Image
             ' This runs after the barcode image, so when both settings are on the chosen parameter
             ' image replaces it. PNoImage selects parameter 1 to 5, and any other value keeps
             ' whatever was set above. Files are looked up in the same BarcodeImagePath folder.
@@ -110,6 +112,8 @@ Partial Public Class frmItemParameter
                     End If
                 End If
             End If
+            If oldImage IsNot Nothing AndAlso oldImage IsNot ItemImage.Image Then oldImage.Dispose()
+            If midImage IsNot Nothing AndAlso midImage IsNot oldImage AndAlso midImage IsNot ItemImage.Image Then midImage.Dispose()
         End If
         ' F9 never reaches the date, blank, lookup or navigation steps below.
         If e.KeyCode = Keys.F9 Then

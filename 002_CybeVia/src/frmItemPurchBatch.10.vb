@@ -101,8 +101,8 @@ Partial Public Class frmItemPurchBatch
     End Sub
 
     ''' <summary>
-    ''' Fills a row from the first BatchDetails record with this batch number. If there is no
-    ''' record, the row is left unchanged.
+    ''' Fills a row from the first BatchDetails record of this item with this batch number. If there
+    ''' is no record, the row is left unchanged.
     ''' </summary>
     Private Sub SetBatchInfo(ByRef rowIndex As Integer, ByRef BatchNo As String)
         If FirstTimeActive = False Then Exit Sub
@@ -112,7 +112,9 @@ Partial Public Class frmItemPurchBatch
 
         Dim SqlStr As String
         SqlStr = " select top 1 ExpDated,MfgDated,ManufactureName,SupplierName,BatchNo,SalePrice1,SalePrice2,SalePrice3,MRP" & _
-               ",ListPrice from BatchDetails where  BatchNo='" & Replace(BatchNo, "'", "''") & "' "
+               ",ListPrice from BatchDetails where  MasterCode2 = " & ItemCode & _
+               " and BatchNo='" & Replace(BatchNo, "'", "''") & "' " & _
+               "  order by vchcode"
 
         rsTmp = C_EQ.RunSqlQueryReturn(SqlStr, 1)
         If rsTmp.RecordCount > 0 Then

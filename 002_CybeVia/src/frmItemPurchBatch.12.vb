@@ -148,7 +148,7 @@ Partial Public Class frmItemPurchBatch
             ' exists and the current column is not above 85 does it go to the next row, or to Save
             ' on the last row.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> nPrevColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or nPrevColIndex > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(nPrevColIndex)
                 KpGridW1.Focus()
 
             Else
@@ -230,13 +230,18 @@ Partial Public Class frmItemPurchBatch
                 End If
             End If
             ' This follows the same rule as in txtName, with 75 as the limit: move right when a
-            ' later visible column exists, otherwise go to the first cell of the next row.
+            ' later visible column exists, otherwise go to the first cell of the next row, or to
+            ' Save on the last row.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> nPrevColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or nPrevColIndex > 75 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(nPrevColIndex)
                 KpGridW1.Focus()
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                KpGridW1.Focus()
+                If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
+                Else
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    KpGridW1.Focus()
+                End If
             End If
 
             ' Here the grid is recalculated after the move, whereas Enter in txtName recalculates

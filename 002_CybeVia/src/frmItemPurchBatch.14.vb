@@ -243,7 +243,9 @@ Partial Public Class frmItemPurchBatch
             If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
                 ' Month-year cells hold no day, so "01-" is prepended and the manufacture date is
                 ' taken as the first of that month before the expiry is added.
-                ManuDate = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy"), False)
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value & "" <> "" Then
+                    ManuDate = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy"), False)
+                End If
             Else
                 ManuDate = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value, False)
             End If

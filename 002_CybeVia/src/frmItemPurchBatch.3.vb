@@ -129,6 +129,7 @@ Partial Public Class frmItemPurchBatch
             End If
             rs.MoveNext()
         Loop
+        rs.Close()
         ' The font is built after the loop, so the font rows take effect wherever they fall in the
         ' result. fstyle is only ever BOLD or REGULAR, so exactly one branch runs.
         If fstyle = "BOLD" Then

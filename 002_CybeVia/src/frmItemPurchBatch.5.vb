@@ -311,7 +311,7 @@ Partial Public Class frmItemPurchBatch
         tmpRS = New ADODB.Recordset
         ' TOP 1 returns at most one row, so the label below shows a single earlier entry for this
         ' item.
-        tmpSql = "select top 1 mrp,saleprice1,saleprice2,saleprice3,GrdPrice from batchdetails where mastercode2=" & ItemCode & " and vchtype in (0,2)  order by dated,vchcode  desc,srno  desc"
+        tmpSql = "select top 1 mrp,saleprice1,saleprice2,saleprice3,GrdPrice from batchdetails where mastercode2=" & ItemCode & " and vchtype in (0,2)  order by dated desc,vchcode  desc,srno  desc"
         tmpRS = C_EQ.RunSqlQueryReturn(tmpSql, 1)
         ' An item with no matching batch rows leaves the label empty.
         If tmpRS.RecordCount > 0 Then

@@ -51,7 +51,7 @@ Partial Public Class frmItemPurchBatch
             Application.DoEvents()
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> cc And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or cc > 85 Then
 
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(x)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(cc)
                 KpGridW1.Focus()
             Else
                 ' On the last row, Enter goes to Save rather than wrapping to another row.

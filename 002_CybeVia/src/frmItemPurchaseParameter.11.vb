@@ -217,7 +217,7 @@ Partial Public Class frmItemPurchaseParameter
             ' current column is not 85) or the target is past 85. In that case focus stays on this
             ' row and moves right.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> i And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or i > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i1)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 cmdSave.Focus()

@@ -174,9 +174,9 @@ Partial Public Class frmItemPurchaseParameter
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex)
             ' The typed text is stored as is, before any date check.
             KpGridW1.Grid.CurrentCell.Value = txtDate.TextBox1.Text
-            ' Checks the manufacturing date cell whichever date column was edited; CDate throws if
-            ' its text is not a date.
-            If CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value) > Dated Then
+            ' Checks the manufacturing date cell whichever date column was edited; it is compared
+            ' only when its text is a date.
+            If IsDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value) AndAlso CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value) > Dated Then
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
                 frmMsgOk.lblMsg.Text = "Manufacturing date can't be greater than Voucher Date."

@@ -19,6 +19,7 @@ Partial Public Class frmItemPurchaseParameter
         lblCurrentStk()
         Dim I, K, J As Integer
         If e.KeyCode = Keys.F9 Then
+            Dim OldImage As Image = ItemImage.Image
             ' Barcode images are shown only when this option is on. The auto barcode column is
             ' used when it is visible, and the manual one otherwise.
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
@@ -49,6 +50,8 @@ Partial Public Class frmItemPurchaseParameter
                     End If
                 End If
             End If
+            If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
+            OldImage = ItemImage.Image
             ' This block runs after the barcode preview. When both options are on and PNoImage is
             ' 1 to 5, the parameter image replaces the barcode image. Any other PNoImage value
             ' leaves the barcode image in place. Parameter images come from the same
@@ -106,6 +109,7 @@ Partial Public Class frmItemPurchaseParameter
                     End If
                 End If
             End If
+            If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
         End If
         ' F7 regenerates the barcode from tmpPrefix and tmpLength and then recalculates. It does
         ' not exit, so the key is still marked handled at the end.
@@ -477,7 +481,7 @@ Partial Public Class frmItemPurchaseParameter
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPrice).Value) - Values1, 2)
                         End If
                         If CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice3).Value) = 0 And KpGridW1.Grid.Columns(GrdTag_SalePrice3).Visible = True Then
-                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(CDbl(txtNumber.TextBox1.Text) - Values2, 2)
+                            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPrice).Value) - Values2, 2)
                         End If
                     End If
                 End If

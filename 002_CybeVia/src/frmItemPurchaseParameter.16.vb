@@ -122,7 +122,7 @@ Partial Public Class frmItemPurchaseParameter
             RecalculateGrid()
 
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> SelControlIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or SelControlIndex > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(j)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(SelControlIndex)
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                 cmdSave.Focus()

@@ -1445,6 +1445,7 @@ Partial Public Class frmInventryVch
                 txtType2.Visible = False
                 txtType2.ListBox1.Items.Add("Direct")
                 txtType2.TextBox1.Text = "Direct"
+                txtType2.ListBox1.Text = "Direct"
 
                 If GlobalConstant.ConfInventoryVij.EnableJobCardNo = True And VchSer.EnableJobCardNo = True Then
                     txtType2.ListBox1.Items.Add("Against Open Work Order")

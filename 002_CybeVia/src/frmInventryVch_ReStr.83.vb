@@ -20,7 +20,7 @@ Partial Public Class frmInventryVch_ReStr
         ' Quotes in FormID are doubled so the value stays inside the SQL string literal.
         rsTagSrNo = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM VchItemSerialNumer where  FormID = '" & Replace(FormID, "'", "''") & "' ", 1)
         Do While Not rsTagSrNo.EOF
-            sn = sn & ",'" & rsTagSrNo.Fields("SerialNo").Value & "'"
+            sn = sn & ",'" & Replace("" & rsTagSrNo.Fields("SerialNo").Value, "'", "''") & "'"
             rsTagSrNo.MoveNext()
         Loop
         rsTagSrNo.Close()

@@ -24,7 +24,7 @@ Partial Public Class frmInventryVch
         RsTmp = C_EQ.RunTmpSqlQueryExecute(SqlStr, 1)
 
         Do While Not RsTmp.EOF
-            TmpSrno = TmpSrno & ",'" & RsTmp.Fields("SerialNo").Value & "'"
+            TmpSrno = TmpSrno & ",'" & Replace(RsTmp.Fields("SerialNo").Value & "", "'", "''") & "'"
             RsTmp.MoveNext()
         Loop
         RsTmp.Close()

@@ -127,8 +127,8 @@ End Function
     End Function
 
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
-        ' Any error jumps to the label, which only exits. Statements already run stay applied, and
-        ' the later deletes, the recalculation and the flag resets at the end are skipped.
+        ' Any error jumps to the label, which only resets the flags. Statements already run stay
+        ' applied, and the later deletes and the recalculation are skipped.
         On Error GoTo KpGridW1_Row_DeleteRow_Error
         Dim Rsa As ADODB.Recordset
         Dim CommandStr As String
@@ -146,27 +146,28 @@ End Function
                 tmpUdtVchInfo(i).ItemDesc(K).DesciptionValue = tmpUdtVchInfo(i + 1).ItemDesc(K).DesciptionValue
             Next
             ' Keeps the Desc1 to Desc20 fields in GridInfo in line with the shifted description
-            ' values.
-            vchData.GridInfo(i).Desc1 = tmpUdtVchInfo(i).ItemDesc(0).DesciptionValue
-            vchData.GridInfo(i).Desc2 = tmpUdtVchInfo(i).ItemDesc(1).DesciptionValue
-            vchData.GridInfo(i).Desc3 = tmpUdtVchInfo(i).ItemDesc(2).DesciptionValue
-            vchData.GridInfo(i).Desc4 = tmpUdtVchInfo(i).ItemDesc(3).DesciptionValue
-            vchData.GridInfo(i).Desc5 = tmpUdtVchInfo(i).ItemDesc(4).DesciptionValue
-            vchData.GridInfo(i).Desc6 = tmpUdtVchInfo(i).ItemDesc(5).DesciptionValue
-            vchData.GridInfo(i).Desc7 = tmpUdtVchInfo(i).ItemDesc(6).DesciptionValue
-            vchData.GridInfo(i).Desc8 = tmpUdtVchInfo(i).ItemDesc(7).DesciptionValue
-            vchData.GridInfo(i).Desc9 = tmpUdtVchInfo(i).ItemDesc(8).DesciptionValue
-            vchData.GridInfo(i).Desc10 = tmpUdtVchInfo(i).ItemDesc(9).DesciptionValue
-            vchData.GridInfo(i).Desc11 = tmpUdtVchInfo(i).ItemDesc(10).DesciptionValue
-            vchData.GridInfo(i).Desc12 = tmpUdtVchInfo(i).ItemDesc(11).DesciptionValue
-            vchData.GridInfo(i).Desc13 = tmpUdtVchInfo(i).ItemDesc(12).DesciptionValue
-            vchData.GridInfo(i).Desc14 = tmpUdtVchInfo(i).ItemDesc(13).DesciptionValue
-            vchData.GridInfo(i).Desc15 = tmpUdtVchInfo(i).ItemDesc(14).DesciptionValue
-            vchData.GridInfo(i).Desc16 = tmpUdtVchInfo(i).ItemDesc(15).DesciptionValue
-            vchData.GridInfo(i).Desc17 = tmpUdtVchInfo(i).ItemDesc(16).DesciptionValue
-            vchData.GridInfo(i).Desc18 = tmpUdtVchInfo(i).ItemDesc(17).DesciptionValue
-            vchData.GridInfo(i).Desc19 = tmpUdtVchInfo(i).ItemDesc(18).DesciptionValue
-            vchData.GridInfo(i).Desc20 = tmpUdtVchInfo(i).ItemDesc(19).DesciptionValue
+            ' values. They are written one slot below, so the GridInfo shift further down moves them
+            ' into place.
+            vchData.GridInfo(i + 1).Desc1 = tmpUdtVchInfo(i).ItemDesc(0).DesciptionValue
+            vchData.GridInfo(i + 1).Desc2 = tmpUdtVchInfo(i).ItemDesc(1).DesciptionValue
+            vchData.GridInfo(i + 1).Desc3 = tmpUdtVchInfo(i).ItemDesc(2).DesciptionValue
+            vchData.GridInfo(i + 1).Desc4 = tmpUdtVchInfo(i).ItemDesc(3).DesciptionValue
+            vchData.GridInfo(i + 1).Desc5 = tmpUdtVchInfo(i).ItemDesc(4).DesciptionValue
+            vchData.GridInfo(i + 1).Desc6 = tmpUdtVchInfo(i).ItemDesc(5).DesciptionValue
+            vchData.GridInfo(i + 1).Desc7 = tmpUdtVchInfo(i).ItemDesc(6).DesciptionValue
+            vchData.GridInfo(i + 1).Desc8 = tmpUdtVchInfo(i).ItemDesc(7).DesciptionValue
+            vchData.GridInfo(i + 1).Desc9 = tmpUdtVchInfo(i).ItemDesc(8).DesciptionValue
+            vchData.GridInfo(i + 1).Desc10 = tmpUdtVchInfo(i).ItemDesc(9).DesciptionValue
+            vchData.GridInfo(i + 1).Desc11 = tmpUdtVchInfo(i).ItemDesc(10).DesciptionValue
+            vchData.GridInfo(i + 1).Desc12 = tmpUdtVchInfo(i).ItemDesc(11).DesciptionValue
+            vchData.GridInfo(i + 1).Desc13 = tmpUdtVchInfo(i).ItemDesc(12).DesciptionValue
+            vchData.GridInfo(i + 1).Desc14 = tmpUdtVchInfo(i).ItemDesc(13).DesciptionValue
+            vchData.GridInfo(i + 1).Desc15 = tmpUdtVchInfo(i).ItemDesc(14).DesciptionValue
+            vchData.GridInfo(i + 1).Desc16 = tmpUdtVchInfo(i).ItemDesc(15).DesciptionValue
+            vchData.GridInfo(i + 1).Desc17 = tmpUdtVchInfo(i).ItemDesc(16).DesciptionValue
+            vchData.GridInfo(i + 1).Desc18 = tmpUdtVchInfo(i).ItemDesc(17).DesciptionValue
+            vchData.GridInfo(i + 1).Desc19 = tmpUdtVchInfo(i).ItemDesc(18).DesciptionValue
+            vchData.GridInfo(i + 1).Desc20 = tmpUdtVchInfo(i).ItemDesc(19).DesciptionValue
         Next i
 
 
@@ -193,8 +194,6 @@ End Function
         Rsa = C_EQ.RunTmpSqlQueryExecute("delete from  AddFldInfo " & Space(1) & " where " & Space(2) & " FormID = '" & FormID & "' and GridRowIndex = " & KpGridW1.Grid.CurrentRow.Index)
         Rsa = C_EQ.RunTmpSqlQueryReturn("UPDATE AddFldInfo SET " & Space(2) & "GridRowIndex = GridRowIndex -1" & " where " & Space(2) & "GridRowIndex > " & KpGridW1.Grid.CurrentRow.Index & "  and GridRowIndex < 1000 " & " and FormID = '" & FormID & "'")
 
-        Rsa = C_EQ.RunTmpSqlQueryReturn("delete from  VchBatchDetails " & Space(1) & " where " & Space(2) & " FormID = '" & FormID & "' and " & Space(2) & " ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1)
-        Rsa = C_EQ.RunTmpSqlQueryReturn("UPDATE VchBatchDetails SET " & Space(2) & " ItemSrno = ItemSrno -1" & " where " & Space(2) & "ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and ItemSrno < 1000 " & " and FormID = '" & FormID & "'")
         Rsa = C_EQ.RunTmpSqlQueryReturn("delete from  VchItemParameterDetails " & Space(1) & " where " & Space(2) & " FormID = '" & FormID & "' and " & Space(2) & " ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1)
         Rsa = C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemParameterDetails SET " & Space(2) & " ItemSrno = ItemSrno -1" & " where " & Space(2) & "ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and ItemSrno < 1000 " & " and FormID = '" & FormID & "'")
 
@@ -263,12 +262,14 @@ End Function
         ' This runs only after the arrays and tables have been renumbered.
         recbillsun()
 
-        ' These flags are cleared only when every step above succeeds.
+        ' These flags are also cleared at the error label below.
         WaitAsyncEnterResponse = False
         GlobalConstant.EnterkeyForDllProcess = False
 
         Exit Sub
 KpGridW1_Row_DeleteRow_Error:
+        WaitAsyncEnterResponse = False
+        GlobalConstant.EnterkeyForDllProcess = False
     End Sub
 #End Region
 

@@ -54,4 +54,29 @@ Public Class VoucherGridEntryTests
             GlobalConstant.KP_Query("Delete from ItemParameterDetails where Para1 = 'Sold'", 1)
         End Try
     End Sub
+
+    ' Deleting the first of three lines that each carry a batch keeps the batches of the other two, renumbered up.
+    <Fact>
+    Public Sub DeletingALine_KeepsTheBatchesOfTheLinesBelow()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Try
+            F.Show()
+            Dim Id As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+            For N As Integer = 1 To 3
+                GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Insert into VchBatchDetails (FormID, ItemSrno, BatchNo) values ('" & Id & "', " & N & ", 'B" & N & "')", 1)
+            Next
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(CInt(F.GetType().GetField("GrdTag_ItmName", Flags).GetValue(F)))
+            F.GetType().GetMethod("KpGridW1_Row_DeleteRow", Flags).Invoke(F, {F.KpGridW1})
+            Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("Select ItemSrno, BatchNo from VchBatchDetails where FormID = '" & Id & "' order by ItemSrno")
+            Dim Left As New List(Of String)
+            Do While Not Rs.EOF
+                Left.Add(CStr(Rs.Fields("ItemSrno").Value) & " " & CStr(Rs.Fields("BatchNo").Value)) : Rs.MoveNext()
+            Loop
+            Assert.Equal({"1 B2", "2 B3"}, Left)
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

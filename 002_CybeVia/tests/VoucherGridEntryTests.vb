@@ -79,4 +79,30 @@ Public Class VoucherGridEntryTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' A serial scanned on a sale line while the voucher already holds a serial with an apostrophe is taken.
+    <Fact>
+    Public Sub ScannedSerial_WithAnApostropheSerialOnTheVoucher_IsTaken()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GlobalConstant.KP_Query("Insert into ItemSerialNumer (ItemCode, SerialNo, MainQty, Dated) values (987321, 'SQ-2', 1, #01-Jan-2000#)", 1)
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim Id As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Insert into VchItemSerialNumer (FormID, VchItemSN, ItemCode, SerialNo) values ('" & Id & "', 1, 987321, 'SQ''1')", 1)
+                Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = F.GetType().GetField("vchData", Flags).GetValue(F)
+                Vch.VchDate = New Date(2024, 4, 2)
+                F.GetType().GetField("vchData", Flags).SetValue(F, Vch)
+                F.txtItemBarcode.TextBox1.Text = "SQ-2"
+                Assert.False(CBool(F.GetType().GetMethod("BarcodeSrno_Error", Flags).Invoke(F, {"SQ-2", 1, 0, 987321L})))
+            Finally
+                F.Close() : F.Dispose()
+                GlobalConstant.KP_Query("Delete from ItemSerialNumer where ItemCode = 987321", 1)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -294,6 +294,7 @@ Partial Public Class frmInventryVch_ReStr
       If RsCVchBinInfo.RecordCount = 1 Then
         C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails SET  MainQty = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 0) & ",AltQty = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, 0) & ",SubQty = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, 0) & "   where ItemSrno = " & GridRowIndex + 1001 & " and srno = 1 and FormID = '" & FormID & "' ", 1)
       End If
+      RsCVchBinInfo.Close()
 
       ' Same rule for VchBinItem: v1, v2 and v3 take the main, alternate and sub quantities, and
       ' only a single existing row is updated.
@@ -301,6 +302,7 @@ Partial Public Class frmInventryVch_ReStr
       If RsCVchBinInfo.RecordCount = 1 Then
         C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem SET  v1 = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 0) & ",v2 = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, 0) & ",v3 = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, 0) & "   where GridSrNo = " & GridRowIndex + 1001 & " and srno = 1 and FormID = '" & FormID & "' ", 1)
       End If
+      RsCVchBinInfo.Close()
 
       ' The refresh calls come after every tran2 update for this row. Moving them earlier would
       ' run them before the recomputed amounts exist in the table.
@@ -423,7 +425,7 @@ Partial Public Class frmInventryVch_ReStr
     ' This runs for both values of UpdateEditable, writing the entered quantity, formatted to
     ' QtyDecimal, into the requested column.
     KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = GlobalConstant.KPQuantityFormat(txtNumberConsumed.TextBox1.Text, ConfInventoryVij.QtyDecimal)
-    txtNumber.Visible = False
+    txtNumberConsumed.Visible = False
     ' Lets pending window messages, including the repaint after hiding the editor, run before the
     ' method returns.
     Application.DoEvents()

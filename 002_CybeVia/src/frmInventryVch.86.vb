@@ -5,7 +5,7 @@ Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Recalculates one consumed row after its quantity is edited. All of the work runs only when
-    ''' UpdateEditable is False. The final cell write and the hiding of txtNumber run in both cases,
+    ''' UpdateEditable is False. The final cell write and hiding txtNumberConsumed run in both cases,
     ''' unless the bin dialog exits early.
     ''' </summary>
     Private Sub Update_TagQty_Consumed(ByRef GridRowIndex As Integer, ByRef GridColIndex As Integer, ByRef UpdateEditable As Boolean)
@@ -289,12 +289,14 @@ Partial Public Class frmInventryVch
                 ' several records leave the table unchanged.
                 C_EQ.RunTmpSqlQueryExecute("UPDATE VchItemParameterDetails SET  MainQty = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 0) & ",AltQty = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, 0) & ",SubQty = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, 0) & "   where ItemSrno = " & GridRowIndex + 1001 & " and srno = 1 and FormID = '" & FormID & "' ", 1)
             End If
+            RS.Close()
             RS = C_EQ.RunTmpSqlQueryReturn("Select * from VchBinItem  where GridSrNo = " & GridRowIndex + 1001 & "  and FormID = '" & FormID & "' ", 1)
             If RS.RecordCount = 1 Then
                 ' v1, v2 and v3 take the main, alt and sub quantities of the single bin line with
                 ' srno 1.
                 C_EQ.RunTmpSqlQueryExecute("UPDATE VchBinItem SET  v1 = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 0) & ",v2 = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value, 0) & ",v3 = " & KP_DoubleValue(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value, 0) & "   where GridSrNo = " & GridRowIndex + 1001 & " and srno = 1 and FormID = '" & FormID & "' ", 1)
             End If
+            RS.Close()
             ' These calls run after every tran2 write above, so they work from the recalculated
             ' row.
             Call CvsetLoadDataFromInsertGrid_Consumed(1000)
@@ -329,7 +331,7 @@ Partial Public Class frmInventryVch
 
                 ' SubFormValid is cleared before the dialog opens. If it is still False
                 ' afterwards, Exit Sub below skips the second multi-currency update, the final
-                ' cell write and the hiding of txtNumber.
+                ' cell write and the hiding of txtNumberConsumed.
                 CompInfo.SubFormValid = False
                 frmVchBinInfo.Vchtype = vchData.VchType
                 frmVchBinInfo.Dated = vchData.VchDate
@@ -402,7 +404,7 @@ Partial Public Class frmInventryVch
         ' This runs for both values of UpdateEditable and writes the typed number into the
         ' GridColIndex cell of the edited row.
         KpGridConsumed.Grid.Rows(GridRowIndex).Cells(GridColIndex).Value = KPQuantityFormat(txtNumberConsumed.TextBox1.Text, ConfInventoryVij.QtyDecimal)
-        txtNumber.Visible = False
+        txtNumberConsumed.Visible = False
         ' Lets pending window messages run before control returns to the caller.
         Application.DoEvents()
     End Sub

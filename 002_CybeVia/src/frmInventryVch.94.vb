@@ -65,7 +65,7 @@ Partial Public Class frmInventryVch
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
             ' This branch has no Region check, so IGST and cess always apply here and CGST/SGST
             ' are zeroed.
-            tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = AmtBeforeTax * IGSTPer/100 ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = (AmtBeforeTax * IGSTPer/100)  * CessIGSTPer/100 , TaxAmt = (AmtBeforeTax * IGSTPer/100) + ((AmtBeforeTax * IGSTPer/100)  * CessIGSTPer/100) , GSTIGST_AMT = IGSTAmt , GSTCGST_AMT = CGSTAmt , GSTSGST_AMT = SGSTAmt     where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
+            tmpQry_vchdata = "UPDATE tran2 SET IGSTAmt = AmtBeforeTax * IGSTPer/100 ,CGSTAmt = 0 , SGSTAmt = 0 ,  CessIGSTAmt = (AmtBeforeTax * IGSTPer/100)  * CessIGSTPer/100 , TaxAmt = (AmtBeforeTax * IGSTPer/100) + ((AmtBeforeTax * IGSTPer/100)  * CessIGSTPer/100) , GSTIGST_AMT = AmtBeforeTax * IGSTPer/100 , GSTCGST_AMT = 0 , GSTSGST_AMT = 0     where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
             rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 
         ElseIf (STypes.TaxType = 2) And (STypes.TaxInclu = False) And (STypes.TypeTrans = 1) Then      'Inter tax not Include  ( Sale Purchase not Inclusive )

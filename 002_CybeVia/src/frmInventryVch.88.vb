@@ -162,9 +162,9 @@ End_Proc:
         ' Every row in tran2 whose MainQty is 0 is skipped by this update. The three net price
         ' cells must hold numbers, because CDbl throws on an empty or non-numeric cell value.
         tmpQry_vchdata = "UPDATE tran2 " & _
-                          "SET  NetPriceMU = " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value) & " , " & _
-                          "NetPriceAU = " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value) & " , " & _
-                          "NetPriceSU = " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value) & "  " & _
+                          "SET  NetPriceMU = " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceMU).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " , " & _
+                          "NetPriceAU = " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAU).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " , " & _
+                          "NetPriceSU = " & CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceSU).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & "  " & _
                           "where SrNo = " & KpGridW1.Grid.CurrentRow.Index & " and MainQty <> 0  and FormID = '" & Replace(FormID, "'", "''") & "'"
         rss_vchData = C_EQ.RunTmpSqlQueryExecute(tmpQry_vchdata, 1)
 

@@ -266,7 +266,10 @@ Partial Public Class frmInventryVch
         On Error GoTo Err_Handle
 
         TabControl1.Enabled = False
-        If TabControl1.Visible = False Or TabControl1.TabCount = 0 Then Exit Sub
+        If TabControl1.Visible = False Or TabControl1.TabCount = 0 Then
+            TabControl1.Enabled = True
+            Exit Sub
+        End If
         ' A tab is reselected only when it differs from the one last recorded. Repeated calls for
         ' the same tab neither reselect it nor move focus. Values outside 0 to 4 change nothing,
         ' but the flag below is still cleared.
@@ -291,8 +294,7 @@ Partial Public Class frmInventryVch
             TabControl1.SelectTab(4)
             aa.Focus()
         End If
-        ' The flag is cleared and the tab control re-enabled only when no error occurs. The early
-        ' exit above returns before reaching here.
+        ' Only this path clears the flag; an error skips it and the re-enable below.
         SubSideWays_All_GotFocus = False
         TabControl1.Enabled = True
         Exit Sub

@@ -101,4 +101,16 @@ Public Class CriticalLevelBudgetTests
             CybeVia.udtMasterItemCriticalDetails = Kept
         End Try
     End Sub
+
+    ' A new item whose opening stock was cleared: leaving the conversion type counts the blank stock as 0.
+    <Fact>
+    Public Sub NewItem_BlankOpeningStock_LeavingConversionType_GivesNoAltStock()
+        TestCompany.Open()
+        Using F As New CybeVia.frmItem
+            F.Show()
+            F.txtStkQty.TextBox1.Text = ""
+            GetType(CybeVia.frmItem).GetMethod("txtConType_Leave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Nothing, EventArgs.Empty})
+            Assert.Equal(0.0, CDbl(F.txtOpAltStk.TextBox1.Text))
+        End Using
+    End Sub
 End Class

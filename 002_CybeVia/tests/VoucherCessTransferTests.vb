@@ -31,4 +31,18 @@ Public Class VoucherCessTransferTests
             End Try
         End Using
     End Sub
+
+    ' The inclusive-amount dialog on an inter-state line: 1190 at IGST 18%, its cess set to 1%, backs out a base of 1000,
+    ' so IGST 180 and cess 10.
+    <Fact>
+    Public Sub InclusiveDialog_CessEditedOnIGSTLine_IGSTOnTheBaseOf1000()
+        TestCompany.Open()
+        MasterStuctures.ItmV = New MasterStuctures.udtItemTaxValues With {.IGSTPer = 18}
+        Using F As New CybeVia.frmItemInc With {.ItmTaxableAmt = 1190, .ItmIGSTRate = 18, .Cess_Enable = True}
+            F.Show()
+            F.firstActive = True
+            F.txtCessPer.TextBox1.Text = "1.00"
+            Assert.Equal({180.0, 10.0}, {CDbl(F.txtIGSTAmt.TextBox1.Text), CDbl(F.txtCessAmt.TextBox1.Text)})
+        End Using
+    End Sub
 End Class

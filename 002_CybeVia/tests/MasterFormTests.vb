@@ -306,6 +306,22 @@ Public Class MasterFormTests
         Assert.Equal(0L, CLng(GALRAZO.Tests.TestCompany.Rows("Select ParentGrp from Master1 where Code = " & Child).Fields("ParentGrp").Value))
     End Sub
 
+    ' An item category group under another one, switched to Primary Y in Modify, saves with no parent.
+    <Fact>
+    Public Sub ItemCategoryGroupModify_SwitchedToPrimary_SavesWithoutParent()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.ItemCategoryGroup_Add = True : ConfUserControl.MasterDetails.ItemCategoryGroup_Modify = True
+        Dim Parent As Long = GALRAZO.MasterStuctures.SaveAllMaster(New GALRAZO.GlobalConstant.MasterDetails With {.Name = "ICGrp Parent", .PrintName = "ICGrp Parent", .AliasName = "", .B1 = True}, 102)
+        Dim Child As Long = GALRAZO.MasterStuctures.SaveAllMaster(New GALRAZO.GlobalConstant.MasterDetails With {.Name = "ICGrp Child", .PrintName = "ICGrp Child", .AliasName = "", .ParentGrp = Parent}, 102)
+        Using F As New frmItemCategoryGrp With {.ModMasterCode = Child}, T As Timer = AnswerYes(New List(Of String))
+            F.GetType().GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+            Assert.Equal("ICGrp Parent", F.txtUnderGrp.TextBox1.Text)
+            F.txtPrimary.TextBox1.Text = "Y"
+            GetType(frmItemCategoryGrp).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.Equal(0L, CLng(GALRAZO.Tests.TestCompany.Rows("Select ParentGrp from Master1 where Code = " & Child).Fields("ParentGrp").Value))
+    End Sub
+
     ' A new currency saved under the name of an existing one is refused; the name stays with one master.
     <Fact>
     Public Sub Currency_SavedUnderAnExistingName_IsRefused()

@@ -280,11 +280,13 @@ Partial Public Class frmItem
     End Sub
 
     Private Sub txtSubConType_Validated(sender As System.Object, e As System.EventArgs) Handles txtSubConType.Validated
+        If Len(txtSubConFact.TextBox1.Text) = 0 Then Me.txtSubConFact.TextBox1.Text = KPCurrencyFormat(1, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+        If Len(txtStkQty.TextBox1.Text) = 0 Then Me.txtStkQty.TextBox1.Text = KPCurrencyFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal)
         If txtSubConType.ListBox1.SelectedIndex = 0 Then
             ' Index 0 and 1 scale the opening alternate stock by the factor, and 2 and 3 scale the
             ' stock quantity. Example: alt stock 10 with factor 12 gives 120 for index 0 and 0.83
-            ' for index 1 at two decimals. Empty text makes CDbl throw. Any other index leaves the
-            ' field unchanged.
+            ' for index 1 at two decimals. A blank factor counts as 1 and a blank stock as 0. Any
+            ' other index leaves the field unchanged.
             txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text) * CDbl(txtSubConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
         ElseIf txtSubConType.ListBox1.SelectedIndex = 1 Then
             txtOpSubQty.TextBox1.Text = KPCurrencyFormat(CDbl(txtOpAltStk.TextBox1.Text) / CDbl(txtSubConFact.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

@@ -208,7 +208,7 @@ Partial Public Class frmItemParameter
                     Exit For
                 End If
 
-                If CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value) < 0 Then
+                If Len(Convert.ToString(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value)) > 0 AndAlso CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice2).Value) < 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     Application.DoEvents()
                     frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -228,7 +228,7 @@ Partial Public Class frmItemParameter
                 If KpGridW1.Grid.Rows(i).Cells(GrdTag_Param1).Value = Nothing Then
                     Exit For
                 End If
-                If CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value) < 0 Then
+                If Len(Convert.ToString(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value)) > 0 AndAlso CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_SalePrice3).Value) < 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                     Application.DoEvents()
                     frmMsgOk.lblTitle.Text = "Invalid Data !"

@@ -6,6 +6,7 @@ Partial Public Class frmItemParameter
         ' picture from the current row's cells.
         If Not firstActive Then
         Else
+            Dim OldImage As Image = ItemImage.Image
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
                 If KpGridW1.Grid.Columns(GrdTag_BCN).Visible Then
                     ' An empty key cell shows the default picture without touching the disk.
@@ -42,6 +43,8 @@ Partial Public Class frmItemParameter
                     End If
                 End If
             End If
+            If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
+            OldImage = ItemImage.Image
 
             ' The parameter picture is applied after the barcode picture and replaces it. A
             ' PNoImage outside 1 to 5 leaves the barcode picture in place.
@@ -98,6 +101,7 @@ Partial Public Class frmItemParameter
                     End If
                 End If
             End If
+            If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
         End If
     End Sub
     Private Sub ItemImage_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemImage.DoubleClick

@@ -23,6 +23,7 @@ Partial Public Class frmItemPurchaseParameter2
         ' generated barcode column when that column is visible, otherwise the manually entered
         ' barcode column.
         If e.KeyCode = Keys.F9 Then
+            Dim OldImage As Image = ItemImage.Image
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value = "" Then
@@ -51,6 +52,7 @@ Partial Public Class frmItemPurchaseParameter2
                     End If
                 End If
             End If
+            If OldImage IsNot Nothing AndAlso OldImage IsNot ItemImage.Image Then OldImage.Dispose()
         End If
 
         ' F9 always recalculates and returns here, with or without the image setting, so it never

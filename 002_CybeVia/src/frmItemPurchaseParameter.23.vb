@@ -143,16 +143,15 @@ Partial Public Class frmItemPurchaseParameter
         lblLastMRP.Text = ""
         Dim Rs1 As New ADODB.Recordset
         Dim sqlstring1 As String
-        ' Only vchcode and srno are sorted desc; dated sorts ascending, and this whole order
-        ' decides which row top 1 returns. Single quotes are doubled so parameter text cannot end
-        ' the literal.
+        ' All three keys sort desc, so top 1 returns the latest row. Single quotes are doubled so
+        ' parameter text cannot end the literal.
         sqlstring1 = "select top 1 para1,para2,para3,para4,para5,saleprice1,saleprice2,saleprice3,v4 from itemparameterdetails where itemcode=" & ItemCode & " and vchtype in (0,2)  " & _
             " and para1='" & Replace(ParamCode(0), "'", "''") & "' " & _
             " and para2='" & Replace(ParamCode(1), "'", "''") & "' " & _
             " and para3='" & Replace(ParamCode(2), "'", "''") & "' " & _
             " and para4='" & Replace(ParamCode(3), "'", "''") & "' " & _
             " and para5='" & Replace(ParamCode(4), "'", "''") & "' " & _
-            " order by dated,vchcode  desc,srno  desc"
+            " order by dated desc,vchcode  desc,srno  desc"
         Rs1 = GlobalConstant.C_EQ.RunSqlQueryReturn(sqlstring1, 1)
         ' With no matching row the label stays blank, since it was cleared above.
         If Rs1.RecordCount > 0 Then

@@ -227,7 +227,7 @@ Partial Public Class frmItemPurchaseParameter2
         strSql = strSql & " and para3='" & Replace(vPara(2), "'", "''") & "' "
         strSql = strSql & " and para4='" & Replace(vPara(3), "'", "''") & "' "
         strSql = strSql & " and para5='" & Replace(vPara(4), "'", "''") & "' "
-        strSql = strSql & " order by dated,vchcode  desc,srno  desc"
+        strSql = strSql & " order by dated desc,vchcode  desc,srno  desc"
         rs = C_EQ.RunSqlQueryReturn(strSql, 1)
         If rs.RecordCount > 0 Then
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then

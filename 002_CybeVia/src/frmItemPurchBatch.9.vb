@@ -310,9 +310,9 @@ Partial Public Class frmItemPurchBatch
             End If
             ' The start limit is read from the manufacture cell, so it follows ManufatureDateType,
             ' not ExpiryDateType. Any value other than 1 is treated as full-date text here, unlike
-            ' the manufacture block, which changes nothing for unknown types. With type 1 an empty
-            ' manufacture cell makes CDate throw.
-            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 Then
+            ' the manufacture block, which changes nothing for unknown types. An empty manufacture
+            ' cell also takes the full-date branch, which gives no lower limit.
+            If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ManufatureDateType = 1 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value & "" <> "" Then
                 txtDateB.TextDateStart = SetDateString_2_DateDDMM(Format(CDate("01-" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy"))
             Else
                 txtDateB.TextDateStart = SetDateString_2_DateDDMM(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_ManufDate).Value)

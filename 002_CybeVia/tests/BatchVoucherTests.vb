@@ -72,4 +72,28 @@ Public Class BatchVoucherTests
         Assert.Equal({"Duplicate Serial No : 3."}, Msgs)
         Assert.NotEqual(1, CInt(CybeVia.CompInfo.YesNoClick))
     End Sub
+
+    ' A batch number picked on one item's purchase batch screen fills the row from that item's earlier batch of the
+    ' number, not from another item's batch of the same number saved before it.
+    <Fact>
+    Public Sub PurchaseBatchScreen_PickedBatch_TakesThisItemsPrices()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Code As New List(Of Long)
+        For Each N As String In {"Batch Syrup", "Batch Tonic"}
+            MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = N, .MCName = 201, .BatchWise = True}, Nothing, Nothing)
+            Code.Add(CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = '" & N & "'").Fields("Code").Value))
+            GlobalConstant.KP_Query("Insert into BatchDetails (vchcode, Vchtype, BatchNo, MasterCode1, MasterCode2, ListPrice, Dated, ExpDated, MfgDated) values (0, 2, 'LOT-77', 201, ?, ?, ?, ?, ?)", 1,
+                                    Code.Last(), If(N = "Batch Syrup", 50.0, 80.0), New Date(2024, 4, 2), New Date(2025, 12, 31), New Date(2024, 4, 1))
+        Next
+        Dim F As New CybeVia.frmItemPurchBatch With {.FormID = "PBLOT", .ItemGridSrno = 1, .ItemCode = Code(1), .MCCode = 201, .Dated = New Date(2024, 4, 2), .ManufDated = New Date(2024, 4, 2), .MainQty = 4}
+        Try
+            F.Show()
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            F.GetType().GetField("FirstTimeActive", Flags).SetValue(F, True)
+            F.GetType().GetMethod("SetBatchInfo", Flags).Invoke(F, {0, "LOT-77"})
+            Assert.Equal(80.0, Val(F.KpGridW1.Grid.Rows(0).Cells(CInt(F.GetType().GetField("GrdTag_ListPrice", Flags).GetValue(F))).Value & ""))
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

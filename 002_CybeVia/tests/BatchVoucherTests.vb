@@ -96,4 +96,23 @@ Public Class BatchVoucherTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' An amount typed on a purchase batch row whose main quantity is still zero leaves the row's price as it was
+    ' instead of dividing by the zero quantity.
+    <Fact>
+    Public Sub PurchaseBatchScreen_AmountOnZeroQuantity_KeepsThePrice()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim F As New CybeVia.frmItemPurchBatch With {.FormID = "PBZERO", .ItemGridSrno = 1, .MCCode = 201, .Dated = New Date(2024, 4, 2), .ManufDated = New Date(2024, 4, 2)}
+        Try
+            F.Show()
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+            Dim R As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+            R.Cells(Tag("GrdTag_MainQty")).Value = "0.00" : R.Cells(Tag("GrdTag_GrdPrice")).Value = "10.00" : R.Cells(Tag("GrdTag_GrdAmount")).Value = "250.00"
+            F.GetType().GetMethod("GridCellEditCalculate", Flags).Invoke(F, {Tag("GrdTag_GrdAmount")})
+            Assert.Equal({"10.00", "0.00"}, {CStr(R.Cells(Tag("GrdTag_GrdPrice")).Value), CStr(R.Cells(Tag("GrdTag_GrdAmount")).Value)})
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

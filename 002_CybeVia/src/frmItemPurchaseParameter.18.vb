@@ -82,7 +82,7 @@ ReCreateAutoNumber:
                     ' The scan of later rows stops at the first empty value.
                     If KpGridW1.Grid.Rows(r).Cells(GrdTag_BCN).Value = Nothing Then Exit For
                     If KpGridW1.Grid.Rows(r).Cells(GrdTag_BCN).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_BCN).Value Then
-                        GoTo ReCreateAutoNumber
+                        If I = KpGridW1.Grid.CurrentRow.Index OrElse r = KpGridW1.Grid.CurrentRow.Index Then GoTo ReCreateAutoNumber
                     End If
                 Next
                 ' Quotes are doubled so the value stays one SQL string literal.
@@ -98,7 +98,7 @@ ReCreateAutoNumber:
                 For R = I + 1 To KpGridW1.Grid.Rows.Count - 1
                     If KpGridW1.Grid.Rows(R).Cells(GrdTag_Batch).Value = Nothing Then Exit For
                     If KpGridW1.Grid.Rows(R).Cells(GrdTag_Batch).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_Batch).Value Then
-                        GoTo ReCreateAutoNumber
+                        If I = KpGridW1.Grid.CurrentRow.Index OrElse R = KpGridW1.Grid.CurrentRow.Index Then GoTo ReCreateAutoNumber
                     End If
                 Next
                 Dim tmp$ = "select top 1 batchno from ItemParameterDetails " & _
@@ -177,7 +177,7 @@ ReCreateAutoNumber:
                 For r = I + 1 To KpGridW1.Grid.Rows.Count - 1
                     If KpGridW1.Grid.Rows(r).Cells(GrdTag_BCN).Value = Nothing Then Exit For
                     If KpGridW1.Grid.Rows(r).Cells(GrdTag_BCN).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_BCN).Value Then
-                        GoTo ReCreateAutoNumber
+                        If I = RowIndex OrElse r = RowIndex Then GoTo ReCreateAutoNumber
                     End If
                 Next
                 Dim tmp$ = "select top 1 bcn from ItemParameterDetails " & _
@@ -191,7 +191,7 @@ ReCreateAutoNumber:
                 For R = I + 1 To KpGridW1.Grid.Rows.Count - 1
                     If KpGridW1.Grid.Rows(R).Cells(GrdTag_Batch).Value = Nothing Then Exit For
                     If KpGridW1.Grid.Rows(R).Cells(GrdTag_Batch).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_Batch).Value Then
-                        GoTo ReCreateAutoNumber
+                        If I = RowIndex OrElse R = RowIndex Then GoTo ReCreateAutoNumber
                     End If
                 Next
 

@@ -151,7 +151,7 @@ Partial Public Class frmItemPurchaseParameter
             ' short-circuit.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> ClmIndx And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or ClmIndx > 85 Then
 
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ClmIndx)
 
                 KpGridW1.Focus()
             ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

@@ -94,6 +94,7 @@ Partial Public Class frmItemPurchaseParameter
             End If
             Rs.MoveNext()
         End While
+        Rs.Close()
 
         ' The font is built after the loop, so the size and style rows can come in any order.
         If FONTSTYLE = "BOLD" Then

@@ -41,7 +41,7 @@ Partial Public Class frmItemPurchaseParameter
         If PriceSettingDone = False Then
             ' Single quotes are doubled so a parameter containing an apostrophe stays inside its
             ' SQL literal. Dated <= admits any setting dated on or before the voucher date.
-            SQLQuery1 = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1.Replace("'", "''") & "'  and Parameter2 = '" & Par2.Replace("'", "''") & "'  and Parameter3 = '" & Par3.Replace("'", "''") & "'  and Parameter4 = '" & Par4.Replace("'", "''") & "'  and Parameter5 = '" & Par5.Replace("'", "''") & "' "
+            SQLQuery1 = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1.Replace("'", "''") & "'  and Parameter2 = '" & Par2.Replace("'", "''") & "'  and Parameter3 = '" & Par3.Replace("'", "''") & "'  and Parameter4 = '" & Par4.Replace("'", "''") & "'  and Parameter5 = '" & Par5.Replace("'", "''") & "' ORDER BY Dated DESC "
             RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1, 0)
             ' Only the current row of the result is read. Any further matching rows are ignored.
             If RsPart.RecordCount > 0 Then
@@ -84,7 +84,7 @@ Partial Public Class frmItemPurchaseParameter
             If ParaColIndex = GrdTag_Param5 Then
                 SQLQuery1 = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter5 = '" & Par5.Replace("'", "''") & "' "
             End If
-            RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1, 0)
+            RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1 & " ORDER BY Dated DESC ", 0)
             If RsPart.RecordCount > 0 Then
                 PriceSettingDone = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)
@@ -105,7 +105,7 @@ Partial Public Class frmItemPurchaseParameter
         ' and all five parameters.
         If PriceSettingDone = False Then
             SQLQuery1 = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1.Replace("'", "''") & "'  and Parameter2 = '" & Par2.Replace("'", "''") & "'  and Parameter3 = '" & Par3.Replace("'", "''") & "'  and Parameter4 = '" & Par4.Replace("'", "''") & "'  and Parameter5 = '" & Par5.Replace("'", "''") & "' "
-            RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1, 0)
+            RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1 & " ORDER BY Dated DESC ", 0)
             If RsPart.RecordCount > 0 Then
                 PriceSettingDone = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)
@@ -142,7 +142,7 @@ Partial Public Class frmItemPurchaseParameter
             If ParaColIndex = GrdTag_Param5 Then
                 SQLQuery1 = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter5 = '" & Par5.Replace("'", "''") & "' "
             End If
-            RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1, 0)
+            RsPart = C_EQ.RunSqlQueryReturn(SQLQuery1 & " ORDER BY Dated DESC ", 0)
             If RsPart.RecordCount > 0 Then
                 PriceSettingDone = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat(RsPart.Fields("SalePrice").Value, 2)

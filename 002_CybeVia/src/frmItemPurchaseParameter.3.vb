@@ -130,15 +130,15 @@ Partial Public Class frmItemPurchaseParameter
                 End If
 
                 If KpGridW1.Grid.Columns(GrdTag_Batch_Manual).Visible = True Then
-                    If KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch_Manual).Value
+                    If KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False Then KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_LotNumber).Value = KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_Batch_Manual).Value
                 ElseIf KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then
-                    If KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Batch).Value
+                    If KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False Then KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_LotNumber).Value = KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_Batch).Value
                 Else
                     ' When neither batch column is visible and the lot column is hidden, the
                     ' voucher number becomes the lot number.
                     If KpGridW1.Grid.Columns(GrdTag_LotNumber).Visible = False Then KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_LotNumber).Value = VchNo
                 End If
-                If KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_TrackingNo).Value = Nothing Then KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_TrackingNo).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_LotNumber).Value
+                If KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_TrackingNo).Value = Nothing Then KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_TrackingNo).Value = KpGridW1.Grid.Rows(tmpGridRow).Cells(GrdTag_LotNumber).Value
 
                 ' An empty auto number is saved as 0. Text like "12.0" goes through CDbl first so
                 ' CLng accepts it.
@@ -223,7 +223,7 @@ Partial Public Class frmItemPurchaseParameter
                 ' Each reference is checked against the detail row with Srno = ParaItemSrno.
                 ' Quantity, the five parameters, and v4/v5/v6 against ProcessCode, WorkingArea and
                 ' ModeType must all match. The first mismatch deletes this item's Method 1
-                ' references for every item serial and leaves the method, so the type 30 cleanup
+                ' references for this item serial and leaves the method, so the type 30 cleanup
                 ' below is skipped.
                 If rstTmpData.Fields("MainQty").Value <> rstTmpData1.Fields("MainQty").Value Or _
                     rstTmpData.Fields("Para1").Value <> rstTmpData1.Fields("Para1").Value Or _
@@ -236,7 +236,7 @@ Partial Public Class frmItemPurchaseParameter
                     rstTmpData.Fields("v5").Value <> rstTmpData1.Fields("WorkingArea").Value Or _
                     rstTmpData.Fields("v6").Value <> rstTmpData1.Fields("ModeType").Value Then
 
-                    C_EQ.RunTmpSqlQueryReturn("delete  from VchItemRef where  FormID = '" & FormID & "' and  Method = 1 and ItemCode = " & ItemCode & " ", 1)
+                    C_EQ.RunTmpSqlQueryReturn("delete  from VchItemRef where  FormID = '" & FormID & "' and  Method = 1 and ItemCode = " & ItemCode & " and ItemSrNo = " & ItemGridSrno & " ", 1)
                     Exit Sub
                 End If
 

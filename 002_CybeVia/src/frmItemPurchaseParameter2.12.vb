@@ -154,8 +154,8 @@ Partial Public Class frmItemPurchaseParameter2
             Call RecalculateGrid()
 
             Call ConfigSettingParameterPriceList(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value, PartyCode, ItemCode, Dated, KpGridW1.Grid.CurrentCell.ColumnIndex)
-            ' And is evaluated before Or, so this reads (not col and not 85) Or col > 85.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> col And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or col > 85 Then
+            ' Moves only when a visible column lies to the right, and then only when not on 85 or col > 85.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> col And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or col > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(nextCol)
                 KpGridW1.Focus()
             Else

@@ -126,7 +126,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and VchType = " & Vchtype _
                         & " and Type = 5 and Parameter5 = '" & SqlPar5 & "' ")
             End If
-            If rsTemp11.RecordCount > 0 Then
+            If rsTemp11 IsNot Nothing AndAlso rsTemp11.RecordCount > 0 Then
                 Row_Selected = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
@@ -136,7 +136,7 @@ Partial Public Class frmItemPurchaseParameter2
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
-            rsTemp11.Close()
+            If rsTemp11 IsNot Nothing Then rsTemp11.Close()
             rsTemp11 = Nothing
         End If
 
@@ -230,7 +230,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and VchType = " & Vchtype _
                         & " and Type = 6 and Parameter5 = '" & SqlPar5 & "' ")
             End If
-            If rsTemp11.RecordCount > 0 Then
+            If rsTemp11 IsNot Nothing AndAlso rsTemp11.RecordCount > 0 Then
                 Row_Selected = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
@@ -240,7 +240,7 @@ Partial Public Class frmItemPurchaseParameter2
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompDiscount").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = GlobalConstant.KPQuantityFormat((rsTemp11.Fields("CompMarkup").Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
-            rsTemp11.Close()
+            If rsTemp11 IsNot Nothing Then rsTemp11.Close()
             rsTemp11 = Nothing
         End If
         ' This runs whether or not any stage matched. It recalculates with the list price as the

@@ -148,14 +148,14 @@ Partial Public Class frmItemPurchaseParameter2
         While tmpConnRef.EOF = False
             tmpConn1 = C_EQ.RunTmpSqlQueryReturn("Select * from VchItemParameterDetails where  FormID = '" & FormID & "' and ItemCode = " & ItemCode & " and ItemSrNo = " & ItemGridSrno & " and Srno = " & tmpConnRef.Fields("ParaItemSrno").Value & " ", 1)
             If (tmpConnRef.Fields("MainQty").Value <> tmpConn1.Fields("MainQty").Value) Or (tmpConnRef.Fields("Para1").Value <> tmpConn1.Fields("Para1").Value) Or (tmpConnRef.Fields("Para2").Value <> tmpConn1.Fields("Para2").Value) Or (tmpConnRef.Fields("Para3").Value <> tmpConn1.Fields("Para3").Value) Or (tmpConnRef.Fields("Para4").Value <> tmpConn1.Fields("Para4").Value) Or (tmpConnRef.Fields("Para5").Value <> tmpConn1.Fields("Para5").Value) Or (tmpConnRef.Fields("v4").Value <> tmpConn1.Fields("ProcessCode").Value) Or (tmpConnRef.Fields("v4").Value <> tmpConn1.Fields("ProcessCode").Value) Or (tmpConnRef.Fields("v5").Value <> tmpConn1.Fields("WorkingArea").Value) Or (tmpConnRef.Fields("v6").Value <> tmpConn1.Fields("ModeType").Value) Then
-                tmpConnRef = C_EQ.RunTmpSqlQueryReturn("delete  from VchItemRef where  FormID = '" & FormID & "' and Method = 1 and ItemCode = " & ItemCode & " ", 1)
+                tmpConnRef = C_EQ.RunTmpSqlQueryReturn("delete  from VchItemRef where  FormID = '" & FormID & "' and Method = 1 and ItemCode = " & ItemCode & " and ItemSrNo = " & ItemGridSrno, 1)
                 Exit Sub
             End If
             tmpConnRef.MoveNext()
         End While
         Exit Sub
 err:
-
+        Err.Raise(Err.Number, Err.Source, Err.Description)
 
     End Sub
 

@@ -18,8 +18,8 @@ Partial Public Class frmItemPurchaseParameter2
 
         ConfigMisc3 = LoadConfigMiscInfo3(7)
 
-        txtDate.TextDateBefore = New Date(Now.ToString("2021"), "04", "01")
-        txtDate.TextDateEnd = New Date(Now.ToString("2021"), "04", "01")
+        txtDate.TextDateBefore = New Date(Now.ToString("yyyy"), "04", "01")
+        txtDate.TextDateEnd = New Date(Now.ToString("yyyy"), "04", "01")
 
         lblAmount.Visible = False
         lblGrdAmt.Visible = False

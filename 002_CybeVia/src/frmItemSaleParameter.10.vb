@@ -139,12 +139,12 @@ Partial Public Class frmItemSaleParameter
                         KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
                         KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(ListPrice, 2)
                     Else
-                        ' Costing reads the Batch, BCN_Manual and LotNumber cells. BCN_Manual has
-                        ' already been set from this record, but LotNumber still holds its earlier
-                        ' value because it is refreshed only further down.
-                        KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value), 2)
+                        ' Costing reads the Batch and BCN_Manual cells and the record's LotNo.
+                        ' BCN_Manual has already been set from this record, while the LotNumber
+                        ' cell is refreshed only further down.
+                        KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, NewPastRS.Fields("LotNo").Value), 2)
                         KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
-                        KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value), 2)
+                        KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, NewPastRS.Fields("LotNo").Value), 2)
                     End If
                 End If
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SupplierName).Value = C_MS.MasterCode2Name(NewPastRS.Fields("Supplier").Value)
@@ -158,5 +158,6 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_HSNNo).Value = NewPastRS.Fields("HSNNo").Value
             End If
         End If
+        If NewPastRS.State = ADODB.ObjectStateEnum.adStateOpen Then NewPastRS.Close()
     End Sub
 End Class

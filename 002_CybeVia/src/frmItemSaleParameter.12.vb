@@ -122,6 +122,7 @@ Partial Public Class frmItemSaleParameter
             If KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_TrackingNo).Value = Nothing Then KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_TrackingNo).Value = C_rst.Fields("TrackingID").Value
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_HSNNo).Value = C_rst.Fields("HSNNo").Value
         End If
+        C_rst.Close()
     End Sub
   
 End Class

@@ -42,6 +42,7 @@ Partial Public Class frmItemSaleParameter
             ' BCN_Manual must be filled before the costing call below, which reads it from the
             ' cell.
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value = rs.Fields("BCN").Value
+            KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value = rs.Fields("LotNo").Value
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN).Value = rs.Fields("BCN").Value
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param1).Value = GlobalConstant.C_MS.MasterParameterCode2Name(CStr(rs.Fields("Para1").Value))
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Param2).Value = GlobalConstant.C_MS.MasterParameterCode2Name(CStr(rs.Fields("Para2").Value))
@@ -95,9 +96,8 @@ Partial Public Class frmItemSaleParameter
                 Else
                     ' The costing call receives the converted Para values, the coded form, not the
                     ' names. It reads the batch, BCN_Manual and lot number cells. The lot number
-                    ' is still the value from before this lookup, because the record's LotNo is
-                    ' written only afterwards. The same costing call is made twice, once for the
-                    ' price and once for the list price.
+                    ' is the record's LotNo, written before this call. The same costing call is
+                    ' made twice, once for the price and once for the list price.
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, CStr(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value), CStr(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value), CStr(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value)), 2)
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = GlobalConstant.KPCurrencyFormat(0, 2)
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, CStr(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value), CStr(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value), CStr(KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value)), 2)

@@ -70,6 +70,8 @@ Partial Public Class frmItemSaleParameter
 
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
 
+            If ParaColIndex = GrdTag_Param1 OrElse ParaColIndex = GrdTag_Param2 OrElse ParaColIndex = GrdTag_Param3 OrElse ParaColIndex = GrdTag_Param4 OrElse ParaColIndex = GrdTag_Param5 Then ClsRs.Close()
+
             ' At most one of these conditions holds, since each compares the same ParaColIndex to
             ' a different column.
             If ParaColIndex = GrdTag_Param1 Then
@@ -143,6 +145,8 @@ Partial Public Class frmItemSaleParameter
         If GatePassChecked = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+
+            If ParaColIndex = GrdTag_Param1 OrElse ParaColIndex = GrdTag_Param2 OrElse ParaColIndex = GrdTag_Param3 OrElse ParaColIndex = GrdTag_Param4 OrElse ParaColIndex = GrdTag_Param5 Then ClsRs.Close()
 
             ' When ParaColIndex names a parameter column, the group query replaces the full-match
             ' result, so only that parameter has to match.
